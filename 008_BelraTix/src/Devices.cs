@@ -1,0 +1,9 @@
+namespace BelraTix
+{
+    /// <summary>
+    /// Holds no members.
+    /// </summary>
+    class Devices
+    {
+    }
+}

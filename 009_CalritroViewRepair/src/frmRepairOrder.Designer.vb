@@ -1,0 +1,67 @@
+Partial Class frmRepairOrder
+    Inherits Calritro.View.Common.frmBase
+
+    Friend WithEvents lnklblCustomer As System.Windows.Forms.LinkLabel
+    Friend WithEvents dtpRepairOrderDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents btnSearchItem As System.Windows.Forms.Button
+    Friend WithEvents btnAddItem As System.Windows.Forms.Button
+    Private WithEvents cmbItem As System.Windows.Forms.ComboBox
+    Friend WithEvents btnRemoveItem As System.Windows.Forms.Button
+    Friend WithEvents btnNavigateNext As System.Windows.Forms.Button
+    Friend WithEvents btnNavigatePrevious As System.Windows.Forms.Button
+    Friend WithEvents lnklblSaleOrderRef As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnklblWarrantyDetails As System.Windows.Forms.LinkLabel
+    Private WithEvents chkCompleteSetReceived As System.Windows.Forms.CheckBox
+    Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnContinueToSO As System.Windows.Forms.Button
+    Friend WithEvents btnPhoneHostory As System.Windows.Forms.Button
+    Friend WithEvents lblSupplier As System.Windows.Forms.Label
+    Friend WithEvents label3 As System.Windows.Forms.Label
+    Private WithEvents CheckBox11 As System.Windows.Forms.CheckBox
+    Private WithEvents ComboBox3 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Private WithEvents CheckBox10 As System.Windows.Forms.CheckBox
+    Private WithEvents ComboBox2 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Private WithEvents CheckBox12 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
+    Private WithEvents ComboBox4 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Private WithEvents ComboBox5 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Private WithEvents CheckBox13 As System.Windows.Forms.CheckBox
+    Private WithEvents CheckBox16 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents TextBox8 As System.Windows.Forms.TextBox
+    Private WithEvents ComboBox6 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
+    Private WithEvents ComboBox7 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Private WithEvents ComboBox8 As System.Windows.Forms.ComboBox
+    Private WithEvents CheckBox14 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Private WithEvents CheckBox15 As System.Windows.Forms.CheckBox
+    Friend WithEvents lblLastSaleDate As System.Windows.Forms.Label
+    Friend WithEvents lblLastSaleDateLabel As System.Windows.Forms.Label
+    Friend WithEvents lblPhone As System.Windows.Forms.Label
+    Friend WithEvents lblEmail As System.Windows.Forms.Label
+    Friend WithEvents lblTown As System.Windows.Forms.Label
+    Friend WithEvents lblAddressLine As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lnklblNoOfPreviousSales As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblCurrentItem As System.Windows.Forms.Label
+    Friend WithEvents lnklblInvoiceReference As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblInsuredBy As System.Windows.Forms.Label
+    Friend WithEvents lblSoldPrice As System.Windows.Forms.Label
+    Friend WithEvents lnklblNoOfRepairedTimesEarlier As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblSalePerson As System.Windows.Forms.Label
+    Friend WithEvents txtWarranty As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents chkItemNotExpected As System.Windows.Forms.CheckBox
+
+End Class

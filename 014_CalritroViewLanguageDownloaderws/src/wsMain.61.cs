@@ -1,0 +1,91 @@
+namespace Calritro.View.LanguageDownloader.ws {
+    using System.Web.Services;
+    using System.Diagnostics;
+    using System.Web.Services.Protocols;
+    using System.Xml.Serialization;
+    using System.ComponentModel;
+    
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
+    public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
+        
+        /// <remarks/>
+        public event HandsetTariffCommissionForSynchronizingCompletedEventHandler HandsetTariffCommissionForSynchronizingCompleted;
+        
+        /// <remarks/>
+        public event HansetTariffMetrixCompletedEventHandler HansetTariffMetrixCompleted;
+        
+        /// <remarks/>
+        public event HansetTariffMetrixByteCompletedEventHandler HansetTariffMetrixByteCompleted;
+        
+        /// <remarks/>
+        public event HansetTariffMetrixForAddonByteCompletedEventHandler HansetTariffMetrixForAddonByteCompleted;
+        
+        /// <remarks/>
+        public event CalculateGPDailyTotalCompletedEventHandler CalculateGPDailyTotalCompleted;
+        
+        /// <remarks/>
+        public event CancelLayawayCompletedEventHandler CancelLayawayCompleted;
+        
+        /// <remarks/>
+        public event HansetTariffInMetrixCompletedEventHandler HansetTariffInMetrixCompleted;
+        
+        /// <remarks/>
+        public event HandsetTariffCombinationDetailsCompletedEventHandler HandsetTariffCombinationDetailsCompleted;
+        
+        /// <remarks/>
+        public event HandsetTariffPriceDetailsCompletedEventHandler HandsetTariffPriceDetailsCompleted;
+        
+        /// <remarks/>
+        public event HandsetTariffCashBackDetailsCompletedEventHandler HandsetTariffCashBackDetailsCompleted;
+        
+        /// <remarks/>
+        public event HandsetTariffCommissionDetailsCompletedEventHandler HandsetTariffCommissionDetailsCompleted;
+        
+        /// <remarks/>
+        public event HandsetCostDetailsCompletedEventHandler HandsetCostDetailsCompleted;
+        
+        /// <remarks/>
+        public event HandsetTariffSaveCompletedEventHandler HandsetTariffSaveCompleted;
+        
+        /// <remarks/>
+        public event ProductCodeValidationCompletedEventHandler ProductCodeValidationCompleted;
+        
+        /// <remarks/>
+        public event ProductActiveUpdateCompletedEventHandler ProductActiveUpdateCompleted;
+        
+        /// <remarks/>
+        public event ProductNameValidationCompletedEventHandler ProductNameValidationCompleted;
+        
+        /// <remarks/>
+        public event ProductSearchCompletedEventHandler ProductSearchCompleted;
+        
+        /// <remarks/>
+        public event ProductSearchForProductSetupCompletedEventHandler ProductSearchForProductSetupCompleted;
+        
+        /// <remarks/>
+        public event ProductSynchronisingSearchCompletedEventHandler ProductSynchronisingSearchCompleted;
+        
+        /// <remarks/>
+        public event ProductSearchForProductSetup1CompletedEventHandler ProductSearchForProductSetup1Completed;
+        
+        /// <remarks/>
+        public event ProductSynchronisingSearch1CompletedEventHandler ProductSynchronisingSearch1Completed;
+        
+        /// <remarks/>
+        public event ProductSynchronisingSearchForServiceCompletedEventHandler ProductSynchronisingSearchForServiceCompleted;
+        
+        /// <remarks/>
+        public event ProductSearchRetailCompletedEventHandler ProductSearchRetailCompleted;
+        
+        /// <remarks/>
+        public event ProductSearchRetail2CompletedEventHandler ProductSearchRetail2Completed;
+        
+        /// <remarks/>
+        public event ProductSearchRetailByteCompletedEventHandler ProductSearchRetailByteCompleted;
+    }
+}

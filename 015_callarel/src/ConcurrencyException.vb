@@ -1,0 +1,12 @@
+''' <summary>
+''' Application exception for a concurrency conflict; the second overload keeps the cause.
+''' </summary>
+Public Class ConcurrencyException
+    Inherits ApplicationException
+    Public Sub New(ByVal message As String)
+        MyBase.New(message)
+    End Sub
+    Public Sub New(ByVal message As String, ByVal inner As Exception)
+        MyBase.New(message, inner)
+    End Sub
+End Class

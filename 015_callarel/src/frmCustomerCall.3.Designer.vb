@@ -1,0 +1,4 @@
+Partial Class frmCustomerCall
+    Inherits frmBase
+
+End Class

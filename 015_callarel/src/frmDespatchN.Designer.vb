@@ -1,0 +1,67 @@
+Partial Class frmDespatchN
+    Inherits callarel.frmBase
+
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents btnProductsAdvanced As System.Windows.Forms.Button
+    Friend WithEvents cmbCourier As System.Windows.Forms.ComboBox
+    Friend WithEvents dtpCollectionDateTime As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents btnConnectionMap As System.Windows.Forms.Button
+    Friend WithEvents pnlActions As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnStatusCancel As System.Windows.Forms.Button
+    Friend WithEvents btnStatusFinalise As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents pnlFooterMain As System.Windows.Forms.Panel
+    Friend WithEvents txtScan As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnHistory As System.Windows.Forms.Button
+    Friend WithEvents btnNavNext As System.Windows.Forms.Button
+    Friend WithEvents btnNavPrevious As System.Windows.Forms.Button
+    Friend WithEvents btnOpen As System.Windows.Forms.Button
+    Friend WithEvents btnPrint As System.Windows.Forms.Button
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents pnlHeaderMain As System.Windows.Forms.Panel
+    Friend WithEvents lblCustomerHeader As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents dtpDespatchDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents pnlHeaderDetail As System.Windows.Forms.Panel
+    Friend WithEvents pnlDetails As System.Windows.Forms.Panel
+    Friend WithEvents btnDecreaseQty As System.Windows.Forms.Button
+    Friend WithEvents btnIncreaseQty As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents lblDespatchStatus As System.Windows.Forms.Label
+    Friend WithEvents txtTrackingNos As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtSaleInstructions As System.Windows.Forms.TextBox
+    Friend WithEvents btnStatusCollect As System.Windows.Forms.Button
+    Friend WithEvents txtTotalTax As CurrencyTextBox
+    Friend WithEvents dgvDetails As System.Windows.Forms.DataGridView
+    Friend WithEvents lblCompleteStatus As System.Windows.Forms.Label
+    Friend WithEvents chkDeliveryReceived As System.Windows.Forms.CheckBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents pnlStatusDisplay As System.Windows.Forms.Panel
+    Friend WithEvents chkStatusDelivered As System.Windows.Forms.CheckBox
+    Friend WithEvents chkStatusCollected As System.Windows.Forms.CheckBox
+    Friend WithEvents btnProductsSimple As System.Windows.Forms.Button
+    Friend WithEvents lblDespatchReference As System.Windows.Forms.Label
+    Friend WithEvents lblCustomer As System.Windows.Forms.Label
+    Friend WithEvents lblDespatchedValue As System.Windows.Forms.Label
+    Friend WithEvents lblChannel As System.Windows.Forms.Label
+    Friend WithEvents lblSaleStatus As System.Windows.Forms.Label
+    Friend WithEvents lblEmployee As System.Windows.Forms.Label
+    Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmFulfilmentInvoice
+    Inherits callarel.frmBase
+
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmLeads
+    Inherits callarel.frmBase
+
+    Friend WithEvents lblEMPStatus As System.Windows.Forms.Label
+    Friend WithEvents lblEMPType As System.Windows.Forms.Label
+    Friend WithEvents lblResidentialStatus As System.Windows.Forms.Label
+    Friend WithEvents lblMaritalStatus As System.Windows.Forms.Label
+    Friend WithEvents cmbResidentialStatus As System.Windows.Forms.ComboBox
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents cmbEmploymentType As System.Windows.Forms.ComboBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents cmbEmploymentStatus As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMaritalStatus As System.Windows.Forms.ComboBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents txtNetworkRef As System.Windows.Forms.TextBox
+    Friend WithEvents lnkCreatedCustomer As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblCustomerCreatedAnswer As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents pnlPersonal As System.Windows.Forms.Panel
+    Friend WithEvents pnlCompany As System.Windows.Forms.Panel
+    Friend WithEvents txtCompanyRegNoCor As System.Windows.Forms.TextBox
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents txtVATNumberCor As System.Windows.Forms.TextBox
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents txtCompanyCor As System.Windows.Forms.TextBox
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents pnlCorporate As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents cboTitleCor As System.Windows.Forms.ComboBox
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents txtFirstNameCor As System.Windows.Forms.TextBox
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents txtLastNameCor As System.Windows.Forms.TextBox
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents txtComunicationType3Cor As System.Windows.Forms.TextBox
+    Friend WithEvents txtComunicationType9Cor As System.Windows.Forms.TextBox
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents txtFaxCor As System.Windows.Forms.TextBox
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents txtComunicationType1Cor As System.Windows.Forms.TextBox
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents txtComunicationType2Cor As System.Windows.Forms.TextBox
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+End Class

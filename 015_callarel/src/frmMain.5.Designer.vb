@@ -1,0 +1,53 @@
+Partial Class frmMain
+    Inherits callarel.frmBase
+
+    Friend WithEvents NG_Setup_Campaign As Guifreaks.NavigationBar.NaviGroup
+    Friend WithEvents flpSetup_4 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents NG_Setup_Other As Guifreaks.NavigationBar.NaviGroup
+    Friend WithEvents flpSetup_5 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents btnSystem As Calritro.View.Common.CustomButton
+    Friend WithEvents btnDailySchedule As Calritro.View.Common.CustomButton
+    Friend WithEvents btnBinBulk As Calritro.View.Common.CustomButton
+    Friend WithEvents btnProofCategory As Calritro.View.Common.CustomButton
+    Friend WithEvents csBtnPriceProtectSetup As Calritro.View.Common.CustomButton
+    Friend WithEvents btnCompanyInformation As Calritro.View.Common.CustomButton
+    Friend WithEvents btnTarget As Calritro.View.Common.CustomButton
+    Friend WithEvents btnReplenishingFormula As Calritro.View.Common.CustomButton
+    Friend WithEvents btnDeliveryMethod As Calritro.View.Common.CustomButton
+    Friend WithEvents btnAccountcodeSetup As Calritro.View.Common.CustomButton
+    Friend WithEvents btnVolumeBonusMatrix As Calritro.View.Common.CustomButton
+    Friend WithEvents btnAccelerator As Calritro.View.Common.CustomButton
+    Friend WithEvents btnNetwork As Calritro.View.Common.CustomButton
+    Friend WithEvents btnSaleSource As Calritro.View.Common.CustomButton
+    Friend WithEvents btnActivityType As Calritro.View.Common.CustomButton
+    Friend WithEvents btnChangeNetworkPasswordRequest As Calritro.View.Common.CustomButton
+    Friend WithEvents btnChangeNetworkPassword As Calritro.View.Common.CustomButton
+    Friend WithEvents btnPaymentTerms As Calritro.View.Common.CustomButton
+    Friend WithEvents btnAdjustmentCategory As Calritro.View.Common.CustomButton
+    Friend WithEvents btnSuspendedReason As Calritro.View.Common.CustomButton
+    Friend WithEvents btnURUProfileRuleSetup As Calritro.View.Common.CustomButton
+    Friend WithEvents btnFulfilmentSaleRule As Calritro.View.Common.CustomButton
+    Friend WithEvents btnCompanyWorkflowSetup As Calritro.View.Common.CustomButton
+    Friend WithEvents btnMailMerge As Calritro.View.Common.CustomButton
+    Friend WithEvents btnExchangeRates As Calritro.View.Common.CustomButton
+    Friend WithEvents btnCurrencySetup As Calritro.View.Common.CustomButton
+    Friend WithEvents btnSite As Calritro.View.Common.CustomButton
+    Friend WithEvents btnDeal As Calritro.View.Common.CustomButton
+    Friend WithEvents pnlAlerts As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents pnlAlertNoProof As System.Windows.Forms.Panel
+    Friend WithEvents lblNoProof As System.Windows.Forms.Label
+    Friend WithEvents picNoProof As System.Windows.Forms.PictureBox
+    Friend WithEvents pnlAlerStockAge As System.Windows.Forms.Panel
+    Friend WithEvents lblStockAge As System.Windows.Forms.Label
+    Friend WithEvents PictureBox18 As System.Windows.Forms.PictureBox
+    Friend WithEvents pnlAlertCreditNote As System.Windows.Forms.Panel
+    Friend WithEvents lblPendingCN As System.Windows.Forms.Label
+    Friend WithEvents picPendingCN As System.Windows.Forms.PictureBox
+    Friend WithEvents pnlAlertPendingCalls As System.Windows.Forms.Panel
+    Friend WithEvents lblPendingCalls As System.Windows.Forms.Label
+    Friend WithEvents pctPendingCalls As System.Windows.Forms.PictureBox
+    Friend WithEvents pnlAlertSupplierReturn As System.Windows.Forms.Panel
+    Friend WithEvents lblPendingSR As System.Windows.Forms.Label
+    Friend WithEvents picPendingSR As System.Windows.Forms.PictureBox
+    Friend WithEvents pnlUnAllocated As System.Windows.Forms.Panel
+End Class

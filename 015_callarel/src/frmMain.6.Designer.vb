@@ -1,0 +1,56 @@
+Partial Class frmMain
+    Inherits frmBase
+
+    Friend WithEvents lblUnAllocated As System.Windows.Forms.Label
+    Friend WithEvents pctUnAllocated As System.Windows.Forms.PictureBox
+    Friend WithEvents pnlStockTake As System.Windows.Forms.Panel
+    Friend WithEvents lblStockTake As System.Windows.Forms.Label
+    Friend WithEvents pctStockTake As System.Windows.Forms.PictureBox
+    Friend WithEvents tmrCheckIdleTime As System.Windows.Forms.Timer
+    Friend WithEvents tmrThreadStatus As System.Windows.Forms.Timer
+    Friend WithEvents tmrBanking As System.Windows.Forms.Timer
+    Friend WithEvents tmrTimer As System.Windows.Forms.Timer
+    Friend WithEvents tmrMemoryTimer As System.Windows.Forms.Timer
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents imgMainMenu32 As System.Windows.Forms.ImageList
+    Friend WithEvents imgCurrentActivity As System.Windows.Forms.ImageList
+    Friend WithEvents tmrAutoRefreshKeyIndictor As System.Windows.Forms.Timer
+    Friend WithEvents lblMemoryMsg As System.Windows.Forms.Label
+    Friend WithEvents pnlMessageNew_More As System.Windows.Forms.Panel
+    Friend WithEvents lnkMessage_More As System.Windows.Forms.LinkLabel
+    Friend WithEvents btnMessageNewRefresh As Calritro.View.Common.CustomButton
+    Friend WithEvents btnTaskNewRefresh As Calritro.View.Common.CustomButton
+    Friend WithEvents btnManager As Calritro.View.Common.CustomButton
+    Friend WithEvents flpSearch_Box As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents flpSearch_Results As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents btnSearchControls As System.Windows.Forms.Button
+    Friend WithEvents txtSearchControls As System.Windows.Forms.TextBox
+    Friend WithEvents bgwMessageNew As ExtendedBackgroundWorker
+    Friend WithEvents BackgroundWorker1 As ExtendedBackgroundWorker
+    Friend WithEvents BackgroundWorker2 As ExtendedBackgroundWorker
+    Friend WithEvents ExtendedBackgroundWorker2 As ExtendedBackgroundWorker
+    Friend WithEvents bgwSetBusinessServiceURLs As ExtendedBackgroundWorker
+    Friend WithEvents bgwAlerts As ExtendedBackgroundWorker
+    Friend WithEvents BackgroundWorker4 As ExtendedBackgroundWorker
+    Friend WithEvents bgwCheckIdleTime As ExtendedBackgroundWorker
+    Friend WithEvents BackgroundWorker3 As ExtendedBackgroundWorker
+    Friend WithEvents flpManagement_0 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents flpWeb_0 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents flpTasks As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents pnlTaskNew_more As System.Windows.Forms.Panel
+    Friend WithEvents lnkTask_More As System.Windows.Forms.LinkLabel
+    Friend WithEvents flpMessages As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents Panel10 As System.Windows.Forms.Panel
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents btnMessageFind As Calritro.View.Common.CustomButton
+    Friend WithEvents btnMessageCompose As Calritro.View.Common.CustomButton
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents btnAlertRefresh As Calritro.View.Common.CustomButton
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents btnCommissionStatement As Calritro.View.Common.CustomButton
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnCustomizableInvoiceTemplate As Calritro.View.Common.CustomButton
+    Friend WithEvents btnHandsetTariffRestriction As Calritro.View.Common.CustomButton
+End Class

@@ -1,0 +1,69 @@
+Imports Calritro.View.Common
+
+Partial Class frmMain
+    Inherits callarel.frmBase
+
+    Friend WithEvents btnLevel1Month As CustomButton
+    Friend WithEvents btnLevel1Day As CustomButton
+    Friend WithEvents lblLevel1MonthTargetFixed As System.Windows.Forms.Label
+    Friend WithEvents picLevel1_Month As System.Windows.Forms.PictureBox
+    Friend WithEvents lblLevel1HeadingMonth As System.Windows.Forms.Label
+    Friend WithEvents picLevel1_Day As System.Windows.Forms.PictureBox
+    Friend WithEvents lblLevel1HeadingDay As System.Windows.Forms.Label
+    Friend WithEvents lblLevel1Heading As System.Windows.Forms.Label
+    Friend WithEvents pnlKeyIndicatorsLevel3 As System.Windows.Forms.Panel
+    Friend WithEvents lnkLevel3SetupTarget As System.Windows.Forms.LinkLabel
+    Friend WithEvents pnlLevel3MonthGPTarget As System.Windows.Forms.Panel
+    Friend WithEvents lblLevel3MonthTarget As System.Windows.Forms.Label
+    Friend WithEvents lblLevel3MonthTargetGPachieved As System.Windows.Forms.Label
+    Friend WithEvents pnlLevel3DayGPTarget As System.Windows.Forms.Panel
+    Friend WithEvents lblLevel3DayTarget As System.Windows.Forms.Label
+    Friend WithEvents lblLevel3DayTargetGPachieved As System.Windows.Forms.Label
+    Friend WithEvents lblLevel3Month_TopSalePersonGP As System.Windows.Forms.Label
+    Friend WithEvents lblLevel3Month_TopSalePersonName As System.Windows.Forms.Label
+    Friend WithEvents picLevel3Month_TopSalePerson As System.Windows.Forms.PictureBox
+    Friend WithEvents lblLevel3Day_TopSalePersonGP As System.Windows.Forms.Label
+    Friend WithEvents lblLevel3Day_TopSalePersonName As System.Windows.Forms.Label
+    Friend WithEvents picLevel3Day_TopSalePerson As System.Windows.Forms.PictureBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents btnLevel3Month As CustomButton
+    Friend WithEvents btnLevel3Day As CustomButton
+    Friend WithEvents lblLevel3MonthTargetFixed As System.Windows.Forms.Label
+    Friend WithEvents lblLevel3Heading As System.Windows.Forms.Label
+    Friend WithEvents picLevel3_Month As System.Windows.Forms.PictureBox
+    Friend WithEvents picLevel3_Day As System.Windows.Forms.PictureBox
+    Friend WithEvents lblLevel3HeadingMonth As System.Windows.Forms.Label
+    Friend WithEvents lblLevel3HeadingDay As System.Windows.Forms.Label
+    Friend WithEvents pnlKeyIndicatorsLevel2 As System.Windows.Forms.Panel
+    Friend WithEvents lnkLevel2SetupTarget As System.Windows.Forms.LinkLabel
+    Friend WithEvents Panel15 As System.Windows.Forms.Panel
+    Friend WithEvents lblLevel2MonthTarget As System.Windows.Forms.Label
+    Friend WithEvents lblLevel2MonthTargetGPachieved As System.Windows.Forms.Label
+    Friend WithEvents pnlLevel2DayGPTarget As System.Windows.Forms.Panel
+    Friend WithEvents lblLevel2DayTarget As System.Windows.Forms.Label
+    Friend WithEvents lblLevel2DayTargetGPachieved As System.Windows.Forms.Label
+    Friend WithEvents lblLevel2Month_TopSalePersonGP As System.Windows.Forms.Label
+    Friend WithEvents lblLevel2Month_TopSalePersonName As System.Windows.Forms.Label
+    Friend WithEvents picLevel2Month_TopSalePerson As System.Windows.Forms.PictureBox
+    Friend WithEvents lblLevel2Day_TopSalePersonGP As System.Windows.Forms.Label
+    Friend WithEvents lblLevel2Day_TopSalePersonName As System.Windows.Forms.Label
+    Friend WithEvents picLevel2Day_TopSalePerson As System.Windows.Forms.PictureBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents btnLevel2Month As CustomButton
+    Friend WithEvents btnLevel2Day As CustomButton
+    Friend WithEvents lblLevel2MonthTargetFixed As System.Windows.Forms.Label
+    Friend WithEvents picLevel2_Month As System.Windows.Forms.PictureBox
+    Friend WithEvents lblLevel2HeadingMonth As System.Windows.Forms.Label
+    Friend WithEvents picLevel2_Day As System.Windows.Forms.PictureBox
+    Friend WithEvents lblLevel2HeadingDay As System.Windows.Forms.Label
+    Friend WithEvents lblLevel2Heading As System.Windows.Forms.Label
+    Friend WithEvents pnlLevel1TA As System.Windows.Forms.Panel
+    Friend WithEvents pnlLevel3TA As System.Windows.Forms.Panel
+    Friend WithEvents pnlLevel4TA As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents NG_Sales_Fulfilment As Guifreaks.NavigationBar.NaviGroup
+    Friend WithEvents flpSales_4 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents NG_Sales_B2B As Guifreaks.NavigationBar.NaviGroup
+    Friend WithEvents flpSales_3 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents btnB2B As CustomButton
+End Class

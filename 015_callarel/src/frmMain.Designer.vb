@@ -1,0 +1,55 @@
+Partial Class frmMain
+    Inherits callarel.frmBase
+
+    Friend WithEvents NaviBarRight As Guifreaks.NavigationBar.NaviBar
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents btnClockIn As Calritro.View.Common.CustomButton
+    Friend WithEvents btnClockOut As Calritro.View.Common.CustomButton
+    Friend WithEvents btnLateAbsent As Calritro.View.Common.CustomButton
+    Friend WithEvents btnRefreshSalesData As Calritro.View.Common.CustomButton
+    Friend WithEvents btnShift As Calritro.View.Common.CustomButton
+    Friend WithEvents btnSignOut As Calritro.View.Common.CustomButton
+    Friend WithEvents btnLock As Calritro.View.Common.CustomButton
+    Friend WithEvents PictureBox4 As System.Windows.Forms.PictureBox
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents lblWelcome As System.Windows.Forms.Label
+    Friend WithEvents picCompanyLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents sbMain As System.Windows.Forms.StatusBar
+    Friend WithEvents pnlSite As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents pnlWorkstation As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents pnlLogedInUser As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents pnlTime As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents pnlVersion As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents pnlMain As System.Windows.Forms.Panel
+    Friend WithEvents NaviBandAlerts As Guifreaks.NavigationBar.NaviBand
+    Friend WithEvents NaviBarButtonLeft As Guifreaks.NavigationBar.NaviBar
+    Friend WithEvents NaviBandRecent As Guifreaks.NavigationBar.NaviBand
+    Friend WithEvents NaviBandTasks As Guifreaks.NavigationBar.NaviBand
+    Friend WithEvents NaviBandMessages As Guifreaks.NavigationBar.NaviBand
+    Friend WithEvents NaviBandSales As Guifreaks.NavigationBar.NaviBand
+    Friend WithEvents NaviBandWarehouse As Guifreaks.NavigationBar.NaviBand
+    Friend WithEvents NaviBandCustomerService As Guifreaks.NavigationBar.NaviBand
+    Friend WithEvents NaviBandMarketing As Guifreaks.NavigationBar.NaviBand
+    Friend WithEvents NaviBandAccounts As Guifreaks.NavigationBar.NaviBand
+    Friend WithEvents NaviBandSetup As Guifreaks.NavigationBar.NaviBand
+    Friend WithEvents NaviBandManagement As Guifreaks.NavigationBar.NaviBand
+    Friend WithEvents NaviBandWeb As Guifreaks.NavigationBar.NaviBand
+    Friend WithEvents NaviBandSearch As Guifreaks.NavigationBar.NaviBand
+    Friend WithEvents flpWarehouse_0 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents btnPurchase As Calritro.View.Common.CustomButton
+    Friend WithEvents btnGeneratePO As Calritro.View.Common.CustomButton
+    Friend WithEvents btnReceive As Calritro.View.Common.CustomButton
+    Friend WithEvents btnSupplierReturn As Calritro.View.Common.CustomButton
+    Friend WithEvents btnSupplierDespatch As Calritro.View.Common.CustomButton
+    Friend WithEvents btnDespatch As Calritro.View.Common.CustomButton
+    Friend WithEvents btnConsumerReturn As Calritro.View.Common.CustomButton
+    Friend WithEvents btnRetailConsumerReturn As Calritro.View.Common.CustomButton
+    Friend WithEvents btnDealerReturn As Calritro.View.Common.CustomButton
+    Friend WithEvents btnDealerReturnReceive As Calritro.View.Common.CustomButton
+    Friend WithEvents btnStockTracker As Calritro.View.Common.CustomButton
+    Friend WithEvents btnStockTransfer As Calritro.View.Common.CustomButton
+    Friend WithEvents btnDespatchOLD As Calritro.View.Common.CustomButton
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmManager
+    Inherits ReportPageBase
+
+    Friend WithEvents btnWarehouse_DespatchCollect As System.Windows.Forms.Button
+    Friend WithEvents pnlWarehouseDespatchDeliveryPending As System.Windows.Forms.Panel
+    Friend WithEvents btnWarehouse_DespatchDeliver As System.Windows.Forms.Button
+    Friend WithEvents tsmiNewSale As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiOpenSale As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsSaleOrder As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsSplitbtnStop As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents pnlWarehouseOpenGrnInvoicePayment As System.Windows.Forms.Panel
+    Friend WithEvents btnWarehouse_SupplierInvoicePending_OpenGRN As System.Windows.Forms.Button
+    Friend WithEvents pnlDespatchCollectionPending As System.Windows.Forms.Panel
+    Friend WithEvents lblRef As System.Windows.Forms.Label
+    Friend WithEvents lblchanel As System.Windows.Forms.Label
+    Friend WithEvents cboChannel8 As System.Windows.Forms.ComboBox
+    Friend WithEvents txtRef8 As System.Windows.Forms.TextBox
+    Friend WithEvents btn8Search As System.Windows.Forms.Button
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents lbltrackno As System.Windows.Forms.Label
+    Friend WithEvents txtTreckingNo As System.Windows.Forms.TextBox
+    Friend WithEvents cbocourier As System.Windows.Forms.ComboBox
+    Friend WithEvents pnlWarehousePOPending As System.Windows.Forms.Panel
+    Friend WithEvents btnWarehouse_PO As System.Windows.Forms.Button
+    Friend WithEvents tsmiWarehouse_POPending_Approval As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiWarehouse_POPending_SupplierDelivery As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BtnCollectSelected As System.Windows.Forms.Button
+    Friend WithEvents tsSales As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSplitButton1 As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents tsmiDistribution As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCallCentre As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiB2B As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiExternalCallCentre As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFulfilment As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlInvoicePendding As System.Windows.Forms.Panel
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents txtinvoicereference As System.Windows.Forms.TextBox
+    Friend WithEvents btn9Search As System.Windows.Forms.Button
+    Friend WithEvents tsmiAccounts_InvoicePending As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlRaisePendingInvoice As System.Windows.Forms.Panel
+    Friend WithEvents btnRaiseInvoicePending As System.Windows.Forms.Button
+    Friend WithEvents tsmiWarehouse_DespatchPending_UndoPickLists As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnWarehouse_DespatchPending_UndoPickLists As System.Windows.Forms.Button
+    Friend WithEvents tsmiWarehouse_PickListPending_UndoAllocate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnWarehouse_PickListPending_UndoAllocate As System.Windows.Forms.Button
+    Friend WithEvents pnlIncompleteReturn As System.Windows.Forms.Panel
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents txtSaleOrderReference As System.Windows.Forms.TextBox
+    Friend WithEvents btn10Search As System.Windows.Forms.Button
+    Friend WithEvents tsmiConsumer_IncompleteReturns As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlConsumerIncomplteReturns As System.Windows.Forms.Panel
+    Friend WithEvents btnCunsumer_IncomplteReturns_Raise As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmManager
+    Inherits ReportPageBase
+
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents dtpProofReviewSaleTo As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpProofReviewSaleFrom As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents cmbProoReviewStatus As System.Windows.Forms.ComboBox
+    Friend WithEvents tsmiConsumer_ProofsReviewPending As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlProofReviewOpen As System.Windows.Forms.Panel
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents btnProofsReview As System.Windows.Forms.Button
+    Friend WithEvents btnMarkAsReview As System.Windows.Forms.Button
+    Friend WithEvents tsmiConsumer_ProofMarkasReview As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiWarehouse_BackOrder_UndoAllocate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiWarehouse_BackOrder_Allocate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlWarehouseBackOrder As System.Windows.Forms.Panel
+    Friend WithEvents btnWarehouse_BackOrder_UndoAllocate As System.Windows.Forms.Button
+    Friend WithEvents btnWarehouse_BackOrder_Allocate As System.Windows.Forms.Button
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents dtpSaleOrderTo As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpSaleOrderFrom As System.Windows.Forms.DateTimePicker
+    Friend WithEvents pnlWarehouseDespatchPendingReservedPO As System.Windows.Forms.Panel
+    Friend WithEvents btnWarehouse_DespatchPendingReservedPO_ReverseAll As System.Windows.Forms.Button
+    Friend WithEvents tsmiWarehouse_DespatchPendingReservedPO_ReverseAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlReturnRejectConform As System.Windows.Forms.Panel
+    Friend WithEvents btnRejectConfirm As System.Windows.Forms.Button
+    Friend WithEvents btnRejectundo As System.Windows.Forms.Button
+    Friend WithEvents tsmiSale_UndoReject As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSale_ConfirmReject As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiWarehouse_POPending_ApprovalAuthorize As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiWarehouse_POPending_ApprovalReject As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnWarehouse_Rejected As System.Windows.Forms.Button
+    Friend WithEvents btnWarehouse_Authorized As System.Windows.Forms.Button
+    Friend WithEvents pnlWarehouse_RejectedPO As System.Windows.Forms.Panel
+    Friend WithEvents btnWarehouse_RejectedPOCancel As System.Windows.Forms.Button
+    Friend WithEvents btnWarehouse_RejectedPOAuthorized As System.Windows.Forms.Button
+    Friend WithEvents btnWarehouse_RejectedPOOpen As System.Windows.Forms.Button
+    Friend WithEvents pnlListPendingPickLists As System.Windows.Forms.Panel
+    Friend WithEvents txtProductBarCode As System.Windows.Forms.TextBox
+    Friend WithEvents lblProductBarCode As System.Windows.Forms.Label
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents dtpPickupTo As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpPickupfrom As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lbl3Status As System.Windows.Forms.Label
+    Friend WithEvents Cbo3Status As ComboBox
+    Friend WithEvents Label11 As Label
+    Friend WithEvents Label13 As Label
+    Friend WithEvents txt3SaleOrderRef As TextBox
+    Friend WithEvents btn3Search As Button
+    Friend WithEvents cbo3Channel As ComboBox
+    Friend WithEvents txt3Customer As TextBox
+    Friend WithEvents Label14 As Label
+End Class

@@ -1,0 +1,177 @@
+Imports System.Windows.Forms
+Imports Calritro.View.Common
+Imports Calritro.View.Common.cSession
+Imports Calritro.View.Common.eSession
+Imports Calritro.View.Common.Common
+Imports Microsoft.VisualBasic
+Imports System.Drawing
+Imports System.Math
+
+Partial Public Class frmManager
+    Inherits ReportPageBase
+
+#Region "Component events"
+
+    ''' <summary>
+    ''' Cancels the layaway selected in dgvDetails after the user confirms. The status is read again
+    ''' from the service first, because the grid can be stale if another user has committed or
+    ''' invoiced the order.
+    ''' </summary>
+    Private Sub btnCancelLayaway_Click(sender As Object, e As EventArgs) Handles btnCancelLayaway.Click
+        Dim nLoc As Integer
+        Try
+            Dim nSaleOrderID As Integer
+            Dim sSaleOrderRef As String
+            Dim nSOStatus As Integer
+            Dim ds As DataSet
+            Dim dvLists As DataView = dgvDetails.DataSource
+            Dim bmLists As CurrencyManager = Me.BindingContext(dvLists)
+            ' Reads the bound current row, so a row must be selected. A DBNull in these columns
+            ' throws and is reported by the Catch.
+            nSaleOrderID = CType(bmLists.Current, DataRowView)("SaleOrderID")
+            sSaleOrderRef = CType(bmLists.Current, DataRowView)("SaleOrderRef")
+            nLoc = CType(bmLists.Current, DataRowView)("FulfillmentSIteID")
+
+            Dim cnt As Integer
+            ' cnt counts cached trackable items at the fulfilment site. It stays 0 when the site
+            ' is 0 or negative, which forces a full cache reload below.
+            If nLoc > 0 Then
+                cnt = dsCache.Tables("tblTrackableItem").Select("SiteID =" & nLoc).Length
+            End If
+
+
+            If mCommon.MsgBox("Do you want to cancel layaway " & sSaleOrderRef & " ?", MsgBoxStyle.Information + MsgBoxStyle.YesNo, "calritro connect") = Windows.Forms.DialogResult.Yes Then
+                ds = oWS.SaleOrderList(nSaleOrderID, DealerCode)
+
+                ' If the service returns no tables or no order row, the status check is skipped
+                ' and the cancel goes ahead.
+                If Not ds Is Nothing AndAlso Not ds.Tables Is Nothing AndAlso ds.Tables.Count > 0 Then
+
+                    If ds.Tables("tblSaleOrder").Rows.Count > 0 Then
+                        ' A null status becomes 0. That matches neither blocking status, so the
+                        ' cancel proceeds.
+                        nSOStatus = IIf(IsDBNull(ds.Tables("tblSaleOrder").Rows(0)("SaleOrderStatusID")), 0, ds.Tables("tblSaleOrder").Rows(0)("SaleOrderStatusID"))
+                        If nSOStatus = DynamicEntity.SOStatus.COMMITTED Or nSOStatus = DynamicEntity.SOStatus.INVOICE_SENT Then
+                            mCommon.MsgBox("This sale order has been updated by another user. Unable to cancel the sale.", MsgBoxStyle.Information, "calritro connect")
+                            ' The list is refreshed so the user sees the other user's change. The
+                            ' Finally still restores the cursor after Exit Sub.
+                            ListLayawaySaleOrders()
+                            Exit Sub
+                        End If
+                    End If
+
+                End If
+
+                Me.Cursor = Cursors.WaitCursor
+
+
+                oWS.CancelLayaway(nSaleOrderID, LogedInEmployeeID, DealerCode)
+                ListLayawaySaleOrders()
+
+                'Load  new inventory and trackable items to cache 
+                If nLoc <> 0 And nLoc <> LogedInSiteID And cnt > 0 Then
+
+                    ' Only the fulfilment site is reloaded when it differs from the logged-in site
+                    ' and the cache holds items for it. Otherwise everything is reloaded.
+                    mCommon.GetLatestInventoryAndTrackableItelListAll(nLoc)
+
+                Else
+                    mCommon.GetLatestInventoryAndTrackableItelListAll()
+                End If
+
+                ListState()
+                lvwState.Items.Clear()
+
+                DisplayState(True, True)
+            End If
+        Catch ex As Exception
+            ' ex.ToString includes the stack trace in the message.
+            MessageBox.Show(ex.ToString, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    Private Sub RadioButton1_CheckedChanged(sender As Object, e As EventArgs) Handles rbAllLoc.CheckedChanged
+
+    End Sub
+
+    Private Sub Label132_Click(sender As Object, e As EventArgs) Handles Label132.Click
+
+    End Sub
+
+    Private Sub lblExpiry_Click(sender As Object, e As EventArgs) Handles lblExpiry.Click
+
+    End Sub
+
+#End Region
+
+
+    ''' <summary>
+    ''' Values count up from 1 in declaration order. The explicit 11 matches its position, so
+    ''' inserting a member above it makes two members share 11. Reordering members changes their
+    ''' numbers.
+    ''' </summary>
+    Public Enum CompanyDepartmentFunction As Integer
+        Sale_Incomplete = 1
+        Sale_POPending
+        Sale_CV2AVSPending
+        Sale_QuotationPending
+        Sale_ProofsPending
+        Sale_CreditCheckPending
+        Sale_AuthorizationPending
+        Sale_PackNumberPending
+        Warehouse_StockAllocationPending
+        Warehouse_PickListPending
+        Warehouse_DespatchPending = 11
+        Accounts_FulfilmentInvoicePending
+        CustomerService_ConnectionPending
+        Accounts_SupplierCreditNotePending
+        Warehouse_SupplierInvoicePending
+        Warehouse_DespatchCollectionPending
+        Warehouse_DespatchDeliveryPending
+        Warehouse_POApprovalPending
+        Warehouse_POSupplierDeliveryPending
+        Accounts_InvoicePending
+        CustomerService_IncompleteReturns
+        CustomerService_ProofsReviewPending
+        Warehouse_DespatchPendingReservedPO
+        Sale_ReturnAuthorizationPending
+        Sale_Confirmationpendingrejectedreturneditems
+        Warehouse_RejectedPO
+        Sale_RejectedSaleOrders
+        Sale_RejectedSaleReturns
+        Accounts_DealerConnections
+        Accounts_Requirementpending
+        Warehouse_CustomerReceivePending
+        Sale_CreditControlPending
+        Accounts_DistributionInvoicePending
+        Sale_ValidatePending
+        Sale_ValidateFailed
+        CustomerService_CallsWithOutAudioClips
+        Sale_IdentityPending
+        Warehouse_DocumentPrintingPending
+        Accounts_InvoiceCreditNotePrintPending
+        Fullfilment_Despatch_Pending
+        Incomplete_Dealer_Returns
+        Dealer_Return_Authorization_Pending
+        Rejected_Dealer_Returns
+        Dealer_Return_Receive_Pending
+        Suspended_Connections
+        Equipment_Pending
+        Defect_item_receive_pending
+        Defect_item_inspection_pending
+        Repair_inprogress
+        Loanphone_return_pending
+        Defectitem_checkedOut
+        DealerApproval_Process
+        LayAway_Sales
+    End Enum
+
+    Public Enum UserRightStatus
+        InitialState = 0
+        Permitted
+        NotPermitted
+    End Enum
+
+End Class

@@ -1,0 +1,52 @@
+Partial Class frmManager
+    Inherits ReportPageBase
+
+    Friend WithEvents tsmiWarehouse_RejectedPOOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiWarehouse_RejectedPOOReject As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiWarehouse_RejectedPOCancel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnAccounts_SupplierCreditNotePending_Export As System.Windows.Forms.Button
+    Friend WithEvents btnAccounts_SupplierCreditNotePending_Import As System.Windows.Forms.Button
+    Friend WithEvents pnlSale_AuthorisationPending As System.Windows.Forms.Panel
+    Friend WithEvents btnSale_Rejected As System.Windows.Forms.Button
+    Friend WithEvents btnSale_Authorized As System.Windows.Forms.Button
+    Friend WithEvents tsmiSale_AuthorisePending_Authorise As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSale_AuthorisePending_Reject As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiReturn_AuthorisePending_Authorise As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiReturn_AuthorisePending_Reject As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiInternet As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlSale_RejectedOrders As System.Windows.Forms.Panel
+    Friend WithEvents btnSale_Rejected_Authorized As System.Windows.Forms.Button
+    Friend WithEvents tsmiRejectedSaleReturns As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiRejectedSaleOrders As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiRejectedSaleOrders_Authorise As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiRejectedSaleReturns_Authorise As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnCompleteInvoices As System.Windows.Forms.Button
+    Friend WithEvents tsmiInvoiceComplete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlDealerConnections As System.Windows.Forms.Panel
+    Friend WithEvents dtp29From As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtp29To As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents cmbNetworks As System.Windows.Forms.ComboBox
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents pnlDealerConnections_bottom As System.Windows.Forms.Panel
+    Friend WithEvents pnlDefectItemReceivePendingButtons As System.Windows.Forms.Panel
+    Friend WithEvents plnRepairItemInspectionPendingButton As System.Windows.Forms.Panel
+    Friend WithEvents pnlRepairInprogresButton As System.Windows.Forms.Panel
+    Friend WithEvents pnlLoanPhonereturnpendingButton As System.Windows.Forms.Panel
+    Friend WithEvents pnlDefectItemcheckoutButton As System.Windows.Forms.Panel
+    Friend WithEvents btnDealerConnectionsSelect As System.Windows.Forms.Button
+    Friend WithEvents tsmiWarehouse_DespatchPending_OpenSale As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlRequirementPendingRaiseInvoices As System.Windows.Forms.Panel
+    Friend WithEvents btnRequirementPending_RaiseInvoices As System.Windows.Forms.Button
+    Friend WithEvents tsmiAccounts_RequirementsPending As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiAccounts_RequirementPending_So As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txtProCode As System.Windows.Forms.TextBox
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents tsmiAccounts_DealerConnection As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PnlWarehouseCustomerReceivePending As System.Windows.Forms.Panel
+    Friend WithEvents btnUpdateReceivedDate As System.Windows.Forms.Button
+    Friend WithEvents btn_warehouseCustomerReceivePendig_DespatchNote As System.Windows.Forms.Button
+    Friend WithEvents pnlCopyToClipBoard As System.Windows.Forms.Panel
+    Friend WithEvents btnCopyToClipBoard As System.Windows.Forms.Button
+End Class

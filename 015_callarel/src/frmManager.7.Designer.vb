@@ -1,0 +1,59 @@
+Partial Class frmManager
+    Inherits ReportPageBase
+
+    Friend WithEvents Label82 As System.Windows.Forms.Label
+    Friend WithEvents Label83 As System.Windows.Forms.Label
+    Friend WithEvents txtDRProduct As System.Windows.Forms.TextBox
+    Friend WithEvents Label84 As System.Windows.Forms.Label
+    Friend WithEvents btnDRSearch As System.Windows.Forms.Button
+    Friend WithEvents pnlIncompleteDealerReturn As System.Windows.Forms.Panel
+    Friend WithEvents btnpnlIncompleteDRComplete As System.Windows.Forms.Button
+    Friend WithEvents btnpnlIncompleteDROpen As System.Windows.Forms.Button
+    Friend WithEvents pnlDealerReturnAuthorisePending As System.Windows.Forms.Panel
+    Friend WithEvents btnDRAuthorisePendingReject As System.Windows.Forms.Button
+    Friend WithEvents btnDRAuthorisePendingAuthorise As System.Windows.Forms.Button
+    Friend WithEvents btnDRAuthorisePendingOpen As System.Windows.Forms.Button
+    Friend WithEvents pnlDealerReturnsRejected As System.Windows.Forms.Panel
+    Friend WithEvents btnRejectedDRCancel As System.Windows.Forms.Button
+    Friend WithEvents btnRejectedDROpen As System.Windows.Forms.Button
+    Friend WithEvents tsmi__IncompleteDR_Open As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmi__IncompleteDR_Complete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmi__AuthorisingPendingDR_Open As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmi__AuthorisingPendingDR_Authorise As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmi__RejectedDR_Open As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmi__RejectedDR_Cancel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmi__AuthorisingPendingDR_Reject As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txtDealerDRR As System.Windows.Forms.TextBox
+    Friend WithEvents Label87 As System.Windows.Forms.Label
+    Friend WithEvents Label88 As System.Windows.Forms.Label
+    Friend WithEvents dtpDateToDRR As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpDateFromDRR As System.Windows.Forms.DateTimePicker
+    Friend WithEvents btnRejectDRAuthorize As System.Windows.Forms.Button
+    Friend WithEvents tsmi__RejectedDR_Authorize As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSale_StockAllocateCCP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlSuspendedConnecions As System.Windows.Forms.Panel
+    Friend WithEvents txtSuspendConnectionRef As System.Windows.Forms.TextBox
+    Friend WithEvents Label89 As System.Windows.Forms.Label
+    Friend WithEvents Label90 As System.Windows.Forms.Label
+    Friend WithEvents txtSuspendConnectionPhoneNo As System.Windows.Forms.TextBox
+    Friend WithEvents Label92 As System.Windows.Forms.Label
+    Friend WithEvents Label93 As System.Windows.Forms.Label
+    Friend WithEvents cmbSuspendConnectionChannel As System.Windows.Forms.ComboBox
+    Friend WithEvents txtSuspendConnectionSORef As System.Windows.Forms.TextBox
+    Friend WithEvents btnSuspendConnectionSearch As System.Windows.Forms.Button
+    Friend WithEvents txtSuspendConnectionCustomer As System.Windows.Forms.TextBox
+    Friend WithEvents Label94 As System.Windows.Forms.Label
+    Friend WithEvents tsmi_SC_SaleOrder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmi_SC_ConnectionWizard As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmi_SC_Connect As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlExport As System.Windows.Forms.Panel
+    Friend WithEvents btnExportBackorderProducts As System.Windows.Forms.Button
+    Friend WithEvents SaveFileDialog As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents rbnAll As System.Windows.Forms.RadioButton
+    Friend WithEvents grpSearchGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents txtDisplayRecords As Calritro.View.UserControls.NumericTextBox
+    Friend WithEvents lblDisplayRecords As System.Windows.Forms.Label
+    Friend WithEvents rbnOnlyAccessory As System.Windows.Forms.RadioButton
+    Friend WithEvents rbnOther As System.Windows.Forms.RadioButton
+
+End Class

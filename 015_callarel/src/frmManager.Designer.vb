@@ -1,0 +1,49 @@
+Partial Class frmManager
+    Inherits callarel.ReportPageBase
+
+    Friend WithEvents pnlInnerCenter As System.Windows.Forms.Panel
+    Friend WithEvents dgvDetails As System.Windows.Forms.DataGridView
+    Friend WithEvents pnlCenter As System.Windows.Forms.Panel
+    Friend WithEvents pnlInnerBottom As System.Windows.Forms.Panel
+    Friend WithEvents chkSelectAll As System.Windows.Forms.CheckBox
+    Friend WithEvents pnlInnerTop As System.Windows.Forms.Panel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents pnlTop As System.Windows.Forms.Panel
+    Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
+    Friend WithEvents pnlLeft As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents pnlBottom As System.Windows.Forms.Panel
+    Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents lvwState As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiWarehouse_PickListPending_PrintPickLists As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiWarehouse_DespatchPending_ReprintPickLists As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiWarehouse_DespatchPending_Despatch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents pnlWarehousePickListPending As System.Windows.Forms.Panel
+    Friend WithEvents btnWarehouse_PickListPending_PrintPickLists As System.Windows.Forms.Button
+    Friend WithEvents pnlWarehouseDespatchPending As System.Windows.Forms.Panel
+    Friend WithEvents btnWarehouse_DespatchPending_ReprintPickLists As System.Windows.Forms.Button
+    Friend WithEvents btnWarehouse_DespatchPending_Despatch As System.Windows.Forms.Button
+    Friend WithEvents tsmiAccounts_FulfilmentInvPending_Raise As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlAccountsFulfilmentInvoicePending As System.Windows.Forms.Panel
+    Friend WithEvents btnAccounts_FulfilmentInvPending_Raise As System.Windows.Forms.Button
+    Friend WithEvents tsmiIncompletedSO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiPOPendingSO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCv2AvsPendingSO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiQuotationPendingSO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiProofPendingSO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiProofPendingConnection As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCreditCheckPendingSO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCreditCheckPendingConnection As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tmsiApprovalPendingSO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiPacNumberPendingSO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiPacNumberPendingConenction As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiConnect As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiConectionPendingConnection As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,60 @@
+Partial Class frmMarketingCampaign
+    Inherits frmBase
+
+    Friend WithEvents txtAllocateCount As System.Windows.Forms.TextBox
+    Friend WithEvents btnReassign As System.Windows.Forms.Button
+    Friend WithEvents dgvAllocationOptions As System.Windows.Forms.DataGridView
+    Friend WithEvents lnkViewUnAllocatedProspects As System.Windows.Forms.LinkLabel
+    Friend WithEvents grbCommunicationMediaType As System.Windows.Forms.GroupBox
+    Friend WithEvents lblHtmlSourceFile As System.Windows.Forms.Label
+    Friend WithEvents btnSelectEmailHTMLSourceFile As System.Windows.Forms.Button
+    Friend WithEvents txtEmailHtmlSourceFilePath As System.Windows.Forms.TextBox
+    Friend WithEvents pnlEmailHTMLSourceFile As System.Windows.Forms.Panel
+    Friend WithEvents lvCampaignAttcahments As System.Windows.Forms.ListView
+    Friend WithEvents txtEmailBody As System.Windows.Forms.RichTextBox
+    Friend WithEvents chkSMSListFields As System.Windows.Forms.CheckedListBox
+    Friend WithEvents pbEmailSend As System.Windows.Forms.ProgressBar
+    Friend WithEvents lblProgrssStatus As System.Windows.Forms.Label
+    Friend WithEvents tmrProgress As System.Windows.Forms.Timer
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents pnlMailMergePrint As System.Windows.Forms.Panel
+    Friend WithEvents lvMailMerge As System.Windows.Forms.ListView
+    Friend WithEvents btnMailMergePrint As System.Windows.Forms.Button
+    Friend WithEvents btnMailMergePrinterSelect As System.Windows.Forms.Button
+    Friend WithEvents txtMailMergePrinterPath As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents btnMailMergeAttRemove As System.Windows.Forms.Button
+    Friend WithEvents btnMailMergeAttAdd As System.Windows.Forms.Button
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents lblDoc As System.Windows.Forms.Label
+    Friend WithEvents btnMailMergeDocView As System.Windows.Forms.Button
+    Friend WithEvents cbMailMergeDocuments As System.Windows.Forms.ComboBox
+    Friend WithEvents pnlMailMergeExport As System.Windows.Forms.Panel
+    Friend WithEvents grpMailMergeOptions As System.Windows.Forms.GroupBox
+    Friend WithEvents chkMailMergeList As System.Windows.Forms.CheckedListBox
+    Friend WithEvents btnMailMergeExport As System.Windows.Forms.Button
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents btnMailMergeExportFileSelect As System.Windows.Forms.Button
+    Friend WithEvents txtMailMergeExportFileName As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents rbMailMergeExport As System.Windows.Forms.RadioButton
+    Friend WithEvents txtEstimateGP As CurrencyTextBox
+    Friend WithEvents txtEstimateRevenue As CurrencyTextBox
+    Friend WithEvents txtEstimateCost As CurrencyTextBox
+    Friend WithEvents lblUnAllocatedProspectsReason As System.Windows.Forms.Label
+    Friend WithEvents cbSalesChannel As System.Windows.Forms.ComboBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents lnkSelectNone As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkSelectAll As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkMailMergeSelectNone As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkMailMergeSelectAll As System.Windows.Forms.LinkLabel
+    Friend WithEvents tcAllocation As System.Windows.Forms.TabControl
+    Friend WithEvents tpBasicAllocation As System.Windows.Forms.TabPage
+    Friend WithEvents tpAdvancedAllocation As System.Windows.Forms.TabPage
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnAdvancedReassign As System.Windows.Forms.Button
+    Friend WithEvents txtAdvancedUnallocate As System.Windows.Forms.TextBox
+    Friend WithEvents txtAdvancedReassign As System.Windows.Forms.TextBox
+    Friend WithEvents txtAdvancedAllocate As System.Windows.Forms.TextBox
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmProductSetup
+    Inherits callarel.frmBase
+
+End Class

@@ -1,0 +1,67 @@
+Partial Class frmReceiveAdvance
+    Inherits callarel.frmBase
+
+    Friend WithEvents pnlFilterContainer As System.Windows.Forms.Panel
+    Friend WithEvents pnlFilterSimple As System.Windows.Forms.Panel
+    Friend WithEvents txtProductCode As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents btnApplyFilter As System.Windows.Forms.Button
+    Friend WithEvents btnClearFilter As System.Windows.Forms.Button
+    Friend WithEvents pnlFilterAdvance As System.Windows.Forms.Panel
+    Friend WithEvents chkOutstandingOnly As System.Windows.Forms.CheckBox
+    Friend WithEvents cmbProductCategory As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cmbDepartment As System.Windows.Forms.ComboBox
+    Friend WithEvents pnlBottom As System.Windows.Forms.Panel
+    Friend WithEvents btnOK As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents pnlMoreDetails As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents pnlProducts As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents pnlTrackable As System.Windows.Forms.Panel
+    Friend WithEvents rbtnReturnPool As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtnInStock As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtnAll As System.Windows.Forms.RadioButton
+    Friend WithEvents chkSelectAll As System.Windows.Forms.CheckBox
+    Friend WithEvents btnUndoReceive As System.Windows.Forms.Button
+    Friend WithEvents btnUndoReject As System.Windows.Forms.Button
+    Friend WithEvents btnReject As System.Windows.Forms.Button
+    Friend WithEvents dgvTrackableInfo As System.Windows.Forms.DataGridView
+    Friend WithEvents pnlNonTrackable As System.Windows.Forms.Panel
+    Friend WithEvents txtNTUndoReject As System.Windows.Forms.TextBox
+    Friend WithEvents txtNTReject As System.Windows.Forms.TextBox
+    Friend WithEvents txtNTUndoReceive As System.Windows.Forms.TextBox
+    Friend WithEvents btnNonTrckbleUndoRecve As System.Windows.Forms.Button
+    Friend WithEvents btnNonTrckbleUndoReject As System.Windows.Forms.Button
+    Friend WithEvents btnNonTrckbleReject As System.Windows.Forms.Button
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents lblRejectedQty As System.Windows.Forms.Label
+    Friend WithEvents lblReceivedQty As System.Windows.Forms.Label
+    Friend WithEvents lblOrderedQty As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents dgvProductDetails As System.Windows.Forms.DataGridView
+    Friend WithEvents ProductCode As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents SupplierProductCode As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ProductName As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ProductCategory As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents QTYReceived As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents QtyRejected As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents QtyDisregarded As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ProductPrice As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Total As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents OrderQuantity As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents QtyOutstanding As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents TotalReceived As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents TotalRejected As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents TotalDisregarded As System.Windows.Forms.DataGridViewTextBoxColumn
+
+End Class

@@ -1,0 +1,62 @@
+Partial Class frmRetailNew
+    Inherits callarel.frmBase
+
+    Friend WithEvents pnlRight As System.Windows.Forms.Panel
+    Friend WithEvents nbarAdvanced As Guifreaks.NavigationBar.NaviBar
+    Friend WithEvents nvbndLayaway As Guifreaks.NavigationBar.NaviBand
+    Friend WithEvents nvbndNotes As Guifreaks.NavigationBar.NaviBand
+    Friend WithEvents tsmiDistribution As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCallCentre As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiB2B As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiExternalCallCentre As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFulfilment As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiInternet As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents nvbndEditProduct As Guifreaks.NavigationBar.NaviBand
+    Friend WithEvents pnlSaleHeader As System.Windows.Forms.Panel
+    Friend WithEvents pnlProduct As Calritro.View.Common.Salestar.Components.CustomPannel
+    Friend WithEvents tsConnectionButtons As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbtnConnection As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents tsMenuBtnEditConnection As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsMenuBtnDeleteConnection As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnProductBrowse As System.Windows.Forms.Button
+    Friend WithEvents btnReceiveBuyback As System.Windows.Forms.Button
+    Friend WithEvents txtProductScan As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cpnlSOReference As Calritro.View.Common.Salestar.Components.CustomPannel
+    Friend WithEvents lblSalesPerson As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cpnlCustomer As Calritro.View.Common.Salestar.Components.CustomPannel
+    Friend WithEvents cboCampaignCode As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lnklblCustomer As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents pnlSaleFooter As System.Windows.Forms.Panel
+    Friend WithEvents cpnlFotter As Calritro.View.Common.Salestar.Components.CustomPannel
+    Friend WithEvents pnlSaleDetail As System.Windows.Forms.Panel
+    Friend WithEvents dgvProducts As System.Windows.Forms.DataGridView
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents tsMenu As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbtnNext As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbtnPrevious As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbtnNew As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbtnOpen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbtnCustomer As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbtnSalePerson As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents btnSaveNotes As System.Windows.Forms.Button
+    Friend WithEvents ngrpInvoice As Guifreaks.NavigationBar.NaviGroup
+    Friend WithEvents nvgrpInternal As Guifreaks.NavigationBar.NaviGroup
+
+    Friend WithEvents gbxNote As System.Windows.Forms.GroupBox
+    Friend WithEvents txtNote As System.Windows.Forms.TextBox
+    Friend WithEvents grBoxInternalNote As System.Windows.Forms.GroupBox
+    Friend WithEvents txtInternalNote As System.Windows.Forms.TextBox
+    Friend WithEvents nvgrpShort As Guifreaks.NavigationBar.NaviGroup
+End Class

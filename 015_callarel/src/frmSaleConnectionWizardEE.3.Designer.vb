@@ -1,0 +1,62 @@
+Partial Class frmSaleConnectionWizardEE
+    Inherits callarel.frmBase
+
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents tcConectionWizard As System.Windows.Forms.TabControl
+    Friend WithEvents tpgCustomer As System.Windows.Forms.TabPage
+    Friend WithEvents FlowLayoutPanel2 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents pnlCustomerSearch As System.Windows.Forms.Panel
+    Friend WithEvents UcCustomerSearch1 As Calritro.View.UserControls.ucCustomerSearch
+    Friend WithEvents pnlCustomerView As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents wbCustomerVIew As System.Windows.Forms.WebBrowser
+    Friend WithEvents UcCustomerPanel2 As Calritro.View.UserControls.ucCustomerPanel
+    Friend WithEvents pnlEditSearch As System.Windows.Forms.Panel
+    Friend WithEvents btnTransactionHistory As System.Windows.Forms.Button
+    Friend WithEvents btnSearchCustomer As System.Windows.Forms.Button
+    Friend WithEvents btnEditCustomer As System.Windows.Forms.Button
+    Friend WithEvents btnViewCustomer As System.Windows.Forms.Button
+    Friend WithEvents tpgProofs As System.Windows.Forms.TabPage
+    Friend WithEvents flpProofs As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents pnlProofsLeft As System.Windows.Forms.Panel
+    Friend WithEvents gbProofs As System.Windows.Forms.GroupBox
+    Friend WithEvents flpProofLeft As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents pnlCheckProofsForValidity As System.Windows.Forms.Panel
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents lnkSrchPrevious As System.Windows.Forms.LinkLabel
+    Friend WithEvents chkProofShowPrevious As System.Windows.Forms.CheckBox
+    Friend WithEvents pnlProofSearch As System.Windows.Forms.Panel
+    Friend WithEvents cmbProofCategoryFilter As System.Windows.Forms.ComboBox
+    Friend WithEvents Label80 As System.Windows.Forms.Label
+    Friend WithEvents Label81 As System.Windows.Forms.Label
+    Friend WithEvents btnProofFilter As System.Windows.Forms.Button
+    Friend WithEvents txtProofNameFilter As System.Windows.Forms.TextBox
+    Friend WithEvents pnlproof As System.Windows.Forms.Panel
+    Friend WithEvents btnProofSelect As System.Windows.Forms.Button
+    Friend WithEvents pnlProofGrid As System.Windows.Forms.Panel
+    Friend WithEvents dgvProof As System.Windows.Forms.DataGridView
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents pnlProofsRight As System.Windows.Forms.Panel
+    Friend WithEvents gbProofsRight As System.Windows.Forms.GroupBox
+    Friend WithEvents dgvProofField As System.Windows.Forms.DataGridView
+    Friend WithEvents dtpProofValidTill As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtProofName As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents cmbProofCategory As System.Windows.Forms.ComboBox
+    Friend WithEvents btnProofBrowse As System.Windows.Forms.Button
+    Friend WithEvents btnProofViewFullSize As System.Windows.Forms.Button
+    Friend WithEvents cmbProofType As System.Windows.Forms.ComboBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents btnProofSaveAdd As System.Windows.Forms.Button
+    Friend WithEvents picProofPreview As System.Windows.Forms.PictureBox
+    Friend WithEvents btnProofAcquire As System.Windows.Forms.Button
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label79 As System.Windows.Forms.Label
+    Friend WithEvents tpgCreditCheck As System.Windows.Forms.TabPage
+    Friend WithEvents flpCreditCheck As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
+
+End Class

@@ -1,0 +1,65 @@
+Partial Class frmSaleConnectionWizardMVNO
+    Inherits callarel.frmBase
+
+    Friend WithEvents pnlTariffNDevice As System.Windows.Forms.Panel
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Public WithEvents cmbTariffSearch As System.Windows.Forms.ComboBox
+    Friend WithEvents btnTariffBrowse As System.Windows.Forms.Button
+    Friend WithEvents pnlAddInsurance As System.Windows.Forms.Panel
+    Friend WithEvents cmbPhoneSearch As System.Windows.Forms.ComboBox
+    Friend WithEvents btnPhoneBrowse As System.Windows.Forms.Button
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents pnlSIM As System.Windows.Forms.Panel
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cmbSIM As System.Windows.Forms.ComboBox
+    Friend WithEvents tcFotter As System.Windows.Forms.TabControl
+    Friend WithEvents tpgConDetails As System.Windows.Forms.TabPage
+    Friend WithEvents tpgNumberPorting As System.Windows.Forms.TabPage
+    Friend WithEvents chkRegisterConAuto As System.Windows.Forms.CheckBox
+    Friend WithEvents chkOverrideHTRestrictions As System.Windows.Forms.CheckBox
+    Friend WithEvents flpConDtls As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents flpAgreementReference As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents pnlAgreementRef As System.Windows.Forms.Panel
+    Friend WithEvents txtAgreementReferenceNo As System.Windows.Forms.TextBox
+    Friend WithEvents lblReference As System.Windows.Forms.Label
+    Friend WithEvents pnlAltAgreementRef As System.Windows.Forms.Panel
+    Friend WithEvents txtAlternativeAgreementReferenceNo As System.Windows.Forms.TextBox
+    Friend WithEvents lblAltReference As System.Windows.Forms.Label
+    Friend WithEvents pnlUserNamenBillingDate As System.Windows.Forms.Panel
+    Friend WithEvents txtUserName As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents pnlConnectionNRenewalDate As System.Windows.Forms.Panel
+    Friend WithEvents DtpBillingDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents flpNumberPorting As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents txtExistingPortPhoneNo As System.Windows.Forms.TextBox
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents dtpEstimatedActivationDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents pnlInsurance As System.Windows.Forms.Panel
+    Friend WithEvents cmbInsurance As System.Windows.Forms.ComboBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents pnlTrackableNumbers As System.Windows.Forms.Panel
+    Friend WithEvents btnClearSIM As System.Windows.Forms.Button
+    Friend WithEvents txtSelectedSIM As System.Windows.Forms.TextBox
+    Friend WithEvents btnClearDevice As System.Windows.Forms.Button
+    Friend WithEvents txtSelectedDevice As System.Windows.Forms.TextBox
+    Friend WithEvents pnlPhoneNumber As System.Windows.Forms.Panel
+    Friend WithEvents dtpConnectionRenewalDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpConnectionDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents btnViewInsurance As System.Windows.Forms.Button
+    Friend WithEvents dtpPACExpiryDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents cmdOtherNetworks As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbTariffType As System.Windows.Forms.ComboBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtPACNumber As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents pnlPhoneNo As System.Windows.Forms.Panel
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+
+End Class
