@@ -1,6 +1,7 @@
 using Calritro.View.Common;
 using Calritro.View.Common.wsPriceBookAPI;
 using Calritro.View.Common.wsUtilityAPI;
+using Authentication = Calritro.View.Common.wsPriceBookAPI.Authentication;
 using System;
 using System.Collections.Concurrent;
 using System.Collections.Generic;

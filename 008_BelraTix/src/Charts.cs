@@ -376,7 +376,7 @@ namespace BelraTix
         /// <param name="intWidth">old chart width</param>
         /// <param name="intHeight">old chart heigth</param>
         /// <param name="cffFormat">Format of old chart file</param>
-        public string DrawBar_SingleLinePercentage_withImgs(string strSeries1_Caption, decimal decSeries1_Value, Bitmap imgSeries1, string strSeries2_Caption, decimal decSeries2_Value, Bitmap imgSeries2, Color cLabelColor, int intWidth, int intHeight, ChartFileFormats cffFormat)
+        public string DrawBar_SingleLinePercentage_withImgs(string strSeries1_Caption, decimal decSeries1_Value, Bitmap imgSeries1, string strSeries2_Caption, decimal decSeries2_Value, Bitmap imgSeries2, Color cLabelColor, int intWidth, int intHeight, ChartFileFormats cffFormat = ChartFileFormats.Png)
         {
             System.Drawing.Bitmap bmpImage = new System.Drawing.Bitmap(intWidth, intHeight);
             System.Drawing.Graphics gphImage = System.Drawing.Graphics.FromImage(bmpImage);

@@ -4,7 +4,7 @@ using System.Web.Services;
 using System.Web.Services.Protocols;
 using System.Xml.Serialization;
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     /// <remarks/>
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -12,8 +12,10 @@ namespace Calritro.View.LanguageDownloader.ws {
     [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
 
+        #if false // repeated: built from wsMain.122.cs
         /// <remarks/>
         public event DespatchSaveCompletedEventHandler DespatchSaveCompleted;
+        #endif
         
         /// <remarks/>
         public event SaleDespatchSaveCompletedEventHandler SaleDespatchSaveCompleted;

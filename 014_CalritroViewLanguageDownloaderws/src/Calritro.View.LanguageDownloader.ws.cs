@@ -1,4 +1,4 @@
- namespace Calritro.View.LanguageDownloader.ws {
+ namespace Calritro.View.Common.ws {
     using System.Diagnostics;
     using System.Web.Services;
     using System.ComponentModel;
@@ -6,10 +6,6 @@
     using System;
     
     
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         private System.Threading.SendOrPostCallback SaleOrderMoveCreditControlOperationCompleted;
@@ -38,6 +34,7 @@
         
         private System.Threading.SendOrPostCallback SalesAndConnectionSummaryOperationCompleted;
 
+        #if false // repeated: built from wsMain.39.cs, wsMain.40.cs
         public event SaleOrderMoveCreditControlCompletedEventHandler SaleOrderMoveCreditControlCompleted;
         
         public event SaleOrderAuthoriseCompletedEventHandler SaleOrderAuthoriseCompleted;
@@ -63,6 +60,7 @@
         public event SalesAndConnectionSummaryLoadLookupCompletedEventHandler SalesAndConnectionSummaryLoadLookupCompleted;
 
         public event SalesAndConnectionSummaryCompletedEventHandler SalesAndConnectionSummaryCompleted;
+        #endif
         
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/SaleOrderMoveCreditControl", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
         public bool SaleOrderMoveCreditControl(int[] SOIDs, int EmployeeID, int SiteID, int WorkStationID, int CountryID, string strDealerCode) {

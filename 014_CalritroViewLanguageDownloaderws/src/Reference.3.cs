@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws
+namespace Calritro.View.Common.ws
 {
     [System.CodeDom.Compiler.GeneratedCode("System.Web.Services", "4.0.30319.1")]
     public delegate void SecurityIsUserHavingFunctionPermissionCompletedEventHandler(object sender, SecurityIsUserHavingFunctionPermissionCompletedEventArgs e);

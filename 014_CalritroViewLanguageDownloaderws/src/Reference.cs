@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     /// <remarks/>
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
@@ -8,6 +8,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// <remarks/>
         public event TrackableItemListForPOReservedSaleOrders1CompletedEventHandler TrackableItemListForPOReservedSaleOrders1Completed;
         
+        #if false // repeated: built from wsMain.125.cs
         /// <remarks/>
         public event TrackableItemListForRejectReturnCompletedEventHandler TrackableItemListForRejectReturnCompleted;
         
@@ -46,6 +47,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event StockStatusDetails_ValuationCompletedEventHandler StockStatusDetails_ValuationCompleted;
+        #endif
         
         /// <remarks/>
         public event StockStatusDetails_ValuationForOldDaysCompletedEventHandler StockStatusDetails_ValuationForOldDaysCompleted;

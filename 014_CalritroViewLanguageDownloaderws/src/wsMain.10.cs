@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         /// <remarks/>
@@ -40,6 +40,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// <remarks/>
         public event UnAllocatedRenewalsCompletedEventHandler UnAllocatedRenewalsCompleted;
         
+        #if false // repeated: built from wsMain.85.cs
         /// <remarks/>
         public event JobListCompletedEventHandler JobListCompleted;
         
@@ -78,5 +79,6 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event LeadImportFieldListCompletedEventHandler LeadImportFieldListCompleted;
+        #endif
     }
 }

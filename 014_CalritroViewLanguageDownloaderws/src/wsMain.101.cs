@@ -6,7 +6,7 @@ using System.Xml.Serialization;
 using System.Data;
 
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Xml.Serialization;
     using System.Web.Services;
     using System.Web.Services.Protocols;

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Diagnostics;
     using System.Web.Services;
     using System.ComponentModel;
@@ -8,10 +8,6 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         private System.Threading.SendOrPostCallback BackorderProductsListOperationCompleted;
         
@@ -45,6 +41,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// <remarks/>
         public event SuspendedConnectionListCompletedEventHandler SuspendedConnectionListCompleted;
         
+        #if false // repeated: built from wsMain.22.cs
         /// <remarks/>
         public event ReconciliationExpectedPaidCompletedEventHandler ReconciliationExpectedPaidCompleted;
         
@@ -77,6 +74,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event ReconciliationResolveUnrecognisedPaymentCompletedEventHandler ReconciliationResolveUnrecognisedPaymentCompleted;
+        #endif
 
         /// <remarks/>
         public void BackorderProductsListAsync(string SaleOrderRef, string Customer, int ChannelID, string PhoneNo, string ConnectionReferance, string strDealerCode, object userState) {

@@ -1,6 +1,6 @@
 #pragma warning disable 1591
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System;
     using System.Web.Services;
     using System.Diagnostics;
@@ -8,10 +8,6 @@ namespace Calritro.View.LanguageDownloader.ws {
     using System.Xml.Serialization;
     using System.ComponentModel;
 
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         private System.Threading.SendOrPostCallback CommisionClaimReportOperationCompleted;
@@ -38,6 +34,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private System.Threading.SendOrPostCallback AutoCommissionReconciliationSaveOperationCompleted;
         
+        #if false // repeated: built from wsMain.22.cs, wsMain.23.cs
         public event CommisionClaimReportCompletedEventHandler CommisionClaimReportCompleted;
         
         public event ResolveReasonListCompletedEventHandler ResolveReasonListCompleted;
@@ -61,6 +58,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         public event CommissionStatementReferenceValidationCompletedEventHandler CommissionStatementReferenceValidationCompleted;
         
         public event AutoCommissionReconciliationSaveCompletedEventHandler AutoCommissionReconciliationSaveCompleted;
+        #endif
         
         public void CommisionClaimReportAsync(int iServiceprovider, System.DateTime dtStartDate, System.DateTime dtEndDate, int iProductType, int iCommisionPaidStatus, bool IncludeDisconnectedComponents, string strDealerCode, object userState) {
             if ((this.CommisionClaimReportOperationCompleted == null)) {

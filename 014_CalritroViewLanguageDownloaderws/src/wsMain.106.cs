@@ -1,12 +1,8 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Data;
     
     
     /// <remarks/>
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         /// <remarks/>
         public void StockReturnOutstandingSearchAsync(int StockReturnID, string Reference, int ReturnRegionID, int ReturnSiteID, int ReceivingSiteID, int StockReturnStatusID, int iTrackableItemID, string strDealerCode, object userState) {
@@ -66,9 +62,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnStockReturnGRNSearchOperationCompleted(object arg) {
-            if ((this.StockReturnGRNSearchCompleted != null)) {
+            if ((this.stockReturnGRNSearchCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.StockReturnGRNSearchCompleted(this, new StockReturnGRNSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.stockReturnGRNSearchCompleted(this, new StockReturnGRNSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -111,9 +107,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnStockReturnGRNAdvancedSearchOperationCompleted(object arg) {
-            if ((this.StockReturnGRNAdvancedSearchCompleted != null)) {
+            if ((this.stockReturnGRNAdvancedSearchCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.StockReturnGRNAdvancedSearchCompleted(this, new StockReturnGRNAdvancedSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.stockReturnGRNAdvancedSearchCompleted(this, new StockReturnGRNAdvancedSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -142,9 +138,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnStockReturnGRNSelectOperationCompleted(object arg) {
-            if ((this.StockReturnGRNSelectCompleted != null)) {
+            if ((this.stockReturnGRNSelectCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.StockReturnGRNSelectCompleted(this, new StockReturnGRNSelectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.stockReturnGRNSelectCompleted(this, new StockReturnGRNSelectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -173,9 +169,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnStockReturnGRNUpdateOperationCompleted(object arg) {
-            if ((this.StockReturnGRNUpdateCompleted != null)) {
+            if ((this.stockReturnGRNUpdateCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.StockReturnGRNUpdateCompleted(this, new StockReturnGRNUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.stockReturnGRNUpdateCompleted(this, new StockReturnGRNUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -224,9 +220,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnStockReturnGRNDetailProductSearchOperationCompleted(object arg) {
-            if ((this.StockReturnGRNDetailProductSearchCompleted != null)) {
+            if ((this.stockReturnGRNDetailProductSearchCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.StockReturnGRNDetailProductSearchCompleted(this, new StockReturnGRNDetailProductSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.stockReturnGRNDetailProductSearchCompleted(this, new StockReturnGRNDetailProductSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -255,9 +251,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnLoginLookupListOperationCompleted(object arg) {
-            if ((this.LoginLookupListCompleted != null)) {
+            if ((this.loginLookupListCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.LoginLookupListCompleted(this, new LoginLookupListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.loginLookupListCompleted(this, new LoginLookupListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -292,9 +288,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSaleInitialDataListOperationCompleted(object arg) {
-            if ((this.SaleInitialDataListCompleted != null)) {
+            if ((this.saleInitialDataListCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleInitialDataListCompleted(this, new SaleInitialDataListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.saleInitialDataListCompleted(this, new SaleInitialDataListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -328,9 +324,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSaleProductDataByteListOperationCompleted(object arg) {
-            if ((this.SaleProductDataByteListCompleted != null)) {
+            if ((this.saleProductDataByteListCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleProductDataByteListCompleted(this, new SaleProductDataByteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.saleProductDataByteListCompleted(this, new SaleProductDataByteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -366,9 +362,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSaleInitialDataByteListOperationCompleted(object arg) {
-            if ((this.SaleInitialDataByteListCompleted != null)) {
+            if ((this.saleInitialDataByteListCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleInitialDataByteListCompleted(this, new SaleInitialDataByteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.saleInitialDataByteListCompleted(this, new SaleInitialDataByteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -399,9 +395,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSaleOrderDataListForRetailReturnOperationCompleted(object arg) {
-            if ((this.SaleOrderDataListForRetailReturnCompleted != null)) {
+            if ((this.saleOrderDataListForRetailReturnCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleOrderDataListForRetailReturnCompleted(this, new SaleOrderDataListForRetailReturnCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.saleOrderDataListForRetailReturnCompleted(this, new SaleOrderDataListForRetailReturnCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -431,9 +427,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSaleOrderDataByteListOperationCompleted(object arg) {
-            if ((this.SaleOrderDataByteListCompleted != null)) {
+            if ((this.saleOrderDataByteListCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleOrderDataByteListCompleted(this, new SaleOrderDataByteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.saleOrderDataByteListCompleted(this, new SaleOrderDataByteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -462,9 +458,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnConnectionComponentCommissionListOperationCompleted(object arg) {
-            if ((this.ConnectionComponentCommissionListCompleted != null)) {
+            if ((this.connectionComponentCommissionListCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConnectionComponentCommissionListCompleted(this, new ConnectionComponentCommissionListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.connectionComponentCommissionListCompleted(this, new ConnectionComponentCommissionListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Diagnostics;
     using System.Web.Services;
     using System.ComponentModel;
@@ -8,15 +8,11 @@ namespace Calritro.View.LanguageDownloader.ws {
     using System.Data;
     
     
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         private void OnConnectionComponentCommissionListForComponentOperationCompleted(object arg) {
-            if ((this.ConnectionComponentCommissionListForComponentCompleted != null)) {
+            if ((this.connectionComponentCommissionListForComponentCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConnectionComponentCommissionListForComponentCompleted(this, new ConnectionComponentCommissionListForComponentCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.connectionComponentCommissionListForComponentCompleted(this, new ConnectionComponentCommissionListForComponentCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -43,9 +39,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnListConnectionDetailOperationCompleted(object arg) {
-            if ((this.ListConnectionDetailCompleted != null)) {
+            if ((this.listConnectionDetailCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ListConnectionDetailCompleted(this, new ListConnectionDetailCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.listConnectionDetailCompleted(this, new ListConnectionDetailCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -71,9 +67,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSaveConnectionOnlyOperationCompleted(object arg) {
-            if ((this.SaveConnectionOnlyCompleted != null)) {
+            if ((this.saveConnectionOnlyCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaveConnectionOnlyCompleted(this, new SaveConnectionOnlyCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.saveConnectionOnlyCompleted(this, new SaveConnectionOnlyCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -113,9 +109,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCallConnectionCommissionCalculationOperationCompleted(object arg) {
-            if ((this.CallConnectionCommissionCalculationCompleted != null)) {
+            if ((this.callConnectionCommissionCalculationCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CallConnectionCommissionCalculationCompleted(this, new CallConnectionCommissionCalculationCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.callConnectionCommissionCalculationCompleted(this, new CallConnectionCommissionCalculationCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -155,9 +151,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnPenetrationReportOperationCompleted(object arg) {
-            if ((this.PenetrationReportCompleted != null)) {
+            if ((this.penetrationReportCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PenetrationReportCompleted(this, new PenetrationReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.penetrationReportCompleted(this, new PenetrationReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -185,9 +181,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnConnectionProofApplicationPrintSelectOperationCompleted(object arg) {
-            if ((this.ConnectionProofApplicationPrintSelectCompleted != null)) {
+            if ((this.connectionProofApplicationPrintSelectCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConnectionProofApplicationPrintSelectCompleted(this, new ConnectionProofApplicationPrintSelectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.connectionProofApplicationPrintSelectCompleted(this, new ConnectionProofApplicationPrintSelectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -216,9 +212,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnConnectionProofApplicationPrintSelectByDespatchOperationCompleted(object arg) {
-            if ((this.ConnectionProofApplicationPrintSelectByDespatchCompleted != null)) {
+            if ((this.connectionProofApplicationPrintSelectByDespatchCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConnectionProofApplicationPrintSelectByDespatchCompleted(this, new ConnectionProofApplicationPrintSelectByDespatchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.connectionProofApplicationPrintSelectByDespatchCompleted(this, new ConnectionProofApplicationPrintSelectByDespatchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -260,9 +256,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnConnectionPerformanceReportOperationCompleted(object arg) {
-            if ((this.ConnectionPerformanceReportCompleted != null)) {
+            if ((this.connectionPerformanceReportCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConnectionPerformanceReportCompleted(this, new ConnectionPerformanceReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.connectionPerformanceReportCompleted(this, new ConnectionPerformanceReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -302,9 +298,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnNettConnectionReportOperationCompleted(object arg) {
-            if ((this.NettConnectionReportCompleted != null)) {
+            if ((this.nettConnectionReportCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.NettConnectionReportCompleted(this, new NettConnectionReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.nettConnectionReportCompleted(this, new NettConnectionReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -344,9 +340,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnConnectionAnalysisReportOperationCompleted(object arg) {
-            if ((this.ConnectionAnalysisReportCompleted != null)) {
+            if ((this.connectionAnalysisReportCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConnectionAnalysisReportCompleted(this, new ConnectionAnalysisReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.connectionAnalysisReportCompleted(this, new ConnectionAnalysisReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -390,9 +386,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnConnectionRenewalReportOperationCompleted(object arg) {
-            if ((this.ConnectionRenewalReportCompleted != null)) {
+            if ((this.connectionRenewalReportCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConnectionRenewalReportCompleted(this, new ConnectionRenewalReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.connectionRenewalReportCompleted(this, new ConnectionRenewalReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -419,9 +415,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnConnectionListOperationCompleted(object arg) {
-            if ((this.ConnectionListCompleted != null)) {
+            if ((this.connectionListCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConnectionListCompleted(this, new ConnectionListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.connectionListCompleted(this, new ConnectionListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -452,9 +448,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnConnectionListForCustomerOperationCompleted(object arg) {
-            if ((this.ConnectionListForCustomerCompleted != null)) {
+            if ((this.connectionListForCustomerCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConnectionListForCustomerCompleted(this, new ConnectionListForCustomerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.connectionListForCustomerCompleted(this, new ConnectionListForCustomerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
     }

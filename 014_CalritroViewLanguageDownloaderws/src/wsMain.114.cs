@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System;
     using System.Web.Services;
     using System.Web.Services.Protocols;
@@ -46,6 +46,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         public event InventoryHistoryUpdateCompletedEventHandler InventoryHistoryUpdateCompleted;
         
+        #if false // repeated: built from wsMain.28.cs
         public event RestockItemUpdateCompletedEventHandler RestockItemUpdateCompleted;
         
         public event InternalTransferItemUpdateCompletedEventHandler InternalTransferItemUpdateCompleted;
@@ -67,6 +68,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         public event PaymentTermScheduleSaveCompletedEventHandler PaymentTermScheduleSaveCompleted;
         
         public event PaymentTermTypeListCompletedEventHandler PaymentTermTypeListCompleted;
+        #endif
         
         /// <summary>
         /// Overload without a user state. It passes null, so the completion cannot be told apart
@@ -266,7 +268,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// XmlSerializer write it as a base64Binary text element.
         /// </summary>
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/InternalTransferItemUpdateByte", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
-        public bool InternalTransferItemUpdateByte([System.Xml.Serialization.XmlElementAttribute(DataType="base64Binary")] byte[] arrTrackableItems, System.Data.DataSet dsInventory, System.Data.DataSet dsInventoryAudit, string strDealerCode, System.Data.DataSet dsInventoryContainer, System.Data.DataSet dsAllocateSale) {
+        public bool InternalTransferItemUpdateByte([System.Xml.Serialization.XmlElementAttribute(DataType="base64Binary")] byte[] arrTrackableItems, System.Data.DataSet dsInventory, [System.Xml.Serialization.XmlElementAttribute(DataType="base64Binary")] byte[] dsInventoryAudit, string strDealerCode, System.Data.DataSet dsInventoryContainer, System.Data.DataSet dsAllocateSale) {
             object[] results = this.Invoke("InternalTransferItemUpdateByte", new object[] {
                         arrTrackableItems,
                         dsInventory,

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Diagnostics;
     using System.Web.Services;
     using System.ComponentModel;
@@ -9,10 +9,6 @@ namespace Calritro.View.LanguageDownloader.ws {
 
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         private System.Threading.SendOrPostCallback ReceiveMakePaymentsOperationCompleted;
@@ -48,6 +44,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// <remarks/>
         public event ShowHistoryCompletedEventHandler ShowHistoryCompleted;
         
+        #if false // repeated: built from wsMain.29.cs
         /// <remarks/>
         public event ShowHistoryForContraCompletedEventHandler ShowHistoryForContraCompleted;
         
@@ -71,6 +68,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event InvoiceListCompletedEventHandler InvoiceListCompleted;
+        #endif
         
         /// <remarks/>
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/ReceiveMakePayments", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
@@ -232,9 +230,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnShowHistoryForContraOperationCompleted(object arg) {
-            if ((this.ShowHistoryForContraCompleted != null)) {
+            if ((this.ShowHistoryForContraCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ShowHistoryForContraCompleted(this, new ShowHistoryForContraCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ShowHistoryForContraCompletedEvent(this, new ShowHistoryForContraCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -271,9 +269,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnPaymentReportListOperationCompleted(object arg) {
-            if ((this.PaymentReportListCompleted != null)) {
+            if ((this.PaymentReportListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PaymentReportListCompleted(this, new PaymentReportListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.PaymentReportListCompletedEvent(this, new PaymentReportListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -328,9 +326,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnPaymentSaveWithCv2AvsCheckOperationCompleted(object arg) {
-            if ((this.PaymentSaveWithCv2AvsCheckCompleted != null)) {
+            if ((this.PaymentSaveWithCv2AvsCheckCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PaymentSaveWithCv2AvsCheckCompleted(this, new PaymentSaveWithCv2AvsCheckCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.PaymentSaveWithCv2AvsCheckCompletedEvent(this, new PaymentSaveWithCv2AvsCheckCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -361,9 +359,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSearchVoucherOperationCompleted(object arg) {
-            if ((this.SearchVoucherCompleted != null)) {
+            if ((this.SearchVoucherCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SearchVoucherCompleted(this, new SearchVoucherCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SearchVoucherCompletedEvent(this, new SearchVoucherCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -400,9 +398,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnGiftVoucherSummaryReportOperationCompleted(object arg) {
-            if ((this.GiftVoucherSummaryReportCompleted != null)) {
+            if ((this.GiftVoucherSummaryReportCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.GiftVoucherSummaryReportCompleted(this, new GiftVoucherSummaryReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GiftVoucherSummaryReportCompletedEvent(this, new GiftVoucherSummaryReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -443,9 +441,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnGiftVoucherDetailReportOperationCompleted(object arg) {
-            if ((this.GiftVoucherDetailReportCompleted != null)) {
+            if ((this.GiftVoucherDetailReportCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.GiftVoucherDetailReportCompleted(this, new GiftVoucherDetailReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GiftVoucherDetailReportCompletedEvent(this, new GiftVoucherDetailReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -479,9 +477,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnPaymentAllocationListOperationCompleted(object arg) {
-            if ((this.PaymentAllocationListCompleted != null)) {
+            if ((this.PaymentAllocationListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PaymentAllocationListCompleted(this, new PaymentAllocationListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.PaymentAllocationListCompletedEvent(this, new PaymentAllocationListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -510,9 +508,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInvoiceListOperationCompleted(object arg) {
-            if ((this.InvoiceListCompleted != null)) {
+            if ((this.InvoiceListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InvoiceListCompleted(this, new InvoiceListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InvoiceListCompletedEvent(this, new InvoiceListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System;
     using System.Web.Services;
     using System.Web.Services.Protocols;
@@ -15,9 +15,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// argument.
         /// </summary>
         private void OnMarkInvoiceCompletedSaleOrdersOperationCompleted(object arg) {
-            if ((this.MarkInvoiceCompletedSaleOrdersCompleted != null)) {
+            if ((this.MarkInvoiceCompletedSaleOrdersCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.MarkInvoiceCompletedSaleOrdersCompleted(this, new MarkInvoiceCompletedSaleOrdersCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.MarkInvoiceCompletedSaleOrdersCompletedEvent(this, new MarkInvoiceCompletedSaleOrdersCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -64,12 +64,12 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// silently.
         /// </summary>
         private void OnInvoicePrintingOperationCompleted(object arg) {
-            if ((this.InvoicePrintingCompleted != null)) {
+            if ((this.InvoicePrintingCompletedEvent != null)) {
                 // The argument is always the InvokeCompletedEventArgs the base class built for
                 // this call, so the cast holds; Results is null when Error is set or the call was
                 // cancelled.
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InvoicePrintingCompleted(this, new InvoicePrintingCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InvoicePrintingCompletedEvent(this, new InvoicePrintingCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -95,9 +95,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInvoicePaymentsOperationCompleted(object arg) {
-            if ((this.InvoicePaymentsCompleted != null)) {
+            if ((this.InvoicePaymentsCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InvoicePaymentsCompleted(this, new InvoicePaymentsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InvoicePaymentsCompletedEvent(this, new InvoicePaymentsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -131,9 +131,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInvoiceSaveOperationCompleted(object arg) {
-            if ((this.InvoiceSaveCompleted != null)) {
+            if ((this.InvoiceSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InvoiceSaveCompleted(this, new InvoiceSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InvoiceSaveCompletedEvent(this, new InvoiceSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -192,9 +192,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDistributionInvoiceSaveDataSetOperationCompleted(object arg) {
-            if ((this.DistributionInvoiceSaveDataSetCompleted != null)) {
+            if ((this.DistributionInvoiceSaveDataSetCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DistributionInvoiceSaveDataSetCompleted(this, new DistributionInvoiceSaveDataSetCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DistributionInvoiceSaveDataSetCompletedEvent(this, new DistributionInvoiceSaveDataSetCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -236,9 +236,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDistributionInvoiceSaveOperationCompleted(object arg) {
-            if ((this.DistributionInvoiceSaveCompleted != null)) {
+            if ((this.DistributionInvoiceSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DistributionInvoiceSaveCompleted(this, new DistributionInvoiceSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DistributionInvoiceSaveCompletedEvent(this, new DistributionInvoiceSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -272,9 +272,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInvoiceSaveWithOutAllocationOperationCompleted(object arg) {
-            if ((this.InvoiceSaveWithOutAllocationCompleted != null)) {
+            if ((this.InvoiceSaveWithOutAllocationCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InvoiceSaveWithOutAllocationCompleted(this, new InvoiceSaveWithOutAllocationCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InvoiceSaveWithOutAllocationCompletedEvent(this, new InvoiceSaveWithOutAllocationCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -312,9 +312,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSearchPendingInvoiceOperationCompleted(object arg) {
-            if ((this.SearchPendingInvoiceCompleted != null)) {
+            if ((this.SearchPendingInvoiceCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SearchPendingInvoiceCompleted(this, new SearchPendingInvoiceCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SearchPendingInvoiceCompletedEvent(this, new SearchPendingInvoiceCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -356,9 +356,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSearchPrintPendingInvoiceOperationCompleted(object arg) {
-            if ((this.SearchPrintPendingInvoiceCompleted != null)) {
+            if ((this.SearchPrintPendingInvoiceCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SearchPrintPendingInvoiceCompleted(this, new SearchPrintPendingInvoiceCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SearchPrintPendingInvoiceCompletedEvent(this, new SearchPrintPendingInvoiceCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -392,9 +392,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSearchInvoiceOperationCompleted(object arg) {
-            if ((this.SearchInvoiceCompleted != null)) {
+            if ((this.SearchInvoiceCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SearchInvoiceCompleted(this, new SearchInvoiceCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SearchInvoiceCompletedEvent(this, new SearchInvoiceCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -438,9 +438,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSearchInvoicewithSaleNoteOperationCompleted(object arg) {
-            if ((this.SearchInvoicewithSaleNoteCompleted != null)) {
+            if ((this.SearchInvoicewithSaleNoteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SearchInvoicewithSaleNoteCompleted(this, new SearchInvoicewithSaleNoteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SearchInvoicewithSaleNoteCompletedEvent(this, new SearchInvoicewithSaleNoteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -482,9 +482,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSearchInvoiceWithOrderRefOperationCompleted(object arg) {
-            if ((this.SearchInvoiceWithOrderRefCompleted != null)) {
+            if ((this.SearchInvoiceWithOrderRefCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SearchInvoiceWithOrderRefCompleted(this, new SearchInvoiceWithOrderRefCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SearchInvoiceWithOrderRefCompletedEvent(this, new SearchInvoiceWithOrderRefCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
     }

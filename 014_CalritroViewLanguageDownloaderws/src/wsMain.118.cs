@@ -1,6 +1,6 @@
 #pragma warning disable 1591
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.ComponentModel;
     using System.Web.Services.Protocols;
@@ -58,13 +58,13 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// silently dropped.
         /// </summary>
         private void OnInvoicePendingListByteOperationCompleted(object arg) {
-            if ((this.InvoicePendingListByteCompleted != null)) {
+            if ((this.InvoicePendingListByteCompletedEvent != null)) {
                 // The argument from InvokeAsync is always InvokeCompletedEventArgs, so this cast
                 // does not fail for calls started by this class.
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // Results, Error, Cancelled and UserState are all passed on unchanged. When Error
                 // is set, the subscriber has to check it before reading the result.
-                this.InvoicePendingListByteCompleted(this, new InvoicePendingListByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InvoicePendingListByteCompletedEvent(this, new InvoicePendingListByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -98,9 +98,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInvoicePrintPendingListByteOperationCompleted(object arg) {
-            if ((this.InvoicePrintPendingListByteCompleted != null)) {
+            if ((this.InvoicePrintPendingListByteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InvoicePrintPendingListByteCompleted(this, new InvoicePrintPendingListByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InvoicePrintPendingListByteCompletedEvent(this, new InvoicePrintPendingListByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -138,9 +138,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnUpdateInvoiceStatusIDOperationCompleted(object arg) {
-            if ((this.UpdateInvoiceStatusIDCompleted != null)) {
+            if ((this.UpdateInvoiceStatusIDCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.UpdateInvoiceStatusIDCompleted(this, new UpdateInvoiceStatusIDCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.UpdateInvoiceStatusIDCompletedEvent(this, new UpdateInvoiceStatusIDCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -175,9 +175,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnUpdateInvoicePrintedStatusOperationCompleted(object arg) {
-            if ((this.UpdateInvoicePrintedStatusCompleted != null)) {
+            if ((this.UpdateInvoicePrintedStatusCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.UpdateInvoicePrintedStatusCompleted(this, new UpdateInvoicePrintedStatusCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.UpdateInvoicePrintedStatusCompletedEvent(this, new UpdateInvoicePrintedStatusCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -210,9 +210,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnUpdateInvoiceStatusID_2OperationCompleted(object arg) {
-            if ((this.UpdateInvoiceStatusID_2Completed != null)) {
+            if ((this.UpdateInvoiceStatusID_2CompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.UpdateInvoiceStatusID_2Completed(this, new UpdateInvoiceStatusID_2CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.UpdateInvoiceStatusID_2CompletedEvent(this, new UpdateInvoiceStatusID_2CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.ComponentModel;
     using System.Web.Services.Protocols;
@@ -30,6 +30,7 @@ namespace Calritro.View.LanguageDownloader.ws {
 
         private System.Threading.SendOrPostCallback SearchConnectionsOperationCompleted;
 
+		#if false // repeated: built from wsMain.30.cs, wsMain.31.cs
 		public event SupplierReturnPrintSelectCompletedEventHandler SupplierReturnPrintSelectCompleted;
         
         public event HeadOfficeReturnPrintSelectCompletedEventHandler HeadOfficeReturnPrintSelectCompleted;
@@ -51,6 +52,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         public event SearchConnectionsByteCompletedEventHandler SearchConnectionsByteCompleted;
 
         public event SearchConnectionsCompletedEventHandler SearchConnectionsCompleted;
+		#endif
 
         /// <summary>
         /// The action URI and both namespaces must match the service's contract exactly. Every call
@@ -264,9 +266,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSupplierReturnExportToExcelOperationCompleted(object arg) {
-            if ((this.SupplierReturnExportToExcelCompleted != null)) {
+            if ((this.SupplierReturnExportToExcelCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SupplierReturnExportToExcelCompleted(this, new SupplierReturnExportToExcelCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SupplierReturnExportToExcelCompletedEvent(this, new SupplierReturnExportToExcelCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -305,9 +307,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnRetailLatestVersionOperationCompleted(object arg) {
-            if ((this.RetailLatestVersionCompleted != null)) {
+            if ((this.RetailLatestVersionCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.RetailLatestVersionCompleted(this, new RetailLatestVersionCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.RetailLatestVersionCompletedEvent(this, new RetailLatestVersionCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -341,9 +343,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnRetailLatestVersionNewOperationCompleted(object arg) {
-            if ((this.RetailLatestVersionNewCompleted != null)) {
+            if ((this.RetailLatestVersionNewCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.RetailLatestVersionNewCompleted(this, new RetailLatestVersionNewCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.RetailLatestVersionNewCompletedEvent(this, new RetailLatestVersionNewCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -369,9 +371,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnPreviousPhoneNumberListOperationCompleted(object arg) {
-            if ((this.PreviousPhoneNumberListCompleted != null)) {
+            if ((this.PreviousPhoneNumberListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PreviousPhoneNumberListCompleted(this, new PreviousPhoneNumberListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.PreviousPhoneNumberListCompletedEvent(this, new PreviousPhoneNumberListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -441,9 +443,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnSearchConnectionsByteOperationCompleted(object arg) {
-            if ((this.SearchConnectionsByteCompleted != null)) {
+            if ((this.SearchConnectionsByteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SearchConnectionsByteCompleted(this, new SearchConnectionsByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SearchConnectionsByteCompletedEvent(this, new SearchConnectionsByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -508,9 +510,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnSearchConnectionsOperationCompleted(object arg) {
-            if ((this.SearchConnectionsCompleted != null)) {
+            if ((this.SearchConnectionsCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SearchConnectionsCompleted(this, new SearchConnectionsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SearchConnectionsCompletedEvent(this, new SearchConnectionsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 

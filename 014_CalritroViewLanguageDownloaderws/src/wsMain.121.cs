@@ -1,6 +1,6 @@
 #pragma warning disable 1591
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Diagnostics;
     using System.Web.Services;
     using System.ComponentModel;
@@ -11,10 +11,6 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         private System.Threading.SendOrPostCallback DealerConnectionSearchWithEmployeeOperationCompleted;
@@ -37,6 +33,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private System.Threading.SendOrPostCallback DespatchSearchAltOperationCompleted;
         
+        #if false // repeated: built from wsMain.31.cs
         private DealerConnectionSearchWithEmployeeCompletedEventHandler DealerConnectionSearchWithEmployeeCompleted;
         
         private DealerConnectionSearchCompletedEventHandler DealerConnectionSearchCompleted;
@@ -56,6 +53,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         private DespatchSearch1CompletedEventHandler DespatchSearch1Completed;
         
         private DespatchSearchAltCompletedEventHandler DespatchSearchAltCompleted;
+        #endif
         
         /// <remarks/>
         public cCalritroAuthentication cCalritroAuthenticationValue {
@@ -92,9 +90,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDealerConnectionSearchWithEmployeeOperationCompleted(object arg) {
-            if ((this.DealerConnectionSearchWithEmployeeCompleted != null)) {
+            if ((this.DealerConnectionSearchWithEmployeeCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealerConnectionSearchWithEmployeeCompleted(this, new DealerConnectionSearchWithEmployeeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealerConnectionSearchWithEmployeeCompletedEvent(this, new DealerConnectionSearchWithEmployeeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -150,9 +148,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDealerConnectionSearchOperationCompleted(object arg) {
-            if ((this.DealerConnectionSearchCompleted != null)) {
+            if ((this.DealerConnectionSearchCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealerConnectionSearchCompleted(this, new DealerConnectionSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealerConnectionSearchCompletedEvent(this, new DealerConnectionSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -181,9 +179,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnRptDespatchListOperationCompleted(object arg) {
-            if ((this.RptDespatchListCompleted != null)) {
+            if ((this.RptDespatchListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.RptDespatchListCompleted(this, new RptDespatchListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.RptDespatchListCompletedEvent(this, new RptDespatchListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -216,9 +214,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDespatchListOperationCompleted(object arg) {
-            if ((this.DespatchListCompleted != null)) {
+            if ((this.DespatchListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DespatchListCompleted(this, new DespatchListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DespatchListCompletedEvent(this, new DespatchListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -245,9 +243,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDespatchLookupListOperationCompleted(object arg) {
-            if ((this.DespatchLookupListCompleted != null)) {
+            if ((this.DespatchLookupListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DespatchLookupListCompleted(this, new DespatchLookupListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DespatchLookupListCompletedEvent(this, new DespatchLookupListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -276,9 +274,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSupplierDespatchLookupListOperationCompleted(object arg) {
-            if ((this.SupplierDespatchLookupListCompleted != null)) {
+            if ((this.SupplierDespatchLookupListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SupplierDespatchLookupListCompleted(this, new SupplierDespatchLookupListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SupplierDespatchLookupListCompletedEvent(this, new SupplierDespatchLookupListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -333,9 +331,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDespatchSearchWithEmployeeOperationCompleted(object arg) {
-            if ((this.DespatchSearchWithEmployeeCompleted != null)) {
+            if ((this.DespatchSearchWithEmployeeCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DespatchSearchWithEmployeeCompleted(this, new DespatchSearchWithEmployeeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DespatchSearchWithEmployeeCompletedEvent(this, new DespatchSearchWithEmployeeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -386,9 +384,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDespatchSearchOperationCompleted(object arg) {
-            if ((this.DespatchSearchCompleted != null)) {
+            if ((this.DespatchSearchCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DespatchSearchCompleted(this, new DespatchSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DespatchSearchCompletedEvent(this, new DespatchSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -443,9 +441,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDespatchSearch1OperationCompleted(object arg) {
-            if ((this.DespatchSearch1Completed != null)) {
+            if ((this.DespatchSearch1CompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DespatchSearch1Completed(this, new DespatchSearch1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DespatchSearch1CompletedEvent(this, new DespatchSearch1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -484,9 +482,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDespatchSearchAltOperationCompleted(object arg) {
-            if ((this.DespatchSearchAltCompleted != null)) {
+            if ((this.DespatchSearchAltCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DespatchSearchAltCompleted(this, new DespatchSearchAltCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DespatchSearchAltCompletedEvent(this, new DespatchSearchAltCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

@@ -1,6 +1,6 @@
 #pragma warning disable 1591
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.Web.Services.Protocols;
     using System.Xml.Serialization;
@@ -37,6 +37,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private System.Threading.SendOrPostCallback DespatchSaveOperationCompleted;
 
+        #if false // repeated: built from wsMain.31.cs
         /// <remarks/>
         public event DespatchSearchByWarehouseStatusCompletedEventHandler DespatchSearchByWarehouseStatusCompleted;
         
@@ -66,6 +67,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event DespatchProductListWithSupplierCompletedEventHandler DespatchProductListWithSupplierCompleted;
+        #endif
         
         /// <remarks/>
         public event DespatchSaveCompletedEventHandler DespatchSaveCompleted;
@@ -95,7 +97,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// is subscribed, the result, and any error in it, is dropped without being reported.
         /// </summary>
         private void OnDespatchSearchByWarehouseStatusOperationCompleted(object arg) {
-            if ((this.DespatchSearchByWarehouseStatusCompleted != null)) {
+            if ((this.DespatchSearchByWarehouseStatusCompletedEvent != null)) {
                 // The argument is always the InvokeCompletedEventArgs that InvokeAsync passes to
                 // its callback. The cast relies on that, because the callback is only ever
                 // registered through InvokeAsync.
@@ -103,7 +105,7 @@ namespace Calritro.View.LanguageDownloader.ws {
                 // Results, Error, Cancelled and UserState are handed to the event args unchanged.
                 // When Error is set or the call was cancelled, reading the typed result from those
                 // args is expected to throw, so handlers should check Error first.
-                this.DespatchSearchByWarehouseStatusCompleted(this, new DespatchSearchByWarehouseStatusCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DespatchSearchByWarehouseStatusCompletedEvent(this, new DespatchSearchByWarehouseStatusCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -153,9 +155,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// variant's event are not raised.
         /// </summary>
         private void OnDespatchSearchByWarehouseStatusByteOperationCompleted(object arg) {
-            if ((this.DespatchSearchByWarehouseStatusByteCompleted != null)) {
+            if ((this.DespatchSearchByWarehouseStatusByteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DespatchSearchByWarehouseStatusByteCompleted(this, new DespatchSearchByWarehouseStatusByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DespatchSearchByWarehouseStatusByteCompletedEvent(this, new DespatchSearchByWarehouseStatusByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -211,9 +213,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// failure.
         /// </summary>
         private void OnPendingDespatchCollectionForManagerByteOperationCompleted(object arg) {
-            if ((this.PendingDespatchCollectionForManagerByteCompleted != null)) {
+            if ((this.PendingDespatchCollectionForManagerByteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PendingDespatchCollectionForManagerByteCompleted(this, new PendingDespatchCollectionForManagerByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.PendingDespatchCollectionForManagerByteCompletedEvent(this, new PendingDespatchCollectionForManagerByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -265,9 +267,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// This raises the DataSet variant's completed event, passing the raw results through.
         /// </summary>
         private void OnPendingDespatchCollectionForManagerOperationCompleted(object arg) {
-            if ((this.PendingDespatchCollectionForManagerCompleted != null)) {
+            if ((this.PendingDespatchCollectionForManagerCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PendingDespatchCollectionForManagerCompleted(this, new PendingDespatchCollectionForManagerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.PendingDespatchCollectionForManagerCompletedEvent(this, new PendingDespatchCollectionForManagerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -320,9 +322,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// PendingCustomerReceiveForManagerByteCompleted has no subscribers.
         /// </summary>
         private void OnPendingCustomerReceiveForManagerByteOperationCompleted(object arg) {
-            if ((this.PendingCustomerReceiveForManagerByteCompleted != null)) {
+            if ((this.PendingCustomerReceiveForManagerByteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PendingCustomerReceiveForManagerByteCompleted(this, new PendingCustomerReceiveForManagerByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.PendingCustomerReceiveForManagerByteCompletedEvent(this, new PendingCustomerReceiveForManagerByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -372,9 +374,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// If nothing is subscribed, the result and any error are dropped.
         /// </summary>
         private void OnPendingDocumentPrintForManagerByteOperationCompleted(object arg) {
-            if ((this.PendingDocumentPrintForManagerByteCompleted != null)) {
+            if ((this.PendingDocumentPrintForManagerByteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PendingDocumentPrintForManagerByteCompleted(this, new PendingDocumentPrintForManagerByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.PendingDocumentPrintForManagerByteCompletedEvent(this, new PendingDocumentPrintForManagerByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -426,9 +428,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// This raises the delivery event only if there is a subscriber.
         /// </summary>
         private void OnPendingDespatchDeliveryForManagerByteOperationCompleted(object arg) {
-            if ((this.PendingDespatchDeliveryForManagerByteCompleted != null)) {
+            if ((this.PendingDespatchDeliveryForManagerByteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PendingDespatchDeliveryForManagerByteCompleted(this, new PendingDespatchDeliveryForManagerByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.PendingDespatchDeliveryForManagerByteCompletedEvent(this, new PendingDespatchDeliveryForManagerByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -469,9 +471,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// This does nothing when there are no subscribers.
         /// </summary>
         private void OnDespatchDetailListOperationCompleted(object arg) {
-            if ((this.DespatchDetailListCompleted != null)) {
+            if ((this.DespatchDetailListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DespatchDetailListCompleted(this, new DespatchDetailListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DespatchDetailListCompletedEvent(this, new DespatchDetailListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -510,9 +512,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// If nothing is subscribed, the result is discarded.
         /// </summary>
         private void OnDespatchProductListOperationCompleted(object arg) {
-            if ((this.DespatchProductListCompleted != null)) {
+            if ((this.DespatchProductListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DespatchProductListCompleted(this, new DespatchProductListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DespatchProductListCompletedEvent(this, new DespatchProductListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -553,9 +555,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// This raises the event only when a handler is attached.
         /// </summary>
         private void OnDespatchProductListWithSupplierOperationCompleted(object arg) {
-            if ((this.DespatchProductListWithSupplierCompleted != null)) {
+            if ((this.DespatchProductListWithSupplierCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DespatchProductListWithSupplierCompleted(this, new DespatchProductListWithSupplierCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DespatchProductListWithSupplierCompletedEvent(this, new DespatchProductListWithSupplierCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

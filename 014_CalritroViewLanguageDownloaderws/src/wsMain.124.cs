@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.ComponentModel;
     using System.Web.Services.Protocols;
@@ -36,6 +36,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private System.Threading.SendOrPostCallback TrackableItemListForPOReservedSaleOrders1OperationCompleted;
         
+        #if false // repeated: built from Reference.cs, wsMain.32.cs
         /// <summary>
         /// These handler fields are private, so only code inside this partial class can attach a
         /// handler. If none is attached, async results and errors are dropped without notice.
@@ -63,6 +64,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         private TrackableItemListForPOReservedSaleOrdersCompletedEventHandler TrackableItemListForPOReservedSaleOrdersCompleted;
         
         private TrackableItemListForPOReservedSaleOrders1CompletedEventHandler TrackableItemListForPOReservedSaleOrders1Completed;
+        #endif
         
         /// <summary>
         /// Every proxy method in this class follows the same pattern. The string passed to Invoke

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.ComponentModel;
     using System.Web.Services.Protocols;
@@ -149,7 +149,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// it to find the attributes that describe the message.
         /// </summary>
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/InventoryList", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
-        public System.Data.DataSet InventoryList(int SiteID, int ProductID, string strDealerCode) {
+        public System.Data.DataSet InventoryList(int SiteID, [System.Runtime.InteropServices.OptionalAttribute()] int ProductID, string strDealerCode) {
             object[] results = this.Invoke("InventoryList", new object[] {
                         SiteID,
                         ProductID,

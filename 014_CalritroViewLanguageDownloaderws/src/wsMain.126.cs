@@ -1,6 +1,6 @@
 #pragma warning disable 1591
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System;
     using System.Web.Services;
     using System.Diagnostics;
@@ -11,10 +11,6 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         /// <remarks/>
@@ -401,9 +397,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnListDealerEmailOperationCompleted(object arg) {
-            if ((this.ListDealerEmailCompleted != null)) {
+            if ((this.ListDealerEmailCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ListDealerEmailCompleted(this, new ListDealerEmailCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ListDealerEmailCompletedEvent(this, new ListDealerEmailCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -432,9 +428,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnItemStatusListOperationCompleted(object arg) {
-            if ((this.ItemStatusListCompleted != null)) {
+            if ((this.ItemStatusListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ItemStatusListCompleted(this, new ItemStatusListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ItemStatusListCompletedEvent(this, new ItemStatusListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -465,9 +461,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnChannelCountryCardTypeListOperationCompleted(object arg) {
-            if ((this.ChannelCountryCardTypeListCompleted != null)) {
+            if ((this.ChannelCountryCardTypeListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ChannelCountryCardTypeListCompleted(this, new ChannelCountryCardTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ChannelCountryCardTypeListCompletedEvent(this, new ChannelCountryCardTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -496,9 +492,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnReconciliationStatusListOperationCompleted(object arg) {
-            if ((this.ReconciliationStatusListCompleted != null)) {
+            if ((this.ReconciliationStatusListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ReconciliationStatusListCompleted(this, new ReconciliationStatusListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ReconciliationStatusListCompletedEvent(this, new ReconciliationStatusListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.ComponentModel;
     using System.Web.Services.Protocols;
@@ -38,11 +38,11 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// </summary>
         private void OnReconciliationStatusDisputeListOperationCompleted(object arg) {
         // With no subscriber the result, including any error, is dropped without notice.
-        if ((this.ReconciliationStatusDisputeListCompleted != null)) {
+        if ((this.ReconciliationStatusDisputeListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // Error and Cancelled are passed on as they are, so a handler must check them
                 // before it uses the result.
-                this.ReconciliationStatusDisputeListCompleted(this, new ReconciliationStatusDisputeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ReconciliationStatusDisputeListCompletedEvent(this, new ReconciliationStatusDisputeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -87,9 +87,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// subscriber the result is dropped.
         /// </summary>
         private void OnHistoryListOperationCompleted(object arg) {
-            if ((this.HistoryListCompleted != null)) {
+            if ((this.HistoryListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.HistoryListCompleted(this, new HistoryListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.HistoryListCompletedEvent(this, new HistoryListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -131,9 +131,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// If nothing is subscribed, the completed call, including any error, goes unreported.
         /// </summary>
         private void OnHistoryListForDisplayOperationCompleted(object arg) {
-            if ((this.HistoryListForDisplayCompleted != null)) {
+            if ((this.HistoryListForDisplayCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.HistoryListForDisplayCompleted(this, new HistoryListForDisplayCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.HistoryListForDisplayCompletedEvent(this, new HistoryListForDisplayCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -169,9 +169,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Error and Cancelled are forwarded unchanged, and nothing is raised without a subscriber.
         /// </summary>
         private void OnBusinessTypeListOperationCompleted(object arg) {
-            if ((this.BusinessTypeListCompleted != null)) {
+            if ((this.BusinessTypeListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.BusinessTypeListCompleted(this, new BusinessTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.BusinessTypeListCompletedEvent(this, new BusinessTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -205,9 +205,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Without a ConnectionTypeListCompleted subscriber the outcome is discarded.
         /// </summary>
         private void OnConnectionTypeListOperationCompleted(object arg) {
-            if ((this.ConnectionTypeListCompleted != null)) {
+            if ((this.ConnectionTypeListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConnectionTypeListCompleted(this, new ConnectionTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ConnectionTypeListCompletedEvent(this, new ConnectionTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -242,9 +242,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Runs through the captured synchronization context, and only when a handler is attached.
         /// </summary>
         private void OnClockInMethodListOperationCompleted(object arg) {
-            if ((this.ClockInMethodListCompleted != null)) {
+            if ((this.ClockInMethodListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ClockInMethodListCompleted(this, new ClockInMethodListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ClockInMethodListCompletedEvent(this, new ClockInMethodListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -278,9 +278,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// The outcome is dropped if no handler is attached.
         /// </summary>
         private void OnEmploymentStatusListOperationCompleted(object arg) {
-            if ((this.EmploymentStatusListCompleted != null)) {
+            if ((this.EmploymentStatusListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.EmploymentStatusListCompleted(this, new EmploymentStatusListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.EmploymentStatusListCompletedEvent(this, new EmploymentStatusListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -314,9 +314,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Error and Cancelled are forwarded unchanged to the event arguments.
         /// </summary>
         private void OnEmploymentTypeListOperationCompleted(object arg) {
-            if ((this.EmploymentTypeListCompleted != null)) {
+            if ((this.EmploymentTypeListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.EmploymentTypeListCompleted(this, new EmploymentTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.EmploymentTypeListCompletedEvent(this, new EmploymentTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -350,9 +350,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Raised only when a TradingTypeListCompleted handler exists.
         /// </summary>
         private void OnTradingTypeListOperationCompleted(object arg) {
-            if ((this.TradingTypeListCompleted != null)) {
+            if ((this.TradingTypeListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.TradingTypeListCompleted(this, new TradingTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.TradingTypeListCompletedEvent(this, new TradingTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -386,9 +386,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Without a subscriber, the completed call, including any error, is not reported.
         /// </summary>
         private void OnResidentialStatusListOperationCompleted(object arg) {
-            if ((this.ResidentialStatusListCompleted != null)) {
+            if ((this.ResidentialStatusListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ResidentialStatusListCompleted(this, new ResidentialStatusListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ResidentialStatusListCompletedEvent(this, new ResidentialStatusListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -421,9 +421,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Raised only when an AcceleratorTypeListCompleted handler is attached.
         /// </summary>
         private void OnAcceleratorTypeListOperationCompleted(object arg) {
-            if ((this.AcceleratorTypeListCompleted != null)) {
+            if ((this.AcceleratorTypeListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.AcceleratorTypeListCompleted(this, new AcceleratorTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.AcceleratorTypeListCompletedEvent(this, new AcceleratorTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -463,9 +463,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// The event argument class carries the byte array result, along with Error and Cancelled.
         /// </summary>
         private void OnConcurrencyCheckGetLastUpdateOperationCompleted(object arg) {
-            if ((this.ConcurrencyCheckGetLastUpdateCompleted != null)) {
+            if ((this.ConcurrencyCheckGetLastUpdateCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConcurrencyCheckGetLastUpdateCompleted(this, new ConcurrencyCheckGetLastUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ConcurrencyCheckGetLastUpdateCompletedEvent(this, new ConcurrencyCheckGetLastUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -506,11 +506,11 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// not read.
         /// </summary>
         private void OnConcurrencyCheckUpdateLastUpdateOperationCompleted(object arg) {
-            if ((this.ConcurrencyCheckUpdateLastUpdateCompleted != null)) {
+            if ((this.ConcurrencyCheckUpdateLastUpdateCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // Only Error, Cancelled and UserState reach the handler, so checking Error is the
                 // only way to see whether the update succeeded.
-                this.ConcurrencyCheckUpdateLastUpdateCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ConcurrencyCheckUpdateLastUpdateCompletedEvent(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -544,9 +544,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// The outcome is discarded if no handler is attached.
         /// </summary>
         private void OnSendMethodListOperationCompleted(object arg) {
-            if ((this.SendMethodListCompleted != null)) {
+            if ((this.SendMethodListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SendMethodListCompleted(this, new SendMethodListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SendMethodListCompletedEvent(this, new SendMethodListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -578,9 +578,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Raised only when a SelfBillTypeListCompleted handler is attached.
         /// </summary>
         private void OnSelfBillTypeListOperationCompleted(object arg) {
-            if ((this.SelfBillTypeListCompleted != null)) {
+            if ((this.SelfBillTypeListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SelfBillTypeListCompleted(this, new SelfBillTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SelfBillTypeListCompletedEvent(this, new SelfBillTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -624,9 +624,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// dropped.
         /// </summary>
         private void OnLoadLookupListOperationCompleted(object arg) {
-            if ((this.LoadLookupListCompleted != null)) {
+            if ((this.LoadLookupListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.LoadLookupListCompleted(this, new LoadLookupListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.LoadLookupListCompletedEvent(this, new LoadLookupListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
     }

@@ -1,6 +1,6 @@
 #pragma warning disable 1591
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.Diagnostics;
     using System.Web.Services.Protocols;
@@ -9,10 +9,6 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         private System.Threading.SendOrPostCallback CustomerDeliveryStatusTypeListOperationCompleted;
@@ -43,6 +39,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private System.Threading.SendOrPostCallback GRNSaveOperationCompleted;
         
+        #if false // repeated: built from wsmain.33.cs
         /// <remarks/>
         public event CustomerDeliveryStatusTypeListCompletedEventHandler CustomerDeliveryStatusTypeListCompleted;
         
@@ -60,6 +57,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event InventoryAuditDetailListCompletedEventHandler InventoryAuditDetailListCompleted;
+        #endif
         
         /// <remarks/>
         public event SaveInventoryAuditCompletedEventHandler SaveInventoryAuditCompleted;
@@ -110,9 +108,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerDeliveryStatusTypeListOperationCompleted(object arg) {
-            if ((this.CustomerDeliveryStatusTypeListCompleted != null)) {
+            if ((this.CustomerDeliveryStatusTypeListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerDeliveryStatusTypeListCompleted(this, new CustomerDeliveryStatusTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerDeliveryStatusTypeListCompletedEvent(this, new CustomerDeliveryStatusTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -141,9 +139,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnPriceTypeListOperationCompleted(object arg) {
-            if ((this.PriceTypeListCompleted != null)) {
+            if ((this.PriceTypeListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PriceTypeListCompleted(this, new PriceTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.PriceTypeListCompletedEvent(this, new PriceTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -172,9 +170,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnPriceTypeSaveOperationCompleted(object arg) {
-            if ((this.PriceTypeSaveCompleted != null)) {
+            if ((this.PriceTypeSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PriceTypeSaveCompleted(this, new PriceTypeSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.PriceTypeSaveCompletedEvent(this, new PriceTypeSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -207,9 +205,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInventoryAuditWithAuditDetailListOperationCompleted(object arg) {
-            if ((this.InventoryAuditWithAuditDetailListCompleted != null)) {
+            if ((this.InventoryAuditWithAuditDetailListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InventoryAuditWithAuditDetailListCompleted(this, new InventoryAuditWithAuditDetailListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InventoryAuditWithAuditDetailListCompletedEvent(this, new InventoryAuditWithAuditDetailListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -242,9 +240,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInventoryAuditListOperationCompleted(object arg) {
-            if ((this.InventoryAuditListCompleted != null)) {
+            if ((this.InventoryAuditListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InventoryAuditListCompleted(this, new InventoryAuditListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InventoryAuditListCompletedEvent(this, new InventoryAuditListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -275,9 +273,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInventoryAuditDetailListOperationCompleted(object arg) {
-            if ((this.InventoryAuditDetailListCompleted != null)) {
+            if ((this.InventoryAuditDetailListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InventoryAuditDetailListCompleted(this, new InventoryAuditDetailListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InventoryAuditDetailListCompletedEvent(this, new InventoryAuditDetailListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

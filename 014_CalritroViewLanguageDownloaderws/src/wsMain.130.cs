@@ -1,6 +1,6 @@
 #pragma warning disable 1591
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System;
     using System.Web.Services;
     using System.Diagnostics;
@@ -10,10 +10,6 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         private System.Threading.SendOrPostCallback CheckIsRemovableForDeallocationOperationCompleted;
@@ -59,6 +55,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// <remarks/>
         public event DespatchlistForGRNCompletedEventHandler DespatchlistForGRNCompleted;
         
+        #if false // repeated: built from wsMain.35.cs
         /// <remarks/>
         public event DespatchProductListforGRNCompletedEventHandler DespatchProductListforGRNCompleted;
         
@@ -85,6 +82,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event TrackableNumberListCompletedEventHandler TrackableNumberListCompleted;
+        #endif
 
         /// <remarks/>
         public void CheckIsRemovableForDeallocationAsync(int iProductID, int iRemovedQty, int iSiteID, string strDealerCode) {
@@ -277,9 +275,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDespatchProductListforGRNOperationCompleted(object arg) {
-            if ((this.DespatchProductListforGRNCompleted != null)) {
+            if ((this.DespatchProductListforGRNCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DespatchProductListforGRNCompleted(this, new DespatchProductListforGRNCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DespatchProductListforGRNCompletedEvent(this, new DespatchProductListforGRNCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -310,9 +308,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInternalGRNSaveOperationCompleted(object arg) {
-            if ((this.InternalGRNSaveCompleted != null)) {
+            if ((this.InternalGRNSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InternalGRNSaveCompleted(this, new InternalGRNSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InternalGRNSaveCompletedEvent(this, new InternalGRNSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -343,9 +341,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDespatchReceivedproductListOperationCompleted(object arg) {
-            if ((this.DespatchReceivedproductListCompleted != null)) {
+            if ((this.DespatchReceivedproductListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DespatchReceivedproductListCompleted(this, new DespatchReceivedproductListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DespatchReceivedproductListCompletedEvent(this, new DespatchReceivedproductListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -392,9 +390,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnOutstandingDeliveriesSearchOperationCompleted(object arg) {
-            if ((this.OutstandingDeliveriesSearchCompleted != null)) {
+            if ((this.OutstandingDeliveriesSearchCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.OutstandingDeliveriesSearchCompleted(this, new OutstandingDeliveriesSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.OutstandingDeliveriesSearchCompletedEvent(this, new OutstandingDeliveriesSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -427,9 +425,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnGRNOutstandingCheckOperationCompleted(object arg) {
-            if ((this.GRNOutstandingCheckCompleted != null)) {
+            if ((this.GRNOutstandingCheckCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.GRNOutstandingCheckCompleted(this, new GRNOutstandingCheckCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GRNOutstandingCheckCompletedEvent(this, new GRNOutstandingCheckCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -458,9 +456,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnTrackableItemListForIDListOperationCompleted(object arg) {
-            if ((this.TrackableItemListForIDListCompleted != null)) {
+            if ((this.TrackableItemListForIDListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.TrackableItemListForIDListCompleted(this, new TrackableItemListForIDListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.TrackableItemListForIDListCompletedEvent(this, new TrackableItemListForIDListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -495,9 +493,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnPickTrackableItemOperationCompleted(object arg) {
-            if ((this.PickTrackableItemCompleted != null)) {
+            if ((this.PickTrackableItemCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PickTrackableItemCompleted(this, new PickTrackableItemCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.PickTrackableItemCompletedEvent(this, new PickTrackableItemCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -528,9 +526,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnTrackableItemListForGRNOperationCompleted(object arg) {
-            if ((this.TrackableItemListForGRNCompleted != null)) {
+            if ((this.TrackableItemListForGRNCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.TrackableItemListForGRNCompleted(this, new TrackableItemListForGRNCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.TrackableItemListForGRNCompletedEvent(this, new TrackableItemListForGRNCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -565,9 +563,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnTrackableNumberListOperationCompleted(object arg) {
-            if ((this.TrackableNumberListCompleted != null)) {
+            if ((this.TrackableNumberListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.TrackableNumberListCompleted(this, new TrackableNumberListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.TrackableNumberListCompletedEvent(this, new TrackableNumberListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
     }

@@ -1,9 +1,5 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     #pragma warning disable 1591
 
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
@@ -23,9 +19,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnUpfrontSubsidyClaimReportUpdateOperationCompleted(object arg) {
-            if ((this.UpfrontSubsidyClaimReportUpdateCompleted != null)) {
+            if ((this.UpfrontSubsidyClaimReportUpdateCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.UpfrontSubsidyClaimReportUpdateCompleted(this, new UpfrontSubsidyClaimReportUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.UpfrontSubsidyClaimReportUpdateCompletedEvent(this, new UpfrontSubsidyClaimReportUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -57,9 +53,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSiteNumberSeriesUpdateOperationCompleted(object arg) {
-            if ((this.SiteNumberSeriesUpdateCompleted != null)) {
+            if ((this.SiteNumberSeriesUpdateCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteNumberSeriesUpdateCompleted(this, new SiteNumberSeriesUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteNumberSeriesUpdateCompletedEvent(this, new SiteNumberSeriesUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -91,9 +87,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnGetNextReferenceOperationCompleted(object arg) {
-            if ((this.GetNextReferenceCompleted != null)) {
+            if ((this.GetNextReferenceCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.GetNextReferenceCompleted(this, new GetNextReferenceCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetNextReferenceCompletedEvent(this, new GetNextReferenceCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -123,9 +119,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnStockDiscrepancyDetailListInfoOperationCompleted(object arg) {
-            if ((this.StockDiscrepancyDetailListInfoCompleted != null)) {
+            if ((this.StockDiscrepancyDetailListInfoCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.StockDiscrepancyDetailListInfoCompleted(this, new StockDiscrepancyDetailListInfoCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.StockDiscrepancyDetailListInfoCompletedEvent(this, new StockDiscrepancyDetailListInfoCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

@@ -1,9 +1,5 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
 
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         public void StockTransferSearchAsync(int StockTransferID, string Reference, int SendingSiteID, int ReceivingSiteID, int TransferStatusID, int ReceivingStatusID, System.DateTime FromDate, System.DateTime ToDate, string strDealerCode, object userState) {
             if ((this.StockTransferSearchOperationCompleted == null)) {

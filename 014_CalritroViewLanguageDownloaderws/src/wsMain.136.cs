@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Diagnostics;
     using System.Web.Services;
     using System.ComponentModel;
@@ -6,10 +6,6 @@ namespace Calritro.View.LanguageDownloader.ws {
     using System;
     using System.Xml.Serialization;
 
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         private System.Threading.SendOrPostCallback SaleOrderDetailOperationCompleted;
@@ -36,6 +32,7 @@ namespace Calritro.View.LanguageDownloader.ws {
 
         private System.Threading.SendOrPostCallback SaleOrderCreditControlApprovedOperationCompleted;
 
+        #if false // repeated: built from wsMain.39.cs
         public event SaleOrderDetailCompletedEventHandler SaleOrderDetailCompleted;
 
         public event SaleOrderConnectionListCompletedEventHandler SaleOrderConnectionListCompleted;
@@ -59,6 +56,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         public event SaleOrderDetailUpdateManualUndoAllocationCompletedEventHandler SaleOrderDetailUpdateManualUndoAllocationCompleted;
 
         public event SaleOrderCreditControlApprovedCompletedEventHandler SaleOrderCreditControlApprovedCompleted;
+        #endif
 
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/SaleOrderDetail", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
         public System.Data.DataSet SaleOrderDetail(System.DateTime dtDateFrom, System.DateTime dtDateTo, int intChannelID, int intRegionID, int intSiteID, int intEmployeeGroupID, int intEmployeeID, int intType, string strDealerCode, int intStatusID) {

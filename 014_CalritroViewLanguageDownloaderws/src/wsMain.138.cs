@@ -1,9 +1,5 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         private System.Threading.SendOrPostCallback CashBackExportOperationCompleted;
@@ -50,6 +46,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// <remarks/>
         public event PurchaseOrderStatusTypeListCompletedEventHandler PurchaseOrderStatusTypeListCompleted;
         
+        #if false // repeated: built from wsMain.41.cs
         /// <remarks/>
         public event PurchaseOrderStatusByCountrySelectCompletedEventHandler PurchaseOrderStatusByCountrySelectCompleted;
         
@@ -70,6 +67,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event PurchaseOrderSearchCompletedEventHandler PurchaseOrderSearchCompleted;
+        #endif
         
         /// <remarks/>
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/CashBackExport", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]

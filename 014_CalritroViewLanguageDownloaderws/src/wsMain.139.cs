@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Diagnostics;
     using System.Web.Services;
     using System.ComponentModel;
@@ -9,10 +9,6 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [DebuggerStepThroughAttribute()]
-    [DesignerCategoryAttribute("code")]
-    [WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         private System.Threading.SendOrPostCallback PurchaseOrderSearch1OperationCompleted;
@@ -37,6 +33,7 @@ namespace Calritro.View.LanguageDownloader.ws {
 
         private System.Threading.SendOrPostCallback PurchaseOrderDetailProductSearchOperationCompleted;
         
+        #if false // repeated: built from wsMain.41.cs
         /// <remarks/>
         public event PurchaseOrderSearch1CompletedEventHandler PurchaseOrderSearch1Completed;
         
@@ -69,6 +66,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event PurchaseOrderDetailProductSearchCompletedEventHandler PurchaseOrderDetailProductSearchCompleted;
+        #endif
         
         /// <remarks/>
         [SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/POSearchWithPOBatchRef", RequestElementName="POSearchWithPOBatchRef", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseElementName="POSearchWithPOBatchRefResponse", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=SoapParameterStyle.Wrapped)]

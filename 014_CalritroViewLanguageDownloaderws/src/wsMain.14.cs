@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
 
     /// <summary>
     /// Every delegate in this file shares one shape: the sender plus a typed args object carrying
@@ -26,14 +26,18 @@ namespace Calritro.View.LanguageDownloader.ws {
     public delegate void PrepayConnectionFileListCompletedEventHandler(object sender, PrepayConnectionFileListCompletedEventArgs e);
     public delegate void TrackableItemSearchForDealerCompletedEventHandler(object sender, TrackableItemSearchForDealerCompletedEventArgs e);
     public delegate void ProductSupplierCodeUpdateCompletedEventHandler(object sender, ProductSupplierCodeUpdateCompletedEventArgs e);
+    #if false // repeated: built from Reference.3.cs
     public delegate void SelectNetworkDealerForImportCompletedEventHandler(object sender, SelectNetworkDealerForImportCompletedEventArgs e);
+    #endif
     public delegate void ConnectionImportMandatoryFieldListCompletedEventHandler(object sender, ConnectionImportMandatoryFieldListCompletedEventArgs e);
     public delegate void SaveConnectionConfigurationCompletedEventHandler(object sender, SaveConnectionConfigurationCompletedEventArgs e);
     public delegate void SaveItemReceivingConfigurationCompletedEventHandler(object sender, SaveItemReceivingConfigurationCompletedEventArgs e);
     public delegate void SaveConnectionConfigurationDetailCompletedEventHandler(object sender, SaveConnectionConfigurationDetailCompletedEventArgs e);
     public delegate void SaveItemReceivingConfigurationDetailCompletedEventHandler(object sender, SaveItemReceivingConfigurationDetailCompletedEventArgs e);
     public delegate void ConnectionConfigurationListCompletedEventHandler(object sender, ConnectionConfigurationListCompletedEventArgs e);
+    #if false // repeated: built from Reference.3.cs
     public delegate void SupplierConfigurationListCompletedEventHandler(object sender, SupplierConfigurationListCompletedEventArgs e);
+    #endif
     public delegate void ConnectionImportMapListCompletedEventHandler(object sender, ConnectionImportMapListCompletedEventArgs e);
 
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
@@ -70,7 +74,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         public event SaveConnectionConfigurationDetailCompletedEventHandler SaveConnectionConfigurationDetailCompleted;
         public event SaveItemReceivingConfigurationDetailCompletedEventHandler SaveItemReceivingConfigurationDetailCompleted;
         public event ConnectionConfigurationListCompletedEventHandler ConnectionConfigurationListCompleted;
+        #if false // repeated: built from wsMain.91.cs
         public event SupplierConfigurationListCompletedEventHandler SupplierConfigurationListCompleted;
         public event ConnectionImportMapListCompletedEventHandler ConnectionImportMapListCompleted;
+        #endif
     }
 }

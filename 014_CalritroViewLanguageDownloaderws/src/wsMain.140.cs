@@ -7,12 +7,8 @@ using System.Web.Services.Protocols;
 using System.Xml.Serialization;
 using System.Data.SqlTypes;
 
-namespace Calritro.View.LanguageDownloader.ws
+namespace Calritro.View.Common.ws
 {
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         public void StockMovementAsync(int ProductID, System.DateTime FromDate, System.DateTime ToDate, int ObjectTypeID, string strDealerCode) {

@@ -1,6 +1,6 @@
 #pragma warning disable 1591
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System;
     using System.Web.Services;
     using System.Diagnostics;
@@ -10,10 +10,6 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         private System.Threading.SendOrPostCallback SaleOrderSaveOperationCompleted;
@@ -42,6 +38,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private System.Threading.SendOrPostCallback SaleDealMatrixInitialDataListOperationCompleted;
         
+        #if false // repeated: built from wsMain.43.cs
         private SaleOrderSaveCompletedEventHandler SaleOrderSaveCompleted;
 
         private SaleOrderSaveWithWorkstationCompletedEventHandler SaleOrderSaveWithWorkstationCompleted;
@@ -67,6 +64,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         private SaleMatrixInitialDataListCompletedEventHandler SaleMatrixInitialDataListCompleted;
 
         private SaleDealMatrixInitialDataListCompletedEventHandler SaleDealMatrixInitialDataListCompleted;
+        #endif
 
         /// <remarks/>
         public void SaleOrderSaveAsync(System.Data.DataSet dsChanges, int SiteID, bool bCalculateStaffCommission, string strDealerCode, object userState) {

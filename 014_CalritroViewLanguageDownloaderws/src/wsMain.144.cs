@@ -1,11 +1,7 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         private System.Threading.SendOrPostCallback SaleOrderSearchForManagerOperationCompleted;
@@ -28,6 +24,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private System.Threading.SendOrPostCallback SaleOrderSearchByteRetailOperationCompleted;
         
+        #if false // repeated: built from wsMain.44.cs
         /// <remarks/>
         public event SaleOrderSearchForManagerCompletedEventHandler SaleOrderSearchForManagerCompleted;
         
@@ -57,6 +54,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event SaleOrderSearchByteRetailCompletedEventHandler SaleOrderSearchByteRetailCompleted;
+        #endif
 
         /// <remarks/>
         public void SaleOrderSearchForManagerAsync(int iSiteID, int iOrderStatusID, int ChannelID, int EmployeeID, string DealerCode, object userState) {
@@ -72,9 +70,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSaleOrderSearchForManagerOperationCompleted(object arg) {
-            if ((this.SaleOrderSearchForManagerCompleted != null)) {
+            if ((this.SaleOrderSearchForManagerCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleOrderSearchForManagerCompleted(this, new SaleOrderSearchForManagerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaleOrderSearchForManagerCompletedEvent(this, new SaleOrderSearchForManagerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -106,9 +104,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnReturnRejectItemsForManagerOperationCompleted(object arg) {
-            if ((this.ReturnRejectItemsForManagerCompleted != null)) {
+            if ((this.ReturnRejectItemsForManagerCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ReturnRejectItemsForManagerCompleted(this, new ReturnRejectItemsForManagerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ReturnRejectItemsForManagerCompletedEvent(this, new ReturnRejectItemsForManagerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -144,9 +142,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSaleOrderSearchForManagerByteOperationCompleted(object arg) {
-            if ((this.SaleOrderSearchForManagerByteCompleted != null)) {
+            if ((this.SaleOrderSearchForManagerByteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleOrderSearchForManagerByteCompleted(this, new SaleOrderSearchForManagerByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaleOrderSearchForManagerByteCompletedEvent(this, new SaleOrderSearchForManagerByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -183,9 +181,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSaleOrderSearchForManagerWithTypeOperationCompleted(object arg) {
-            if ((this.SaleOrderSearchForManagerWithTypeCompleted != null)) {
+            if ((this.SaleOrderSearchForManagerWithTypeCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleOrderSearchForManagerWithTypeCompleted(this, new SaleOrderSearchForManagerWithTypeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaleOrderSearchForManagerWithTypeCompletedEvent(this, new SaleOrderSearchForManagerWithTypeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -223,9 +221,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSaleOrderSearchForManagerByteWithTypeOperationCompleted(object arg) {
-            if ((this.SaleOrderSearchForManagerByteWithTypeCompleted != null)) {
+            if ((this.SaleOrderSearchForManagerByteWithTypeCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleOrderSearchForManagerByteWithTypeCompleted(this, new SaleOrderSearchForManagerByteWithTypeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaleOrderSearchForManagerByteWithTypeCompletedEvent(this, new SaleOrderSearchForManagerByteWithTypeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -266,9 +264,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSaleOrderSearchForManagerImprovedOperationCompleted(object arg) {
-            if ((this.SaleOrderSearchForManagerImprovedCompleted != null)) {
+            if ((this.SaleOrderSearchForManagerImprovedCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleOrderSearchForManagerImprovedCompleted(this, new SaleOrderSearchForManagerImprovedCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaleOrderSearchForManagerImprovedCompletedEvent(this, new SaleOrderSearchForManagerImprovedCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -310,9 +308,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSaleOrderSearchForManagerImprovedByteOperationCompleted(object arg) {
-            if ((this.SaleOrderSearchForManagerImprovedByteCompleted != null)) {
+            if ((this.SaleOrderSearchForManagerImprovedByteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleOrderSearchForManagerImprovedByteCompleted(this, new SaleOrderSearchForManagerImprovedByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaleOrderSearchForManagerImprovedByteCompletedEvent(this, new SaleOrderSearchForManagerImprovedByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -347,9 +345,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSingleInvoiceSaleOrderSearchOperationCompleted(object arg) {
-            if ((this.SingleInvoiceSaleOrderSearchCompleted != null)) {
+            if ((this.SingleInvoiceSaleOrderSearchCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SingleInvoiceSaleOrderSearchCompleted(this, new SingleInvoiceSaleOrderSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SingleInvoiceSaleOrderSearchCompletedEvent(this, new SingleInvoiceSaleOrderSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -399,9 +397,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSaleOrderSearchByteOperationCompleted(object arg) {
-            if ((this.SaleOrderSearchByteCompleted != null)) {
+            if ((this.SaleOrderSearchByteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleOrderSearchByteCompleted(this, new SaleOrderSearchByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaleOrderSearchByteCompletedEvent(this, new SaleOrderSearchByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -453,9 +451,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSaleOrderSearchByteRetailOperationCompleted(object arg) {
-            if ((this.SaleOrderSearchByteRetailCompleted != null)) {
+            if ((this.SaleOrderSearchByteRetailCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleOrderSearchByteRetailCompleted(this, new SaleOrderSearchByteRetailCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaleOrderSearchByteRetailCompletedEvent(this, new SaleOrderSearchByteRetailCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

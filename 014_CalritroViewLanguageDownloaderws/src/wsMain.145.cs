@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Data;
     
     
@@ -20,6 +20,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private System.Threading.SendOrPostCallback SaleOrderSearchForCustomerWithNotes1OperationCompleted;
         
+        #if false // repeated: built from wsMain.44.cs
         /// <remarks/>
         public event ReturnSaleOrderSearchByteRetailCompletedEventHandler ReturnSaleOrderSearchByteRetailCompleted;
 
@@ -34,6 +35,7 @@ namespace Calritro.View.LanguageDownloader.ws {
 
         /// <remarks/>
         public event SaleOrderSearchForCustomerWithNoteCompletedEventHandler SaleOrderSearchForCustomerWithNoteCompleted;
+        #endif
 
         /// <remarks/>
         public event SaleOrderSearchForCustomerWithNotesCompletedEventHandler SaleOrderSearchForCustomerWithNotesCompleted;
@@ -82,14 +84,14 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// no exception reaching the caller.
         /// </summary>
         private void OnReturnSaleOrderSearchByteRetailOperationCompleted(object arg) {
-            if ((this.ReturnSaleOrderSearchByteRetailCompleted != null)) {
+            if ((this.ReturnSaleOrderSearchByteRetailCompletedEvent != null)) {
                 // The base class always hands InvokeCompletedEventArgs to these callbacks, so the
                 // cast holds for every callback registered through InvokeAsync.
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // Results, Error, Cancelled and UserState are copied into the operation's own
                 // event args, so handlers see the userState they passed in. Check Error and
                 // Cancelled before reading the result.
-                this.ReturnSaleOrderSearchByteRetailCompleted(this, new ReturnSaleOrderSearchByteRetailCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ReturnSaleOrderSearchByteRetailCompletedEvent(this, new ReturnSaleOrderSearchByteRetailCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -147,9 +149,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// before starting the call, because a handler attached afterwards may miss the result.
         /// </summary>
         private void OnSaleOrderSearchForCustomerOperationCompleted(object arg) {
-            if ((this.SaleOrderSearchForCustomerCompleted != null)) {
+            if ((this.SaleOrderSearchForCustomerCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleOrderSearchForCustomerCompleted(this, new SaleOrderSearchForCustomerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaleOrderSearchForCustomerCompletedEvent(this, new SaleOrderSearchForCustomerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -215,9 +217,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// operation.
         /// </summary>
         private void OnSaleOrderSearchForCustomer1OperationCompleted(object arg) {
-            if ((this.SaleOrderSearchForCustomer1Completed != null)) {
+            if ((this.SaleOrderSearchForCustomer1CompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleOrderSearchForCustomer1Completed(this, new SaleOrderSearchForCustomer1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaleOrderSearchForCustomer1CompletedEvent(this, new SaleOrderSearchForCustomer1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -284,9 +286,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Without a subscriber the completed search, including any fault, is lost.
         /// </summary>
         private void OnSaleOrderSearchForChannelOperationCompleted(object arg) {
-            if ((this.SaleOrderSearchForChannelCompleted != null)) {
+            if ((this.SaleOrderSearchForChannelCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleOrderSearchForChannelCompleted(this, new SaleOrderSearchForChannelCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaleOrderSearchForChannelCompletedEvent(this, new SaleOrderSearchForChannelCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -349,9 +351,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// The event is raised only if handlers exist; otherwise the outcome is dropped.
         /// </summary>
         private void OnSaleOrderSearchForCustomerWithNoteOperationCompleted(object arg) {
-            if ((this.SaleOrderSearchForCustomerWithNoteCompleted != null)) {
+            if ((this.SaleOrderSearchForCustomerWithNoteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleOrderSearchForCustomerWithNoteCompleted(this, new SaleOrderSearchForCustomerWithNoteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaleOrderSearchForCustomerWithNoteCompletedEvent(this, new SaleOrderSearchForCustomerWithNoteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

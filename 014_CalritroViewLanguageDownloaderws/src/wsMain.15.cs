@@ -1,6 +1,6 @@
 #pragma warning disable 1591
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.Diagnostics;
     using System.Web.Services.Protocols;
@@ -9,11 +9,8 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
+        #if false // repeated: built from wsMain.91.cs
         /// <remarks/>
         public event MapEventTypeListCompletedEventHandler MapEventTypeListCompleted;
         
@@ -52,6 +49,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event SaveCreditCheckCompletedEventHandler SaveCreditCheckCompleted;
+        #endif
         
         /// <remarks/>
         public event CreditCheckListCompletedEventHandler CreditCheckListCompleted;

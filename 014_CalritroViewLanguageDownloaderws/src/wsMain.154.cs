@@ -1,6 +1,6 @@
 #pragma warning disable 1591
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.Diagnostics;
     using System.Web.Services.Protocols;
@@ -9,10 +9,6 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
 
         /// <remarks/>
@@ -162,9 +158,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnAccountBalanceOperationCompleted(object arg) {
-            if ((this.AccountBalanceCompleted != null)) {
+            if ((this.AccountBalanceCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.AccountBalanceCompleted(this, new AccountBalanceCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.AccountBalanceCompletedEvent(this, new AccountBalanceCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -194,9 +190,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerListOperationCompleted(object arg) {
-            if ((this.CustomerListCompleted != null)) {
+            if ((this.CustomerListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerListCompleted(this, new CustomerListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerListCompletedEvent(this, new CustomerListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -230,9 +226,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerList1OperationCompleted(object arg) {
-            if ((this.CustomerList1Completed != null)) {
+            if ((this.CustomerList1CompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerList1Completed(this, new CustomerList1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerList1CompletedEvent(this, new CustomerList1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -262,9 +258,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerListHeaderOnlyOperationCompleted(object arg) {
-            if ((this.CustomerListHeaderOnlyCompleted != null)) {
+            if ((this.CustomerListHeaderOnlyCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerListHeaderOnlyCompleted(this, new CustomerListHeaderOnlyCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerListHeaderOnlyCompletedEvent(this, new CustomerListHeaderOnlyCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -293,9 +289,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerSaveOperationCompleted(object arg) {
-            if ((this.CustomerSaveCompleted != null)) {
+            if ((this.CustomerSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerSaveCompleted(this, new CustomerSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerSaveCompletedEvent(this, new CustomerSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -324,9 +320,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerSavewithTransectionOperationCompleted(object arg) {
-            if ((this.CustomerSavewithTransectionCompleted != null)) {
+            if ((this.CustomerSavewithTransectionCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerSavewithTransectionCompleted(this, new CustomerSavewithTransectionCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerSavewithTransectionCompletedEvent(this, new CustomerSavewithTransectionCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -365,9 +361,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnRetailCustomerSaveOperationCompleted(object arg) {
-            if ((this.RetailCustomerSaveCompleted != null)) {
+            if ((this.RetailCustomerSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.RetailCustomerSaveCompleted(this, new RetailCustomerSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.RetailCustomerSaveCompletedEvent(this, new RetailCustomerSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -411,9 +407,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnRetailCustomerSaveOnceOperationCompleted(object arg) {
-            if ((this.RetailCustomerSaveOnceCompleted != null)) {
+            if ((this.RetailCustomerSaveOnceCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.RetailCustomerSaveOnceCompleted(this, new RetailCustomerSaveOnceCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.RetailCustomerSaveOnceCompletedEvent(this, new RetailCustomerSaveOnceCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -467,9 +463,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerSearchOperationCompleted(object arg) {
-            if ((this.CustomerSearchCompleted != null)) {
+            if ((this.CustomerSearchCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerSearchCompleted(this, new CustomerSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerSearchCompletedEvent(this, new CustomerSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.Web.Services.Protocols;
     using System.Xml.Serialization;
@@ -31,6 +31,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private System.Threading.SendOrPostCallback DealerSearchForDisplayOperationCompleted;
         
+        #if false // repeated: built from wsMain.51.cs
         public event SiteAddressListwithDefualtCompletedEventHandler SiteAddressListwithDefualtCompleted;
         
         public event AgedDebtorReportSelectWithFCCompletedEventHandler AgedDebtorReportSelectWithFCCompleted;
@@ -56,6 +57,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         public event DealerListForSale1CompletedEventHandler DealerListForSale1Completed;
         
         public event DealerSearchForDisplayCompletedEventHandler DealerSearchForDisplayCompleted;
+        #endif
         
         /// <summary>
         /// This handler follows the same pattern as the other completion handlers. It casts the
@@ -64,9 +66,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// attached.
         /// </summary>
         private void OnSiteAddressListwithDefualtOperationCompleted(object arg) {
-            if ((this.SiteAddressListwithDefualtCompleted != null)) {
+            if ((this.SiteAddressListwithDefualtCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteAddressListwithDefualtCompleted(this, new SiteAddressListwithDefualtCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteAddressListwithDefualtCompletedEvent(this, new SiteAddressListwithDefualtCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -135,9 +137,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// throw here; the failure travels in Error on the event arguments.
         /// </summary>
         private void OnAgedDebtorReportSelectWithFCOperationCompleted(object arg) {
-            if ((this.AgedDebtorReportSelectWithFCCompleted != null)) {
+            if ((this.AgedDebtorReportSelectWithFCCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.AgedDebtorReportSelectWithFCCompleted(this, new AgedDebtorReportSelectWithFCCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.AgedDebtorReportSelectWithFCCompletedEvent(this, new AgedDebtorReportSelectWithFCCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -175,9 +177,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// should check Error and Cancelled before using the result.
         /// </summary>
         private void OnCustomerAddressListOperationCompleted(object arg) {
-            if ((this.CustomerAddressListCompleted != null)) {
+            if ((this.CustomerAddressListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerAddressListCompleted(this, new CustomerAddressListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerAddressListCompletedEvent(this, new CustomerAddressListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -212,9 +214,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerAddressListCompressedOperationCompleted(object arg) {
-            if ((this.CustomerAddressListCompressedCompleted != null)) {
+            if ((this.CustomerAddressListCompressedCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerAddressListCompressedCompleted(this, new CustomerAddressListCompressedCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerAddressListCompressedCompletedEvent(this, new CustomerAddressListCompressedCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -245,9 +247,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerAddressByteListOperationCompleted(object arg) {
-            if ((this.CustomerAddressByteListCompleted != null)) {
+            if ((this.CustomerAddressByteListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerAddressByteListCompleted(this, new CustomerAddressByteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerAddressByteListCompletedEvent(this, new CustomerAddressByteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -285,9 +287,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerAddressByteListForSaleOperationCompleted(object arg) {
-            if ((this.CustomerAddressByteListForSaleCompleted != null)) {
+            if ((this.CustomerAddressByteListForSaleCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerAddressByteListForSaleCompleted(this, new CustomerAddressByteListForSaleCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerAddressByteListForSaleCompletedEvent(this, new CustomerAddressByteListForSaleCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -323,9 +325,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerTypeListOperationCompleted(object arg) {
-            if ((this.CustomerTypeListCompleted != null)) {
+            if ((this.CustomerTypeListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerTypeListCompleted(this, new CustomerTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerTypeListCompletedEvent(this, new CustomerTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -355,9 +357,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerContactListOperationCompleted(object arg) {
-            if ((this.CustomerContactListCompleted != null)) {
+            if ((this.CustomerContactListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerContactListCompleted(this, new CustomerContactListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerContactListCompletedEvent(this, new CustomerContactListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -388,9 +390,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerContactListCompressedOperationCompleted(object arg) {
-            if ((this.CustomerContactListCompressedCompleted != null)) {
+            if ((this.CustomerContactListCompressedCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerContactListCompressedCompleted(this, new CustomerContactListCompressedCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerContactListCompressedCompletedEvent(this, new CustomerContactListCompressedCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -428,9 +430,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerSearchSaleOperationCompleted(object arg) {
-            if ((this.CustomerSearchSaleCompleted != null)) {
+            if ((this.CustomerSearchSaleCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerSearchSaleCompleted(this, new CustomerSearchSaleCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerSearchSaleCompletedEvent(this, new CustomerSearchSaleCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -461,9 +463,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDealerListForSaleOperationCompleted(object arg) {
-            if ((this.DealerListForSaleCompleted != null)) {
+            if ((this.DealerListForSaleCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealerListForSaleCompleted(this, new DealerListForSaleCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealerListForSaleCompletedEvent(this, new DealerListForSaleCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -509,9 +511,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDealerListForSale1OperationCompleted(object arg) {
-            if ((this.DealerListForSale1Completed != null)) {
+            if ((this.DealerListForSale1CompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealerListForSale1Completed(this, new DealerListForSale1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealerListForSale1CompletedEvent(this, new DealerListForSale1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -583,9 +585,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDealerSearchForDisplayOperationCompleted(object arg) {
-            if ((this.DealerSearchForDisplayCompleted != null)) {
+            if ((this.DealerSearchForDisplayCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealerSearchForDisplayCompleted(this, new DealerSearchForDisplayCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealerSearchForDisplayCompletedEvent(this, new DealerSearchForDisplayCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

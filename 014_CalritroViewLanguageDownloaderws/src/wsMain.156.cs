@@ -1,8 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
+namespace Calritro.View.Common.ws {
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         public void DealerSearchWithVatNumberForDistributionAsync(string FirstName, string LastName, string Name, string OrganisationName, string CustomerCode, string Reference, bool Active, string PostCode, string Street, string City, int CountryID, string Mobile, string Phone, bool bApproved, string AlternativeRef, int CustomerCategoryID, int AccountManagerID, string PhoneAll, string NetworkDealerCode, int LoggingEmpID, string VATNumber, int SaleEmployeeID, string DealerCode) {
             this.DealerSearchWithVatNumberForDistributionAsync(FirstName, LastName, Name, OrganisationName, CustomerCode, Reference, Active, PostCode, Street, City, CountryID, Mobile, Phone, bApproved, AlternativeRef, CustomerCategoryID, AccountManagerID, PhoneAll, NetworkDealerCode, LoggingEmpID, VATNumber, SaleEmployeeID, DealerCode, null);
@@ -39,9 +35,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDealerSearchWithVatNumberForDistributionOperationCompleted(object arg) {
-            if ((this.DealerSearchWithVatNumberForDistributionCompleted != null)) {
+            if ((this.DealerSearchWithVatNumberForDistributionCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealerSearchWithVatNumberForDistributionCompleted(this, new DealerSearchWithVatNumberForDistributionCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealerSearchWithVatNumberForDistributionCompletedEvent(this, new DealerSearchWithVatNumberForDistributionCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -107,9 +103,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDealerSearchWithVatNumberForDisplayOperationCompleted(object arg) {
-            if ((this.DealerSearchWithVatNumberForDisplayCompleted != null)) {
+            if ((this.DealerSearchWithVatNumberForDisplayCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealerSearchWithVatNumberForDisplayCompleted(this, new DealerSearchWithVatNumberForDisplayCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealerSearchWithVatNumberForDisplayCompletedEvent(this, new DealerSearchWithVatNumberForDisplayCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -170,9 +166,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerSearchForDisplayOperationCompleted(object arg) {
-            if ((this.CustomerSearchForDisplayCompleted != null)) {
+            if ((this.CustomerSearchForDisplayCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerSearchForDisplayCompleted(this, new CustomerSearchForDisplayCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerSearchForDisplayCompletedEvent(this, new CustomerSearchForDisplayCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -199,9 +195,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerListForSaleOperationCompleted(object arg) {
-            if ((this.CustomerListForSaleCompleted != null)) {
+            if ((this.CustomerListForSaleCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerListForSaleCompleted(this, new CustomerListForSaleCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerListForSaleCompletedEvent(this, new CustomerListForSaleCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

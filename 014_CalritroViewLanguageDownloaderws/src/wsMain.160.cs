@@ -1,10 +1,6 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
 
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
 
         private void OnHandSetTariffCommissionSaveOperationCompleted(object arg) {
@@ -169,9 +165,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnSiteCategorySaveOperationCompleted(object arg) {
-            if ((this.SiteCategorySaveCompleted != null)) {
+            if ((this.SiteCategorySaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteCategorySaveCompleted(this, new SiteCategorySaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteCategorySaveCompletedEvent(this, new SiteCategorySaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -200,9 +196,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnActiveSiteListOperationCompleted(object arg) {
-            if ((this.ActiveSiteListCompleted != null)) {
+            if ((this.ActiveSiteListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ActiveSiteListCompleted(this, new ActiveSiteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ActiveSiteListCompletedEvent(this, new ActiveSiteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -231,9 +227,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnSiteListOperationCompleted(object arg) {
-            if ((this.SiteListCompleted != null)) {
+            if ((this.SiteListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteListCompleted(this, new SiteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteListCompletedEvent(this, new SiteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -262,9 +258,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnSiteIntegrationListOperationCompleted(object arg) {
-            if ((this.SiteIntegrationListCompleted != null)) {
+            if ((this.SiteIntegrationListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteIntegrationListCompleted(this, new SiteIntegrationListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteIntegrationListCompletedEvent(this, new SiteIntegrationListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -293,9 +289,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnSiteDefultListOperationCompleted(object arg) {
-            if ((this.SiteDefultListCompleted != null)) {
+            if ((this.SiteDefultListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteDefultListCompleted(this, new SiteDefultListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteDefultListCompletedEvent(this, new SiteDefultListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -326,9 +322,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnSiteChannelListOperationCompleted(object arg) {
-            if ((this.SiteChannelListCompleted != null)) {
+            if ((this.SiteChannelListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteChannelListCompleted(this, new SiteChannelListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteChannelListCompletedEvent(this, new SiteChannelListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -363,9 +359,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnSiteChannelList1OperationCompleted(object arg) {
-            if ((this.SiteChannelList1Completed != null)) {
+            if ((this.SiteChannelList1CompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteChannelList1Completed(this, new SiteChannelList1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteChannelList1CompletedEvent(this, new SiteChannelList1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -394,9 +390,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnSiteChannelSaveOperationCompleted(object arg) {
-            if ((this.SiteChannelSaveCompleted != null)) {
+            if ((this.SiteChannelSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteChannelSaveCompleted(this, new SiteChannelSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteChannelSaveCompletedEvent(this, new SiteChannelSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -429,9 +425,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnCheckSiteNameOperationCompleted(object arg) {
-            if ((this.CheckSiteNameCompleted != null)) {
+            if ((this.CheckSiteNameCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CheckSiteNameCompleted(this, new CheckSiteNameCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CheckSiteNameCompletedEvent(this, new CheckSiteNameCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -460,9 +456,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnSiteDataOperationCompleted(object arg) {
-            if ((this.SiteDataCompleted != null)) {
+            if ((this.SiteDataCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteDataCompleted(this, new SiteDataCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteDataCompletedEvent(this, new SiteDataCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -491,9 +487,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnSiteSaveOperationCompleted(object arg) {
-            if ((this.SiteSaveCompleted != null)) {
+            if ((this.SiteSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteSaveCompleted(this, new SiteSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteSaveCompletedEvent(this, new SiteSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -524,9 +520,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnSiteDetailSaveOperationCompleted(object arg) {
-            if ((this.SiteDetailSaveCompleted != null)) {
+            if ((this.SiteDetailSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteDetailSaveCompleted(this, new SiteDetailSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteDetailSaveCompletedEvent(this, new SiteDetailSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
     }

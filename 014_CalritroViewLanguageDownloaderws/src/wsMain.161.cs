@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System;
     using System.Web.Services;
     using System.Diagnostics;
@@ -8,10 +8,6 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         /// <remarks/>
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/LocationDeleteValidate", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
@@ -38,9 +34,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnLocationDeleteValidateOperationCompleted(object arg) {
-            if ((this.LocationDeleteValidateCompleted != null)) {
+            if ((this.LocationDeleteValidateCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.LocationDeleteValidateCompleted(this, new LocationDeleteValidateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.LocationDeleteValidateCompletedEvent(this, new LocationDeleteValidateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -67,9 +63,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSiteTypeOperationCompleted(object arg) {
-            if ((this.SiteTypeCompleted != null)) {
+            if ((this.SiteTypeCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteTypeCompleted(this, new SiteTypeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteTypeCompletedEvent(this, new SiteTypeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -106,9 +102,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSiteSearchOperationCompleted(object arg) {
-            if ((this.SiteSearchCompleted != null)) {
+            if ((this.SiteSearchCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteSearchCompleted(this, new SiteSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteSearchCompletedEvent(this, new SiteSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -137,9 +133,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSiteLocationListOperationCompleted(object arg) {
-            if ((this.SiteLocationListCompleted != null)) {
+            if ((this.SiteLocationListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteLocationListCompleted(this, new SiteLocationListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteLocationListCompletedEvent(this, new SiteLocationListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -178,9 +174,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSiteLocationList1OperationCompleted(object arg) {
-            if ((this.SiteLocationList1Completed != null)) {
+            if ((this.SiteLocationList1CompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteLocationList1Completed(this, new SiteLocationList1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteLocationList1CompletedEvent(this, new SiteLocationList1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -211,9 +207,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSiteLocationSaveOperationCompleted(object arg) {
-            if ((this.SiteLocationSaveCompleted != null)) {
+            if ((this.SiteLocationSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteLocationSaveCompleted(this, new SiteLocationSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteLocationSaveCompletedEvent(this, new SiteLocationSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -242,9 +238,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSiteVatRegistrationNumberOperationCompleted(object arg) {
-            if ((this.SiteVatRegistrationNumberCompleted != null)) {
+            if ((this.SiteVatRegistrationNumberCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteVatRegistrationNumberCompleted(this, new SiteVatRegistrationNumberCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteVatRegistrationNumberCompletedEvent(this, new SiteVatRegistrationNumberCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -277,9 +273,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSiteChannelTargetListOperationCompleted(object arg) {
-            if ((this.SiteChannelTargetListCompleted != null)) {
+            if ((this.SiteChannelTargetListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteChannelTargetListCompleted(this, new SiteChannelTargetListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteChannelTargetListCompletedEvent(this, new SiteChannelTargetListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -310,9 +306,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSiteChannelTargetListWithSiteNamesOperationCompleted(object arg) {
-            if ((this.SiteChannelTargetListWithSiteNamesCompleted != null)) {
+            if ((this.SiteChannelTargetListWithSiteNamesCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteChannelTargetListWithSiteNamesCompleted(this, new SiteChannelTargetListWithSiteNamesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteChannelTargetListWithSiteNamesCompletedEvent(this, new SiteChannelTargetListWithSiteNamesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -341,9 +337,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSiteChannelTargetSaveOperationCompleted(object arg) {
-            if ((this.SiteChannelTargetSaveCompleted != null)) {
+            if ((this.SiteChannelTargetSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteChannelTargetSaveCompleted(this, new SiteChannelTargetSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteChannelTargetSaveCompletedEvent(this, new SiteChannelTargetSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -372,9 +368,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSiteTargetListOperationCompleted(object arg) {
-            if ((this.SiteTargetListCompleted != null)) {
+            if ((this.SiteTargetListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteTargetListCompleted(this, new SiteTargetListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteTargetListCompletedEvent(this, new SiteTargetListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -403,9 +399,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSiteTargetSaveOperationCompleted(object arg) {
-            if ((this.SiteTargetSaveCompleted != null)) {
+            if ((this.SiteTargetSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteTargetSaveCompleted(this, new SiteTargetSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteTargetSaveCompletedEvent(this, new SiteTargetSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -432,9 +428,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnWorkigDayListOperationCompleted(object arg) {
-            if ((this.WorkigDayListCompleted != null)) {
+            if ((this.WorkigDayListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.WorkigDayListCompleted(this, new WorkigDayListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.WorkigDayListCompletedEvent(this, new WorkigDayListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -473,9 +469,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnTargetSaveOperationCompleted(object arg) {
-            if ((this.TargetSaveCompleted != null)) {
+            if ((this.TargetSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.TargetSaveCompleted(this, new TargetSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.TargetSaveCompletedEvent(this, new TargetSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -506,9 +502,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDashBoardListOperationCompleted(object arg) {
-            if ((this.DashBoardListCompleted != null)) {
+            if ((this.DashBoardListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DashBoardListCompleted(this, new DashBoardListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DashBoardListCompletedEvent(this, new DashBoardListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
     }

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws { 
+namespace Calritro.View.Common.ws { 
     using System;
     using System.Web.Services;
     using System.Diagnostics;
@@ -8,13 +8,10 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
 
+        #if false // repeated: built from wsMain.56.cs
         /// <remarks/>
         public event ProductCommissionCountryforSynchronizingCompletedEventHandler ProductCommissionCountryforSynchronizingCompleted;
         
@@ -41,6 +38,7 @@ namespace Calritro.View.LanguageDownloader.ws {
 
         /// <remarks/>
         public event SaveProductCommissionCountryForSynchronizingCompletedEventHandler SaveProductCommissionCountryForSynchronizingCompleted;
+        #endif
         
 
         /// <remarks/>

@@ -1,6 +1,6 @@
 #pragma warning disable 1591
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         /// <summary>

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System;
     using System.Web.Services;
     using System.Web.Services.Protocols;
@@ -42,6 +42,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private System.Threading.SendOrPostCallback EmployeeSaveOperationCompleted;
 
+        #if false // repeated: built from wsMain.63.cs
         /// <summary>
         /// Completion handlers for each operation. Each one is raised only when it is non-null at
         /// completion time.
@@ -75,6 +76,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         private GetEmployeeforSetupCompletedEventHandler GetEmployeeforSetupCompleted;
         
         private EmployeeSaveCompletedEventHandler EmployeeSaveCompleted;
+        #endif
 
         /// <summary>
         /// The SoapHeader attribute makes the proxy attach the value of the member named

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.Diagnostics;
     using System.Web.Services.Protocols;
@@ -7,10 +7,6 @@ namespace Calritro.View.LanguageDownloader.ws {
     using System.Data;
     
     
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         private System.Threading.SendOrPostCallback EmployeeApplicationFunctionListOperationCompleted;
@@ -260,12 +256,12 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/EmployeePwdSave", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
-        public int EmployeePwdSave(int EmployeeID, string Password, string strDealerCode) {
+        public PasswordUpdateResult EmployeePwdSave(int EmployeeID, string Password, string strDealerCode) {
             object[] results = this.Invoke("EmployeePwdSave", new object[] {
                         EmployeeID,
                         Password,
                         strDealerCode});
-            return ((int)(results[0]));
+            return ((PasswordUpdateResult)(results[0]));
         }
         
         public void EmployeePwdSaveAsync(int EmployeeID, string Password, string strDealerCode) {
@@ -292,13 +288,13 @@ namespace Calritro.View.LanguageDownloader.ws {
         [System.Web.Services.WebMethodAttribute(MessageName="EmployeePwdSave1")]
         [return: System.Xml.Serialization.XmlElementAttribute("EmployeePwdSavewithNextloginFlageResult")]
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/EmployeePwdSavewithNextloginFlage", RequestElementName="EmployeePwdSavewithNextloginFlage", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseElementName="EmployeePwdSavewithNextloginFlageResponse", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
-        public int EmployeePwdSave(int EmployeeID, string Password, bool bnextLogingFlage, string strDealerCode) {
+        public PasswordUpdateResult EmployeePwdSave(int EmployeeID, string Password, bool bnextLogingFlage, string strDealerCode) {
             object[] results = this.Invoke("EmployeePwdSave1", new object[] {
                         EmployeeID,
                         Password,
                         bnextLogingFlage,
                         strDealerCode});
-            return ((int)(results[0]));
+            return ((PasswordUpdateResult)(results[0]));
         }
         
         public void EmployeePwdSave1Async(int EmployeeID, string Password, bool bnextLogingFlage, string strDealerCode) {

@@ -1,13 +1,9 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.Diagnostics;
     using System.Web.Services.Protocols;
     using System.Xml.Serialization;
 
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name = "wsMainSoap", Namespace = "http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
 
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/EmployeeLogoutUpdate", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
@@ -38,9 +34,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnEmployeeLogoutUpdateOperationCompleted(object arg) {
-            if ((this.EmployeeLogoutUpdateCompleted != null)) {
+            if ((this.EmployeeLogoutUpdateCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.EmployeeLogoutUpdateCompleted(this, new EmployeeLogoutUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.EmployeeLogoutUpdateCompletedEvent(this, new EmployeeLogoutUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -70,9 +66,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnAccessPermitedOperationCompleted(object arg) {
-            if ((this.AccessPermitedCompleted != null)) {
+            if ((this.AccessPermitedCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.AccessPermitedCompleted(this, new AccessPermitedCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.AccessPermitedCompletedEvent(this, new AccessPermitedCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -102,9 +98,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnAccessPermitedForSaleReturnOperationCompleted(object arg) {
-            if ((this.AccessPermitedForSaleReturnCompleted != null)) {
+            if ((this.AccessPermitedForSaleReturnCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.AccessPermitedForSaleReturnCompleted(this, new AccessPermitedForSaleReturnCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.AccessPermitedForSaleReturnCompletedEvent(this, new AccessPermitedForSaleReturnCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -139,9 +135,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnAccessPermited1OperationCompleted(object arg) {
-            if ((this.AccessPermited1Completed != null)) {
+            if ((this.AccessPermited1CompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.AccessPermited1Completed(this, new AccessPermited1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.AccessPermited1CompletedEvent(this, new AccessPermited1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -171,9 +167,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnAccessPermitedFunctionsOperationCompleted(object arg) {
-            if ((this.AccessPermitedFunctionsCompleted != null)) {
+            if ((this.AccessPermitedFunctionsCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.AccessPermitedFunctionsCompleted(this, new AccessPermitedFunctionsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.AccessPermitedFunctionsCompletedEvent(this, new AccessPermitedFunctionsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -203,9 +199,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDataForLoadSaleWizardOperationCompleted(object arg) {
-            if ((this.DataForLoadSaleWizardCompleted != null)) {
+            if ((this.DataForLoadSaleWizardCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DataForLoadSaleWizardCompleted(this, new DataForLoadSaleWizardCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DataForLoadSaleWizardCompletedEvent(this, new DataForLoadSaleWizardCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -244,9 +240,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDataForLoadSaleByteListOperationCompleted(object arg) {
-            if ((this.DataForLoadSaleByteListCompleted != null)) {
+            if ((this.DataForLoadSaleByteListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DataForLoadSaleByteListCompleted(this, new DataForLoadSaleByteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DataForLoadSaleByteListCompletedEvent(this, new DataForLoadSaleByteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -284,9 +280,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDataForLoadSaleOperationCompleted(object arg) {
-            if ((this.DataForLoadSaleCompleted != null)) {
+            if ((this.DataForLoadSaleCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DataForLoadSaleCompleted(this, new DataForLoadSaleCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DataForLoadSaleCompletedEvent(this, new DataForLoadSaleCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -311,9 +307,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDataForLoadSaleCommonByteListOperationCompleted(object arg) {
-            if ((this.DataForLoadSaleCommonByteListCompleted != null)) {
+            if ((this.DataForLoadSaleCommonByteListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DataForLoadSaleCommonByteListCompleted(this, new DataForLoadSaleCommonByteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DataForLoadSaleCommonByteListCompletedEvent(this, new DataForLoadSaleCommonByteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -337,9 +333,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDataForLoadSaleCommonOperationCompleted(object arg) {
-            if ((this.DataForLoadSaleCommonCompleted != null)) {
+            if ((this.DataForLoadSaleCommonCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DataForLoadSaleCommonCompleted(this, new DataForLoadSaleCommonCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DataForLoadSaleCommonCompletedEvent(this, new DataForLoadSaleCommonCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -367,9 +363,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnIsUserNameExistOperationCompleted(object arg) {
-            if ((this.IsUserNameExistCompleted != null)) {
+            if ((this.IsUserNameExistCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.IsUserNameExistCompleted(this, new IsUserNameExistCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.IsUserNameExistCompletedEvent(this, new IsUserNameExistCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -395,9 +391,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnListEmployeeListOperationCompleted(object arg) {
-            if ((this.ListEmployeeListCompleted != null)) {
+            if ((this.ListEmployeeListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ListEmployeeListCompleted(this, new ListEmployeeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ListEmployeeListCompletedEvent(this, new ListEmployeeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -429,9 +425,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnListCutomerListOperationCompleted(object arg) {
-            if ((this.ListCutomerListCompleted != null)) {
+            if ((this.ListCutomerListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ListCutomerListCompleted(this, new ListCutomerListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ListCutomerListCompletedEvent(this, new ListCutomerListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -459,9 +455,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnValidateDistributerEmployeeByValOperationCompleted(object arg) {
-            if ((this.ValidateDistributerEmployeeByValCompleted != null)) {
+            if ((this.ValidateDistributerEmployeeByValCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ValidateDistributerEmployeeByValCompleted(this, new ValidateDistributerEmployeeByValCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ValidateDistributerEmployeeByValCompletedEvent(this, new ValidateDistributerEmployeeByValCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
     }

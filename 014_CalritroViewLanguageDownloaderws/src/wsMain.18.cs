@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.Web.Services.Protocols;
     using System.Xml.Serialization;
@@ -63,6 +63,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// <remarks/>
         public event ListDealerReturnDetailCompletedEventHandler ListDealerReturnDetailCompleted;
 
+        #if false // repeated: built from wsMain.98.cs
         /// <remarks/>
         public event DealerReturnDeatailSelectCompletedEventHandler DealerReturnDeatailSelectCompleted;
 
@@ -80,5 +81,6 @@ namespace Calritro.View.LanguageDownloader.ws {
 
         /// <remarks/>
         public event DealerReturnSavedDataListCompletedEventHandler DealerReturnSavedDataListCompleted;
+        #endif
     }
 }

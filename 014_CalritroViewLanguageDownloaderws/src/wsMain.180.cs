@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Diagnostics;
     using System.Web.Services;
     using System.ComponentModel;
@@ -9,10 +9,6 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
 
@@ -44,9 +40,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSaleOrderChangeFulfillMentSiteOperationCompleted(object arg) {
-            if ((this.SaleOrderChangeFulfillMentSiteCompleted != null)) {
+            if ((this.SaleOrderChangeFulfillMentSiteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleOrderChangeFulfillMentSiteCompleted(this, new SaleOrderChangeFulfillMentSiteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaleOrderChangeFulfillMentSiteCompletedEvent(this, new SaleOrderChangeFulfillMentSiteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -78,9 +74,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnConnectionKeyIndicatorsForCompanyListOperationCompleted(object arg) {
-            if ((this.ConnectionKeyIndicatorsForCompanyListCompleted != null)) {
+            if ((this.connectionKeyIndicatorsForCompanyListCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConnectionKeyIndicatorsForCompanyListCompleted(this, new ConnectionKeyIndicatorsForCompanyListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.connectionKeyIndicatorsForCompanyListCompleted(this, new ConnectionKeyIndicatorsForCompanyListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -114,9 +110,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnConnectionKeyIndicatorsForSiteListOperationCompleted(object arg) {
-            if ((this.ConnectionKeyIndicatorsForSiteListCompleted != null)) {
+            if ((this.connectionKeyIndicatorsForSiteListCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConnectionKeyIndicatorsForSiteListCompleted(this, new ConnectionKeyIndicatorsForSiteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.connectionKeyIndicatorsForSiteListCompleted(this, new ConnectionKeyIndicatorsForSiteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -151,9 +147,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnConnectionKeyIndicatorsForAccountManagementListOperationCompleted(object arg) {
-            if ((this.ConnectionKeyIndicatorsForAccountManagementListCompleted != null)) {
+            if ((this.ConnectionKeyIndicatorsForAccountManagementListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConnectionKeyIndicatorsForAccountManagementListCompleted(this, new ConnectionKeyIndicatorsForAccountManagementListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ConnectionKeyIndicatorsForAccountManagementListCompletedEvent(this, new ConnectionKeyIndicatorsForAccountManagementListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -189,9 +185,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnConnectionKeyIndicatorsForEmployeeListOperationCompleted(object arg) {
-            if ((this.ConnectionKeyIndicatorsForEmployeeListCompleted != null)) {
+            if ((this.ConnectionKeyIndicatorsForEmployeeListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConnectionKeyIndicatorsForEmployeeListCompleted(this, new ConnectionKeyIndicatorsForEmployeeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ConnectionKeyIndicatorsForEmployeeListCompletedEvent(this, new ConnectionKeyIndicatorsForEmployeeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -223,9 +219,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnConnectionKeyIndicatorsBestSitesOperationCompleted(object arg) {
-            if ((this.ConnectionKeyIndicatorsBestSitesCompleted != null)) {
+            if ((this.ConnectionKeyIndicatorsBestSitesCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConnectionKeyIndicatorsBestSitesCompleted(this, new ConnectionKeyIndicatorsBestSitesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ConnectionKeyIndicatorsBestSitesCompletedEvent(this, new ConnectionKeyIndicatorsBestSitesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -258,9 +254,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnConnectionKeyIndicatorsBestAccountManagementOperationCompleted(object arg) {
-            if ((this.ConnectionKeyIndicatorsBestAccountManagementCompleted != null)) {
+            if ((this.ConnectionKeyIndicatorsBestAccountManagementCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConnectionKeyIndicatorsBestAccountManagementCompleted(this, new ConnectionKeyIndicatorsBestAccountManagementCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ConnectionKeyIndicatorsBestAccountManagementCompletedEvent(this, new ConnectionKeyIndicatorsBestAccountManagementCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -288,9 +284,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnAccountManagementListOperationCompleted(object arg) {
-            if ((this.AccountManagementListCompleted != null)) {
+            if ((this.AccountManagementListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.AccountManagementListCompleted(this, new AccountManagementListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.AccountManagementListCompletedEvent(this, new AccountManagementListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -322,9 +318,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnConnectionKeyIndicatorsBestEmployeesOperationCompleted(object arg) {
-            if ((this.ConnectionKeyIndicatorsBestEmployeesCompleted != null)) {
+            if ((this.ConnectionKeyIndicatorsBestEmployeesCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ConnectionKeyIndicatorsBestEmployeesCompleted(this, new ConnectionKeyIndicatorsBestEmployeesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ConnectionKeyIndicatorsBestEmployeesCompletedEvent(this, new ConnectionKeyIndicatorsBestEmployeesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -351,9 +347,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnEmployeeImageListOperationCompleted(object arg) {
-            if ((this.EmployeeImageListCompleted != null)) {
+            if ((this.EmployeeImageListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.EmployeeImageListCompleted(this, new EmployeeImageListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.EmployeeImageListCompletedEvent(this, new EmployeeImageListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -383,9 +379,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnEmployeeTargetListOperationCompleted(object arg) {
-            if ((this.EmployeeTargetListCompleted != null)) {
+            if ((this.EmployeeTargetListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.EmployeeTargetListCompleted(this, new EmployeeTargetListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.EmployeeTargetListCompletedEvent(this, new EmployeeTargetListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -413,9 +409,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnEmployeeTargetSaveOperationCompleted(object arg) {
-            if ((this.EmployeeTargetSaveCompleted != null)) {
+            if ((this.EmployeeTargetSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.EmployeeTargetSaveCompleted(this, new EmployeeTargetSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.EmployeeTargetSaveCompletedEvent(this, new EmployeeTargetSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -443,9 +439,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
 
         private void OnEmployeeTargetListWithNamesOperationCompleted(object arg) {
-            if ((this.EmployeeTargetListWithNamesCompleted != null)) {
+            if ((this.EmployeeTargetListWithNamesCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.EmployeeTargetListWithNamesCompleted(this, new EmployeeTargetListWithNamesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.EmployeeTargetListWithNamesCompletedEvent(this, new EmployeeTargetListWithNamesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

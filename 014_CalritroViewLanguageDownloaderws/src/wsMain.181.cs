@@ -1,6 +1,6 @@
 #pragma warning disable 1591
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.Web.Services.Protocols;
     using System.Xml.Serialization;
@@ -39,12 +39,12 @@ namespace Calritro.View.LanguageDownloader.ws {
         private void OnDepartmentFunctionsSaveOperationCompleted(object arg) {
             // If nobody has subscribed to the completed event, the result is dropped silently.
             // This includes any server fault or transport error carried in Error.
-            if ((this.DepartmentFunctionsSaveCompleted != null)) {
+            if ((this.DepartmentFunctionsSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // Results, Error, Cancelled and UserState come from the base class. The typed
                 // event args wrap them unchanged, and reading the result after an error throws
                 // instead of returning data.
-                this.DepartmentFunctionsSaveCompleted(this, new DepartmentFunctionsSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DepartmentFunctionsSaveCompletedEvent(this, new DepartmentFunctionsSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -85,9 +85,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// to callbacks registered through InvokeAsync.
         /// </summary>
         private void OnDepartmentFunctionsDeleteOperationCompleted(object arg) {
-            if ((this.DepartmentFunctionsDeleteCompleted != null)) {
+            if ((this.DepartmentFunctionsDeleteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DepartmentFunctionsDeleteCompleted(this, new DepartmentFunctionsDeleteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DepartmentFunctionsDeleteCompletedEvent(this, new DepartmentFunctionsDeleteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -115,9 +115,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSecurityGroupListOperationCompleted(object arg) {
-            if ((this.SecurityGroupListCompleted != null)) {
+            if ((this.SecurityGroupListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SecurityGroupListCompleted(this, new SecurityGroupListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SecurityGroupListCompletedEvent(this, new SecurityGroupListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -152,9 +152,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSecurityGroupList_SecureOperationCompleted(object arg) {
-            if ((this.SecurityGroupList_SecureCompleted != null)) {
+            if ((this.SecurityGroupList_SecureCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SecurityGroupList_SecureCompleted(this, new SecurityGroupList_SecureCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SecurityGroupList_SecureCompletedEvent(this, new SecurityGroupList_SecureCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -180,9 +180,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSecurityFunctionListOperationCompleted(object arg) {
-            if ((this.SecurityFunctionListCompleted != null)) {
+            if ((this.SecurityFunctionListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SecurityFunctionListCompleted(this, new SecurityFunctionListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SecurityFunctionListCompletedEvent(this, new SecurityFunctionListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -212,9 +212,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSecurityGroupSaveOperationCompleted(object arg) {
-            if ((this.SecurityGroupSaveCompleted != null)) {
+            if ((this.SecurityGroupSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SecurityGroupSaveCompleted(this, new SecurityGroupSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SecurityGroupSaveCompletedEvent(this, new SecurityGroupSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -243,9 +243,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSecurityGroupSave_SecureOperationCompleted(object arg) {
-            if ((this.SecurityGroupSave_SecureCompleted != null)) {
+            if ((this.SecurityGroupSave_SecureCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SecurityGroupSave_SecureCompleted(this, new SecurityGroupSave_SecureCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SecurityGroupSave_SecureCompletedEvent(this, new SecurityGroupSave_SecureCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -273,9 +273,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSecurityGroupRightsListOperationCompleted(object arg) {
-            if ((this.SecurityGroupRightsListCompleted != null)) {
+            if ((this.SecurityGroupRightsListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SecurityGroupRightsListCompleted(this, new SecurityGroupRightsListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SecurityGroupRightsListCompletedEvent(this, new SecurityGroupRightsListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -302,9 +302,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSecurityGroupRightsList_SecureOperationCompleted(object arg) {
-            if ((this.SecurityGroupRightsList_SecureCompleted != null)) {
+            if ((this.SecurityGroupRightsList_SecureCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SecurityGroupRightsList_SecureCompleted(this, new SecurityGroupRightsList_SecureCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SecurityGroupRightsList_SecureCompletedEvent(this, new SecurityGroupRightsList_SecureCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -330,9 +330,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSecurityFunctionCategoryListOperationCompleted(object arg) {
-            if ((this.SecurityFunctionCategoryListCompleted != null)) {
+            if ((this.SecurityFunctionCategoryListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SecurityFunctionCategoryListCompleted(this, new SecurityFunctionCategoryListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SecurityFunctionCategoryListCompletedEvent(this, new SecurityFunctionCategoryListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -359,9 +359,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSecurityFunctionCategoryList_SecureOperationCompleted(object arg) {
-            if ((this.SecurityFunctionCategoryList_SecureCompleted != null)) {
+            if ((this.SecurityFunctionCategoryList_SecureCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SecurityFunctionCategoryList_SecureCompleted(this, new SecurityFunctionCategoryList_SecureCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SecurityFunctionCategoryList_SecureCompletedEvent(this, new SecurityFunctionCategoryList_SecureCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -387,9 +387,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSecurityGroupRightsSaveOperationCompleted(object arg) {
-            if ((this.SecurityGroupRightsSaveCompleted != null)) {
+            if ((this.SecurityGroupRightsSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SecurityGroupRightsSaveCompleted(this, new SecurityGroupRightsSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SecurityGroupRightsSaveCompletedEvent(this, new SecurityGroupRightsSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -417,9 +417,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSearchUserGroupsOperationCompleted(object arg) {
-            if ((this.SearchUserGroupsCompleted != null)) {
+            if ((this.SearchUserGroupsCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SearchUserGroupsCompleted(this, new SearchUserGroupsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SearchUserGroupsCompletedEvent(this, new SearchUserGroupsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -446,9 +446,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSecurityGroupRightsSave_SecureOperationCompleted(object arg) {
-            if ((this.SecurityGroupRightsSave_SecureCompleted != null)) {
+            if ((this.SecurityGroupRightsSave_SecureCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SecurityGroupRightsSave_SecureCompleted(this, new SecurityGroupRightsSave_SecureCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SecurityGroupRightsSave_SecureCompletedEvent(this, new SecurityGroupRightsSave_SecureCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

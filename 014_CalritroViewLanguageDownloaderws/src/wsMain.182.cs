@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.ComponentModel;
     using System.Web.Services.Protocols;
@@ -68,6 +68,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// <remarks/>
         public event SuspendedReasonListCompletedEventHandler SuspendedReasonListCompleted;
 
+        #if false // repeated: built from wsMain.66.cs
         /// <remarks/>
         public event SuspendedReasonUpdateCompletedEventHandler SuspendedReasonUpdateCompleted;
 
@@ -85,6 +86,7 @@ namespace Calritro.View.LanguageDownloader.ws {
 
         /// <remarks/>
         public event RegionListCompletedEventHandler RegionListCompleted;
+        #endif
 
         /// <remarks/>
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/ListCompanyWorkflowLookup", RequestNamespace = "http://tempuri.org/calritroservices/wsMain", ResponseNamespace = "http://tempuri.org/calritroservices/wsMain", Use = System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle = System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]

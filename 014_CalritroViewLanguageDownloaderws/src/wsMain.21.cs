@@ -1,6 +1,6 @@
 #pragma warning disable 1591
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.Web.Services.Protocols;
     using System.Xml.Serialization;
@@ -74,9 +74,11 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// </summary>
         public event SuspendedConnectionListByteCompletedEventHandler SuspendedConnectionListByteCompleted;
         
+        #if false // repeated: built from wsMain.102.cs
         public event BackorderProductsListCompletedEventHandler BackorderProductsListCompleted;
         
         public event SuspendedConnectionListCompletedEventHandler SuspendedConnectionListCompleted;
+        #endif
     }
 }
 

@@ -2,7 +2,7 @@ using System.Web.Services;
 using System.Web.Services.Protocols;
 using System.Xml.Serialization;
 
-namespace Calritro.View.LanguageDownloader.ws
+namespace Calritro.View.Common.ws
 {
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         /// <summary>

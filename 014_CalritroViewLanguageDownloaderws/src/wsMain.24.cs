@@ -1,7 +1,7 @@
 using System;
 using System.Web.Services.Protocols;
 
-namespace Calritro.View.LanguageDownloader.ws
+namespace Calritro.View.Common.ws
 {
     public partial class wsMain : SoapHttpClientProtocol
     {

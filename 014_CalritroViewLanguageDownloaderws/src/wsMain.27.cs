@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Diagnostics;
     using System.Web.Services;
     using System.ComponentModel;
@@ -7,14 +7,11 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         /// <remarks/>
         public event GPCalculateCompletedEventHandler GPCalculateCompleted;
+        #if false // repeated: built from wsMain.112.cs, wsMain.113.cs, wsMain.114.cs
         /// <remarks/>
         public event GPKeyIndicatorsForCompanyListCompletedEventHandler GPKeyIndicatorsForCompanyListCompleted;
         /// <remarks/>
@@ -61,5 +58,6 @@ namespace Calritro.View.LanguageDownloader.ws {
         public event StockStatusDetails_AgeItemsCompletedEventHandler StockStatusDetails_AgeItemsCompleted;
         /// <remarks/>
         public event InventoryHistoryUpdateCompletedEventHandler InventoryHistoryUpdateCompleted;
+        #endif
     }
 }

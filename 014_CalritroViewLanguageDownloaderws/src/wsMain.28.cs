@@ -1,6 +1,6 @@
 #pragma warning disable 1591
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.Web.Services.Protocols;
     using System.Xml.Serialization;
@@ -71,11 +71,13 @@ namespace Calritro.View.LanguageDownloader.ws {
 
         public event ReverseAllocationCompletedEventHandler ReverseAllocationCompleted;
 
+        #if false // repeated: built from wsMain.116.cs
         public event ReceiveMakePaymentsCompletedEventHandler ReceiveMakePaymentsCompleted;
 
         public event getAccountBalanceListCompletedEventHandler getAccountBalanceListCompleted;
 
         public event ShowHistoryCompletedEventHandler ShowHistoryCompleted;
+        #endif
     }
 }
 

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Diagnostics;
     using System.Web.Services;
     using System.ComponentModel;
@@ -7,12 +7,9 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
+        #if false // repeated: built from wsMain.128.cs
         /// <remarks/>
         public event SaveInventoryAuditCompletedEventHandler SaveInventoryAuditCompleted;
         
@@ -36,6 +33,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event GRNSaveCompletedEventHandler GRNSaveCompleted;
+        #endif
         
         /// <remarks/>
         public event GRNSaveByteCompletedEventHandler GRNSaveByteCompleted;
@@ -76,6 +74,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// <remarks/>
         public event GetNotRemovableQtyForDeallocateCompletedEventHandler GetNotRemovableQtyForDeallocateCompleted;
         
+        #if false // repeated: built from wsMain.130.cs
         /// <remarks/>
         public event CheckIsRemovableForDeallocationCompletedEventHandler CheckIsRemovableForDeallocationCompleted;
         
@@ -90,5 +89,6 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event DespatchlistForGRNCompletedEventHandler DespatchlistForGRNCompleted;
+        #endif
     }
 }

@@ -5,15 +5,11 @@ using System.Web.Services.Protocols;
 using System.Xml.Serialization;
 
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Xml.Serialization;
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         /// <remarks/>
@@ -73,6 +69,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// <remarks/>
         public event CashBackExportLoadLookupsCompletedEventHandler CashBackExportLoadLookupsCompleted;
         
+        #if false // repeated: built from wsMain.138.cs
         /// <remarks/>
         public event CashBackExportCompletedEventHandler CashBackExportCompleted;
         
@@ -90,5 +87,6 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event PurchaseOrderStatusTypeListCompletedEventHandler PurchaseOrderStatusTypeListCompleted;
+        #endif
     }
 }

@@ -1,8 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
+namespace Calritro.View.Common.ws {
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         private SaleHandsetTariffMatrixByteListWithSupplierCompletedEventHandler SaleHandsetTariffMatrixByteListWithSupplierCompletedEvent;

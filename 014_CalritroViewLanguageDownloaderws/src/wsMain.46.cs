@@ -1,10 +1,11 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.Web.Services.Protocols;
     using System.Xml.Serialization;
 
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
+        #if false // repeated: built from wsMain.148.cs, wsMain.149.cs
         /// <remarks/>
         public event SaleOrderSearchByWarehouseStatusCompletedEventHandler SaleOrderSearchByWarehouseStatusCompleted;
         
@@ -49,6 +50,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event DealerAllLookupDataDataLoadCompletedEventHandler DealerAllLookupDataDataLoadCompleted;
+        #endif
         
         /// <remarks/>
         public event DealerAllDataLoadCompletedEventHandler DealerAllDataLoadCompleted;

@@ -2,9 +2,10 @@ using System.Web.Services;
 using System.Web.Services.Protocols;
 using System.Xml.Serialization;
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
+        #if false // repeated: built from wsMain.164.cs
         /// <remarks/>
         public event SaveProductCommissionCountryCompletedEventHandler SaveProductCommissionCountryCompleted;
         
@@ -25,6 +26,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event ProductPriceSetUpListCompletedEventHandler ProductPriceSetUpListCompleted;
+        #endif
         
         /// <remarks/>
         public event ProductPriceCheckEffectiveDateCompletedEventHandler ProductPriceCheckEffectiveDateCompleted;

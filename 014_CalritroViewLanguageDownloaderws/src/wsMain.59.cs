@@ -4,10 +4,8 @@ using System.Diagnostics;
 using System.Web.Services;
 using System.Web.Services.Protocols;
 
-namespace Calritro.View.LanguageDownloader.ws
+namespace Calritro.View.Common.ws
 {
-    [WebServiceBinding(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
-    [GeneratedCode("System.Web.Services", "4.0.30319.1"), DebuggerStepThrough, DesignerCategory("code")]
     public partial class wsMain : SoapHttpClientProtocol
     {
         public event ListProductwithProductSupplierCompletedEventHandler ListProductwithProductSupplierCompleted;

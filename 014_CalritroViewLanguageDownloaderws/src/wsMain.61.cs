@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.Diagnostics;
     using System.Web.Services.Protocols;
@@ -7,10 +7,6 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         /// <remarks/>
@@ -67,6 +63,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// <remarks/>
         public event ProductSearchForProductSetupCompletedEventHandler ProductSearchForProductSetupCompleted;
         
+        #if false // repeated: built from wsMain.172.cs
         /// <remarks/>
         public event ProductSynchronisingSearchCompletedEventHandler ProductSynchronisingSearchCompleted;
         
@@ -87,5 +84,6 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event ProductSearchRetailByteCompletedEventHandler ProductSearchRetailByteCompleted;
+        #endif
     }
 }

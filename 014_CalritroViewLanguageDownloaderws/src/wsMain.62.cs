@@ -1,16 +1,14 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.CodeDom.Compiler;
     using System.Diagnostics;
     using System.Web.Services;
     using System.ComponentModel;
     using System.Web.Services.Protocols;
 
-    [GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [DebuggerStepThroughAttribute()]
-    [DesignerCategoryAttribute("code")]
-    [WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
+        #if false // repeated: built from wsMain.172.cs
         public event ProductSearchRetailByte2CompletedEventHandler ProductSearchRetailByte2Completed;
+        #endif
         
         public event ProductSearchChannelForNetDelaersCompletedEventHandler ProductSearchChannelForNetDelaersCompleted;
         
@@ -28,6 +26,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         public event ProductSearchChannelByte1CompletedEventHandler ProductSearchChannelByte1Completed;
         
+        #if false // repeated: built from wsMain.175.cs
         public event ProductSearchChannelByte2CompletedEventHandler ProductSearchChannelByte2Completed;
         
         public event ProductSearchChannelByConnectionTypeByteCompletedEventHandler ProductSearchChannelByConnectionTypeByteCompleted;
@@ -41,6 +40,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         public event ConnectionProductSearchByConnectionTypeCompletedEventHandler ConnectionProductSearchByConnectionTypeCompleted;
         
         public event ProductSearchSaleCompletedEventHandler ProductSearchSaleCompleted;
+        #endif
         
         public event ProductSearchByBarcodeCompletedEventHandler ProductSearchByBarcodeCompleted;
         

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.Web.Services.Protocols;
     using System.Xml.Serialization;
@@ -57,6 +57,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// <remarks/>
         public event ListChannelSaleProcessCompletedEventHandler ListChannelSaleProcessCompleted;
         
+        #if false // repeated: built from wsMain.182.cs
         /// <remarks/>
         public event ListCompanyWorkflowLookupCompletedEventHandler ListCompanyWorkflowLookupCompleted;
         
@@ -83,6 +84,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event SuspendedReasonListCompletedEventHandler SuspendedReasonListCompleted;
+        #endif
     }
     
 }

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.Web.Services.Protocols;
     using System.Xml.Serialization;
@@ -69,6 +69,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// <remarks/>
         public event CheckTemplateNameCompletedEventHandler CheckTemplateNameCompleted;
         
+        #if false // repeated: built from wsMain.80.cs
         /// <remarks/>
         public event MailMergeTypeListCompletedEventHandler MailMergeTypeListCompleted;
         
@@ -83,5 +84,6 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event DeleteMailMergeTemplateFieldsCompletedEventHandler DeleteMailMergeTemplateFieldsCompleted;
+        #endif
     }
 }

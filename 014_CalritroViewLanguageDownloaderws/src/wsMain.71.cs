@@ -6,7 +6,7 @@ using System.ComponentModel;
 using System.Data;
 
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         public void ListProofFieldValueAsync(int ProofFieldValueID, string strDealerCode) {
             // Passes null as userState, so handlers cannot use state to tell apart several pending
@@ -115,9 +115,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnGetSupplierSiteCodeOperationCompleted(object arg) {
-            if ((this.GetSupplierSiteCodeCompleted != null)) {
+            if ((this.GetSupplierSiteCodeCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.GetSupplierSiteCodeCompleted(this, new GetSupplierSiteCodeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetSupplierSiteCodeCompletedEvent(this, new GetSupplierSiteCodeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -147,9 +147,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnImportAndSaveANSFileOperationCompleted(object arg) {
-            if ((this.ImportAndSaveANSFileCompleted != null)) {
+            if ((this.ImportAndSaveANSFileCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ImportAndSaveANSFileCompleted(this, new ImportAndSaveANSFileCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ImportAndSaveANSFileCompletedEvent(this, new ImportAndSaveANSFileCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -181,9 +181,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnExistingCustomerOperationCompleted(object arg) {
-            if ((this.ExistingCustomerCompleted != null)) {
+            if ((this.ExistingCustomerCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ExistingCustomerCompleted(this, new ExistingCustomerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ExistingCustomerCompletedEvent(this, new ExistingCustomerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -210,9 +210,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnGetSystemSettingsOnLoginOperationCompleted(object arg) {
-            if ((this.GetSystemSettingsOnLoginCompleted != null)) {
+            if ((this.GetSystemSettingsOnLoginCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.GetSystemSettingsOnLoginCompleted(this, new GetSystemSettingsOnLoginCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetSystemSettingsOnLoginCompletedEvent(this, new GetSystemSettingsOnLoginCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -280,9 +280,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnEmployeeLoginWithLockingOperationCompleted(object arg) {
-            if ((this.EmployeeLoginWithLockingCompleted != null)) {
+            if ((this.EmployeeLoginWithLockingCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.EmployeeLoginWithLockingCompleted(this, new EmployeeLoginWithLockingCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.EmployeeLoginWithLockingCompletedEvent(this, new EmployeeLoginWithLockingCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -320,9 +320,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInitDataByteListOptimizedOperationCompleted(object arg) {
-            if ((this.InitDataByteListOptimizedCompleted != null)) {
+            if ((this.InitDataByteListOptimizedCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InitDataByteListOptimizedCompleted(this, new InitDataByteListOptimizedCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InitDataByteListOptimizedCompletedEvent(this, new InitDataByteListOptimizedCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -352,9 +352,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSiteListNewOperationCompleted(object arg) {
-            if ((this.SiteListNewCompleted != null)) {
+            if ((this.SiteListNewCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SiteListNewCompleted(this, new SiteListNewCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SiteListNewCompletedEvent(this, new SiteListNewCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -384,9 +384,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnGetCustomersforAccManagerOperationCompleted(object arg) {
-            if ((this.GetCustomersforAccManagerCompleted != null)) {
+            if ((this.GetCustomersforAccManagerCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.GetCustomersforAccManagerCompleted(this, new GetCustomersforAccManagerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetCustomersforAccManagerCompletedEvent(this, new GetCustomersforAccManagerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -424,9 +424,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerListForSaleWithAddressListOperationCompleted(object arg) {
-            if ((this.CustomerListForSaleWithAddressListCompleted != null)) {
+            if ((this.CustomerListForSaleWithAddressListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerListForSaleWithAddressListCompleted(this, new CustomerListForSaleWithAddressListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerListForSaleWithAddressListCompletedEvent(this, new CustomerListForSaleWithAddressListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -459,9 +459,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnGetCv2AvsCheckLookUpOperationCompleted(object arg) {
-            if ((this.GetCv2AvsCheckLookUpCompleted != null)) {
+            if ((this.GetCv2AvsCheckLookUpCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.GetCv2AvsCheckLookUpCompleted(this, new GetCv2AvsCheckLookUpCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetCv2AvsCheckLookUpCompletedEvent(this, new GetCv2AvsCheckLookUpCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -494,9 +494,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnStockActualCostSummaryWithGrnOperationCompleted(object arg) {
-            if ((this.StockActualCostSummaryWithGrnCompleted != null)) {
+            if ((this.StockActualCostSummaryWithGrnCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.StockActualCostSummaryWithGrnCompleted(this, new StockActualCostSummaryWithGrnCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.StockActualCostSummaryWithGrnCompletedEvent(this, new StockActualCostSummaryWithGrnCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -531,9 +531,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnStockActualCostDetailWithLocationOperationCompleted(object arg) {
-            if ((this.StockActualCostDetailWithLocationCompleted != null)) {
+            if ((this.StockActualCostDetailWithLocationCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.StockActualCostDetailWithLocationCompleted(this, new StockActualCostDetailWithLocationCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.StockActualCostDetailWithLocationCompletedEvent(this, new StockActualCostDetailWithLocationCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.ComponentModel;
     using System.Web.Services.Protocols;
@@ -41,6 +41,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private System.Threading.SendOrPostCallback ActivityTypeSaveOperationCompleted;
         
+        #if false // repeated: built from wsMain.2.cs, wsMain.cs
         /// <summary>
         /// Completed events fire for the matching async calls only; synchronous calls never raise
         /// them. Subscribe before starting a call, or its outcome is lost.
@@ -72,6 +73,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         public event CallResultSaveCompletedEventHandler CallResultSaveCompleted;
         
         public event ActivityTypeSaveCompletedEventHandler ActivityTypeSaveCompleted;
+        #endif
         
         /// <summary>
         /// userState comes back in the completed event args. It lets a caller match results when
@@ -100,13 +102,13 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// and any error or cancellation are dropped without notice.
         /// </summary>
         private void OnStockActualCostTrackableLevelDetailOperationCompleted(object arg) {
-            if ((this.StockActualCostTrackableLevelDetailCompleted != null)) {
+            if ((this.StockActualCostTrackableLevelDetailCompletedEvent != null)) {
                 // InvokeAsync always hands its callback an InvokeCompletedEventArgs, so this cast
                 // holds for every callback set up in this class.
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // Results, Error, Cancelled and UserState are passed through unchanged. Handlers
                 // must check Error and Cancelled before using the result.
-                this.StockActualCostTrackableLevelDetailCompleted(this, new StockActualCostTrackableLevelDetailCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.StockActualCostTrackableLevelDetailCompletedEvent(this, new StockActualCostTrackableLevelDetailCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -156,9 +158,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// no visible effect.
         /// </summary>
         private void OnProductSearchForChannelsLookUpOperationCompleted(object arg) {
-            if ((this.ProductSearchForChannelsLookUpCompleted != null)) {
+            if ((this.ProductSearchForChannelsLookUpCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ProductSearchForChannelsLookUpCompleted(this, new ProductSearchForChannelsLookUpCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ProductSearchForChannelsLookUpCompletedEvent(this, new ProductSearchForChannelsLookUpCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -191,9 +193,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerProofNOtherDataLoadOperationCompleted(object arg) {
-            if ((this.CustomerProofNOtherDataLoadCompleted != null)) {
+            if ((this.CustomerProofNOtherDataLoadCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerProofNOtherDataLoadCompleted(this, new CustomerProofNOtherDataLoadCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerProofNOtherDataLoadCompletedEvent(this, new CustomerProofNOtherDataLoadCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -222,9 +224,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCustomerB2BOtherDataLoadOperationCompleted(object arg) {
-            if ((this.CustomerB2BOtherDataLoadCompleted != null)) {
+            if ((this.CustomerB2BOtherDataLoadCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CustomerB2BOtherDataLoadCompleted(this, new CustomerB2BOtherDataLoadCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CustomerB2BOtherDataLoadCompletedEvent(this, new CustomerB2BOtherDataLoadCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -254,9 +256,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnLanguageListForGridBindingOperationCompleted(object arg) {
-            if ((this.LanguageListForGridBindingCompleted != null)) {
+            if ((this.LanguageListForGridBindingCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.LanguageListForGridBindingCompleted(this, new LanguageListForGridBindingCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.LanguageListForGridBindingCompletedEvent(this, new LanguageListForGridBindingCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -286,9 +288,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnLanguageListForRESXFileOperationCompleted(object arg) {
-            if ((this.LanguageListForRESXFileCompleted != null)) {
+            if ((this.LanguageListForRESXFileCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.LanguageListForRESXFileCompleted(this, new LanguageListForRESXFileCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.LanguageListForRESXFileCompletedEvent(this, new LanguageListForRESXFileCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -324,9 +326,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCallBackStatusSummaryOperationCompleted(object arg) {
-            if ((this.CallBackStatusSummaryCompleted != null)) {
+            if ((this.CallBackStatusSummaryCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CallBackStatusSummaryCompleted(this, new CallBackStatusSummaryCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CallBackStatusSummaryCompletedEvent(this, new CallBackStatusSummaryCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -362,9 +364,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnGetDetailedCallBackStatusOperationCompleted(object arg) {
-            if ((this.GetDetailedCallBackStatusCompleted != null)) {
+            if ((this.GetDetailedCallBackStatusCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.GetDetailedCallBackStatusCompleted(this, new GetDetailedCallBackStatusCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetDetailedCallBackStatusCompletedEvent(this, new GetDetailedCallBackStatusCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -398,9 +400,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCallSaveOperationCompleted(object arg) {
-            if ((this.CallSaveCompleted != null)) {
+            if ((this.CallSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CallSaveCompleted(this, new CallSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CallSaveCompletedEvent(this, new CallSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -438,9 +440,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSetLeadAsCustomerOperationCompleted(object arg) {
-            if ((this.SetLeadAsCustomerCompleted != null)) {
+            if ((this.SetLeadAsCustomerCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SetLeadAsCustomerCompleted(this, new SetLeadAsCustomerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SetLeadAsCustomerCompletedEvent(this, new SetLeadAsCustomerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -468,9 +470,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnListCallsWithOutAudiosOperationCompleted(object arg) {
-            if ((this.ListCallsWithOutAudiosCompleted != null)) {
+            if ((this.ListCallsWithOutAudiosCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ListCallsWithOutAudiosCompleted(this, new ListCallsWithOutAudiosCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ListCallsWithOutAudiosCompletedEvent(this, new ListCallsWithOutAudiosCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -503,9 +505,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnListCallsWithOutAudiosByteOperationCompleted(object arg) {
-            if ((this.ListCallsWithOutAudiosByteCompleted != null)) {
+            if ((this.ListCallsWithOutAudiosByteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ListCallsWithOutAudiosByteCompleted(this, new ListCallsWithOutAudiosByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ListCallsWithOutAudiosByteCompletedEvent(this, new ListCallsWithOutAudiosByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -531,9 +533,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCallResultSaveOperationCompleted(object arg) {
-            if ((this.CallResultSaveCompleted != null)) {
+            if ((this.CallResultSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CallResultSaveCompleted(this, new CallResultSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CallResultSaveCompletedEvent(this, new CallResultSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

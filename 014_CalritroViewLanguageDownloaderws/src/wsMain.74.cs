@@ -1,8 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
+namespace Calritro.View.Common.ws {
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
 
         public void FulfillmentSupplierOrderStatusListAsync(string strDealerCode) {
@@ -326,9 +322,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnFulfilmentSaleRuleDatailInsertOperationCompleted(object arg) {
-            if ((this.FulfilmentSaleRuleDatailInsertCompleted != null)) {
+            if ((this.FulfilmentSaleRuleDatailInsertCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.FulfilmentSaleRuleDatailInsertCompleted(this, new FulfilmentSaleRuleDatailInsertCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.FulfilmentSaleRuleDatailInsertCompletedEvent(this, new FulfilmentSaleRuleDatailInsertCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -352,9 +348,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnFulfilmentSaleRuleActiveListOperationCompleted(object arg) {
-            if ((this.FulfilmentSaleRuleActiveListCompleted != null)) {
+            if ((this.FulfilmentSaleRuleActiveListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.FulfilmentSaleRuleActiveListCompleted(this, new FulfilmentSaleRuleActiveListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.FulfilmentSaleRuleActiveListCompletedEvent(this, new FulfilmentSaleRuleActiveListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -378,9 +374,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnURUProfileRuleListOperationCompleted(object arg) {
-            if ((this.URUProfileRuleListCompleted != null)) {
+            if ((this.URUProfileRuleListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.URUProfileRuleListCompleted(this, new URUProfileRuleListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.URUProfileRuleListCompletedEvent(this, new URUProfileRuleListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -404,9 +400,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnURUConnectionTypeListOperationCompleted(object arg) {
-            if ((this.URUConnectionTypeListCompleted != null)) {
+            if ((this.URUConnectionTypeListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.URUConnectionTypeListCompleted(this, new URUConnectionTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.URUConnectionTypeListCompletedEvent(this, new URUConnectionTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

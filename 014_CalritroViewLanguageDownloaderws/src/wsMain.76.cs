@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Diagnostics;
     using System.Web.Services;
     using System.ComponentModel;
@@ -9,10 +9,6 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         /// <remarks/>
         public void ProductStaffCommissionSaveAsync(System.Data.DataSet dsSource, string strDealerCode, object userState) {
@@ -25,9 +21,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnProductStaffCommissionSaveOperationCompleted(object arg) {
-            if ((this.ProductStaffCommissionSaveCompleted != null)) {
+            if ((this.ProductStaffCommissionSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ProductStaffCommissionSaveCompleted(this, new ProductStaffCommissionSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ProductStaffCommissionSaveCompletedEvent(this, new ProductStaffCommissionSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -66,9 +62,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnHandsetTariffStaffCommissionListOperationCompleted(object arg) {
-            if ((this.HandsetTariffStaffCommissionListCompleted != null)) {
+            if ((this.HandsetTariffStaffCommissionListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.HandsetTariffStaffCommissionListCompleted(this, new HandsetTariffStaffCommissionListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.HandsetTariffStaffCommissionListCompletedEvent(this, new HandsetTariffStaffCommissionListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -107,9 +103,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnHandsetTariffStaffCommissionDetailListOperationCompleted(object arg) {
-            if ((this.HandsetTariffStaffCommissionDetailListCompleted != null)) {
+            if ((this.HandsetTariffStaffCommissionDetailListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.HandsetTariffStaffCommissionDetailListCompleted(this, new HandsetTariffStaffCommissionDetailListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.HandsetTariffStaffCommissionDetailListCompletedEvent(this, new HandsetTariffStaffCommissionDetailListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -139,9 +135,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnHandsetTariffStaffCommissionSaveOperationCompleted(object arg) {
-            if ((this.HandsetTariffStaffCommissionSaveCompleted != null)) {
+            if ((this.HandsetTariffStaffCommissionSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.HandsetTariffStaffCommissionSaveCompleted(this, new HandsetTariffStaffCommissionSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.HandsetTariffStaffCommissionSaveCompletedEvent(this, new HandsetTariffStaffCommissionSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -189,9 +185,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnStaffCommissionDetailListOperationCompleted(object arg) {
-            if ((this.StaffCommissionDetailListCompleted != null)) {
+            if ((this.StaffCommissionDetailListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.StaffCommissionDetailListCompleted(this, new StaffCommissionDetailListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.StaffCommissionDetailListCompletedEvent(this, new StaffCommissionDetailListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -221,9 +217,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnStaffCommissionDetailSaveOperationCompleted(object arg) {
-            if ((this.StaffCommissionDetailSaveCompleted != null)) {
+            if ((this.StaffCommissionDetailSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.StaffCommissionDetailSaveCompleted(this, new StaffCommissionDetailSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.StaffCommissionDetailSaveCompletedEvent(this, new StaffCommissionDetailSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -263,9 +259,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnStaffCommissionGPBreakDownReportOperationCompleted(object arg) {
-            if ((this.StaffCommissionGPBreakDownReportCompleted != null)) {
+            if ((this.StaffCommissionGPBreakDownReportCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.StaffCommissionGPBreakDownReportCompleted(this, new StaffCommissionGPBreakDownReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.StaffCommissionGPBreakDownReportCompletedEvent(this, new StaffCommissionGPBreakDownReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -302,9 +298,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnCalculateSaleOrderStaffCommissionOperationCompleted(object arg) {
-            if ((this.CalculateSaleOrderStaffCommissionCompleted != null)) {
+            if ((this.CalculateSaleOrderStaffCommissionCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.CalculateSaleOrderStaffCommissionCompleted(this, new CalculateSaleOrderStaffCommissionCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CalculateSaleOrderStaffCommissionCompletedEvent(this, new CalculateSaleOrderStaffCommissionCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -335,9 +331,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnUserAuthenticateOperationCompleted(object arg) {
-            if ((this.UserAuthenticateCompleted != null)) {
+            if ((this.UserAuthenticateCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.UserAuthenticateCompleted(this, new UserAuthenticateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.UserAuthenticateCompletedEvent(this, new UserAuthenticateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -377,9 +373,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnGPbyTariffCategoryReportOperationCompleted(object arg) {
-            if ((this.GPbyTariffCategoryReportCompleted != null)) {
+            if ((this.GPbyTariffCategoryReportCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.GPbyTariffCategoryReportCompleted(this, new GPbyTariffCategoryReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GPbyTariffCategoryReportCompletedEvent(this, new GPbyTariffCategoryReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -408,9 +404,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnImportFieldListOperationCompleted(object arg) {
-            if ((this.ImportFieldListCompleted != null)) {
+            if ((this.ImportFieldListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ImportFieldListCompleted(this, new ImportFieldListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ImportFieldListCompletedEvent(this, new ImportFieldListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -439,9 +435,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnImportFieldConfigurationListOperationCompleted(object arg) {
-            if ((this.ImportFieldConfigurationListCompleted != null)) {
+            if ((this.ImportFieldConfigurationListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ImportFieldConfigurationListCompleted(this, new ImportFieldConfigurationListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ImportFieldConfigurationListCompletedEvent(this, new ImportFieldConfigurationListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

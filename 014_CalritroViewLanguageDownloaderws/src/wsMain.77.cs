@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.ComponentModel;
     using System.Web.Services.Protocols;
@@ -12,12 +12,12 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// state. When no handler is subscribed the result is dropped silently.
         /// </summary>
         private void OnImportFieldMappingGetOperationCompleted(object arg) {
-            if ((this.ImportFieldMappingGetCompleted != null)) {
+            if ((this.ImportFieldMappingGetCompletedEvent != null)) {
                 // The framework always passes an InvokeCompletedEventArgs here. Error, Cancelled
                 // and UserState are forwarded unchanged, and reading Result on the typed args
                 // rethrows when Error is set.
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ImportFieldMappingGetCompleted(this, new ImportFieldMappingGetCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ImportFieldMappingGetCompletedEvent(this, new ImportFieldMappingGetCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -66,9 +66,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// The event args carry the int returned by the server, or the error that prevented it.
         /// </summary>
         private void OnImportFieldMappingSaveOperationCompleted(object arg) {
-            if ((this.ImportFieldMappingSaveCompleted != null)) {
+            if ((this.ImportFieldMappingSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ImportFieldMappingSaveCompleted(this, new ImportFieldMappingSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ImportFieldMappingSaveCompletedEvent(this, new ImportFieldMappingSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -105,9 +105,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Does nothing when no handler is subscribed.
         /// </summary>
         private void OnImportFieldAuditSaveOperationCompleted(object arg) {
-            if ((this.ImportFieldAuditSaveCompleted != null)) {
+            if ((this.ImportFieldAuditSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ImportFieldAuditSaveCompleted(this, new ImportFieldAuditSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ImportFieldAuditSaveCompletedEvent(this, new ImportFieldAuditSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -150,9 +150,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Forwards the server's int result or error to subscribers.
         /// </summary>
         private void OnImportAndSaveCustmorAddressOperationCompleted(object arg) {
-            if ((this.ImportAndSaveCustmorAddressCompleted != null)) {
+            if ((this.ImportAndSaveCustmorAddressCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ImportAndSaveCustmorAddressCompleted(this, new ImportAndSaveCustmorAddressCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ImportAndSaveCustmorAddressCompletedEvent(this, new ImportAndSaveCustmorAddressCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -196,9 +196,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// The typed args expose the returned DataSet.
         /// </summary>
         private void OnDepartmentListOperationCompleted(object arg) {
-            if ((this.DepartmentListCompleted != null)) {
+            if ((this.DepartmentListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DepartmentListCompleted(this, new DepartmentListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DepartmentListCompletedEvent(this, new DepartmentListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -242,9 +242,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Does nothing without a subscriber.
         /// </summary>
         private void OnProductCategoryListByProductTypeOperationCompleted(object arg) {
-            if ((this.ProductCategoryListByProductTypeCompleted != null)) {
+            if ((this.ProductCategoryListByProductTypeCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ProductCategoryListByProductTypeCompleted(this, new ProductCategoryListByProductTypeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ProductCategoryListByProductTypeCompletedEvent(this, new ProductCategoryListByProductTypeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -276,9 +276,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Raises ExportDataCommandListCompleted with the returned DataSet or the error.
         /// </summary>
         private void OnExportDataCommandListOperationCompleted(object arg) {
-            if ((this.ExportDataCommandListCompleted != null)) {
+            if ((this.ExportDataCommandListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ExportDataCommandListCompleted(this, new ExportDataCommandListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ExportDataCommandListCompletedEvent(this, new ExportDataCommandListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -308,9 +308,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Forwards the result to subscribers when there are any.
         /// </summary>
         private void OnExportDataParamListOperationCompleted(object arg) {
-            if ((this.ExportDataParamListCompleted != null)) {
+            if ((this.ExportDataParamListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ExportDataParamListCompleted(this, new ExportDataParamListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ExportDataParamListCompletedEvent(this, new ExportDataParamListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -342,9 +342,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// The DataSet is exposed through the typed event args.
         /// </summary>
         private void OnExportDataParamSelectOperationCompleted(object arg) {
-            if ((this.ExportDataParamSelectCompleted != null)) {
+            if ((this.ExportDataParamSelectCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ExportDataParamSelectCompleted(this, new ExportDataParamSelectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ExportDataParamSelectCompletedEvent(this, new ExportDataParamSelectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -374,9 +374,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Does nothing without a subscriber.
         /// </summary>
         private void OnExportDataParamTypeListOperationCompleted(object arg) {
-            if ((this.ExportDataParamTypeListCompleted != null)) {
+            if ((this.ExportDataParamTypeListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ExportDataParamTypeListCompleted(this, new ExportDataParamTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ExportDataParamTypeListCompletedEvent(this, new ExportDataParamTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -408,9 +408,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Reports the int result of the save.
         /// </summary>
         private void OnExportDataCommandSaveOperationCompleted(object arg) {
-            if ((this.ExportDataCommandSaveCompleted != null)) {
+            if ((this.ExportDataCommandSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ExportDataCommandSaveCompleted(this, new ExportDataCommandSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ExportDataCommandSaveCompletedEvent(this, new ExportDataCommandSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -442,9 +442,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Forwards the int result or error.
         /// </summary>
         private void OnExportDataAuditDetailSaveOperationCompleted(object arg) {
-            if ((this.ExportDataAuditDetailSaveCompleted != null)) {
+            if ((this.ExportDataAuditDetailSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ExportDataAuditDetailSaveCompleted(this, new ExportDataAuditDetailSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ExportDataAuditDetailSaveCompletedEvent(this, new ExportDataAuditDetailSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -476,9 +476,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// The typed args hold the returned DataSet.
         /// </summary>
         private void OnGetExportedDataOperationCompleted(object arg) {
-            if ((this.GetExportedDataCompleted != null)) {
+            if ((this.GetExportedDataCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.GetExportedDataCompleted(this, new GetExportedDataCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetExportedDataCompletedEvent(this, new GetExportedDataCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -510,9 +510,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Forwards the returned DataSet.
         /// </summary>
         private void OnGetExportedDataCompressedOperationCompleted(object arg) {
-            if ((this.GetExportedDataCompressedCompleted != null)) {
+            if ((this.GetExportedDataCompressedCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.GetExportedDataCompressedCompleted(this, new GetExportedDataCompressedCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetExportedDataCompressedCompletedEvent(this, new GetExportedDataCompressedCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -544,9 +544,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Does nothing without a subscriber.
         /// </summary>
         private void OnExportDataLookupsListOperationCompleted(object arg) {
-            if ((this.ExportDataLookupsListCompleted != null)) {
+            if ((this.ExportDataLookupsListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ExportDataLookupsListCompleted(this, new ExportDataLookupsListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ExportDataLookupsListCompletedEvent(this, new ExportDataLookupsListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -578,9 +578,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Forwards the int result.
         /// </summary>
         private void OnNetworkIntegrationLogSaveOperationCompleted(object arg) {
-            if ((this.NetworkIntegrationLogSaveCompleted != null)) {
+            if ((this.NetworkIntegrationLogSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.NetworkIntegrationLogSaveCompleted(this, new NetworkIntegrationLogSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.NetworkIntegrationLogSaveCompletedEvent(this, new NetworkIntegrationLogSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.Web.Services.Protocols;
     using System.Xml.Serialization;
@@ -6,6 +6,7 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
+        #if false // repeated: built from wsMain.80.cs
         /// <remarks/>
         public event DeleteMailMergeTemplateCompletedEventHandler DeleteMailMergeTemplateCompleted;
         
@@ -26,6 +27,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event CommunicationHistoryListCompletedEventHandler CommunicationHistoryListCompleted;
+        #endif
         
         /// <remarks/>
         public event CommunicationHistoryForLeadScreenListCompletedEventHandler CommunicationHistoryForLeadScreenListCompleted;
@@ -75,6 +77,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// <remarks/>
         public event CampaignCategorySaveCompletedEventHandler CampaignCategorySaveCompleted;
         
+        #if false // repeated: built from wsMain.82.cs
         /// <remarks/>
         public event CampaignGroupListCompletedEventHandler CampaignGroupListCompleted;
         
@@ -86,5 +89,6 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event SaveCampaignForPreviousCustomerCompletedEventHandler SaveCampaignForPreviousCustomerCompleted;
+        #endif
     }
 }

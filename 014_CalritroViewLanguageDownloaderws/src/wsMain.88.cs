@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System;
     using System.Web.Services;
     using System.Diagnostics;
@@ -9,10 +9,6 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         /// <remarks/>
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/SupplierCreditNoteSelect", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
@@ -214,9 +210,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSupplierCreditNoteSaveImportOperationCompleted(object arg) {
-            if ((this.SupplierCreditNoteSaveImportCompleted != null)) {
+            if ((this.SupplierCreditNoteSaveImportCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SupplierCreditNoteSaveImportCompleted(this, new SupplierCreditNoteSaveImportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SupplierCreditNoteSaveImportCompletedEvent(this, new SupplierCreditNoteSaveImportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -247,9 +243,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSupplierCreditNoteReferenceValidationOperationCompleted(object arg) {
-            if ((this.SupplierCreditNoteReferenceValidationCompleted != null)) {
+            if ((this.SupplierCreditNoteReferenceValidationCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SupplierCreditNoteReferenceValidationCompleted(this, new SupplierCreditNoteReferenceValidationCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SupplierCreditNoteReferenceValidationCompletedEvent(this, new SupplierCreditNoteReferenceValidationCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -278,9 +274,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSupplierCreditNotePrintSelectOperationCompleted(object arg) {
-            if ((this.SupplierCreditNotePrintSelectCompleted != null)) {
+            if ((this.SupplierCreditNotePrintSelectCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SupplierCreditNotePrintSelectCompleted(this, new SupplierCreditNotePrintSelectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SupplierCreditNotePrintSelectCompletedEvent(this, new SupplierCreditNotePrintSelectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -310,9 +306,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnMessageComposeSelect_SecureOperationCompleted(object arg) {
-            if ((this.MessageComposeSelect_SecureCompleted != null)) {
+            if ((this.MessageComposeSelect_SecureCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.MessageComposeSelect_SecureCompleted(this, new MessageComposeSelect_SecureCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.MessageComposeSelect_SecureCompletedEvent(this, new MessageComposeSelect_SecureCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -361,9 +357,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnMessageSearchSelectOperationCompleted(object arg) {
-            if ((this.MessageSearchSelectCompleted != null)) {
+            if ((this.MessageSearchSelectCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.MessageSearchSelectCompleted(this, new MessageSearchSelectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.MessageSearchSelectCompletedEvent(this, new MessageSearchSelectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -394,9 +390,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnMessageReadSelectOperationCompleted(object arg) {
-            if ((this.MessageReadSelectCompleted != null)) {
+            if ((this.MessageReadSelectCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.MessageReadSelectCompleted(this, new MessageReadSelectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.MessageReadSelectCompletedEvent(this, new MessageReadSelectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -425,9 +421,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnMessageComposeUpdateOperationCompleted(object arg) {
-            if ((this.MessageComposeUpdateCompleted != null)) {
+            if ((this.MessageComposeUpdateCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.MessageComposeUpdateCompleted(this, new MessageComposeUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.MessageComposeUpdateCompletedEvent(this, new MessageComposeUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -478,9 +474,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnMessageSearchUpdateOperationCompleted(object arg) {
-            if ((this.MessageSearchUpdateCompleted != null)) {
+            if ((this.MessageSearchUpdateCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.MessageSearchUpdateCompleted(this, new MessageSearchUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.MessageSearchUpdateCompletedEvent(this, new MessageSearchUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
     }

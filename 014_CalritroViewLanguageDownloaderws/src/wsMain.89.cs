@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.ComponentModel;
     using System.Web.Services.Protocols;
@@ -37,6 +37,7 @@ namespace Calritro.View.LanguageDownloader.ws {
 
         private System.Threading.SendOrPostCallback DealerConnetionsErrorUpdateOperationCompleted;
 
+        #if false // repeated: built from wsMain.13.cs
         /// <summary>
         /// These events are the only way async results reach callers. If no handler is attached
         /// when a call finishes, its result is dropped, and so is any error it carried.
@@ -64,6 +65,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         public event ListDealerReturnItemsCompletedEventHandler ListDealerReturnItemsCompleted;
         
         public event DealerConnetionsErrorUpdateCompletedEventHandler DealerConnetionsErrorUpdateCompleted;
+        #endif
         
         /// <summary>
         /// The SOAP action and the wrapped, literal binding must match the service contract
@@ -111,11 +113,11 @@ namespace Calritro.View.LanguageDownloader.ws {
         private void OnDealerReturnSelectOperationCompleted(object arg) {
             // A handler that detaches between this check and the call below can still leave the
             // event null when it is raised. The check and the call read the field separately.
-            if ((this.DealerReturnSelectCompleted != null)) {
+            if ((this.DealerReturnSelectCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // The raw results array, error, cancelled flag and userState are passed on
                 // unchanged. Reading the typed result is left to the event-args class.
-                this.DealerReturnSelectCompleted(this, new DealerReturnSelectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealerReturnSelectCompletedEvent(this, new DealerReturnSelectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -141,9 +143,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDealerReturnReceivedItemListOperationCompleted(object arg) {
-            if ((this.DealerReturnReceivedItemListCompleted != null)) {
+            if ((this.DealerReturnReceivedItemListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealerReturnReceivedItemListCompleted(this, new DealerReturnReceivedItemListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealerReturnReceivedItemListCompletedEvent(this, new DealerReturnReceivedItemListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -191,9 +193,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDealerReturnListForManagerByteOperationCompleted(object arg) {
-            if ((this.DealerReturnListForManagerByteCompleted != null)) {
+            if ((this.DealerReturnListForManagerByteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealerReturnListForManagerByteCompleted(this, new DealerReturnListForManagerByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealerReturnListForManagerByteCompletedEvent(this, new DealerReturnListForManagerByteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -235,9 +237,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDealerReturnListForManagerOperationCompleted(object arg) {
-            if ((this.DealerReturnListForManagerCompleted != null)) {
+            if ((this.DealerReturnListForManagerCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealerReturnListForManagerCompleted(this, new DealerReturnListForManagerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealerReturnListForManagerCompletedEvent(this, new DealerReturnListForManagerCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -284,9 +286,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDealerReturnCompleteOperationCompleted(object arg) {
-            if ((this.DealerReturnCompleteCompleted != null)) {
+            if ((this.DealerReturnCompleteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealerReturnCompleteCompleted(this, new DealerReturnCompleteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealerReturnCompleteCompletedEvent(this, new DealerReturnCompleteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -324,9 +326,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDealerReturnUpdateStatusOperationCompleted(object arg) {
-            if ((this.DealerReturnUpdateStatusCompleted != null)) {
+            if ((this.DealerReturnUpdateStatusCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealerReturnUpdateStatusCompleted(this, new DealerReturnUpdateStatusCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealerReturnUpdateStatusCompletedEvent(this, new DealerReturnUpdateStatusCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -352,9 +354,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDealerConnectionReturnDetailOperationCompleted(object arg) {
-            if ((this.DealerConnectionReturnDetailCompleted != null)) {
+            if ((this.DealerConnectionReturnDetailCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealerConnectionReturnDetailCompleted(this, new DealerConnectionReturnDetailCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealerConnectionReturnDetailCompletedEvent(this, new DealerConnectionReturnDetailCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -389,9 +391,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDealerConnectionReturnSaveOperationCompleted(object arg) {
-            if ((this.DealerConnectionReturnSaveCompleted != null)) {
+            if ((this.DealerConnectionReturnSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealerConnectionReturnSaveCompleted(this, new DealerConnectionReturnSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealerConnectionReturnSaveCompletedEvent(this, new DealerConnectionReturnSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -415,9 +417,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnPriceProtectionLookupListOperationCompleted(object arg) {
-            if ((this.PriceProtectionLookupListCompleted != null)) {
+            if ((this.PriceProtectionLookupListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PriceProtectionLookupListCompleted(this, new PriceProtectionLookupListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.PriceProtectionLookupListCompletedEvent(this, new PriceProtectionLookupListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -461,9 +463,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnPriceProtectionReportOperationCompleted(object arg) {
-            if ((this.PriceProtectionReportCompleted != null)) {
+            if ((this.PriceProtectionReportCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PriceProtectionReportCompleted(this, new PriceProtectionReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.PriceProtectionReportCompletedEvent(this, new PriceProtectionReportCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -503,9 +505,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnListDealerReturnItemsOperationCompleted(object arg) {
-            if ((this.ListDealerReturnItemsCompleted != null)) {
+            if ((this.ListDealerReturnItemsCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ListDealerReturnItemsCompleted(this, new ListDealerReturnItemsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ListDealerReturnItemsCompletedEvent(this, new ListDealerReturnItemsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -535,9 +537,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnDealerConnetionsErrorUpdateOperationCompleted(object arg) {
-            if ((this.DealerConnetionsErrorUpdateCompleted != null)) {
+            if ((this.DealerConnetionsErrorUpdateCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealerConnetionsErrorUpdateCompleted(this, new DealerConnetionsErrorUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealerConnetionsErrorUpdateCompletedEvent(this, new DealerConnetionsErrorUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.Web.Services.Protocols;
     using System.Xml.Serialization;
@@ -6,6 +6,7 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
 
+        #if false // repeated: built from wsMain.82.cs
         /// <remarks/>
         public event SaveCampaignCompletedEventHandler SaveCampaignCompleted;
 
@@ -32,6 +33,7 @@ namespace Calritro.View.LanguageDownloader.ws {
 
         /// <remarks/>
         public event CampaignProspectListAdvancedAllocationDetailListCompletedEventHandler CampaignProspectListAdvancedAllocationDetailListCompleted;
+        #endif
 
         /// <remarks/>
         public event CampaignLookUpListCompletedEventHandler CampaignLookUpListCompleted;

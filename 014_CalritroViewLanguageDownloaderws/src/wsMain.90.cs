@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.ComponentModel;
     using System.Web.Services.Protocols;
@@ -42,11 +42,11 @@ namespace Calritro.View.LanguageDownloader.ws {
         private void OnUpdateConnectionDirectOperationCompleted(object arg) {
             // With no subscriber, the result is dropped, and so is any error or cancellation. A
             // background call with no handler therefore fails without any sign.
-            if ((this.UpdateConnectionDirectCompleted != null)) {
+            if ((this.UpdateConnectionDirectCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // The raw results, error, cancelled flag and user state are handed on unchanged.
                 // The typed event arguments read the DataSet from those results.
-                this.UpdateConnectionDirectCompleted(this, new UpdateConnectionDirectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.UpdateConnectionDirectCompletedEvent(this, new UpdateConnectionDirectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -115,9 +115,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// error are discarded.
         /// </summary>
         private void OnUpdateConnectionOperationCompleted(object arg) {
-            if ((this.UpdateConnectionCompleted != null)) {
+            if ((this.UpdateConnectionCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.UpdateConnectionCompleted(this, new UpdateConnectionCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.UpdateConnectionCompletedEvent(this, new UpdateConnectionCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -150,9 +150,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnProductByTrackableListOperationCompleted(object arg) {
-            if ((this.ProductByTrackableListCompleted != null)) {
+            if ((this.ProductByTrackableListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ProductByTrackableListCompleted(this, new ProductByTrackableListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ProductByTrackableListCompletedEvent(this, new ProductByTrackableListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -195,9 +195,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// Cancelled fields tell these cases apart.
         /// </summary>
         private void OnPrepayConnectionImportServiceOperationCompleted(object arg) {
-            if ((this.PrepayConnectionImportServiceCompleted != null)) {
+            if ((this.PrepayConnectionImportServiceCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PrepayConnectionImportServiceCompleted(this, new PrepayConnectionImportServiceCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.PrepayConnectionImportServiceCompletedEvent(this, new PrepayConnectionImportServiceCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -230,9 +230,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnPrepayConnectionUpdateOperationCompleted(object arg) {
-            if ((this.PrepayConnectionUpdateCompleted != null)) {
+            if ((this.PrepayConnectionUpdateCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PrepayConnectionUpdateCompleted(this, new PrepayConnectionUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.PrepayConnectionUpdateCompletedEvent(this, new PrepayConnectionUpdateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -266,9 +266,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnPrepayConnectionErrorsDeleteOperationCompleted(object arg) {
-            if ((this.PrepayConnectionErrorsDeleteCompleted != null)) {
+            if ((this.PrepayConnectionErrorsDeleteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.PrepayConnectionErrorsDeleteCompleted(this, new PrepayConnectionErrorsDeleteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.PrepayConnectionErrorsDeleteCompletedEvent(this, new PrepayConnectionErrorsDeleteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

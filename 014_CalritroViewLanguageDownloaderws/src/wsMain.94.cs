@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.ComponentModel;
     using System.Web.Services.Protocols;
@@ -393,9 +393,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnManagerListManagerLookUpListLoadLookupListSiteOperationCompleted(object arg) {
-            if ((this.ManagerListManagerLookUpListLoadLookupListSiteCompleted != null)) {
+            if ((this.ManagerListManagerLookUpListLoadLookupListSiteCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ManagerListManagerLookUpListLoadLookupListSiteCompleted(this, new ManagerListManagerLookUpListLoadLookupListSiteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ManagerListManagerLookUpListLoadLookupListSiteCompletedEvent(this, new ManagerListManagerLookUpListLoadLookupListSiteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         #endregion
@@ -453,9 +453,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         private void OnLatestDealListOperationCompleted(object arg) {
             // The event is read once per check here. A handler removed on another thread between
             // the test and the call can still leave this path racing.
-            if ((this.LatestDealListCompleted != null)) {
+            if ((this.LatestDealListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.LatestDealListCompleted(this, new LatestDealListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.LatestDealListCompletedEvent(this, new LatestDealListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         #endregion
@@ -501,9 +501,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnLatestDealListForSupplierOperationCompleted(object arg) {
-            if ((this.LatestDealListForSupplierCompleted != null)) {
+            if ((this.LatestDealListForSupplierCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.LatestDealListForSupplierCompleted(this, new LatestDealListForSupplierCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.LatestDealListForSupplierCompletedEvent(this, new LatestDealListForSupplierCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         #endregion

@@ -1,6 +1,6 @@
 #pragma warning disable 1591
 
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System;
     using System.Web.Services;
     using System.Web.Services.Protocols;
@@ -44,6 +44,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private System.Threading.SendOrPostCallback SelfBillTablesListOperationCompleted;
         
+        #if false // repeated: built from wsMain.17.cs
         /// <remarks/>
         public event DealDetailCompletedEventHandler DealDetailCompleted;
         
@@ -88,6 +89,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event SelfBillTablesListCompletedEventHandler SelfBillTablesListCompleted;
+        #endif
         
         /// <remarks/>
         public void DealDetailAsync(string strDealerCode, int DealID, int NetworkID, int ChannelID, int DealChannelID, string ChannelIDList, bool Active, bool UseDealerPriceToCost, bool fromSetUp, bool FreeDeals, object userState) {
@@ -116,13 +118,13 @@ namespace Calritro.View.LanguageDownloader.ws {
             // With no handler attached, the finished call is dropped without notice, and any
             // server fault or transport error is dropped with it. Attach the handler before
             // starting the call.
-            if ((this.DealDetailCompleted != null)) {
+            if ((this.DealDetailCompletedEvent != null)) {
                 // The callback always receives an InvokeCompletedEventArgs from InvokeAsync, so
                 // this cast only fails if the method is called from somewhere else.
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // The typed args carry the raw Results array. If Error is set or the call was
                 // cancelled, reading its result throws instead of returning a value.
-                this.DealDetailCompleted(this, new DealDetailCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealDetailCompletedEvent(this, new DealDetailCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -163,9 +165,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         private void OnDealListOperationCompleted(object arg) {
             // A DealListCompleted handler gets Error and Cancelled in its args. It should check
             // them before reading the result.
-            if ((this.DealListCompleted != null)) {
+            if ((this.DealListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealListCompleted(this, new DealListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealListCompletedEvent(this, new DealListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -199,9 +201,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private void OnDealItemListOperationCompleted(object arg) {
             // Without a subscriber, the result or error of this call is discarded.
-            if ((this.DealItemListCompleted != null)) {
+            if ((this.DealItemListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealItemListCompleted(this, new DealItemListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealItemListCompletedEvent(this, new DealItemListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -235,9 +237,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         private void OnDealChannelListOperationCompleted(object arg) {
             // Raised on the synchronization context captured when the call started, which is the
             // UI thread when started from a form.
-            if ((this.DealChannelListCompleted != null)) {
+            if ((this.DealChannelListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.DealChannelListCompleted(this, new DealChannelListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DealChannelListCompletedEvent(this, new DealChannelListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -274,9 +276,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private void OnSaveDealsOperationCompleted(object arg) {
             // If nobody listens, a failed save goes unreported.
-            if ((this.SaveDealsCompleted != null)) {
+            if ((this.SaveDealsCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaveDealsCompleted(this, new SaveDealsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaveDealsCompletedEvent(this, new SaveDealsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -313,9 +315,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         private void OnSaveDealItemsOperationCompleted(object arg) {
             // A false save result and a fault both reach the handler: the first through the
             // result, the second through Error.
-            if ((this.SaveDealItemsCompleted != null)) {
+            if ((this.SaveDealItemsCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaveDealItemsCompleted(this, new SaveDealItemsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaveDealItemsCompletedEvent(this, new SaveDealItemsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -348,9 +350,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private void OnSaveDealChannelsOperationCompleted(object arg) {
             // With no handler attached, both the bool result and any error are lost.
-            if ((this.SaveDealChannelsCompleted != null)) {
+            if ((this.SaveDealChannelsCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaveDealChannelsCompleted(this, new SaveDealChannelsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaveDealChannelsCompletedEvent(this, new SaveDealChannelsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -415,9 +417,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         private void OnLatestDealList1OperationCompleted(object arg) {
             // Overlapping searches each raise this event on completion, and not necessarily in the
             // order they were started.
-            if ((this.LatestDealList1Completed != null)) {
+            if ((this.LatestDealList1CompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.LatestDealList1Completed(this, new LatestDealList1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.LatestDealList1CompletedEvent(this, new LatestDealList1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -454,9 +456,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         private void OnFulfilmentOrderReferanceValidationOperationCompleted(object arg) {
             // Validation errors reported by the service arrive as the string result. Transport or
             // SOAP failures arrive in Error instead.
-            if ((this.FulfilmentOrderReferanceValidationCompleted != null)) {
+            if ((this.FulfilmentOrderReferanceValidationCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.FulfilmentOrderReferanceValidationCompleted(this, new FulfilmentOrderReferanceValidationCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.FulfilmentOrderReferanceValidationCompletedEvent(this, new FulfilmentOrderReferanceValidationCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -489,9 +491,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private void OnFulFilmentListOperationCompleted(object arg) {
             // Without a subscriber, this result is discarded.
-            if ((this.FulFilmentListCompleted != null)) {
+            if ((this.FulFilmentListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.FulFilmentListCompleted(this, new FulFilmentListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.FulFilmentListCompletedEvent(this, new FulFilmentListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -533,9 +535,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private void OnFulFilmentListForSeachOperationCompleted(object arg) {
             // The handler should check Error and Cancelled before it reads the result.
-            if ((this.FulFilmentListForSeachCompleted != null)) {
+            if ((this.FulFilmentListForSeachCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.FulFilmentListForSeachCompleted(this, new FulFilmentListForSeachCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.FulFilmentListForSeachCompletedEvent(this, new FulFilmentListForSeachCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -579,9 +581,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private void OnFulFilmentListForSeachwithDealerNameOperationCompleted(object arg) {
             // A missing handler means this search result is lost.
-            if ((this.FulFilmentListForSeachwithDealerNameCompleted != null)) {
+            if ((this.FulFilmentListForSeachwithDealerNameCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.FulFilmentListForSeachwithDealerNameCompleted(this, new FulFilmentListForSeachwithDealerNameCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.FulFilmentListForSeachwithDealerNameCompletedEvent(this, new FulFilmentListForSeachwithDealerNameCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -615,9 +617,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private void OnFulFilmentSaveOperationCompleted(object arg) {
             // A failed fulfilment save reaches only the subscribers of this event.
-            if ((this.FulFilmentSaveCompleted != null)) {
+            if ((this.FulFilmentSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.FulFilmentSaveCompleted(this, new FulFilmentSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.FulFilmentSaveCompletedEvent(this, new FulFilmentSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -650,9 +652,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private void OnFulFilmentSaleOrderListOperationCompleted(object arg) {
             // Raised on the synchronization context captured when the call started.
-            if ((this.FulFilmentSaleOrderListCompleted != null)) {
+            if ((this.FulFilmentSaleOrderListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.FulFilmentSaleOrderListCompleted(this, new FulFilmentSaleOrderListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.FulFilmentSaleOrderListCompletedEvent(this, new FulFilmentSaleOrderListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -689,9 +691,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         private void OnSelfBillTablesListOperationCompleted(object arg) {
             // Without a subscriber, the self-billing tables and any error from fetching them are
             // dropped.
-            if ((this.SelfBillTablesListCompleted != null)) {
+            if ((this.SelfBillTablesListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SelfBillTablesListCompleted(this, new SelfBillTablesListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SelfBillTablesListCompletedEvent(this, new SelfBillTablesListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
     }

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System;
     using System.Web.Services;
     using System.Web.Services.Protocols;
@@ -39,6 +39,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         private System.Threading.SendOrPostCallback DBUpdateAvailableWithDetailsOperationCompleted;
         
+        #if false // repeated: built from wsMain.17.cs, wsMain.18.cs
         /// <summary>
         /// The completion handlers are plain private delegate fields. Each On...OperationCompleted
         /// method checks its field for null before raising it.
@@ -68,6 +69,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         private DBUpdateAvailableCompletedEventHandler DBUpdateAvailableCompleted;
         
         private DBUpdateAvailableWithDetailsCompletedEventHandler DBUpdateAvailableWithDetailsCompleted;
+        #endif
         
         /// <summary>
         /// The synchronous call blocks until the response arrives, and a SOAP fault from the
@@ -116,11 +118,11 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// the result and any error are dropped.
         /// </summary>
         private void OnSearchSelfInvoicesForPeriodOperationCompleted(object arg) {
-            if ((this.SearchSelfInvoicesForPeriodCompleted != null)) {
+            if ((this.SearchSelfInvoicesForPeriodCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // Error and Cancelled are passed through unchanged. A handler has to check them
                 // before touching the results, because on a fault there is no usable return value.
-                this.SearchSelfInvoicesForPeriodCompleted(this, new SearchSelfInvoicesForPeriodCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SearchSelfInvoicesForPeriodCompletedEvent(this, new SearchSelfInvoicesForPeriodCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -176,9 +178,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSearchSelfInvoicesForPeriod1OperationCompleted(object arg) {
-            if ((this.SearchSelfInvoicesForPeriod1Completed != null)) {
+            if ((this.SearchSelfInvoicesForPeriod1CompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SearchSelfInvoicesForPeriod1Completed(this, new SearchSelfInvoicesForPeriod1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SearchSelfInvoicesForPeriod1CompletedEvent(this, new SearchSelfInvoicesForPeriod1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -208,9 +210,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSearchSelfInvoicesForFreeTextOnlyOperationCompleted(object arg) {
-            if ((this.SearchSelfInvoicesForFreeTextOnlyCompleted != null)) {
+            if ((this.SearchSelfInvoicesForFreeTextOnlyCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SearchSelfInvoicesForFreeTextOnlyCompleted(this, new SearchSelfInvoicesForFreeTextOnlyCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SearchSelfInvoicesForFreeTextOnlyCompletedEvent(this, new SearchSelfInvoicesForFreeTextOnlyCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -248,9 +250,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSearchSelfInvoicesForFreeTextOnly1OperationCompleted(object arg) {
-            if ((this.SearchSelfInvoicesForFreeTextOnly1Completed != null)) {
+            if ((this.SearchSelfInvoicesForFreeTextOnly1CompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SearchSelfInvoicesForFreeTextOnly1Completed(this, new SearchSelfInvoicesForFreeTextOnly1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SearchSelfInvoicesForFreeTextOnly1CompletedEvent(this, new SearchSelfInvoicesForFreeTextOnly1CompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -280,9 +282,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSaleOrderDataListOperationCompleted(object arg) {
-            if ((this.SaleOrderDataListCompleted != null)) {
+            if ((this.SaleOrderDataListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaleOrderDataListCompleted(this, new SaleOrderDataListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaleOrderDataListCompletedEvent(this, new SaleOrderDataListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -316,9 +318,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInitialisationRetailListOperationCompleted(object arg) {
-            if ((this.InitialisationRetailListCompleted != null)) {
+            if ((this.InitialisationRetailListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InitialisationRetailListCompleted(this, new InitialisationRetailListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InitialisationRetailListCompletedEvent(this, new InitialisationRetailListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -348,9 +350,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInitialisationRetailPrimaryListOperationCompleted(object arg) {
-            if ((this.InitialisationRetailPrimaryListCompleted != null)) {
+            if ((this.InitialisationRetailPrimaryListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InitialisationRetailPrimaryListCompleted(this, new InitialisationRetailPrimaryListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InitialisationRetailPrimaryListCompletedEvent(this, new InitialisationRetailPrimaryListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -387,9 +389,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInitialisationRetailPrimaryByteListOperationCompleted(object arg) {
-            if ((this.InitialisationRetailPrimaryByteListCompleted != null)) {
+            if ((this.InitialisationRetailPrimaryByteListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InitialisationRetailPrimaryByteListCompleted(this, new InitialisationRetailPrimaryByteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InitialisationRetailPrimaryByteListCompletedEvent(this, new InitialisationRetailPrimaryByteListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

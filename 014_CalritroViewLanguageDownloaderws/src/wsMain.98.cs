@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Web.Services;
     using System.ComponentModel;
     using System.Web.Services.Protocols;
@@ -60,6 +60,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         /// <remarks/>
         public event DealerReturnSavedDataListCompletedEventHandler DealerReturnSavedDataListCompleted;
         
+        #if false // repeated: built from wsMain.19.cs
         /// <remarks/>
         public event ListCouriersCompletedEventHandler ListCouriersCompleted;
         
@@ -83,6 +84,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         
         /// <remarks/>
         public event BACSpaymentListCompletedEventHandler BACSpaymentListCompleted;
+        #endif
         
         /// <remarks/>
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/DealerReturnDeatailSelect", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]

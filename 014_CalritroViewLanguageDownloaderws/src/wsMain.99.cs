@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System;
     using System.Web.Services;
     using System.Diagnostics;
@@ -8,10 +8,6 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         /// <remarks/>
@@ -30,9 +26,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnEbusinessProcessScheduleTimeListOperationCompleted(object arg) {
-            if ((this.EbusinessProcessScheduleTimeListCompleted != null)) {
+            if ((this.EbusinessProcessScheduleTimeListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.EbusinessProcessScheduleTimeListCompleted(this, new EbusinessProcessScheduleTimeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.EbusinessProcessScheduleTimeListCompletedEvent(this, new EbusinessProcessScheduleTimeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -61,9 +57,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnSaveEBusinessProcessOperationCompleted(object arg) {
-            if ((this.SaveEBusinessProcessCompleted != null)) {
+            if ((this.SaveEBusinessProcessCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.SaveEBusinessProcessCompleted(this, new SaveEBusinessProcessCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaveEBusinessProcessCompletedEvent(this, new SaveEBusinessProcessCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -100,9 +96,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInsuranceSearchOperationCompleted(object arg) {
-            if ((this.InsuranceSearchCompleted != null)) {
+            if ((this.InsuranceSearchCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InsuranceSearchCompleted(this, new InsuranceSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InsuranceSearchCompletedEvent(this, new InsuranceSearchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -131,9 +127,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInsuranceListOperationCompleted(object arg) {
-            if ((this.InsuranceListCompleted != null)) {
+            if ((this.InsuranceListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InsuranceListCompleted(this, new InsuranceListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InsuranceListCompletedEvent(this, new InsuranceListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -162,9 +158,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInsuranceApplicationPrintSelectOperationCompleted(object arg) {
-            if ((this.InsuranceApplicationPrintSelectCompleted != null)) {
+            if ((this.InsuranceApplicationPrintSelectCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InsuranceApplicationPrintSelectCompleted(this, new InsuranceApplicationPrintSelectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InsuranceApplicationPrintSelectCompletedEvent(this, new InsuranceApplicationPrintSelectCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -195,9 +191,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnGetSupplierProductCodeOperationCompleted(object arg) {
-            if ((this.GetSupplierProductCodeCompleted != null)) {
+            if ((this.GetSupplierProductCodeCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.GetSupplierProductCodeCompleted(this, new GetSupplierProductCodeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetSupplierProductCodeCompletedEvent(this, new GetSupplierProductCodeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -226,9 +222,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInsuranceListForConnectionOperationCompleted(object arg) {
-            if ((this.InsuranceListForConnectionCompleted != null)) {
+            if ((this.InsuranceListForConnectionCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InsuranceListForConnectionCompleted(this, new InsuranceListForConnectionCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InsuranceListForConnectionCompletedEvent(this, new InsuranceListForConnectionCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -257,9 +253,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnInsuranceGenerateAlternateIDOperationCompleted(object arg) {
-            if ((this.InsuranceGenerateAlternateIDCompleted != null)) {
+            if ((this.InsuranceGenerateAlternateIDCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.InsuranceGenerateAlternateIDCompleted(this, new InsuranceGenerateAlternateIDCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.InsuranceGenerateAlternateIDCompletedEvent(this, new InsuranceGenerateAlternateIDCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -290,9 +286,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnEbusinessProcessStoreActiveListOperationCompleted(object arg) {
-            if ((this.EbusinessProcessStoreActiveListCompleted != null)) {
+            if ((this.EbusinessProcessStoreActiveListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.EbusinessProcessStoreActiveListCompleted(this, new EbusinessProcessStoreActiveListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.EbusinessProcessStoreActiveListCompletedEvent(this, new EbusinessProcessStoreActiveListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -319,9 +315,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnProofTypeListOperationCompleted(object arg) {
-            if ((this.ProofTypeListCompleted != null)) {
+            if ((this.ProofTypeListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ProofTypeListCompleted(this, new ProofTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ProofTypeListCompletedEvent(this, new ProofTypeListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -356,9 +352,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnProofListOperationCompleted(object arg) {
-            if ((this.ProofListCompleted != null)) {
+            if ((this.ProofListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ProofListCompleted(this, new ProofListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ProofListCompletedEvent(this, new ProofListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -387,9 +383,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnProofEntrySaveOperationCompleted(object arg) {
-            if ((this.ProofEntrySaveCompleted != null)) {
+            if ((this.ProofEntrySaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ProofEntrySaveCompleted(this, new ProofEntrySaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ProofEntrySaveCompletedEvent(this, new ProofEntrySaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -418,9 +414,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnProofConnectionSaveOperationCompleted(object arg) {
-            if ((this.ProofConnectionSaveCompleted != null)) {
+            if ((this.ProofConnectionSaveCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ProofConnectionSaveCompleted(this, new ProofConnectionSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ProofConnectionSaveCompletedEvent(this, new ProofConnectionSaveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -453,9 +449,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnProofCustomerListOperationCompleted(object arg) {
-            if ((this.ProofCustomerListCompleted != null)) {
+            if ((this.ProofCustomerListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ProofCustomerListCompleted(this, new ProofCustomerListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ProofCustomerListCompletedEvent(this, new ProofCustomerListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -488,9 +484,9 @@ namespace Calritro.View.LanguageDownloader.ws {
         }
         
         private void OnProofConnectionListOperationCompleted(object arg) {
-            if ((this.ProofConnectionListCompleted != null)) {
+            if ((this.ProofConnectionListCompletedEvent != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ProofConnectionListCompleted(this, new ProofConnectionListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ProofConnectionListCompletedEvent(this, new ProofConnectionListCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 

@@ -1,4 +1,4 @@
-namespace Calritro.View.LanguageDownloader.ws {
+namespace Calritro.View.Common.ws {
     using System.Diagnostics;
     using System.Xml.Serialization;
     using System.Xml.Schema;
@@ -7,12 +7,9 @@ namespace Calritro.View.LanguageDownloader.ws {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="wsMainSoap", Namespace="http://tempuri.org/calritroservices/wsMain")]
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
+        #if false // repeated: built from wsMain.178.cs
         private EmployeeRoleSaveCompletedEventHandler EmployeeRoleSaveCompletedEvent;
         
         private EmployeePwdSaveCompletedEventHandler EmployeePwdSaveCompletedEvent;
@@ -30,6 +27,7 @@ namespace Calritro.View.LanguageDownloader.ws {
         private EmployeeFunctionListCompletedEventHandler EmployeeFunctionListCompletedEvent;
         
         private EmployeeLoginCompletedEventHandler EmployeeLoginCompletedEvent;
+        #endif
         
         private EmployeeLogoutUpdateCompletedEventHandler EmployeeLogoutUpdateCompletedEvent;
         

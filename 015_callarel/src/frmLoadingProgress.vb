@@ -10,11 +10,11 @@ Public Class frmLoadingProgress
 
     Private Sub frmLoadingProgress_Load(sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Try
-            ptWelsaNoLogo.Visible = gbShowWelsaNoLog
+            ptWelsaNoLogo.Visible = gbShowTPointLog
             lblProgressMsg.Text = gsProgressMessage
             Me.TopLevel = True
             Me.TopMost = True
-            If gbShowWelsaNoLog = False Then
+            If gbShowTPointLog = False Then
                 ' Message ends at x=191, so 200 pixels keeps it and drops the hidden logo.
                 Me.Width = 200
             End If

@@ -67,7 +67,7 @@ Partial Class frmLogin
     Friend WithEvents pnlButtons As System.Windows.Forms.Panel
     Friend WithEvents Panel5 As System.Windows.Forms.Panel
     Friend WithEvents btnProxySettings As System.Windows.Forms.Button
-    Friend WithEvents pbCalritroText As System.Windows.Forms.PictureBox
+    Friend WithEvents pbSalestarText As System.Windows.Forms.PictureBox
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents flpChannel As System.Windows.Forms.FlowLayoutPanel
     Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel

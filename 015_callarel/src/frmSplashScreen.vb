@@ -14,7 +14,7 @@ Public NotInheritable Class frmSplashScreen
 
             ' Set the culture before any TranslateText call so the labels use the last-saved
             ' language. An empty code is used if none was ever saved.
-            cSession.LogedInCultureCode = GetSetting("calritro", "Retail", "LastLoginCultureCode", "")
+            cSession.LogedInCultureCode = GetSetting("salestar", "Retail", "LastLoginCultureCode", "")
             lblLoading.Text = TranslateText(lblLoading.Text, "")
 
             mCommon.sVersionText = String.Format(TranslateText("Version", "") & " {0}.{1:0}.{2}.{3}", My.Application.Info.Version.Major, My.Application.Info.Version.Minor, My.Application.Info.Version.Build, My.Application.Info.Version.Revision)

@@ -438,5 +438,4 @@ Partial Public Module mCommon
     ''' <summary>
     ''' Title for message boxes raised in this module.
     ''' </summary>
-    Public Const sApplicationName As String = "calritro connect"
 End Module

@@ -20,7 +20,6 @@ Imports Microsoft.Win32
 
 Partial Public Module mCommon
 
-    Public Const sApplicationName As String = "calritro connect"
 
     ''' <summary>
     ''' Queues a report e-mail for the server to send instead of sending it here. Returns False when

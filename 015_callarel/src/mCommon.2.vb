@@ -393,7 +393,7 @@ Partial Public Module mCommon
     End Function
     ''' <summary>
     ''' This returns the MAC of the last IP-enabled WMI adapter. If none is found, or WMI throws, it
-    ''' uses the first interface's physical address in the same colon form, e.g. "001A2B3C4D5E"
+    ''' uses the physical address of the first interface that has one, in the same colon form, e.g. "001A2B3C4D5E"
     ''' becomes "00:1A:2B:3C:4D:5E".
     ''' </summary>
     Public Function GetMACAddress() As String
@@ -408,13 +408,13 @@ Partial Public Module mCommon
             Next
             If MacAddress.ToString.Trim = "" Then
                 Dim nics As NetworkInterface() = NetworkInterface.GetAllNetworkInterfaces()
-                Dim Macid As String = nics(0).GetPhysicalAddress().ToString()
+                Dim Macid As String = nics.First(Function(nic) nic.GetPhysicalAddress().GetAddressBytes().Length = 6).GetPhysicalAddress().ToString()
                 MacAddress = (Macid.Substring(0, 2) + ":" + Macid.Substring(2, 2) + ":" + Macid.Substring(4, 2) + ":" + Macid.Substring(6, 2) + ":" + Macid.Substring(8, 2) + ":" + Macid.Substring(10, 2)).Trim
             End If
         Catch ex As Exception
             Try
                 Dim nics As NetworkInterface() = NetworkInterface.GetAllNetworkInterfaces()
-                Dim Macid As String = nics(0).GetPhysicalAddress().ToString()
+                Dim Macid As String = nics.First(Function(nic) nic.GetPhysicalAddress().GetAddressBytes().Length = 6).GetPhysicalAddress().ToString()
                 MacAddress = (Macid.Substring(0, 2) + ":" + Macid.Substring(2, 2) + ":" + Macid.Substring(4, 2) + ":" + Macid.Substring(6, 2) + ":" + Macid.Substring(8, 2) + ":" + Macid.Substring(10, 2)).Trim
             Catch ex1 As Exception
                 Throw ex1

@@ -12,7 +12,6 @@ Imports Calritro.View.Common.SessionVariables
 Imports Calritro.View.Common.TabInformation
 
 Partial Public Module mCommon
-    Public Const sApplicationName As String = "calritro connect"
 
     ''' <summary>
     ''' Builds one DataGrid column style of the requested type with a translated header. It returns

@@ -22,7 +22,6 @@ Imports System.Management
 
 Partial Public Module mCommon
 
-    Public Const sApplicationName As String = "calritro connect"
 
     ''' <summary>
     ''' Splits the sale's credit check rows by agreement format ID, then exports each non-empty

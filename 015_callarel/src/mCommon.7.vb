@@ -8,7 +8,6 @@ Partial Public Module mCommon
     ''' <summary>
     ''' Used as the title of every message box in this module.
     ''' </summary>
-    Public Const sApplicationName As String = "calritro connect"
 
     Public Function AddDataGridViewColumn(ByVal HeaderText As String, ByVal FieldName As String, ByVal Width As Integer, Optional ByVal Alignment As DataGridViewContentAlignment = DataGridViewContentAlignment.NotSet, Optional ByVal IsReadOnly As Boolean = True, Optional ByVal ColumnType As GridColumnType = GridColumnType.TextColumn, Optional ByVal sFormat As String = "", Optional ByVal ilIcons As ImageList = Nothing, Optional ByVal DataList As DataView = Nothing, Optional ByVal DisplayMember As String = "", Optional ByVal ValueMember As String = "", Optional ByVal SortMode As DataGridViewColumnSortMode = DataGridViewColumnSortMode.Automatic, Optional ByVal DefaultNewRowValue As Object = 0, Optional ByVal cmsContextMenuStrip As ContextMenuStrip = Nothing, Optional ByVal IsFrozen As Boolean = False, Optional ByVal DispalyIndex As Integer = -1, Optional ByVal IsVisible As Boolean = True, Optional ByVal MaxLengthofTextBox As Integer = 0, Optional ByVal defualtImage As Image = Nothing)
         Try

@@ -7,7 +7,6 @@ Imports System.Drawing.Printing
 
 Partial Public Module mCommon
 
-    Public Const sApplicationName As String = "calritro connect"
 
     Public Function ValidateFullfillmentSupplierRule(ByVal bChangeValues As Boolean, ByVal iSaleOrderID As Integer, ByVal dtSaleOrder As DataTable, Optional ByVal dtSaleOrderDetail As DataTable = Nothing, Optional ByVal ListSale As Boolean = False) As Boolean
         If IIf(IsDBNull(cSession.CompanyData.Tables(0).Rows(0)("bFulfilmentIntegration")) = True, False, cSession.CompanyData.Tables(0).Rows(0)("bFulfilmentIntegration")) = False Then

@@ -145,16 +145,16 @@ Partial Public Module mCommon
     Public Function LoadLookUpList(ByVal ListName As LookupList)
 
         Select Case ListName
-            Case LookupList.Suppliers
+            Case LookupList.SupplierList
 
                 ' Suppliers come back active and inactive, with bIsActive as a column. Employees
                 ' are filtered to isActive=1 on the service side. Every list is scoped to the
                 ' session's DealerCode.
-                LoadLookUpList = Calritro.View.Common.Common.oWS.LoadLookupList("SupplierID,Name,bIsActive", "tblSupplier", , , Calritro.View.Common.cSession.DealerCode)
-            Case LookupList.EmployeeLookUp
-                LoadLookUpList = Calritro.View.Common.Common.oWS.LoadLookupList("EmployeeID,FirstName,UserName", "tblEmployee", , "isActive=1", Calritro.View.Common.cSession.DealerCode)
-            Case LookupList.DeliveryMethod
-                LoadLookUpList = Calritro.View.Common.Common.oWS.LoadLookupList("DeliverymethodID,Name", "tblDeliveryMethod", , , Calritro.View.Common.cSession.DealerCode)
+                LoadLookUpList = Calritro.View.Common.Common.oWS.LoadLookupList("SupplierID,Name,bIsActive", "tblSupplier", "", "", Calritro.View.Common.cSession.DealerCode)
+            Case LookupList.EmployeeList
+                LoadLookUpList = Calritro.View.Common.Common.oWS.LoadLookupList("EmployeeID,FirstName,UserName", "tblEmployee", "", "isActive=1", Calritro.View.Common.cSession.DealerCode)
+            Case LookupList.DeliveryMothodList
+                LoadLookUpList = Calritro.View.Common.Common.oWS.LoadLookupList("DeliverymethodID,Name", "tblDeliveryMethod", "", "", Calritro.View.Common.cSession.DealerCode)
 
 
         End Select

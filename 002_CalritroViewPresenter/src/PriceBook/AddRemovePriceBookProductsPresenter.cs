@@ -11,6 +11,7 @@ using Calritro.View.Common;
 using Calritro.View.Common.wsPriceBookAPI;
 using System.Threading.Tasks;
 using ReferenceData = Calritro.View.Common.wsUtilityAPI.ReferenceData;
+using ReferenceDataTypeEnum = Calritro.Enumerators.ReferenceTypes;
 
 
 

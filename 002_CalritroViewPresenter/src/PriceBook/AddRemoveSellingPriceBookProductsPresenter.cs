@@ -9,6 +9,8 @@ namespace Calritro.View.Presenter.PriceBook
     using Calritro.View.Model.PriceBook;
     using Calritro.View.Common.wsPriceBookAPI;
     using Calritro.View.Common.wsUtilityAPI;
+using DataType = Calritro.Enumerators.ReferenceTypes;
+using ObjectState = Calritro.View.Common.wsPriceBookAPI.ObjectState;
 
     /// <summary>
     /// PriceBook View Presenter containing all event methods

@@ -10,6 +10,7 @@ using Calritro.View.Common;
 using Calritro.View.PriceBook;
 using Calritro.View.Model.UI;
 using ReferenceData = Calritro.View.Common.wsUtilityAPI.ReferenceData;
+using ChangeOption = Calritro.View.PriceBook.DealerPriceBookCategoryOption;
 
 namespace Calritro.View.Presenter.PriceBook
 {

@@ -10,6 +10,7 @@ using Calritro.View.Model;
 using Calritro.View.Common;
 using Calritro.View.PriceBook;
 using ReferenceData = Calritro.View.Common.wsUtilityAPI.ReferenceData;
+using ChangePriceBookCategoryOptions = Calritro.View.PriceBook.DealerPriceBookCategoryOption;
 
 namespace Calritro.View.Presenter.PriceBook
 {

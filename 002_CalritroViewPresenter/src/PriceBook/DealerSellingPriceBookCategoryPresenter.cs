@@ -8,6 +8,8 @@ using Calritro.View.Common.wsUtilityAPI;
 using Calritro.View.Model;
 using Calritro.View.Common;
 using Calritro.ViewProxy.ProxyEntity;
+using PriceBookCategoryChangeOption = Calritro.View.PriceBook.DealerPriceBookCategoryOption;
+using ConfigurationOption = Calritro.View.Model.UI.ViewConfiguration;
 
 namespace Calritro.View.Presenter.PriceBook
 {

@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.Linq;
 using Calritro.View.PriceBook;
 using Calritro.View.Model.PriceBook;
+using Calritro.View.Common;
 using Calritro.View.Common.wsReference;
 using Calritro.View.Common.wsPriceBookAPI;
 

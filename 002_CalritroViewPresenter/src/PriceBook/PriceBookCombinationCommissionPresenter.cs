@@ -7,6 +7,8 @@ using Calritro.View.PriceBook;
 using Calritro.View.Model.PriceBook;
 using Calritro.View.Common.wsPriceBookAPI;
 using Calritro.View.Common.wsUtilityAPI;
+using SysDataType = Calritro.Enumerators.ReferenceTypes;
+using ImportExportTemplatePageType = Calritro.View.PriceBook.ImportExportTemplateEnum;
 
 namespace Calritro.View.Presenter.PriceBook
 {

@@ -6,6 +6,7 @@ using Calritro.View.Model.PriceBook;
 using Calritro.View.Common;
 using Calritro.View.Common.wsPriceBookAPI;
 using Calritro.View.Common.wsUtilityAPI;
+using ConnectionTypeEnum = Calritro.View.PriceBook.ConnectionType;
 
 namespace Calritro.View.Presenter.PriceBook
 {

@@ -77,7 +77,7 @@ namespace Calritro.View.Presenter.PriceBook
 
                 // Every search builds its parameters afresh from the view, so nothing from an
                 // earlier search carries over.
-                List<Calritro.View.Common.wsPriceBookAPI.PriceBook> lPriceBookList = priceBookModel.PriceBookList(lPriceBookSearchParam, ref lActualRecordCount);
+                List<Calritro.View.Common.wsPriceBookAPI.PriceBook> lPriceBookList = priceBookModel.PriceBookList(lPriceBookSearchParam, out lActualRecordCount);
                 // The count comes from the model separately from the returned list. The view
                 // receives both.
                 priceBookSearchView.ActualRecordCount = lActualRecordCount;

@@ -6,6 +6,9 @@ using Calritro.View.Model.PriceBook;
 using Calritro.View;
 using Calritro.View.PriceBook;
 using Calritro.View.Common;
+using ReferenceDataCategory = Calritro.Enumerators.ReferenceTypes;
+using hb_ConnectionReason = Calritro.View.PriceBook.ConnectionType;
+using mCommissionRule = Calritro.View.PriceBook.CommissionRule;
 
 namespace Calritro.View.Presenter.PriceBook
 {

@@ -7,6 +7,8 @@ using Calritro.View.Model.PriceBook;
 using Calritro.View.Common;
 using Calritro.View.Common.wsUtilityAPI;
 using wsPriceBookAPI = Calritro.View.Common.wsPriceBookAPI;
+using UtilityLookupTypeList = Calritro.Enumerators.ReferenceTypes;
+using FormIDList = Calritro.View.PriceBook.ImportExportTemplateEnum;
 
 namespace Calritro.View.Presenter.PriceBook
 {

@@ -46,7 +46,7 @@ namespace Calritro.View.Presenter.Repair
                 saleSearchParam.IsShowAll = true;
 
                 int SaleDetailResult = 0;
-                List<SaleOrder> searchItems = saleSearchWithItemModel.SearchWithItem(saleSearchParam, out SaleDetailResult);
+                List<SaleOrder> searchItems = saleSearchWithItemModel.SearchWithItem(saleSearchParam, ref SaleDetailResult);
                 List<SaleSearchWithItemResult> result = new List<SaleSearchWithItemResult>();
 
                 if (searchItems != null)

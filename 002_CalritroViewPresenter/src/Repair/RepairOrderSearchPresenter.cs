@@ -10,6 +10,7 @@ using Calritro.View.RepairView;
 using Calritro.View.Common.wsRepairOrderAPI;
 using Calritro.View.Common.wsUtilityAPI;
 using Calritro.View.Model.Product;
+using ReferenceData = Calritro.View.Common.wsUtilityAPI.ReferenceData;
 
 namespace Calritro.View.Presenter.Repair
 {

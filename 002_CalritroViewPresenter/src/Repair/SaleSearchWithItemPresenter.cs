@@ -6,6 +6,8 @@ using Calritro.View.RepairView;
 using Calritro.View.Common;
 using Calritro.View.Common.wsUtilityAPI;
 using Calritro.View.Common.wsRepairOrderAPI;
+using ReferenceData = Calritro.View.Common.wsUtilityAPI.ReferenceData;
+using DataTypeReference = Calritro.View.Common.ReferenceDataType;
 
 namespace Calritro.View.Presenter.Repair
 {

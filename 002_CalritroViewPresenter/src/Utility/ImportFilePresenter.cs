@@ -1,6 +1,6 @@
 #region Namespace
 using Calritro.View.Common;
-using Calritro.View.Common.Common;
+using static Calritro.View.Common.Common;
 using Calritro.View.Common.wsDocumentAPI;
 using Calritro.View.Common.wsPriceBookAPI;
 using Calritro.View.Common.wsStockAPI;

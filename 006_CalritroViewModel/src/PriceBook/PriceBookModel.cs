@@ -17,7 +17,7 @@ namespace Calritro.View.Model.PriceBook
         /// changes to the session values are not seen by this instance unless the property is
         /// reset.
         /// </summary>
-        private Calritro.View.Common.wsPriceBookAPI.Authentication Auth_wsPriceBookAPI
+        protected Calritro.View.Common.wsPriceBookAPI.Authentication Auth_wsPriceBookAPI
         {
             get
             {
@@ -469,6 +469,24 @@ namespace Calritro.View.Model.PriceBook
             catch (Exception ex)
             {
                 throw ex;
+            }
+        }
+
+        /// <summary>
+        /// Saves commissions read from an import file. The failure is handed back rather than
+        /// thrown, because the import runs the save as a task and rethrows its result; null means
+        /// saved.
+        /// </summary>
+        public Exception SaveImportedPriceBookCommissionInDb(List<PriceBookCommission> pPriceBookCommissionList)
+        {
+            try
+            {
+                PriceBookCommissionSave(pPriceBookCommissionList);
+                return null;
+            }
+            catch (Exception ex)
+            {
+                return ex;
             }
         }
 

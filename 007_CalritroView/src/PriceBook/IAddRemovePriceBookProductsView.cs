@@ -86,5 +86,14 @@ namespace Calritro.View.PriceBook
         /// combination lists.
         /// </summary>
         bool IsAllCombinationsLoaded { get; set; }
-    }
+    
+        /// <summary>
+        /// Price books, categories and networks by ID, as shown in the screen's pickers.
+        /// </summary>
+        System.Collections.Generic.Dictionary<int, string> PriceBook { get; set; }
+        System.Collections.Generic.Dictionary<int, string> PriceBookCategory { get; set; }
+        System.Collections.Generic.Dictionary<int, string> Network { get; set; }
+        System.DateTime EffectiveFrom { get; set; }
+        System.Data.DataTable GenerateGridDataSource(System.Collections.Generic.List<PriceBookCommission> lData, string strTable, bool bHandset, bool bIsSelect);
+}
 }

@@ -64,5 +64,14 @@ namespace Calritro.View.PriceBook
         int PriceBookID { get; set; }
         int SelectedProductID { get; set; }
         bool IsProductsSaved { get; set; }
-    }
+    
+        /// <summary>
+        /// Price books, categories and networks by ID, as shown in the screen's pickers.
+        /// </summary>
+        System.Collections.Generic.Dictionary<int, string> PriceBook { get; set; }
+        System.Collections.Generic.Dictionary<int, string> PriceBookCategory { get; set; }
+        System.DateTime EffectiveFrom { get; set; }
+        System.Data.DataTable GenerateGridDataSource(System.Collections.Generic.List<SellingPriceBookStructure> lData, string strTable, bool bIsSelect);
+        System.Collections.Generic.IEnumerable<System.Windows.Forms.Control> GetAll(System.Windows.Forms.Control control, System.Type type);
+}
 }

@@ -25,5 +25,9 @@ namespace Calritro.View.PriceBook
         List<Calritro.View.Common.wsPriceBookAPI.DealerPriceBookCategory> DealerPriceBookCategoryList { get; set; }
 
         #endregion
-    }
+    
+        string DealerName { get; set; }
+        System.Collections.Generic.List<int> SelectedNetworkIDList { get; set; }
+        bool IsSelectFirstNetwork { get; set; }
+}
 }

@@ -4,7 +4,7 @@ using Calritro.View.Common.wsPriceBookAPI;
 
 namespace Calritro.View.PriceBook
 {
-    public interface IPriceBookCategorySetUpView : IBaseView, IMessages
+    public interface IPriceBookCategorySetUpView : IServiceBaseView
     {
         List<PriceBookCategory> PriceBookCategoryList { get; set; }
         /// <summary>

@@ -67,5 +67,12 @@ namespace Calritro.View.PriceBook
         #endregion
 
         string ExportFileName { get; set; }
-    }
+    
+        /// <summary>
+        /// Price books, categories and networks by ID, as shown in the screen's pickers.
+        /// </summary>
+        System.Collections.Generic.Dictionary<int, string> PriceBook { get; set; }
+        System.Collections.Generic.Dictionary<int, string> PriceBookCategory { get; set; }
+        System.Collections.Generic.Dictionary<int, string> Network { get; set; }
+}
 }

@@ -17,5 +17,7 @@ namespace Calritro.View.PriceBook
         List<PriceBookActivity> PriceBookHistoryList { get; set; }
 
         int PriceBookID { get; set; }
-    }
+    
+        System.Collections.Generic.Dictionary<int, string> PriceBook { get; set; }
+}
 }

@@ -67,5 +67,25 @@ namespace Calritro.View.PriceBook
         /// Connection-type flags apply as a filter only when this is set.
         /// </summary>
         bool IsFillterByOption { get; set; }
-    }
+    
+        /// <summary>
+        /// The price books chosen on the screen, and the copy being made of one.
+        /// </summary>
+        System.Collections.Generic.List<int> PriceBookIDs { get; set; }
+        System.Collections.Generic.List<int> SelectedPriceBookIDs { get; set; }
+        string CopyPriceBookName { get; set; }
+        int CopyPriceBookCategoryID { get; set; }
+        System.DateTime CopyPriceBookEffectiveDate { get; set; }
+
+        /// <summary>
+        /// Screen actions that other screens (search, copy options) start on this one.
+        /// </summary>
+        void Initialize();
+        void LoadCopyPriceBook(int iPriceBookID);
+        bool SavePriceBook();
+        bool DeletePriceBook();
+        void ApplyCommonValues(int iRetentionRuleID, double dCommissionMargin, bool bIsExpanded, bool bShowConfirmation);
+        bool CopyPriceBookCommission(bool IsCopyExistingCommission);
+        int CopyPriceBookExistingCommission(bool IsCopyExistingCommission);
+}
 }

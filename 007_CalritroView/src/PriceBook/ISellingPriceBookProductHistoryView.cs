@@ -21,5 +21,7 @@ namespace Calritro.View.PriceBook
         int PriceBookCategoryID { get; set; }
         DateTime EffectiveDate { get; set; }
         string CalritroOwner { get; set; }
-    }
+    
+        string Product { get; set; }
+}
 }

@@ -44,5 +44,16 @@ namespace Calritro.View.PriceBook
         /// </summary>
         bool IsIgnoreSaveConfirmations { get; set; }
         string ExportFileName { get; set; }
-    }
+    
+        System.Collections.Generic.List<int> PriceBookIDs { get; set; }
+
+        /// <summary>
+        /// Screen actions that other screens (search, copy options) start on this one.
+        /// </summary>
+        void Initialize();
+        void LoadCopyPriceBook(int iPriceBookID, bool bIsLoadDefaultPrice = false);
+        bool SavePriceBook(bool IsCopySave = false);
+        bool DeletePriceBook();
+        void ApplyCommonValues(int iMarginType, decimal dMargin, bool bIsExpanded, bool bShowConfirmation);
+}
 }

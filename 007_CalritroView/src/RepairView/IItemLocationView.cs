@@ -2,6 +2,7 @@ using System.Collections.Generic;
 using Calritro.View;
 using Calritro.View.Common.wsReference;
 using Calritro.View.Common.wsRepairOrderAPI;
+using ReferenceData = Calritro.View.Common.wsReference.ReferenceData;
 
 
 namespace Calritro.View.RepairView

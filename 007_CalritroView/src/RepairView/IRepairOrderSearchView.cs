@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using Calritro.View;
 using Calritro.View.Common.wsUtilityAPI;
 using Calritro.View.Common.wsRepairOrderAPI;
+using ReferenceData = Calritro.View.Common.wsUtilityAPI.ReferenceData;
 
 namespace Calritro.View.RepairView
 {

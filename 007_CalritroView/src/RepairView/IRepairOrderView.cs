@@ -6,6 +6,7 @@ using Calritro.View.Common.wsRepairOrderAPI;
 using Calritro.View.Common.wsStockAPI;
 using Calritro.View.Common.wsNoteTypeAPI;
 using Calritro.View.Common.wsBase;
+using ReferenceData = Calritro.View.Common.wsStockAPI.ReferenceData;
 
 
 namespace Calritro.View.RepairView
@@ -201,5 +202,22 @@ namespace Calritro.View.RepairView
         Boolean IsAllowToIssueNewLoanItem { get; set; }
 
         Int32 DefaultSupplierID { get; set; }
-    }
+    
+        /// <summary>
+        /// Items and charges picked on the screen, the repair order to open, and the payments
+        /// taken at checkout.
+        /// </summary>
+        System.Int32 SelectedRepairOrderIDToLoad { get; set; }
+        System.String CustomerCode { get; set; }
+        SaleSearchWithItemResult AddedTrackableItem { get; set; }
+        Int32 SelectedNewTrackableItemID { get; set; }
+        Int32 SelectedNewProductID { get; set; }
+        DataRow[] AddedCharges { get; set; }
+        DataTable Payment { get; set; }
+        DataTable PaymentCard { get; set; }
+        DataTable PaymentVoucher { get; set; }
+        Boolean IsSaleOrderActionComplete { get; set; }
+        void SetCustomer();
+        void SetSaleOrderDetails();
+}
 }

@@ -25,5 +25,12 @@ namespace Calritro.View.SaleView
         decimal KitFundAfterAdjustmentwithVat { get; set; }
         decimal KitFundVatRate { get; set; }
         int ChannelID { get; set; }
-    }
+    
+        /// <summary>
+        /// The customer's row, with the screen's display options; a property with parameters, as
+        /// the screen declares it.
+        /// </summary>
+        [System.Runtime.CompilerServices.IndexerName("SaleCustomer")]
+        System.Data.DataRow this[bool SetCv2Avs = true, bool bDisplayDefaultDeliveryAddress = true, bool bDisplayDefaultInvoiceAddress = true] { get; set; }
+}
 }

@@ -65,5 +65,18 @@ namespace Calritro.View.SaleView
         bool IsExchangeRateChanged { get; set; }
         DateTime ExchangeRateChangeDate { get; set; }
         decimal ExchangeRateChangeValue { get; set; }
-    }
+    
+        /// <summary>
+        /// Cuts the quantity of the matching line to fit the available credit and applies it.
+        /// </summary>
+        void AdjustQtyAndApply(int iProductID, decimal dSellingPrice, int bIsConnectable, int iDispQty, int iCanQty);
+
+        /// <summary>
+        /// Sets the exchange rate of the customer's currency, with its effective date; the default
+        /// date 1 Jan 1800 keeps the effective date already held. A write-only property with a
+        /// parameter, as the screen declares it.
+        /// </summary>
+        [System.Runtime.CompilerServices.IndexerName("SetExchangeRate")]
+        decimal this[[System.Runtime.InteropServices.Optional, System.Runtime.CompilerServices.DateTimeConstant(567709344000000000)] DateTime EffectiveDate] { set; }
+}
 }

@@ -1,0 +1,19 @@
+// Client proxy of the wsBase web service, in the style that wsdl.exe generates:
+// the service class with the web methods the client calls, and the data types they carry.
+#pragma warning disable 1591
+
+namespace Calritro.View.Common.wsBase {
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Web.Services.WebServiceBindingAttribute(Name="BaseServiceSoap", Namespace="http://tempuri.org/calritroservices/wsBase")]
+    public partial class BaseService : System.Web.Services.Protocols.SoapHttpClientProtocol {
+        
+        /// <remarks/>
+        public BaseService() {
+            this.Url = "http://localhost/calritroservices/wsBase.asmx";
+        }
+    }
+}

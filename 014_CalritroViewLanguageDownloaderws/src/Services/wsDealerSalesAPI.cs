@@ -1,0 +1,19 @@
+// Client proxy of the wsDealerSalesAPI web service, in the style that wsdl.exe generates:
+// the service class with the web methods the client calls, and the data types they carry.
+#pragma warning disable 1591
+
+namespace Calritro.View.Common.wsDealerSalesAPI {
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Web.Services.WebServiceBindingAttribute(Name="DealerSalesServiceSoap", Namespace="http://tempuri.org/calritroservices/wsDealerSalesAPI")]
+    public partial class DealerSalesService : System.Web.Services.Protocols.SoapHttpClientProtocol {
+        
+        /// <remarks/>
+        public DealerSalesService() {
+            this.Url = "http://localhost/calritroservices/wsDealerSalesAPI.asmx";
+        }
+    }
+}

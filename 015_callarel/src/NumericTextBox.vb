@@ -1,0 +1,13 @@
+Option Compare Text
+
+''' <summary>
+''' A text box for whole numbers: it takes digits and the editing keys only.
+''' </summary>
+Public Class NumericTextBox
+    Inherits TextBox
+
+    Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
+        If Not (Char.IsDigit(e.KeyChar) OrElse Char.IsControl(e.KeyChar)) Then e.Handled = True
+        MyBase.OnKeyPress(e)
+    End Sub
+End Class

@@ -1,0 +1,22 @@
+Option Compare Text
+
+''' <summary>
+''' The API services that Common.SetAPIServiceURL points at the server; the callers name some of
+''' them in more than one way.
+''' </summary>
+Public Enum APIServices
+    Utility = 1
+    UtilityAPI = Utility
+    Utility_API = Utility
+    wsUtilityAPI = Utility
+    NewEmail = 2
+    PriceBook = 3
+    wsPriceBookAPI = PriceBook
+    StockAPI = 4
+    StockService = StockAPI
+    wsStock = StockAPI
+    wsStockAPI = StockAPI
+    Customer = 5
+    CustomerService = Customer
+    RepairOrder = 6
+End Enum

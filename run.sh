@@ -1,0 +1,56 @@
+#!/usr/bin/env bash
+# Calritro: one command to build and test, one to start.
+#   ./run.sh test    installs Mono and Xvfb when missing, builds Calritro.sln, runs all tests
+#   ./run.sh start   builds, starts the server stand-in on 127.0.0.1 and opens the program
+set -euo pipefail
+cd "$(dirname "$0")"
+export MONO_IOMAP=all
+
+install_missing() {
+  if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null; then
+    apt-get update && apt-get install -y mono-complete xvfb
+  fi
+}
+
+# Runs a command under Xvfb when no display is set.
+with_display() {
+  if [ -n "${DISPLAY:-}" ]; then "$@"; else xvfb-run -a -s "-screen 0 1280x1024x24" "$@"; fi
+}
+
+build() {
+  dotnet build Calritro.sln -clp:ErrorsOnly -v q
+}
+
+run_tests() {
+  local runner
+  runner="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+  local log
+  log=$(mktemp)
+  set +e
+  with_display mono "$runner" tests/Calritro.Tests.CSharp/bin/Debug/Calritro.Tests.CSharp.dll \
+    tests/Calritro.Tests.VB/bin/Debug/Calritro.Tests.VB.dll -noappdomain 2>&1 | tee "$log"
+  local rc=${PIPESTATUS[0]}
+  set -e
+  grep -oE "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" "$log" |
+    awk -F'[:,] +' '{ t += $2; f += $4 + $6 } END { if (NR) print t - f " passed, " f " failed" }'
+  rm -f "$log"
+  return "$rc"
+}
+
+case "${1:-}" in
+  test)
+    install_missing
+    build
+    run_tests
+    ;;
+  start)
+    install_missing
+    build
+    cd 015_callarel/src/bin/Debug
+    with_display mono callarel.exe
+    ;;
+  *)
+    echo "usage: $0 test|start" >&2
+    exit 2
+    ;;
+esac
