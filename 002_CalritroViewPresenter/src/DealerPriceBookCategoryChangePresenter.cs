@@ -121,7 +121,7 @@ namespace Calritro.View.Presenter
                 {
                     EffectiveDate = dealerPriceBookCategoryChangeView.EffectiveDate,
                     NetworkID = dealerPriceBookCategoryChangeView.NetworkID,
-                    Dealer = new Calritro.View.Common.wsPriceBookAPI.ReferenceData() { ID = dealerPriceBookCategoryChangeView.DealerID },
+                    Dealer = new Calritro.View.Common.wsUtilityAPI.ReferenceData() { ID = dealerPriceBookCategoryChangeView.DealerID },
                     PriceBookCategoryID = dealerPriceBookCategoryChangeView.PriceBookCategoryID,
                     CreatedUserID = cSession.LogedInEmployeeID,
                     PriceBookTypeID = dealerPriceBookCategoryChangeView.PriceBookTypeID

@@ -59,17 +59,17 @@ Public Class TrackableFormatSearch
 
 
             With grvTrackables.Columns
-                .Add(AllCom.mCommon.AddDataGridViewColumn("ObjectID", "ObjectID", 0, DataGridViewContentAlignment.NotSet, True, AllCom.mCommon.GridColumnType.gcNumeric, [ReadOnly]:=True))
+                .Add(AllCom.mCommon.AddDataGridViewColumn("ObjectID", "ObjectID", 0, DataGridViewContentAlignment.NotSet, True, AllCom.mCommon.GridColumnType.gcNumeric))
                 ' Widths are fractions of the grid width at the time the columns are built, less
                 ' 25 each. With the grid at 793 wide, Name is 793 * 50 / 100 - 25 = 371.5 and the
                 ' 10% columns are 54.3.
-                .Add(AllCom.mCommon.AddDataGridViewColumn("Name", "Name", grvTrackables.Width * 50 / 100 - 25, DataGridViewContentAlignment.MiddleLeft, True, AllCom.mCommon.GridColumnType.gcText, [ReadOnly]:=True))
-                .Add(AllCom.mCommon.AddDataGridViewColumn("Trackable Format Type", "TrackableFormatType", grvTrackables.Width * 25 / 100 - 25, DataGridViewContentAlignment.MiddleLeft, True, AllCom.mCommon.GridColumnType.gcText, [ReadOnly]:=True))
-                .Add(AllCom.mCommon.AddDataGridViewColumn("Data Type", "DataTypeName", grvTrackables.Width * 25 / 100 - 25, DataGridViewContentAlignment.MiddleLeft, True, AllCom.mCommon.GridColumnType.gcText, [ReadOnly]:=True))
-                .Add(AllCom.mCommon.AddDataGridViewColumn("Description", "Description", grvTrackables.Width * 50 / 100 - 25, DataGridViewContentAlignment.MiddleLeft, True, AllCom.mCommon.GridColumnType.gcText, [ReadOnly]:=True))
-                .Add(AllCom.mCommon.AddDataGridViewColumn("Min Length", "MinLength", grvTrackables.Width * 10 / 100 - 25, DataGridViewContentAlignment.MiddleCenter, True, AllCom.mCommon.GridColumnType.gcText, [ReadOnly]:=True))
-                .Add(AllCom.mCommon.AddDataGridViewColumn("Max Length", "MaxLength", grvTrackables.Width * 10 / 100 - 25, DataGridViewContentAlignment.MiddleCenter, True, AllCom.mCommon.GridColumnType.gcText, [ReadOnly]:=True))
-                .Add(AllCom.mCommon.AddDataGridViewColumn("Entered At POS", "IsEnteredAtPOS", grvTrackables.Width * 10 / 100 - 25, DataGridViewContentAlignment.MiddleCenter, True, AllCom.mCommon.GridColumnType.gcCheckbox, [ReadOnly]:=True))
+                .Add(AllCom.mCommon.AddDataGridViewColumn("Name", "Name", grvTrackables.Width * 50 / 100 - 25, DataGridViewContentAlignment.MiddleLeft, True, AllCom.mCommon.GridColumnType.gcText))
+                .Add(AllCom.mCommon.AddDataGridViewColumn("Trackable Format Type", "TrackableFormatType", grvTrackables.Width * 25 / 100 - 25, DataGridViewContentAlignment.MiddleLeft, True, AllCom.mCommon.GridColumnType.gcText))
+                .Add(AllCom.mCommon.AddDataGridViewColumn("Data Type", "DataTypeName", grvTrackables.Width * 25 / 100 - 25, DataGridViewContentAlignment.MiddleLeft, True, AllCom.mCommon.GridColumnType.gcText))
+                .Add(AllCom.mCommon.AddDataGridViewColumn("Description", "Description", grvTrackables.Width * 50 / 100 - 25, DataGridViewContentAlignment.MiddleLeft, True, AllCom.mCommon.GridColumnType.gcText))
+                .Add(AllCom.mCommon.AddDataGridViewColumn("Min Length", "MinLength", grvTrackables.Width * 10 / 100 - 25, DataGridViewContentAlignment.MiddleCenter, True, AllCom.mCommon.GridColumnType.gcText))
+                .Add(AllCom.mCommon.AddDataGridViewColumn("Max Length", "MaxLength", grvTrackables.Width * 10 / 100 - 25, DataGridViewContentAlignment.MiddleCenter, True, AllCom.mCommon.GridColumnType.gcText))
+                .Add(AllCom.mCommon.AddDataGridViewColumn("Entered At POS", "IsEnteredAtPOS", grvTrackables.Width * 10 / 100 - 25, DataGridViewContentAlignment.MiddleCenter, True, AllCom.mCommon.GridColumnType.gcCheckbox))
             End With
             AllCom.mCommon.GridStyling(grvTrackables)
         Catch ex As Exception
@@ -77,12 +77,12 @@ Public Class TrackableFormatSearch
             Throw ex
         End Try
     End Sub
-    Public Sub LoadForm(Optional ByVal showDialog As Boolean = False, Optional ByVal iFormStartPosition As Integer = 1)
+    Public Sub LoadForm(Optional ByVal showDialog As Boolean = False, Optional ByVal iFormStartPosition As Integer = 1) Implements StockView.ITrackableFormatSearchView.LoadForm
         ' The integer is converted to FormStartPosition, where 1 is CenterScreen.
         StartPosition = iFormStartPosition
         If showDialog Then
             ' ShowDialog blocks until the form closes; Show returns at once.
-            ShowDialog()
+            Me.ShowDialog()
         Else
             Show()
         End If

@@ -222,7 +222,7 @@ Partial Public Class ucCustomerPanel
         SetCustomerScreen(True)
         ClearCustomerScreen()
         LoadCustomerDataOnce()
-        mstrCustomerRefNum = Calritro.View.Common.mCommon.GetNextReference(Calritro.View.Common.mCommon.LogedInSiteID, Calritro.View.Common.cSession.LogedInWorkstationID, eReference.CustomerRef)
+        mstrCustomerRefNum = Calritro.View.Common.mCommon.GetNextReference(Calritro.View.Common.cSession.LogedInSiteID, Calritro.View.Common.cSession.LogedInWorkstationID, eReference.CustomerRef)
         mboolNewCustomer = True
         mboolCurrentAddress = True
 

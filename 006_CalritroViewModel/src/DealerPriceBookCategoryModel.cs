@@ -11,12 +11,6 @@ namespace Calritro.View.Model
     /// </summary>
     public class DealerPriceBookCategoryModel : DealerSellingPriceBookCategoryModel
     {
-        /// <summary>
-        /// Reference data type of the networks and of the price book categories.
-        /// </summary>
-        const int NetworkDataType = 48;
-        const int PriceBookCategoryDataType = 81;
-
         public new List<ReferenceData> LookUpList()
         {
             return Common.Common.ReferenceDataSelectFromAPI((int)LookupDataTypes.AccountManager, (int)LookupDataTypes.DealerCategory, (int)LookupDataTypes.Brand, (int)LookupDataTypes.PriceBookCategory);
@@ -24,7 +18,7 @@ namespace Calritro.View.Model
 
         public new List<ReferenceData> HistoryLookUpList()
         {
-            return Common.Common.ReferenceDataSelectFromAPI(NetworkDataType, PriceBookCategoryDataType, (int)ReferenceType.Distributors, (int)ReferenceType.PriceBookCategory);
+            return Common.Common.ReferenceDataSelectFromAPI((int)Calritro.Enumerators.ReferenceTypes.Network, (int)ReferenceType.PriceBookCategory, (int)ReferenceType.Distributors);
         }
     }
 }

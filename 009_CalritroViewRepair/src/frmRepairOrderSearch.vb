@@ -293,7 +293,7 @@ Public Class frmRepairOrderSearch
     ''' ShowDialog blocks until the form closes, which lets the caller read SelectedItems
     ''' afterwards.
     ''' </summary>
-    Public Sub LoadForm(Optional showDialog As Boolean = False, Optional iFormStartPosition As Integer = 1) Implements Common.IForm.LoadForm
+    Public Sub LoadForm(Optional showDialog As Boolean = False, Optional iFormStartPosition As Integer = 1) Implements IRepairOrderSearchView.LoadForm
         Me.StartPosition = CType(iFormStartPosition, FormStartPosition)
         If showDialog = True Then
             Me.ShowDialog()

@@ -431,6 +431,13 @@ Friend Module mCommon
             Throw ex
         End Try
     End Function
+
+    ''' <summary>
+    ''' The session language's text, from Calritro.View.Common's translation.
+    ''' </summary>
+    Public Function TranslateText(ByVal sText As String, Optional ByVal sPrefix As String = "") As String
+        Return Calritro.View.Common.mCommon.TranslateText(sText, sPrefix)
+    End Function
 End Module
 
 ''' <summary>

@@ -145,7 +145,7 @@ Public Class frmCashBackKitFundBreakDown
     ''' With showDialog True, this call blocks until the dialog closes. Otherwise it returns as soon
     ''' as the form is shown.
     ''' </summary>
-    Public Sub LoadForm(Optional ByVal showDialog As Boolean = False, Optional ByVal iFormStartPosition As Integer = FormStartPosition.CenterScreen)
+    Public Sub LoadForm(Optional ByVal showDialog As Boolean = False, Optional ByVal iFormStartPosition As Integer = FormStartPosition.CenterScreen) Implements SaleView.ICashBackKitFundBreakDownView.LoadForm
         ' StartPosition only takes effect if it is set before Show or ShowDialog. The integer is
         ' cast without a range check.
         Me.StartPosition = CType(iFormStartPosition, System.Windows.Forms.FormStartPosition)

@@ -29,10 +29,10 @@ Partial Public Class frmDespatchRangeSelect
             ' open.
             If dgvDetails.Rows.Count > 0 AndAlso mdsSearchResults IsNot Nothing AndAlso mdsSearchResults.Tables(0) IsNot Nothing Then
 
-                ' IsChecked is read as an Int32 flag where 0 is unticked and 1 is ticked. A null
-                ' or non-Int32 value throws and ends up in the Catch below.
+                ' bActionSelect (the tick the presenter adds to the search results) is read as a
+                ' Boolean. A null value throws and ends up in the Catch below.
                 Dim results1 = From ds In mdsSearchResults.Tables(0)
-                            Where ds.Field(Of Int32)("IsChecked") = 0
+                            Where CBool(ds("bActionSelect")) = False
                             Select ds.Field(Of Int32)("TrackableItemID")
 
                 If results1 IsNot Nothing AndAlso results1.ToList().Count > 0 Then
@@ -40,12 +40,12 @@ Partial Public Class frmDespatchRangeSelect
                 End If
 
                 Dim results = From ds In mdsSearchResults.Tables(0)
-                            Where ds.Field(Of Int32)("IsChecked") = 1
+                            Where CBool(ds("bActionSelect")) = True
                             Select ds
 
                 If results IsNot Nothing AndAlso results.ToList().Count > 0 Then
                     'loop thru the selected actuals, get their serials qty and assign to serial or batch no field of the DS for saving
-                    results.ToList().ForEach(Sub(row) AddDespatchRangeToDespatchDS(row))
+                    results.ToList().ForEach(Sub(row) DespatchItems(row))
                     Dim despatchDetailRows As DataRow(),
                         saleOrderDetailRows As DataRow()
                     Dim sumformedformula As Decimal

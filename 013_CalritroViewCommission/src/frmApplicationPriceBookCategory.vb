@@ -210,7 +210,7 @@ Public Class frmApplicationPriceBookCategory
     ''' <param name="showDialog">set true to load form as dialog</param>
     ''' <param name="iFormStartPosition"></param>
     ''' <remarks></remarks>
-    Public Sub LoadForm(Optional ByVal showDialog As Boolean = False, Optional ByVal iFormStartPosition As Integer = FormStartPosition.CenterScreen)
+    Public Sub LoadForm(Optional ByVal showDialog As Boolean = False, Optional ByVal iFormStartPosition As Integer = FormStartPosition.CenterScreen) Implements IApplicationPriceBookCategoryView.LoadForm
         Try
             Me.StartPosition = iFormStartPosition
             If showDialog = True Then
@@ -530,7 +530,7 @@ Public Class frmApplicationPriceBookCategory
     ''' buttons for applying. The setter keeps the full list, rebuilds the columns, rebinds the grid
     ''' and reapplies the colours. Setting Nothing leaves the grid with columns but no data source.
     ''' </summary>
-    Public Property ApplicationPriceBookCategoryList() As List(Of wsPriceBookAPI.ApplicationPriceBookCategory)
+    Public Property ApplicationPriceBookCategoryList() As List(Of wsPriceBookAPI.ApplicationPriceBookCategory) Implements IApplicationPriceBookCategoryView.ApplicationPriceBookCategoryList
         Get
             Return Me.GetApplicationPriceBookApplyList()
         End Get

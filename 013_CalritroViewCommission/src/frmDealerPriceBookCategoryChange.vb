@@ -113,7 +113,7 @@ Public Class frmDealerPriceBookCategoryChange
     End Sub
 
 #Region "Commom Form Methods"
-    Public Sub LoadForm(Optional ByVal showDialog As Boolean = False, Optional ByVal iFormStartPosition As Integer = 1) Implements IView.LoadForm
+    Public Sub LoadForm(Optional ByVal showDialog As Boolean = False, Optional ByVal iFormStartPosition As Integer = 1) Implements IBaseView.LoadForm
         Try
             ' The integer is cast to FormStartPosition; the default 1 is CenterScreen.
             Me.StartPosition = iFormStartPosition
@@ -126,24 +126,24 @@ Public Class frmDealerPriceBookCategoryChange
             Throw ex
         End Try
     End Sub
-    Public Function Confirm(ByVal confirmationMsg As String) As Boolean Implements IView.Confirm
+    Public Function Confirm(ByVal confirmationMsg As String) As Boolean Implements IMessages.Confirm
         Try
             Return MessageBox.Show(confirmationMsg, "calritro connect", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes
         Catch ex As Exception
             Throw ex
         End Try
     End Function
-    Public WriteOnly Property ErrorMessage() As String Implements IView.ErrorMessage
+    Public WriteOnly Property ErrorMessage() As String Implements IMessages.ErrorMessage
         Set(ByVal value As String)
             MessageBox.Show(value, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Set
     End Property
-    Public WriteOnly Property ValidationMessage() As String Implements IView.ValidationMessage
+    Public WriteOnly Property ValidationMessage() As String Implements IMessages.ValidationMessage
         Set(ByVal value As String)
             MessageBox.Show(value, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Set
     End Property
-    Public WriteOnly Property ShowMessage() As String Implements IView.ShowMessage
+    Public WriteOnly Property ShowMessage() As String Implements IMessages.ShowMessage
         Set(ByVal value As String)
             MessageBox.Show(value, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Set

@@ -199,7 +199,7 @@ Public Class frmDealerPriceBookCategoryHistory
     ''' <summary>
     ''' ShowDialog blocks until the form closes, while Show returns at once.
     ''' </summary>
-    Public Overloads Sub LoadForm(Optional ByVal showDialog As Boolean = False, Optional ByVal iFormStartPosition As Integer = FormStartPosition.CenterScreen) Implements Common.IViewBase.LoadForm
+    Public Overloads Sub LoadForm(Optional ByVal showDialog As Boolean = False, Optional ByVal iFormStartPosition As Integer = FormStartPosition.CenterScreen) Implements IBaseView.LoadForm
         Try
             Me.StartPosition = iFormStartPosition
             If showDialog Then
@@ -212,7 +212,7 @@ Public Class frmDealerPriceBookCategoryHistory
         End Try
     End Sub
 
-    Public Function Confirm(ByVal confirmationMsg As String) As Boolean Implements Common.IViewBase.Confirm
+    Public Function Confirm(ByVal confirmationMsg As String) As Boolean Implements IMessages.Confirm
         Try
             Dim dr As DialogResult
 
@@ -228,19 +228,19 @@ Public Class frmDealerPriceBookCategoryHistory
         End Try
     End Function
 
-    Public WriteOnly Property ErrorMessage() As String Implements Common.IViewBase.ErrorMessage
+    Public WriteOnly Property ErrorMessage() As String Implements IMessages.ErrorMessage
         Set(ByVal value As String)
             MessageBox.Show(value, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Set
     End Property
 
-    Public WriteOnly Property ShowMessage() As String Implements Common.IViewBase.ShowMessage
+    Public WriteOnly Property ShowMessage() As String Implements IMessages.ShowMessage
         Set(ByVal value As String)
             MessageBox.Show(value, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Set
     End Property
 
-    Public WriteOnly Property ValidationMessage() As String Implements Common.IViewBase.ValidationMessage
+    Public WriteOnly Property ValidationMessage() As String Implements IMessages.ValidationMessage
         Set(ByVal value As String)
             MessageBox.Show(value, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Set

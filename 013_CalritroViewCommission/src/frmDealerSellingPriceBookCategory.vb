@@ -408,7 +408,7 @@ Public Class frmDealerSellingPriceBookCategory
         End Set
     End Property
 
-    Public Property DealerIDs() As String
+    Public Property DealerIDs() As String Implements IDealerSellingPriceBookCategoryView.DealerIDs
         Get
             Return iSelectedDearlerIDs
         End Get

@@ -402,24 +402,24 @@ Public Class frmPriceBookCombinationCommission
         End If
     End Sub
 
-    Public Function Confirm(ByVal confirmationMsg As String) As Boolean Implements IBaseView.Confirm
+    Public Function Confirm(ByVal confirmationMsg As String) As Boolean Implements IMessages.Confirm
         Dim question As DialogResult = MessageBox.Show(confirmationMsg, "calritro connect", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         Return question = System.Windows.Forms.DialogResult.Yes
     End Function
 
-    Public WriteOnly Property ErrorMessage() As String Implements IBaseView.ErrorMessage
+    Public WriteOnly Property ErrorMessage() As String Implements IMessages.ErrorMessage
         Set(ByVal value As String)
             MessageBox.Show(value, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Set
     End Property
 
-    Public WriteOnly Property ShowMessage() As String Implements IBaseView.ShowMessage
+    Public WriteOnly Property ShowMessage() As String Implements IMessages.ShowMessage
         Set(ByVal value As String)
             MessageBox.Show(value, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Set
     End Property
 
-    Public WriteOnly Property ValidationMessage() As String Implements IBaseView.ValidationMessage
+    Public WriteOnly Property ValidationMessage() As String Implements IMessages.ValidationMessage
         Set(ByVal value As String)
             MessageBox.Show(value, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Set
@@ -431,15 +431,15 @@ Public Class frmPriceBookCombinationCommission
 
     Public Property Network As System.Collections.Generic.Dictionary(Of Integer, String) Implements IPriceBookCombinationCommissionView.Network
 
-    Public Property EffectiveFrom() As Date Implements IBaseView.EffectiveFrom
+    Public Property EffectiveFrom() As Date Implements IPriceBookCombinationCommissionView.EffectiveFrom
 
-    Public Property IsMigrationConnectionTypeSelected() As Boolean Implements IBaseView.IsMigrationConnectionTypeSelected
+    Public Property IsMigrationConnectionTypeSelected() As Boolean Implements IPriceBookCombinationCommissionView.IsMigrationConnectionTypeSelected
 
-    Public Property IsNewConnectionTypeSelected() As Boolean Implements IBaseView.IsNewConnectionTypeSelected
+    Public Property IsNewConnectionTypeSelected() As Boolean Implements IPriceBookCombinationCommissionView.IsNewConnectionTypeSelected
 
-    Public Property IsPrepayConnectionTypeSelected() As Boolean Implements IBaseView.IsPrepayConnectionTypeSelected
+    Public Property IsPrepayConnectionTypeSelected() As Boolean Implements IPriceBookCombinationCommissionView.IsPrepayConnectionTypeSelected
 
-    Public Property IsUpgradeConnectionTypeSelected() As Boolean Implements IBaseView.IsUpgradeConnectionTypeSelected
+    Public Property IsUpgradeConnectionTypeSelected() As Boolean Implements IPriceBookCombinationCommissionView.IsUpgradeConnectionTypeSelected
 
     Public Property SearchedIsOnlyActive() As Boolean Implements IPriceBookCombinationCommissionView.SearchedIsOnlyActive
         Get
@@ -499,7 +499,7 @@ Public Class frmPriceBookCombinationCommission
     ''' An empty dictionary gives 0 here. The setter ignores its value because the Network
     ''' dictionary is the only source.
     ''' </summary>
-    Public Property NetworkID() As Integer Implements IBaseView.NetworkID
+    Public Property NetworkID() As Integer Implements IPriceBookCombinationCommissionView.NetworkID
         Get
             Return Network.Keys.ElementAtOrDefault(0)
         End Get
@@ -508,7 +508,7 @@ Public Class frmPriceBookCombinationCommission
         End Set
     End Property
 
-    Public Property NetworkName() As String Implements IBaseView.NetworkName
+    Public Property NetworkName() As String Implements IPriceBookCombinationCommissionView.NetworkName
         Get
             ' An empty dictionary gives Nothing. The setter ignores its value.
             Return Network.Values.ElementAtOrDefault(0)
@@ -518,7 +518,7 @@ Public Class frmPriceBookCombinationCommission
         End Set
     End Property
 
-    Public Property PriceBookCategoryName() As String Implements IBaseView.PriceBookCategoryName
+    Public Property PriceBookCategoryName() As String Implements IPriceBookCombinationCommissionView.PriceBookCategoryName
         Get
             Return PriceBookCategory.Values.ElementAtOrDefault(0)
         End Get
@@ -553,7 +553,7 @@ Public Class frmPriceBookCombinationCommission
         End Set
     End Property
 
-    Public Property PriceBookID() As Integer Implements IBaseView.PriceBookID
+    Public Property PriceBookID() As Integer Implements IPriceBookCombinationCommissionView.PriceBookID
         Get
             ' An empty dictionary gives 0. The ID is always read from the PriceBook dictionary,
             ' and the setter is ignored.
@@ -564,7 +564,7 @@ Public Class frmPriceBookCombinationCommission
         End Set
     End Property
 
-    Public Property PriceBookName() As String Implements IBaseView.PriceBookName
+    Public Property PriceBookName() As String Implements IPriceBookCombinationCommissionView.PriceBookName
         Get
             Return Me.PriceBook.Values.ElementAtOrDefault(0)
         End Get

@@ -3,7 +3,7 @@ Imports Calritro.View.Common.mCommon
 Imports Calritro.View.Common.cSession
 Imports Calritro.View.Common.wsUtilityAPI
 Imports Calritro.View.Utility
-Imports Calritro.View.PriceBook.IPriceBookHistoryView
+Imports Calritro.View.PriceBook
 
 Public Class frmPriceBookHistory
     Inherits frmBase
@@ -168,7 +168,7 @@ Public Class frmPriceBookHistory
 
 #Region "Interface IPriceBookHistory"
 
-    Public Sub LoadForm(Optional ByVal showDialog As Boolean = False, Optional ByVal iFormStartPosition As Integer = 1) Implements View.PriceBook.IView.LoadForm
+    Public Sub LoadForm(Optional ByVal showDialog As Boolean = False, Optional ByVal iFormStartPosition As Integer = 1) Implements IBaseView.LoadForm
         ' The integer is taken as a FormStartPosition; the default 1 is CenterScreen.
         Me.StartPosition = iFormStartPosition
 
@@ -180,23 +180,23 @@ Public Class frmPriceBookHistory
 
     End Sub
 
-    Public Function Confirm(ByVal confirmationMsg As String) As Boolean Implements View.PriceBook.IView.Confirm
+    Public Function Confirm(ByVal confirmationMsg As String) As Boolean Implements IMessages.Confirm
         Return (MessageBox.Show(confirmationMsg, "calritro connect", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes)
     End Function
 
-    Public WriteOnly Property ErrorMessage() As String Implements View.PriceBook.IView.ErrorMessage
+    Public WriteOnly Property ErrorMessage() As String Implements IMessages.ErrorMessage
         Set(ByVal value As String)
             MessageBox.Show(value, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Set
     End Property
 
-    Public WriteOnly Property ShowMessage() As String Implements View.PriceBook.IView.ShowMessage
+    Public WriteOnly Property ShowMessage() As String Implements IMessages.ShowMessage
         Set(ByVal value As String)
             MessageBox.Show(value, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Set
     End Property
 
-    Public WriteOnly Property ValidationMessage() As String Implements View.PriceBook.IView.ValidationMessage
+    Public WriteOnly Property ValidationMessage() As String Implements IMessages.ValidationMessage
         Set(ByVal value As String)
             MessageBox.Show(value, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Set

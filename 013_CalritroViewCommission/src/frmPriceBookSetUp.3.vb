@@ -13,7 +13,9 @@ Partial Public Class frmPriceBookSetUp
 
 #Region "Properties"
 
+#If False Then ' A second copy of Presenter; the fuller one is in frmPriceBookSetUp.2.vb.
     Private Property Presenter() As Global.Calritro.View.Presenter.PriceBook.PriceBookSetUpPresenter
+#End If
 
 #End Region
 

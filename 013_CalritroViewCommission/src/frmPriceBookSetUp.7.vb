@@ -35,11 +35,13 @@ Partial Public Class frmPriceBookSetUp
     ''' Selects by value, so the category combo must already be bound with a matching ValueMember or
     ''' the selection will not land on the item.
     ''' </summary>
+#If False Then ' The setter of PriceBookCategoryID, built with its getter in frmPriceBookSetup.6.vb.
     Public WriteOnly Property PriceBookCategoryID() As Integer Implements IPriceBookSetUpView.PriceBookCategoryID
         Set(ByVal value As Integer)
             cboPriceBookCategory.SelectedValue = value
         End Set
     End Property
+#End If
 
     Public Property CommissionRuleList() As System.Collections.Generic.List(Of Global.Calritro.View.Common.wsUtilityAPI.ReferenceData) Implements IPriceBookSetUpView.CommissionRuleList
         Get

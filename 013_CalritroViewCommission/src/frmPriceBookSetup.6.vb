@@ -749,11 +749,14 @@ Partial Public Class frmPriceBookSetUp
     ''' <summary>
     ''' Forming PriceBookCategoryID Property
     ''' </summary>
-    Public ReadOnly Property PriceBookCategoryID() As Integer Implements PriceBook.IPriceBookSetUpView.PriceBookCategoryID
+    Public Property PriceBookCategoryID() As Integer Implements PriceBook.IPriceBookSetUpView.PriceBookCategoryID
         Get
             ' SelectedValue is converted implicitly to Integer; no selection gives 0.
             Return cboPriceBookCategory.SelectedValue
         End Get
+        Set(ByVal value As Integer)
+            cboPriceBookCategory.SelectedValue = value
+        End Set
     End Property
 #End Region
 

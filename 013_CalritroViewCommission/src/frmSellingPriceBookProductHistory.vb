@@ -246,7 +246,7 @@ Public Class frmSellingPriceBookProductHistory
             StartPosition = iFormStartPosition
 
             If showDialog Then
-                ShowDialog()
+                Me.ShowDialog()
             Else
                 Show()
             End If
@@ -376,7 +376,7 @@ Public Class frmSellingPriceBookProductHistory
     ''' This String property hides the base member of the same name. Reads through MyBase are not
     ''' affected by values set here.
     ''' </summary>
-    Public Property CalritroOwner() As String
+    Public Property CalritroOwner() As String Implements Calritro.View.PriceBook.ISellingPriceBookProductHistoryView.CalritroOwner
         Get
             Return mCalritroOwner
         End Get

@@ -88,6 +88,19 @@ namespace Calritro.View.Common.ws {
         }
         
         /// <remarks/>
+        [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/GetConnectionRemainingDays", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
+        public int GetConnectionRemainingDays(int CustomerID, string PhoneNumber, int NetworkID, System.DateTime ConnectionDate, int ConnectionID, string strDealerCode) {
+            object[] results = this.Invoke("GetConnectionRemainingDays", new object[] {
+                        CustomerID,
+                        PhoneNumber,
+                        NetworkID,
+                        ConnectionDate,
+                        ConnectionID,
+                        strDealerCode});
+            return ((int)(results[0]));
+        }
+        
+        /// <remarks/>
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/EmployeeLoginWithLocking1", RequestElementName="EmployeeLoginWithLocking1", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseElementName="EmployeeLoginWithLocking1Response", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
         [System.Web.Services.WebMethodAttribute(MessageName="EmployeeLoginWithLocking1")]
         [return: System.Xml.Serialization.XmlElementAttribute("EmployeeLoginWithLocking1Result", DataType="base64Binary")]

@@ -7,7 +7,7 @@ Imports System.Text
 ''' Shared members of the client: the web service instances every screen calls, and the helpers
 ''' that go with them.
 ''' </summary>
-Public Module Common
+Partial Public Module Common
 
     ''' <summary>
     ''' The wsMain proxy; callarel's InitializeOWS creates it with the server path at sign-in.

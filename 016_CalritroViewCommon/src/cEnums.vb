@@ -74,3 +74,13 @@ Public Enum ReferenceDataType
     DealerCategory = 94
     Employee = 96
 End Enum
+
+''' <summary>
+''' Employee functions (menu rights) of the product set-up screens, as CheckUserRight takes them.
+''' </summary>
+Public Enum MenuIDs
+    PRODUCT_SETUP = 201
+    PRODUCT_MANUFACTURER_SETUP = 202
+    MENU_PRODUCT_CATEGORY_SETUP = 203
+    PRODUCT_DEPARTMENT_SETUP = 204
+End Enum

@@ -191,15 +191,6 @@ Public Class cSession
     Public Shared Property UserProfileQuickLinks As wsUtilityAPI.ProfileQuickLinks
 
     ''' <summary>
-    ''' The wsMain proxy of the session (Common.oWS).
-    ''' </summary>
-    Public Shared ReadOnly Property oWS As ws.wsMain
-        Get
-            Return Common.oWS
-        End Get
-    End Property
-
-    ''' <summary>
     ''' The latest open shift of this workstation, or of the whole site (bSiteShift) when the
     ''' site keeps a single shift; 0 when it is closed.
     ''' </summary>
@@ -245,16 +236,17 @@ Public Class cSession
     End Property
 
     ''' <summary>
-    ''' Kept with the sign-in settings (frmLogin saves it under salestar\Retail).
+    ''' Whether the company translates the program (system setting 1003), as frmLogin's LoadSites
+    ''' reads it; before sign-in, the value kept at the last sign-in (salestar\Retail).
     ''' </summary>
-    Public Shared Property bUseLanguageTranslation As Boolean
+    Public Shared ReadOnly Property bUseLanguageTranslation As Boolean
         Get
-            Dim sValue As String = GetSetting("salestar", "Retail", "bUseLanguageTranslation", "False")
-            Return sValue = "True"
+            If SystemSettings IsNot Nothing AndAlso SystemSettings.Tables.Contains("tblSystemSetting") Then
+                Dim drSetting() As DataRow = SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1003")
+                If drSetting.Length > 0 AndAlso Not IsDBNull(drSetting(0)("Value")) Then Return CStr(drSetting(0)("Value")).Trim().ToUpper() = "TRUE"
+            End If
+            Return GetSetting("salestar", "Retail", "bUseLanguageTranslation", "False") = "True"
         End Get
-        Set(ByVal value As Boolean)
-            SaveSetting("salestar", "Retail", "bUseLanguageTranslation", value.ToString())
-        End Set
     End Property
 
 End Class

@@ -23,6 +23,8 @@ Public Module mCommon
         NonConnection = 1
         DealerStandard
         DealerSpecial
+        ConnectionPrePay = DealerStandard
+        ConnectionNewContact = DealerSpecial
     End Enum
 
     Private mLanguageTable As Dictionary(Of String, String)
@@ -70,18 +72,6 @@ Public Module mCommon
     End Function
 
     ''' <summary>
-    ''' The signed-in site (cSession.LogedInSiteID).
-    ''' </summary>
-    Public Property LogedInSiteID As Integer
-        Get
-            Return cSession.LogedInSiteID
-        End Get
-        Set(ByVal value As Integer)
-            cSession.LogedInSiteID = value
-        End Set
-    End Property
-
-    ''' <summary>
     ''' frmUserRightsValidate.VerifyUserRight under the name the presenters call it by.
     ''' </summary>
     Public Function UserRightsValidate(ByVal FunctionID As Integer, ByVal Permission As Integer, ByVal EmployeeID As Integer, ByVal bValidate As Boolean) As Boolean
@@ -115,6 +105,51 @@ Public Module mCommon
     End Function
 
     ''' <summary>
+    ''' Scans one image through the scanner's own dialog (Windows Image Acquisition). Nothing when
+    ''' the user cancels or no scanner answers; the user is told of the latter.
+    ''' </summary>
+    Public Function GetScannedImage() As Image
+        Try
+            Dim oWIA As New WIALib.WiaClass
+            Dim oRoot As WIALib.ItemClass = oWIA.Create()
+            If oRoot Is Nothing Then Return Nothing
+            Dim oItems As WIALib.CollectionClass = oRoot.GetItemsFromUI(WIALib.WiaFlag.SingleImage, WIALib.WiaIntent.ImageTypeColor)
+            If oItems Is Nothing Then Return Nothing
+            For Each oItem As Object In oItems
+                Dim sFile As String = Path.GetTempFileName()
+                CType(oItem, WIALib.ItemClass).Transfer(sFile, False)
+                Using oImage As Image = Image.FromFile(sFile)
+                    Return New Bitmap(oImage)
+                End Using
+            Next
+            Return Nothing
+        Catch ex As Exception
+            MessageBox.Show(TranslateText("Scanner is not connected or its not compatible with Windows Imaging Architecture (WIA)", ""), cSession.AppName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The company's web applications (ID, ApplicationID, BaseUrl) from the utility service;
+    ''' Nothing when the service answers with an error.
+    ''' </summary>
+    Public Function GetApplicationList() As List(Of wsUtilityAPI.Application)
+        If Common.oWsUtilityAPI Is Nothing Then SetAPIServiceURL(APIServices.Utility)
+        Dim oAuthentication As New wsUtilityAPI.Authentication With {.UserName = cSession.UserName, .Password = cSession.Password, .DealerCode = cSession.DealerCode}
+        Dim oResult As wsUtilityAPI.BusinessObjectOutOfApplication = Common.oWsUtilityAPI.ApplicationList(oAuthentication)
+        If oResult Is Nothing OrElse oResult.IsError OrElse oResult.BusinessObjectList Is Nothing Then Return Nothing
+        Return New List(Of wsUtilityAPI.Application)(oResult.BusinessObjectList)
+    End Function
+
+    ''' <summary>
+    ''' The days left on the customer's earlier contract for the phone number at the connection
+    ''' date, as the server counts them.
+    ''' </summary>
+    Public Function GetConnectionRemainingDays(ByVal CustomerID As Integer, ByVal PhoneNumber As String, ByVal NetworkID As Integer, ByVal ConnectionDate As Date, ByVal ConnectionID As Integer) As Integer
+        Return Common.oWS.GetConnectionRemainingDays(CustomerID, PhoneNumber, NetworkID, ConnectionDate, ConnectionID, cSession.DealerCode)
+    End Function
+
+    ''' <summary>
     ''' Takes the close button off the form's title bar, so the form is left through its own
     ''' buttons.
     ''' </summary>
@@ -130,6 +165,17 @@ Public Module mCommon
             Return New wsExternalUtilityServiceAPI.Authentication With {.UserName = cSession.UserName, .Password = cSession.Password, .DealerCode = cSession.DealerCode}
         End Get
     End Property
+
+    ''' <summary>
+    ''' The e-mail templates kept on the server (language, application, site and type of each).
+    ''' Nothing when the service answers with an error.
+    ''' </summary>
+    Public Function GetEmailTemplateList() As List(Of wsExternalUtilityServiceAPI.EmailTemplate)
+        If Common.oWsExternalUtilityAPI Is Nothing Then SetAPIServiceURL(APIServices.Utility)
+        Dim oResult As wsExternalUtilityServiceAPI.BusinessObjectOutOfEmailTemplate = Common.oWsExternalUtilityAPI.EmailTemplateList(Auth_wsExternalUtilityServiceAPI)
+        If oResult Is Nothing OrElse oResult.IsError OrElse oResult.BusinessObjectList Is Nothing Then Return Nothing
+        Return New List(Of wsExternalUtilityServiceAPI.EmailTemplate)(oResult.BusinessObjectList)
+    End Function
 
     ''' <summary>
     ''' Gives the text in the signed-in language (cSession.LogedInCultureCode), looked up under

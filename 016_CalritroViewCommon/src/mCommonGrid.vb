@@ -36,6 +36,8 @@ Partial Public Module mCommon
         gcNumeric = TextColumn
         eTextBoxColumn = TextColumn
         TextAndButton = TextColumn
+        GC_TXT = TextColumn
+        Numeric_ID = TextColumn
         [Boolean] = CheckColumn
         Check = CheckColumn
         CheckBox = CheckColumn
@@ -58,7 +60,7 @@ Partial Public Module mCommon
 
     Public sVATText As String = TranslateText("VAT")
 
-    Public Function AddDataGridViewColumn(ByVal HeaderText As String, ByVal FieldName As String, ByVal Width As Integer, Optional ByVal Alignment As DataGridViewContentAlignment = DataGridViewContentAlignment.NotSet, Optional ByVal IsReadOnly As Boolean = True, Optional ByVal ColumnType As GridColumnType = GridColumnType.TextColumn, Optional ByVal sFormat As String = "", Optional ByVal ilIcons As ImageList = Nothing, Optional ByVal DataList As DataView = Nothing, Optional ByVal DisplayMember As String = "", Optional ByVal ValueMember As String = "", Optional ByVal SortMode As DataGridViewColumnSortMode = DataGridViewColumnSortMode.Automatic, Optional ByVal DefaultNewRowValue As Object = 0, Optional ByVal cmsContextMenuStrip As ContextMenuStrip = Nothing, Optional ByVal IsFrozen As Boolean = False, Optional ByVal DispalyIndex As Integer = -1, Optional ByVal IsVisible As Boolean = True, Optional ByVal MaxLengthofTextBox As Integer = 0, Optional ByVal defualtImage As Image = Nothing)
+    Public Function AddDataGridViewColumn(ByVal HeaderText As String, ByVal FieldName As String, Optional ByVal Width As Integer = 0, Optional ByVal Alignment As DataGridViewContentAlignment = DataGridViewContentAlignment.NotSet, Optional ByVal [ReadOnly] As Boolean = True, Optional ByVal ColumnType As GridColumnType = GridColumnType.TextColumn, Optional ByVal sFormat As String = "", Optional ByVal ilIcons As ImageList = Nothing, Optional ByVal DataList As DataView = Nothing, Optional ByVal DisplayMember As String = "", Optional ByVal ValueMember As String = "", Optional ByVal SortMode As DataGridViewColumnSortMode = DataGridViewColumnSortMode.Automatic, Optional ByVal DefaultNewRowValue As Object = 0, Optional ByVal cmsContextMenuStrip As ContextMenuStrip = Nothing, Optional ByVal IsFrozen As Boolean = False, Optional ByVal DispalyIndex As Integer = -1, Optional ByVal IsVisible As Boolean = True, Optional ByVal MaxLengthofTextBox As Integer = 0, Optional ByVal defualtImage As Image = Nothing, Optional ByVal IsWrapText As Boolean = False)
         Try
             ' Header text is translated before use, so callers pass the untranslated key.
             ' FieldName serves as both the column name and the bound property.
@@ -72,14 +74,14 @@ Partial Public Module mCommon
                         .HeaderText = HeaderText
                         .DataPropertyName = FieldName
                         .Name = FieldName
-                        .ReadOnly = IsReadOnly
-                        .Width = Width
+                        .ReadOnly = [ReadOnly]
+                        .Width = Math.Max(Width, .MinimumWidth)
                         .SortMode = SortMode
                         .ContextMenuStrip = cmsContextMenuStrip
                         .HeaderCell.Style.Alignment = Alignment
                         .Visible = IsVisible
                         .MaxInputLength = MaxLengthofTextBox
-                        If IsReadOnly = False Then
+                        If [ReadOnly] = False Then
                             ' RGB 255,255,192 is a pale yellow that marks editable columns. The
                             ' other column types repeat the same colour.
                             .DefaultCellStyle.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
@@ -92,6 +94,7 @@ Partial Public Module mCommon
                         End If
 
                     End With
+                    If IsWrapText Then cTextBox.DefaultCellStyle.WrapMode = DataGridViewTriState.True
                     Return cTextBox
                 Case GridColumnType.CheckColumn
                     Dim cCheckBox As New DataGridViewCheckBoxColumn
@@ -100,8 +103,8 @@ Partial Public Module mCommon
                         .HeaderText = HeaderText
                         .DataPropertyName = FieldName
                         .Name = FieldName
-                        .ReadOnly = IsReadOnly
-                        .Width = Width
+                        .ReadOnly = [ReadOnly]
+                        .Width = Math.Max(Width, .MinimumWidth)
                         .SortMode = SortMode
                         .ContextMenuStrip = cmsContextMenuStrip
                         .HeaderCell.Style.Alignment = Alignment
@@ -111,7 +114,7 @@ Partial Public Module mCommon
                             .DisplayIndex = DispalyIndex
                         End If
 
-                        If IsReadOnly = False Then
+                        If [ReadOnly] = False Then
                             .DefaultCellStyle.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
                         End If
                     End With
@@ -125,8 +128,8 @@ Partial Public Module mCommon
                         .HeaderText = HeaderText
                         .DataPropertyName = FieldName
                         .Name = FieldName
-                        .ReadOnly = IsReadOnly
-                        .Width = Width
+                        .ReadOnly = [ReadOnly]
+                        .Width = Math.Max(Width, .MinimumWidth)
                         .SortMode = SortMode
                         .ContextMenuStrip = cmsContextMenuStrip
                         .HeaderCell.Style.Alignment = Alignment
@@ -137,7 +140,7 @@ Partial Public Module mCommon
                             .DisplayIndex = DispalyIndex
                         End If
 
-                        If IsReadOnly = False Then
+                        If [ReadOnly] = False Then
                             .DefaultCellStyle.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
                         End If
 
@@ -151,8 +154,8 @@ Partial Public Module mCommon
                         .HeaderText = HeaderText
                         .DataPropertyName = FieldName
                         .Name = FieldName
-                        .ReadOnly = IsReadOnly
-                        .Width = Width
+                        .ReadOnly = [ReadOnly]
+                        .Width = Math.Max(Width, .MinimumWidth)
                         .SortMode = SortMode
                         .ContextMenuStrip = cmsContextMenuStrip
                         .HeaderCell.Style.Alignment = Alignment
@@ -179,8 +182,8 @@ Partial Public Module mCommon
                         .HeaderText = HeaderText
                         .DataPropertyName = FieldName
                         .Name = FieldName
-                        .ReadOnly = IsReadOnly
-                        .Width = Width
+                        .ReadOnly = [ReadOnly]
+                        .Width = Math.Max(Width, .MinimumWidth)
                         .SortMode = SortMode
                         .ContextMenuStrip = cmsContextMenuStrip
                         .HeaderCell.Style.Alignment = Alignment
@@ -191,7 +194,7 @@ Partial Public Module mCommon
                             .DisplayIndex = DispalyIndex
                         End If
 
-                        If IsReadOnly = False Then
+                        If [ReadOnly] = False Then
                             .DefaultCellStyle.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
                         End If
                     End With
@@ -206,15 +209,15 @@ Partial Public Module mCommon
                         .HeaderText = HeaderText
                         .DataPropertyName = FieldName
                         .Name = FieldName
-                        .ReadOnly = IsReadOnly
-                        .Width = Width
+                        .ReadOnly = [ReadOnly]
+                        .Width = Math.Max(Width, .MinimumWidth)
                         .Visible = IsVisible
                         .ContextMenuStrip = cmsContextMenuStrip
                         .ImageLayout = DataGridViewImageCellLayout.Normal
                         ' The image column's default NullValue is a placeholder icon. Nothing
                         ' draws empty cells blank instead.
                         .DefaultCellStyle.NullValue = Nothing
-                        If IsReadOnly = False Then
+                        If [ReadOnly] = False Then
                             .DefaultCellStyle.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
                         End If
                         .Frozen = IsFrozen
@@ -229,8 +232,8 @@ Partial Public Module mCommon
                         .HeaderText = HeaderText
                         .DataPropertyName = FieldName
                         .Name = FieldName
-                        .ReadOnly = IsReadOnly
-                        .Width = Width
+                        .ReadOnly = [ReadOnly]
+                        .Width = Math.Max(Width, .MinimumWidth)
                         .Visible = IsVisible
                         .SortMode = SortMode
                         .ContextMenuStrip = cmsContextMenuStrip
@@ -264,7 +267,7 @@ Partial Public Module mCommon
                         .DataPropertyName = FieldName
                         .Name = FieldName
                         .ReadOnly = IsReadOnly
-                        .Width = Width
+                        .Width = Math.Max(Width, .MinimumWidth)
                         .SortMode = DataGridViewColumnSortMode.Automatic
                         .ContextMenuStrip = cmsContextMenuStrip
                         .HeaderCell.Style.Alignment = Alignment
@@ -278,7 +281,7 @@ Partial Public Module mCommon
                         .DataPropertyName = FieldName
                         .Name = FieldName
                         .ReadOnly = IsReadOnly
-                        .Width = Width
+                        .Width = Math.Max(Width, .MinimumWidth)
                         .SortMode = DataGridViewColumnSortMode.Automatic
                         .ContextMenuStrip = cmsContextMenuStrip
                         .HeaderCell.Style.Alignment = Alignment
@@ -292,7 +295,7 @@ Partial Public Module mCommon
                         .DataPropertyName = FieldName
                         .Name = FieldName
                         .ReadOnly = IsReadOnly
-                        .Width = Width
+                        .Width = Math.Max(Width, .MinimumWidth)
                         .SortMode = DataGridViewColumnSortMode.Automatic
                         .ContextMenuStrip = cmsContextMenuStrip
                         .HeaderCell.Style.Alignment = Alignment

@@ -31,6 +31,7 @@ namespace CalritroServices
         private readonly DataSet heldData = new DataSet();
         private readonly Dictionary<string, List<MethodInfo>> methodsByAction = new Dictionary<string, List<MethodInfo>>();
         private readonly Dictionary<MethodInfo, XmlSerializer[]> serializers = new Dictionary<MethodInfo, XmlSerializer[]>();
+        private readonly HashSet<string> scannedAssemblies = new HashSet<string>();
         private HttpListener listener;
 
         /// <summary>Loads the held tables from dataFile and the proxy methods from the assemblies in proxyDirectories.</summary>
@@ -75,7 +76,7 @@ namespace CalritroServices
             try
             {
                 Assembly assembly = Assembly.LoadFrom(file);
-                if (!assembly.GetReferencedAssemblies().Any(name => name.Name == "System.Web.Services")) return;
+                if (!scannedAssemblies.Add(assembly.FullName) || !assembly.GetReferencedAssemblies().Any(name => name.Name == "System.Web.Services")) return;
                 types = assembly.GetTypes();
             }
             catch (ReflectionTypeLoadException ex) { types = ex.Types.Where(type => type != null).ToArray(); }
@@ -159,7 +160,7 @@ namespace CalritroServices
                 else if (method.ReturnType == typeof(byte[]))
                     result = Compress(TablesNamedIn(method.Name));
                 else
-                    result = Empty(method.ReturnType);
+                    result = HeldValue(method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name, method.ReturnType) ?? Empty(method.ReturnType);
             }
 
             var answered = new List<object>();
@@ -180,6 +181,16 @@ namespace CalritroServices
                 if (parameter.ParameterType.IsByRef && employee.Table.Columns.Contains(parameter.Name))
                     values[parameter] = Convert.ChangeType(employee[parameter.Name], parameter.ParameterType.GetElementType());
             return Compress(heldData);
+        }
+
+        /// <summary>A simple value the held tables name: the first row's column of the method's name less its Get prefix
+        /// (GetServiceTimeout: ServiceTimeout), so that a setting the client must not take as empty comes from data.xml.</summary>
+        private object HeldValue(string columnName, Type type)
+        {
+            if (type.IsEnum || !typeof(IConvertible).IsAssignableFrom(type)) return null;
+            DataTable table = heldData.Tables.Cast<DataTable>().FirstOrDefault(held => held.Columns.Contains(columnName) && held.Rows.Count > 0);
+            if (table == null || table.Rows[0].IsNull(columnName)) return null;
+            return Convert.ChangeType(table.Rows[0][columnName], type);
         }
 
         private void MergeIntoHeld(DataSet data)
@@ -221,12 +232,18 @@ namespace CalritroServices
 
         private static object Empty(Type type)
         {
+            if (type == typeof(void)) return null;
             if (type == typeof(string)) return "";
             if (type.IsArray) return Array.CreateInstance(type.GetElementType(), 0);
             if (type.IsValueType) return Activator.CreateInstance(type);
             if (type == typeof(object) || type.IsAbstract) return null;
             ConstructorInfo constructor = type.GetConstructor(Type.EmptyTypes);
-            return constructor == null ? null : constructor.Invoke(null);
+            if (constructor == null) return null;
+            // An answer object's lists come back empty rather than missing.
+            object instance = constructor.Invoke(null);
+            foreach (PropertyInfo property in type.GetProperties().Where(property => property.PropertyType.IsArray && property.CanWrite && property.GetIndexParameters().Length == 0))
+                property.SetValue(instance, Array.CreateInstance(property.PropertyType.GetElementType(), 0));
+            return instance;
         }
 
         private static string Show(object value)
@@ -265,7 +282,7 @@ namespace CalritroServices
                     Or(soapMethod.RequestNamespace, "http://tempuri.org/"), requestMembers, true);
                 XmlMembersMapping response = importer.ImportMembersMapping(Or(soapMethod.ResponseElementName, method.Name + "Response"),
                     Or(soapMethod.ResponseNamespace, "http://tempuri.org/"), responseMembers.ToArray(), true);
-                pair = XmlSerializer.FromMappings(new XmlMapping[] { request, response });
+                pair = new[] { XmlSerializer.FromMappings(new XmlMapping[] { request })[0], XmlSerializer.FromMappings(new XmlMapping[] { response })[0] };
                 serializers[method] = pair;
                 return pair;
             }

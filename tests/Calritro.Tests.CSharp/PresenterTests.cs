@@ -525,3 +525,182 @@ namespace Calritro.Tests
         }
     }
 }
+
+namespace Calritro.Tests
+{
+    using System.Collections.Generic;
+    using Calritro.View.Common.wsPriceBookAPI;
+    using Calritro.View.PriceBook;
+    using Calritro.View.Presenter.PriceBook;
+    using Xunit;
+
+    /// <summary>
+    /// The price book category list the set up screen saves.
+    /// </summary>
+    [Collection("Session")]
+    public class PriceBookPresenterTests
+    {
+        public PriceBookPresenterTests()
+        {
+            SessionCollection.SignedIn();
+        }
+
+        private class PriceBookCategorySetUpView : IPriceBookCategorySetUpView
+        {
+            public List<PriceBookCategory> PriceBookCategoryList { get; set; }
+            public List<PriceBookCategory> ChangedPriceBookCategoryList { get; set; }
+            public string ErrorMessage { get; set; }
+            public string ShowMessage { get; set; }
+            public string ValidationMessage { get; set; }
+            public bool Confirm(string confirmationMsg) { return true; }
+            public void LoadForm(bool showDialog = false, int iFormStartPosition = 1) { }
+        }
+
+        private static PriceBookCategorySetUpView Categories(params string[] names)
+        {
+            List<PriceBookCategory> list = new List<PriceBookCategory>();
+            foreach (string name in names) list.Add(new PriceBookCategory { PriceBookCategoryName = name });
+            return new PriceBookCategorySetUpView { PriceBookCategoryList = list, ChangedPriceBookCategoryList = new List<PriceBookCategory>() };
+        }
+
+        [Fact]
+        public void CategoryNamesThatDifferOnlyInCaseAreDuplicates()
+        {
+            PriceBookCategorySetUpView view = Categories("Retail", "Dealer", "RETAIL");
+
+            Assert.False(new PriceBookCategorySetUpPresenter(view).OnSave());
+            Assert.Equal("Duplicates found in price book categories", view.ErrorMessage);
+        }
+
+        [Fact]
+        public void ABlankCategoryNameIsRefusedBeforeDuplicatesAreLookedFor()
+        {
+            PriceBookCategorySetUpView view = Categories("Retail", "", "");
+
+            Assert.False(new PriceBookCategorySetUpPresenter(view).OnSave());
+            Assert.Equal("Invalid price book category name found", view.ErrorMessage);
+        }
+
+        [Fact]
+        public void AValidListWithNoChangedRowsSavesNothingAndSucceeds()
+        {
+            PriceBookCategorySetUpView view = Categories("Retail", "Dealer");
+
+            Assert.True(new PriceBookCategorySetUpPresenter(view).OnSave());
+            Assert.Equal("No Data Saved", view.ValidationMessage);
+            Assert.Null(view.ErrorMessage);
+        }
+    }
+}
+
+namespace Calritro.Tests
+{
+    using System;
+    using System.Collections.Generic;
+    using Calritro.View.Common.wsRepairOrderAPI;
+    using Calritro.View.Presenter.Repair;
+    using Calritro.View.RepairView;
+    using Xunit;
+    using ReferenceData = Calritro.View.Common.wsUtilityAPI.ReferenceData;
+
+    /// <summary>
+    /// The criteria the repair searches insist on before they ask the server.
+    /// </summary>
+    [Collection("Session")]
+    public class RepairSearchPresenterTests
+    {
+        public RepairSearchPresenterTests()
+        {
+            SessionCollection.SignedIn();
+        }
+
+        private class SaleSearchWithItemView : ISaleSearchWithItemView
+        {
+            public string ScanText { get; set; }
+            public string SaleOrderRef { get; set; }
+            public string CustomerName { get; set; }
+            public string InvoiceRef { get; set; }
+            public string TrackableNo { get; set; }
+            public string Mobile { get; set; }
+            public string ProductCode { get; set; }
+            public DateTime? StartDate { get; set; }
+            public DateTime? EndDate { get; set; }
+            public List<ReferenceData> SalePersonList { get; set; }
+            public int SalePersonID { get; set; }
+            public int CustomerID { get; set; }
+            public List<SaleSearchWithItemResult> SaleSearchWithItemResultList { get; set; }
+            public List<SaleSearchWithItemResult> SelectedItems { get { return null; } }
+            public bool IsEmployeeNameStartWith { get; set; }
+            public bool IsShowAll { get; set; }
+            public string ShowAdvanceText { get; set; }
+            public string SearchResultText { get; set; }
+            public bool ShowAdvance { get; set; }
+            public ISaleSearchWithItemView Owner { get; set; }
+            public string ErrorMessage { get; set; }
+            public string ShowMessage { get; set; }
+            public string ValidationMessage { get; set; }
+            public bool Confirm(string confirmationMsg) { return true; }
+            public void LoadForm(bool showDialog = false, int iFormStartPosition = 1) { }
+        }
+
+        [Fact]
+        public void SaleSearchWantsACriterionAValidRangeAndMoreThanAProduct()
+        {
+            SaleSearchWithItemView view = new SaleSearchWithItemView { ProductCode = "" };
+            SaleSearchWithItemPresenter presenter = new SaleSearchWithItemPresenter(view);
+
+            presenter.OnSearch();
+            Assert.Equal("Please provide at least one search criteria to search.", view.ValidationMessage);
+
+            view.ProductCode = "NOK3310";
+            presenter.OnSearch();
+            Assert.Equal("You cant search by Product only. Please provide one more search criteria.", view.ValidationMessage);
+
+            view.StartDate = new DateTime(2026, 3, 5);
+            view.EndDate = new DateTime(2026, 3, 4);
+            presenter.OnSearch();
+            Assert.Equal("Please provide valid date range to search.", view.ValidationMessage);
+        }
+
+        private class RepairOrderSearchView : IRepairOrderSearchView
+        {
+            public string RepairOrderRef { get; set; }
+            public string CustomerName { get; set; }
+            public string DefectNote { get; set; }
+            public string TrackableNo { get; set; }
+            public string Mobile { get; set; }
+            public string Product { get; set; }
+            public DateTime? StartDate { get; set; }
+            public DateTime? EndDate { get; set; }
+            public List<ReferenceData> UserList { get; set; }
+            public int UserID { get; set; }
+            public List<RepairOrder> RepairOrderList { get; set; }
+            public List<RepairOrderSearchResult> SelectedItems { get { return new List<RepairOrderSearchResult>(); } }
+            public bool IsEmployeeNameStartWith { get; set; }
+            public bool IsShowAll { get; set; }
+            public string ShowAdvanceText { get; set; }
+            public string SearchResultText { get; set; }
+            public bool ShowAdvance { get; set; }
+            public string ErrorMessage { get; set; }
+            public string ShowMessage { get; set; }
+            public string ValidationMessage { get; set; }
+            public bool Confirm(string confirmationMsg) { return true; }
+            public void LoadForm(bool showDialog = false, int iFormStartPosition = 1) { }
+        }
+
+        [Fact]
+        public void RepairOrderSearchWantsACriterionAndAStartNotAfterTheEnd()
+        {
+            RepairOrderSearchView view = new RepairOrderSearchView();
+            RepairOrderSearchPresenter presenter = new RepairOrderSearchPresenter(view);
+
+            presenter.OnSearch();
+            Assert.Equal("Please provide at least one search criteria to search.", view.ValidationMessage);
+
+            view.StartDate = new DateTime(2026, 3, 5);
+            view.EndDate = new DateTime(2026, 3, 4);
+            presenter.OnSearch();
+            Assert.Equal("Please provide valid date range to search.", view.ValidationMessage);
+        }
+    }
+}

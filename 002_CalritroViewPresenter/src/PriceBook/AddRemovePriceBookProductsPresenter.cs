@@ -1080,7 +1080,7 @@ namespace Calritro.View.Presenter.PriceBook
                                 // Each item sent is stamped with the logged-in employee and the
                                 // current price book ID.
                                 fe.CreatedUserID = cSession.LogedInEmployeeID;
-                                fe.PriceBook = new Calritro.View.Common.wsPriceBookAPI.ReferenceData { ID = addRemovePriceBookProductsView.PriceBookID };
+                                fe.PriceBook = new Calritro.View.Common.wsUtilityAPI.ReferenceData { ID = addRemovePriceBookProductsView.PriceBookID };
                                 saveList.Add(fe);
                             });
                     }
@@ -1096,7 +1096,7 @@ namespace Calritro.View.Presenter.PriceBook
                         productsNotInPriceBookSearchListDeleted.ForEach(fe =>
                         {
                             fe.CreatedUserID = cSession.LogedInEmployeeID;
-                            fe.PriceBook = new Calritro.View.Common.wsPriceBookAPI.ReferenceData { ID = addRemovePriceBookProductsView.PriceBookID };
+                            fe.PriceBook = new Calritro.View.Common.wsUtilityAPI.ReferenceData { ID = addRemovePriceBookProductsView.PriceBookID };
                             saveList.Add(fe);
                         });
                     }
@@ -1112,7 +1112,7 @@ namespace Calritro.View.Presenter.PriceBook
                         CombinationsInPriceBookSearchListNew.ForEach(fe =>
                         {
                             fe.CreatedUserID = cSession.LogedInEmployeeID;
-                            fe.PriceBook = new Calritro.View.Common.wsPriceBookAPI.ReferenceData { ID = addRemovePriceBookProductsView.PriceBookID };
+                            fe.PriceBook = new Calritro.View.Common.wsUtilityAPI.ReferenceData { ID = addRemovePriceBookProductsView.PriceBookID };
                             saveList.Add(fe);
                         });
                     }
@@ -1128,7 +1128,7 @@ namespace Calritro.View.Presenter.PriceBook
                         CombinationsNotInPriceBookSearchListNew.ForEach(fe =>
                         {
                             fe.CreatedUserID = cSession.LogedInEmployeeID;
-                            fe.PriceBook = new Calritro.View.Common.wsPriceBookAPI.ReferenceData { ID = addRemovePriceBookProductsView.PriceBookID };
+                            fe.PriceBook = new Calritro.View.Common.wsUtilityAPI.ReferenceData { ID = addRemovePriceBookProductsView.PriceBookID };
                             saveList.Add(fe);
                         });
                     }

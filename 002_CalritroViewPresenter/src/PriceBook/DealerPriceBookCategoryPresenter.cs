@@ -347,7 +347,7 @@ namespace Calritro.View.Presenter.PriceBook
                                 EffectiveDate = EffectiveDateLocal,
                                 PriceBookCategoryID = (dr[i.ToString() + "ID"] == DBNull.Value ? 0 : int.Parse(dr[i.ToString() + "ID"].ToString())),
                                 NetworkID = i,
-                                Dealer = new Common.wsPriceBookAPI.ReferenceData { ID = int.Parse(dr["DealerID"].ToString()) },
+                                Dealer = new Common.wsUtilityAPI.ReferenceData { ID = int.Parse(dr["DealerID"].ToString()) },
                                 CreatedUserID = LoggedInEmployeeLocal,
                             };
 
@@ -425,7 +425,7 @@ namespace Calritro.View.Presenter.PriceBook
 
                                     EffectiveDate = EffectiveDateLocal,
                                     NetworkID = dn.NetworkID,
-                                    Dealer = new Common.wsPriceBookAPI.ReferenceData { ID = dn.DealerID },
+                                    Dealer = new Common.wsUtilityAPI.ReferenceData { ID = dn.DealerID },
                                     CreatedUserID = LoggedInEmployeeLocal
                                 };
 

@@ -7,7 +7,6 @@ using Calritro.View.Common.wsProductAPI;
 using Calritro.View.Common.wsUtilityAPI;
 using Calritro.View.Model;
 using Calritro.View.Common;
-using Calritro.ViewProxy.ProxyEntity;
 using PriceBookCategoryChangeOption = Calritro.View.PriceBook.DealerPriceBookCategoryOption;
 using ConfigurationOption = Calritro.View.Model.UI.ViewConfiguration;
 

@@ -7,7 +7,6 @@ using Calritro.View.Common;
 using Calritro.View.Common.wsLoginAPI;
 using Calritro.View.Common.wsUtilityAPI;
 using Calritro.View.Common.wsPriceBookAPI;
-using Calritro.View.Common.CommandInfo.Security;
 using Calritro.View.PriceBook;
 using ReferenceData = Calritro.View.Common.wsUtilityAPI.ReferenceData;
 

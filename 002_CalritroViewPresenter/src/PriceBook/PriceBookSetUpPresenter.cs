@@ -910,11 +910,11 @@ namespace Calritro.View.Presenter.PriceBook
                                 // is removed below.
                                 if (fe.ObjectID > 0)
                                 {
-                                    fe.Status = new Calritro.View.Common.wsPriceBookAPI.ReferenceData { ID = (int)obhb_Statuses.NotSynchronized };
+                                    fe.Status = new Calritro.View.Common.wsUtilityAPI.ReferenceData { ID = (int)obhb_Statuses.NotSynchronized };
                                 }
                                 else
                                 {
-                                    fe.Status = new Calritro.View.Common.wsPriceBookAPI.ReferenceData { ID = (int)obhb_Statuses.NotAddedToConnectionType };
+                                    fe.Status = new Calritro.View.Common.wsUtilityAPI.ReferenceData { ID = (int)obhb_Statuses.NotAddedToConnectionType };
                                 }
                             }
                             else
@@ -966,11 +966,11 @@ namespace Calritro.View.Presenter.PriceBook
                                 {
                                     if (fei.ObjectID > 0)
                                     {
-                                        fei.Status = new Calritro.View.Common.wsPriceBookAPI.ReferenceData { ID = (int)obhb_Statuses.NotSynchronized };
+                                        fei.Status = new Calritro.View.Common.wsUtilityAPI.ReferenceData { ID = (int)obhb_Statuses.NotSynchronized };
                                     }
                                     else
                                     {
-                                        fei.Status = new Calritro.View.Common.wsPriceBookAPI.ReferenceData { ID = (int)obhb_Statuses.NotAddedToConnectionType };
+                                        fei.Status = new Calritro.View.Common.wsUtilityAPI.ReferenceData { ID = (int)obhb_Statuses.NotAddedToConnectionType };
                                     }
                                 });
                             }

@@ -1,15 +1,11 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
-using Calritro.ViewProxy;
-using Calritro.ViewProxy.ProxyInterface;
-using Calritro.ViewProxy.ProxyEntity;
 using Calritro.View.Model.Repair;
 using Calritro.View.Common;
 using Calritro.View.RepairView;
 using Calritro.View.Common.wsRepairOrderAPI;
 using Calritro.View.Common.wsUtilityAPI;
-using Calritro.View.Model.Product;
 using ReferenceData = Calritro.View.Common.wsUtilityAPI.ReferenceData;
 
 namespace Calritro.View.Presenter.Repair

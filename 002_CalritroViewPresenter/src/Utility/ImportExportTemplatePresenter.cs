@@ -2,7 +2,6 @@
 
 using Calritro.View.Common;
 using Calritro.View.Model.Utility;
-using Calritro.View.Presenter.Base;
 using Calritro.View.UtilityView;
 using System;
 using System.Collections.Generic;

@@ -7,7 +7,6 @@ using System.IO;
 using Calritro.View.Common;
 using Calritro.View.Model.Utility;
 using Calritro.View.UtilityView;
-using Calritro.View.Messages;
 using System.Data.SqlClient;
 
 using wsUtilityApi = Calritro.View.Common.wsUtilityAPI;

@@ -8,6 +8,7 @@ using System.Threading.Tasks;
 using Calritro.View.Model.PriceBook;
 using Calritro.View.UtilityView;
 using Calritro.View.Common;
+using wsPriceBookAPI = Calritro.View.Common.wsPriceBookAPI;
 using System.IO;
 
 namespace Calritro.View.Presenter.Utility

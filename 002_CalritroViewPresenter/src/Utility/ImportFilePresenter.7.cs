@@ -9,7 +9,6 @@ using Calritro.View.Model.Import;
 using Calritro.View.Model.PriceBook;
 using Calritro.View.Common.wsPriceBookAPI;
 using System.Data;
-using Calritro.View.Model.B2B;
 
 namespace Calritro.View.Presenter.Utility
 {

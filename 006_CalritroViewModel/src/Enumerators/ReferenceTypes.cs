@@ -5,7 +5,8 @@ namespace Calritro.Enumerators
     /// (Common.ReferenceDataSelectFromAPI); each item comes back with its type as DataType, which
     /// the presenters filter on. The screens name the same types in several ways, so one type can
     /// stand under more than one member here (81 is the price book categories, 48 the networks,
-    /// 36 the product categories).
+    /// 36 the product categories, 58 the trackable number formats, 76 the object types, 82 the commission rules and 83 the members, as the
+    /// utility service's ReferenceType numbers them).
     /// </summary>
     public enum ReferenceTypes
     {
@@ -20,16 +21,18 @@ namespace Calritro.Enumerators
         Department = ProductDepartment,
         Supplier = 38,
         ConnectionType = 39,
-        IncludeInPriceBook = 82,
-        AccountStatus = 83,
-        PriceBookProductType = 84,
-        PriceBookCopyOption = 85,
+        TrackableFormat = 58,
+        ObjectType = 76,
+        PriceBookCopyOption = 82,
         CommissionRule = PriceBookCopyOption,
-        PriceBookCopyOptionType = 86,
-        PriceBookTransaction = 87,
+        PriceBookTransaction = 83,
         Member = PriceBookTransaction,
-        ConnectionReason = 88,
-        CommissionElementType = 89
+        IncludeInPriceBook = 85,
+        AccountStatus = 86,
+        PriceBookProductType = 87,
+        PriceBookCopyOptionType = 88,
+        ConnectionReason = 89,
+        CommissionElementType = 90
     }
 
     /// <summary>
@@ -38,8 +41,8 @@ namespace Calritro.Enumerators
     public enum ReferenceType
     {
         PriceBookCategoryType = ReferenceTypes.PriceBook,
-        PriceBookType = 90,
-        ValueListType = 91,
-        HistoryType = 92
+        PriceBookType = 97,
+        ValueListType = 98,
+        HistoryType = 99
     }
 }

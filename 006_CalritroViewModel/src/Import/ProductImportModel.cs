@@ -246,5 +246,40 @@ namespace Calritro.View.Model.Import
                 Common.Common.oWsStockAPI.EnableDecompression = Common.Common.oWS.EnableDecompression;
             }
         }
+
+        /// <summary>
+        /// The product import screen's saves: each sends its rows through the matching import
+        /// service call and hands back one error per row the service refused, of the screen's own
+        /// error type (the row counts of the import tasks subtract them).
+        /// </summary>
+        public List<ManufactureError> SaveManufacturers(IEnumerable<Manufacturer> pManufacturerList)
+        {
+            return ErrorsOf<ManufactureError>(ManufacturerImport(pManufacturerList.ToList(), 0));
+        }
+
+        public List<ProductDepartmentError> SaveProductDepartments(IEnumerable<ProductDepartment> pProductDepartmentList)
+        {
+            return ErrorsOf<ProductDepartmentError>(ProductDepartmentImport(pProductDepartmentList.ToList(), 0));
+        }
+
+        public List<ProductCategoryError> SaveProductCategories(IEnumerable<ProductCategory> pProductCategoryList)
+        {
+            return ErrorsOf<ProductCategoryError>(ProductCategoryImport(pProductCategoryList.ToList(), 0));
+        }
+
+        /// <summary>
+        /// Products go compressed; each carries whether its financial details are imported too.
+        /// </summary>
+        public List<ProductError> SaveProducts(IEnumerable<ProductTemplate> pProductList, bool pIsImportProductFinancialDetails)
+        {
+            List<ProductTemplate> products = pProductList.ToList();
+            products.ForEach(fe => fe.IsImportProductFinancialDetails = pIsImportProductFinancialDetails);
+            return ErrorsOf<ProductError>(ProductImportWithCompression(products, 0));
+        }
+
+        private static List<T> ErrorsOf<T>(List<ErrorResult> pErrors) where T : ErrorResult, new()
+        {
+            return pErrors.Select(e => e as T ?? new T()).ToList();
+        }
     }
 }

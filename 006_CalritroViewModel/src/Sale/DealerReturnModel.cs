@@ -18,7 +18,7 @@ namespace Calritro.View.Model.Sale
 
         public List<ReferenceData> DealerReturnRangeSelectLookUpList()
         {
-            return Common.Common.ReferenceDataSelectFromAPI(DespatchModel.TrackableFormatDataType);
+            return Common.Common.ReferenceDataSelectFromAPI((int)Calritro.Enumerators.ReferenceTypes.TrackableFormat);
         }
 
         /// <summary>

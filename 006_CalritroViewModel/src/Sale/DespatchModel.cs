@@ -11,11 +11,6 @@ namespace Calritro.View.Model.Sale
     /// </summary>
     public class DespatchModel
     {
-        /// <summary>
-        /// Reference data type of the trackable number formats (the presenter filters on it).
-        /// </summary>
-        public const int TrackableFormatDataType = 58;
-
         public DespatchModel()
         {
             Common.Common.SetAPIServiceURL(APIServices.Utility);
@@ -23,7 +18,7 @@ namespace Calritro.View.Model.Sale
 
         public List<ReferenceData> DespatchRangeSelectLookUpList()
         {
-            return Common.Common.ReferenceDataSelectFromAPI(TrackableFormatDataType);
+            return Common.Common.ReferenceDataSelectFromAPI((int)Calritro.Enumerators.ReferenceTypes.TrackableFormat);
         }
 
         /// <summary>

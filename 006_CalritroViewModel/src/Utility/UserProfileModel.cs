@@ -9,14 +9,9 @@ namespace Calritro.View.Model.Utility
     /// </summary>
     public class UserProfileModel : UtilityServiceModel
     {
-        /// <summary>
-        /// Reference data type of the object types a profile option applies to.
-        /// </summary>
-        const int ObjectTypeDataType = 76;
-
         public List<ReferenceData> LookUpList()
         {
-            return Common.Common.ReferenceDataSelectFromAPI(ObjectTypeDataType);
+            return Common.Common.ReferenceDataSelectFromAPI((int)Calritro.Enumerators.ReferenceTypes.ObjectType);
         }
 
         public List<ReferenceData> GetReferenceTypeList(int pReferenceTypeID)

@@ -230,8 +230,6 @@ namespace Calritro.View.Common.wsCommission {
         
         private decimal nonConnectionCommissionField;
         
-        private string objectModeField;
-        
         private string productCodeField;
         
         private int productIDField;
@@ -243,6 +241,8 @@ namespace Calritro.View.Common.wsCommission {
         private string updatedEmployeeField;
         
         private int updatedEmployeeIDField;
+        
+        private ObjectState objectModeField;
         
         /// <remarks/>
         public decimal ConnectionCommission {
@@ -291,16 +291,6 @@ namespace Calritro.View.Common.wsCommission {
             }
             set {
                 this.nonConnectionCommissionField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public string ObjectMode {
-            get {
-                return this.objectModeField;
-            }
-            set {
-                this.objectModeField = value;
             }
         }
         
@@ -361,6 +351,16 @@ namespace Calritro.View.Common.wsCommission {
             }
             set {
                 this.updatedEmployeeIDField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public ObjectState ObjectMode {
+            get {
+                return this.objectModeField;
+            }
+            set {
+                this.objectModeField = value;
             }
         }
     }

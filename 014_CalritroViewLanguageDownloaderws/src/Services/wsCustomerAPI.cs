@@ -128,49 +128,6 @@ namespace Calritro.View.Common.wsCustomerAPI {
     /// <remarks/>
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
     [System.SerializableAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsCustomerAPI")]
-    public enum ObjectState {
-        
-        /// <remarks/>
-        None,
-        
-        /// <remarks/>
-        New,
-        
-        /// <remarks/>
-        Add,
-        
-        /// <remarks/>
-        Added,
-        
-        /// <remarks/>
-        Insert,
-        
-        /// <remarks/>
-        Update,
-        
-        /// <remarks/>
-        Modified,
-        
-        /// <remarks/>
-        Delete,
-        
-        /// <remarks/>
-        Deleted,
-        
-        /// <remarks/>
-        Saved,
-        
-        /// <remarks/>
-        Clean,
-        
-        /// <remarks/>
-        NoAction,
-    }
-    
-    /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
-    [System.SerializableAttribute()]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsCustomerAPI")]

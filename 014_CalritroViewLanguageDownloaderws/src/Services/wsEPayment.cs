@@ -91,9 +91,9 @@ namespace Calritro.View.Common.wsEPayment {
         
         private string requestTypeField;
         
-        private int transactionIDField;
-        
         private string currencyField;
+        
+        private string transactionIDField;
         
         /// <remarks/>
         public decimal Amount {
@@ -156,22 +156,22 @@ namespace Calritro.View.Common.wsEPayment {
         }
         
         /// <remarks/>
-        public int TransactionID {
-            get {
-                return this.transactionIDField;
-            }
-            set {
-                this.transactionIDField = value;
-            }
-        }
-        
-        /// <remarks/>
         public string currency {
             get {
                 return this.currencyField;
             }
             set {
                 this.currencyField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string TransactionID {
+            get {
+                return this.transactionIDField;
+            }
+            set {
+                this.transactionIDField = value;
             }
         }
     }

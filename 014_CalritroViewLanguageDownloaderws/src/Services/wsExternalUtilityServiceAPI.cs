@@ -33,6 +33,14 @@ namespace Calritro.View.Common.wsExternalUtilityServiceAPI {
                         pAuthentication});
             return ((BusinessObjectOutOfPendingEmail)(results[0]));
         }
+        
+        /// <remarks/>
+        [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsExternalUtilityServiceAPI/EmailTemplateList", RequestNamespace="http://tempuri.org/calritroservices/wsExternalUtilityServiceAPI", ResponseNamespace="http://tempuri.org/calritroservices/wsExternalUtilityServiceAPI", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
+        public BusinessObjectOutOfEmailTemplate EmailTemplateList(Authentication pAuthentication) {
+            object[] results = this.Invoke("EmailTemplateList", new object[] {
+                        pAuthentication});
+            return ((BusinessObjectOutOfEmailTemplate)(results[0]));
+        }
     }
     
     /// <remarks/>
@@ -246,6 +254,51 @@ namespace Calritro.View.Common.wsExternalUtilityServiceAPI {
         
         /// <remarks/>
         public PendingEmail[] BusinessObjectList {
+            get {
+                return this.businessObjectListField;
+            }
+            set {
+                this.businessObjectListField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public bool IsError {
+            get {
+                return this.isErrorField;
+            }
+            set {
+                this.isErrorField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string ErrorMessage {
+            get {
+                return this.errorMessageField;
+            }
+            set {
+                this.errorMessageField = value;
+            }
+        }
+    }
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsExternalUtilityServiceAPI")]
+    public partial class BusinessObjectOutOfEmailTemplate {
+        
+        private EmailTemplate[] businessObjectListField;
+        
+        private bool isErrorField;
+        
+        private string errorMessageField;
+        
+        /// <remarks/>
+        public EmailTemplate[] BusinessObjectList {
             get {
                 return this.businessObjectListField;
             }

@@ -206,11 +206,9 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private string cityField;
         
-        private string countryField;
-        
         private System.DateTime dateSinceField;
         
-        private System.DateTime dateSinceSpecifiedField;
+        private bool dateSinceSpecifiedField;
         
         private string houseNameField;
         
@@ -218,9 +216,11 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private string stateField;
         
-        private Status statusField;
+        private bool statusSpecifiedField;
         
-        private string statusSpecifiedField;
+        private ResidentialStatusType statusField;
+        
+        private int countryField;
         
         /// <remarks/>
         public string AddressKey {
@@ -293,16 +293,6 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public string Country {
-            get {
-                return this.countryField;
-            }
-            set {
-                this.countryField = value;
-            }
-        }
-        
-        /// <remarks/>
         public System.DateTime DateSince {
             get {
                 return this.dateSinceField;
@@ -313,7 +303,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public System.DateTime DateSinceSpecified {
+        public bool DateSinceSpecified {
             get {
                 return this.dateSinceSpecifiedField;
             }
@@ -353,7 +343,17 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public Status Status {
+        public bool StatusSpecified {
+            get {
+                return this.statusSpecifiedField;
+            }
+            set {
+                this.statusSpecifiedField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public ResidentialStatusType Status {
             get {
                 return this.statusField;
             }
@@ -363,12 +363,12 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public string StatusSpecified {
+        public int Country {
             get {
-                return this.statusSpecifiedField;
+                return this.countryField;
             }
             set {
-                this.statusSpecifiedField = value;
+                this.countryField = value;
             }
         }
     }
@@ -385,9 +385,9 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private string existingCTNField;
         
-        private PricePlan pricePlanField;
+        private string pricePlanField;
         
-        private int transactionIDField;
+        private string transactionIDField;
         
         /// <remarks/>
         public string ApplicationNumber {
@@ -410,7 +410,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public PricePlan PricePlan {
+        public string PricePlan {
             get {
                 return this.pricePlanField;
             }
@@ -420,7 +420,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public int TransactionID {
+        public string TransactionID {
             get {
                 return this.transactionIDField;
             }
@@ -442,11 +442,11 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private string accountNumberField;
         
-        private string accountSinceField;
-        
         private string branchIdentifierField;
         
         private string sortCodeField;
+        
+        private System.DateTime accountSinceField;
         
         /// <remarks/>
         public string AccountHolder {
@@ -469,16 +469,6 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public string AccountSince {
-            get {
-                return this.accountSinceField;
-            }
-            set {
-                this.accountSinceField = value;
-            }
-        }
-        
-        /// <remarks/>
         public string BranchIdentifier {
             get {
                 return this.branchIdentifierField;
@@ -497,6 +487,16 @@ namespace Calritro.View.Common.wsNetworkIntegration {
                 this.sortCodeField = value;
             }
         }
+        
+        /// <remarks/>
+        public System.DateTime AccountSince {
+            get {
+                return this.accountSinceField;
+            }
+            set {
+                this.accountSinceField = value;
+            }
+        }
     }
     
     /// <remarks/>
@@ -505,49 +505,27 @@ namespace Calritro.View.Common.wsNetworkIntegration {
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsNetworkIntegration")]
-    public partial class ContractInfo {
+    public partial class ContractInfo : TransactionInfo {
         
         private bool applyMRCThresholdField;
         
         private string branchCodeField;
         
-        private ConnectionInfo connectionInfoField;
-        
         private string connectionPhoneNoField;
         
-        private string connectionStatusField;
-        
         private ConnectionType connectionTypeField;
-        
-        private string connectionsRequestedField;
-        
-        private string consumerTypeField;
         
         private CreditCheck creditCheckField;
         
         private int currentStackIdField;
         
-        private string dealerField;
-        
         private string dealerContactNameField;
-        
-        private string dealerPersonCodeField;
         
         private string existingMobileField;
         
-        private int externalTransactionIDField;
-        
         private HandsetOption handsetOptionField;
         
-        private string maxMRCThresholdField;
-        
         private string migrationCTNField;
-        
-        private string optOutField;
-        
-        private string previousAddressesField;
-        
-        private int transactionIDField;
         
         private string upgradeEligibilityStatusField;
         
@@ -557,13 +535,25 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private int mPreviousNetworkIDField;
         
-        private string paymentInformationField;
-        
         private Customer applicantField;
         
         private Address currentAddressField;
         
         private StatusMessage messageField;
+        
+        private Address[] previousAddressesField;
+        
+        private Payment paymentInformationField;
+        
+        private ConnectionInfo[] connectionInfoField;
+        
+        private CustomerType consumerTypeField;
+        
+        private int connectionsRequestedField;
+        
+        private bool optOutField;
+        
+        private decimal maxMRCThresholdField;
         
         /// <remarks/>
         public bool ApplyMRCThreshold {
@@ -586,16 +576,6 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public ConnectionInfo ConnectionInfo {
-            get {
-                return this.connectionInfoField;
-            }
-            set {
-                this.connectionInfoField = value;
-            }
-        }
-        
-        /// <remarks/>
         public string ConnectionPhoneNo {
             get {
                 return this.connectionPhoneNoField;
@@ -606,42 +586,12 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public string ConnectionStatus {
-            get {
-                return this.connectionStatusField;
-            }
-            set {
-                this.connectionStatusField = value;
-            }
-        }
-        
-        /// <remarks/>
         public ConnectionType ConnectionType {
             get {
                 return this.connectionTypeField;
             }
             set {
                 this.connectionTypeField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public string ConnectionsRequested {
-            get {
-                return this.connectionsRequestedField;
-            }
-            set {
-                this.connectionsRequestedField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public string ConsumerType {
-            get {
-                return this.consumerTypeField;
-            }
-            set {
-                this.consumerTypeField = value;
             }
         }
         
@@ -666,32 +616,12 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public string Dealer {
-            get {
-                return this.dealerField;
-            }
-            set {
-                this.dealerField = value;
-            }
-        }
-        
-        /// <remarks/>
         public string DealerContactName {
             get {
                 return this.dealerContactNameField;
             }
             set {
                 this.dealerContactNameField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public string DealerPersonCode {
-            get {
-                return this.dealerPersonCodeField;
-            }
-            set {
-                this.dealerPersonCodeField = value;
             }
         }
         
@@ -706,16 +636,6 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public int ExternalTransactionID {
-            get {
-                return this.externalTransactionIDField;
-            }
-            set {
-                this.externalTransactionIDField = value;
-            }
-        }
-        
-        /// <remarks/>
         public HandsetOption HandsetOption {
             get {
                 return this.handsetOptionField;
@@ -726,52 +646,12 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public string MaxMRCThreshold {
-            get {
-                return this.maxMRCThresholdField;
-            }
-            set {
-                this.maxMRCThresholdField = value;
-            }
-        }
-        
-        /// <remarks/>
         public string MigrationCTN {
             get {
                 return this.migrationCTNField;
             }
             set {
                 this.migrationCTNField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public string OptOut {
-            get {
-                return this.optOutField;
-            }
-            set {
-                this.optOutField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public string PreviousAddresses {
-            get {
-                return this.previousAddressesField;
-            }
-            set {
-                this.previousAddressesField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public int TransactionID {
-            get {
-                return this.transactionIDField;
-            }
-            set {
-                this.transactionIDField = value;
             }
         }
         
@@ -816,16 +696,6 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public string paymentInformation {
-            get {
-                return this.paymentInformationField;
-            }
-            set {
-                this.paymentInformationField = value;
-            }
-        }
-        
-        /// <remarks/>
         public Customer Applicant {
             get {
                 return this.applicantField;
@@ -852,6 +722,76 @@ namespace Calritro.View.Common.wsNetworkIntegration {
             }
             set {
                 this.messageField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public Address[] PreviousAddresses {
+            get {
+                return this.previousAddressesField;
+            }
+            set {
+                this.previousAddressesField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public Payment paymentInformation {
+            get {
+                return this.paymentInformationField;
+            }
+            set {
+                this.paymentInformationField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public ConnectionInfo[] ConnectionInfo {
+            get {
+                return this.connectionInfoField;
+            }
+            set {
+                this.connectionInfoField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public CustomerType ConsumerType {
+            get {
+                return this.consumerTypeField;
+            }
+            set {
+                this.consumerTypeField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public int ConnectionsRequested {
+            get {
+                return this.connectionsRequestedField;
+            }
+            set {
+                this.connectionsRequestedField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public bool OptOut {
+            get {
+                return this.optOutField;
+            }
+            set {
+                this.optOutField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public decimal MaxMRCThreshold {
+            get {
+                return this.maxMRCThresholdField;
+            }
+            set {
+                this.maxMRCThresholdField = value;
             }
         }
     }
@@ -1003,9 +943,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private System.DateTime currentEmploymentDateSinceField;
         
-        private string dOBField;
-        
-        private string dOBSpecifiedField;
+        private bool dOBSpecifiedField;
         
         private string emailField;
         
@@ -1027,17 +965,19 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private string phoneField;
         
-        private string proofsField;
-        
-        private Status statusField;
-        
-        private string titleField;
-        
         private string titleNameField;
         
         private TradingAsType tradingAsTypeField;
         
-        private string contactsField;
+        private CustomerProof[] proofsField;
+        
+        private EmploymentStatusType statusField;
+        
+        private Contact[] contactsField;
+        
+        private System.DateTime dOBField;
+        
+        private TitleType titleField;
         
         /// <remarks/>
         public BankAccount BankAccount {
@@ -1120,17 +1060,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public string DOB {
-            get {
-                return this.dOBField;
-            }
-            set {
-                this.dOBField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public string DOBSpecified {
+        public bool DOBSpecified {
             get {
                 return this.dOBSpecifiedField;
             }
@@ -1240,36 +1170,6 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public string Proofs {
-            get {
-                return this.proofsField;
-            }
-            set {
-                this.proofsField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public Status Status {
-            get {
-                return this.statusField;
-            }
-            set {
-                this.statusField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public string Title {
-            get {
-                return this.titleField;
-            }
-            set {
-                this.titleField = value;
-            }
-        }
-        
-        /// <remarks/>
         public string TitleName {
             get {
                 return this.titleNameField;
@@ -1290,12 +1190,52 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public string Contacts {
+        public CustomerProof[] Proofs {
+            get {
+                return this.proofsField;
+            }
+            set {
+                this.proofsField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public EmploymentStatusType Status {
+            get {
+                return this.statusField;
+            }
+            set {
+                this.statusField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public Contact[] Contacts {
             get {
                 return this.contactsField;
             }
             set {
                 this.contactsField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public System.DateTime DOB {
+            get {
+                return this.dOBField;
+            }
+            set {
+                this.dOBField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public TitleType Title {
+            get {
+                return this.titleField;
+            }
+            set {
+                this.titleField = value;
             }
         }
     }
@@ -1314,9 +1254,9 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private string proofDescriptionField;
         
-        private string proofDetailsField;
-        
         private int proofIDField;
+        
+        private CustomerProofDetail[] proofDetailsField;
         
         private string proofTypeField;
         
@@ -1351,22 +1291,22 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public string ProofDetails {
-            get {
-                return this.proofDetailsField;
-            }
-            set {
-                this.proofDetailsField = value;
-            }
-        }
-        
-        /// <remarks/>
         public int ProofID {
             get {
                 return this.proofIDField;
             }
             set {
                 this.proofIDField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public CustomerProofDetail[] ProofDetails {
+            get {
+                return this.proofDetailsField;
+            }
+            set {
+                this.proofDetailsField = value;
             }
         }
         
@@ -1426,7 +1366,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private string sIMSerialField;
         
-        private int transactionIDField;
+        private string transactionIDField;
         
         /// <remarks/>
         public string IMEI {
@@ -1449,7 +1389,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public int TransactionID {
+        public string TransactionID {
             get {
                 return this.transactionIDField;
             }
@@ -1479,13 +1419,13 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private string offerDescriptionField;
         
-        private int offerIDField;
-        
         private decimal offerValueField;
         
         private PricePlan pricePlanField;
         
         private string upgradePremiumField;
+        
+        private int offerIDField;
         
         /// <remarks/>
         public string CurrentPricePlanCode {
@@ -1548,16 +1488,6 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public int OfferID {
-            get {
-                return this.offerIDField;
-            }
-            set {
-                this.offerIDField = value;
-            }
-        }
-        
-        /// <remarks/>
         public decimal OfferValue {
             get {
                 return this.offerValueField;
@@ -1586,6 +1516,16 @@ namespace Calritro.View.Common.wsNetworkIntegration {
                 this.upgradePremiumField = value;
             }
         }
+        
+        /// <remarks/>
+        public int OfferID {
+            get {
+                return this.offerIDField;
+            }
+            set {
+                this.offerIDField = value;
+            }
+        }
     }
     
     /// <remarks/>
@@ -1596,19 +1536,9 @@ namespace Calritro.View.Common.wsNetworkIntegration {
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsNetworkIntegration")]
     public partial class Payment {
         
-        private BankAccount bankAccountField;
-        
         private PaymentMethod paymentMethodField;
         
-        /// <remarks/>
-        public BankAccount BankAccount {
-            get {
-                return this.bankAccountField;
-            }
-            set {
-                this.bankAccountField = value;
-            }
-        }
+        private BankAccount bankAccountField;
         
         /// <remarks/>
         public PaymentMethod PaymentMethod {
@@ -1617,6 +1547,16 @@ namespace Calritro.View.Common.wsNetworkIntegration {
             }
             set {
                 this.paymentMethodField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public BankAccount BankAccount {
+            get {
+                return this.bankAccountField;
+            }
+            set {
+                this.bankAccountField = value;
             }
         }
     }
@@ -1629,23 +1569,13 @@ namespace Calritro.View.Common.wsNetworkIntegration {
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsNetworkIntegration")]
     public partial class PortingInfo {
         
-        private int externalTransactionIDField;
-        
         private string mSISDNField;
         
         private string pACNumberField;
         
         private System.DateTime portingDateField;
         
-        /// <remarks/>
-        public int ExternalTransactionID {
-            get {
-                return this.externalTransactionIDField;
-            }
-            set {
-                this.externalTransactionIDField = value;
-            }
-        }
+        private string externalTransactionIDField;
         
         /// <remarks/>
         public string MSISDN {
@@ -1674,6 +1604,16 @@ namespace Calritro.View.Common.wsNetworkIntegration {
             }
             set {
                 this.portingDateField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string ExternalTransactionID {
+            get {
+                return this.externalTransactionIDField;
+            }
+            set {
+                this.externalTransactionIDField = value;
             }
         }
     }
@@ -2044,11 +1984,11 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private string contactNumberField;
         
-        private string requestContactTypeField;
-        
-        private int transactionIDField;
-        
         private bool isLeadSharerField;
+        
+        private ContactType requestContactTypeField;
+        
+        private string transactionIDField;
         
         /// <remarks/>
         public string ApplicationNumber {
@@ -2071,7 +2011,17 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public string RequestContactType {
+        public bool IsLeadSharer {
+            get {
+                return this.isLeadSharerField;
+            }
+            set {
+                this.isLeadSharerField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public ContactType RequestContactType {
             get {
                 return this.requestContactTypeField;
             }
@@ -2081,22 +2031,12 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public int TransactionID {
+        public string TransactionID {
             get {
                 return this.transactionIDField;
             }
             set {
                 this.transactionIDField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public bool IsLeadSharer {
-            get {
-                return this.isLeadSharerField;
-            }
-            set {
-                this.isLeadSharerField = value;
             }
         }
     }
@@ -2111,13 +2051,13 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private string dealerField;
         
-        private int externalTransactionIDField;
-        
         private HandsetOption handsetOptionField;
         
         private string msisdnField;
         
         private Offer offerField;
+        
+        private string externalTransactionIDField;
         
         /// <remarks/>
         public string Dealer {
@@ -2126,16 +2066,6 @@ namespace Calritro.View.Common.wsNetworkIntegration {
             }
             set {
                 this.dealerField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public int ExternalTransactionID {
-            get {
-                return this.externalTransactionIDField;
-            }
-            set {
-                this.externalTransactionIDField = value;
             }
         }
         
@@ -2168,6 +2098,16 @@ namespace Calritro.View.Common.wsNetworkIntegration {
                 this.offerField = value;
             }
         }
+        
+        /// <remarks/>
+        public string ExternalTransactionID {
+            get {
+                return this.externalTransactionIDField;
+            }
+            set {
+                this.externalTransactionIDField = value;
+            }
+        }
     }
     
     /// <remarks/>
@@ -2188,7 +2128,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private string serviceResponseField;
         
-        private int transactionIDField;
+        private string transactionIDField;
         
         /// <remarks/>
         public string ActivityMode {
@@ -2241,7 +2181,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public int TransactionID {
+        public string TransactionID {
             get {
                 return this.transactionIDField;
             }
@@ -2258,6 +2198,66 @@ namespace Calritro.View.Common.wsNetworkIntegration {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsNetworkIntegration")]
     public partial class TransactionInfo {
+        
+        private string transactionIDField;
+        
+        private NetworkConnectionStatus connectionStatusField;
+        
+        private string dealerField;
+        
+        private string dealerPersonCodeField;
+        
+        private string externalTransactionIDField;
+        
+        /// <remarks/>
+        public string TransactionID {
+            get {
+                return this.transactionIDField;
+            }
+            set {
+                this.transactionIDField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public NetworkConnectionStatus ConnectionStatus {
+            get {
+                return this.connectionStatusField;
+            }
+            set {
+                this.connectionStatusField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string Dealer {
+            get {
+                return this.dealerField;
+            }
+            set {
+                this.dealerField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string DealerPersonCode {
+            get {
+                return this.dealerPersonCodeField;
+            }
+            set {
+                this.dealerPersonCodeField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string ExternalTransactionID {
+            get {
+                return this.externalTransactionIDField;
+            }
+            set {
+                this.externalTransactionIDField = value;
+            }
+        }
     }
     
     /// <remarks/>
@@ -2328,9 +2328,9 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private string errorMessageField;
         
-        private string errorCodeField;
+        private int errorCodeField;
         
-        private Status statusField;
+        private string statusField;
         
         /// <remarks/>
         public ContractInfo[] BusinessObjectList {
@@ -2363,7 +2363,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public string ErrorCode {
+        public int ErrorCode {
             get {
                 return this.errorCodeField;
             }
@@ -2373,7 +2373,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public Status Status {
+        public string Status {
             get {
                 return this.statusField;
             }
@@ -2397,7 +2397,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private string errorMessageField;
         
-        private Status statusField;
+        private string statusField;
         
         /// <remarks/>
         public PricePlan[] BusinessObjectList {
@@ -2430,7 +2430,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public Status Status {
+        public string Status {
             get {
                 return this.statusField;
             }
@@ -2454,7 +2454,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private string errorMessageField;
         
-        private Status statusField;
+        private string statusField;
         
         /// <remarks/>
         public ServiceOption[] BusinessObjectList {
@@ -2487,7 +2487,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public Status Status {
+        public string Status {
             get {
                 return this.statusField;
             }
@@ -2556,9 +2556,9 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private string errorMessageField;
         
-        private string errorCodeField;
+        private int errorCodeField;
         
-        private Status statusField;
+        private string statusField;
         
         /// <remarks/>
         public Status[] BusinessObjectList {
@@ -2591,7 +2591,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public string ErrorCode {
+        public int ErrorCode {
             get {
                 return this.errorCodeField;
             }
@@ -2601,7 +2601,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public Status Status {
+        public string Status {
             get {
                 return this.statusField;
             }
@@ -2625,9 +2625,9 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         private string errorMessageField;
         
-        private string errorCodeField;
+        private int errorCodeField;
         
-        private Status statusField;
+        private string statusField;
         
         /// <remarks/>
         public UpgradeInfo[] BusinessObjectList {
@@ -2660,7 +2660,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public string ErrorCode {
+        public int ErrorCode {
             get {
                 return this.errorCodeField;
             }
@@ -2670,7 +2670,7 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         }
         
         /// <remarks/>
-        public Status Status {
+        public string Status {
             get {
                 return this.statusField;
             }
@@ -3058,6 +3058,9 @@ namespace Calritro.View.Common.wsNetworkIntegration {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsNetworkIntegration")]
     public enum CustomerType {
+        
+        /// <remarks/>
+        NotSet=0,
     }
     
     /// <remarks/>
@@ -3065,6 +3068,9 @@ namespace Calritro.View.Common.wsNetworkIntegration {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsNetworkIntegration")]
     public enum EmploymentStatusType {
+        
+        /// <remarks/>
+        NotSet=0,
     }
     
     /// <remarks/>
@@ -3072,6 +3078,9 @@ namespace Calritro.View.Common.wsNetworkIntegration {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsNetworkIntegration")]
     public enum ResidentialStatusType {
+        
+        /// <remarks/>
+        NotSet=0,
     }
     
     /// <remarks/>
@@ -3079,6 +3088,9 @@ namespace Calritro.View.Common.wsNetworkIntegration {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsNetworkIntegration")]
     public enum TradingAsType {
+        
+        /// <remarks/>
+        NotSet=0,
     }
     
     /// <remarks/>
@@ -3098,6 +3110,27 @@ namespace Calritro.View.Common.wsNetworkIntegration {
             }
             set {
                 this.messageField = value;
+            }
+        }
+    }
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsNetworkIntegration")]
+    public partial class Contact {
+        
+        private Address[] addressesField;
+        
+        /// <remarks/>
+        public Address[] Addresses {
+            get {
+                return this.addressesField;
+            }
+            set {
+                this.addressesField = value;
             }
         }
     }

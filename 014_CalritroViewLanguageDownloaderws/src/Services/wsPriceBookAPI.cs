@@ -306,10 +306,6 @@ namespace Calritro.View.Common.wsPriceBookAPI {
         
         private string priceBookNameField;
         
-        private int iDField;
-        
-        private string nameField;
-        
         private int createdUserIDField;
         
         private System.DateTime effectiveDateField;
@@ -353,26 +349,6 @@ namespace Calritro.View.Common.wsPriceBookAPI {
             }
             set {
                 this.priceBookNameField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public int ID {
-            get {
-                return this.iDField;
-            }
-            set {
-                this.iDField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public string Name {
-            get {
-                return this.nameField;
-            }
-            set {
-                this.nameField = value;
             }
         }
         
@@ -765,8 +741,6 @@ namespace Calritro.View.Common.wsPriceBookAPI {
         
         private System.DateTime effectiveDateField;
         
-        private PriceBook priceBookField;
-        
         private string priceBookCommissionElementNameField;
         
         private int productIDField;
@@ -803,6 +777,12 @@ namespace Calritro.View.Common.wsPriceBookAPI {
         
         private int productDepartmentIDField;
         
+        private int handsetClassIDField;
+        
+        private int handsetSupplierIDField;
+        
+        private Calritro.View.Common.wsUtilityAPI.ReferenceData priceBookField;
+        
         /// <remarks/>
         public decimal CommissionValue {
             get {
@@ -820,16 +800,6 @@ namespace Calritro.View.Common.wsPriceBookAPI {
             }
             set {
                 this.effectiveDateField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public PriceBook PriceBook {
-            get {
-                return this.priceBookField;
-            }
-            set {
-                this.priceBookField = value;
             }
         }
         
@@ -1010,6 +980,36 @@ namespace Calritro.View.Common.wsPriceBookAPI {
             }
             set {
                 this.productDepartmentIDField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public int HandsetClassID {
+            get {
+                return this.handsetClassIDField;
+            }
+            set {
+                this.handsetClassIDField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public int HandsetSupplierID {
+            get {
+                return this.handsetSupplierIDField;
+            }
+            set {
+                this.handsetSupplierIDField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public Calritro.View.Common.wsUtilityAPI.ReferenceData PriceBook {
+            get {
+                return this.priceBookField;
+            }
+            set {
+                this.priceBookField = value;
             }
         }
     }
@@ -1766,27 +1766,27 @@ namespace Calritro.View.Common.wsPriceBookAPI {
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsPriceBookAPI")]
     public partial class PriceBookHandsetTariff {
         
-        private string handsetListField;
+        private PriceBookCommission[] tariffListField;
         
-        private string tariffListField;
-        
-        /// <remarks/>
-        public string HandsetList {
-            get {
-                return this.handsetListField;
-            }
-            set {
-                this.handsetListField = value;
-            }
-        }
+        private PriceBookCommission[] handsetListField;
         
         /// <remarks/>
-        public string TariffList {
+        public PriceBookCommission[] TariffList {
             get {
                 return this.tariffListField;
             }
             set {
                 this.tariffListField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public PriceBookCommission[] HandsetList {
+            get {
+                return this.handsetListField;
+            }
+            set {
+                this.handsetListField = value;
             }
         }
     }

@@ -75,69 +75,69 @@ namespace Calritro.View.Common.wsReference {
     public enum ReferenceDataType {
         
         /// <remarks/>
-        AccountManager,
+        AccountManager=93,
         
         /// <remarks/>
-        AccountManagerData,
+        AccountManagerData=1,
         
         /// <remarks/>
-        BusinessType,
+        BusinessType=2,
         
         /// <remarks/>
-        CampaignManager,
+        CampaignManager=3,
         
         /// <remarks/>
-        Channel,
+        Channel=4,
         
         /// <remarks/>
-        Complete_Connection_Status,
+        Complete_Connection_Status=5,
         
         /// <remarks/>
-        ConnectionStatus,
+        ConnectionStatus=6,
         
         /// <remarks/>
-        CreditStatus,
+        CreditStatus=29,
         
         /// <remarks/>
-        CustomerCategory,
+        CustomerCategory=7,
         
         /// <remarks/>
-        Cv2AvsCheckResultType,
+        Cv2AvsCheckResultType=8,
         
         /// <remarks/>
-        DealerCategory,
+        DealerCategory=94,
         
         /// <remarks/>
-        DealerCategoryData,
+        DealerCategoryData=9,
         
         /// <remarks/>
-        Employee,
+        Employee=96,
         
         /// <remarks/>
-        EmployeeRoles,
+        EmployeeRoles=10,
         
         /// <remarks/>
-        Network,
+        Network=11,
         
         /// <remarks/>
-        NetworkListData,
+        NetworkListData=12,
         
         /// <remarks/>
-        PriceBookCategory,
+        PriceBookCategory=81,
         
         /// <remarks/>
-        PricingGroup,
+        PricingGroup=13,
         
         /// <remarks/>
-        ProofType,
+        ProofType=23,
         
         /// <remarks/>
-        SalestarEmployeeWithFullName,
+        SalestarEmployeeWithFullName=14,
         
         /// <remarks/>
-        SelfBillCollection,
+        SelfBillCollection=15,
         
         /// <remarks/>
-        SerialisedStock,
+        SerialisedStock=16,
     }
 }

@@ -540,7 +540,7 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
         
         private Supplier externalRepairSupplierField;
         
-        private SupplierCreditNote supplierCreditNoteField;
+        private Invoice supplierCreditNoteField;
         
         private decimal loanPhoneDepositField;
         
@@ -1137,7 +1137,7 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
         }
         
         /// <remarks/>
-        public SupplierCreditNote SupplierCreditNote {
+        public Invoice SupplierCreditNote {
             get {
                 return this.supplierCreditNoteField;
             }
@@ -1517,7 +1517,9 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
         
         private int objectIDField;
         
-        private string repairOrderStatusField;
+        private int repairOrderStatusField;
+        
+        private int ownerIDField;
         
         /// <remarks/>
         public int ItemID {
@@ -1550,12 +1552,22 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
         }
         
         /// <remarks/>
-        public string RepairOrderStatus {
+        public int RepairOrderStatus {
             get {
                 return this.repairOrderStatusField;
             }
             set {
                 this.repairOrderStatusField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public int OwnerID {
+            get {
+                return this.ownerIDField;
+            }
+            set {
+                this.ownerIDField = value;
             }
         }
     }
@@ -1739,8 +1751,6 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
         
         private int channelIDField;
         
-        private string connectionsField;
-        
         private string contactPersonField;
         
         private int createdUserIDField;
@@ -1785,6 +1795,8 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
         
         private ReferenceData currencyField;
         
+        private Connection[] connectionsField;
+        
         /// <remarks/>
         public int ObjectID {
             get {
@@ -1812,16 +1824,6 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
             }
             set {
                 this.channelIDField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public string Connections {
-            get {
-                return this.connectionsField;
-            }
-            set {
-                this.connectionsField = value;
             }
         }
         
@@ -2042,6 +2044,16 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
             }
             set {
                 this.currencyField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public Connection[] Connections {
+            get {
+                return this.connectionsField;
+            }
+            set {
+                this.connectionsField = value;
             }
         }
     }
@@ -2297,9 +2309,9 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
         
         private string companyNameField;
         
-        private string contactsField;
-        
         private int typeIDField;
+        
+        private Contact[] contactsField;
         
         /// <remarks/>
         public int ObjectID {
@@ -2332,22 +2344,22 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
         }
         
         /// <remarks/>
-        public string Contacts {
-            get {
-                return this.contactsField;
-            }
-            set {
-                this.contactsField = value;
-            }
-        }
-        
-        /// <remarks/>
         public int TypeID {
             get {
                 return this.typeIDField;
             }
             set {
                 this.typeIDField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public Contact[] Contacts {
+            get {
+                return this.contactsField;
+            }
+            set {
+                this.contactsField = value;
             }
         }
     }
@@ -2376,10 +2388,6 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
         
         private System.DateTime paymentDateField;
         
-        private string paymentLedgerTypeField;
-        
-        private string paymentMethodField;
-        
         private string paymentReferenceField;
         
         private int shiftIDField;
@@ -2393,6 +2401,10 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
         private ReferenceData siteField;
         
         private ReferenceData currencyField;
+        
+        private ReferenceData paymentMethodField;
+        
+        private ReferenceData paymentLedgerTypeField;
         
         /// <remarks/>
         public decimal Amount {
@@ -2475,26 +2487,6 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
         }
         
         /// <remarks/>
-        public string PaymentLedgerType {
-            get {
-                return this.paymentLedgerTypeField;
-            }
-            set {
-                this.paymentLedgerTypeField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public string PaymentMethod {
-            get {
-                return this.paymentMethodField;
-            }
-            set {
-                this.paymentMethodField = value;
-            }
-        }
-        
-        /// <remarks/>
         public string PaymentReference {
             get {
                 return this.paymentReferenceField;
@@ -2561,6 +2553,26 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
             }
             set {
                 this.currencyField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public ReferenceData PaymentMethod {
+            get {
+                return this.paymentMethodField;
+            }
+            set {
+                this.paymentMethodField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public ReferenceData PaymentLedgerType {
+            get {
+                return this.paymentLedgerTypeField;
+            }
+            set {
+                this.paymentLedgerTypeField = value;
             }
         }
     }
@@ -2775,6 +2787,8 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
         
         private decimal taxRateField;
         
+        private string modelField;
+        
         /// <remarks/>
         public int ObjectID {
             get {
@@ -2852,6 +2866,16 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
             }
             set {
                 this.taxRateField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string Model {
+            get {
+                return this.modelField;
+            }
+            set {
+                this.modelField = value;
             }
         }
     }
@@ -3210,7 +3234,7 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsRepairOrderAPI")]
-    public partial class SupplierCreditNote {
+    public partial class Invoice {
         
         private string invoiceReferenceField;
         
@@ -3342,5 +3366,138 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
                 this.dataTypeField = value;
             }
         }
+    }
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsRepairOrderAPI")]
+    public partial class Contact {
+        
+        private bool isPrimaryContactField;
+        
+        private ReferenceData titleField;
+        
+        private string firstNameField;
+        
+        private string lastNameField;
+        
+        /// <remarks/>
+        public bool IsPrimaryContact {
+            get {
+                return this.isPrimaryContactField;
+            }
+            set {
+                this.isPrimaryContactField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public ReferenceData Title {
+            get {
+                return this.titleField;
+            }
+            set {
+                this.titleField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string FirstName {
+            get {
+                return this.firstNameField;
+            }
+            set {
+                this.firstNameField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string LastName {
+            get {
+                return this.lastNameField;
+            }
+            set {
+                this.lastNameField = value;
+            }
+        }
+    }
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsRepairOrderAPI")]
+    public partial class Connection {
+        
+        private int objectIDField;
+        
+        private ConnectionComponent tarrifField;
+        
+        /// <remarks/>
+        public int ObjectID {
+            get {
+                return this.objectIDField;
+            }
+            set {
+                this.objectIDField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public ConnectionComponent Tarrif {
+            get {
+                return this.tarrifField;
+            }
+            set {
+                this.tarrifField = value;
+            }
+        }
+    }
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsRepairOrderAPI")]
+    public partial class ConnectionComponent {
+        
+        private int objectIDField;
+        
+        private Product productField;
+        
+        /// <remarks/>
+        public int ObjectID {
+            get {
+                return this.objectIDField;
+            }
+            set {
+                this.objectIDField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public Product Product {
+            get {
+                return this.productField;
+            }
+            set {
+                this.productField = value;
+            }
+        }
+    }
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsRepairOrderAPI")]
+    public enum RepairOrderStatusValues {
+        
+        /// <remarks/>
+        Received=1,
     }
 }

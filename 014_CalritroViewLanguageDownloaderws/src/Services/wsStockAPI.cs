@@ -643,7 +643,7 @@ namespace Calritro.View.Common.wsStockAPI {
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsStockAPI")]
-    public partial class ProductTemplate {
+    public partial class ProductTemplate : Product {
         
         private string additionalProductSuppliersField;
         
@@ -707,13 +707,9 @@ namespace Calritro.View.Common.wsStockAPI {
         
         private ProductCategory[] productCategoryListField;
         
-        private string productCodeField;
-        
         private ProductDepartment[] productDepartmentListField;
         
         private string productDescriptionField;
-        
-        private string productNameField;
         
         private string productSupplierPurchasePrice1Field;
         
@@ -1064,16 +1060,6 @@ namespace Calritro.View.Common.wsStockAPI {
         }
         
         /// <remarks/>
-        public string ProductCode {
-            get {
-                return this.productCodeField;
-            }
-            set {
-                this.productCodeField = value;
-            }
-        }
-        
-        /// <remarks/>
         public ProductDepartment[] ProductDepartmentList {
             get {
                 return this.productDepartmentListField;
@@ -1090,16 +1076,6 @@ namespace Calritro.View.Common.wsStockAPI {
             }
             set {
                 this.productDescriptionField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public string ProductName {
-            get {
-                return this.productNameField;
-            }
-            set {
-                this.productNameField = value;
             }
         }
         
@@ -1301,6 +1277,42 @@ namespace Calritro.View.Common.wsStockAPI {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsStockAPI")]
     public partial class ProductTemplateSearchParam {
+        
+        private int siteIDField;
+        
+        private int[] productIDsField;
+        
+        private int optionField;
+        
+        /// <remarks/>
+        public int SiteID {
+            get {
+                return this.siteIDField;
+            }
+            set {
+                this.siteIDField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public int[] ProductIDs {
+            get {
+                return this.productIDsField;
+            }
+            set {
+                this.productIDsField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public int Option {
+            get {
+                return this.optionField;
+            }
+            set {
+                this.optionField = value;
+            }
+        }
     }
     
     /// <remarks/>
@@ -1602,6 +1614,39 @@ namespace Calritro.View.Common.wsStockAPI {
             }
             set {
                 this.supplierNameField = value;
+            }
+        }
+    }
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsStockAPI")]
+    public partial class Product {
+        
+        private string productCodeField;
+        
+        private string productNameField;
+        
+        /// <remarks/>
+        public string ProductCode {
+            get {
+                return this.productCodeField;
+            }
+            set {
+                this.productCodeField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string ProductName {
+            get {
+                return this.productNameField;
+            }
+            set {
+                this.productNameField = value;
             }
         }
     }

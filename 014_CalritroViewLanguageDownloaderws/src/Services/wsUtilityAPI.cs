@@ -168,6 +168,14 @@ namespace Calritro.View.Common.wsUtilityAPI {
                         pAuthentication});
             return ((BusinessObjectOutOfReferenceData)(results[0]));
         }
+        
+        /// <remarks/>
+        [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsUtilityAPI/ApplicationList", RequestNamespace="http://tempuri.org/calritroservices/wsUtilityAPI", ResponseNamespace="http://tempuri.org/calritroservices/wsUtilityAPI", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
+        public BusinessObjectOutOfApplication ApplicationList(Authentication pAuthentication) {
+            object[] results = this.Invoke("ApplicationList", new object[] {
+                        pAuthentication});
+            return ((BusinessObjectOutOfApplication)(results[0]));
+        }
     }
     
     /// <remarks/>
@@ -1061,11 +1069,7 @@ namespace Calritro.View.Common.wsUtilityAPI {
         
         private string baseUrlField;
         
-        private bool doEventsField;
-        
         private int iDField;
-        
-        private string openFormsField;
         
         /// <remarks/>
         public int ApplicationID {
@@ -1088,32 +1092,12 @@ namespace Calritro.View.Common.wsUtilityAPI {
         }
         
         /// <remarks/>
-        public bool DoEvents {
-            get {
-                return this.doEventsField;
-            }
-            set {
-                this.doEventsField = value;
-            }
-        }
-        
-        /// <remarks/>
         public int ID {
             get {
                 return this.iDField;
             }
             set {
                 this.iDField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public string OpenForms {
-            get {
-                return this.openFormsField;
-            }
-            set {
-                this.openFormsField = value;
             }
         }
     }
@@ -1168,258 +1152,6 @@ namespace Calritro.View.Common.wsUtilityAPI {
             }
             set {
                 this.screenIDField = value;
-            }
-        }
-    }
-    
-    /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
-    [System.SerializableAttribute()]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsUtilityAPI")]
-    public partial class ScreenFunction {
-        
-        private int objectIDField;
-        
-        private int screenFunctionIDField;
-        
-        private bool isActiveField;
-        
-        private ObjectState objectStateField;
-        
-        private int screenFunctionSequenceNoField;
-        
-        /// <remarks/>
-        public int ObjectID {
-            get {
-                return this.objectIDField;
-            }
-            set {
-                this.objectIDField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public int ScreenFunctionID {
-            get {
-                return this.screenFunctionIDField;
-            }
-            set {
-                this.screenFunctionIDField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public bool IsActive {
-            get {
-                return this.isActiveField;
-            }
-            set {
-                this.isActiveField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public ObjectState ObjectState {
-            get {
-                return this.objectStateField;
-            }
-            set {
-                this.objectStateField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public int ScreenFunctionSequenceNo {
-            get {
-                return this.screenFunctionSequenceNoField;
-            }
-            set {
-                this.screenFunctionSequenceNoField = value;
-            }
-        }
-    }
-    
-    /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
-    [System.SerializableAttribute()]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsUtilityAPI")]
-    public partial class ScreenFunctionGroup {
-        
-        private bool isActiveField;
-        
-        private int objectIDField;
-        
-        private ObjectState objectStateField;
-        
-        private int screenFunctionGroupIDField;
-        
-        /// <remarks/>
-        public bool IsActive {
-            get {
-                return this.isActiveField;
-            }
-            set {
-                this.isActiveField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public int ObjectID {
-            get {
-                return this.objectIDField;
-            }
-            set {
-                this.objectIDField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public ObjectState ObjectState {
-            get {
-                return this.objectStateField;
-            }
-            set {
-                this.objectStateField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public int ScreenFunctionGroupID {
-            get {
-                return this.screenFunctionGroupIDField;
-            }
-            set {
-                this.screenFunctionGroupIDField = value;
-            }
-        }
-    }
-    
-    /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
-    [System.SerializableAttribute()]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsUtilityAPI")]
-    public partial class ScreenFunctionGroupControl {
-        
-        private bool isActiveField;
-        
-        private int objectIDField;
-        
-        private ObjectState objectStateField;
-        
-        private ScreenFunction screenFunctionField;
-        
-        private ScreenFunctionGroup screenFunctionGroupField;
-        
-        private int screenFunctionGroupControlIDField;
-        
-        /// <remarks/>
-        public bool IsActive {
-            get {
-                return this.isActiveField;
-            }
-            set {
-                this.isActiveField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public int ObjectID {
-            get {
-                return this.objectIDField;
-            }
-            set {
-                this.objectIDField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public ObjectState ObjectState {
-            get {
-                return this.objectStateField;
-            }
-            set {
-                this.objectStateField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public ScreenFunction ScreenFunction {
-            get {
-                return this.screenFunctionField;
-            }
-            set {
-                this.screenFunctionField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public ScreenFunctionGroup ScreenFunctionGroup {
-            get {
-                return this.screenFunctionGroupField;
-            }
-            set {
-                this.screenFunctionGroupField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public int ScreenFunctionGroupControlID {
-            get {
-                return this.screenFunctionGroupControlIDField;
-            }
-            set {
-                this.screenFunctionGroupControlIDField = value;
-            }
-        }
-    }
-    
-    /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
-    [System.SerializableAttribute()]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsUtilityAPI")]
-    public partial class ScreenFunctionDetail {
-        
-        private ScreenFunction[] screenFunctionField;
-        
-        private ScreenFunctionGroup[] screenFunctionGroupField;
-        
-        private ScreenFunctionGroupControl[] screenFunctionGroupControlField;
-        
-        /// <remarks/>
-        public ScreenFunction[] ScreenFunction {
-            get {
-                return this.screenFunctionField;
-            }
-            set {
-                this.screenFunctionField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public ScreenFunctionGroup[] ScreenFunctionGroup {
-            get {
-                return this.screenFunctionGroupField;
-            }
-            set {
-                this.screenFunctionGroupField = value;
-            }
-        }
-        
-        /// <remarks/>
-        public ScreenFunctionGroupControl[] ScreenFunctionGroupControl {
-            get {
-                return this.screenFunctionGroupControlField;
-            }
-            set {
-                this.screenFunctionGroupControlField = value;
             }
         }
     }
@@ -2048,73 +1780,420 @@ namespace Calritro.View.Common.wsUtilityAPI {
     /// <remarks/>
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
     [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsUtilityAPI")]
-    public enum ReferenceDataType {
+    public partial class BusinessObjectOutOfApplication {
+        
+        private Application[] businessObjectListField;
+        
+        private bool isErrorField;
+        
+        private string errorMessageField;
         
         /// <remarks/>
-        AccountManager,
+        public Application[] BusinessObjectList {
+            get {
+                return this.businessObjectListField;
+            }
+            set {
+                this.businessObjectListField = value;
+            }
+        }
         
         /// <remarks/>
-        AccountManagerData,
+        public bool IsError {
+            get {
+                return this.isErrorField;
+            }
+            set {
+                this.isErrorField = value;
+            }
+        }
         
         /// <remarks/>
-        BusinessType,
+        public string ErrorMessage {
+            get {
+                return this.errorMessageField;
+            }
+            set {
+                this.errorMessageField = value;
+            }
+        }
+    }
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsUtilityAPI")]
+    public partial class ScreenFunctionBase {
+        
+        private int objectIDField;
+        
+        private int screenFunctionIDField;
+        
+        private string screenFunctionNameField;
+        
+        private int screenFunctionSequenceNoField;
+        
+        private bool isActiveField;
+        
+        private ObjectState objectStateField;
+        
+        private int dScreenIDField;
+        
+        private string dScreenNameField;
+        
+        private bool dScreenIsSequenceAvailableField;
         
         /// <remarks/>
-        CampaignManager,
+        public int ObjectID {
+            get {
+                return this.objectIDField;
+            }
+            set {
+                this.objectIDField = value;
+            }
+        }
         
         /// <remarks/>
-        Channel,
+        public int ScreenFunctionID {
+            get {
+                return this.screenFunctionIDField;
+            }
+            set {
+                this.screenFunctionIDField = value;
+            }
+        }
         
         /// <remarks/>
-        Complete_Connection_Status,
+        public string ScreenFunctionName {
+            get {
+                return this.screenFunctionNameField;
+            }
+            set {
+                this.screenFunctionNameField = value;
+            }
+        }
         
         /// <remarks/>
-        ConnectionStatus,
+        public int ScreenFunctionSequenceNo {
+            get {
+                return this.screenFunctionSequenceNoField;
+            }
+            set {
+                this.screenFunctionSequenceNoField = value;
+            }
+        }
         
         /// <remarks/>
-        CreditStatus,
+        public bool IsActive {
+            get {
+                return this.isActiveField;
+            }
+            set {
+                this.isActiveField = value;
+            }
+        }
         
         /// <remarks/>
-        CustomerCategory,
+        public ObjectState ObjectState {
+            get {
+                return this.objectStateField;
+            }
+            set {
+                this.objectStateField = value;
+            }
+        }
         
         /// <remarks/>
-        Cv2AvsCheckResultType,
+        public int dScreenID {
+            get {
+                return this.dScreenIDField;
+            }
+            set {
+                this.dScreenIDField = value;
+            }
+        }
         
         /// <remarks/>
-        DealerCategory,
+        public string dScreenName {
+            get {
+                return this.dScreenNameField;
+            }
+            set {
+                this.dScreenNameField = value;
+            }
+        }
         
         /// <remarks/>
-        DealerCategoryData,
+        public bool dScreenIsSequenceAvailable {
+            get {
+                return this.dScreenIsSequenceAvailableField;
+            }
+            set {
+                this.dScreenIsSequenceAvailableField = value;
+            }
+        }
+    }
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsUtilityAPI")]
+    public partial class ScreenFunction : ScreenFunctionBase {
+    }
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsUtilityAPI")]
+    public partial class ScreenFunctionGroupBase {
+        
+        private int objectIDField;
+        
+        private int screenFunctionGroupIDField;
+        
+        private string screenFunctionGroupNameField;
+        
+        private bool isActiveField;
+        
+        private ObjectState objectStateField;
         
         /// <remarks/>
-        Employee,
+        public int ObjectID {
+            get {
+                return this.objectIDField;
+            }
+            set {
+                this.objectIDField = value;
+            }
+        }
         
         /// <remarks/>
-        EmployeeRoles,
+        public int ScreenFunctionGroupID {
+            get {
+                return this.screenFunctionGroupIDField;
+            }
+            set {
+                this.screenFunctionGroupIDField = value;
+            }
+        }
         
         /// <remarks/>
-        Network,
+        public string ScreenFunctionGroupName {
+            get {
+                return this.screenFunctionGroupNameField;
+            }
+            set {
+                this.screenFunctionGroupNameField = value;
+            }
+        }
         
         /// <remarks/>
-        NetworkListData,
+        public bool IsActive {
+            get {
+                return this.isActiveField;
+            }
+            set {
+                this.isActiveField = value;
+            }
+        }
         
         /// <remarks/>
-        PriceBookCategory,
+        public ObjectState ObjectState {
+            get {
+                return this.objectStateField;
+            }
+            set {
+                this.objectStateField = value;
+            }
+        }
+    }
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsUtilityAPI")]
+    public partial class ScreenFunctionGroup : ScreenFunctionGroupBase {
+    }
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsUtilityAPI")]
+    public partial class ScreenFunctionGroupControlBase {
+        
+        private int objectIDField;
+        
+        private int screenFunctionGroupControlIDField;
+        
+        private string screenFunctionGroupControlNameField;
+        
+        private bool isActiveField;
+        
+        private ObjectState objectStateField;
+        
+        private int dScreenFunctionIDField;
+        
+        private int dScreenFunctionGroupIDField;
         
         /// <remarks/>
-        PricingGroup,
+        public int ObjectID {
+            get {
+                return this.objectIDField;
+            }
+            set {
+                this.objectIDField = value;
+            }
+        }
         
         /// <remarks/>
-        ProofType,
+        public int ScreenFunctionGroupControlID {
+            get {
+                return this.screenFunctionGroupControlIDField;
+            }
+            set {
+                this.screenFunctionGroupControlIDField = value;
+            }
+        }
         
         /// <remarks/>
-        SalestarEmployeeWithFullName,
+        public string ScreenFunctionGroupControlName {
+            get {
+                return this.screenFunctionGroupControlNameField;
+            }
+            set {
+                this.screenFunctionGroupControlNameField = value;
+            }
+        }
         
         /// <remarks/>
-        SelfBillCollection,
+        public bool IsActive {
+            get {
+                return this.isActiveField;
+            }
+            set {
+                this.isActiveField = value;
+            }
+        }
         
         /// <remarks/>
-        SerialisedStock,
+        public ObjectState ObjectState {
+            get {
+                return this.objectStateField;
+            }
+            set {
+                this.objectStateField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public int dScreenFunctionID {
+            get {
+                return this.dScreenFunctionIDField;
+            }
+            set {
+                this.dScreenFunctionIDField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public int dScreenFunctionGroupID {
+            get {
+                return this.dScreenFunctionGroupIDField;
+            }
+            set {
+                this.dScreenFunctionGroupIDField = value;
+            }
+        }
+    }
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsUtilityAPI")]
+    public partial class ScreenFunctionGroupControl : ScreenFunctionGroupControlBase {
+        
+        private ScreenFunction screenFunctionField;
+        
+        private ScreenFunctionGroup screenFunctionGroupField;
+        
+        /// <remarks/>
+        public ScreenFunction ScreenFunction {
+            get {
+                return this.screenFunctionField;
+            }
+            set {
+                this.screenFunctionField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public ScreenFunctionGroup ScreenFunctionGroup {
+            get {
+                return this.screenFunctionGroupField;
+            }
+            set {
+                this.screenFunctionGroupField = value;
+            }
+        }
+    }
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://tempuri.org/calritroservices/wsUtilityAPI")]
+    public partial class ScreenFunctionDetail {
+        
+        private ScreenFunctionBase[] screenFunctionField;
+        
+        private ScreenFunctionGroupBase[] screenFunctionGroupField;
+        
+        private ScreenFunctionGroupControlBase[] screenFunctionGroupControlField;
+        
+        /// <remarks/>
+        public ScreenFunctionBase[] ScreenFunction {
+            get {
+                return this.screenFunctionField;
+            }
+            set {
+                this.screenFunctionField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public ScreenFunctionGroupBase[] ScreenFunctionGroup {
+            get {
+                return this.screenFunctionGroupField;
+            }
+            set {
+                this.screenFunctionGroupField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public ScreenFunctionGroupControlBase[] ScreenFunctionGroupControl {
+            get {
+                return this.screenFunctionGroupControlField;
+            }
+            set {
+                this.screenFunctionGroupControlField = value;
+            }
+        }
     }
 }
