@@ -292,6 +292,7 @@ Partial Public Class ucCustomerPanel
         SetValues(mboolCurrentAddress, mboolPreviousAddress, mboolPreviousPreviousAddress)
         GetCustomerdetails()
 
+        If mdsCustomer.Tables.Count = 0 Then mdsCustomer.Tables.Add("tblCustomer")
         Dim drCustomer As DataRow = FirstOrNewRow(mdsCustomer.Tables(0))
         SetField(drCustomer, "CustomerID", iCustomerID)
         If mboolNewCustomer Then SetField(drCustomer, "CustomerRef", mstrCustomerRefNum)

@@ -29,22 +29,22 @@ Partial Public Class ucCustomerPanel
     Friend WithEvents Panel16 As System.Windows.Forms.Panel
     Friend WithEvents Panel10 As System.Windows.Forms.Panel
     Friend WithEvents flpButtons As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents btnCustomerSearch As System.Windows.Forms.Button
-    Friend WithEvents btnCustomerEdit2 As System.Windows.Forms.Button
+    Public WithEvents btnCustomerSearch As System.Windows.Forms.Button
+    Public WithEvents btnCustomerEdit2 As System.Windows.Forms.Button
     Friend WithEvents flpAddressTypes As System.Windows.Forms.FlowLayoutPanel
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents lblExMobile As System.Windows.Forms.Label
     Friend WithEvents lblDurationWithBank As System.Windows.Forms.Label
-    Friend WithEvents cmbMaritalStatus As System.Windows.Forms.ComboBox
-    Friend WithEvents cmbResidentialStatus As System.Windows.Forms.ComboBox
-    Friend WithEvents cmbEmploymentType As System.Windows.Forms.ComboBox
+    Public WithEvents cmbMaritalStatus As System.Windows.Forms.ComboBox
+    Public WithEvents cmbResidentialStatus As System.Windows.Forms.ComboBox
+    Public WithEvents cmbEmploymentType As System.Windows.Forms.ComboBox
     Friend WithEvents cboSource As System.Windows.Forms.ComboBox
     Friend WithEvents txtNetworkReferenceNo As System.Windows.Forms.TextBox
-    Friend WithEvents txtBranchName As System.Windows.Forms.TextBox
-    Friend WithEvents txtBankName As System.Windows.Forms.TextBox
+    Public WithEvents txtBranchName As System.Windows.Forms.TextBox
+    Public WithEvents txtBankName As System.Windows.Forms.TextBox
     Friend WithEvents lnkMore As System.Windows.Forms.LinkLabel
-    Friend WithEvents lnklblCustomerHistory As System.Windows.Forms.LinkLabel
+    Public WithEvents lnklblCustomerHistory As System.Windows.Forms.LinkLabel
 
     Friend WithEvents lblValSortCode As System.Windows.Forms.Label
     Friend WithEvents lblValAccountNumber As System.Windows.Forms.Label

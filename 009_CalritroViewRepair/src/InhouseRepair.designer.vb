@@ -25,7 +25,7 @@ Partial Class InhouseRepair
         Me.ucItemLocation = New Calritro.View.Repair.ItemLocation
         Me.Label1 = New System.Windows.Forms.Label
         Me.gpbDetails = New BarTender.GroupPaneBar
-        Me.ctxtCost = New Calritro.View.CurrencyTextBox
+        Me.ctxtCost = New Calritro.View.Common.CurrencyTextBox
         Me.btnApply = New System.Windows.Forms.Button
         Me.ToolTip = New Calritro.View.Common.ToolTip(Me.components)
         Me.chkInclusiveVATInhouse = New System.Windows.Forms.CheckBox
@@ -129,7 +129,7 @@ Partial Class InhouseRepair
     End Sub
     Public WithEvents ucItemLocation As Calritro.View.Repair.ItemLocation
     Public WithEvents Label1 As System.Windows.Forms.Label
-    Public WithEvents ctxtCost As Calritro.View.CurrencyTextBox
+    Public WithEvents ctxtCost As Calritro.View.Common.CurrencyTextBox
     Public WithEvents gpbDetails As BarTender.GroupPaneBar
     Friend WithEvents btnApply As System.Windows.Forms.Button
     Friend WithEvents ToolTip As Calritro.View.Common.ToolTip

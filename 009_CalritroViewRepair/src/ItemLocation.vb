@@ -12,9 +12,9 @@ Public Class ItemLocation
     Implements IItemLocationView
 
     Private ReadOnly presenter As ItemLocationPresenter
-    Private lblLocation As New Label With {.Text = Common.mCommon.TranslateText("Location", ""), .AutoSize = True, .Location = New Point(3, 7)}
+    Friend lblLocation As New Label With {.Text = Common.mCommon.TranslateText("Location", ""), .AutoSize = True, .Location = New Point(3, 7)}
     Friend WithEvents cmbLocation As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Point(70, 3), .Width = 200, .ValueMember = "ID", .DisplayMember = "Name"}
-    Private lblBinBulk As New Label With {.Text = Common.mCommon.TranslateText("Bin/Bulk", ""), .AutoSize = True, .Location = New Point(290, 7)}
+    Friend lblBinBulk As New Label With {.Text = Common.mCommon.TranslateText("Bin/Bulk", ""), .AutoSize = True, .Location = New Point(290, 7)}
     Friend WithEvents cmbBinBulk As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Point(357, 3), .Width = 200, .ValueMember = "ID", .DisplayMember = "Name"}
 
     Public Sub New()

@@ -24,6 +24,8 @@ Imports Calritro.Classes.STARGlobalization
 
 #End Region
 
+Namespace My.Resources
+
 ''' <summary>
 '''   Represents a strongly typed resource class, which contains localized string and so on. 
 '''   Designer extension of Repair.
@@ -362,3 +364,5 @@ Public Module Resources
 
 #End Region
 End Module
+
+End Namespace

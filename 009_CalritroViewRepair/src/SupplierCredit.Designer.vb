@@ -22,7 +22,7 @@ Partial Class SupplierCredit
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.ctxtAmountToAllocate = New Calritro.View.Repair.CurrencyTextBox()
+        Me.ctxtAmountToAllocate = New Calritro.View.Common.CurrencyTextBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.txtCreditNoteRef = New System.Windows.Forms.TextBox()
         Me.Label2 = New System.Windows.Forms.Label()
@@ -131,7 +131,7 @@ Partial Class SupplierCredit
         Me.PerformLayout()
 
     End Sub
-    Public WithEvents ctxtAmountToAllocate As Calritro.View.Repair.CurrencyTextBox
+    Public WithEvents ctxtAmountToAllocate As Calritro.View.Common.CurrencyTextBox
     Public WithEvents Label1 As System.Windows.Forms.Label
     Public WithEvents txtCreditNoteRef As System.Windows.Forms.TextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label

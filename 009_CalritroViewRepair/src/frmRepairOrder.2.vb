@@ -598,11 +598,13 @@ Partial Public Class frmRepairOrder
     ''' This is read-only because the value comes only from the user ticking the all-box-items check
     ''' box.
     ''' </summary>
+#If False Then ' The getter of IsCustomerItemAllBoxItemReceived, built with its setter in frmRepairOrder.3.vb.
     Public ReadOnly Property IsCustomerItemAllBoxItemReceived As Boolean Implements IRepairOrderView.IsCustomerItemAllBoxItemReceived
         Get
             Return itemReceiveFromCustomer.chkAllBoxItemsReceived.Checked
         End Get
     End Property
+#End If
 
 #End Region
 

@@ -32,7 +32,7 @@ Partial Public Class frmRepairOrder
             itemReceiveFromCustomer.chkAllBoxItemsReceived.Checked = value
         End Set
         Get
-
+            Return itemReceiveFromCustomer.chkAllBoxItemsReceived.Checked
         End Get
     End Property
 
@@ -570,11 +570,11 @@ Partial Public Class frmRepairOrder
         End Set
     End Property
 
-    Public Property ExternalRepairSupplierList() As List(Of ReferenceData) Implements IRepairOrderView.ExternalRepairSupplierList
+    Public Property ExternalRepairSupplierList() As List(Of Common.wsStockAPI.ReferenceData) Implements IRepairOrderView.ExternalRepairSupplierList
         Get
             Return itemReceiveFromCustomer.externalRepair.cmbSupplier.DataSource
         End Get
-        Set(ByVal value As List(Of ReferenceData))
+        Set(ByVal value As List(Of Common.wsStockAPI.ReferenceData))
             ' The selection is read before rebinding, because assigning a new DataSource changes
             ' the combo's selected item. The old supplier is then restored, or the default
             ' supplier if none was selected.
@@ -666,6 +666,7 @@ Partial Public Class frmRepairOrder
     End Property
 
 
+#If False Then ' A second copy of ExternalRepairItemNotRepairedMovedLocationID; the fuller setter is in frmRepairOrder.4.vb.
     Public Property ExternalRepairItemNotRepairedMovedLocationID() As Integer Implements IRepairOrderView.ExternalRepairItemNotRepairedMovedLocationID
         Get
             Return itemReceiveFromCustomer.externalRepair.itemNotRepaired.ucItemLocation.SelectedItemLocationID
@@ -674,6 +675,7 @@ Partial Public Class frmRepairOrder
             itemReceiveFromCustomer.externalRepair.itemNotRepaired.ucItemLocation.SelectedItemLocationID = value
         End Set
     End Property
+#End If
 
 #End Region
 

@@ -12,7 +12,10 @@ Partial Public Class frmRepairOrder
 
 #Region "IRepairOrderView Properties"
 #Region "Repair - Item Not Repaired"
-    Public WriteOnly Property ExternalRepairItemNotRepairedMovedLocationID() As Integer Implements RepairView.IRepairOrderView.ExternalRepairItemNotRepairedMovedLocationID
+    Public Property ExternalRepairItemNotRepairedMovedLocationID() As Integer Implements RepairView.IRepairOrderView.ExternalRepairItemNotRepairedMovedLocationID
+        Get
+            Return itemReceiveFromCustomer.externalRepair.itemNotRepaired.ucItemLocation.SelectedItemLocationID
+        End Get
         Set(ByVal value As Integer)
             ' A value of 0 falls back to CustomerItemReceivedLocationID, so the location picker is
             ' never set to 0 through this property.

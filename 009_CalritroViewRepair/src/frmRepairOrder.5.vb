@@ -15,9 +15,11 @@ Partial Public Class frmRepairOrder
 
 #End Region
 
+#If False Then ' A second copy of Payment, PaymentCard and PaymentVoucher; the fuller ones are in frmRepairOrder.2.vb.
     Public Property Payment As DataTable
     Public Property PaymentCard As DataTable
     Public Property PaymentVoucher As DataTable
+#End If
 
     ''' <summary>
     ''' Builds one payment from the first row of each table, and any further rows are ignored. It
@@ -90,7 +92,7 @@ Partial Public Class frmRepairOrder
     ''' The default 1 is FormStartPosition.CenterScreen. ShowDialog blocks until the form closes,
     ''' while Show returns at once.
     ''' </summary>
-    Public Overloads Sub LoadForm(Optional ByVal showDialog As Boolean = False, Optional ByVal iFormStartPosition As Integer = 1) Implements Common.IView.LoadForm
+    Public Overloads Sub LoadForm(Optional ByVal showDialog As Boolean = False, Optional ByVal iFormStartPosition As Integer = 1) Implements IRepairOrderView.LoadForm
         Me.StartPosition = CType(iFormStartPosition, System.Windows.Forms.FormStartPosition)
         If showDialog Then
             Me.ShowDialog()
@@ -280,14 +282,18 @@ Partial Public Class frmRepairOrder
 
 #Region "Reset GroupName"
 
+#If False Then ' A second copy of the panes; frmRepairOrder.vb declares them WithEvents, as the Handles clauses need.
     Private Property itemNotExpectedGP As BarTender.GroupPane
     Private Property itemReceiveFromCustomerGP As BarTender.GroupPane
     Private Property customerReplacementGP As BarTender.GroupPane
     Private Property itemReturnToCustomerGP As BarTender.GroupPane
     Private Property issueCustomerRefundGP As BarTender.GroupPane
     Private Property issueLoanItemGP As BarTender.GroupPane
+#End If
+#If False Then ' A second copy of these stage controls; frmRepairOrder.2.vb declares them WithEvents, as the Handles clauses need.
     Private Property itemNotExpected As ItemNotExpected
     Private Property itemReceiveFromCustomer As ItemReceiveFromCustomer
+#End If
 
 #End Region
 

@@ -297,7 +297,7 @@ Partial Public Class frmRepairOrder
     ''' Returns True only when presenter.OnSave succeeds. Shift, deposit and validation failures
     ''' return False.
     ''' </summary>
-    Private Function btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) As Boolean
+    Private Function btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) As Boolean Handles btnSave.Click
         Dim bSaveSuccess As Boolean = False
         Try
             bSaveSuccess = False

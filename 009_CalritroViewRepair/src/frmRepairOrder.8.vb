@@ -343,7 +343,7 @@ Partial Public Class frmRepairOrder
 
     End Sub
 
-    Private Sub txtIssueLoanItemScanItem_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtIssueLoanItemScanItem_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles issueLoanItem.txtScanItemKeyUp
 
         If DirectCast(sender, System.Windows.Forms.TextBox).Text.Length = 0 Then
             Exit Sub

@@ -14,7 +14,7 @@ Partial Public Class frmRepairOrder
 
 #End Region
 
-    Private Sub txtCustomerReplacementScanItem_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCustomerReplacementScanItem_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles customerReplacement.txtScanItemKeyUp
 
         If TryCast(sender, TextBox).Text.Trim.Length = 0 Then Exit Sub
         ' A replacement is already chosen for an item that exists on the saved order, so further

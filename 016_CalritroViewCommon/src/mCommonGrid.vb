@@ -60,7 +60,7 @@ Partial Public Module mCommon
 
     Public sVATText As String = TranslateText("VAT")
 
-    Public Function AddDataGridViewColumn(ByVal HeaderText As String, ByVal FieldName As String, Optional ByVal Width As Integer = 0, Optional ByVal Alignment As DataGridViewContentAlignment = DataGridViewContentAlignment.NotSet, Optional ByVal [ReadOnly] As Boolean = True, Optional ByVal ColumnType As GridColumnType = GridColumnType.TextColumn, Optional ByVal sFormat As String = "", Optional ByVal ilIcons As ImageList = Nothing, Optional ByVal DataList As DataView = Nothing, Optional ByVal DisplayMember As String = "", Optional ByVal ValueMember As String = "", Optional ByVal SortMode As DataGridViewColumnSortMode = DataGridViewColumnSortMode.Automatic, Optional ByVal DefaultNewRowValue As Object = 0, Optional ByVal cmsContextMenuStrip As ContextMenuStrip = Nothing, Optional ByVal IsFrozen As Boolean = False, Optional ByVal DispalyIndex As Integer = -1, Optional ByVal IsVisible As Boolean = True, Optional ByVal MaxLengthofTextBox As Integer = 0, Optional ByVal defualtImage As Image = Nothing, Optional ByVal IsWrapText As Boolean = False)
+    Public Function AddDataGridViewColumn(ByVal HeaderText As String, ByVal FieldName As String, Optional ByVal Width As Integer = 0, Optional ByVal Alignment As DataGridViewContentAlignment = DataGridViewContentAlignment.NotSet, Optional ByVal [ReadOnly] As Boolean = True, Optional ByVal ColumnType As GridColumnType = GridColumnType.TextColumn, Optional ByVal sFormat As String = "", Optional ByVal ilIcons As ImageList = Nothing, Optional ByVal DataList As DataView = Nothing, Optional ByVal DisplayMember As String = "", Optional ByVal ValueMember As String = "", Optional ByVal SortMode As DataGridViewColumnSortMode = DataGridViewColumnSortMode.Automatic, Optional ByVal DefaultNewRowValue As Object = 0, Optional ByVal cmsContextMenuStrip As ContextMenuStrip = Nothing, Optional ByVal IsFrozen As Boolean = False, Optional ByVal DispalyIndex As Integer = -1, Optional ByVal IsVisible As Boolean = True, Optional ByVal MaxLengthofTextBox As Integer = 0, Optional ByVal defualtImage As Image = Nothing, Optional ByVal IsWrapText As Boolean = False) As DataGridViewColumn
         Try
             ' Header text is translated before use, so callers pass the untranslated key.
             ' FieldName serves as both the column name and the bound property.
@@ -255,7 +255,7 @@ Partial Public Module mCommon
     ''' A short form that supports only text, check and link columns, and always sorts
     ''' automatically.
     ''' </summary>
-    Public Function AddDataGridViewColumn(ByVal HeaderText As String, ByVal FieldName As String, ByVal Width As Integer, ByVal Alignment As DataGridViewContentAlignment, ByVal IsReadOnly As Boolean, ByVal ColumnType As GridColumnType, ByVal cmsContextMenuStrip As ContextMenuStrip)
+    Public Function AddDataGridViewColumn(ByVal HeaderText As String, ByVal FieldName As String, ByVal Width As Integer, ByVal Alignment As DataGridViewContentAlignment, ByVal IsReadOnly As Boolean, ByVal ColumnType As GridColumnType, ByVal cmsContextMenuStrip As ContextMenuStrip) As DataGridViewColumn
         Try
             HeaderText = TranslateText(HeaderText, "")
             Select Case ColumnType

@@ -63,4 +63,63 @@ Public Class CalritroViewCommonTests
         Assert.Null(mCommon.DecompressDataSet(New Byte() {1, 2, 3}, iLength))
     End Sub
 
+    <Fact>
+    Public Sub ImportExportExcel_ClearsTheTemplatesDataButKeepsTheTempSheet()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".xlsx")
+        Using oWorkbook As New ClosedXML.Excel.XLWorkbook()
+            Dim oProducts = oWorkbook.Worksheets.Add("Products")
+            oProducts.Cell(1, 1).Value = "Product Code"
+            oProducts.Cell(2, 1).Value = "P100"
+            Dim oTemp = oWorkbook.Worksheets.Add("Temp")
+            oTemp.Cell(1, 1).Value = "Manufacturer"
+            oTemp.Cell(2, 1).Value = "Nokia"
+            oWorkbook.SaveAs(sFile)
+        End Using
+        Try
+            Dim oExcel As New ImportExportExcel()
+            Assert.False(oExcel.ValidateFileForEmptyData(sFile))
+            oExcel.ClearData(sFile)
+            Assert.True(oExcel.ValidateFileForEmptyData(sFile))
+            oExcel.ProtectTempSheet(sFile)
+            Using oWorkbook As New ClosedXML.Excel.XLWorkbook(sFile)
+                Assert.Equal("Product Code", oWorkbook.Worksheet("Products").Cell(1, 1).GetString())
+                Assert.Equal("Nokia", oWorkbook.Worksheet("Temp").Cell(2, 1).GetString())
+                Assert.True(oWorkbook.Worksheet("Temp").IsProtected)
+            End Using
+        Finally
+            File.Delete(sFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ImportExportExcel_ReadsTheB2BConnectTreeSheetAndMarksTheFailedRows()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".xlsx")
+        Using oWorkbook As New ClosedXML.Excel.XLWorkbook()
+            Dim oSheet = oWorkbook.Worksheets.Add("B2BConnectImportData")
+            oSheet.Cell(1, 1).Value = "OrderProductID"
+            oSheet.Cell(1, 2).Value = "PACNumber"
+            oSheet.Cell(2, 1).Value = 15
+            oSheet.Cell(3, 1).Value = 16
+            oSheet.Cell(3, 2).Value = "ABC12"
+            oWorkbook.SaveAs(sFile)
+        End Using
+        Try
+            Dim oExcel As New ImportExportExcel()
+            Dim dtImport As DataTable = oExcel.ImportB2BConnectTree(sFile).Tables("B2BConnectImportData")
+            Assert.Equal(2, dtImport.Rows.Count)
+            Assert.Equal(16, Convert.ToInt32(dtImport.Rows(1)("OrderProductID")))
+            Assert.True(IsDBNull(dtImport.Rows(0)("PACNumber")))
+            Assert.Equal("ABC12", dtImport.Rows(1)("PACNumber"))
+
+            oExcel.ListB2BConnectTreeImportErrors(sFile, New List(Of DataRow) From {dtImport.Rows(1)})
+            Using oWorkbook As New ClosedXML.Excel.XLWorkbook(sFile)
+                Dim oSheet = oWorkbook.Worksheet("B2BConnectImportData")
+                Assert.Equal(ClosedXML.Excel.XLColor.LightPink, oSheet.Cell(3, 1).Style.Fill.BackgroundColor)
+                Assert.NotEqual(ClosedXML.Excel.XLColor.LightPink, oSheet.Cell(2, 1).Style.Fill.BackgroundColor)
+            End Using
+        Finally
+            File.Delete(sFile)
+        End Try
+    End Sub
+
 End Class

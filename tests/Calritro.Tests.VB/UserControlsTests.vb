@@ -29,4 +29,35 @@ Public Class UserControlsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CustomerPanel_MarksTheConfiguredMandatoryFieldsWhenEntered()
+        Dim dsMandatory As New DataSet
+        Dim tblMandatory As DataTable = dsMandatory.Tables.Add("tblCustomerMandatoryField")
+        tblMandatory.Columns.Add("CustomerMandatoryFieldID", GetType(Integer))
+        tblMandatory.Columns.Add("bIsMandatory", GetType(Boolean))
+        tblMandatory.Rows.Add(eCustomerFieldID.lastname, True)
+        tblMandatory.Rows.Add(eCustomerFieldID.Email, False)
+        Try
+            Using oForm As New Form, oOther As New TextBox, oPanel As New ucCustomerPanel With {.Top = 30}
+                oForm.Controls.Add(oOther)
+                oForm.Controls.Add(oPanel)
+                oForm.Show()
+                oOther.Focus()
+                Application.DoEvents()
+                ' The session's mandatory fields arrive after sign-in; the panel marks them when the
+                ' user enters it.
+                Calritro.View.Common.cSession.CustomerMandetoryFields = dsMandatory
+                Assert.True(oForm.Controls.Find("lblEmailMandetory", True)(0).Visible)
+
+                oPanel.Select()
+                Application.DoEvents()
+                Assert.False(oForm.Controls.Find("lblEmailMandetory", True)(0).Visible)
+                Assert.True(oForm.Controls.Find("Label64", True)(0).Visible)
+                oForm.Close()
+            End Using
+        Finally
+            Calritro.View.Common.cSession.CustomerMandetoryFields = Nothing
+        End Try
+    End Sub
+
 End Class

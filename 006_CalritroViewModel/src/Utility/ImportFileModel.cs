@@ -1,4 +1,7 @@
+using System;
 using System.Collections.Generic;
+using System.Data;
+using Calritro.View.Common;
 using Calritro.View.Common.wsUtilityAPI;
 
 namespace Calritro.View.Model.Utility
@@ -27,6 +30,22 @@ namespace Calritro.View.Model.Utility
         {
             BusinessObjectOutOfImportFile result = Common.Common.oWsUtilityAPI.ImportFileSave(pImportFile, Auth_wsUtilityAPI);
             return ListOf(result.IsError, result.ErrorMessage, result.BusinessObjectList);
+        }
+
+        /// <summary>
+        /// The quantity of the product in stock at the signed-in site: the sum of QtyInStock over
+        /// its inventory rows (tblInventory).
+        /// </summary>
+        public int ProductQuantityInStock(int pProductID)
+        {
+            DataSet ds = Common.Common.oWS.InventoryList(cSession.LogedInSiteID, pProductID, cSession.DealerCode);
+            DataTable dt = ds == null ? null : ds.Tables["tblInventory"];
+            int quantity = 0;
+            if (dt != null && dt.Columns.Contains("QtyInStock"))
+                foreach (DataRow dr in dt.Rows)
+                    if (dr["QtyInStock"] != DBNull.Value)
+                        quantity += Convert.ToInt32(dr["QtyInStock"]);
+            return quantity;
         }
     }
 }
