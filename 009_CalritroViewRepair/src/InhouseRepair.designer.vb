@@ -22,6 +22,7 @@ Partial Class InhouseRepair
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
         Me.ucItemLocation = New Calritro.View.Repair.ItemLocation
         Me.Label1 = New System.Windows.Forms.Label
         Me.gpbDetails = New BarTender.GroupPaneBar

@@ -192,7 +192,7 @@ Partial Public Class frmSiteSetup
                 txtTextOnInvoice.Text = IIf(IsDBNull(mdsSite.Tables("tblSite").Rows(0).Item("TextonInvoice")), "", mdsSite.Tables("tblSite").Rows(0).Item("TextonInvoice"))
                 ' Right 396 controls whether the rental-location combo and label are shown. The
                 ' check runs only when a site row was found.
-                bisRentalLocationUser = mCommon.CheckUserRights(396)
+                bisRentalLocationUser = mCommon.ValidateUserRights(396)
                 If bisRentalLocationUser = True Then
                     cmbRentalLocation.Visible = True
                     lblRentalLocation.Visible = True

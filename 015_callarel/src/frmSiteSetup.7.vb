@@ -5,7 +5,6 @@ Imports Calritro.View.Common
 Partial Public Class frmSiteSetup
     Inherits frmBase
 #Region "Properties"
-Public Property SiteID As Integer
 #End Region
     ''' <summary>
     ''' Builds both template grids once: the column-count check makes later calls do nothing, even

@@ -1,0 +1,114 @@
+Imports Calritro.View.Common
+
+''' <summary>
+''' Shows a customer in the customer panel (005) for editing and saves it through the panel and the
+''' services. The callers give CustomerID and, where they hold it, the customer's search row; with
+''' neither the form starts a new customer. Once saved, CustomerID and CustomerDataRow hold the
+''' saved customer and the dialog returns OK.
+''' </summary>
+Public Class frmCustomer
+
+    ''' <summary>Set by frmDealerHistoryNote: Stop cancels the dialog.</summary>
+    Public bCancelOnStop As Boolean = False
+
+    Private miCustomerID As Integer
+    Private mdrCustomer As DataRow
+    Private miFocusTab As Integer = -1
+    Private miSelectedInvoiceID As Integer
+
+    Public Property CustomerID() As Integer
+        Get
+            Return miCustomerID
+        End Get
+        Set(ByVal value As Integer)
+            miCustomerID = value
+        End Set
+    End Property
+
+    ''' <summary>The customer's search row (tblCustomerSearch), as the sale forms hold it.</summary>
+    Public Property CustomerDataRow() As DataRow
+        Get
+            Return mdrCustomer
+        End Get
+        Set(ByVal value As DataRow)
+            mdrCustomer = value
+        End Set
+    End Property
+
+    Public Property CustomerMandetoryValidationLevel As mCommon.CustomerFieldValidationLevel = mCommon.CustomerFieldValidationLevel.NonConnection
+
+    ''' <summary>The lead the customer is made from (frmCallView), with its references.</summary>
+    Public Property LeadID As Integer
+    Public Property LeadReferences As String
+
+    ''' <summary>The call a customer call screen passes on (phone number, notes, call result ...).</summary>
+    Public Property NewActivity As String()
+
+    ''' <summary>The tab to open on (0 = the customer's details).</summary>
+    Public WriteOnly Property FocusTab() As Integer
+        Set(ByVal value As Integer)
+            miFocusTab = value
+        End Set
+    End Property
+
+    ''' <summary>The invoice the accounts tab is opened on.</summary>
+    Public WriteOnly Property SelectedInvoiceID(ByVal bCreditNote As Boolean) As Integer
+        Set(ByVal value As Integer)
+            miSelectedInvoiceID = value
+            miFocusTab = tcCustomer.TabPages.IndexOf(tpAccount)
+        End Set
+    End Property
+
+    Private Sub frmCustomer_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            If mdrCustomer Is Nothing AndAlso miCustomerID > 0 Then
+                Dim tblCustomer As DataTable = Common.oWS.CustomerListForSale(miCustomerID, cSession.DealerCode).Tables("tblCustomerSearch")
+                If tblCustomer IsNot Nothing AndAlso tblCustomer.Rows.Count > 0 Then mdrCustomer = tblCustomer.Rows(0)
+            End If
+            If mdrCustomer Is Nothing Then
+                UcCustomerPanel1.CreateNewcustomer()
+                Me.Text = "New Customer"
+            Else
+                UcCustomerPanel1.SetCustomer(mdrCustomer)
+                miCustomerID = UcCustomerPanel1.CustomerID
+            End If
+            If miFocusTab >= 0 AndAlso miFocusTab < tcCustomer.TabPages.Count Then tcCustomer.SelectedIndex = miFocusTab
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Saves the customer through the panel. True when saved: CustomerID and CustomerDataRow then
+    ''' hold the saved customer.
+    ''' </summary>
+    Public Function SaveCustomer() As Boolean
+        If Not UcCustomerPanel1.UpdateCustomer(False) Then Return False
+        miCustomerID = UcCustomerPanel1.CustomerID
+        mdrCustomer = UcCustomerPanel1.CustomerRow
+        Return True
+    End Function
+
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            If SaveCustomer() Then
+                Me.DialogResult = DialogResult.OK
+                Me.Close()
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        Me.DialogResult = DialogResult.Cancel
+        Me.Close()
+    End Sub
+
+End Class

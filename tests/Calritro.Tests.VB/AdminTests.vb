@@ -1,0 +1,209 @@
+Option Compare Text
+
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports Calritro.View.Common
+
+''' <summary>
+''' callarel's administration screens (users, networks, company workflows) against the server
+''' stand-in, signed in as frmLogin leaves the session.
+''' </summary>
+Public Class AdminTests
+
+    Private Shared Function Table(ByVal ds As DataSet, ByVal sName As String, ByVal sIntegers As String, Optional ByVal sBooleans As String = "", Optional ByVal sTexts As String = "") As DataTable
+        Dim tbl As DataTable = ds.Tables.Add(sName)
+        For Each oKind In {New With {.Names = sIntegers, .Type = GetType(Integer)}, New With {.Names = sBooleans, .Type = GetType(Boolean)}, New With {.Names = sTexts, .Type = GetType(String)}}
+            For Each sColumn As String In oKind.Names.Split(","c).Where(Function(c) c <> "")
+                tbl.Columns.Add(sColumn, oKind.Type)
+            Next
+        Next
+        tbl.PrimaryKey = {tbl.Columns(0)}
+        Return tbl
+    End Function
+
+    Private Shared Function Control(Of T As Control)(ByVal oForm As Form, ByVal sName As String) As T
+        Return CType(oForm.Controls.Find(sName, True)(0), T)
+    End Function
+
+    ''' <summary>
+    ''' The session as frmLogin leaves it after sign-in (frmLogin.4): user 1 at site 1.
+    ''' </summary>
+    Private Shared Sub SignedIn(ByVal iPort As Integer)
+        cSession.DealerCode = "D1"
+        cSession.UserName = "Administrator"
+        cSession.Password = Common.EncodePassword("admin")
+        cSession.LogedInEmployeeID = 1
+        cSession.LogedInSiteID = 1
+        cSession.CurrencySymbol = "£"
+        cSession.SiteList = New DataSet
+        Table(cSession.SiteList, "tblSite", "SiteID", , "Name").Rows.Add(1, "Head Office")
+        cSession.SystemSettings = New DataSet
+        Table(cSession.SystemSettings, "tblSystemSetting", "SystemSettingID", , "Value").Rows.Add(1090, "6")
+        cSession.EmployeeFunction = New DataSet
+        Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID", "bIsOverride")
+        cSession.ServerPath = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
+        Common.oWS = New ws.wsMain With {.Url = cSession.ServerPath}
+    End Sub
+
+    Private Shared Sub SignedOut()
+        cSession.ServerPath = Nothing
+        cSession.SiteList = Nothing
+        cSession.SystemSettings = Nothing
+        cSession.EmployeeFunction = Nothing
+        Common.oWS = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' Starts the stand-in on a free port with the tables of dsServer; its call log goes to oLog.
+    ''' </summary>
+    Private Shared Function StartServer(ByVal dsServer As DataSet, ByVal oLog As StringWriter, ByRef sDataFile As String, ByRef iPort As Integer) As CalritroServices.Server
+        sDataFile = Path.GetTempFileName()
+        dsServer.WriteXml(sDataFile, XmlWriteMode.WriteSchema)
+        Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)
+        Dim oServer As New CalritroServices.Server(sDataFile, {sFolder})
+        Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
+        oFreePort.Start()
+        iPort = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
+        oFreePort.Stop()
+        Console.SetOut(TextWriter.Synchronized(oLog))
+        oServer.Start(iPort)
+        Return oServer
+    End Function
+
+    ''' <summary>
+    ''' Answers each message box the screen shows with OK and keeps its text.
+    ''' </summary>
+    Private Shared Function AnswerMessages(ByVal lstMessages As List(Of String)) As Timer
+        Dim oTimer As New Timer With {.Interval = 100}
+        AddHandler oTimer.Tick, Sub()
+                                    Console.Error.WriteLine("tick: " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType().FullName & ":" & f.Text)))
+                                    For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                        Dim fText As FieldInfo = oBox.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                        lstMessages.Add(If(fText Is Nothing, oBox.Text, CStr(fText.GetValue(oBox))))
+                                        Console.Error.WriteLine("msg: " & lstMessages.Last())
+                                        oBox.DialogResult = DialogResult.OK
+                                        oBox.Close()
+                                    Next
+                                End Sub
+        oTimer.Start()
+        Return oTimer
+    End Function
+
+    <Fact>
+    Public Sub UserDetails_RefusesANewPasswordThatBreaksTheRulesAndSavesNothing()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblTitle", "TitleID", , "TitleName").Rows.Add(1, "Mr")
+        Table(dsServer, "tblEmployeeCategory", "EmployeeCategoryID", , "Name").Rows.Add(1, "Sales")
+        Table(dsServer, "tblChannel", "ChannelID", , "Name").Rows.Add(1, "Retail")
+        Table(dsServer, "tblCountry", "CountryID", , "Name").Rows.Add(1, "United Kingdom")
+        Table(dsServer, "tblLocation", "LocationID", , "Name").Rows.Add(5, "Shop floor")
+        Table(dsServer, "tblEmployee", "EmployeeID,TitleID,DefaultSiteID,EmployeeCategoryID,DefaultChannelID,StockLocationID", "IsActive,bAccountLocked", "UserName,FirstName,MiddleName,LastName,JobTitle,Description,Barcode,WorkPhone,HomePhone,Mobile,Email,Password").Rows.Add(7, 1, 1, 1, 1, 5, True, False, "jsmith", "John", "", "Smith", "Sales", "", "", "", "", "", "", Common.EncodePassword("secret1"))
+        Table(dsServer, "tblEmployeeRole", "RoleID,UserGroupTypeID", "Allowed", "Name").Rows.Add(3, 1, True, "Till")
+        Table(dsServer, "tblEmployeeTarget", "EmployeeTargetID,EmployeeID,Month,Year,NoOfDays", , "Amount")
+        ' The rules: at least one digit, at least two letters.
+        Table(dsServer, "tblPasswordRefData", "PasswordRefDataID,DataType,Length", "IsMandatory", "Name").Rows.Add(1, 2, 1, True, "numeric")
+        dsServer.Tables("tblPasswordRefData").Rows.Add(2, 1, 2, True, "alphabetic")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim oOut As TextWriter = Console.Out
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' As frmUserSearch opens the user picked in its list.
+            Using frm As New callarel.frmUserDetails()
+                frm.EmployeeID = 7
+                frm.StartPosition = FormStartPosition.CenterParent
+                frm.Show()
+                Application.DoEvents()
+                Assert.Equal("jsmith", Control(Of TextBox)(frm, "txtUserName").Text)
+                Assert.Equal("Smith", Control(Of TextBox)(frm, "txtLastName").Text)
+
+                ' Long enough, but with no digit.
+                Control(Of TextBox)(frm, "txtNewPassWord").Text = "letmein"
+                Control(Of TextBox)(frm, "txtComfirmPassword").Text = "letmein"
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains(lstMessages, Function(s) s.Contains("Must contain at least 1 numeric characters."))
+                Assert.True(frm.Visible)
+                Assert.DoesNotContain("EmployeeSave", oLog.ToString())
+
+                ' Too short: the length of system setting 1090 comes first.
+                lstMessages.Clear()
+                Control(Of TextBox)(frm, "txtNewPassWord").Text = "ab1"
+                Control(Of TextBox)(frm, "txtComfirmPassword").Text = "ab1"
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains(lstMessages, Function(s) s.Contains("Password must be at least 6 characters long."))
+                Assert.DoesNotContain("EmployeeSave", oLog.ToString())
+                Assert.Contains("GetEmployee EmployeeID=7", oLog.ToString())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Network_SavesTheEditedNetworkToTheServerAndShowsItAgain()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSupplier", "SupplierID", , "Name").Rows.Add(4, "Distributor")
+        Dim tblNetwork As DataTable = Table(dsServer, "tblNetwork", "NetworkID,DefaultServiceProviderID,UpgradeMethodID,RenewalEligibilityPeriod,PersonalCreditCheckValidityPeriod,CorporateCreditCheckValidityPeriod,CreatedEmployeeID", "Active,bAllowRunningTotalMatrix,bAddRemainingDurationinUpgrade", "Name,Description,NetworkDealerCode")
+        tblNetwork.Columns.Add("Logo", GetType(Byte()))
+        tblNetwork.Rows.Add(1, 4, 1, 11, 30, 30, 1, True, False, False, "Vodafone", "", "VF01", DBNull.Value)
+        tblNetwork.Rows.Add(2, DBNull.Value, DBNull.Value, 11, 30, 30, 1, True, False, False, "O2", "", "O201", DBNull.Value)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Console.Error.WriteLine("0")
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Console.Error.WriteLine("1")
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' As the main window's Network button opens it.
+            Console.Error.WriteLine("A")
+            AddHandler AppDomain.CurrentDomain.FirstChanceException, Sub(o, ev)
+                                                                         If TypeOf ev.Exception Is NullReferenceException Then Console.Error.WriteLine("FCE: " & ev.Exception.StackTrace)
+                                                                     End Sub
+            Using frm As New callarel.frmNetwork()
+                Console.Error.WriteLine("B")
+                frm.StartPosition = FormStartPosition.CenterParent
+                frm.Show()
+                Console.Error.WriteLine("C")
+                Application.DoEvents()
+                Console.Error.WriteLine("D")
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvNetwork")
+                Assert.Equal({"Vodafone", "O2"}, dgv.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("Name").Value)).ToArray())
+
+                Dim drv As DataRowView = CType(dgv.Rows(1).DataBoundItem, DataRowView)
+                drv("Description") = "Telefonica"
+                drv.EndEdit()
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+
+                Assert.Contains("Network(s) successfully saved.", lstMessages)
+                Assert.Contains("NetworkUpdate oNetwork=DataSet[tblNetwork(1)]", oLog.ToString())
+                ' Reloaded from the server.
+                Dim drO2 As DataGridViewRow = dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Name").Value) = "O2")
+                Assert.Equal("Telefonica", CStr(drO2.Cells("Description").Value))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+End Class
