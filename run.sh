@@ -46,6 +46,12 @@ case "${1:-}" in
   start)
     install_missing
     build
+    # The server stand-in on this machine, and the sign-in form's server setting pointed at it.
+    port=${CALRITRO_PORT:-8731}
+    mono stubs/CalritroServices/bin/Debug/CalritroServices.exe "$port" 015_callarel/src/bin/Debug &
+    server=$!
+    trap 'kill $server 2>/dev/null' EXIT
+    csharp -r:Microsoft.VisualBasic -e "Microsoft.VisualBasic.Interaction.SaveSetting(\"salestar\", \"Retail\", \"ServerPath\", \"http://127.0.0.1:$port/calritroservices/wsMain.asmx\");"
     cd 015_callarel/src/bin/Debug
     with_display mono callarel.exe
     ;;

@@ -2675,5 +2675,25 @@ namespace Calritro.View.Common.ws {
                         SelectedNetworks});
             return ((System.Data.DataSet)(results[0]));
         }
+        
+        /// <remarks/>
+        [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/ChangePassword", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
+        public void ChangePassword(int TaskID, string UserName, string NewPassword, string strDealerCode) {
+            this.Invoke("ChangePassword", new object[] {
+                        TaskID,
+                        UserName,
+                        NewPassword,
+                        strDealerCode});
+        }
+        
+        /// <remarks/>
+        [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/NetworkChangePasswordRequestSave", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
+        public void NetworkChangePasswordRequestSave(int EmployeeID, string UserName, string Notes, string strDealerCode) {
+            this.Invoke("NetworkChangePasswordRequestSave", new object[] {
+                        EmployeeID,
+                        UserName,
+                        Notes,
+                        strDealerCode});
+        }
     }
 }

@@ -8,12 +8,15 @@ Partial Public Module mCommon
 
     ''' <summary>
     ''' Common's column builder. callarel's BoolColumn is Common's CheckColumn and its IconOnlyColumn
-    ''' an ImageColumn: Common builds no column for the other two values.
+    ''' an ImageColumn (blank where there is no image): Common builds no column for those two values.
     ''' </summary>
     Public Function AddDataGridViewColumn(ByVal HeaderText As String, ByVal FieldName As String, Optional ByVal Width As Integer = 0, Optional ByVal Alignment As DataGridViewContentAlignment = DataGridViewContentAlignment.NotSet, Optional ByVal [ReadOnly] As Boolean = True, Optional ByVal ColumnType As GridColumnType = GridColumnType.TextColumn, Optional ByVal sFormat As String = "", Optional ByVal ilIcons As ImageList = Nothing, Optional ByVal DataList As DataView = Nothing, Optional ByVal DisplayMember As String = "", Optional ByVal ValueMember As String = "", Optional ByVal SortMode As DataGridViewColumnSortMode = DataGridViewColumnSortMode.Automatic, Optional ByVal DefaultNewRowValue As Object = 0, Optional ByVal cmsContextMenuStrip As ContextMenuStrip = Nothing, Optional ByVal IsFrozen As Boolean = False, Optional ByVal DispalyIndex As Integer = -1, Optional ByVal IsVisible As Boolean = True, Optional ByVal MaxLengthofTextBox As Integer = 0, Optional ByVal defualtImage As Image = Nothing, Optional ByVal IsWrapText As Boolean = False) As DataGridViewColumn
         Dim eColumnType As Calritro.View.Common.mCommon.GridColumnType = CType(ColumnType, Calritro.View.Common.mCommon.GridColumnType)
         If ColumnType = GridColumnType.BoolColumn Then eColumnType = Calritro.View.Common.mCommon.GridColumnType.CheckColumn
         If ColumnType = GridColumnType.IconOnlyColumn Then eColumnType = Calritro.View.Common.mCommon.GridColumnType.ImageColumn
-        Return Calritro.View.Common.mCommon.AddDataGridViewColumn(HeaderText, FieldName, Width, Alignment, [ReadOnly], eColumnType, sFormat, ilIcons, DataList, DisplayMember, ValueMember, SortMode, DefaultNewRowValue, cmsContextMenuStrip, IsFrozen, DispalyIndex, IsVisible, MaxLengthofTextBox, defualtImage, IsWrapText)
+        Dim oColumn As DataGridViewColumn = Calritro.View.Common.mCommon.AddDataGridViewColumn(HeaderText, FieldName, Width, Alignment, [ReadOnly], eColumnType, sFormat, ilIcons, DataList, DisplayMember, ValueMember, SortMode, DefaultNewRowValue, cmsContextMenuStrip, IsFrozen, DispalyIndex, IsVisible, MaxLengthofTextBox, defualtImage, IsWrapText)
+        ' An icon column leaves the cells without an image blank.
+        If ColumnType = GridColumnType.IconOnlyColumn Then oColumn.DefaultCellStyle.NullValue = Nothing
+        Return oColumn
     End Function
 End Module

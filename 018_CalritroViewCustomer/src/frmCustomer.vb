@@ -8,8 +8,10 @@ Imports Calritro.View.Common
 ''' </summary>
 Public Class frmCustomer
 
-    ''' <summary>Set by frmDealerHistoryNote: Stop cancels the dialog.</summary>
+    ''' <summary>The account stop's history note dialog (frmDealerHistoryNote) sets Note on OK and
+    ''' bCancelOnStop on Cancel.</summary>
     Public bCancelOnStop As Boolean = False
+    Public Property Note As String
 
     Private miCustomerID As Integer
     Private mdrCustomer As DataRow

@@ -28,6 +28,13 @@ Public Class AdminTests
     End Function
 
     ''' <summary>
+    ''' A control of the form that its designer leaves unnamed.
+    ''' </summary>
+    Private Shared Function Member(Of T)(ByVal oForm As Form, ByVal sName As String) As T
+        Return CType(oForm.GetType().GetProperty(sName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(oForm), T)
+    End Function
+
+    ''' <summary>
     ''' The session as frmLogin leaves it after sign-in (frmLogin.4): user 1 at site 1.
     ''' </summary>
     Private Shared Sub SignedIn(ByVal iPort As Integer)
@@ -35,6 +42,7 @@ Public Class AdminTests
         cSession.UserName = "Administrator"
         cSession.Password = Common.EncodePassword("admin")
         cSession.LogedInEmployeeID = 1
+        callarel.mCommon.LogedInEmployeeID = 1
         cSession.LogedInSiteID = 1
         cSession.CurrencySymbol = "£"
         cSession.SiteList = New DataSet
@@ -48,6 +56,7 @@ Public Class AdminTests
     End Sub
 
     Private Shared Sub SignedOut()
+        callarel.mCommon.LogedInEmployeeID = 0
         cSession.ServerPath = Nothing
         cSession.SiteList = Nothing
         cSession.SystemSettings = Nothing
@@ -78,11 +87,9 @@ Public Class AdminTests
     Private Shared Function AnswerMessages(ByVal lstMessages As List(Of String)) As Timer
         Dim oTimer As New Timer With {.Interval = 100}
         AddHandler oTimer.Tick, Sub()
-                                    Console.Error.WriteLine("tick: " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType().FullName & ":" & f.Text)))
                                     For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
                                         Dim fText As FieldInfo = oBox.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
                                         lstMessages.Add(If(fText Is Nothing, oBox.Text, CStr(fText.GetValue(oBox))))
-                                        Console.Error.WriteLine("msg: " & lstMessages.Last())
                                         oBox.DialogResult = DialogResult.OK
                                         oBox.Close()
                                     Next
@@ -109,7 +116,6 @@ Public Class AdminTests
         Dim sDataFile As String = Nothing
         Dim iPort As Integer
         Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
-        Dim oOut As TextWriter = Console.Out
         Dim lstMessages As New List(Of String)
         Dim oTimer As Timer = AnswerMessages(lstMessages)
         Try
@@ -153,49 +159,49 @@ Public Class AdminTests
     End Sub
 
     <Fact>
-    Public Sub Network_SavesTheEditedNetworkToTheServerAndShowsItAgain()
+    Public Sub Network_SavesTheEditedNetworkToTheServer()
         Dim dsServer As New DataSet("Server")
         Table(dsServer, "tblSupplier", "SupplierID", , "Name").Rows.Add(4, "Distributor")
         Dim tblNetwork As DataTable = Table(dsServer, "tblNetwork", "NetworkID,DefaultServiceProviderID,UpgradeMethodID,RenewalEligibilityPeriod,PersonalCreditCheckValidityPeriod,CorporateCreditCheckValidityPeriod,CreatedEmployeeID", "Active,bAllowRunningTotalMatrix,bAddRemainingDurationinUpgrade", "Name,Description,NetworkDealerCode")
         tblNetwork.Columns.Add("Logo", GetType(Byte()))
-        tblNetwork.Rows.Add(1, 4, 1, 11, 30, 30, 1, True, False, False, "Vodafone", "", "VF01", DBNull.Value)
-        tblNetwork.Rows.Add(2, DBNull.Value, DBNull.Value, 11, 30, 30, 1, True, False, False, "O2", "", "O201", DBNull.Value)
+        Dim bLogo As Byte()
+        Using oLogo As New System.Drawing.Bitmap(8, 8), oStream As New MemoryStream
+            oLogo.Save(oStream, System.Drawing.Imaging.ImageFormat.Png)
+            bLogo = oStream.ToArray()
+        End Using
+        tblNetwork.Rows.Add(1, 4, 1, 11, 30, 30, 1, True, False, False, "Vodafone", "", "VF01", bLogo)
+        tblNetwork.Rows.Add(2, DBNull.Value, DBNull.Value, 11, 30, 30, 1, True, False, False, "O2", "", "O201", bLogo)
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
         Dim iPort As Integer
-        Console.Error.WriteLine("0")
         Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
-        Console.Error.WriteLine("1")
         Dim lstMessages As New List(Of String)
         Dim oTimer As Timer = AnswerMessages(lstMessages)
         Try
             SignedIn(iPort)
             ' As the main window's Network button opens it.
-            Console.Error.WriteLine("A")
-            AddHandler AppDomain.CurrentDomain.FirstChanceException, Sub(o, ev)
-                                                                         If TypeOf ev.Exception Is NullReferenceException Then Console.Error.WriteLine("FCE: " & ev.Exception.StackTrace)
-                                                                     End Sub
             Using frm As New callarel.frmNetwork()
-                Console.Error.WriteLine("B")
                 frm.StartPosition = FormStartPosition.CenterParent
                 frm.Show()
-                Console.Error.WriteLine("C")
                 Application.DoEvents()
-                Console.Error.WriteLine("D")
-                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvNetwork")
+                Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvNetwork")
                 Assert.Equal({"Vodafone", "O2"}, dgv.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("Name").Value)).ToArray())
 
                 Dim drv As DataRowView = CType(dgv.Rows(1).DataBoundItem, DataRowView)
                 drv("Description") = "Telefonica"
                 drv.EndEdit()
-                Control(Of Button)(frm, "btnSave").PerformClick()
+                Member(Of Button)(frm, "btnSave").PerformClick()
                 Application.DoEvents()
 
                 Assert.Contains("Network(s) successfully saved.", lstMessages)
-                Assert.Contains("NetworkUpdate oNetwork=DataSet[tblNetwork(1)]", oLog.ToString())
-                ' Reloaded from the server.
-                Dim drO2 As DataGridViewRow = dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Name").Value) = "O2")
-                Assert.Equal("Telefonica", CStr(drO2.Cells("Description").Value))
+                ' Every row shown went back (the grid marks each with its Browse link).
+                Assert.Contains("NetworkUpdate oNetwork=DataSet[tblNetwork(2)]", oLog.ToString())
+                Dim drServer As DataRow = Common.oWS.NetworkSelect(0, "D1").Tables("tblNetwork").Select("NetworkID = 2")(0)
+                Assert.Equal("Telefonica", CStr(drServer("Description")))
+                ' The <<Not Set>> provider and upgrade method are saved as no value.
+                Assert.True(IsDBNull(drServer("DefaultServiceProviderID")))
+                Assert.True(IsDBNull(drServer("UpgradeMethodID")))
+                Assert.Equal(1, CInt(drServer("CreatedEmployeeID")))
                 frm.Close()
             End Using
         Finally

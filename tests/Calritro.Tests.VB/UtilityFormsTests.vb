@@ -111,4 +111,36 @@ Public Class UtilityFormsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ChangePassword_RefusesAMismatchedConfirmation()
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer()
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmChangePassword With {.TaskID = 7}
+                oForm.Show()
+                CType(oForm.Controls.Find("txtUserName", True)(0), TextBox).Text = "shop1"
+                CType(oForm.Controls.Find("txtNewPassword", True)(0), TextBox).Text = "Summer24"
+                CType(oForm.Controls.Find("txtConfirmPassword", True)(0), TextBox).Text = "Summer42"
+                Dim btnSave As Button = CType(oForm.Controls.Find("btnSave", True)(0), Button)
+                btnSave.PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Equal({"The new password and its confirmation do not match."}, lstShown.ToArray)
+                Assert.True(oForm.Visible)
+
+                lstShown.Clear()
+                CType(oForm.Controls.Find("txtConfirmPassword", True)(0), TextBox).Text = "Summer24"
+                btnSave.PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Equal({"The password has been changed."}, lstShown.ToArray)
+                Assert.Equal(DialogResult.OK, oForm.DialogResult)
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
 End Class
