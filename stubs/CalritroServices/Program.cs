@@ -193,11 +193,13 @@ namespace CalritroServices
             return Convert.ChangeType(table.Rows[0][columnName], type);
         }
 
+        /// <summary>Merges the sent tables; like a database, a table already held keeps its columns (a form's display columns are dropped).</summary>
         private void MergeIntoHeld(DataSet data)
         {
             try
             {
-                heldData.Merge(data, false, MissingSchemaAction.Add);
+                foreach (DataTable table in data.Tables)
+                    heldData.Merge(table, false, heldData.Tables.Contains(table.TableName) ? MissingSchemaAction.Ignore : MissingSchemaAction.Add);
                 heldData.AcceptChanges();
             }
             catch (Exception ex)

@@ -95,5 +95,5 @@ namespace Calritro.View.PriceBook
         System.Collections.Generic.Dictionary<int, string> Network { get; set; }
         System.DateTime EffectiveFrom { get; set; }
         System.Data.DataTable GenerateGridDataSource(System.Collections.Generic.List<PriceBookCommission> lData, string strTable, bool bHandset, bool bIsSelect);
-}
+    }
 }

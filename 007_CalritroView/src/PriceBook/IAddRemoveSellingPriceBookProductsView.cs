@@ -73,5 +73,5 @@ namespace Calritro.View.PriceBook
         System.DateTime EffectiveFrom { get; set; }
         System.Data.DataTable GenerateGridDataSource(System.Collections.Generic.List<SellingPriceBookStructure> lData, string strTable, bool bIsSelect);
         System.Collections.Generic.IEnumerable<System.Windows.Forms.Control> GetAll(System.Windows.Forms.Control control, System.Type type);
-}
+    }
 }

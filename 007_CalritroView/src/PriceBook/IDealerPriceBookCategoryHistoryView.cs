@@ -29,5 +29,5 @@ namespace Calritro.View.PriceBook
         string DealerName { get; set; }
         System.Collections.Generic.List<int> SelectedNetworkIDList { get; set; }
         bool IsSelectFirstNetwork { get; set; }
-}
+    }
 }

@@ -55,5 +55,5 @@ namespace Calritro.View.PriceBook
         System.Collections.Generic.Dictionary<int, string> PriceBook { get; set; }
         System.Collections.Generic.Dictionary<int, string> PriceBookCategory { get; set; }
         System.Collections.Generic.Dictionary<int, string> Network { get; set; }
-}
+    }
 }

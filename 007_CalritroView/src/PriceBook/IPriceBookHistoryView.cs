@@ -19,5 +19,5 @@ namespace Calritro.View.PriceBook
         int PriceBookID { get; set; }
     
         System.Collections.Generic.Dictionary<int, string> PriceBook { get; set; }
-}
+    }
 }

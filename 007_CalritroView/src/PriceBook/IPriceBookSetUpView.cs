@@ -87,5 +87,5 @@ namespace Calritro.View.PriceBook
         void ApplyCommonValues(int iRetentionRuleID, double dCommissionMargin, bool bIsExpanded, bool bShowConfirmation);
         bool CopyPriceBookCommission(bool IsCopyExistingCommission);
         int CopyPriceBookExistingCommission(bool IsCopyExistingCommission);
-}
+    }
 }

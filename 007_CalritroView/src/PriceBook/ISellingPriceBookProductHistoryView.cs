@@ -23,5 +23,5 @@ namespace Calritro.View.PriceBook
         string CalritroOwner { get; set; }
     
         string Product { get; set; }
-}
+    }
 }

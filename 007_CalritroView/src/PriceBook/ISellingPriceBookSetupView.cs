@@ -55,5 +55,5 @@ namespace Calritro.View.PriceBook
         bool SavePriceBook(bool IsCopySave = false);
         bool DeletePriceBook();
         void ApplyCommonValues(int iMarginType, decimal dMargin, bool bIsExpanded, bool bShowConfirmation);
-}
+    }
 }

@@ -219,5 +219,5 @@ namespace Calritro.View.RepairView
         Boolean IsSaleOrderActionComplete { get; set; }
         void SetCustomer();
         void SetSaleOrderDetails();
-}
+    }
 }

@@ -67,5 +67,5 @@ namespace Calritro.View.SaleView
         decimal CalculateDespatchTotal(ref DataTable dtDD, ref DataTable dtSD);
         bool IsValidScanText(string strScanText);
         void GetToBeDespatchedTrackableItems(ref System.Windows.Forms.DataGridView dgv, ref DataTable dtDespatchDetail, ref DataTable dtTrackableItemDespatch, int ProductID, int Location, bool IsSelect, int ContainerID = 0);
-}
+    }
 }

@@ -32,5 +32,5 @@ namespace Calritro.View.SaleView
         /// </summary>
         [System.Runtime.CompilerServices.IndexerName("SaleCustomer")]
         System.Data.DataRow this[bool SetCv2Avs = true, bool bDisplayDefaultDeliveryAddress = true, bool bDisplayDefaultInvoiceAddress = true] { get; set; }
-}
+    }
 }

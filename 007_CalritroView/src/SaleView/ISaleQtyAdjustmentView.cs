@@ -78,5 +78,5 @@ namespace Calritro.View.SaleView
         /// </summary>
         [System.Runtime.CompilerServices.IndexerName("SetExchangeRate")]
         decimal this[[System.Runtime.InteropServices.Optional, System.Runtime.CompilerServices.DateTimeConstant(567709344000000000)] DateTime EffectiveDate] { set; }
-}
+    }
 }
