@@ -46,12 +46,13 @@ case "${1:-}" in
   start)
     install_missing
     build
-    # The server stand-in on this machine, and the sign-in form's server setting pointed at it.
+    # The server stand-in on this machine, and the sign-in form's server setting pointed at it; the
+    # language choice shows as it does after a sign-in has saved the server's translation setting.
     port=${CALRITRO_PORT:-8731}
     mono stubs/CalritroServices/bin/Debug/CalritroServices.exe "$port" 015_callarel/src/bin/Debug &
     server=$!
     trap 'kill $server 2>/dev/null' EXIT
-    csharp -r:Microsoft.VisualBasic -e "Microsoft.VisualBasic.Interaction.SaveSetting(\"salestar\", \"Retail\", \"ServerPath\", \"http://127.0.0.1:$port/calritroservices/wsMain.asmx\");"
+    csharp -r:Microsoft.VisualBasic -e "Microsoft.VisualBasic.Interaction.SaveSetting(\"salestar\", \"Retail\", \"ServerPath\", \"http://127.0.0.1:$port/calritroservices/wsMain.asmx\"); Microsoft.VisualBasic.Interaction.SaveSetting(\"salestar\", \"Retail\", \"bUseLanguageTranslation\", \"True\");"
     cd 015_callarel/src/bin/Debug
     with_display mono callarel.exe
     ;;
