@@ -238,7 +238,7 @@ Public Class frmSellingPriceBookSetup : Inherits frmBase
                 ElseIf dgvDetails.Columns(e.ColumnIndex).Name = "Details" AndAlso dgvDetails.Rows(e.RowIndex).Cells("bHeader").Value = False Then
 
                     sellingPriceBookProductHistory = New frmSellingPriceBookProductHistory()
-                    sellingPriceBookProductHistory.CalritroOwner = Me
+                    CType(sellingPriceBookProductHistory, Calritro.View.Common.frmBase).CalritroOwner = Me
                     sellingPriceBookProductHistory.StartPosition = FormStartPosition.CenterScreen
 
                     sellingPriceBookProductHistory.ProductID = CInt(dgvDetails.Rows(e.RowIndex).Cells("ProductID").Value)
@@ -408,7 +408,7 @@ Public Class frmSellingPriceBookSetup : Inherits frmBase
             fromImportFile = New frmImportFile()
             fromImportFile.Owner = Me
             fromImportFile.CalritroOwner = Me
-            fromImportFile.ImportType = ImportTypesConst.ePriceBook
+            fromImportFile.ImportType = ImportExportTypes.SellingPriceBookProduct
             ' A book that has never been saved is passed as 0.
             fromImportFile.ObjectID = CInt(IIf(PriceBook IsNot Nothing, PriceBook.ObjectID, 0))
             ' The full current product list, not just the changes, is handed to the import dialog.
@@ -1138,7 +1138,7 @@ Public Class frmSellingPriceBookSetup : Inherits frmBase
                 mDS.Tables(0).DefaultView.RowFilter = Nothing
                 ' Categories whose items are all deleted or of type -99 get no header row. Their
                 ' products are still added below, but as deleted or search-hidden rows.
-                lGrouped = SellingPriceBookStructureList.FindAll(Function(y) Not ((y.Status IsNot Nothing AndAlso y.Status.ID = EntityStatus.Deleted) OrElse y.TypeID = -99)).Select(Function(x) x.ProductCategoryID).Distinct().ToList()
+                lGrouped = SellingPriceBookStructureList.FindAll(Function(y) Not ((y.Status IsNot Nothing AndAlso y.Status.ID = ObjectStatus.Inactive) OrElse y.TypeID = -99)).Select(Function(x) x.ProductCategoryID).Distinct().ToList()
 
                 lGrouped.ForEach(Sub(i)
                                      Dim drCategoryRow As DataRow = mDS.Tables("SellingPriceBookStructure").NewRow()
@@ -1184,7 +1184,7 @@ Public Class frmSellingPriceBookSetup : Inherits frmBase
 
                             bAcceptChanges = False
                         End If
-                        If Not item.Status Is Nothing AndAlso item.Status.ID = EntityStatus.Deleted Then
+                        If Not item.Status Is Nothing AndAlso item.Status.ID = ObjectStatus.Inactive Then
 
                             bAcceptChanges = False
                         End If
@@ -1204,7 +1204,7 @@ Public Class frmSellingPriceBookSetup : Inherits frmBase
                         drPTS("ProductAvgCost") = String.Format("{0:00.00}", Math.Round(item.ProductAvgCost, 2, MidpointRounding.AwayFromZero))
                         drPTS("ProductLastPurchasedPrice") = String.Format("{0:00.00}", Math.Round(item.ProductLastPurchasedPrice, 2, MidpointRounding.AwayFromZero))
 
-                        If Not item.Status Is Nothing AndAlso item.Status.ID = EntityStatus.Deleted Then
+                        If Not item.Status Is Nothing AndAlso item.Status.ID = ObjectStatus.Inactive Then
 
                             drPTS("bDeleted") = True
                         Else

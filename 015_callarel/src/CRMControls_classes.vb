@@ -19,6 +19,8 @@ Public Enum DataType As Short
     CardType = 8
     BillType = 9
     MonthYear = 10
+    Text = Alpha
+    LongText = AlphaNumeric
 End Enum
 
 Public Enum CheckBoxes As Short

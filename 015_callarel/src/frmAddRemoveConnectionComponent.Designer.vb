@@ -99,7 +99,7 @@ Partial Class frmAddRemoveConnectionComponent
         Me.btnOpen.BackgroundImage = CType(resources.GetObject("btnOpen.BackgroundImage"), System.Drawing.Image)
         Me.btnOpen.BackgroundImageLayout = My.MySettings.Default.ButtonBackgroundImageLayout
         Me.btnOpen.FlatStyle = My.MySettings.Default.ButtonFlatStyle
-        Me.btnOpen.Image = Global.Calritro.View.WinResourceFile.ss_sub_open
+        Me.btnOpen.Image = Global.callarel.WinResourceFile.ss_sub_open
         Me.btnOpen.Location = New System.Drawing.Point(0, 0)
         Me.btnOpen.Name = "btnOpen"
         Me.btnOpen.Size = New System.Drawing.Size(90, 38)
@@ -125,7 +125,7 @@ Partial Class frmAddRemoveConnectionComponent
         Me.btnChangeConnectionDate.BackgroundImage = CType(resources.GetObject("btnChangeConnectionDate.BackgroundImage"), System.Drawing.Image)
         Me.btnChangeConnectionDate.BackgroundImageLayout = My.MySettings.Default.ButtonBackgroundImageLayout
         Me.btnChangeConnectionDate.FlatStyle = My.MySettings.Default.ButtonFlatStyle
-        Me.btnChangeConnectionDate.Image = Global.Calritro.View.WinResourceFile.ss_sub_date_16
+        Me.btnChangeConnectionDate.Image = Global.callarel.WinResourceFile.ss_sub_date_16
         Me.btnChangeConnectionDate.Location = New System.Drawing.Point(5, 3)
         Me.btnChangeConnectionDate.Name = "btnChangeConnectionDate"
         Me.btnChangeConnectionDate.Size = New System.Drawing.Size(121, 38)
@@ -146,7 +146,7 @@ Partial Class frmAddRemoveConnectionComponent
         Me.btnSave.BackgroundImage = CType(resources.GetObject("btnSave.BackgroundImage"), System.Drawing.Image)
         Me.btnSave.BackgroundImageLayout = My.MySettings.Default.ButtonBackgroundImageLayout
         Me.btnSave.FlatStyle = My.MySettings.Default.ButtonFlatStyle
-        Me.btnSave.Image = Global.Calritro.View.WinResourceFile.ss_sub_save
+        Me.btnSave.Image = Global.callarel.WinResourceFile.ss_sub_save
         Me.btnSave.Location = New System.Drawing.Point(575, 6)
         Me.btnSave.Name = "btnSave"
         Me.btnSave.Size = New System.Drawing.Size(90, 38)
@@ -161,7 +161,7 @@ Partial Class frmAddRemoveConnectionComponent
         Me.btnCancel.BackgroundImageLayout = My.MySettings.Default.ButtonBackgroundImageLayout
         Me.btnCancel.FlatStyle = My.MySettings.Default.ButtonFlatStyle
         Me.btnCancel.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btnCancel.Image = Global.Calritro.View.WinResourceFile.undo_24x24
+        Me.btnCancel.Image = Global.callarel.WinResourceFile.undo_24x24
         Me.btnCancel.Location = New System.Drawing.Point(670, 6)
         Me.btnCancel.Name = "btnCancel"
         Me.btnCancel.Size = New System.Drawing.Size(90, 38)
@@ -176,7 +176,7 @@ Partial Class frmAddRemoveConnectionComponent
         Me.btnClose.BackgroundImageLayout = My.MySettings.Default.ButtonBackgroundImageLayout
         Me.btnClose.FlatStyle = My.MySettings.Default.ButtonFlatStyle
         Me.btnClose.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btnClose.Image = Global.Calritro.View.WinResourceFile.ss_sub_close
+        Me.btnClose.Image = Global.callarel.WinResourceFile.ss_sub_close
         Me.btnClose.Location = New System.Drawing.Point(765, 6)
         Me.btnClose.Name = "btnClose"
         Me.btnClose.Size = New System.Drawing.Size(90, 38)
@@ -230,10 +230,10 @@ Partial Class frmAddRemoveConnectionComponent
         Me.chkRemainExistingCashback.Text = "Remain existing cash back"
         Me.chkRemainExistingCashback.UseVisualStyleBackColor = True
         'btnChangeTarrif
-        Me.btnChangeTarrif.BackgroundImage = Global.Calritro.View.WinResourceFile.ss_inner_button_active
+        Me.btnChangeTarrif.BackgroundImage = Global.callarel.WinResourceFile.ss_inner_button_active
         Me.btnChangeTarrif.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.btnChangeTarrif.FlatStyle = System.Windows.Forms.FlatStyle.Popup
-        Me.btnChangeTarrif.Image = Global.Calritro.View.WinResourceFile.layaway
+        Me.btnChangeTarrif.Image = Global.callarel.WinResourceFile.layaway
         Me.btnChangeTarrif.Location = New System.Drawing.Point(357, 58)
         Me.btnChangeTarrif.Name = "btnChangeTarrif"
         Me.btnChangeTarrif.Size = New System.Drawing.Size(90, 38)
@@ -498,11 +498,11 @@ Partial Class frmAddRemoveConnectionComponent
         Me.Label6.Text = "Insurances available for selected connection:"
         'btnEdit
         Me.btnEdit.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnEdit.BackgroundImage = Global.Calritro.View.WinResourceFile.ss_inner_button_active
+        Me.btnEdit.BackgroundImage = Global.callarel.WinResourceFile.ss_inner_button_active
         Me.btnEdit.BackgroundImageLayout = My.MySettings.Default.ButtonBackgroundImageLayout
         Me.btnEdit.FlatStyle = My.MySettings.Default.ButtonFlatStyle
         Me.btnEdit.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btnEdit.Image = Global.Calritro.View.WinResourceFile.view
+        Me.btnEdit.Image = Global.callarel.WinResourceFile.view
         Me.btnEdit.Location = New System.Drawing.Point(753, 22)
         Me.btnEdit.Name = "btnEdit"
         Me.btnEdit.Size = New System.Drawing.Size(90, 38)
@@ -516,7 +516,7 @@ Partial Class frmAddRemoveConnectionComponent
         Me.chkInsurance.Size = New System.Drawing.Size(747, 324)
         Me.chkInsurance.TabIndex = 0
         'tpAdvance
-        Me.tpAdvance.BackgroundImage = Global.Calritro.View.WinResourceFile.ss_inner_bg
+        Me.tpAdvance.BackgroundImage = Global.callarel.WinResourceFile.ss_inner_bg
         Me.tpAdvance.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.tpAdvance.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.tpAdvance.Controls.Add(Me.GroupBox3)

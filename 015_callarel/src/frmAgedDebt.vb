@@ -130,7 +130,7 @@ Public Class frmAgedDebt
         Dim dsInv As DataSet
         Try
             Dim frmReport As New frmReportViewer
-            Dim doc As New Salestar.Reports.rptAgedDebt
+            Dim doc As New Calritro.Reports.rptAgedDebt
 
             Dim CompName, CompAddress, CompRegistration As String
             GetComapnyDetails(CompName, CompAddress, CompRegistration)

@@ -2,7 +2,7 @@ Option Compare Text
 
 Imports System.Windows.Forms
 Imports System.Drawing
-Imports System.Drawing.FontStyle
+Imports FontStyle = System.Drawing.FontStyle
 Imports System.Text.RegularExpressions
 Imports Calritro.View.Common
 Imports Calritro.Reports

@@ -14,10 +14,6 @@ Partial Public Class frmB2BConnecting
     Inherits frmBase
 
 
-    ''' <summary>
-    ''' State-image bits of a tree item's state. Clearing them removes that item's checkbox.
-    ''' </summary>
-    Public Const TVIS_STATEIMAGEMASK As Integer = 61440
 #Region "Declarations:"
 
 #End Region

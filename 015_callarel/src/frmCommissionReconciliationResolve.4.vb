@@ -284,10 +284,10 @@ Partial Public Class frmCommissionReconciliationResolve
             ' This is called with Nothing for sender and arguments before the view changes.
             Call lnkSelectNone_Click(Nothing, Nothing)
             Select Case iCurrentViewState
-                Case eViewState.None
+                Case ViewState.All
                     mdvSearchData = mdsReconciliationSearch.Tables("tblReconciliationSearch").DefaultView
                     Call Me.BindSearchResult()
-                Case eViewState.Daily
+                Case ViewState.ByDay
                     If bIsForward Then
                         ' A daily step forward is allowed only while the shown day is before the
                         ' end of the search range. The new day is the old day plus 1, and start
@@ -308,7 +308,7 @@ Partial Public Class frmCommissionReconciliationResolve
                             CreateFrilteredView(dtCurrentViewStateDate, dtCurrentViewEndDate)
                         End If
                     End If
-                Case eViewState.Weekly
+                Case ViewState.ByWeek
                     If bIsForward Then
                         If dtCurrentViewStateDate.Date <= dtSearchResultEndDate Then
                             dtCurrentViewStateDate = DateAdd(DateInterval.Day, 1 * iDateOffset, dtCurrentViewEndDate)

@@ -345,7 +345,7 @@ Partial Public Class frmConnectionImport : Inherits frmBase
             drNew("GRNDetailID") = DBNull.Value
             drNew("SiteID") = DBNull.Value
             drNew("ProductID") = iProductID
-            drNew("ItemStatusID") = ItemStatusID.Available
+            drNew("ItemStatusID") = mCommon.ItemStatus.Available
             drNew("Note") = DBNull.Value
             drNew("LocationID") = DBNull.Value
             drNew("bWithDiscrepancy") = 0

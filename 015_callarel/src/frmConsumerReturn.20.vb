@@ -11,10 +11,12 @@ Partial Public Class frmConsumerReturn
     ''' this variable declear public bacause other module wnat to chk it 
     ''' </summary>
     ''' <remarks></remarks>
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Public Property InvoiceReferenceFromSaleSearch
 
 
     Public Property strSelectedInvoiceReference() As String()
+#End If
 
 
 #End Region

@@ -351,7 +351,7 @@ Partial Public Class frmConsumerReturn
             Dim drInvoice() As DataRow
             ' The return policy is checked against the original invoice line, not the grid row,
             ' and drInvoice(0) needs a match for LineID.
-            drInvoice = Calritro.View.UserControls.frmConsumerReturnOptions.FindOriginalInvoiceItemL(iSelectedLineID, dtOriginalInvoice)
+            drInvoice = frmConsumerReturnOptions.FindOriginalInvoiceItemL(iSelectedLineID, dtOriginalInvoice)
 
             If Not CheckReturnPolicyForExchangePassed(drInvoice(0), False) Then
                 Exit Sub

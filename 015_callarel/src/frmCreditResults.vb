@@ -325,7 +325,7 @@ Public Class frmCreditResults
 
             'UserRights
             'As this leads to the creation of the customer screen, apply the access levels to the user rights
-            If mCommon.UserRightsValidate(1226, 1, cSession.LogedInEmployeeID, False) = False Then
+            If Calritro.View.Common.mCommon.UserRightsValidate(1226, 1, cSession.LogedInEmployeeID, False) = False Then
                 Me.cboSite.Enabled = False
             End If
 

@@ -111,14 +111,6 @@ Partial Public Class frmCustomerCall
 
     Private bAllowToViewing As Boolean = True
 
-    ''' <summary>
-    ''' Values start at 1, so a field left at its default of 0 matches none of the members.
-    ''' </summary>
-    Enum CustomerFieldValidationLevel
-        All = 1
-        Connection = 2
-        NonConnection = 3
-    End Enum
 
     Dim tCustomerFieldValidationLevel As CustomerFieldValidationLevel = CustomerFieldValidationLevel.NonConnection
 

@@ -219,7 +219,7 @@ Public Class frmCustomerKitFundAdjustment
     End Sub
 
     Public Shadows Sub LoadForm(Optional ByVal showDialog As Boolean = False, _
-                                Optional ByVal iFormStartPosition As Integer = CInt(FormStartPosition.CenterScreen))
+                                Optional ByVal iFormStartPosition As Integer = CInt(FormStartPosition.CenterScreen)) Implements Calritro.View.SaleView.IKitFundAdjustmentView.LoadForm
         Me.StartPosition = iFormStartPosition
         If showDialog Then
             Me.ShowDialog()

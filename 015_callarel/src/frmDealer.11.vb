@@ -153,7 +153,7 @@ Partial Public Class frmDealer
                     lblAwaitingApproval.Visible = False
                     lblReject.Enabled = False
                     chkReject.Enabled = False
-                    If frmUserRightsValidate.VerifyUserRight(eFunctionBasedOperationSecurityParameters.Dealer, 4, Calritro.View.Common.cSession.LogedInEmployeeID, True) Then
+                    If Calritro.View.Common.frmUserRightsValidate.VerifyUserRight(eFunctionBasedOperationSecurityParameters.Dealer, 4, Calritro.View.Common.cSession.LogedInEmployeeID, True) Then
                         chkApproved.Enabled = True
                     Else
                         chkApproved.Enabled = False

@@ -132,7 +132,7 @@ Partial Public Class frmDealer
         Dim LoWDataGridViewRow As DataGridViewRow
         Dim dr() As DataRow
         Try
-            Dim oRemitAdviceReportview As New rptRemmitenceAdvice
+            Dim oRemitAdviceReportview As New Calritro.Reports.rptRemmitenceAdvice
             Dim frmView As frmReportViewer
             Dim tblDetail As New DataTable
             Dim tblSum As New DataTable
@@ -173,7 +173,7 @@ Partial Public Class frmDealer
         Dim dr() As DataRow
         Try
             Me.Cursor = Cursors.WaitCursor
-            rptRemitList = New rptRemmitenceAdvice
+            rptRemitList = New Calritro.Reports.rptRemmitenceAdvice
             Dim tblDetail As New DataTable
             Dim tblSum As New DataTable
             UpdateDealerPayments()

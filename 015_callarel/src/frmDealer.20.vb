@@ -1,7 +1,7 @@
 Option Compare Text
 
 Imports Calritro.View.Common
-Imports Salestar.Reports
+Imports Calritro.Reports
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 

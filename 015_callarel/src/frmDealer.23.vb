@@ -265,9 +265,9 @@ Partial Public Class frmDealer
             Select Case iTemplateID
                 Case 1
                     If Not bDisc Then
-                        L_rptInvoice = New Salestar.Reports.rptInvoice
+                        L_rptInvoice = New Calritro.Reports.rptInvoice
                     Else
-                        L_rptInvoice = New Salestar.Reports.rptInvoiceWithDiscount
+                        L_rptInvoice = New Calritro.Reports.rptInvoiceWithDiscount
                     End If
                     ' The restocking box and text start hidden and are shown only if some line has
                     ' a negative quantity.
@@ -283,9 +283,9 @@ Partial Public Class frmDealer
                     End If
                 Case 2
                     If Not bDisc Then
-                        L_rptInvoice = New Salestar.Reports.rptInvoiceAlternateFormat1
+                        L_rptInvoice = New Calritro.Reports.rptInvoiceAlternateFormat1
                     Else
-                        L_rptInvoice = New Salestar.Reports.rptInvoiceWithDiscountAlternateFormat1
+                        L_rptInvoice = New Calritro.Reports.rptInvoiceWithDiscountAlternateFormat1
                     End If
                     Dim lnRestok1 As LineObject = CType(L_rptInvoice.Section2.ReportObjects.Item("lnRestok1"), LineObject)
                     Dim lnRestok2 As LineObject = CType(L_rptInvoice.Section2.ReportObjects.Item("lnRestok2"), LineObject)
@@ -297,18 +297,18 @@ Partial Public Class frmDealer
                         lnRestok2.ObjectFormat.EnableSuppress = False
                     End If
                 Case 3
-                    L_rptInvoice = New Salestar.Reports.rptInvoicePrePrinted_01
+                    L_rptInvoice = New Calritro.Reports.rptInvoicePrePrinted_01
                 Case 4
                     If iInvoiceTypeID = 1 Then
-                        L_rptInvoice = New Salestar.Reports.rptInvoicePrePrinted_02
+                        L_rptInvoice = New Calritro.Reports.rptInvoicePrePrinted_02
                     Else
-                        L_rptInvoice = New Salestar.Reports.crptCreditNotePrePrinted_01
+                        L_rptInvoice = New Calritro.Reports.crptCreditNotePrePrinted_01
                     End If
                 Case 5
                     If Not bDisc Then
-                        L_rptInvoice = New Salestar.Reports.rptInvoiceAlternateFormat2
+                        L_rptInvoice = New Calritro.Reports.rptInvoiceAlternateFormat2
                     Else
-                        L_rptInvoice = New Salestar.Reports.rptInvoiceWithDiscountAlternateFormat2
+                        L_rptInvoice = New Calritro.Reports.rptInvoiceWithDiscountAlternateFormat2
                     End If
                     Dim lnRestok1 As LineObject = CType(L_rptInvoice.Section2.ReportObjects.Item("lnRestok1"), LineObject)
                     Dim lnRestok2 As LineObject = CType(L_rptInvoice.Section2.ReportObjects.Item("lnRestok2"), LineObject)
@@ -320,7 +320,7 @@ Partial Public Class frmDealer
                         lnRestok2.ObjectFormat.EnableSuppress = False
                     End If
                 Case 6
-                    L_rptInvoice = New Salestar.Reports.rptInvoiceAlternateFormat4
+                    L_rptInvoice = New Calritro.Reports.rptInvoiceAlternateFormat4
             End Select
 
             ' Each template's logo or VAT-code subreport is fed separately. Template 3 lists VAT

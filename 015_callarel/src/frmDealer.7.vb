@@ -90,7 +90,7 @@ Partial Public Class frmDealer
         Try
             If My.Computer.Info.OSVersion > "6.0" Then
 
-                imgProof = Common.mCommon.GetScannedImage()
+                imgProof = Calritro.View.Common.mCommon.GetScannedImage()
                 If IsNothing(imgProof) Then Exit Sub
 
                 ' The preview shows a resized copy, while imgProof keeps the full-size image for

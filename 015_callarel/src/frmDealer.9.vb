@@ -7,7 +7,7 @@ Imports System.Data.SqlClient
 Imports System.Web.Mail
 Imports BarTender
 Partial Public Class frmDealer
-    Inherits Calritro.View.frmBase
+    Inherits frmBase
 
 
 #Region "Dealer tab Populating "
@@ -86,6 +86,7 @@ Partial Public Class frmDealer
             ' The category list is filtered only when the access method is 2 and the employee has
             ' a dealer category. In every other case the full list is kept.
             If lintCustomerDataAccessMethodID = 2 AndAlso lintDealerCategoryID > 0 Then
+                mintFilterDealerCategoryID = lintDealerCategoryID
                 llstCategory = llstCategory.FindAll(AddressOf FilterCustomerCategory)
             End If
 

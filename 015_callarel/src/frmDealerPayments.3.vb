@@ -130,7 +130,7 @@ Partial Public Class frmDealerPayments
     End Sub
     Private Sub Button5_Click_1(sender As Object, e As EventArgs) Handles Button5.Click
         Try
-            rptRemitList = New Salestar.Reports.rptRemmitenceAdvice
+            rptRemitList = New Calritro.Reports.rptRemmitenceAdvice
             Dim tbltemp As New DataTable
             Dim tblDealers As New DataTable
             ' Copying and then clearing keeps the remittance table's columns but none of its rows,

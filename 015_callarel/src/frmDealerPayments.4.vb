@@ -20,7 +20,7 @@ Partial Public Class frmDealerPayments
         Dim blnError As Boolean
         Try
             Me.Cursor = Cursors.WaitCursor
-            rptRemitList = New rptRemmitenceAdvice
+            rptRemitList = New Calritro.Reports.rptRemmitenceAdvice
             Dim rptRemitListTemp As New DataTable
             Dim Pdffilename As String
             Dim dsSaveInDealerFolder As DataSet

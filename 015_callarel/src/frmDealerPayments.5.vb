@@ -2,7 +2,7 @@ Option Compare Text
 
 Imports Microsoft.VisualBasic
 Imports System.Data.DataTable
-Imports Salestar.Reports
+Imports Calritro.Reports
 Imports Calritro.View.Common
 Imports CrystalDecisions.Shared
 

@@ -33,9 +33,9 @@ Partial Public Class frmDealerPayments
             End If
             Dim rptdoc As Object
             If miAccountStatementAlternateFormat = 1 Then
-                rptdoc = New Salestar.Reports.rptAccountStatment
+                rptdoc = New Calritro.Reports.rptAccountStatment
             Else
-                rptdoc = New Salestar.Reports.rptAccountStatmentAternateFormat1
+                rptdoc = New Calritro.Reports.rptAccountStatmentAternateFormat1
             End If
 
 

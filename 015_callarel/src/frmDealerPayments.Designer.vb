@@ -2,7 +2,7 @@
 Partial Public Class frmDealerPayments
     Inherits frmBase
 
-    Dim rptRemitList As Salestar.Reports.rptRemmitenceAdvice
+    Dim rptRemitList As Calritro.Reports.rptRemmitenceAdvice
     Dim tblRemittanceList As DataTable
     Dim strCompanyAddrss As String = ""
     Dim strCompanyName As String = ""

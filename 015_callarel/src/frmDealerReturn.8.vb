@@ -14,6 +14,7 @@ Partial Public Class frmDealerReturn
         ''' <summary>
         ''' Later members count on from 2, so CancelGRA is 3, Authorized is 4 and Rejected is 5.
         ''' </summary>
+        OpenReturn = 1
         IssueGRA = 2
         CancelGRA
         Authorized
@@ -27,30 +28,14 @@ Partial Public Class frmDealerReturn
         SaveReturn
         ComformReturn
         OpenComformReturn
+        CloseReturn
+        CancelReturn
     End Enum
     'Dealer Stock Returns start here 
-    Private _Dealer As Integer
-    Public Property Dealer() As Integer
-        Get
-            Return _Dealer
-        End Get
-        Set(ByVal value As Integer)
-            _Dealer = value
-        End Set
-    End Property
     Public Enum Selection
         Selected = 1
         NotSelected = 0
     End Enum
-    Private _DealerReturnRef As Integer
-    Public Property DealerReturnRef() As Integer
-        Get
-            Return _DealerReturnRef
-        End Get
-        Set(ByVal value As Integer)
-            _DealerReturnRef = value
-        End Set
-    End Property
 
 #End Region
 
@@ -61,7 +46,7 @@ Partial Public Class frmDealerReturn
     Private Sub LoadReport()
         Try
             Dim oFrm As New frmReportViewer
-            Dim oRpt As New Salestar.Reports.rptDealerReturn
+            Dim oRpt As New Calritro.Reports.rptDealerReturn
             Dim oDS As DataSet
             Dim CompanyName As String
             Dim CompanyAddress As String

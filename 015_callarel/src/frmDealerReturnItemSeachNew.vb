@@ -12,7 +12,7 @@ Public Class frmDealerReturnItemSeachNew
     ''' Must be set before the form loads, because Load searches with mDealerId. The dealer name is
     ''' only shown in the header label.
     ''' </summary>
-    Public WriteOnly Property dealer(ByVal DealerName As String) As Integer
+    Default Public WriteOnly Property dealer(ByVal DealerName As String) As Integer
         Set(ByVal value As Integer)
             mDealerId = value
             lblDealer.Text = DealerName

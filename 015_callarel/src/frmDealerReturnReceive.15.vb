@@ -7,10 +7,6 @@ Imports CrystalDecisions.CrystalReports.Engine
 Partial Public Class frmDealerReturnReceive
     Inherits frmBase
 
-    ''' <summary>
-    ''' Key of the dealer return that the report data is fetched by.
-    ''' </summary>
-    Public Property DealerReturnReciveRef As Integer
 
     ''' <summary>
     ''' Builds the receipt from company details, session values and the return's header and lines,

@@ -46,6 +46,11 @@ Partial Public Class frmDealerReturnReceive
         SaveReturn = 2
         ComformReturn = 3
         OpenComformReturn = 4
+        Add = 5
+        Update = 6
+        Completed = 7
+        Cancel = 8
+        ForUpdate = 9
     End Enum
 
     Private Function CheckCompleteInvoiceWithourPrint() As Boolean

@@ -17,7 +17,6 @@ Partial Public Class frmDealerReturnReceive
 #Region "Properties"
 
 
-    Public Property DealerReturnRef() As Integer
 #End Region
 
     Private Sub BindBinBulkLocations(ByVal LocationID As Integer)

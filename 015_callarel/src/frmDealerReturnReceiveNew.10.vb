@@ -297,8 +297,6 @@ Partial Public Class frmDealerReturnReceiveNew
         e.Handled = Not (Char.IsDigit(e.KeyChar) Or Asc(e.KeyChar) = 8 Or e.KeyChar = ".")
     End Sub
 
-    Public Property DealerReturnID() As Integer
-
     Private Sub AssignDealerReturnData(ByVal DealerReturn As System.Data.DataSet, ByVal State As FormStatus)
         Try
             Select Case State

@@ -1,7 +1,7 @@
 Imports Calritro.View.Common
 Imports Calritro.View.Presenter
 Imports System.Data.SqlClient
-Imports Salestar.Reports
+Imports Calritro.Reports
 Imports Calritro.View
 
 Imports System.Threading.Thread

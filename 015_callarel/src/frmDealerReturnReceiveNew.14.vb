@@ -138,9 +138,9 @@ Partial Public Class frmDealerReturnReceiveNew
             Select Case iInvoiceFormat
                 Case 1
                     If Not bDisplayInvoiceDiscount Then
-                        cr = New Salestar.Reports.rptInvoice
+                        cr = New Calritro.Reports.rptInvoice
                     Else
-                        cr = New Salestar.Reports.rptInvoiceWithDiscount
+                        cr = New Calritro.Reports.rptInvoiceWithDiscount
                     End If
 
                     Dim boxRestocking As CrystalDecisions.CrystalReports.Engine.BoxObject
@@ -161,9 +161,9 @@ Partial Public Class frmDealerReturnReceiveNew
                     End If
                 Case 2
                     If Not bDisplayInvoiceDiscount Then
-                        cr = New Salestar.Reports.rptInvoiceAlternateFormat1
+                        cr = New Calritro.Reports.rptInvoiceAlternateFormat1
                     Else
-                        cr = New Salestar.Reports.rptInvoiceWithDiscountAlternateFormat1
+                        cr = New Calritro.Reports.rptInvoiceWithDiscountAlternateFormat1
                     End If
 
                     Dim lnRestok1 As CrystalDecisions.CrystalReports.Engine.LineObject
@@ -180,20 +180,20 @@ Partial Public Class frmDealerReturnReceiveNew
                         lnRestok2.ObjectFormat.EnableSuppress = False
                     End If
                 Case 3
-                    cr = New Salestar.Reports.rptInvoicePrePrinted_01
+                    cr = New Calritro.Reports.rptInvoicePrePrinted_01
                 Case 4
                     ' Only invoice type 1 prints as an invoice, and every other type prints as a
                     ' credit note.
                     If iInvoiceTypeID = 1 Then
-                        cr = New Salestar.Reports.rptInvoicePrePrinted_02
+                        cr = New Calritro.Reports.rptInvoicePrePrinted_02
                     Else
-                        cr = New Salestar.Reports.crptCreditNotePrePrinted_01
+                        cr = New Calritro.Reports.crptCreditNotePrePrinted_01
                     End If
                 Case 5
                     If Not bDisplayInvoiceDiscount Then
-                        cr = New Salestar.Reports.rptInvoiceAlternateFormat2
+                        cr = New Calritro.Reports.rptInvoiceAlternateFormat2
                     Else
-                        cr = New Salestar.Reports.rptInvoiceWithDiscountAlternateFormat2
+                        cr = New Calritro.Reports.rptInvoiceWithDiscountAlternateFormat2
                     End If
 
                     Dim lnRestok1 As CrystalDecisions.CrystalReports.Engine.LineObject
@@ -210,7 +210,7 @@ Partial Public Class frmDealerReturnReceiveNew
                         lnRestok2.ObjectFormat.EnableSuppress = False
                     End If
                 Case 6
-                    cr = New Salestar.Reports.rptInvoiceAlternateFormat4
+                    cr = New Calritro.Reports.rptInvoiceAlternateFormat4
             End Select
             ' Subreport names must match those embedded in the chosen report. Format 3 fills its
             ' VAT code list from the invoice lines rather than from company data.

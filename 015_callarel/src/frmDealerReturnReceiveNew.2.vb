@@ -68,7 +68,7 @@ Partial Public Class frmDealerReturnReceiveNew
             End If
             'find the tax of the channel retailesupplyer.
             Dim dr As DataRow()
-            dr = cSession.ChannelList.Tables("tblChannel").Select("ChannelID = " & mCommon.enumChannel.RetailerSupplier)
+            dr = cSession.ChannelList.Tables("tblChannel").Select("ChannelID = " & Calritro.View.Common.EnumChannel.RetailerSupplier)
             ' A channel with no tax rule falls back to rule 2. If the retailer-supplier channel is
             ' not found, TaxRuleID is left unchanged.
             If dr.Length > 0 Then TaxRuleID = IIf(IsDBNull(dr(0)("TaxRuleID")), 2, dr(0)("TaxRuleID"))

@@ -8,7 +8,6 @@ Partial Public Class frmDealerReturnReceiveNew
     Inherits callarel.frmBase
 
 #Region "Global Variables"
-    Public Property DealerReturnID As Integer
 #End Region
 
     Private Sub btnProductdelivery_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProductdelivery.Click

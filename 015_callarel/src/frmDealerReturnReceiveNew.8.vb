@@ -7,8 +7,6 @@ Imports Calritro.View
 Partial Public Class frmDealerReturnReceiveNew
     Inherits callarel.frmBase
 
-    Public Property DealerReturnID() As Integer
-    Public Property DealerID() As Integer
 
     ''' <summary>
     ''' This builds or refreshes the return sale order, its lines and its tracked item rows in

@@ -25,6 +25,12 @@ Partial Public Class frmDealerReturnReceiveNew
         NewReturn = 1
         SavedReturn = 2
         CompletedReturn = 3
+        ViewEditRecord = 4
+        AddNewRecord = 5
+        IncomDealerReturnRec = 6
+        SavedDealerReturnRec = 7
+        CompDealerReturnRec = 8
+        ClearAll = 9
     End Enum
 
     Private Enum ProductReceiveState As Integer

@@ -58,17 +58,17 @@ Partial Public Class frmDealsDetails
         End If
 
         .Add(AddDataGridViewColumn("Commission", "Commission", 80, DataGridViewContentAlignment.MiddleRight, _
-                                   True, GridColumnType.TextColumn, Common.cSession.CurrencySymbol & "#0.00", Nothing, Nothing, "", "", _
+                                   True, GridColumnType.TextColumn, cSession.CurrencySymbol & "#0.00", Nothing, Nothing, "", "", _
                                    DataGridViewColumnSortMode.NotSortable, 0, Nothing, False, -1, True, 0, Nothing))
         .Add(AddDataGridViewColumn("Cost", "Cost", 80, DataGridViewContentAlignment.MiddleRight, _
-                                   True, GridColumnType.TextColumn, Common.cSession.CurrencySymbol & "#0.00", Nothing, Nothing, "", "", _
+                                   True, GridColumnType.TextColumn, cSession.CurrencySymbol & "#0.00", Nothing, Nothing, "", "", _
                                    DataGridViewColumnSortMode.NotSortable, 0, Nothing, False, -1, True, 0, Nothing))
         .Add(AddDataGridViewColumn("Cash Back", "CashBack", 80, _
                                    DataGridViewContentAlignment.MiddleRight, True, _
                                    GridColumnType.TextColumn, cSession.CurrencySymbol & "#0.00", Nothing, Nothing, "", "", _
                                    DataGridViewColumnSortMode.NotSortable, 0, Nothing, False, -1, True, 0, Nothing))
         .Add(AddDataGridViewColumn("GP", "GP", 80, DataGridViewContentAlignment.MiddleRight, True, GridColumnType.TextColumn, _
-                                   Common.cSession.CurrencySymbol & "#0.00", Nothing, Nothing, "", "", _
+                                   cSession.CurrencySymbol & "#0.00", Nothing, Nothing, "", "", _
                                    DataGridViewColumnSortMode.NotSortable, 0, Nothing, False, -1, True, 0, Nothing))
         ' Totals follow the same pattern as prices: TotalWithVat is shown, and a Total column with
         ' the flag set to False follows it.

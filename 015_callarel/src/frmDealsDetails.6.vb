@@ -291,7 +291,7 @@ Partial Public Class frmDealsDetails
                 ' reopen the existing selection.
                 frm.OpenProductIDs = mSelectedProductIDsFromWizad
                 frm.ConnectionDefinitionID = mConnectionDefinitionID
-                frm.SelectedTrackableItemIDs = mSelectedTrackableItemIDs
+                frm.TrackableItemIDs = mSelectedTrackableItemIDs
             End If
             frm.ShowDialog()
             frm.Dispose()

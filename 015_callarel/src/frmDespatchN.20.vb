@@ -30,19 +30,10 @@ Partial Public Class frmDespatchN
         ExternalNew
         ExternalOpen
     End Enum
-    Private Enum enumMode As Short
-        Start
-        Add
-        Edit
-        View
-    End Enum
 
     '''''''''''''''''''''''''''''''''''''''''
     ' Tables
     '''''''''''''''''''''''''''''''''''''''''
-    Private dtDespatchDetail, dtSaleOrderItem, dtSaleOrderDetail, dtConnection, dtConnectionComponent, _
-    dtInventoryAudit, dtInventoryAuditDetail, dtProduct, dtProductBarcode, dtTrackableItem, dtProductClass, dtTrackableItemDespatch, _
-    dtInventory, dtInventoryNew, dtInventoryContainer, dtInventoryContainerNew As DataTable
 
     '''''''''''''''''''''''''''''''''''''''''
     ' Variables
@@ -52,7 +43,6 @@ Partial Public Class frmDespatchN
     '================================================================================
     ' Properties
     '================================================================================
-    Public Property DespatchTotal As Decimal
 #End Region
 
 #Region "Methods Handle Trackable And Binned Stock For Scanning"

@@ -14,8 +14,6 @@ Partial Public Class frmDespatchN
 #Region "System settings"
 #End Region
 
-    Private Property eMode As enumMode
-
 #End Region
 
 #Region "Inirialise Form"

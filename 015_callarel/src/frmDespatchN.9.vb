@@ -16,9 +16,7 @@ Partial Public Class frmDespatchN
 
 #Region "Variables"
 
-    Private dtDespatch, dtDespatchDetail, dtSaleOrder, dtSaleOrderDetail, _
-    dtConnection, dtConnectionComponent, dtDisregardConnection, dtDisregardConnectionComponents _
-    , dtProduct, dtProductClass As DataTable
+    Private dtDespatch, dtDespatchDetail As DataTable
 
 
 #End Region

@@ -91,7 +91,7 @@ Partial Public Class frmFulfilmentInvoice
 
         Try
             Select Case iMode
-                Case frmBase.enumMode.Clear
+                Case enumMode.Clear
 
                     'When Add New button, Refresh or a status change takes place we need to make sure that mdbMain does not contain any value
                     'Need to make sure that data set does not contain any values
@@ -123,7 +123,7 @@ Partial Public Class frmFulfilmentInvoice
                     btnPreview.Enabled = False
 
 
-                Case frmBase.enumMode.CreateNew
+                Case enumMode.CreateNew
                     'Disable Add New Button
                     btnNew.Enabled = False
                     btnOpen.Enabled = False
@@ -135,9 +135,9 @@ Partial Public Class frmFulfilmentInvoice
                     btnPreview.Enabled = True
 
                 ' Opening and Editing change no button states.
-                Case frmBase.enumMode.Opening
+                Case enumMode.Opening
 
-                Case frmBase.enumMode.Editing
+                Case enumMode.Editing
 
             End Select
         Catch ex As Exception

@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Imports Salestar.Common
 Imports Calritro.View.Common
 Imports Calritro.View.Common.Common
-Imports Salestar.Reports
+Imports Calritro.Reports
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 

@@ -10,6 +10,10 @@ Partial Public Class frmFulfilmentInvoice
         Edit = 2
         View = 3
         RaiseAndOpen = 4
+        Clear = Start
+        CreateNew = Add
+        Opening = View
+        Editing = Edit
     End Enum
 
 #Region " coding to get info for bartenders "

@@ -61,7 +61,7 @@ Partial Public Class frmGRN
                 drRow("PaidAmount") = IIf(Me.txtPaidAmount.Text = "", DBNull.Value, Me.txtPaidAmount.Text)
                 drRow("DeliveryCharge") = IIf(Me.txtDeliveryCharge.Text = "", DBNull.Value, Me.txtDeliveryCharge.Text)
                 drRow("SupplierInvoiceNote") = Me.txtInvoiceNote.Text.Trim
-                drRow("UpdatedEmployeeID") = Me.mCommon.LogedInEmployeeID
+                drRow("UpdatedEmployeeID") = mCommon.LogedInEmployeeID
                 drRow("bPaid") = Me.chkInvoicePaid.Checked
 
                 drRow("VatOverrideAmount") = IIf(Me.TxtTotalTax.Text = "", 0, Me.TxtTotalTax.Text)
@@ -104,7 +104,7 @@ Partial Public Class frmGRN
                 drRow("CourierTrackingNos") = lblCourierTrackingNos.Text
                 drRow("DeliveryRef") = txtDeliveryRef.Text
                 drRow("InvoiceNumber") = Me.txtInvoiceNo.Text
-                drRow("UpdatedEmployeeID") = Me.mCommon.LogedInEmployeeID
+                drRow("UpdatedEmployeeID") = mCommon.LogedInEmployeeID
                 drRow("TotalValue") = Me.mdReceivedValue
                 drRow("TotalTaxAmount") = Me.mdTax
                 drRow("CountryID") = Calritro.View.Common.cSession.LogedInCountryID

@@ -42,10 +42,10 @@ Partial Public Class frmGRN
 
     'Mode Variables()
     Private iCurrentMode As Integer = 1  ''indicates the current form mode
-    Private iGRNID As Integer = -1
+    Friend iGRNID As Integer = -1
     Private miLocationID As Integer = 0
-    Private iDefaultReturnLocationID As Integer = -1
-    Private iOverReceivesToReturnPool As Integer = 0
+    Friend iDefaultReturnLocationID As Integer = -1
+    Friend iOverReceivesToReturnPool As Integer = 0
 
 
     'Increment Temp ID for new Items

@@ -93,7 +93,7 @@ Partial Public Class frmGRN
                 lblExpectedDate.Text = ""
                 Me.dtpExpectedDate.Checked = False
             Else
-                lblExpectedDate.Text = Format(Convert.ToDateTime(Me.mdsPurchaseOrder.Tables(0).Rows(0).Item("ExpectedDeliveryDate")), "dd/MMM/yyyy")
+                lblExpectedDate.Text = Strings.Format(Convert.ToDateTime(Me.mdsPurchaseOrder.Tables(0).Rows(0).Item("ExpectedDeliveryDate")), "dd/MMM/yyyy")
                 Me.dtpExpectedDate.Value = Convert.ToDateTime(Me.mdsPurchaseOrder.Tables(0).Rows(0).Item("ExpectedDeliveryDate"))
                 Me.dtpExpectedDate.Checked = True
             End If

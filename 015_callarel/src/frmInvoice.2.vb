@@ -14,7 +14,9 @@ Partial Public Class frmInvoice
     Protected Friend WithEvents btnCurrencyEdit As System.Windows.Forms.Button
     Protected Friend WithEvents dgvDetail As System.Windows.Forms.DataGridView
 
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Private Property Value() As String
+#End If
 
     ''' <summary>
     ''' Exchange Rates should be set Manually for given Effective date

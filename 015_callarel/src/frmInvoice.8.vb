@@ -4,7 +4,7 @@ Imports Calritro.View.Common.Common
 Imports CrystalDecisions.CrystalReports.Engine
 Imports System.Web
 Imports CrystalDecisions.Shared
-Imports Salestar.Reports
+Imports Calritro.Reports
 Imports BarTender
 
 Partial Public Class frmInvoice : Inherits frmBase
@@ -16,7 +16,7 @@ Partial Public Class frmInvoice : Inherits frmBase
     ''' Previews the standard invoice report, or shows a customised PDF template when the invoice's
     ''' sales channel has one. oReportViewForm is only assigned after the preview dialog has closed.
     ''' </summary>
-    Private Sub PrintInvoice(ByVal dsInv As DataSet, Optional ByRef oReportViewForm As Calritro.View.UserControls.frmReportViewer = Nothing)
+    Private Sub PrintInvoice(ByVal dsInv As DataSet, Optional ByRef oReportViewForm As frmReportViewer = Nothing)
         'prints invoice document of the selected invoice and opens it for preview
 
         Try
@@ -117,7 +117,7 @@ Partial Public Class frmInvoice : Inherits frmBase
                 End If
             End If
 
-            Dim frm As Calritro.View.UserControls.frmReportViewer = New Calritro.View.UserControls.frmReportViewer
+            Dim frm As frmReportViewer = New frmReportViewer
 
 
             ' Setting 48 picks the invoice template and setting 81 the credit note template. If

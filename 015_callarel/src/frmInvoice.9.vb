@@ -290,9 +290,9 @@ StandardOldPrint:
                 Case 1
 
                     If bSiteChannelAvailForDiscount = False Then
-                        obj = New Salestar.Reports.rptInvoice
+                        obj = New Calritro.Reports.rptInvoice
                     Else
-                        obj = New Salestar.Reports.rptInvoiceWithDiscount
+                        obj = New Calritro.Reports.rptInvoiceWithDiscount
                     End If
 
                     Dim box1 As CrystalDecisions.CrystalReports.Engine.BoxObject = obj.Section2.ReportObjects.Item("boxRestocking")
@@ -312,9 +312,9 @@ StandardOldPrint:
                 Case 2
 
                     If bSiteChannelAvailForDiscount = False Then
-                        obj = New Salestar.Reports.rptInvoiceAlternateFormat1
+                        obj = New Calritro.Reports.rptInvoiceAlternateFormat1
                     Else
-                        obj = New Salestar.Reports.rptInvoiceWithDiscountAlternateFormat1
+                        obj = New Calritro.Reports.rptInvoiceWithDiscountAlternateFormat1
                     End If
 
                     Dim line1 As CrystalDecisions.CrystalReports.Engine.LineObject = obj.Section2.ReportObjects.Item("lnRestok1")
@@ -333,22 +333,22 @@ StandardOldPrint:
 
                 Case 3
 
-                    obj = New Salestar.Reports.rptInvoicePrePrinted_01
+                    obj = New Calritro.Reports.rptInvoicePrePrinted_01
 
                 Case 4
 
                     If invoiceTypeID = enumTransactionType.saleInvoice Then
-                        obj = New Salestar.Reports.rptInvoicePrePrinted_02
+                        obj = New Calritro.Reports.rptInvoicePrePrinted_02
                     Else
-                        obj = New Salestar.Reports.crptCreditNotePrePrinted_01
+                        obj = New Calritro.Reports.crptCreditNotePrePrinted_01
                     End If
 
                 Case 5
 
                     If bSiteChannelAvailForDiscount = False Then
-                        obj = New Salestar.Reports.rptInvoiceAlternateFormat2
+                        obj = New Calritro.Reports.rptInvoiceAlternateFormat2
                     Else
-                        obj = New Salestar.Reports.rptInvoiceWithDiscountAlternateFormat2
+                        obj = New Calritro.Reports.rptInvoiceWithDiscountAlternateFormat2
                     End If
 
                     Dim line1 As CrystalDecisions.CrystalReports.Engine.LineObject = obj.Section2.ReportObjects.Item("lnRestok1")
@@ -365,7 +365,7 @@ StandardOldPrint:
 
                 Case 6
 
-                    obj = New Salestar.Reports.rptInvoiceAlternateFormat4
+                    obj = New Calritro.Reports.rptInvoiceAlternateFormat4
 
             End Select
 

@@ -195,13 +195,13 @@ Partial Public Class frmLeads
 
 
                 ' LeadContactID is carried in the grid but hidden from the user.
-                .Add(mCommon.AddDataGridViewColumn("LeadContactID", "LeadContactID", 80, DataGridViewContentAlignment.NotSet, True, DefaultValue:=0, Visibleinput:=False))
-                .Add(mCommon.AddDataGridViewColumn("Title", "Title", 60, DataGridViewContentAlignment.NotSet, True, DefaultValue:=0))
-                .Add(mCommon.AddDataGridViewColumn("Name", "Name", 200, DataGridViewContentAlignment.NotSet, True, DefaultValue:=0))
-                .Add(mCommon.AddDataGridViewColumn("Designation", "Designation", 100, DataGridViewContentAlignment.NotSet, True, DefaultValue:=0))
-                .Add(mCommon.AddDataGridViewColumn("Communication Type", "ContactType", 120, DataGridViewContentAlignment.NotSet, True, DefaultValue:=0))
-                .Add(mCommon.AddDataGridViewColumn("Communication Data", "ContactData", 150, DataGridViewContentAlignment.NotSet, True, mCommon.GridColumnType.TextColumn, "dd/MMM/yyyy hh:mm tt", DefaultValue:=0))
-                .Add(mCommon.AddDataGridViewColumn("Preferred Medium", "PreferdMedium", 80, DataGridViewContentAlignment.NotSet, True, DefaultValue:=0))
+                .Add(mCommon.AddDataGridViewColumn("LeadContactID", "LeadContactID", 80, DataGridViewContentAlignment.NotSet, True, DefaultNewRowValue:=0, IsVisible:=False))
+                .Add(mCommon.AddDataGridViewColumn("Title", "Title", 60, DataGridViewContentAlignment.NotSet, True, DefaultNewRowValue:=0))
+                .Add(mCommon.AddDataGridViewColumn("Name", "Name", 200, DataGridViewContentAlignment.NotSet, True, DefaultNewRowValue:=0))
+                .Add(mCommon.AddDataGridViewColumn("Designation", "Designation", 100, DataGridViewContentAlignment.NotSet, True, DefaultNewRowValue:=0))
+                .Add(mCommon.AddDataGridViewColumn("Communication Type", "ContactType", 120, DataGridViewContentAlignment.NotSet, True, DefaultNewRowValue:=0))
+                .Add(mCommon.AddDataGridViewColumn("Communication Data", "ContactData", 150, DataGridViewContentAlignment.NotSet, True, mCommon.GridColumnType.TextColumn, "dd/MMM/yyyy hh:mm tt", DefaultNewRowValue:=0))
+                .Add(mCommon.AddDataGridViewColumn("Preferred Medium", "PreferdMedium", 80, DataGridViewContentAlignment.NotSet, True, DefaultNewRowValue:=0))
             End With
 
             For Each tCol As DataGridViewColumn In dgvContactCommunication.Columns

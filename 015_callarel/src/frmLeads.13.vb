@@ -8,8 +8,6 @@ Imports Calritro.View.Common
 Partial Public Class frmLeads
     Inherits callarel.frmBase
 
-    Public Property FromSaleBase As Boolean
-    Public Property FromCustomerCall As Boolean
 
 #Region "Functions/Procedures"
 

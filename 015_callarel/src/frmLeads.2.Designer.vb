@@ -1121,7 +1121,7 @@ Partial Class frmLeads
     Private WithEvents btnOppNew As System.Windows.Forms.Button
     Private WithEvents btnEdit As System.Windows.Forms.Button
     Private WithEvents btnOpportunitySearch As System.Windows.Forms.Button
-    Private WithEvents dgvOpportunities As System.Windows.Forms.DataGridView
+    Friend WithEvents dgvOpportunities As System.Windows.Forms.DataGridView
     Private WithEvents Label8 As System.Windows.Forms.Label
     Private WithEvents txtPhoneNo As System.Windows.Forms.TextBox
     Private WithEvents txtNotes As System.Windows.Forms.TextBox

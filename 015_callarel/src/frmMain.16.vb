@@ -283,7 +283,7 @@ Partial Public Class frmMain
             If FormLoaded("frmStockTransfer") = True Then Exit Sub
 
             ' Fully qualified because the form lives in the Stock view namespace.
-            Dim SO As New Calritro.View.Stock.frmStockTransfer
+            Dim SO As New frmStockTransfer
             SO.CalritroOwner = Me
             SO.Show()
             Exit Sub

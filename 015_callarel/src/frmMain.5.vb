@@ -397,7 +397,7 @@ Partial Public Class frmMain
                         If IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
                         Else
-                            pic = System.Drawing.Image.FromStream(New MemoryStream(mdsKeyIndicatorData.Tables("ConnectionBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")))
+                            pic = System.Drawing.Image.FromStream(New MemoryStream(CType(mdsKeyIndicatorData.Tables("ConnectionBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture"), Byte())))
                         End If
                         Dim dpic As System.Drawing.Image
                         ' ResizeImage is given the box's size at load time, so boxes resized later
@@ -420,7 +420,7 @@ Partial Public Class frmMain
                         If IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
                         Else
-                            pic = System.Drawing.Image.FromStream(New MemoryStream(mdsKeyIndicatorData.Tables("ConnectionBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")))
+                            pic = System.Drawing.Image.FromStream(New MemoryStream(CType(mdsKeyIndicatorData.Tables("ConnectionBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture"), Byte())))
 
                         End If
                         Dim mpic As System.Drawing.Image
@@ -448,7 +448,7 @@ Partial Public Class frmMain
                         If IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
                         Else
-                            pic = System.Drawing.Image.FromStream(New MemoryStream(mdsKeyIndicatorData.Tables("ConnectionBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")))
+                            pic = System.Drawing.Image.FromStream(New MemoryStream(CType(mdsKeyIndicatorData.Tables("ConnectionBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture"), Byte())))
                         End If
                         Dim dpic As System.Drawing.Image
                         dpic = System.Drawing.Image.FromStream(New MemoryStream(BelraTix.Images.ResizeImage(pic, picLevel2Day_TopSalePerson.Size.Width, picLevel2Day_TopSalePerson.Size.Height, True)))
@@ -464,7 +464,7 @@ Partial Public Class frmMain
                         If IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
                         Else
-                            pic = System.Drawing.Image.FromStream(New MemoryStream(mdsKeyIndicatorData.Tables("ConnectionBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")))
+                            pic = System.Drawing.Image.FromStream(New MemoryStream(CType(mdsKeyIndicatorData.Tables("ConnectionBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture"), Byte())))
 
                         End If
                         Dim mpic As System.Drawing.Image
@@ -487,7 +487,7 @@ Partial Public Class frmMain
                         If IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
                         Else
-                            pic = System.Drawing.Image.FromStream(New MemoryStream(mdsKeyIndicatorData.Tables("ConnectionBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")))
+                            pic = System.Drawing.Image.FromStream(New MemoryStream(CType(mdsKeyIndicatorData.Tables("ConnectionBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture"), Byte())))
                         End If
                         Dim dpic As System.Drawing.Image
                         dpic = System.Drawing.Image.FromStream(New MemoryStream(BelraTix.Images.ResizeImage(pic, picLevel4Day_TopSalePerson.Size.Width, picLevel4Day_TopSalePerson.Size.Height, True)))
@@ -503,7 +503,7 @@ Partial Public Class frmMain
                         If IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
                         Else
-                            pic = System.Drawing.Image.FromStream(New MemoryStream(mdsKeyIndicatorData.Tables("ConnectionBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")))
+                            pic = System.Drawing.Image.FromStream(New MemoryStream(CType(mdsKeyIndicatorData.Tables("ConnectionBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture"), Byte())))
 
                         End If
                         Dim mpic As System.Drawing.Image
@@ -528,7 +528,7 @@ Partial Public Class frmMain
                         If IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
                         Else
-                            pic = System.Drawing.Image.FromStream(New MemoryStream(mdsKeyIndicatorData.Tables("ConnectionBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")))
+                            pic = System.Drawing.Image.FromStream(New MemoryStream(CType(mdsKeyIndicatorData.Tables("ConnectionBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture"), Byte())))
                         End If
                         Dim dpic As System.Drawing.Image
                         dpic = System.Drawing.Image.FromStream(New MemoryStream(BelraTix.Images.ResizeImage(pic, picLevel1Day_TopSalePerson.Size.Width, picLevel1Day_TopSalePerson.Size.Height, True)))
@@ -544,7 +544,7 @@ Partial Public Class frmMain
                         If IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
                         Else
-                            pic = System.Drawing.Image.FromStream(New MemoryStream(mdsKeyIndicatorData.Tables("ConnectionBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")))
+                            pic = System.Drawing.Image.FromStream(New MemoryStream(CType(mdsKeyIndicatorData.Tables("ConnectionBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture"), Byte())))
 
                         End If
                         Dim mpic As System.Drawing.Image
@@ -887,7 +887,7 @@ Partial Public Class frmMain
                         If IsDBNull(mdsKeyIndicatorData.Tables("GPBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
                         Else
-                            pic = System.Drawing.Image.FromStream(New MemoryStream(mdsKeyIndicatorData.Tables("GPBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")))
+                            pic = System.Drawing.Image.FromStream(New MemoryStream(CType(mdsKeyIndicatorData.Tables("GPBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture"), Byte())))
                         End If
                         Dim dpic As System.Drawing.Image
                         dpic = System.Drawing.Image.FromStream(New MemoryStream(BelraTix.Images.ResizeImage(pic, picLevel3Day_TopSalePerson.Size.Width, picLevel3Day_TopSalePerson.Size.Height, True)))
@@ -903,7 +903,7 @@ Partial Public Class frmMain
                         If IsDBNull(mdsKeyIndicatorData.Tables("GPBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
                         Else
-                            pic = System.Drawing.Image.FromStream(New MemoryStream(mdsKeyIndicatorData.Tables("GPBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")))
+                            pic = System.Drawing.Image.FromStream(New MemoryStream(CType(mdsKeyIndicatorData.Tables("GPBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture"), Byte())))
 
                         End If
                         Dim mpic As System.Drawing.Image
@@ -925,7 +925,7 @@ Partial Public Class frmMain
                         If IsDBNull(mdsKeyIndicatorData.Tables("GPBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
                         Else
-                            pic = System.Drawing.Image.FromStream(New MemoryStream(mdsKeyIndicatorData.Tables("GPBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")))
+                            pic = System.Drawing.Image.FromStream(New MemoryStream(CType(mdsKeyIndicatorData.Tables("GPBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture"), Byte())))
                         End If
                         Dim dpic As System.Drawing.Image
                         dpic = System.Drawing.Image.FromStream(New MemoryStream(BelraTix.Images.ResizeImage(pic, picLevel2Day_TopSalePerson.Size.Width, picLevel2Day_TopSalePerson.Size.Height, True)))
@@ -941,7 +941,7 @@ Partial Public Class frmMain
                         If IsDBNull(mdsKeyIndicatorData.Tables("GPBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
                         Else
-                            pic = System.Drawing.Image.FromStream(New MemoryStream(mdsKeyIndicatorData.Tables("GPBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")))
+                            pic = System.Drawing.Image.FromStream(New MemoryStream(CType(mdsKeyIndicatorData.Tables("GPBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture"), Byte())))
 
                         End If
                         Dim mpic As System.Drawing.Image
@@ -963,7 +963,7 @@ Partial Public Class frmMain
                         If IsDBNull(mdsKeyIndicatorData.Tables("GPBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
                         Else
-                            pic = System.Drawing.Image.FromStream(New MemoryStream(mdsKeyIndicatorData.Tables("GPBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")))
+                            pic = System.Drawing.Image.FromStream(New MemoryStream(CType(mdsKeyIndicatorData.Tables("GPBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture"), Byte())))
                         End If
                         Dim dpic As System.Drawing.Image
                         dpic = System.Drawing.Image.FromStream(New MemoryStream(BelraTix.Images.ResizeImage(pic, picLevel2Day_TopSalePerson.Size.Width, picLevel2Day_TopSalePerson.Size.Height, True)))
@@ -979,7 +979,7 @@ Partial Public Class frmMain
                         If IsDBNull(mdsKeyIndicatorData.Tables("GPBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
                         Else
-                            pic = System.Drawing.Image.FromStream(New MemoryStream(mdsKeyIndicatorData.Tables("GPBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")))
+                            pic = System.Drawing.Image.FromStream(New MemoryStream(CType(mdsKeyIndicatorData.Tables("GPBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture"), Byte())))
 
                         End If
                         Dim mpic As System.Drawing.Image
@@ -1001,7 +1001,7 @@ Partial Public Class frmMain
                         If IsDBNull(mdsKeyIndicatorData.Tables("GPBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
                         Else
-                            pic = System.Drawing.Image.FromStream(New MemoryStream(mdsKeyIndicatorData.Tables("GPBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")))
+                            pic = System.Drawing.Image.FromStream(New MemoryStream(CType(mdsKeyIndicatorData.Tables("GPBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture"), Byte())))
                         End If
                         Dim dpic As System.Drawing.Image
                         dpic = System.Drawing.Image.FromStream(New MemoryStream(BelraTix.Images.ResizeImage(pic, picLevel1Day_TopSalePerson.Size.Width, picLevel1Day_TopSalePerson.Size.Height, True)))
@@ -1017,7 +1017,7 @@ Partial Public Class frmMain
                         If IsDBNull(mdsKeyIndicatorData.Tables("GPBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
                         Else
-                            pic = System.Drawing.Image.FromStream(New MemoryStream(mdsKeyIndicatorData.Tables("GPBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")))
+                            pic = System.Drawing.Image.FromStream(New MemoryStream(CType(mdsKeyIndicatorData.Tables("GPBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture"), Byte())))
 
                         End If
                         Dim mpic As System.Drawing.Image

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmMainTabbed
-    Inherits System.Windows.Forms.Form
+    Inherits Calritro.View.Common.frmMainTabbed
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -23,7 +23,14 @@ Public Class frmMainTabbed
         End Set
     End Property
 #End Region
-    Private frmMain As New frmMain
+    ''' <summary>
+    ''' The main window that mCommon.Main hands in (MainForm) and this shell shows.
+    ''' </summary>
+    Private ReadOnly Property frmMain As frmMain
+        Get
+            Return CType(MainForm, frmMain)
+        End Get
+    End Property
 
     Private Sub frmMainTabbed_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 

@@ -22,7 +22,7 @@ Partial Public Class frmManager
     Private Function PrintPickList(ByVal drsChildren() As DataRow, ByVal drParent As DataRow, ByRef strErrRefs As String, ByVal blInitialPrint As Boolean) As Boolean
         Try
             Cursor.Current = Cursors.WaitCursor
-            Dim oPickList As New Salestar.Reports.crptPickList
+            Dim oPickList As New Calritro.Reports.crptPickList
             Dim ds As New DataSet
             Dim dsStore As New DataSet
             Dim dsListPrice As New DataSet

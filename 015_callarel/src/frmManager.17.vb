@@ -5,7 +5,6 @@ Imports Salestar.Reports
 Partial Public Class frmManager
     Inherits ReportPageBase
 
-    Public Property InternalNote As String
 
     ''' <summary>
     ''' Builds one flat row per pending sale order line, holding header, line, delivery address,
@@ -29,7 +28,7 @@ Partial Public Class frmManager
             Dim drs As DataRow() = tblDetails.Select("SaleOrderID = " + dgvDetails.SelectedRows(0).Cells("SaleOrderID").Value.ToString())
             Dim bPrinterError As Boolean = False
 
-            Dim rptOrderSelected As New crptPickListSelected
+            Dim rptOrderSelected As New Calritro.Reports.crptPickListSelected
             Dim tblOrderSelected As New DataTable("tblPickListSelected")
 
             If drs.Length = 0 Then

@@ -76,7 +76,7 @@ Partial Public Class frmManager
 
                     ' A True blPOAuthorisationAllowed skips the rights check entirely; otherwise
                     ' right 1029 decides.
-                    If Not blPOAuthorisationAllowed AndAlso Not frmUserRightsValidate.VerifyUserRight(1029, UserRightsValidate.clsUserRightsValidate.ACCESS_RIGHTS.ACCESS_EXECUTE, cSession.LogedInEmployeeID, True) Then
+                    If Not blPOAuthorisationAllowed AndAlso Not frmUserRightsValidate.VerifyUserRight(1029, eFunctionPermission.PermitAction, cSession.LogedInEmployeeID, True) Then
                         MsgBox("No permission to authorise this PO.", MsgBoxStyle.Information, "salestar connect")
                         Exit Sub
                     End If
@@ -125,7 +125,7 @@ Partial Public Class frmManager
                         Exit Sub
                     End If
 
-                    Dim bCanReject As Boolean = frmUserRightsValidate.VerifyUserRight(1066, UserRightsValidate.clsUserRightsValidate.ACCESS_RIGHTS.ACCESS_EXECUTE, cSession.LogedInEmployeeID, True)
+                    Dim bCanReject As Boolean = frmUserRightsValidate.VerifyUserRight(1066, eFunctionPermission.PermitAction, cSession.LogedInEmployeeID, True)
                     If bCanReject = True Then
 
                         Dim frmNo As New frmPORejectionReason
@@ -572,7 +572,7 @@ Partial Public Class frmManager
         Try
             ' Rights are checked before the selection, so a user without the right is stopped even
             ' with nothing selected.
-            If Not frmUserRightsValidate.VerifyUserRight(151, UserRightsValidate.clsUserRightsValidate.ACCESS_RIGHTS.ACCESS_EXECUTE, cSession.LogedInEmployeeID, False) Then
+            If Not frmUserRightsValidate.VerifyUserRight(151, eFunctionPermission.PermitAction, cSession.LogedInEmployeeID, False) Then
                 MessageBox.Show("User doesn’t have rights to create supplier credit notes.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If

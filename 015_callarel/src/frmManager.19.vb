@@ -240,7 +240,7 @@ Partial Public Class frmManager
             ' Customer and invoice address come from the first fulfilment order row only.
             oSaleOrderRow = dsInvoice.Tables("tblFulfilmentOrder").Rows(0)
             oInvoiceRow.BeginEdit()
-            oInvoiceRow("InvoiceReference") = GetNextReference(mCommon.LogedInSiteID, cSession.LogedInWorkstationID, Common.Reference.eReference.Invoice)
+            oInvoiceRow("InvoiceReference") = GetNextReference(mCommon.LogedInSiteID, cSession.LogedInWorkstationID, ObjectType.Invoice)
             oInvoiceRow("InvoiceTypeID") = 1
             oInvoiceRow("SaleOrderID") = DBNull.Value
             oInvoiceRow("InvoiceDate") = addTimeFormat(Format(Date.Now.Date, "dd/MMM/yyyy ") & TimeOfDay.ToShortTimeString)

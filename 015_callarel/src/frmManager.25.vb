@@ -178,7 +178,7 @@ Partial Public Class frmManager
                                 ' so an order completed or cancelled by another user in the
                                 ' meantime is refused. If the server returns no rows, the cancel
                                 ' still goes ahead.
-                                Dim s As DataSet = mCommon.oWS.SaleOrderList(SelectedSaleOrderID, cSession.DealerCode)
+                                Dim s As DataSet = Common.oWS.SaleOrderList(SelectedSaleOrderID, cSession.DealerCode)
                                 Dim iStatus As Integer
                                 If Not s Is Nothing AndAlso s.Tables IsNot Nothing AndAlso s.Tables.Count > 0 Then
                                     If s.Tables("tblSaleOrder").Rows.Count > 0 Then
@@ -196,7 +196,7 @@ Partial Public Class frmManager
                                 Me.Cursor = Cursors.WaitCursor
                                 ' After the cancel, the layaway list, the inventory and trackable
                                 ' item caches and the state counts are all rebuilt.
-                                mCommon.oWS.CancelLayaway(SelectedSaleOrderID, cSession.LogedInEmployeeID, cSession.DealerCode)
+                                Common.oWS.CancelLayaway(SelectedSaleOrderID, cSession.LogedInEmployeeID, cSession.DealerCode)
                                 ListLayawaySaleOrders()
                                 'get the inventory and trackable item list if transfered to central
                                 If iSiteId <> 0 And iSiteId <> cSession.LogedInSiteID And CellTrackItmCount > 0 Then
@@ -360,7 +360,7 @@ Partial Public Class frmManager
                     If TypeOf frm Is frmSaleBase Then
                         CType(frm, frmSaleBase).SaleOrderID = SelectedSaleOrderID
                     Else
-                        Dim drFulfilOrders() As DataRow = mCommon.oWS.FulFilmentList(cSession.DealerCode, SelectedFulfilOrderID).Tables(0).Select()
+                        Dim drFulfilOrders() As DataRow = Common.oWS.FulFilmentList(cSession.DealerCode, SelectedFulfilOrderID).Tables(0).Select()
                         CType(frm, frmFulfilmentSales).SelectFulfilOrder = drFulfilOrders(0)
                     End If
                     ' The owner is cleared after the dialog closes and before Dispose.

@@ -272,11 +272,11 @@ Partial Public Class frmManager
         ' An exception here is swallowed. Entries after the failing call keep whatever visibility
         ' they already had, so the order of these lines matters.
         Try
-            tsmiDistribution.Visible = mCommon.EmployeeAccessPermited(SalesChannel.Distribution, False)
-            tsmiCallCentre.Visible = mCommon.EmployeeAccessPermited(SalesChannel.CallCentre, False)
-            tsmiB2B.Visible = mCommon.EmployeeAccessPermited(SalesChannel.B2B, False)
-            tsmiExternalCallCentre.Visible = mCommon.EmployeeAccessPermited(SalesChannel.ExternalCallCentre, False)
-            tsmiFulfilment.Visible = mCommon.EmployeeAccessPermited(SalesChannel.Fulfilment, False)
+            tsmiDistribution.Visible = mCommon.EmployeeAccessPermited(SaleScreenRight.Distribution, False)
+            tsmiCallCentre.Visible = mCommon.EmployeeAccessPermited(SaleScreenRight.CallCentre, False)
+            tsmiB2B.Visible = mCommon.EmployeeAccessPermited(SaleScreenRight.B2B, False)
+            tsmiExternalCallCentre.Visible = mCommon.EmployeeAccessPermited(SaleScreenRight.ExternalCallCentre, False)
+            tsmiFulfilment.Visible = mCommon.EmployeeAccessPermited(SaleScreenRight.Fulfillment, False)
         Catch ex As Exception
 
         End Try

@@ -2,6 +2,7 @@ Option Compare Text
 
 Imports callarel.mCommon
 Imports Calritro.View.Common
+Imports Calritro.View.Common.cSession
 
 Partial Public Class frmManager
     Inherits ReportPageBase

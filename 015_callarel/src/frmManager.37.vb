@@ -278,9 +278,9 @@ Partial Public Class frmManager
             Select Case intPapersize
                 Case 1
                     If Not bDisplayDiscount Then
-                        oReport = New Salestar.Reports.rptInvoice
+                        oReport = New Calritro.Reports.rptInvoice
                     Else
-                        oReport = New Salestar.Reports.rptInvoiceWithDiscount
+                        oReport = New Calritro.Reports.rptInvoiceWithDiscount
                     End If
 
                     Dim box1 As BoxObject = oReport.Section2.ReportObjects.Item("boxRestocking")
@@ -299,9 +299,9 @@ Partial Public Class frmManager
 
                 Case 2
                     If Not bDisplayDiscount Then
-                        oReport = New Salestar.Reports.rptInvoiceAlternateFormat1
+                        oReport = New Calritro.Reports.rptInvoiceAlternateFormat1
                     Else
-                        oReport = New Salestar.Reports.rptInvoiceWithDiscountAlternateFormat1
+                        oReport = New Calritro.Reports.rptInvoiceWithDiscountAlternateFormat1
                     End If
 
                     Dim line1 As LineObject = oReport.Section2.ReportObjects.Item("lnRestok1")
@@ -317,18 +317,18 @@ Partial Public Class frmManager
                     End If
 
                 Case 3
-                    oReport = New Salestar.Reports.rptInvoicePrePrinted_01
+                    oReport = New Calritro.Reports.rptInvoicePrePrinted_01
                 Case 4
                     If invoicetype = 1 Then
-                        oReport = New Salestar.Reports.rptInvoicePrePrinted_02
+                        oReport = New Calritro.Reports.rptInvoicePrePrinted_02
                     Else
-                        oReport = New Salestar.Reports.crptCreditNotePrePrinted_01
+                        oReport = New Calritro.Reports.crptCreditNotePrePrinted_01
                     End If
                 Case 5
                     If Not bDisplayDiscount Then
-                        oReport = New Salestar.Reports.rptInvoiceAlternateFormat2
+                        oReport = New Calritro.Reports.rptInvoiceAlternateFormat2
                     Else
-                        oReport = New Salestar.Reports.rptInvoiceWithDiscountAlternateFormat2
+                        oReport = New Calritro.Reports.rptInvoiceWithDiscountAlternateFormat2
                     End If
 
                     Dim line1 As LineObject = oReport.Section2.ReportObjects.Item("lnRestok1")
@@ -344,7 +344,7 @@ Partial Public Class frmManager
                     End If
 
                 Case 6
-                    oReport = New Salestar.Reports.rptInvoiceAlternateFormat4
+                    oReport = New Calritro.Reports.rptInvoiceAlternateFormat4
             End Select
 
             ' Layout 3 gets no logo subreport. Layout 6 takes its logos from the logged-in site

@@ -1,6 +1,7 @@
 Option Compare Text
 
 Imports Calritro.View.Common
+Imports Common = Calritro.View.Common
 
 Imports Microsoft.Office.Interop
 Imports Salestar.PDFGenarator

@@ -51,7 +51,7 @@ Partial Class frmManager
     Friend WithEvents SaveFileDialog As System.Windows.Forms.SaveFileDialog
     Friend WithEvents rbnAll As System.Windows.Forms.RadioButton
     Friend WithEvents grpSearchGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents txtDisplayRecords As Calritro.View.UserControls.NumericTextBox
+    Friend WithEvents txtDisplayRecords As callarel.NumericTextBox
     Friend WithEvents lblDisplayRecords As System.Windows.Forms.Label
     Friend WithEvents rbnOnlyAccessory As System.Windows.Forms.RadioButton
     Friend WithEvents rbnOther As System.Windows.Forms.RadioButton

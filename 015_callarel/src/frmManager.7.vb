@@ -239,9 +239,9 @@ Partial Public Class frmManager : Inherits ReportPageBase
 
                 If IIf(IsDBNull(dr("DisplayName")), "", dr("DisplayName")) = "" Then
                     ' The image key is the two IDs joined as text, e.g. 12 and 3 give "123".
-                    lvi = New ListViewItem(TranslateText(dr("Name").ToString()), dr("CompanyDepartmentFunctionID") & dr("CompanyDepartmentID"), lvg)
+                    lvi = New ListViewItem(TranslateText(dr("Name").ToString()), CStr(dr("CompanyDepartmentFunctionID") & dr("CompanyDepartmentID")), lvg)
                 Else
-                    lvi = New ListViewItem(TranslateText(dr("DisplayName").ToString()), dr("CompanyDepartmentFunctionID") & dr("CompanyDepartmentID"), lvg)
+                    lvi = New ListViewItem(TranslateText(dr("DisplayName").ToString()), CStr(dr("CompanyDepartmentFunctionID") & dr("CompanyDepartmentID")), lvg)
                 End If
 
                 ' The Tag holds the function ID; later code compares it to the enum and reads it

@@ -18,7 +18,6 @@ Partial Public Class frmMarketingCampaign
 
 #Region "Property procedures"
 
-    Public Property CampaignID() As Integer
 
 #End Region
 

@@ -15,6 +15,9 @@ Partial Public Class frmMarketingCampaign
         Display = 1
         NewCopy
         NewBlank
+        AddNew = NewBlank
+        Copy = NewCopy
+        Edit = 4
     End Enum 'Mode
 
     Enum CampaignStatus As Int16
@@ -28,6 +31,7 @@ Partial Public Class frmMarketingCampaign
         None = 0
         BasicAllocation = 1
         AdvancedAllocation = 2
+        AdvancedAllAllocation = 3
     End Enum
 
     Enum AllocationOption As Int16
@@ -35,6 +39,12 @@ Partial Public Class frmMarketingCampaign
         Users = 1
         Groups = 2
         Sites = 3
+        AllocateToNone = None
+        AllocateToUser = Users
+        AllocateToGroup = Groups
+        AllocateToSite = Sites
+        ToPerson = None
+        ToPosition = Users
     End Enum
 
     Enum AllocationType As Int16
@@ -43,6 +53,10 @@ Partial Public Class frmMarketingCampaign
         AllocateToOriginatingSite = 3
         AllocateToSpecific = 2
         AllocateToAccountManager = 4
+        BasicAllocationToPool = AllocateToPool
+        BasicAllocationToOriginalSite = AllocateToOriginatingSite
+        AdvancedAllocation = AllocateToSpecific
+        BasicAllocationToAccountManager = AllocateToAccountManager
     End Enum
 
     Enum CampaignChannel As Int16
@@ -51,12 +65,14 @@ Partial Public Class frmMarketingCampaign
         Email = 3
         SMS = 4
         Other = 5
+        Call_Direct = Allocate
     End Enum
 
     Enum CommunicationMediaType As Int16
         None = 0
         Text = 1
         Email = 2
+        HTML = Email
     End Enum
 
     Enum TabPages As Int16

@@ -256,7 +256,7 @@ Partial Public Class frmMarketingCampaign
                                 ' was found, not the selected grid row.
                                 txtQueryName.Text = "" & dr(0).Item("QueryName")
                                 Dim frm As New frmProspectFilter(Me.BuiltQueryID)
-                                frm.SelectedBaseTable = CType(IIf(IsDBNull(dr(0).Item("QueryTypeID")) = True, 0, dr(0).Item("QueryTypeID")), Int16)
+                                frm.SelectedBaseQueryType = CType(IIf(IsDBNull(dr(0).Item("QueryTypeID")) = True, 0, dr(0).Item("QueryTypeID")), Int16)
                                 txtQuery.Text = "" & dr(0).Item("DisplayQueryText")
                             End If
                         Next

@@ -18,6 +18,15 @@ Partial Public Class frmProcessCampaign
         ''' Members above take 0 to 7 by position; 8 to 10 are unused.
         ''' </summary>
         ProposalRequested = 11
+        NoStatus = None
+        Live = NotCalled
+        CallBack = FollowUp
+        NoProspect = NumberAddressDead
+        NoInterest = NotInterested
+        CloseWon = Sold
+        DoLater = 12
+        missing_info = 13
+        SaleLost = 14
     End Enum
 
     Enum ProspectType As Short
@@ -59,7 +68,7 @@ Partial Public Class frmProcessCampaign
             If iCustomerLeadID > 0 Then
                 If tProspectType = ProspectType.Customer Then
 
-                    If Not Calritro.View.Utility.frmUserRightsValidate.VerifyUserRight(21, 2, Calritro.View.Common.cSession.LogedInEmployeeID, False) Then
+                    If Not Calritro.View.Common.frmUserRightsValidate.VerifyUserRight(21, 2, Calritro.View.Common.cSession.LogedInEmployeeID, False) Then
                         mCommon.MsgBox("You are not authorized to view personal customer.", MsgBoxStyle.Information, "salestar connect")
                         Exit Sub
                     End If
@@ -83,7 +92,7 @@ Partial Public Class frmProcessCampaign
 
                             ' Corporate customers need this right in addition to right 21 checked
                             ' above.
-                            If Not Calritro.View.Utility.frmUserRightsValidate.VerifyUserRight(209, 2, Calritro.View.Common.cSession.LogedInEmployeeID, False) Then
+                            If Not Calritro.View.Common.frmUserRightsValidate.VerifyUserRight(209, 2, Calritro.View.Common.cSession.LogedInEmployeeID, False) Then
                                 mCommon.MsgBox("You are not authorized to view corporate customer.", MsgBoxStyle.Information, "salestar connect")
                                 Exit Sub
                             End If
@@ -95,7 +104,7 @@ Partial Public Class frmProcessCampaign
 
                 ElseIf tProspectType = ProspectType.Lead Then
 
-                    If Not Calritro.View.Utility.frmUserRightsValidate.VerifyUserRight(232, 2, Calritro.View.Common.cSession.LogedInEmployeeID, False) Then
+                    If Not Calritro.View.Common.frmUserRightsValidate.VerifyUserRight(232, 2, Calritro.View.Common.cSession.LogedInEmployeeID, False) Then
                         mCommon.MsgBox("You are not authorized to view lead.", MsgBoxStyle.Information, "salestar connect")
                         Exit Sub
                     End If

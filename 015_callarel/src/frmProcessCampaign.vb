@@ -125,28 +125,6 @@ Partial Public Class frmProcessCampaign
     Private dsEmployees As DataSet
 
     ''' <summary>
-    ''' The values are explicit, so reordering the members keeps each number. Changing a number
-    ''' changes the result of any conversion to or from Integer.
-    ''' </summary>
-    Enum ProspectType
-        Company = 0
-        Lead = 1
-        Customer = 2
-        Contact = 3
-        InactiveCustomer = 4
-    End Enum
-
-    Enum CustomerType
-        Personal = 0
-        Corperate = 1
-    End Enum
-
-    Enum ProspectStatus
-        CampaignJustStarted = 0
-        CohortLeftFromThisCampaign = 1
-    End Enum
-
-    ''' <summary>
     ''' Until assigned, each of these starts at the member whose value is 0: Company, Personal and
     ''' CampaignJustStarted.
     ''' </summary>
@@ -185,10 +163,6 @@ Partial Public Class frmProcessCampaign
     Const LEADMISSINGFILEDMSG As String = "Please enter lead "
     Private mdtCountry As DataTable
 
-    Enum CustomerFieldValidationLevel
-        Error1 = 0
-        Error2 = 1
-    End Enum
 
 #End Region
 

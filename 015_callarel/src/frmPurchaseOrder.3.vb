@@ -56,9 +56,6 @@ Partial Public Class frmPurchaseOrder
         End Get
     End Property
 
-    Private Property eMode() As enumMode
-
-    Public Property OrderStatusTypeID As Integer
 
 #End Region
 

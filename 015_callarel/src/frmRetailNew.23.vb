@@ -17,10 +17,12 @@ Partial Public Class frmRetailNew
     Inherits frmBase
 
 
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Public Property PromotionID As Integer
     Public Property PromotionDiscount As Decimal
 
     Public Property SaleOrderDate As Date
+#End If
 
 
 #Region "Update Invoice"

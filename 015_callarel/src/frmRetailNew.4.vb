@@ -7,7 +7,7 @@ Imports Calritro.View.Common.wsSaleServiceAPI
 Imports Calritro.View.Common.wsUtilityAPI
 Imports Calritro.View.Utility
 Imports System.Drawing.Printing
-Imports wia = Interop.WIALib
+Imports wia = WIALib
 Imports Calritro.View.Common.wsRepairOrderAPI
 Imports Spire.Pdf
 Imports Spire.Pdf.Texts

@@ -15,7 +15,9 @@ Partial Public Class frmRetailNew
 
 #Region "Variables"
 
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Public Property NetworkExistingNumbers As Dictionary(Of Integer, String)
+#End If
 
 #End Region
 

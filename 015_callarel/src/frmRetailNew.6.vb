@@ -14,8 +14,10 @@ Partial Public Class frmRetailNew
 #Region "ShowHideNaviBandOnSaleOrderStatus"
 
 
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Private dtSaleOrderTemplate As New DataTable
     Private miCurrentElement As Integer = 0
+#End If
 
     ''' <summary>
     ''' Only ordinary sales change the panels: for a sale return or a sale opened from a repair
@@ -55,6 +57,7 @@ Partial Public Class frmRetailNew
 
 #End Region
 
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Dim iCampaignID As Integer = 0
     Dim mdecAmountPaid As Decimal = 0                   'Holds amount paid in DECI
     Private mbsupplierrespondstatus As Integer = 0     'Holds different supplier respond status
@@ -62,12 +65,15 @@ Partial Public Class frmRetailNew
 
     Private lstDictionaryTarrifServiceCon As Dictionary(Of Integer, System.Data.DataSet) = New Dictionary(Of Integer, System.Data.DataSet)
     Private tCustomerFieldValidationLevel As mCommon.CustomerFieldValidationLevel = mCommon.CustomerFieldValidationLevel.NonConnection
+#End If
 
 
 #Region "COnnectionWization"
 
 
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Public dsDeals As New DataSet
+#End If
 #End Region
 
 #Region "UpgradeEligibility"
@@ -199,31 +205,41 @@ Partial Public Class frmRetailNew
     End Sub
 
 
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Dim listDictionaryExistingNumbers As New Dictionary(Of Integer, String)
+#End If
 
 #Region "EE Settings"
 #End Region
 
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Dim NaviBand_EditPrice_GroupComposition As New List(Of Guifreaks.NavigationBar.NaviGroup)()
     Dim NaviBand_Notes_GroupComposition As New List(Of Guifreaks.NavigationBar.NaviGroup)()
     Dim NaviBand_Address_GroupComposition As New List(Of Guifreaks.NavigationBar.NaviGroup)()
+#End If
 
 #Region "Variables moved from CtrlConnectionParams partial class modules"
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Public iSaleOrderID As Integer = -1
     'Holds the tariff type ID
     'properties added for connection on order module   
     Public mCreditCheckDetails As List(Of Calritro.View.Utility.CreditCheckDetails) = New List(Of Calritro.View.Utility.CreditCheckDetails)
+#End If
 
 #End Region
 
 #Region "Voucher"
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Public xPartialyVoucherRedeemBalance As Decimal = 0
+#End If
 
 #End Region
 
 
     'TradeIn Customer Allowance Starts
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Public asdad As Decimal = 0
+#End If
     'TradeIn Customer Allowance End
 
 #Region "Payment Integration"

@@ -151,7 +151,9 @@ Partial Public Class frmRetailNew
         btnComplete.Enabled = True
     End Sub
 
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Public Property LoyaltyCardNumber As String
+#End If
 
     Public Sub AddAdvancePaymentItem(ByVal AdvancePaymentItem As EuFeeItem)
         If AdvancePaymentItem Is Nothing Then Exit Sub

@@ -65,9 +65,11 @@ Partial Public Class frmRetailNew
             End If
         End If
     End Sub
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Public Property PromotionID() As Integer
     Public Property PromotionDiscount() As Decimal
     Public Property LoyaltyCardNumber() As String
+#End If
 
 #End Region
 

@@ -44,7 +44,9 @@ Partial Public Class frmRetailNew
     ''' Network ID 21 and process ID 14 select the EE wizard and the EE tariff rows.
     ''' </summary>
     Private Const EE_NETWORK_ID As Integer = 21
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Private Const EE_EBUSINESS_PROCESS_ID As Integer = 14
+#End If
 #End Region
 
 #Region "MVNO CONSTANTS"

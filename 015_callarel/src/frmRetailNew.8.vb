@@ -13,10 +13,12 @@ Imports calritro.cardtransaction
 Partial Public Class frmRetailNew
     Inherits callarel.frmBase
 
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Public Property FulfillmentSiteID() As Integer
 
 
     Public Property SaleOrderDate() As Date
+#End If
 
     Private Sub DisplaySale()
         Try

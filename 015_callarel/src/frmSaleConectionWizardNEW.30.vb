@@ -6,7 +6,7 @@ Imports Calritro.Objects
 Imports calritro.BLL.sageCalriTroBLL
 Imports callarel.clsNetaccessInterface
 Imports callarel.clsNetAccessObjects
-Imports Interop.INetAccess6
+' Imports Interop.INetAccess6: the NetAccess COM library is not to be had, and nothing here uses it
 Imports calritrocardtransaction
 Imports System.Data.SqlClient
 Imports System.Data

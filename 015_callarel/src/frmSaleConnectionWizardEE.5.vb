@@ -7,7 +7,7 @@ Imports Calritro.View.UserControls
 Imports System.Web
 Imports Calritro.View.Presenter
 Imports CrystalDecisions.CrystalReports.Engine
-Imports Interop.WIALib
+Imports WIALib
 Imports BelraTix
 Imports Calritro.Reports
 Imports Calritro.View.Stock

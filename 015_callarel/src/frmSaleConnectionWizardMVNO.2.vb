@@ -22,7 +22,7 @@ Imports BelraTix.OCX.Scan
 Imports System.Web.UI
 
 Partial Public Class frmSaleConnectionWizardMVNO
-    Inherits Calritro.View.Sale.frmBase
+    Inherits callarel.frmBase
 
 #Region "Code Block 1"
 

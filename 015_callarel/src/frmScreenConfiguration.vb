@@ -37,14 +37,14 @@ Public Class frmScreenConfiguration
             valueType(0) = ReferenceDataType.Channel
 
             Call GetReferenceData(valueType)
-            Dim referenceList As List(Of ReferenceData) = Nothing
+            Dim referenceList As List(Of wsReference.ReferenceData) = Nothing
             cSession.ReferenceData.TryGetValue(ReferenceDataType.Channel, referenceList)
 
-            Dim listData As ReferenceData()
+            Dim listData As wsReference.ReferenceData()
             ' ReDim takes the upper bound, so this gives one slot per channel plus slot 0 for the
             ' blank entry. For example, 3 channels give ReDim listData(3), which is 4 elements.
             ReDim listData(CheckNullAndReturnArraySize(referenceList))
-            Dim blank As New ReferenceData With {
+            Dim blank As New wsReference.ReferenceData With {
                     .ID = 0,
                     .Name = TranslateText("<<Not Set>>", ""),
                     .DataType = ReferenceDataType.Channel
@@ -62,7 +62,7 @@ Public Class frmScreenConfiguration
         End Try
     End Sub
 
-    Private Function CheckNullAndReturnArraySize(ByVal value As List(Of ReferenceData)) As Integer
+    Private Function CheckNullAndReturnArraySize(ByVal value As List(Of wsReference.ReferenceData)) As Integer
         Try
             Return If(value Is Nothing, 0, value.Count)
         Catch ex As Exception

@@ -147,7 +147,7 @@ Partial Public Class frmSelfBill
                 MessageBox.Show("Please Select Dealers", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.None)
                 Exit Sub
             End If
-            GetSelfBill()
+            GetSelfBill(-1)
 
             Dim bByte() As Byte
 

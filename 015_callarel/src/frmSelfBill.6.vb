@@ -413,7 +413,7 @@ Partial Public Class frmSelfBill
         Try
             ' Save runs only when the grid has rows.
             If dgvResults.RowCount = 0 Then Exit Sub
-            Save()
+            Saveold()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -245,7 +245,7 @@ Public Class frmSelfBillAutoSettle
                 Exit Sub
             End If
 
-            Dim rptObj As New Salestar.Reports.rptSelfBillToBePaidList
+            Dim rptObj As New Calritro.Reports.rptSelfBillToBePaidList
             Dim dsData As DataSet = mdsInvoicePeriod
             Dim rptView As New frmReportViewer
             Dim mGrpByCriteria As Integer
@@ -577,7 +577,7 @@ Public Class frmSelfBillAutoSettle
     ''' </summary>
     Private Sub PrintReport(ByVal ReportDataX As DataSet, ByVal iCustID As Integer, ByVal bVeiw As Boolean)
         Try
-            Dim rptObj As New Salestar.Reports.rptAccountStatment
+            Dim rptObj As New Calritro.Reports.rptAccountStatment
             Dim rptView As New frmReportViewer
             Dim mGrpByCriteria As Integer
             ' Indices run from 0 to 18. Report parameters are bound by name below, not by

@@ -205,7 +205,7 @@ Public Class frmSelfbillSearch
 
 
         Try
-            Dim rptSelfBill As New Salestar.Reports.rptCommissionStatmentDetails
+            Dim rptSelfBill As New Calritro.Reports.rptCommissionStatmentDetails
             Dim RptViewer As New frmReportViewer
             Dim RptViewerForSummary As New frmReportViewer
             Dim paramFields(15) As CrystalDecisions.Shared.ParameterDiscreteValue
@@ -321,11 +321,11 @@ Public Class frmSelfbillSearch
             iInvoiceFormat = 2
             Select Case iInvoiceFormat
                 Case 0
-                    myComReports = New Salestar.Reports.rptSelfBilledInvoice
+                    myComReports = New Calritro.Reports.rptSelfBilledInvoice
                 Case 1
-                    myComReports = New Salestar.Reports.rptSelfBilledInvoiceAlternateFormat1
+                    myComReports = New Calritro.Reports.rptSelfBilledInvoiceAlternateFormat1
                 Case 2
-                    myComReports = New Salestar.Reports.rptSelfBilledDetailedInvoice
+                    myComReports = New Calritro.Reports.rptSelfBilledDetailedInvoice
             End Select
 
 

@@ -1755,7 +1755,7 @@ Public Class frmStockReturnGRN
     Private Sub btnCourier_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim SupplierId As Integer = 0
         Try
-            SupplierId = SearchSupplier([ENum].TSupplierType.eCourier)
+            SupplierId = SearchSupplier(TSupplierType.eCourier)
             If SupplierId > 0 Then
                 Dim Ds As DataSet = Common.oWS.SupplierList(SupplierId, cSession.DealerCode)
                 txtCourier.Tag = SupplierId

@@ -707,7 +707,7 @@ Public Class frmSynchronize
                 If dRow.Length > 0 Then
                     SelectedProductCount = 0
 
-                    ds = Calritro.View.Common.Common.oWS.ProductDownLoadScheduleList(Format(dtpDate.Value.Date, "dd/MMM/yyyy"), Calritro.View.Common.cSession.DealerCode)
+                    ds = Calritro.View.Common.Common.oWS.ProductDownLoadScheduleList(dtpDate.Value.Date, Calritro.View.Common.cSession.DealerCode)
                     If Not dRow(0)("MaxProductCountForSynchronizing").Equals(System.DBNull.Value) Then
                         SelectedProductCount = SelectedProductDataset.Tables(0).Rows.Count
                         If Val(dRow(0)("MaxProductCountForSynchronizing") & "") >= SelectedProductCount Then

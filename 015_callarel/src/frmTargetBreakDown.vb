@@ -250,7 +250,7 @@ Public Class frmTargetBreakDown
                 .Add(mCommon.AddDataGridViewColumn("Achieved ", "CurrGPofDay", iCol3Width, , , , cSession.CurrencySymbol & "##0.#0"))
                 .Add(mCommon.AddDataGridViewColumn("Difference", "DifferenceGPofDay", iCol4Width, , , , cSession.CurrencySymbol & "##0.#0"))
                 If IsReportPermitted Then
-                    .Add(mCommon.AddDataGridViewColumn(, " ", 50, DataGridViewContentAlignment.MiddleRight, , mCommon.GridColumnType.IconOnlyColumn))
+                    .Add(mCommon.AddDataGridViewColumn("", " ", 50, DataGridViewContentAlignment.MiddleRight, , mCommon.GridColumnType.IconOnlyColumn))
                 End If
             End With
             ' Sets the alternating-row colour for the day layout; this is the only assignment to
@@ -317,7 +317,7 @@ Public Class frmTargetBreakDown
                 .Add(mCommon.AddDataGridViewColumn("Achieved", "CurrGPofMonth", iCol4Width, , , , cSession.CurrencySymbol & "##0.#0"))
                 .Add(mCommon.AddDataGridViewColumn("Difference", "DifferenceGPofMonthasofDay", iCol5Width, , , , cSession.CurrencySymbol & "##0.#0"))
                 If IsReportPermitted Then
-                    .Add(mCommon.AddDataGridViewColumn(, " ", 45, DataGridViewContentAlignment.MiddleRight, , mCommon.GridColumnType.IconOnlyColumn))
+                    .Add(mCommon.AddDataGridViewColumn("", " ", 45, DataGridViewContentAlignment.MiddleRight, , mCommon.GridColumnType.IconOnlyColumn))
                 End If
             End With
             ' This later assignment overrides the AliceBlue set above, so alternating rows show

@@ -1,6 +1,6 @@
 Option Compare Text
 Imports System.Data.SqlClient
-Imports Salestar.view.Common
+Imports Calritro.View.Common
 Imports callarel.mCommon
 Partial Public Class frmTariffView
 

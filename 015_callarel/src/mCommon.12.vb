@@ -142,6 +142,11 @@ Partial Module mCommon
         IdentityPending = 18
         FulfilmentDespatchPending = 19
 
+        CancelledOrder = Cancelled
+        Activated = 20
+        Treasury_Suspension = 21
+        Credit_Control_App_Rej = 22
+        Delivery_Cancellation_Suspension = 23
     End Enum
 
     Public Enum SaleOrderCommonStatus
@@ -246,6 +251,9 @@ Partial Module mCommon
         FulFillment = 5
         Internet = 6
         ExternalCallCentre = 7
+        ''' <summary>The names other pieces give the call centre and B2B channels.</summary>
+        InternalCallCentre = CallCentre
+        RetailB2B = B2B
     End Enum
 
     Public Enum CustomerFieldValidationLevel As Short
@@ -264,6 +272,11 @@ Partial Module mCommon
         IconOnlyColumn = 7
         Calender = 8
         ImageColumn = 9
+        CheckColumn = 10
+        ValidateColumn = BoolColumn
+        ComboBoxColumn = ComboColumn
+        IDComboBoxColumn = LookUpComboColumn
+        IconColumn = IconOnlyColumn
     End Enum
 
 
@@ -294,6 +307,7 @@ Partial Module mCommon
         SelfBill = 24
         Dealer = 25
         SupplierCreditNote = 26
+        Sale_Order = Sale
     End Enum
 
 
@@ -425,6 +439,10 @@ Partial Module mCommon
         ProcessCampaign = 244
         CallPerformance = 278
         LayAway_Sales = 53
+        None = 0
+        DealerReturns = 62
+        CreditControlReject = 1162
+        CreditControlRejectPending = 1163
     End Enum
 
     ''' <summary>

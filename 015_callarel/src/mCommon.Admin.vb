@@ -19,4 +19,30 @@ Partial Public Module mCommon
         If ColumnType = GridColumnType.IconOnlyColumn Then oColumn.DefaultCellStyle.NullValue = Nothing
         Return oColumn
     End Function
+
+    ''' <summary>
+    ''' The items of a web-service list as one table named after the array's element type, one
+    ''' column per public property of that type (Nothing when there is no list).
+    ''' </summary>
+    Public Function ToDataSet(ByVal arrItems As Array) As DataSet
+        If arrItems Is Nothing Then Return Nothing
+        Dim oType As Type = arrItems.GetType().GetElementType()
+        Dim arrProperties As Reflection.PropertyInfo() = oType.GetProperties(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public).Where(Function(p) p.GetIndexParameters().Length = 0).ToArray()
+        Dim ds As New DataSet
+        Dim tbl As DataTable = ds.Tables.Add(oType.Name)
+        For Each oProperty As Reflection.PropertyInfo In arrProperties
+            Dim oColumnType As Type = If(Nullable.GetUnderlyingType(oProperty.PropertyType), oProperty.PropertyType)
+            If Not (oColumnType.IsPrimitive OrElse oColumnType Is GetType(String) OrElse oColumnType Is GetType(Decimal) OrElse oColumnType Is GetType(DateTime)) Then oColumnType = GetType(Object)
+            tbl.Columns.Add(oProperty.Name, oColumnType)
+        Next
+        For Each oItem As Object In arrItems
+            If oItem Is Nothing Then Continue For
+            Dim dr As DataRow = tbl.NewRow()
+            For Each oProperty As Reflection.PropertyInfo In arrProperties
+                dr(oProperty.Name) = If(oProperty.GetValue(oItem, Nothing), DBNull.Value)
+            Next
+            tbl.Rows.Add(dr)
+        Next
+        Return ds
+    End Function
 End Module

@@ -258,7 +258,7 @@ Partial Module mInvoicePrinting
                     oPort.WriteLine(LineText(DetailLine(0, "Promotion Discount", dblTotalDiscount, strCurrencySymbol), False, False, 0, 1, 56))
                     oPort.WriteLine(LineText(GetCharacterLine("-", 1, 56, 1), False, False, 0, 1, 56))
                 End If
-                oPort.WriteLine(LineText(FooterDetails(12, "Date:", dtmInvoiceDate, False), True, False, 0, 1, 56))
+                oPort.WriteLine(LineText(FooterDetails(12, "Date:", CStr(dtmInvoiceDate), False), True, False, 0, 1, 56))
                 oPort.WriteLine(LineText(FooterDetails(12, "Customer:", strCustomer, False), True, False, 0, 1, 56))
                 oPort.WriteLine(LineText(FooterDetails(12, "Customer No:", strCustomerNo, False), True, False, 0, 1, 56))
                 oPort.WriteLine(LineText(FooterDetails(12, "Sale No:", strSaleNo, False), True, False, 0, 1, 56))

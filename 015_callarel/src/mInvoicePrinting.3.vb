@@ -112,7 +112,7 @@ Partial Module mInvoicePrinting
                     oPort.WriteLine(LineText(GetCharacterLine("-", 1, 56, 1), False, False, 0, 1, 56))
 
                     ' This is today's date, independent of the printed-on date at the top.
-                    oPort.WriteLine(LineText(FooterDetails(12, "Date:", Date.Now.Date, False), True, False, 0, 1, 56))
+                    oPort.WriteLine(LineText(FooterDetails(12, "Date:", CStr(Date.Now.Date), False), True, False, 0, 1, 56))
                     oPort.WriteLine(LineText(FooterDetails(12, "Staff:", Employee, False), True, False, 0, 1, 56))
                     oPort.WriteLine(LineText(FooterDetails(12, "            ", "                      ", False), True, False, 0, 1, 56))
                     oPort.WriteLine(LineText(FooterDetails(12, "Approved By:", "......................", False), True, False, 0, 1, 56))

@@ -3,7 +3,7 @@ Option Explicit On
 Option Strict Off
 
 Imports System
-Imports Salestar.Reports
+Imports Calritro.Reports
 Imports CrystalDecisions.Shared
 Imports Calritro.View.Common
 Imports System.Web

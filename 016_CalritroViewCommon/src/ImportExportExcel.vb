@@ -6,7 +6,7 @@ Imports ClosedXML.Excel
 ''' The Excel files of the import and export templates: a template keeps its headers in the first
 ''' row of each sheet and its lookup lists in the Temp sheet; the rows under the headers hold data.
 ''' </summary>
-Public Class ImportExportExcel
+Partial Public Class ImportExportExcel
 
     Private Const TempSheetName As String = "Temp"
 

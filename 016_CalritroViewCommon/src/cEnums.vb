@@ -25,6 +25,8 @@ End Enum
 Public Enum EnumChannel
     PickUpFromStore = 8
     VirtualStore = 9
+    ''' <summary>The retailer-supplier channel dealer returns are credited through.</summary>
+    RetailerSupplier = 10
 End Enum
 
 ''' <summary>

@@ -194,10 +194,13 @@ Public Class cSession
     ''' The latest open shift of this workstation, or of the whole site (bSiteShift) when the
     ''' site keeps a single shift; 0 when it is closed.
     ''' </summary>
-    Public Shared ReadOnly Property ShiftID(Optional ByVal bSiteShift As Boolean = False) As Integer
+    Public Shared Property ShiftID(Optional ByVal bSiteShift As Boolean = False) As Integer
         Get
             Return Common.oWS.ShiftLastestIDSelect(0, LogedInSiteID, If(bSiteShift, 0, LogedInWorkstationID), True, DealerCode)
         End Get
+        Set(ByVal value As Integer)
+            ' The shift is read from the server at each Get; the main window sets what it has just read there.
+        End Set
     End Property
 
     ''' <summary>

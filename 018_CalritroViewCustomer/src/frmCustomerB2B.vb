@@ -25,28 +25,6 @@ Public Class frmCustomerB2B
         End If
     End Sub
 
-    ''' <summary>An address edited in frmAddress, shown in the customer's current address.</summary>
-    Public WriteOnly Property AddressRow() As DataRow
-        Set(ByVal value As DataRow)
-            If value Is Nothing Then Exit Property
-            With UcCustomerPanel1
-                .PostCode = Field(value, "PostCode")
-                .HouseName = Field(value, "HouseName")
-                .AddressLine1 = Field(value, "AddressLine1")
-                .AddressLine2 = Field(value, "AddressLine2")
-                .AddressLine3 = Field(value, "AddressLine3")
-                .AddressLine4 = Field(value, "AddressLine4")
-                .City = Field(value, "City")
-                .State = Field(value, "State")
-            End With
-        End Set
-    End Property
-
-    Private Shared Function Field(ByVal dr As DataRow, ByVal sColumn As String) As String
-        If Not dr.Table.Columns.Contains(sColumn) OrElse IsDBNull(dr(sColumn)) Then Return ""
-        Return dr(sColumn).ToString()
-    End Function
-
     ''' <summary>Set when a connection of the customer changed (frmConnectionDisconnection): the
     ''' customer's opportunities are read again.</summary>
     Public WriteOnly Property RefreshConnectionDetail() As Boolean

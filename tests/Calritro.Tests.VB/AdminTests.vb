@@ -212,4 +212,63 @@ Public Class AdminTests
             SignedOut()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub UserGroup_SavesTheRightsTickedForTheChosenGroup()
+        Dim dsServer As New DataSet("Server")
+        Dim tblGroup As DataTable = Table(dsServer, "tblSecurityGroup", "GroupID,UserGroupTypeID", "IsIncludedInKeyInKeyIndicators,IsClockInRequired,isDefault", "Name,Description")
+        tblGroup.Rows.Add(1, 1, False, False, False, "Managers", "Head office")
+        tblGroup.Rows.Add(2, 1, True, True, False, "Sales", "Shop floor staff")
+        Table(dsServer, "tblSecurityFunction", "FunctionID", , "Name").Rows.Add(38, "Retail sale")
+        dsServer.Tables("tblSecurityFunction").Rows.Add(119, "Call centre sale")
+        ' Managers may sell at the till; Sales may not yet.
+        Dim tblRight As DataTable = Table(dsServer, "tblSecurityGroupRight", "GroupID,FunctionID,EPOS,WEB")
+        tblRight.PrimaryKey = Nothing
+        tblRight.Rows.Add(1, 38, 1, 0)
+        Table(dsServer, "tblCompanyDepartmentFunction", "CompanyDepartmentFunctionID", , "Name").Rows.Add(10, "Pick list pending")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' As the main window's User Group button opens it.
+            Using frm As New callarel.frmUserGroup()
+                frm.StartPosition = FormStartPosition.CenterParent
+                frm.Show()
+                Application.DoEvents()
+                Dim cmb As ComboBox = Control(Of ComboBox)(frm, "cmbUserGroup")
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvRights")
+                Assert.True(CBool(dgv.Rows(0).Cells("EPOS").Value))
+
+                cmb.SelectedValue = 2
+                Application.DoEvents()
+                Assert.Equal("Shop floor staff", Control(Of TextBox)(frm, "txtDesc").Text)
+                Assert.False(CBool(dgv.Rows(0).Cells("EPOS").Value))
+                ' Tick Retail sale at the till for Sales, as a click on the cell does.
+                dgv.CurrentCell = dgv.Rows(0).Cells("EPOS")
+                dgv.BeginEdit(False)
+                dgv.CurrentCell.Value = True
+                dgv.EndEdit()
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+
+                Assert.Contains("User group rights successfully saved.", lstMessages)
+                Assert.Contains("SecurityGroupRightsSave dsChanges=DataSet[tblSecurityGroupRight(1)]", oLog.ToString())
+                Dim arrSaved As DataRow() = Common.oWS.SecurityGroupRightsList(0, "D1").Tables("tblSecurityGroupRight").Select("GroupID = 2 AND FunctionID = 38")
+                Assert.True(arrSaved.Length = 1, oLog.ToString())
+                Assert.True(CInt(arrSaved(0)("EPOS")) = 1, "DBG " & String.Join(";", Common.oWS.SecurityGroupRightsList(0, "D1").Tables("tblSecurityGroupRight").Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray))) & " grid=" & CStr(dgv.Rows(0).Cells("EPOS").Value))
+                Assert.Equal(0, CInt(arrSaved(0)("WEB")))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
 End Class

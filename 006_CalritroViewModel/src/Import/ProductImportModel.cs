@@ -279,7 +279,7 @@ namespace Calritro.View.Model.Import
 
         private static List<T> ErrorsOf<T>(List<ErrorResult> pErrors) where T : ErrorResult, new()
         {
-            return pErrors.Select(e => e as T ?? new T()).ToList();
+            return pErrors.Select(e => e as T ?? new T { Name = e.Name, ErrorMessage = e.ErrorMessage }).ToList();
         }
     }
 }

@@ -1,0 +1,53 @@
+Partial Class frmFulfilmentSales
+    ' The controls that InitializeComponent (frmFulfilmentSales.designer.vb) creates.
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel4 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtCustomerName As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel3 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnAuthorisation As System.Windows.Forms.Button
+    Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents btnCustomerEdit As System.Windows.Forms.Button
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+End Class
+
+Partial Public Class frmFulfilmentSales
+    ''' <summary>The dealer the import is for, as the dealer search and the dealer screen hand it on.</summary>
+    Public WriteOnly Property SaleDealer() As DataRow
+        Set(ByVal value As DataRow)
+            mdrSaleDealer = value
+            FilDealer()
+        End Set
+    End Property
+End Class
+
+Partial Public Class frmFulfilmentSales
+    ''' <summary>A saved fulfilment order (tblFulfilmentOrder row) to show, as the order search and the invoice hand it on.</summary>
+    Public WriteOnly Property SelectFulfilOrder() As DataRow
+        Set(ByVal value As DataRow)
+            If value IsNot Nothing Then FillOldOrder(value)
+        End Set
+    End Property
+End Class

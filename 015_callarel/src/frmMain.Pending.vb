@@ -1,0 +1,20 @@
+Option Compare Text
+
+' TEMPORARY (hmain): members of frmMain pieces that are not in the build yet (frmMain.6.vb,
+' frmMain.21.vb) and the task/message links, so that the main window compiles while the screens
+' those pieces open are brought in. Deleted when the pieces land.
+Partial Public Class frmMain
+
+    Private Sub CheckSecurityRights(ByVal Btn As Control, ByVal RightID As Integer)
+        Btn.Visible = EmployeeAccessPermited(RightID, False)
+    End Sub
+
+    Private Sub ShowNotificationAlerts()
+    End Sub
+
+    Private Sub lnkTask_1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    End Sub
+
+    Private Sub lnkMessageNew_1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    End Sub
+End Class

@@ -1,0 +1,97 @@
+Option Compare Text
+
+''' <summary>
+''' Members of callarel's mCommon that the dealers area's forms use.
+''' </summary>
+Partial Public Module mCommon
+
+    ''' <summary>The customer types (CustomerTypeID) as the server keeps them.</summary>
+    Public Enum CustomerType As Short
+        None = 0
+        Personal = 1
+        Corporate = 2
+        Sub_Dealer = 3
+        Distributor = 4
+        Agent = 5
+        Dealer = 6
+    End Enum
+
+    ''' <summary>
+    ''' The states of a dealer return (DealerReturnStatusID): the screens name some of them in more
+    ''' than one way.
+    ''' </summary>
+    Public Enum DealerReturnStatus
+        Incomplete = 1
+        OpenReturn = Incomplete
+        IssueGRA = 2
+        ComfirmReturn = IssueGRA
+        CancelGRA = 3
+        CancelOrder = CancelGRA
+        CloseReturn = CancelGRA
+        Authorized = 4
+        AuthoriseOrder = Authorized
+        Rejected = 5
+        RejectedOrder = Rejected
+        CompleteOrder = 6
+        Rejected_Authorized = 7
+        DealerRefundPending = 8
+        DealerRefundBankTransfer = 9
+        DealerCreditNotePending = 10
+    End Enum
+
+    ''' <summary>The state of a line of a dealer return (DealerReturnDetailStatusID).</summary>
+    Public Enum DealerReturnDetailStatus
+        Authorised = 1
+        Rejected = 2
+    End Enum
+
+    ''' <summary>The types of sale order (SaleOrderTypeID); a return is named in two ways.</summary>
+    Public Enum SaleOrderType
+        Sale = 1
+        Returns = 2
+        ConsumerReturn = Returns
+        LargeStockSale = 3
+        DealerReturn = 4
+        ChargeOrder = 5
+        PhysicalSale = 6
+    End Enum
+
+    ''' <summary>Documents, as the object types their references and history are kept under.</summary>
+    Public Enum enumDocument
+        SalestarDocument_Invoice = ObjectType.Invoice
+    End Enum
+
+    ''' <summary>E-mail types (the server's e-mail template types) SaveEmailPendingQueue takes: a self bill is 6, an account statement 8.</summary>
+    Public Enum EmailCategoryIdenfire
+        SelfBill = 6
+        AccountStatement = 8
+    End Enum
+
+    ''' <summary>The object types GetNextReference numbers (as ObjectType).</summary>
+    Public Enum EnumReferenceType
+        Payment = ObjectType.Payment
+    End Enum
+
+    ''' <summary>Named IDs the forms use; each area adds its nested enums in its own file.</summary>
+    Partial Public Class Enums
+        ''' <summary>Screens and operations, as function IDs of their rights.</summary>
+        Public Enum Screens
+            Bank_Info = 1095
+        End Enum
+
+        ''' <summary>Reference data types, as GetReferenceDataList takes them.</summary>
+        Public Enum ReferenceDataCategory
+            dealer_premises_type = 111
+        End Enum
+    End Class
+
+    ''' <summary>
+    ''' A customer's kit fund (cash back) statement on the site's customizable template: prints it,
+    ''' or exports it to sFilePath, as Common.PrintCustomizableReport does.
+    ''' </summary>
+    Public Sub PrintKitFundStatement(ByVal dsReport As DataSet, ByVal iTemplateID As Integer, ByVal iReportTypeID As Integer, ByVal iChannelID As Integer, _
+                                     ByVal iNoOfCopies As Integer, ByVal bExportToFile As Boolean, ByRef sFilePath As String, _
+                                     ByVal sCurrencySymbol As String, ByVal bHTMLGenerate As Boolean, ByRef sHTMLFilePath As String)
+        Calritro.View.Common.Common.PrintCustomizableReport(dsReport, iTemplateID, iReportTypeID, iChannelID, iNoOfCopies, bExportToFile, sFilePath, sCurrencySymbol, bHTMLGenerate, sHTMLFilePath)
+    End Sub
+End Module

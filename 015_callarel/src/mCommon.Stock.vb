@@ -1,0 +1,98 @@
+''' <summary>
+''' The codes the stock and purchasing screens pass to the server and compare with what it sends
+''' back, written from their callers (tblGRN.ObjectTypeID 8 as frmGRN books it, etc.).
+''' </summary>
+Partial Public Module mCommon
+
+    ''' <summary>The permission a right is checked for (frmUserRightsValidate.VerifyUserRight).</summary>
+    Public Enum PermissionTypes
+        Read = 1
+        ReadWriteExecute = 2
+    End Enum
+
+    ''' <summary>Object types GetNextReference numbers (tblGRN is 8).</summary>
+    Public Enum BOObjectTypes
+        GoodsReceivedNoteHead = 8
+    End Enum
+
+    Public Enum TReference
+        eGoodsReceived = 8
+    End Enum
+
+    Public Enum cDefaultTransactionType
+        ecSupplierReturn = 15
+    End Enum
+
+    ''' <summary>The kinds of supplier SearchSupplier lists.</summary>
+    Public Enum TSupplierType
+        eSupplier = 1
+        eCourier = 2
+    End Enum
+
+    ''' <summary>tblSupplierReturnDetail item statuses an item may be returned from.</summary>
+    Public Enum SupplierReturnItemStatus
+        Available = 1
+        InUse = 2
+        NotAvailable = 3
+    End Enum
+
+    ''' <summary>The module and level AccessPermited checks.</summary>
+    Public Enum PermissionModule
+        Product = 1
+    End Enum
+
+    Public Enum PermissionLevel
+        Read = 1
+        Admin = 2
+    End Enum
+
+    ''' <summary>Purchase order statuses (tblPurchaseOrder.OrderStatusTypeID / StatusID).</summary>
+    Public Enum OrderStatusType
+        enmNotAllocated = 1
+        enmPartAllocated = 2
+        enmFullyReceived = 3
+        Cancelled = 4
+    End Enum
+
+    ''' <summary>tblGRN.GRNTypeID.</summary>
+    Public Enum gGRNGoodsTypeID
+        Purchase = 1
+        StockTransfer = 2
+        FurtherStockReceiving = 3
+        ServicePartReceiving = 4
+    End Enum
+
+    Public Enum enumGRNType
+        Purchase = 1
+        StockTransfer = 2
+        FurtherStockReceiving = 3
+        ServicePartReceiving = 4
+    End Enum
+
+    ''' <summary>Object types the concurrency checks take (tblGRN is 8).</summary>
+    Public Enum enumObjectType
+        GRN = 8
+    End Enum
+
+    Public Enum EventSource
+        ProductTransfered = 20
+    End Enum
+
+    Public Enum DespatchFilter
+        DespatchID = 1
+    End Enum
+
+End Module
+
+''' <summary>
+''' Function IDs of user rights (CheckUserRight / VerifyUserRight). A partial class of constants:
+''' each area adds the rights its screens check in a file of its own.
+''' </summary>
+Partial Public Class UserRights
+    Public Const GenerateLabelsAfterReceive As Integer = 1066
+    Public Const POwithoutVAT As Integer = 10030
+End Class
+
+Partial Public Class Rights
+    Public Const ItemSearch As Integer = 1036
+End Class

@@ -1,0 +1,41 @@
+Partial Public Module mCommon
+
+    ''' <summary>
+    ''' tblTrackableItem.ItemStatusID: 1 in stock, 2 reserved, 6 return pool, 8 disregarded,
+    ''' 10 reserved for loan, 13 not yet despatched, 16 repair pool, as the screens that filter and
+    ''' set it number them.
+    ''' </summary>
+    Public Enum ItemStatus
+        InStock = 1
+        Reserved = 2
+        Sold = 3
+        Returned = 4
+        ReturnedStock = 5
+        ReturnPool = 6
+        LostStock = 7
+        Disregarded = 8
+        ReservedLoan = 10
+        ReadyForPrint = 11
+        Available = 12
+        OnManifest = 13
+        DealerReturnStock = 14
+        ArrivedatLocationafterReturn = 15
+        RepairPool = 16
+    End Enum
+
+    ''' <summary>The payment method a shift's discrepancy reason or added payment item is for
+    ''' (frmShiftDiscrepancyReason, frmShiftAddPaymentItem): tblShiftDetail.PaymentMethodID.</summary>
+    Public Enum ReasonType
+        eTypeCash = 1
+        eTypeCheque = 2
+        eTypeDebitCard = 3
+        eTypeCreditCard = 4
+    End Enum
+
+    ''' <summary>Shift discrepancy kinds passed where a payment method is expected: vouchers are
+    ''' payment method 7.</summary>
+    Public Enum LanguageID
+        VoucherDiscrepancy = 7
+    End Enum
+
+End Module

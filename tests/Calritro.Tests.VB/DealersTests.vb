@@ -1,0 +1,165 @@
+Option Compare Text
+
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports Calritro.View.Common
+
+''' <summary>
+''' callarel's dealers and accounts screens against the server stand-in, signed in as frmLogin
+''' leaves the session.
+''' </summary>
+Public Class DealersTests
+
+    Private Shared Function Table(ByVal ds As DataSet, ByVal sName As String, ByVal sIntegers As String, Optional ByVal sDecimals As String = "", Optional ByVal sTexts As String = "") As DataTable
+        Dim tbl As DataTable = ds.Tables.Add(sName)
+        For Each oKind In {New With {.Names = sIntegers, .Type = GetType(Integer)}, New With {.Names = sDecimals, .Type = GetType(Decimal)}, New With {.Names = sTexts, .Type = GetType(String)}}
+            For Each sColumn As String In oKind.Names.Split(","c).Where(Function(c) c <> "")
+                tbl.Columns.Add(sColumn, oKind.Type)
+            Next
+        Next
+        tbl.PrimaryKey = {tbl.Columns(0)}
+        Return tbl
+    End Function
+
+    Private Shared Function Control(Of T As Control)(ByVal oForm As Form, ByVal sName As String) As T
+        Return CType(oForm.Controls.Find(sName, True)(0), T)
+    End Function
+
+    ''' <summary>The session as frmLogin leaves it after sign-in (frmLogin.4): user 1 at site 1.</summary>
+    Private Shared Sub SignedIn(ByVal iPort As Integer)
+        cSession.DealerCode = "D1"
+        cSession.UserName = "Administrator"
+        cSession.Password = Common.EncodePassword("admin")
+        cSession.LogedInEmployeeID = 1
+        callarel.mCommon.LogedInEmployeeID = 1
+        cSession.LogedInSiteID = 1
+        cSession.CurrencySymbol = "£"
+        cSession.SystemSettings = New DataSet
+        Table(cSession.SystemSettings, "tblSystemSetting", "SystemSettingID", , "Value")
+        cSession.ServerPath = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
+        Common.oWS = New ws.wsMain With {.Url = cSession.ServerPath}
+    End Sub
+
+    Private Shared Sub SignedOut()
+        callarel.mCommon.LogedInEmployeeID = 0
+        cSession.ServerPath = Nothing
+        cSession.SystemSettings = Nothing
+        Common.oWS = Nothing
+    End Sub
+
+    ''' <summary>Starts the stand-in on a free port with the tables of dsServer; its call log goes to oLog.</summary>
+    Private Shared Function StartServer(ByVal dsServer As DataSet, ByVal oLog As StringWriter, ByRef sDataFile As String, ByRef iPort As Integer) As CalritroServices.Server
+        sDataFile = Path.GetTempFileName()
+        dsServer.WriteXml(sDataFile, XmlWriteMode.WriteSchema)
+        Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)
+        Dim oServer As New CalritroServices.Server(sDataFile, {sFolder})
+        Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
+        oFreePort.Start()
+        iPort = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
+        oFreePort.Stop()
+        Console.SetOut(TextWriter.Synchronized(oLog))
+        oServer.Start(iPort)
+        Return oServer
+    End Function
+
+    Private Shared Sub StopServer(ByVal oServer As CalritroServices.Server, ByVal sDataFile As String)
+        oServer.Stop()
+        Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+        File.Delete(sDataFile)
+        SignedOut()
+    End Sub
+
+    ''' <summary>Answers each message box the screen shows with OK and keeps its text.</summary>
+    Private Shared Function AnswerMessages(ByVal lstMessages As List(Of String)) As Timer
+        Dim oTimer As New Timer With {.Interval = 100}
+        AddHandler oTimer.Tick, Sub()
+                                    For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                        Dim fText As FieldInfo = oBox.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                        lstMessages.Add(If(fText Is Nothing, oBox.Text, CStr(fText.GetValue(oBox))))
+                                        oBox.DialogResult = DialogResult.OK
+                                        oBox.Close()
+                                    Next
+                                End Sub
+        oTimer.Start()
+        Return oTimer
+    End Function
+
+    <Fact>
+    Public Sub AgedDebt_SearchSendsTheAgeAndAmountAndListsTheDebtorsBalances()
+        Dim dsServer As New DataSet("Server")
+        Dim tblAged As DataTable = Table(dsServer, "tblAgedDebt", "CustomerID,Selecting", "CreditAmount,CreditLimit,OutstandingAmount", "CustomerName")
+        tblAged.Rows.Add(4, 0, 0D, 1000D, 1250.5D, "Phones Direct")
+        tblAged.Rows.Add(9, 0, 20D, 500D, 310D, "Mobile World")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Try
+            SignedIn(iPort)
+            ' As the main window's Aged Debt button opens it.
+            Using frm As New callarel.frmAgedDebt()
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of TextBox)(frm, "nddDays").Text = "30"
+                Control(Of TextBox)(frm, "txtAgedDebtOver").Text = "300"
+                Control(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+
+                ' The debts older than 30 days and over 300 are asked for.
+                Dim oCall As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(oLog.ToString(), "AgedDebtorGridSelect CustomerID=0 CreditAmount=300 FromDate=(.*) strDealerCode=D1")
+                Assert.True(oCall.Success, oLog.ToString())
+                Assert.Equal(Today.AddDays(-30), Date.Parse(oCall.Groups(1).Value).Date)
+                Dim rows As DataGridViewRow() = Control(Of DataGridView)(frm, "dgvAgedDebt").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).ToArray()
+                Assert.Equal({"Phones Direct", "Mobile World"}, rows.Select(Function(r) CStr(r.Cells(1).Value)).ToArray())
+                Assert.Equal({1250.5D, 310D}, rows.Select(Function(r) CDec(r.Cells(4).Value)).ToArray())
+                Assert.True(Control(Of LinkLabel)(frm, "lnkSelectAll").Visible)
+                frm.Close()
+            End Using
+        Finally
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DealerCategory_SavesANewCategoryAsADealerCategory()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblCustomerCategory", "CustomerCategoryID,CustomerTypeID", , "Name,Description").Rows.Add(1, 6, "Gold", "Top dealers")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' As the main window's Dealer Category button opens it.
+            Using frm As New callarel.frmDealerCategory()
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Assert.Contains("CustomerCategoryList iID=-1 sCustomerType=Dealer", oLog.ToString())
+
+                Dim drNew As DataRow = frm.mdsCustomerCategory.Tables("tblCustomerCategory").NewRow()
+                drNew("CustomerCategoryID") = -1
+                drNew("Name") = "Silver"
+                drNew("Description") = "Second tier"
+                frm.mdsCustomerCategory.Tables("tblCustomerCategory").Rows.Add(drNew)
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+
+                Assert.Contains("Saved Successfully", lstMessages)
+                Assert.True(oLog.ToString().Contains("CustomerCategorySave dsChanges=DataSet[tblCustomerCategory(1)] sCustomertypeID=6"), oLog.ToString())
+                Dim drServer As DataRow = Common.oWS.CustomerCategoryList(-1, "Dealer", "D1").Tables("tblCustomerCategory").Select("Name = 'Silver'")(0)
+                Assert.Equal(6, CInt(drServer("CustomerTypeID")))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,83 @@
+Option Compare Text
+
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports Calritro.View.Common
+Imports Calritro.View.Common.wsPriceBookAPI
+Imports Calritro.View.Commission
+
+''' <summary>
+''' Calritro.View.Commission (013): the price book set up screen through its presenter (002),
+''' against the server stand-in (stubs/CalritroServices).
+''' </summary>
+<Collection("Sign-in settings")>
+Public Class PriceBookTests
+
+    ''' <summary>Closes each message box shown meanwhile and keeps its text (Mono's message box form).</summary>
+    Private Shared Function CloseMessageBoxes(ByVal lstShown As List(Of String)) As Timer
+        Dim oTimer As New Timer With {.Interval = 100}
+        AddHandler oTimer.Tick, Sub()
+                                    For Each oOpen As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form).ToList()
+                                        If oOpen.GetType.Name.Contains("MessageBox") Then
+                                            Dim oText As FieldInfo = oOpen.GetType.GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).FirstOrDefault(Function(f) f.FieldType Is GetType(String) AndAlso f.Name.Contains("text"))
+                                            lstShown.Add(If(oText Is Nothing, oOpen.Text, CStr(oText.GetValue(oOpen))))
+                                            oOpen.Close()
+                                        End If
+                                    Next
+                                End Sub
+        oTimer.Start()
+        Return oTimer
+    End Function
+
+    Private Shared Function StartServer() As CalritroServices.Server
+        Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)
+        Dim oServer As New CalritroServices.Server(Path.Combine(sFolder, "data.xml"), {sFolder})
+        Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
+        oFreePort.Start()
+        Dim iPort As Integer = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
+        oFreePort.Stop()
+        oServer.Start(iPort)
+        cSession.ServerPath = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
+        Common.oWS = New ws.wsMain With {.Url = cSession.ServerPath}
+        Return oServer
+    End Function
+
+    <Fact>
+    Public Sub PriceBookSetUp_AppliesTheEnteredCommissionDefaultsToEveryElementButTheCategoryHeaders()
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer()
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmPriceBookSetUp
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                ' Two categories' commission elements, as the network's structure lists them.
+                oForm.CommissionStructureElementList = New List(Of PriceBookCommissionStructure) From {
+                    New PriceBookCommissionStructure With {.ProductCategoryID = 1, .ProductCategoryName = "Contracts", .NetworkProductCategoryCommissionElementID = 11, .NetworkProductCategoryCommissionElementName = "Connection", .CommissionMargin = 5D, .CommissionRetentionRuleID = 1},
+                    New PriceBookCommissionStructure With {.ProductCategoryID = 1, .ProductCategoryName = "Contracts", .NetworkProductCategoryCommissionElementID = 12, .NetworkProductCategoryCommissionElementName = "Bonus", .CommissionMargin = 0D, .CommissionRetentionRuleID = 0},
+                    New PriceBookCommissionStructure With {.ProductCategoryID = 2, .ProductCategoryName = "Upgrades", .NetworkProductCategoryCommissionElementID = 21, .NetworkProductCategoryCommissionElementName = "Upgrade", .CommissionMargin = 7D, .CommissionRetentionRuleID = 2}}
+
+                oForm.ApplyCommonValues(3, 12.5, True, False)
+
+                Dim lstElements As List(Of PriceBookCommissionStructure) = oForm.CommissionStructureElementList
+                Assert.Equal(3, lstElements.Count)
+                Assert.All(lstElements, Sub(oElement) Assert.Equal(12.5D, oElement.CommissionMargin))
+                Assert.All(lstElements, Sub(oElement) Assert.Equal(3, oElement.CommissionRetentionRuleID))
+
+                ' A margin of 0 is "not entered": only the rule changes.
+                oForm.ApplyCommonValues(4, 0, True, False)
+                Assert.All(oForm.CommissionStructureElementList, Sub(oElement) Assert.Equal(12.5D, oElement.CommissionMargin))
+                Assert.All(oForm.CommissionStructureElementList, Sub(oElement) Assert.Equal(4, oElement.CommissionRetentionRuleID))
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
+End Class
