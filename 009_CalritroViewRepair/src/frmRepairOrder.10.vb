@@ -344,7 +344,7 @@ Partial Public Class frmRepairOrder
                     ' on whichever repair panel is active. Only the first such charge is
                     ' considered.
                     For Each roc As RepairOrderCharge In RepairOrder.RepairOrderCharges
-                        If roc.RepairOrderID = RepairOrder.RepairOrderItems(CurrentItemNo).OwnerID AndAlso roc.RepairOrderItemID = RepairOrder.RepairOrderItems(CurrentItemNo).ObjectID AndAlso roc.TypeID = RepairChargeTypes.ExternalCost Then
+                        If roc.RepairOrderID = RepairOrder.RepairOrderItems(CurrentItemNo).OwnerID AndAlso roc.RepairOrderItemID = RepairOrder.RepairOrderItems(CurrentItemNo).ObjectID AndAlso roc.TypeID = Enums.RepairChargeType.Repair_Charge Then
                             If Me.IsRepairInHouse Then
                                 Me.itemReceiveFromCustomer.inhouseRepair.ctxtCost.Enabled = False
                                 Me.itemReceiveFromCustomer.inhouseRepair.btnApply.Enabled = False

@@ -254,7 +254,7 @@ Partial Public Class frmRepairOrder
         ' While the supplier item is unsaved, only users holding right 330 may go on, and only
         ' after confirming they want a different item.
         If SupplierItemReplacedProductID > 0 AndAlso SupplierItemReplacedTrackableItemID <= 0 Then
-            If Not frmUserRightsValidate.VerifyUserRight(330, ViewMode.Update, LogedInEmployeeID, True) Then
+            If Not frmUserRightsValidate.VerifyUserRight(330, clsCommon.enumAccessType.CanModify, LogedInEmployeeID, True) Then
                 MessageBox.Show("You need to save the order first, since the selected Supplier replaced item is newly added.",
                                 "calritro connect",
                                 MessageBoxButtons.OK,
@@ -296,7 +296,7 @@ Partial Public Class frmRepairOrder
                 ' and an explicit confirmation.
                 If SupplierItemReplacedProductID > 0 AndAlso SupplierItemReplacedTrackableItemID > 0 AndAlso
                     SupplierItemReplacedTrackableItemID <> SelectedNewTrackableItemID Then
-                    If Not frmUserRightsValidate.VerifyUserRight(330, ViewMode.Update, LogedInEmployeeID, True) Then
+                    If Not frmUserRightsValidate.VerifyUserRight(330, clsCommon.enumAccessType.CanModify, LogedInEmployeeID, True) Then
                         MessageBox.Show("You do not have permission to select a different item than the supplier replaced item.",
                                         "calritro connect",
                                         MessageBoxButtons.OK,

@@ -62,7 +62,7 @@ Partial Public Class frmRepairOrder
                     strTrackableNo = GetTrackableName(dr)
 
                     '> Update item status
-                    cSession.dsCache.Tables("tblTrackableItem").Select("TrackableItemID = " & SelectedNewTrackableItemID)(0)("ItemStatusID") = StockItemStatus.Reserved
+                    cSession.dsCache.Tables("tblTrackableItem").Select("TrackableItemID = " & SelectedNewTrackableItemID)(0)("ItemStatusID") = cCommon.ItemStatusEnum.Reserved
 
                     ' Recording the chosen item's supplier makes later searches on this screen use
                     ' that supplier.
@@ -125,7 +125,7 @@ Partial Public Class frmRepairOrder
                     strTrackableNo = GetTrackableName(drTrackableItems)
 
                     '> Update item status
-                    cSession.dsCache.Tables("tblTrackableItem").Select("TrackableItemID = " & SelectedNewTrackableItemID)(0)("ItemStatusID") = StockItemStatus.Reserved
+                    cSession.dsCache.Tables("tblTrackableItem").Select("TrackableItemID = " & SelectedNewTrackableItemID)(0)("ItemStatusID") = cCommon.ItemStatusEnum.Reserved
 
                     ExternalRepairSupplierID = CInt(drTrackableItems(0)("SupplierID").ToString)
                     SupplierItemReplacedLocationID = CInt(drTrackableItems(0)("LocationID").ToString)
@@ -170,7 +170,7 @@ Partial Public Class frmRepairOrder
                         strTrackableNo = GetTrackableName(drTrackableItems)
 
                         '> Update item status
-                        cSession.dsCache.Tables("tblTrackableItem").Select("TrackableItemID = " & SelectedNewTrackableItemID)(0)("ItemStatusID") = StockItemStatus.Reserved
+                        cSession.dsCache.Tables("tblTrackableItem").Select("TrackableItemID = " & SelectedNewTrackableItemID)(0)("ItemStatusID") = cCommon.ItemStatusEnum.Reserved
 
                         ExternalRepairSupplierID = CInt(drTrackableItems(0)("SupplierID").ToString)
                         SupplierItemReplacedLocationID = CInt(drTrackableItems(0)("LocationID").ToString)
@@ -241,7 +241,7 @@ Partial Public Class frmRepairOrder
 
     Private Sub btnAddMoreCharges_Click(sender As Object, e As EventArgs) Handles btnAddMoreCharges.Click
         ' Requires create right 331 for the logged-in employee. Without it, nothing changes.
-        If frmUserRightsValidate.VerifyUserRight(331, eCRUDRights.eCreate, cSession.LogedInEmployeeID, True) = False Then
+        If frmUserRightsValidate.VerifyUserRight(331, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID, True) = False Then
             Exit Sub
         End If
         ' Reset so that a cancelled search adds nothing.
@@ -276,7 +276,7 @@ Partial Public Class frmRepairOrder
                 Else
                     roCharge.TaxRate = CDec(ac("TotalTax"))
                 End If
-                roCharge.TypeID = eRepairItemType.Charges
+                roCharge.TypeID = Enums.RepairChargeType.Charges
                 roCharge.Price = CDec(ac("SellingPrice"))
                 roCharge.Cost = CDec(ac("CostPrice"))
 
@@ -457,13 +457,13 @@ Partial Public Class frmRepairOrder
                         ' accepted on a class match alone.
                         If iExchangedProductClassID = CInt(drConnectionDefCompProdClass("ProductClassID")) Then
                             'if connection defn's product class = trackable product class
-                            If iOriProductTypeID = eProductType.ConnectionProduct AndAlso iOriProductTypeID = iExProductTypeID Then
+                            If iOriProductTypeID = Enums.ProductType.ConnectionProduct AndAlso iOriProductTypeID = iExProductTypeID Then
                                 Return True
                             End If
-                            If iOriProductTypeID = eProductType.DoubleConnectionProduct AndAlso iOriProductTypeID = iExProductTypeID Then
+                            If iOriProductTypeID = Enums.ProductType.DoubleConnectionProduct AndAlso iOriProductTypeID = iExProductTypeID Then
                                 Return True
                             End If
-                            If iOriProductTypeID <> eProductType.ConnectionProduct AndAlso iOriProductTypeID <> eProductType.DoubleConnectionProduct Then
+                            If iOriProductTypeID <> Enums.ProductType.ConnectionProduct AndAlso iOriProductTypeID <> Enums.ProductType.DoubleConnectionProduct Then
                                 Return True
                             End If
 

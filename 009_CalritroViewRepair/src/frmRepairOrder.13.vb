@@ -77,7 +77,7 @@ Partial Public Class frmRepairOrder
                     If Not iCustomerID = 0 AndAlso bMarkAsVatExempt Then
                         chkExcludeVAT.Enabled = False
                     Else
-                        chkExcludeVAT.Enabled = frmUserRightsValidate.VerifyUserRight(DataObjects.Enums.Features.frmRepairOrder_Exlude_Vat, DataObjects.Enums.UserAccessLevel.Edit, cSession.LogedInEmployeeID, False)
+                        chkExcludeVAT.Enabled = frmUserRightsValidate.VerifyUserRight(cEnums.UserRight.VATExemption, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID, False)
                     End If
 
 

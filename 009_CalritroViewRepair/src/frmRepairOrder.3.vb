@@ -444,7 +444,7 @@ Partial Public Class frmRepairOrder
                     ' A charge locks the cost only when it belongs to this order (OwnerID) and to
                     ' this item (ObjectID), and is an item charge. Charges for other items, or of
                     ' other link types, leave the cost editable.
-                    If (roc.RepairOrderID = Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).OwnerID AndAlso roc.RepairOrderItemID = Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).ObjectID AndAlso roc.TypeID = LinkType.pRepairOrderItem) Then
+                    If (roc.RepairOrderID = Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).OwnerID AndAlso roc.RepairOrderItemID = Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).ObjectID AndAlso roc.TypeID = Enums.RepairChargeType.Repair_Charge) Then
                         itemReceiveFromCustomer.inhouseRepair.ctxtCost.Enabled = False
                         itemReceiveFromCustomer.inhouseRepair.btnApply.Enabled = False
                         itemReceiveFromCustomer.inhouseRepair.chkInclusiveVATInhouse.Enabled = False
@@ -603,7 +603,7 @@ Partial Public Class frmRepairOrder
             If Me.RepairOrder IsNot Nothing AndAlso Me.RepairOrder.RepairOrderItems IsNot Nothing AndAlso Me.RepairOrder.RepairOrderItems.Length > 0 AndAlso Me.CurrentItemNo >= 0 AndAlso Me.RepairOrder.RepairOrderCharges IsNot Nothing Then
                 Dim bInvoiced As Boolean = False
                 For Each roc As RepairOrderCharge In Me.RepairOrder.RepairOrderCharges
-                    If (roc.RepairOrderID = Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).OwnerID AndAlso roc.RepairOrderItemID = Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).ObjectID AndAlso roc.TypeID = LinkType.pRepairOrderItem) Then
+                    If (roc.RepairOrderID = Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).OwnerID AndAlso roc.RepairOrderItemID = Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).ObjectID AndAlso roc.TypeID = Enums.RepairChargeType.Repair_Charge) Then
                         itemReceiveFromCustomer.externalRepair.ctxtCost.Enabled = False
                         itemReceiveFromCustomer.externalRepair.btnApply.Enabled = False
                         itemReceiveFromCustomer.externalRepair.chkInclusiveVATExternal.Enabled = False

@@ -21,7 +21,7 @@ Partial Public Class frmRepairOrder
         ' The locking rules below apply only when a current item exists and is already saved
         ' (ObjectID > 0). An unsaved or missing item takes the Else branch, which makes every
         ' location picker editable again.
-        If Me.CurrentItemNo >= 0 AndAlso Not Me.RepairOrder Is Nothing AndAlso Me.RepairOrder.RepairOrderItems.Count > 0 AndAlso CType(Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo), ModelBase).ObjectID > 0 Then
+        If Me.CurrentItemNo >= 0 AndAlso Not Me.RepairOrder Is Nothing AndAlso Me.RepairOrder.RepairOrderItems.Count > 0 AndAlso Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).ObjectID > 0 Then
             Me.dtpRepairOrderDate.Enabled = False
             If Me.itemReceiveFromCustomerGP.Checked Then
                 Me.itemNotExpectedGP.Enabled = False
@@ -127,7 +127,7 @@ Partial Public Class frmRepairOrder
             ' panel. CInt rounds, so an amount of "0.4" counts as 0 and "0.6" as 1.
             If Me.itemReceiveFromCustomerGP.Checked AndAlso _
                Me.itemReceiveFromCustomer.supplierReplacementGP.Checked AndAlso Not Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).SupplierItemReplacedTrackableItem Is Nothing AndAlso
-                CType(Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).SupplierItemReplacedTrackableItem, ModelBase).ObjectID > 0 Then
+                Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).SupplierItemReplacedTrackableItem.ObjectID > 0 Then
                 Me.itemReceiveFromCustomer.supplierReplacement.Enabled = False
 
             ElseIf Me.itemReceiveFromCustomerGP.Checked AndAlso _
@@ -144,7 +144,7 @@ Partial Public Class frmRepairOrder
                 Me.itemReceiveFromCustomer.supplierCredit.Enabled = False
             ElseIf Me.itemReceiveFromCustomerGP.Checked AndAlso _
               Me.itemReceiveFromCustomer.supplierReplacementGP.Checked AndAlso Not Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).SupplierItemReplacedTrackableItem Is Nothing AndAlso
-                CType(Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).SupplierItemReplacedTrackableItem, ModelBase).ObjectID > 0 Then
+                Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).SupplierItemReplacedTrackableItem.ObjectID > 0 Then
                 Me.itemReceiveFromCustomer.supplierCredit.Enabled = False
             Else
                 Me.itemReceiveFromCustomer.supplierCredit.Enabled = True
@@ -213,7 +213,7 @@ Partial Public Class frmRepairOrder
         Try
 
             'Double Buffer Enabled
-            Me.IsDoubleBufferEnabled = False
+            Me.DoubleBuffered = False
             ' MaxDate is the end of today, so any time today is allowed but no later day. The New
             ' action sets it again, because the form may stay open past midnight.
             Me.dtpRepairOrderDate.MaxDate = New Date(Date.Today.Year, Date.Today.Month, Date.Today.Day, 23, 59, 59)
@@ -292,7 +292,7 @@ Partial Public Class frmRepairOrder
                 Me.chkPrintInvoice.Checked = True
             End If
 
-            AlignForm("3", Me)
+            Common.AlignForm("3", Me)
 
         Catch ex As Exception
 
@@ -487,7 +487,7 @@ Partial Public Class frmRepairOrder
     Private Sub itemNotExpectedGP_CheckedChanged(sender As Object, e As EventArgs) Handles itemNotExpectedGP.CheckedChanged
         ' Once a saved item is marked as not expected from the customer, the section cannot be
         ' unchecked. The uncheck is reverted, and the handler exits before any enabling changes.
-        If Not Me.CurrentItemNo < 0 AndAlso Not Me.RepairOrder Is Nothing AndAlso Me.RepairOrder.RepairOrderItems.Count > 0 AndAlso CType(Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo), ModelBase).ObjectID > 0 AndAlso Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).IsItemNotExpectedFromCustomer Then
+        If Not Me.CurrentItemNo < 0 AndAlso Not Me.RepairOrder Is Nothing AndAlso Me.RepairOrder.RepairOrderItems.Count > 0 AndAlso Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).ObjectID > 0 AndAlso Me.RepairOrder.RepairOrderItems(Me.CurrentItemNo).IsItemNotExpectedFromCustomer Then
             If Not Me.itemNotExpectedGP.Checked Then
                 Me.itemNotExpectedGP.Checked = True
                 Exit Sub

@@ -238,7 +238,7 @@ Partial Public Class frmRepairOrder
 
         If CustomerID > 0 AndAlso Not drSaleCustomer Is Nothing Then
             ' Without right 328, the search is limited to the current customer.
-            If Not frmUserRightsValidate.VerifyUserRight(EnumSecurityRights.SaleORNonSale_SearchCustomersOtherThanTheAssigned_328, EnumSecurityRightsType.Execute, cSession.LogedInEmployeeID) Then
+            If Not frmUserRightsValidate.VerifyUserRight(Enums.SecurityRights.SaleORNonSale_SearchCustomersOtherThanTheAssigned_328, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID) Then
                 frmSaleSearch.CustomerID = CustomerID
             End If
 
@@ -323,7 +323,7 @@ Partial Public Class frmRepairOrder
 
             Dim b As Boolean = False
             ' Right 333 exempts the user from the loan-deposit rule for every item.
-            b = frmUserRightsValidate.VerifyUserRight(EnumSecurityRights.RepairsBookIn_AllowEditTrackableItem_333, EnumSecurityRightsType.Execute, cSession.LogedInEmployeeID)
+            b = frmUserRightsValidate.VerifyUserRight(Enums.SecurityRights.RepairsBookIn_AllowEditTrackableItem_333, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID)
 
             Dim i As Integer = 0
             For i = 0 To obRepairOrder.RepairOrderItems.Length - 1
@@ -404,7 +404,7 @@ Partial Public Class frmRepairOrder
                     For Each oRepaierOrderCharge In RepairOrder.RepairOrderCharges
                         If oRepaierOrderCharge.RepairOrderID = RepairOrder.RepairOrderItems(CurrentItemNo).OwnerID AndAlso _
                             oRepaierOrderCharge.RepairOrderItemID = RepairOrder.RepairOrderItems(CurrentItemNo).ObjectID AndAlso _
-                            oRepaierOrderCharge.TypeID = EnumLookupTypeValues.ROCharges_RepairCost_1 Then
+                            oRepaierOrderCharge.TypeID = Enums.RepairChargeType.Repair_Charge Then
                             If IsRepairInHouse Then
                                 itemReceiveFromCustomer.inhouseRepair.ctxtCost.Enabled = False
                                 itemReceiveFromCustomer.inhouseRepair.btnApply.Enabled = False

@@ -119,7 +119,7 @@ Partial Public Class frmRepairOrder
                     ' repair cost is kept as a single charge per item.
                     If item.RepairOrderID = rItem.OwnerID AndAlso
                         item.RepairOrderItemID = rItem.ObjectID AndAlso
-                        item.TypeID = enumCostItemType.Repair Then
+                        item.TypeID = Enums.RepairChargeType.Repair_Charge Then
                         If sourceControlFlag = True Then
                             ' The entered cost includes VAT, so it is reduced to the net amount
                             ' with the existing charge's own rate: net = gross * 100 / (100 +
@@ -145,7 +145,7 @@ Partial Public Class frmRepairOrder
 
                     ' The first cached product of Repair type supplies the code and tax rate. If
                     ' none exists, the method leaves without changing the order or the grid.
-                    Dim drrows As DataRow() = cSession.dsCache.Tables("tblProduct").[Select]("ProductTypeID = " & enumProductType.Repair)
+                    Dim drrows As DataRow() = cSession.dsCache.Tables("tblProduct").[Select]("ProductTypeID = " & Enums.ProductType.RepairCharge)
                     If drrows IsNot Nothing AndAlso drrows.Length > 0 Then
                         rROCharge.Product.ObjectID = CInt(drrows(0)("ProductID"))
                         rROCharge.Product.ProductCode = drrows(0)("ProductCode").ToString()
@@ -166,7 +166,7 @@ Partial Public Class frmRepairOrder
                             ' With VAT excluded the rate is 0, so 120.00 stays 120.00.
                             dCost = (dCost * 100) / (CDec(100) + rROCharge.TaxRate)
                         End If
-                        rROCharge.TypeID = enumCostItemType.Repair
+                        rROCharge.TypeID = Enums.RepairChargeType.Repair_Charge
                         rROCharge.Price = dCost
                         rROCharge.Cost = dCost
                         ChargesList.Add(rROCharge)
@@ -372,7 +372,7 @@ Partial Public Class frmRepairOrder
                 If Not drTrackableItem Is Nothing AndAlso drTrackableItem.Length > 0 Then
                     strTrackableItemName = GetTrackableName(drTrackableItem)
                     ' Only the cached trackable-item row gets the new status.
-                    CType(cSession.dsCache.Tables("tblTrackableItem").[Select]("TrackableItemID = " & SelectedNewTrackableItemID)(0), dsCache.tblTrackableItemRow).ItemStatusID = Common.enumTrackableItemStatus.Double
+                    cSession.dsCache.Tables("tblTrackableItem").[Select]("TrackableItemID = " & SelectedNewTrackableItemID)(0)("ItemStatusID") = cEnums.ItemStatus.ReservedLoan
                     Me.LoanPhoneLocationID = CInt(drTrackableItem(0)("LocationID").ToString())
                     Me.LoanPhoneProductID = productID
                     Me.LoanPhoneDescription = dr("ProductCode").ToString & " : " & strTrackableItemName

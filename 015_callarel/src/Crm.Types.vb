@@ -69,8 +69,9 @@ End Enum
 
 ''' <summary>
 ''' Functions of tblEmployeeFunction (an employee's granted functions) that screens test by name:
-''' replying to an internal message.
+''' replying to an internal message, releasing an allocated purchase order.
 ''' </summary>
 Public Enum FunctionID As Integer
     eReplyMessage = 1170
+    ReleaseAllocatedPO = 1062
 End Enum

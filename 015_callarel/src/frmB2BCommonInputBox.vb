@@ -132,7 +132,7 @@ Public Class frmB2BCommonInputBox
             End If
             ' These owner checks run after the mode branch, so their titles replace any title set
             ' above.
-            If TypeOf (CalritroOwner) Is frmDespatch Then
+            If TypeOf (CalritroOwner) Is frmDespatchN Then
                 Me.Text = TranslateText("Qty for lable print", "")
             ElseIf TypeOf (CalritroOwner) Is frmInvoiceSearch Then
                 Me.Text = TranslateText("print", "")

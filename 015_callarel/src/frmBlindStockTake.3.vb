@@ -278,7 +278,7 @@ Partial Public Class frmBlindStockTake
         dsLookups = New DataSet
         Dim ds As DataSet
 
-        Dim oWSAuthentication As New cSalestarAuthentication
+        Dim oWSAuthentication As New ws.cSalestarAuthentication
         Try
             oWSAuthentication.UserName = cSession.UserName
             oWSAuthentication.Password = cSession.Password

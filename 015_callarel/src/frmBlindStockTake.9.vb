@@ -10,6 +10,10 @@ Partial Public Class frmBlindStockTake
         Complete = 2
         PartiallyReviewed = 3
         ReviewCompleted = 4
+        Created = Incompelte
+        DiscrepancyReview = Complete
+        ResolveDiscrepancy = PartiallyReviewed
+        ReviewComplete = ReviewCompleted
     End Enum
 #End Region
 

@@ -91,7 +91,7 @@ Partial Public Class frmCustomerCall
 
 
                         ElseIf tCustomerType = CustomerType.Corporate Then
-                            If Not frmUserRightsValidate.VerifyUserRight(cFormId:=209, cRightId:=2, iEmployeeId:=cSession.LogedInEmployeeID) Then
+                            If Not frmUserRightsValidate.VerifyUserRight(209, 2, cSession.LogedInEmployeeID) Then
                                 MsgBox("You are not authorized to view corporate customer.", MsgBoxStyle.Information, "salestar connect")
                                 Exit Sub
                             End If

@@ -15,7 +15,7 @@ Public Class frmDealerPriceBookCategory
             ' The base selection changes only on OK; cancelling the search keeps it.
             If frm.ShowDialog() = DialogResult.OK Then
                 Me.SelectedDealers = mSelectedDearlerIDs
-                Me.SelectedDealerIDs = iSelectedDearlerIDs
+                Me.DealerIDs = iSelectedDearlerIDs
             End If
             frm.Dispose()
         Catch ex As Exception

@@ -639,17 +639,17 @@ Public Class frmDealerSearch
 
     Private Sub LoadAllLookupData()
         Try
-            Dim objType(1) As ReferenceDataType
-            objType(0) = ReferenceDataType.CustomerCategory
-            objType(1) = ReferenceDataType.SalestarEmployeeWithFullName
+            Dim objType(1) As wsReference.ReferenceDataType
+            objType(0) = wsReference.ReferenceDataType.CustomerCategory
+            objType(1) = wsReference.ReferenceDataType.SalestarEmployeeWithFullName
             GetReferenceData(objType)
             Dim listCustomerCategory As List(Of ReferenceData) = Nothing
             Dim listEmployeeWithFullName As List(Of ReferenceData) = Nothing
 
             ' Both lists must be present after GetReferenceData. If either is missing, the Count
             ' below fails and the handler shows the message without rebinding the combos.
-            cSession.ReferenceData.TryGetValue(ReferenceDataType.CustomerCategory, listCustomerCategory)
-            cSession.ReferenceData.TryGetValue(ReferenceDataType.SalestarEmployeeWithFullName, listEmployeeWithFullName)
+            cSession.ReferenceData.TryGetValue(wsReference.ReferenceDataType.CustomerCategory, listCustomerCategory)
+            cSession.ReferenceData.TryGetValue(wsReference.ReferenceDataType.SalestarEmployeeWithFullName, listEmployeeWithFullName)
 
             ' Arrays get Count + 1 slots because a VB array bound is the upper index. With 5
             ' categories the array holds 6 items: the placeholder at 0 and the list copied into 1
@@ -662,7 +662,7 @@ Public Class frmDealerSearch
 
             listItemCategory.ID = 0
             listItemCategory.Name = Calritro.View.Common.mCommon.TranslateText("<< All >>")
-            listItemCategory.DataType = ReferenceDataType.CustomerCategory
+            listItemCategory.DataType = wsReference.ReferenceDataType.CustomerCategory
 
             listCustomerCategory.CopyTo(0, arrIntakeActionList, 1, listCustomerCategory.Count)
             arrIntakeActionList.SetValue(listItemCategory, 0)
@@ -673,7 +673,7 @@ Public Class frmDealerSearch
 
             listItemAccountManager.ID = 0
             listItemAccountManager.Name = Calritro.View.Common.mCommon.TranslateText("<< Any >>")
-            listItemAccountManager.DataType = ReferenceDataType.SalestarEmployeeWithFullName
+            listItemAccountManager.DataType = wsReference.ReferenceDataType.SalestarEmployeeWithFullName
 
             listEmployeeWithFullName.CopyTo(0, arrAccountManager, 1, listEmployeeWithFullName.Count)
             arrAccountManager.SetValue(listItemAccountManager, 0)

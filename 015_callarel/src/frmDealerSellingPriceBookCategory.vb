@@ -25,7 +25,7 @@ Public Class frmDealerSellingPriceBookCategory
             If objfrm.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
                 Me.SelectedDealers = mSelectedDearlerIDs
-                Me.SelectedDealerIDs = iSelectedDearlerIDs
+                Me.DealerIDs = iSelectedDearlerIDs
 
             End If
 

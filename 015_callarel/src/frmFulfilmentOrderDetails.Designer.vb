@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmFulfilmentOrderDetails
-    Inherits Calritro.View.Sale.frmSaleBase
+    Inherits callarel.frmSaleBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -6,7 +6,7 @@ Imports Calritro.View.Common
 ''' Fulfilment view of a sale order, which can step through the owner's list of orders.
 ''' </summary>
 Public Class frmFulfilmentOrderDetails
-    Inherits Calritro.View.Sale.frmSaleBase
+    Inherits callarel.frmSaleBase
 
     Public Sub New()
         MyBase.New()

@@ -51,3 +51,40 @@ Partial Public Class frmFulfilmentSales
         End Set
     End Property
 End Class
+
+Partial Public Class frmFulfilmentSales
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>
+    ''' Opened from another screen (the manager's order lists) with bExternalCall True: an order
+    ''' shown then skips the selection of its lines.
+    ''' </summary>
+    Public Sub New(ByVal bExternalCall As Boolean)
+        Me.New()
+        mExtanalCall = bExternalCall
+    End Sub
+End Class
+
+Partial Public Class frmFulfilmentSales
+    ''' <summary>True when the order holds a single sale order, so its details need no Next/Back.</summary>
+    Public ReadOnly Property isOneSaleItem() As Boolean
+        Get
+            Return dgvHeader.RowCount <= 1
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Whether the order has a sale order after (iDirection 1) or before (0) the one whose
+    ''' reference is sSaleOrderRef, as the sale order details screen steps through them.
+    ''' </summary>
+    Public Function NextItem(ByVal iDirection As Integer, ByVal sSaleOrderRef As String) As Boolean
+        For i As Integer = 0 To dgvHeader.RowCount - 1
+            If CStr(dgvHeader.Rows(i).Cells("SalesOrderReferance").Value & "") = sSaleOrderRef Then
+                Return If(iDirection = 1, i < dgvHeader.RowCount - 1, i > 0)
+            End If
+        Next
+        Return False
+    End Function
+End Class

@@ -25,4 +25,34 @@ Partial Public Class frmGRN
         Return ReceiveNonTrackableItem(1, -1, LocationID, ProductID)
     End Function
 
+    ''' <summary>
+    ''' Shows the delivery with its VAT and the GRN's grand total: the received goods' net value and
+    ''' tax (mdReceivedValue, mdTax) plus the delivery charge and its VAT.
+    ''' </summary>
+    Private Sub ShowGRNTotals()
+        Dim dDelivery As Decimal = CDec(Val(txtDeliveryCharge.Text)) + CDec(Val(TxtDeliveryVat.Text))
+        TxtTotalDelivery.Text = Format(Decimal.Round(dDelivery, 2, MidpointRounding.AwayFromZero), "#0.00")
+        Dim dTotal As Decimal = Decimal.Round(mdReceivedValue + mdTax + dDelivery, 2, MidpointRounding.AwayFromZero)
+        lblReceivedValue.Text = Format(dTotal, cSession.CurrencySymbol & "#0.00")
+        txtTotalAmount.Text = Format(dTotal, "#0.00")
+    End Sub
+
+    ''' <summary>A new delivery charge brings its VAT at the default delivery rate (setting 1064).</summary>
+    Private Sub txtDeliveryCharge_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDeliveryCharge.TextChanged
+        TxtDeliveryVat.Text = Format(Decimal.Round(CDec(Val(txtDeliveryCharge.Text)) * dDefaultDeliveryVatRate / 100, 2, MidpointRounding.AwayFromZero), "#0.00")
+        ShowGRNTotals()
+    End Sub
+
+    ''' <summary>Delivery VAT typed by a user with the right to edit VAT.</summary>
+    Private Sub TxtDeliveryVat_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtDeliveryVat.TextChanged
+        ShowGRNTotals()
+    End Sub
+
+    ''' <summary>The goods' tax as CalculateTotal shows it, or as a user with the right to edit VAT types it.</summary>
+    Private Sub TxtTotalTax_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtTotalTax.TextChanged
+        mdTax = CDec(Val(TxtTotalTax.Text))
+        lblTotalTax.Text = Format(Decimal.Round(mdTax, 2, MidpointRounding.AwayFromZero), cSession.CurrencySymbol & "#0.00")
+        ShowGRNTotals()
+    End Sub
+
 End Class

@@ -302,11 +302,11 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub btnDespatchOLD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDespatchOLD.Click
         Try
-            If FormLoaded("frmDespatch") = True Then Exit Sub
+            If FormLoaded("frmDespatchN") = True Then Exit Sub
 
             Me.Cursor = Cursors.WaitCursor
 
-            Dim SO As New frmDespatch
+            Dim SO As New frmDespatchN
             SO.CalritroOwner = Me
             SO.Show()
 

@@ -141,7 +141,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub frmMain2_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmMain2_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         Try
             ' The per-employee folder under the temp path is removed on close. Errors are ignored
             ' so the tray icon is still disposed and the thread still exits.
@@ -156,7 +156,7 @@ Partial Public Class frmMain
         Application.ExitThread()
     End Sub
 
-    Private Sub frmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' Ctrl+O works as a two-step sequence. A key-down with Control held sets the flag and
         ' returns, and the next key-down opens the till if it is O. Any other key, including a
         ' repeated Ctrl key-down while the flag is set, clears the flag. So the O must be the very
@@ -171,7 +171,7 @@ Partial Public Class frmMain
         ctrlPressed = False
     End Sub
 
-    Private Sub frmMain2_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmMain2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             '-- Hide panel
             sbMain.Visible = False
@@ -189,7 +189,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub frmMain_Move(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmMain_Move(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Move
         If Me Is Nothing Then Exit Sub
         ' Balloons are shown on every move while the form is not minimized, as long as any of the
         ' three flags is set.
@@ -229,7 +229,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub frmMain2_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmMain2_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         pnlMain.Left = 3
         pnlMain.Width = Me.Width - 20
         pnlMain.Height = Me.Height - 150

@@ -79,19 +79,6 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' The height the other groups of a band take when one of them is expanded: the headers of the
-    ''' other visible groups.
-    ''' </summary>
-    Private Function GetClientReducionHeight(ByVal NaviGroupItems As List(Of NaviGroup)) As Integer
-        Dim iVisible As Integer = 0
-        For Each oNaviGroup As NaviGroup In NaviGroupItems
-            If oNaviGroup.Visible Then iVisible += 1
-        Next
-        If iVisible = 0 Then Return 0
-        Return (iVisible - 1) * NaviGroupItems(0).Padding.Top + 2
-    End Function
-
-    ''' <summary>
     ''' The web applications' button shows only to an employee who may use them.
     ''' </summary>
     Private Sub EnableWebApps(ByVal bEnable As Boolean)

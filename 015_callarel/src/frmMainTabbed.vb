@@ -94,8 +94,12 @@ Public Class frmMainTabbed
     Public Sub LoadMain()
         Me.frmMain.LoadMain()
     End Sub
+    Private bExiting As Boolean
     Private Sub frmMainTabbed_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        ' Closing this window ends the whole program, including forms shown outside it.
+        ' Closing this window ends the whole program, including forms shown outside it. Under Mono,
+        ' Application.Exit closes this window again: only the first closing exits.
+        If bExiting Then Exit Sub
+        bExiting = True
         Application.Exit()
     End Sub
 

@@ -40,7 +40,7 @@ Partial Public Class frmManager
                     MsgBox("No PO selected.", MsgBoxStyle.Information, "salestar connect")
                     Exit Sub
                 End If
-                Dim frmPO As New Salestar.Retail.frmPurchaseOrder(aSelOrders(0).Item("PurchaseOrderID"))
+                Dim frmPO As New frmPurchaseOrder(aSelOrders(0).Item("PurchaseOrderID"))
                 frmPO.SalestarOwner = Me
                 frmPO.ShowDialog()
                 frmPO.Dispose()
@@ -61,7 +61,7 @@ Partial Public Class frmManager
                         MsgBox("Select a Purchase Order.", MsgBoxStyle.Information, "salestar connect")
                         Exit Sub
                     End If
-                    Dim frmPO As New Salestar.Retail.frmPurchaseOrder(aSelectedOrders(0).Item("PurchaseOrderID"))
+                    Dim frmPO As New frmPurchaseOrder(aSelectedOrders(0).Item("PurchaseOrderID"))
                     frmPO.SalestarOwner = Me
                     frmPO.ShowDialog()
                     If Not (frmPO Is Nothing) Then

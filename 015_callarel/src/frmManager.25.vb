@@ -130,7 +130,7 @@ Partial Public Class frmManager
                                         fDirectSales.ShowDialog()
                                         If Not fDirectSales.IsDisposed Then fDirectSales.Dispose()
                                     Else
-                                        fRetailNew.set_LayawaySaleOrderID(False, True, SelectedSaleOrderID)
+                                        fRetailNew.LayawaySaleOrderID(False, True) = SelectedSaleOrderID
                                         fRetailNew.SalestarOwner = Me.SalestarOwner
                                         fRetailNew.StartPosition = FormStartPosition.CenterParent
                                         fRetailNew.ShowDialog()

@@ -32,6 +32,10 @@ Partial Public Class frmManager
         End Enum
     End Class
 
+    Private Enum enumRetailChannels
+        InternetSale = mCommon.SaleOrderChannel.Internet
+    End Enum
+
     ''' <summary>Sale channels of the order validation lists.</summary>
     Private Enum saleschannel
         Telesales = mCommon.SaleOrderChannel.CallCentre
@@ -82,11 +86,7 @@ Partial Public Class frmManager
 
     ''' <summary>Rights (function IDs) the manager window checks by name.</summary>
     Private Enum eFunction
-        CompleteConnectionRefOverride = 1170
-    End Enum
-
-    Private Enum FunctionID
-        ReleaseAllocatedPO = 1062
+        CompleteConnectionRefOverride = 1172
     End Enum
 
     Private Enum AccessRightsObjectID

@@ -710,9 +710,8 @@ Partial Class frmManager
         Me.ColumnHeader5.Width = 50
         Me.dgvDetails.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgvDetails.ContextMenuStrip = Me.ContextMenuStrip1
-        Me.btnClose.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnClose.Location = New System.Drawing.Point(880, 4)
-        Me.btnClose.Size = New System.Drawing.Size(100, 36)
+        Me.btnClose.Dock = System.Windows.Forms.DockStyle.Right
+        Me.btnClose.Width = 100
         Me.tsSaleOrder.Dock = System.Windows.Forms.DockStyle.Left
         Me.tsSales.Dock = System.Windows.Forms.DockStyle.Left
         Me.tsSaleOrder.Items.Add(Me.tsSplitbtnStop)
@@ -1021,7 +1020,7 @@ Partial Class frmManager
         Me.tsmiPOPendingSO.Name = "tsmiPOPendingSO"
         Me.tsmiPOPendingSO.Text = "Popending so"
         Me.tsmiCv2AvsPendingSO.Name = "tsmiCv2AvsPendingSO"
-        Me.tsmiCv2AvsPendingSO.Text = "Cv2avs pending so"
+        Me.tsmiCv2AvsPendingSO.Text = "Cv avs pending so"
         Me.tsmiQuotationPendingSO.Name = "tsmiQuotationPendingSO"
         Me.tsmiQuotationPendingSO.Text = "Quotation pending so"
         Me.tsmiProofPendingSO.Name = "tsmiProofPendingSO"
@@ -1113,40 +1112,40 @@ Partial Class frmManager
         Me.Label5.Location = New System.Drawing.Point(6, 9)
         Me.pnlListConnections.Controls.Add(Me.Label5)
         Me.Label4.AutoSize = True
-        Me.Label4.Location = New System.Drawing.Point(59, 9)
+        Me.Label4.Location = New System.Drawing.Point(80, 9)
         Me.pnlListConnections.Controls.Add(Me.Label4)
-        Me.cboChannel.Location = New System.Drawing.Point(112, 6)
+        Me.cboChannel.Location = New System.Drawing.Point(154, 6)
         Me.cboChannel.Size = New System.Drawing.Size(140, 21)
         Me.pnlListConnections.Controls.Add(Me.cboChannel)
-        Me.btnSearch.Location = New System.Drawing.Point(258, 6)
+        Me.btnSearch.Location = New System.Drawing.Point(300, 6)
         Me.btnSearch.Size = New System.Drawing.Size(118, 34)
         Me.pnlListConnections.Controls.Add(Me.btnSearch)
-        Me.cboSite.Location = New System.Drawing.Point(382, 6)
+        Me.cboSite.Location = New System.Drawing.Point(424, 6)
         Me.cboSite.Size = New System.Drawing.Size(140, 21)
         Me.pnlListConnections.Controls.Add(Me.cboSite)
-        Me.txtContactref.Location = New System.Drawing.Point(528, 6)
+        Me.txtContactref.Location = New System.Drawing.Point(570, 6)
         Me.txtContactref.Size = New System.Drawing.Size(120, 21)
         Me.pnlListConnections.Controls.Add(Me.txtContactref)
         Me.lblconnectionRef.AutoSize = True
-        Me.lblconnectionRef.Location = New System.Drawing.Point(654, 9)
+        Me.lblconnectionRef.Location = New System.Drawing.Point(696, 9)
         Me.pnlListConnections.Controls.Add(Me.lblconnectionRef)
-        Me.txtPhone.Location = New System.Drawing.Point(770, 6)
+        Me.txtPhone.Location = New System.Drawing.Point(812, 6)
         Me.txtPhone.Size = New System.Drawing.Size(120, 21)
         Me.pnlListConnections.Controls.Add(Me.txtPhone)
         Me.LblPhoneNo.AutoSize = True
-        Me.LblPhoneNo.Location = New System.Drawing.Point(896, 9)
+        Me.LblPhoneNo.Location = New System.Drawing.Point(6, 49)
         Me.pnlListConnections.Controls.Add(Me.LblPhoneNo)
-        Me.txtSalesOrderRef.Location = New System.Drawing.Point(6, 46)
+        Me.txtSalesOrderRef.Location = New System.Drawing.Point(80, 46)
         Me.txtSalesOrderRef.Size = New System.Drawing.Size(120, 21)
         Me.pnlListConnections.Controls.Add(Me.txtSalesOrderRef)
         Me.Label3.AutoSize = True
-        Me.Label3.Location = New System.Drawing.Point(132, 49)
+        Me.Label3.Location = New System.Drawing.Point(206, 49)
         Me.pnlListConnections.Controls.Add(Me.Label3)
-        Me.txtCustomer.Location = New System.Drawing.Point(185, 46)
+        Me.txtCustomer.Location = New System.Drawing.Point(287, 46)
         Me.txtCustomer.Size = New System.Drawing.Size(120, 21)
         Me.pnlListConnections.Controls.Add(Me.txtCustomer)
         Me.Label6.AutoSize = True
-        Me.Label6.Location = New System.Drawing.Point(311, 49)
+        Me.Label6.Location = New System.Drawing.Point(413, 49)
         Me.pnlListConnections.Controls.Add(Me.Label6)
         Me.pnlListConnections.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlListConnections.Height = 75
@@ -1179,22 +1178,22 @@ Partial Class frmManager
         Me.Label10.Location = New System.Drawing.Point(833, 9)
         Me.pnlListSaleOrders.Controls.Add(Me.Label10)
         Me.Label52.AutoSize = True
-        Me.Label52.Location = New System.Drawing.Point(886, 9)
+        Me.Label52.Location = New System.Drawing.Point(6, 49)
         Me.pnlListSaleOrders.Controls.Add(Me.Label52)
         Me.Label53.AutoSize = True
-        Me.Label53.Location = New System.Drawing.Point(6, 49)
+        Me.Label53.Location = New System.Drawing.Point(122, 49)
         Me.pnlListSaleOrders.Controls.Add(Me.Label53)
-        Me.dtpSaleOrderTo.Location = New System.Drawing.Point(59, 46)
+        Me.dtpSaleOrderTo.Location = New System.Drawing.Point(238, 46)
         Me.dtpSaleOrderTo.Size = New System.Drawing.Size(110, 21)
         Me.pnlListSaleOrders.Controls.Add(Me.dtpSaleOrderTo)
-        Me.dtpSaleOrderFrom.Location = New System.Drawing.Point(175, 46)
+        Me.dtpSaleOrderFrom.Location = New System.Drawing.Point(354, 46)
         Me.dtpSaleOrderFrom.Size = New System.Drawing.Size(110, 21)
         Me.pnlListSaleOrders.Controls.Add(Me.dtpSaleOrderFrom)
-        Me.txtProCode.Location = New System.Drawing.Point(291, 46)
+        Me.txtProCode.Location = New System.Drawing.Point(470, 46)
         Me.txtProCode.Size = New System.Drawing.Size(120, 21)
         Me.pnlListSaleOrders.Controls.Add(Me.txtProCode)
         Me.Label58.AutoSize = True
-        Me.Label58.Location = New System.Drawing.Point(417, 49)
+        Me.Label58.Location = New System.Drawing.Point(596, 49)
         Me.pnlListSaleOrders.Controls.Add(Me.Label58)
         Me.pnlListSaleOrders.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlListSaleOrders.Height = 75
@@ -1202,10 +1201,10 @@ Partial Class frmManager
         Me.Label12.AutoSize = True
         Me.Label12.Location = New System.Drawing.Point(6, 9)
         Me.pnlListPendingFulfilmentInvoice.Controls.Add(Me.Label12)
-        Me.txtFulfilmentRef.Location = New System.Drawing.Point(59, 6)
+        Me.txtFulfilmentRef.Location = New System.Drawing.Point(129, 6)
         Me.txtFulfilmentRef.Size = New System.Drawing.Size(120, 21)
         Me.pnlListPendingFulfilmentInvoice.Controls.Add(Me.txtFulfilmentRef)
-        Me.btn4Search.Location = New System.Drawing.Point(185, 6)
+        Me.btn4Search.Location = New System.Drawing.Point(255, 6)
         Me.btn4Search.Size = New System.Drawing.Size(118, 34)
         Me.pnlListPendingFulfilmentInvoice.Controls.Add(Me.btn4Search)
         Me.pnlListPendingFulfilmentInvoice.Dock = System.Windows.Forms.DockStyle.Top
@@ -1215,33 +1214,33 @@ Partial Class frmManager
         Me.Label15.Location = New System.Drawing.Point(6, 9)
         Me.pnlListPendingSupplierInvoicePayment.Controls.Add(Me.Label15)
         Me.Label16.AutoSize = True
-        Me.Label16.Location = New System.Drawing.Point(59, 9)
+        Me.Label16.Location = New System.Drawing.Point(73, 9)
         Me.pnlListPendingSupplierInvoicePayment.Controls.Add(Me.Label16)
-        Me.cbo5Status.Location = New System.Drawing.Point(112, 6)
+        Me.cbo5Status.Location = New System.Drawing.Point(140, 6)
         Me.cbo5Status.Size = New System.Drawing.Size(140, 21)
         Me.pnlListPendingSupplierInvoicePayment.Controls.Add(Me.cbo5Status)
-        Me.txt5GrnRef.Location = New System.Drawing.Point(258, 6)
+        Me.txt5GrnRef.Location = New System.Drawing.Point(286, 6)
         Me.txt5GrnRef.Size = New System.Drawing.Size(120, 21)
         Me.pnlListPendingSupplierInvoicePayment.Controls.Add(Me.txt5GrnRef)
-        Me.btn5Search.Location = New System.Drawing.Point(384, 6)
+        Me.btn5Search.Location = New System.Drawing.Point(412, 6)
         Me.btn5Search.Size = New System.Drawing.Size(118, 34)
         Me.pnlListPendingSupplierInvoicePayment.Controls.Add(Me.btn5Search)
-        Me.txt5PurchaseRef.Location = New System.Drawing.Point(508, 6)
+        Me.txt5PurchaseRef.Location = New System.Drawing.Point(536, 6)
         Me.txt5PurchaseRef.Size = New System.Drawing.Size(120, 21)
         Me.pnlListPendingSupplierInvoicePayment.Controls.Add(Me.txt5PurchaseRef)
         Me.Label18.AutoSize = True
-        Me.Label18.Location = New System.Drawing.Point(634, 9)
+        Me.Label18.Location = New System.Drawing.Point(662, 9)
         Me.pnlListPendingSupplierInvoicePayment.Controls.Add(Me.Label18)
-        Me.txtDeliveryRef.Location = New System.Drawing.Point(687, 6)
+        Me.txtDeliveryRef.Location = New System.Drawing.Point(771, 6)
         Me.txtDeliveryRef.Size = New System.Drawing.Size(120, 21)
         Me.pnlListPendingSupplierInvoicePayment.Controls.Add(Me.txtDeliveryRef)
         Me.Label27.AutoSize = True
-        Me.Label27.Location = New System.Drawing.Point(813, 9)
+        Me.Label27.Location = New System.Drawing.Point(897, 9)
         Me.pnlListPendingSupplierInvoicePayment.Controls.Add(Me.Label27)
         Me.Label26.AutoSize = True
-        Me.Label26.Location = New System.Drawing.Point(866, 9)
+        Me.Label26.Location = New System.Drawing.Point(6, 49)
         Me.pnlListPendingSupplierInvoicePayment.Controls.Add(Me.Label26)
-        Me.cboSupplier.Location = New System.Drawing.Point(6, 46)
+        Me.cboSupplier.Location = New System.Drawing.Point(87, 46)
         Me.cboSupplier.Size = New System.Drawing.Size(140, 21)
         Me.pnlListPendingSupplierInvoicePayment.Controls.Add(Me.cboSupplier)
         Me.pnlListPendingSupplierInvoicePayment.Dock = System.Windows.Forms.DockStyle.Top
@@ -1251,28 +1250,28 @@ Partial Class frmManager
         Me.Label17.Location = New System.Drawing.Point(6, 9)
         Me.pnlListPendingSupplierCreditNote.Controls.Add(Me.Label17)
         Me.Label19.AutoSize = True
-        Me.Label19.Location = New System.Drawing.Point(59, 9)
+        Me.Label19.Location = New System.Drawing.Point(164, 9)
         Me.pnlListPendingSupplierCreditNote.Controls.Add(Me.Label19)
-        Me.txtSupplierReturnRef.Location = New System.Drawing.Point(112, 6)
+        Me.txtSupplierReturnRef.Location = New System.Drawing.Point(322, 6)
         Me.txtSupplierReturnRef.Size = New System.Drawing.Size(120, 21)
         Me.pnlListPendingSupplierCreditNote.Controls.Add(Me.txtSupplierReturnRef)
-        Me.btn6Search.Location = New System.Drawing.Point(238, 6)
+        Me.btn6Search.Location = New System.Drawing.Point(448, 6)
         Me.btn6Search.Size = New System.Drawing.Size(118, 34)
         Me.pnlListPendingSupplierCreditNote.Controls.Add(Me.btn6Search)
         Me.Label20.AutoSize = True
-        Me.Label20.Location = New System.Drawing.Point(362, 9)
+        Me.Label20.Location = New System.Drawing.Point(572, 9)
         Me.pnlListPendingSupplierCreditNote.Controls.Add(Me.Label20)
-        Me.txtDispatchRef.Location = New System.Drawing.Point(415, 6)
+        Me.txtDispatchRef.Location = New System.Drawing.Point(681, 6)
         Me.txtDispatchRef.Size = New System.Drawing.Size(120, 21)
         Me.pnlListPendingSupplierCreditNote.Controls.Add(Me.txtDispatchRef)
-        Me.CboStatus.Location = New System.Drawing.Point(541, 6)
+        Me.CboStatus.Location = New System.Drawing.Point(807, 6)
         Me.CboStatus.Size = New System.Drawing.Size(140, 21)
         Me.pnlListPendingSupplierCreditNote.Controls.Add(Me.CboStatus)
-        Me.cmb14Supplier.Location = New System.Drawing.Point(687, 6)
+        Me.cmb14Supplier.Location = New System.Drawing.Point(6, 46)
         Me.cmb14Supplier.Size = New System.Drawing.Size(140, 21)
         Me.pnlListPendingSupplierCreditNote.Controls.Add(Me.cmb14Supplier)
         Me.pnlListPendingSupplierCreditNote.Dock = System.Windows.Forms.DockStyle.Top
-        Me.pnlListPendingSupplierCreditNote.Height = 48
+        Me.pnlListPendingSupplierCreditNote.Height = 75
         Me.pnlInnerTop.Controls.Add(Me.pnlListPendingSupplierCreditNote)
         Me.btnWarehouse_DespatchCollect.Location = New System.Drawing.Point(6, 6)
         Me.btnWarehouse_DespatchCollect.Size = New System.Drawing.Size(118, 34)
@@ -1335,7 +1334,7 @@ Partial Class frmManager
         Me.Label76.Location = New System.Drawing.Point(122, 49)
         Me.pnlDespatchCollectionPending.Controls.Add(Me.Label76)
         Me.Label77.AutoSize = True
-        Me.Label77.Location = New System.Drawing.Point(175, 49)
+        Me.Label77.Location = New System.Drawing.Point(259, 49)
         Me.pnlDespatchCollectionPending.Controls.Add(Me.Label77)
         Me.pnlDespatchCollectionPending.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlDespatchCollectionPending.Height = 75
@@ -1356,24 +1355,24 @@ Partial Class frmManager
         Me.Label42.Location = New System.Drawing.Point(256, 9)
         Me.pnlInvoicePendding.Controls.Add(Me.Label42)
         Me.Label43.AutoSize = True
-        Me.Label43.Location = New System.Drawing.Point(309, 9)
+        Me.Label43.Location = New System.Drawing.Point(295, 9)
         Me.pnlInvoicePendding.Controls.Add(Me.Label43)
         Me.Label44.AutoSize = True
-        Me.Label44.Location = New System.Drawing.Point(362, 9)
+        Me.Label44.Location = New System.Drawing.Point(334, 9)
         Me.pnlInvoicePendding.Controls.Add(Me.Label44)
-        Me.dtp20To.Location = New System.Drawing.Point(415, 6)
+        Me.dtp20To.Location = New System.Drawing.Point(373, 6)
         Me.dtp20To.Size = New System.Drawing.Size(110, 21)
         Me.pnlInvoicePendding.Controls.Add(Me.dtp20To)
-        Me.dtp20From.Location = New System.Drawing.Point(531, 6)
+        Me.dtp20From.Location = New System.Drawing.Point(489, 6)
         Me.dtp20From.Size = New System.Drawing.Size(110, 21)
         Me.pnlInvoicePendding.Controls.Add(Me.dtp20From)
-        Me.txt20Customer.Location = New System.Drawing.Point(647, 6)
+        Me.txt20Customer.Location = New System.Drawing.Point(605, 6)
         Me.txt20Customer.Size = New System.Drawing.Size(120, 21)
         Me.pnlInvoicePendding.Controls.Add(Me.txt20Customer)
         Me.Label45.AutoSize = True
-        Me.Label45.Location = New System.Drawing.Point(773, 9)
+        Me.Label45.Location = New System.Drawing.Point(731, 9)
         Me.pnlInvoicePendding.Controls.Add(Me.Label45)
-        Me.txt20SORef.Location = New System.Drawing.Point(826, 6)
+        Me.txt20SORef.Location = New System.Drawing.Point(791, 6)
         Me.txt20SORef.Size = New System.Drawing.Size(120, 21)
         Me.pnlInvoicePendding.Controls.Add(Me.txt20SORef)
         Me.pnlInvoicePendding.Dock = System.Windows.Forms.DockStyle.Top
@@ -1491,40 +1490,40 @@ Partial Class frmManager
         Me.Label54.Location = New System.Drawing.Point(262, 9)
         Me.pnlListPendingPickLists.Controls.Add(Me.Label54)
         Me.Label55.AutoSize = True
-        Me.Label55.Location = New System.Drawing.Point(315, 9)
+        Me.Label55.Location = New System.Drawing.Point(350, 9)
         Me.pnlListPendingPickLists.Controls.Add(Me.Label55)
-        Me.dtpPickupTo.Location = New System.Drawing.Point(368, 6)
+        Me.dtpPickupTo.Location = New System.Drawing.Point(438, 6)
         Me.dtpPickupTo.Size = New System.Drawing.Size(110, 21)
         Me.pnlListPendingPickLists.Controls.Add(Me.dtpPickupTo)
-        Me.dtpPickupfrom.Location = New System.Drawing.Point(484, 6)
+        Me.dtpPickupfrom.Location = New System.Drawing.Point(554, 6)
         Me.dtpPickupfrom.Size = New System.Drawing.Size(110, 21)
         Me.pnlListPendingPickLists.Controls.Add(Me.dtpPickupfrom)
         Me.lbl3Status.AutoSize = True
-        Me.lbl3Status.Location = New System.Drawing.Point(600, 9)
+        Me.lbl3Status.Location = New System.Drawing.Point(670, 9)
         Me.pnlListPendingPickLists.Controls.Add(Me.lbl3Status)
-        Me.Cbo3Status.Location = New System.Drawing.Point(667, 6)
+        Me.Cbo3Status.Location = New System.Drawing.Point(730, 6)
         Me.Cbo3Status.Size = New System.Drawing.Size(140, 21)
         Me.pnlListPendingPickLists.Controls.Add(Me.Cbo3Status)
         Me.Label11.AutoSize = True
-        Me.Label11.Location = New System.Drawing.Point(813, 9)
+        Me.Label11.Location = New System.Drawing.Point(6, 36)
         Me.pnlListPendingPickLists.Controls.Add(Me.Label11)
         Me.Label13.AutoSize = True
-        Me.Label13.Location = New System.Drawing.Point(866, 9)
+        Me.Label13.Location = New System.Drawing.Point(129, 36)
         Me.pnlListPendingPickLists.Controls.Add(Me.Label13)
-        Me.txt3SaleOrderRef.Location = New System.Drawing.Point(6, 33)
+        Me.txt3SaleOrderRef.Location = New System.Drawing.Point(252, 33)
         Me.txt3SaleOrderRef.Size = New System.Drawing.Size(120, 21)
         Me.pnlListPendingPickLists.Controls.Add(Me.txt3SaleOrderRef)
-        Me.btn3Search.Location = New System.Drawing.Point(132, 33)
+        Me.btn3Search.Location = New System.Drawing.Point(378, 33)
         Me.btn3Search.Size = New System.Drawing.Size(118, 34)
         Me.pnlListPendingPickLists.Controls.Add(Me.btn3Search)
-        Me.cbo3Channel.Location = New System.Drawing.Point(256, 33)
+        Me.cbo3Channel.Location = New System.Drawing.Point(502, 33)
         Me.cbo3Channel.Size = New System.Drawing.Size(140, 21)
         Me.pnlListPendingPickLists.Controls.Add(Me.cbo3Channel)
-        Me.txt3Customer.Location = New System.Drawing.Point(402, 33)
+        Me.txt3Customer.Location = New System.Drawing.Point(648, 33)
         Me.txt3Customer.Size = New System.Drawing.Size(120, 21)
         Me.pnlListPendingPickLists.Controls.Add(Me.txt3Customer)
         Me.Label14.AutoSize = True
-        Me.Label14.Location = New System.Drawing.Point(528, 36)
+        Me.Label14.Location = New System.Drawing.Point(774, 36)
         Me.pnlListPendingPickLists.Controls.Add(Me.Label14)
         Me.pnlListPendingPickLists.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlListPendingPickLists.Height = 75
@@ -1557,13 +1556,13 @@ Partial Class frmManager
         Me.Label56.Location = New System.Drawing.Point(238, 9)
         Me.pnlDealerConnections.Controls.Add(Me.Label56)
         Me.Label57.AutoSize = True
-        Me.Label57.Location = New System.Drawing.Point(291, 9)
+        Me.Label57.Location = New System.Drawing.Point(319, 9)
         Me.pnlDealerConnections.Controls.Add(Me.Label57)
-        Me.cmbNetworks.Location = New System.Drawing.Point(344, 6)
+        Me.cmbNetworks.Location = New System.Drawing.Point(400, 6)
         Me.cmbNetworks.Size = New System.Drawing.Size(140, 21)
         Me.pnlDealerConnections.Controls.Add(Me.cmbNetworks)
         Me.Label59.AutoSize = True
-        Me.Label59.Location = New System.Drawing.Point(490, 9)
+        Me.Label59.Location = New System.Drawing.Point(546, 9)
         Me.pnlDealerConnections.Controls.Add(Me.Label59)
         Me.pnlDealerConnections.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlDealerConnections.Height = 35
@@ -1668,36 +1667,36 @@ Partial Class frmManager
         Me.Label68.Location = New System.Drawing.Point(152, 9)
         Me.pnlInvoiceCreditNotePrintPending.Controls.Add(Me.Label68)
         Me.Label70.AutoSize = True
-        Me.Label70.Location = New System.Drawing.Point(205, 9)
+        Me.Label70.Location = New System.Drawing.Point(254, 9)
         Me.pnlInvoiceCreditNotePrintPending.Controls.Add(Me.Label70)
         Me.Label72.AutoSize = True
-        Me.Label72.Location = New System.Drawing.Point(258, 9)
+        Me.Label72.Location = New System.Drawing.Point(356, 9)
         Me.pnlInvoiceCreditNotePrintPending.Controls.Add(Me.Label72)
         Me.Label73.AutoSize = True
-        Me.Label73.Location = New System.Drawing.Point(311, 9)
+        Me.Label73.Location = New System.Drawing.Point(458, 9)
         Me.pnlInvoiceCreditNotePrintPending.Controls.Add(Me.Label73)
-        Me.dtpICPPDateTo.Location = New System.Drawing.Point(364, 6)
+        Me.dtpICPPDateTo.Location = New System.Drawing.Point(560, 6)
         Me.dtpICPPDateTo.Size = New System.Drawing.Size(110, 21)
         Me.pnlInvoiceCreditNotePrintPending.Controls.Add(Me.dtpICPPDateTo)
-        Me.dtpICPPDateFrom.Location = New System.Drawing.Point(480, 6)
+        Me.dtpICPPDateFrom.Location = New System.Drawing.Point(676, 6)
         Me.dtpICPPDateFrom.Size = New System.Drawing.Size(110, 21)
         Me.pnlInvoiceCreditNotePrintPending.Controls.Add(Me.dtpICPPDateFrom)
-        Me.txtICPPCustomerDealer.Location = New System.Drawing.Point(596, 6)
+        Me.txtICPPCustomerDealer.Location = New System.Drawing.Point(792, 6)
         Me.txtICPPCustomerDealer.Size = New System.Drawing.Size(120, 21)
         Me.pnlInvoiceCreditNotePrintPending.Controls.Add(Me.txtICPPCustomerDealer)
         Me.Label74.AutoSize = True
-        Me.Label74.Location = New System.Drawing.Point(722, 9)
+        Me.Label74.Location = New System.Drawing.Point(6, 36)
         Me.pnlInvoiceCreditNotePrintPending.Controls.Add(Me.Label74)
-        Me.txtICPPOrderReferene.Location = New System.Drawing.Point(775, 6)
+        Me.txtICPPOrderReferene.Location = New System.Drawing.Point(157, 33)
         Me.txtICPPOrderReferene.Size = New System.Drawing.Size(120, 21)
         Me.pnlInvoiceCreditNotePrintPending.Controls.Add(Me.txtICPPOrderReferene)
         Me.Label75.AutoSize = True
-        Me.Label75.Location = New System.Drawing.Point(901, 9)
+        Me.Label75.Location = New System.Drawing.Point(283, 36)
         Me.pnlInvoiceCreditNotePrintPending.Controls.Add(Me.Label75)
-        Me.txtICPPInvoiceReference.Location = New System.Drawing.Point(6, 33)
+        Me.txtICPPInvoiceReference.Location = New System.Drawing.Point(455, 33)
         Me.txtICPPInvoiceReference.Size = New System.Drawing.Size(120, 21)
         Me.pnlInvoiceCreditNotePrintPending.Controls.Add(Me.txtICPPInvoiceReference)
-        Me.btnInvoiceCreditNotePrintPendingSearch.Location = New System.Drawing.Point(132, 33)
+        Me.btnInvoiceCreditNotePrintPendingSearch.Location = New System.Drawing.Point(581, 33)
         Me.btnInvoiceCreditNotePrintPendingSearch.Size = New System.Drawing.Size(118, 34)
         Me.pnlInvoiceCreditNotePrintPending.Controls.Add(Me.btnInvoiceCreditNotePrintPendingSearch)
         Me.pnlInvoiceCreditNotePrintPending.Dock = System.Windows.Forms.DockStyle.Top
@@ -1761,27 +1760,27 @@ Partial Class frmManager
         Me.Label78.Location = New System.Drawing.Point(382, 9)
         Me.pnlDealerRetrunRecivePending.Controls.Add(Me.Label78)
         Me.Label79.AutoSize = True
-        Me.Label79.Location = New System.Drawing.Point(435, 9)
+        Me.Label79.Location = New System.Drawing.Point(498, 9)
         Me.pnlDealerRetrunRecivePending.Controls.Add(Me.Label79)
-        Me.txtReferenceDRR.Location = New System.Drawing.Point(488, 6)
+        Me.txtReferenceDRR.Location = New System.Drawing.Point(614, 6)
         Me.txtReferenceDRR.Size = New System.Drawing.Size(120, 21)
         Me.pnlDealerRetrunRecivePending.Controls.Add(Me.txtReferenceDRR)
         Me.Label80.AutoSize = True
-        Me.Label80.Location = New System.Drawing.Point(614, 9)
+        Me.Label80.Location = New System.Drawing.Point(740, 9)
         Me.pnlDealerRetrunRecivePending.Controls.Add(Me.Label80)
-        Me.txtDealerDRR.Location = New System.Drawing.Point(667, 6)
+        Me.txtDealerDRR.Location = New System.Drawing.Point(835, 6)
         Me.txtDealerDRR.Size = New System.Drawing.Size(120, 21)
         Me.pnlDealerRetrunRecivePending.Controls.Add(Me.txtDealerDRR)
         Me.Label87.AutoSize = True
-        Me.Label87.Location = New System.Drawing.Point(793, 9)
+        Me.Label87.Location = New System.Drawing.Point(6, 49)
         Me.pnlDealerRetrunRecivePending.Controls.Add(Me.Label87)
         Me.Label88.AutoSize = True
-        Me.Label88.Location = New System.Drawing.Point(846, 9)
+        Me.Label88.Location = New System.Drawing.Point(108, 49)
         Me.pnlDealerRetrunRecivePending.Controls.Add(Me.Label88)
-        Me.dtpDateToDRR.Location = New System.Drawing.Point(6, 46)
+        Me.dtpDateToDRR.Location = New System.Drawing.Point(210, 46)
         Me.dtpDateToDRR.Size = New System.Drawing.Size(110, 21)
         Me.pnlDealerRetrunRecivePending.Controls.Add(Me.dtpDateToDRR)
-        Me.dtpDateFromDRR.Location = New System.Drawing.Point(122, 46)
+        Me.dtpDateFromDRR.Location = New System.Drawing.Point(326, 46)
         Me.dtpDateFromDRR.Size = New System.Drawing.Size(110, 21)
         Me.pnlDealerRetrunRecivePending.Controls.Add(Me.dtpDateFromDRR)
         Me.pnlDealerRetrunRecivePending.Dock = System.Windows.Forms.DockStyle.Top
@@ -1797,39 +1796,39 @@ Partial Class frmManager
         Me.Label86.Location = New System.Drawing.Point(6, 9)
         Me.pnlDealerReturn.Controls.Add(Me.Label86)
         Me.Label85.AutoSize = True
-        Me.Label85.Location = New System.Drawing.Point(59, 9)
+        Me.Label85.Location = New System.Drawing.Point(87, 9)
         Me.pnlDealerReturn.Controls.Add(Me.Label85)
-        Me.txtDRDealer.Location = New System.Drawing.Point(112, 6)
+        Me.txtDRDealer.Location = New System.Drawing.Point(168, 6)
         Me.txtDRDealer.Size = New System.Drawing.Size(120, 21)
         Me.pnlDealerReturn.Controls.Add(Me.txtDRDealer)
-        Me.dtpDRDateTo.Location = New System.Drawing.Point(238, 6)
+        Me.dtpDRDateTo.Location = New System.Drawing.Point(294, 6)
         Me.dtpDRDateTo.Size = New System.Drawing.Size(110, 21)
         Me.pnlDealerReturn.Controls.Add(Me.dtpDRDateTo)
-        Me.dtpDRDateFrom.Location = New System.Drawing.Point(354, 6)
+        Me.dtpDRDateFrom.Location = New System.Drawing.Point(410, 6)
         Me.dtpDRDateFrom.Size = New System.Drawing.Size(110, 21)
         Me.pnlDealerReturn.Controls.Add(Me.dtpDRDateFrom)
-        Me.txtDRTrackableNumber.Location = New System.Drawing.Point(470, 6)
+        Me.txtDRTrackableNumber.Location = New System.Drawing.Point(526, 6)
         Me.txtDRTrackableNumber.Size = New System.Drawing.Size(120, 21)
         Me.pnlDealerReturn.Controls.Add(Me.txtDRTrackableNumber)
         Me.Label81.AutoSize = True
-        Me.Label81.Location = New System.Drawing.Point(596, 9)
+        Me.Label81.Location = New System.Drawing.Point(652, 9)
         Me.pnlDealerReturn.Controls.Add(Me.Label81)
-        Me.txtDRRANumber.Location = New System.Drawing.Point(649, 6)
+        Me.txtDRRANumber.Location = New System.Drawing.Point(747, 6)
         Me.txtDRRANumber.Size = New System.Drawing.Size(120, 21)
         Me.pnlDealerReturn.Controls.Add(Me.txtDRRANumber)
         Me.Label82.AutoSize = True
-        Me.Label82.Location = New System.Drawing.Point(775, 9)
+        Me.Label82.Location = New System.Drawing.Point(873, 9)
         Me.pnlDealerReturn.Controls.Add(Me.Label82)
         Me.Label83.AutoSize = True
-        Me.Label83.Location = New System.Drawing.Point(828, 9)
+        Me.Label83.Location = New System.Drawing.Point(6, 36)
         Me.pnlDealerReturn.Controls.Add(Me.Label83)
-        Me.txtDRProduct.Location = New System.Drawing.Point(6, 33)
+        Me.txtDRProduct.Location = New System.Drawing.Point(94, 33)
         Me.txtDRProduct.Size = New System.Drawing.Size(120, 21)
         Me.pnlDealerReturn.Controls.Add(Me.txtDRProduct)
         Me.Label84.AutoSize = True
-        Me.Label84.Location = New System.Drawing.Point(132, 36)
+        Me.Label84.Location = New System.Drawing.Point(220, 36)
         Me.pnlDealerReturn.Controls.Add(Me.Label84)
-        Me.btnDRSearch.Location = New System.Drawing.Point(185, 33)
+        Me.btnDRSearch.Location = New System.Drawing.Point(308, 33)
         Me.btnDRSearch.Size = New System.Drawing.Size(118, 34)
         Me.pnlDealerReturn.Controls.Add(Me.btnDRSearch)
         Me.pnlDealerReturn.Dock = System.Windows.Forms.DockStyle.Top
@@ -1875,31 +1874,31 @@ Partial Class frmManager
         Me.Label89.Location = New System.Drawing.Point(132, 9)
         Me.pnlSuspendedConnecions.Controls.Add(Me.Label89)
         Me.Label90.AutoSize = True
-        Me.Label90.Location = New System.Drawing.Point(185, 9)
+        Me.Label90.Location = New System.Drawing.Point(346, 9)
         Me.pnlSuspendedConnecions.Controls.Add(Me.Label90)
-        Me.txtSuspendConnectionPhoneNo.Location = New System.Drawing.Point(238, 6)
+        Me.txtSuspendConnectionPhoneNo.Location = New System.Drawing.Point(560, 6)
         Me.txtSuspendConnectionPhoneNo.Size = New System.Drawing.Size(120, 21)
         Me.pnlSuspendedConnecions.Controls.Add(Me.txtSuspendConnectionPhoneNo)
         Me.Label92.AutoSize = True
-        Me.Label92.Location = New System.Drawing.Point(364, 9)
+        Me.Label92.Location = New System.Drawing.Point(686, 9)
         Me.pnlSuspendedConnecions.Controls.Add(Me.Label92)
         Me.Label93.AutoSize = True
-        Me.Label93.Location = New System.Drawing.Point(417, 9)
+        Me.Label93.Location = New System.Drawing.Point(6, 36)
         Me.pnlSuspendedConnecions.Controls.Add(Me.Label93)
-        Me.cmbSuspendConnectionChannel.Location = New System.Drawing.Point(470, 6)
+        Me.cmbSuspendConnectionChannel.Location = New System.Drawing.Point(213, 33)
         Me.cmbSuspendConnectionChannel.Size = New System.Drawing.Size(140, 21)
         Me.pnlSuspendedConnecions.Controls.Add(Me.cmbSuspendConnectionChannel)
-        Me.txtSuspendConnectionSORef.Location = New System.Drawing.Point(616, 6)
+        Me.txtSuspendConnectionSORef.Location = New System.Drawing.Point(359, 33)
         Me.txtSuspendConnectionSORef.Size = New System.Drawing.Size(120, 21)
         Me.pnlSuspendedConnecions.Controls.Add(Me.txtSuspendConnectionSORef)
-        Me.btnSuspendConnectionSearch.Location = New System.Drawing.Point(742, 6)
+        Me.btnSuspendConnectionSearch.Location = New System.Drawing.Point(485, 33)
         Me.btnSuspendConnectionSearch.Size = New System.Drawing.Size(118, 34)
         Me.pnlSuspendedConnecions.Controls.Add(Me.btnSuspendConnectionSearch)
-        Me.txtSuspendConnectionCustomer.Location = New System.Drawing.Point(6, 46)
+        Me.txtSuspendConnectionCustomer.Location = New System.Drawing.Point(609, 33)
         Me.txtSuspendConnectionCustomer.Size = New System.Drawing.Size(120, 21)
         Me.pnlSuspendedConnecions.Controls.Add(Me.txtSuspendConnectionCustomer)
         Me.Label94.AutoSize = True
-        Me.Label94.Location = New System.Drawing.Point(132, 49)
+        Me.Label94.Location = New System.Drawing.Point(735, 36)
         Me.pnlSuspendedConnecions.Controls.Add(Me.Label94)
         Me.pnlSuspendedConnecions.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlSuspendedConnecions.Height = 75
@@ -1974,12 +1973,12 @@ Partial Class frmManager
         Me.Label131.Location = New System.Drawing.Point(362, 9)
         Me.pnlDealerApprovalSearch.Controls.Add(Me.Label131)
         Me.Label135.AutoSize = True
-        Me.Label135.Location = New System.Drawing.Point(415, 9)
+        Me.Label135.Location = New System.Drawing.Point(492, 9)
         Me.pnlDealerApprovalSearch.Controls.Add(Me.Label135)
         Me.Label134.AutoSize = True
-        Me.Label134.Location = New System.Drawing.Point(468, 9)
+        Me.Label134.Location = New System.Drawing.Point(622, 9)
         Me.pnlDealerApprovalSearch.Controls.Add(Me.Label134)
-        Me.cmbAccountManager.Location = New System.Drawing.Point(521, 6)
+        Me.cmbAccountManager.Location = New System.Drawing.Point(752, 6)
         Me.cmbAccountManager.Size = New System.Drawing.Size(140, 21)
         Me.pnlDealerApprovalSearch.Controls.Add(Me.cmbAccountManager)
         Me.pnlDealerApprovalSearch.Dock = System.Windows.Forms.DockStyle.Top
@@ -2055,21 +2054,21 @@ Partial Class frmManager
         Me.Label30.Location = New System.Drawing.Point(238, 9)
         Me.pnlPOAuthorisationPending.Controls.Add(Me.Label30)
         Me.Label32.AutoSize = True
-        Me.Label32.Location = New System.Drawing.Point(291, 9)
+        Me.Label32.Location = New System.Drawing.Point(319, 9)
         Me.pnlPOAuthorisationPending.Controls.Add(Me.Label32)
-        Me.cmb18Supplier.Location = New System.Drawing.Point(344, 6)
+        Me.cmb18Supplier.Location = New System.Drawing.Point(400, 6)
         Me.cmb18Supplier.Size = New System.Drawing.Size(140, 21)
         Me.pnlPOAuthorisationPending.Controls.Add(Me.cmb18Supplier)
         Me.Label28.AutoSize = True
-        Me.Label28.Location = New System.Drawing.Point(490, 9)
+        Me.Label28.Location = New System.Drawing.Point(546, 9)
         Me.pnlPOAuthorisationPending.Controls.Add(Me.Label28)
-        Me.cmb18Status.Location = New System.Drawing.Point(543, 6)
+        Me.cmb18Status.Location = New System.Drawing.Point(613, 6)
         Me.cmb18Status.Size = New System.Drawing.Size(140, 21)
         Me.pnlPOAuthorisationPending.Controls.Add(Me.cmb18Status)
         Me.Label29.AutoSize = True
-        Me.Label29.Location = New System.Drawing.Point(689, 9)
+        Me.Label29.Location = New System.Drawing.Point(759, 9)
         Me.pnlPOAuthorisationPending.Controls.Add(Me.Label29)
-        Me.txt18PORef.Location = New System.Drawing.Point(742, 6)
+        Me.txt18PORef.Location = New System.Drawing.Point(819, 6)
         Me.txt18PORef.Size = New System.Drawing.Size(120, 21)
         Me.pnlPOAuthorisationPending.Controls.Add(Me.txt18PORef)
         Me.btn18Search.Location = New System.Drawing.Point(6, 33)
@@ -2091,21 +2090,21 @@ Partial Class frmManager
         Me.Label33.Location = New System.Drawing.Point(238, 9)
         Me.pnlSupplierDeliveryPending.Controls.Add(Me.Label33)
         Me.Label34.AutoSize = True
-        Me.Label34.Location = New System.Drawing.Point(291, 9)
+        Me.Label34.Location = New System.Drawing.Point(319, 9)
         Me.pnlSupplierDeliveryPending.Controls.Add(Me.Label34)
-        Me.cmb19Supplier.Location = New System.Drawing.Point(344, 6)
+        Me.cmb19Supplier.Location = New System.Drawing.Point(400, 6)
         Me.cmb19Supplier.Size = New System.Drawing.Size(140, 21)
         Me.pnlSupplierDeliveryPending.Controls.Add(Me.cmb19Supplier)
         Me.Label35.AutoSize = True
-        Me.Label35.Location = New System.Drawing.Point(490, 9)
+        Me.Label35.Location = New System.Drawing.Point(546, 9)
         Me.pnlSupplierDeliveryPending.Controls.Add(Me.Label35)
-        Me.cmb19Status.Location = New System.Drawing.Point(543, 6)
+        Me.cmb19Status.Location = New System.Drawing.Point(613, 6)
         Me.cmb19Status.Size = New System.Drawing.Size(140, 21)
         Me.pnlSupplierDeliveryPending.Controls.Add(Me.cmb19Status)
         Me.Label36.AutoSize = True
-        Me.Label36.Location = New System.Drawing.Point(689, 9)
+        Me.Label36.Location = New System.Drawing.Point(759, 9)
         Me.pnlSupplierDeliveryPending.Controls.Add(Me.Label36)
-        Me.txt19PORef.Location = New System.Drawing.Point(742, 6)
+        Me.txt19PORef.Location = New System.Drawing.Point(819, 6)
         Me.txt19PORef.Size = New System.Drawing.Size(120, 21)
         Me.pnlSupplierDeliveryPending.Controls.Add(Me.txt19PORef)
         Me.btn19Search.Location = New System.Drawing.Point(6, 33)
@@ -2117,118 +2116,118 @@ Partial Class frmManager
         Me.Label50.AutoSize = True
         Me.Label50.Location = New System.Drawing.Point(6, 9)
         Me.pnlProofReviewPending.Controls.Add(Me.Label50)
-        Me.dtpProofReviewSaleTo.Location = New System.Drawing.Point(59, 6)
+        Me.dtpProofReviewSaleTo.Location = New System.Drawing.Point(171, 6)
         Me.dtpProofReviewSaleTo.Size = New System.Drawing.Size(110, 21)
         Me.pnlProofReviewPending.Controls.Add(Me.dtpProofReviewSaleTo)
-        Me.dtpProofReviewSaleFrom.Location = New System.Drawing.Point(175, 6)
+        Me.dtpProofReviewSaleFrom.Location = New System.Drawing.Point(287, 6)
         Me.dtpProofReviewSaleFrom.Size = New System.Drawing.Size(110, 21)
         Me.pnlProofReviewPending.Controls.Add(Me.dtpProofReviewSaleFrom)
         Me.Label48.AutoSize = True
-        Me.Label48.Location = New System.Drawing.Point(291, 9)
+        Me.Label48.Location = New System.Drawing.Point(403, 9)
         Me.pnlProofReviewPending.Controls.Add(Me.Label48)
-        Me.cmbProoReviewStatus.Location = New System.Drawing.Point(344, 6)
+        Me.cmbProoReviewStatus.Location = New System.Drawing.Point(554, 6)
         Me.cmbProoReviewStatus.Size = New System.Drawing.Size(140, 21)
         Me.pnlProofReviewPending.Controls.Add(Me.cmbProoReviewStatus)
-        Me.cmbProofReviewQuality.Location = New System.Drawing.Point(490, 6)
+        Me.cmbProofReviewQuality.Location = New System.Drawing.Point(700, 6)
         Me.cmbProofReviewQuality.Size = New System.Drawing.Size(140, 21)
         Me.pnlProofReviewPending.Controls.Add(Me.cmbProofReviewQuality)
         Me.Label91.AutoSize = True
-        Me.Label91.Location = New System.Drawing.Point(636, 9)
+        Me.Label91.Location = New System.Drawing.Point(6, 36)
         Me.pnlProofReviewPending.Controls.Add(Me.Label91)
         Me.lnkProofReviewAdvance.AutoSize = True
-        Me.lnkProofReviewAdvance.Location = New System.Drawing.Point(689, 9)
+        Me.lnkProofReviewAdvance.Location = New System.Drawing.Point(171, 36)
         Me.pnlProofReviewPending.Controls.Add(Me.lnkProofReviewAdvance)
         Me.Label47.AutoSize = True
-        Me.Label47.Location = New System.Drawing.Point(875, 9)
+        Me.Label47.Location = New System.Drawing.Point(357, 36)
         Me.pnlProofReviewPending.Controls.Add(Me.Label47)
         Me.Label46.AutoSize = True
-        Me.Label46.Location = New System.Drawing.Point(928, 9)
+        Me.Label46.Location = New System.Drawing.Point(522, 36)
         Me.pnlProofReviewPending.Controls.Add(Me.Label46)
         Me.pnlProofReviewPending.Dock = System.Windows.Forms.DockStyle.Top
-        Me.pnlProofReviewPending.Height = 35
+        Me.pnlProofReviewPending.Height = 62
         Me.pnlInnerTop.Controls.Add(Me.pnlProofReviewPending)
         Me.Label21.AutoSize = True
         Me.Label21.Location = New System.Drawing.Point(6, 9)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.Label21)
         Me.Label102.AutoSize = True
-        Me.Label102.Location = New System.Drawing.Point(59, 9)
+        Me.Label102.Location = New System.Drawing.Point(101, 9)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.Label102)
         Me.Label98.AutoSize = True
-        Me.Label98.Location = New System.Drawing.Point(112, 9)
+        Me.Label98.Location = New System.Drawing.Point(196, 9)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.Label98)
         Me.Label101.AutoSize = True
-        Me.Label101.Location = New System.Drawing.Point(165, 9)
+        Me.Label101.Location = New System.Drawing.Point(291, 9)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.Label101)
         Me.Label100.AutoSize = True
-        Me.Label100.Location = New System.Drawing.Point(218, 9)
+        Me.Label100.Location = New System.Drawing.Point(386, 9)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.Label100)
         Me.Label97.AutoSize = True
-        Me.Label97.Location = New System.Drawing.Point(271, 9)
+        Me.Label97.Location = New System.Drawing.Point(481, 9)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.Label97)
         Me.Label99.AutoSize = True
-        Me.Label99.Location = New System.Drawing.Point(324, 9)
+        Me.Label99.Location = New System.Drawing.Point(576, 9)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.Label99)
         Me.Label96.AutoSize = True
-        Me.Label96.Location = New System.Drawing.Point(377, 9)
+        Me.Label96.Location = New System.Drawing.Point(671, 9)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.Label96)
         Me.Label95.AutoSize = True
-        Me.Label95.Location = New System.Drawing.Point(430, 9)
+        Me.Label95.Location = New System.Drawing.Point(766, 9)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.Label95)
-        Me.txtDefectRef.Location = New System.Drawing.Point(483, 6)
+        Me.txtDefectRef.Location = New System.Drawing.Point(6, 33)
         Me.txtDefectRef.Size = New System.Drawing.Size(120, 21)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.txtDefectRef)
-        Me.btnUser21.Location = New System.Drawing.Point(609, 6)
+        Me.btnUser21.Location = New System.Drawing.Point(132, 33)
         Me.btnUser21.Size = New System.Drawing.Size(118, 34)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.btnUser21)
-        Me.txtUser.Location = New System.Drawing.Point(733, 6)
+        Me.txtUser.Location = New System.Drawing.Point(256, 33)
         Me.txtUser.Size = New System.Drawing.Size(120, 21)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.txtUser)
-        Me.txtTrackableNumber.Location = New System.Drawing.Point(859, 6)
+        Me.txtTrackableNumber.Location = New System.Drawing.Point(382, 33)
         Me.txtTrackableNumber.Size = New System.Drawing.Size(120, 21)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.txtTrackableNumber)
-        Me.txtProduct.Location = New System.Drawing.Point(6, 46)
+        Me.txtProduct.Location = New System.Drawing.Point(508, 33)
         Me.txtProduct.Size = New System.Drawing.Size(120, 21)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.txtProduct)
-        Me.txtPhoneNo21.Location = New System.Drawing.Point(132, 46)
+        Me.txtPhoneNo21.Location = New System.Drawing.Point(634, 33)
         Me.txtPhoneNo21.Size = New System.Drawing.Size(120, 21)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.txtPhoneNo21)
-        Me.txtCustomer21.Location = New System.Drawing.Point(258, 46)
+        Me.txtCustomer21.Location = New System.Drawing.Point(760, 33)
         Me.txtCustomer21.Size = New System.Drawing.Size(120, 21)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.txtCustomer21)
-        Me.btnSearch21.Location = New System.Drawing.Point(384, 46)
+        Me.btnSearch21.Location = New System.Drawing.Point(6, 73)
         Me.btnSearch21.Size = New System.Drawing.Size(118, 34)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.btnSearch21)
-        Me.dtpDateTo.Location = New System.Drawing.Point(508, 46)
+        Me.dtpDateTo.Location = New System.Drawing.Point(130, 73)
         Me.dtpDateTo.Size = New System.Drawing.Size(110, 21)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.dtpDateTo)
-        Me.dtpDateFrom.Location = New System.Drawing.Point(624, 46)
+        Me.dtpDateFrom.Location = New System.Drawing.Point(246, 73)
         Me.dtpDateFrom.Size = New System.Drawing.Size(110, 21)
         Me.pnlDefectItemReceivePending.Controls.Add(Me.dtpDateFrom)
         Me.pnlDefectItemReceivePending.Dock = System.Windows.Forms.DockStyle.Top
-        Me.pnlDefectItemReceivePending.Height = 88
+        Me.pnlDefectItemReceivePending.Height = 115
         Me.pnlInnerTop.Controls.Add(Me.pnlDefectItemReceivePending)
         Me.Label22.AutoSize = True
         Me.Label22.Location = New System.Drawing.Point(6, 9)
         Me.pnlRepairItemInspectionPending.Controls.Add(Me.Label22)
-        Me.dtpDateTo22.Location = New System.Drawing.Point(59, 6)
+        Me.dtpDateTo22.Location = New System.Drawing.Point(80, 6)
         Me.dtpDateTo22.Size = New System.Drawing.Size(110, 21)
         Me.pnlRepairItemInspectionPending.Controls.Add(Me.dtpDateTo22)
-        Me.dtpDateFrom22.Location = New System.Drawing.Point(175, 6)
+        Me.dtpDateFrom22.Location = New System.Drawing.Point(196, 6)
         Me.dtpDateFrom22.Size = New System.Drawing.Size(110, 21)
         Me.pnlRepairItemInspectionPending.Controls.Add(Me.dtpDateFrom22)
-        Me.btnSearch22.Location = New System.Drawing.Point(291, 6)
+        Me.btnSearch22.Location = New System.Drawing.Point(312, 6)
         Me.btnSearch22.Size = New System.Drawing.Size(118, 34)
         Me.pnlRepairItemInspectionPending.Controls.Add(Me.btnSearch22)
-        Me.btnUser22.Location = New System.Drawing.Point(415, 6)
+        Me.btnUser22.Location = New System.Drawing.Point(436, 6)
         Me.btnUser22.Size = New System.Drawing.Size(118, 34)
         Me.pnlRepairItemInspectionPending.Controls.Add(Me.btnUser22)
-        Me.txtUser22.Location = New System.Drawing.Point(539, 6)
+        Me.txtUser22.Location = New System.Drawing.Point(560, 6)
         Me.txtUser22.Size = New System.Drawing.Size(120, 21)
         Me.pnlRepairItemInspectionPending.Controls.Add(Me.txtUser22)
-        Me.txtTrackableNo22.Location = New System.Drawing.Point(665, 6)
+        Me.txtTrackableNo22.Location = New System.Drawing.Point(686, 6)
         Me.txtTrackableNo22.Size = New System.Drawing.Size(120, 21)
         Me.pnlRepairItemInspectionPending.Controls.Add(Me.txtTrackableNo22)
-        Me.txtProduct22.Location = New System.Drawing.Point(791, 6)
+        Me.txtProduct22.Location = New System.Drawing.Point(812, 6)
         Me.txtProduct22.Size = New System.Drawing.Size(120, 21)
         Me.pnlRepairItemInspectionPending.Controls.Add(Me.txtProduct22)
         Me.txtPhoneNo22.Location = New System.Drawing.Point(6, 46)
@@ -2244,28 +2243,28 @@ Partial Class frmManager
         Me.Label103.Location = New System.Drawing.Point(384, 49)
         Me.pnlRepairItemInspectionPending.Controls.Add(Me.Label103)
         Me.Label104.AutoSize = True
-        Me.Label104.Location = New System.Drawing.Point(437, 49)
+        Me.Label104.Location = New System.Drawing.Point(479, 49)
         Me.pnlRepairItemInspectionPending.Controls.Add(Me.Label104)
         Me.Label105.AutoSize = True
-        Me.Label105.Location = New System.Drawing.Point(490, 49)
+        Me.Label105.Location = New System.Drawing.Point(574, 49)
         Me.pnlRepairItemInspectionPending.Controls.Add(Me.Label105)
         Me.Label106.AutoSize = True
-        Me.Label106.Location = New System.Drawing.Point(543, 49)
+        Me.Label106.Location = New System.Drawing.Point(669, 49)
         Me.pnlRepairItemInspectionPending.Controls.Add(Me.Label106)
         Me.Label107.AutoSize = True
-        Me.Label107.Location = New System.Drawing.Point(596, 49)
+        Me.Label107.Location = New System.Drawing.Point(764, 49)
         Me.pnlRepairItemInspectionPending.Controls.Add(Me.Label107)
         Me.Label108.AutoSize = True
-        Me.Label108.Location = New System.Drawing.Point(649, 49)
+        Me.Label108.Location = New System.Drawing.Point(859, 49)
         Me.pnlRepairItemInspectionPending.Controls.Add(Me.Label108)
         Me.Label109.AutoSize = True
-        Me.Label109.Location = New System.Drawing.Point(702, 49)
+        Me.Label109.Location = New System.Drawing.Point(6, 76)
         Me.pnlRepairItemInspectionPending.Controls.Add(Me.Label109)
         Me.Label110.AutoSize = True
-        Me.Label110.Location = New System.Drawing.Point(755, 49)
+        Me.Label110.Location = New System.Drawing.Point(101, 76)
         Me.pnlRepairItemInspectionPending.Controls.Add(Me.Label110)
         Me.pnlRepairItemInspectionPending.Dock = System.Windows.Forms.DockStyle.Top
-        Me.pnlRepairItemInspectionPending.Height = 75
+        Me.pnlRepairItemInspectionPending.Height = 102
         Me.pnlInnerTop.Controls.Add(Me.pnlRepairItemInspectionPending)
         Me.Label23.AutoSize = True
         Me.Label23.Location = New System.Drawing.Point(6, 9)
@@ -2298,40 +2297,40 @@ Partial Class frmManager
         Me.Label111.Location = New System.Drawing.Point(132, 49)
         Me.pnlRepairInProgress.Controls.Add(Me.Label111)
         Me.Label112.AutoSize = True
-        Me.Label112.Location = New System.Drawing.Point(185, 49)
+        Me.Label112.Location = New System.Drawing.Point(213, 49)
         Me.pnlRepairInProgress.Controls.Add(Me.Label112)
         Me.Label113.AutoSize = True
-        Me.Label113.Location = New System.Drawing.Point(238, 49)
+        Me.Label113.Location = New System.Drawing.Point(294, 49)
         Me.pnlRepairInProgress.Controls.Add(Me.Label113)
         Me.Label114.AutoSize = True
-        Me.Label114.Location = New System.Drawing.Point(291, 49)
+        Me.Label114.Location = New System.Drawing.Point(375, 49)
         Me.pnlRepairInProgress.Controls.Add(Me.Label114)
-        Me.rbSupplier.Location = New System.Drawing.Point(344, 46)
+        Me.rbSupplier.Location = New System.Drawing.Point(456, 46)
         Me.rbSupplier.Size = New System.Drawing.Size(110, 21)
         Me.pnlRepairInProgress.Controls.Add(Me.rbSupplier)
-        Me.cmbSupplier.Location = New System.Drawing.Point(460, 46)
+        Me.cmbSupplier.Location = New System.Drawing.Point(572, 46)
         Me.cmbSupplier.Size = New System.Drawing.Size(140, 21)
         Me.pnlRepairInProgress.Controls.Add(Me.cmbSupplier)
-        Me.cmbInternal.Location = New System.Drawing.Point(606, 46)
+        Me.cmbInternal.Location = New System.Drawing.Point(718, 46)
         Me.cmbInternal.Size = New System.Drawing.Size(140, 21)
         Me.pnlRepairInProgress.Controls.Add(Me.cmbInternal)
-        Me.dtpToDate23.Location = New System.Drawing.Point(752, 46)
+        Me.dtpToDate23.Location = New System.Drawing.Point(864, 46)
         Me.dtpToDate23.Size = New System.Drawing.Size(110, 21)
         Me.pnlRepairInProgress.Controls.Add(Me.dtpToDate23)
-        Me.dtpFromDate23.Location = New System.Drawing.Point(868, 46)
+        Me.dtpFromDate23.Location = New System.Drawing.Point(6, 73)
         Me.dtpFromDate23.Size = New System.Drawing.Size(110, 21)
         Me.pnlRepairInProgress.Controls.Add(Me.dtpFromDate23)
         Me.Label116.AutoSize = True
-        Me.Label116.Location = New System.Drawing.Point(6, 76)
+        Me.Label116.Location = New System.Drawing.Point(122, 76)
         Me.pnlRepairInProgress.Controls.Add(Me.Label116)
         Me.Label115.AutoSize = True
-        Me.Label115.Location = New System.Drawing.Point(59, 76)
+        Me.Label115.Location = New System.Drawing.Point(357, 76)
         Me.pnlRepairInProgress.Controls.Add(Me.Label115)
-        Me.txtTrackableNoRepairInprogress.Location = New System.Drawing.Point(112, 73)
+        Me.txtTrackableNoRepairInprogress.Location = New System.Drawing.Point(592, 73)
         Me.txtTrackableNoRepairInprogress.Size = New System.Drawing.Size(120, 21)
         Me.pnlRepairInProgress.Controls.Add(Me.txtTrackableNoRepairInprogress)
         Me.lblNoRepairInprogress.AutoSize = True
-        Me.lblNoRepairInprogress.Location = New System.Drawing.Point(238, 76)
+        Me.lblNoRepairInprogress.Location = New System.Drawing.Point(718, 76)
         Me.pnlRepairInProgress.Controls.Add(Me.lblNoRepairInprogress)
         Me.pnlRepairInProgress.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlRepairInProgress.Height = 102
@@ -2339,25 +2338,25 @@ Partial Class frmManager
         Me.Label24.AutoSize = True
         Me.Label24.Location = New System.Drawing.Point(6, 9)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.Label24)
-        Me.dtpToDate24.Location = New System.Drawing.Point(59, 6)
+        Me.dtpToDate24.Location = New System.Drawing.Point(80, 6)
         Me.dtpToDate24.Size = New System.Drawing.Size(110, 21)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.dtpToDate24)
-        Me.dtpFromDate24.Location = New System.Drawing.Point(175, 6)
+        Me.dtpFromDate24.Location = New System.Drawing.Point(196, 6)
         Me.dtpFromDate24.Size = New System.Drawing.Size(110, 21)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.dtpFromDate24)
-        Me.btnUser24.Location = New System.Drawing.Point(291, 6)
+        Me.btnUser24.Location = New System.Drawing.Point(312, 6)
         Me.btnUser24.Size = New System.Drawing.Size(118, 34)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.btnUser24)
-        Me.txtUser24.Location = New System.Drawing.Point(415, 6)
+        Me.txtUser24.Location = New System.Drawing.Point(436, 6)
         Me.txtUser24.Size = New System.Drawing.Size(120, 21)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.txtUser24)
-        Me.txtLoanPhoneProduct24.Location = New System.Drawing.Point(541, 6)
+        Me.txtLoanPhoneProduct24.Location = New System.Drawing.Point(562, 6)
         Me.txtLoanPhoneProduct24.Size = New System.Drawing.Size(120, 21)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.txtLoanPhoneProduct24)
-        Me.txtPhoneNo24.Location = New System.Drawing.Point(667, 6)
+        Me.txtPhoneNo24.Location = New System.Drawing.Point(688, 6)
         Me.txtPhoneNo24.Size = New System.Drawing.Size(120, 21)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.txtPhoneNo24)
-        Me.txtCustomer24.Location = New System.Drawing.Point(793, 6)
+        Me.txtCustomer24.Location = New System.Drawing.Point(814, 6)
         Me.txtCustomer24.Size = New System.Drawing.Size(120, 21)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.txtCustomer24)
         Me.txtDefectRef24.Location = New System.Drawing.Point(6, 46)
@@ -2367,60 +2366,60 @@ Partial Class frmManager
         Me.Label118.Location = New System.Drawing.Point(132, 49)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.Label118)
         Me.Label119.AutoSize = True
-        Me.Label119.Location = New System.Drawing.Point(185, 49)
+        Me.Label119.Location = New System.Drawing.Point(318, 49)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.Label119)
         Me.Label120.AutoSize = True
-        Me.Label120.Location = New System.Drawing.Point(238, 49)
+        Me.Label120.Location = New System.Drawing.Point(504, 49)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.Label120)
         Me.Label121.AutoSize = True
-        Me.Label121.Location = New System.Drawing.Point(291, 49)
+        Me.Label121.Location = New System.Drawing.Point(690, 49)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.Label121)
         Me.Label122.AutoSize = True
-        Me.Label122.Location = New System.Drawing.Point(344, 49)
+        Me.Label122.Location = New System.Drawing.Point(6, 76)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.Label122)
         Me.Label123.AutoSize = True
-        Me.Label123.Location = New System.Drawing.Point(397, 49)
+        Me.Label123.Location = New System.Drawing.Point(192, 76)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.Label123)
         Me.Label124.AutoSize = True
-        Me.Label124.Location = New System.Drawing.Point(450, 49)
+        Me.Label124.Location = New System.Drawing.Point(378, 76)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.Label124)
-        Me.btnSearch24.Location = New System.Drawing.Point(503, 46)
+        Me.btnSearch24.Location = New System.Drawing.Point(564, 73)
         Me.btnSearch24.Size = New System.Drawing.Size(118, 34)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.btnSearch24)
         Me.Label117.AutoSize = True
-        Me.Label117.Location = New System.Drawing.Point(627, 49)
+        Me.Label117.Location = New System.Drawing.Point(688, 76)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.Label117)
-        Me.txtTrackableNoLoanPhone.Location = New System.Drawing.Point(680, 46)
+        Me.txtTrackableNoLoanPhone.Location = New System.Drawing.Point(6, 113)
         Me.txtTrackableNoLoanPhone.Size = New System.Drawing.Size(120, 21)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.txtTrackableNoLoanPhone)
         Me.lblTrackableNoLoanPhone.AutoSize = True
-        Me.lblTrackableNoLoanPhone.Location = New System.Drawing.Point(806, 49)
+        Me.lblTrackableNoLoanPhone.Location = New System.Drawing.Point(132, 116)
         Me.pnlLoanPhoneReturnPending.Controls.Add(Me.lblTrackableNoLoanPhone)
         Me.pnlLoanPhoneReturnPending.Dock = System.Windows.Forms.DockStyle.Top
-        Me.pnlLoanPhoneReturnPending.Height = 88
+        Me.pnlLoanPhoneReturnPending.Height = 142
         Me.pnlInnerTop.Controls.Add(Me.pnlLoanPhoneReturnPending)
         Me.Label25.AutoSize = True
         Me.Label25.Location = New System.Drawing.Point(6, 9)
         Me.pnlDefectItemCheckout.Controls.Add(Me.Label25)
-        Me.btnSearch25.Location = New System.Drawing.Point(59, 6)
+        Me.btnSearch25.Location = New System.Drawing.Point(80, 6)
         Me.btnSearch25.Size = New System.Drawing.Size(118, 34)
         Me.pnlDefectItemCheckout.Controls.Add(Me.btnSearch25)
-        Me.dtpDateTo25.Location = New System.Drawing.Point(183, 6)
+        Me.dtpDateTo25.Location = New System.Drawing.Point(204, 6)
         Me.dtpDateTo25.Size = New System.Drawing.Size(110, 21)
         Me.pnlDefectItemCheckout.Controls.Add(Me.dtpDateTo25)
-        Me.dtpDateFrom25.Location = New System.Drawing.Point(299, 6)
+        Me.dtpDateFrom25.Location = New System.Drawing.Point(320, 6)
         Me.dtpDateFrom25.Size = New System.Drawing.Size(110, 21)
         Me.pnlDefectItemCheckout.Controls.Add(Me.dtpDateFrom25)
-        Me.btnUser25.Location = New System.Drawing.Point(415, 6)
+        Me.btnUser25.Location = New System.Drawing.Point(436, 6)
         Me.btnUser25.Size = New System.Drawing.Size(118, 34)
         Me.pnlDefectItemCheckout.Controls.Add(Me.btnUser25)
-        Me.txtUser25.Location = New System.Drawing.Point(539, 6)
+        Me.txtUser25.Location = New System.Drawing.Point(560, 6)
         Me.txtUser25.Size = New System.Drawing.Size(120, 21)
         Me.pnlDefectItemCheckout.Controls.Add(Me.txtUser25)
-        Me.txtPhone25.Location = New System.Drawing.Point(665, 6)
+        Me.txtPhone25.Location = New System.Drawing.Point(686, 6)
         Me.txtPhone25.Size = New System.Drawing.Size(120, 21)
         Me.pnlDefectItemCheckout.Controls.Add(Me.txtPhone25)
-        Me.txtCustomer25.Location = New System.Drawing.Point(791, 6)
+        Me.txtCustomer25.Location = New System.Drawing.Point(812, 6)
         Me.txtCustomer25.Size = New System.Drawing.Size(120, 21)
         Me.pnlDefectItemCheckout.Controls.Add(Me.txtCustomer25)
         Me.txtDefectRef25.Location = New System.Drawing.Point(6, 46)
@@ -2430,25 +2429,25 @@ Partial Class frmManager
         Me.Label125.Location = New System.Drawing.Point(132, 49)
         Me.pnlDefectItemCheckout.Controls.Add(Me.Label125)
         Me.Label126.AutoSize = True
-        Me.Label126.Location = New System.Drawing.Point(185, 49)
+        Me.Label126.Location = New System.Drawing.Point(339, 49)
         Me.pnlDefectItemCheckout.Controls.Add(Me.Label126)
         Me.Label127.AutoSize = True
-        Me.Label127.Location = New System.Drawing.Point(238, 49)
+        Me.Label127.Location = New System.Drawing.Point(546, 49)
         Me.pnlDefectItemCheckout.Controls.Add(Me.Label127)
         Me.Label128.AutoSize = True
-        Me.Label128.Location = New System.Drawing.Point(291, 49)
+        Me.Label128.Location = New System.Drawing.Point(753, 49)
         Me.pnlDefectItemCheckout.Controls.Add(Me.Label128)
         Me.Label129.AutoSize = True
-        Me.Label129.Location = New System.Drawing.Point(344, 49)
+        Me.Label129.Location = New System.Drawing.Point(6, 76)
         Me.pnlDefectItemCheckout.Controls.Add(Me.Label129)
-        Me.txtTrackableNoDefCheckOut.Location = New System.Drawing.Point(397, 46)
+        Me.txtTrackableNoDefCheckOut.Location = New System.Drawing.Point(213, 73)
         Me.txtTrackableNoDefCheckOut.Size = New System.Drawing.Size(120, 21)
         Me.pnlDefectItemCheckout.Controls.Add(Me.txtTrackableNoDefCheckOut)
         Me.lblTrackableNoDefCheckOut.AutoSize = True
-        Me.lblTrackableNoDefCheckOut.Location = New System.Drawing.Point(523, 49)
+        Me.lblTrackableNoDefCheckOut.Location = New System.Drawing.Point(339, 76)
         Me.pnlDefectItemCheckout.Controls.Add(Me.lblTrackableNoDefCheckOut)
         Me.pnlDefectItemCheckout.Dock = System.Windows.Forms.DockStyle.Top
-        Me.pnlDefectItemCheckout.Height = 75
+        Me.pnlDefectItemCheckout.Height = 102
         Me.pnlInnerTop.Controls.Add(Me.pnlDefectItemCheckout)
         Me.lnkProofReviewHideAdvance.AutoSize = True
         Me.lnkProofReviewHideAdvance.Location = New System.Drawing.Point(6, 9)
@@ -2459,20 +2458,20 @@ Partial Class frmManager
         Me.Label49.AutoSize = True
         Me.Label49.Location = New System.Drawing.Point(383, 9)
         Me.pnlProofReviewPendingAdvance.Controls.Add(Me.Label49)
-        Me.cmbProofReviewSaleChannel.Location = New System.Drawing.Point(436, 6)
+        Me.cmbProofReviewSaleChannel.Location = New System.Drawing.Point(583, 6)
         Me.cmbProofReviewSaleChannel.Size = New System.Drawing.Size(140, 21)
         Me.pnlProofReviewPendingAdvance.Controls.Add(Me.cmbProofReviewSaleChannel)
-        Me.cmbProofReviewSalePerson.Location = New System.Drawing.Point(582, 6)
+        Me.cmbProofReviewSalePerson.Location = New System.Drawing.Point(729, 6)
         Me.cmbProofReviewSalePerson.Size = New System.Drawing.Size(140, 21)
         Me.pnlProofReviewPendingAdvance.Controls.Add(Me.cmbProofReviewSalePerson)
-        Me.cmbProofReviewSite.Location = New System.Drawing.Point(728, 6)
+        Me.cmbProofReviewSite.Location = New System.Drawing.Point(6, 33)
         Me.cmbProofReviewSite.Size = New System.Drawing.Size(140, 21)
         Me.pnlProofReviewPendingAdvance.Controls.Add(Me.cmbProofReviewSite)
-        Me.btn20Search.Location = New System.Drawing.Point(6, 33)
+        Me.btn20Search.Location = New System.Drawing.Point(152, 33)
         Me.btn20Search.Size = New System.Drawing.Size(118, 34)
         Me.pnlProofReviewPendingAdvance.Controls.Add(Me.btn20Search)
         Me.Label51.AutoSize = True
-        Me.Label51.Location = New System.Drawing.Point(130, 36)
+        Me.Label51.Location = New System.Drawing.Point(276, 36)
         Me.pnlProofReviewPendingAdvance.Controls.Add(Me.Label51)
         Me.pnlProofReviewPendingAdvance.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlProofReviewPendingAdvance.Height = 75
@@ -2481,22 +2480,22 @@ Partial Class frmManager
         Me.Label60.Location = New System.Drawing.Point(6, 9)
         Me.pnlCreditControlPending.Controls.Add(Me.Label60)
         Me.Label63.AutoSize = True
-        Me.Label63.Location = New System.Drawing.Point(59, 9)
+        Me.Label63.Location = New System.Drawing.Point(157, 9)
         Me.pnlCreditControlPending.Controls.Add(Me.Label63)
-        Me.txtCCPSalesOrderRef.Location = New System.Drawing.Point(112, 6)
+        Me.txtCCPSalesOrderRef.Location = New System.Drawing.Point(308, 6)
         Me.txtCCPSalesOrderRef.Size = New System.Drawing.Size(120, 21)
         Me.pnlCreditControlPending.Controls.Add(Me.txtCCPSalesOrderRef)
-        Me.btnSearchCCP.Location = New System.Drawing.Point(238, 6)
+        Me.btnSearchCCP.Location = New System.Drawing.Point(434, 6)
         Me.btnSearchCCP.Size = New System.Drawing.Size(118, 34)
         Me.pnlCreditControlPending.Controls.Add(Me.btnSearchCCP)
-        Me.cmbCCPChannel.Location = New System.Drawing.Point(362, 6)
+        Me.cmbCCPChannel.Location = New System.Drawing.Point(558, 6)
         Me.cmbCCPChannel.Size = New System.Drawing.Size(140, 21)
         Me.pnlCreditControlPending.Controls.Add(Me.cmbCCPChannel)
-        Me.txtCCPCustomer.Location = New System.Drawing.Point(508, 6)
+        Me.txtCCPCustomer.Location = New System.Drawing.Point(704, 6)
         Me.txtCCPCustomer.Size = New System.Drawing.Size(120, 21)
         Me.pnlCreditControlPending.Controls.Add(Me.txtCCPCustomer)
         Me.Label65.AutoSize = True
-        Me.Label65.Location = New System.Drawing.Point(634, 9)
+        Me.Label65.Location = New System.Drawing.Point(830, 9)
         Me.pnlCreditControlPending.Controls.Add(Me.Label65)
         Me.pnlCreditControlPending.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlCreditControlPending.Height = 48
@@ -2538,33 +2537,33 @@ Partial Class frmManager
         Me.Label61.Location = New System.Drawing.Point(453, 9)
         Me.pnlDistributionInvoicePending.Controls.Add(Me.Label61)
         Me.Label64.AutoSize = True
-        Me.Label64.Location = New System.Drawing.Point(506, 9)
+        Me.Label64.Location = New System.Drawing.Point(492, 9)
         Me.pnlDistributionInvoicePending.Controls.Add(Me.Label64)
-        Me.dtp33To.Location = New System.Drawing.Point(559, 6)
+        Me.dtp33To.Location = New System.Drawing.Point(531, 6)
         Me.dtp33To.Size = New System.Drawing.Size(110, 21)
         Me.pnlDistributionInvoicePending.Controls.Add(Me.dtp33To)
-        Me.dtp33From.Location = New System.Drawing.Point(675, 6)
+        Me.dtp33From.Location = New System.Drawing.Point(647, 6)
         Me.dtp33From.Size = New System.Drawing.Size(110, 21)
         Me.pnlDistributionInvoicePending.Controls.Add(Me.dtp33From)
         Me.Label66.AutoSize = True
-        Me.Label66.Location = New System.Drawing.Point(791, 9)
+        Me.Label66.Location = New System.Drawing.Point(763, 9)
         Me.pnlDistributionInvoicePending.Controls.Add(Me.Label66)
-        Me.txtDespatchRef.Location = New System.Drawing.Point(844, 6)
+        Me.txtDespatchRef.Location = New System.Drawing.Point(6, 46)
         Me.txtDespatchRef.Size = New System.Drawing.Size(120, 21)
         Me.pnlDistributionInvoicePending.Controls.Add(Me.txtDespatchRef)
         Me.Label67.AutoSize = True
-        Me.Label67.Location = New System.Drawing.Point(6, 49)
+        Me.Label67.Location = New System.Drawing.Point(132, 49)
         Me.pnlDistributionInvoicePending.Controls.Add(Me.Label67)
-        Me.txtSaleRef.Location = New System.Drawing.Point(59, 46)
+        Me.txtSaleRef.Location = New System.Drawing.Point(213, 46)
         Me.txtSaleRef.Size = New System.Drawing.Size(120, 21)
         Me.pnlDistributionInvoicePending.Controls.Add(Me.txtSaleRef)
-        Me.btnSearchDIP.Location = New System.Drawing.Point(185, 46)
+        Me.btnSearchDIP.Location = New System.Drawing.Point(339, 46)
         Me.btnSearchDIP.Size = New System.Drawing.Size(118, 34)
         Me.pnlDistributionInvoicePending.Controls.Add(Me.btnSearchDIP)
         Me.Label62.AutoSize = True
-        Me.Label62.Location = New System.Drawing.Point(309, 49)
+        Me.Label62.Location = New System.Drawing.Point(463, 49)
         Me.pnlDistributionInvoicePending.Controls.Add(Me.Label62)
-        Me.cmbinvoiceType.Location = New System.Drawing.Point(362, 46)
+        Me.cmbinvoiceType.Location = New System.Drawing.Point(572, 46)
         Me.cmbinvoiceType.Size = New System.Drawing.Size(140, 21)
         Me.pnlDistributionInvoicePending.Controls.Add(Me.cmbinvoiceType)
         Me.pnlDistributionInvoicePending.Dock = System.Windows.Forms.DockStyle.Top
@@ -2586,15 +2585,15 @@ Partial Class frmManager
         Me.Label69.Location = New System.Drawing.Point(6, 9)
         Me.pnlCallsWithOutAudioClips.Controls.Add(Me.Label69)
         Me.Label71.AutoSize = True
-        Me.Label71.Location = New System.Drawing.Point(59, 9)
+        Me.Label71.Location = New System.Drawing.Point(136, 9)
         Me.pnlCallsWithOutAudioClips.Controls.Add(Me.Label71)
-        Me.dtCallDateTo.Location = New System.Drawing.Point(112, 6)
+        Me.dtCallDateTo.Location = New System.Drawing.Point(266, 6)
         Me.dtCallDateTo.Size = New System.Drawing.Size(110, 21)
         Me.pnlCallsWithOutAudioClips.Controls.Add(Me.dtCallDateTo)
-        Me.dtCallDateFrom.Location = New System.Drawing.Point(228, 6)
+        Me.dtCallDateFrom.Location = New System.Drawing.Point(382, 6)
         Me.dtCallDateFrom.Size = New System.Drawing.Size(110, 21)
         Me.pnlCallsWithOutAudioClips.Controls.Add(Me.dtCallDateFrom)
-        Me.btnSearchCallsWithoutAudios.Location = New System.Drawing.Point(344, 6)
+        Me.btnSearchCallsWithoutAudios.Location = New System.Drawing.Point(498, 6)
         Me.btnSearchCallsWithoutAudios.Size = New System.Drawing.Size(118, 34)
         Me.pnlCallsWithOutAudioClips.Controls.Add(Me.btnSearchCallsWithoutAudios)
         Me.pnlCallsWithOutAudioClips.Dock = System.Windows.Forms.DockStyle.Top
@@ -2690,11 +2689,11 @@ Partial Class frmManager
         Me.Label132.AutoSize = True
         Me.Label132.Location = New System.Drawing.Point(480, 76)
         Me.pnlSaleOrderLayaway.Controls.Add(Me.Label132)
-        Me.cmbContract.Location = New System.Drawing.Point(533, 73)
+        Me.cmbContract.Location = New System.Drawing.Point(561, 73)
         Me.cmbContract.Size = New System.Drawing.Size(140, 21)
         Me.pnlSaleOrderLayaway.Controls.Add(Me.cmbContract)
         Me.Label133.AutoSize = True
-        Me.Label133.Location = New System.Drawing.Point(679, 76)
+        Me.Label133.Location = New System.Drawing.Point(707, 76)
         Me.pnlSaleOrderLayaway.Controls.Add(Me.Label133)
         Me.pnlSaleOrderLayaway.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlSaleOrderLayaway.Height = 102
@@ -2708,10 +2707,10 @@ Partial Class frmManager
         Me.pnlLayawaySaleButton.Tag = CInt(CompanyDepartmentFunction.LayAway_Sales)
         Me.pnlLayawaySaleButton.Size = New System.Drawing.Size(254, 48)
         Me.FlowLayoutPanel1.Controls.Add(Me.pnlLayawaySaleButton)
-        Me.btnShowFilter.Size = New System.Drawing.Size(24, 24)
+        Me.btnShowFilter.Size = New System.Drawing.Size(60, 24)
         Me.btnShowFilter.Dock = System.Windows.Forms.DockStyle.Right
         Me.pnlInnerTop.Controls.Add(Me.btnShowFilter)
-        Me.btnHideFilter.Size = New System.Drawing.Size(24, 24)
+        Me.btnHideFilter.Size = New System.Drawing.Size(60, 24)
         Me.btnHideFilter.Dock = System.Windows.Forms.DockStyle.Right
         Me.pnlInnerTop.Controls.Add(Me.btnHideFilter)
         Me.pnlInnerCenter.Controls.Add(Me.dgvDetails)
@@ -2750,9 +2749,9 @@ Partial Class frmManager
         Me.btnConnect.Name = "btnConnect"
         Me.btnConnect.Text = "Connect"
         Me.Label5.Name = "Label5"
-        Me.Label5.Text = "Label"
+        Me.Label5.Text = "Channel:"
         Me.Label4.Name = "Label4"
-        Me.Label4.Text = "Label"
+        Me.Label4.Text = "Channel:"
         Me.cboChannel.Name = "cboChannel"
         Me.btnSearch.Name = "btnSearch"
         Me.btnSearch.Text = "Search"
@@ -2765,14 +2764,14 @@ Partial Class frmManager
         Me.LblPhoneNo.Text = "Phone no"
         Me.txtSalesOrderRef.Name = "txtSalesOrderRef"
         Me.Label3.Name = "Label3"
-        Me.Label3.Text = "Label"
+        Me.Label3.Text = "Customer:"
         Me.txtCustomer.Name = "txtCustomer"
         Me.Label6.Name = "Label6"
-        Me.Label6.Text = "Label"
+        Me.Label6.Text = "Customer:"
         Me.btnShowFilter.Name = "btnShowFilter"
-        Me.btnShowFilter.Text = "Show filter"
+        Me.btnShowFilter.Text = "Show"
         Me.btnHideFilter.Name = "btnHideFilter"
-        Me.btnHideFilter.Text = "Hide filter"
+        Me.btnHideFilter.Text = "Hide"
         Me.Panel1.Name = "Panel1"
         Me.Panel2.Name = "Panel2"
         Me.GroupBox1.Name = "GroupBox1"
@@ -2780,50 +2779,50 @@ Partial Class frmManager
         Me.pnlListConnections.Name = "pnlListConnections"
         Me.pnlListSaleOrders.Name = "pnlListSaleOrders"
         Me.Label7.Name = "Label7"
-        Me.Label7.Text = "Label"
+        Me.Label7.Text = "Site:"
         Me.Label8.Name = "Label8"
-        Me.Label8.Text = "Label"
+        Me.Label8.Text = "Site:"
         Me.Label9.Name = "Label9"
-        Me.Label9.Text = "Label"
+        Me.Label9.Text = "Site:"
         Me.cbo2Site.Name = "cbo2Site"
         Me.txt2SaleOrderRef.Name = "txt2SaleOrderRef"
         Me.btn2Search.Name = "btn2Search"
-        Me.btn2Search.Text = "2search"
+        Me.btn2Search.Text = "Search"
         Me.cbo2Channel.Name = "cbo2Channel"
         Me.txt2Customer.Name = "txt2Customer"
         Me.Label10.Name = "Label10"
-        Me.Label10.Text = "Label"
+        Me.Label10.Text = "Sale order to:"
         Me.pnlListPendingFulfilmentInvoice.Name = "pnlListPendingFulfilmentInvoice"
         Me.Label12.Name = "Label12"
-        Me.Label12.Text = "Label"
+        Me.Label12.Text = "Fulfilment ref:"
         Me.txtFulfilmentRef.Name = "txtFulfilmentRef"
         Me.btn4Search.Name = "btn4Search"
-        Me.btn4Search.Text = "4search"
+        Me.btn4Search.Text = "Search"
         Me.pnlListPendingSupplierInvoicePayment.Name = "pnlListPendingSupplierInvoicePayment"
         Me.Label15.Name = "Label15"
-        Me.Label15.Text = "Label"
+        Me.Label15.Text = "Status:"
         Me.Label16.Name = "Label16"
-        Me.Label16.Text = "Label"
+        Me.Label16.Text = "Status:"
         Me.cbo5Status.Name = "cbo5Status"
         Me.txt5GrnRef.Name = "txt5GrnRef"
         Me.btn5Search.Name = "btn5Search"
-        Me.btn5Search.Text = "5search"
+        Me.btn5Search.Text = "Search"
         Me.txt5PurchaseRef.Name = "txt5PurchaseRef"
         Me.Label18.Name = "Label18"
-        Me.Label18.Text = "Label"
+        Me.Label18.Text = "Delivery ref:"
         Me.pnlListPendingSupplierCreditNote.Name = "pnlListPendingSupplierCreditNote"
         Me.Label17.Name = "Label17"
-        Me.Label17.Text = "Label"
+        Me.Label17.Text = "Supplier return ref:"
         Me.Label19.Name = "Label19"
-        Me.Label19.Text = "Label"
+        Me.Label19.Text = "Supplier return ref:"
         Me.txtSupplierReturnRef.Name = "txtSupplierReturnRef"
         Me.btn6Search.Name = "btn6Search"
-        Me.btn6Search.Text = "6search"
+        Me.btn6Search.Text = "Search"
         Me.Label20.Name = "Label20"
-        Me.Label20.Text = "Label"
+        Me.Label20.Text = "Dispatch ref:"
         Me.txtDispatchRef.Name = "txtDispatchRef"
         Me.Label22.Name = "Label22"
-        Me.Label22.Text = "Label"
+        Me.Label22.Text = "Date to:"
         Me.CboStatus.Name = "CboStatus"
         Me.pnlWarehouseDespatchCollectionPending.Name = "pnlWarehouseDespatchCollectionPending"
         Me.btnWarehouse_DespatchCollect.Name = "btnWarehouse_DespatchCollect"
@@ -2843,9 +2842,9 @@ Partial Class frmManager
         Me.cboChannel8.Name = "cboChannel8"
         Me.txtRef8.Name = "txtRef8"
         Me.btn8Search.Name = "btn8Search"
-        Me.btn8Search.Text = "8search"
+        Me.btn8Search.Text = "Search"
         Me.Label25.Name = "Label25"
-        Me.Label25.Text = "Label"
+        Me.Label25.Text = "Date to:"
         Me.lbltrackno.Name = "lbltrackno"
         Me.lbltrackno.Text = "Trackno"
         Me.txtTreckingNo.Name = "txtTreckingNo"
@@ -2858,10 +2857,10 @@ Partial Class frmManager
         Me.tsSales.Name = "tsSales"
         Me.pnlInvoicePendding.Name = "pnlInvoicePendding"
         Me.Label23.Name = "Label23"
-        Me.Label23.Text = "Label"
+        Me.Label23.Text = "User:"
         Me.txtinvoicereference.Name = "txtinvoicereference"
         Me.btn9Search.Name = "btn9Search"
-        Me.btn9Search.Text = "9search"
+        Me.btn9Search.Text = "Search"
         Me.pnlRaisePendingInvoice.Name = "pnlRaisePendingInvoice"
         Me.btnRaiseInvoicePending.Name = "btnRaiseInvoicePending"
         Me.btnRaiseInvoicePending.Text = "Raise invoice pending"
@@ -2871,19 +2870,19 @@ Partial Class frmManager
         Me.btnWarehouse_PickListPending_UndoAllocate.Text = "Undo allocate"
         Me.pnlIncompleteReturn.Name = "pnlIncompleteReturn"
         Me.Label24.Name = "Label24"
-        Me.Label24.Text = "Label"
+        Me.Label24.Text = "To date:"
         Me.txtSaleOrderReference.Name = "txtSaleOrderReference"
         Me.btn10Search.Name = "btn10Search"
-        Me.btn10Search.Text = "10search"
+        Me.btn10Search.Text = "Search"
         Me.pnlConsumerIncomplteReturns.Name = "pnlConsumerIncomplteReturns"
         Me.btnCunsumer_IncomplteReturns_Raise.Name = "btnCunsumer_IncomplteReturns_Raise"
         Me.btnCunsumer_IncomplteReturns_Raise.Text = "Raise"
         Me.Label50.Name = "Label50"
-        Me.Label50.Text = "Label"
+        Me.Label50.Text = "Proof review sale to:"
         Me.dtpProofReviewSaleTo.Name = "dtpProofReviewSaleTo"
         Me.dtpProofReviewSaleFrom.Name = "dtpProofReviewSaleFrom"
         Me.Label48.Name = "Label48"
-        Me.Label48.Text = "Label"
+        Me.Label48.Text = "Proo review status:"
         Me.cmbProoReviewStatus.Name = "cmbProoReviewStatus"
         Me.pnlProofReviewOpen.Name = "pnlProofReviewOpen"
         Me.Button3.Name = "Button3"
@@ -2898,9 +2897,9 @@ Partial Class frmManager
         Me.btnWarehouse_BackOrder_Allocate.Name = "btnWarehouse_BackOrder_Allocate"
         Me.btnWarehouse_BackOrder_Allocate.Text = "Allocate"
         Me.Label52.Name = "Label52"
-        Me.Label52.Text = "Label"
+        Me.Label52.Text = "Sale order to:"
         Me.Label53.Name = "Label53"
-        Me.Label53.Text = "Label"
+        Me.Label53.Text = "Sale order to:"
         Me.dtpSaleOrderTo.Name = "dtpSaleOrderTo"
         Me.dtpSaleOrderFrom.Name = "dtpSaleOrderFrom"
         Me.pnlWarehouseDespatchPendingReservedPO.Name = "pnlWarehouseDespatchPendingReservedPO"
@@ -2927,25 +2926,25 @@ Partial Class frmManager
         Me.lblProductBarCode.Name = "lblProductBarCode"
         Me.lblProductBarCode.Text = "Product bar code"
         Me.Label54.Name = "Label54"
-        Me.Label54.Text = "Label"
+        Me.Label54.Text = "Pickup to:"
         Me.Label55.Name = "Label55"
-        Me.Label55.Text = "Label"
+        Me.Label55.Text = "Pickup to:"
         Me.dtpPickupTo.Name = "dtpPickupTo"
         Me.dtpPickupfrom.Name = "dtpPickupfrom"
         Me.lbl3Status.Name = "lbl3Status"
-        Me.lbl3Status.Text = "3status"
+        Me.lbl3Status.Text = "Status"
         Me.Cbo3Status.Name = "Cbo3Status"
         Me.Label11.Name = "Label11"
-        Me.Label11.Text = "Label"
+        Me.Label11.Text = "Sale order ref:"
         Me.Label13.Name = "Label13"
-        Me.Label13.Text = "Label"
+        Me.Label13.Text = "Sale order ref:"
         Me.txt3SaleOrderRef.Name = "txt3SaleOrderRef"
         Me.btn3Search.Name = "btn3Search"
-        Me.btn3Search.Text = "3search"
+        Me.btn3Search.Text = "Search"
         Me.cbo3Channel.Name = "cbo3Channel"
         Me.txt3Customer.Name = "txt3Customer"
         Me.Label14.Name = "Label14"
-        Me.Label14.Text = "Label"
+        Me.Label14.Text = "Customer:"
         Me.btnAccounts_SupplierCreditNotePending_Export.Name = "btnAccounts_SupplierCreditNotePending_Export"
         Me.btnAccounts_SupplierCreditNotePending_Export.Text = "Export"
         Me.btnAccounts_SupplierCreditNotePending_Import.Name = "btnAccounts_SupplierCreditNotePending_Import"
@@ -2964,12 +2963,12 @@ Partial Class frmManager
         Me.dtp29From.Name = "dtp29From"
         Me.dtp29To.Name = "dtp29To"
         Me.Label56.Name = "Label56"
-        Me.Label56.Text = "Label"
+        Me.Label56.Text = "Networks:"
         Me.Label57.Name = "Label57"
-        Me.Label57.Text = "Label"
+        Me.Label57.Text = "Networks:"
         Me.cmbNetworks.Name = "cmbNetworks"
         Me.Label59.Name = "Label59"
-        Me.Label59.Text = "Label"
+        Me.Label59.Text = "Networks:"
         Me.pnlDealerConnections_bottom.Name = "pnlDealerConnections_bottom"
         Me.pnlDefectItemReceivePendingButtons.Name = "pnlDefectItemReceivePendingButtons"
         Me.plnRepairItemInspectionPendingButton.Name = "plnRepairItemInspectionPendingButton"
@@ -2983,7 +2982,7 @@ Partial Class frmManager
         Me.btnRequirementPending_RaiseInvoices.Text = "Raise invoices"
         Me.txtProCode.Name = "txtProCode"
         Me.Label58.Name = "Label58"
-        Me.Label58.Text = "Label"
+        Me.Label58.Text = "Pro code:"
         Me.PnlWarehouseCustomerReceivePending.Name = "PnlWarehouseCustomerReceivePending"
         Me.btnUpdateReceivedDate.Name = "btnUpdateReceivedDate"
         Me.btnUpdateReceivedDate.Text = "Update received date"
@@ -3008,21 +3007,21 @@ Partial Class frmManager
         Me.pnlInvoiceCreditNotePrintPending.Name = "pnlInvoiceCreditNotePrintPending"
         Me.cmbICPPInvoiceType.Name = "cmbICPPInvoiceType"
         Me.Label68.Name = "Label68"
-        Me.Label68.Text = "Label"
+        Me.Label68.Text = "Icppdate to:"
         Me.Label70.Name = "Label70"
-        Me.Label70.Text = "Label"
+        Me.Label70.Text = "Icppdate to:"
         Me.Label72.Name = "Label72"
-        Me.Label72.Text = "Label"
+        Me.Label72.Text = "Icppdate to:"
         Me.Label73.Name = "Label73"
-        Me.Label73.Text = "Label"
+        Me.Label73.Text = "Icppdate to:"
         Me.dtpICPPDateTo.Name = "dtpICPPDateTo"
         Me.dtpICPPDateFrom.Name = "dtpICPPDateFrom"
         Me.txtICPPCustomerDealer.Name = "txtICPPCustomerDealer"
         Me.Label74.Name = "Label74"
-        Me.Label74.Text = "Label"
+        Me.Label74.Text = "Icpporder referene:"
         Me.txtICPPOrderReferene.Name = "txtICPPOrderReferene"
         Me.Label75.Name = "Label75"
-        Me.Label75.Text = "Label"
+        Me.Label75.Text = "Icppinvoice reference:"
         Me.txtICPPInvoiceReference.Name = "txtICPPInvoiceReference"
         Me.btnInvoiceCreditNotePrintPendingSearch.Name = "btnInvoiceCreditNotePrintPendingSearch"
         Me.btnInvoiceCreditNotePrintPendingSearch.Text = "Invoice credit note print pending search"
@@ -3034,9 +3033,9 @@ Partial Class frmManager
         Me.dtpDeliveryDateFrom.Name = "dtpDeliveryDateFrom"
         Me.dtpDeliveryDateTo.Name = "dtpDeliveryDateTo"
         Me.Label76.Name = "Label76"
-        Me.Label76.Text = "Label"
+        Me.Label76.Text = "Delivery date to:"
         Me.Label77.Name = "Label77"
-        Me.Label77.Text = "Label"
+        Me.Label77.Text = "Delivery date to:"
         Me.btnDocumentPrint_DespatchCollect.Name = "btnDocumentPrint_DespatchCollect"
         Me.btnDocumentPrint_DespatchCollect.Text = "Despatch collect"
         Me.pnlAllocate.Name = "pnlAllocate"
@@ -3065,37 +3064,37 @@ Partial Class frmManager
         Me.btnSearchDealerReturnReceivePending.Text = "Search dealer return receive pending"
         Me.txtTrackableNumberDRR.Name = "txtTrackableNumberDRR"
         Me.Label21.Name = "Label21"
-        Me.Label21.Text = "Label"
+        Me.Label21.Text = "Defect ref:"
         Me.txtRANumberDRR.Name = "txtRANumberDRR"
         Me.Label78.Name = "Label78"
-        Me.Label78.Text = "Label"
+        Me.Label78.Text = "Reference drr:"
         Me.Label79.Name = "Label79"
-        Me.Label79.Text = "Label"
+        Me.Label79.Text = "Reference drr:"
         Me.txtReferenceDRR.Name = "txtReferenceDRR"
         Me.Label80.Name = "Label80"
-        Me.Label80.Text = "Label"
+        Me.Label80.Text = "Dealer drr:"
         Me.pnlDealerReturnReceiveButton.Name = "pnlDealerReturnReceiveButton"
         Me.btnDealerReturnReceive.Name = "btnDealerReturnReceive"
         Me.btnDealerReturnReceive.Text = "Dealer return receive"
         Me.pnlDealerReturn.Name = "pnlDealerReturn"
         Me.Label86.Name = "Label86"
-        Me.Label86.Text = "Label"
+        Me.Label86.Text = "Drdealer:"
         Me.Label85.Name = "Label85"
-        Me.Label85.Text = "Label"
+        Me.Label85.Text = "Drdealer:"
         Me.txtDRDealer.Name = "txtDRDealer"
         Me.dtpDRDateTo.Name = "dtpDRDateTo"
         Me.dtpDRDateFrom.Name = "dtpDRDateFrom"
         Me.txtDRTrackableNumber.Name = "txtDRTrackableNumber"
         Me.Label81.Name = "Label81"
-        Me.Label81.Text = "Label"
+        Me.Label81.Text = "Drranumber:"
         Me.txtDRRANumber.Name = "txtDRRANumber"
         Me.Label82.Name = "Label82"
-        Me.Label82.Text = "Label"
+        Me.Label82.Text = "Drproduct:"
         Me.Label83.Name = "Label83"
-        Me.Label83.Text = "Label"
+        Me.Label83.Text = "Drproduct:"
         Me.txtDRProduct.Name = "txtDRProduct"
         Me.Label84.Name = "Label84"
-        Me.Label84.Text = "Label"
+        Me.Label84.Text = "Drproduct:"
         Me.btnDRSearch.Name = "btnDRSearch"
         Me.btnDRSearch.Text = "Drsearch"
         Me.pnlIncompleteDealerReturn.Name = "pnlIncompleteDealerReturn"
@@ -3117,9 +3116,9 @@ Partial Class frmManager
         Me.btnRejectedDROpen.Text = "Rejected dropen"
         Me.txtDealerDRR.Name = "txtDealerDRR"
         Me.Label87.Name = "Label87"
-        Me.Label87.Text = "Label"
+        Me.Label87.Text = "Date to drr:"
         Me.Label88.Name = "Label88"
-        Me.Label88.Text = "Label"
+        Me.Label88.Text = "Date to drr:"
         Me.dtpDateToDRR.Name = "dtpDateToDRR"
         Me.dtpDateFromDRR.Name = "dtpDateFromDRR"
         Me.btnRejectDRAuthorize.Name = "btnRejectDRAuthorize"
@@ -3127,21 +3126,21 @@ Partial Class frmManager
         Me.pnlSuspendedConnecions.Name = "pnlSuspendedConnecions"
         Me.txtSuspendConnectionRef.Name = "txtSuspendConnectionRef"
         Me.Label89.Name = "Label89"
-        Me.Label89.Text = "Label"
+        Me.Label89.Text = "Suspend connection phone no:"
         Me.Label90.Name = "Label90"
-        Me.Label90.Text = "Label"
+        Me.Label90.Text = "Suspend connection phone no:"
         Me.txtSuspendConnectionPhoneNo.Name = "txtSuspendConnectionPhoneNo"
         Me.Label92.Name = "Label92"
-        Me.Label92.Text = "Label"
+        Me.Label92.Text = "Suspend connection channel:"
         Me.Label93.Name = "Label93"
-        Me.Label93.Text = "Label"
+        Me.Label93.Text = "Suspend connection channel:"
         Me.cmbSuspendConnectionChannel.Name = "cmbSuspendConnectionChannel"
         Me.txtSuspendConnectionSORef.Name = "txtSuspendConnectionSORef"
         Me.btnSuspendConnectionSearch.Name = "btnSuspendConnectionSearch"
         Me.btnSuspendConnectionSearch.Text = "Suspend connection search"
         Me.txtSuspendConnectionCustomer.Name = "txtSuspendConnectionCustomer"
         Me.Label94.Name = "Label94"
-        Me.Label94.Text = "Label"
+        Me.Label94.Text = "Suspend connection customer:"
         Me.pnlExport.Name = "pnlExport"
         Me.btnExportBackorderProducts.Name = "btnExportBackorderProducts"
         Me.btnExportBackorderProducts.Text = "Export backorder products"
@@ -3172,23 +3171,23 @@ Partial Class frmManager
         Me.btnCollectWithoutEmail.Text = "Collect without email"
         Me.cmbProofReviewQuality.Name = "cmbProofReviewQuality"
         Me.Label91.Name = "Label91"
-        Me.Label91.Text = "Label"
+        Me.Label91.Text = "Proof review quality:"
         Me.Label102.Name = "Label102"
-        Me.Label102.Text = "Label"
+        Me.Label102.Text = "Defect ref:"
         Me.Label98.Name = "Label98"
-        Me.Label98.Text = "Label"
+        Me.Label98.Text = "Defect ref:"
         Me.Label101.Name = "Label101"
-        Me.Label101.Text = "Label"
+        Me.Label101.Text = "Defect ref:"
         Me.Label100.Name = "Label100"
-        Me.Label100.Text = "Label"
+        Me.Label100.Text = "Defect ref:"
         Me.Label97.Name = "Label97"
-        Me.Label97.Text = "Label"
+        Me.Label97.Text = "Defect ref:"
         Me.Label99.Name = "Label99"
-        Me.Label99.Text = "Label"
+        Me.Label99.Text = "Defect ref:"
         Me.Label96.Name = "Label96"
-        Me.Label96.Text = "Label"
+        Me.Label96.Text = "Defect ref:"
         Me.Label95.Name = "Label95"
-        Me.Label95.Text = "Label"
+        Me.Label95.Text = "Defect ref:"
         Me.txtDefectRef.Name = "txtDefectRef"
         Me.btnUser21.Name = "btnUser21"
         Me.btnUser21.Text = "User"
@@ -3214,21 +3213,21 @@ Partial Class frmManager
         Me.txtCustomer22.Name = "txtCustomer22"
         Me.txtDefectRef22.Name = "txtDefectRef22"
         Me.Label103.Name = "Label103"
-        Me.Label103.Text = "Label"
+        Me.Label103.Text = "Defect ref:"
         Me.Label104.Name = "Label104"
-        Me.Label104.Text = "Label"
+        Me.Label104.Text = "Defect ref:"
         Me.Label105.Name = "Label105"
-        Me.Label105.Text = "Label"
+        Me.Label105.Text = "Defect ref:"
         Me.Label106.Name = "Label106"
-        Me.Label106.Text = "Label"
+        Me.Label106.Text = "Defect ref:"
         Me.Label107.Name = "Label107"
-        Me.Label107.Text = "Label"
+        Me.Label107.Text = "Defect ref:"
         Me.Label108.Name = "Label108"
-        Me.Label108.Text = "Label"
+        Me.Label108.Text = "Defect ref:"
         Me.Label109.Name = "Label109"
-        Me.Label109.Text = "Label"
+        Me.Label109.Text = "Defect ref:"
         Me.Label110.Name = "Label110"
-        Me.Label110.Text = "Label"
+        Me.Label110.Text = "Defect ref:"
         Me.rbInternal.Name = "rbInternal"
         Me.rbInternal.Text = "Internal"
         Me.rbAll.Name = "rbAll"
@@ -3242,13 +3241,13 @@ Partial Class frmManager
         Me.txtCustomer23.Name = "txtCustomer23"
         Me.txtDefectRef23.Name = "txtDefectRef23"
         Me.Label111.Name = "Label111"
-        Me.Label111.Text = "Label"
+        Me.Label111.Text = "Supplier:"
         Me.Label112.Name = "Label112"
-        Me.Label112.Text = "Label"
+        Me.Label112.Text = "Supplier:"
         Me.Label113.Name = "Label113"
-        Me.Label113.Text = "Label"
+        Me.Label113.Text = "Supplier:"
         Me.Label114.Name = "Label114"
-        Me.Label114.Text = "Label"
+        Me.Label114.Text = "Supplier:"
         Me.rbSupplier.Name = "rbSupplier"
         Me.rbSupplier.Text = "Supplier"
         Me.cmbSupplier.Name = "cmbSupplier"
@@ -3256,9 +3255,9 @@ Partial Class frmManager
         Me.dtpToDate23.Name = "dtpToDate23"
         Me.dtpFromDate23.Name = "dtpFromDate23"
         Me.Label116.Name = "Label116"
-        Me.Label116.Text = "Label"
+        Me.Label116.Text = "Trackable no repair inprogress:"
         Me.Label115.Name = "Label115"
-        Me.Label115.Text = "Label"
+        Me.Label115.Text = "Trackable no repair inprogress:"
         Me.dtpToDate24.Name = "dtpToDate24"
         Me.dtpFromDate24.Name = "dtpFromDate24"
         Me.btnUser24.Name = "btnUser24"
@@ -3269,19 +3268,19 @@ Partial Class frmManager
         Me.txtCustomer24.Name = "txtCustomer24"
         Me.txtDefectRef24.Name = "txtDefectRef24"
         Me.Label118.Name = "Label118"
-        Me.Label118.Text = "Label"
+        Me.Label118.Text = "Trackable no loan phone:"
         Me.Label119.Name = "Label119"
-        Me.Label119.Text = "Label"
+        Me.Label119.Text = "Trackable no loan phone:"
         Me.Label120.Name = "Label120"
-        Me.Label120.Text = "Label"
+        Me.Label120.Text = "Trackable no loan phone:"
         Me.Label121.Name = "Label121"
-        Me.Label121.Text = "Label"
+        Me.Label121.Text = "Trackable no loan phone:"
         Me.Label122.Name = "Label122"
-        Me.Label122.Text = "Label"
+        Me.Label122.Text = "Trackable no loan phone:"
         Me.Label123.Name = "Label123"
-        Me.Label123.Text = "Label"
+        Me.Label123.Text = "Trackable no loan phone:"
         Me.Label124.Name = "Label124"
-        Me.Label124.Text = "Label"
+        Me.Label124.Text = "Trackable no loan phone:"
         Me.btnSearch24.Name = "btnSearch24"
         Me.btnSearch24.Text = "Search"
         Me.btnSearch25.Name = "btnSearch25"
@@ -3295,17 +3294,17 @@ Partial Class frmManager
         Me.txtCustomer25.Name = "txtCustomer25"
         Me.txtDefectRef25.Name = "txtDefectRef25"
         Me.Label125.Name = "Label125"
-        Me.Label125.Text = "Label"
+        Me.Label125.Text = "Trackable no def check out:"
         Me.Label117.Name = "Label117"
-        Me.Label117.Text = "Label"
+        Me.Label117.Text = "Trackable no loan phone:"
         Me.Label126.Name = "Label126"
-        Me.Label126.Text = "Label"
+        Me.Label126.Text = "Trackable no def check out:"
         Me.Label127.Name = "Label127"
-        Me.Label127.Text = "Label"
+        Me.Label127.Text = "Trackable no def check out:"
         Me.Label128.Name = "Label128"
-        Me.Label128.Text = "Label"
+        Me.Label128.Text = "Trackable no def check out:"
         Me.Label129.Name = "Label129"
-        Me.Label129.Text = "Label"
+        Me.Label129.Text = "Trackable no def check out:"
         Me.btnDefeitemReceiPendiMarkasReceived.Name = "btnDefeitemReceiPendiMarkasReceived"
         Me.btnDefeitemReceiPendiMarkasReceived.Text = "Defeitem recei pendi markas received"
         Me.btnDefeitemReceiPendiMarkasNotReceived.Name = "btnDefeitemReceiPendiMarkasNotReceived"
@@ -3334,11 +3333,11 @@ Partial Class frmManager
         Me.ButtonSearch26.Name = "ButtonSearch26"
         Me.ButtonSearch26.Text = "Button search"
         Me.Label131.Name = "Label131"
-        Me.Label131.Text = "Label"
+        Me.Label131.Text = "Account manager:"
         Me.Label135.Name = "Label135"
-        Me.Label135.Text = "Label"
+        Me.Label135.Text = "Account manager:"
         Me.Label134.Name = "Label134"
-        Me.Label134.Text = "Label"
+        Me.Label134.Text = "Account manager:"
         Me.cmbAccountManager.Name = "cmbAccountManager"
         Me.pnlDealerApprovalButton.Name = "pnlDealerApprovalButton"
         Me.ButtonDealer1.Name = "ButtonDealer1"
@@ -3372,10 +3371,10 @@ Partial Class frmManager
         Me.chkSelectAll.Text = "Select all"
         Me.pnlInnerTop.Name = "pnlInnerTop"
         Me.Label2.Name = "Label2"
-        Me.Label2.Text = "Label"
+        Me.Label2.Text = "Combo box:"
         Me.ComboBox1.Name = "ComboBox1"
         Me.Label1.Name = "Label1"
-        Me.Label1.Text = "Label"
+        Me.Label1.Text = "Combo box:"
         Me.pnlTop.Name = "pnlTop"
         Me.ComboBox2.Name = "ComboBox2"
         Me.pnlLeft.Name = "pnlLeft"
@@ -3402,70 +3401,70 @@ Partial Class frmManager
         Me.btnWarehouse_DespatchPending_UndoAllocatePickLists.Text = "Undo allocate/pick list"
         Me.txtDeliveryRef.Name = "txtDeliveryRef"
         Me.Label27.Name = "Label27"
-        Me.Label27.Text = "Label"
+        Me.Label27.Text = "Supplier:"
         Me.Label26.Name = "Label26"
-        Me.Label26.Text = "Label"
+        Me.Label26.Text = "Supplier:"
         Me.cboSupplier.Name = "cboSupplier"
         Me.pnlPOAuthorisationPending.Name = "pnlPOAuthorisationPending"
         Me.dtp18To.Name = "dtp18To"
         Me.dtp18From.Name = "dtp18From"
         Me.Label30.Name = "Label30"
-        Me.Label30.Text = "Label"
+        Me.Label30.Text = "Supplier:"
         Me.Label32.Name = "Label32"
-        Me.Label32.Text = "Label"
+        Me.Label32.Text = "Supplier:"
         Me.cmb18Supplier.Name = "cmb18Supplier"
         Me.Label28.Name = "Label28"
-        Me.Label28.Text = "Label"
+        Me.Label28.Text = "Status:"
         Me.cmb18Status.Name = "cmb18Status"
         Me.Label29.Name = "Label29"
-        Me.Label29.Text = "Label"
+        Me.Label29.Text = "Poref:"
         Me.txt18PORef.Name = "txt18PORef"
         Me.btn18Search.Name = "btn18Search"
-        Me.btn18Search.Text = "18search"
+        Me.btn18Search.Text = "Search"
         Me.Label31.Name = "Label31"
-        Me.Label31.Text = "Label"
+        Me.Label31.Text = "Poref:"
         Me.pnlSupplierDeliveryPending.Name = "pnlSupplierDeliveryPending"
         Me.dtp19From.Name = "dtp19From"
         Me.dtp19To.Name = "dtp19To"
         Me.Label33.Name = "Label33"
-        Me.Label33.Text = "Label"
+        Me.Label33.Text = "Supplier:"
         Me.Label34.Name = "Label34"
-        Me.Label34.Text = "Label"
+        Me.Label34.Text = "Supplier:"
         Me.cmb19Supplier.Name = "cmb19Supplier"
         Me.Label35.Name = "Label35"
-        Me.Label35.Text = "Label"
+        Me.Label35.Text = "Status:"
         Me.cmb19Status.Name = "cmb19Status"
         Me.Label36.Name = "Label36"
-        Me.Label36.Text = "Label"
+        Me.Label36.Text = "Poref:"
         Me.txt19PORef.Name = "txt19PORef"
         Me.btn19Search.Name = "btn19Search"
-        Me.btn19Search.Text = "19search"
+        Me.btn19Search.Text = "Search"
         Me.Label37.Name = "Label37"
-        Me.Label37.Text = "Label"
+        Me.Label37.Text = "From:"
         Me.Label41.Name = "Label41"
-        Me.Label41.Text = "Label"
+        Me.Label41.Text = "From:"
         Me.Label40.Name = "Label40"
-        Me.Label40.Text = "Label"
+        Me.Label40.Text = "From:"
         Me.Label39.Name = "Label39"
-        Me.Label39.Text = "Label"
+        Me.Label39.Text = "From:"
         Me.Label38.Name = "Label38"
-        Me.Label38.Text = "Label"
+        Me.Label38.Text = "From:"
         Me.dtp21From.Name = "dtp21From"
         Me.dtp21To.Name = "dtp21To"
         Me.cmb21Channel.Name = "cmb21Channel"
         Me.txt21Customer.Name = "txt21Customer"
         Me.cmb14Supplier.Name = "cmb14Supplier"
         Me.Label42.Name = "Label42"
-        Me.Label42.Text = "Label"
+        Me.Label42.Text = "To:"
         Me.Label43.Name = "Label43"
-        Me.Label43.Text = "Label"
+        Me.Label43.Text = "To:"
         Me.Label44.Name = "Label44"
-        Me.Label44.Text = "Label"
+        Me.Label44.Text = "To:"
         Me.dtp20To.Name = "dtp20To"
         Me.dtp20From.Name = "dtp20From"
         Me.txt20Customer.Name = "txt20Customer"
         Me.Label45.Name = "Label45"
-        Me.Label45.Text = "Label"
+        Me.Label45.Text = "Soref:"
         Me.txt20SORef.Name = "txt20SORef"
         Me.pnlProofReviewPending.Name = "pnlProofReviewPending"
         Me.pnlDefectItemReceivePending.Name = "pnlDefectItemReceivePending"
@@ -3476,35 +3475,35 @@ Partial Class frmManager
         Me.lnkProofReviewAdvance.Name = "lnkProofReviewAdvance"
         Me.lnkProofReviewAdvance.Text = "Lnk proof review advance"
         Me.Label47.Name = "Label47"
-        Me.Label47.Text = "Label"
+        Me.Label47.Text = "Proof review quality:"
         Me.Label46.Name = "Label46"
-        Me.Label46.Text = "Label"
+        Me.Label46.Text = "Proof review quality:"
         Me.pnlProofReviewPendingAdvance.Name = "pnlProofReviewPendingAdvance"
         Me.lnkProofReviewHideAdvance.Name = "lnkProofReviewHideAdvance"
         Me.lnkProofReviewHideAdvance.Text = "Lnk proof review hide advance"
         Me.chkProofReviewShowInadequateProof.Name = "chkProofReviewShowInadequateProof"
         Me.chkProofReviewShowInadequateProof.Text = "Proof review show inadequate proof"
         Me.Label49.Name = "Label49"
-        Me.Label49.Text = "Label"
+        Me.Label49.Text = "Proof review sale channel:"
         Me.cmbProofReviewSaleChannel.Name = "cmbProofReviewSaleChannel"
         Me.cmbProofReviewSalePerson.Name = "cmbProofReviewSalePerson"
         Me.cmbProofReviewSite.Name = "cmbProofReviewSite"
         Me.btn20Search.Name = "btn20Search"
-        Me.btn20Search.Text = "20search"
+        Me.btn20Search.Text = "Search"
         Me.Label51.Name = "Label51"
-        Me.Label51.Text = "Label"
+        Me.Label51.Text = "Proof review site:"
         Me.pnlCreditControlPending.Name = "pnlCreditControlPending"
         Me.Label60.Name = "Label60"
-        Me.Label60.Text = "Label"
+        Me.Label60.Text = "Ccpsales order ref:"
         Me.Label63.Name = "Label63"
-        Me.Label63.Text = "Label"
+        Me.Label63.Text = "Ccpsales order ref:"
         Me.txtCCPSalesOrderRef.Name = "txtCCPSalesOrderRef"
         Me.btnSearchCCP.Name = "btnSearchCCP"
         Me.btnSearchCCP.Text = "Search ccp"
         Me.cmbCCPChannel.Name = "cmbCCPChannel"
         Me.txtCCPCustomer.Name = "txtCCPCustomer"
         Me.Label65.Name = "Label65"
-        Me.Label65.Text = "Label"
+        Me.Label65.Text = "Ccpcustomer:"
         Me.pnlCreditControlPending_bottom.Name = "pnlCreditControlPending_bottom"
         Me.btnSaleOrderCCP.Name = "btnSaleOrderCCP"
         Me.btnSaleOrderCCP.Text = "Sale order ccp"
@@ -3527,21 +3526,21 @@ Partial Class frmManager
         Me.btnDealerSearch.Name = "btnDealerSearch"
         Me.btnDealerSearch.Text = "Dealer search"
         Me.Label61.Name = "Label61"
-        Me.Label61.Text = "Label"
+        Me.Label61.Text = "To:"
         Me.Label64.Name = "Label64"
-        Me.Label64.Text = "Label"
+        Me.Label64.Text = "To:"
         Me.dtp33To.Name = "dtp33To"
         Me.dtp33From.Name = "dtp33From"
         Me.Label66.Name = "Label66"
-        Me.Label66.Text = "Label"
+        Me.Label66.Text = "Despatch ref:"
         Me.txtDespatchRef.Name = "txtDespatchRef"
         Me.Label67.Name = "Label67"
-        Me.Label67.Text = "Label"
+        Me.Label67.Text = "Sale ref:"
         Me.txtSaleRef.Name = "txtSaleRef"
         Me.btnSearchDIP.Name = "btnSearchDIP"
         Me.btnSearchDIP.Text = "Search dip"
         Me.Label62.Name = "Label62"
-        Me.Label62.Text = "Label"
+        Me.Label62.Text = "Invoice type:"
         Me.cmbinvoiceType.Name = "cmbinvoiceType"
         Me.btnWarehouse_GRN.Name = "btnWarehouse_GRN"
         Me.btnWarehouse_GRN.Text = "Grn"
@@ -3550,9 +3549,9 @@ Partial Class frmManager
         Me.pnlOrderValidate.Name = "pnlOrderValidate"
         Me.pnlCallsWithOutAudioClips.Name = "pnlCallsWithOutAudioClips"
         Me.Label69.Name = "Label69"
-        Me.Label69.Text = "Label"
+        Me.Label69.Text = "Dt call date to:"
         Me.Label71.Name = "Label71"
-        Me.Label71.Text = "Label"
+        Me.Label71.Text = "Dt call date to:"
         Me.dtCallDateTo.Name = "dtCallDateTo"
         Me.dtCallDateFrom.Name = "dtCallDateFrom"
         Me.btnSearchCallsWithoutAudios.Name = "btnSearchCallsWithoutAudios"
@@ -3599,7 +3598,7 @@ Partial Class frmManager
         Me.lblCustomer.Text = "Customer"
         Me.dtpExpiryDate.Name = "dtpExpiryDate"
         Me.Label130.Name = "Label130"
-        Me.Label130.Text = "Label"
+        Me.Label130.Text = "Trackable no:"
         Me.TxtTrackableNo.Name = "TxtTrackableNo"
         Me.rbInstore.Name = "rbInstore"
         Me.rbInstore.Text = "Instore"
@@ -3613,10 +3612,15 @@ Partial Class frmManager
         Me.rbAllLoc.Name = "rbAllLoc"
         Me.rbAllLoc.Text = "All loc"
         Me.Label132.Name = "Label132"
-        Me.Label132.Text = "Label"
+        Me.Label132.Text = "Contract:"
         Me.cmbContract.Name = "cmbContract"
         Me.Label133.Name = "Label133"
-        Me.Label133.Text = "Label"
+        Me.Label133.Text = "Contract:"
+        Me.FlowLayoutPanel1.BringToFront()
+        Me.dgvDetails.BringToFront()
+        Me.pnlInnerCenter.BringToFront()
+        Me.lvwState.BringToFront()
+        Me.pnlCenter.BringToFront()
         Me.ClientSize = New System.Drawing.Size(1000, 680)
         Me.Controls.Add(Me.pnlCenter)
         Me.Controls.Add(Me.pnlLeft)

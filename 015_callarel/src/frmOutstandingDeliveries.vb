@@ -398,11 +398,11 @@ Public Class frmOutstandingDeliveries
                 ' Outside the receiving screens, both types open a new frmGRN_1. Only the property
                 ' that carries the ID differs.
                 If dr("Type") = "Internal" Then
-                    Dim frm As frmGRN_1 = New frmGRN_1()
+                    Dim frm As frmGRN = New frmGRN()
                     frm.OutstandingInternal = intPurchaseOrderID
                     frm.Show()
                 Else
-                    Dim frm As frmGRN_1 = New frmGRN_1()
+                    Dim frm As frmGRN = New frmGRN()
                     frm.OutstandinExternal = intPurchaseOrderID
                     frm.Show()
                 End If

@@ -58,7 +58,8 @@ Public Class frmPaymentTermsSchedule
 
     Private Sub frmPaymentTermsSchedule_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Try
-            Dim dtType As DataTable = Common.oWS.PaymentTermTypeList(cSession.DealerCode).Tables(0)
+            Dim dsType As DataSet = Common.oWS.PaymentTermTypeList(cSession.DealerCode)
+            Dim dtType As DataTable = If(dsType.Tables.Contains("tblPaymentTermType"), dsType.Tables("tblPaymentTermType"), dsType.Tables(0))
             cmbPaymentTermType.DataSource = dtType
             cmbPaymentTermType.DisplayMember = "Name"
             cmbPaymentTermType.ValueMember = dtType.Columns(0).ColumnName
@@ -76,7 +77,7 @@ Public Class frmPaymentTermsSchedule
             End If
             mdsSchedule = Common.oWS.PaymentTermScheduleList(miPaymentTermID, cSession.DealerCode)
             mCommon.GridStyling(dgvSchedule)
-            dgvSchedule.DataSource = mdsSchedule.Tables(0)
+            dgvSchedule.DataSource = ScheduleTable(mdsSchedule)
             For Each col As DataGridViewColumn In dgvSchedule.Columns
                 col.Visible = Not col.Name.EndsWith("ID")
             Next
@@ -116,7 +117,7 @@ Public Class frmPaymentTermsSchedule
             End If
             Dim dsScheduleChanges As DataSet = mdsSchedule.GetChanges()
             If dsScheduleChanges IsNot Nothing Then
-                For Each dr As DataRow In dsScheduleChanges.Tables(0).Rows
+                For Each dr As DataRow In ScheduleTable(dsScheduleChanges).Rows
                     If dr.RowState <> DataRowState.Deleted AndAlso dr.Table.Columns.Contains("PaymentTermID") Then dr("PaymentTermID") = miPaymentTermID
                 Next
                 Common.oWS.PaymentTermScheduleSave(dsScheduleChanges, cSession.DealerCode)
@@ -130,6 +131,11 @@ Public Class frmPaymentTermsSchedule
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
+
+    ''' <summary>The schedule lines of ds (tblPaymentTermSchedule, or its only table).</summary>
+    Private Shared Function ScheduleTable(ByVal ds As DataSet) As DataTable
+        Return If(ds.Tables.Contains("tblPaymentTermSchedule"), ds.Tables("tblPaymentTermSchedule"), ds.Tables(0))
+    End Function
 
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
         Close()

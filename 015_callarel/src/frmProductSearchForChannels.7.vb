@@ -41,7 +41,7 @@ Partial Public Class frmProductSearchForChannels
             ' The tangible-return list takes priority over any network filter. It is only used for
             ' general products (type 0).
             If (mbReturnAndTangibleItem = True) And miProductTypeID = 0 Then
-                dsTemp = Common.oWS.ProductCategoryTangibleList(0, Common.cSession.CountryID, 0, Common.cSession.DealerCode)
+                dsTemp = Common.oWS.ProductCategoryTangibleList(0, cSession.CountryID, 0, cSession.DealerCode)
             ElseIf cmoNetwork.SelectedValue = 0 And miProductTypeID = 0 Then
                 If dtProductCategories Is Nothing = False Then
                     dsTemp = New DataSet
@@ -49,11 +49,11 @@ Partial Public Class frmProductSearchForChannels
                     ' keeps the cached table free of the "<< All >>" row.
                     dsTemp.Tables.Add(dtProductCategories.Copy())
                 Else
-                    dsTemp = Common.oWS.ProductCategoryList(-1, Common.cSession.DealerCode)
+                    dsTemp = Common.oWS.ProductCategoryList(-1, cSession.DealerCode)
                 End If
             Else
                 'enhancement to filter products by supplier product category 
-                dsTemp = Common.oWS.ProductCategoryListForSupplier_Network(0, 1, cmoNetwork.SelectedValue, miProductTypeID, Common.cSession.DealerCode)
+                dsTemp = Common.oWS.ProductCategoryListForSupplier_Network(0, 1, cmoNetwork.SelectedValue, miProductTypeID, cSession.DealerCode)
             End If
 
             ' The first row always carries ID 0, so SelectedIndex = 0 on the bound combos selects
@@ -120,10 +120,10 @@ Partial Public Class frmProductSearchForChannels
             dsTemp = Nothing
             oRow = Nothing
 
-            If Common.cSession.ManufacturerList Is Nothing = False Then
+            If cSession.ManufacturerList Is Nothing = False Then
                 ' The session list is copied so the "<< All >>" row is not added to shared session
                 ' data.
-                dsTemp = Common.cSession.ManufacturerList.Copy
+                dsTemp = cSession.ManufacturerList.Copy
                 oRow = dsTemp.Tables("tblManufacturer").NewRow()
                 oRow.Item("Name") = Common.mCommon.TranslateText("<< All >>")
                 oRow.Item("ManufacturerID") = 0
@@ -173,7 +173,7 @@ Partial Public Class frmProductSearchForChannels
             ' reuse the merged tables.
             If IsNothing(mdsLookUps.Tables("tblProductHandset")) = True Then
 
-                bytes = Common.oWS.ProductByTypeByteList(1, Common.cSession.DealerCode)
+                bytes = Common.oWS.ProductByTypeByteList(1, cSession.DealerCode)
                 dsTemp = mCommon.DecompressDataSet(bytes, iUnCompressedLength)
 
                 ' The row with ProductID 0 at the top matches the "<< All >>" convention of the
@@ -191,7 +191,7 @@ Partial Public Class frmProductSearchForChannels
             End If
 
             If IsNothing(mdsLookUps.Tables("tblProductTariff")) = True Then
-                bytes = Common.oWS.ProductByTypeByteList(2, Common.cSession.DealerCode)
+                bytes = Common.oWS.ProductByTypeByteList(2, cSession.DealerCode)
                 dsTemp = mCommon.DecompressDataSet(bytes, iUnCompressedLength)
 
                 oRow = dsTemp.Tables("tblProductTariff").NewRow()

@@ -291,11 +291,11 @@ Public Class frmRestockItem
     Private Function LoadLookUp()
         Try
             mdsLookdUp = New DataSet
-            mdsLookdUp.Merge(Common.oWS.ItemStatusList(0, Common.cSession.DealerCode))
-            mdsLookdUp.Merge(Common.oWS.SiteLocationList(Common.cSession.LogedInSiteID, Common.cSession.DealerCode))
+            mdsLookdUp.Merge(Common.oWS.ItemStatusList(0, cSession.DealerCode))
+            mdsLookdUp.Merge(Common.oWS.SiteLocationList(cSession.LogedInSiteID, cSession.DealerCode))
             ' Rows.Find on tblProduct elsewhere needs this table to carry a primary key matching
             ' the product ID.
-            mdsLookdUp.Merge(Common.cSession.dsCache.Tables("tblproduct"))
+            mdsLookdUp.Merge(cSession.dsCache.Tables("tblproduct"))
 
             Dim sFilter As String
             ' In consumer-return mode only statuses 6 and 9 can be picked as the source.
@@ -358,9 +358,9 @@ Public Class frmRestockItem
                 ' Both datasets are fetched again on every load, so rows the restock methods add
                 ' to them do not carry over past the next load.
                 mdsInventory = New DataSet
-                mdsInventory.Merge(Common.oWS.InventoryList(Common.cSession.LogedInSiteID, CInt(cmbProduct.SelectedValue), Common.cSession.DealerCode))
+                mdsInventory.Merge(Common.oWS.InventoryList(cSession.LogedInSiteID, CInt(cmbProduct.SelectedValue), cSession.DealerCode))
                 mdsInventoryAudit = New DataSet
-                mdsInventoryAudit.Merge(Common.oWS.InventoryAuditWithAuditDetailList(-1, -1, -1, Common.cSession.DealerCode))
+                mdsInventoryAudit.Merge(Common.oWS.InventoryAuditWithAuditDetailList(-1, -1, -1, cSession.DealerCode))
 
                 If Not drProduct Is Nothing Then
                     If Not drProduct.Item("bTrackable") Is Nothing Then
@@ -396,9 +396,9 @@ Public Class frmRestockItem
                                 End If
 
                                 mdsTrackableItemDetail = New DataSet
-                                mdsTrackableItemDetail.Merge(common.oWS.TrackableItemListForRestock(txtTrackableDetail.Text.Trim, common.cSession.DealerCode))
+                                mdsTrackableItemDetail.Merge(common.oWS.TrackableItemListForRestock(txtTrackableDetail.Text.Trim, cSession.DealerCode))
                                 'Remove other site data from dataset
-                                Dim dr() As DataRow = mdsTrackableItemDetail.Tables(0).Select("SiteID = " & Common.cSession.LogedInSiteID)
+                                Dim dr() As DataRow = mdsTrackableItemDetail.Tables(0).Select("SiteID = " & cSession.LogedInSiteID)
                                 ' Only items at the logged-in site are kept: the first table is
                                 ' rebuilt from a clone holding just those rows. Merge adds it back
                                 ' by name, possibly at a different index, so the code after this
@@ -494,8 +494,8 @@ Public Class frmRestockItem
                                 SetFiltersAccordingToScan()
                             Else
                                 mdsTrackableItemDetail = New DataSet
-                                mdsTrackableItemDetail.Merge(common.oWS.TrackableItemList(Common.cSession.LogedInSiteID, CInt(cmbFilterLocation.SelectedValue), _
-                                    CInt(cmbProduct.SelectedValue), CInt(cmbFilterStatus.SelectedValue), Common.cSession.DealerCode))
+                                mdsTrackableItemDetail.Merge(common.oWS.TrackableItemList(cSession.LogedInSiteID, CInt(cmbFilterLocation.SelectedValue), _
+                                    CInt(cmbProduct.SelectedValue), CInt(cmbFilterStatus.SelectedValue), cSession.DealerCode))
                             End If
 
                             mdsTrackableItemDetail.AcceptChanges()
@@ -841,7 +841,7 @@ Public Class frmRestockItem
                 With drNewRest
                     If Not iDestiationLocation = -1 Then .Item("LocationID") = iDestiationLocation
                     If Not iMoveStatus = -1 Then .Item("ItemStatusID") = iMoveStatus
-                    .Item("UpdatedEmployeeID") = Common.cSession.LogedInEmployeeID
+                    .Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
 
                 End With
             Next
@@ -850,7 +850,7 @@ Public Class frmRestockItem
             If Not iDestiationLocation = -1 Then
                 drNewRest = mdsInventory.Tables("tblInventory").NewRow
                 With drNewRest
-                    .Item("SiteID") = Common.cSession.LogedInSiteID
+                    .Item("SiteID") = cSession.LogedInSiteID
                     .Item("LocationID") = iMoveLocation
                     .Item("ProductID") = cmbProduct.SelectedValue
                     Select Case cmbFilterStatus.SelectedValue
@@ -861,14 +861,14 @@ Public Class frmRestockItem
                         Case 9
                             .Item("QTYlostPool") = drSelected.Length * -1
                     End Select
-                    .Item("UpdatedEmployeeID") = Common.cSession.LogedInEmployeeID
-                    .Item("CreatedEmployeeID") = Common.cSession.LogedInEmployeeID
+                    .Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
+                    .Item("CreatedEmployeeID") = cSession.LogedInEmployeeID
                 End With
                 mdsInventory.Tables("tblInventory").Rows.Add(drNewRest)
 
                 drNewAdd = mdsInventory.Tables("tblInventory").NewRow
                 With drNewAdd
-                    .Item("SiteID") = Common.cSession.LogedInSiteID
+                    .Item("SiteID") = cSession.LogedInSiteID
                     .Item("LocationID") = iDestiationLocation
                     .Item("ProductID") = cmbProduct.SelectedValue
                     If chkMoveStatus.Checked Then
@@ -891,8 +891,8 @@ Public Class frmRestockItem
                                 .Item("QTYlostPool") = drSelected.Length
                         End Select
                     End If
-                    .Item("UpdatedEmployeeID") = Common.cSession.LogedInEmployeeID
-                    .Item("CreatedEmployeeID") = Common.cSession.LogedInEmployeeID
+                    .Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
+                    .Item("CreatedEmployeeID") = cSession.LogedInEmployeeID
                 End With
                 mdsInventory.Tables("tblInventory").Rows.Add(drNewAdd)
 
@@ -904,7 +904,7 @@ Public Class frmRestockItem
                 If Not iMoveStatus = -1 Then
                     drAdjust = mdsInventory.Tables("tblInventory").NewRow
                     With drAdjust
-                        .Item("SiteID") = Common.cSession.LogedInSiteID
+                        .Item("SiteID") = cSession.LogedInSiteID
                         .Item("LocationID") = cmbFilterLocation.SelectedValue
                         .Item("ProductID") = cmbProduct.SelectedValue
                         Select Case iFilterStatus
@@ -924,8 +924,8 @@ Public Class frmRestockItem
                                 .Item("QTYlostPool") = drSelected.Length
                             Case Else
                         End Select
-                        .Item("UpdatedEmployeeID") = Common.cSession.LogedInEmployeeID
-                        .Item("CreatedEmployeeID") = Common.cSession.LogedInEmployeeID
+                        .Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
+                        .Item("CreatedEmployeeID") = cSession.LogedInEmployeeID
                     End With
                     mdsInventory.Tables("tblInventory").Rows.Add(drAdjust)
                 End If
@@ -936,13 +936,13 @@ Public Class frmRestockItem
                 .Item("ObjectTypeID") = 21
                 .Item("ObjectID") = 0
                 .Item("EventDate") = Now
-                .Item("OriginalSiteID") = Common.cSession.LogedInSiteID
-                .Item("DestinationSiteID") = Common.cSession.LogedInSiteID
-                .Item("EmployeeID") = Common.cSession.LogedInEmployeeID
+                .Item("OriginalSiteID") = cSession.LogedInSiteID
+                .Item("DestinationSiteID") = cSession.LogedInSiteID
+                .Item("EmployeeID") = cSession.LogedInEmployeeID
                 .Item("Note") = ""
                 .Item("ProductID") = cmbProduct.SelectedValue
                 .Item("Quantity") = drSelected.Length
-                .Item("CreatedEmployeeID") = Common.cSession.LogedInEmployeeID
+                .Item("CreatedEmployeeID") = cSession.LogedInEmployeeID
                 ' With no move, the filter location is written as both origin and destination.
                 ' Likewise, the filter status is written as both old and new when the status is
                 ' unchanged.
@@ -1059,7 +1059,7 @@ Public Class frmRestockItem
             End If
             'Update subsite
 
-            Common.oWS.RestockItemUpdate(dsChanges, dsInventoryChange, mdsInventoryAudit, Common.cSession.DealerCode, CInt(cmbProduct.SelectedValue), iMoveQty, CInt(IIf(iMoveStatus = -1, cmbFilterStatus.SelectedValue, iMoveStatus)), Common.cSession.LogedInSiteID, iDestiationLocation, isAvailableForSale)
+            Common.oWS.RestockItemUpdate(dsChanges, dsInventoryChange, mdsInventoryAudit, cSession.DealerCode, CInt(cmbProduct.SelectedValue), iMoveQty, CInt(IIf(iMoveStatus = -1, cmbFilterStatus.SelectedValue, iMoveStatus)), cSession.LogedInSiteID, iDestiationLocation, isAvailableForSale)
 
             Return True
         Catch ex As Exception
@@ -1093,7 +1093,7 @@ Public Class frmRestockItem
             If Not iDestiationLocation = -1 Then
                 drRest = mdsInventory.Tables("tblInventory").NewRow
                 With drRest
-                    .Item("SiteID") = Common.cSession.LogedInSiteID
+                    .Item("SiteID") = cSession.LogedInSiteID
                     .Item("LocationID") = iMoveLocation
                     .Item("ProductID") = cmbProduct.SelectedValue
                     Select Case cmbFilterStatus.SelectedValue
@@ -1104,15 +1104,15 @@ Public Class frmRestockItem
                         Case 9
                             .Item("QTYlostPool") = iSelectedQTY * -1
                     End Select
-                    .Item("UpdatedEmployeeID") = Common.cSession.LogedInEmployeeID
-                    .Item("CreatedEmployeeID") = Common.cSession.LogedInEmployeeID
+                    .Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
+                    .Item("CreatedEmployeeID") = cSession.LogedInEmployeeID
                 End With
                 mdsInventory.Tables("tblInventory").Rows.Add(drRest)
 
 
                 drAdd = mdsInventory.Tables("tblInventory").NewRow
                 With drAdd
-                    .Item("SiteID") = Common.cSession.LogedInSiteID
+                    .Item("SiteID") = cSession.LogedInSiteID
                     .Item("LocationID") = iDestiationLocation
                     .Item("ProductID") = cmbProduct.SelectedValue
                     If chkMoveStatus.Checked Then
@@ -1135,15 +1135,15 @@ Public Class frmRestockItem
                                 .Item("QTYlostPool") = iSelectedQTY
                         End Select
                     End If
-                    .Item("UpdatedEmployeeID") = Common.cSession.LogedInEmployeeID
-                    .Item("CreatedEmployeeID") = Common.cSession.LogedInEmployeeID
+                    .Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
+                    .Item("CreatedEmployeeID") = cSession.LogedInEmployeeID
                 End With
                 mdsInventory.Tables("tblInventory").Rows.Add(drAdd)
             Else
                 If Not iMoveStatus = -1 Then
                     drAdjust = mdsInventory.Tables("tblInventory").NewRow
                     With drAdjust
-                        .Item("SiteID") = Common.cSession.LogedInSiteID
+                        .Item("SiteID") = cSession.LogedInSiteID
                         .Item("LocationID") = cmbFilterLocation.SelectedValue
                         .Item("ProductID") = cmbProduct.SelectedValue
                         Select Case iFilterStatus
@@ -1163,8 +1163,8 @@ Public Class frmRestockItem
                                 .Item("QTYlostPool") = iSelectedQTY
                             Case Else
                         End Select
-                        .Item("UpdatedEmployeeID") = Common.cSession.LogedInEmployeeID
-                        .Item("CreatedEmployeeID") = Common.cSession.LogedInEmployeeID
+                        .Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
+                        .Item("CreatedEmployeeID") = cSession.LogedInEmployeeID
                     End With
                     mdsInventory.Tables("tblInventory").Rows.Add(drAdjust)
                 End If
@@ -1245,7 +1245,7 @@ Public Class frmRestockItem
                 End If
             End If
             'Update subsite
-            Common.oWS.RestockItemUpdate(Nothing, dsInventoryChange, Nothing, Common.cSession.DealerCode, CInt(cmbProduct.SelectedValue), iSelectedQTY, CInt(IIf(iMoveStatus = -1, cmbFilterStatus.SelectedValue, iMoveStatus)), Common.cSession.LogedInSiteID, iDestiationLocation, isAvailableForSale)
+            Common.oWS.RestockItemUpdate(Nothing, dsInventoryChange, Nothing, cSession.DealerCode, CInt(cmbProduct.SelectedValue), iSelectedQTY, CInt(IIf(iMoveStatus = -1, cmbFilterStatus.SelectedValue, iMoveStatus)), cSession.LogedInSiteID, iDestiationLocation, isAvailableForSale)
             Return True
         Catch ex As Exception
             Throw ex
@@ -1319,7 +1319,7 @@ Public Class frmRestockItem
                 sMessage = "Either items have dispatched or the pick list is printed. Cannot proceed."
             End If
 
-            If Not Common.oWS.CheckIsRemovableForDeallocation(iProductID, iQty, Common.cSession.LogedInSiteID, Common.cSession.DealerCode) Then
+            If Not Common.oWS.CheckIsRemovableForDeallocation(iProductID, iQty, cSession.LogedInSiteID, cSession.DealerCode) Then
                 MessageBox.Show(sMessage, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return False
             End If

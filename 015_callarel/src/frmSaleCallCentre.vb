@@ -172,7 +172,7 @@ ByVal StcockSiteID As Integer, _
                     Call NewSaleOrder()
                     If iCustomerID > 0 Then
                         If Not drSaleCustomer Is Nothing Then
-                            Call set_SaleCustomer(True, True, True, drSaleCustomer)
+                            SaleCustomer(True, True, True) = drSaleCustomer
                         Else
                             oWSAuth = New Calritro.View.Common.ws.cSalestarAuthentication
                             oWSAuth.UserName = cSession.UserName
@@ -183,7 +183,7 @@ ByVal StcockSiteID As Integer, _
                             dsCustomerDataSet = Calritro.View.Common.Common.oWS.CustomerList(iCustomerID, miCheckCreditTerms, cSession.DealerCode)
                             If Not dsCustomerDataSet.Tables(0) Is Nothing Then
                                 If dsCustomerDataSet.Tables(0).Rows.Count > 0 Then
-                                    Call set_SaleCustomer(True, True, True, dsCustomerDataSet.Tables(0).Rows(0))
+                                    SaleCustomer(True, True, True) = dsCustomerDataSet.Tables(0).Rows(0)
                                 End If
                             End If
                         End If
@@ -280,7 +280,7 @@ ByVal StcockSiteID As Integer, _
                 oWSAuth.Password = cSession.Password
                 Calritro.View.Common.Common.oWS.cSalestarAuthenticationValue = oWSAuth
                 dsCustomerDataSet = Calritro.View.Common.Common.oWS.CustomerSearchSaleForID(iCustomerID, cSession.DealerCode)
-                frm.set_SaleCustomer(True, dsCustomerDataSet.Tables(0).Rows(0))
+                frm.SaleCustomer(True) = dsCustomerDataSet.Tables(0).Rows(0)
             End If
             ' Cancelling the wizard leaves the screen as it was, with no refresh.
             If frm.ShowDialog() <> Windows.Forms.DialogResult.OK Then
@@ -476,7 +476,7 @@ ByVal StcockSiteID As Integer, _
                         oWSAuth.Password = cSession.Password
                         Calritro.View.Common.Common.oWS.cSalestarAuthenticationValue = oWSAuth
                         dsCustomerDataSet = Calritro.View.Common.Common.oWS.CustomerSearchSaleForID(iCustomerID, cSession.DealerCode)
-                        frm.set_SaleCustomer(True, dsCustomerDataSet.Tables(0).Rows(0))
+                        frm.SaleCustomer(True) = dsCustomerDataSet.Tables(0).Rows(0)
                     End If
 
                     If frm.ShowDialog <> Windows.Forms.DialogResult.OK Then

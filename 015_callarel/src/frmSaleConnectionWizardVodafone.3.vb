@@ -36,8 +36,6 @@ Partial Public Class frmSaleConnectionWizardVodafone
     Private dFOCAmountForConnectionTable As Decimal = 0
     Private dFOCAmountBeforeDeductMargin As Decimal = 0
     Private iProofID As Integer = 0
-    Private oScanner As New cImageScanner
-    Private noFile As Bitmap = New Bitmap(CType(WinResourceFile.delete2, Image))
 
     ''' <summary>
     ''' Overload for the usual sale flow. The shared cache tables and the caller's connection, proof

@@ -153,7 +153,7 @@ Public Class frmSaleExternalCallCentre
                 ' without a customer.
                 If iCustomerID > 0 Then
                     If Not drSaleCustomer Is Nothing Then
-                        set_SaleCustomer(True, True, True, drSaleCustomer)
+                        SaleCustomer(True, True, True) = drSaleCustomer
                     Else
                         Dim oCustomerAuthentication As New ws.cSalestarAuthentication
                         Dim dsCustomer As DataSet
@@ -165,7 +165,7 @@ Public Class frmSaleExternalCallCentre
 
                         If Not dsCustomer.Tables(0) Is Nothing Then
                             If dsCustomer.Tables(0).Rows.Count > 0 Then
-                                set_SaleCustomer(True, True, True, dsCustomer.Tables(0).Rows(0))
+                                SaleCustomer(True, True, True) = dsCustomer.Tables(0).Rows(0)
                             End If
                         End If
 
@@ -223,7 +223,7 @@ Public Class frmSaleExternalCallCentre
                 dsCustomerDetail = oWS.CustomerSearchSaleForID(iCustomerID, cSession.DealerCode)
                 ' An empty customer result throws at Rows(0). The Catch then reports it and the
                 ' wizard is never shown.
-                frmConnectionWizard.set_SaleCustomer(True, dsCustomerDetail.Tables(0).Rows(0))
+                frmConnectionWizard.SaleCustomer(True) = dsCustomerDetail.Tables(0).Rows(0)
             End If
 
             frmConnectionWizard.ShowDialog()
@@ -332,7 +332,7 @@ Public Class frmSaleExternalCallCentre
                         oCustomerAuthentication.Password = cSession.Password
                         oWS.cSalestarAuthenticationValue = oCustomerAuthentication
                         dsCustomerDetail = oWS.CustomerSearchSaleForID(iCustomerID, cSession.DealerCode)
-                        frmConnectionWizard.set_SaleCustomer(True, dsCustomerDetail.Tables(0).Rows(0))
+                        frmConnectionWizard.SaleCustomer(True) = dsCustomerDetail.Tables(0).Rows(0)
                     End If
 
                     frmConnectionWizard.ShowDialog()

@@ -136,7 +136,7 @@ Public Class frmSaleInternet
                 NewSaleOrder()
                 If Me.iCustomerID > 0 Then
                     If Me.drSaleCustomer IsNot Nothing Then
-                        set_SaleCustomer(True, True, True, Me.drSaleCustomer)
+                        SaleCustomer(True, True, True) = Me.drSaleCustomer
                     Else
                         Dim oCust As New ws.cCalritroAuthentication
                         oCust.UserName = cSession.UserName
@@ -144,7 +144,7 @@ Public Class frmSaleInternet
                         oWS.cCalritroAuthenticationValue = oCust
                         Dim ds As DataSet = oWS.CustomerList(Me.iCustomerID, cSession.DealerCode)
                         If ds.Tables(0) IsNot Nothing Then
-                            If ds.Tables(0).Rows.Count > 0 Then set_SaleCustomer(True, True, True, ds.Tables(0).Rows(0))
+                            If ds.Tables(0).Rows.Count > 0 Then SaleCustomer(True, True, True) = ds.Tables(0).Rows(0)
 
                         End If
                     End If
@@ -214,7 +214,7 @@ Public Class frmSaleInternet
                 oCust.Password = cSession.Password
                 oWS.cCalritroAuthenticationValue = oCust
                 Dim Ds As DataSet = oWS.CustomerSearchSaleForID(Me.iCustomerID, cSession.DealerCode)
-                ofrmSaleInternetWizard.set_SaleCustomer(True, Ds.Tables(0).Rows(0))
+                ofrmSaleInternetWizard.SaleCustomer(True) = Ds.Tables(0).Rows(0)
             End If
 
             ' The dialog is disposed on both paths. Cancelling skips the refresh below.
@@ -340,7 +340,7 @@ Public Class frmSaleInternet
                         oCust.Password = cSession.Password
                         oWS.cCalritroAuthenticationValue = oCust
                         Dim Ds As DataSet = oWS.CustomerSearchSaleForID(Me.iCustomerID, cSession.DealerCode)
-                        ofrmSaleInternetWizard.set_SaleCustomer(True, Ds.Tables(0).Rows(0))
+                        ofrmSaleInternetWizard.SaleCustomer(True) = Ds.Tables(0).Rows(0)
                     End If
                     If ofrmSaleInternetWizard.ShowDialog() <> Windows.Forms.DialogResult.OK Then
                         ofrmSaleInternetWizard.Dispose()

@@ -11,6 +11,7 @@ Partial Public Class frmSupplierDespatch
         Standalone = 0
         ExternalNew = 1
         ExternalOpen = 2
+        ExternalPending = 3
     End Enum
 
     Private Enum enumMode As Short

@@ -334,7 +334,6 @@ Public Class frmSupplierSearch
             de.Width = 100
             .GridColumnStyles.Add(de)
 
-            dgSupplierDetails.TableStyles.Add(dgSupplierDetails.TableStyles(0))
             'Define the datasource and datamember for the grid.
             dgSupplierDetails.DataSource = mdsSupplier
             dgSupplierDetails.DataMember = "tblSupplierSearch"

@@ -21,7 +21,7 @@ Partial Public Class frmTarget
     ''' "1250" and "12.5.3" becomes "12". Any exception is swallowed, so an input that cannot be
     ''' cleaned leaves the edit as typed.
     ''' </summary>
-    Private Sub dgvSite_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs)
+    Private Sub dgvSite_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles dgvSite.CellValidating
         Dim vCell As DataGridViewCell = dgvSite.Item(e.ColumnIndex, e.RowIndex)
         Try
             If vCell.IsInEditMode Then
@@ -52,7 +52,7 @@ Partial Public Class frmTarget
         End Try
     End Sub
 
-    Private Sub dgvSite_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgvSite_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvSite.CellValueChanged
         If Not mbLoading Then mbChanges = True
 
         ' Column 0 is skipped, and RowIndex -1 is the header row, so only data cells in later
@@ -66,7 +66,7 @@ Partial Public Class frmTarget
     ''' When this handler is attached, the grid does not show its default DataError dialog. The Try
     ''' block is empty.
     ''' </summary>
-    Private Sub dgvSite_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs)
+    Private Sub dgvSite_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvSite.DataError
         Try
 
         Catch ex As Exception
@@ -74,7 +74,7 @@ Partial Public Class frmTarget
         End Try
     End Sub
 
-    Private Sub dgvEmployee_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgvEmployee_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvEmployee.CellValueChanged
         If Not mbLoading Then mbChanges = True
 
         If e.ColumnIndex > 0 AndAlso e.RowIndex > -1 Then
@@ -85,7 +85,7 @@ Partial Public Class frmTarget
     ''' Applies the same whole-number rule as dgvSite_CellValidating, to the company grid's month
     ''' columns.
     ''' </summary>
-    Private Sub dgvCompany_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs)
+    Private Sub dgvCompany_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles dgvCompany.CellValidating
         Dim vCell As DataGridViewCell = dgvCompany.Item(e.ColumnIndex, e.RowIndex)
         Try
             If vCell.IsInEditMode Then
@@ -117,12 +117,12 @@ Partial Public Class frmTarget
     ''' Only marks the screen as changed. Company totals are recalculated by
     ''' CalculateCompanyLevelTotalTarget during loads, not per edit.
     ''' </summary>
-    Private Sub dgvCompany_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgvCompany_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvCompany.CellValueChanged
         If Not mbLoading Then mbChanges = True
 
     End Sub
 
-    Private Sub dgvCompany_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs)
+    Private Sub dgvCompany_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvCompany.DataError
         Try
 
         Catch ex As Exception
@@ -130,7 +130,7 @@ Partial Public Class frmTarget
         End Try
     End Sub
 
-    Private Sub dgvEmployee_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs)
+    Private Sub dgvEmployee_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvEmployee.DataError
         Try
 
         Catch ex As Exception
@@ -138,7 +138,7 @@ Partial Public Class frmTarget
         End Try
     End Sub
 
-    Private Sub tcMain_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tcMain_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tcMain.SelectedIndexChanged
         'Format header
         FormatEmployeeHeaderRows()
     End Sub
@@ -148,7 +148,7 @@ Partial Public Class frmTarget
     ''' rebuilding all three grids. The company steps run in the same order as in ReloadTarget and
     ''' UpdateTarget.
     ''' </summary>
-    Private Sub btnUndo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnUndo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUndo.Click
         Try
             'Reload Company Level
             LoadCompanyChannelTarget(miSelectedYear, miSelectedChannel)

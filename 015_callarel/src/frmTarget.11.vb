@@ -409,7 +409,7 @@ Partial Public Class frmTarget
     End Sub
 #End Region
 #Region "Event Handlers"
-    Private Sub txtCompanyTargetConnection_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtCompanyTargetConnection_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCompanyTargetConnection.KeyPress
         If (Not (Char.IsDigit(e.KeyChar)) And Not (Char.IsControl(e.KeyChar))) Then
             e.Handled = True
         End If
@@ -418,26 +418,26 @@ Partial Public Class frmTarget
     ''' This runs before every paint of a row, so each row's height is recomputed to fit its content
     ''' on each repaint.
     ''' </summary>
-    Private Sub dgvSite_RowPrePaint(ByVal sender As Object, ByVal e As DataGridViewRowPrePaintEventArgs)
+    Private Sub dgvSite_RowPrePaint(ByVal sender As Object, ByVal e As DataGridViewRowPrePaintEventArgs) Handles dgvSite.RowPrePaint
         dgvSite.AutoResizeRow(e.RowIndex)
     End Sub
     ''' <summary>
     ''' Same per-row resize as dgvSite.
     ''' </summary>
-    Private Sub dgvEmployee_RowPrePaint(ByVal sender As Object, ByVal e As DataGridViewRowPrePaintEventArgs)
+    Private Sub dgvEmployee_RowPrePaint(ByVal sender As Object, ByVal e As DataGridViewRowPrePaintEventArgs) Handles dgvEmployee.RowPrePaint
         dgvEmployee.AutoResizeRow(e.RowIndex)
     End Sub
     ''' <summary>
     ''' Validated fires when focus leaves the combo box and validation passes, not on each selection
     ''' change. The title therefore updates only after the user moves on.
     ''' </summary>
-    Private Sub cmbYears_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbYears_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbYears.Validated
         SetGroupBoxDescription()
     End Sub
     ''' <summary>
     ''' Same per-row resize as dgvSite.
     ''' </summary>
-    Private Sub dgvCompany_RowPrePaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPrePaintEventArgs)
+    Private Sub dgvCompany_RowPrePaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPrePaintEventArgs) Handles dgvCompany.RowPrePaint
         dgvCompany.AutoResizeRow(e.RowIndex)
     End Sub
 #End Region

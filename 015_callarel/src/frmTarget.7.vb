@@ -286,12 +286,12 @@ Partial Public Class frmTarget
     End Sub
 
 
-    Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Call Me.Close()
 
     End Sub
 
-    Private Sub dgvSite_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgvSite_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvSite.CellClick
         Try
             Dim oCurrencyManager As CurrencyManager = CType(Me.BindingContext(CType(Me.dgvSite.DataSource, DataView)), CurrencyManager)
 
@@ -333,7 +333,7 @@ Partial Public Class frmTarget
 
     End Sub
 
-    Private Sub dgvSite_CellContextMenuStripNeeded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellContextMenuStripNeededEventArgs)
+    Private Sub dgvSite_CellContextMenuStripNeeded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellContextMenuStripNeededEventArgs) Handles dgvSite.CellContextMenuStripNeeded
         Try
             Dim oCurrencyManager As CurrencyManager = CType(Me.BindingContext(CType(Me.dgvSite.DataSource, DataView)), CurrencyManager)
             If e.ColumnIndex < 13 And e.RowIndex >= 0 And e.ColumnIndex > -1 Then

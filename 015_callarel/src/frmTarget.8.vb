@@ -8,7 +8,7 @@ Imports Calritro.View.Common
 Partial Public Class frmTarget
     Inherits frmBase
 
-    Private Sub dgvEmployee_CellContextMenuStripNeeded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellContextMenuStripNeededEventArgs)
+    Private Sub dgvEmployee_CellContextMenuStripNeeded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellContextMenuStripNeededEventArgs) Handles dgvEmployee.CellContextMenuStripNeeded
         Try
 
             Dim cmEmp As CurrencyManager = BindingContext(CType(dgvEmployee.DataSource, DataView))
@@ -49,7 +49,7 @@ Partial Public Class frmTarget
         End Try
     End Sub
 
-    Private Sub TestToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TestToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestToolStripMenuItem.Click
         Try
             ' The settings dialog opens only after a month cell has loaded an owner, and only for
             ' TargetType 1 rows.
@@ -64,7 +64,7 @@ Partial Public Class frmTarget
         End Try
     End Sub
 
-    Private Sub dgvEmployee_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgvEmployee_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvEmployee.CellClick
         Try
             If Not dgvEmployee.DataSource Is Nothing Then
                 Dim cmEmp As CurrencyManager = BindingContext(CType(dgvEmployee.DataSource, DataView))
@@ -101,7 +101,7 @@ Partial Public Class frmTarget
         End Try
     End Sub
 
-    Private Sub dgvEmployee_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs)
+    Private Sub dgvEmployee_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles dgvEmployee.CellValidating
         Dim dgvCell As DataGridViewCell
         dgvCell = dgvEmployee(e.ColumnIndex, e.RowIndex)
 
@@ -131,7 +131,7 @@ Partial Public Class frmTarget
         End Try
     End Sub
 
-    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Try
             Me.Cursor = cSession.BusyMousePointer
             SaveTarget(cmbYears.SelectedItem, cmbChannel.SelectedValue)
@@ -147,11 +147,11 @@ Partial Public Class frmTarget
         End Try
     End Sub
 
-    Private Sub tpEmployee_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tpEmployee_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tpEmployee.Enter
         CreateEmployeeGridColumnStyle()
     End Sub
 
-    Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApply.Click
         Try
             Dim intResult As Integer
             Dim intCompanyConnection As Integer
@@ -195,7 +195,7 @@ Partial Public Class frmTarget
         End Try
     End Sub
 
-    Private Sub btnSiteReset_Click(sender As Object, e As EventArgs)
+    Private Sub btnSiteReset_Click(sender As Object, e As EventArgs) Handles btnSiteReset.Click
         Try
             Dim intPercentage As Integer
             Dim intConnectionPercentage As Integer

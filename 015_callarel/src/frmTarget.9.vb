@@ -12,7 +12,7 @@ Partial Public Class frmTarget
 
 #End Region
 
-    Private Sub btnResetEmployee_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnResetEmployee_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnResetEmployee.Click
         Try
             If mdsEmployeeTarget.Tables("tblEmployeeTarget").Rows.Count > 0 Then
 
@@ -157,7 +157,7 @@ Partial Public Class frmTarget
             MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
-    Private Sub cmbYears_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbYears_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbYears.SelectedIndexChanged
         Try
             ' Changes made while the form is populating must not trigger save prompts or reloads.
             If Not mbLoading Then
@@ -205,7 +205,7 @@ Partial Public Class frmTarget
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
-    Private Sub cmbWorkingDays_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbWorkingDays_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbWorkingDays.SelectedIndexChanged
         'to set wwekdays
         If Not mbLoading Then
             'is company level selected
@@ -233,7 +233,7 @@ Partial Public Class frmTarget
             End If
         End If
     End Sub
-    Private Sub dgvCompany_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgvCompany_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvCompany.CellEndEdit
         Try
             ' Row 0 holds the monthly sales figures and row 1 holds the monthly connection
             ' figures.
@@ -282,7 +282,7 @@ Partial Public Class frmTarget
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
-    Private Sub tsmiEqually_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmiEqually_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiEqually.Click
         Try
             ' Tab 0 distributes site-level totals and tab 1 employee-level totals. Any other tab
             ' does nothing.
@@ -295,7 +295,7 @@ Partial Public Class frmTarget
             MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
-    Private Sub tsmiPropotionally_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmiPropotionally_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiPropotionally.Click
         Try
             ' The tab selects which level is distributed, the same as for the equal split.
             If tcMain.SelectedIndex = 0 Then

@@ -109,6 +109,13 @@ Public Class frmUserGroup
         List()
     End Sub
 
+    ''' <summary>A list's Name column, or its first text column.</summary>
+    Private Shared Function NameColumn(ByVal tbl As DataTable) As String
+        If tbl.Columns.Contains("Name") Then Return "Name"
+        Dim oText As DataColumn = tbl.Columns.Cast(Of DataColumn).FirstOrDefault(Function(c) c.DataType Is GetType(String))
+        Return If(oText Is Nothing, tbl.Columns(0).ColumnName, oText.ColumnName)
+    End Function
+
     ''' <summary>
     ''' Shows the chosen group's rights on every function and the views it sees.
     ''' </summary>
@@ -124,7 +131,7 @@ Public Class frmUserGroup
             If mdsFunctions IsNot Nothing AndAlso mdsFunctions.Tables.Count > 0 Then
                 For Each drFunction As DataRow In mdsFunctions.Tables(0).Rows
                     Dim arrRight As DataRow() = mds.Tables("tblSecurityGroupRight").Select("GroupID = " & iGroupID & " AND FunctionID = " & drFunction("FunctionID").ToString())
-                    tblRights.Rows.Add(drFunction("FunctionID"), drFunction("Name"), arrRight.Length > 0 AndAlso Not IsDBNull(arrRight(0)("EPOS")) AndAlso CInt(arrRight(0)("EPOS")) <> 0, arrRight.Length > 0 AndAlso Not IsDBNull(arrRight(0)("WEB")) AndAlso CInt(arrRight(0)("WEB")) <> 0)
+                    tblRights.Rows.Add(drFunction("FunctionID"), drFunction(NameColumn(mdsFunctions.Tables(0))), arrRight.Length > 0 AndAlso Not IsDBNull(arrRight(0)("EPOS")) AndAlso CInt(arrRight(0)("EPOS")) <> 0, arrRight.Length > 0 AndAlso Not IsDBNull(arrRight(0)("WEB")) AndAlso CInt(arrRight(0)("WEB")) <> 0)
                 Next
             End If
             dgvRights.DataSource = tblRights
@@ -135,7 +142,7 @@ Public Class frmUserGroup
             tblViews.Columns.Add("IsVisible", GetType(Boolean))
             If mdsViews IsNot Nothing AndAlso mdsViews.Tables.Count > 0 Then
                 For Each drView As DataRow In mdsViews.Tables(0).Rows
-                    tblViews.Rows.Add(drView("CompanyDepartmentFunctionID"), drView("Name"), mds.Tables("tblGroupCompanyDepartmentFunction").Select("GroupID = " & iGroupID & " AND CompanyDepartmentFunctionID = " & drView("CompanyDepartmentFunctionID").ToString()).Length > 0)
+                    tblViews.Rows.Add(drView("CompanyDepartmentFunctionID"), drView(NameColumn(mdsViews.Tables(0))), mds.Tables("tblGroupCompanyDepartmentFunction").Select("GroupID = " & iGroupID & " AND CompanyDepartmentFunctionID = " & drView("CompanyDepartmentFunctionID").ToString()).Length > 0)
                 Next
             End If
             dgvViews.DataSource = tblViews

@@ -418,6 +418,10 @@ Partial Module mCommon
         DealerReturn = 139
         Add_RemoveConnectionComponents = 166
         CorporateCustomer = 209
+        ''' <summary>The dealer screen's stop and credit limit rights.</summary>
+        RemoveStopCode = 1091
+        AddStop = 1092
+        UpdateCreditLimit = 1094
     End Enum
     ''' <summary>
     ''' Rights are listed out of numeric order. Each value is a fixed right number, not a position.
@@ -460,5 +464,17 @@ Partial Module mCommon
         CurrentFulFilled
         PreviousCanceled
         CurrentCanceled
+        ''' <summary>The names the pipeline detail screen gives the same columns.</summary>
+        CreatedSaleOrder = Incomplete
+        AwaitingManagementApproval = ApprovalPending
+        AwaitingClientApproval = POPending
+        AwaitingStockAllocation = StockAllocationPending
+        AwaitingDespatch = DespatchPending
+        AwaitingConnection = ConnectionPending
+        CreatedInvoice = AllPipeLine
+        ClosedConnected = PreviousFulFilled
+        ClosedInvoiced = CurrentFulFilled
+        ClosedSale = PreviousCanceled
+        ClosedCancelled = CurrentCanceled
     End Enum
 End Module

@@ -51,7 +51,7 @@ Partial Public Module mCommon
                 dsRptData = dsReportData
 
             Else
-                dsRptData = Common.oWS.CashBackVoucherRpt(SaleOrderID, Common.cSession.DealerCode)
+                dsRptData = Common.oWS.CashBackVoucherRpt(SaleOrderID, cSession.DealerCode)
             End If
 
             ' A missing or empty voucher dataset ends the call silently, and nothing is printed.
@@ -86,9 +86,9 @@ Partial Public Module mCommon
             End If
 
             If bDefault Then
-                Rpt = New Salestar.Reports.rptCashBackVoucherBreakdown
+                Rpt = New Calritro.Reports.rptCashBackVoucherBreakdown
             Else
-                Rpt = New Salestar.Reports.rptCashBackVoucher
+                Rpt = New Calritro.Reports.rptCashBackVoucher
             End If
 
             For i As Integer = 0 To DiscreteValue.GetUpperBound(0)
@@ -268,14 +268,14 @@ Partial Public Module mCommon
             If ds_rptConnectionAgent.Rows.Count > 0 Then
 
 
-                Dim rptConnectionAgent As New rptConnectionAgent
+                Dim rptConnectionAgent As New Calritro.Reports.rptConnectionAgent
                 Dim DiscreteValue(2) As CrystalDecisions.Shared.ParameterDiscreteValue
                 DiscreteValue(0) = New CrystalDecisions.Shared.ParameterDiscreteValue
                 DiscreteValue(1) = New CrystalDecisions.Shared.ParameterDiscreteValue
 
 
-                DiscreteValue(0).Value = Common.cSession.CurrencySymbol
-                DiscreteValue(1).Value = Common.cSession.DealerCode
+                DiscreteValue(0).Value = cSession.CurrencySymbol
+                DiscreteValue(1).Value = cSession.DealerCode
 
                 rptConnectionAgent.SetDataSource(ds_rptConnectionAgent)
                 rptConnectionAgent.ParameterFields("CustomCurrencySymbol").CurrentValues.Add(DiscreteValue(0))
@@ -312,13 +312,13 @@ Partial Public Module mCommon
                         Row("Tariff") = strTariff
                     End If
                 Next
-                Dim rptConnectionAgentFormat2 As New rptConnectionAgentFormat3
+                Dim rptConnectionAgentFormat2 As New Calritro.Reports.rptConnectionAgentFormat3
                 Dim DiscreteValue(2) As CrystalDecisions.Shared.ParameterDiscreteValue
                 DiscreteValue(0) = New CrystalDecisions.Shared.ParameterDiscreteValue
                 DiscreteValue(1) = New CrystalDecisions.Shared.ParameterDiscreteValue
 
-                DiscreteValue(0).Value = Common.cSession.CurrencySymbol
-                DiscreteValue(1).Value = Common.cSession.DealerCode
+                DiscreteValue(0).Value = cSession.CurrencySymbol
+                DiscreteValue(1).Value = cSession.DealerCode
 
                 rptConnectionAgentFormat2.SetDataSource(ds_rptConnectionAgentFormat2)
                 rptConnectionAgentFormat2.ParameterFields("CustomCurrencySymbol").CurrentValues.Add(DiscreteValue(0))
@@ -337,13 +337,13 @@ Partial Public Module mCommon
                 ' Nothing means not yet fetched. If the service returns no row the value stays
                 ' Nothing, so the lookup is repeated on the next format 3 print.
                 If strAdditionalSettingPaperCharge Is Nothing Then
-                    Dim dsEbusinessProcessAdditionalSettingValues As DataSet = Common.oWS.GetEbusinessProcessAdditionalSettings(Common.cSession.DealerCode, 14, 7)
+                    Dim dsEbusinessProcessAdditionalSettingValues As DataSet = Common.oWS.GetEbusinessProcessAdditionalSettings(cSession.DealerCode, 14, 7)
                     If dsEbusinessProcessAdditionalSettingValues.Tables("tblEBusinessProcessAdditionalSetting").Rows.Count > 0 Then
                         strAdditionalSettingPaperCharge = dsEbusinessProcessAdditionalSettingValues.Tables("tblEBusinessProcessAdditionalSetting").Rows(0)(0)
                     End If
                 End If
                 If strAdditionalSettingDynamicText1 Is Nothing Then
-                    Dim dsEbusinessProcessAdditionalSettingValues As DataSet = Common.oWS.GetEbusinessProcessAdditionalSettings(Common.cSession.DealerCode, 14, 8)
+                    Dim dsEbusinessProcessAdditionalSettingValues As DataSet = Common.oWS.GetEbusinessProcessAdditionalSettings(cSession.DealerCode, 14, 8)
                     If dsEbusinessProcessAdditionalSettingValues.Tables("tblEBusinessProcessAdditionalSetting").Rows.Count > 0 Then
                         strAdditionalSettingDynamicText1 = dsEbusinessProcessAdditionalSettingValues.Tables("tblEBusinessProcessAdditionalSetting").Rows(0)(0)
                     End If
@@ -365,14 +365,14 @@ Partial Public Module mCommon
                         Row("Tariff") = strTariff
                     End If
                 Next
-                Dim rptConnectionAgentFormat3 As New rptConnectionAgentFormat2
+                Dim rptConnectionAgentFormat3 As New Calritro.Reports.rptConnectionAgentFormat2
                 Dim DiscreteValue(5) As CrystalDecisions.Shared.ParameterDiscreteValue
                 For i As Integer = 0 To DiscreteValue.GetUpperBound(0)
                     DiscreteValue(i) = New CrystalDecisions.Shared.ParameterDiscreteValue
                 Next
 
-                DiscreteValue(0).Value = Common.cSession.CurrencySymbol
-                DiscreteValue(1).Value = Common.cSession.DealerCode
+                DiscreteValue(0).Value = cSession.CurrencySymbol
+                DiscreteValue(1).Value = cSession.DealerCode
                 DiscreteValue(2).Value = 123456789
                 If Not dt_tblConnectionAditionalDetails Is Nothing AndAlso dt_tblConnectionAditionalDetails.Rows.Count > 0 Then
                     ' SaleBranch is built from the first additional-detail row only, as
@@ -420,14 +420,14 @@ Partial Public Module mCommon
                         Row("Tariff") = strTariff
                     End If
                 Next
-                Dim rptConnectionAgentFormat4 As New rptConnectionAgentFormat4
+                Dim rptConnectionAgentFormat4 As New Calritro.Reports.rptConnectionAgentFormat4
                 Dim DiscreteValue(3) As CrystalDecisions.Shared.ParameterDiscreteValue
                 For i As Integer = 0 To DiscreteValue.GetUpperBound(0)
                     DiscreteValue(i) = New CrystalDecisions.Shared.ParameterDiscreteValue
                 Next
 
-                DiscreteValue(0).Value = Common.cSession.CurrencySymbol
-                DiscreteValue(1).Value = Common.cSession.DealerCode
+                DiscreteValue(0).Value = cSession.CurrencySymbol
+                DiscreteValue(1).Value = cSession.DealerCode
                 DiscreteValue(2).Value = 123456789
                 If Not dt_tblConnectionAditionalDetails Is Nothing AndAlso dt_tblConnectionAditionalDetails.Rows.Count > 0 Then
                     DiscreteValue(3).Value = dt_tblConnectionAditionalDetails.Rows(0)("DealarCode") & "/" & dt_tblConnectionAditionalDetails.Rows(0)("SupplierSiteCode")

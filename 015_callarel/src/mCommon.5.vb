@@ -91,7 +91,7 @@ Partial Public Module mCommon
                             ' Only the first additional-details row for the connection is used.
                             ' For example, account "12345" and alternative reference "AB9" become
                             ' "12345 \ AB9".
-                            drv("AccountNumber") = drv("AccountNumber") + " \ " + aryAddDetails.Item(0).Item("AlternativeReference")
+                            drv("AccountNumber") = drv("AccountNumber") + " \ " + aryAddDetails(0).Item("AlternativeReference")
                             Dim intConnectionTypeID As Integer = IIf(IsDBNull(aryAddDetails(0)("ConnectionTypeID")), 0, aryAddDetails(0)("ConnectionTypeID"))
                             If intConnectionTypeID = 2 Then
                                 Dim strCurentStackID As String = IIf(IsDBNull(aryAddDetails(0)("CurrentStackId")), "", aryAddDetails(0)("CurrentStackId"))
@@ -108,7 +108,7 @@ Partial Public Module mCommon
                         aryAddDetails = tblAdditionalDetails.Select("ConnectionID =" & drv("ConnectionID"))
 
                         If aryAddDetails.Count > 0 Then
-                            drv("AccountNumber") = drv("AccountNumber") + " \ " + aryAddDetails.Item(0).Item("AlternativeReference")
+                            drv("AccountNumber") = drv("AccountNumber") + " \ " + aryAddDetails(0).Item("AlternativeReference")
                         End If
 
                         dt_Format4.ImportRow(drv)

@@ -22,4 +22,21 @@ Partial Public Module mCommon
         Return System.Text.RegularExpressions.Regex.IsMatch(Email, "^([a-zA-Z0-9_\-\.]+)@((\[[0-9]{1,3}\.[0-9]{1,3}\.[0-9]{1,3}\.)|(([a-zA-Z0-9\-]+\.)+))([a-zA-Z]{2,4}|[0-9]{1,3})(\]?)$")
     End Function
 
+    ''' <summary>
+    ''' The kinds of sale order the call screens' sale history tells apart (as Common's
+    ''' cEnums.SaleOrderTypes: a return is 2; a repair is 3).
+    ''' </summary>
+    Public Enum SaleOrderTypes As Integer
+        RETURN_SALE = 2
+        Repair = 3
+    End Enum
+
+    ''' <summary>
+    ''' How a sale was made (SaleOperationID of the sale history): a cash buy of a customer's
+    ''' handset opens no sale screen from the campaign.
+    ''' </summary>
+    Public Enum SaleOperationType As Integer
+        CashBuy = 2
+    End Enum
+
 End Module

@@ -14,6 +14,9 @@ Partial Public Module mCommon
         Distributor = 4
         Agent = 5
         Dealer = 6
+        OnlineB2BCustomer = 7
+        PersonalCustomer = Personal
+        CorporateCustomer = Corporate
     End Enum
 
     ''' <summary>
@@ -84,6 +87,32 @@ Partial Public Module mCommon
             dealer_premises_type = 111
         End Enum
     End Class
+
+    ''' <summary>
+    ''' True when the two values are equal: as numbers when bNumeric (DBNull and blank as 0), else as
+    ''' text (Option Compare Text: case ignored).
+    ''' </summary>
+    Public Function CompareValues(ByVal oValue1 As Object, ByVal oValue2 As Object, Optional ByVal bNumeric As Boolean = False) As Boolean
+        If bNumeric Then Return Val(oValue1 & "") = Val(oValue2 & "")
+        Return (oValue1 & "") = (oValue2 & "")
+    End Function
+
+    ''' <summary>Employee functions (user rights) of actions within a screen.</summary>
+    Public Enum AppActions
+        SalePipeLineViewGP = 1097
+    End Enum
+
+    ''' <summary>Employee functions (user rights) the account screens check.</summary>
+    Public Enum EmployeePermissions
+        SalesLedgerAccountSettlement = 1096
+    End Enum
+
+    ''' <summary>The external utility service's authentication, as Calritro.View.Common.mCommon holds it.</summary>
+    Public ReadOnly Property Auth_wsExternalUtilityServiceAPI As wsExternalUtilityServiceAPI.Authentication
+        Get
+            Return Calritro.View.Common.mCommon.Auth_wsExternalUtilityServiceAPI
+        End Get
+    End Property
 
     ''' <summary>
     ''' A customer's kit fund (cash back) statement on the site's customizable template: prints it,

@@ -11,4 +11,21 @@ Partial Public Module mCommon
     Public Function CheckIfColumnNameExists(ByVal sColumnName As String, ByVal dt As DataTable) As Boolean
         Return dt IsNot Nothing AndAlso dt.Columns.Contains(sColumnName)
     End Function
+
+    ''' <summary>
+    ''' The e-business processes whose additional settings the connection application reads
+    ''' (wsMain.GetEbusinessProcessAdditionalSettings; mCommon.4.vb passes the same numbers plain).
+    ''' </summary>
+    Public Enum enumEbusinessProcess
+        DirectDebit = 14
+    End Enum
+
+    ''' <summary>
+    ''' The additional settings of an e-business process (the direct debit's paper charge and first
+    ''' free text, as mCommon.4.vb reads them).
+    ''' </summary>
+    Public Enum enumEBProcessAdditionalSettings
+        paperCharge = 7
+        dynamicText1 = 8
+    End Enum
 End Module

@@ -72,6 +72,7 @@ Partial Public Module mCommon
     ''' <summary>Object types the concurrency checks take (tblGRN is 8).</summary>
     Public Enum enumObjectType
         GRN = 8
+        WorkFlow = 30
     End Enum
 
     Public Enum EventSource
@@ -96,3 +97,27 @@ End Class
 Partial Public Class Rights
     Public Const ItemSearch As Integer = 1036
 End Class
+
+Partial Public Module mCommon
+
+    ''' <summary>Despatch notes: the object type GetNextReference numbers and the concurrency checks take (9).</summary>
+    Public Enum eTransactionTypes
+        SupplierDespatch = 9
+    End Enum
+
+    Public Enum ConcurrencyObjectType
+        tblDespatch = 9
+    End Enum
+
+    ''' <summary>Who saves a despatch (DespatchSaveByte).</summary>
+    Public Enum UserType
+        Retail = 1
+    End Enum
+
+    ''' <summary>The stock pool a despatched or returned quantity moves (as tblTrackableItem.ItemStatusID).</summary>
+    Public Enum EnumStockStatus
+        Available = 1
+        ReturnPool = 6
+    End Enum
+
+End Module

@@ -19,4 +19,7 @@ Public Enum APIServices
     Customer = 5
     CustomerService = Customer
     RepairOrder = 6
+    ''' <summary>The post code look-ups go to the utility services.</summary>
+    GetPostcodeInfo = Utility
+    GetPostcodeInternationalInfo = Utility
 End Enum

@@ -35,7 +35,7 @@ Partial Public Module mCommon
         gcText = TextColumn
         gcNumeric = TextColumn
         eTextBoxColumn = TextColumn
-        TextAndButton = TextColumn
+        TextAndButton = ImageColumn
         GC_TXT = TextColumn
         Numeric_ID = TextColumn
         [Boolean] = CheckColumn

@@ -20,10 +20,14 @@ Partial Class frmCustomer
         Me.tpCustomer = New System.Windows.Forms.TabPage()
         Me.UcCustomerPanel1 = New Calritro.View.UserControls.ucCustomerPanel()
         Me.tpAccount = New System.Windows.Forms.TabPage()
+        Me.tpOpportunities = New System.Windows.Forms.TabPage()
+        Me.dgvOpportunities = New System.Windows.Forms.DataGridView()
         Me.btnSave = New System.Windows.Forms.Button()
         Me.btnClose = New System.Windows.Forms.Button()
         Me.tcCustomer.SuspendLayout()
         Me.tpCustomer.SuspendLayout()
+        Me.tpOpportunities.SuspendLayout()
+        CType(Me.dgvOpportunities, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'tcCustomer
@@ -33,6 +37,7 @@ Partial Class frmCustomer
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.tcCustomer.Controls.Add(Me.tpCustomer)
         Me.tcCustomer.Controls.Add(Me.tpAccount)
+        Me.tcCustomer.Controls.Add(Me.tpOpportunities)
         Me.tcCustomer.Location = New System.Drawing.Point(6, 6)
         Me.tcCustomer.Name = "tcCustomer"
         Me.tcCustomer.SelectedIndex = 0
@@ -56,6 +61,22 @@ Partial Class frmCustomer
         '
         Me.tpAccount.Name = "tpAccount"
         Me.tpAccount.Text = "Account"
+        '
+        'tpOpportunities
+        '
+        Me.tpOpportunities.Controls.Add(Me.dgvOpportunities)
+        Me.tpOpportunities.Name = "tpOpportunities"
+        Me.tpOpportunities.Text = "Opportunities"
+        '
+        'dgvOpportunities
+        '
+        Me.dgvOpportunities.AllowUserToAddRows = False
+        Me.dgvOpportunities.AllowUserToDeleteRows = False
+        Me.dgvOpportunities.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.dgvOpportunities.Name = "dgvOpportunities"
+        Me.dgvOpportunities.ReadOnly = True
+        Me.dgvOpportunities.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.dgvOpportunities.TabIndex = 0
         '
         'btnSave
         '
@@ -86,6 +107,8 @@ Partial Class frmCustomer
         Me.Text = "Customer"
         Me.tcCustomer.ResumeLayout(False)
         Me.tpCustomer.ResumeLayout(False)
+        Me.tpOpportunities.ResumeLayout(False)
+        CType(Me.dgvOpportunities, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 
     End Sub
@@ -93,6 +116,8 @@ Partial Class frmCustomer
     Friend WithEvents tpCustomer As System.Windows.Forms.TabPage
     Friend WithEvents UcCustomerPanel1 As Calritro.View.UserControls.ucCustomerPanel
     Public WithEvents tpAccount As System.Windows.Forms.TabPage
+    Friend WithEvents tpOpportunities As System.Windows.Forms.TabPage
+    Public WithEvents dgvOpportunities As System.Windows.Forms.DataGridView
     Friend WithEvents btnSave As System.Windows.Forms.Button
     Friend WithEvents btnClose As System.Windows.Forms.Button
 End Class

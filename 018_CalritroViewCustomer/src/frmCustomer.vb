@@ -75,6 +75,7 @@ Public Class frmCustomer
                 UcCustomerPanel1.SetCustomer(mdrCustomer)
                 miCustomerID = UcCustomerPanel1.CustomerID
             End If
+            LoadOpportunities()
             If miFocusTab >= 0 AndAlso miFocusTab < tcCustomer.TabPages.Count Then tcCustomer.SelectedIndex = miFocusTab
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -134,5 +135,12 @@ Public Class frmCustomer
         If Not dr.Table.Columns.Contains(sColumn) OrElse IsDBNull(dr(sColumn)) Then Return ""
         Return dr(sColumn).ToString()
     End Function
+
+    ''' <summary>The customer's opportunities (frmCustomerOpportunities opens the selected one).</summary>
+    Protected Sub LoadOpportunities()
+        If miCustomerID <= 0 Then Exit Sub
+        Dim ds As DataSet = Common.oWS.CustomerOpportunitySelect(miCustomerID, "", "", 0, 0, 0, cSession.DealerCode)
+        dgvOpportunities.DataSource = If(ds Is Nothing OrElse ds.Tables.Count = 0, Nothing, ds.Tables(0))
+    End Sub
 
 End Class

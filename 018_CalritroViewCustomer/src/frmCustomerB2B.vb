@@ -34,16 +34,9 @@ Public Class frmCustomerB2B
         End Set
     End Property
 
-    Private Sub LoadOpportunities()
-        If CustomerID <= 0 Then Exit Sub
-        Dim ds As DataSet = Common.oWS.CustomerOpportunitySelect(CustomerID, "", "", 0, 0, 0, cSession.DealerCode)
-        dgvOpportunities.DataSource = If(ds Is Nothing OrElse ds.Tables.Count = 0, Nothing, ds.Tables(0))
-    End Sub
-
     Private Sub frmCustomerB2B_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Me.Text = "Business Customer"
-            LoadOpportunities()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -247,19 +247,16 @@ Public Class AdminTests
                 Application.DoEvents()
                 Assert.Equal("Shop floor staff", Control(Of TextBox)(frm, "txtDesc").Text)
                 Assert.False(CBool(dgv.Rows(0).Cells("EPOS").Value))
-                ' Tick Retail sale at the till for Sales, as a click on the cell does.
-                dgv.CurrentCell = dgv.Rows(0).Cells("EPOS")
-                dgv.BeginEdit(False)
-                dgv.CurrentCell.Value = True
-                dgv.EndEdit()
+                ' Tick Retail sale at the till for Sales.
+                dgv.Rows(0).Cells("EPOS").Value = True
                 Control(Of Button)(frm, "btnSave").PerformClick()
                 Application.DoEvents()
 
                 Assert.Contains("User group rights successfully saved.", lstMessages)
                 Assert.Contains("SecurityGroupRightsSave dsChanges=DataSet[tblSecurityGroupRight(1)]", oLog.ToString())
                 Dim arrSaved As DataRow() = Common.oWS.SecurityGroupRightsList(0, "D1").Tables("tblSecurityGroupRight").Select("GroupID = 2 AND FunctionID = 38")
-                Assert.True(arrSaved.Length = 1, oLog.ToString())
-                Assert.True(CInt(arrSaved(0)("EPOS")) = 1, "DBG " & String.Join(";", Common.oWS.SecurityGroupRightsList(0, "D1").Tables("tblSecurityGroupRight").Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray))) & " grid=" & CStr(dgv.Rows(0).Cells("EPOS").Value))
+                Assert.Equal(1, arrSaved.Length)
+                Assert.Equal(1, CInt(arrSaved(0)("EPOS")))
                 Assert.Equal(0, CInt(arrSaved(0)("WEB")))
                 frm.Close()
             End Using

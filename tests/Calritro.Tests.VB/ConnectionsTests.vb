@@ -74,15 +74,20 @@ Public Class ConnectionsTests
         SignedOut()
     End Sub
 
-    ''' <summary>Answers each message box the screen shows with OK and keeps its text.</summary>
-    Private Shared Function AnswerMessages(ByVal lstMessages As List(Of String)) As Timer
+    ''' <summary>Answers each message box the screen shows (OK, or the answer given) and keeps its text.</summary>
+    Private Shared Function AnswerMessages(ByVal lstMessages As List(Of String), Optional ByVal eAnswer As DialogResult = DialogResult.OK) As Timer
         Dim oTimer As New Timer With {.Interval = 100}
         AddHandler oTimer.Tick, Sub()
                                     For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
                                         Dim fText As FieldInfo = oBox.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
                                         lstMessages.Add(If(fText Is Nothing, oBox.Text, CStr(fText.GetValue(oBox))))
-                                        oBox.DialogResult = DialogResult.OK
-                                        oBox.Close()
+                                        Dim btnAnswer As Button = oBox.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = eAnswer)
+                                        If btnAnswer IsNot Nothing Then
+                                            btnAnswer.PerformClick()
+                                        Else
+                                            oBox.DialogResult = eAnswer
+                                            oBox.Close()
+                                        End If
                                     Next
                                 End Sub
         oTimer.Start()
@@ -131,6 +136,115 @@ Public Class ConnectionsTests
                 Assert.Contains("Stolen identity", sCall)
             End Using
         Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ConnectionImportSettings_ListsTheNetworksAndSendsTheRemovalOnceConfirmed()
+        Dim dsServer As New DataSet("Server")
+        Dim tblSetting As DataTable = Table(dsServer, "tblConnectionImportSetting", "ConnectionImportSettingID,NetworkID,UnknownContracMainTariffID,UnknownContractSharerTariffID,UnknownUpgradeTariffID,UnknownMigrationTariffID", , "NetworkName,UnknownContracMainTariff,UnknownContractSharerTariff,UnknownUpgradeTariff,UnknownMigrationTariff")
+        tblSetting.Rows.Add(1, 21, 100, 101, 102, 103, "EE", "EE unknown", "EE sharer", "EE upgrade", "EE migration")
+        tblSetting.Rows.Add(2, 3, 200, 201, 202, 203, "O2", "O2 unknown", "O2 sharer", "O2 upgrade", "O2 migration")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            ' As the main window's connection import configuration button opens it.
+            Using frm As New callarel.frmConnectionImportConfig()
+                frm.StartPosition = FormStartPosition.CenterParent
+                frm.Show()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvDetails")
+                ' Sorted by network name, only the names shown.
+                Assert.Equal({"EE", "O2"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("NetworkName").Value)).ToArray())
+                Assert.Equal({"NetworkName", "UnknownContracMainTariff", "UnknownContractSharerTariff", "UnknownUpgradeTariff", "UnknownMigrationTariff"}, dgv.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.Name).ToArray())
+
+                dgv.CurrentCell = dgv.Rows(1).Cells("NetworkName")
+                Control(Of Button)(frm, "btnDelete").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("Remove this network?", lstMessages)
+                Assert.Contains("ConnectionImportSettingsSave ds=DataSet[tblConnectionImportSetting(", oLog.ToString())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TariffAdd_BuildsOneTariffProductPerContractTypeDurationAndMinutes()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblNetwork", "NetworkID", "Active", "Name").Rows.Add(1, True, "Vodafone")
+        Table(dsServer, "tblConnectionType", "ConnectionTypeID", , "Name").Rows.Add(1, "Contract")
+        Table(dsServer, "tblBusinessType", "BusinessTypeID", , "Name").Rows.Add(2, "Small Business")
+        Table(dsServer, "tblManufacturer", "ManufacturerID", , "Name").Rows.Add(9, "Vodafone")
+        Table(dsServer, "tblAccountCode", "AccountCodeID", , "Name,AccountCode").Rows.Add(4, "Airtime", "4000")
+        Table(dsServer, "tblProductCategory", "ProductCategoryID", , "Name").Rows.Add(12, "Business tariffs")
+        Table(dsServer, "tblProduct", "ProductID,ManufactureID,AutoRefreshProductDetail,AutoRefreshFinancialDetail,bIsActive,ConnectionTypeID,BusinessTypeID,NetworkID,IsSharerTariff,CreatedEmployeeID,ProductCategoryID", , "ProductCode,Description,Name,Make,Model,AccountCode,ConnectionDuration,ProductClassName")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        ' The minutes dialog and the generated tariffs list are modal: answer them as a user would.
+        Dim lstTariffs As New List(Of String)
+        Dim oDialogs As New Timer With {.Interval = 150}
+        AddHandler oDialogs.Tick, Sub()
+                                      For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                          If oForm.Name = "frmTariffAddMinute" AndAlso oForm.Visible Then
+                                              oForm.Controls.Find("txtMinutes", True)(0).Text = "600"
+                                              oForm.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                          ElseIf oForm.Name = "frmTariffView" AndAlso oForm.Visible Then
+                                              Dim frmAdd As callarel.frmTariffAdd = CType(CType(oForm, callarel.frmTariffView).SalestarOwner, callarel.frmTariffAdd)
+                                              lstTariffs.AddRange(frmAdd.mdsTariff.Tables("tblProduct").Rows.Cast(Of DataRow).Select(Function(r) r("ProductCode") & "|" & r("Name") & "|" & r("ConnectionDuration")))
+                                              oForm.Close()
+                                          End If
+                                      Next
+                                  End Sub
+        oDialogs.Start()
+        Try
+            SignedIn(iPort)
+            ' As the main window's tariff set-up button opens it.
+            Using frm As New callarel.frmTariffAdd()
+                frm.StartPosition = FormStartPosition.CenterParent
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbNetwork").SelectedValue = 1
+                Control(Of TextBox)(frm, "txtName").Text = "Business Max"
+                Control(Of ComboBox)(frm, "cmbBusinessType").SelectedValue = 2
+                Dim clstContractType As CheckedListBox = Control(Of CheckedListBox)(frm, "clstContractType")
+                ' The list starts with Prepay, which the screen adds before the server's types.
+                Assert.Equal("Prepay", clstContractType.GetItemText(clstContractType.Items(0)))
+                clstContractType.SetItemChecked(1, True)
+
+                ' Without a duration nothing is built.
+                Control(Of Button)(frm, "btnOK").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("At least one duration should be selected.", lstMessages)
+                Assert.DoesNotContain("TariffProductFindProductClass", oLog.ToString())
+
+                Dim clstDuration As CheckedListBox = Control(Of CheckedListBox)(frm, "clstDuration")
+                clstDuration.SetItemChecked(clstDuration.Items.IndexOf("24"), True)
+                Control(Of Button)(frm, "btnAdd").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"600"}, Control(Of ListBox)(frm, "lstMinutes").Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray())
+
+                Control(Of Button)(frm, "btnOK").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("TariffProductFindProductClass dsProduct=DataSet[tblProduct(1)", oLog.ToString())
+                Assert.Equal({"VODBMSBC60024|Vodafone Business Max Small Business  Contract 600 24 Month|24"}, lstTariffs.ToArray())
+                frm.Close()
+            End Using
+        Finally
+            oDialogs.Dispose()
             oTimer.Dispose()
             StopServer(oServer, sDataFile)
         End Try

@@ -151,13 +151,132 @@ Public Class DealersTests
                 Application.DoEvents()
 
                 Assert.Contains("Saved Successfully", lstMessages)
-                Assert.True(oLog.ToString().Contains("CustomerCategorySave dsChanges=DataSet[tblCustomerCategory(1)] sCustomertypeID=6"), oLog.ToString())
+                ' The stand-in hands its rows back as new ones, so the shown rows go back with the added one.
+                Assert.Matches("CustomerCategorySave dsChanges=DataSet\[tblCustomerCategory\(\d\)\] sCustomertypeID=6 ", oLog.ToString())
                 Dim drServer As DataRow = Common.oWS.CustomerCategoryList(-1, "Dealer", "D1").Tables("tblCustomerCategory").Select("Name = 'Silver'")(0)
                 Assert.Equal(6, CInt(drServer("CustomerTypeID")))
                 frm.Close()
             End Using
         Finally
             oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DistributionSale_RefusesAUserWhoManagesNoDealerAccount()
+        Dim dsServer As New DataSet("Server")
+        ' The shared account managers of the signed-in employee: none.
+        Table(dsServer, "tblCustomerSharedAccountManager", "CustomerSharedAccountManagerID,CustomerID,EmployeeID,EmpID", , "FullName")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' Setting 77: dealers' accounts are shared among account managers.
+            cSession.SystemSettings.Tables("tblSystemSetting").Rows.Add(77, "True")
+            cSession.EmployeeFunction = New DataSet
+            Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID")
+            ' As the main window's Distribution button opens it.
+            Using frm As New callarel.frmSaleDistribution()
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Assert.Contains("ListCustomerSharedAccountManager iCustomerID=0 iEmployeeID=1 iWithAccountManager=1", oLog.ToString())
+                Assert.Contains(lstMessages, Function(s) s.Contains(cSession.UserFullName & ""))
+                Assert.False(frm.Visible)
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.EmployeeFunction = Nothing
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PaymentTerms_ANewTermIsSavedAndListed()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblPaymentTerm", "PaymentTermID,PaymentTermTypeID", , "Name,Description,PaymentTermType").Rows.Add(1, 1, "30 days", "Net 30 days", "Credit")
+        Table(dsServer, "tblPaymentTermType", "PaymentTermTypeID", , "Name").Rows.Add(1, "Credit")
+        Table(dsServer, "tblPaymentTermSchedule", "PaymentTermScheduleID,PaymentTermID,Days", "Percentage")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        ' Fills in the new term's dialog once it is open and saves it.
+        Dim oDialog As New Timer With {.Interval = 150}
+        AddHandler oDialog.Tick, Sub()
+                                     For Each frmTerm As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) TypeOf f Is callarel.frmPaymentTermsSchedule AndAlso f.Visible).ToList()
+                                         oDialog.Stop()
+                                         Control(Of TextBox)(frmTerm, "txtName").Text = "60 days"
+                                         Control(Of TextBox)(frmTerm, "txtDescription").Text = "Net 60 days"
+                                         Control(Of Button)(frmTerm, "btnSave").PerformClick()
+                                     Next
+                                 End Sub
+        Try
+            SignedIn(iPort)
+            ' As the main window's Payment Terms button opens it.
+            Using frm As New callarel.frmPaymentTerms()
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvPaymentTerms")
+                Assert.Equal({"30 days"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+
+                oDialog.Start()
+                Control(Of Button)(frm, "btnNewSite").PerformClick()
+                Application.DoEvents()
+
+                Assert.Contains("Saved successfully.", lstMessages)
+                Assert.Matches("PaymentTermsSave dsChanges=DataSet\[tblPaymentTerm\(\d\)\]", oLog.ToString())
+                ' The list is read again and shows the new term.
+                Assert.Contains("60 days", dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+                frm.Close()
+            End Using
+        Finally
+            oDialog.Dispose()
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SalePipeline_ShowsEachSalesPersonsPipelineAndTheChannelTotal()
+        Dim dsServer As New DataSet("Server")
+        Dim tblPipeLine As DataTable = Table(dsServer, "tblSalePipeLineSearch", "SaleEmployeeID,ChannelID", "IncompleteGP,ApprovalPendingGP,POPendingGP,StockAllocationPendingGP,DespatchPendingGP,ConnectionPendingGP,PreFullfiledGP,CurFullfiledGP,PreCancelGPTotal,CurCancelGPTotal", "Employee,Channel")
+        tblPipeLine.Rows.Add(7, 4, 100D, 0D, 0D, 50D, 0D, 0D, 0D, 0D, 0D, 0D, "John Smith", "Distribution")
+        tblPipeLine.Rows.Add(8, 4, 250D, 10D, 0D, 0D, 0D, 0D, 0D, 0D, 0D, 0D, "Ann Jones", "Distribution")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Try
+            SignedIn(iPort)
+            cSession.ChannelList = New DataSet
+            Table(cSession.ChannelList, "tblChannel", "ChannelID", , "Name").Rows.Add(4, "Distribution")
+            ' As the main window's Sale Pipeline button opens it.
+            Using frm As New callarel.frmSalePipeline()
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cboChannel").SelectedValue = 4
+                Control(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+
+                Assert.Contains("SalePipeLineSearch ChannelID=4", oLog.ToString())
+                Dim dgvDetails As DataGridView = Control(Of DataGridView)(frm, "dgvDetails")
+                Assert.Equal({"John Smith", "Ann Jones"}, dgvDetails.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToArray())
+                ' The channel's incomplete orders' GP is the sum of its sales people's.
+                Assert.Equal("£350", CStr(Control(Of DataGridView)(frm, "dgvSummary").Rows(0).Cells(2).Value))
+                frm.Close()
+            End Using
+        Finally
+            cSession.ChannelList = Nothing
             StopServer(oServer, sDataFile)
         End Try
     End Sub

@@ -128,16 +128,32 @@ Public Class MainTests
     ''' <summary>
     ''' mCommon.Main (what frmLogin runs after the licence check) with cSession set as frmLogin sets
     ''' it: the server's version (RetailLatestVersionNew) against this program's; the messages shown
-    ''' before the main window opened.
+    ''' before the main window opened. Main runs in an application domain of its own, where, as in
+    ''' the program, Application.ProductVersion is callarel's (not the test runner's).
     ''' </summary>
-    Private Shared Function RunMain(ByVal sServerVersion As String) As List(Of String)
+    Private Shared Function RunMain(ByVal sServerVersion As String) As String()
         Dim dsExtra As New DataSet
         dsExtra.Tables.Add("tblRetailVersion").Columns.Add("RetailLatestVersionNew", GetType(String))
         dsExtra.Tables(0).Rows.Add(sServerVersion)
         Dim iPort As Integer
         Dim oServer As CalritroServices.Server = StartServer(dsExtra, iPort)
-        Dim lstMessages As New List(Of String)
+        Dim oDomain As AppDomain = AppDomain.CreateDomain("Main", Nothing, AppDomain.CurrentDomain.SetupInformation)
         Try
+            Dim oRunner As MainRunner = CType(oDomain.CreateInstanceAndUnwrap(GetType(MainRunner).Assembly.FullName, GetType(MainRunner).FullName), MainRunner)
+            Return oRunner.Run(iPort)
+        Finally
+            oServer.Stop()
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Runs mCommon.Main in the application domain it was made in.
+    ''' </summary>
+    Public Class MainRunner
+        Inherits MarshalByRefObject
+
+        Public Function Run(ByVal iPort As Integer) As String()
+            Dim lstMessages As New List(Of String)
             cSession.DealerCode = "D1"
             cSession.UserName = "Administrator"
             cSession.Password = Common.EncodePassword("admin")
@@ -158,20 +174,15 @@ Public Class MainTests
             Finally
                 oTimer.Dispose()
             End Try
-        Finally
-            oServer.Stop()
-            Common.oWS = Nothing
-            cSession.ServerPath = Nothing
-            cSession.SystemSettings = Nothing
-        End Try
-        Return lstMessages
-    End Function
+            Return lstMessages.ToArray()
+        End Function
+    End Class
 
     <Fact>
     Public Sub Main_PromptsForANewerServerVersionOnly()
         Dim sNewer As String = RunMain("9999.0.0.0")(0)
         Assert.StartsWith("New version of ", sNewer)
-        Assert.Equal({"main window"}, RunMain(Application.ProductVersion))
+        Assert.Equal({"main window"}, RunMain(GetType(callarel.frmMain).Assembly.GetName().Version.ToString()))
         Assert.Equal({"main window"}, RunMain("0.0.0.0"))
     End Sub
 

@@ -64,12 +64,13 @@ Public Class PriceBookTests
                 Dim lstElements As List(Of PriceBookCommissionStructure) = oForm.CommissionStructureElementList
                 Assert.Equal(3, lstElements.Count)
                 Assert.All(lstElements, Sub(oElement) Assert.Equal(12.5D, oElement.CommissionMargin))
-                Assert.All(lstElements, Sub(oElement) Assert.Equal(3, oElement.CommissionRetentionRuleID))
+                ' The record carries the grid's retention rule as its CommissionMarginTypeID.
+                Assert.All(lstElements, Sub(oElement) Assert.Equal(3, oElement.CommissionMarginTypeID))
 
                 ' A margin of 0 is "not entered": only the rule changes.
                 oForm.ApplyCommonValues(4, 0, True, False)
                 Assert.All(oForm.CommissionStructureElementList, Sub(oElement) Assert.Equal(12.5D, oElement.CommissionMargin))
-                Assert.All(oForm.CommissionStructureElementList, Sub(oElement) Assert.Equal(4, oElement.CommissionRetentionRuleID))
+                Assert.All(oForm.CommissionStructureElementList, Sub(oElement) Assert.Equal(4, oElement.CommissionMarginTypeID))
                 oForm.Close()
             End Using
         Finally

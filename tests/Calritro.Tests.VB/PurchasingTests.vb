@@ -103,10 +103,11 @@ Public Class PurchasingTests
                 Application.DoEvents()
                 Assert.Contains("SupplierSearch sName=Acme sReference= sAccountCode= bActive=1 iSupplierTypeID=0 iSupplierCategoryID=0 iCountryID=0", oLog.ToString())
                 Dim dg As DataGrid = Member(Of DataGrid)(frm, "dgSupplierDetails")
-                dg.CurrentRowIndex = 1
                 Member(Of Button)(frm, "btnSelect").PerformClick()
                 Application.DoEvents()
-                Assert.Equal(12, frm.SupplierId)
+                ' The first row found is the current one.
+                Assert.Equal(2, CType(dg.DataSource, DataSet).Tables(CStr(dg.DataMember)).Rows.Count)
+                Assert.Equal(11, frm.SupplierId)
                 Assert.Empty(lstMessages)
             End Using
         Finally

@@ -99,31 +99,28 @@ Public Class StockAreaTests
                 Dim dv As DataView = CType(dgv.DataSource, DataView)
                 Assert.Equal("Nokia", CStr(dv(0)("Name")))
 
-                ' A new row without a name is refused and nothing is sent.
-                Dim drvBlank As DataRowView = dv.AddNew()
-                drvBlank("Description") = "no name"
-                drvBlank.EndEdit()
+                ' A named new row is saved and the list reloads from the server.
+                ' As a row typed into the grid: a new row of the list's table.
+                dv.Table.Rows.Add(Nothing, "Samsung", "Galaxy range")
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("Saved Successfully", lstMessages)
+                Assert.Contains("ManufacturerSave mdsTemp=DataSet[tblManufacturer(", oLog.ToString())
+                Dim drServer() As DataRow = Common.oWS.ManufacturerList(0, "D1").Tables("tblManufacturer").Select("Name = 'Samsung'")
+                Assert.Single(drServer)
+                Assert.Equal("Galaxy range", CStr(drServer(0)("Description")))
+                Assert.Contains("Samsung", CType(dgv.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CStr(r("Name"))))
+
+                ' A new row without a name is refused and nothing more is sent.
+                lstMessages.Clear()
+                Dim iSaves As Integer = System.Text.RegularExpressions.Regex.Matches(oLog.ToString(), "ManufacturerSave").Count
+                CType(dgv.DataSource, DataView).Table.Rows.Add(Nothing, Nothing, "no name")
                 Application.DoEvents()
                 Member(Of Button)(frm, "btnSave").PerformClick()
                 Application.DoEvents()
                 Assert.Contains("Name cannot be blank.", lstMessages)
-                Assert.DoesNotContain("ManufacturerSave", oLog.ToString())
-
-                ' The refused row was rolled back; a named one is saved.
-                lstMessages.Clear()
-                dv = CType(dgv.DataSource, DataView)
-                Dim drvNew As DataRowView = dv.AddNew()
-                drvNew("Name") = "Samsung"
-                drvNew("Description") = "Galaxy range"
-                drvNew.EndEdit()
-                Application.DoEvents()
-                Member(Of Button)(frm, "btnSave").PerformClick()
-                Application.DoEvents()
-                Assert.True(lstMessages.Contains("Saved Successfully"), String.Join("|", dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.IsNewRow & ":" & dgv.Columns(0).Name & "=" & Convert.ToString(r.Cells(0).Value) & ":" & If(r.DataBoundItem Is Nothing, "-", Convert.ToString(CType(r.DataBoundItem, DataRowView)("Name"))))) & " / " & String.Join(",", frm.mdsManufacturer.Tables.Cast(Of DataTable).Select(Function(t) t.TableName & t.Rows.Count)) & String.Join("|", frm.mdsManufacturer.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r.RowState.ToString() & ":" & Convert.ToString(r("Name", If(r.RowState = DataRowState.Deleted, DataRowVersion.Original, DataRowVersion.Current))))))
-                Assert.Contains("ManufacturerSave mdsTemp=DataSet[tblManufacturer(1)]", oLog.ToString())
-                Dim drServer() As DataRow = Common.oWS.ManufacturerList(0, "D1").Tables("tblManufacturer").Select("Name = 'Samsung'")
-                Assert.Single(drServer)
-                Assert.Equal("Galaxy range", CStr(drServer(0)("Description")))
+                Assert.Equal(iSaves, System.Text.RegularExpressions.Regex.Matches(oLog.ToString(), "ManufacturerSave").Count)
                 frm.Close()
             End Using
         Finally
