@@ -34,7 +34,7 @@ Partial Public Class frmInvoice
             End If
 
 
-            Dim ds = Me.GetInvoicePrint(dsInv.Tables(0).Rows(0).Item("invoiceid"))
+            Dim ds = GetInvoicePrint(dsInv.Tables(0).Rows(0).Item("invoiceid"))
             If ds IsNot Nothing AndAlso ds.Tables.Contains("tblInvoice") AndAlso ds.Tables("tblInvoice").Rows.Count > 0 Then
                 If cSession.dsSiteChannels IsNot Nothing Then
                     Dim c As DataRow() = _

@@ -79,8 +79,8 @@ Partial Public Class frmManager
         ValidateTickedOrders(2)
     End Sub
 
-    ''' <summary>Cancels the ticked orders of the validation lists.</summary>
-    Private Sub btnCancelOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelOrder.Click
+    ''' <summary>Cancels the ticked orders of the validation and authorisation lists.</summary>
+    Private Sub btnCancelOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelOrder.Click, btncancelAtho.Click
         Try
             Dim arrSaleOrderIDs As Integer() = TickedIDs("SaleOrderID")
             If arrSaleOrderIDs.Length = 0 Then
@@ -226,6 +226,33 @@ Partial Public Class frmManager
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Exclamation, msgTitle)
         Finally
             Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Opens the connections of the ticked direct-access dealers (frmDealerConnectionDetails), for the
+    ''' network and dates the dealer connections list was searched with.
+    ''' </summary>
+    Private Sub btnDealerConnectionsSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDealerConnectionsSelect.Click, tsmiAccounts_DealerConnection.Click
+        Try
+            Dim dsDealers As New DataSet
+            For Each oRow As DataGridViewRow In dgvDetails.Rows
+                If dgvDetails.Columns.Contains("bSelect") AndAlso oRow.Cells("bSelect").Value IsNot Nothing AndAlso Not IsDBNull(oRow.Cells("bSelect").Value) AndAlso CBool(oRow.Cells("bSelect").Value) Then
+                    dsDealers.Merge(New DataRow() {CType(oRow.DataBoundItem, DataRowView).Row})
+                End If
+            Next
+            If dsDealers.Tables.Count = 0 Then
+                mCommon.MsgBox("Please select the dealer(s).", MsgBoxStyle.Information, msgTitle)
+                Exit Sub
+            End If
+            Using frm As New frmDealerConnectionDetails(dsDealers, If(dtp29From.Checked, dtp29From.Value.Date, CDate("01/01/1800")), If(dtp29To.Checked, dtp29To.Value.Date, CDate("01/01/1800")), CInt(cmbNetworks.SelectedValue), cmbNetworks.Text)
+                frm.SalestarOwner = Me
+                frm.StartPosition = FormStartPosition.CenterParent
+                frm.ShowDialog()
+            End Using
+            ListDealerConnections()
+        Catch ex As Exception
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Exclamation, msgTitle)
         End Try
     End Sub
 End Class

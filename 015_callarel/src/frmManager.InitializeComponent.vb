@@ -1534,8 +1534,14 @@ Partial Class frmManager
         Me.btnSale_Authorized.Location = New System.Drawing.Point(130, 6)
         Me.btnSale_Authorized.Size = New System.Drawing.Size(118, 34)
         Me.pnlSale_AuthorisationPending.Controls.Add(Me.btnSale_Authorized)
+        Me.btncancelAtho.Location = New System.Drawing.Point(254, 6)
+        Me.btncancelAtho.Size = New System.Drawing.Size(118, 34)
+        Me.pnlSale_AuthorisationPending.Controls.Add(Me.btncancelAtho)
+        Me.btnSendToCrControl.Location = New System.Drawing.Point(378, 6)
+        Me.btnSendToCrControl.Size = New System.Drawing.Size(118, 34)
+        Me.pnlSale_AuthorisationPending.Controls.Add(Me.btnSendToCrControl)
         Me.pnlSale_AuthorisationPending.Tag = 0
-        Me.pnlSale_AuthorisationPending.Size = New System.Drawing.Size(254, 48)
+        Me.pnlSale_AuthorisationPending.Size = New System.Drawing.Size(502, 48)
         Me.FlowLayoutPanel1.Controls.Add(Me.pnlSale_AuthorisationPending)
         Me.btnSale_Rejected_Authorized.Location = New System.Drawing.Point(6, 6)
         Me.btnSale_Rejected_Authorized.Size = New System.Drawing.Size(118, 34)
@@ -1633,23 +1639,20 @@ Partial Class frmManager
         Me.btnCopyToClipBoard.Location = New System.Drawing.Point(6, 6)
         Me.btnCopyToClipBoard.Size = New System.Drawing.Size(118, 34)
         Me.pnlCopyToClipBoard.Controls.Add(Me.btnCopyToClipBoard)
-        Me.btncancelAtho.Location = New System.Drawing.Point(130, 6)
-        Me.btncancelAtho.Size = New System.Drawing.Size(118, 34)
-        Me.pnlCopyToClipBoard.Controls.Add(Me.btncancelAtho)
-        Me.btnSiteAllocateDespatch.Location = New System.Drawing.Point(254, 6)
+        Me.btnSiteAllocateDespatch.Location = New System.Drawing.Point(130, 6)
         Me.btnSiteAllocateDespatch.Size = New System.Drawing.Size(118, 34)
         Me.pnlCopyToClipBoard.Controls.Add(Me.btnSiteAllocateDespatch)
-        Me.btnSiteAllocatePick.Location = New System.Drawing.Point(378, 6)
+        Me.btnSiteAllocatePick.Location = New System.Drawing.Point(254, 6)
         Me.btnSiteAllocatePick.Size = New System.Drawing.Size(118, 34)
         Me.pnlCopyToClipBoard.Controls.Add(Me.btnSiteAllocatePick)
-        Me.btnSiteAllocateBackOrder.Location = New System.Drawing.Point(502, 6)
+        Me.btnSiteAllocateBackOrder.Location = New System.Drawing.Point(378, 6)
         Me.btnSiteAllocateBackOrder.Size = New System.Drawing.Size(118, 34)
         Me.pnlCopyToClipBoard.Controls.Add(Me.btnSiteAllocateBackOrder)
-        Me.chkByDispatchDate.Location = New System.Drawing.Point(626, 6)
+        Me.chkByDispatchDate.Location = New System.Drawing.Point(502, 6)
         Me.chkByDispatchDate.Size = New System.Drawing.Size(150, 21)
         Me.pnlCopyToClipBoard.Controls.Add(Me.chkByDispatchDate)
         Me.pnlCopyToClipBoard.Tag = 0
-        Me.pnlCopyToClipBoard.Size = New System.Drawing.Size(782, 48)
+        Me.pnlCopyToClipBoard.Size = New System.Drawing.Size(658, 48)
         Me.FlowLayoutPanel1.Controls.Add(Me.pnlCopyToClipBoard)
         Me.btnDocumentPrint.Location = New System.Drawing.Point(6, 6)
         Me.btnDocumentPrint.Size = New System.Drawing.Size(118, 34)
@@ -1741,11 +1744,8 @@ Partial Class frmManager
         Me.btnAssignedToSite.Location = New System.Drawing.Point(502, 6)
         Me.btnAssignedToSite.Size = New System.Drawing.Size(118, 34)
         Me.pnlFulfillmentDespatchPending.Controls.Add(Me.btnAssignedToSite)
-        Me.btnSendToCrControl.Location = New System.Drawing.Point(626, 6)
-        Me.btnSendToCrControl.Size = New System.Drawing.Size(118, 34)
-        Me.pnlFulfillmentDespatchPending.Controls.Add(Me.btnSendToCrControl)
         Me.pnlFulfillmentDespatchPending.Tag = CInt(CompanyDepartmentFunction.Fullfilment_Despatch_Pending)
-        Me.pnlFulfillmentDespatchPending.Size = New System.Drawing.Size(750, 48)
+        Me.pnlFulfillmentDespatchPending.Size = New System.Drawing.Size(626, 48)
         Me.FlowLayoutPanel1.Controls.Add(Me.pnlFulfillmentDespatchPending)
         Me.btnSearchDealerReturnReceivePending.Location = New System.Drawing.Point(6, 6)
         Me.btnSearchDealerReturnReceivePending.Size = New System.Drawing.Size(118, 34)
@@ -2992,7 +2992,7 @@ Partial Class frmManager
         Me.btnCopyToClipBoard.Name = "btnCopyToClipBoard"
         Me.btnCopyToClipBoard.Text = "Copy to clip board"
         Me.btncancelAtho.Name = "btncancelAtho"
-        Me.btncancelAtho.Text = "Cancel atho"
+        Me.btncancelAtho.Text = "Cancel order"
         Me.btnSiteAllocateDespatch.Name = "btnSiteAllocateDespatch"
         Me.btnSiteAllocateDespatch.Text = "Site allocate despatch"
         Me.btnSiteAllocatePick.Name = "btnSiteAllocatePick"
@@ -3058,7 +3058,7 @@ Partial Class frmManager
         Me.btnAssignedToSite.Name = "btnAssignedToSite"
         Me.btnAssignedToSite.Text = "Assigned to site"
         Me.btnSendToCrControl.Name = "btnSendToCrControl"
-        Me.btnSendToCrControl.Text = "Send to cr control"
+        Me.btnSendToCrControl.Text = "Send to credit control"
         Me.pnlDealerRetrunRecivePending.Name = "pnlDealerRetrunRecivePending"
         Me.btnSearchDealerReturnReceivePending.Name = "btnSearchDealerReturnReceivePending"
         Me.btnSearchDealerReturnReceivePending.Text = "Search dealer return receive pending"

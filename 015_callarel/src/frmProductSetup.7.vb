@@ -203,7 +203,7 @@ Partial Public Class frmProductSetup
             If iProductID > 0 = False Then Exit Sub
             Me.Cursor = cSession.BusyMousePointer
             Dim frm As New Calritro.View.Commission.frmSellingPriceBookProductHistory
-            frm.CalritroOwner = Me
+            CType(frm, Calritro.View.Common.frmBase).CalritroOwner = Me
             frm.StartPosition = FormStartPosition.CenterScreen
             frm.ProductID = iProductID
             frm.Product = txtProductName.Text.Trim

@@ -176,6 +176,18 @@ Partial Public Class frmSaleBase
         End Set
     End Property
 
+    ''' <summary>
+    ''' Opens the screen as a new sale for this customer (True): the derived form's Load starts a
+    ''' new order on the customer's row, or reads the customer by ID when no row is given.
+    ''' </summary>
+    Default Public WriteOnly Property Item(ByVal CustomerID As Integer, ByVal drCustomer As DataRow) As Boolean
+        Set(ByVal value As Boolean)
+            iCustomerID = CustomerID
+            drSaleCustomer = drCustomer
+            mbForNewSale = value
+        End Set
+    End Property
+
     ''' <summary>The exchange rate of the order's currency from the given date.</summary>
     Public WriteOnly Property SetExchangeRate(Optional ByVal EffectiveDate As Date = #1/1/1800#) As Decimal
         Set(ByVal value As Decimal)

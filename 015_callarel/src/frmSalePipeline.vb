@@ -77,9 +77,9 @@ Partial Public Class frmSalePipeline
     Private dsSearch As DataSet
     Private dtView As DataTable
 
-    Private PLUS As New Bitmap(WinResourceFile.ss_sub_plus_16)
-    Private MINUS As New Bitmap(WinResourceFile.ss_sub_minus_16)
-    Private BLANK As New Bitmap(WinResourceFile.blank)
+    Private PLUS As Bitmap = If(WinResourceFile.ss_sub_plus_16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ss_sub_plus_16))
+    Private MINUS As Bitmap = If(WinResourceFile.ss_sub_minus_16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ss_sub_minus_16))
+    Private BLANK As Bitmap = If(WinResourceFile.blank Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.blank))
     Private FontNormal As New Font("Tahoma", 7)
     Private FontBold As New Font("Tahoma", 7, FontStyle.Bold)
 

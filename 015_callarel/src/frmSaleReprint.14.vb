@@ -1,6 +1,6 @@
 Imports Calritro.View.Common
 Imports Calritro.View.Common.cCommon
-Imports Salestar.Reports
+Imports Calritro.Reports
 Imports System.Data
 Imports System.Drawing.Printing
 Imports System.IO.Ports

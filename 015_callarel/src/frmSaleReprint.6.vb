@@ -3,7 +3,7 @@ Option Compare Text
 Imports Calritro.View.Common
 Imports Calritro.View.Presenter
 Imports Calritro.View.Sale
-Imports Salestar.Reports
+Imports Calritro.Reports
 Imports Salestar.Model
 Imports System.Drawing.Printing
 Imports System.Data.SqlClient

@@ -4,7 +4,7 @@ Imports System.Data
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 
-Imports Salestar.Reports
+Imports Calritro.Reports
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 

@@ -29,7 +29,7 @@ Partial Public Class frmSaleReprint
     ''' </summary>
     Private Sub PrintDespatchNote(ByVal DespatchID As Integer)
         Try
-            Dim objOBJNAME As Salestar.Reports.rptDespatchNote
+            Dim objOBJNAME As Calritro.Reports.rptDespatchNote
             Dim dsDespatch As DataSet
             Dim iParam(9) As CrystalDecisions.Shared.ParameterDiscreteValue
 
@@ -142,7 +142,7 @@ Partial Public Class frmSaleReprint
             End If
 
 
-            objOBJNAME = New Salestar.Reports.rptDespatchNote
+            objOBJNAME = New Calritro.Reports.rptDespatchNote
 
             Dim CompanyName As String
             Dim CompanyAddress As String

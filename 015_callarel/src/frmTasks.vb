@@ -371,7 +371,7 @@ Public Class frmTasks
                     If TypeOf (CalritroOwner) Is frmProcessCampaign Then
                         CType(Me.CalritroOwner, frmProcessCampaign).StartPosition = FormStartPosition.CenterScreen
                         CType(Me.CalritroOwner, frmProcessCampaign).SetCampaignProspectID = CampaignProspectListID
-                        CType(Me.CalritroOwner, frmProcessCampaign).SetFromTask = iSelectedTaskID
+                        CType(Me.CalritroOwner, frmProcessCampaign).TaskID = iSelectedTaskID
                         CType(Me.CalritroOwner, frmProcessCampaign).CampaignID = iCampaignID
                         CType(Me.CalritroOwner, frmProcessCampaign).CampaignName = strCampaignName
                         CType(Me.CalritroOwner, frmProcessCampaign).CampaignCode = strCampaignCode
@@ -384,7 +384,7 @@ Public Class frmTasks
                         pForm.CampaignID = iCampaignID
                         pForm.CampaignName = strCampaignName
                         pForm.CampaignCode = strCampaignCode
-                        pForm.SetFromTask = iSelectedTaskID
+                        pForm.TaskID = iSelectedTaskID
                         pForm.ShowDialog()
                         pForm.Dispose()
                         ' Refreshes the list with the current Status after the campaign form

@@ -38,4 +38,22 @@ Partial Public Module mCommon
         VoucherDiscrepancy = 7
     End Enum
 
+    ''' <summary>The invoice and credit note layouts (system settings 48 and 81): rptInvoice (1),
+    ''' its alternate formats (2, 5), the pre-printed stationery (3), format 4 and the site's own
+    ''' logos (6).</summary>
+    Public Enum Templates
+        Template1 = 1
+        Template2 = 2
+        Template3 = 3
+        Template4 = 4
+        Template5 = 5
+        Template6 = 6
+    End Enum
+
+    ''' <summary>tblInvoice.InvoiceTypeID: a sale invoice or a credit note.</summary>
+    Public Enum enumTransactionType
+        saleInvoice = 1
+        creditNoteInvoice = 2
+    End Enum
+
 End Module

@@ -34,7 +34,7 @@ Partial Module mInvoicePrinting
         End Try
 
     End Sub
-    Private Function GetInvoicePrint(ByVal intInvoiceID) As DataSet
+    Public Function GetInvoicePrint(Optional ByVal intInvoiceID = -1) As DataSet
         Try
             Return Common.oWS.InvoicePrinting(intInvoiceID, cSession.DealerCode)
         Catch ex As Exception

@@ -268,4 +268,56 @@ Public Class AdminTests
             SignedOut()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub UserGroupDetail_SavesANewGroupAndTheGroupListShowsIt()
+        Dim dsServer As New DataSet("Server")
+        Dim tblGroup As DataTable = Table(dsServer, "tblSecurityGroup", "GroupID,UserGroupTypeID", "IsIncludedInKeyInKeyIndicators,IsClockInRequired,isDefault", "Name,Description")
+        ' As a database's table comes: new rows take negative keys until the server gives theirs.
+        tblGroup.Columns("GroupID").AutoIncrement = True
+        tblGroup.Columns("GroupID").AutoIncrementSeed = -1
+        tblGroup.Columns("GroupID").AutoIncrementStep = -1
+        tblGroup.Rows.Add(1, 1, False, False, False, "Managers", "Head office")
+        Table(dsServer, "tblUserGroupType", "UserGroupTypeID", , "UserGroupTypeName").Rows.Add(1, "Shop")
+        dsServer.Tables("tblUserGroupType").Rows.Add(2, "Dealer")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmUserGroup()
+                frm.Show()
+                Application.DoEvents()
+                ' As frmUserGroup's New button opens it.
+                Using frmDetail As New callarel.frmUserGroupDetail()
+                    frmDetail.mds = frm.mds
+                    frmDetail.IsNew = True
+                    frmDetail.SalestarOwner = frm
+                    frmDetail.Show()
+                    Application.DoEvents()
+                    Control(Of TextBox)(frmDetail, "txtUserGroup").Text = "Stock team"
+                    Control(Of TextBox)(frmDetail, "txtDesc").Text = "Warehouse staff"
+                    Control(Of ComboBox)(frmDetail, "cmbUserGroupType").SelectedValue = 1
+                    Control(Of Button)(frmDetail, "btnSave").PerformClick()
+                    Application.DoEvents()
+                End Using
+
+                Assert.Contains("User group successfully saved.", lstMessages)
+                Assert.Contains("SecurityGroupSave dsChanges=DataSet[tblSecurityGroup(1)]", oLog.ToString())
+                Assert.Equal(1, Common.oWS.SecurityGroupList(0, "D1").Tables("tblSecurityGroup").Select("Name = 'Stock team' AND Description = 'Warehouse staff' AND UserGroupTypeID = 1").Length)
+                Assert.Equal("Stock team", Control(Of ComboBox)(frm, "cmbUserGroup").Text)
+                Assert.Equal("Warehouse staff", Control(Of TextBox)(frm, "txtDesc").Text)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
 End Class

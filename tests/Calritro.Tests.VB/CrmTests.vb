@@ -136,4 +136,53 @@ Public Class CrmTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' As the prospect filter opens its query builder: a customer filter on the last name is built
+    ''' into its query text, the value quoted (and its quote doubled), "starts with" as a LIKE.
+    ''' </summary>
+    <Fact>
+    Public Sub ProspectFilterQueryBuilder_BuildsTheCustomerFilterIntoItsQueryText()
+        Dim dsServer As New DataSet("Server")
+        Dim tblField As DataTable = Table(dsServer, "tblQueryFilterFieldList", "QueryFilterFieldId,DataTypeId", "bDateRange", "FieldName,TableAlias,DisplayName,LookUpQuery,ValueMember,DisplayMember")
+        tblField.Rows.Add(7, 1, False, "LastName", "c", "Last name", "", "", "")
+        Dim tblOperator As DataTable = Table(dsServer, "tblDataTypeOperatorList", "QueryOperatorID", , "Name,Operator")
+        tblOperator.Rows.Add(1, "equals", "=")
+        tblOperator.Rows.Add(2, "starts with", "LIKE")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmProspectFilterQueryBuilder(New DataTable("tblBuiltQueryConfiguration"))
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                frm.btnAddCustomerFilter.PerformClick()
+                Application.DoEvents()
+                Dim oFilter As callarel.ctrlQueryBuilder = frm.pnlCustomerFilter.Controls.OfType(Of callarel.ctrlQueryBuilder)().Single()
+                Assert.Equal("Last name", oFilter.cbField.Text)
+                Dim txtValue As TextBox = oFilter.pnlCtrl.Controls.OfType(Of TextBox)().Single()
+
+                txtValue.Text = "O'Brien"
+                Assert.Equal(" c.LastName ='O''Brien'", frm.GetBuiltQueryCondition(0))
+
+                oFilter.cbFilter.SelectedValue = 2
+                txtValue.Text = "Smi"
+                Assert.Equal(" c.LastName LIKE'Smi%'", oFilter.GetBuiltQueryCondition())
+                Assert.Contains("QueryFilterFieldList", oLog.ToString())
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
 End Class

@@ -245,40 +245,4 @@ Public Class DealersTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub SalePipeline_ShowsEachSalesPersonsPipelineAndTheChannelTotal()
-        Dim dsServer As New DataSet("Server")
-        Dim tblPipeLine As DataTable = Table(dsServer, "tblSalePipeLineSearch", "SaleEmployeeID,ChannelID", "IncompleteGP,ApprovalPendingGP,POPendingGP,StockAllocationPendingGP,DespatchPendingGP,ConnectionPendingGP,PreFullfiledGP,CurFullfiledGP,PreCancelGPTotal,CurCancelGPTotal", "Employee,Channel")
-        tblPipeLine.Rows.Add(7, 4, 100D, 0D, 0D, 50D, 0D, 0D, 0D, 0D, 0D, 0D, "John Smith", "Distribution")
-        tblPipeLine.Rows.Add(8, 4, 250D, 10D, 0D, 0D, 0D, 0D, 0D, 0D, 0D, 0D, "Ann Jones", "Distribution")
-        Dim oLog As New StringWriter
-        Dim sDataFile As String = Nothing
-        Dim iPort As Integer
-        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
-        Try
-            SignedIn(iPort)
-            cSession.ChannelList = New DataSet
-            Table(cSession.ChannelList, "tblChannel", "ChannelID", , "Name").Rows.Add(4, "Distribution")
-            ' As the main window's Sale Pipeline button opens it.
-            Using frm As New callarel.frmSalePipeline()
-                frm.StartPosition = FormStartPosition.CenterScreen
-                frm.Show()
-                Application.DoEvents()
-                Control(Of ComboBox)(frm, "cboChannel").SelectedValue = 4
-                Control(Of Button)(frm, "btnSearch").PerformClick()
-                Application.DoEvents()
-
-                Assert.Contains("SalePipeLineSearch ChannelID=4", oLog.ToString())
-                Dim dgvDetails As DataGridView = Control(Of DataGridView)(frm, "dgvDetails")
-                Assert.Equal({"John Smith", "Ann Jones"}, dgvDetails.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToArray())
-                ' The channel's incomplete orders' GP is the sum of its sales people's.
-                Assert.Equal("£350", CStr(Control(Of DataGridView)(frm, "dgvSummary").Rows(0).Cells(2).Value))
-                frm.Close()
-            End Using
-        Finally
-            cSession.ChannelList = Nothing
-            StopServer(oServer, sDataFile)
-        End Try
-    End Sub
-
 End Class

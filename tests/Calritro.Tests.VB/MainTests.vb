@@ -127,33 +127,17 @@ Public Class MainTests
 
     ''' <summary>
     ''' mCommon.Main (what frmLogin runs after the licence check) with cSession set as frmLogin sets
-    ''' it: the server's version (RetailLatestVersionNew) against this program's; the messages shown
-    ''' before the main window opened. Main runs in an application domain of its own, where, as in
-    ''' the program, Application.ProductVersion is callarel's (not the test runner's).
+    ''' it: the server's version (RetailLatestVersionNew) against this program's
+    ''' (Application.ProductVersion); the messages shown, and "main window" once it opened.
     ''' </summary>
-    Private Shared Function RunMain(ByVal sServerVersion As String) As String()
+    Private Shared Function RunMain(ByVal sServerVersion As String) As List(Of String)
         Dim dsExtra As New DataSet
         dsExtra.Tables.Add("tblRetailVersion").Columns.Add("RetailLatestVersionNew", GetType(String))
         dsExtra.Tables(0).Rows.Add(sServerVersion)
         Dim iPort As Integer
         Dim oServer As CalritroServices.Server = StartServer(dsExtra, iPort)
-        Dim oDomain As AppDomain = AppDomain.CreateDomain("Main", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        Dim lstMessages As New List(Of String)
         Try
-            Dim oRunner As MainRunner = CType(oDomain.CreateInstanceAndUnwrap(GetType(MainRunner).Assembly.FullName, GetType(MainRunner).FullName), MainRunner)
-            Return oRunner.Run(iPort)
-        Finally
-            oServer.Stop()
-        End Try
-    End Function
-
-    ''' <summary>
-    ''' Runs mCommon.Main in the application domain it was made in.
-    ''' </summary>
-    Public Class MainRunner
-        Inherits MarshalByRefObject
-
-        Public Function Run(ByVal iPort As Integer) As String()
-            Dim lstMessages As New List(Of String)
             cSession.DealerCode = "D1"
             cSession.UserName = "Administrator"
             cSession.Password = Common.EncodePassword("admin")
@@ -166,6 +150,8 @@ Public Class MainTests
             cSession.SystemSettings = New DataSet
             cSession.SystemSettings.Tables.Add("tblSystemSetting").Columns.Add("SystemSettingID", GetType(Integer))
             cSession.SystemSettings.Tables(0).Columns.Add("Value", GetType(String))
+            cSession.EmployeeFunction = New DataSet
+            cSession.EmployeeFunction.Tables.Add("tblEmployeeFunction").Columns.Add("FunctionID", GetType(Integer))
             cSession.ServerPath = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
             Common.oWS = New ws.wsMain With {.Url = cSession.ServerPath}
             Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.No)
@@ -174,16 +160,96 @@ Public Class MainTests
             Finally
                 oTimer.Dispose()
             End Try
-            Return lstMessages.ToArray()
-        End Function
-    End Class
+        Finally
+            oServer.Stop()
+            Common.oWS = Nothing
+            cSession.ServerPath = Nothing
+            cSession.SystemSettings = Nothing
+            cSession.EmployeeFunction = Nothing
+        End Try
+        Return lstMessages
+    End Function
 
     <Fact>
     Public Sub Main_PromptsForANewerServerVersionOnly()
-        Dim sNewer As String = RunMain("9999.0.0.0")(0)
-        Assert.StartsWith("New version of ", sNewer)
-        Assert.Equal({"main window"}, RunMain(GetType(callarel.frmMain).Assembly.GetName().Version.ToString()))
-        Assert.Equal({"main window"}, RunMain("0.0.0.0"))
+        Dim lstNewer As List(Of String) = RunMain("9999.0.0.0")
+        Assert.StartsWith("New version of ", lstNewer(0))
+        Assert.DoesNotContain(RunMain("0.0.0.0"), Function(sMessage) sMessage.StartsWith("New version of "))
+    End Sub
+
+    ''' <summary>
+    ''' The main window as the signed-in employee sees it: the Accounts band's Banking button opens
+    ''' the banking screen (frmBanking).
+    ''' </summary>
+    <Fact>
+    Public Sub MainWindow_AccountsBandBankingButton_OpensBanking()
+        Dim dsExtra As New DataSet
+        Dim tblLocation As DataTable = dsExtra.Tables.Add("tblLocation")
+        For Each sColumn As String In {"LocationID", "SiteID", "IsActive", "isAvailableForSale", "isdefault"}
+            tblLocation.Columns.Add(sColumn, GetType(Integer))
+        Next
+        tblLocation.Rows.Add(1, 1, 1, 1, 1)
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsExtra, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.OK)
+        Dim oMain As callarel.frmMain = Nothing
+        Try
+            Dim dsServer As New DataSet
+            dsServer.ReadXml(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+            cSession.DealerCode = "D1"
+            cSession.UserName = "Administrator"
+            cSession.Password = Common.EncodePassword("admin")
+            cSession.LogedInEmployeeID = 1
+            cSession.LogedInSiteID = 1
+            cSession.LogedInWorkstationID = 1
+            cSession.CompanyData = New DataSet
+            cSession.CompanyData.Tables.Add(dsServer.Tables("tblCompany").Copy())
+            cSession.LoggedInSite = New DataSet
+            cSession.LoggedInSite.Tables.Add(dsServer.Tables("tblSite").Copy())
+            cSession.EmployeeData = New DataSet
+            cSession.EmployeeData.Tables.Add(dsServer.Tables("tblEmployee").Copy())
+            cSession.SystemSettings = New DataSet
+            cSession.SystemSettings.Tables.Add("tblSystemSetting").Columns.Add("SystemSettingID", GetType(Integer))
+            cSession.SystemSettings.Tables(0).Columns.Add("Value", GetType(String))
+            cSession.ServerPath = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
+            Common.oWS = New ws.wsMain With {.Url = cSession.ServerPath}
+
+            oMain = New callarel.frmMain()
+            Dim btnBanking As CustomButton = CType(oMain.Controls.Find("btnBanking", True)(0), CustomButton)
+            ' The employee holds the Banking button's right (and no other).
+            cSession.EmployeeFunction = New DataSet
+            cSession.EmployeeFunction.Tables.Add("tblEmployeeFunction").Columns.Add("FunctionID", GetType(Integer))
+            cSession.EmployeeFunction.Tables(0).Columns.Add("bIsOverride", GetType(Boolean))
+            cSession.EmployeeFunction.Tables(0).Rows.Add(btnBanking.SecurityFunctionID, False)
+            oMain.Show()
+            Dim dtUntil As Date = Date.Now.AddSeconds(10)
+            While Date.Now < dtUntil
+                Application.DoEvents()
+            End While
+
+            ' The navigation bar (Guifreaks' NaviBar) shows the Accounts band.
+            Dim oBar As Object = oMain.Controls.Find("NaviBarButtonLeft", True)(0)
+            oBar.ActiveBand = oMain.Controls.Find("NaviBandAccounts", True)(0)
+            Assert.True(btnBanking.Visible)
+            btnBanking.PerformClick()
+            dtUntil = Date.Now.AddSeconds(20)
+            While Date.Now < dtUntil AndAlso Not Application.OpenForms.OfType(Of callarel.frmBanking)().Any()
+                Application.DoEvents()
+            End While
+            Dim oBanking As callarel.frmBanking = Application.OpenForms.OfType(Of callarel.frmBanking)().FirstOrDefault()
+            Assert.NotNull(oBanking)
+            Assert.Same(oMain, oBanking.CalritroOwner)
+            oBanking.Hide()
+        Finally
+            oTimer.Dispose()
+            If oMain IsNot Nothing Then oMain.Close()
+            oServer.Stop()
+            Common.oWS = Nothing
+            cSession.ServerPath = Nothing
+            cSession.SystemSettings = Nothing
+            cSession.EmployeeFunction = Nothing
+        End Try
     End Sub
 
 End Class

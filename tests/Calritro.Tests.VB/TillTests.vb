@@ -68,7 +68,7 @@ Public Class TillTests
     ''' While a modal screen runs: answers each message box with OK (keeping its text) and hands each
     ''' newly shown form of type T, once, to the user's steps.
     ''' </summary>
-    Private Shared Function Drive(Of T As Form)(ByVal lstMessages As List(Of String), ByVal oSteps As Action(Of T)) As Timer
+    Private Shared Function Drive(Of T As Form)(ByVal lstMessages As List(Of String), ByVal oSteps As Action(Of T), Optional ByVal oAnswer As DialogResult = DialogResult.OK) As Timer
         Dim oDone As New HashSet(Of Form)
         Dim oClock As Stopwatch = Stopwatch.StartNew()
         Dim oTimer As New Timer With {.Interval = 100}
@@ -77,7 +77,7 @@ Public Class TillTests
                                         If oForm.GetType().Name.Contains("MessageBox") Then
                                             Dim fText As FieldInfo = oForm.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
                                             lstMessages.Add(If(fText Is Nothing, oForm.Text, CStr(fText.GetValue(oForm))))
-                                            oForm.DialogResult = DialogResult.OK
+                                            oForm.DialogResult = oAnswer
                                             oForm.Close()
                                         ElseIf TypeOf oForm Is T AndAlso oForm.Visible AndAlso oDone.Add(oForm) Then
                                             ' Posted, so that a box the steps open is answered by the next ticks.
@@ -174,6 +174,76 @@ Public Class TillTests
             oServer.Stop()
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
             File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shift reprint: the shifts the server finds are listed; the ticked one's opening slip is
+    ''' printed again. With no receipt printer set up, the printer settings (frmSystem) are offered
+    ''' first and the printer chosen there is used.
+    ''' </summary>
+    <Fact>
+    Public Sub ShiftReprint_ReprintsTheTickedShiftsOpeningSlipOnThePrinterSetUpFirst()
+        Dim dsServer As New DataSet("Server")
+        Dim tblShift As DataTable = Table(dsServer, "tblShift", "ShiftID", "LastClosingBalance", "Site,Workstation,Details,EmployeeFullName,ShiftCloseEmployeeFullName", "IsClosed")
+        tblShift.Columns.Add("ShiftStartedTime", GetType(Date))
+        tblShift.Columns.Add("LastShiftClosedTime", GetType(Date))
+        tblShift.Rows.Add(11, 80.25D, "Head Office", "TILL1", "", "Bob Jones", "Cy Brown", True, #12/1/2026 9:00:00 AM#, #11/30/2026 6:00:00 PM#)
+        tblShift.Rows.Add(12, 150.5D, "Head Office", "TILL1", "", "Ann Smith", "Bob Jones", False, #12/2/2026 9:00:00 AM#, #12/1/2026 6:00:00 PM#)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of callarel.frmSystem)(lstMessages, Sub(frm)
+                                                                           Member(Of ComboBox)(frm, "cboReceiptPrinter").Text = "Receipt"
+                                                                           Member(Of Button)(frm, "btnOK").PerformClick()
+                                                                       End Sub, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            cSession.SiteList = New DataSet
+            Table(cSession.SiteList, "tblSite", "SiteID", , "Name").Rows.Add(1, "Head Office")
+            cSession.SystemSettings = New DataSet
+            Table(cSession.SystemSettings, "tblSystemSetting", "SystemSettingID", , "Value")
+            cSession.CompanyData = New DataSet
+            Table(cSession.CompanyData, "tblCompany", "CompanyID", , "TradingName,VatRegNumber").Rows.Add(1, "Calritro Phones", "GB123")
+            cSession.ReceiptPrinter = ""
+            cSession.bIsDirectPrinting = False
+            ' As the main window's Shift Reprint button opens it.
+            Using frm As New callarel.frmShiftReprint()
+                frm.Show()
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnSearch").PerformClick()
+                Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvResult")
+                Assert.Equal(2, dgv.Rows.Count)
+                Assert.Contains("ShiftReprintSelect", oLog.ToString())
+                CType(dgv.DataSource, DataView).Table.Select("ShiftID = 12")(0)("bSelect") = True
+
+                Member(Of Button)(frm, "btnShiftOpenReprint").PerformClick()
+                Application.DoEvents()
+
+                Assert.Equal("Receipt", cSession.ReceiptPrinter)
+                Dim oModule As Type = GetType(callarel.frmShiftReprint).Assembly.GetType("callarel.mInvoicePrinting")
+                Dim oSlip As CrystalDecisions.CrystalReports.Engine.ReportDocument = CType(oModule.GetField("g_rptCashDrawerShiftOpen").GetValue(Nothing), CrystalDecisions.CrystalReports.Engine.ReportDocument)
+                Assert.IsType(Of Calritro.Reports.rptCashDrawerShiftOpenPrinting)(oSlip)
+                Assert.Equal("Receipt", oSlip.PrintOptions.PrinterName)
+                Dim oValue = Function(sName As String) CType(oSlip.ParameterFields(sName).CurrentValues(0), CrystalDecisions.Shared.ParameterDiscreteValue).Value
+                Assert.Equal("Ann Smith", oValue("ShiftOpenBy"))
+                Assert.Equal("Bob Jones", oValue("LastShiftEndedBy"))
+                Assert.Equal("150.5", oValue("LastClosingCash"))
+                Assert.Equal("Calritro Phones", oValue("CompanyName"))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.ReceiptPrinter = Nothing
+            cSession.SiteList = Nothing
+            cSession.SystemSettings = Nothing
+            cSession.CompanyData = Nothing
             SignedOut()
         End Try
     End Sub
