@@ -124,6 +124,16 @@ Partial Public Class frmMain
     End Sub
 #End Region
 
+#Region "Sales and purchasing, whose screens came in later"
+    Private Sub btnSupplierCreditNote_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSupplierCreditNote.Click
+        OpenScreen(sender, "frmSupplierCreditNote", Function() New frmSupplierCreditNote())
+    End Sub
+
+    Private Sub btnDistribution_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDistribution.Click
+        OpenSaleScreen(sender, "frmSaleDistribution", Function() New frmSaleDistribution())
+    End Sub
+#End Region
+
 #Region "Accounts"
     Private Sub btnAccStatement_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAccStatement.Click
         OpenScreen(sender, "frmAccStatement", Function() New frmAccStatement())
