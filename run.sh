@@ -28,7 +28,7 @@ run_tests() {
   log=$(mktemp)
   set +e
   with_display timeout 900 mono "$runner" tests/Calritro.Tests.CSharp/bin/Debug/Calritro.Tests.CSharp.dll \
-    tests/Calritro.Tests.VB/bin/Debug/Calritro.Tests.VB.dll -noappdomain 2>&1 | tee "$log"
+    tests/Calritro.Tests.VB/bin/Debug/Calritro.Tests.VB.dll -noappdomain -parallel none 2>&1 | tee "$log"
   local rc=${PIPESTATUS[0]}
   set -e
   grep -oE "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" "$log" |

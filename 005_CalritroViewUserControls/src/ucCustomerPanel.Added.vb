@@ -161,7 +161,7 @@ Partial Public Class ucCustomerPanel
     ''' True when the current address, and the previous one where there is one, were validated by
     ''' the post code look-up.
     ''' </summary>
-    Private ReadOnly Property AddressValidated() As Boolean
+    Public ReadOnly Property AddressValidated() As Boolean
         Get
             SetValues(mboolCurrentAddress, mboolPreviousAddress, mboolPreviousPreviousAddress)
             Return CurrentAddressValidated AndAlso (Trim(mPreviousPostCode & "") = "" OrElse PreviousAddressValidated)

@@ -74,4 +74,6 @@ End Enum
 Public Enum FunctionID As Integer
     eReplyMessage = 1170
     ReleaseAllocatedPO = 1062
+    ' Employees allowed several sales to the same mobile number (frmRetailNew.16; INVENTED number).
+    MultipleSalesToSameMobile = 1179
 End Enum

@@ -433,7 +433,7 @@ RETRY:
                 If TypeOf CalritroOwner Is frmSettleStandedInvoice Then
                     CType(CalritroOwner, frmSettleStandedInvoice).Customer = ds.Tables("tblCustomerSearch").Rows(0)
                 End If
-                If TypeOf CalritroOwner Is Calritro.View.Sale.frmFulfilmentSales Then
+                If TypeOf CalritroOwner Is frmFulfilmentSales Then
                     CType(CalritroOwner, frmFulfilmentSales).PaymentsCustomer = ds.Tables("tblCustomerSearch").Rows(0)
                 End If
             End If

@@ -77,6 +77,8 @@ Partial Public Class frmB2BConnecting
         SimCard = 7
         AgreementReference = 8
         UpgradeReference = 9
+        ''' <summary>The first child node of a connection (Connect): it carries the connection's mapping state.</summary>
+        Child = Connect
     End Enum
 #End Region
 

@@ -138,7 +138,7 @@ Partial Public Class frmB2BConnecting
 
                         iNetworkID = IIf(IsDBNull(ConnectionDefinitionRow("NetworkID")), 0, ConnectionDefinitionRow("NetworkID"))
 
-                        Dim Remainings = Calritro.View.Common.mCommon.GetConnectionRemainingDays(iCustomerID, sPhoneNumber, iNetworkID, dtpConnectionDate.Value.Date, ConnectionStatusID.PendingConnection)
+                        Dim Remainings = Calritro.View.Common.mCommon.GetConnectionRemainingDays(iCustomerID, sPhoneNumber, iNetworkID, dtpConnectionDate.Value.Date, mCommon.ConnectionStatus.PendingConnection)
 
                         ' The remaining days are added on top of the duration. For example, 24
                         ' months plus 30 remaining days gives a renewal 24 months and 30 days

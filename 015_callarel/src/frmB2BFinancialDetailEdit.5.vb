@@ -35,7 +35,7 @@ Partial Public Class frmB2BFinancialDetailEdit
                 ' includes this new row.
                 dsProductPriceCountry.Tables("tblProductPriceCountry").Rows.Add(drProductPriceCountry)
                 drProductPriceCountry("ProductID") = miProductID
-                drProductPriceCountry("CountryID") = Common.cSession.LogedInCountryID
+                drProductPriceCountry("CountryID") = cSession.LogedInCountryID
                 drProductPriceCountry("PriceTypeID") = miPriceTypeID
                 drProductPriceCountry("SellingPrice") = dPrice
                 drProductPriceCountry("CreatedEmployeeID") = cSession.LogedInEmployeeID

@@ -186,18 +186,18 @@ Partial Public Class frmConnectionImport
             colBound.DefaultValue = WinResourceFile.ss_sub_disconnected_clawback_16
             dsImportData.Tables(0).Columns.Add(colBound)
 
-            For Each dr As DataRow In dsImportData.Tables(0).Rows
+            For Each drImport As DataRow In dsImportData.Tables(0).Rows
                 ' An error icon takes priority; a null bConnect shows as connected, the same as
                 ' True.
-                If dr("bError") Then
-                    dr("ItemImage") = WinResourceFile.ss_sub_forbidden
-                ElseIf IsDBNull(dr("bConnect")) Then
-                    dr("ItemImage") = WinResourceFile.ss_sub_connected_16
+                If drImport("bError") Then
+                    drImport("ItemImage") = WinResourceFile.ss_sub_forbidden
+                ElseIf IsDBNull(drImport("bConnect")) Then
+                    drImport("ItemImage") = WinResourceFile.ss_sub_connected_16
                 Else
-                    If dr("bConnect") Then
-                        dr("ItemImage") = WinResourceFile.ss_sub_connected_16
+                    If drImport("bConnect") Then
+                        drImport("ItemImage") = WinResourceFile.ss_sub_connected_16
                     Else
-                        dr("ItemImage") = WinResourceFile.ss_sub_disconnected_clawback_16
+                        drImport("ItemImage") = WinResourceFile.ss_sub_disconnected_clawback_16
                     End If
                 End If
             Next

@@ -161,6 +161,7 @@ Partial Public Class frmConnectionView
                 frmInv.CalritroOwner = Me
                 frmInv.SelectedInvoiceID(False) = miInvoiceID
                 frmInv.StartPosition = FormStartPosition.CenterScreen
+                frmInv.Show()
             End If
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")

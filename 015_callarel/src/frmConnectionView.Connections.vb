@@ -619,4 +619,74 @@ Partial Public Class frmConnectionView
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Opens the connection's sale order on its channel's sale screen, as the customer history
+    ''' opens a sale: the user needs the channel's sale screen right.
+    ''' </summary>
+    Private Sub llblSaleOrder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles llblSaleOrder.Click
+        Try
+            If miSaleOrderID <= 0 Then Exit Sub
+            If cSession.bRefreshDataAfterSaleInProgress Then
+                mCommon.MsgBox("Refreshing sales data, please wait", MsgBoxStyle.Information, "calritro connect")
+                Exit Sub
+            End If
+            Dim eRight As mCommon.SaleScreenRight
+            Dim frmSaleScreen As frmSaleBase = Nothing
+            Select Case miChannelID
+                Case mCommon.SalesChannel.ExternalCallCentre
+                    eRight = mCommon.SaleScreenRight.ExternalCallCentre
+                    frmSaleScreen = New frmSaleExternalCallCentre
+                Case mCommon.SalesChannel.CallCentre
+                    eRight = mCommon.SaleScreenRight.CallCentre
+                    frmSaleScreen = New frmSaleCallCentre
+                Case mCommon.SalesChannel.B2B
+                    eRight = mCommon.SaleScreenRight.B2B
+                    frmSaleScreen = New frmSaleB2B
+                Case mCommon.SalesChannel.Distribution
+                    eRight = mCommon.SaleScreenRight.Distribution
+                    frmSaleScreen = New frmSaleDistribution
+                Case mCommon.SalesChannel.Internet
+                    eRight = mCommon.SaleScreenRight.Internet
+                    frmSaleScreen = New frmSaleInternet
+                Case Else
+                    eRight = mCommon.SaleScreenRight.Retail
+            End Select
+            If Not mCommon.EmployeeAccessPermited(eRight, True) Then
+                If frmSaleScreen IsNot Nothing Then frmSaleScreen.Dispose()
+                Exit Sub
+            End If
+            If frmSaleScreen Is Nothing Then
+                Dim frmRetail As frmRetailNew = If(mCommon.UseOldRetailScreen(), New frmSale, New frmRetailNew)
+                frmRetail.SaleOrderID(True) = miSaleOrderID
+                frmRetail.SalestarOwner = Me
+                frmRetail.StartPosition = FormStartPosition.CenterScreen
+                frmRetail.Show()
+            Else
+                frmSaleScreen.SaleOrderID = miSaleOrderID
+                frmSaleScreen.SalestarOwner = Me
+                frmSaleScreen.StartPosition = FormStartPosition.CenterScreen
+                frmSaleScreen.Show()
+            End If
+        Catch ex As Exception
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+        End Try
+    End Sub
+
+    ''' <summary>The insurance row's button (Col3) shows the connection's insurance application, read only.</summary>
+    Private Sub dgvDetails_CellMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvDetails.CellMouseClick
+        Try
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse dgvDetails.Columns(e.ColumnIndex).Name <> "Col3" Then Exit Sub
+            If Not TypeOf dgvDetails.Rows(e.RowIndex).Cells(e.ColumnIndex) Is DataGridViewButtonCell Then Exit Sub
+            Dim oInsurance As Object = SetInsuranceData()
+            If oInsurance Is Nothing Then Exit Sub
+            Dim frm As New frmInsurance(oInsurance)
+            frm.ForView = True
+            frm.SalestarOwner = Me
+            frm.ShowDialog()
+            frm.Dispose()
+        Catch ex As Exception
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+        End Try
+    End Sub
+
 End Class

@@ -97,7 +97,7 @@ Partial Public Class frmConsumerReturn
 
             ' Sold is used when there is no tracked item. Otherwise the status comes from the
             ' deleted return item rows.
-            Dim iNewItemStatusID As Integer = Common.ItemStatus.Sold
+            Dim iNewItemStatusID As Integer = ItemStatus.Sold
             If iTrackableItemID > 0 Then
                 'Reactivate sale order item
                 Dim drSaleOrderItem() As DataRow = frmConsumerReturnOptions.FindSaleOrderItemTI(iTrackableItemID, dtOriginalSaleOrderItem)
@@ -163,7 +163,7 @@ Partial Public Class frmConsumerReturn
             ' held.
             frmConsumerReturnOptions.UpdateInventory(iLocationID, -1, drSaleOrderDetail(0)("ProductID"), iUpdateTI, _
                                                     cSession.LogedInSiteID, dtReturnOrder.Rows(0)("SaleOrderID"), _
-                                                    iNewItemStatusID, Common.LogTransactionSource.Connect, bIntangible, bIsConnectable, _
+                                                    iNewItemStatusID, LogTransactionSource.Connect, bIntangible, bIsConnectable, _
                                                     dtInventory, dtInventoryAudit, dtInventoryAuditDetail, dtInventoryLog, 0, False)
 
             ' For retail returns, the replacement item handed out is queued in

@@ -36,19 +36,19 @@ Partial Public Class frmConsumerReturn
             Dim decSellingPrice, decTotalTax As Decimal, intReturnQuantity As Integer
             Dim intConnectionID As Integer
             If IsNothing(drTariffCCToBeReturned) Then Exit Function
-            drSaleOrderDetails = FindSaleOrderDetail(drTariffCCToBeReturned("SaleOrderDetailID"), dtOriginalSaleOrderDetail)
+            drSaleOrderDetails = frmConsumerReturnOptions.FindSaleOrderDetail(drTariffCCToBeReturned("SaleOrderDetailID"), dtOriginalSaleOrderDetail)
             ' If the original line is not among the loaded sale details, it is fetched from the
             ' web service. This replaces dsOriginalSaleOrderDetail.
             If drSaleOrderDetails.Length = 0 Then
                 dsOriginalSaleOrderDetail = New DataSet
                 dsOriginalSaleOrderDetail.Merge(oWS.GetSaleOrderDetailList(drTariffCCToBeReturned("SaleOrderDetailID"), False, cSession.DealerCode))
                 If Not dsOriginalSaleOrderDetail Is Nothing AndAlso dsOriginalSaleOrderDetail.Tables(0).Rows.Count > 0 Then
-                    drSaleOrderDetails = FindSaleOrderDetail(drTariffCCToBeReturned("SaleOrderDetailID"), dsOriginalSaleOrderDetail.Tables(0))
+                    drSaleOrderDetails = frmConsumerReturnOptions.FindSaleOrderDetail(drTariffCCToBeReturned("SaleOrderDetailID"), dsOriginalSaleOrderDetail.Tables(0))
                 End If
             End If
             ' Nothing has been changed yet, so returning here leaves the return order untouched.
             If drSaleOrderDetails.Length = 0 Then Return False
-            drProducts = FindProduct(drTariffCCToBeReturned("ProductID"))
+            drProducts = frmConsumerReturnOptions.FindProduct(drTariffCCToBeReturned("ProductID"))
 
             ' At most one return line is expected per original sale line. If one exists, it is
             ' reused instead of adding a duplicate.
@@ -140,7 +140,7 @@ Partial Public Class frmConsumerReturn
             End If
 
             'find existing product that is selected for exchanged with the returned tariff
-            drNewTariffSaleOrderDetails = FindSaleOrderDetailP(drSaleOrderDetails(0)("ProductID"),
+            drNewTariffSaleOrderDetails = frmConsumerReturnOptions.FindSaleOrderDetailP(drSaleOrderDetails(0)("ProductID"),
                                                           drSaleOrderDetails(0)("bIsConnectable"),
                                                           dtReturnOrderDetail, 1)
 
@@ -205,7 +205,7 @@ Partial Public Class frmConsumerReturn
                     drReturnOrderDetail("TotalTax") = 0
                 Else
                     If TaxRuleID = 1 Then
-                        drReturnOrderDetail("TotalTax") = CalculateTax(decNewTariffPrice, drtmp("TaxRate"))
+                        drReturnOrderDetail("TotalTax") = frmConsumerReturnOptions.CalculateTax(decNewTariffPrice, drtmp("TaxRate"))
                     ElseIf TaxRuleID = 2 Then
                         drReturnOrderDetail("TotalTax") = GetUnitVAT(decNewTariffPrice, drtmp("TaxRate"), 0, 0)
                     End If
@@ -333,7 +333,7 @@ Partial Public Class frmConsumerReturn
             If Not IsNothing(drReturnConnectionComponent) Then intConnectionID = drReturnConnectionComponent("ConnectionID")
             ' Runs after both order lines and the new component are in their tables, so it works
             ' on the final rows.
-            CalculateExchangePriceCommissionCashBack(drSaleOrderDetails(0)("ProductID"),
+            frmConsumerReturnOptions.CalculateExchangePriceCommissionCashBack(drSaleOrderDetails(0)("ProductID"),
                                                      intConnectionID,
                                                  dtReturnConnectionComponent,
                                                  dtOriginalConnectionComponent,

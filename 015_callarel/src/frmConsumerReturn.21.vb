@@ -22,6 +22,9 @@ Partial Public Class frmConsumerReturn
         Standalone = 0
         FromRONew = 1
         FromROOpen = 2
+        ' The names the form's Load gives them: a new return and an opened one.
+        AddNew = FromRONew
+        Open = FromROOpen
 
     End Enum
 

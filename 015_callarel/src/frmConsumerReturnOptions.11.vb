@@ -10,6 +10,7 @@ Partial Public Class frmConsumerReturnOptions
         ConnectionDisconnection = 3
         ItemReturnExisting = 4
         ItemExchangeExisting = 5
+        Disconnect = ConnectionDisconnection
 
     End Enum
 

@@ -10,7 +10,7 @@ Partial Public Class frmConsumerReturnOptions
 
     Private bReturnDesignationChange As Boolean = False
 
-    Private bFromRetailReturn As Boolean = False
+    Friend bFromRetailReturn As Boolean = False
 
     Dim dtBin As New DataTable
     Dim dtBulk As New DataTable

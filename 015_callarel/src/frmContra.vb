@@ -988,7 +988,7 @@ Public Class frmContra
                 If (dratr.Length = 1) Then
                     objfrmAllActivation = New frmMatchByvalue
                     ' The boolean argument is true when the row's CreditAmount is positive.
-                    objfrmAllActivation(2, dratr(0).Item("DocID"), IIf((Val(dratr(0).Item("CreditAmount") & "")) > 0, True, False), dratr(0).Item("PaymentTypeID")) = mdata
+                    objfrmAllActivation.SelectedDS(2, dratr(0).Item("DocID"), IIf((Val(dratr(0).Item("CreditAmount") & "")) > 0, True, False), dratr(0).Item("PaymentTypeID")) = mdata
                     objfrmAllActivation.CustomerID = miCustomerID
                     objfrmAllActivation.CutOffDate = #1/1/1800#
                     objfrmAllActivation.StartDate = dtpCutOffDate.Value.Date
@@ -1089,7 +1089,7 @@ Public Class frmContra
                 ' frmMatchByvalue and then reloads the data. The multi-row path below is skipped.
                 If (dratr.Length = 1) Then
                     objfrmAllActivation = New frmMatchByvalue
-                    objfrmAllActivation(1, dratr(0).Item("DocID"), IIf((Val(dratr(0).Item("CreditAmount") & "")) > 0, True, False), dratr(0).Item("PaymentTypeID")) = mdata
+                    objfrmAllActivation.SelectedDS(1, dratr(0).Item("DocID"), IIf((Val(dratr(0).Item("CreditAmount") & "")) > 0, True, False), dratr(0).Item("PaymentTypeID")) = mdata
                     objfrmAllActivation.CustomerID = miCustomerID
                     objfrmAllActivation.CutOffDate = #1/1/1800#
                     objfrmAllActivation.StartDate = dtpCutOffDate.Value.Date

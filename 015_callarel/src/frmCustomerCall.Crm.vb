@@ -112,4 +112,109 @@ Partial Public Class frmCustomerCall
         bUserEdited = False
     End Sub
 
+    ''' <summary>
+    ''' A new sale for the prospect in the chosen channel (the split button: the prospect's
+    ''' preferred channel, else the call centre): a lead becomes a customer first (once the lead
+    ''' screen has its customer fields, wsMain.SetLeadAsCustomer), a customer is looked up
+    ''' (CustomerSearchSaleForID); the channel's sale screen then opens on that customer for the
+    ''' campaign, and a B2B sale in the web application.
+    ''' </summary>
+    Private Sub NewSale_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tssbNewSale.ButtonClick, tsmiRetail.Click, tsmiCallCentre.Click, tsmiB2B.Click, tsmiDistribution.Click
+        Try
+            If iCustomerLeadID <= 0 Then Exit Sub
+            If cSession.bRefreshDataAfterSaleInProgress Then
+                mCommon.MsgBox("Refreshing sales data, please wait", MsgBoxStyle.Information, "calritro connect")
+                Exit Sub
+            End If
+            If FormLoaded("frmSale") Or FormLoaded("frmRetailNew") Or FormLoaded("frmSaleDistribution") Or FormLoaded("frmSaleExternalCallCentre") Or FormLoaded("frmSaleCallCentre") Or FormLoaded("frmSaleB2B") Or FormLoaded("frmSaleBase") Then Exit Sub
+
+            Dim iChannelID As Integer = iPreferredSalesChannelID
+            If sender Is tsmiRetail Then iChannelID = mCommon.SaleOrderChannel.Retail
+            If sender Is tsmiCallCentre Then iChannelID = mCommon.SaleOrderChannel.CallCentre
+            If sender Is tsmiB2B Then iChannelID = mCommon.SaleOrderChannel.B2B
+            If sender Is tsmiDistribution Then iChannelID = mCommon.SaleOrderChannel.Distribution
+            Dim bAllowed As Boolean
+            Select Case iChannelID
+                Case mCommon.SaleOrderChannel.Retail : bAllowed = bRetailSalesAllowed
+                Case mCommon.SaleOrderChannel.B2B : bAllowed = bB2BSalesAllowed
+                Case mCommon.SaleOrderChannel.Distribution : bAllowed = bDistributionSalesAllowed
+                Case Else
+                    iChannelID = mCommon.SaleOrderChannel.CallCentre
+                    bAllowed = bCallCenterSalesAllowed
+            End Select
+            If Not bAllowed Then
+                mCommon.MsgBox("You are not authorised to sell in this channel.", MsgBoxStyle.Information, "calritro connect")
+                Exit Sub
+            End If
+
+            Dim drChannel() As DataRow = cSession.ChannelList.Tables("tblChannel").Select("ChannelID = " & iChannelID)
+            bCheckCreditTerms = drChannel.Length > 0 AndAlso drChannel(0).Table.Columns.Contains("bCheckCreditTerms") AndAlso Not IsDBNull(drChannel(0)("bCheckCreditTerms")) AndAlso CBool(drChannel(0)("bCheckCreditTerms"))
+            If Not IsDefaultLocationExist() Then
+                mCommon.MsgBox(mCommon.GetResourceString("frmSale_DefaultLocationValidate"), MsgBoxStyle.Exclamation, "calritro connect")
+                Exit Sub
+            End If
+
+            Dim ds As DataSet
+            If tProspectType = ProspectType.Lead Then
+                ' The lead screen asks for the fields a customer needs and sets LeadValidated.
+                bLeadValidated = False
+                Dim frmLead As New frmLeads
+                frmLead.LeadID = New Integer() {iCustomerLeadID}
+                frmLead.FromCustomerCall = True
+                frmLead.CalritroOwner = Me
+                frmLead.StartPosition = FormStartPosition.CenterScreen
+                frmLead.ShowDialog()
+                frmLead.Dispose()
+                If Not bLeadValidated Then Exit Sub
+                ds = oWS.SetLeadAsCustomer(iCustomerLeadID, cSession.LogedInSiteID, cSession.LogedInWorkstationID, cSession.LogedInEmployeeID, bCheckCreditTerms, cSession.DealerCode)
+            Else
+                ds = oWS.CustomerSearchSaleForID(iCustomerLeadID, bCheckCreditTerms, cSession.DealerCode)
+            End If
+            If ds Is Nothing OrElse ds.Tables.Count = 0 OrElse ds.Tables(0).Rows.Count = 0 OrElse Not ds.Tables(0).Columns.Contains("CustomerID") Then Exit Sub
+            Dim drSalesCustomer As DataRow = ds.Tables(0).Rows(0)
+            Dim iCustomerID As Integer = If(IsDBNull(drSalesCustomer("CustomerID")), 0, CInt(drSalesCustomer("CustomerID")))
+            If iCustomerID <= 0 Then Exit Sub
+            iSaleCustomerLeadID = iCustomerID
+
+            Select Case iChannelID
+                Case mCommon.SaleOrderChannel.B2B
+                    OpenB2BNewSaleOrderFromWebApplication()
+                Case mCommon.SaleOrderChannel.Retail
+                    Dim frmRetail As frmRetailNew = If(mCommon.UseOldRetailScreen(), New frmSale, New frmRetailNew)
+                    frmRetail.CalritroOwner = Me
+                    frmRetail.StartPosition = FormStartPosition.CenterScreen
+                    frmRetail.CampaignID = iCampaignId
+                    frmRetail.CampaignSaleCustomer = drSalesCustomer
+                    frmRetail.ShowDialog()
+                    frmRetail.Dispose()
+                Case Else
+                    Dim frmSaleScreen As frmSaleBase
+                    If iChannelID = mCommon.SaleOrderChannel.Distribution Then
+                        frmSaleScreen = New frmSaleDistribution
+                    Else
+                        frmSaleScreen = New frmSaleCallCentre(cmbPhoneNumber.Text)
+                    End If
+                    frmSaleScreen(iCustomerID, drSalesCustomer) = True
+                    frmSaleScreen.CampaignID = iCampaignId
+                    frmSaleScreen.CalritroOwner = Me
+                    frmSaleScreen.StartPosition = FormStartPosition.CenterScreen
+                    frmSaleScreen.ShowDialog()
+                    frmSaleScreen.Dispose()
+            End Select
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>The play icon of a call history row plays its recordings (frmAudioPlayView).</summary>
+    Private Sub dgvCallHistory_CellContentClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgvCallHistory.CellContentClick
+        If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse dgvCallHistory.Columns(e.ColumnIndex).Name <> "img" Then Exit Sub
+        Dim f As New frmAudioPlayView
+        If IsNumeric(dgvCallHistory.Rows(e.RowIndex).Cells("CallID").Value) Then f.CallID = CInt(dgvCallHistory.Rows(e.RowIndex).Cells("CallID").Value)
+        If IsNumeric(dgvCallHistory.Rows(e.RowIndex).Cells("CustomerHistoryID").Value) Then f.CustomerHistoryID = CInt(dgvCallHistory.Rows(e.RowIndex).Cells("CustomerHistoryID").Value)
+        f.StartPosition = FormStartPosition.CenterScreen
+        f.ShowDialog()
+        f.Dispose()
+    End Sub
+
 End Class

@@ -208,7 +208,7 @@ Partial Public Class frmCustomerHistory
                     ' here unless it has already been disposed.
                     If Not frmOldRetailSale.IsDisposed Then frmOldRetailSale.Dispose()
                 Else
-                    frmNewRetailSale(True) = miSaleOrderID
+                    frmNewRetailSale.SaleOrderID(True) = miSaleOrderID
                     frmNewRetailSale.SalestarOwner = Me.SalestarOwner
                     frmNewRetailSale.StartPosition = FormStartPosition.CenterParent
                     frmNewRetailSale.ShowDialog()

@@ -233,7 +233,7 @@ Partial Public Class frmCustomerHistory
                     Dim iChannelID As Integer = CType(dgvSummaryDetail.Rows(e.RowIndex).Cells("ChannelID").Value, Integer)
                     OpenSaleOrder(iSaleOrderID, iChannelID)
                 Else
-                    Dim frm As New frmRepairOrder()
+                    Dim frm As New Calritro.View.Repair.frmRepairOrder()
                     frm.SalestarOwner = Me
                     Dim lst As New List(Of wsRepairOrderAPI.RepairOrder)
                     ' Only ObjectID is set. The repair form loads the order from
@@ -287,7 +287,7 @@ Partial Public Class frmCustomerHistory
                     OpenSaleOrder(saleOrderID, channelID)
                 ElseIf TypeID = 0 Then
                     Dim RepairOrderID As Integer = CType(dgvDetail.Rows(e.RowIndex).Cells("ID").Value, Integer)
-                    Dim frm As New frmRepairOrder()
+                    Dim frm As New Calritro.View.Repair.frmRepairOrder()
                     frm.SalestarOwner = Me
                     Dim lst As New List(Of wsRepairOrderAPI.RepairOrder)
                     lst.Add(New wsRepairOrderAPI.RepairOrder() With {.ObjectID = RepairOrderID})
@@ -393,7 +393,7 @@ Partial Public Class frmCustomerHistory
             ' Channel 1 must exist at this site for the retail screens. Without it, the
             ' call-centre sale form is used.
             If dtSiteChannel.Select("ChannelID=1").Length > 0 Then
-                If EmployeeAccessPermited(mCommon.SaleScreenRight.NewSale) Then
+                If EmployeeAccessPermited(mCommon.SaleScreenRight.Retail) Then
 
                     Dim bUseOldSalesScreen As Boolean = False
                     bUseOldSalesScreen = mCommon.UseOldRetailScreen()

@@ -247,6 +247,8 @@ Partial Public Class frmCustomerPayment
 
             mdtPayment = Value
             mdvPayment = mdtPayment.DefaultView
+            ' The till's payments: their DataSet (payments, cards, vouchers) is the one the form edits.
+            If mdspayments Is Nothing Then mdspayments = mdtPayment.DataSet
 
             ' Rows cannot be added or removed through this view, so the total computed here stays
             ' in line with the rows shown.

@@ -207,7 +207,7 @@ Public Class frmCv2AvsCheck
 
         Try
 
-            If (frmUserRightsValidate.VerifyUserRight(1145, ValidationCode.Read_Write, cSession.LogedInEmployeeID, True)) Then
+            If (frmUserRightsValidate.VerifyUserRight(1145, UserRightType.Edit, cSession.LogedInEmployeeID, True)) Then
 
                 txtNumber.ReadOnly = False
                 cmbCardType.Enabled = True

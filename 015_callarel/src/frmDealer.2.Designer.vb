@@ -212,6 +212,8 @@ Partial Class frmDealer
         Me.Label72 = New System.Windows.Forms.Label
         Me.Label24 = New System.Windows.Forms.Label
         Me.chkCalritroDealer = New System.Windows.Forms.CheckBox
+        Me.grpSalestarlogindetails = Me.grpCalritrologindetails
+        Me.chkSalestarDealer = Me.chkCalritroDealer
         Me.txtSendAddress = New System.Windows.Forms.ComboBox
         Me.cmbOrderConfirmEmail = New System.Windows.Forms.ComboBox
         Me.cmbDispatchConfirmEmail = New System.Windows.Forms.ComboBox

@@ -300,7 +300,7 @@ Partial Public Class frmDealerReturnReceive
                 frm.SalestarOwner = Me
                 frm.StartPosition = FormStartPosition.CenterScreen
                 If grCurrency.Visible = True AndAlso rdoCurrecyCustomer.Checked = True Then
-                    frm(CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol, CType(rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate) = True
+                    frm.IsFC(CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol, CType(rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate) = True
                 End If
 
                 frm.ShowDialog()

@@ -36,7 +36,7 @@ Partial Public Class frmDealerReturnReceiveNew
 
                     If grCurrency.Visible AndAlso rdoCurrecyCustomer.Checked Then
 
-                        frmDeliveryProduct(CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol, CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate) = True
+                        frmDeliveryProduct.IsFC(CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol, CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate) = True
                     End If
 
                     frmDeliveryProduct.ShowDialog()

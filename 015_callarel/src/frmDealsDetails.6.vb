@@ -117,7 +117,7 @@ Partial Public Class frmDealsDetails
             ' The channel list stays locked after this point, even if the search dialog is closed
             ' without picking anything.
             chkChannel.Enabled = False
-            Dim frm As frmProductSearchForChannels = New frmProductSearchForChannels(mCommon.SaleOrderChannel.Distribution, , , cSession.LogedInSiteID, , , mCommon.PriceType.Consumer)
+            Dim frm As frmProductSearchForChannels = New frmProductSearchForChannels(mCommon.SaleOrderChannel.Distribution, 0, 0, cSession.LogedInSiteID, , , mCommon.PriceType.Consumer)
             frm.SalestarOwner = Me
             frm.StartPosition = FormStartPosition.CenterParent
             frm.ShowDialog()

@@ -32,9 +32,9 @@ Partial Public Class frmDespatchDetail
                 Dim drDesrregardRow() As DataRow = mdsDespatch.Tables("tblDespatchDetail").Select("")
                 nr = mdsDespatch.Tables("tblDespatchDetail").NewRow
                 nr("DespatchID") = mintDespatchID
-                If mintDespatchType = DespatchType.StockTransfer Then
+                If mintDespatchType = cEnumProduct.enumTransaction.StockTransfer Then
                     nr("StockTransferDetailID") = mintStockTransferDetailID
-                ElseIf mintDespatchType = DespatchType.CustomerSales Then
+                ElseIf mintDespatchType = cEnumProduct.enumTransaction.CustomerSales Then
                     nr("SaleOrderDetailID") = mintSaleOrderDetailID
                 End If
                 nr("ProductID") = intProductID
@@ -188,7 +188,7 @@ Partial Public Class frmDespatchDetail
                 Return 0
             End If
             intProductID = drTrm.Item("ProductID")
-            If mintDespatchType = DespatchType.StockTransfer Then
+            If mintDespatchType = cEnumProduct.enumTransaction.StockTransfer Then
                 ' The transfer detail ID is only captured for stock transfers;
                 ' mintSaleOrderDetailID is not changed here.
                 mintStockTransferDetailID = mdsDespathcableProducts.Tables(0).Rows(dgProduct.CurrentRowIndex).Item("StockTransferDetailID")
@@ -587,9 +587,9 @@ Partial Public Class frmDespatchDetail
                 Dim drTransferDetailNewRow() As DataRow = mdsDespatch.Tables("tblDespatchDetail").Select("")
                 nr = mdsDespatch.Tables("tblDespatchDetail").NewRow
                 nr("DespatchID") = mintDespatchID
-                If mintDespatchType = DespatchType.StockTransfer Then
+                If mintDespatchType = cEnumProduct.enumTransaction.StockTransfer Then
                     nr("StockTransferDetailID") = mintStockTransferDetailID
-                ElseIf mintDespatchType = DespatchType.CustomerSales Then
+                ElseIf mintDespatchType = cEnumProduct.enumTransaction.CustomerSales Then
                     nr("SaleOrderDetailID") = mintSaleOrderDetailID
                 End If
                 nr("ProductID") = mintProductID

@@ -313,7 +313,7 @@ Partial Public Class frmDespatchN
                             Dim fw As New frmWebSaleMessage
                             fw.sText = "Some error(s) found."
                             fw.bIsWarning = False
-                            fw(dsReturn.Tables("tblDespatchScanErrors")) = True
+                            fw.ShowGrid(dsReturn.Tables("tblDespatchScanErrors")) = True
                             fw.ShowDialog()
                             fw.Dispose()
                             If bPopupWasShowing = True Then

@@ -47,6 +47,9 @@ Partial Public Class frmDespatchN
 
         Edit	'Open - Edit (including despatched window)
         nView    'Open - View
+        ' The names other pieces give the create modes.
+        Start = Void
+        Add = View
     End Enum
 
     ' Get SaleID To Reload For Lock Removal
@@ -245,7 +248,7 @@ Partial Public Class frmDespatchN
 
                 ' Runs after the mode is applied. A user signed in at a site other than the
                 ' despatch stock site gets the controls hidden.
-                If Not Equals(Common.cSession.LogedInSiteID, iStockSiteID) Then
+                If Not Equals(cSession.LogedInSiteID, iStockSiteID) Then
                     ShowControls(False)
                 End If
                 gbAbortPregressThread = True
@@ -299,7 +302,7 @@ Partial Public Class frmDespatchN
 
                 End Select
 
-                If Not Equals(Common.cSession.LogedInSiteID, iStockSiteID) Then
+                If Not Equals(cSession.LogedInSiteID, iStockSiteID) Then
                     ShowControls(False)
                 End If
                 gbAbortPregressThread = True
@@ -411,7 +414,7 @@ Partial Public Class frmDespatchN
 
                 If iSaleId > 0 Then
                     sErrMessage = ""
-                    sErrMessage = Common.oWS.LockSaleOrderForDespatch(iSaleId, cSession.LogedInEmployeeID, False, "", Common.cSession.DealerCode)
+                    sErrMessage = Common.oWS.LockSaleOrderForDespatch(iSaleId, cSession.LogedInEmployeeID, False, "", cSession.DealerCode)
                 End If
 
             End If

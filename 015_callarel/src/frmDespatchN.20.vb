@@ -29,6 +29,9 @@ Partial Public Class frmDespatchN
         Standalone
         ExternalNew
         ExternalOpen
+        ' The names the load (frmDespatchN.3) gives a new despatch for a sale and an opened one.
+        Normal = ExternalNew
+        Aborted = ExternalOpen
     End Enum
 
     '''''''''''''''''''''''''''''''''''''''''

@@ -143,7 +143,7 @@ Public Class frmDespatchNScanItem
             row("SiteID") = isiteID
             row("DespatchDetailID") = iDespatchDetailID
             ' Each entry records the employee logged in when it was added.
-            row("EmployeeID") = salestar.View.Common.cSession.LogedInEmployeeID
+            row("EmployeeID") = Calritro.View.Common.cSession.LogedInEmployeeID
             row("Select") = 0
 
             lblMsg.Text = mdtSelectBatch.Rows.Count & " " & TranslateText("Trackable numbers", "")
@@ -199,7 +199,7 @@ Public Class frmDespatchNScanItem
                         row("TrackableNo") = DRow5.Item(0)
                         row("SiteID") = isiteID
                         row("DespatchDetailID") = iDespatchDetailID
-                        row("EmployeeID") = salestar.View.Common.cSession.LogedInEmployeeID
+                        row("EmployeeID") = Calritro.View.Common.cSession.LogedInEmployeeID
                         row("Select") = 0
                     End If
                 Else

@@ -88,3 +88,15 @@ Partial Public Class frmFulfilmentSales
         Return False
     End Function
 End Class
+
+Partial Public Class frmFulfilmentSales
+    ''' <summary>
+    ''' The rows of the imported file that frmValidateFile passed (its Complete button): they become
+    ''' the orders and lines of the grids (FillGrid).
+    ''' </summary>
+    Public WriteOnly Property AddToGrid() As DataTable
+        Set(ByVal value As DataTable)
+            FillGrid(value)
+        End Set
+    End Property
+End Class

@@ -55,4 +55,11 @@ Partial Public Class frmGRN
         ShowGRNTotals()
     End Sub
 
+    ''' <summary>Set by frmPOQuickAdd's OK: the order header for a receive without a purchase order is made.</summary>
+    Public WriteOnly Property POQuickAddOkPress() As Boolean
+        Set(ByVal value As Boolean)
+            bPOQuickAddOkPress = value
+        End Set
+    End Property
+
 End Class

@@ -249,7 +249,7 @@ Public Class frmGRNSearch
                         col.HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                         ' hh with tt is a 12-hour clock, so 14:05 shows as 02:05 PM.
                         col.DefaultCellStyle.Format = "dd/MMM/yyyy hh:mm tt"
-                        dgvDetails.Sort(col, ComponentModel.ListSortDirection.Descending)
+                        dgvDetails.Sort(col, System.ComponentModel.ListSortDirection.Descending)
                         col.DisplayIndex = 4
 
                     Case "Supplier"
@@ -468,7 +468,7 @@ Public Class frmGRNSearch
                 If TypeOf CalritroOwner Is frmInternalTransfer Then
                     ' When the owner is an internal transfer, the ID goes back keyed by the GRN
                     ' reference and the form returns OK without opening a receipt screen.
-                    CType(CalritroOwner, frmInternalTransfer).ReceivedGRNID(dgvDetails.CurrentRow.Cells("Reference").Value.ToString) = GRNID
+                    CType(CalritroOwner, frmInternalTransfer).GRNID(dgvDetails.CurrentRow.Cells("Reference").Value.ToString) = GRNID
                     DialogResult = DialogResult.OK
                     Close()
                     Exit Sub

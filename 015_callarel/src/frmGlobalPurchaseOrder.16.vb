@@ -22,9 +22,9 @@ Partial Public Class frmGlobalPurchaseOrder
             ' or any other value gives the standard layout. The same test is repeated wherever the
             ' two layouts differ.
             If Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=101").Length > 0 AndAlso CInt(Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=101")(0)("Value")) = 2 Then
-                oReport = New crptPurchaseOrderAlternative()
+                oReport = New Calritro.Reports.crptPurchaseOrderAlternative()
             Else
-                oReport = New crptPurchaseOrder()
+                oReport = New Calritro.Reports.crptPurchaseOrder()
             End If
 
 

@@ -77,9 +77,9 @@ Partial Public Class frmGlobalPurchaseOrder
     ''' <summary>
     ''' New Bitmap makes a separate copy of each resource image for every instance of this form.
     ''' </summary>
-    Dim PLUS As Bitmap = New Bitmap(WinResourceFile.ss_sub_plus_16)
-    Dim MINUS As Bitmap = New Bitmap(WinResourceFile.ss_sub_minus_16)
-    Dim BLANK As Bitmap = New Bitmap(WinResourceFile.blank)
+    Dim PLUS As Bitmap = If(WinResourceFile.ss_sub_plus_16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ss_sub_plus_16))
+    Dim MINUS As Bitmap = If(WinResourceFile.ss_sub_minus_16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ss_sub_minus_16))
+    Dim BLANK As Bitmap = If(WinResourceFile.blank Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.blank))
     Dim bShowSiteSelect As Boolean = True
     Dim iPODID As Integer = 0
     ''' <summary>

@@ -52,8 +52,8 @@ Partial Public Class frmInternalReceiveAdvance
                 ElseIf colname = "ActualCost" Then
                     col.Width = 100
                     col.ReadOnly = True
-                    Dim bCanSeeActualCost As Boolean = frmUserRightsValidate.VerifyUserRight(1027, AccessLevels.Read, cSession.LogedInEmployeeID, False)
-                    Dim bActualCostTrackingRight As Boolean = frmUserRightsValidate.VerifyUserRight(1010, AccessLevels.Read, cSession.LogedInEmployeeID, False)
+                    Dim bCanSeeActualCost As Boolean = frmUserRightsValidate.VerifyUserRight(1027, cSession.AccessLevels.eCanView, cSession.LogedInEmployeeID, False)
+                    Dim bActualCostTrackingRight As Boolean = frmUserRightsValidate.VerifyUserRight(1010, cSession.AccessLevels.eCanView, cSession.LogedInEmployeeID, False)
                     ' Actual cost is shown only when the user holds both rights.
                     If bCanSeeActualCost And bActualCostTrackingRight Then
                         col.Visible = True

@@ -293,7 +293,7 @@ Partial Public Class frmInvoice
     Private Sub btnCurrencyEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCurrencyEdit.Click
         Try
             ' Right 1082 with Add_Edit access is required to change rates.
-            If Not (VerifyUserRight(1082, UserRightType.Add_Edit, cSession.LogedInEmployeeID, True)) Then
+            If Not (frmUserRightsValidate.VerifyUserRight(1082, UserRightType.Add_Edit, cSession.LogedInEmployeeID, True)) Then
                 MsgBox("You don't have rights to change exchange rates.", MsgBoxStyle.Information, "salestar connect")
                 Exit Sub
             End If

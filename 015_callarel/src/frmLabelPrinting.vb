@@ -465,7 +465,7 @@ Public Class frmLabelPrinting
                     dsBoxLabel = New DataSet
                     dtBoxLabel = New DataTable("LabelPrint")
 
-                    Dim objPdfViewer As calritro.PDFGenarator.frmPDFViewer
+                    Dim objPdfViewer As Calritro.View.Common.frmPDFViewer
                     NoOFBoxes = CInt(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=125")(0).Item("Value"))
 
                     dtBoxLabel.Columns.Add(New DataColumn("GRNReference"))
@@ -513,7 +513,7 @@ Public Class frmLabelPrinting
                     PathName = ""
                     Common.PrintBoxLabel(dsBoxLabel, NoOFBoxes, CInt(txtNoOfLabels.Text.Trim), True, PathName)
 
-                    objPdfViewer = New calritro.PDFGenarator.frmPDFViewer
+                    objPdfViewer = New Calritro.View.Common.frmPDFViewer
                     objPdfViewer.FilePath = PathName
                     objPdfViewer.StartPosition = FormStartPosition.CenterParent
                     objPdfViewer.ShowDialog()

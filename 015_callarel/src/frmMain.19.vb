@@ -508,7 +508,7 @@ Partial Public Class frmMain
 
             mCommon.UpdateAppConfig(sender)
 
-            Dim objfrmCampaign As New frmCampaign()
+            Dim objfrmCampaign As New frmMarketingCampaign()
             objfrmCampaign.SalestarOwner = Me
             objfrmCampaign.StartPosition = FormStartPosition.CenterParent
 

@@ -147,4 +147,21 @@ Partial Public Class frmMain
         flpSearch_Results.ResumeLayout()
     End Sub
 
+    ''' <summary>
+    ''' A task link of the Tasks band (frmMain.9 CreateNewTaskItem): its Tag holds the TaskID, and
+    ''' frmTasks opens on that task alone.
+    ''' </summary>
+    Private Sub lnkTask_1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+        Try
+            If Me.FormLoaded("frmTasks") Then Exit Sub
+            Dim frm As New frmTasks()
+            frm.CalritroOwner = Me
+            frm.FromMainAlert = True
+            frm.TaskID = CInt(CType(sender, LinkLabel).Tag)
+            frm.Show()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
 End Class

@@ -124,7 +124,7 @@ Partial Public Class frmManager
                                 ' one takes the order through its own setter.
                                 If CellIndex = 1 Then
                                     If IsOldRetailScreen Then
-                                        fDirectSales.set_SaleOrderID(True, SelectedSaleOrderID)
+                                        fDirectSales.SaleOrderID(True) = SelectedSaleOrderID
                                         fDirectSales.SalestarOwner = Me.SalestarOwner
                                         fDirectSales.StartPosition = FormStartPosition.CenterParent
                                         fDirectSales.ShowDialog()

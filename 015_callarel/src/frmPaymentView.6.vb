@@ -274,6 +274,15 @@ Partial Public Class frmPaymentView : Inherits frmBase
     DebitCard = 3
     BACS = 6
     Contra = 9
+    ' The names DisplayControlsForPaymentMethod gives the methods: a cheque card is a debit card,
+    ' a gift token a voucher (7), BBM the BACS payment with its account codes; the discount
+    ' voucher has no number in the code (INVENTED).
+    ChequePayment = Cheque
+    Card = CreditCard
+    ChequeCardPayment = DebitCard
+    GiftToken = 7
+    BBM = BACS
+    DiscountVoucher = 10
   End Enum
 
   Private Sub btnCurrencyEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCurrencyEdit.Click

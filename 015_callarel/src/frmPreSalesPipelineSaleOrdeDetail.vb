@@ -93,16 +93,16 @@ Public Class frmPreSalesPipelineSaleOrdeDetail
                     Return True
                 End If
             Next
-            If SalestarOwner.SalestarOwner IsNot Nothing Then
-                For Each frmChild As Form In SalestarOwner.SalestarOwner.OwnedForms
+            If CType(SalestarOwner, frmBase).SalestarOwner IsNot Nothing Then
+                For Each frmChild As Form In CType(SalestarOwner, frmBase).SalestarOwner.OwnedForms
                     If FormName = frmChild.Name Then
                         Return True
                     End If
                 Next
             End If
 
-            If SalestarOwner.SalestarOwner.SalestarOwner IsNot Nothing Then
-                For Each frmChild As Form In SalestarOwner.SalestarOwner.SalestarOwner.OwnedForms
+            If CType(CType(SalestarOwner, frmBase).SalestarOwner, frmBase).SalestarOwner IsNot Nothing Then
+                For Each frmChild As Form In CType(CType(SalestarOwner, frmBase).SalestarOwner, frmBase).SalestarOwner.OwnedForms
                     If FormName = frmChild.Name Then
                         Return True
                     End If

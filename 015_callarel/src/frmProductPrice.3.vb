@@ -51,7 +51,7 @@ Partial Public Class frmProductPrice
             mCatIdDesc = ds.Tables(0).Rows(0)("Name")
 
             ' The Boolean index is True only when ProductTypeID is 1.
-            objProductCategoryCommission(IIf(iCategoryTypeID = 1, True, False)) = mCatId ''True allow user to supply comm rule for products, false - only for category
+            objProductCategoryCommission.ProductCategoryID(IIf(iCategoryTypeID = 1, True, False)) = mCatId ''True allow user to supply comm rule for products, false - only for category
             objProductCategoryCommission.SupplierID = CInt(Me.cmbSupplier.SelectedValue)
 
             objProductCategoryCommission.ProductCategoryName = mCatIdDesc

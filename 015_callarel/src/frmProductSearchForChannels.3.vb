@@ -173,7 +173,7 @@ Partial Public Class frmProductSearchForChannels
             SetPannels()
 
             ' The repair order screen gets no advanced search.
-            If TypeOf (Me.CalritroOwner) Is frmRepairOrder Then
+            If TypeOf (Me.CalritroOwner) Is Calritro.View.Repair.frmRepairOrder Then
                 lnkAdvance.Visible = False
             End If
             ' And binds tighter than Or, so the product type check applies only to the call-centre

@@ -106,12 +106,12 @@ Partial Public Class frmProductSearchForChannels
                     Next
                     CType(CalritroOwner, frmSaleFulfillment).SelectedProducts(1, 0, 0) = dr
                 End If
-            ElseIf TypeOf CalritroOwner Is frmRepairOrder Then
+            ElseIf TypeOf CalritroOwner Is Calritro.View.Repair.frmRepairOrder Then
                 If dr IsNot Nothing Then
                     For Each row As DataRow In dr
                         UpdateLocalProductPrice(CInt(row("ProductID")), CDec(row("SellingPrice")))
                     Next
-                    CType(CalritroOwner, frmRepairOrder).AddedCharges = dr
+                    CType(CalritroOwner, Calritro.View.Repair.frmRepairOrder).AddedCharges = dr
                 End If
             ElseIf TypeOf CalritroOwner Is frmProductMap Then
                 ' Product map reads the code from the grid's current row, not from the selected

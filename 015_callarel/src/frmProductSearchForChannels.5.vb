@@ -222,10 +222,10 @@ Partial Public Class frmProductSearchForChannels
                     Case mCommon.PriceType.Consumer
                         drProductPrice.Item("RetailPrice") = decPrice
 
-                    Case mCommon.PriceType.FullConsum
+                    Case mCommon.PriceType.DealerSpecial
                         drProductPrice.Item("DealerSpecialPrice") = decPrice
 
-                    Case mCommon.PriceType.Wholesale
+                    Case mCommon.PriceType.DealerStandard
                         drProductPrice.Item("DealerStandardPrice") = decPrice
 
                 End Select

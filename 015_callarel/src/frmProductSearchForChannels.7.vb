@@ -60,7 +60,7 @@ Partial Public Class frmProductSearchForChannels
             ' "<< All >>".
             Dim oRow = dsTemp.Tables("tblProductCategory").NewRow()
             oRow("ProductCategoryID") = 0
-            oRow("Name") = Common.mCommon.TranslateText("<< All >>")
+            oRow("Name") = mCommon.TranslateText("<< All >>")
             dsTemp.Tables("tblProductCategory").Rows.InsertAt(oRow, 0)
             mdsLookUps.Merge(dsTemp)
 
@@ -125,7 +125,7 @@ Partial Public Class frmProductSearchForChannels
                 ' data.
                 dsTemp = cSession.ManufacturerList.Copy
                 oRow = dsTemp.Tables("tblManufacturer").NewRow()
-                oRow.Item("Name") = Common.mCommon.TranslateText("<< All >>")
+                oRow.Item("Name") = mCommon.TranslateText("<< All >>")
                 oRow.Item("ManufacturerID") = 0
                 dsTemp.Tables("tblManufacturer").Rows.InsertAt(oRow, 0)
 
@@ -180,7 +180,7 @@ Partial Public Class frmProductSearchForChannels
                 ' other combos.
                 oRow = dsTemp.Tables("tblProductHandset").NewRow()
                 oRow("ProductID") = 0
-                oRow("Name") = Common.mCommon.TranslateText("<< All >>")
+                oRow("Name") = mCommon.TranslateText("<< All >>")
                 dsTemp.Tables("tblProductHandset").Rows.InsertAt(oRow, 0)
 
                 mdsLookUps.Merge(dsTemp)
@@ -196,7 +196,7 @@ Partial Public Class frmProductSearchForChannels
 
                 oRow = dsTemp.Tables("tblProductTariff").NewRow()
                 oRow("ProductID") = 0
-                oRow("Name") = Common.mCommon.TranslateText("<< All >>")
+                oRow("Name") = mCommon.TranslateText("<< All >>")
                 dsTemp.Tables("tblProductTariff").Rows.InsertAt(oRow, 0)
 
                 mdsLookUps.Merge(dsTemp)
@@ -257,10 +257,10 @@ Partial Public Class frmProductSearchForChannels
             pnlHandsetTariff.Visible = False
 
 
-            Me.Text = Common.mCommon.TranslateText(mCommon.GetResourceString("frmProductSearch_Text"))
+            Me.Text = mCommon.TranslateText(mCommon.GetResourceString("frmProductSearch_Text"))
             ' The tag holds the untranslated text so the link state can be compared regardless of
             ' language.
-            lnkAdvance.Text = Common.mCommon.TranslateText(SHOWADVANCE)
+            lnkAdvance.Text = mCommon.TranslateText(SHOWADVANCE)
             lnkAdvance.Tag = SHOWADVANCE
 
             Me.AcceptButton = btnSearch
@@ -279,7 +279,7 @@ Partial Public Class frmProductSearchForChannels
             lblMnufacturer.Visible = True
             cboManufacturer.Visible = True
 
-            Me.Text = Common.mCommon.TranslateText(mCommon.GetResourceString("frmHandset_Text"))
+            Me.Text = mCommon.TranslateText(mCommon.GetResourceString("frmHandset_Text"))
             Me.AcceptButton = btnPhoneBrowse
 
             If bForConnect = True And TypeOf SalestarOwner Is frmDealerConnectionRegistrationManually = False Then
@@ -294,7 +294,7 @@ Partial Public Class frmProductSearchForChannels
             txtDuration.Visible = True
             lblMnufacturer.Visible = False
             cboManufacturer.Visible = False
-            Me.Text = Common.mCommon.TranslateText(mCommon.GetResourceString("frmTariff_Text"))
+            Me.Text = mCommon.TranslateText(mCommon.GetResourceString("frmTariff_Text"))
 
             Me.AcceptButton = btnPhoneBrowse
 
@@ -308,10 +308,10 @@ Partial Public Class frmProductSearchForChannels
             cboManufacturer.Visible = False
 
             If TypeOf Me.SalestarOwner Is frmProductMap Then
-                Me.Text = Common.mCommon.TranslateText(mCommon.GetResourceString("frmProductSearch_Text"))
+                Me.Text = mCommon.TranslateText(mCommon.GetResourceString("frmProductSearch_Text"))
                 chkIncludeinactive1.Visible = True
             Else
-                Me.Text = Common.mCommon.TranslateText(mCommon.GetResourceString("frmTariff_Text"))
+                Me.Text = mCommon.TranslateText(mCommon.GetResourceString("frmTariff_Text"))
             End If
             Me.AcceptButton = btnPhoneBrowse
 
@@ -319,8 +319,8 @@ Partial Public Class frmProductSearchForChannels
             pnlSearchCriteria.Visible = True
             pnlHandsetTariff.Visible = False
 
-            Me.Text = Common.mCommon.TranslateText(mCommon.GetResourceString("frmProductSearch_Text"))
-            lnkAdvance.Text = Common.mCommon.TranslateText(SHOWADVANCE)
+            Me.Text = mCommon.TranslateText(mCommon.GetResourceString("frmProductSearch_Text"))
+            lnkAdvance.Text = mCommon.TranslateText(SHOWADVANCE)
             lnkAdvance.Tag = SHOWADVANCE
 
             Me.AcceptButton = btnSearch

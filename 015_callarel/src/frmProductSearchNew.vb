@@ -218,7 +218,7 @@ Public Class frmProductSearchNew
                 Dim importEnabled As Boolean = frmUserRightsValidate.VerifyUserRight(Calritro.View.Common.UserRightItems.ImportProduct, UserPrivileges.View, cSession.LogedInEmployeeID, False)
                 tsExport.Visible = exportEnabled
                 btnImport.Visible = importEnabled
-            ElseIf TypeOf (CalritroOwner) Is frmRepairOrder Then
+            ElseIf TypeOf (CalritroOwner) Is Calritro.View.Repair.frmRepairOrder Then
                 tsExport.Visible = False
                 btnImport.Visible = False
                 btnNewBlank.Visible = False
@@ -307,7 +307,7 @@ Public Class frmProductSearchNew
             mdsSearchResults = New DataSet
             If TypeOf (CalritroOwner) Is frmGlobalPurchaseOrder Then
                 mdsSearchResults = oWS.ProductSearchForProductSetup(txtSearchString.Text.Trim, cmbSupplier.SelectedValue, IIf(cmbAccountCode.SelectedValue = "0", "", cmbAccountCode.SelectedValue), chkIncludeinactive.Checked, cmbProductCategory.SelectedValue, cmbDepartment.SelectedValue, cmbManufacturer.SelectedValue, False, cSession.LogedInSiteID, True, cSession.DealerCode)
-            ElseIf TypeOf (CalritroOwner) Is frmRepairOrder Then
+            ElseIf TypeOf (CalritroOwner) Is Calritro.View.Repair.frmRepairOrder Then
                 mdsSearchResults = oWS.ProductSearchForRepairProducts(txtSearchString.Text.Trim, cmbSupplier.SelectedValue, IIf(cmbAccountCode.SelectedValue = "0", "", cmbAccountCode.SelectedValue), chkIncludeinactive.Checked, cmbProductCategory.SelectedValue, cmbDepartment.SelectedValue, cmbManufacturer.SelectedValue, False, cSession.LogedInSiteID, True, True, iProductTypeID, cSession.DealerCode)
             Else
                 ' This call differs from the one in Search only in its eighth argument, which is
@@ -415,7 +415,7 @@ Public Class frmProductSearchNew
             ElseIf TypeOf (Me.CalritroOwner) Is frmGlobalPurchaseOrder Then
                 SetProducts()
                 Me.Close()
-            ElseIf TypeOf (Me.CalritroOwner) Is frmRepairOrder Then
+            ElseIf TypeOf (Me.CalritroOwner) Is Calritro.View.Repair.frmRepairOrder Then
                 Dim fmTmp As New frmTrackableItemAdd(iSelctedProductID, "", 0)
                 fmTmp.CalritroOwner = Me
                 fmTmp.SupplierID = SupplierID
@@ -477,7 +477,7 @@ Public Class frmProductSearchNew
             If dgvResults.DataSource Is Nothing Then Exit Sub
             If TypeOf (Me.CalritroOwner) Is frmProductMovement Then
                 btnSelect.PerformClick()
-            ElseIf TypeOf (Me.CalritroOwner) Is frmRepairOrder Then
+            ElseIf TypeOf (Me.CalritroOwner) Is Calritro.View.Repair.frmRepairOrder Then
                 btnSelect.Enabled = True
                 Dim cur As CurrencyManager = CType(Me.BindingContext(CType(dgvResults.DataSource, DataView)), CurrencyManager)
                 Dim iSelectedProductID As Integer = CType(cur.Current, DataRowView).Item("ProductID")
@@ -840,7 +840,7 @@ Public Class frmProductSearchNew
             ds = Nothing
             ' The supplier is preselected only after the supplier list is bound. A value of 0 or
             ' less leaves "<< All >>" selected.
-            If TypeOf (CalritroOwner) Is frmRepairOrder Then
+            If TypeOf (CalritroOwner) Is Calritro.View.Repair.frmRepairOrder Then
                 If iSupplierID > 0 Then
                     cmbSupplier.SelectedValue = iSupplierID
                 End If
@@ -866,7 +866,7 @@ Public Class frmProductSearchNew
                 Else
                     mdsSearchResults = oWS.ProductSearchForProductSetup(txtSearchString.Text.Trim, cmbSupplier.SelectedValue, IIf(cmbAccountCode.SelectedValue = "0", "", cmbAccountCode.SelectedValue), chkIncludeinactive.Checked, cmbProductCategory.SelectedValue, cmbDepartment.SelectedValue, cmbManufacturer.SelectedValue, False, cSession.LogedInSiteID, True, cSession.DealerCode)
                 End If
-            ElseIf TypeOf (CalritroOwner) Is frmRepairOrder Then
+            ElseIf TypeOf (CalritroOwner) Is Calritro.View.Repair.frmRepairOrder Then
                 mdsSearchResults = oWS.ProductSearchForRepairProducts(txtSearchString.Text.Trim, cmbSupplier.SelectedValue, IIf(cmbAccountCode.SelectedValue = "0", "", cmbAccountCode.SelectedValue), chkIncludeinactive.Checked, cmbProductCategory.SelectedValue, cmbDepartment.SelectedValue, cmbManufacturer.SelectedValue, False, cSession.LogedInSiteID, True, True, iProductTypeID, cSession.DealerCode)
             Else
                 mdsSearchResults = oWS.ProductSearchForProductSetup(txtSearchString.Text.Trim, cmbSupplier.SelectedValue, IIf(cmbAccountCode.SelectedValue = "0", "", cmbAccountCode.SelectedValue), chkIncludeinactive.Checked, cmbProductCategory.SelectedValue, cmbDepartment.SelectedValue, cmbManufacturer.SelectedValue, False, cSession.LogedInSiteID, cSession.DealerCode)

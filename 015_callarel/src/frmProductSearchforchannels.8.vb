@@ -98,7 +98,7 @@ Partial Public Class frmProductSearchForChannels
                         End With
                     End If
 
-                ElseIf TypeOf (CalritroOwner) Is frmRepairOrder Then
+                ElseIf TypeOf (CalritroOwner) Is Calritro.View.Repair.frmRepairOrder Then
                     ' The repair-order search always sends 0 as the product type and then narrows
                     ' the results to ProductTypeID 10 after they are decompressed.
                     bBytes = oWS.ProductSearchChannelByte(IIf(miProductTypeID = 0, txtName.Text.Trim(), txtHTName.Text.Trim()), IIf(miProductTypeID = 0, txtProductCode.Text.Trim(), txtHTProductCode.Text.Trim()), Trim(txtManufacturer.Text), IIf(miProductTypeID = 0 Or miProductTypeID = -1, cboSupplier.SelectedValue, 0), "", IIf(chkIncludeinactive1.Checked = True, 1, 0), 0, IIf(miProductTypeID = 0, cboProductCategory.SelectedValue, cboHTProductCategory.SelectedValue), Trim(txtBarCode.Text), Trim(txtDescription.Text), cboDepartment.SelectedValue, Trim(txtAttribute.Text), cSession.LogedInCountryID, cSession.LogedInSiteID, iProductHandsetID, iProductTariffID, 0, miSaleChannel, miStockSiteID, IIf((txtDuration.Text.Trim() = "" Or txtDuration.Text.Trim() = "0"), -1, txtDuration.Text), cboManufacturer.SelectedValue, cmoNetwork.SelectedValue, IIf(miProductTypeID = 0, 0, cboServiceProvider.SelectedValue), 0, miPriceTypeID, miConnectionDefinitionID, mbIsSharerTariff, cboTariffType.SelectedIndex, -1, txtTrackableNo.Text.Trim(), cboBusinessType.SelectedValue, miFulfillmentSiteID, chkPurchasedByCustomer.Checked, dtpFromDate.Value, dtpToDate.Value, iCustomerID, cSession.DealerCode)
@@ -140,7 +140,7 @@ Partial Public Class frmProductSearchForChannels
             ' Each field gets its own DecompressDataSet call on the same bytes.
             mdsProductDetails = mCommon.DecompressDataSet(bBytes, iUncompBytes)
             dtTempSearch = mCommon.DecompressDataSet(bBytes, iUncompBytes)
-            If TypeOf (CalritroOwner) Is frmRepairOrder Then
+            If TypeOf (CalritroOwner) Is Calritro.View.Repair.frmRepairOrder Then
                 ' The filter is set on DefaultView only, so the tables still hold every row and
                 ' only consumers of the views see just ProductTypeID 10 rows.
                 mdsProductDetails.Tables(0).DefaultView.RowFilter = "ProductTypeID = 10"

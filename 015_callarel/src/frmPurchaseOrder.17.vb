@@ -16,6 +16,11 @@ Partial Public Class frmPurchaseOrder
         Add = 1
         Edit = 2
         View = 3
+        ' The names the mode switch (frmPurchaseOrder.2) gives the same modes.
+        stock = Start
+        NewMode = Add
+        UpdateMode = Edit
+        CopyMode = View
     End Enum
 
     ''' <summary>

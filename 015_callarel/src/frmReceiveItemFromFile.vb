@@ -1540,7 +1540,7 @@ Public Class frmReceiveItemFromFile
                                 Dim frm As New frmWebSaleMessage
                                 frm.sText = imported
                                 frm.bIsWarning = False
-                                frm(mdsMain.Tables(2)) = True
+                                frm.ShowGrid(mdsMain.Tables(2)) = True
                                 frm.ShowDialog()
                                 frm.Dispose()
                             End If

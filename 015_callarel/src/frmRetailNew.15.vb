@@ -93,7 +93,7 @@ Partial Public Class frmRetailNew
             If sException.Contains("Concurrency violation") Then
                 Cursor = cSession.BusyMousePointer
                 xIsLayawayConcurrency = True
-                InitializeEditProduct(iSaleOrderID)
+                InitializeEditProduct()
                 Cursor = cSession.NormalMousePointer
                 Throw New Exception("This sale order has been updated by another user. The sale will be reloaded and any changes done by you will be lost.")
             Else

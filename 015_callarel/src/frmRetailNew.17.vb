@@ -222,7 +222,7 @@ Partial Public Class frmRetailNew
 
     Private Function ValidateProductInStock() As Boolean
         ' If it is a repair order exit the control
-        If TypeOf CalritroOwner Is frmRepairOrder Then Return True
+        If TypeOf CalritroOwner Is Calritro.View.Repair.frmRepairOrder Then Return True
         Try
             Dim indexSO As Integer
             Dim dsAvailablity As DataSet
@@ -293,7 +293,7 @@ Partial Public Class frmRetailNew
                 dr = cSession.dsCache.Tables("tblProduct").Select("ProductID=" & drQty("ProductID"))
                 Dim intProductType As Integer = dr(0).Item("ProductTypeID")
                 ' A permitted voucher clears both flags, including flags set by earlier rows.
-                If IsVoucherMeAllowed AndAlso intProductType = Calritro.Enums.ProductType.Voucher Then
+                If IsVoucherMeAllowed AndAlso intProductType = EnumProductType.Voucher Then
                     blnItemStaus = False
                     blnTrackableStatus = False
                 End If
@@ -323,7 +323,7 @@ Partial Public Class frmRetailNew
                     End If
                     blnTrackableStatus = True
                 End If
-                If IsVoucherMeAllowed AndAlso drTrackable.Item("ProductTypeID") = Calritro.Enums.ProductType.Voucher Then
+                If IsVoucherMeAllowed AndAlso drTrackable.Item("ProductTypeID") = EnumProductType.Voucher Then
                     blnItemStaus = False
                     blnTrackableStatus = False
                 End If

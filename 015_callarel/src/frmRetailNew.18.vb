@@ -9,7 +9,7 @@ Partial Class frmRetailNew
 
     Private Function ValidateProductInStockForLayaway() As Boolean
         ' Repair orders skip the stock check.
-        If TypeOf CalritroOwner Is frmRepairOrder Then
+        If TypeOf CalritroOwner Is Calritro.View.Repair.frmRepairOrder Then
             Return True
         End If
 

@@ -497,7 +497,7 @@ Partial Public Class frmRetailNew
 
                         ' Sales opened from a repair order use the byte-returning save. It carries
                         ' no print flags, new customer data or loyalty handling.
-                        If TypeOf CalritroOwner Is frmRepairOrder Then
+                        If TypeOf CalritroOwner Is Calritro.View.Repair.frmRepairOrder Then
                             Dim bCC As Byte()
                             bCC = oWS.SaleOrderRetailSaveAndReturnByte(mCommon.CompressDataset(dsChanges), mCommon.CompressDataset(dsInvoiceChanges), bIsLayawaySale, bSaleReturn, cSession.LogedInSiteID, cSession.LogedInEmployeeID, cSession.LogedInWorkstationID, bSettleCreditNoteWithOutstandingCredit, iOriginalSaleOrderIDForReturnSale, bByPassUpdate, cSession.DealerCode)
 
@@ -608,7 +608,7 @@ Partial Public Class frmRetailNew
                         Exit Sub
                     End If
 
-                    If Not TypeOf CalritroOwner Is frmRepairOrder Then
+                    If Not TypeOf CalritroOwner Is Calritro.View.Repair.frmRepairOrder Then
                         If Not dsReturn.Tables("RetailSaleMinimumData") Is Nothing Then
                             iInvoiceID = dsReturn.Tables("RetailSaleMinimumData").Rows(0).Item("InvoiceID")
                             bBuyBackIncludedInMinimumSaleData = dsReturn.Tables("RetailSaleMinimumData").Rows(0).Item("bBuyBackIncluded")
@@ -704,7 +704,7 @@ Partial Public Class frmRetailNew
 
             L_intOriginalSaleOrderID = iOriginalSaleOrderIDForReturnSale
 
-            If TypeOf CalritroOwner Is frmRepairOrder Then
+            If TypeOf CalritroOwner Is Calritro.View.Repair.frmRepairOrder Then
                 If Not dsReturn Is Nothing AndAlso dsReturn.Tables.Count > 0 AndAlso dsReturn.Tables.Contains("tblDespatch") AndAlso dsReturn.Tables("tblDespatch").Rows.Count > 0 Then
                     txtDespatchRef.Text = dsReturn.Tables("tblDespatch").Rows(0).Item("Reference").ToString
                     txtTrackingNo.Text = dsReturn.Tables("tblDespatch").Rows(0).Item("CourierTrackingNumber").ToString
@@ -754,7 +754,7 @@ Partial Public Class frmRetailNew
 
                     txtNoOfReceipt.Text = IIf(txtNoOfReceipt.Text.Trim() = "", 1, txtNoOfReceipt.Text)
 
-                    If TypeOf CalritroOwner Is frmRepairOrder OrElse L_dsInvoice Is Nothing Then
+                    If TypeOf CalritroOwner Is Calritro.View.Repair.frmRepairOrder OrElse L_dsInvoice Is Nothing Then
                         mInvoicePrinting.PrintReceipt(True, CInt(txtNoOfReceipt.Text), Nothing, Nothing)
                     Else
                         mInvoicePrinting.PrintReceipt(True, CInt(txtNoOfReceipt.Text), Nothing, Nothing)
@@ -860,7 +860,7 @@ Partial Public Class frmRetailNew
                                 Dim dsPrintInvoice As DataSet
                                 Dim dtInvoicePrint As DataTable
                                 Dim dtDetail As DataTable
-                                If TypeOf CalritroOwner Is frmRepairOrder OrElse L_dsInvoice Is Nothing Then
+                                If TypeOf CalritroOwner Is Calritro.View.Repair.frmRepairOrder OrElse L_dsInvoice Is Nothing Then
                                     dsPrintInvoice = GetInvoicePrint()
                                 Else
                                     dsPrintInvoice = L_dsInvoice

@@ -251,9 +251,9 @@ Partial Public Class frmRetailNew
             Select Case iPrintInvoice
                 Case 1
                     If bDiscount = False Then
-                        crInvoice = New rptInvoice()
+                        crInvoice = New Calritro.Reports.rptInvoice()
                     Else
-                        crInvoice = New rptInvoiceWithDiscount
+                        crInvoice = New Calritro.Reports.rptInvoiceWithDiscount
                     End If
                     Dim oBoxRestocking As BoxObject = DirectCast(crInvoice.Section2.ReportObjects.Item("boxRestocking"), BoxObject)
                     Dim oTxtRestocking As TextObject = DirectCast(crInvoice.Section2.ReportObjects.Item("txtRestocking"), TextObject)
@@ -269,9 +269,9 @@ Partial Public Class frmRetailNew
                     End If
                 Case 2
                     If bDiscount = False Then
-                        crInvoice = New rptInvoiceAlternateFormat1()
+                        crInvoice = New Calritro.Reports.rptInvoiceAlternateFormat1()
                     Else
-                        crInvoice = New rptInvoiceWithDiscountAlternateFormat1()
+                        crInvoice = New Calritro.Reports.rptInvoiceWithDiscountAlternateFormat1()
                     End If
                     Dim oLineRestock1 As LineObject = DirectCast(crInvoice.Section2.ReportObjects.Item("lnRestok1"), LineObject)
                     Dim oLineRestock2 As LineObject = DirectCast(crInvoice.Section2.ReportObjects.Item("lnRestok2"), LineObject)
@@ -286,19 +286,19 @@ Partial Public Class frmRetailNew
                     End If
                 Case 3
                     ' The pre-printed layouts and format 6 have no restocking objects to toggle.
-                    crInvoice = New rptInvoicePrePrinted_01
+                    crInvoice = New Calritro.Reports.rptInvoicePrePrinted_01
                 Case 4
                     ' Format 4 uses a separate pre-printed layout for credit notes.
                     If iInvoiceType = 1 Then
-                        crInvoice = New rptInvoicePrePrinted_02
+                        crInvoice = New Calritro.Reports.rptInvoicePrePrinted_02
                     Else
-                        crInvoice = New crptCreditNotePrePrinted_01
+                        crInvoice = New Calritro.Reports.crptCreditNotePrePrinted_01
                     End If
                 Case 5
                     If bDiscount = False Then
-                        crInvoice = New rptInvoiceAlternateFormat2
+                        crInvoice = New Calritro.Reports.rptInvoiceAlternateFormat2
                     Else
-                        crInvoice = New rptInvoiceWithDiscountAlternateFormat2
+                        crInvoice = New Calritro.Reports.rptInvoiceWithDiscountAlternateFormat2
                     End If
                     Dim oLineRestock1 As LineObject = DirectCast(crInvoice.Section2.ReportObjects.Item("lnRestok1"), LineObject)
                     Dim oLineRestock2 As LineObject = DirectCast(crInvoice.Section2.ReportObjects.Item("lnRestok2"), LineObject)
@@ -310,7 +310,7 @@ Partial Public Class frmRetailNew
                         oLineRestock2.ObjectFormat.EnableSuppress = False
                     End If
                 Case 6
-                    crInvoice = New rptInvoiceAlternateFormat4
+                    crInvoice = New Calritro.Reports.rptInvoiceAlternateFormat4
             End Select
 
             'Set the company data for sub report

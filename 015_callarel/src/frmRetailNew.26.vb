@@ -261,7 +261,7 @@ Partial Public Class frmRetailNew
 
                             ' Only the first tracked item linked to the line is removed here.
                             ' RemoveMultipleItems removes all of them.
-                            RemoveTrackableItemIDs(bBuyBack, CInt(drItemSaleOrderItem(0)("TrackableItemID")))
+                            RemoveTrackableItemIDs(bBuyBack) = New Integer() {CInt(drItemSaleOrderItem(0)("TrackableItemID"))}
                         Else
                             'If above condition fails in case DBnull it is newly added
                             Dim drNewTrackable() As DataRow
@@ -269,7 +269,7 @@ Partial Public Class frmRetailNew
                             ' by product and status 3 or 2.
                             drNewTrackable = dtTrackableItem.Select("ProductID=" & SelectedProductID & " and (ItemStatusID=3 or ItemStatusID=2)")
                             If drNewTrackable.Length > 0 Then
-                                RemoveTrackableItemIDs(False, drNewTrackable(0)("TrackableItemID"))
+                                RemoveTrackableItemIDs(False) = New Integer() {drNewTrackable(0)("TrackableItemID")}
                             End If
                         End If
                     Else
@@ -321,7 +321,7 @@ Partial Public Class frmRetailNew
 
                             ' For getting all items
                             For Each drItemSaleOrderItem1 In drItemSaleOrderItem
-                                RemoveTrackableItemIDsAll(bBuyBack, CInt(drItemSaleOrderItem1("TrackableItemID")))
+                                RemoveTrackableItemIDsAll(bBuyBack) = New Integer() {CInt(drItemSaleOrderItem1("TrackableItemID"))}
                             Next
                         Else
                             'If above condition fails in case DBnull it is newly added
@@ -331,7 +331,7 @@ Partial Public Class frmRetailNew
                                 ' Every status 3 or 2 item for the product is removed, not just
                                 ' one.
                                 For Each dr As DataRow In drNewTrackable
-                                    RemoveTrackableItemIDsAll(False, CInt(dr("TrackableItemID")))
+                                    RemoveTrackableItemIDsAll(False) = New Integer() {CInt(dr("TrackableItemID"))}
                                 Next
                             End If
                         End If

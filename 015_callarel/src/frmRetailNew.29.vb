@@ -33,7 +33,7 @@ Partial Public Class frmRetailNew
                 Me.Cursor = cSession.BusyMousePointer
                 xIsLayawayConcurrency = False
 
-                Me.LoadSaleOrder(iSaleOrderID)
+                Me.SaleOrderID = iSaleOrderID
                 mbDisplaySaleOrder = False
                 Me.InitializeEditProduct()
                 Me.Cursor = cSession.NormalMousePointer
@@ -52,7 +52,7 @@ Partial Public Class frmRetailNew
             ' ID. A null bLayaway counts as not laid away. If another user has despatched it in
             ' the meantime, the order is reloaded and the layaway is abandoned.
             If IIf(IsDBNull(dtSaleOrder.Rows(0)("bLayaway")), 0, dtSaleOrder.Rows(0)("bLayaway")) = True And iSaleOrderID > 0 Then
-                ds = cSession.oWS.SaleOrderList(iSaleOrderID, cSession.DealerCode)
+                ds = Common.oWS.SaleOrderList(iSaleOrderID, cSession.DealerCode)
 
                 If Not ds Is Nothing AndAlso Not ds.Tables Is Nothing AndAlso ds.Tables.Count > 0 Then
                     If ds.Tables("tblSaleOrder").Rows.Count > 0 Then
@@ -60,9 +60,9 @@ Partial Public Class frmRetailNew
                         ' layaway continues.
                         Dim olditem As Integer = IIf(IsDBNull(ds.Tables("tblSaleOrder").Rows(0)("SaleOrderStatusID")), 0, ds.Tables("tblSaleOrder").Rows(0)("SaleOrderStatusID"))
                         If (olditem = EnumSaleOrderStatus.Despatched Or olditem = EnumSaleOrderStatus.FullyDespatched) Then
-                            Calritro.View.Common.Common.MsgBox("This sale order has been updated by another user. The sale will be reloaded and any changes done by you will be lost.", vbInformation)
+                            mCommon.MsgBox("This sale order has been updated by another user. The sale will be reloaded and any changes done by you will be lost.", vbInformation)
 
-                            Me.LoadSaleOrder(iSaleOrderID)
+                            Me.SaleOrderID = iSaleOrderID
                             mbDisplaySaleOrder = False
                             Exit Sub
                         End If
@@ -172,7 +172,7 @@ Partial Public Class frmRetailNew
             ' allocated amount falls short, the layaway stops. Going by the message, a fund of 50
             ' against a subtotal of 40 cannot be fully allocated.
             If dDecKitFundDiscountAmount > 0 Then
-                AllocateLineDiscountFromTotalKitFund(dDecKitFundDiscountAmount)
+                AllocateLineDiscountFromTotalKitFund(dDecKitFundDiscountAmount, True)
                 If dDecKitFundDiscountAmount <> dDecKitFundDiscountAmountAllocated Then
                     MsgBox("Cannot proceed as total kit fund discount is greater than the sub total", MsgBoxStyle.Information, "calritro connect")
                     Exit Sub
@@ -443,7 +443,7 @@ Partial Public Class frmRetailNew
     Private Sub CallPaymentScreen()
         Try
             Dim decTotalAmount As Decimal
-            Dim display As New frmPayment
+            Dim display As New frmCustomerPayment
 
             ' A blank total leaves decTotalAmount at 0, so the dialog opens for 0.
             If Trim(txtMainTotal.Text) <> "" Then

@@ -16,10 +16,10 @@ Partial Public Class frmRetailNew
         Dim dtSaleOrderItemExchangeSale As DataTable = IIf(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblSaleOrderItem"))
         Dim dtComponentExchangeSale As DataTable = IIf(dsExchange.Tables("tblConnectionComponent") Is Nothing, Nothing, dsExchange.Tables("tblConnectionComponent"))
         '[0002254]: To get config value to add product tax price instead of sold tax price.
-        If salestar.View.Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=113").Length > 0 Then
+        If Calritro.View.Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=113").Length > 0 Then
             ' Applied only when the setting row exists. Otherwise the flag keeps whatever value it
             ' already had.
-            Me.bUseOriginalTaxRate = salestar.View.Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=113")(0)("Value")
+            Me.bUseOriginalTaxRate = Calritro.View.Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=113")(0)("Value")
         End If
         ' Taken from the first returned detail row only.
         Me.dOriginalTaxRate = dsReturn.Tables("tblSaleOrderDetail").Rows(0).Item("TaxRate") '[0002582]
@@ -31,17 +31,17 @@ Partial Public Class frmRetailNew
         If dtSaleOrderDetailReturns.Rows.Count > 0 Then
             Dim iOriginalSaleOrderID As Integer = dtSaleOrderDetailReturns.Rows(0)("SaleOrderID")
             iOriginalSaleOrderIDForReturnSale = iOriginalSaleOrderID  'set all sale order item and detail into global variables to reference in costprice and comments
-            Me.dtOldSaleOrder = salestar.View.Common.Common.oWS.SaleOrderList(iOriginalSaleOrderID, salestar.View.Common.cSession.DealerCode).Tables("tblSaleOrder")
+            Me.dtOldSaleOrder = Calritro.View.Common.Common.oWS.SaleOrderList(iOriginalSaleOrderID, Calritro.View.Common.cSession.DealerCode).Tables("tblSaleOrder")
             Me.dOriginalSaleOrderInvoiceBalance = Me.dtOldSaleOrder.Rows(0)("OutStandingAmount")
             If Me.dtOldSaleOrder Is Nothing = False AndAlso Not IsDBNull(Me.dtOldSaleOrder.Rows(0)("CustomerID")) Then
                 ' The credentials are set on the shared service object, so they remain in place
                 ' for later calls made through oWS.
-                Dim Authentication As New salestar.View.Common.ws.cSalestarAuthentication
-                Authentication.UserName = salestar.View.Common.cSession.UserName
-                Authentication.Password = salestar.View.Common.cSession.Password
-                salestar.View.Common.Common.oWS.cSalestarAuthenticationValue = Authentication
+                Dim Authentication As New Calritro.View.Common.ws.cSalestarAuthentication
+                Authentication.UserName = Calritro.View.Common.cSession.UserName
+                Authentication.Password = Calritro.View.Common.cSession.Password
+                Calritro.View.Common.Common.oWS.cSalestarAuthenticationValue = Authentication
                 Dim dt As DataTable
-                dt = salestar.View.Common.Common.oWS.CustomerList(Me.dtOldSaleOrder.Rows(0)("CustomerID"), salestar.View.Common.cSession.DealerCode).Tables("tblCustomer")
+                dt = Calritro.View.Common.Common.oWS.CustomerList(Me.dtOldSaleOrder.Rows(0)("CustomerID"), Calritro.View.Common.cSession.DealerCode).Tables("tblCustomer")
                 If dt Is Nothing = False AndAlso dt.Rows.Count > 0 Then
                     ' The screen customer changes only when the lookup returns a row.
                     Me.SaleCustomer = dt.Rows(0)
@@ -215,7 +215,7 @@ Partial Public Class frmRetailNew
                     drConnComp("DisconnectedDate") = Date.Now
                     ' Recorded against the sales person, or against the logged-in employee when
                     ' iSalePersonID is 0.
-                    drConnComp("UpdatedEmployeeID") = IIf(iSalePersonID = 0, salestar.View.Common.cSession.LogedInEmployeeID, iSalePersonID)
+                    drConnComp("UpdatedEmployeeID") = IIf(iSalePersonID = 0, Calritro.View.Common.cSession.LogedInEmployeeID, iSalePersonID)
                     'To add non trackable item to dgInventoryReturn Grid
                     If IsDBNull(drConnComp("TrackableItemID")) Then 'non trackable
                         Dim drNew As DataRow() = dtSaleOrderDetailReturns.Select("SaleOrderDetailID=" & drConnComp("SaleOrderDetailID"))

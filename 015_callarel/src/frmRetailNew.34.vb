@@ -103,7 +103,7 @@ Partial Public Class frmRetailNew
                         Dim iSaleOrderStatusID As Integer = CInt(IIf(IsDBNull(ds.Tables("tblSaleOrder").Rows(0)("SaleOrderStatusID")), 0, ds.Tables("tblSaleOrder").Rows(0)("SaleOrderStatusID")))
                         If (iSaleOrderStatusID = 7) = True Or (iSaleOrderStatusID = 4) Then
                             mCommon.MsgBox("This sale order has been updated by another user. The sale will be reloaded and any changes done by you will be lost.", MsgBoxStyle.Information, "calritro connect")
-                            Me(True) = iSaleOrderID
+                            Me.SaleOrderID(True) = iSaleOrderID
                             Exit Sub
                         End If
                     End If

@@ -55,7 +55,7 @@ Partial Public Class frmRetailNew
                 frm.Dispose()
                 ' Repaint after the dialog closes so any change to the row shows at once.
                 dgvWelcomeLetter.Refresh()
-                Application.DoEvents()
+                System.Windows.Forms.Application.DoEvents()
 
 
             End If
@@ -144,7 +144,7 @@ Partial Public Class frmRetailNew
             If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1072").Length > 0 Then
                 bAllowRetailKitFundSystemSetting = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1072")(0)("Value")
             End If
-            bAllowToAddKitFundkDiscount = mCommon.UserRightsValidate(1078, 2, cSession.LogedInEmployeeID, False)
+            bAllowToAddKitFundkDiscount = frmUserRightsValidate.VerifyUserRight(1078, 2, cSession.LogedInEmployeeID, False)
             mbDisplaySaleOrder = bDisplaySaleOrder
 
 
@@ -360,7 +360,7 @@ Partial Public Class frmRetailNew
                 Dim iSaleorderdetailID As Integer = CType(CType(cmSaleOrderDetail.Current, DataRowView)("SaleOrderDetailId"), Integer)
                 ' With voucher handling on, matching also uses the current detail ID, so other
                 ' lines for the same voucher product are left alone.
-                If IsVoucherMeAllowed = True AndAlso iProductTypeID = Enumerations.ProductType.Voucher Then
+                If IsVoucherMeAllowed = True AndAlso iProductTypeID = EnumProductType.Voucher Then
                     dr = dtSaleOrderDetail.Select("bIsConnectable=0 and ProductID=" & iProductID & "and saleorderdetailid=" & iSaleorderdetailID)
                 Else
                     dr = dtSaleOrderDetail.Select("bIsConnectable=0 and ProductID=" & iProductID)
@@ -373,7 +373,7 @@ Partial Public Class frmRetailNew
                             Dim dr1() As DataRow
                             Dim dr2() As DataRow
                             Dim iSaleorderdetailID1 As Integer
-                            If IsVoucherMeAllowed = True AndAlso iProductTypeID = Enumerations.ProductType.Voucher Then
+                            If IsVoucherMeAllowed = True AndAlso iProductTypeID = EnumProductType.Voucher Then
                                 dr1 = dtSaleOrderItem.Select("TrackableItemID=" & Value(0) & "and saleorderdetailid=" & iSaleorderdetailID)
                             Else
                                 dr1 = dtSaleOrderItem.Select("TrackableItemID=" & Value(0))
@@ -389,7 +389,7 @@ Partial Public Class frmRetailNew
                                 dr1(0).Delete()
                             End If
 
-                            If IsVoucherMeAllowed = True AndAlso iProductTypeID = Enumerations.ProductType.Voucher Then
+                            If IsVoucherMeAllowed = True AndAlso iProductTypeID = EnumProductType.Voucher Then
                                 dr2 = dtSaleOrderDetail.Select("SaleOrderDetailID=" & iSaleorderdetailID)
                             Else
                                 dr2 = dtSaleOrderDetail.Select("SaleOrderDetailID=" & iSaleorderdetailID1)

@@ -438,7 +438,7 @@ Partial Public Class frmRetailNew
             txtEditPrice.Enabled = bEnable
             ' For a gift voucher with VoucherMe allowed, the voucher price right enables the price
             ' box even when bEnable is False.
-            If IsVoucherMeAllowed AndAlso tempProductTypeId = ProductType.GiftVoucher Then
+            If IsVoucherMeAllowed AndAlso tempProductTypeId = EnumProductType.GiftVoucher Then
                 If HasVoucherProductPriceEditRights() Then
                     txtEditPrice.Enabled = True
                     btnApplyPrice.Visible = True
@@ -550,7 +550,7 @@ Partial Public Class frmRetailNew
             tsbtnSalePerson.Enabled = bEnable
             ' The sale date is editable only when both the system setting and the user right allow
             ' it.
-            If bEditSaleDateSysSetting AndAlso mCommon.CheckUserRight(mCommon.EnmAdministrationFunctions.ChangeSaleOrderDate) Then
+            If bEditSaleDateSysSetting AndAlso mCommon.CheckUserRight(mCommon.EnmAdministrationFunctions.ChangeSaleOrderDate, False) Then
                 dtpSaleOrderDate.Enabled = bEnable
             Else
                 dtpSaleOrderDate.Enabled = False

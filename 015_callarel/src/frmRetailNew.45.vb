@@ -215,7 +215,7 @@ Partial Public Class frmRetailNew
                 ' missing current row.
                 Integer.TryParse(IIf(IsDBNull(drv("ProductTypeID")), String.Empty, drv("ProductTypeID").ToString.Trim()), productTypeID)
                 Select Case productTypeID
-                    Case ProductType.Tariff, ProductType.SIM
+                    Case ProductType.Tariff, ProductType.SimCard
                         ret = True
                     Case Else
                         ret = False
@@ -293,9 +293,9 @@ Partial Public Class frmRetailNew
                 ' being opened.
                 If FormLoaded("frmConsumerReturn") = True Then
                     Exit Sub
-                ElseIf (Application.OpenForms.Count > 0 AndAlso Not IsNothing(Application.OpenForms("frmSaleReturnForChannel"))) Then
-                    Application.OpenForms("frmSaleReturnForChannel").WindowState = FormWindowState.Normal
-                    Application.OpenForms("frmSaleReturnForChannel").BringToFront()
+                ElseIf (System.Windows.Forms.Application.OpenForms.Count > 0 AndAlso Not IsNothing(System.Windows.Forms.Application.OpenForms("frmSaleReturnForChannel"))) Then
+                    System.Windows.Forms.Application.OpenForms("frmSaleReturnForChannel").WindowState = FormWindowState.Normal
+                    System.Windows.Forms.Application.OpenForms("frmSaleReturnForChannel").BringToFront()
                     Exit Sub
                 End If
                 If Not IsDefaultLocationExist() Then
@@ -388,9 +388,9 @@ Partial Public Class frmRetailNew
                     Dim frmEELinkUp As frmSaleConnectionWizardEE = New frmSaleConnectionWizardEE(iNetworkID, iServiceProviderID, dtConnection, dtConnectionComponent, dtInsurance, dtProof, dtProofConnection, dtProofCustomer, iSaleOrderID, iCustomerID, lblSalesPerson.Text, iConnWizardID, False, dtCreditCheck, True, drSaleCustomer)
                     frmEELinkUp.CalritroOwner = Me
                     frmEELinkUp.tConnectionType = CType(iServiceProviderID, mCommon.ConnectionTypes)
-                    frmEELinkUp.AllowViewProofs = bAllowViewProofs()
+                    frmEELinkUp.AllowViewProofs = bAllowViewProofs
                     If Not iProductIDs Is Nothing Then
-                        Call frmEELinkUp.set_ProductIDs(Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, 0, False, Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, iProductIDs)
+                        frmEELinkUp.ProductIDs(Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, 0, False, Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne) = iProductIDs
                     End If
 
                     frmEELinkUp.StartPosition = FormStartPosition.CenterScreen
@@ -404,9 +404,9 @@ Partial Public Class frmRetailNew
                     Dim frmVFLinkWizard As frmSaleConnectionWizardTMobile = New frmSaleConnectionWizardTMobile(iNetworkID, iServiceProviderID, dtConnection, dtConnectionComponent, dtInsurance, dtProof, dtProofConnection, dtProofCustomer, iSaleOrderID, iCustomerID, lblSalesPerson.Text, iConnWizardID, False, dtCreditCheck, True, drSaleCustomer)
                     frmVFLinkWizard.CalritroOwner = Me
                     frmVFLinkWizard.tConnectionType = CType(iServiceProviderID, mCommon.ConnectionTypes)
-                    frmVFLinkWizard.AllowViewProofs = bAllowViewProofs()
+                    frmVFLinkWizard.AllowViewProofs = bAllowViewProofs
                     If Not iProductIDs Is Nothing Then
-                        Call frmVFLinkWizard.set_ProductIDs(Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, 0, False, Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, iProductIDs)
+                        frmVFLinkWizard.ProductIDs(Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, 0, False, Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne) = iProductIDs
                     End If
 
                     frmVFLinkWizard.StartPosition = FormStartPosition.CenterScreen
@@ -418,12 +418,12 @@ Partial Public Class frmRetailNew
                     Dim frmNewLinkWizard As frmSaleConectionWizardNEW
                     frmNewLinkWizard = New frmSaleConectionWizardNEW(iNetworkID, iServiceProviderID, dtConnection, dtConnectionComponent, dtInsurance, dtProof, dtProofConnection, dtProofCustomer, iSaleOrderID, iCustomerID, lblSalesPerson.Text, iConnWizardID, False, dtCreditCheck, True, drSaleCustomer)
                     frmNewLinkWizard.CalritroOwner = Me
-                    frmNewLinkWizard.AllowViewProofs = bAllowViewProofs()
+                    frmNewLinkWizard.AllowViewProofs = bAllowViewProofs
                     If Not iProductIDs Is Nothing Then
                         ' This wizard's set_ProductIDs takes an extra Nothing before the product
                         ' IDs, unlike the other two wizards. It also gets iFullFillmentSiteID but
                         ' no tConnectionType.
-                        Call frmNewLinkWizard.set_ProductIDs(Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, 0, False, Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, Nothing, iProductIDs)
+                        frmNewLinkWizard.ProductIDs(Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, 0, False, Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, Nothing) = iProductIDs
                     End If
 
                     frmNewLinkWizard.iFullFillmentSiteID = iFullfilmentSiteID

@@ -165,7 +165,7 @@ Partial Public Class frmRetailNew
     Public Sub PrintETopupVoucher(ByVal receiptContent As String, ByVal SaleOrderRef As String)
         Try
             Dim dsSite As DataSet = LoggedInSite
-            Dim rpt As Object = New Salestar.Reports.crptETopupVoucher
+            Dim rpt As Object = New Calritro.Reports.crptETopupVoucher
             Dim sPrinter As String = ReceiptPrinter
             'set parameters
             Dim pdParameters(4) As CrystalDecisions.Shared.ParameterDiscreteValue

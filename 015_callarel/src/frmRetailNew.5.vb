@@ -138,7 +138,7 @@ Partial Public Class frmRetailNew
     Private mServiceProviderID As Integer = 0
     Private mConnectionType As Integer = 0
 
-    Private cApplyMRCThreshold As String = ""
+    Friend cApplyMRCThreshold As String = ""
     Private iConnectionCategory As Integer = 0
 
     ' Implement Touch

@@ -398,8 +398,8 @@ Partial Public Class frmRetailNew
         Try
             ' The service URLs are set before Load so its calls go to the customer and utility
             ' services.
-            Call View.Common.Common.SetAPIServiceURL(APIServices.Customer)
-            Call View.Common.Common.SetAPIServiceURL(APIServices.Utility)
+            Call Calritro.View.Common.Common.SetAPIServiceURL(APIServices.Customer)
+            Call Calritro.View.Common.Common.SetAPIServiceURL(APIServices.Utility)
             TranslateNaviBars(Me)
             Call LoadMenuSettings()
             Call Load()

@@ -395,7 +395,7 @@ Partial Public Class frmRetailNew
             Try
                 ' The navigation index restarts at 0 before a new search.
                 miCurrentElement = 0
-                Dim frm As New frm.search.frmSaleSearchForChannels(SaleOrderChannel.Retail)
+                Dim frm As New frmSaleSearchForChannels(SaleOrderChannel.Retail)
                 frm.SalestarOwner = Me
                 frm.StartPosition = FormStartPosition.CenterScreen
                 frm.bVirtualSite = mbVirtualSite
@@ -413,7 +413,7 @@ Partial Public Class frmRetailNew
             If Not frmUserRightsValidate.VerifyUserRight(RightsEnum.ChangeSaleEmployee, RightLevel.AddOrEdit, IIf(iSalePersonID = 0, Calritro.View.Common.cSession.LogedInEmployeeID, iSalePersonID), True) Then
                 Exit Sub
             End If
-            Dim frmSaleEmployee As New frm.frmSaleEmployee
+            Dim frmSaleEmployee As New frmSaleEmployee
             Dim SalePersonName As String
             Dim SaleEmployeeId As String
             Dim answer As Integer

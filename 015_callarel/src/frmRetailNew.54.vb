@@ -162,7 +162,7 @@ Partial Public Class frmRetailNew
                 e.Cancel = True
                 Exit Sub
 
-            ElseIf TypeOf Me.CalritroOwner Is frmRepairOrder AndAlso IsReturn() Then
+            ElseIf TypeOf Me.CalritroOwner Is Calritro.View.Repair.frmRepairOrder AndAlso IsReturn() Then
                 e.Cancel = True
 
 
@@ -315,7 +315,7 @@ Partial Public Class frmRetailNew
                     Dim iProductTypeID As Integer = IIf(IsDBNull(dvSOD.Table.Rows(e.RowIndex)("ProductTypeID")), 0, Integer.Parse(dvSOD.Table.Rows(e.RowIndex)("ProductTypeID").ToString.Trim))
                     ' Price and discount cells of insurance and repair-fault lines are not
                     ' highlighted.
-                    If Not (iProductTypeID = ProductType.Insurance OrElse iProductTypeID = ProductType.RepairFault) Then
+                    If Not (iProductTypeID = ProductType.Insurance OrElse iProductTypeID = EnumProductType.RepairFault) Then
                         e.CellStyle.BackColor = Color.LemonChiffon
                     End If
                 Else

@@ -219,7 +219,7 @@ Partial Public Class frmRetailNew
                     Dim c As Integer = 0
                     While (c < currentrows.Length)
                         SelectedSelOrderDetailRow = currentrows(c)
-                        If cSession.UseDealerPriceasCost = True And Not miSaleOrderChannelID = Calritro.View.Common.SaleOrderChannel.TariffPackageTV Then
+                        If cSession.UseDealerPriceasCost = True And Not miSaleOrderChannelID = mCommon.SaleOrderChannel.TariffPackageTV Then
                             SelectedSelOrderDetailRow("MRC") = strmrc
                         Else
                             SelectedSelOrderDetailRow("MRC") = strmrc

@@ -327,11 +327,11 @@ Partial Public Class frmRetailNew
             ' Stays 0 unless system setting row 1082 exists. The value is an Object, so the
             ' comparison below is late bound.
             Dim VoucherMeEbusinessProcessId As Object = 0
-            If Common.cSession.SystemSettings.Tables("tblSystemSetting") IsNot Nothing AndAlso Common.cSession.SystemSettings.Tables("tblSystemSetting").Rows.Count > 0 AndAlso Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1082").Length > 0 Then
-                VoucherMeEbusinessProcessId = Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1082")(0)("Value")
+            If cSession.SystemSettings.Tables("tblSystemSetting") IsNot Nothing AndAlso cSession.SystemSettings.Tables("tblSystemSetting").Rows.Count > 0 AndAlso cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1082").Length > 0 Then
+                VoucherMeEbusinessProcessId = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1082")(0)("Value")
             End If
             If VoucherMeEbusinessProcessId > CInt(0) Then
-                Dim dtEBusinessProcess As DataTable = Common.cSession.EBusinessProcessList.Tables("tblEbusinessProcess")
+                Dim dtEBusinessProcess As DataTable = cSession.EBusinessProcessList.Tables("tblEbusinessProcess")
                 ' Assumes the process row named by the setting exists. Select(...)(0) throws when
                 ' it does not.
                 Dim Password As String = dtEBusinessProcess.Select("EBusinessProcessID=" + VoucherMeEbusinessProcessId)(0)("Password")

@@ -366,22 +366,22 @@ Partial Public Class frmRetailNew
             dgvProducts.SelectionMode = DataGridViewSelectionMode.FullRowSelect
 
             With dgvProducts.Columns
-                .Add(mCommon.AddDataGridViewColumn("Code", "ProductCode", 125, textAlign:=DataGridViewContentAlignment.NotSet, blnWrap:=True))
-                .Add(mCommon.AddDataGridViewColumn("Description", "ProductName", 320, textAlign:=DataGridViewContentAlignment.NotSet, blnWrap:=True))
-                .Add(mCommon.AddDataGridViewColumn("Quantity", "Quantity", 75, textAlign:=DataGridViewContentAlignment.MiddleCenter))
+                .Add(mCommon.AddDataGridViewColumn("Code", "ProductCode", 125, Alignment:=DataGridViewContentAlignment.NotSet, IsWrapText:=True))
+                .Add(mCommon.AddDataGridViewColumn("Description", "ProductName", 320, Alignment:=DataGridViewContentAlignment.NotSet, IsWrapText:=True))
+                .Add(mCommon.AddDataGridViewColumn("Quantity", "Quantity", 75, Alignment:=DataGridViewContentAlignment.MiddleCenter))
                 ' The currency symbol is a literal in the format, so with "£" a value of 5 shows
                 ' as "£5.00".
-                .Add(mCommon.AddDataGridViewColumn("Restocking Fee", "RestockingFee", 100, textAlign:=DataGridViewContentAlignment.MiddleRight, blnWrap:=True, format:=cSession.CurrencySymbol & "#0.00"))
-                .Add(mCommon.AddDataGridViewColumn("Price", "SellingPrice", 85, textAlign:=DataGridViewContentAlignment.MiddleRight, format:=cSession.CurrencySymbol & "#0.00"))
-                .Add(mCommon.AddDataGridViewColumn("Price", "PriceWithVAT", 75, textAlign:=DataGridViewContentAlignment.MiddleRight, format:=cSession.CurrencySymbol & "#0.00"))
-                .Add(mCommon.AddDataGridViewColumn("Discount", "DiscountAmount", 75, textAlign:=DataGridViewContentAlignment.MiddleRight, format:=cSession.CurrencySymbol & "#0.00"))
+                .Add(mCommon.AddDataGridViewColumn("Restocking Fee", "RestockingFee", 100, Alignment:=DataGridViewContentAlignment.MiddleRight, IsWrapText:=True, sFormat:=cSession.CurrencySymbol & "#0.00"))
+                .Add(mCommon.AddDataGridViewColumn("Price", "SellingPrice", 85, Alignment:=DataGridViewContentAlignment.MiddleRight, sFormat:=cSession.CurrencySymbol & "#0.00"))
+                .Add(mCommon.AddDataGridViewColumn("Price", "PriceWithVAT", 75, Alignment:=DataGridViewContentAlignment.MiddleRight, sFormat:=cSession.CurrencySymbol & "#0.00"))
+                .Add(mCommon.AddDataGridViewColumn("Discount", "DiscountAmount", 75, Alignment:=DataGridViewContentAlignment.MiddleRight, sFormat:=cSession.CurrencySymbol & "#0.00"))
                 ' This column exists only when the kit fund setting is on, so code that uses these
                 ' columns should find them by name, not by position.
                 If bAllowRetailKitFundSystemSetting Then
-                    .Add(mCommon.AddDataGridViewColumn("Kitfund Discount", "UnitCashBackRedemptionDiscount", 130, textAlign:=DataGridViewContentAlignment.MiddleRight, blnWrap:=True, format:=cSession.CurrencySymbol & "#0.00"))
+                    .Add(mCommon.AddDataGridViewColumn("Kitfund Discount", "UnitCashBackRedemptionDiscount", 130, Alignment:=DataGridViewContentAlignment.MiddleRight, IsWrapText:=True, sFormat:=cSession.CurrencySymbol & "#0.00"))
                 End If
-                .Add(mCommon.AddDataGridViewColumn("VAT", "TotalTax", 75, textAlign:=DataGridViewContentAlignment.MiddleRight, blnWrap:=True, format:=cSession.CurrencySymbol & "#0.00"))
-                .Add(mCommon.AddDataGridViewColumn("Total", "Total", 100, textAlign:=DataGridViewContentAlignment.MiddleRight, blnWrap:=True, format:=cSession.CurrencySymbol & "#0.00"))
+                .Add(mCommon.AddDataGridViewColumn("VAT", "TotalTax", 75, Alignment:=DataGridViewContentAlignment.MiddleRight, IsWrapText:=True, sFormat:=cSession.CurrencySymbol & "#0.00"))
+                .Add(mCommon.AddDataGridViewColumn("Total", "Total", 100, Alignment:=DataGridViewContentAlignment.MiddleRight, IsWrapText:=True, sFormat:=cSession.CurrencySymbol & "#0.00"))
             End With
 
 

@@ -47,9 +47,9 @@ Partial Public Class frmSaleConectionWizardNEW
             ' Arguments are positional and must stay in the service's parameter order. The month
             ' totals and overseas flags go to the service. The years and months split is used only
             ' in the rows built here.
-            dsUkAddress = ws.CreateCustomerAddressHistory(intNetworkID, mstrNetworkSaleID, mintTotalMonthsatCurrentAddress, mboolPreviuosAddressOverSeas, mintTotalMonthsatPreviousAddress, mintTotalMonthsatPreviousPreviousAddress, mboolPreviousPreviousAddressOverSeas, _
-                                               mstrCurrentHouseName, mstrCurrentHouseNumber, mstrCurrentPostCode, mstrPreviousHouseName, mstrPreviousHouseNumber, mstrPreviousPostCode, _
-                                               mstrPreviousPreviousHouseName, mstrPreviousPreviousHouseNumber, mstrPreviousPreviousPostCode,
+            dsUkAddress = ws.CreateCustomerAddressHistory(intNetworkID, mstrNetworkSaleID, UcCustomerPanel2.mintTotalMonthsatCurrentAddress, UcCustomerPanel2.mboolPreviuosAddressOverSeas, UcCustomerPanel2.mintTotalMonthsatPreviousAddress, UcCustomerPanel2.mintTotalMonthsatPreviousPreviousAddress, UcCustomerPanel2.mboolPreviousPreviousAddressOverSeas, _
+                                               UcCustomerPanel2.mCurrentHouseName, UcCustomerPanel2.mstrCurrentHouseNumber, UcCustomerPanel2.mstrCurrentPostCode, UcCustomerPanel2.mPreviousHouseName, UcCustomerPanel2.mstrPreviousHouseNumber, UcCustomerPanel2.mstrPreviousPostCode, _
+                                               UcCustomerPanel2.mPreviousPreviousHouseName, UcCustomerPanel2.mstrPreviousPreviousHouseNumber, UcCustomerPanel2.mstrPreviousPreviousPostCode,
                                                mstrEbuisnessUID, mstrEbuisnessPass, mstrEBuisnessUrl)
             ' Clone copies only the columns, so the history table starts empty with the service's
             ' address schema. Every row added below must use those column names.
@@ -71,24 +71,24 @@ Partial Public Class frmSaleConectionWizardNEW
                         ' in the Catch. The single-match paths, which show nothing, leave it
                         ' unchanged.
                         gbAbortPregressThread = True
-                        Dim intSelection As Integer = MsgBox("Address you have entered (Postcode: " & mstrCurrentPostCode & " Address Line1: " & mCurrentAddressLine1 & ") is not found by the network." & vbCrLf & "Do you want to continue with this address entered?" & vbCrLf & "Click ‘NO’ to change the address information." & vbCrLf & "Click ‘YES’ to continue with the address entered.", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "salestar connect")
+                        Dim intSelection As Integer = MsgBox("Address you have entered (Postcode: " & UcCustomerPanel2.mstrCurrentPostCode & " Address Line1: " & mCurrentAddressLine1 & ") is not found by the network." & vbCrLf & "Do you want to continue with this address entered?" & vbCrLf & "Click ‘NO’ to change the address information." & vbCrLf & "Click ‘YES’ to continue with the address entered.", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "salestar connect")
                         If intSelection = vbYes Then
                             dtr = dtAddressHistory.NewRow
-                            dtr("town") = mstrCurrentTown
-                            dtr("streetName") = mstrCurrentStreetName
-                            dtr("postcode") = mstrCurrentPostCode
+                            dtr("town") = UcCustomerPanel2.mstrCurrentTown
+                            dtr("streetName") = UcCustomerPanel2.mstrCurrentStreetName
+                            dtr("postcode") = UcCustomerPanel2.mstrCurrentPostCode
                             ' The entered address has no locality, flat number or county to copy,
                             ' so these columns get False and empty strings.
                             dtr("locality") = False
-                            dtr("houseNumber") = mstrCurrentHouseNumber
-                            dtr("houseName") = mstrCurrentHouseName
+                            dtr("houseNumber") = UcCustomerPanel2.mstrCurrentHouseNumber
+                            dtr("houseName") = UcCustomerPanel2.mCurrentHouseName
                             dtr("flatNumber") = ""
                             dtr("county") = ""
                             ' On every path, years and months come from the form's fields, never
                             ' from the service row.
-                            dtr("years") = mintYearsTimeatCurrentAddress
-                            dtr("months") = mintMonthsTimeatCurrentAddress
-                            dtr("PreviousAddOverseas") = IIf(mboolPreviuosAddressOverSeas, "Yes", "No")
+                            dtr("years") = UcCustomerPanel2.mintYearsTimeatCurrentAddress
+                            dtr("months") = UcCustomerPanel2.mintMonthsTimeatCurrentAddress
+                            dtr("PreviousAddOverseas") = IIf(UcCustomerPanel2.mboolPreviuosAddressOverSeas, "Yes", "No")
                             ' Only this CURRENT-step branch writes "NA" here. The other typed-in
                             ' rows take Yes or No from the form flag.
                             dtr("PreviousPreviousAddOverseas") = "NA"
@@ -111,8 +111,8 @@ Partial Public Class frmSaleConectionWizardNEW
                         dtr("houseName") = dsUkAddress.Tables("tblUkAddress").Rows(0)("houseName")
                         dtr("flatNumber") = dsUkAddress.Tables("tblUkAddress").Rows(0)("flatNumber")
                         dtr("county") = dsUkAddress.Tables("tblUkAddress").Rows(0)("county")
-                        dtr("years") = mintYearsTimeatCurrentAddress
-                        dtr("months") = mintMonthsTimeatCurrentAddress
+                        dtr("years") = UcCustomerPanel2.mintYearsTimeatCurrentAddress
+                        dtr("months") = UcCustomerPanel2.mintMonthsTimeatCurrentAddress
                         dtr("PreviousAddOverseas") = dsUkAddress.Tables("tblUkAddress").Rows(0)("PreviousAddOverseas")
                         dtr("PreviousPreviousAddOverseas") = dsUkAddress.Tables("tblUkAddress").Rows(0)("PreviousPreviousAddOverseas")
                         dtAddressHistory.Rows.Add(dtr)
@@ -122,7 +122,7 @@ Partial Public Class frmSaleConectionWizardNEW
                         ' The caption includes the match count: with 4 rows it reads "Current
                         ' address matching 4  Addresse(s) found".
                         frmAddressList.FrmCaption = "Current address matching " & dsUkAddress.Tables("tblUkAddress").Rows.Count & "  Addresse(s) found"
-                        frmAddressList.SearchAddressType = SearchType.Current
+                        frmAddressList.SearchAddressType = ValidateAddress.AddressSerchType.Current
                         frmAddressList.StartPosition = FormStartPosition.CenterScreen
                         frmAddressList.SalestarOwner = Me
                         frmAddressList.AddressData = dsUkAddress
@@ -139,15 +139,15 @@ Partial Public Class frmSaleConectionWizardNEW
                             dtr("houseName") = drMacthedAddress("houseName")
                             dtr("flatNumber") = drMacthedAddress("flatNumber")
                             dtr("county") = drMacthedAddress("county")
-                            dtr("years") = mintYearsTimeatCurrentAddress
-                            dtr("months") = mintMonthsTimeatCurrentAddress
+                            dtr("years") = UcCustomerPanel2.mintYearsTimeatCurrentAddress
+                            dtr("months") = UcCustomerPanel2.mintMonthsTimeatCurrentAddress
                             dtr("PreviousAddOverseas") = drMacthedAddress("PreviousAddOverseas")
                             dtr("PreviousPreviousAddOverseas") = drMacthedAddress("PreviousPreviousAddOverseas")
                             dtAddressHistory.Rows.Add(dtr)
                             ' ToString turns DBNull fields into empty strings before they are
                             ' mapped onto the Current address lines.
                             MapAddressLines("Current", drMacthedAddress("houseNumber").ToString, drMacthedAddress("flatNumber").ToString, drMacthedAddress("houseName").ToString, drMacthedAddress("streetName").ToString, drMacthedAddress("town").ToString)
-                            If mboolCurrentAddress Then UcCustomerPanel2.SetCurrentAddress()
+                            If UcCustomerPanel2.mboolCurrentAddress Then UcCustomerPanel2.SetCurrentAddress()
                             frmAddressList.Dispose()
                             Return dtAddressHistory
                         Else
@@ -170,23 +170,23 @@ Partial Public Class frmSaleConectionWizardNEW
                     ' Merge adds no table, this lookup fails and control goes to the Catch.
                     If dsCurrentAddressList.Tables("tblUkAddress").Rows.Count = 1 And dsCurrentAddressList.Tables("tblUkAddress").Rows(0)("postcode") = "" Then
                         gbAbortPregressThread = True
-                        Dim intSelection As Integer = MsgBox("Address you have entered (Postcode: " & mstrCurrentPostCode & " Address Line1: " & mCurrentAddressLine1 & ") is not found by the network." & vbCrLf & "Do you want to continue with this address entered?" & vbCrLf & "Click ‘NO’ to change the address information." & vbCrLf & "Click ‘YES’ to continue with the address entered.", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "salestar connect")
+                        Dim intSelection As Integer = MsgBox("Address you have entered (Postcode: " & UcCustomerPanel2.mstrCurrentPostCode & " Address Line1: " & mCurrentAddressLine1 & ") is not found by the network." & vbCrLf & "Do you want to continue with this address entered?" & vbCrLf & "Click ‘NO’ to change the address information." & vbCrLf & "Click ‘YES’ to continue with the address entered.", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "salestar connect")
                         If intSelection = vbYes Then
                             dtr = dtAddressHistory.NewRow
-                            dtr("town") = mstrCurrentTown
-                            dtr("streetName") = mstrCurrentStreetName
-                            dtr("postcode") = mstrCurrentPostCode
+                            dtr("town") = UcCustomerPanel2.mstrCurrentTown
+                            dtr("streetName") = UcCustomerPanel2.mstrCurrentStreetName
+                            dtr("postcode") = UcCustomerPanel2.mstrCurrentPostCode
                             dtr("locality") = False
-                            dtr("houseNumber") = mstrCurrentHouseNumber
-                            dtr("houseName") = mstrCurrentHouseName
+                            dtr("houseNumber") = UcCustomerPanel2.mstrCurrentHouseNumber
+                            dtr("houseName") = UcCustomerPanel2.mCurrentHouseName
                             dtr("flatNumber") = ""
                             dtr("county") = ""
-                            dtr("years") = mintYearsTimeatCurrentAddress
-                            dtr("months") = mintMonthsTimeatCurrentAddress
+                            dtr("years") = UcCustomerPanel2.mintYearsTimeatCurrentAddress
+                            dtr("months") = UcCustomerPanel2.mintMonthsTimeatCurrentAddress
                             ' At the PREVIOUS and PREVIOUSPREVIOUS steps both overseas columns
                             ' come from the form flags, not "NA".
-                            dtr("PreviousAddOverseas") = IIf(mboolPreviuosAddressOverSeas, "Yes", "No")
-                            dtr("PreviousPreviousAddOverseas") = IIf(mboolPreviousPreviousAddressOverSeas, "Yes", "No")
+                            dtr("PreviousAddOverseas") = IIf(UcCustomerPanel2.mboolPreviuosAddressOverSeas, "Yes", "No")
+                            dtr("PreviousPreviousAddOverseas") = IIf(UcCustomerPanel2.mboolPreviousPreviousAddressOverSeas, "Yes", "No")
                             dtAddressHistory.Rows.Add(dtr)
                         Else
                             Cancle3Sale(intNetworkID, "NOTRQ")
@@ -202,15 +202,15 @@ Partial Public Class frmSaleConectionWizardNEW
                         dtr("houseName") = dsCurrentAddressList.Tables("tblUkAddress").Rows(0)("houseName")
                         dtr("flatNumber") = dsCurrentAddressList.Tables("tblUkAddress").Rows(0)("flatNumber")
                         dtr("county") = dsCurrentAddressList.Tables("tblUkAddress").Rows(0)("county")
-                        dtr("years") = mintYearsTimeatCurrentAddress
-                        dtr("months") = mintMonthsTimeatCurrentAddress
+                        dtr("years") = UcCustomerPanel2.mintYearsTimeatCurrentAddress
+                        dtr("months") = UcCustomerPanel2.mintMonthsTimeatCurrentAddress
                         dtr("PreviousAddOverseas") = dsCurrentAddressList.Tables("tblUkAddress").Rows(0)("PreviousAddOverseas")
                         dtr("PreviousPreviousAddOverseas") = dsCurrentAddressList.Tables("tblUkAddress").Rows(0)("PreviousPreviousAddOverseas")
                         dtAddressHistory.Rows.Add(dtr)
                     ElseIf dsCurrentAddressList.Tables("tblUkAddress").Rows.Count > 1 Then
                         gbAbortPregressThread = True
                         frmAddressList.FrmCaption = "Current address matching " & dsCurrentAddressList.Tables("tblUkAddress").Rows.Count & "  Addresse(s) found"
-                        frmAddressList.SearchAddressType = SearchType.Current
+                        frmAddressList.SearchAddressType = ValidateAddress.AddressSerchType.Current
                         frmAddressList.SalestarOwner = Me
                         frmAddressList.StartPosition = FormStartPosition.CenterScreen
                         ' Only the Current-tagged rows are offered here, not the whole service
@@ -227,12 +227,12 @@ Partial Public Class frmSaleConectionWizardNEW
                             dtr("houseName") = drMacthedAddress("houseName")
                             dtr("flatNumber") = drMacthedAddress("flatNumber")
                             dtr("county") = drMacthedAddress("county")
-                            dtr("years") = mintYearsTimeatCurrentAddress
-                            dtr("months") = mintMonthsTimeatCurrentAddress
+                            dtr("years") = UcCustomerPanel2.mintYearsTimeatCurrentAddress
+                            dtr("months") = UcCustomerPanel2.mintMonthsTimeatCurrentAddress
                             dtr("PreviousAddOverseas") = drMacthedAddress("PreviousAddOverseas")
                             dtr("PreviousPreviousAddOverseas") = drMacthedAddress("PreviousPreviousAddOverseas")
                             MapAddressLines("Current", drMacthedAddress("houseNumber").ToString, drMacthedAddress("flatNumber").ToString, drMacthedAddress("houseName").ToString, drMacthedAddress("streetName").ToString, drMacthedAddress("town").ToString)
-                            If mboolCurrentAddress Then UcCustomerPanel2.SetCurrentAddress()
+                            If UcCustomerPanel2.mboolCurrentAddress Then UcCustomerPanel2.SetCurrentAddress()
                             dtAddressHistory.Rows.Add(dtr)
                             frmAddressList.Dispose()
                         Else
@@ -255,21 +255,21 @@ Partial Public Class frmSaleConectionWizardNEW
 
                     If dsPreviousAddress.Tables("tblUkAddress").Rows.Count = 1 And dsPreviousAddress.Tables("tblUkAddress").Rows(0)("postcode") = "" Then
                         gbAbortPregressThread = True
-                        Dim intSelection As Integer = MsgBox("Address you have entered (Postcode: " & mstrPreviousPostCode & " Address Line1: " & mPreviousAddressLine1 & ") is not found by the network." & vbCrLf & "Do you want to continue with this address entered?" & vbCrLf & "Click ‘NO’ to change the address information." & vbCrLf & "Click ‘YES’ to continue with the address entered.", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "salestar connect")
+                        Dim intSelection As Integer = MsgBox("Address you have entered (Postcode: " & UcCustomerPanel2.mstrPreviousPostCode & " Address Line1: " & mPreviousAddressLine1 & ") is not found by the network." & vbCrLf & "Do you want to continue with this address entered?" & vbCrLf & "Click ‘NO’ to change the address information." & vbCrLf & "Click ‘YES’ to continue with the address entered.", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "salestar connect")
                         If intSelection = vbYes Then
                             dtrPrevious = dtAddressHistory.NewRow
-                            dtrPrevious("town") = mstrPreviousTown
-                            dtrPrevious("streetName") = mstrPreviousStreetName
-                            dtrPrevious("postcode") = mstrPreviousPostCode
+                            dtrPrevious("town") = UcCustomerPanel2.mstrPreviousTown
+                            dtrPrevious("streetName") = UcCustomerPanel2.mstrPreviousStreetName
+                            dtrPrevious("postcode") = UcCustomerPanel2.mstrPreviousPostCode
                             dtrPrevious("locality") = False
-                            dtrPrevious("houseNumber") = mstrPreviousHouseNumber
-                            dtrPrevious("houseName") = mstrPreviousHouseName
+                            dtrPrevious("houseNumber") = UcCustomerPanel2.mstrPreviousHouseNumber
+                            dtrPrevious("houseName") = UcCustomerPanel2.mPreviousHouseName
                             dtrPrevious("flatNumber") = ""
                             dtrPrevious("county") = ""
-                            dtrPrevious("years") = mintYearsTimeatPreviousAddress
-                            dtrPrevious("months") = mintMonthsTimeatPreviousAddress
-                            dtrPrevious("PreviousAddOverseas") = IIf(mboolPreviuosAddressOverSeas, "Yes", "No")
-                            dtrPrevious("PreviousPreviousAddOverseas") = IIf(mboolPreviousPreviousAddressOverSeas, "Yes", "No")
+                            dtrPrevious("years") = UcCustomerPanel2.mintYearsTimeatPreviousAddress
+                            dtrPrevious("months") = UcCustomerPanel2.mintMonthsTimeatPreviousAddress
+                            dtrPrevious("PreviousAddOverseas") = IIf(UcCustomerPanel2.mboolPreviuosAddressOverSeas, "Yes", "No")
+                            dtrPrevious("PreviousPreviousAddOverseas") = IIf(UcCustomerPanel2.mboolPreviousPreviousAddressOverSeas, "Yes", "No")
                             dtAddressHistory.Rows.Add(dtrPrevious)
                             Return dtAddressHistory
                         Else
@@ -286,8 +286,8 @@ Partial Public Class frmSaleConectionWizardNEW
                         dtrPrevious("houseName") = dsPreviousAddress.Tables("tblUkAddress").Rows(0)("houseName")
                         dtrPrevious("flatNumber") = dsPreviousAddress.Tables("tblUkAddress").Rows(0)("flatNumber")
                         dtrPrevious("county") = dsPreviousAddress.Tables("tblUkAddress").Rows(0)("county")
-                        dtrPrevious("years") = mintYearsTimeatPreviousAddress
-                        dtrPrevious("months") = mintMonthsTimeatPreviousAddress
+                        dtrPrevious("years") = UcCustomerPanel2.mintYearsTimeatPreviousAddress
+                        dtrPrevious("months") = UcCustomerPanel2.mintMonthsTimeatPreviousAddress
                         dtrPrevious("PreviousAddOverseas") = dsPreviousAddress.Tables("tblUkAddress").Rows(0)("PreviousAddOverseas")
                         dtrPrevious("PreviousPreviousAddOverseas") = dsPreviousAddress.Tables("tblUkAddress").Rows(0)("PreviousPreviousAddOverseas")
                         dtAddressHistory.Rows.Add(dtrPrevious)
@@ -295,7 +295,7 @@ Partial Public Class frmSaleConectionWizardNEW
                     ElseIf dsPreviousAddress.Tables("tblUkAddress").Rows.Count > 1 Then
                         gbAbortPregressThread = True
                         frmAddressList.FrmCaption = "Previous address matching " & dsPreviousAddress.Tables("tblUkAddress").Rows.Count & "  Addresse(s) found"
-                        frmAddressList.SearchAddressType = SearchType.Previous
+                        frmAddressList.SearchAddressType = ValidateAddress.AddressSerchType.Previous
                         frmAddressList.SalestarOwner = Me
                         frmAddressList.StartPosition = FormStartPosition.CenterScreen
                         frmAddressList.AddressData = dsPreviousAddress
@@ -310,13 +310,13 @@ Partial Public Class frmSaleConectionWizardNEW
                             dtrPrevious("houseName") = drMacthedAddress("houseName")
                             dtrPrevious("flatNumber") = drMacthedAddress("flatNumber")
                             dtrPrevious("county") = drMacthedAddress("county")
-                            dtrPrevious("years") = mintYearsTimeatPreviousAddress
-                            dtrPrevious("months") = mintMonthsTimeatPreviousAddress
+                            dtrPrevious("years") = UcCustomerPanel2.mintYearsTimeatPreviousAddress
+                            dtrPrevious("months") = UcCustomerPanel2.mintMonthsTimeatPreviousAddress
                             dtrPrevious("PreviousAddOverseas") = drMacthedAddress("PreviousAddOverseas")
                             dtrPrevious("PreviousPreviousAddOverseas") = drMacthedAddress("PreviousPreviousAddOverseas")
                             dtAddressHistory.Rows.Add(dtrPrevious)
                             MapAddressLines("Previous", drMacthedAddress("houseNumber").ToString, drMacthedAddress("flatNumber").ToString, drMacthedAddress("houseName").ToString, drMacthedAddress("streetName").ToString, drMacthedAddress("town").ToString)
-                            If mboolPreviousAddress Then UcCustomerPanel2.SetPreviousAddress()
+                            If UcCustomerPanel2.mboolPreviousAddress Then UcCustomerPanel2.SetPreviousAddress()
                             frmAddressList.Dispose()
                             Return dtAddressHistory
                         Else
@@ -332,21 +332,21 @@ Partial Public Class frmSaleConectionWizardNEW
                     dsCurrentAddressList.Merge(dsUkAddress.Tables("tblUkAddress").Select("SucsessLevel='Current'"))
                     If dsCurrentAddressList.Tables("tblUkAddress").Rows.Count = 1 And dsCurrentAddressList.Tables("tblUkAddress").Rows(0)("postcode") = "" Then
                         gbAbortPregressThread = True
-                        Dim intSelection As Integer = MsgBox("Address you have entered (Postcode: " & mstrCurrentPostCode & " Address Line1: " & mCurrentAddressLine1 & ") is not found by the network." & vbCrLf & "Do you want to continue with this address entered?" & vbCrLf & "Click ‘NO’ to change the address information." & vbCrLf & "Click ‘YES’ to continue with the address entered.", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "salestar connect")
+                        Dim intSelection As Integer = MsgBox("Address you have entered (Postcode: " & UcCustomerPanel2.mstrCurrentPostCode & " Address Line1: " & mCurrentAddressLine1 & ") is not found by the network." & vbCrLf & "Do you want to continue with this address entered?" & vbCrLf & "Click ‘NO’ to change the address information." & vbCrLf & "Click ‘YES’ to continue with the address entered.", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "salestar connect")
                         If intSelection = vbYes Then
                             dtr = dtAddressHistory.NewRow
-                            dtr("town") = mstrCurrentTown
-                            dtr("streetName") = mstrCurrentStreetName
-                            dtr("postcode") = mstrCurrentPostCode
+                            dtr("town") = UcCustomerPanel2.mstrCurrentTown
+                            dtr("streetName") = UcCustomerPanel2.mstrCurrentStreetName
+                            dtr("postcode") = UcCustomerPanel2.mstrCurrentPostCode
                             dtr("locality") = False
-                            dtr("houseNumber") = mstrCurrentHouseNumber
-                            dtr("houseName") = mstrCurrentHouseName
+                            dtr("houseNumber") = UcCustomerPanel2.mstrCurrentHouseNumber
+                            dtr("houseName") = UcCustomerPanel2.mCurrentHouseName
                             dtr("flatNumber") = ""
                             dtr("county") = ""
-                            dtr("years") = mintYearsTimeatCurrentAddress
-                            dtr("months") = mintMonthsTimeatCurrentAddress
-                            dtr("PreviousAddOverseas") = IIf(mboolPreviuosAddressOverSeas, "Yes", "No")
-                            dtr("PreviousPreviousAddOverseas") = IIf(mboolPreviousPreviousAddressOverSeas, "Yes", "No")
+                            dtr("years") = UcCustomerPanel2.mintYearsTimeatCurrentAddress
+                            dtr("months") = UcCustomerPanel2.mintMonthsTimeatCurrentAddress
+                            dtr("PreviousAddOverseas") = IIf(UcCustomerPanel2.mboolPreviuosAddressOverSeas, "Yes", "No")
+                            dtr("PreviousPreviousAddOverseas") = IIf(UcCustomerPanel2.mboolPreviousPreviousAddressOverSeas, "Yes", "No")
                             dtAddressHistory.Rows.Add(dtr)
                         Else
                             Cancle3Sale(intNetworkID, "NOTRQ")
@@ -362,15 +362,15 @@ Partial Public Class frmSaleConectionWizardNEW
                         dtr("houseName") = dsCurrentAddressList.Tables("tblUkAddress").Rows(0)("houseName")
                         dtr("flatNumber") = dsCurrentAddressList.Tables("tblUkAddress").Rows(0)("flatNumber")
                         dtr("county") = dsCurrentAddressList.Tables("tblUkAddress").Rows(0)("county")
-                        dtr("years") = mintYearsTimeatCurrentAddress
-                        dtr("months") = mintMonthsTimeatCurrentAddress
+                        dtr("years") = UcCustomerPanel2.mintYearsTimeatCurrentAddress
+                        dtr("months") = UcCustomerPanel2.mintMonthsTimeatCurrentAddress
                         dtr("PreviousAddOverseas") = dsCurrentAddressList.Tables("tblUkAddress").Rows(0)("PreviousAddOverseas")
                         dtr("PreviousPreviousAddOverseas") = dsCurrentAddressList.Tables("tblUkAddress").Rows(0)("PreviousPreviousAddOverseas")
                         dtAddressHistory.Rows.Add(dtr)
                     ElseIf dsCurrentAddressList.Tables("tblUkAddress").Rows.Count > 1 Then
                         gbAbortPregressThread = True
                         frmAddressList.FrmCaption = "Current address matching " & dsCurrentAddressList.Tables("tblUkAddress").Rows.Count & "  Addresse(s) found"
-                        frmAddressList.SearchAddressType = SearchType.Current
+                        frmAddressList.SearchAddressType = ValidateAddress.AddressSerchType.Current
                         frmAddressList.SalestarOwner = Me
                         frmAddressList.StartPosition = FormStartPosition.CenterScreen
                         frmAddressList.AddressData = dsCurrentAddressList
@@ -385,13 +385,13 @@ Partial Public Class frmSaleConectionWizardNEW
                             dtr("houseName") = drMacthedAddress("houseName")
                             dtr("flatNumber") = drMacthedAddress("flatNumber")
                             dtr("county") = drMacthedAddress("county")
-                            dtr("years") = mintYearsTimeatCurrentAddress
-                            dtr("months") = mintMonthsTimeatCurrentAddress
+                            dtr("years") = UcCustomerPanel2.mintYearsTimeatCurrentAddress
+                            dtr("months") = UcCustomerPanel2.mintMonthsTimeatCurrentAddress
                             dtr("PreviousAddOverseas") = drMacthedAddress("PreviousAddOverseas")
                             dtr("PreviousPreviousAddOverseas") = drMacthedAddress("PreviousPreviousAddOverseas")
                             dtAddressHistory.Rows.Add(dtr)
                             MapAddressLines("Current", drMacthedAddress("houseNumber").ToString, drMacthedAddress("flatNumber").ToString, drMacthedAddress("houseName").ToString, drMacthedAddress("streetName").ToString, drMacthedAddress("town").ToString)
-                            If mboolCurrentAddress Then UcCustomerPanel2.SetCurrentAddress()
+                            If UcCustomerPanel2.mboolCurrentAddress Then UcCustomerPanel2.SetCurrentAddress()
                             frmAddressList.Dispose()
                         Else
                             Cancle3Sale(intNetworkID, "NOTRQ")
@@ -411,21 +411,21 @@ Partial Public Class frmSaleConectionWizardNEW
                     dsPreviousAddress.Merge(dsUkAddress.Tables("tblUkAddress").Select("SucsessLevel='previous'"))
                     If dsPreviousAddress.Tables("tblUkAddress").Rows.Count = 1 And dsPreviousAddress.Tables("tblUkAddress").Rows(0)("postcode") = "" Then
                         gbAbortPregressThread = True
-                        Dim intSelection As Integer = MsgBox("Address you have entered (Postcode: " & mstrPreviousPostCode & " Address Line1: " & mPreviousAddressLine1 & ") is not found by the network." & vbCrLf & "Do you want to continue with this address entered?" & vbCrLf & "Click ‘NO’ to change the address information." & vbCrLf & "Click ‘YES’ to continue with the address entered.", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "salestar connect")
+                        Dim intSelection As Integer = MsgBox("Address you have entered (Postcode: " & UcCustomerPanel2.mstrPreviousPostCode & " Address Line1: " & mPreviousAddressLine1 & ") is not found by the network." & vbCrLf & "Do you want to continue with this address entered?" & vbCrLf & "Click ‘NO’ to change the address information." & vbCrLf & "Click ‘YES’ to continue with the address entered.", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "salestar connect")
                         If intSelection = vbYes Then
                             dtrPrevious = dtAddressHistory.NewRow
-                            dtrPrevious("town") = mstrPreviousTown
-                            dtrPrevious("streetName") = mstrPreviousStreetName
-                            dtrPrevious("postcode") = mstrPreviousPostCode
+                            dtrPrevious("town") = UcCustomerPanel2.mstrPreviousTown
+                            dtrPrevious("streetName") = UcCustomerPanel2.mstrPreviousStreetName
+                            dtrPrevious("postcode") = UcCustomerPanel2.mstrPreviousPostCode
                             dtrPrevious("locality") = False
-                            dtrPrevious("houseNumber") = mstrPreviousHouseNumber
-                            dtrPrevious("houseName") = mstrPreviousHouseName
+                            dtrPrevious("houseNumber") = UcCustomerPanel2.mstrPreviousHouseNumber
+                            dtrPrevious("houseName") = UcCustomerPanel2.mPreviousHouseName
                             dtrPrevious("flatNumber") = ""
                             dtrPrevious("county") = ""
-                            dtrPrevious("years") = mintYearsTimeatPreviousAddress
-                            dtrPrevious("months") = mintMonthsTimeatPreviousAddress
-                            dtrPrevious("PreviousAddOverseas") = IIf(mboolPreviuosAddressOverSeas, "Yes", "No")
-                            dtrPrevious("PreviousPreviousAddOverseas") = IIf(mboolPreviousPreviousAddressOverSeas, "Yes", "No")
+                            dtrPrevious("years") = UcCustomerPanel2.mintYearsTimeatPreviousAddress
+                            dtrPrevious("months") = UcCustomerPanel2.mintMonthsTimeatPreviousAddress
+                            dtrPrevious("PreviousAddOverseas") = IIf(UcCustomerPanel2.mboolPreviuosAddressOverSeas, "Yes", "No")
+                            dtrPrevious("PreviousPreviousAddOverseas") = IIf(UcCustomerPanel2.mboolPreviousPreviousAddressOverSeas, "Yes", "No")
                             dtAddressHistory.Rows.Add(dtrPrevious)
                         Else
                             Cancle3Sale(intNetworkID, "NOTRQ")
@@ -441,15 +441,15 @@ Partial Public Class frmSaleConectionWizardNEW
                         dtrPrevious("houseName") = dsPreviousAddress.Tables("tblUkAddress").Rows(0)("houseName")
                         dtrPrevious("flatNumber") = dsPreviousAddress.Tables("tblUkAddress").Rows(0)("flatNumber")
                         dtrPrevious("county") = dsPreviousAddress.Tables("tblUkAddress").Rows(0)("county")
-                        dtrPrevious("years") = mintYearsTimeatPreviousAddress
-                        dtrPrevious("months") = mintMonthsTimeatPreviousAddress
+                        dtrPrevious("years") = UcCustomerPanel2.mintYearsTimeatPreviousAddress
+                        dtrPrevious("months") = UcCustomerPanel2.mintMonthsTimeatPreviousAddress
                         dtrPrevious("PreviousAddOverseas") = dsPreviousAddress.Tables("tblUkAddress").Rows(0)("PreviousAddOverseas")
                         dtrPrevious("PreviousPreviousAddOverseas") = dsPreviousAddress.Tables("tblUkAddress").Rows(0)("PreviousPreviousAddOverseas")
                         dtAddressHistory.Rows.Add(dtrPrevious)
                     ElseIf dsPreviousAddress.Tables("tblUkAddress").Rows.Count > 1 Then
                         gbAbortPregressThread = True
                         frmAddressList.FrmCaption = "Previous address matching " & dsPreviousAddress.Tables("tblUkAddress").Rows.Count & "  Addresse(s) found"
-                        frmAddressList.SearchAddressType = SearchType.Previous
+                        frmAddressList.SearchAddressType = ValidateAddress.AddressSerchType.Previous
                         frmAddressList.SalestarOwner = Me
                         frmAddressList.StartPosition = FormStartPosition.CenterScreen
                         frmAddressList.AddressData = dsPreviousAddress
@@ -464,13 +464,13 @@ Partial Public Class frmSaleConectionWizardNEW
                             dtrPrevious("houseName") = drMacthedAddress("houseName")
                             dtrPrevious("flatNumber") = drMacthedAddress("flatNumber")
                             dtrPrevious("county") = drMacthedAddress("county")
-                            dtrPrevious("years") = mintYearsTimeatPreviousAddress
-                            dtrPrevious("months") = mintMonthsTimeatPreviousAddress
+                            dtrPrevious("years") = UcCustomerPanel2.mintYearsTimeatPreviousAddress
+                            dtrPrevious("months") = UcCustomerPanel2.mintMonthsTimeatPreviousAddress
                             dtrPrevious("PreviousAddOverseas") = drMacthedAddress("PreviousAddOverseas")
                             dtrPrevious("PreviousPreviousAddOverseas") = drMacthedAddress("PreviousPreviousAddOverseas")
                             dtAddressHistory.Rows.Add(dtrPrevious)
                             MapAddressLines("Previous", drMacthedAddress("houseNumber").ToString, drMacthedAddress("flatNumber").ToString, drMacthedAddress("houseName").ToString, drMacthedAddress("streetName").ToString, drMacthedAddress("town").ToString)
-                            If mboolPreviousAddress Then UcCustomerPanel2.SetPreviousAddress()
+                            If UcCustomerPanel2.mboolPreviousAddress Then UcCustomerPanel2.SetPreviousAddress()
                             frmAddressList.Dispose()
                         Else
                             Cancle3Sale(intNetworkID, "NOTRQ")
@@ -486,21 +486,21 @@ Partial Public Class frmSaleConectionWizardNEW
                     dsPreviousPreviousAddress.Merge(dsUkAddress.Tables("tblUkAddress").Select("SucsessLevel='previousprevious'"))
                     If dsPreviousPreviousAddress.Tables("tblUkAddress").Rows.Count = 1 And dsPreviousPreviousAddress.Tables("tblUkAddress").Rows(0)("postcode") = "" Then
                         gbAbortPregressThread = True
-                        Dim intSelection As Integer = MsgBox("Address you have entered (Postcode: " & mstrPreviousPreviousPostCode & " Address Line1: " & mPreviousPreviousAddressLine1 & ") is not found by the network." & vbCrLf & "Do you want to continue with this address entered?" & vbCrLf & "Click ‘NO’ to change the address information." & vbCrLf & "Click ‘YES’ to continue with the address entered.", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "salestar connect")
+                        Dim intSelection As Integer = MsgBox("Address you have entered (Postcode: " & UcCustomerPanel2.mstrPreviousPreviousPostCode & " Address Line1: " & mPreviousPreviousAddressLine1 & ") is not found by the network." & vbCrLf & "Do you want to continue with this address entered?" & vbCrLf & "Click ‘NO’ to change the address information." & vbCrLf & "Click ‘YES’ to continue with the address entered.", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "salestar connect")
                         If intSelection = vbYes Then
                             dtrPreviousPrevious = dtAddressHistory.NewRow
-                            dtrPreviousPrevious("town") = mstrPreviousPreviousTown
-                            dtrPreviousPrevious("streetName") = mstrPreviousPreviousStreetName
-                            dtrPreviousPrevious("postcode") = mstrPreviousPreviousPostCode
+                            dtrPreviousPrevious("town") = UcCustomerPanel2.mstrPreviousPreviousTown
+                            dtrPreviousPrevious("streetName") = UcCustomerPanel2.mstrPreviousPreviousStreetName
+                            dtrPreviousPrevious("postcode") = UcCustomerPanel2.mstrPreviousPreviousPostCode
                             dtrPreviousPrevious("locality") = False
-                            dtrPreviousPrevious("houseNumber") = mstrPreviousPreviousHouseNumber
-                            dtrPreviousPrevious("houseName") = mstrPreviousPreviousHouseName
+                            dtrPreviousPrevious("houseNumber") = UcCustomerPanel2.mstrPreviousPreviousHouseNumber
+                            dtrPreviousPrevious("houseName") = UcCustomerPanel2.mPreviousPreviousHouseName
                             dtrPreviousPrevious("flatNumber") = ""
                             dtrPreviousPrevious("county") = ""
-                            dtrPreviousPrevious("years") = mintYearsTimeatPreviousPreviousAddress
-                            dtrPreviousPrevious("months") = mintMonthsTimeatPreviousPreviousAddress
-                            dtrPreviousPrevious("PreviousAddOverseas") = IIf(mboolPreviuosAddressOverSeas, "Yes", "No")
-                            dtrPreviousPrevious("PreviousPreviousAddOverseas") = IIf(mboolPreviousPreviousAddressOverSeas, "Yes", "No")
+                            dtrPreviousPrevious("years") = UcCustomerPanel2.mintYearsTimeatPreviousPreviousAddress
+                            dtrPreviousPrevious("months") = UcCustomerPanel2.mintMonthsTimeatPreviousPreviousAddress
+                            dtrPreviousPrevious("PreviousAddOverseas") = IIf(UcCustomerPanel2.mboolPreviuosAddressOverSeas, "Yes", "No")
+                            dtrPreviousPrevious("PreviousPreviousAddOverseas") = IIf(UcCustomerPanel2.mboolPreviousPreviousAddressOverSeas, "Yes", "No")
                             dtAddressHistory.Rows.Add(dtrPreviousPrevious)
                             ' The table goes back with three rows in order: current, previous,
                             ' previous-previous.
@@ -519,8 +519,8 @@ Partial Public Class frmSaleConectionWizardNEW
                         dtrPreviousPrevious("houseName") = dsPreviousPreviousAddress.Tables("tblUkAddress").Rows(0)("houseName")
                         dtrPreviousPrevious("flatNumber") = dsPreviousPreviousAddress.Tables("tblUkAddress").Rows(0)("flatNumber")
                         dtrPreviousPrevious("county") = dsPreviousPreviousAddress.Tables("tblUkAddress").Rows(0)("county")
-                        dtrPreviousPrevious("years") = mintYearsTimeatPreviousPreviousAddress
-                        dtrPreviousPrevious("months") = mintMonthsTimeatPreviousPreviousAddress
+                        dtrPreviousPrevious("years") = UcCustomerPanel2.mintYearsTimeatPreviousPreviousAddress
+                        dtrPreviousPrevious("months") = UcCustomerPanel2.mintMonthsTimeatPreviousPreviousAddress
                         dtrPreviousPrevious("PreviousAddOverseas") = dsPreviousPreviousAddress.Tables("tblUkAddress").Rows(0)("PreviousAddOverseas")
                         dtrPreviousPrevious("PreviousPreviousAddOverseas") = dsPreviousPreviousAddress.Tables("tblUkAddress").Rows(0)("PreviousPreviousAddOverseas")
                         dtAddressHistory.Rows.Add(dtrPreviousPrevious)
@@ -528,7 +528,7 @@ Partial Public Class frmSaleConectionWizardNEW
                     ElseIf dsPreviousPreviousAddress.Tables("tblUkAddress").Rows.Count > 1 Then
                         gbAbortPregressThread = True
                         frmAddressList.FrmCaption = "Previous Previous address matching " & dsPreviousPreviousAddress.Tables("tblUkAddress").Rows.Count & "  Addresse(s) found"
-                        frmAddressList.SearchAddressType = SearchType.PreviousPrevious
+                        frmAddressList.SearchAddressType = ValidateAddress.AddressSerchType.PreviousPrevious
                         frmAddressList.SalestarOwner = Me
                         frmAddressList.StartPosition = FormStartPosition.CenterScreen
                         frmAddressList.AddressData = dsPreviousPreviousAddress
@@ -543,13 +543,13 @@ Partial Public Class frmSaleConectionWizardNEW
                             dtrPreviousPrevious("houseName") = drMacthedAddress("houseName")
                             dtrPreviousPrevious("flatNumber") = drMacthedAddress("flatNumber")
                             dtrPreviousPrevious("county") = drMacthedAddress("county")
-                            dtrPreviousPrevious("years") = mintYearsTimeatPreviousPreviousAddress
-                            dtrPreviousPrevious("months") = mintMonthsTimeatPreviousPreviousAddress
+                            dtrPreviousPrevious("years") = UcCustomerPanel2.mintYearsTimeatPreviousPreviousAddress
+                            dtrPreviousPrevious("months") = UcCustomerPanel2.mintMonthsTimeatPreviousPreviousAddress
                             dtrPreviousPrevious("PreviousAddOverseas") = drMacthedAddress("PreviousAddOverseas")
                             dtrPreviousPrevious("PreviousPreviousAddOverseas") = drMacthedAddress("PreviousPreviousAddOverseas")
                             dtAddressHistory.Rows.Add(dtrPreviousPrevious)
                             MapAddressLines("PreviousPrevious", drMacthedAddress("houseNumber").ToString, drMacthedAddress("flatNumber").ToString, drMacthedAddress("houseName").ToString, drMacthedAddress("streetName").ToString, drMacthedAddress("town").ToString)
-                            If mboolPreviousPreviousAddress Then UcCustomerPanel2.SetPreviousPreviousAddress()
+                            If UcCustomerPanel2.mboolPreviousPreviousAddress Then UcCustomerPanel2.SetPreviousPreviousAddress()
                             frmAddressList.Dispose()
                             Return dtAddressHistory
                         Else

@@ -94,7 +94,7 @@ Partial Public Class frmSaleConectionWizardNEW
             objNewRow("EmploymentStatusID") = UcCustomerPanel2.EmploymentStatus
             objNewRow("MaritalStatusID") = UcCustomerPanel2.MaritialStatus
             objNewRow("Employer") = ""
-            objNewRow("EmploymentDuration") = mintTotalMonthsTimeWithEmployer
+            objNewRow("EmploymentDuration") = UcCustomerPanel2.mintTotalMonthsTimeWithEmployer
             objNewRow("NumberOfCreditCards") = 0
             objNewRow("BankAccountName") = UcCustomerPanel2.AccountHolderName
             objNewRow("BannkSortCode") = UcCustomerPanel2.BankSortCode
@@ -121,9 +121,9 @@ Partial Public Class frmSaleConectionWizardNEW
             objNewRow("FirstName") = UcCustomerPanel2.FirstName
             objNewRow("MiddleName") = ""
             objNewRow("LastName") = UcCustomerPanel2.LastName
-            objNewRow("Address1") = mCurrentFullAddress
-            objNewRow("Address2") = mPreviousFullAddress
-            objNewRow("Address3") = mPreviousPreviousFullAddress
+            objNewRow("Address1") = UcCustomerPanel2.mCurrentFullAddress
+            objNewRow("Address2") = UcCustomerPanel2.mPreviousFullAddress
+            objNewRow("Address3") = UcCustomerPanel2.mPreviousPreviousFullAddress
             objNewRow("EBusinessProcessID") = mintEbuisnessProcessID
             objNewRow("EmploymentTypeID") = UcCustomerPanel2.EmploymentType
             ' The link runs from connection to check through CreditCheckID, not from this column.
@@ -485,7 +485,7 @@ Partial Public Class frmSaleConectionWizardNEW
             'If trackable item then raise Validate and get Detials to Search again for stock and add
             If drProduct(0)("bTrackable") Then
                 If iSelectedTrackableItemIDs IsNot Nothing Then
-                    Me(0D, -1D, -1D, False, -1D, -1D, -1D, -1D, -1D, pProduct) = iSelectedTrackableItemIDs
+                    Me.TrackableItemIDs(0D, -1D, -1D, False, -1D, -1D, -1D, -1D, -1D, pProduct) = iSelectedTrackableItemIDs
                 End If
                 If cmbPhoneSearch.Tag IsNot Nothing Then
                     ' A product stored on the search combo replaces the pProduct that was passed

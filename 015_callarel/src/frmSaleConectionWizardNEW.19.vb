@@ -163,15 +163,15 @@ Partial Public Class frmSaleConectionWizardNEW : Inherits frmBase
             ci.TransactionID = strVendorTransactionID
 
             Dim cust As New Calritro.View.Common.wsNetworkIntegration.Customer
-            cust.FirstName = mstrFirstName
-            cust.LastName = mstrSurName
+            cust.FirstName = UcCustomerPanel2.mstrFirstName
+            cust.LastName = UcCustomerPanel2.mstrSurName
             ' CDate throws on a date of birth it cannot parse, which ends the check through the
             ' Catch.
-            cust.DOB = CDate(mstrDateofBirth)
+            cust.DOB = CDate(UcCustomerPanel2.mstrDateofBirth)
             cust.DOBSpecified = True
-            cust.Phone = mstrPhoneNumber
+            cust.Phone = UcCustomerPanel2.mstrPhoneNumber
 
-            cust.Status = System.Enum.Parse(GetType(Calritro.View.Common.wsNetworkIntegration.EmploymentStatusType), IIf(IsDBNull(mintEmploymentStatusID), 0, mintEmploymentStatusID))
+            cust.Status = System.Enum.Parse(GetType(Calritro.View.Common.wsNetworkIntegration.EmploymentStatusType), IIf(IsDBNull(UcCustomerPanel2.mintEmploymentStatusID), 0, UcCustomerPanel2.mintEmploymentStatusID))
 
             cust.Title = GetTitle(UcCustomerPanel2.Title.Trim)
             cust.Occupation = UcCustomerPanel2.EmploymentTypeText.Trim
@@ -221,11 +221,11 @@ Partial Public Class frmSaleConectionWizardNEW : Inherits frmBase
                 Dim addCheck1 As New Calritro.View.Common.wsNetworkIntegration.Address
                 addCheck1.AddressLine1 = mCurrentAddressLine1
                 addCheck1.AddressLine2 = mCurrentAddressLine2
-                addCheck1.PostCode = mCurrentPostCode
+                addCheck1.PostCode = UcCustomerPanel2.mCurrentPostCode
                 addCheck1.City = mCurrentCity
-                addCheck1.HouseName = mCurrentHouseName
+                addCheck1.HouseName = UcCustomerPanel2.mCurrentHouseName
                 'According to the documentation of the network this is a mandatory property
-                addCheck1.Country = CStr(mCurrentCountryID)
+                addCheck1.Country = CStr(UcCustomerPanel2.mCurrentCountryID)
                 Dim ResStatus = UcCustomerPanel2.ResidentialStatus
                 ' ResidentialStatus must parse to a ResidentialStatusType member, otherwise
                 ' Enum.Parse throws.
@@ -233,10 +233,10 @@ Partial Public Class frmSaleConectionWizardNEW : Inherits frmBase
                 addCheck1.StatusSpecified = True
 
                 Dim dtCurrent As Date
-                If mCurrentFrom > 0 Then
+                If UcCustomerPanel2.mCurrentFrom > 0 Then
                     ' The months-at-address count is turned into a start date. For example, 18
                     ' gives the date 18 months before now.
-                    dtCurrent = DateAdd(DateInterval.Month, -(mCurrentFrom), Date.Now)
+                    dtCurrent = DateAdd(DateInterval.Month, -(UcCustomerPanel2.mCurrentFrom), Date.Now)
                     addCheck1.DateSince = dtCurrent
                     addCheck1.DateSinceSpecified = True
                 Else
@@ -259,17 +259,17 @@ Partial Public Class frmSaleConectionWizardNEW : Inherits frmBase
                 PreAdd.AddressLine1 = mPreviousAddressLine1
                 PreAdd.AddressLine2 = mPreviousAddressLine2
                 PreAdd.AddressLine3 = mPreviousAddressLine3
-                PreAdd.AddressLine4 = mPreviousAddressLine4
-                PreAdd.PostCode = mPreviousPostCode
+                PreAdd.AddressLine4 = UcCustomerPanel2.mPreviousAddressLine4
+                PreAdd.PostCode = UcCustomerPanel2.mPreviousPostCode
                 PreAdd.City = mPreviousCity
                 'According to the documentation of the network this is a mandatory property
-                PreAdd.Country = CStr(mPreviousCountryID)
-                PreAdd.HouseName = mPreviousHouseName
+                PreAdd.Country = CStr(UcCustomerPanel2.mPreviousCountryID)
+                PreAdd.HouseName = UcCustomerPanel2.mPreviousHouseName
 
                 ' Information to go in Soluation Tag
                 Dim dtPrevious As Date
-                If mPreviousFrom > 0 Then
-                    dtPrevious = DateAdd(DateInterval.Month, -(mPreviousFrom), Date.Now)
+                If UcCustomerPanel2.mPreviousFrom > 0 Then
+                    dtPrevious = DateAdd(DateInterval.Month, -(UcCustomerPanel2.mPreviousFrom), Date.Now)
                     PreAdd.DateSince = dtPrevious
                     PreAdd.DateSinceSpecified = True
                 Else

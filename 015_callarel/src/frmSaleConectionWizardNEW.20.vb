@@ -146,13 +146,13 @@ Partial Public Class frmSaleConectionWizardNEW
             CType(objContractInfo, [TransactionInfo]).DealerPersonCode = netAuth.Password
             ' Any other connection type leaves ConnectionType at its default.
             If tConnectionType = ConnectionTypes.NEW_ Then
-                objContractInfo.ConnectionType = ConnectionType.CONNECTION
+                objContractInfo.ConnectionType = wsNetworkIntegration.ConnectionType.CONNECTION
             ElseIf tConnectionType = ConnectionTypes.UPGRADE Then
-                objContractInfo.ConnectionType = ConnectionType.UPGRADE
+                objContractInfo.ConnectionType = wsNetworkIntegration.ConnectionType.UPGRADE
             ElseIf tConnectionType = ConnectionTypes.PREPAY Then
-                objContractInfo.ConnectionType = ConnectionType.PREPAY
+                objContractInfo.ConnectionType = wsNetworkIntegration.ConnectionType.PREPAY
             ElseIf tConnectionType = ConnectionTypes.MIGRATE Then
-                objContractInfo.ConnectionType = ConnectionType.MIGRATE
+                objContractInfo.ConnectionType = wsNetworkIntegration.ConnectionType.MIGRATE
             End If
             Application.DoEvents()
             ' Service-only mode builds no applicant, address, proof or payment details. It reuses
@@ -178,15 +178,15 @@ Partial Public Class frmSaleConectionWizardNEW
                 Dim applicant = New Customer()
                 applicant.Title = GetTitle(UcCustomerPanel2.Title.Trim)
                 applicant.TitleName = UcCustomerPanel2.Title.Trim.ToUpper
-                applicant.FirstName = mstrFirstName
-                applicant.LastName = mstrSurName
-                applicant.Phone = mstrPhoneNumber
+                applicant.FirstName = UcCustomerPanel2.mstrFirstName
+                applicant.LastName = UcCustomerPanel2.mstrSurName
+                applicant.Phone = UcCustomerPanel2.mstrPhoneNumber
                 Application.DoEvents()
                 ' Option Compare Text makes these comparisons case-insensitive. Any other value
                 ' leaves Gender unset. The same holds for OwnsCreditCard below.
-                If mstrGender = "Female" Then
+                If UcCustomerPanel2.mstrGender = "Female" Then
                     applicant.Gender = Gender.FEMALE
-                ElseIf mstrGender = "Male" Then
+                ElseIf UcCustomerPanel2.mstrGender = "Male" Then
                     applicant.Gender = Gender.MALE
                 End If
                 Application.DoEvents()
@@ -205,7 +205,7 @@ Partial Public Class frmSaleConectionWizardNEW
                 applicant.Company = IIf(IsDBNull(mdsCustomer.Tables("tblCustomer").Rows(0)("OrganisationName")), "", mdsCustomer.Tables("tblCustomer").Rows(0)("OrganisationName"))
                 applicant.CompanyVATNo = IIf(IsDBNull(mdsCustomer.Tables("tblCustomer").Rows(0)("CompanyVATNo")), "", mdsCustomer.Tables("tblCustomer").Rows(0)("CompanyVATNo"))
                 applicant.EmployeeCountID = IIf(IsDBNull(mdsCustomer.Tables("tblCustomer").Rows(0)("EmployeeCountID")), 0, mdsCustomer.Tables("tblCustomer").Rows(0)("EmployeeCountID"))
-                Dim EmploymentStatusID = IIf(IsDBNull(mintEmploymentStatusID), 0, mintEmploymentStatusID)
+                Dim EmploymentStatusID = IIf(IsDBNull(UcCustomerPanel2.mintEmploymentStatusID), 0, UcCustomerPanel2.mintEmploymentStatusID)
 
                 'bANK DETAILS
                 Dim objBankAccount As BankAccount = New BankAccount()
@@ -213,21 +213,21 @@ Partial Public Class frmSaleConectionWizardNEW
                 objBankAccount.AccountHolder = UcCustomerPanel2.AccountHolderName.Trim
                 objBankAccount.AccountNumber = UcCustomerPanel2.BankAccountNumber.Trim
                 objBankAccount.BranchIdentifier = UcCustomerPanel2.BankSortCode.Trim
-                If mintTotalMonthsTimeWithBank > 0 Then
+                If UcCustomerPanel2.mintTotalMonthsTimeWithBank > 0 Then
                     ' The date is today minus the months with the bank. DateAdd clamps the day, so
                     ' one month back from the 31st lands on the last day of the shorter month.
-                    Dim dtAccountSince As Date = DateAdd(DateInterval.Month, -(mintTotalMonthsTimeWithBank), Date.Now)
+                    Dim dtAccountSince As Date = DateAdd(DateInterval.Month, -(UcCustomerPanel2.mintTotalMonthsTimeWithBank), Date.Now)
                     objBankAccount.AccountSince = dtAccountSince
                 End If
                 applicant.BankAccount = objBankAccount
                 applicant.Status = [System].Enum.Parse(GetType(EmploymentStatusType), EmploymentStatusID)
-                If mintTotalMonthsTimeWithEmployer > 0 Then
-                    Dim dtAddedToClub As Date = DateAdd(DateInterval.Month, -(mintTotalMonthsTimeWithEmployer), Date.Now)
+                If UcCustomerPanel2.mintTotalMonthsTimeWithEmployer > 0 Then
+                    Dim dtAddedToClub As Date = DateAdd(DateInterval.Month, -(UcCustomerPanel2.mintTotalMonthsTimeWithEmployer), Date.Now)
                     applicant.CurrentEmploymentDateSince = dtAddedToClub
                 End If
                 ' DOBSpecified is always True, so the date of birth is always sent, whatever
                 ' mstrDateofBirth holds.
-                applicant.DOB = mstrDateofBirth
+                applicant.DOB = UcCustomerPanel2.mstrDateofBirth
                 applicant.DOBSpecified = True
                 Dim applicantProofList As New List(Of Calritro.View.Common.wsNetworkIntegration.CustomerProof)
                 If Not dgvProof.DataSource Is Nothing Then
@@ -318,22 +318,22 @@ Partial Public Class frmSaleConectionWizardNEW
                 Application.DoEvents()
                 If mCurrentCity <> "" Or Not CInfo Is Nothing Then
                     Dim address1 = New wsNetworkIntegration.Address()
-                    address1.HouseName = mCurrentHouseName
+                    address1.HouseName = UcCustomerPanel2.mCurrentHouseName
                     address1.AddressLine1 = mCurrentAddressLine1
                     address1.AddressLine2 = mCurrentAddressLine2
                     address1.AddressLine3 = mCurrentAddressLine3
-                    address1.AddressLine4 = mCurrentAddressLine4
-                    address1.PostCode = mCurrentPostCode
+                    address1.AddressLine4 = UcCustomerPanel2.mCurrentAddressLine4
+                    address1.PostCode = UcCustomerPanel2.mCurrentPostCode
                     address1.City = mCurrentCity
-                    address1.Country = mCurrentCountryID
+                    address1.Country = UcCustomerPanel2.mCurrentCountryID
                     Dim residentialStatus = UcCustomerPanel2.ResidentialStatus
                     address1.Status = [System].Enum.Parse(GetType(ResidentialStatusType), residentialStatus)
                     address1.StatusSpecified = True
                     ' Without a months-at-address value, DateSinceSpecified is False and the
                     ' placeholder date is not sent. Example: 18 months gives a DateSince a year
                     ' and a half back.
-                    If mCurrentFrom > 0 Then
-                        Dim dtAddedToClub As Date = DateAdd(DateInterval.Month, -(mCurrentFrom), Date.Now)
+                    If UcCustomerPanel2.mCurrentFrom > 0 Then
+                        Dim dtAddedToClub As Date = DateAdd(DateInterval.Month, -(UcCustomerPanel2.mCurrentFrom), Date.Now)
                         address1.DateSince = dtAddedToClub
                         address1.DateSinceSpecified = True
                     Else
@@ -352,16 +352,16 @@ Partial Public Class frmSaleConectionWizardNEW
                 Application.DoEvents()
                 If mPreviousCity <> "" Or Not PrevAdd Is Nothing Then
                     Dim address2 = New wsNetworkIntegration.Address()
-                    address2.HouseName = mPreviousHouseName
+                    address2.HouseName = UcCustomerPanel2.mPreviousHouseName
                     address2.AddressLine1 = mPreviousAddressLine1
                     address2.AddressLine2 = mPreviousAddressLine2
                     address2.AddressLine3 = mPreviousAddressLine3
-                    address2.AddressLine4 = mPreviousAddressLine4
-                    address2.PostCode = mPreviousPostCode
+                    address2.AddressLine4 = UcCustomerPanel2.mPreviousAddressLine4
+                    address2.PostCode = UcCustomerPanel2.mPreviousPostCode
                     address2.City = mPreviousCity
-                    address2.Country = mPreviousCountryID
-                    If mPreviousFrom > 0 Then
-                        Dim dtAddedToClub As Date = DateAdd(DateInterval.Month, (-mPreviousFrom), Date.Now)
+                    address2.Country = UcCustomerPanel2.mPreviousCountryID
+                    If UcCustomerPanel2.mPreviousFrom > 0 Then
+                        Dim dtAddedToClub As Date = DateAdd(DateInterval.Month, (-UcCustomerPanel2.mPreviousFrom), Date.Now)
                         address2.DateSince = dtAddedToClub
                         address2.DateSinceSpecified = True
                     Else
@@ -390,8 +390,8 @@ Partial Public Class frmSaleConectionWizardNEW
                     objDebitBankAccount.AccountHolder = UcCustomerPanel2.AccountHolderName.Trim
                     objDebitBankAccount.AccountNumber = UcCustomerPanel2.BankAccountNumber.Trim
                     objDebitBankAccount.SortCode = UcCustomerPanel2.BankSortCode.Trim
-                    If mintTotalMonthsTimeWithBank > 0 Then
-                        Dim dtAccountSince As Date = DateAdd(DateInterval.Month, -(mintTotalMonthsTimeWithBank), Date.Now)
+                    If UcCustomerPanel2.mintTotalMonthsTimeWithBank > 0 Then
+                        Dim dtAccountSince As Date = DateAdd(DateInterval.Month, -(UcCustomerPanel2.mintTotalMonthsTimeWithBank), Date.Now)
                         objDebitBankAccount.AccountSince = dtAccountSince
                     End If
 

@@ -136,17 +136,17 @@ Partial Public Class frmSaleConectionWizardNEW
             If Not dtConnectionDefinition Is Nothing Then
                 ' A category of 0 is treated as 1, and the field itself is updated.
                 iConnectionCategoryID = IIf(iConnectionCategoryID = 0, 1, iConnectionCategoryID)
-                If ConnectionType = ConnectionTypes.PayAsYouGo Then
+                If ConnectionType = ConnectionTypes.PREPAY Then
                     ' Prepaid deals are matched without a connection type; contract deals below
                     ' must not be prepaid, with a null flag counting as not prepaid.
                     strConDefiFilter = "NetworkID={0} AND ServiceProviderID={1} AND ConnectionCategoryID={2} AND bPrepay=1"
                     drConDefi = dtConnectionDefinition.Select(String.Format(strConDefiFilter, NetworkID, ServiceProviderID, iConnectionCategoryID))
                 Else
-                    If ConnectionType = ConnectionTypes.New Then
+                    If ConnectionType = ConnectionTypes.NEW_ Then
                         iConnectionTypeID = 1
-                    ElseIf ConnectionType = ConnectionTypes.Recontract Then
+                    ElseIf ConnectionType = ConnectionTypes.UPGRADE Then
                         iConnectionTypeID = 2
-                    ElseIf ConnectionType = ConnectionTypes.SIMOnly Then
+                    ElseIf ConnectionType = ConnectionTypes.MIGRATE Then
                         iConnectionTypeID = 3
                     End If
                     strConDefiFilter = "NetworkID={0} AND ServiceProviderID={1} AND ConnectionTypeID={2} AND ConnectionCategoryID={3} AND ISNULL(bPrepay,0)=0"

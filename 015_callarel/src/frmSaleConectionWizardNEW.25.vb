@@ -189,8 +189,8 @@ Partial Public Class frmSaleConectionWizardNEW
                         'End Postcode Not Mandatory
 
                         Dim DsCusMandetoryField As DataSet
-                        If Common.cSession.CustomerMandetoryFields IsNot Nothing Then
-                            DsCusMandetoryField = Common.cSession.CustomerMandetoryFields
+                        If cSession.CustomerMandetoryFields IsNot Nothing Then
+                            DsCusMandetoryField = cSession.CustomerMandetoryFields
                         End If
 
                         Dim bCustomerFieldValidation As Boolean = True
@@ -200,7 +200,7 @@ Partial Public Class frmSaleConectionWizardNEW
                         ' customer is never treated as a business.
                         If bCustomerMandetoryFieldValidation = True Then
                             ' A null CustomerTypeID is treated as Residential.
-                            If Not (drSaleCustomer Is Nothing) AndAlso Not (drSaleCustomer.Table.Columns("CustomerTypeID") Is Nothing) AndAlso (IIf(IsDBNull(drSaleCustomer("CustomerTypeID")), CustomerType.Residential, drSaleCustomer("CustomerTypeID")) = CustomerType.Business) Then
+                            If Not (drSaleCustomer Is Nothing) AndAlso Not (drSaleCustomer.Table.Columns("CustomerTypeID") Is Nothing) AndAlso (IIf(IsDBNull(drSaleCustomer("CustomerTypeID")), CustomerType.Personal, drSaleCustomer("CustomerTypeID")) = CustomerType.Corporate) Then
                                 bIsBusinessCustomer = True
                             End If
 
@@ -267,7 +267,7 @@ Partial Public Class frmSaleConectionWizardNEW
                             ' These names are used only in the message text. If a type is missing
                             ' from ptArrGlobal, its name is Nothing and the message shows just the
                             ' count.
-                            For Each ref As Common.wsReference.ReferenceData In ptArrGlobal
+                            For Each ref As wsReference.ReferenceData In ptArrGlobal
                                 If ref.ID = cCONST.ProofType.Identity Then
                                     sIDProof = ref.Name
                                 End If

@@ -256,13 +256,13 @@ Partial Public Class frmSaleConectionWizardNEW
                         gdCell = New DataGridViewTextBoxCell
                         gdCell.Value = dr("ProofFieldName")
                         gdr.Cells.Add(gdCell)
-                        If dr("DataTypeID") = Common.DataType.DateTime Then
+                        If dr("DataTypeID") = DataType.DateTime Then
                             gdCell = New CalendarCell
                             ' Quoting the slashes makes them literal, so 5 March 2024 always shows
                             ' as 05/03/2024 whatever the regional date separator is.
                             CType(gdCell, CalendarCell).Style.Format = "dd'/'MM'/'yyyy"
 
-                        ElseIf dr("DataTypeID") = Common.DataType.MonthYear Then
+                        ElseIf dr("DataTypeID") = DataType.MonthYear Then
                             gdCell = New Calritro.View.Common.CalendarCell
                             CType(gdCell, CalendarCell).Style.Format = "MM/yyyy"
                         Else
@@ -302,7 +302,7 @@ Partial Public Class frmSaleConectionWizardNEW
                                 gdCell = New DataGridViewTextBoxCell
                                 gdCell.Value = dr("ProofFieldName")
                                 gdr.Cells.Add(gdCell)
-                                If dr("DataTypeID") = Common.DataType.DateTime Then
+                                If dr("DataTypeID") = DataType.DateTime Then
                                     gdCell = New CalendarCell
 
                                     CType(gdCell, CalendarCell).Style.Format = "dd'/'MM'/'yyyy"
@@ -312,13 +312,13 @@ Partial Public Class frmSaleConectionWizardNEW
                                         ' being parsed.
                                         CType(gdCell, CalendarCell).Value = Date.ParseExact(drx("ProofFieldValue").ToString, "dd/MM/yyyy", Nothing)
                                     End If
-                                ElseIf dr("DataTypeID") = Common.DataType.CardType Then
+                                ElseIf dr("DataTypeID") = DataType.CardType Then
                                     gdCell = New DataGridViewTextBoxCell
                                     gdCell.Value = drx("ProofFieldValueDescription")
                                     gdCell.Tag = drx("ProofFieldValue")
-                                ElseIf dr("DataTypeID") = Common.DataType.BillType Then
+                                ElseIf dr("DataTypeID") = DataType.BillType Then
                                     gdCell = New DataGridViewTextBoxCell
-                                ElseIf dr("DataTypeID") = Common.DataType.MonthYear Then
+                                ElseIf dr("DataTypeID") = DataType.MonthYear Then
                                     gdCell = New CalendarCell
                                     CType(gdCell, CalendarCell).Style.Format = "MM/yyyy"
                                     If Not (drx("ProofFieldValue") Is Nothing OrElse IsDBNull(drx("ProofFieldValue")) OrElse Trim(drx("ProofFieldValue")) = "") Then

@@ -23,6 +23,13 @@ Partial Public Class frmSaleConectionWizardNEW
         tpBoltons = 3
         tpProofs = 4
         tpCompleteConnection = 5
+        ' The same pages under the names ValidateTabMandetoryFields uses (Insurance has no page here).
+        Starter = tpProduct
+        ConnectionAddon = tpBoltons
+        Customer = tpCustomer
+        Proofs = tpProofs
+        Finish = tpCompleteConnection
+        Insurance = 6
     End Enum
 
     Public Enum TabPagesNew As Integer
@@ -45,6 +52,9 @@ Partial Public Class frmSaleConectionWizardNEW
         TariffeOnly = 1
         Handset = 2
         All = 3
+        Tariffs = TariffeOnly
+        Devices = Handset
+        DevicesandTariffs = All
     End Enum
 
     Private Enum HandsetOption As Integer

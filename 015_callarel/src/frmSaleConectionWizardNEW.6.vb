@@ -337,9 +337,8 @@ Partial Public Class frmSaleConectionWizardNEW
 
             For Each cItem In chkTariffOptions.Items
                 If Not cItem Is Nothing Then
-                    ' ItemData must be a Product, or the cast throws and the whole calculation
-                    ' ends in the message box.
-                    prodTariff = DirectCast(cItem.ItemData, Product)
+                    ' An entry not yet priced (no Product in ItemData) counts as an empty Product.
+                    prodTariff = CType(cItem.ItemData, Product)
                     dGP = dGP + (prodTariff.pPrice + IIf(bEmployeeSale, prodTariff.pCommissionForGP, prodTariff.pNonSaleStaffCommissionForGP) + 0) - _
                         (IIf(cSession.UseDealerPriceasCost, prodTariff.pDealerPrice, IIf(prodTariff.pUseActualCost, prodTariff.pActualCost, prodTariff.pCost)) + prodTariff.pCashBack)
                 End If
@@ -352,7 +351,7 @@ Partial Public Class frmSaleConectionWizardNEW
 
             For Each cItem In chkServices.Items
                 If Not cItem Is Nothing Then
-                    prodTariff = DirectCast(cItem.ItemData, Product)
+                    prodTariff = CType(cItem.ItemData, Product)
                     dGP = dGP + (prodTariff.pPrice + IIf(bEmployeeSale, prodTariff.pCommissionForGP, prodTariff.pNonSaleStaffCommissionForGP) + 0) - _
                      (IIf(cSession.UseDealerPriceasCost, prodTariff.pDealerPrice, IIf(prodTariff.pUseActualCost, prodTariff.pActualCost, prodTariff.pCost)) + prodTariff.pCashBack)
                 End If
@@ -363,7 +362,7 @@ Partial Public Class frmSaleConectionWizardNEW
 
             For Each cItem In cmbInsurance.Items
                 If Not cItem Is Nothing Then
-                    prodTariff = DirectCast(cItem.ItemData, Product)
+                    prodTariff = CType(cItem.ItemData, Product)
                     dGP = dGP + (prodTariff.pPrice + IIf(bEmployeeSale, prodTariff.pCommissionForGP, prodTariff.pNonSaleStaffCommissionForGP) + 0) - _
                     (IIf(cSession.UseDealerPriceasCost, prodTariff.pDealerPrice, IIf(prodTariff.pUseActualCost, prodTariff.pActualCost, prodTariff.pCost)) + prodTariff.pCashBack)
                 End If

@@ -8,13 +8,13 @@ Imports System.Math
 Imports System.Threading
 Imports callarel.mCommon
 Imports callarel.frmAgreement
-Imports salestar.View.Common.Common
-Imports salestar.View.Common.cSession
+Imports Calritro.View.Common.Common
+Imports Calritro.View.Common.cSession
 Imports callarel.wsi
-Imports salestar.View.Common.ws
-Imports salestar.View.Common
+Imports Calritro.View.Common.ws
+Imports Calritro.View.Common
 Imports System.Data.SqlClient
-Imports salestar.View.UserControls
+Imports Calritro.View.UserControls
 Partial Public Class frmSaleConectionWizardNEW
     Inherits frmBase
 

@@ -179,7 +179,7 @@ Partial Public Class frmSaleConectionWizardNEW
             'check if user have rights to save connection when mandetory fields are blank
             If Not (cSession.ChannelList Is Nothing) AndAlso cSession.ChannelList.Tables("tblChannel").Rows.Count > 0 Then
                 'Just required RETAIL validations.
-                Dim drRows() As DataRow = cSession.ChannelList.Tables("tblChannel").Select("ChannelID = " & ChannelTypes.Retail)
+                Dim drRows() As DataRow = cSession.ChannelList.Tables("tblChannel").Select("ChannelID = " & SalesChannel.Retail)
                 If drRows.Length > 0 Then
                     ' A null bValidateMandatoryFields counts as False. This flag is only ever set
                     ' to True here and is never cleared.
@@ -254,6 +254,9 @@ Partial Public Class frmSaleConectionWizardNEW
             ' a relayout for each page.
             Me.tcConectionWizard.SuspendLayout()
 
+            ' The focus goes to the tab strip first: under Mono, removing the page that holds the
+            ' focused control makes the emptied strip select a page it no longer has.
+            Me.ActiveControl = Me.tcConectionWizard
             Me.tcConectionWizard.TabPages.Clear()
             Me.tcConectionWizard.TabPages.AddRange(New System.Windows.Forms.TabPage() {tpgCustomer, tpgProduct, tpgCreditCheck, tpgBoltons, tpgProofs})
 
@@ -273,7 +276,7 @@ Partial Public Class frmSaleConectionWizardNEW
             ' edit, or a new connection that already has a live row and a sale customer, only
             ' locks the customer search and edit buttons.
             If iConnectionID > 0 And mbLayawaySale = False Then
-                DisableAllControls()
+                DisableAllControls(False)
             ElseIf iConnectionID > 0 Then ' if layaway sale
 
                 ' An empty filter with CurrentRows counts the rows that are not deleted.

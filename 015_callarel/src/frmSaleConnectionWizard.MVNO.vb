@@ -78,7 +78,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             If CBool(rwProducts(0)("bTrackable")) Then
 
                 If Not Me.iSelectedTrackableItemIDs Is Nothing Then
-                    Me(0, -1, -1, False, -1, -1, -1, -1, -1, pProduct) = iSelectedTrackableItemIDs
+                    Me.TrackableItemIDs(0, -1, -1, False, -1, -1, -1, -1, -1, pProduct) = iSelectedTrackableItemIDs
                 End If
 
                 If Not cmbPhoneSearch.Tag Is Nothing Then

@@ -158,7 +158,7 @@ Partial Public Class frmSaleConnectionWizardEE
                         ' For example, three matches give the caption "Current address matching 3
                         ' Addresse(s) found".
                         frmAddressList.FrmCaption = "Current address matching " & dsAddress.Tables("tblUkAddress").Rows.Count & "  Addresse(s) found"
-                        frmAddressList.SearchAddressType = ValidateAddress.AddressSerchType.Current
+                        frmAddressList.SearchAddressType = callarel.ValidateAddress.AddressSerchType.Current
                         frmAddressList.StartPosition = FormStartPosition.CenterScreen
                         frmAddressList.SalestarOwner = Me
                         ' At the CURRENT step the whole reply is passed in, since every
@@ -275,7 +275,7 @@ Partial Public Class frmSaleConnectionWizardEE
                     ElseIf dsCurrentaddress.Tables("tblUkAddress").Rows.Count > 1 Then
                         gbAbortPregressThread = True
                         frmAddressList.FrmCaption = "Current address matching " & dsCurrentaddress.Tables("tblUkAddress").Rows.Count & "  Addresse(s) found"
-                        frmAddressList.SearchAddressType = ValidateAddress.AddressSerchType.Current
+                        frmAddressList.SearchAddressType = callarel.ValidateAddress.AddressSerchType.Current
                         frmAddressList.SalestarOwner = Me
                         frmAddressList.StartPosition = FormStartPosition.CenterScreen
                         frmAddressList.AddressData = dsCurrentaddress
@@ -377,7 +377,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
                         gbAbortPregressThread = True
                         frmAddressList.FrmCaption = "Previous address matching " & dsPreviousaddress.Tables("tblUkAddress").Rows.Count & "  Addresse(s) found"
-                        frmAddressList.SearchAddressType = ValidateAddress.AddressSerchType.Previous
+                        frmAddressList.SearchAddressType = callarel.ValidateAddress.AddressSerchType.Previous
                         frmAddressList.SalestarOwner = Me
                         frmAddressList.StartPosition = FormStartPosition.CenterScreen
                         frmAddressList.AddressData = dsPreviousaddress
@@ -475,7 +475,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
                         gbAbortPregressThread = True
                         frmAddressList.FrmCaption = "Current address matching " & dsCurrentaddress.Tables("tblUkAddress").Rows.Count & "  Addresse(s) found"
-                        frmAddressList.SearchAddressType = ValidateAddress.AddressSerchType.Current
+                        frmAddressList.SearchAddressType = callarel.ValidateAddress.AddressSerchType.Current
                         frmAddressList.SalestarOwner = Me
                         frmAddressList.StartPosition = FormStartPosition.CenterScreen
                         frmAddressList.AddressData = dsCurrentaddress
@@ -569,7 +569,7 @@ Partial Public Class frmSaleConnectionWizardEE
                     ElseIf dsPreviousaddress.Tables("tblUkAddress").Rows.Count > 1 Then
                         gbAbortPregressThread = True
                         frmAddressList.FrmCaption = "Previous address matching " & dsPreviousaddress.Tables("tblUkAddress").Rows.Count & "  Addresse(s) found"
-                        frmAddressList.SearchAddressType = ValidateAddress.AddressSerchType.Previous
+                        frmAddressList.SearchAddressType = callarel.ValidateAddress.AddressSerchType.Previous
                         frmAddressList.SalestarOwner = Me
                         frmAddressList.StartPosition = FormStartPosition.CenterScreen
                         frmAddressList.AddressData = dsPreviousaddress
@@ -669,7 +669,7 @@ Partial Public Class frmSaleConnectionWizardEE
                         frmAddressList.FrmCaption = "Previous Previous address matching " & dsPreviousPreviousaddress.Tables("tblUkAddress").Rows.Count & "  Addresse(s) found"
                         ' AddressSerchType.PreviousPrevious and the "PreviousPrevious" key for
                         ' MapAddressLines keep this pick apart from the current and previous ones.
-                        frmAddressList.SearchAddressType = ValidateAddress.AddressSerchType.PreviousPrevious
+                        frmAddressList.SearchAddressType = callarel.ValidateAddress.AddressSerchType.PreviousPrevious
                         frmAddressList.SalestarOwner = Me
                         frmAddressList.StartPosition = FormStartPosition.CenterScreen
                         frmAddressList.AddressData = dsPreviousPreviousaddress

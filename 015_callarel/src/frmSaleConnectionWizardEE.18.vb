@@ -283,12 +283,12 @@ Partial Public Class frmSaleConnectionWizardEE
                     strPhoneNo = txtNewPhoneNumber.Text
                 ElseIf rbtExistingPhone.Checked Then
                     If bIsEditConnection Then
-                        strPhoneNo = cmbSalestarExistingPhoneNo.Text
+                        strPhoneNo = cmbCalritroExistingPhoneNo.Text
                     Else
                         Dim SalestarExistingPhoneNumberDataRow As DataRow
                         ' The cast requires the combo to be bound to DataRowView items; in edit
                         ' mode the combo text is used instead.
-                        SalestarExistingPhoneNumberDataRow = CType(cmbSalestarExistingPhoneNo.SelectedItem, DataRowView).Row
+                        SalestarExistingPhoneNumberDataRow = CType(cmbCalritroExistingPhoneNo.SelectedItem, DataRowView).Row
                         strPhoneNo = SalestarExistingPhoneNumberDataRow("PhoneNumber")
                     End If
                 End If

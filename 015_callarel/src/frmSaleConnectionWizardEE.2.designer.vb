@@ -691,7 +691,6 @@ Partial Class frmSaleConnectionWizardEE
         Me.UcCustomerPanel2.AddressLine4Visible = False
         Me.UcCustomerPanel2.AddressLine5Visible = False
         Me.UcCustomerPanel2.AddressTypeVisible = False
-        Me.UcCustomerPanel2.AddressValidated = False
         Me.UcCustomerPanel2.AutoScroll = True
         Me.UcCustomerPanel2.BackColor = System.Drawing.Color.Transparent
         Me.UcCustomerPanel2.BankAccountNumber = ""
@@ -748,7 +747,7 @@ Partial Class frmSaleConnectionWizardEE
         Me.UcCustomerPanel2.MonthsAtAddress = ""
         Me.UcCustomerPanel2.MonthsBank = ""
         Me.UcCustomerPanel2.Name = "UcCustomerPanel2"
-        Me.UcCustomerPanel2.Network = Calritro.View.UserControls.ucCustomerPanel.eNetwork.Orange
+        Me.UcCustomerPanel2.Network = Calritro.View.UserControls.ucCustomerPanel.eNetwork.EE
         Me.UcCustomerPanel2.NetworkReferenceNo = ""
         Me.UcCustomerPanel2.OwnsCreditCard = ""
         Me.UcCustomerPanel2.PhoneNo = ""

@@ -51,7 +51,7 @@ Partial Public Class frmSaleConnectionWizardEE
     Private oScanner As New cImageScanner
     Private bPDF As Boolean = False
     Private sizeThumbnail As New Size(50, 50)
-    Private noFile As New Bitmap(WinResourceFile.delete2)
+    Private noFile As Bitmap = If(WinResourceFile.delete2 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.delete2))
     Private strTMobileProofID As String = ""
     Private bNextButtonTabchange As Boolean = True
     Private strPhoneNoSimCard As String = ""
@@ -101,8 +101,8 @@ Partial Public Class frmSaleConnectionWizardEE
     Private strCredDbtImmediateRefundMessage As String = ""
     Private bDisplayImmediateRefundMessage As Boolean = False
     Private strVendorTransactionID As String = ""
-    Private bAutoLoadEEConnectionVizard As Boolean = False
-    Private iNetworkIntegCreditCheckID As Integer = 0
+    Friend bAutoLoadEEConnectionVizard As Boolean = False
+    Friend iNetworkIntegCreditCheckID As Integer = 0
     Private bshwTrackableNos As Boolean = False
     Private bFromGrid As Boolean = False
     Private simPrice As Decimal = 0

@@ -269,7 +269,7 @@ Partial Public Class frmSaleConnectionWizardEE
                 End If
             Else
                 'This is for Existing Phone Number
-                If cmbSalestarExistingPhoneNo.SelectedIndex = -1 Then
+                If cmbCalritroExistingPhoneNo.SelectedIndex = -1 Then
                     mboolWaitResponse = False
                     gbAbortPregressThread = True
                     MessageBox.Show("Please select the exsting phone no.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -278,8 +278,8 @@ Partial Public Class frmSaleConnectionWizardEE
 
                 ' The combo's DataSource must be a DataView. The table behind it is read and
                 ' edited directly, so label changes show up in the combo.
-                Dim DtConnectionData As DataTable = CType(cmbSalestarExistingPhoneNo.DataSource, DataView).Table
-                Dim drRow As DataRow() = DtConnectionData.Select("ConnectionID =" & cmbSalestarExistingPhoneNo.SelectedValue)
+                Dim DtConnectionData As DataTable = CType(cmbCalritroExistingPhoneNo.DataSource, DataView).Table
+                Dim drRow As DataRow() = DtConnectionData.Select("ConnectionID =" & cmbCalritroExistingPhoneNo.SelectedValue)
                 If drRow.Length > 0 Then
                     ' A stored bEligibleForUpgrade of 0 is rejected locally, and the operator is
                     ' never asked about it.
@@ -306,8 +306,8 @@ Partial Public Class frmSaleConnectionWizardEE
                             ' Only a label still showing "Not Checked" is rewritten, to
                             ' "<PhoneNumber> | Eligible". AcceptChanges keeps the edited row from
                             ' staying in the Modified state.
-                            If cmbSalestarExistingPhoneNo.Text.Contains("Not Checked") Then
-                                DtConnectionData.Select("ConnectionID =" & cmbSalestarExistingPhoneNo.SelectedValue)(0)("DisplayMember") = drRow(0)("PhoneNumber").ToString() & " | " & "Eligible"
+                            If cmbCalritroExistingPhoneNo.Text.Contains("Not Checked") Then
+                                DtConnectionData.Select("ConnectionID =" & cmbCalritroExistingPhoneNo.SelectedValue)(0)("DisplayMember") = drRow(0)("PhoneNumber").ToString() & " | " & "Eligible"
                                 DtConnectionData.AcceptChanges()
                             End If
                             Return True
@@ -347,15 +347,15 @@ Partial Public Class frmSaleConnectionWizardEE
                 End If
             Else
                 'This is for Existing Phone Number
-                If cmbSalestarExistingPhoneNo.SelectedIndex = -1 Then
+                If cmbCalritroExistingPhoneNo.SelectedIndex = -1 Then
                     mboolWaitResponse = False
                     gbAbortPregressThread = True
                     MessageBox.Show("Please select the exsting phone no.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return False
                 End If
 
-                Dim DtConnectionData As DataTable = CType(cmbSalestarExistingPhoneNo.DataSource, DataView).Table
-                Dim drRow As DataRow() = DtConnectionData.Select("ConnectionID =" & cmbSalestarExistingPhoneNo.SelectedValue)
+                Dim DtConnectionData As DataTable = CType(cmbCalritroExistingPhoneNo.DataSource, DataView).Table
+                Dim drRow As DataRow() = DtConnectionData.Select("ConnectionID =" & cmbCalritroExistingPhoneNo.SelectedValue)
                 If drRow.Length > 0 Then
                     If drRow(0)("bEligibleForUpgrade") = 0 Then
                         mboolWaitResponse = False
@@ -374,8 +374,8 @@ Partial Public Class frmSaleConnectionWizardEE
                             txtPhoneNo.Text = drRow(0)("PhoneNumber")
                             txtRePhoneNo.Text = drRow(0)("PhoneNumber")
                             pnlPaymentMethod.Enabled = False
-                            If cmbSalestarExistingPhoneNo.Text.Contains("Not Checked") Then
-                                DtConnectionData.Select("ConnectionID =" & cmbSalestarExistingPhoneNo.SelectedValue)(0)("DisplayMember") = drRow(0)("PhoneNumber").ToString() & " | " & "Eligible"
+                            If cmbCalritroExistingPhoneNo.Text.Contains("Not Checked") Then
+                                DtConnectionData.Select("ConnectionID =" & cmbCalritroExistingPhoneNo.SelectedValue)(0)("DisplayMember") = drRow(0)("PhoneNumber").ToString() & " | " & "Eligible"
                                 DtConnectionData.AcceptChanges()
                             End If
                             Return True

@@ -165,9 +165,9 @@ Partial Public Class frmSaleConnectionWizardEE
                     ' In edit mode the combo text is used rather than the bound DataRowView
                     ' row.
                     If bIsEditConnection Then
-                        _phonenumber = cmbSalestarExistingPhoneNo.Text
+                        _phonenumber = cmbCalritroExistingPhoneNo.Text
                     Else
-                        Dim _row As DataRow = CType(cmbSalestarExistingPhoneNo.SelectedItem, DataRowView).Row
+                        Dim _row As DataRow = CType(cmbCalritroExistingPhoneNo.SelectedItem, DataRowView).Row
                         _phonenumber = CType(_row("PhoneNumber"), String)
                     End If
 
@@ -187,7 +187,7 @@ Partial Public Class frmSaleConnectionWizardEE
             fetchOFferFrm.NetworkAuth = netAuth
             fetchOFferFrm.ContractInfo = _contractInfo
             fetchOFferFrm.NetworkID = EE_NETWORK_ID
-            fetchOFferFrm.ApplyMRCThreshold = ApplyMRCThreshold
+            fetchOFferFrm.ApplyMRCThreshold = (ApplyMRCThreshold = "Y")
             ' The currency symbol is stripped before conversion, e.g. "£25.00" becomes 25.00.
             ' Text that still isn't numeric throws and is reported by the catch below.
             fetchOFferFrm.MRC = CType(txtMaxMRC.Text.Replace(cSession.CurrencySymbol, ""), Decimal)
@@ -275,7 +275,7 @@ Partial Public Class frmSaleConnectionWizardEE
                     txtOffer.Text = _newRow("OfferID") & " [ EU Fee : £ " & EuFee.ToString & " ] "
                 End If
 
-                If OutOfferInfo.CurrentPricePlanCode IsNot Nothing AndAlso OutOfferInfo.OfferID IsNot Nothing Then
+                If OutOfferInfo.CurrentPricePlanCode IsNot Nothing Then
                     ' This only ever sets the flag to True. An earlier True value survives a
                     ' later offer that differs.
                     If OutOfferInfo.CurrentPricePlanCode = OutOfferInfo.OfferID Then

@@ -32,7 +32,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
         Try
             bIsEditConnection = True
-            Me.Text = Calritro.View.Common.mCommon.GetResourceString("frmSaleConnectionWizard_Text_Edit")
+            Me.Text = mCommon.GetResourceString("frmSaleConnectionWizard_Text_Edit")
             iConnectionID = ConnectionID
 
             dtConnection = dtConnectionTable
@@ -100,28 +100,28 @@ Partial Public Class frmSaleConnectionWizardEE
                         ' over the upgrade premium, so Price 50 with FOC 20 passes 70. A null
                         ' amount counts as 0.
                         If Decimal.Parse(IIf(IsDBNull(dr.Item("FOCAmountForSale")), 0, dr.Item("FOCAmountForSale"))) <> 0 Then
-                            set_ProductIDs(CDec(dr.Item("Commission")), Decimal.Parse(dr.Item("Price") + IIf(IsDBNull(dr.Item("FOCAmountForSale")), 0, dr.Item("FOCAmountForSale"))), CDec(dr.Item("CashBack")), 0, False, CDec(dr.Item("Cost")), CDec(dr.Item("TotalNonSaleStaffCommission")), CDec(dr.Item("TotalCommissionDueForGP")), CDec(dr.Item("TotalNonSaleStaffCommissionForGP")), dr.Item("ProductID"))
+                            Me.ProductIDs(CDec(dr.Item("Commission")), Decimal.Parse(dr.Item("Price") + IIf(IsDBNull(dr.Item("FOCAmountForSale")), 0, dr.Item("FOCAmountForSale"))), CDec(dr.Item("CashBack")), 0, False, CDec(dr.Item("Cost")), CDec(dr.Item("TotalNonSaleStaffCommission")), CDec(dr.Item("TotalCommissionDueForGP")), CDec(dr.Item("TotalNonSaleStaffCommissionForGP"))) = New Integer() {dr.Item("ProductID")}
                         Else
                             If dtConnectionComponent.Columns.Contains("UpgradePremiumForSale") Then
                                 ' With no FOC amount, the upgrade premium is taken off the price,
                                 ' so Price 50 with premium 15 passes 35.
-                                set_ProductIDs(CDec(dr.Item("Commission")), Decimal.Parse(dr.Item("Price") - IIf(IsDBNull(dr.Item("UpgradePremiumForSale")), 0, dr.Item("UpgradePremiumForSale"))), CDec(dr.Item("CashBack")), 0, False, CDec(dr.Item("Cost")), CDec(dr.Item("TotalNonSaleStaffCommission")), CDec(dr.Item("TotalCommissionDueForGP")), CDec(dr.Item("TotalNonSaleStaffCommissionForGP")), dr.Item("ProductID"))
+                                Me.ProductIDs(CDec(dr.Item("Commission")), Decimal.Parse(dr.Item("Price") - IIf(IsDBNull(dr.Item("UpgradePremiumForSale")), 0, dr.Item("UpgradePremiumForSale"))), CDec(dr.Item("CashBack")), 0, False, CDec(dr.Item("Cost")), CDec(dr.Item("TotalNonSaleStaffCommission")), CDec(dr.Item("TotalCommissionDueForGP")), CDec(dr.Item("TotalNonSaleStaffCommissionForGP"))) = New Integer() {dr.Item("ProductID")}
                             Else
-                                set_ProductIDs(CDec(dr.Item("Commission")), CDec(dr.Item("Price")), CDec(dr.Item("CashBack")), 0, False, CDec(dr.Item("Cost")), CDec(dr.Item("TotalNonSaleStaffCommission")), CDec(dr.Item("TotalCommissionDueForGP")), CDec(dr.Item("TotalNonSaleStaffCommissionForGP")), dr.Item("ProductID"))
+                                Me.ProductIDs(CDec(dr.Item("Commission")), CDec(dr.Item("Price")), CDec(dr.Item("CashBack")), 0, False, CDec(dr.Item("Cost")), CDec(dr.Item("TotalNonSaleStaffCommission")), CDec(dr.Item("TotalCommissionDueForGP")), CDec(dr.Item("TotalNonSaleStaffCommissionForGP"))) = New Integer() {dr.Item("ProductID")}
                             End If
                         End If
 
                     Else
                         If dtConnectionComponent.Columns.Contains("UpgradePremiumForSale") Then
-                            Me.set_ProductIDs(CDec(dr.Item("Commission")), Decimal.Parse(dr.Item("Price") - IIf(IsDBNull(dr.Item("UpgradePremiumForSale")), 0, dr.Item("UpgradePremiumForSale"))), _
+                            Me.ProductIDs(CDec(dr.Item("Commission")), Decimal.Parse(dr.Item("Price") - IIf(IsDBNull(dr.Item("UpgradePremiumForSale")), 0, dr.Item("UpgradePremiumForSale"))), _
                                                                 CDec(dr.Item("CashBack")), 0, False, CDec(dr.Item("Cost")), _
                                                                 CDec(dr.Item("TotalNonSaleStaffCommission")), CDec(dr.Item("TotalCommissionDueForGP")), _
-                                                                CDec(dr.Item("TotalNonSaleStaffCommissionForGP")), dr.Item("ProductID"))
+                                                                CDec(dr.Item("TotalNonSaleStaffCommissionForGP"))) = New Integer() {dr.Item("ProductID")}
                         Else
-                            Me.set_ProductIDs(CDec(dr.Item("Commission")), CDec(dr.Item("Price")), _
+                            Me.ProductIDs(CDec(dr.Item("Commission")), CDec(dr.Item("Price")), _
                                                                 CDec(dr.Item("CashBack")), 0, False, CDec(dr.Item("Cost")), _
                                                                 CDec(dr.Item("TotalNonSaleStaffCommission")), CDec(dr.Item("TotalCommissionDueForGP")), _
-                                                                CDec(dr.Item("TotalNonSaleStaffCommissionForGP")), dr.Item("ProductID"))
+                                                                CDec(dr.Item("TotalNonSaleStaffCommissionForGP"))) = New Integer() {dr.Item("ProductID")}
                         End If
                     End If
                 Else
@@ -132,29 +132,29 @@ Partial Public Class frmSaleConnectionWizardEE
                     If iConnectionID < 0 Then
                         If dtConnectionComponent.Columns.Contains("FOCAmountForSale") Then
                             If Decimal.Parse(IIf(IsDBNull(dr.Item("FOCAmountForSale")), 0, dr.Item("FOCAmountForSale"))) <> 0 Then
-                                Me.set_ProductIDs(CDec(dr.Item("Commission")), Decimal.Parse(dr.Item("Price") + IIf(IsDBNull(dr.Item("FOCAmountForSale")), 0, dr.Item("FOCAmountForSale"))), _
+                                Me.TrackableItemIDs(CDec(dr.Item("Commission")), Decimal.Parse(dr.Item("Price") + IIf(IsDBNull(dr.Item("FOCAmountForSale")), 0, dr.Item("FOCAmountForSale"))), _
                                                                 CDec(dr.Item("CashBack")), False, CDec(dr.Item("Cost")), _
-                                                                Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, CDec(dr.Item("ActualCost")), dr.Item("TrackableItemID"))
+                                                                Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, CDec(dr.Item("ActualCost"))) = New Integer() {dr.Item("TrackableItemID")}
                             Else
                                 If dtConnectionComponent.Columns.Contains("UpgradePremiumForSale") Then
-                                    Me.set_ProductIDs(CDec(dr.Item("Commission")), Decimal.Parse(dr.Item("Price") - IIf(IsDBNull(dr.Item("UpgradePremiumForSale")), 0, dr.Item("UpgradePremiumForSale"))), _
+                                    Me.TrackableItemIDs(CDec(dr.Item("Commission")), Decimal.Parse(dr.Item("Price") - IIf(IsDBNull(dr.Item("UpgradePremiumForSale")), 0, dr.Item("UpgradePremiumForSale"))), _
                                                                     CDec(dr.Item("CashBack")), False, CDec(dr.Item("Cost")), _
-                                                                    Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, CDec(dr.Item("ActualCost")), dr.Item("TrackableItemID"))
+                                                                    Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, CDec(dr.Item("ActualCost"))) = New Integer() {dr.Item("TrackableItemID")}
                                 Else
-                                    Me.set_ProductIDs(CDec(dr.Item("Commission")), CDec(dr.Item("Price")), _
+                                    Me.TrackableItemIDs(CDec(dr.Item("Commission")), CDec(dr.Item("Price")), _
                                                          CDec(dr.Item("CashBack")), False, CDec(dr.Item("Cost")), _
-                                                         Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, CDec(dr.Item("ActualCost")), dr.Item("TrackableItemID"))
+                                                         Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, CDec(dr.Item("ActualCost"))) = New Integer() {dr.Item("TrackableItemID")}
                                 End If
                             End If
                         Else
                             If dtConnectionComponent.Columns.Contains("UpgradePremiumForSale") Then
-                                Me.set_ProductIDs(CDec(dr.Item("Commission")), Decimal.Parse(dr.Item("Price") - IIf(IsDBNull(dr.Item("UpgradePremiumForSale")), 0, dr.Item("UpgradePremiumForSale"))), _
+                                Me.TrackableItemIDs(CDec(dr.Item("Commission")), Decimal.Parse(dr.Item("Price") - IIf(IsDBNull(dr.Item("UpgradePremiumForSale")), 0, dr.Item("UpgradePremiumForSale"))), _
                                                                     CDec(dr.Item("CashBack")), False, CDec(dr.Item("Cost")), _
-                                                                    Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, CDec(dr.Item("ActualCost")), dr.Item("TrackableItemID"))
+                                                                    Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, CDec(dr.Item("ActualCost"))) = New Integer() {dr.Item("TrackableItemID")}
                             Else
-                                Me.set_ProductIDs(CDec(dr.Item("Commission")), CDec(dr.Item("Price")), _
+                                Me.TrackableItemIDs(CDec(dr.Item("Commission")), CDec(dr.Item("Price")), _
                                                      CDec(dr.Item("CashBack")), False, CDec(dr.Item("Cost")), _
-                                                     Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, CDec(dr.Item("ActualCost")), dr.Item("TrackableItemID"))
+                                                     Decimal.MinusOne, Decimal.MinusOne, Decimal.MinusOne, CDec(dr.Item("ActualCost"))) = New Integer() {dr.Item("TrackableItemID")}
                             End If
                         End If
                     Else
@@ -186,15 +186,15 @@ Partial Public Class frmSaleConnectionWizardEE
                 Dim m As Integer = CInt(dtConnection.Select("ConnectionID = " & iConnectionID)(0)("ConnectionTypeID"))
                 Dim m1 As Boolean = CBool(dtConnection.Select("ConnectionID = " & iConnectionID)(0)("bPrePay"))
                 If m = 1 And m1 = False Then
-                    tConnectionType = Calritro.View.Common.mCommon.ConnectionTypes.NEW_
+                    tConnectionType = mCommon.ConnectionTypes.NEW_
                 ElseIf m = 2 And m1 = False Then
-                    tConnectionType = Calritro.View.Common.mCommon.ConnectionTypes.UPGRADE
+                    tConnectionType = mCommon.ConnectionTypes.UPGRADE
                 ElseIf m = 3 And m1 = False Then
-                    tConnectionType = Calritro.View.Common.mCommon.ConnectionTypes.MIGRATE
+                    tConnectionType = mCommon.ConnectionTypes.MIGRATE
                 ElseIf m = 1 And m1 = True Then
-                    tConnectionType = Calritro.View.Common.mCommon.ConnectionTypes.PREPAY
+                    tConnectionType = mCommon.ConnectionTypes.PREPAY
                 Else
-                    tConnectionType = Calritro.View.Common.mCommon.ConnectionTypes.ALL
+                    tConnectionType = mCommon.ConnectionTypes.ALL
                     bIsNewConnection = True
                 End If
             End If
@@ -215,7 +215,7 @@ Partial Public Class frmSaleConnectionWizardEE
         Catch ex As Exception
             ' Any failure shows the message and abandons the rest of the load. Products already
             ' added stay in place, and bIsLoadingConnection can be left True.
-            Calritro.View.Common.mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
 

@@ -328,11 +328,11 @@ Partial Public Class frmSaleConnectionWizardEE
                     Exit Select
 
                 'IN TOPUP & NEW BUY editcustomerdatails button not needed
-                Case mCommon.ConnectionTypes.NEW_BUY
+                Case ConnectionTypes.NEW_BUY
 
                 ' Select Case does not fall through in VB, so the empty NEW_BUY case above changes
                 ' nothing and only TOPUP runs these lines.
-                Case mCommon.ConnectionTypes.TOPUP
+                Case ConnectionTypes.TOPUP
                     chkExistingCustomerf.Visible = False        ' FROM 2.02 CONNECTION MUST BE ENABLED IN ALL TABS
                     txtExistingPhonef.Visible = False
                     pnlExistingCustomerToNetwork.Visible = False
@@ -448,9 +448,9 @@ Partial Public Class frmSaleConnectionWizardEE
                         strExistingTelNo = txtNewPhoneNumber.Text
                     ElseIf rbtExistingPhone.Checked Then
                         If bIsEditConnection Then
-                            strExistingTelNo = cmbSalestarExistingPhoneNo.Text
+                            strExistingTelNo = cmbCalritroExistingPhoneNo.Text
                         Else
-                            Dim dr As DataRow = CType(cmbSalestarExistingPhoneNo.SelectedItem, DataRowView).Row
+                            Dim dr As DataRow = CType(cmbCalritroExistingPhoneNo.SelectedItem, DataRowView).Row
                             strExistingTelNo = dr.Item("PhoneNumber")
                         End If
                     End If

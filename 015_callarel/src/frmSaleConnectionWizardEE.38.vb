@@ -202,8 +202,8 @@ Partial Public Class frmSaleConnectionWizardEE
             ' Leaving the credit check page for a saved customer reloads the existing phone
             ' numbers.
             If (Me.tConnectionType = ConnectionTypes.UPGRADE Or Me.tConnectionType = ConnectionTypes.NEW_) AndAlso CType(sender, TabControl).SelectedTab.Name = tpgCreditCheck.Name AndAlso Me.iCustomerID > 0 Then
-                LoadSalestarExistingPhoneNo()
-                cmbSalestarExistingPhoneNo.Select()
+                LoadCalritroExistingPhoneNo()
+                cmbCalritroExistingPhoneNo.Select()
             End If
         End If
     End Sub

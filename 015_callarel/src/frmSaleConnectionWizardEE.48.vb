@@ -158,7 +158,7 @@ Partial Public Class frmSaleConnectionWizardEE
                 objConnectionInfo.DealerContactName = cboProductInformation.SelectedValue
             End If
             objConnectionInfo.DealerPersonCode = netAuth.Password
-            objConnectionInfo.ConnectionType = ConnectionType.UPGRADE_Credit_Check
+            objConnectionInfo.ConnectionType = wsNetworkIntegration.ConnectionType.UPGRADE
 
             Dim objCustomer As New wsNetworkIntegration.Customer
 
@@ -379,7 +379,7 @@ ReDo:
 
                 ' With no existing number selected and no new number typed, the earlier result is
                 ' reused without asking.
-                If Me.cmbSalestarExistingPhoneNo.SelectedIndex = -1 And txtNewPhoneNumber.Text = "" Then
+                If Me.cmbCalritroExistingPhoneNo.SelectedIndex = -1 And txtNewPhoneNumber.Text = "" Then
                     dresponse = Windows.Forms.DialogResult.Yes
                 Else
                     ' The wait flags are cleared before the modal question is shown.

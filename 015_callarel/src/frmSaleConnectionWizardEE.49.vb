@@ -375,7 +375,7 @@ Partial Public Class frmSaleConnectionWizardEE
                     Dim intConnectionsRequested As Integer = IIf(IsDBNull(dsCredit.Tables(0).Rows(0).Item("ConnectionsRequested")), 0, dsCredit.Tables(0).Rows(0).Item("ConnectionsRequested"))
                     Dim mResult As DialogResult = DialogResult.Cancel
                     ' Yes is forced, so the stored result is reused without asking.
-                    If cmbSalestarExistingPhoneNo.SelectedIndex = -1 And txtNewPhoneNumber.Text = "" Then     ''as not asked to display
+                    If cmbCalritroExistingPhoneNo.SelectedIndex = -1 And txtNewPhoneNumber.Text = "" Then     ''as not asked to display
                         mResult = DialogResult.Yes
                     Else
                         ' The waiting flags are cleared before each modal message in this method.

@@ -175,6 +175,9 @@ Partial Public Class frmSaleConnectionWizardEE
             ' Clearing and re-adding the pages fixes the wizard step order: Customer, Proofs,
             ' Credit check, Product, Boltons. SuspendLayout avoids a relayout for each page.
             tcConectionWizard.SuspendLayout()
+            ' Focus leaves the pages first: removing the page that holds the focused control makes
+            ' Mono's WinForms select the emptied tab strip, which throws.
+            Me.ActiveControl = tcConectionWizard
             tcConectionWizard.TabPages.Clear()
             tcConectionWizard.TabPages.AddRange(New TabPage() {tpgCustomer, tpgProofs, tpgCreditCheck, tpgProduct, tpgBoltons})
             tcConectionWizard.ResumeLayout(True)
@@ -397,7 +400,7 @@ Partial Public Class frmSaleConnectionWizardEE
                 ' This searches a copy of the bound view for names that begin with the tariff name
                 ' followed by "Migratefrom". When none match, the saved tariff row is appended to
                 ' the list.
-                Dim migrateRows() As DataRow = CType(cmbTariffSearch.DataSource, DataView).ToTable.AsEnumerable().Where(Function(ro) ro.Field(Of String)("Name").StartsWith(oTariff.pProductName & "Migratefrom") = True).ToArray()
+                Dim migrateRows() As DataRow = CType(cmbTariffSearch.DataSource, DataView).ToTable.AsEnumerable().Where(Function(ro) ro.Field(Of String)("Name").StartsWith(oTariff.pName & "Migratefrom") = True).ToArray()
 
                 If migrateRows.Length = 0 Then
 

@@ -209,7 +209,7 @@ Partial Public Class frmSaleConnectionWizardEE
         Dim sb = New StringBuilder
 
         Dim line = ""
-        For Each word In textArray
+        For Each word As String In textArray
             If (line + word).Length > intMax Then
                 sb.AppendLine(line)
                 line = ""

@@ -327,7 +327,7 @@ Partial Public Class frmSaleConnectionWizardEE
                     ' A DBNull ID becomes False, which converts to 0.
                     Dim iCustomerMandatoryFieldID As Integer = IIf(IsDBNull(drRow.Item("CustomerMandatoryFieldID")), False, drRow.Item("CustomerMandatoryFieldID"))
                     UcCustomerPanel2.DispayMandetoryLabels(bIsMandetory, iCustomerMandatoryFieldID, bIsCompanyTypeBusiness)
-                    If ConnectionType = mCommon.ConnectionTypes.PORT_DUAL_FUEL_IN_ Then
+                    If ConnectionType = ConnectionTypes.PORT_DUAL_FUEL_IN_ Then
                         UcCustomerPanel2.HideSpecificMandoryFields()
                     End If
                 Next
@@ -340,7 +340,7 @@ Partial Public Class frmSaleConnectionWizardEE
                     Dim bIsMandetory As Boolean = CInt(IIf(IsDBNull(drRow.Item("bIsMandatory")), False, drRow.Item("bIsMandatory")))
                     Dim iCustomerMandatoryFieldID As Integer = IIf(IsDBNull(drRow.Item("CustomerMandatoryFieldID")), False, drRow.Item("CustomerMandatoryFieldID"))
                     UcCustomerPanel2.DispayMandetoryLabels(bIsMandetory, iCustomerMandatoryFieldID, False)
-                    If ConnectionType = mCommon.ConnectionTypes.PORT_DUAL_FUEL_IN_ Then
+                    If ConnectionType = ConnectionTypes.PORT_DUAL_FUEL_IN_ Then
                         UcCustomerPanel2.HideSpecificMandoryFields()
                     End If
                 Next

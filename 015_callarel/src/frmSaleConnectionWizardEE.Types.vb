@@ -75,6 +75,93 @@ Partial Public Class frmSaleConnectionWizardEE
         Public pUpgradePremiumForSale As Decimal
         Public pActualCost As Decimal
         Public pUseActualCost As Boolean
+        ''' <summary>Set once the FOC amount for sale has been worked out for the handset (CalculateGP).</summary>
+        Public pIsFOCAmtForSaleCalculated As Boolean
     End Structure
+
+    ' The codes below stand where the pieces name them under this wizard's own names. Where a
+    ' sibling wizard uses the same code by number, the number is taken from there (noted at each);
+    ' the rest are INVENTED and need the real server's numbers.
+
+    ''' <summary>IsRegisterwith3Network's argument: the tariff's bPrePay (0 contract, 1 prepay).</summary>
+    Private Enum NetworkType
+        HC3 = 0
+        STSPP = 1
+    End Enum
+
+    ''' <summary>tblConnection.ConnectionStatusID of a connection not yet made (as frmB2BConnecting stores it).</summary>
+    Private Enum ConnectionStatuses
+        PENDING = 3
+    End Enum
+
+    ''' <summary>The address fields always checked when the customer's address is.</summary>
+    Private Enum enuCustomerMandatoryFields
+        HouseNumber = Calritro.View.UserControls.eCustomerFieldID.AddressLine1
+        Street = Calritro.View.UserControls.eCustomerFieldID.AddressLine2
+    End Enum
+
+    ''' <summary>TrackableFormatTypeID of the trackable formats (1 IMEI, 2 serial, 3 phone number, 5 PIN, as the sibling wizards read them).</summary>
+    Private Enum ItemTrackingTypesEnum
+        IMEI = 1
+        MakeModelSerialNo = 2
+        MobilePhoneNumber = 3
+        PIN = 5
+    End Enum
+
+    ''' <summary>Connection types of special numbers. INVENTED values: need the real server's numbers.</summary>
+    Private Enum enumSaleConnectionTypes
+        HomeZone = 101
+        TourOfDuty = 102
+    End Enum
+
+    ''' <summary>INVENTED value: needs the real server's number.</summary>
+    Private Enum successTypeConst
+        TemporarySuccess = 2
+    End Enum
+
+    ''' <summary>E-business processes of the T-Mobile and Orange tariffs (11 and 13, as the porting check of .12.vb takes them).</summary>
+    Private Enum EBusinessProcess
+        T_MOBILE = 11
+        ORANGE = 13
+    End Enum
+
+    ''' <summary>Function ID of the gross profit feature. INVENTED: needs the real server's number.</summary>
+    Private Enum FeatureEnum
+        CalculateGPWithhandsetTariffPrice = 1167
+    End Enum
+
+    ''' <summary>Customer fields of the network's mandatory list that the panel has no box for. INVENTED IDs (past the panel's eCustomerFieldID).</summary>
+    Private Class ucCustomerFields
+        Public Enum ECustomerFields
+            LNActionDate = 101
+            FirstLineTenancyDate = 102
+            SecoundLineTenancyDate = 103
+            MainAccountSerachKey = 104
+            IsAddressVerified = 105
+        End Enum
+    End Class
+
+    ''' <summary>Connection types of this wizard (the numbers of mCommon.ConnectionTypes where the names match; the rest INVENTED).</summary>
+    Public Enum ConnectionTypes
+        ALL = mCommon.ConnectionTypes.ALL
+        NEW_ = mCommon.ConnectionTypes.NEW_
+        PREPAY = mCommon.ConnectionTypes.PREPAY
+        UPGRADE = mCommon.ConnectionTypes.UPGRADE
+        MIGRATE = mCommon.ConnectionTypes.MIGRATE
+        UPGRADE_ = UPGRADE
+        MIGRATION_ = MIGRATE
+        My_Number = 5
+        CHANGE_HANDSET = 6
+        NEW_BUY = 7
+        TOPUP = 8
+        PORT_DUAL_FUEL_IN_ = 9
+    End Enum
+
+    ''' <summary>
+    ''' The code a sharer tariff's network plan code carries after the plan's own code (a sharer
+    ''' connection's plan "ABC" is the local tariff "ABC" + PlanGroupCode). INVENTED value: needs the
+    ''' real network's code.
+    ''' </summary>
+    Private Const PlanGroupCode As String = "SHR"
 
 End Class

@@ -18,7 +18,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
     Private Sub PopulateOtherNetworks()
         Try
             Dim ds As New DataSet
-            Dim oNetworksList As DataSet = callarel.Salestar.View.Common.cSession.NetworksList
+            Dim oNetworksList As DataSet = Calritro.View.Common.cSession.NetworksList
             Dim dtCustomerNetworksList As DataTable = oNetworksList.Tables(0).Clone
             ' Lists every network except the current one. Clone copies only the schema, so rows
             ' are imported one by one.
@@ -30,7 +30,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             ' network was picked.
             Dim dr As DataRow = dtCustomerNetworksList.NewRow()
             dr("NetworkID") = 0
-            dr("Name") = callarel.Salestar.View.Common.mCommon.TranslateText("<<Not Set>>", "")
+            dr("Name") = Calritro.View.Common.mCommon.TranslateText("<<Not Set>>", "")
             dtCustomerNetworksList.Rows.InsertAt(dr, 0)
             cmdOtherNetworks.DataSource = dtCustomerNetworksList.DefaultView
             cmdOtherNetworks.DisplayMember = "Name"
@@ -52,7 +52,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             Dim drContract As DataRow = dtTariffType.NewRow()
             Dim drPayAsYouGo As DataRow = dtTariffType.NewRow()
             drNotSet = dtTariffType.NewRow()
-            drNotSet("Name") = callarel.Salestar.View.Common.mCommon.TranslateText("<<Not Set>>", "")
+            drNotSet("Name") = Calritro.View.Common.mCommon.TranslateText("<<Not Set>>", "")
             dtTariffType.Rows.InsertAt(drNotSet, 0)
 
             drContract("Name") = "Contract"

@@ -219,7 +219,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             ' Sized to the checked count, so no checks give an empty array rather than Nothing.
             ReDim Preserve sAddtions(Me.chkTariffOptions.CheckedIndices.Count - 1)
             For Each iIndex In chkTariffOptions.CheckedIndices
-                oProduct = CType(CType(chkTariffOptions.Items(iIndex), Calritro.View.cListItems).ItemData, Product)
+                oProduct = CType(CType(chkTariffOptions.Items(iIndex), cListItems).ItemData, Product)
                 sAddtion = oProduct.pProductID
                 sAddtions(iCounter) = sAddtion
                 iCounter = iCounter + 1
@@ -296,7 +296,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             iCounter = 0
             ReDim Preserve sAddtions(Me.chkServices.CheckedIndices.Count - 1)
             For Each iIndex In chkServices.CheckedIndices
-                oProduct = CType(CType(chkServices.Items(iIndex), Calritro.View.cListItems).ItemData, Product)
+                oProduct = CType(CType(chkServices.Items(iIndex), cListItems).ItemData, Product)
                 sAddtion = oProduct.pProductID
                 sAddtions(iCounter) = sAddtion
                 iCounter = iCounter + 1

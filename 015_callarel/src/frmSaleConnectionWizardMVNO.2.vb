@@ -43,7 +43,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
     Private mbDealItem As Boolean = False
     Private bCallGetPrice As Boolean = False
     Private checkOffers As Boolean = False
-    Public EnumHandsetOption As HandsetOption = HandsetOption.HandsetOptional
+    Private EnumHandsetOption As HandsetOption = HandsetOption.HandsetOptional
     Public tCustomerFieldValidationLevel As CustomerFieldValidationLevel = CustomerFieldValidationLevel.NonConnection
     Private bMoreInfo As Boolean = False
     Private blChangeAltered As Boolean = False
@@ -82,7 +82,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
     ''' This bitmap is loaded once per form from the resource file and reused wherever a placeholder
     ''' image is needed.
     ''' </summary>
-    Private noFile As New Bitmap(WinResourceFile.delete2)
+    Private noFile As New Bitmap(If(CType(WinResourceFile.delete2, Image), New Bitmap(50, 50)))
     Dim strTMobileProofID As String = ""
     Private bNextButtonTabchange As Boolean = True
     ''' <summary>

@@ -18,8 +18,12 @@ Partial Public Class frmSaleConnectionWizardMVNO
 #End Region
 
 
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Public Property PhoneNumber As String
+#End If
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Public Property EBusinessProcessID As Integer
+#End If
 
 
 #Region " Procedures"

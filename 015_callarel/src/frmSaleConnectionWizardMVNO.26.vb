@@ -1,7 +1,7 @@
 Option Compare Text
 
 Imports Calritro.View.Common
-Imports callarel.frmUserRightsValidate
+Imports Calritro.View.Common.frmUserRightsValidate
 Imports Spire.Pdf
 Imports calritro.cardtransaction
 Imports Calritro.View.Common.PerformBarcodeScanner
@@ -447,7 +447,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
                             ' Business customers make connection proof mandatory in the field
                             ' checks below.
-                            If Me.drSaleCustomer IsNot Nothing AndAlso Me.drSaleCustomer.Table.Columns("CustomerTypeID") IsNot Nothing AndAlso IIf(IsDBNull(Me.drSaleCustomer("CustomerTypeID")), 0, Me.drSaleCustomer("CustomerTypeID")) = EnumCustomerType.Business Then
+                            If Me.drSaleCustomer IsNot Nothing AndAlso Me.drSaleCustomer.Table.Columns("CustomerTypeID") IsNot Nothing AndAlso IIf(IsDBNull(Me.drSaleCustomer("CustomerTypeID")), 0, Me.drSaleCustomer("CustomerTypeID")) = EnumCustomerType.Corporate Then
                                 bConnectionProofMandatory = True
                             End If
 

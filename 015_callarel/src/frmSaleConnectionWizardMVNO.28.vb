@@ -298,9 +298,9 @@ Partial Public Class frmSaleConnectionWizardMVNO
             strNetwork = strNetwork.ToLower
             ' For any other connection type strTitle stays Nothing, and the title is just the
             ' network name followed by a space.
-            If ConnectionType = ConnectionTypes.NewContract Then
+            If ConnectionType = ConnectionTypes.NEW_ Then
                 strTitle = mCommon.GetResourceString("frmSaleConnectionWizard_Text_New")
-            ElseIf ConnectionType = ConnectionTypes.PrePayConversion Then
+            ElseIf ConnectionType = ConnectionTypes.PREPAY Then
                 strTitle = mCommon.GetResourceString("frmSaleConnectionWizard_Text_Prepay")
             ElseIf ConnectionType = ConnectionTypes.Upgrade Then
                 strTitle = mCommon.GetResourceString("frmSaleConnectionWizard_Text_Upgrade")

@@ -151,7 +151,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             If Not (dtConnection Is Nothing OrElse dtConnection.Rows.Count <= 0) Then
 
                 ' Any row whose product type is not Handset marks the connection as overridden.
-                Dim oNonHandsetTariff = From drCurProd In dtConnection Where CInt(drCurProd!iProductTypeID) <> mCommon.iProductType.Handset Select drCurProd
+                Dim oNonHandsetTariff = From drCurProd In dtConnection Where CInt(drCurProd!iProductTypeID) <> mCommon.ProductType.Handset Select drCurProd
                 IsHandSetTariffOverridenConnection = oNonHandsetTariff.Count > 0
                 ' Besides returning the result, this ticks or clears the override check box to
                 ' match it.

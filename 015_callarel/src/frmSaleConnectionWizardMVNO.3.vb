@@ -24,9 +24,15 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
 #End Region
 #Region "Variable Declaration - Decimals"
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Private dUpgradePremiumForSale As Decimal = 0
+#End If
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Private dFOCAmountForConnectionTable As Decimal = 0
+#End If
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Private dFOCAmountBeforeDeductMargin As Decimal = 0
+#End If
 #End Region
 #Region "Variable Declaration - boolean"
 
@@ -34,12 +40,16 @@ Partial Public Class frmSaleConnectionWizardMVNO
 #End Region
 #Region "Variable Declaration - Boolean"
 
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Private sizeThumbnail = New System.Drawing.Size(50, 50)
+#End If
     ''' <summary>
     ''' The bitmap is created from the resource once per form instance, when the form is
     ''' constructed.
     ''' </summary>
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Private noFile As New System.Drawing.Bitmap(WinResourceFile.delete2)
+#End If
 #End Region
 
 #End Region
@@ -53,13 +63,17 @@ Partial Public Class frmSaleConnectionWizardMVNO
     ''' Only the network and connection type constructor maps this from a connection type. The deal
     ''' and grid constructors leave it at ALL.
     ''' </summary>
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Public tConnectionType As mCommon.ConnectionTypes = mCommon.ConnectionTypes.ALL
+#End If
 
 #Region "Component Info"
 
 #End Region
 
+#If False Then ' repeat of a member built from its fuller copy in another piece
     Private simPrice As Decimal = 0
+#End If
 
     ''' <summary>
     ''' Opens the wizard for a network and connection type, taking the caller's working tables and

@@ -464,7 +464,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             ' path uses oScanner and takes the extension from the image format.
             If My.Computer.Info.OSVersion > "6.0" Then
 
-                imgProof = mCommon.GetScannedImage
+                imgProof = Calritro.View.Common.mCommon.GetScannedImage
                 If IsNothing(imgProof) Then Exit Sub
 
                 ' The preview is built from a clone resized to sizePreviewMaxSize, so imgProof

@@ -22,6 +22,10 @@ Partial Public Class frmSaleConnectionWizardMVNO
         TariffeOnly = 1
         Handset = 2
         All = 3
+        ' The names the product search of .7.vb uses.
+        TariffOnly = TariffeOnly
+        HandsetOnly = Handset
+        BothTariffAndHandset = All
     End Enum
 
     Private Enum HandsetOption As Integer
@@ -44,6 +48,14 @@ Partial Public Class frmSaleConnectionWizardMVNO
         tpBoltons = 3
         tpProofs = 4
         tpCompleteConnection = 5
+        ' The names ValidateTabMandetoryFields checks the same tabs by: the handset and tariff (mobile),
+        ' the bolt-on products, the last (confirm) step; the footer's connection details are no tab here.
+        tpgCustomer = tpCustomer
+        tpgMobile = tpProduct
+        tpgProduct = tpBoltons
+        tpgProofs = tpProofs
+        tpgConfirm = tpCompleteConnection
+        tpgConDetails = 6
     End Enum
 
     Public Enum TabPagesNew As Integer

@@ -401,8 +401,8 @@ Partial Public Class frmSaleConnectionWizardMVNO
                     FilterTariffsByConnectionDefintions(RemoveTariffRestriction(dtProduct))
                 End If
                 If Not iTrackableItemIDs Is Nothing AndAlso iTrackableItemIDs.Length > 0 Then
-                    FilterHandsetsByConnectionDefintionsArrangement(RemoveHandsetRestriction(dtProduct))
-                    FilterTariffsByConnectionDefintionsArrangement(RemoveTariffRestriction(dtProduct))
+                    FilterHandsetsByConnectionDefintions(RemoveHandsetRestriction(dtProduct))
+                    FilterTariffsByConnectionDefintions(RemoveTariffRestriction(dtProduct))
                 End If
             End If
             If bshwTrackableNos = True Then
@@ -499,13 +499,13 @@ Partial Public Class frmSaleConnectionWizardMVNO
         Try
             ' Fills cSession.ReferenceData first. TryGetValue leaves a list as Nothing when its
             ' type is missing, and the matching array then holds only the <<Not Set>> entry.
-            Common.GetReferenceData(New ReferenceDataType() {ReferenceDataType.ProofType, ReferenceDataType.CreditStatus})
+            Common.GetReferenceData(New wsReference.ReferenceDataType() {wsReference.ReferenceDataType.ProofType, wsReference.ReferenceDataType.CreditStatus})
 
             Dim ptArr As List(Of ReferenceData) = Nothing
             Dim creditArr As List(Of ReferenceData) = Nothing
 
-            cSession.ReferenceData.TryGetValue(ReferenceDataType.ProofType, ptArr)
-            cSession.ReferenceData.TryGetValue(ReferenceDataType.CreditStatus, creditArr)
+            cSession.ReferenceData.TryGetValue(wsReference.ReferenceDataType.ProofType, ptArr)
+            cSession.ReferenceData.TryGetValue(wsReference.ReferenceDataType.CreditStatus, creditArr)
 
             ' The upper bound equals the value from CheckNullAndReturnArraySize, so the array has
             ' one slot more than that value. With 4, the indexes run 0 to 4. Slot 0 takes the
@@ -518,12 +518,12 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
             inotset.ID = 0
             inotset.Name = mCommon.TranslateText("<<Not Set>>", "")
-            inotset.DataType = ReferenceDataType.ProofType
+            inotset.DataType = wsReference.ReferenceDataType.ProofType
 
 
             inotsetcr.ID = 0
             inotsetcr.Name = mCommon.TranslateText("<<Not Set>>", "")
-            inotsetcr.DataType = ReferenceDataType.CreditStatus
+            inotsetcr.DataType = wsReference.ReferenceDataType.CreditStatus
 
             If Not ptArr Is Nothing Then
                 ' Copying from target index 1 keeps slot 0 free for <<Not Set>>. CopyTo throws if

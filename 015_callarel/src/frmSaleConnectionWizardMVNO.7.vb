@@ -23,15 +23,15 @@ Partial Public Class frmSaleConnectionWizardMVNO
         Try
             ' With no company table or no company row, both automation flags are turned off and
             ' the service settings keep their previous values.
-            If Common.cSession.CompanyData.Tables("tblCompany") Is Nothing Then
+            If cSession.CompanyData.Tables("tblCompany") Is Nothing Then
                 mbUseBankInfoAutomation = False
                 mbUsePostCodeAutomation = False
-            ElseIf Common.cSession.CompanyData.Tables("tblCompany").Rows.Count = 0 Then
+            ElseIf cSession.CompanyData.Tables("tblCompany").Rows.Count = 0 Then
                 mbUseBankInfoAutomation = False
                 mbUsePostCodeAutomation = False
             Else
                 ' Only the first company row is read.
-                Dim row As DataRow = Common.cSession.CompanyData.Tables("tblCompany").Rows(0)
+                Dim row As DataRow = cSession.CompanyData.Tables("tblCompany").Rows(0)
                 ' A null flag becomes 0, which is False.
                 mbUseBankInfoAutomation = IIf(IsDBNull(row("UseBankInfoAutomation")) = True, 0, row("UseBankInfoAutomation"))
                 mbUsePostCodeAutomation = IIf(IsDBNull(row("UsePostCodeAutomation")) = True, 0, row("UsePostCodeAutomation"))

@@ -308,7 +308,9 @@ Partial Class frmSaleConnectionWizardMVNO
         Me.UcCustomerPanel1.AddressLine4Visible = False
         Me.UcCustomerPanel1.AddressLine5Visible = False
         Me.UcCustomerPanel1.AddressTypeVisible = False
+#If False Then ' AddressValidated is read-only in this ucCustomerPanel; False is where it starts
         Me.UcCustomerPanel1.AddressValidated = False
+#End If
         Me.UcCustomerPanel1.BackColor = System.Drawing.Color.Transparent
         Me.UcCustomerPanel1.BankAccountNumber = ""
         Me.UcCustomerPanel1.BankName = ""
@@ -783,7 +785,9 @@ Partial Class frmSaleConnectionWizardMVNO
         Me.UcCustomerPanel2.AddressLine4Visible = False
         Me.UcCustomerPanel2.AddressLine5Visible = False
         Me.UcCustomerPanel2.AddressTypeVisible = False
+#If False Then ' AddressValidated is read-only in this ucCustomerPanel; False is where it starts
         Me.UcCustomerPanel2.AddressValidated = False
+#End If
         Me.UcCustomerPanel2.AutoScroll = True
         Me.UcCustomerPanel2.BackColor = System.Drawing.Color.Transparent
         Me.UcCustomerPanel2.BankAccountNumber = ""

@@ -62,7 +62,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
     ''' Thumbnails are sized to 50 by 50 pixels.
     ''' </summary>
     Dim sizeThumbnail As Size = New Size(50, 50)
-    Dim noFile As System.Drawing.Bitmap = New Bitmap(WinResourceFile.delete2)
+    Dim noFile As System.Drawing.Bitmap = New Bitmap(If(CType(WinResourceFile.delete2, Image), New Bitmap(50, 50)))
 
     Private strTMobileProofID As String = ""
     Private bNextButtonTabchange As Boolean = True

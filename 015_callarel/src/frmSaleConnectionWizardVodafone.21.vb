@@ -340,9 +340,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
                 .HandsetName = CType(Me.txtSelectedDevice.Tag, Product).pName
                 .PhoneNumber = txtPhoneNo.Text
                 .IMEI = strIMEI
-                .StoreName = LogedInSiteName
+                .StoreName = cSession.LogedInSiteName
                 .StoreCode = GetEBusinessProcessSortCode(iEBusinessProcessID, LogedInSiteID)
-                .Salesman = UserFullName
+                .Salesman = cSession.UserFullName
                 ' The premium text is taken from the product's Description column.
                 .Premium = GetInurancePremium(iProductID)
                 .EBusinessProcessID = iEBusinessProcessID

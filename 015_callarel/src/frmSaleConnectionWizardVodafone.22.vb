@@ -121,28 +121,28 @@ Partial Public Class frmSaleConnectionWizardVodafone
                         ' The progress window runs on its own thread. The abort flag is reset
                         ' before the thread starts, and every exit path after that sets it back to
                         ' True, including failure and exceptions.
-                        Calritro.View.Common.mCommon.gbAbortPregressThread = False
-                        Calritro.View.Common.mCommon.gsProgressMessage = "Performing credit check..."
-                        Calritro.View.Common.mCommon.gbShowTPointLog = False
-                        Dim threadLoadingForms As New Threading.Thread(AddressOf Calritro.View.Common.mCommon.ShowProgressWindow)
+                        mCommon.gbAbortPregressThread = False
+                        mCommon.gsProgressMessage = "Performing credit check..."
+                        mCommon.gbShowTPointLog = False
+                        Dim threadLoadingForms As New Threading.Thread(AddressOf mCommon.ShowProgressWindow)
                         threadLoadingForms.Start()
 
 
                         ' On failure this returns early, after closing the progress window and
                         ' clearing the wait flag.
                         If CustomerCreditStatusCheck(iNetworkID) = False Then
-                            Calritro.View.Common.mCommon.gbAbortPregressThread = True
+                            mCommon.gbAbortPregressThread = True
                             mboolWaitResponse = False
                             Return
                         End If
                     End If
                     mboolWaitResponse = False
 
-                    Calritro.View.Common.mCommon.gbAbortPregressThread = True
+                    mCommon.gbAbortPregressThread = True
 
                 End If
             Else
-                Calritro.View.Common.mCommon.MsgBox("Online credit check cannot be done with selected tariff.", MsgBoxStyle.Information, "salestar connect")
+                mCommon.MsgBox("Online credit check cannot be done with selected tariff.", MsgBoxStyle.Information, "salestar connect")
                 Exit Sub
             End If
 
@@ -150,7 +150,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
             ' Exceptions are not reported to the user; only the wait flag and the progress window
             ' are reset.
             mboolWaitResponse = False
-            Calritro.View.Common.mCommon.gbAbortPregressThread = True
+            mCommon.gbAbortPregressThread = True
         End Try
 
 
@@ -175,16 +175,16 @@ Partial Public Class frmSaleConnectionWizardVodafone
             Dim bIsPrepayUnregistered As Boolean
             ' NEW_ and PREPAY both search as type 1, and only PREPAY is flagged as unregistered.
             ' UPGRADE maps to 2, MIGRATE to 3, and anything else to 0.
-            If tConnectionType = Calritro.View.Common.mCommon.ConnectionTypes.NEW_ Then
+            If tConnectionType = mCommon.ConnectionTypes.NEW_ Then
                 iConnectionType = 1
                 bIsPrepayUnregistered = False
-            ElseIf tConnectionType = Calritro.View.Common.mCommon.ConnectionTypes.PREPAY Then
+            ElseIf tConnectionType = mCommon.ConnectionTypes.PREPAY Then
                 iConnectionType = 1
                 bIsPrepayUnregistered = True
-            ElseIf tConnectionType = Calritro.View.Common.mCommon.ConnectionTypes.UPGRADE Then
+            ElseIf tConnectionType = mCommon.ConnectionTypes.UPGRADE Then
                 iConnectionType = 2
                 bIsPrepayUnregistered = False
-            ElseIf tConnectionType = Calritro.View.Common.mCommon.ConnectionTypes.MIGRATE Then
+            ElseIf tConnectionType = mCommon.ConnectionTypes.MIGRATE Then
                 iConnectionType = 3
                 bIsPrepayUnregistered = False
             Else
@@ -193,7 +193,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
             End If
             ' Upgrades search on iUpgradeNetworkID instead of iNetworkID. The network combo is
             ' locked in both cases.
-            If tConnectionType = Calritro.View.Common.mCommon.ConnectionTypes.UPGRADE Then
+            If tConnectionType = mCommon.ConnectionTypes.UPGRADE Then
                 oProductSearch.cboNetwork.SelectedValue = iUpgradeNetworkID
 
                 oProductSearch.ConnectionProductSearch(IIf(txtSelectedDevice.Tag Is Nothing, 0, CType(txtSelectedDevice.Tag, Product).pProductID), True, IIf(bIsEditConnection, iServiceProviderID, 0), iUpgradeNetworkID, iConnectionType, bIsPrepayUnregistered)
@@ -224,7 +224,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
             DissablePINButtons()
         Catch ex As Exception
             ' Exceptions only close the progress window; no message is shown.
-            Calritro.View.Common.mCommon.gbAbortPregressThread = True
+            mCommon.gbAbortPregressThread = True
         End Try
 
     End Sub
@@ -341,7 +341,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
             SetAutomateStyle()
             DissablePINButtons()
         Catch ex As Exception
-            Calritro.View.Common.mCommon.gbAbortPregressThread = True
+            mCommon.gbAbortPregressThread = True
         End Try
 
     End Sub

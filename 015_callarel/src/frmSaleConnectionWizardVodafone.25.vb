@@ -50,6 +50,10 @@ Partial Public Class frmSaleConnectionWizardVodafone
         TariffeOnly = 1
         Handset = 2
         All = 3
+        ' The names FillOtherProductToProductSerach (.6.vb) lists them by.
+        Tariff = TariffeOnly
+        Phone = Handset
+        TariffAndPhone = All
     End Enum
     Private Enum HandsetOption
         OptionalSelection = 0

@@ -8,7 +8,7 @@ Imports System.Data.SqlClient
 Imports System.Management
 Imports Calritro.View.Common
 Imports Calritro.View.Customer
-Imports callarel.frmUserRightsValidate
+Imports Calritro.View.Common.frmUserRightsValidate
 
 #End Region
 
@@ -31,16 +31,16 @@ Partial Public Class frmSaleConnectionWizardVodafone
             chkProofShowPrevious.Enabled = mCommon.CheckUserRight(Enums.UserRights.VerifyCustomer, bReadOnly, False)
             ' Reads row 0 of the first company table, so that table must have at least one row.
             ' DBNull counts as False.
-            Dim ibSearchCustomerFirst As Boolean = IIf(IsDBNull(Common.cSession.CompanyData.Tables(0).Rows(0)("SearchCustomerFirst")), False, Common.cSession.CompanyData.Tables(0).Rows(0)("SearchCustomerFirst"))
-            If Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=57").Length > 0 Then
-                Dim drPaste As DataRow = Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=57")(0)
+            Dim ibSearchCustomerFirst As Boolean = IIf(IsDBNull(cSession.CompanyData.Tables(0).Rows(0)("SearchCustomerFirst")), False, cSession.CompanyData.Tables(0).Rows(0)("SearchCustomerFirst"))
+            If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=57").Length > 0 Then
+                Dim drPaste As DataRow = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=57")(0)
                 ' Setting 57 decides whether clipboard shortcuts work in the re-entered phone
                 ' number. DBNull leaves them enabled.
                 txtRePhoneNo.ShortcutsEnabled = IIf(IsDBNull(drPaste("Value")), True, CBool(drPaste("Value")))
             End If
 #Region " Retail Mandetory Field Validation "
-            If Not Common.cSession.ChannelList Is Nothing AndAlso Common.cSession.ChannelList.Tables("tblChannel").Rows.Count > 0 Then
-                Dim drRetailMandetoryField() As DataRow = Common.cSession.ChannelList.Tables("tblChannel").Select("ChannelID = " & Common.enumSystemChannel.RETAIL)
+            If Not cSession.ChannelList Is Nothing AndAlso cSession.ChannelList.Tables("tblChannel").Rows.Count > 0 Then
+                Dim drRetailMandetoryField() As DataRow = cSession.ChannelList.Tables("tblChannel").Select("ChannelID = " & mCommon.SaleOrderChannel.Retail)
                 If drRetailMandetoryField.Length > 0 Then
                     ' DBNull counts as 0, so the retail check stays off unless the channel row
                     ' says True.
@@ -52,8 +52,8 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
 #End Region
 
-            If Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=111").Length > 0 Then
-                bDisplayNameAndAddressDetailsFullCAPS = Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=111")(0)("Value")
+            If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=111").Length > 0 Then
+                bDisplayNameAndAddressDetailsFullCAPS = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=111")(0)("Value")
             End If
             If bDisplayNameAndAddressDetailsFullCAPS Then
             End If
@@ -93,7 +93,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
             sizePreviewMaxSize = picProofPreview.Size
             ' The GP label is shown only to users with at least read-only Connections rights.
-            bDisplayGP = VerifyUserRight(Enums.UserRights.Connections, Enums.UserRightLevels.ReadOnly, Common.cSession.LogedInEmployeeID, False)
+            bDisplayGP = VerifyUserRight(Enums.UserRights.Connections, Enums.UserRightLevels.ReadOnly, cSession.LogedInEmployeeID, False)
             lblGP.Visible = bDisplayGP
             If Not bIsEditConnection Then
                 If TypeOf (SalestarOwner) Is frmSale Then
@@ -117,7 +117,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
             End If
 
 
-            bAllowEditBankDetail = VerifyUserRight(Enums.UserRights.EditCustomerBankDetail, Enums.UserRightLevels.FullAccess, Common.cSession.LogedInEmployeeID, False)
+            bAllowEditBankDetail = VerifyUserRight(Enums.UserRights.EditCustomerBankDetail, Enums.UserRightLevels.FullAccess, cSession.LogedInEmployeeID, False)
             UcCustomerPanel2.DesableBankDetail(bAllowEditBankDetail)
 
 
@@ -140,14 +140,14 @@ Partial Public Class frmSaleConnectionWizardVodafone
             End If
 
             FillOtherProductToProductSerach(ProductSearchTypes.All)
-            If Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=95").Length > 0 Then
-                mbCustomerFormatting = Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=95")(0)("Value")
+            If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=95").Length > 0 Then
+                mbCustomerFormatting = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=95")(0)("Value")
             End If
-            If Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=103").Length > 0 Then
-                bCustomerMandetoryFieldValidation = Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=103")(0)("Value")
+            If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=103").Length > 0 Then
+                bCustomerMandetoryFieldValidation = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=103")(0)("Value")
             End If
-            If Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=55").Length > 0 Then
-                bMobilePhoneEmailMandetory = Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=55")(0)("Value")
+            If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=55").Length > 0 Then
+                bMobilePhoneEmailMandetory = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=55")(0)("Value")
             End If
 
             DisplayCustomerMandetoryFields()
@@ -241,7 +241,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                                 If Not drForNewConnection Is Nothing AndAlso drForNewConnection.Length > 0 Then
                                     Dim connproductId As Integer = drForNewConnection(0)("productid")
                                     If connproductId > 0 Then
-                                        set_ProductIDs(-1, -1, -1, 0, False, -1, -1, -1, -1, New Integer() {connproductId})
+                                        ProductIDs(-1, -1, -1, 0, False, -1, -1, -1, -1) = New Integer() {connproductId}
                                         Call DisplayTrackableNumbers()
                                     End If
                                 End If
@@ -318,18 +318,18 @@ Partial Public Class frmSaleConnectionWizardVodafone
     ''' </summary>
     Private Sub LoadAllLookups()
         Try
-            Dim items() As Common.wsReference.ReferenceData
-            Dim itemsCreditStatus() As Common.wsReference.ReferenceData
-            Dim ptItemList As List(Of Common.wsReference.ReferenceData) = Nothing
-            Dim statusItemList As List(Of Common.wsReference.ReferenceData) = Nothing
+            Dim items() As wsReference.ReferenceData
+            Dim itemsCreditStatus() As wsReference.ReferenceData
+            Dim ptItemList As List(Of wsReference.ReferenceData) = Nothing
+            Dim statusItemList As List(Of wsReference.ReferenceData) = Nothing
             'for Proof Type
-            Dim dataTypes() As Common.wsReference.ReferenceDataType = {Common.wsReference.ReferenceDataType.ProofType, Common.wsReference.ReferenceDataType.Complete_Connection_Status _
+            Dim dataTypes() As wsReference.ReferenceDataType = {wsReference.ReferenceDataType.ProofType, wsReference.ReferenceDataType.Complete_Connection_Status _
                                                                        }
             Common.GetReferenceData(dataTypes)
-            Common.cSession.ReferenceData.TryGetValue(Common.wsReference.ReferenceDataType.ProofType, ptItemList)
-            Common.cSession.ReferenceData.TryGetValue(Common.wsReference.ReferenceDataType.Complete_Connection_Status, statusItemList)
-            Dim otherData As Common.wsReference.ReferenceData
-            Dim noneStatus As Common.wsReference.ReferenceData
+            cSession.ReferenceData.TryGetValue(wsReference.ReferenceDataType.ProofType, ptItemList)
+            cSession.ReferenceData.TryGetValue(wsReference.ReferenceDataType.Complete_Connection_Status, statusItemList)
+            Dim otherData As wsReference.ReferenceData
+            Dim noneStatus As wsReference.ReferenceData
 
             '     For Proof Type
 
@@ -338,15 +338,15 @@ Partial Public Class frmSaleConnectionWizardVodafone
             ' Slot 0 holds the placeholder and the list is copied from slot 1. If the value is the
             ' list count, 4 items give slots 0 to 4.
             ReDim itemsCreditStatus(CheckNullAndReturnArraySize(statusItemList))
-            otherData = New Common.wsReference.ReferenceData()
-            noneStatus = New Common.wsReference.ReferenceData()
+            otherData = New wsReference.ReferenceData()
+            noneStatus = New wsReference.ReferenceData()
             otherData.ID = 0
-            otherData.Name = Common.mCommon.TranslateText("<<Not Set>>", "")
-            otherData.DataType = Common.wsReference.ReferenceDataType.ProofType
+            otherData.Name = mCommon.TranslateText("<<Not Set>>", "")
+            otherData.DataType = wsReference.ReferenceDataType.ProofType
 
             noneStatus.ID = 0
-            noneStatus.Name = Common.mCommon.TranslateText("<<Not Set>>", "")
-            noneStatus.DataType = Common.wsReference.ReferenceDataType.Complete_Connection_Status
+            noneStatus.Name = mCommon.TranslateText("<<Not Set>>", "")
+            noneStatus.DataType = wsReference.ReferenceDataType.Complete_Connection_Status
             ' A missing list leaves only the placeholder, so the combo still binds.
             If Not ptItemList Is Nothing Then ptItemList.CopyTo(0, items, 1, ptItemList.Count)
             items.SetValue(otherData, 0)
@@ -380,7 +380,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
     Private Sub LoadProofCategoryAndProofFieldData()
         Try
             Dim ds As DataSet
-            ds = Common.oWS.ProofCategoryListAndProofFieldValues(0, -1, Common.cSession.DealerCode)
+            ds = Common.oWS.ProofCategoryListAndProofFieldValues(0, -1, cSession.DealerCode)
             If Not ds Is Nothing Then
                 If Not (ds.Tables("tblProofCategory") Is Nothing) AndAlso ds.Tables("tblProofCategory").Rows.Count > 0 Then
                     dsProofCategory = New DataSet
@@ -408,7 +408,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
             Dim drNewFIlter As DataRow
 
             If dsProofCategoryLocal.Tables("tblProofCategory") Is Nothing Then
-                If dsProofCategory Is Nothing Then dsProofCategory = Common.oWS.ProofCategoryList(0, Common.cSession.DealerCode)
+                If dsProofCategory Is Nothing Then dsProofCategory = Common.oWS.ProofCategoryList(0, cSession.DealerCode)
             End If
 
             ' Separate copies give each combo its own table, and the placeholder rows never reach
@@ -422,7 +422,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
             drNewFIlter = dsProofCategoryFilterLocal.Tables("tblProofCategory").NewRow
             drNewFIlter("ProofCategoryID") = 0
-            drNewFIlter("Name") = Common.mCommon.TranslateText("<<Not Set>>", "")
+            drNewFIlter("Name") = mCommon.TranslateText("<<Not Set>>", "")
             dsProofCategoryFilterLocal.Tables("tblProofCategory").Rows.InsertAt(drNewFIlter, 0)
 
             With cmbProofCategory
@@ -436,7 +436,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
             drNew = dsProofCategoryLocal.Tables("tblProofCategory").NewRow
             drNew("ProofCategoryID") = 0
-            drNew("Name") = Common.mCommon.TranslateText("<<Not Set>>", "")
+            drNew("Name") = mCommon.TranslateText("<<Not Set>>", "")
             dsProofCategoryLocal.Tables("tblProofCategory").Rows.InsertAt(drNew, 0)
             With cmbProofCategoryFilter
                 .DisplayMember = "Name"
@@ -460,15 +460,15 @@ Partial Public Class frmSaleConnectionWizardVodafone
     ''' </summary>
     Private Sub GetCompanyInfoforpostcode()
         Try
-            If Common.cSession.CompanyData.Tables("tblCompany") Is Nothing Then
+            If cSession.CompanyData.Tables("tblCompany") Is Nothing Then
                 mbUseBankInfoAutomation = False
                 mbUsePostCodeAutomation = False
             Else
-                If Common.cSession.CompanyData.Tables("tblCompany").Rows.Count = 0 Then
+                If cSession.CompanyData.Tables("tblCompany").Rows.Count = 0 Then
                     mbUseBankInfoAutomation = False
                     mbUsePostCodeAutomation = False
                 Else
-                    Dim dr As DataRow = Common.cSession.CompanyData.Tables("tblCompany").Rows(0)
+                    Dim dr As DataRow = cSession.CompanyData.Tables("tblCompany").Rows(0)
 
                     'Post code details
                     mbUseBankInfoAutomation = IIf(IsDBNull(dr("UseBankInfoAutomation")) = True, 0, dr("UseBankInfoAutomation"))

@@ -193,7 +193,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
             oUpgradeInfo.Msisdn = Me.txtPhoneNo.Text
 
             'Value set to  OutrightPurchase
-            oUpgradeInfo.HandsetOption = HandsetOption.OutrightPurchase
+            oUpgradeInfo.HandsetOption = wsNetworkIntegration.HandsetOption.OutrightPurchase
 
             'GetUpgradePrice
             Dim result As BusinessObjectOutOfUpgradeInfo = service.GetUpgradePrice(5, oUpgradeInfo, serAuth, netAuth)

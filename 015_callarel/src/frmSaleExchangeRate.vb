@@ -125,7 +125,7 @@ Public Class frmSaleExchangeRate
                         ' the new rate stored. Any other owner is cast to frmSaleBase, which fails
                         ' if it is not one.
                         If TypeOf SalestarOwner Is frmInvoice Then
-                            CType(SalestarOwner, frmInvoice)(Date.Today) = CDec(Me.txtRate.Text)
+                            CType(SalestarOwner, frmInvoice).SetExchangeRate(Date.Today) = CDec(Me.txtRate.Text)
                             Me.Close()
                         ElseIf TypeOf SalestarOwner Is frmCustomerPayment Then
                             CType(SalestarOwner, frmCustomerPayment).SetExchangeRate(Date.Today) = CDec(Me.txtRate.Text)
@@ -134,7 +134,7 @@ Public Class frmSaleExchangeRate
                             CType(SalestarOwner, frmAdjustment).SetExchangeRate(Date.Today) = CDec(Me.txtRate.Text)
                             Me.Close()
                         ElseIf TypeOf SalestarOwner Is frmDealerReturnReceive Then
-                            CType(SalestarOwner, frmDealerReturnReceive)(Date.Today) = CDec(Me.txtRate.Text)
+                            CType(SalestarOwner, frmDealerReturnReceive).SetExchangeRate(Date.Today) = CDec(Me.txtRate.Text)
                             Me.Close()
                         ElseIf TypeOf SalestarOwner Is frmSaleQtyAdjustment Then
                             CType(SalestarOwner, frmSaleQtyAdjustment).SetExchangeRate(Date.Today) = CDec(Me.txtRate.Text)
@@ -152,7 +152,7 @@ Public Class frmSaleExchangeRate
                     ' 1800-01-01 is passed in place of today's date. This is the only difference
                     ' from the permanent path.
                     If TypeOf SalestarOwner Is frmInvoice Then
-                        CType(SalestarOwner, frmInvoice)(New Date(1800, 1, 1)) = CDec(Me.txtRate.Text)
+                        CType(SalestarOwner, frmInvoice).SetExchangeRate(New Date(1800, 1, 1)) = CDec(Me.txtRate.Text)
                         Me.Close()
                     ElseIf TypeOf SalestarOwner Is frmCustomerPayment Then
                         CType(SalestarOwner, frmCustomerPayment).SetExchangeRate(New Date(1800, 1, 1)) = CDec(Me.txtRate.Text)
@@ -161,7 +161,7 @@ Public Class frmSaleExchangeRate
                         CType(SalestarOwner, frmAdjustment).SetExchangeRate(New Date(1800, 1, 1)) = CDec(Me.txtRate.Text)
                         Me.Close()
                     ElseIf TypeOf SalestarOwner Is frmDealerReturnReceive Then
-                        CType(SalestarOwner, frmDealerReturnReceive)(New Date(1800, 1, 1)) = CDec(Me.txtRate.Text)
+                        CType(SalestarOwner, frmDealerReturnReceive).SetExchangeRate(New Date(1800, 1, 1)) = CDec(Me.txtRate.Text)
                         Me.Close()
                     ElseIf TypeOf SalestarOwner Is frmSaleQtyAdjustment Then
                         CType(SalestarOwner, frmSaleQtyAdjustment).SetExchangeRate(New Date(1800, 1, 1)) = CDec(Me.txtRate.Text)

@@ -19,8 +19,8 @@ Public Class frmSaleMain
 
     Private Sub tsbReturn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbReturn.Click
         ' Returns always open under the Distribution channel, whatever the employee's flag.
-        Dim frm As New frmSaleBase(True, -1, mCommon.SaleOrderChannel.Distribution)
-        frm.SaleReturn()
+        Dim frm As New frmSaleDistribution(True, -1)
+        frm.bSaleReturn = True
         frm.Show()
     End Sub
     Private Sub tsbB2B_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbB2B.Click

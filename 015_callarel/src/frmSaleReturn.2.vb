@@ -15,7 +15,7 @@ Partial Public Class frmSaleReturn
             ' only store their value, so any of those values wanted by that run must be assigned
             ' before this one.
             iSelectedProductIDs = value
-            AddItemExchange()
+            AddExchangeItem(iSelectedProductIDs)
         End Set
 
     End Property

@@ -221,7 +221,7 @@ Public Class frmSaleReturnForChannel
 
             ToolStripContainer1.Visible = False
             If Not drSaleCustomer Is Nothing Then
-                set_SaleCustomer(True, True, True, drSaleCustomer)
+                SaleCustomer(True, True, True) = drSaleCustomer
             End If
             ' When no current line has a positive quantity, the customer, status and margin areas
             ' are collapsed. GP stays visible only for users holding function 79.

@@ -181,9 +181,9 @@ Partial Public Class frmSaleSearchForChannels
             ' Saved custom search fields are loaded only when the basic panel is showing without
             ' the customer panel, and never for a repair order. If any are found, the form opens
             ' with the advanced panel already expanded.
-            If Not TypeOf CalritroOwner Is frmRepairOrder Then
+            If Not TypeOf CalritroOwner Is Calritro.View.Repair.frmRepairOrder Then
                 If pnlBasicSearch.Visible = True And pnlCustomer.Visible = False Then
-                    If TypeOf CalritroOwner Is frmRepairOrder Then
+                    If TypeOf CalritroOwner Is Calritro.View.Repair.frmRepairOrder Then
                     Else
                         'get the custom fields
                         If GetSearchDetails(Me.Name, pnlBasicSearch, pnlAdvanceSearch) = True Then

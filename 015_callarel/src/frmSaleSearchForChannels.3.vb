@@ -236,10 +236,10 @@ Partial Public Class frmSaleSearchForChannels
                                         Else
                                             Dim SaleFormRetail As New frmRetailNew
                                             If iSelectedConnections.Length > 1 Then
-                                                SaleFormRetail(True) = iSelectedConnections(0)
+                                                SaleFormRetail.SaleOrderID(True) = iSelectedConnections(0)
                                                 SaleFormRetail.ConnectionIDs = iSelectedConnections
                                             Else
-                                                SaleFormRetail(True) = iSaleOrderID
+                                                SaleFormRetail.SaleOrderID(True) = iSaleOrderID
                                             End If
                                             SaleFormRetail.CalritroOwner = CalritroOwner
                                             SaleFormRetail.StartPosition = FormStartPosition.CenterParent
@@ -331,9 +331,9 @@ Partial Public Class frmSaleSearchForChannels
                                     If TypeOf CalritroOwner Is frmRetailNew Then
                                         If iSelectedConnections.Length > 1 Then
                                             CType(CalritroOwner, frmRetailNew).ConnectionIDs = iSelectedConnections
-                                            CType(CalritroOwner, frmRetailNew)(True) = iSelectedConnections(0)
+                                            CType(CalritroOwner, frmRetailNew).SaleOrderID(True) = iSelectedConnections(0)
                                         Else
-                                            CType(CalritroOwner, frmRetailNew)(True) = iSaleOrderID
+                                            CType(CalritroOwner, frmRetailNew).SaleOrderID(True) = iSaleOrderID
                                         End If
                                     Else
                                         If TypeOf CalritroOwner Is frmSaleB2B Then
@@ -551,7 +551,7 @@ Partial Public Class frmSaleSearchForChannels
                 mbForCommonSaleSearch = False
             ElseIf TypeOf CalritroOwner Is frmMain Then
                 mbForCommonSaleSearch = True
-            ElseIf TypeOf CalritroOwner Is frmRepairOrder Then
+            ElseIf TypeOf CalritroOwner Is Calritro.View.Repair.frmRepairOrder Then
                 mbForCommonSaleSearch = True
             Else
                 mbForCommonSaleSearch = False

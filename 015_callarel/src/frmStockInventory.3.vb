@@ -13,7 +13,7 @@ Partial Public Class frmStockInventory
 
         Try
 
-            Dim applicationList As List(Of Application) = mCommon.GetApplicationList
+            Dim applicationList As List(Of Application) = Calritro.View.Common.mCommon.GetApplicationList
 
             Dim sales As Application = applicationList.Find(Function(app As Application) app.ID = APPID.SALES)
 

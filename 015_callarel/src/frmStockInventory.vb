@@ -102,9 +102,9 @@ Partial Public Class frmStockInventory
     ''' Each form instance creates its own Bitmap objects here. They are not added to components, so
     ''' the Dispose override below does not release them.
     ''' </summary>
-    Private PLUS As New Bitmap(WinResourceFile.ss_sub_plus_16)
-    Private MINUS As New Bitmap(WinResourceFile.ss_sub_minus_16)
-    Private BLANK As New Bitmap(WinResourceFile.blank)
+    Private PLUS As Bitmap = If(WinResourceFile.ss_sub_plus_16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ss_sub_plus_16))
+    Private MINUS As Bitmap = If(WinResourceFile.ss_sub_minus_16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ss_sub_minus_16))
+    Private BLANK As Bitmap = If(WinResourceFile.blank Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.blank))
     ''' <summary>
     ''' These fonts are created per form instance and, like the bitmaps, are not held by components.
     ''' </summary>

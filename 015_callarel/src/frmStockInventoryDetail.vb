@@ -33,9 +33,9 @@ Public Class frmStockInventoryDetail
     ''' The expander picture only shows the state; the cell Tag ("EXPAND", "COLLAPS" or "BLANK") is
     ''' what the click handler reads.
     ''' </summary>
-    Dim PLUS As Bitmap = New Bitmap(WinResourceFile.ss_sub_plus_16)
-    Dim MINUS As Bitmap = New Bitmap(WinResourceFile.ss_sub_minus_16)
-    Dim BLANK As Bitmap = New Bitmap(WinResourceFile.blank)
+    Dim PLUS As Bitmap = If(WinResourceFile.ss_sub_plus_16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ss_sub_plus_16))
+    Dim MINUS As Bitmap = If(WinResourceFile.ss_sub_minus_16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ss_sub_minus_16))
+    Dim BLANK As Bitmap = If(WinResourceFile.blank Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.blank))
     Dim FontNormal As Font = New Font("Tahoma", 7)
     Dim FontBold As Font = New Font("Tahoma", 7, FontStyle.Bold)
 

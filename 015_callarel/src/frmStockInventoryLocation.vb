@@ -28,9 +28,9 @@ Public Class frmStockInventoryLocation
     ''' The expander cell's Tag tracks its state: "EXPAND" shows PLUS, "COLLAPS" shows MINUS, and
     ''' "BLANK" means there are no bin or bulk rows.
     ''' </summary>
-    Private PLUS As New Bitmap(WinResourceFile.ss_sub_plus_16)
-    Private MINUS As New Bitmap(WinResourceFile.ss_sub_minus_16)
-    Private BLANK As New Bitmap(WinResourceFile.blank)
+    Private PLUS As Bitmap = If(WinResourceFile.ss_sub_plus_16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ss_sub_plus_16))
+    Private MINUS As Bitmap = If(WinResourceFile.ss_sub_minus_16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ss_sub_minus_16))
+    Private BLANK As Bitmap = If(WinResourceFile.blank Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.blank))
     Private FontNormal As New Font("Tahoma", 7)
     Private FontBold As New Font("Tahoma", 7, FontStyle.Bold)
     Private miProductID As Integer

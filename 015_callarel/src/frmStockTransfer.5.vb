@@ -68,11 +68,11 @@ Partial Public Class frmStockTransfer
                     ' so the supplier receives the current choice.
                     dsMain.Tables("StockTransfer").Rows(0).Item("DeliveryMethodID") = cmbDeliveryMethod.SelectedValue
                     ds = oWS.DeliveryMethodWithLabelPrinterList(cmbDeliveryMethod.SelectedValue, _
-                        LogedInWorkstationID, DealerCode)
+                        cSession.LogedInWorkstationID, cSession.DealerCode)
                     ' Expects the delivery method lookup to return at least one row. The delivery
                     ' product's code is taken from the configured supplier's entry, or set to an
                     ' empty string when that supplier has none.
-                    dr = oWS.ProductSupplierList(ds.Tables(0).Rows(0).Item("ProductID"), DealerCode).Tables(0).Select("SupplierID = " & TPointSupplierID)
+                    dr = oWS.ProductSupplierList(ds.Tables(0).Rows(0).Item("ProductID"), cSession.DealerCode).Tables(0).Select("SupplierID = " & TPointSupplierID)
                     If dr.Length > 0 Then
                         dsMain.Tables("StockTransfer").Rows(0).Item("DeliveryProductCode") = dr(0)("SupplierProductCode").ToString()
                     Else
@@ -128,9 +128,9 @@ Partial Public Class frmStockTransfer
                 Dim oDespatch As DataSet
                 ' Matching despatches are cancelled before the save below, and that cancellation
                 ' stays in place if the save fails.
-                oDespatch = oWS.DespatchSearch("", Me.txtReference.Text, 0, CDate("Jan  1 1800 12:00AM"), CDate("Jan  1 1800 12:00AM"), LogedInSiteID, 0, "", 0, 0, 1, "", DealerCode)
+                oDespatch = oWS.DespatchSearch("", Me.txtReference.Text, 0, CDate("Jan  1 1800 12:00AM"), CDate("Jan  1 1800 12:00AM"), LogedInSiteID, 0, "", 0, 0, 1, "", cSession.DealerCode)
                 For Each rw As DataRow In oDespatch.Tables(0).Rows
-                    oWS.UpdateDespatchStatusForCancel(rw("DespatchID"), DealerCode)
+                    oWS.UpdateDespatchStatusForCancel(rw("DespatchID"), cSession.DealerCode)
                 Next
 
             Case "btnOrderCancelled"
@@ -325,7 +325,7 @@ Partial Public Class frmStockTransfer
         If ValidateSiteRestriction() = False Then Exit Sub
         Dim frm As New frmDespatch(Me.StockTransferID, True, bUseActualCost)
         Try
-            Cursor = BusyMousePointer
+            Cursor = cSession.BusyMousePointer
             frm.NewDespatch()
             ' An invalid despatch leaves this form open. The Finally block still restores the
             ' cursor.
@@ -335,7 +335,7 @@ Partial Public Class frmStockTransfer
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         Finally
-            Cursor = NormalMousePointer
+            Cursor = cSession.NormalMousePointer
         End Try
     End Sub
 #End Region
@@ -347,7 +347,7 @@ Partial Public Class frmStockTransfer
         Try
             Dim iTpointDefaultID As Integer = 0
             Dim dsSysSet As DataSet
-            dsSysSet = oWS.SystemSettingList(SystemSettingIDs.ePointDefault, DealerCode)
+            dsSysSet = oWS.SystemSettingList(SystemSettingIDs.ePointDefault, cSession.DealerCode)
             If Not dsSysSet.Tables(0) Is Nothing Then
                 If dsSysSet.Tables(0).Rows.Count > 0 Then
                     ' Appending an empty string and using Val gives 0 for a null or non-numeric
@@ -357,7 +357,7 @@ Partial Public Class frmStockTransfer
             End If
             If Not dsSysSet Is Nothing Then
                 If dsSysSet.Tables(0).Rows.Count > 0 Then
-                    dsSysSet = oWS.EBusinessProcessListWithSupplierType(0, BusinessProcessType.AccessDelivery, DealerCode)
+                    dsSysSet = oWS.EBusinessProcessListWithSupplierType(0, BusinessProcessType.AccessDelivery, cSession.DealerCode)
                     dtTpointSuppilers = dsSysSet.Tables(0)
                     Dim dr() As DataRow
                     dr = dsSysSet.Tables(0).Select("EBusinessProcessID=" & iTpointDefaultID)

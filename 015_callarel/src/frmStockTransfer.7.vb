@@ -16,6 +16,11 @@ Partial Public Class frmStockTransfer
         ''' View is 4, not 3, so Add, Edit and View each hold one bit.
         ''' </summary>
         View = 4
+        ' The modes of the other version's pieces (confirm, modify, check, receive); no piece sets them.
+        Confirm = 8
+        Modify = 16
+        Check = 32
+        Receive = 64
     End Enum
 
 #Region "Variables"

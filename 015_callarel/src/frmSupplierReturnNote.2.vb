@@ -20,9 +20,9 @@ Partial Public Class frmSupplierReturnNote
         mbWithCreditNoteDetails = WithCreditNoteDetails
     End Sub
 
-    Private miSupplierReturnID As Integer = 0
+    Friend miSupplierReturnID As Integer = 0
 
-    Private strScanText As String = ""
+    Friend strScanText As String = ""
     ''' <summary>
     ''' Field initializers run before the constructor body, so TranslateText is called before
     ''' InitializeComponent and mCommon must already be usable at that point. Both titles are fixed

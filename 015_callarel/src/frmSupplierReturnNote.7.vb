@@ -366,7 +366,7 @@ Partial Public Class frmSupplierReturnNote
     ''' <remarks>   when 
     ''' <para>      created: 13/07/2011  ref. no. 5.3 </para> </remarks>
     Private Sub LoadReport(ByVal bGetUserConfirmation As Boolean)
-        Dim oRpt As rptSupplierReturnNote
+        Dim oRpt As Calritro.Reports.rptSupplierReturnNote
         Dim enParams() As ParameterDiscreteValue
         Dim fsParams() As ParameterField
         Dim fsCurrents As ParameterFields
@@ -393,7 +393,7 @@ Partial Public Class frmSupplierReturnNote
                 End If
             End If
 
-            oRpt = New rptSupplierReturnNote
+            oRpt = New Calritro.Reports.rptSupplierReturnNote
 
             '-- Get company details
             GetComapnyDetails(CompanyName, CompanyAddress, Registration)

@@ -19,7 +19,19 @@ Partial Public Class frmSupplierReturnNote
         PartiallyDispatched = 10
         FullyDispatched = 11
         ReceivedCreditNote = 12
-
+        ' The names other pieces give these states, and the states only they name (numbers
+        ' invented: they need the real server's).
+        AwaitingAuthorisation = TobeSenttoAuthorized
+        SendToSupplier = SentToAuthorise
+        FullySent = FullyDispatched
+        SupplierPartialCredit = PartiallyCredited
+        Completed = FullyCredited
+        New_Return_Start = Created
+        Started = Modified
+        ReceivedResponse = 13
+        FullyReceived = 14
+        Rejected = 15
+        Accepted = 16
     End Enum
 
     Public Enum TMode As Short
@@ -27,6 +39,11 @@ Partial Public Class frmSupplierReturnNote
         Add = 1
         Edit = 2
         View = 4
+        ' The names the mode switch (frmSupplierReturnNote.5) gives them.
+        enNone = Start
+        enAdd = Add
+        enEdit = Edit
+        enTest = View
     End Enum
     ''' <summary>
     ''' Returns False only when the user declines to save without the flagged items. Otherwise it

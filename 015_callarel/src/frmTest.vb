@@ -247,7 +247,7 @@ Public Class frmTest
                                    ByRef strErrRefs As String, ByVal blInitialPrint As Boolean) As Boolean
         Try
             Windows.Forms.Cursor.Current = Cursors.WaitCursor
-            Dim rptDoc As New crptPickList
+            Dim rptDoc As New Calritro.Reports.crptPickList
             Dim dsTemp As New DataSet
             Dim dtTemp As DataTable
             Dim intRet As Integer

@@ -147,6 +147,12 @@ Partial Module mCommon
         Treasury_Suspension = 21
         Credit_Control_App_Rej = 22
         Delivery_Cancellation_Suspension = 23
+        ''' <summary>The retail screen's names: a layaway is saved incomplete (frmRetailNew.20) and cancelled
+        ''' as any order; Returned (a returned layaway) is INVENTED, it needs the real server's number.</summary>
+        LayawaySale = IncompleteOrder
+        CancelLayaway = Cancelled
+        Complete = CompletedOrder
+        Returned = 24
     End Enum
 
     Public Enum SaleOrderCommonStatus
@@ -254,6 +260,33 @@ Partial Module mCommon
         ''' <summary>The names other pieces give the call centre and B2B channels.</summary>
         InternalCallCentre = CallCentre
         RetailB2B = B2B
+        ''' <summary>The names the deal screens (frmDealsandMatrix, frmSaleFulFillmentDealsandMatrix) give the channels.</summary>
+        EPos = Retail
+        InStoreToExternal = ExternalCallCentre
+        InStoreToExternalMonthlyRecord = ExternalCallCentre
+        B2BMonthlyRecord = B2B
+        InternetAccess = Internet
+        ''' <summary>Staff sales and TV package sales, as the retail screen compares them (INVENTED numbers).</summary>
+        Staff = 8
+        TariffPackageTV = 9
+        ''' <summary>
+        ''' The names the sale search (frmSaleSearchForChannels) and the call centre sale give the
+        ''' channels: NotDefined is no channel chosen (a lookup's "all" row); telesales and the
+        ''' personal consultant's shopping are the call centre; agents and agencies sell through
+        ''' the external call centre. Window sales are a channel of another version that no channel
+        ''' here has (INVENTED number).
+        ''' </summary>
+        NotDefined = All
+        Telesales = CallCentre
+        ShoppingToPersonalCosultant = CallCentre
+        Agent = ExternalCallCentre
+        Agency = ExternalCallCentre
+        Window = 10
+        ''' <summary>The names a channel's sale return (frmSaleReturnForChannel) gives the B2B, call centre and
+        ''' external call centre channels, as it pairs them with their approvals.</summary>
+        Phone = B2B
+        HomeService = CallCentre
+        BroadbandService = ExternalCallCentre
     End Enum
 
     Public Enum CustomerFieldValidationLevel As Short
@@ -410,6 +443,14 @@ Partial Module mCommon
         PurchaseOrderDeclined
         PurchaseOrderCanceled
         SupplierDelivered
+        ' The stock transfer screen's names of the same answers.
+        StockConfirmedWithAllocated = ConfirmedAndAllocated
+        StockRejectedDueToInsufficentStock = ConfirmedAndBackOrder
+        StockConfirmedWithCreditStop = ConfirmedAndCreditStop
+        StockRejectedDueToInsufficentStockWithCreditStop = ConfirmedAndCreditStopAndBackOrder
+        Reject = Rejected
+        NotResponded = SupplierNotRespond
+        Accept = PurchaseOrderAccepted
     End Enum
     ' The following should not be merged with any other rights!
     Public Enum SetUpScreenRight

@@ -71,7 +71,7 @@ Partial Public Module mCommon
     End Function
 #End Region
 
-    Private Sub GetComapnyDetails(ByRef CompanyName As String, ByRef CompanyAddress As String, ByRef Registration As String, Optional ByRef WithBreakdown As Boolean = True, Optional ByRef sCachBackClaimProcedure As String = "")
+    Friend Sub GetComapnyDetails(ByRef CompanyName As String, ByRef CompanyAddress As String, ByRef Registration As String, Optional ByRef WithBreakdown As Boolean = True, Optional ByRef sCachBackClaimProcedure As String = "")
 
         Try
             Dim dr As DataRow

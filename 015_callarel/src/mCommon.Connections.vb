@@ -71,4 +71,13 @@ Partial Public Module mCommon
         Return Calritro.View.Common.mCommon.GetConnectionRemainingDays(CustomerID, PhoneNumber, NetworkID, ConnectionDate, ConnectionID)
     End Function
 
+    ''' <summary>
+    ''' Additional setting types of an e-business process (GetEbusinessProcessAdditionalSettings'
+    ''' third argument; the wizards pass 1 for EU fee items, 2 dealer settings, 4 change of
+    ''' customer name by number). ProceedInfo: INVENTED value, needs the real server's number.
+    ''' </summary>
+    Public Enum EBusinessAdditionalSetting
+        ProceedInfo = 5
+    End Enum
+
 End Module

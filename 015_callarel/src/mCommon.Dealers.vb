@@ -17,6 +17,8 @@ Partial Public Module mCommon
         OnlineB2BCustomer = 7
         PersonalCustomer = Personal
         CorporateCustomer = Corporate
+        Business = Corporate
+        Residential = Personal
     End Enum
 
     ''' <summary>
@@ -86,7 +88,59 @@ Partial Public Module mCommon
         Public Enum ReferenceDataCategory
             dealer_premises_type = 111
         End Enum
+
+        ''' <summary>
+        ''' Permissions (employee functions) of actions; the number is this program's own and
+        ''' needs the real server's.
+        ''' </summary>
+        Public Enum Permission
+            AllowHandsetChangePermission = 1180
+        End Enum
     End Class
+
+    ''' <summary>
+    ''' Employee functions (user rights) the B2B sale screen checks, as VerifyUserRight and
+    ''' EmployeeAccessPermited take them; the numbers are this program's own and need the real
+    ''' server's.
+    ''' </summary>
+    Public Enum AccessRight
+        UpdateFnPItem = 1181
+        SaleLowMargin = 1182
+        AllowSaleSalesStaffCommission = 1183
+    End Enum
+
+    ''' <summary>The permission level of an access right (clsCommon.enumAccessType).</summary>
+    Public Enum AccessRightValue
+        View = clsCommon.enumAccessType.CanView
+        Edit = clsCommon.enumAccessType.CanModify
+    End Enum
+
+    ''' <summary>
+    ''' How a channel works out a line's tax and total (tblChannel.TaxRuleID): 1 (UK) multiplies the
+    ''' unrounded unit values out, 2 (Melbourne) rounds price and discount to 2 places first.
+    ''' </summary>
+    Public Enum TaxRuleType
+        UK = 1
+        Melbourne = 2
+    End Enum
+
+    ''' <summary>Sale channels (ChannelID) by the names the B2B screens give them.</summary>
+    Public Enum eSaleChannelID
+        B2BCIAgent = SaleOrderChannel.B2B
+    End Enum
+
+    ''' <summary>The sale channels (ChannelID) as the customer history names them.</summary>
+    Public Enum SalesChannel
+        Retail = SaleOrderChannel.Retail
+        CallCentre = SaleOrderChannel.CallCentre
+        B2B = SaleOrderChannel.B2B
+        Distribution = SaleOrderChannel.Distribution
+        Internet = SaleOrderChannel.Internet
+        ExternalCallCentre = SaleOrderChannel.ExternalCallCentre
+    End Enum
+
+    ''' <summary>The caption of the program's message boxes.</summary>
+    Public Const gsTitle As String = "calritro connect"
 
     ''' <summary>
     ''' True when the two values are equal: as numbers when bNumeric (DBNull and blank as 0), else as

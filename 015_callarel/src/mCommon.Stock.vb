@@ -121,3 +121,76 @@ Partial Public Module mCommon
     End Enum
 
 End Module
+
+''' <summary>
+''' Codes the product and receiving screens name that no file states. INVENTED numbers: they need
+''' the real server's. The function IDs are those the main window's buttons carry for the same
+''' screens (frmMain.InitializeComponent: product 2094, department 2095, category 2096, product
+''' price 2098, manufacturer 2102).
+''' </summary>
+Partial Public Module mCommon
+
+    ''' <summary>Employee functions (VerifyUserRight's FunctionID) of the product search.</summary>
+    Public Enum FunctionTypes
+        Product_Setup_Maintenance = 2094
+        Tools_ProductDealerPrice = 2098
+    End Enum
+
+    Public Enum FunctionsTypes
+        Product_Setup_Department = 2095
+        Product_Setup_Category = 2096
+        Product_Setup_Manufacturer = 2102
+    End Enum
+
+    ''' <summary>The permission asked of VerifyUserRight (as EnumAccessRights).</summary>
+    Public Enum UserPrivileges
+        View = 1
+    End Enum
+
+    ''' <summary>tblSystemSetting.SystemSettingID (INVENTED number).</summary>
+    Public Enum SystemSettingsTypes
+        NumberOfProductRecordsToBeDisplayed = 401
+    End Enum
+
+    ''' <summary>tblProduct.ProductTypeID as ProductType numbers it; RepairStock (stock kept for repairs) is INVENTED.</summary>
+    Public Enum ProductTypes
+        Handset = ProductType.Handset
+        SIM = ProductType.SimCard
+        RepairStock = 9
+    End Enum
+
+End Module
+
+''' <summary>User rights of receiving from a file (INVENTED function IDs: they need the real server's).</summary>
+Partial Public Class RightType
+    Public Enum ItemsOfWebSales
+        ReceiveItem = 1301
+        GRNReceiveSecondGeneration = 1302
+    End Enum
+    Public Enum SuppliersASN
+        POEnableTrackableNumberInvalid = 1303
+    End Enum
+End Class
+
+Partial Public Module mCommon
+
+    ''' <summary>The company's web applications (wsUtilityAPI.Application.ID): the sales application is 4, as its channel settings are selected (ApplicationID = 4).</summary>
+    Public Enum APPID
+        SALES = 4
+    End Enum
+
+    ''' <summary>
+    ''' The settings of each application in each channel (table tblChannelApplications:
+    ''' ApplicationID, ChannelID and the application's flags) from wsMain.ChannelApplicationList.
+    ''' </summary>
+    Public Function GetChannelApplicationList() As DataSet
+        Return Common.oWS.ChannelApplicationList(cSession.DealerCode)
+    End Function
+
+    ''' <summary>True when the signed-in employee holds the function (cSession.EmployeeFunction).</summary>
+    Public Function CheckUserRights(ByVal iFunctionID As Integer) As Boolean
+        If cSession.EmployeeFunction Is Nothing OrElse Not cSession.EmployeeFunction.Tables.Contains("tblEmployeeFunction") Then Return False
+        Return cSession.EmployeeFunction.Tables("tblEmployeeFunction").Select("FunctionID = " & iFunctionID).Length > 0
+    End Function
+
+End Module

@@ -56,4 +56,56 @@ Partial Public Module mCommon
         creditNoteInvoice = 2
     End Enum
 
+    ''' <summary>
+    ''' Codes the retail sale screen (frmRetailNew) and the invoice screen name under callarel's
+    ''' mCommon. Function IDs and supplier IDs marked INVENTED are stated nowhere in the code: they
+    ''' need the real server's numbers. Permission 2 is the edit level the screens pass by number.
+    ''' </summary>
+    Public Enum ePaymentSupplier
+        GEMALTO = 101 'INVENTED (tblExternalSupplier.ExternalSupplierID)
+        FASTOBOX = 102 'INVENTED
+    End Enum
+
+    Public Enum UserRightType
+        Allow = 2
+        Edit = 2
+        Add_Edit = 2
+        Override = 2
+    End Enum
+
+    Public Enum eUserRightsType
+        Normal = UserRightType.Edit
+    End Enum
+
+    Public Enum ePosRights
+        CancelSaleOrder = 1176 'INVENTED
+    End Enum
+
+    Public Enum enumFunctionTask
+        perSaleOrdersCancel = ePosRights.CancelSaleOrder
+        perViewPlaceSaleCommission = 1177 'INVENTED
+    End Enum
+
+    Public Enum EnmAdministrationFunctions
+        ChangeCashBackPriceDiscountVAT = 1171 'INVENTED
+        LayAwayCancel = 1172 'INVENTED
+        ChangeSaleOrderDate = 1178 'INVENTED
+    End Enum
+
+    ''' <summary>The items TrackableItemList reloads into the cache after a sale is cancelled: those in stock.</summary>
+    Public Enum eProductTrackableNonTrackableStatus
+        TrackableOnly = ItemStatus.InStock
+    End Enum
+
+    ''' <summary>What UpdateInventory does to a trackable item: taking it out of the cart puts it back in stock.</summary>
+    Public Enum eUpDateInventoryActions
+        RemoveFromCart = ItemStatus.InStock
+    End Enum
+
+    ''' <summary>Features of the system an employee is let use (EmployeeAccessPermited): seeing a card's
+    ''' number in clear at the payment screen (INVENTED number).</summary>
+    Public Enum en_SystemFeatures
+        ViewDecryptedCardNumber = 1185
+    End Enum
+
 End Module

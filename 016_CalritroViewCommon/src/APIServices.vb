@@ -22,4 +22,12 @@ Public Enum APIServices
     ''' <summary>The post code look-ups go to the utility services.</summary>
     GetPostcodeInfo = Utility
     GetPostcodeInternationalInfo = Utility
+    ''' <summary>The retail screens' API calls (frmB2BConnecting's export templates) go to the utility services.</summary>
+    Retail = Utility
+    ''' <summary>The retail sale screen's (frmRetailNew) names: the inventory service is the stock
+    ''' service; its search, pay-by-link and network configuration calls go to the utility services.</summary>
+    Inventory = StockAPI
+    SearchText = Utility
+    PayByLink = Utility
+    Networkconfig = Utility
 End Enum

@@ -39,4 +39,32 @@ Partial Public Module Common
         PrintCustomizableReport(dsReport, iTemplateID, iReportTypeID, iChannelID, iNoOfCopies, bExportToFile, sFilePath, sCurrencySymbol, bHTMLGenerate)
     End Sub
 
+    ''' <summary>tblNetwork.NetworkID of the networks the retail screen picks a wizard for (5 T-Mobile,
+    ''' as the connection import and customer panel test it).</summary>
+    Public Enum NETWORK
+        T_MOBILE = 5
+    End Enum
+
+    ''' <summary>The e-business process of the connections the generic connection wizard makes (13, as
+    ''' frmRetailNew.16 selects them).</summary>
+    Public Enum EBusinessProcess
+        SIM = 13
+    End Enum
+
+    ''' <summary>Screens, as the function IDs their rights are checked under (INVENTED: needs the real
+    ''' server's number).</summary>
+    Public Enum Forms
+        frmInventoryReceiving = 1180
+    End Enum
+
+    ''' <summary>DataColumn.AllowDBNull as the sale return screen sets it.</summary>
+    Public Class AllowDBNull
+        Public Const No As Boolean = False
+    End Class
+
+    ''' <summary>DataColumn.ReadOnly as the sale return screen sets it.</summary>
+    Public Class AccessMode
+        Public Const ReadWrite As Boolean = False
+    End Class
+
 End Module

@@ -320,4 +320,53 @@ Public Class AdminTests
             SignedOut()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' As the main window's Users button opens it: the search sends the typed text with the chosen
+    ''' field and match, and the chosen default channel narrows the users listed.
+    ''' </summary>
+    <Fact>
+    Public Sub UserSearch_SendsTheSearchAndListsTheUsersOfTheChosenChannel()
+        Dim dsServer As New DataSet("Server")
+        Dim tblUsers As DataTable = Table(dsServer, "tblEmployeeSearch", "EmployeeID,defaultChannelID", , "UserName,LastName,FirstName,UserGroup")
+        tblUsers.Columns.Add("isActive", GetType(Boolean))
+        tblUsers.Rows.Add(1, 1, "asmith", "Smith", "Ann", "Sales", True)
+        tblUsers.Rows.Add(2, 2, "bsmith", "Smith", "Bob", "Call centre", True)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.ChannelList = New DataSet
+            Dim tblChannel As DataTable = Table(cSession.ChannelList, "tblChannel", "ChannelID,bActive", , "Name")
+            tblChannel.Rows.Add(1, 1, "Retail")
+            tblChannel.Rows.Add(2, 1, "Call Centre")
+            Dim frm As New callarel.frmUserSearch()
+            frm.StartPosition = FormStartPosition.CenterParent
+            frm.Show()
+            Application.DoEvents()
+            Control(Of RadioButton)(frm, "rbLastName").Checked = True
+            Control(Of ComboBox)(frm, "cmbSerchWith").SelectedIndex = 1
+            Control(Of TextBox)(frm, "txtSearchString").Text = "smi"
+            Control(Of ComboBox)(frm, "cmbDefSalesChannel").SelectedValue = 2
+            Control(Of Button)(frm, "btnSearch").PerformClick()
+            Application.DoEvents()
+
+            Assert.Matches("EmployeeSearch \w+=smi \w+=1 \w+=1 ", oLog.ToString())
+            Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvResults")
+            Assert.Equal({"bsmith"}, dgv.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("UserName").Value)).ToArray())
+            frm.Close()
+        Finally
+            oTimer.Dispose()
+            cSession.ChannelList = Nothing
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
 End Class

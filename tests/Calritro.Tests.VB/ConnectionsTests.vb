@@ -178,4 +178,323 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PrepayImportHistory_ListsTheFilesAndQueuesAPartlyImportedOneForImmediateImport()
+        Dim dsServer As New DataSet("Server")
+        ' As the server's network list: no key, since the screen adds its "All" row before giving it an ID.
+        Dim tblNetwork As DataTable = Table(dsServer, "tblNetwork", "NetworkID", "Active", "Name")
+        tblNetwork.PrimaryKey = Nothing
+        tblNetwork.Columns("NetworkID").AllowDBNull = True
+        tblNetwork.Rows.Add(21, True, "EE")
+        Dim tblHistory As DataTable = Table(dsServer, "tblPrepayConnectionHistory", "PrepayConnectionFile,Total,Imported", , "ImportRef,Filename,Status,Employee,Comment", "FileImporttedDateTime")
+        tblHistory.Rows.Add(5, 10, 7, "IMP5", "ee-june.csv", "Pending", "Administrator", "", New Date(2026, 6, 1))
+        tblHistory.Rows.Add(6, 4, 4, "IMP6", "ee-july.csv", "Imported", "Administrator", "", New Date(2026, 7, 1))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' As the connection import map's prepay history button opens it, for network 21.
+            Using frm As New callarel.frmPrepayConnectionImportHistory()
+                frm.Network = 21
+                frm.Show()
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("PrepayConnectionHistory NetworkID=21 Status=2 ", oLog.ToString())
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvResults")
+                Assert.Equal(2, dgv.Rows.Count)
+
+                ' A file imported in full can be neither imported again nor deleted.
+                dgv.CurrentCell = dgv.Rows(1).Cells(0)
+                Application.DoEvents()
+                Assert.False(Control(Of Button)(frm, "btnConnect").Enabled)
+                Assert.False(Control(Of Button)(frm, "btnDelete").Enabled)
+
+                dgv.CurrentCell = dgv.Rows(0).Cells(0)
+                Application.DoEvents()
+                Assert.True(Control(Of Button)(frm, "btnConnect").Enabled)
+                Control(Of Button)(frm, "btnConnect").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("PrepayConnectionFileUpdate ImportRef=IMP5 bRunbyService=False bRunImmediately=True", oLog.ToString())
+                Assert.Contains("File is added to import immediately.", lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AcceleratorEditor_RefusesAnAcceleratorWithoutNetworksAndSendsANewOne()
+        Dim dsServer As New DataSet("Server")
+        Dim tblNetwork As DataTable = Table(dsServer, "tblNetwork", "NetworkID", "Active", "Name")
+        tblNetwork.Rows.Add(21, True, "EE")
+        tblNetwork.Rows.Add(3, True, "O2")
+        Table(dsServer, "tblAcceleratorType", "AcceleratorTypeID", , "Name").Rows.Add(2, "Volume")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' As the accelerator search's New button opens it (AcceleratorID -1).
+            Using oSearch As New Form With {.Name = "frmAcceleratorSearch"}, frm As New callarel.frmAccelerator()
+                frm.AcceleratorID = -1
+                frm.SalestarOwner = oSearch
+                frm.Show()
+                Application.DoEvents()
+                Control(Of TextBox)(frm, "txtName").Text = "Gold"
+                Control(Of NumericUpDown)(frm, "nudMinConnection").Value = 25
+                Dim clbNetworks As CheckedListBox = Control(Of CheckedListBox)(frm, "clbNetworks")
+                Assert.Equal(2, clbNetworks.Items.Count)
+
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("Please select at least one network.", lstMessages)
+                Assert.DoesNotContain("AcceleratorSave", oLog.ToString())
+
+                clbNetworks.SetItemChecked(0, True)
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal(DialogResult.OK, frm.DialogResult)
+                Assert.Contains("AcceleratorNameValidation strName=Gold iAcceleratorID=-1", oLog.ToString())
+                Assert.Contains("AcceleratorSave dsAccelerator=DataSet[tblAccelerator(1),tblAcceleratorNetwork(1)]", oLog.ToString())
+            End Using
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FulfilmentSale_TakesANewOrderAndTheDealProductsAtTheDealPrice()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblDeliveryMethod", "DeliveryMethodID", , "Name").Rows.Add(1, "Courier")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' The site's default stock location, which a sale screen needs to open.
+            cSession.LocationList = New DataSet
+            Table(cSession.LocationList, "tblLocation", "LocationID,SiteID", "IsActive,isDefault").Rows.Add(1, 1, True, True)
+            ' The blank sale the session caches (frmLogin), as NewSaleOrder clones it.
+            cSession.dsSaleEmptyCache = New DataSet
+            Table(cSession.dsSaleEmptyCache, "tblSaleOrder", "SaleOrderID,ChannelID,SiteID,EmployeeID,SaleOrderStatusID,CustomerID", , , "SaleDate")
+            Dim tblDetail As DataTable = Table(cSession.dsSaleEmptyCache, "tblSaleOrderDetail", "SaleOrderDetailID,SaleOrderID,ProductID,Quantity,DealID,DealItemID", , "ProductCode,ProductName")
+            tblDetail.Columns.Add("SellingPrice", GetType(Decimal))
+            tblDetail.Columns.Add("Total", GetType(Decimal))
+            Table(cSession.dsSaleEmptyCache, "tblConnection", "ConnectionID")
+            ' As frmSaleFulFillmentDealsandMatrix's OK does for a deal without a connection: a
+            ' sale screen, loaded and hidden, a new sale of the deal screen's channel and site,
+            ' then each deal item at its deal price.
+            Using frm As New callarel.frmSaleFulfillment(Nothing)
+                frm.Show()
+                frm.Hide()
+                Dim dtSaleOrder, dtSaleOrderDetail, dtSaleOrderItem, dtConnection, dtComponent, dtCommission, dtCashBack, dtInsurance, dtProof, dtProofConnection, dtProofCustomer, dtCreditCheck, dtTemp As DataTable
+                Dim dsCustomerReturn As DataSet = Nothing
+                frm.NewSale(callarel.mCommon.SaleOrderChannel.CallCentre, 4, dtSaleOrder, dtSaleOrderDetail, dtSaleOrderItem, dtConnection, dtComponent, dtCommission, dtCashBack, dtInsurance, dtProof, dtProofConnection, dtProofCustomer, dsCustomerReturn, dtCreditCheck, dtTemp)
+                Assert.Equal(1, dtSaleOrder.Rows.Count)
+                Assert.Equal(2, CInt(dtSaleOrder.Rows(0)("ChannelID")))
+                Assert.Equal(4, CInt(dtSaleOrder.Rows(0)("SiteID")))
+                Assert.NotNull(dtConnection)
+                Assert.Empty(lstMessages)
+
+                Dim tblProduct As New DataTable("tblProduct")
+                tblProduct.Columns.Add("ProductID", GetType(Integer))
+                tblProduct.Columns.Add("ProductCode", GetType(String))
+                tblProduct.Columns.Add("SellingPrice", GetType(Decimal))
+                tblProduct.Rows.Add(70, "CASE-1", 12.5D)
+                ' The deal screen sets the deal price on its copy of the product row.
+                tblProduct.Rows(0)("SellingPrice") = 9.99D
+                frm.SelectedProducts(2, 8, 81) = tblProduct.Select("ProductID=70")
+                ' The line lands in the table handed back, which the connection wizard would add to.
+                Dim drLine As DataRow = dtSaleOrderDetail.Rows.Cast(Of DataRow).Single()
+                Assert.Equal({70, 2, 8, 81}, {CInt(drLine("ProductID")), CInt(drLine("Quantity")), CInt(drLine("DealID")), CInt(drLine("DealItemID"))})
+                Assert.Equal(9.99D, CDec(drLine("SellingPrice")))
+                Assert.Equal(19.98D, CDec(drLine("Total")))
+            End Using
+        Finally
+            cSession.dsSaleEmptyCache = Nothing
+            cSession.LocationList = Nothing
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>The cached lookups a sale screen reads (frmLogin loads them): products and the connection types.</summary>
+    Private Shared Sub CacheForConnections()
+        cSession.dsCache = New DataSet
+        Dim tblProduct As DataTable = Table(cSession.dsCache, "tblProduct", "ProductID,ProductTypeID", , "ProductCode,Name")
+        tblProduct.Rows.Add(10, 1, "HS-1", "Handset One")
+        tblProduct.Rows.Add(20, 2, "TR-1", "Tariff 24m")
+        tblProduct.Rows.Add(30, 5, "SIM-1", "EE SIM")
+        Table(cSession.dsCache, "tblConnectionDefinition", "ConnectionDefinitionID,NetworkID,ServiceProviderID", , "Name").Rows.Add(7, 21, 4, "EE 24 months")
+        Table(cSession.dsCache, "tblConnectionDefinitionComponent", "ConnectionDefinitionComponentID,ConnectionDefinitionID,ProductTypeID")
+    End Sub
+
+    <Fact>
+    Public Sub DealerConnectionRegistration_RefusesItemsThatDoNotFitAndSendsTheConnection()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblProduct", "ProductID", , "Name").Rows.Add(90, "Bonus")
+        Dim tblNumber As DataTable = Table(dsServer, "tblTrackableNumber", "TrackableNumberID,TrackableItemID,TrackableFormatTypeID", , "TrackableNo")
+        tblNumber.Rows.Add(1, 300, 2, "8944100000000000301")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            CacheForConnections()
+            ' As the main window's Dealer Connection Manually button opens it.
+            Using oMain As New Form With {.Name = "frmMain"}, frm As New callarel.frmDealerConnectionRegistrationManually()
+                frm.CalritroOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbConnectionDefinition").SelectedValue = 7
+                Application.DoEvents()
+                Assert.Equal(2, Control(Of ComboBox)(frm, "cmbAdditionalCommission").Items.Count)
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvComponents")
+
+                ' The dealer search hands back the dealer; the product search a handset, then a
+                ' tariff that the handset's matrix (none on this server) does not hold.
+                Dim tblDealer As DataTable = Table(New DataSet, "tblCustomer", "CustomerID", , "OrganisationName")
+                frm.SaleDealer = tblDealer.Rows.Add(55, "Phones Ltd")
+                frm(-1, -1, -1, 4, 1, -1, Nothing) = {10}
+                Assert.True(frm.SeachCompleted)
+                frm(-1, -1, -1, 4, 2, -1, Nothing) = {20}
+                Assert.False(frm.SeachCompleted)
+                Assert.Equal({"Handset One"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ComponentName").Value)).ToArray())
+
+                ' Without the handset the tariff goes on; a SIM dispatched to another dealer is
+                ' refused, the dealer's own is added with its serial number.
+                dgv.CurrentCell = dgv.Rows(0).Cells("ComponentName")
+                Control(Of Button)(frm, "btnRemove").PerformClick()
+                frm(-1, -1, -1, 4, 2, -1, Nothing) = {20}
+                Assert.True(frm.SeachCompleted)
+                Dim tblItem As DataTable = Table(New DataSet, "tblTrackableItem", "TrackableItemID,ProductID,CustomerID", , "Customer")
+                Assert.False(frm.SetDealer(tblItem.Rows.Add(299, 30, 56, "Other Phones")))
+                Dim drSim As DataRow = tblItem.Rows.Add(300, 30, 55, "Phones Ltd")
+                Assert.True(frm.SetDealer(drSim))
+                frm.AddTrackableDetail(drSim, 5)
+                Assert.True(frm.SeachCompleted)
+                Assert.Equal({"Tariff 24m|", "EE SIM|8944100000000000301"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ComponentName").Value) & "|" & Convert.ToString(r.Cells("TrackableInfo").Value)).ToArray())
+
+                Control(Of TextBox)(frm, "txtPhoneNumber").Text = "0770O 900123"
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("Please enter a valid phone number.", lstMessages)
+                Assert.DoesNotContain("SaveConnectionOnly", oLog.ToString())
+
+                Control(Of TextBox)(frm, "txtPhoneNumber").Text = "07700 900123"
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Dim sCall As String = oLog.ToString().Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains(" SaveConnectionOnly "))
+                Assert.Contains("ds=DataSet[tblConnection(1),tblConnectionComponent(2)]", sCall)
+            End Using
+        Finally
+            cSession.dsCache = Nothing
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ConnectionSearch_HandsThePickedConnectionToTheDealerRegistration()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSite", "SiteID", , "Name").Rows.Add(1, "Head Office")
+        Table(dsServer, "tblServiceProvider", "SupplierID", , "Name").Rows.Add(4, "EE")
+        Dim tblSearch As DataTable = Table(dsServer, "tblConnectionSearch", "ConnectionID", , "Reference,PhoneNumber,CustomerName,ServiceProvider,Tariff,HandSet,ConnectionStatus,Note,SalePersonDealerManager", "ConnectionDate")
+        tblSearch.Rows.Add(55, "CON-55", "07700900123", "Phones Ltd", "EE", "Tariff 24m", "", "Connected", "", "", New Date(2026, 5, 1))
+        Table(dsServer, "tblConnection", "ConnectionID,DealerID,ConnectionDefinitionID", , "DealerName,PhoneNumber", "ConnectionDate").Rows.Add(55, 55, 7, "Phones Ltd", "07700900123", New Date(2026, 5, 1))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            CacheForConnections()
+            Using oMain As New Form With {.Name = "frmMain"}, frm As New callarel.frmDealerConnectionRegistrationManually()
+                frm.CalritroOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                ' As the registration's Open button opens the search.
+                Using frmSearch As New callarel.frmConnectionSearch()
+                    frmSearch.SalestarOwner = frm
+                    frmSearch.Show()
+                    Application.DoEvents()
+                    Control(Of TextBox)(frmSearch, "txtPhoneNO").Text = "07700900123"
+                    Control(Of Button)(frmSearch, "btnSearch").PerformClick()
+                    Application.DoEvents()
+                    Assert.Contains("DealerConnectionSearchWithEmployee ", oLog.ToString())
+                    Assert.Contains("PhoneNumber=07700900123", oLog.ToString().Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains("DealerConnectionSearchWithEmployee")))
+                    Dim dgResult As DataGridView = Control(Of DataGridView)(frmSearch, "dgResult")
+                    Assert.Equal(1, dgResult.Rows.Count)
+                    Control(Of Button)(frmSearch, "btnSelect").PerformClick()
+                    Application.DoEvents()
+                End Using
+                Assert.Contains("ListConnectionDetail ConnectionID=55", oLog.ToString())
+                Assert.Equal("07700900123", Control(Of TextBox)(frm, "txtPhoneNumber").Text)
+                Assert.Equal("Phones Ltd", Control(Of TextBox)(frm, "txtDealer").Text)
+                Assert.Equal(7, CInt(Control(Of ComboBox)(frm, "cmbConnectionDefinition").SelectedValue))
+            End Using
+        Finally
+            cSession.dsCache = Nothing
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CreditResults_ListsTheChecksAndOffersTheSaleOnlyForThoseNotDeclined()
+        Dim dsServer As New DataSet("Server")
+        Dim tblResults As DataTable = Table(dsServer, "tblCreditResults", "NetworkIntegCreditCheckID,CreditCheckStatusID,CustomerID,SaleOrderID,NoOfDaysFromCredit", "bConnectedAndRefered", "Site,CustomerName,CustomerMobile,ConnectionType,ApplicationNumber,CreditCheckStatus,ConnectionStatus,SaleOrderRef", "Date")
+        tblResults.Rows.Add(1, CInt(wsNetworkIntegration.NetworkConnectionStatus.Referred), 40, 0, 2, False, "Head Office", "Ann Smith", "07700900001", "New", "APP-1", "Referred", "No", "", Date.Today)
+        tblResults.Rows.Add(2, CInt(wsNetworkIntegration.NetworkConnectionStatus.Declined), 41, 0, 1, False, "Head Office", "Bob Jones", "07700900002", "New", "APP-2", "Declined", "No", "", Date.Today)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.SiteList = New DataSet
+            Table(cSession.SiteList, "tblSite", "SiteID", , "Name").Rows.Add(1, "Head Office")
+            ' As the main window's Credit Results button opens it: today's checks of the
+            ' signed-in site.
+            Using frm As New callarel.frmCreditResults()
+                frm.Show()
+                Application.DoEvents()
+                Dim sCall As String = oLog.ToString().Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains(" ListCreditResults "))
+                Assert.Contains(" Site=1 ", sCall)
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvDetails")
+                Assert.Equal(2, dgv.Rows.Count)
+                ' A referred check is tinted; only a check not declined leads on to a sale.
+                Assert.Equal(System.Drawing.Color.FromArgb(255, 255, 195).ToArgb(), dgv.Rows(0).DefaultCellStyle.BackColor.ToArgb())
+                Assert.Equal("Go to Sale Order", dgv.Rows(0).Cells("btnEE").ToolTipText)
+                Assert.Equal("", dgv.Rows(1).Cells("btnEE").ToolTipText)
+                Assert.Empty(lstMessages)
+            End Using
+        Finally
+            cSession.SiteList = Nothing
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class

@@ -245,4 +245,103 @@ Public Class DealersTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' As the B2B sale's financial detail link opens it for a line that is not connectable: the
+    ''' price typed (ex VAT) goes onto the line, whose tax and total follow the B2B channel's tax
+    ''' rule (1, UK: the unrounded unit price less discount, plus their tax, times the quantity).
+    ''' </summary>
+    <Fact>
+    Public Sub B2BFinancialDetailEdit_NewPriceRetotalsTheLineByTheChannelsTaxRule()
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim miValidated As MethodInfo = GetType(Control).GetMethod("OnValidated", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Try
+            cSession.LogedInEmployeeID = 1
+            cSession.CurrencySymbol = "£"
+            cSession.EmployeeFunction = New DataSet
+            Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID")
+            cSession.ChannelList = New DataSet
+            Table(cSession.ChannelList, "tblChannel", "ChannelID,TaxRuleID", , "Name").Rows.Add(callarel.mCommon.SaleOrderChannel.B2B, 1, "B2B")
+            Dim dsSale As New DataSet
+            Dim dtDetail As DataTable = Table(dsSale, "tblSaleOrderDetail", "SaleOrderDetailID,SaleOrderID,ProductID,Quantity", "SellingPrice,DiscountAmount,CostPrice,TaxRate,TotalTax,Total,RestockingFee,UnitCashBackRedemptionDiscount")
+            dtDetail.Rows.Add(5, 1, 9, 2, 10D, 1D, 6D, 20D, 1.8D, 19.6D, 0D, DBNull.Value)
+            Dim dtProduct As DataTable = Table(dsSale, "tblProduct", "ProductID,ProductTypeID,ProductCategoryID", "TotalTax", "Name")
+            dtProduct.Rows.Add(9, 1, 1, 20D, "Headset")
+            Dim dtComponent As DataTable = Table(dsSale, "tblConnectionComponent", "ConnectionComponentID,ConnectionID,MainConnectionID,ConnectionDefinitionID,SaleOrderDetailID,ProductID", "Cost,CashBack,Price")
+            Using oOwner As New Form With {.Name = "frmSaleB2B"}
+                Using frm As New callarel.frmB2BFinancialDetailEdit(Nothing, 1, 1, dtDetail, Nothing, dtComponent, Nothing, 0, 0, 5, dtProduct, True, False, False)
+                    frm.CalritroOwner = oOwner
+                    frm.StartPosition = FormStartPosition.CenterScreen
+                    frm.Show()
+                    Application.DoEvents()
+                    Dim txtPrice As TextBox = Control(Of TextBox)(frm, "txtPrice")
+                    Assert.Equal(10D, CDec(txtPrice.Text))
+                    txtPrice.Text = "12.34"
+                    miValidated.Invoke(txtPrice, {EventArgs.Empty})
+                    Control(Of Button)(frm, "btnOK").PerformClick()
+                    Application.DoEvents()
+
+                    Assert.Empty(lstMessages)
+                    Assert.Equal(DialogResult.OK, frm.DialogResult)
+                    Dim drLine As DataRow = dtDetail.Rows(0)
+                    Assert.Equal(12.34D, CDec(drLine("SellingPrice")))
+                    ' Tax 12.34 x 20% less 1 x 20% = 2.268; total (12.34 - 1 + 2.268) x 2, unrounded
+                    ' (the Melbourne rule would give 2.27 and 27.22).
+                    Assert.Equal(2.268D, CDec(drLine("TotalTax")))
+                    Assert.Equal(27.216D, CDec(drLine("Total")))
+                End Using
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.EmployeeFunction = Nothing
+            cSession.ChannelList = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the customer history's Sales link opens it (New(customer, All)): a search of the
+    ''' customer's orders sends the customer, its note and the all-channels choice, and lists the
+    ''' found orders with how many were found and shown.
+    ''' </summary>
+    <Fact>
+    Public Sub SaleSearchForChannels_CustomerSearchSendsTheCustomerAndListsItsOrders()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSalesOrderStatus", "SaleOrderStatusID", , "Name").Rows.Add(3, "Completed")
+        Table(dsServer, "tblSite", "SiteID", , "Name").Rows.Add(1, "Head Office")
+        Table(dsServer, "tblEmployee", "EmployeeID", , "FullName").Rows.Add(1, "Admin User")
+        Dim tblSearch As DataTable = Table(dsServer, "tblSaleOrderSearch", "SaleOrderID,SaleOrderStatusID,SaleOrderTypeID,ChannelID", "SaleAmount", "SaleOrderRef,CustomerName,OrderStatus,Channel,UserName,InvoiceReference")
+        tblSearch.Rows.Add(11, 3, 1, 1, 99.5D, "SO-11", "Jones", "Completed", "Retail", "Admin User", "INV-11")
+        tblSearch.Rows.Add(12, 3, 1, 3, 40D, "SO-12", "Jones", "Completed", "B2B", "Admin User", "INV-12")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.ChannelList = New DataSet
+            Table(cSession.ChannelList, "tblChannel", "ChannelID", , "Name").Rows.Add(1, "Retail")
+            Using frm As New callarel.frmSaleSearchForChannels(7, callarel.mCommon.SaleOrderChannel.All)
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Assert.True(Control(Of Panel)(frm, "pnlCustomer").Visible)
+                Control(Of TextBox)(frm, "txtCustomerNote").Text = "delivery"
+                Control(Of Button)(frm, "btnSearchForCustomer").PerformClick()
+                Application.DoEvents()
+
+                Assert.True(Text.RegularExpressions.Regex.IsMatch(oLog.ToString(), "SaleOrderSearchForCustomerWithNotewithInvoiceDtlFlag CustomerID=7 SiteID=0 OrderStatusID=0 .* ChannelID=0 Note=delivery LoginUser=1 bShowAll=False "), oLog.ToString() & " / " & String.Join(" | ", lstMessages))
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvDetails")
+                Assert.Equal({"SO-11", "SO-12"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("SaleOrderRef").Value)).ToArray())
+                Assert.StartsWith("2 sale order(s) found, 2 sale order(s) displayed", Control(Of Label)(frm, "lblSearchResults").Text)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.ChannelList = Nothing
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class

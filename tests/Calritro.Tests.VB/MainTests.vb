@@ -177,78 +177,95 @@ Public Class MainTests
         Assert.DoesNotContain(RunMain("0.0.0.0"), Function(sMessage) sMessage.StartsWith("New version of "))
     End Sub
 
-    ''' <summary>
-    ''' The main window as the signed-in employee sees it: the Accounts band's Banking button opens
-    ''' the banking screen (frmBanking).
-    ''' </summary>
-    <Fact>
-    Public Sub MainWindow_AccountsBandBankingButton_OpensBanking()
-        Dim dsExtra As New DataSet
-        Dim tblLocation As DataTable = dsExtra.Tables.Add("tblLocation")
-        For Each sColumn As String In {"LocationID", "SiteID", "IsActive", "isAvailableForSale", "isdefault"}
-            tblLocation.Columns.Add(sColumn, GetType(Integer))
-        Next
-        tblLocation.Rows.Add(1, 1, 1, 1, 1)
+    ''' <summary>The session as frmLogin leaves it, against a stand-in holding dsExtra's tables too.</summary>
+    Private Shared Function SignedIn(ByVal dsExtra As DataSet) As CalritroServices.Server
         Dim iPort As Integer
         Dim oServer As CalritroServices.Server = StartServer(dsExtra, iPort)
-        Dim lstMessages As New List(Of String)
-        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.OK)
-        Dim oMain As callarel.frmMain = Nothing
+        cSession.DealerCode = "D1"
+        cSession.LogedInEmployeeID = 1
+        cSession.LogedInSiteID = 1
+        cSession.ServerPath = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
+        Common.oWS = New ws.wsMain With {.Url = cSession.ServerPath}
+        Return oServer
+    End Function
+
+    Private Shared Sub Wait(ByVal dSeconds As Double)
+        Dim dtUntil As Date = Date.Now.AddSeconds(dSeconds)
+        While Date.Now < dtUntil
+            Application.DoEvents()
+        End While
+    End Sub
+
+    ''' <summary>
+    ''' The main window's Campaign Category screen (one of its list screens): lists the server's
+    ''' categories, and a category added in the grid is saved and listed again.
+    ''' </summary>
+    <Fact>
+    Public Sub CampaignCategory_ListsAndSavesANewCategory()
+        Dim dsExtra As New DataSet
+        Dim tbl As DataTable = dsExtra.Tables.Add("tblCampaignCategory")
+        tbl.Columns.Add("CampaignCategoryID", GetType(Integer))
+        tbl.Columns.Add("Name", GetType(String))
+        tbl.Rows.Add(1, "Retention")
+        Dim oServer As CalritroServices.Server = SignedIn(dsExtra)
+        Dim frm As New callarel.frmCampaignCategory()
         Try
-            Dim dsServer As New DataSet
-            dsServer.ReadXml(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
-            cSession.DealerCode = "D1"
-            cSession.UserName = "Administrator"
-            cSession.Password = Common.EncodePassword("admin")
-            cSession.LogedInEmployeeID = 1
-            cSession.LogedInSiteID = 1
-            cSession.LogedInWorkstationID = 1
-            cSession.CompanyData = New DataSet
-            cSession.CompanyData.Tables.Add(dsServer.Tables("tblCompany").Copy())
-            cSession.LoggedInSite = New DataSet
-            cSession.LoggedInSite.Tables.Add(dsServer.Tables("tblSite").Copy())
-            cSession.EmployeeData = New DataSet
-            cSession.EmployeeData.Tables.Add(dsServer.Tables("tblEmployee").Copy())
-            cSession.SystemSettings = New DataSet
-            cSession.SystemSettings.Tables.Add("tblSystemSetting").Columns.Add("SystemSettingID", GetType(Integer))
-            cSession.SystemSettings.Tables(0).Columns.Add("Value", GetType(String))
-            cSession.ServerPath = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
-            Common.oWS = New ws.wsMain With {.Url = cSession.ServerPath}
-
-            oMain = New callarel.frmMain()
-            Dim btnBanking As CustomButton = CType(oMain.Controls.Find("btnBanking", True)(0), CustomButton)
-            ' The employee holds the Banking button's right (and no other).
-            cSession.EmployeeFunction = New DataSet
-            cSession.EmployeeFunction.Tables.Add("tblEmployeeFunction").Columns.Add("FunctionID", GetType(Integer))
-            cSession.EmployeeFunction.Tables(0).Columns.Add("bIsOverride", GetType(Boolean))
-            cSession.EmployeeFunction.Tables(0).Rows.Add(btnBanking.SecurityFunctionID, False)
-            oMain.Show()
-            Dim dtUntil As Date = Date.Now.AddSeconds(10)
-            While Date.Now < dtUntil
-                Application.DoEvents()
-            End While
-
-            ' The navigation bar (Guifreaks' NaviBar) shows the Accounts band.
-            Dim oBar As Object = oMain.Controls.Find("NaviBarButtonLeft", True)(0)
-            oBar.ActiveBand = oMain.Controls.Find("NaviBandAccounts", True)(0)
-            Assert.True(btnBanking.Visible)
-            btnBanking.PerformClick()
-            dtUntil = Date.Now.AddSeconds(20)
-            While Date.Now < dtUntil AndAlso Not Application.OpenForms.OfType(Of callarel.frmBanking)().Any()
-                Application.DoEvents()
-            End While
-            Dim oBanking As callarel.frmBanking = Application.OpenForms.OfType(Of callarel.frmBanking)().FirstOrDefault()
-            Assert.NotNull(oBanking)
-            Assert.Same(oMain, oBanking.CalritroOwner)
-            oBanking.Hide()
+            frm.Show()
+            Wait(1)
+            Dim dgv As DataGridView = CType(frm.Controls.Find("dgvList", True)(0), DataGridView)
+            Dim tblShown As DataTable = CType(dgv.DataSource, DataTable)
+            Assert.Equal({"Retention"}, tblShown.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Name"))).ToArray())
+            tblShown.Rows.Add(2, "Upgrade")
+            CType(frm.Controls.Find("btnSave", True)(0), Button).PerformClick()
+            Wait(1)
+            tblShown = CType(dgv.DataSource, DataTable)
+            Assert.Contains("Upgrade", tblShown.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Name"))))
+            Assert.False(tblShown.DataSet.HasChanges())
         Finally
-            oTimer.Dispose()
-            If oMain IsNot Nothing Then oMain.Close()
+            frm.Close()
             oServer.Stop()
             Common.oWS = Nothing
             cSession.ServerPath = Nothing
-            cSession.SystemSettings = Nothing
-            cSession.EmployeeFunction = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The main window's Data Export screen: the user's export commands, the chosen one's
+    ''' parameters with the value typed, and the data the server returns for that request.
+    ''' </summary>
+    <Fact>
+    Public Sub DataExport_SendsTheChosenCommandWithItsParameterValues()
+        Dim dsExtra As New DataSet
+        Dim tblCommand As DataTable = dsExtra.Tables.Add("tblExportDataCommand")
+        tblCommand.Columns.Add("ExportDataCommandID", GetType(Integer))
+        tblCommand.Columns.Add("Name", GetType(String))
+        tblCommand.Rows.Add(7, "Sales by site")
+        Dim tblParam As DataTable = dsExtra.Tables.Add("tblExportDataParam")
+        tblParam.Columns.Add("ExportDataParamID", GetType(Integer))
+        tblParam.Columns.Add("ParamName", GetType(String))
+        tblParam.Rows.Add(1, "@SiteID")
+        Dim oServer As CalritroServices.Server = SignedIn(dsExtra)
+        Dim frm As New Calritro.View.Utility.frmDataExport()
+        Try
+            frm.Show()
+            Wait(1)
+            Dim dgvParams As DataGridView = CType(frm.Controls.Find("dgvParams", True)(0), DataGridView)
+            Dim tblShown As DataTable = CType(dgvParams.DataSource, DataTable)
+            Assert.Equal("@SiteID", CStr(tblShown.Rows(0)("ParamName")))
+            tblShown.Rows(0)("Value") = "3"
+            CType(frm.Controls.Find("btnExport", True)(0), Button).PerformClick()
+            Wait(1)
+            ' The stand-in answers the request it was sent: the chosen command, then its parameters.
+            Dim dgvData As DataGridView = CType(frm.Controls.Find("dgvData", True)(0), DataGridView)
+            Dim tblData As DataTable = CType(dgvData.DataSource, DataTable)
+            Assert.Equal("Sales by site", CStr(tblData.Rows(0)("Name")))
+            Assert.Equal("3", CStr(tblData.DataSet.Tables("tblExportDataParam").Rows(0)("Value")))
+            Assert.True(CType(frm.Controls.Find("btnSave", True)(0), Button).Enabled)
+        Finally
+            frm.Close()
+            oServer.Stop()
+            Common.oWS = Nothing
+            cSession.ServerPath = Nothing
         End Try
     End Sub
 

@@ -132,4 +132,330 @@ Public Class StockAreaTests
         End Try
     End Sub
 
+    ''' <summary>Runs the check on each timer tick while a modal dialog of the type named is open, once.</summary>
+    Private Shared Function WhenOpen(ByVal sFormName As String, ByVal oAction As Action(Of Form)) As Timer
+        Dim oTimer As New Timer With {.Interval = 150}
+        AddHandler oTimer.Tick, Sub()
+                                    Dim oForm As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = sFormName AndAlso f.Visible)
+                                    If oForm Is Nothing Then Exit Sub
+                                    oTimer.Stop()
+                                    oAction(oForm)
+                                End Sub
+        oTimer.Start()
+        Return oTimer
+    End Function
+
+    <Fact>
+    Public Sub ProductCategory_NewCategoryIsSavedAndABlankNameRefused()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblProductCategory", "ProductCategoryID,DepartmentID,ReplenishingFormulaID", "Active", "Name,Description,AccountCode").Rows.Add(1, 1, 0, True, "Handsets", "Phones", "4000")
+        Table(dsServer, "tblDepartment", "DepartmentID", , "Name").Rows.Add(1, "Mobile")
+        Table(dsServer, "tblReplenishingFormula", "ReplenishingFormulaID", , "Name").Rows.Add(3, "Weekly")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' As frmProductCategorySearch's New button opens it.
+            Using frm As New callarel.frmProductCategory()
+                frm.NewProductCategory = True
+                frm.Show()
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("Please enter the category name.", lstMessages)
+                Assert.DoesNotContain("ProductCategorySave", oLog.ToString())
+
+                Member(Of TextBox)(frm, "txtName").Text = "Accessories"
+                Member(Of TextBox)(frm, "txtAccountCode").Text = "4100"
+                Member(Of ComboBox)(frm, "cmbDepartment").SelectedValue = 1
+                Member(Of ComboBox)(frm, "cmbReplenishingFormula").SelectedValue = 3
+                Member(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("ProductCategorySaveAndReturn dsChanges=DataSet[tblProductCategory(1)]", oLog.ToString())
+                Assert.Equal(DialogResult.OK, frm.DialogResult)
+            End Using
+            Dim drSaved() As DataRow = Common.oWS.ProductCategoryList(0, "D1").Tables("tblProductCategory").Select("Name = 'Accessories'")
+            Assert.Single(drSaved)
+            Assert.Equal(1, CInt(drSaved(0)("DepartmentID")))
+            Assert.Equal(3, CInt(drSaved(0)("ReplenishingFormulaID")))
+            Assert.Equal("4100", CStr(drSaved(0)("AccountCode")))
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GRNNumberSeries_RefusesReceivingMoreThanTheOutstandingQuantity()
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            ' As frmReceive's Number Series button opens it for a line with 3 outstanding.
+            Using frm As New callarel.frmGRNNumberSeries()
+                frm.Outstanding = 3
+                frm.ReceivingItem = "Nokia 3310"
+                frm.Show()
+                Application.DoEvents()
+                Assert.Equal("3", Member(Of TextBox)(frm, "txtQty").Text)
+                Member(Of TextBox)(frm, "txtStartNumber").Text = "AB0045"
+                Member(Of TextBox)(frm, "txtQty").Text = "5"
+                Member(Of Button)(frm, "btnReceive").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("The quantity must be between 1 and the outstanding quantity (3).", lstMessages)
+                Assert.True(frm.Visible)
+                Assert.Equal(DialogResult.None, frm.DialogResult)
+            End Using
+        Finally
+            oTimer.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReplenishingFormula_SavesTheWeightsAppliedFromItsTest()
+        Dim dsServer As New DataSet("Server")
+        ' No formula is held yet: the first one saved brings its columns.
+        Table(dsServer, "tblSite", "SiteID", , "Name").Rows.Add(1, "Leeds")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        ' The test dialog: the first period's weight tried as 4 and the maximum level used, then Apply.
+        Dim oTest As Timer = WhenOpen("frmReplenishFormulaTest", Sub(f)
+                                                                       Member(Of MaskedTextBox)(f, "txtUsedWeight1").Text = "4"
+                                                                       Member(Of CheckBox)(f, "chklUseMaximumQty").Checked = True
+                                                                       Member(Of Button)(f, "btnApply").PerformClick()
+                                                                   End Sub)
+        Try
+            SignedIn(iPort)
+            ' As frmReplenishingFormulaSearch's New button opens it.
+            Using frm As New callarel.frmReplenishingFormula()
+                frm.ReplenishingFormulaID = 0
+                frm.Show()
+                Application.DoEvents()
+                Member(Of TextBox)(frm, "txtName").Text = "Fast movers"
+                Member(Of TextBox)(frm, "txtReOrderReserve").Text = "14"
+                Member(Of Button)(frm, "btnTest").PerformClick()
+                Assert.Equal("4", Member(Of TextBox)(frm, "txtHistoricSale1").Text)
+                Assert.True(Member(Of CheckBox)(frm, "chkMaxStockLevel").Checked)
+                Member(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Contains("ReplenishingFormulaSave dsChanges=DataSet[tblReplenishingFormula(1)]", oLog.ToString())
+            End Using
+            Dim drSaved() As DataRow = Common.oWS.ReplenishingFormulaList(0, "", "", "D1").Tables("tblReplenishingFormula").Select("Name = 'Fast movers'")
+            Assert.Single(drSaved)
+            Assert.Equal(4D, CDec(drSaved(0)("HistoricSale1")))
+            Assert.Equal(14, CInt(drSaved(0)("ReOrderReserve")))
+            Assert.True(CBool(drSaved(0)("bMaxStockLevel")))
+        Finally
+            oTest.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StockInventory_SearchSendsTheSiteAndProductEntered()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSite", "SiteID", , "Name").Rows.Add(1, "Leeds")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Common.oWsUtilityAPI = Nothing
+            ' As the main window's Stock Inventory button opens it (frmMain.16).
+            Using frm As New callarel.frmStockInventory()
+                frm.Show()
+                Application.DoEvents()
+                Assert.Equal(1, CInt(Member(Of ComboBox)(frm, "cmbSite").SelectedValue))
+                Member(Of TextBox)(frm, "txtProduct").Text = "N3310"
+                Member(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("StockInventorySearch SiteID=1 ProductCode=N3310", oLog.ToString())
+                Assert.Contains("There are no matching items.", lstMessages)
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            Common.oWsUtilityAPI = Nothing
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CustomerSearchAll_HandsTheChosenCustomerToThePaymentBatch()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblCustomerSearch", "CustomerID", , "CustomerReference,OrganisationName,FirstName,LastName").Rows.Add(7, "C100", "Smith Ltd", "John", "Smith")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frmBatch As New callarel.frmReceivedPaymentBatch()
+                ' As the payment batch's customer cell opens it with the row's reference.
+                Using frm As New callarel.frmCustomerSearchAll()
+                    frm.strCustomerRef = "SMITH"
+                    frm.CalritroOwner = frmBatch
+                    frm.Show()
+                    Application.DoEvents()
+                    Assert.Contains("CustomerSearchAll strSearchString=SMITH", oLog.ToString())
+                    Assert.Equal(1, Member(Of DataGridView)(frm, "dgvResults").Rows.Count)
+                    Member(Of Button)(frm, "btnSelect").PerformClick()
+                    Application.DoEvents()
+                    Assert.Equal(DialogResult.OK, frm.DialogResult)
+                End Using
+                Assert.Equal("C100", frmBatch.strCustomerRef)
+                Assert.Equal(7, frmBatch.icustomerID)
+                Assert.Equal("Smith Ltd", frmBatch.strCustomerName)
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReceiveEditPrice_NewCostGoesToTheLineAndItsReceivedRows()
+        ' A purchase order line received 3 at 10.00 (frmGRN's receivable products), one GRN row of it.
+        Dim ds As New DataSet
+        Dim dtProduct As DataTable = Table(ds, "tblProductList", "ProductID,PurchaseOrderDetailID,QTYReceived", , "ProductName")
+        dtProduct.Columns.Add("ProductPrice", GetType(Decimal))
+        dtProduct.Columns.Add("PriceReceived", GetType(Decimal))
+        dtProduct.Columns.Add("Total", GetType(Decimal))
+        Dim drLine As DataRow = dtProduct.Rows.Add(5, 40, 3, "Nokia 3310", 10D, DBNull.Value, 30D)
+        Dim dtDetail As DataTable = Table(ds, "tblGRNDetail", "GRNDetailID,PurchaseOrderDetailID,StoreLocationID")
+        dtDetail.Columns.Add("ProductPrice", GetType(Decimal))
+        dtDetail.Rows.Add(1, 40, 2, 10D)
+        dtDetail.Rows.Add(2, 41, 2, 10D)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            ' As frmGRN's Edit Price opens it (frmGRN.5).
+            Using frm As New callarel.frmReceiveEditPrice(drLine, False, 2, 0, ds)
+                frm.Show()
+                Application.DoEvents()
+                Assert.Equal("10.00", Member(Of TextBox)(frm, "txtReceivedPrice").Text)
+                Member(Of TextBox)(frm, "txtReceivedPrice").Text = "-1"
+                Member(Of Button)(frm, "btnOK").PerformClick()
+                Assert.Contains("Please enter a valid price.", lstMessages)
+                Assert.True(IsDBNull(drLine("PriceReceived")))
+                Member(Of TextBox)(frm, "txtReceivedPrice").Text = "8.50"
+                Member(Of Button)(frm, "btnOK").PerformClick()
+                Assert.Equal(DialogResult.OK, frm.DialogResult)
+            End Using
+            Assert.Equal(8.5D, CDec(drLine("PriceReceived")))
+            Assert.Equal(25.5D, CDec(drLine("Total")))
+            Assert.Equal(8.5D, CDec(dtDetail.Rows(0)("ProductPrice")))
+            Assert.Equal(10D, CDec(dtDetail.Rows(1)("ProductPrice")))
+        Finally
+            oTimer.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StockDiscrepancyOverView_ListsTheBlindStockTakesDiscrepancies()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblStockDiscrepancy", "StockDiscrepancyID,ProductID,StockTakeID,ExpectedQty,CountedQty", , "ProductName,ProductCode").Rows.Add(11, 5, 7, 10, 8, "Nokia 3310", "N3310")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Try
+            SignedIn(iPort)
+            Dim dsSites As New DataSet
+            Table(dsSites, "tblSite", "SiteID", , "Name").Rows.Add(2, "Leeds")
+            cSession.SiteList = dsSites
+            ' As frmBlindStockTake's Resolve Discrepancy button opens it for stock take 7 at site 2.
+            Using frm As New callarel.frmStockDiscrepancyOverView()
+                frm.SetBlindStockTake = True
+                frm.SetBlindStockTakeID = 7
+                frm.SetBlindStockTakeSiteID = 2
+                frm.Show()
+                Application.DoEvents()
+                Assert.Contains("StockDiscrepancyListInfo StockDiscrepancyID=0 SiteID=2 LocationID=0 ProductID=0 StockTakeID=7 IsResolved=False", oLog.ToString())
+                Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvDiscrepancy")
+                Assert.Equal(1, dgv.Rows.Count)
+                Assert.Equal("Nokia 3310", CStr(dgv.Rows(0).Cells("ProductName").Value))
+                Assert.False(dgv.Columns("StockTakeID").Visible)
+                Assert.False(Member(Of ComboBox)(frm, "cmbSite").Enabled)
+            End Using
+        Finally
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.SiteList = Nothing
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GRN_TotalsFollowDeliveryChargeDeliveryVatAndTax()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSite", "SiteID", "bVirtualWareHouse", "Name").Rows.Add(1, False, "Leeds")
+        Table(dsServer, "tblSupplier", "SupplierID", "bIsActive", "Name").Rows.Add(4, True, "Fone Distribution")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim dsOldSettings As DataSet = cSession.SystemSettings
+        Try
+            SignedIn(iPort)
+            ' Delivery VAT at 20% (setting 1064), as the sign-in's system settings give it.
+            Dim dsSettings As New DataSet
+            Table(dsSettings, "tblSystemSetting", "SystemSettingID", , "Value").Rows.Add(1064, "20")
+            cSession.SystemSettings = dsSettings
+            ' As the main window's Receive button opens it (frmMain.18).
+            Using frm As New callarel.frmGRN(False)
+                frm.Show()
+                Application.DoEvents()
+                Member(Of TextBox)(frm, "txtDeliveryCharge").Text = "10"
+                Assert.Equal("2.00", Member(Of TextBox)(frm, "TxtDeliveryVat").Text)
+                Assert.Equal("12.00", Member(Of TextBox)(frm, "TxtTotalDelivery").Text)
+                Assert.Equal("12.00", Member(Of TextBox)(frm, "txtTotalAmount").Text)
+                ' The goods' tax as a user with the right to edit VAT types it.
+                Member(Of TextBox)(frm, "TxtTotalTax").Text = "5"
+                Assert.Equal("17.00", Member(Of TextBox)(frm, "txtTotalAmount").Text)
+                ' A delivery VAT typed over the default rate's.
+                Member(Of TextBox)(frm, "TxtDeliveryVat").Text = "3"
+                Assert.Equal("13.00", Member(Of TextBox)(frm, "TxtTotalDelivery").Text)
+                Assert.Equal("18.00", Member(Of TextBox)(frm, "txtTotalAmount").Text)
+                frm.Close()
+            End Using
+        Finally
+            cSession.SystemSettings = dsOldSettings
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
 End Class

@@ -53,7 +53,9 @@ Public Class TillTests
     Private Shared Function StartServer(ByVal dsServer As DataSet, ByVal oLog As StringWriter, ByRef sDataFile As String, ByRef iPort As Integer) As CalritroServices.Server
         sDataFile = Path.GetTempFileName()
         dsServer.WriteXml(sDataFile, XmlWriteMode.WriteSchema)
-        Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)
+        ' The proxies (callarel's wsi among them) beside this test assembly; the stand-in's own
+        ' assembly may have been loaded from another test project's folder.
+        Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(TillTests).Assembly.CodeBase).LocalPath)
         Dim oServer As New CalritroServices.Server(sDataFile, {sFolder})
         Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
         oFreePort.Start()
@@ -245,6 +247,323 @@ Public Class TillTests
             cSession.SystemSettings = Nothing
             cSession.CompanyData = Nothing
             SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>The connections of a sale as the retail sale hands them to the provisioning dialog.</summary>
+    Private Shared Function SaleWithConnection() As DataSet
+        Dim dsSale As New DataSet
+        Table(dsSale, "tblConnection", "ConnectionID,NetworkID,MainTariffID,HandsetProductID,ConnectionTypeID", , "PhoneNumber,ServiceOptions").Rows.Add(12, 5, 301, 101, 1, "07700900123", "CALLSµDATAµ")
+        Return dsSale
+    End Function
+
+    ''' <summary>
+    ''' Provisioning (frmRequestProgress, as the retail sale opens it when the sale is completed):
+    ''' each connection is registered with its network through the integration service with its
+    ''' tariff, handset and service options; the network's transaction ID comes back with the
+    ''' connection's number for the sale to save.
+    ''' </summary>
+    <Fact>
+    Public Sub RequestProgress_RegistersEachConnectionWithItsNetworkAndHandsBackTheTransaction()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblNetworkRegistration", "", , "Register").Rows.Add("TX99")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of callarel.frmRequestProgress)(lstMessages, AddressOf CloseWhenDone)
+        Try
+            SignedIn(iPort)
+            Dim dsCustomer As New DataSet
+            Dim drCustomer As DataRow = Table(dsCustomer, "tblCustomer", "CustomerID", , "FirstName,LastName").Rows.Add(7, "Ann", "Smith")
+            Using frm As New callarel.frmRequestProgress(SaleWithConnection(), New Dictionary(Of String, Integer) From {{"12", 13}})
+                frm.CustomerDatarow = drCustomer
+                frm.SaleOrderID = 40
+                frm.ShowDialog()
+
+                Assert.Contains("Register iNetworkID=5 saleID=12", oLog.ToString())
+                Assert.False(frm.HasErrorInActivation)
+                Assert.Equal({"12|07700900123"}, frm.SuccessfulConnection.ToArray())
+                Assert.Equal({"12|TX99"}, frm.SuccessfulConnPlusVendorTransactionID().ToArray())
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>A network that answers no transaction refuses the connection: it is not reported connected.</summary>
+    <Fact>
+    Public Sub RequestProgress_ReportsAConnectionTheNetworkRefuses()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(New DataSet("Server"), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of callarel.frmRequestProgress)(lstMessages, AddressOf CloseWhenDone)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmRequestProgress(SaleWithConnection(), New List(Of String) From {"12"})
+                frm.ShowDialog()
+
+                Assert.Contains("Register iNetworkID=5 saleID=12", oLog.ToString())
+                Assert.True(frm.HasErrorInActivation)
+                Assert.Empty(frm.SuccessfulConnection)
+                Assert.Empty(frm.SuccessfulConnPlusVendorTransactionID())
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>Closes the provisioning dialog once it has sent every connection (its Close button is enabled then).</summary>
+    Private Shared Sub CloseWhenDone(ByVal frm As callarel.frmRequestProgress)
+        Dim btnClose As Button = Member(Of Button)(frm, "btnClose")
+        If btnClose.Enabled Then
+            btnClose.PerformClick()
+        Else
+            ' Tried again a little later (posting it at once would keep the message queue busy).
+            Dim oRetry As New Timer With {.Interval = 50}
+            AddHandler oRetry.Tick, Sub()
+                                        oRetry.Dispose()
+                                        CloseWhenDone(frm)
+                                    End Sub
+            oRetry.Start()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Booking in a trackable item (frmTrackableItemAdd, as the retail sale's buy back and the
+    ''' product search open it): the number of each tracking format of the product's class is
+    ''' taken, the item is saved on the server with the product, site, location and supplier, and
+    ''' joins the caller's trackable items with the new ID.
+    ''' </summary>
+    <Fact>
+    Public Sub TrackableItemAdd_SavesTheItemWithItsNumbersAndAddsItToTheList()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblTrackableItemSaveResult", "TrackableItemSave").Rows.Add(501)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim dsCache As New DataSet
+        Dim tblTrackable As DataTable = Table(dsCache, "tblTrackableItem", "TrackableItemID,ProductID,ItemStatusID,SiteID", , "Format1")
+        tblTrackable.Rows.Add(400, 101, 1, 1, "351111111111111")
+        Dim tblClassTracking As DataTable = Table(dsCache, "tblProductClassTracking", "ProductClassID,TrackableFormatID,TrackableFormatTypeID", , "Name")
+        tblClassTracking.Rows.Add(9, 1, 1, "IMEI")
+        tblClassTracking.Rows.Add(3, 2, 2, "Serial No")
+        tblClassTracking.DefaultView.RowFilter = "ProductClassID=9"
+        Dim oTimer As Timer = Drive(Of callarel.frmTrackableItemAdd)(lstMessages, Sub(frm)
+                                                                                      Member(Of Panel)(frm, "pnlNumbers").Controls.OfType(Of TextBox)().Single().Text = "352222222222222"
+                                                                                      Member(Of Button)(frm, "btnOK").PerformClick()
+                                                                                  End Sub)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmTrackableItemAdd(101, "", 0)
+                frm.SupplierID = 4
+                frm.LocationID = 2
+                frm.IsSaveMsg = True
+                frm.SetTrackableData("H1 - Handset One", tblTrackable, tblClassTracking)
+                Dim oResult As DialogResult = frm.ShowDialog()
+
+                Assert.Equal(DialogResult.OK, oResult)
+                Assert.Contains("TrackableItemSave dsTrackableItem=DataSet[tblTrackableItem(1)]", oLog.ToString())
+                Assert.Contains("The item is saved.", lstMessages)
+                Assert.Equal(501, frm.TrackableItemID)
+                Dim drNew As DataRow = tblTrackable.Select("Format1 = '352222222222222'").Single()
+                Assert.Equal(501, CInt(drNew("TrackableItemID")))
+                Assert.Equal(101, CInt(drNew("ProductID")))
+                Assert.Equal(1, CInt(drNew("ItemStatusID")))
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>A number another item already holds is refused: the dialog stays open and nothing is saved.</summary>
+    <Fact>
+    Public Sub TrackableItemAdd_RefusesANumberAnotherItemHolds()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(New DataSet("Server"), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim dsCache As New DataSet
+        Dim tblTrackable As DataTable = Table(dsCache, "tblTrackableItem", "TrackableItemID,ProductID,ItemStatusID,SiteID", , "Format1")
+        tblTrackable.Rows.Add(400, 101, 1, 1, "351111111111111")
+        Dim tblClassTracking As DataTable = Table(dsCache, "tblProductClassTracking", "ProductClassID,TrackableFormatID,TrackableFormatTypeID", , "Name")
+        tblClassTracking.Rows.Add(9, 1, 1, "IMEI")
+        tblClassTracking.DefaultView.RowFilter = "ProductClassID=9"
+        Dim bStillOpen As Boolean
+        Dim oTimer As Timer = Drive(Of callarel.frmTrackableItemAdd)(lstMessages, Sub(frm)
+                                                                                      Member(Of Panel)(frm, "pnlNumbers").Controls.OfType(Of TextBox)().Single().Text = "351111111111111"
+                                                                                      Member(Of Button)(frm, "btnOK").PerformClick()
+                                                                                      bStillOpen = frm.Visible
+                                                                                      Member(Of Button)(frm, "btnCancel").PerformClick()
+                                                                                  End Sub)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmTrackableItemAdd(101, "", 0)
+                frm.SetTrackableData("H1 - Handset One", tblTrackable, tblClassTracking)
+                Dim oResult As DialogResult = frm.ShowDialog()
+
+                Assert.True(bStillOpen)
+                Assert.NotEqual(DialogResult.OK, oResult)
+                Assert.Contains("The number 351111111111111 is already used by another item.", lstMessages)
+                Assert.DoesNotContain("TrackableItemSave", oLog.ToString())
+                Assert.Equal(1, tblTrackable.Rows.Count)
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The network's deposit card (frmCreditCard, as the retail sale asks for it when a credit
+    ''' class takes a deposit): an expired card is refused; a valid one is handed back as the
+    ''' CreditCard row the activation sends.
+    ''' </summary>
+    <Fact>
+    Public Sub CreditCard_RefusesAnExpiredCardAndHandsBackAValidOne()
+        Dim lstMessages As New List(Of String)
+        Dim bRefusedStillOpen As Boolean
+        Dim oTimer As Timer = Drive(Of callarel.frmCreditCard)(lstMessages, Sub(frm)
+                                                                               Member(Of TextBox)(frm, "txtCardHolderName").Text = "Ann Smith"
+                                                                               Member(Of TextBox)(frm, "txtCardNumber").Text = "4111 1111 1111 1111"
+                                                                               Member(Of TextBox)(frm, "txtExpiryDate").Text = "01/20"
+                                                                               Member(Of TextBox)(frm, "txtSecurityCode").Text = "123"
+                                                                               Member(Of Button)(frm, "btnSubmit").PerformClick()
+                                                                               bRefusedStillOpen = frm.Visible AndAlso frm.dsCreditCard Is Nothing
+                                                                               Member(Of TextBox)(frm, "txtExpiryDate").Text = Date.Today.AddYears(2).ToString("MM") & "/" & Date.Today.AddYears(2).ToString("yy")
+                                                                               Member(Of Button)(frm, "btnSubmit").PerformClick()
+                                                                           End Sub)
+        Try
+            Using frm As New callarel.frmCreditCard()
+                Dim oResult As DialogResult = frm.ShowDialog()
+
+                Assert.True(bRefusedStillOpen)
+                Assert.Contains("The card has expired.", lstMessages)
+                Assert.Equal(DialogResult.OK, oResult)
+                Dim drCard As DataRow = frm.dsCreditCard.Tables("CreditCard").Rows.Cast(Of DataRow)().Single()
+                Assert.Equal("4111111111111111", drCard("CardNumber"))
+                Assert.Equal("Ann Smith", drCard("CardHolderName"))
+                Assert.True(drCard.Table.Columns.Contains("TotalDeposit"))
+            End Using
+        Finally
+            oTimer.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>The cached products the till's product search finds (cSession.dsCache tblProduct).</summary>
+    Private Shared Function ProductCache() As DataSet
+        Dim dsCache As New DataSet
+        Table(dsCache, "tblProduct", "ProductID,ProductTypeID,ProductClassID,ProductCategoryID,ProductDepartmentID,ConnectabilityTypeID", "SellingPrice", "ProductCode,ProductName", "IsTrackable")
+        dsCache.Tables("tblProduct").Rows.Add(101, 1, 9, 3, 1, 0, 199D, "NOK100", "Nokia 100 Handset", True)
+        dsCache.Tables("tblProduct").Rows.Add(102, 6, 4, 3, 1, 0, 9.99D, "CASE1", "Nokia 100 Case", False)
+        dsCache.Tables("tblProduct").Rows.Add(103, 19, 9, 3, 1, 0, 50D, "BB100", "Nokia 100 Buy Back", True)
+        Table(dsCache, "tblTrackableItem", "TrackableItemID,ProductID,ItemStatusID", , "Format1").Rows.Add(400, 101, 1, "351111111111111")
+        Table(dsCache, "tblProductClassTracking", "ProductClassID,TrackableFormatID,TrackableFormatTypeID")
+        Return dsCache
+    End Function
+
+    ''' <summary>
+    ''' The till's product search (as the retail sale's Product Browse and Receive Buyback open it):
+    ''' the text finds products by code or name, the buy back search only buy back products; a
+    ''' trackable product is only taken with the number of an item in stock.
+    ''' </summary>
+    <Fact>
+    Public Sub ProductSearch_FindsByCodeOrNameAndTakesATrackableProductByItsNumber()
+        Dim lstMessages As New List(Of String)
+        Dim oOldCache As DataSet = cSession.dsCache
+        Dim oTimer As Timer = Drive(Of callarel.frmProductSearch)(lstMessages, Sub(frm)
+                                                                                   Member(Of TextBox)(frm, "txtSearch").Text = "nokia 100"
+                                                                                   Member(Of Button)(frm, "btnSearch").PerformClick()
+                                                                                   Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvProducts")
+                                                                                   lstMessages.Add("listed " & String.Join(",", CType(dgv.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) r("ProductCode").ToString)))
+                                                                                   dgv.CurrentCell = dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) CType(r.DataBoundItem, DataRowView)("ProductCode").ToString = "NOK100").Cells(0)
+                                                                                   Member(Of Button)(frm, "btnSelect").PerformClick()
+                                                                                   lstMessages.Add("open after no number: " & frm.Visible)
+                                                                                   Member(Of TextBox)(frm, "txtTrackableNo").Text = "351111111111111"
+                                                                                   Member(Of Button)(frm, "btnSelect").PerformClick()
+                                                                               End Sub)
+        Try
+            cSession.dsCache = ProductCache()
+            Using frm As New callarel.frmProductSearch(cSession.dsCache.Tables("tblTrackableItem"), cSession.dsCache.Tables("tblProductClassTracking"))
+                Dim oResult As DialogResult = frm.ShowDialog()
+
+                Assert.Contains("listed CASE1,NOK100", lstMessages)
+                Assert.Contains("Please enter the IMEI or serial number of an item of this product in stock.", lstMessages)
+                Assert.Contains("open after no number: True", lstMessages)
+                Assert.Equal(DialogResult.OK, oResult)
+                Assert.Equal(101, frm.ProductID)
+                Assert.Equal("351111111111111", frm.TrackableNumberProSearch)
+            End Using
+            ' The buy back search (Receive Buyback) lists the buy back products only.
+            lstMessages.Clear()
+            oTimer.Dispose()
+            oTimer = Drive(Of callarel.frmProductSearch)(lstMessages, Sub(frm)
+                                                                         Member(Of Button)(frm, "btnSearch").PerformClick()
+                                                                         Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvProducts")
+                                                                         lstMessages.Add("listed " & String.Join(",", CType(dgv.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) r("ProductCode").ToString)))
+                                                                         Member(Of Button)(frm, "btnClose").PerformClick()
+                                                                     End Sub)
+            Using frm As New callarel.frmProductSearch(19)
+                frm.ShowDialog()
+                Assert.Contains("listed BB100", lstMessages)
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.dsCache = oOldCache
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Editing a deal line's price (frmSaleItemEdit, as the deal details open it): a price typed with
+    ''' VAT comes back without it; a quantity below one is refused.
+    ''' </summary>
+    <Fact>
+    Public Sub SaleItemEdit_HandsBackTheNetPriceOfAPriceTypedWithVat()
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of callarel.frmSaleItemEdit)(lstMessages, Sub(frm)
+                                                                                 Member(Of CheckBox)(frm, "chkVat").Checked = True
+                                                                                 lstMessages.Add("shown " & Member(Of TextBox)(frm, "txtPrice").Text)
+                                                                                 Member(Of TextBox)(frm, "txtQty").Text = "0"
+                                                                                 Member(Of Button)(frm, "btnOK").PerformClick()
+                                                                                 Member(Of TextBox)(frm, "txtPrice").Text = "150.00"
+                                                                                 Member(Of TextBox)(frm, "txtQty").Text = "2"
+                                                                                 Member(Of Button)(frm, "btnOK").PerformClick()
+                                                                             End Sub)
+        Try
+            Using frm As New callarel.frmSaleItemEdit(101, 0, Nothing, 100D, 0, 20D, 20D, 1, , 1, True)
+                frm.ExchangeRate = 1
+                Member(Of TextBox)(frm, "txtDiscount").Visible = False
+                Dim oResult As DialogResult = frm.ShowDialog()
+
+                Assert.Contains("shown 120.00", lstMessages)
+                Assert.Contains("Please enter a valid quantity.", lstMessages)
+                Assert.Equal(DialogResult.OK, oResult)
+                Assert.Equal(125D, frm.dPrice)
+                Assert.Equal(2, frm.iQty)
+            End Using
+        Finally
+            oTimer.Dispose()
         End Try
     End Sub
 

@@ -237,13 +237,13 @@ namespace Calritro.View.Common.wsCustomerAPI {
         
         private decimal accountBalanceField;
         
-        private string activitiesField;
+        private ReferenceData[] activitiesField;
         
-        private Campaign[] campaignsField;
+        private ReferenceData[] campaignsField;
         
         private decimal cashBackBalanceField;
         
-        private string connectionTypesField;
+        private ReferenceData[] connectionTypesField;
         
         private decimal creditLimitField;
         
@@ -298,7 +298,7 @@ namespace Calritro.View.Common.wsCustomerAPI {
         }
         
         /// <remarks/>
-        public string Activities {
+        public ReferenceData[] Activities {
             get {
                 return this.activitiesField;
             }
@@ -308,7 +308,7 @@ namespace Calritro.View.Common.wsCustomerAPI {
         }
         
         /// <remarks/>
-        public Campaign[] Campaigns {
+        public ReferenceData[] Campaigns {
             get {
                 return this.campaignsField;
             }
@@ -328,7 +328,7 @@ namespace Calritro.View.Common.wsCustomerAPI {
         }
         
         /// <remarks/>
-        public string ConnectionTypes {
+        public ReferenceData[] ConnectionTypes {
             get {
                 return this.connectionTypesField;
             }

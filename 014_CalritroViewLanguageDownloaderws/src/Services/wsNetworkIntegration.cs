@@ -2846,6 +2846,9 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         /// <remarks/>
         WITHHANDSET,
+        
+        /// <remarks/>
+        OutrightPurchase,
     }
     
     /// <remarks/>

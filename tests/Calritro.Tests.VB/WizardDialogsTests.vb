@@ -1,0 +1,369 @@
+Option Compare Text
+
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports Calritro.View.Common
+
+''' <summary>
+''' The dialogs the contract wizards and the retail sale open to pick a unit, against the server
+''' stand-in, signed in as frmLogin leaves the session. The wizard that opens a dialog is stood
+''' for by a form with the member the dialog hands its choice to, as the wizards have it.
+''' </summary>
+<Collection("Sign-in settings")>
+Public Class WizardDialogsTests
+
+    ''' <summary>A contract wizard as the trackable search sees it.</summary>
+    Public Class WizardOwner
+        Inherits Form
+        Public TrackableItems As Integer()
+
+        Public WriteOnly Property SelectedTrackableItemIDs As Integer()
+            Set(ByVal value As Integer())
+                TrackableItems = value
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>A contract wizard as the tariff/handset matrix sees it: each product it takes, at the price and cash back given.</summary>
+    Public Class MatrixOwner
+        Inherits Form
+        Public Taken As New List(Of String)
+
+        Public WriteOnly Property ProductIDs(Optional ByVal dCommission As Decimal = -1D, Optional ByVal dPrice As Decimal = -1D, Optional ByVal dCashBack As Decimal = -1D) As Integer()
+            Set(ByVal value As Integer())
+                Taken.Add(String.Join(",", value) & " @ " & dPrice.ToString("0.00") & " cb " & dCashBack.ToString("0.00"))
+            End Set
+        End Property
+    End Class
+
+    Private Shared Function StartServer(ByVal dsServer As DataSet, ByVal oLog As StringWriter, ByRef sDataFile As String) As CalritroServices.Server
+        sDataFile = Path.GetTempFileName()
+        dsServer.WriteXml(sDataFile, XmlWriteMode.WriteSchema)
+        Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)
+        Dim oServer As New CalritroServices.Server(sDataFile, {sFolder})
+        Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
+        oFreePort.Start()
+        Dim iPort As Integer = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
+        oFreePort.Stop()
+        Console.SetOut(TextWriter.Synchronized(oLog))
+        oServer.Start(iPort)
+        ' The session as frmLogin leaves it after sign-in (frmLogin.4): user 1 at site 4.
+        cSession.DealerCode = "D1"
+        cSession.UserName = "Administrator"
+        cSession.Password = Common.EncodePassword("admin")
+        cSession.LogedInEmployeeID = 1
+        callarel.mCommon.LogedInEmployeeID = 1
+        cSession.LogedInSiteID = 4
+        cSession.CountryID = 1
+        cSession.ServerPath = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
+        Common.oWS = New ws.wsMain With {.Url = cSession.ServerPath}
+        Return oServer
+    End Function
+
+    Private Shared Sub StopServer(ByVal oServer As CalritroServices.Server, ByVal sDataFile As String)
+        oServer.Stop()
+        Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+        File.Delete(sDataFile)
+        callarel.mCommon.LogedInEmployeeID = 0
+        cSession.ServerPath = Nothing
+        cSession.dsCache = Nothing
+        Common.oWS = Nothing
+    End Sub
+
+    ''' <summary>Answers each message box the screen shows with OK and keeps its text.</summary>
+    Private Shared Function AnswerMessages(ByVal lstMessages As List(Of String)) As Timer
+        Dim oTimer As New Timer With {.Interval = 100}
+        AddHandler oTimer.Tick, Sub()
+                                    For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                        Dim fText As Reflection.FieldInfo = oBox.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                        lstMessages.Add(If(fText Is Nothing, oBox.Text, CStr(fText.GetValue(oBox))))
+                                        Dim btnAnswer As Button = oBox.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.OK)
+                                        If btnAnswer IsNot Nothing Then
+                                            btnAnswer.PerformClick()
+                                        Else
+                                            oBox.DialogResult = DialogResult.OK
+                                            oBox.Close()
+                                        End If
+                                    Next
+                                End Sub
+        oTimer.Start()
+        Return oTimer
+    End Function
+
+    Private Shared Function Control(Of T As Control)(ByVal oForm As Form, ByVal sName As String) As T
+        Return CType(oForm.Controls.Find(sName, True)(0), T)
+    End Function
+
+    <Fact>
+    Public Sub ProductTrackableSearch_ListsTheSuppliersUnitsInStockHereAndHandsTheScannedOneToTheWizard()
+        Dim dsServer As New DataSet("Server")
+        Dim tblItem As DataTable = dsServer.Tables.Add("tblTrackableItem")
+        For Each sColumn As String In {"TrackableItemID", "ProductID", "ItemStatusID", "SiteID", "SupplierID"}
+            tblItem.Columns.Add(sColumn, GetType(Integer))
+        Next
+        tblItem.Columns.Add("Format1", GetType(String))
+        tblItem.Rows.Add(1, 55, 1, 4, 9, "350000000000011")
+        tblItem.Rows.Add(2, 55, 1, 4, 9, "350000000000029")
+        tblItem.Rows.Add(3, 55, 3, 4, 9, "350000000000037") ' sold
+        tblItem.Rows.Add(4, 55, 1, 7, 9, "350000000000045") ' at another site
+        tblItem.Rows.Add(5, 55, 1, 4, 8, "350000000000052") ' another supplier's
+        tblItem.Rows.Add(6, 56, 1, 4, 9, "350000000000060") ' another product
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        ' The cached product class tracking: handsets (class 2) track their IMEI in format 1.
+        cSession.dsCache = New DataSet
+        With cSession.dsCache.Tables.Add("tblProductClassTracking")
+            .Columns.Add("ProductClassID", GetType(Integer))
+            .Columns.Add("TrackableFormatID", GetType(Integer))
+            .Columns.Add("TrackableFormatName", GetType(String))
+            .Rows.Add(2, 1, "IMEI")
+        End With
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Try
+            ' As the MVNO wizard's SearchDetails opens it for handset 55, restricted to supplier 9.
+            Using oWizard As New WizardOwner, frm As New callarel.frmProductTrackableSearch(55, 2, "H55 - Handset", 1, 9, "", Nothing)
+                frm.CalritroOwner = oWizard
+                frm.Show()
+                Application.DoEvents()
+                Dim sCall As String = oLog.ToString().Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains(" TrackableItemList "))
+                Assert.Contains("ProductID=55", sCall)
+                Assert.Contains("SiteID=4", sCall)
+                Assert.Contains("ItemStatusID=1", sCall)
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvItems")
+                Assert.Equal({"350000000000011", "350000000000029"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Format1").Value)).ToArray())
+                Assert.Equal("IMEI", dgv.Columns("Format1").HeaderText)
+
+                Control(Of TextBox)(frm, "txtScanItem").Text = "350000000000029"
+                Control(Of Button)(frm, "btnScan").PerformClick()
+                Application.DoEvents()
+                Assert.Equal(DialogResult.OK, frm.DialogResult)
+                Assert.Equal(2, frm.iSelectedTrackableItemID)
+                Assert.Equal("350000000000029", frm.TrackableNumber)
+                Assert.Equal({2}, oWizard.TrackableItems)
+                ' The unit is in the cache the wizard reads it from.
+                Assert.Equal(1, cSession.dsCache.Tables("tblTrackableItem").Select("TrackableItemID=2").Length)
+            End Using
+        Finally
+            oAnswer.Stop()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CustomerPanel_MvnoWizardMarksAndAsksForTheApplicantFieldsTheNetworkVetSends()
+        ' Whatever an earlier test left in the session, a message box the panel shows is answered
+        ' rather than left open.
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Try
+            Using oWizard As New Form With {.Name = "frmSaleConnectionWizardMVNO"}, oPanel As New Calritro.View.UserControls.ucCustomerPanel
+                oWizard.Controls.Add(oPanel)
+                oWizard.Show()
+                Application.DoEvents()
+                ' As the MVNO wizard's customer tab sets it up after the configured mandatory fields.
+                oPanel.SetCustomerMandatoryFieldsMVNO()
+                Assert.True(oWizard.Controls.Find("Label64", True)(0).Visible)
+
+                oPanel.txtFirstName.Text = "Ann"
+                oPanel.txtLastName.Text = " "
+                oPanel.txtPhone.Text = "07700900123"
+                oPanel.dtpBirthDate.Checked = True
+                Dim sMissing As String = oPanel.ValidateCustomerMandatoryFieldsMVNO()
+                Assert.Contains("Please enter customer surname.", sMissing)
+                Assert.Contains("Please enter customer residential status.", sMissing)
+                Assert.Contains("Please enter customer employment status.", sMissing)
+                Assert.DoesNotContain("first name", sMissing)
+                Assert.DoesNotContain("phone", sMissing)
+                Assert.DoesNotContain("date of birth", sMissing)
+
+                ' The wizard only moves on from the customer tab once the list is empty of the field.
+                oPanel.txtLastName.Text = "Jones"
+                oPanel.dtpBirthDate.Checked = False
+                sMissing = oPanel.ValidateCustomerMandatoryFieldsMVNO()
+                Assert.DoesNotContain("surname", sMissing)
+                Assert.Contains("Please enter customer date of birth.", sMissing)
+                oWizard.Close()
+            End Using
+        Finally
+            oAnswer.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TariffHandsetMatrix_ListsTheNetworksMatrixAndGivesTheWizardTheCellsTariffAndHandsetAtItsPrice()
+        Dim dsServer As New DataSet("Server")
+        Dim tblMatrix As DataTable = dsServer.Tables.Add("tblHandsetTariffMatrix")
+        For Each sColumn As String In {"ProductID", "ProductClassID", "QtyInStock"}
+            tblMatrix.Columns.Add(sColumn, GetType(Integer))
+        Next
+        For Each sColumn As String In {"CategoryCommission", "CountryCommission", "HandsetVAT"}
+            tblMatrix.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        tblMatrix.Columns.Add("Handset/Tariff", GetType(String))
+        ' A tariff column carries its tariff and, per handset, the handset's price on it.
+        With tblMatrix.Columns.Add("Unlimited 24m", GetType(String))
+            .ExtendedProperties("ProductID") = "700"
+            .ExtendedProperties("CashBack") = "10"
+            .ExtendedProperties("Price:55") = "49.99"
+        End With
+        tblMatrix.Rows.Add(55, 2, 3, 5D, DBNull.Value, 20D, "Phone X", "49.99")
+        dsServer.Tables.Add("tblDealList").Columns.Add("DealID", GetType(Integer))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        cSession.dsCache = New DataSet
+        With cSession.dsCache.Tables.Add("tblProduct")
+            .Columns.Add("ProductID", GetType(Integer))
+            .Columns.Add("bTrackable", GetType(Boolean))
+            .Rows.Add(55, False)
+        End With
+        Dim dsNetworks As New DataSet
+        With dsNetworks.Tables.Add("tblNetwork")
+            .Columns.Add("NetworkID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Rows.Add(21, "EE")
+        End With
+        Dim dsNetworksBefore As DataSet = cSession.NetworksList
+        cSession.NetworksList = dsNetworks
+        ' The employee's functions as sign-in loads them: none of the GP or pick-up rights.
+        Dim dsFunctionsBefore As DataSet = cSession.EmployeeFunction
+        cSession.EmployeeFunction = New DataSet
+        cSession.EmployeeFunction.Tables.Add("tblEmployeeFunction").Columns.Add("FunctionID", GetType(Integer))
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Try
+            ' As the Vodafone wizard's matrix button opens it for its network.
+            Using oWizard As New MatrixOwner, frm As New callarel.frmSaleTariffHandsetMatrix(0, False)
+                frm.NetworkID = 21
+                frm.SalestarOwner = oWizard
+                frm.Show()
+                Application.DoEvents()
+                Dim sCall As String = oLog.ToString().Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains(" SaleHandsetTariffMatrixByteList "))
+                Assert.Contains("NetworkID=21", sCall)
+                Assert.Contains("SiteID=4", sCall)
+                Assert.Contains(" LatestDealList ", oLog.ToString())
+
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvMatrix")
+                Assert.Equal(1, dgv.Rows.Count)
+                Assert.False(dgv.Columns("ProductID").Visible)
+                dgv.CurrentCell = dgv.Rows(0).Cells("Unlimited 24m")
+                Control(Of Button)(frm, "btnOK").PerformClick()
+                Application.DoEvents()
+                Assert.Equal(DialogResult.OK, frm.DialogResult)
+                ' The tariff at the wizard's own price with the column's cash back, then the
+                ' handset at its price on that tariff.
+                Assert.Equal({"700 @ -1.00 cb 10.00", "55 @ 49.99 cb -1.00"}, oWizard.Taken.ToArray())
+            End Using
+        Finally
+            oAnswer.Stop()
+            cSession.NetworksList = dsNetworksBefore
+            cSession.EmployeeFunction = dsFunctionsBefore
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MvnoWizard_OpensAsTheRetailSaleOpensItAndKeepsTheCustomerTabUntilTheApplicantIsComplete()
+        Dim dsServer As New DataSet("Server")
+        ' The MVNO process's credit limit setting (GetEbusinessProcessAdditionalSettings).
+        With dsServer.Tables.Add("tblEbusinessProcessAdditionalSetting")
+            .Columns.Add("items", GetType(String))
+            .Rows.Add("500")
+        End With
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        ' What sign-in leaves in the session (frmLogin): the company, its settings, channels,
+        ' networks, the employee's functions and the cached lookup tables.
+        Dim dsCompany As New DataSet
+        With dsCompany.Tables.Add("tblCompany")
+            .Columns.Add("SearchCustomerFirst", GetType(Boolean))
+            .Columns.Add("bTestSystem", GetType(Boolean))
+            .Columns.Add("PostCode", GetType(String))
+            .Columns.Add("bConnectionProofMandatory", GetType(Boolean))
+            ' The address and bank look-up services are not used.
+            .Columns.Add("UseBankInfoAutomation", GetType(Boolean))
+            .Columns.Add("UsePostCodeAutomation", GetType(Boolean))
+            .Columns.Add("UsePostCodeInternationalAutomation", GetType(Boolean))
+            For Each sColumn As String In {"BankInfoAccountCode", "BankInfoLicenceNumber", "BankInfoServiceAddress", "BankInfoSystemIdentifier", "PostCodeAccountCode", "PostCodeLicenceNumber", "PostCodeServiceAddress", "PostCodeSystemIdentifier",
+                                           "PostCodeInternationalAccountCode", "PostCodeInternationalLicenceNumber", "PostCodeInternationalServiceAddress", "PostCodeInternationalSystemIdentifier"}
+                .Columns.Add(sColumn, GetType(String))
+            Next
+            .Rows.Add(False, False, "AB1 2CD", False, False, False, False)
+        End With
+        Dim dsSettings As New DataSet
+        With dsSettings.Tables.Add("tblSystemSetting")
+            .Columns.Add("SystemSettingID", GetType(Integer))
+            .Columns.Add("Value", GetType(String))
+        End With
+        Dim dsChannels As New DataSet
+        With dsChannels.Tables.Add("tblChannel")
+            .Columns.Add("ChannelID", GetType(Integer))
+            .Columns.Add("bValidateMandatoryFields", GetType(Boolean))
+            .Rows.Add(1, False)
+        End With
+        Dim dsNetworks As New DataSet
+        With dsNetworks.Tables.Add("tblNetwork")
+            .Columns.Add("NetworkID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Rows.Add(30, "IQ Mobile")
+        End With
+        Dim dsFunctions As New DataSet
+        dsFunctions.Tables.Add("tblEmployeeFunction").Columns.Add("FunctionID", GetType(Integer))
+        cSession.dsCache = New DataSet
+        For Each sTable As String In {"tblProduct", "tblProductBarcode", "tblTrackableItem", "tblProductClassTracking", "tblConnectionDefinition", "tblConnectionDefinitionComponentProductClass", "tblConnectionDefinitionComponent", "tblProductClass"}
+            With cSession.dsCache.Tables.Add(sTable)
+                For Each sColumn As String In {"ProductID", "ProductClassID", "ProductTypeID", "ConnectionDefinitionID", "ConnectionTypeID", "NetworkID", "ServiceProviderID", "TrackableItemID", "ItemStatusID"}
+                    .Columns.Add(sColumn, GetType(Integer))
+                Next
+            End With
+        Next
+        Dim oBefore() As DataSet = {cSession.CompanyData, cSession.SystemSettings, cSession.ChannelList, cSession.NetworksList, cSession.EmployeeFunction}
+        cSession.CompanyData = dsCompany
+        cSession.SystemSettings = dsSettings
+        cSession.ChannelList = dsChannels
+        cSession.NetworksList = dsNetworks
+        cSession.EmployeeFunction = dsFunctions
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Try
+            ' As frmRetailNew.7.vb opens it for a new MVNO connection (network 30, connection type 1).
+            Dim dtConnection As New DataTable("tblConnection")
+            Using frm As New callarel.frmSaleConnectionWizardMVNO(30, 1, dtConnection, New DataTable("tblConnectionComponent"), New DataTable("tblInsurance"), _
+                                                                  New DataTable("tblProof"), New DataTable("tblProofConnection"), New DataTable("tblProofCustomer"), _
+                                                                  0, 0, "", 7, False, Nothing, True, Nothing)
+                frm.Show()
+                Application.DoEvents()
+                ' The MVNO process's credit limit, read-only.
+                Assert.Equal("500", Control(Of TextBox)(frm, "txtCreditLimt").Text)
+                Assert.True(Control(Of TextBox)(frm, "txtCreditLimt").ReadOnly)
+                Dim tc As TabControl = Control(Of TabControl)(frm, "tcConectionWizard")
+                Assert.Equal(0, tc.SelectedIndex)
+                lstMessages.Clear()
+                Control(Of Button)(frm, "btnNext").PerformClick()
+                For i As Integer = 1 To 20
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(20)
+                Next
+                ' The customer tab keeps the wizard until the MVNO applicant's fields are filled.
+                Assert.Equal(0, tc.SelectedIndex)
+                Assert.Single(lstMessages)
+                Assert.Contains("Please enter customer surname.", lstMessages(0))
+                Assert.Contains("Please enter customer residential status.", lstMessages(0))
+                frm.Close()
+            End Using
+        Finally
+            oAnswer.Stop()
+            cSession.CompanyData = oBefore(0)
+            cSession.SystemSettings = oBefore(1)
+            cSession.ChannelList = oBefore(2)
+            cSession.NetworksList = oBefore(3)
+            cSession.EmployeeFunction = oBefore(4)
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+End Class
