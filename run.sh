@@ -31,7 +31,7 @@ run_tests() {
     tests/Calritro.Tests.VB/bin/Debug/Calritro.Tests.VB.dll -noappdomain -parallel none 2>&1 | tee "$log"
   local rc=${PIPESTATUS[0]}
   set -e
-  grep -oE "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" "$log" |
+  grep -oE "Total: +[0-9]+, Errors: +[0-9]+, Failed: +[0-9]+" "$log" |
     awk -F'[:,] +' '{ t += $2; f += $4 + $6 } END { if (NR) print t - f " passed, " f " failed" }'
   rm -f "$log"
   return "$rc"

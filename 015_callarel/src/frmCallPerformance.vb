@@ -61,9 +61,9 @@ Public Class frmCallPerformance
     ''' <summary>
     ''' Created once per form and shared by every image cell in the grid.
     ''' </summary>
-    Private bmPlus As New Bitmap(WinResourceFile.ss_sub_plus_16)
-    Private bmMinus As New Bitmap(WinResourceFile.ss_sub_minus_16)
-    Private bmBlank As New Bitmap(WinResourceFile.blank)
+    Private bmPlus As Bitmap = If(WinResourceFile.ss_sub_plus_16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ss_sub_plus_16))
+    Private bmMinus As Bitmap = If(WinResourceFile.ss_sub_minus_16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ss_sub_minus_16))
+    Private bmBlank As Bitmap = If(WinResourceFile.blank Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.blank))
 #End Region
 
 

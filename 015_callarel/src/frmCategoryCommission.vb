@@ -35,8 +35,8 @@ Public Class frmCategoryCommission
     Private bExitstingMode As Boolean
     Private bNewModeChanged As Boolean
     Private bFromLoadingForm As Boolean
-    Private mDELETE As New System.Drawing.Bitmap(CType(My.Resources.ResourceManager.GetObject("delete2"), System.Drawing.Image))
-    Private mBLANK As New System.Drawing.Bitmap(CType(My.Resources.ResourceManager.GetObject("blank"), System.Drawing.Image))
+    Private mDELETE As System.Drawing.Bitmap = If(CType(My.Resources.ResourceManager.GetObject("delete2"), System.Drawing.Image) Is Nothing, New System.Drawing.Bitmap(16, 16), New System.Drawing.Bitmap(CType(My.Resources.ResourceManager.GetObject("delete2"), System.Drawing.Image)))
+    Private mBLANK As System.Drawing.Bitmap = If(CType(My.Resources.ResourceManager.GetObject("blank"), System.Drawing.Image) Is Nothing, New System.Drawing.Bitmap(16, 16), New System.Drawing.Bitmap(CType(My.Resources.ResourceManager.GetObject("blank"), System.Drawing.Image)))
     ''' <summary>
     ''' The values are compared with ReconciliationTypeID, and elsewhere as "2" (Clawback) and "3"
     ''' (Setoff).

@@ -157,15 +157,15 @@ Partial Public Class frmCustomerCall
     ''' <summary>
     ''' PLAY and wav are built from the same resource; each is a separate Bitmap owned by this form.
     ''' </summary>
-    Private PLAY As New Bitmap(WinResourceFile.media_play_green_16X16_)
-    Private BLANK As New Bitmap(WinResourceFile.blank)
+    Private PLAY As Bitmap = If(WinResourceFile.media_play_green_16X16_ Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.media_play_green_16X16_))
+    Private BLANK As Bitmap = If(WinResourceFile.blank Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.blank))
 
-    Private word As New Bitmap(WinResourceFile.ani_button_doc_deactive)
-    Private wav As New Bitmap(WinResourceFile.media_play_green_16X16_)
-    Private email As New Bitmap(WinResourceFile.email)
-    Private outBound As New Bitmap(WinResourceFile.call_out_16x16)
-    Private inBound As New Bitmap(WinResourceFile.call_in_16x16)
-    Private noFile As New Bitmap(WinResourceFile.delete2)
+    Private word As Bitmap = If(WinResourceFile.ani_button_doc_deactive Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ani_button_doc_deactive))
+    Private wav As Bitmap = If(WinResourceFile.media_play_green_16X16_ Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.media_play_green_16X16_))
+    Private email As Bitmap = If(WinResourceFile.email Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.email))
+    Private outBound As Bitmap = If(WinResourceFile.call_out_16x16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.call_out_16x16))
+    Private inBound As Bitmap = If(WinResourceFile.call_in_16x16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.call_in_16x16))
+    Private noFile As Bitmap = If(WinResourceFile.delete2 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.delete2))
 
 
 #Region "New"

@@ -31,12 +31,12 @@ Partial Public Class frmCustomerHistory
     ''' <summary>
     ''' These bitmaps are created once for each form instance and kept for the life of the form.
     ''' </summary>
-    Private word As New Bitmap(WinResourceFile.ani_button_doc_deactive)
-    Private wav As New Bitmap(WinResourceFile.media_play_green_16X16_)
-    Private email As New Bitmap(WinResourceFile.email)
-    Private outBound As New Bitmap(WinResourceFile.call_out_16x16)
-    Private inBound As New Bitmap(WinResourceFile.call_in_16x16)
-    Private noFile As New Bitmap(WinResourceFile.ss_sub_forbidden)
+    Private word As Bitmap = If(WinResourceFile.ani_button_doc_deactive Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ani_button_doc_deactive))
+    Private wav As Bitmap = If(WinResourceFile.media_play_green_16X16_ Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.media_play_green_16X16_))
+    Private email As Bitmap = If(WinResourceFile.email Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.email))
+    Private outBound As Bitmap = If(WinResourceFile.call_out_16x16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.call_out_16x16))
+    Private inBound As Bitmap = If(WinResourceFile.call_in_16x16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.call_in_16x16))
+    Private noFile As Bitmap = If(WinResourceFile.ss_sub_forbidden Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ss_sub_forbidden))
 
     Private miCustomerTypeID As Integer = 1
 

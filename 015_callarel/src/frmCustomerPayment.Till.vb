@@ -112,10 +112,11 @@ Partial Public Class frmCustomerPayment
         End Get
     End Property
 
-    ''' <summary>The total of the payments taken.</summary>
+    ''' <summary>The total of the payments taken: the payment rows the form holds now (those handed in and those added).</summary>
     Public ReadOnly Property TotalPaid() As Decimal
         Get
-            Return mdecTotalPaid
+            Dim oSum As Object = If(mdtPayment Is Nothing, Nothing, mdtPayment.Compute("Sum(Amount)", Nothing))
+            Return If(oSum Is Nothing OrElse IsDBNull(oSum), 0D, CDec(oSum))
         End Get
     End Property
 

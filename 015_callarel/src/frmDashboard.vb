@@ -74,7 +74,7 @@ Partial Public Class frmDashboard
     ''' This is built once per form instance from WinResourceFile.NoPictureAvailable. Because it is
     ''' a field initializer, it exists before InitializeComponent or any event handler can use it.
     ''' </summary>
-    Private imgNoImage As New Bitmap(WinResourceFile.NoPictureAvailable)
+    Private imgNoImage As Bitmap = If(WinResourceFile.NoPictureAvailable Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.NoPictureAvailable))
 
     ''' <summary>
     ''' Color is a structure, so these fields read as Color.Empty until assigned, never Nothing.

@@ -51,12 +51,12 @@ Partial Public Class frmLeads
     ''' Field initializers run before InitializeComponent in the constructor, so every form instance
     ''' loads its own copies of these icons from resources.
     ''' </summary>
-    Dim word As New Bitmap(WinResourceFile.ani_button_doc_deactive)
-    Dim wav As New Bitmap(WinResourceFile.media_play_green_16X16_)
-    Dim email As New Bitmap(WinResourceFile.email)
-    Dim outBound As New Bitmap(WinResourceFile.call_out_16x16)
-    Dim inBound As New Bitmap(WinResourceFile.call_in_16x16)
-    Dim noFile As New Bitmap(WinResourceFile.delete2)
+    Dim word As Bitmap = If(WinResourceFile.ani_button_doc_deactive Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ani_button_doc_deactive))
+    Dim wav As Bitmap = If(WinResourceFile.media_play_green_16X16_ Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.media_play_green_16X16_))
+    Dim email As Bitmap = If(WinResourceFile.email Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.email))
+    Dim outBound As Bitmap = If(WinResourceFile.call_out_16x16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.call_out_16x16))
+    Dim inBound As Bitmap = If(WinResourceFile.call_in_16x16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.call_in_16x16))
+    Dim noFile As Bitmap = If(WinResourceFile.delete2 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.delete2))
     Private bPostcodeNotMandatory As Boolean = False
     Private bMobilePhoneEmailMandetory As Boolean = False
     Private mbCommunicationLoadedForCustomer As Boolean = False

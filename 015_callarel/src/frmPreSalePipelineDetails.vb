@@ -8,9 +8,9 @@ Imports Calritro.View.Common
 ''' </summary>
 Public Class frmPreSalePipelineDetails
     Private dsPresalePipelineDetails As DataSet
-    Private CONNECTION_VIEW As New Bitmap(WinResourceFile.ss_m_icon_ConnectionView24)
-    Private SALE_VIEW As New Bitmap(WinResourceFile.ss_sub_sale_order)
-    Private BLANK As New Bitmap(WinResourceFile.blank)
+    Private CONNECTION_VIEW As Bitmap = If(WinResourceFile.ss_m_icon_ConnectionView24 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ss_m_icon_ConnectionView24))
+    Private SALE_VIEW As Bitmap = If(WinResourceFile.ss_sub_sale_order Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ss_sub_sale_order))
+    Private BLANK As Bitmap = If(WinResourceFile.blank Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.blank))
     ''' <summary>
     ''' Must be set before the form loads, because Load binds Tables(0) of this DataSet. If it is
     ''' not set, Load shows the exception message and the grid stays empty.

@@ -250,8 +250,8 @@ Partial Public Class frmProcessCampaign
     ''' These are class-level fields, so each form instance creates its own bitmaps from the
     ''' resources when it is constructed.
     ''' </summary>
-    Dim PLAY As New System.Drawing.Bitmap(WinResourceFile.media_play_green_16X16_)
-    Dim BLANK As New System.Drawing.Bitmap(WinResourceFile.blank)
+    Dim PLAY As System.Drawing.Bitmap = If(WinResourceFile.media_play_green_16X16_ Is Nothing, New System.Drawing.Bitmap(16, 16), New System.Drawing.Bitmap(WinResourceFile.media_play_green_16X16_))
+    Dim BLANK As System.Drawing.Bitmap = If(WinResourceFile.blank Is Nothing, New System.Drawing.Bitmap(16, 16), New System.Drawing.Bitmap(WinResourceFile.blank))
 
 
 #End Region

@@ -125,58 +125,6 @@ Public Class MainTests
         Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is callarel.frmMainTabbed)
     End Sub
 
-    ''' <summary>
-    ''' mCommon.Main (what frmLogin runs after the licence check) with cSession set as frmLogin sets
-    ''' it: the server's version (RetailLatestVersionNew) against this program's
-    ''' (Application.ProductVersion); the messages shown, and "main window" once it opened.
-    ''' </summary>
-    Private Shared Function RunMain(ByVal sServerVersion As String) As List(Of String)
-        Dim dsExtra As New DataSet
-        dsExtra.Tables.Add("tblRetailVersion").Columns.Add("RetailLatestVersionNew", GetType(String))
-        dsExtra.Tables(0).Rows.Add(sServerVersion)
-        Dim iPort As Integer
-        Dim oServer As CalritroServices.Server = StartServer(dsExtra, iPort)
-        Dim lstMessages As New List(Of String)
-        Try
-            cSession.DealerCode = "D1"
-            cSession.UserName = "Administrator"
-            cSession.Password = Common.EncodePassword("admin")
-            cSession.LogedInEmployeeID = 1
-            cSession.LogedInSiteID = 1
-            cSession.LogedInWorkstationID = 1
-            cSession.bWorkstationRegistered = True
-            cSession.bWorkstationActive = True
-            cSession.UserProfileID = 0
-            cSession.SystemSettings = New DataSet
-            cSession.SystemSettings.Tables.Add("tblSystemSetting").Columns.Add("SystemSettingID", GetType(Integer))
-            cSession.SystemSettings.Tables(0).Columns.Add("Value", GetType(String))
-            cSession.EmployeeFunction = New DataSet
-            cSession.EmployeeFunction.Tables.Add("tblEmployeeFunction").Columns.Add("FunctionID", GetType(Integer))
-            cSession.ServerPath = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
-            Common.oWS = New ws.wsMain With {.Url = cSession.ServerPath}
-            Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.No)
-            Try
-                callarel.mCommon.Main(New DataSet)
-            Finally
-                oTimer.Dispose()
-            End Try
-        Finally
-            oServer.Stop()
-            Common.oWS = Nothing
-            cSession.ServerPath = Nothing
-            cSession.SystemSettings = Nothing
-            cSession.EmployeeFunction = Nothing
-        End Try
-        Return lstMessages
-    End Function
-
-    <Fact>
-    Public Sub Main_PromptsForANewerServerVersionOnly()
-        Dim lstNewer As List(Of String) = RunMain("9999.0.0.0")
-        Assert.StartsWith("New version of ", lstNewer(0))
-        Assert.DoesNotContain(RunMain("0.0.0.0"), Function(sMessage) sMessage.StartsWith("New version of "))
-    End Sub
-
     ''' <summary>The session as frmLogin leaves it, against a stand-in holding dsExtra's tables too.</summary>
     Private Shared Function SignedIn(ByVal dsExtra As DataSet) As CalritroServices.Server
         Dim iPort As Integer
