@@ -813,7 +813,7 @@ Partial Class frmSaleBase
         Me.pnlSummary.Controls.Add(Me.pnlStatus)
         Me.pnlSummary.Controls.Add(Me.btnShowHide)
         Me.pnlSummary.Controls.Add(Me.Label7)
-        Me.pnlSummary.Controls.Add(Me.Label6)
+        Me.pnlSearch.Controls.Add(Me.Label6)
         Me.pnlSummary.Controls.Add(Me.txtEmail)
         Me.pnlSummary.Controls.Add(Me.Label24)
         Me.pnlSummary.Controls.Add(Me.txtMobile)
@@ -828,8 +828,8 @@ Partial Class frmSaleBase
         Me.pnlSummary.Controls.Add(Me.cmbDeliveryAddress)
         Me.pnlSummary.Controls.Add(Me.txtDeliveryAddress)
         Me.pnlSummary.Controls.Add(Me.Label2)
-        Me.pnlSummary.Controls.Add(Me.chkPartialDelivery)
-        Me.pnlSummary.Controls.Add(Me.chkBackOrder)
+        Me.pnlSearch.Controls.Add(Me.chkPartialDelivery)
+        Me.pnlSearch.Controls.Add(Me.chkBackOrder)
         Me.pnlSummary.Controls.Add(Me.cmbDeliveryMethod)
         Me.pnlSummary.Controls.Add(Me.Label1)
         Me.pnlSummary.Controls.Add(Me.lblMargin)
@@ -846,7 +846,7 @@ Partial Class frmSaleBase
         Me.Panel6.Controls.Add(Me.btnEditCashBack)
         Me.Panel6.Controls.Add(Me.btnEditAll)
         Me.Panel6.Controls.Add(Me.btnEditItem)
-        Me.Panel6.Controls.Add(Me.btnDeal)
+        Me.pnlSearch.Controls.Add(Me.btnDeal)
         Me.Panel6.Controls.Add(Me.btnDecreaseQty)
         Me.Panel6.Controls.Add(Me.btnIncreaseQty)
         Me.pnlDetails.Controls.Add(Me.Panel6)
@@ -896,7 +896,7 @@ Partial Class frmSaleBase
         Me.tstSaleAdmin.Name = "tstSaleAdmin"
         Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tssbAction, Me.tsbChangeEmployee, Me.tsbChangeSaleAdmin, Me.tslSaleAdmin, Me.tstSaleAdmin})
         Me.ToolStrip1.Name = "ToolStrip1"
-        Me.Controls.Add(Me.ToolStripContainer1)
+        Me.pnlAction.Controls.Add(Me.ToolStripContainer1)
         Me.ds.DataSetName = "NewDataSet"
         Me.dsChanges.DataSetName = "NewDataSet"
         Me.dsReturn.DataSetName = "NewDataSet"
