@@ -9,6 +9,8 @@ Public Class UserControlsTests
 
     <Fact>
     Public Sub CustomerPanel_ListsTheMissingSurnameAndPassesTheFieldsGiven()
+        ' No company is signed in (another test may have left one), so the panel loads no defaults.
+        Calritro.View.Common.cSession.CompanyData = Nothing
         Using oForm As New Form, oPanel As New ucCustomerPanel
             oForm.Controls.Add(oPanel)
             oForm.Show()
@@ -37,6 +39,7 @@ Public Class UserControlsTests
         tblMandatory.Columns.Add("bIsMandatory", GetType(Boolean))
         tblMandatory.Rows.Add(eCustomerFieldID.lastname, True)
         tblMandatory.Rows.Add(eCustomerFieldID.Email, False)
+        Calritro.View.Common.cSession.CompanyData = Nothing
         Try
             Using oForm As New Form, oOther As New TextBox, oPanel As New ucCustomerPanel With {.Top = 30}
                 oForm.Controls.Add(oOther)
