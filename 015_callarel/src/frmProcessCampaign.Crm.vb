@@ -22,11 +22,14 @@ Partial Public Class frmProcessCampaign
             ClearScreen()
             LoadLookUPs()
             DisplayCampaignData()
-            ' A prospect handed in (a task, a pending call) is already shown; otherwise the next
-            ' prospect of the campaign comes when asked for.
+            ' A prospect handed in (a task) was loaded before ClearScreen dropped it, so it is
+            ' fetched again and shown; otherwise the next prospect of the campaign comes when
+            ' asked for.
             If iCampaignId > 0 AndAlso Not bLoadedWithSpecificProspect AndAlso bLaodProspectInitially Then
                 GetNextProspectToDisplay()
                 DisplayProspect()
+            ElseIf bLoadedWithSpecificProspect Then
+                LoadCampaignAndProspectDetails(iCampaignProspectID)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -209,12 +209,14 @@ namespace CalritroServices
             }
         }
 
-        /// <summary>The held tables whose name, less its tbl prefix, occurs in the method's name (SiteListNew: tblSite).</summary>
+        /// <summary>The held tables whose name, less its tbl prefix, occurs in the method's name (SiteListNew: tblSite),
+        /// and those whose extended property "Methods" names the method among others ("LeadDataList,LeadList").</summary>
         private DataSet TablesNamedIn(string methodName)
         {
             var answer = new DataSet(heldData.DataSetName);
             foreach (DataTable table in heldData.Tables)
-                if (table.TableName.StartsWith("tbl") && methodName.Contains(table.TableName.Substring(3)))
+                if (table.TableName.StartsWith("tbl") && methodName.Contains(table.TableName.Substring(3))
+                    || ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName))
                     answer.Tables.Add(table.Copy());
             return answer;
         }

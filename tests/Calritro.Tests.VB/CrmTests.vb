@@ -49,6 +49,8 @@ Public Class CrmTests
         cSession.ServerPath = Nothing
         cSession.SystemSettings = Nothing
         cSession.EmployeeFunction = Nothing
+        cSession.ReferenceData = Nothing
+        cSession.CompanyData = Nothing
         Common.oWS = Nothing
     End Sub
 
@@ -125,6 +127,204 @@ Public Class CrmTests
                 Assert.Contains("Successfully Updated.", lstMessages)
                 Assert.Contains("ScheduleSave", oLog.ToString())
                 Assert.Equal(14, CInt(Common.oWS.ScheduleList("D1").Tables("tblSchedule").Rows(0)("Duration")))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the campaign screen's New Query button opens it: a customer filter "First Name starts with
+    ''' Smi" added in the query builder goes into the query text after the base query, and the
+    ''' record count sends that query to the server and shows what it answers.
+    ''' </summary>
+    <Fact>
+    Public Sub ProspectFilter_BuildsTheFilterIntoTheQueryTextAndCountsItsRecords()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblBuiltQuery", "BuiltQueryId,BaseQueryId,QueryTypeID,InsertedEmployeeID,UpdatedEmployeeID", "bIncludeLeads,bIncludeCustomers,bIncludeActiveCampaigns,bIncludeInactiveCustomers,bPost,bFax,bPhone,bEmail,bText", "QueryName,QueryText,DisplayQueryText")
+        Table(dsServer, "tblBuiltQueryConfiguration", "QueryFilterFieldID,QueryOperatorId,BuiltQueryId,InsertedEmployeeID,FilterSectionId,BaseQueryId,DataTypeID", "bDateRange,bOpportunity", "Operator,TableAliasCustomer,FilterValue,DisplayName,FilterValueForDisplay,FieldName")
+        Table(dsServer, "tblBaseQuery", "BaseQueryId", , "QueryText").Rows.Add(1, "SELECT CU.CustomerID FROM tblCustomer CU")
+        Table(dsServer, "tblQueryFilterFieldList", "QueryFilterFieldId,DataTypeId,BaseQueryId", "bDateRange,bOpportunity", "DisplayName,LookUpQuery,ValueMember,DisplayMember,TableAlias,FieldName").Rows.Add(5, 1, 1, False, False, "First Name", "", "", "", "CU", "FirstName")
+        Table(dsServer, "tblDataTypeOperatorList", "QueryOperatorID", , "Name,Operator").Rows.Add(3, "Starts with", "START WITH")
+        Table(dsServer, "tblRights", "", "AccessPermited").Rows.Add(True)
+        Table(dsServer, "tblProspectCount", "ProspectQueryCount").Rows.Add(42)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        ' The query builder is a modal dialog: it takes one customer filter with the value Smi.
+        Dim oBuilder As New Timer With {.Interval = 200}
+        AddHandler oBuilder.Tick, Sub()
+                                      Dim frmBuilder As Form = Application.OpenForms.OfType(Of callarel.frmProspectFilterQueryBuilder)().FirstOrDefault()
+                                      If frmBuilder Is Nothing Then Exit Sub
+                                      oBuilder.Stop()
+                                      Control(Of Button)(frmBuilder, "btnAddCustomerFilter").PerformClick()
+                                      Application.DoEvents()
+                                      Control(Of Panel)(frmBuilder, "pnlCtrl").Controls(0).Text = "Smi"
+                                      Control(Of Button)(frmBuilder, "btnOk").PerformClick()
+                                  End Sub
+        Try
+            SignedIn(iPort)
+            cSession.EmployeeFunction.Tables(0).Rows.Add(230, False)
+            Using frm As New callarel.frmProspectFilter
+                frm.StartPosition = FormStartPosition.CenterParent
+                frm.WindowState = FormWindowState.Normal
+                frm.Show()
+                Application.DoEvents()
+                Assert.True(Control(Of RadioButton)(frm, "chkIncludeCustomers").Checked)
+
+                Control(Of TextBox)(frm, "txtQueryName").Text = "Smiths"
+                oBuilder.Start()
+                Control(Of Button)(frm, "btnAddFilter").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("First Name START WITH Smi", Control(Of RichTextBox)(frm, "txtQuery").Text)
+
+                Control(Of Button)(frm, "btnRefresh").PerformClick()
+                Application.DoEvents()
+                Dim sCount As String = oLog.ToString().Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains("GetProspectQueryCount"))
+                Assert.Contains("SELECT CU.CustomerID FROM tblCustomer CU", sCount)
+                Assert.Contains("CU.FirstName LIKE'Smi%'", sCount)
+                Assert.Equal("42 matching record(s) found.", Control(Of Label)(frm, "lblRecordCount").Text)
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oBuilder.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the call view opens a lead: made a corporate lead, its phone and fax boxes take the digits
+    ''' typed and refuse the letters among them.
+    ''' </summary>
+    <Fact>
+    Public Sub Leads_PhoneAndFaxBoxesRefuseLetters()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblCustomerType", "CustomerTypeID", , "Name").Rows.Add(2, "Corporate")
+        Table(dsServer, "tblLead", "LeadID,CustomerTypeID", , "LeadReference").Rows.Add(7, 1, "L7")
+        For Each sTable As String In {"tblLeadContact", "tblLeadContactCommunication", "tblLeadContactAddress", "tblLeadOpportunity", "tblLeadContactOther", "tblLeadContactCommunicationOther"}
+            Table(dsServer, sTable, "LeadContactID,LeadID").ExtendedProperties("Methods") = "LeadDataList"
+        Next
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.CompanyData = New DataSet
+            Using frm As New callarel.frmLeads
+                frm.LeadID = {7}
+                frm.LeadReferences = {"L7"}
+                frm.StartPosition = FormStartPosition.CenterParent
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cboCustomerType").SelectedValue = 2
+                Application.DoEvents()
+                For Each sBox As String In {"txtComunicationType1Cor", "txtFaxCor"}
+                    Dim txt As TextBox = Control(Of TextBox)(frm, sBox)
+                    txt.Focus()
+                    ' Each key reaches the box as the message a typed character is (WM_CHAR).
+                    Dim mWndProc As MethodInfo = GetType(TextBox).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
+                    For Each cKey As Char In "0123a45678x90"
+                        mWndProc.Invoke(txt, {Message.Create(txt.Handle, &H102, New IntPtr(AscW(cKey)), IntPtr.Zero)})
+                    Next
+                    Application.DoEvents()
+                    Assert.Equal("01234567890", txt.Text)
+                Next
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the task list opens a task's campaign prospect: the call result "Call back" opens the
+    ''' call-back window; a call back tomorrow at 10.30 is saved with the call, and the prospect
+    ''' stays unprocessed with that time.
+    ''' </summary>
+    <Fact>
+    Public Sub ProcessCampaign_CallBackResultSchedulesTheCallBack()
+        Dim dsServer As New DataSet("Server")
+        Dim tblResult As DataTable = Table(dsServer, "tblCallResult", "CallResultID,CampaignProspectStatusID", , "Name")
+        tblResult.Rows.Add(2, 2, "Call back")
+        tblResult.Rows.Add(4, 4, "Not interested")
+        Table(dsServer, "tblEmployee", "EmployeeID", , "UserName").Rows.Add(1, "Administrator")
+        Dim tblProspect As DataTable = Table(dsServer, "tblCampaignProspectList", "CampaignProspectListID,CampaignID,OwnerID,ProspectTypeID,bProcessedUserID,CampaignProspectStatusID,CallResultID,ProcessingUserID,UpdatedEmployeeID", "bProcessed")
+        For Each sColumn As String In {"CallBackAfter", "CallBackBefore", "ProcessingStartedTime"}
+            tblProspect.Columns.Add(sColumn, GetType(Date))
+        Next
+        tblProspect.PrimaryKey = {tblProspect.Columns("CampaignProspectListID")}
+        tblProspect.Rows.Add(11, 4, 9, 2, 0, 1, 0, 1, 1, False)
+        tblProspect.ExtendedProperties("Methods") = "GetNextProspectToCall"
+        Table(dsServer, "tblContact", "ContactID,ContactCommunicationID", "bDicisionMaker,bPrimaryContact,bPreferenceService", "CustomerDisplayName,CommunicationData").Rows.Add(3, 8, True, True, False, "Ann Lee", "07700900123")
+        dsServer.Tables("tblContact").ExtendedProperties("Methods") = "GetNextProspectToCall"
+        Dim tblCall As DataTable = Table(dsServer, "tblCall", "CallID,CustomerID,LeadID,CallTypeID,CallResultID,CampaignProspectListID,SiteID,EmployeeID,CreatedEmployeeID,TaskAssignedTo", "bCreateTask", "Note,PhoneNo")
+        For Each sColumn As String In {"CallBackAfter", "CallBackBefore", "CallDate"}
+            tblCall.Columns.Add(sColumn, GetType(Date))
+        Next
+        Table(dsServer, "tblCustomerCommunicationHistory", "CustomerCommunicationHistoryID,CustomerID,LeadID,CampaignProspectListID,CreatedEmployeeID,CallResultID,ContactID,CommunicationMediaTypeID", , "PhoneNo,Note,Name,FileType").ExtendedProperties("Methods") = "CustomerCommunocationHistoryList"
+        Table(dsServer, "tblSaved", "", "CallSave").Rows.Add(True)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmProcessCampaign
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.SetCampaignProspectID = 11
+                frm.CampaignID = 4
+                frm.CampaignName = "Spring upgrades"
+                frm.CampaignCode = "SU"
+                frm.Show()
+                Application.DoEvents()
+                Dim pnlCallBack As Control = Control(Of Control)(frm, "pnlCallBack")
+                Assert.False(pnlCallBack.Enabled)
+
+                Control(Of ComboBox)(frm, "cmbCallResult").SelectedValue = 2
+                Application.DoEvents()
+                Assert.True(pnlCallBack.Enabled)
+                Dim dtTomorrow As Date = Date.Today.AddDays(1)
+                Control(Of DateTimePicker)(frm, "dtpCallBackAfterDate").Value = dtTomorrow
+                Control(Of DateTimePicker)(frm, "dtpCallBackAfterDate").Checked = True
+                Control(Of CheckBox)(frm, "chkCallBackAfterTime").Checked = True
+                Control(Of NumericUpDown)(frm, "NumCallBAckAfter").Value = 10.3D
+                Control(Of RichTextBox)(frm, "txtNotes").Text = "Ring after the school run"
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Call details saved."}, lstMessages)
+                Assert.Contains("CallSave dsChanges=DataSet[tblCall(1),tblCustomerCommunicationHistory(1),tblCampaignProspectList(1)]", oLog.ToString())
+
+                Dim drCall As DataRow = Common.oWS.CallList(-1, "D1").Tables("tblCall").Rows(0)
+                Assert.Equal(dtTomorrow.AddHours(10).AddMinutes(30), CDate(drCall("CallBackAfter")))
+                Assert.Equal(2, CInt(drCall("CallResultID")))
+                Assert.Equal(9, CInt(drCall("LeadID")))
+                Assert.Equal("07700900123", drCall("PhoneNo"))
+                Assert.Equal("Ring after the school run", drCall("Note"))
+                Dim drProspect As DataRow = Common.oWS.GetNextProspectToCall(4, 1, 1, 11, False, "D1").Tables("tblCampaignProspectList").Rows(0)
+                Assert.False(CBool(drProspect("bProcessed")))
+                Assert.Equal(dtTomorrow.AddHours(10).AddMinutes(30), CDate(drProspect("CallBackAfter")))
                 frm.Close()
             End Using
         Finally
