@@ -73,6 +73,7 @@ Partial Public Class frmDealer
                 ' Note editing is restricted unless the employee has permission 210.
                 bNoteEditRestricted = IIf(mCommon.EmployeeAccessPermited(210, False), False, True)
 
+                Call LoadAllLookupData()
                 Call LoadAllData()
                 Call SetSendMethodAndFormat()
                 Call SetNetworkGridStyle()

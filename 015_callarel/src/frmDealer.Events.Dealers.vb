@@ -229,7 +229,7 @@ Partial Public Class frmDealer
 
     ''' <summary>A proof type chosen for a new proof names it, when no name is typed yet.</summary>
     Private Sub cmbProofType_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbProofType.SelectedIndexChanged
-        If iProofID = 0 AndAlso txtProofName.Text.Trim = "" AndAlso Val(cmbProofType.SelectedValue & "") <> 0 Then
+        If iProofID = 0 AndAlso txtProofName.Text.Trim = "" AndAlso TypeOf cmbProofType.SelectedValue Is Integer AndAlso CInt(cmbProofType.SelectedValue) <> 0 Then
             txtProofName.Text = cmbProofType.Text
         End If
     End Sub

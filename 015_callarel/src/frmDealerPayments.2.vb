@@ -216,15 +216,15 @@ Partial Public Class frmDealerPayments
 
 
                 dgvBACSpayments.Rows.Add()
-                ' GetLastRow with no state filter gives the index of the last row, which is meant
-                ' to be the row just added above.
-                dgvBACSpayments.Rows(dgvBACSpayments.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("DealerID").Value = oRow.Cells("DealerID").Value
-                dgvBACSpayments.Rows(dgvBACSpayments.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("Dealer").Value = oRow.Cells("Dealer").Value
-                dgvBACSpayments.Rows(dgvBACSpayments.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("BACSpayAmt").Value = oRow.Cells("ToBePaid").Value
-                dgvBACSpayments.Rows(dgvBACSpayments.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("DealerReference").Value = oRow.Cells("CustomerReference").Value
-                dgvBACSpayments.Rows(dgvBACSpayments.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("AccountNumber").Value = oRow.Cells("AccountNumber").Value
-                dgvBACSpayments.Rows(dgvBACSpayments.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("BBMNumber").Value = oRow.Cells("BBMNumber").Value
-                dgvBACSpayments.Rows(dgvBACSpayments.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("SortCode").Value = oRow.Cells("BankSortCode").Value
+                ' GetLastRow of the visible rows gives the index of the last row, the row just
+                ' added above (Mono finds no row for the None filter).
+                dgvBACSpayments.Rows(dgvBACSpayments.Rows.GetLastRow(DataGridViewElementStates.Visible)).Cells("DealerID").Value = oRow.Cells("DealerID").Value
+                dgvBACSpayments.Rows(dgvBACSpayments.Rows.GetLastRow(DataGridViewElementStates.Visible)).Cells("Dealer").Value = oRow.Cells("Dealer").Value
+                dgvBACSpayments.Rows(dgvBACSpayments.Rows.GetLastRow(DataGridViewElementStates.Visible)).Cells("BACSpayAmt").Value = oRow.Cells("ToBePaid").Value
+                dgvBACSpayments.Rows(dgvBACSpayments.Rows.GetLastRow(DataGridViewElementStates.Visible)).Cells("DealerReference").Value = oRow.Cells("CustomerReference").Value
+                dgvBACSpayments.Rows(dgvBACSpayments.Rows.GetLastRow(DataGridViewElementStates.Visible)).Cells("AccountNumber").Value = oRow.Cells("AccountNumber").Value
+                dgvBACSpayments.Rows(dgvBACSpayments.Rows.GetLastRow(DataGridViewElementStates.Visible)).Cells("BBMNumber").Value = oRow.Cells("BBMNumber").Value
+                dgvBACSpayments.Rows(dgvBACSpayments.Rows.GetLastRow(DataGridViewElementStates.Visible)).Cells("SortCode").Value = oRow.Cells("BankSortCode").Value
 
                 Dim oRowdr As DataRow
 

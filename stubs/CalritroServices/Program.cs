@@ -160,7 +160,7 @@ namespace CalritroServices
                 else if (method.ReturnType == typeof(byte[]))
                     result = Compress(TablesNamedIn(method.Name));
                 else
-                    result = HeldValue(method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name, method.ReturnType) ?? Empty(method.ReturnType);
+                    result = HeldValue(method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name, method.ReturnType) ?? HeldObjects(method.ReturnType, values.Values) ?? Empty(method.ReturnType);
             }
 
             var answered = new List<object>();
@@ -191,6 +191,120 @@ namespace CalritroServices
             DataTable table = heldData.Tables.Cast<DataTable>().FirstOrDefault(held => held.Columns.Contains(columnName) && held.Rows.Count > 0);
             if (table == null || table.Rows[0].IsNull(columnName)) return null;
             return Convert.ChangeType(table.Rows[0][columnName], type);
+        }
+
+        /// <summary>An answer that carries a BusinessObjectList of objects E (the API services): a sent E is held as a row of
+        /// tblE whose columns are the paths of its values (Customer.ObjectID, RepairOrderItems.1.Product.ObjectID), what it
+        /// holds with ObjectState Add numbered after the held numbers, and it comes back; else the rows of tblE that fit each
+        /// sent value (by column name, XID as ObjectID, a string with no column of its name as any column's value) come back as E's.</summary>
+        private object HeldObjects(Type answerType, IEnumerable<object> sent)
+        {
+            PropertyInfo list = answerType.GetProperty("BusinessObjectList");
+            Type itemType = list == null ? null : list.PropertyType.GetElementType();
+            if (itemType == null || IsSimple(itemType)) return null;
+            DataTable table = heldData.Tables["tbl" + itemType.Name] ?? new DataTable("tbl" + itemType.Name);
+            var found = new List<object>();
+            object item = sent.FirstOrDefault(itemType.IsInstanceOfType);
+            if (item != null)
+            {
+                var flat = new Dictionary<string, object>();
+                Flatten(item, "", flat);
+                int last = table.Columns.Cast<DataColumn>().Where(column => column.ColumnName.EndsWith("ObjectID")).SelectMany(column => table.Rows.Cast<DataRow>()
+                    .Where(row => !row.IsNull(column)).Select(row => Convert.ToInt32(row[column]))).Concat(flat.Where(pair => pair.Key.EndsWith("ObjectID")).Select(pair => Convert.ToInt32(pair.Value))).DefaultIfEmpty(0).Max();
+                Number(item, ref last);
+                flat.Clear();
+                Flatten(item, "", flat);
+                if (!heldData.Tables.Contains(table.TableName)) heldData.Tables.Add(table);
+                foreach (var pair in flat.Where(pair => !table.Columns.Contains(pair.Key)))
+                    table.Columns.Add(pair.Key, pair.Value.GetType().IsEnum ? typeof(string) : pair.Value.GetType());
+                DataRow row = table.Rows.Cast<DataRow>().FirstOrDefault(held => Equals(held["ObjectID"].ToString(), flat["ObjectID"].ToString())) ?? table.Rows.Add();
+                foreach (DataColumn column in table.Columns)
+                    row[column] = flat.TryGetValue(column.ColumnName, out object value) ? (value.GetType().IsEnum ? value.ToString() : value) : DBNull.Value;
+                table.AcceptChanges();
+                found.Add(item);
+            }
+            else
+            {
+                var wanted = new Dictionary<string, object>();
+                foreach (object value in sent.Where(value => value != null && !value.GetType().Name.StartsWith("Authentication")))
+                    Flatten(value, value.GetType().Name, wanted);
+                foreach (DataRow row in table.Rows)
+                    if (wanted.All(pair =>
+                    {
+                        string name = pair.Key.Split('.').Last(), text = pair.Value.ToString();
+                        if (text == "" || pair.Value.GetType().IsValueType && pair.Value.Equals(Activator.CreateInstance(pair.Value.GetType()))) return true;
+                        if (name == itemType.Name + "ID") name = "ObjectID";
+                        if (table.Columns.Contains(name)) return row[name].ToString() == text;
+                        return !(pair.Value is string) || row.ItemArray.Any(held => string.Equals(held.ToString(), text, StringComparison.OrdinalIgnoreCase));
+                    }))
+                        found.Add(Build(itemType, row, ""));
+            }
+            object answer = Empty(answerType);
+            Array answered = Array.CreateInstance(itemType, found.Count);
+            found.ToArray().CopyTo(answered, 0);
+            list.SetValue(answer, answered);
+            answerType.GetProperty("ActualRecordsCount")?.SetValue(answer, found.Count);
+            return answer;
+        }
+
+        private static bool IsSimple(Type type)
+        {
+            return type.IsPrimitive || type.IsEnum || type == typeof(string) || type == typeof(decimal) || type == typeof(DateTime);
+        }
+
+        private static IEnumerable<PropertyInfo> Settable(Type type)
+        {
+            return type.GetProperties().Where(property => property.CanRead && property.CanWrite && property.GetIndexParameters().Length == 0);
+        }
+
+        /// <summary>The simple values of an object by path; the element i > 0 of a list adds .i to the list's path.</summary>
+        private static void Flatten(object value, string path, Dictionary<string, object> flat)
+        {
+            if (value == null) return;
+            if (IsSimple(value.GetType())) flat[path] = value;
+            else if (value is Array array)
+                for (int i = 0; i < array.Length; i++) Flatten(array.GetValue(i), i == 0 ? path : path + "." + i, flat);
+            else if (!(value is DataSet) && !(value is XmlNode))
+                foreach (PropertyInfo property in Settable(value.GetType()))
+                    Flatten(property.GetValue(value), path.Length == 0 ? property.Name : path + "." + property.Name, flat);
+        }
+
+        /// <summary>The object of a type from the columns of a row under a path, as Flatten writes them.</summary>
+        private static object Build(Type type, DataRow row, string path)
+        {
+            if (IsSimple(type))
+                return type.IsEnum ? Enum.Parse(type, row[path].ToString()) : Convert.ChangeType(row[path], type);
+            Func<string, bool> holds = key => row.Table.Columns.Cast<DataColumn>().Any(column => (column.ColumnName == key || column.ColumnName.StartsWith(key + ".")) && !row.IsNull(column));
+            if (type.IsArray)
+            {
+                var items = new List<object>();
+                for (int i = 0; holds(i == 0 ? path : path + "." + i); i++) items.Add(Build(type.GetElementType(), row, i == 0 ? path : path + "." + i));
+                Array array = Array.CreateInstance(type.GetElementType(), items.Count);
+                items.ToArray().CopyTo(array, 0);
+                return array;
+            }
+            object instance = Empty(type);
+            foreach (PropertyInfo property in Settable(type))
+            {
+                string key = path.Length == 0 ? property.Name : path + "." + property.Name;
+                if (holds(key)) property.SetValue(instance, Build(property.PropertyType, row, key));
+            }
+            return instance;
+        }
+
+        /// <summary>Numbers each object of the tree whose ObjectState is Add and whose ObjectID is not yet set.</summary>
+        private static void Number(object value, ref int last)
+        {
+            if (value == null || IsSimple(value.GetType()) || value is DataSet || value is XmlNode) return;
+            if (value is Array array)
+            {
+                foreach (object item in array) Number(item, ref last);
+                return;
+            }
+            PropertyInfo id = value.GetType().GetProperty("ObjectID"), state = value.GetType().GetProperty("ObjectState");
+            if (id != null && state != null && Equals(state.GetValue(value)?.ToString(), "Add") && Convert.ToInt64(id.GetValue(value)) <= 0)
+                id.SetValue(value, Convert.ChangeType(++last, id.PropertyType));
+            foreach (PropertyInfo property in Settable(value.GetType())) Number(property.GetValue(value), ref last);
         }
 
         /// <summary>Merges the sent tables; like a database, a table already held keeps its columns (a form's display columns are dropped).</summary>
@@ -255,6 +369,9 @@ namespace CalritroServices
             if (value == null) return "null";
             if (value is DataSet data) return "DataSet[" + string.Join(",", data.Tables.Cast<DataTable>().Select(table => table.TableName + "(" + table.Rows.Count + ")")) + "]";
             if (value is byte[] bytes) return "byte[" + bytes.Length + "]";
+            var flat = new Dictionary<string, object>();
+            if (!IsSimple(value.GetType())) Flatten(value, "", flat);
+            if (flat.Count > 0) return "{" + string.Join(" ", flat.Where(pair => !(pair.Value is ValueType) || !pair.Value.Equals(Activator.CreateInstance(pair.Value.GetType()))).Select(pair => pair.Key + "=" + pair.Value)) + "}";
             return value.ToString();
         }
 

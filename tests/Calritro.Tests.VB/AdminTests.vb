@@ -369,4 +369,151 @@ Public Class AdminTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The rights of the signed-in user's group (cSession.EmployeeFunction, as the main window
+    ''' loads them after sign-in) decide what the dealer screens let the user open: with view
+    ''' (275) but not edit (128) the main window's dealer search lets a dealer be opened but no
+    ''' new one made; with neither it lets nothing be opened, and the dealer screen refuses itself.
+    ''' </summary>
+    <Fact>
+    Public Sub UserGroupRights_DecideWhichDealerScreensTheSignedInUserMayOpen()
+        Dim dsServer As New DataSet("Server")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Dim tblRights As DataTable = cSession.EmployeeFunction.Tables("tblEmployeeFunction")
+            Using oMain As New Form With {.Name = "frmMain"}
+                ' The group may view dealers only.
+                tblRights.Rows.Add(275, False)
+                Using frm As New callarel.frmDealerSearch()
+                    frm.CalritroOwner = oMain
+                    frm.Show()
+                    Application.DoEvents()
+                    Assert.True(Control(Of Button)(frm, "btnSelect").Enabled)
+                    Assert.False(Control(Of Button)(frm, "btnNew").Enabled)
+                    frm.Close()
+                End Using
+                Dim bPermitted As Boolean = True
+                Using frmDealer As New callarel.frmDealer(0, bPermitted)
+                    Assert.True(bPermitted)
+                End Using
+                Assert.Empty(lstMessages)
+
+                ' The group loses its dealer rights.
+                tblRights.Rows.Clear()
+                Using frm As New callarel.frmDealerSearch()
+                    frm.CalritroOwner = oMain
+                    frm.Show()
+                    Application.DoEvents()
+                    Assert.False(Control(Of Button)(frm, "btnSelect").Enabled)
+                    Assert.False(Control(Of Button)(frm, "btnNew").Enabled)
+                    frm.Close()
+                End Using
+                Using frmDealer As New callarel.frmDealer(0, bPermitted)
+                    Assert.False(bPermitted)
+                End Using
+                Application.DoEvents()
+                Assert.Equal({"You don't have right to view/edit dealer."}, lstMessages.ToArray())
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the site search's New button opens it: the lookups of a new site come from the server,
+    ''' and a site saved with its name, code and address goes to the server with them.
+    ''' </summary>
+    <Fact>
+    Public Sub SiteSetup_ANewSiteIsSavedWithItsNameCodeAndAddress()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSiteType", "SiteTypeID", , "SiteTypeName").Rows.Add(1, "Shop")
+        Table(dsServer, "tblSiteCategory", "SiteCategoryID", , "Name").Rows.Add(1, "High street")
+        Table(dsServer, "tblRegion", "RegionID", , "RegionName").Rows.Add(1, "North")
+        Table(dsServer, "tblClockInMethod", "ClockInMethodID", , "Name").Rows.Add(1, "Till")
+        Table(dsServer, "tblCountry", "CountryID", "bPostcodeNotMandatory", "Name").Rows.Add(1, False, "United Kingdom")
+        Table(dsServer, "tblPremisesType", "PremisesTypeID", , "Name").Rows.Add(1, "Unit")
+        Table(dsServer, "tblReportFormat", "ReportFormatID", , "Name").Rows.Add(1, "A4")
+        ' The invoice type (setting 48), and the new site's channels and locations: none yet.
+        Table(dsServer, "tblSystemSetting", "SystemSettingID", , "Value").Rows.Add(48, "1")
+        Table(dsServer, "tblSiteChannel", "SiteChannelID,SiteID,ChannelID", "bActive")
+        Table(dsServer, "tblLocation", "LocationID,SiteID,SequenceNumber", "IsActive,IsAvailableForSale,IsDefaultReturn,IsMobileLocation,isDefault,isDefaultSaleReturn,isDefaultGRNReceive,isDefaultGRNReturn,isDefaultRepairLocationID,isRentalLocation", "Name,Description,Barcode")
+        ' No licence for the site.
+        Table(dsServer, "tblLisence", "SiteID", "BTrial").Columns.Add("ExpiryDate", GetType(Date))
+        ' A new site's data: its site, address and site address tables, empty.
+        Dim tblAddress As DataTable = Table(dsServer, "tblAddress", "AddressID,ObjectTypeID,AddressTypeID,InsertedEmployeeID,UpdatedEmployeeID,CountryID,PremisesTypeID,OwnerID", "bDefault", "Name,LineAddress,AddressLine1,AddressLine2,AddressLine3,AddressLine4,AddressLine5,City,State,PostCode")
+        tblAddress.ExtendedProperties("Methods") = "SiteData"
+        Table(dsServer, "tblSiteAddress", "SiteAddressID,SiteID,AddressID").ExtendedProperties("Methods") = "SiteData"
+        Dim tblSite As DataTable = Table(dsServer, "tblSite", "SiteID,RegionID,SiteTypeID,SiteCategoryID,ClockInMethodID,AddressID,InvoiceFormatID,ReceiptFormatID,DespatchNoteFormatID,EBusinessInvoiceFormatID,EBusinessDespatchFormatID", "bIsActive,bUseSiteLogoInDespatchDocuments,BshiftNotUse,bRefreshDataAfterSale,bVirtualWarehouse,bHeadOfficeSiteTransferOnly,bStockTakeMandatory,bTextAppearOnInvoice,bAnyLoanPhoneLocation,bUseSiteDetailsonPO", "Name,SiteCode,Description,MarginWarning,AccountsCode,ExternalDescription,GenericSiteCode,VatRegNumber,TextonInvoice,Phone,Email,AlternativePhone,Fax,Web,SquareFoot,FirewallIPAddress,NameOnInvoice,NameOnInvoiceView,WebSite,UtilityURL")
+        tblSite.Columns.Add("Picture", GetType(Byte()))
+        ' As a database's tables come: new rows take negative keys until the server gives theirs.
+        For Each oKey As DataColumn In {tblSite.Columns("SiteID"), tblAddress.Columns("AddressID")}
+            oKey.AutoIncrement = True
+            oKey.AutoIncrementSeed = -1
+            oKey.AutoIncrementStep = -1
+        Next
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' What the main window keeps for the session: the company and the countries.
+            cSession.CompanyData = New DataSet
+            Table(cSession.CompanyData, "tblCompany", "CompanyID", "bDefectItemManagement,UsePostCodeAutomation,UsePostCodeInternationalAutomation", "PostCodeServiceAddress,PostCodeSystemIdentifier,PostCodeAccountCode,PostCodeLicenceNumber,PostCodeInternationalServiceAddress,PostCodeInternationalSystemIdentifier,PostCodeInternationalAccountCode,PostCodeInternationalLicenceNumber").Rows.Add(1, False, False, False)
+            cSession.CountryList = New DataSet
+            cSession.CountryList.Merge(dsServer.Tables("tblCountry"))
+            Using frmSearch As New Form, frm As New callarel.frmSiteSetup()
+                frm.SalestarOwner = frmSearch
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.SetMode = callarel.frmSiteSetup.Mode.AddNew
+                frm.Show()
+                Application.DoEvents()
+                Assert.True(lstMessages.Count = 0, String.Join(" | ", lstMessages))
+
+                Control(Of TextBox)(frm, "txtSiteName").Text = "Leeds Store"
+                Control(Of TextBox)(frm, "txtSiteCode").Text = "LDS"
+                Control(Of TextBox)(frm, "txtMargin").Text = "12"
+                Control(Of TextBox)(frm, "txtPostCode").Text = "LS1 4AB"
+                Control(Of TextBox)(frm, "txtAddressLine1").Text = "12"
+                Control(Of TextBox)(frm, "txtAddressLine4").Text = "Briggate"
+                Control(Of TextBox)(frm, "txtCity").Text = "Leeds"
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Successfully saved."}, lstMessages.ToArray())
+                Assert.Contains("CheckSiteName iSiteID=-1 strSiteCode=LDS strSiteName=Leeds Store ", oLog.ToString())
+                Assert.Contains("SiteDetailSave dsSite=DataSet[tblSite(1),tblAddress(1),tblSiteAddress(0)] iSiteID=-1 ", oLog.ToString())
+                Dim dsSaved As DataSet = Common.oWS.SiteData(-1, "D1")
+                Dim drSite As DataRow = dsSaved.Tables("tblSite").Rows(0)
+                Assert.Equal({"Leeds Store", "LDS", "12"}, {CStr(drSite("Name")), CStr(drSite("SiteCode")), CStr(drSite("MarginWarning"))})
+                Assert.True(CBool(drSite("bIsActive")))
+                ' Its address: the site's (object type 4) default one.
+                Dim drAddress As DataRow = dsSaved.Tables("tblAddress").Rows(0)
+                Assert.Equal({"12", "Briggate", "Leeds", "LS1 4AB"}, {CStr(drAddress("AddressLine1")), CStr(drAddress("AddressLine4")), CStr(drAddress("City")), CStr(drAddress("PostCode"))})
+                Assert.Equal(4, CInt(drAddress("ObjectTypeID")))
+                Assert.True(CBool(drAddress("bDefault")))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.CompanyData = Nothing
+            cSession.CountryList = Nothing
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
 End Class

@@ -71,14 +71,14 @@ Public Class DealersTests
         SignedOut()
     End Sub
 
-    ''' <summary>Answers each message box the screen shows with OK and keeps its text.</summary>
-    Private Shared Function AnswerMessages(ByVal lstMessages As List(Of String)) As Timer
+    ''' <summary>Answers each message box the screen shows (with OK or the answer given) and keeps its text.</summary>
+    Private Shared Function AnswerMessages(ByVal lstMessages As List(Of String), Optional ByVal eAnswer As DialogResult = DialogResult.OK) As Timer
         Dim oTimer As New Timer With {.Interval = 100}
         AddHandler oTimer.Tick, Sub()
                                     For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
                                         Dim fText As FieldInfo = oBox.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
                                         lstMessages.Add(If(fText Is Nothing, oBox.Text, CStr(fText.GetValue(oBox))))
-                                        oBox.DialogResult = DialogResult.OK
+                                        oBox.DialogResult = eAnswer
                                         oBox.Close()
                                     Next
                                 End Sub
@@ -340,6 +340,256 @@ Public Class DealersTests
         Finally
             oTimer.Dispose()
             cSession.ChannelList = Nothing
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the dealer search's New button opens it: a new dealer whose details are all given but
+    ''' its address is refused with that one message, and nothing goes to the server.
+    ''' </summary>
+    <Fact>
+    Public Sub Dealer_ANewDealerWithoutAnAddressIsRefused()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSendMethod", "SendMethodID", , "Name").Rows.Add(1, "E-mail")
+        Table(dsServer, "tblFileFormat", "FileFormatID", , "Name").Rows.Add(1, "CSV")
+        Table(dsServer, "tblEmployee", "EmployeeID,CustomerDataAccessMethodID,DealerCategoryID", , "FullName").Rows.Add(1, 1, 0, "Admin User")
+        ' The reference data of the utility service: a currency (44) and a self-bill policy (109).
+        Dim tblReference As DataTable = Table(dsServer, "tblReferenceData", "ID,DataType", , "Name")
+        tblReference.PrimaryKey = Nothing
+        tblReference.Rows.Add(1, 44, "GBP")
+        tblReference.Rows.Add(2, 109, "Monthly")
+        Table(dsServer, "tblDealerNetwork", "DealerNetworkID,CustomerID,NetworkID,AcceleratorID,ConnectionTypeID", , "NetworkDealerCode")
+        Table(dsServer, "tblAddress", "AddressID,OwnerID,CountryID,PremisesTypeID", "bActive", "AddressLine1,AddressLine4,City,PostCode")
+        ' The send address list starts with a blank row.
+        Table(dsServer, "tblDealerEmail", "ContactCommunicationID", , "CommunicationData").PrimaryKey = Nothing
+        dsServer.Tables("tblDealerEmail").Columns(0).AllowDBNull = True
+        Table(dsServer, "tblCustomerType", "CustomerTypeID", , "Name")
+        Table(dsServer, "tblCustomerContact", "ContactID,CustomerID,TitleID", , "FirstName,LastName")
+        Table(dsServer, "tblContactCommunication", "ContactCommunicationID,OwnerID,CommunicationTypeID", , "CommunicationData").PrimaryKey = Nothing
+        Table(dsServer, "tblCustomerBankAccount", "CustomerBankAccountID,CustomerID", , "AccountName,AccountNumber,SortCode")
+        Table(dsServer, "tblProof", "ProofID,ProofTypeID,ProofCategoryID", , "Name,Description")
+        Table(dsServer, "tblProofCustomer", "ProofCustomerID,ProofID,CustomerID")
+        ' The signed-in user holds each right the screen asks the server about.
+        Table(dsServer, "tblEmployeeAccess", "EmployeeID").Columns.Add("AccessPermited", GetType(Boolean))
+        dsServer.Tables("tblEmployeeAccess").Rows.Add(1, True)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.EmployeeFunction = New DataSet
+            Dim tblRights As DataTable = Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID")
+            tblRights.Columns.Add("bIsOverride", GetType(Boolean))
+            ' May view (275) and edit (128) dealers.
+            tblRights.Rows.Add(275, False)
+            tblRights.Rows.Add(128, False)
+            ' The countries the main window keeps for the session.
+            cSession.CountryList = New DataSet
+            Table(cSession.CountryList, "tblCountry", "CountryID", , "Name").Columns.Add("bPostcodeNotMandatory", GetType(Boolean))
+            cSession.CountryList.Tables("tblCountry").Rows.Add(1, "United Kingdom", False)
+            cSession.CompanyData = New DataSet
+            Table(cSession.CompanyData, "tblCompany", "CompanyID")
+            Using frmSearch As New callarel.frmDealerSearch(), frm As New callarel.frmDealer(0, True)
+                frm.SalestarOwner = frmSearch
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Assert.True(lstMessages.Count = 0, String.Join(" | ", lstMessages))
+
+                ' Everything a dealer needs but its street.
+                Control(Of TextBox)(frm, "txtReference").Text = "DL-100"
+                Control(Of TextBox)(frm, "txtAlternateRef").Text = "ALT-100"
+                Control(Of TextBox)(frm, "txtOrganisationName").Text = "Phones Direct"
+                Control(Of TextBox)(frm, "txtFirstName").Text = "Ann"
+                Control(Of TextBox)(frm, "txtLastName").Text = "Smith"
+                Control(Of TextBox)(frm, "txtPostCode").Text = "AB1 2CD"
+                Control(Of TextBox)(frm, "txtCity").Text = "Leeds"
+                Control(Of RadioButton)(frm, "RdoNormalDealer").Checked = True
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+
+                Assert.Equal({"Please enter Address."}, lstMessages.ToArray())
+                Assert.DoesNotContain("Save", oLog.ToString())
+                Assert.True(frm.Visible)
+                lstMessages.Clear()
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.EmployeeFunction = Nothing
+            cSession.CountryList = Nothing
+            cSession.CompanyData = Nothing
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window's Dealer Payments button opens it: the dealers owed up to the cut-off
+    ''' date are listed, and posting the ticked ones with bank details sends one refund payment
+    ''' each (the amount owed, negative, on the dealer ledger) and hands the batch of dealers and
+    ''' payments to the server to allocate against their invoices.
+    ''' </summary>
+    <Fact>
+    Public Sub DealerPayments_PostingPaysTheTickedDealersAndAllocatesTheBatch()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblCompany", "CompanyID")
+        Dim tblOwed As DataTable = Table(dsServer, "tblDealersToBePaid", "DealerID", "ToBePaid,CurAccBal", "Dealer,CustomerReference,AccountNumber,BBMNumber,BankSortCode,ExternalReference,AddressLine1,AddressLine2,AddressLine3,AddressLine4,CustomerFullAddress,State,Country,City,PostCode,AccountCode")
+        For Each sFlag As String In {"Selected", "BankDtlExsist", "bonstop"}
+            tblOwed.Columns.Add(sFlag, GetType(Boolean))
+        Next
+        tblOwed.Columns.Add("LastAccountStatementPrintDate", GetType(Date))
+        For Each oDealer In {New With {.ID = 4, .Name = "Phones Direct", .Owed = 150D, .Bank = True}, New With {.ID = 9, .Name = "Mobile World", .Owed = 80.5D, .Bank = True}, New With {.ID = 12, .Name = "Cell Shop", .Owed = 40D, .Bank = False}}
+            Dim dr As DataRow = tblOwed.NewRow()
+            dr("DealerID") = oDealer.ID
+            dr("Dealer") = oDealer.Name
+            dr("ToBePaid") = oDealer.Owed
+            dr("CurAccBal") = -oDealer.Owed
+            dr("CustomerReference") = "D" & oDealer.ID
+            dr("Selected") = False
+            dr("BankDtlExsist") = oDealer.Bank
+            dr("bonstop") = False
+            tblOwed.Rows.Add(dr)
+        Next
+        Dim tblPayment As DataTable = Table(dsServer, "tblPayment", "PaymentID,SiteID,WorkstationID,ShiftID,EmployeeID,IsRefund,PaymentMethodID,CurrencyID,CustomerID,CreatedEmployeeID,PaymentTypeID,PaymentLedgerTypeID", "Amount,TotalAmountAllocated", "Reference,ExternalReference,Comment")
+        tblPayment.Columns.Add("PaymentDate", GetType(Date))
+        ' New payments all go with PaymentID -1.
+        tblPayment.PrimaryKey = Nothing
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmDealerPayments()
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of DateTimePicker)(frm, "dtpCutOffDate").Value = Today.AddDays(-3)
+                Control(Of Button)(frm, "btnPrevDealerPayments").PerformClick()
+                Application.DoEvents()
+                Dim oCall As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(oLog.ToString(), "DealersToBePaidPayments CutOffDate=(.*) strDealerCode=D1")
+                Assert.True(oCall.Success, oLog.ToString())
+                Assert.Equal(Today.AddDays(-3), Date.Parse(oCall.Groups(1).Value).Date)
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvResults")
+                Assert.Equal({"Phones Direct", "Mobile World", "Cell Shop"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Dealer").Value)).ToArray())
+                ' Only dealers with bank details can be ticked.
+                Assert.True(dgv.Rows(2).Cells("Selected").ReadOnly)
+
+                ' Ticks every dealer (the one without bank details too, as the list sends it).
+                For Each dr As DataRow In CType(dgv.DataSource, DataTable).Rows
+                    dr("Selected") = True
+                Next
+                Control(Of Button)(frm, "btnPostBACSpayments").PerformClick()
+                Application.DoEvents()
+
+                Assert.Equal({"Please confirm posting BACS payments to selected dealer(s)"}, lstMessages.ToArray())
+                Assert.Matches("PaymentUpdateForDealerPayments \w+=DataSet\[tblPayment\(2\)\]", oLog.ToString())
+                Assert.Matches("PaymentAllocationForDealerBatch \w+=DataSet\[Dealers\(2\),tblPayment\(2\)\] ", oLog.ToString())
+                ' The server holds a refund for each paid dealer, for what was owed, on the dealer
+                ' ledger (the stand-in keeps each sending of the new rows), and none for the dealer
+                ' without bank details.
+                Dim tblPaid As DataTable = Common.oWS.PaymentList(-1, "D1").Tables("tblPayment")
+                For Each oPaid In {New With {.ID = 4, .Amount = -150D}, New With {.ID = 9, .Amount = -80.5D}}
+                    Dim arrPaid As DataRow() = tblPaid.Select("CustomerID = " & oPaid.ID)
+                    Assert.NotEmpty(arrPaid)
+                    Assert.All(arrPaid, Sub(r)
+                                            Assert.Equal(oPaid.Amount, CDec(r("Amount")))
+                                            Assert.Equal(2, CInt(r("PaymentLedgerTypeID")))
+                                            Assert.Equal(1, CInt(r("IsRefund")))
+                                        End Sub)
+                Next
+                Assert.Empty(tblPaid.Select("CustomerID = 12"))
+                ' The BACS list shows the two payments.
+                Dim dgvBACS As DataGridView = Control(Of DataGridView)(frm, "dgvBACSpayments")
+                Assert.Equal({"Phones Direct", "Mobile World"}, dgvBACS.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("Dealer").Value)).ToArray())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window's Self Bill Auto Settle button opens it: the dealers with self-bills
+    ''' outstanding at the cut-off are listed; settling the ticked one asks for the allocation
+    ''' date, sends that dealer with the cut-off (to the end of its day) and the date to the
+    ''' server, and opens the dealer payments for it.
+    ''' </summary>
+    <Fact>
+    Public Sub SelfBillAutoSettle_SettlesTheTickedDealerAtTheChosenAllocationDate()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblCompany", "CompanyID")
+        Dim tblList As DataTable = Table(dsServer, "tblSelfBillList", "CustomerID,SelectDealer", "SelfBillOutstandingAmount,InvoiceOutstandingAmount", "DealerCode,DealerName")
+        tblList.Columns.Add("bOnStop", GetType(Boolean))
+        tblList.Columns.Add("LastAccountStatementPrintDate", GetType(Date))
+        ' The server sends it for its auto contra list.
+        tblList.ExtendedProperties("Methods") = "SelfBillAutoContraList"
+        tblList.Rows.Add(4, 0, 150D, 0D, "D4", "Phones Direct", False)
+        tblList.Rows.Add(9, 0, 80.5D, 20D, "D9", "Mobile World", False)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Dim dtAllocation As Date = Today.AddDays(-2)
+        Dim lstPaymentsFor As New List(Of Object)
+        ' Picks the allocation date in its dialog, and closes the dealer payments opened after.
+        Dim oDialogs As New Timer With {.Interval = 150}
+        AddHandler oDialogs.Tick, Sub()
+                                      For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).ToList()
+                                          If TypeOf frmOpen Is callarel.frmAllocationDate Then
+                                              Control(Of DateTimePicker)(frmOpen, "dtpDate").Value = dtAllocation
+                                              Control(Of Button)(frmOpen, "btnok").PerformClick()
+                                          ElseIf TypeOf frmOpen Is callarel.frmDealerPayments Then
+                                              lstPaymentsFor.AddRange(CType(frmOpen, callarel.frmDealerPayments).SelectedDealers.ToArray())
+                                              frmOpen.Close()
+                                          End If
+                                      Next
+                                  End Sub
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmSelfBillAutoSettle()
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Dim dtCutOff As Date = Today.AddDays(-1).AddHours(10)
+                Control(Of DateTimePicker)(frm, "dtpCutOffDate").Value = dtCutOff
+                Control(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+                Assert.Matches("SelfBillAutoContraList strDealerCode=D1 DealerId=0 CutOffDate=", oLog.ToString())
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvResults")
+                Assert.Equal({"Phones Direct", "Mobile World"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("DealerName").Value)).ToArray())
+
+                ' Tick Mobile World only.
+                CType(dgv.Rows(1).DataBoundItem, DataRowView)("SelectDealer") = 1
+                oDialogs.Start()
+                Control(Of Button)(frm, "btnFineshSend").PerformClick()
+                Application.DoEvents()
+
+                Assert.Equal({"Are you sure to continue with this process?"}, lstMessages.ToArray())
+                Dim oCall As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(oLog.ToString(), "SelfBillAutoSettle strDealerCode=D1 Dealer=DataSet\[tblSelfBillList\(1\)\] SiteID=1 EmpID=1 CutOffDate=(.*) AllocationDate=(.*)")
+                Assert.True(oCall.Success, oLog.ToString())
+                ' The whole cut-off day, and the chosen allocation day.
+                Assert.Equal(dtCutOff.Date.AddDays(1).AddSeconds(-1), Date.Parse(oCall.Groups(1).Value))
+                Assert.Equal(dtAllocation, Date.Parse(oCall.Groups(2).Value).Date)
+                ' The server got Mobile World as the dealer to settle.
+                Dim tblHeld As DataTable = Common.oWS.SelfBillAutoContraList("D1", 0, dtCutOff).Tables("tblSelfBillList")
+                Assert.Equal({9}, tblHeld.Select("SelectDealer = 1").Select(Function(r) CInt(r("CustomerID"))).ToArray())
+                ' The dealer payments open for it, and the list is cleared.
+                Assert.Equal({CObj(9)}, lstPaymentsFor.ToArray())
+                Assert.Equal(0, dgv.Rows.Count)
+                frm.Close()
+            End Using
+        Finally
+            oDialogs.Dispose()
+            oTimer.Dispose()
             StopServer(oServer, sDataFile)
         End Try
     End Sub
