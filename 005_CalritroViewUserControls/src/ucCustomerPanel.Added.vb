@@ -318,12 +318,15 @@ Partial Public Class ucCustomerPanel
         SetField(drContact, "Sex", cboSex.Text)
         SetField(drContact, "Birthday", If(dtpBirthDate.Checked, CObj(dtpBirthDate.Value.Date), DBNull.Value))
 
-        ' Communication type 3 is the e-mail, as BindCustomerLookupsDetails reads it.
+        ' Communication type 1 is the phone and type 3 the e-mail, as BindCustomerLookupsDetails
+        ' reads them back.
         Dim tblCommunication As DataTable = mdsContactComunication.Tables(0)
-        Dim drEmail() As DataRow = If(tblCommunication.Columns.Contains("CommunicationTypeId"), tblCommunication.Select("CommunicationTypeId = 3"), New DataRow() {})
-        Dim drCommunication As DataRow = If(drEmail.Length > 0, drEmail(0), FirstOrNewRow(tblCommunication, True))
-        SetField(drCommunication, "CommunicationTypeId", 3)
-        SetField(drCommunication, "CommunicationData", txtComunicationType2.Text)
+        For Each oCommunication As KeyValuePair(Of Integer, String) In {New KeyValuePair(Of Integer, String)(1, txtPhone.Text), New KeyValuePair(Of Integer, String)(3, txtComunicationType2.Text)}
+            Dim drOfType() As DataRow = If(tblCommunication.Columns.Contains("CommunicationTypeId"), tblCommunication.Select("CommunicationTypeId = " & oCommunication.Key), New DataRow() {})
+            Dim drCommunication As DataRow = If(drOfType.Length > 0, drOfType(0), FirstOrNewRow(tblCommunication, True))
+            SetField(drCommunication, "CommunicationTypeId", oCommunication.Key)
+            SetField(drCommunication, "CommunicationData", oCommunication.Value)
+        Next
 
         SaveAddress(0, miAddressID, mCurrentHouseName, mCurrentAddressLine1, mCurrentAddressLine2, mCurrentAddressLine3, mCurrentAddressLine4, mCurrentCity, mCurrentState, mCurrentPostCode, mCurrentCountryID, mCurrentFrom, CurrentAddressValidated)
         SaveAddress(1, miPreviousAddressID, mPreviousHouseName, mPreviousAddressLine1, mPreviousAddressLine2, mPreviousAddressLine3, mPreviousAddressLine4, mPreviousCity, mPreviousState, mPreviousPostCode, mPreviousCountryID, mPreviousFrom, PreviousAddressValidated)

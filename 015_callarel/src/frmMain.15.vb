@@ -304,7 +304,7 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Opens the product commission setup window from Salestar.View.StaffCommission.dll, and only
+    ''' Opens the product commission setup window from Calritro.View.StaffCommission.dll, and only
     ''' when system setting 118 is enabled. A missing settings table, a missing row 118 and a false
     ''' value all show the same "not enabled" message.
     ''' </summary>
@@ -329,10 +329,10 @@ Partial Public Class frmMain
 
                         ' LoadFrom with a bare file name resolves it against the process's current
                         ' directory, not necessarily the folder this executable runs from.
-                        objAssembly = Assembly.LoadFrom("Salestar.View.StaffCommission.dll")
+                        objAssembly = Assembly.LoadFrom("Calritro.View.StaffCommission.dll")
                         ' GetType returns Nothing for an unknown type name. CreateInstance then
                         ' throws ArgumentNullException, which reaches the generic message branch.
-                        objType = objAssembly.GetType("Salestar.View.StaffCommission.frmProductCommissionSetup")
+                        objType = objAssembly.GetType("Calritro.View.StaffCommission.frmProductCommissionSetup")
 
                         ' objForm is typed Object, so Com, IsTestSystem, StartPosition,
                         ' SalestarOwner and Show are bound by name at run time. A member renamed
@@ -411,8 +411,8 @@ Partial Public Class frmMain
 
                         ' The relative path resolves against the current directory, as for the
                         ' product commission setup.
-                        objAssembly = Assembly.LoadFrom("Salestar.View.StaffCommission.dll")
-                        objType = objAssembly.GetType("Salestar.View.StaffCommission.frmTariffCommissionSetup")
+                        objAssembly = Assembly.LoadFrom("Calritro.View.StaffCommission.dll")
+                        objType = objAssembly.GetType("Calritro.View.StaffCommission.frmTariffCommissionSetup")
 
                         objForm = Activator.CreateInstance(objType)
                         objForm = Activator.CreateInstance(objType)

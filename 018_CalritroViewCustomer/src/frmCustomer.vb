@@ -85,10 +85,12 @@ Public Class frmCustomer
     End Sub
 
     ''' <summary>
-    ''' Saves the customer through the panel. True when saved: CustomerID and CustomerDataRow then
-    ''' hold the saved customer.
+    ''' Saves the customer through the panel once its mandatory fields are given (as the wizards
+    ''' check them before they save). True when saved: CustomerID and CustomerDataRow then hold the
+    ''' saved customer.
     ''' </summary>
     Public Function SaveCustomer() As Boolean
+        If Not UcCustomerPanel1.ValidateCustomerBeforeSave() Then Return False
         If Not UcCustomerPanel1.UpdateCustomer(False) Then Return False
         miCustomerID = UcCustomerPanel1.CustomerID
         mdrCustomer = UcCustomerPanel1.CustomerRow

@@ -152,9 +152,14 @@ namespace CalritroServices
             lock (heldData)
             {
                 DataSet sentData = values.Values.OfType<DataSet>().FirstOrDefault();
+                bool customerSave = method.Name.StartsWith("CustomerSave") && sentData != null && sentData.Tables.Contains("tblCustomer") &&
+                                    sentData.Tables["tblCustomer"].Columns.Contains("CustomerID") && sentData.Tables["tblCustomer"].Rows.Count > 0;
+                if (customerSave) NumberNewCustomer(sentData);
                 foreach (DataSet data in values.Values.OfType<DataSet>()) MergeIntoHeld(data);
                 if (method.Name == "EmployeeLoginWithLocking")
                     result = EmployeeLogin(values);
+                else if (customerSave)
+                    result = WithSearchRow(sentData);
                 else if (method.ReturnType == typeof(DataSet))
                     result = sentData ?? TablesNamedIn(method.Name);
                 else if (method.ReturnType == typeof(byte[]))
@@ -181,6 +186,43 @@ namespace CalritroServices
                 if (parameter.ParameterType.IsByRef && employee.Table.Columns.Contains(parameter.Name))
                     values[parameter] = Convert.ChangeType(employee[parameter.Name], parameter.ParameterType.GetElementType());
             return Compress(heldData);
+        }
+
+        /// <summary>CustomerSave: a new customer (CustomerID 0 or empty) takes the next free ID, and so do the rows sent with it
+        /// (its contact, communications and addresses), which take a CustomerID column where they have none.</summary>
+        private void NumberNewCustomer(DataSet sent)
+        {
+            Func<DataRow, bool> unnumbered = row => row.RowState != DataRowState.Deleted && (row.IsNull("CustomerID") || Convert.ToInt64(row["CustomerID"]) == 0);
+            if (!unnumbered(sent.Tables["tblCustomer"].Rows[0])) return;
+            DataTable held = heldData.Tables["tblCustomer"];
+            long id = 1 + (held == null || !held.Columns.Contains("CustomerID") ? 0 : held.Rows.Cast<DataRow>().Where(row => !row.IsNull("CustomerID")).Select(row => Convert.ToInt64(row["CustomerID"])).DefaultIfEmpty(0).Max());
+            foreach (DataTable table in sent.Tables)
+            {
+                if (!table.Columns.Contains("CustomerID")) table.Columns.Add("CustomerID", typeof(int));
+                foreach (DataRow row in table.Rows.Cast<DataRow>().Where(unnumbered)) row["CustomerID"] = id;
+            }
+        }
+
+        /// <summary>The saved customer's tables and its search row (tblCustomerSearch): the columns of the customer, its first
+        /// contact and its first address.</summary>
+        private static DataSet WithSearchRow(DataSet sent)
+        {
+            DataSet answer = sent.Copy();
+            DataTable search = answer.Tables.Add("tblCustomerSearch");
+            DataRow row = search.NewRow();
+            foreach (string name in new[] { "tblCustomer", "Contact", "tblAddress" })
+            {
+                DataRow first = sent.Tables.Contains(name) ? sent.Tables[name].Rows.Cast<DataRow>().FirstOrDefault(held => held.RowState != DataRowState.Deleted) : null;
+                if (first == null) continue;
+                foreach (DataColumn column in first.Table.Columns)
+                    if (!search.Columns.Contains(column.ColumnName))
+                    {
+                        search.Columns.Add(column.ColumnName, column.DataType);
+                        row[column.ColumnName] = first[column];
+                    }
+            }
+            search.Rows.Add(row);
+            return answer;
         }
 
         /// <summary>A simple value the held tables name: the first row's column of the method's name less its Get prefix

@@ -76,7 +76,7 @@ Public Class CustomerFormsTests
     Private Shared Function StartServer(ByVal dsServer As DataSet) As CalritroServices.Server
         Dim sDataFile As String = Path.GetTempFileName()
         dsServer.WriteXml(sDataFile, XmlWriteMode.WriteSchema)
-        Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)
+        Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CustomerFormsTests).Assembly.CodeBase).LocalPath)
         Dim oServer As New CalritroServices.Server(sDataFile, {sFolder})
         Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
         oFreePort.Start()
@@ -191,6 +191,238 @@ Public Class CustomerFormsTests
         Finally
             oServer.Stop()
             Common.oWS = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>While a modal screen runs: answers each message box with OK (keeping its text) and
+    ''' hands each newly shown form of type T, once, to the user's steps.</summary>
+    Private Shared Function Drive(Of T As Form)(ByVal lstMessages As List(Of String), ByVal oSteps As Action(Of T)) As Timer
+        Dim oDone As New HashSet(Of Form)
+        Dim oClock As Stopwatch = Stopwatch.StartNew()
+        Dim oTimer As New Timer With {.Interval = 100}
+        AddHandler oTimer.Tick, Sub()
+                                    For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If oForm.GetType().Name.Contains("MessageBox") Then
+                                            Dim fText As Reflection.FieldInfo = oForm.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                            lstMessages.Add(If(fText Is Nothing, oForm.Text, CStr(fText.GetValue(oForm))))
+                                            oForm.DialogResult = DialogResult.OK
+                                            oForm.Close()
+                                        ElseIf TypeOf oForm Is T AndAlso oForm.Visible AndAlso oDone.Add(oForm) Then
+                                            Dim oScreen As T = CType(oForm, T)
+                                            oForm.BeginInvoke(New MethodInvoker(Sub() oSteps(oScreen)))
+                                        ElseIf oClock.Elapsed.TotalSeconds > 60 AndAlso oForm.Modal Then
+                                            lstMessages.Add("closed after 60 s: " & oForm.Name)
+                                            oForm.Close()
+                                        End If
+                                    Next
+                                End Sub
+        oTimer.Start()
+        Return oTimer
+    End Function
+
+    ''' <summary>
+    ''' The server as the customer screen reads it: titles, the wizard's look-ups (one bundle), the
+    ''' sources, no duplicate by name and post code, and the customer's tables, empty.
+    ''' </summary>
+    Private Shared Function CustomerServer() As DataSet
+        Dim dsServer As New DataSet("Server")
+        ' Columns ending in ID and the durations are numbers, those starting with a small b flags.
+        Dim AddTable = Function(sName As String, sAnsweredBy As String, sColumns As String) As DataTable
+                           Dim tbl As DataTable = dsServer.Tables.Add(sName)
+                           tbl.ExtendedProperties("Methods") = sAnsweredBy
+                           For Each sColumn As String In sColumns.Split(","c)
+                               tbl.Columns.Add(sColumn, If(sColumn.EndsWith("ID") OrElse sColumn = "DurationForm" OrElse sColumn = "TimeWithEmployer", GetType(Integer),
+                                                          If(sColumn.StartsWith("b") OrElse sColumn = "isValidated", GetType(Boolean), If(sColumn = "Birthday", GetType(Date), GetType(String)))))
+                           Next
+                           Return tbl
+                       End Function
+        AddTable("tblTitle", "", "TitleID,TitleName").Rows.Add(1, "Mr")
+        For Each sLookup As String In {"MaritalStatus", "EmplomentStatus", "EmploymentType", "ResidentialStatus", "TradingType"}
+            AddTable("tbl" & sLookup, "RetailSaleConnectionWizardLookupByteList", sLookup.Replace("Emploment", "Employment") & "ID,Name").Rows.Add(1, "Some " & sLookup)
+        Next
+        AddTable("tblCustomerSource", "SourceList", "SourceID,Name").Rows.Add(1, "Walk in")
+        AddTable("tblCustomerValidate", "CustomerNameAndPostCodeValidate", "CustomerID,FirstName,LastName,PostCode")
+        AddTable("tblCustomer", "", "CustomerID,CustomerRef,MainPhone,MaritalStatusID,EmploymentStatusID,EmploymentTypeID,TimeWithEmployer,ResedentialStatusID,SourceID,NetworkReferenceNo,bOwnsCreditCard")
+        AddTable("Contact", "CustomerAllDataLoad", "ContactID,CustomerID,TitleID,FirstName,LastName,Sex,Birthday,bMarketingByPost,bMarketingByEmail,bMarketingByText,bMarketingByPhone,bMarketingByFax")
+        AddTable("tblContactCommunication", "CustomerAllDataLoad", "ContactCommunicationID,CustomerID,ContactID,CommunicationTypeId,CommunicationData")
+        AddTable("tblAddress", "CustomerAllDataLoad", "AddressID,CustomerID,AddressTypeID,HouseName,AddressLine1,AddressLine2,AddressLine3,AddressLine4,AddressLine5,City,State,PostCode,CountryID,isValidated,DurationForm")
+        Return dsServer
+    End Function
+
+    ''' <summary>The session as sign-in leaves it (frmLogin, frmMain's loaders): the company, the
+    ''' country list and the customer fields that are mandatory (first name, surname, phone and post
+    ''' code).</summary>
+    Private Shared Sub SignedIn()
+        cSession.DealerCode = "D1"
+        cSession.UserName = "Administrator"
+        cSession.LogedInEmployeeID = 1
+        cSession.LogedInSiteID = 1
+        cSession.ServerPath = Common.oWS.Url
+        cSession.CompanyData = New DataSet
+        With cSession.CompanyData.Tables.Add("tblCompany")
+            .Columns.Add("CompanyID", GetType(Integer))
+            For Each sService As String In {"PostCode", "PostCodeInternational", "BankInfo"}
+                .Columns.Add("Use" & sService & "Automation", GetType(Boolean))
+                For Each sSetting As String In {"ServiceAddress", "SystemIdentifier", "AccountCode", "LicenceNumber"}
+                    .Columns.Add(sService & sSetting, GetType(String))
+                Next
+            Next
+            .Rows.Add(1)
+        End With
+        cSession.CountryList = New DataSet
+        With cSession.CountryList.Tables.Add("tblCountry")
+            .Columns.Add("CountryID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Columns.Add("bPostcodeNotMandatory", GetType(Boolean))
+            .PrimaryKey = {.Columns(0)}
+            .Rows.Add(1, "United Kingdom", False)
+        End With
+        cSession.CountryID = 1
+        cSession.CustomerMandetoryFields = New DataSet
+        With cSession.CustomerMandetoryFields.Tables.Add("tblCustomerMandatoryField")
+            .Columns.Add("CustomerMandatoryFieldID", GetType(Integer))
+            .Columns.Add("bIsMandatory", GetType(Boolean))
+            For Each iField As Integer In {1, 2, 3, 13}
+                .Rows.Add(iField, True)
+            Next
+            .Rows.Add(4, False)
+        End With
+    End Sub
+
+    Private Shared Sub SignedOut()
+        Common.oWS = Nothing
+        cSession.CompanyData = Nothing
+        cSession.ServerPath = Nothing
+        cSession.CountryList = Nothing
+        cSession.CustomerMandetoryFields = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' The customer search's New button opens frmCustomer for a new customer and hands on the row it
+    ''' saved; what the user typed reaches the server as the customer, its contact and its address.
+    ''' </summary>
+    <Fact>
+    Public Sub Customer_SavesTheNewCustomerTypedAndHandsItBack()
+        Dim oServer As CalritroServices.Server = StartServer(CustomerServer())
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of frmCustomer)(lstMessages, Sub(frm)
+                                                                  Find(Of TextBox)(frm, "txtFirstName").Text = "Ann"
+                                                                  Find(Of TextBox)(frm, "txtLastName").Text = "Smith"
+                                                                  Find(Of TextBox)(frm, "txtPhone").Text = "07700900123"
+                                                                  Find(Of TextBox)(frm, "txtPostCode").Text = "LS1 1AA"
+                                                                  Find(Of TextBox)(frm, "txtAddressLine1").Text = "1 High Street"
+                                                                  Find(Of TextBox)(frm, "txtCity").Text = "Leeds"
+                                                                  Find(Of Button)(frm, "btnSave").PerformClick()
+                                                              End Sub)
+        Try
+            SignedIn()
+            Dim drCustomer As DataRow
+            Dim oResult As DialogResult
+            ' As frmCustomerSearchSimple's New button opens it.
+            Using frm As New frmCustomer()
+                frm.StartPosition = FormStartPosition.CenterParent
+                oResult = frm.ShowDialog()
+                drCustomer = frm.CustomerDataRow
+                Assert.Equal(1, frm.CustomerID)
+            End Using
+
+            Assert.Empty(lstMessages)
+            Assert.Equal(DialogResult.OK, oResult)
+            Assert.Equal({"1", "Ann", "Smith", "LS1 1AA"}, {drCustomer("CustomerID").ToString, drCustomer("FirstName"), drCustomer("LastName"), drCustomer("PostCode")})
+            Dim dsHeld As DataSet = Common.oWS.CustomerAllDataLoad(1, "D1")
+            Assert.Equal("07700900123", dsHeld.Tables("tblCustomer").Select("CustomerID = 1")(0)("MainPhone"))
+            Dim drContact As DataRow = dsHeld.Tables("Contact").Select("CustomerID = 1")(0)
+            Assert.Equal({"Ann", "Smith"}, {drContact("FirstName"), drContact("LastName")})
+            Dim drAddress As DataRow = dsHeld.Tables("tblAddress").Select("CustomerID = 1")(0)
+            Assert.Equal({"LS1 1AA", "1 High Street", "Leeds"}, {drAddress("PostCode"), drAddress("AddressLine1"), drAddress("City")})
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>A mandatory field left empty: the user is told which, and nothing is saved.</summary>
+    <Fact>
+    Public Sub Customer_RefusesToSaveWithoutAMandatoryField()
+        Dim oServer As CalritroServices.Server = StartServer(CustomerServer())
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of frmCustomer)(lstMessages, Sub(frm)
+                                                                  Find(Of TextBox)(frm, "txtFirstName").Text = "Ann"
+                                                                  Find(Of TextBox)(frm, "txtPhone").Text = "07700900123"
+                                                                  Find(Of TextBox)(frm, "txtPostCode").Text = "LS1 1AA"
+                                                                  Find(Of Button)(frm, "btnSave").PerformClick()
+                                                                  Find(Of Button)(frm, "btnClose").PerformClick()
+                                                              End Sub)
+        Try
+            SignedIn()
+            Using frm As New frmCustomer()
+                Assert.Equal(DialogResult.Cancel, frm.ShowDialog())
+                Assert.Null(frm.CustomerDataRow)
+            End Using
+            Assert.Equal({"Please enter customer surname."}, lstMessages.ToArray)
+            Assert.Equal(0, Common.oWS.CustomerAllDataLoad(0, "D1").Tables("tblCustomer").Rows.Count)
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A customer opened by its ID, as the manager's lists open it, shows what the server holds; an
+    ''' edited phone number is saved where the screen reads it back (the customer's type 1
+    ''' communication), not only as the main phone.
+    ''' </summary>
+    <Fact>
+    Public Sub Customer_SavesAnEditedPhoneWhereTheScreenReadsItBack()
+        Dim dsServer As DataSet = CustomerServer()
+        dsServer.Tables("tblCustomer").Rows.Add(5, "C0005", "07700900555", 1, 1, 1, 30, 1, 1, "", DBNull.Value)
+        dsServer.Tables("Contact").Rows.Add(50, 5, 1, "Bob", "Jones", "Male", New Date(1980, 2, 3), False, False, False, False, False)
+        dsServer.Tables("tblContactCommunication").Rows.Add(500, 5, 50, 1, "07700900555")
+        dsServer.Tables("tblAddress").Rows.Add(60, 5, 1, "", "2 Low Lane", "", "", "", "", "Leeds", "", "LS2 2BB", 1, False, 40)
+        With dsServer.Tables.Add("tblAddressIDList")
+            .ExtendedProperties("Methods") = "CustomerAllDataLoad"
+            .Columns.Add("AddressID", GetType(Integer))
+            .Rows.Add(60)
+        End With
+        With dsServer.Tables.Add("tblCustomerSearch")
+            .ExtendedProperties("Methods") = "CustomerListForSale"
+            .Columns.Add("CustomerID", GetType(Integer))
+            .Columns.Add("CustomerTypeID", GetType(Integer))
+            .Columns.Add("FirstName", GetType(String))
+            .Columns.Add("LastName", GetType(String))
+            .Rows.Add(5, 1, "Bob", "Jones")
+        End With
+        Dim oServer As CalritroServices.Server = StartServer(dsServer)
+        Dim lstMessages As New List(Of String)
+        Dim sShown As String = ""
+        Dim oTimer As Timer = Drive(Of frmCustomer)(lstMessages, Sub(frm)
+                                                                  sShown = String.Join("/", {"txtFirstName", "txtLastName", "txtPhone", "txtPostCode"}.Select(Function(c) Find(Of TextBox)(frm, c).Text))
+                                                                  Find(Of TextBox)(frm, "txtPhone").Text = "07700900999"
+                                                                  Find(Of Button)(frm, "btnSave").PerformClick()
+                                                              End Sub)
+        Try
+            SignedIn()
+            Dim oResult As DialogResult
+            Using frm As New frmCustomer()
+                frm.CustomerID = 5
+                frm.FocusTab = 0
+                frm.tpAccount.Select()
+                frm.StartPosition = FormStartPosition.CenterParent
+                oResult = frm.ShowDialog()
+            End Using
+
+            Assert.Empty(lstMessages)
+            Assert.Equal("Bob/Jones/07700900555/LS2 2BB", sShown)
+            Assert.Equal(DialogResult.OK, oResult)
+            Dim dsHeld As DataSet = Common.oWS.CustomerAllDataLoad(5, "D1")
+            Assert.Single(dsHeld.Tables("tblCustomer").Select("CustomerID = 5 AND MainPhone = '07700900999'"))
+            Assert.Single(dsHeld.Tables("tblContactCommunication").Select("CommunicationTypeId = 1 AND CommunicationData = '07700900999'"))
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            SignedOut()
         End Try
     End Sub
 

@@ -74,4 +74,88 @@ Public Class StaffCommissionTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The main window's tariff commission setup, opened by name as frmMain opens it: a pair's
+    ''' connection commission edited in the grid reaches the server with the chosen date and the
+    ''' employee who changed it.
+    ''' </summary>
+    <Fact>
+    Public Sub TariffCommissionSetup_SavesTheEditedCommissionOfAPair()
+        Dim dsServer As New DataSet("Server")
+        Dim tblCommission As DataTable = dsServer.Tables.Add("tblHandsetTariffStaffCommission")
+        For Each sColumn As String In {"HandsetTariffStaffCommissionID", "HandsetProductCategoryID", "TariffProductCategoryID", "UpdatedEmployeeID"}
+            tblCommission.Columns.Add(sColumn, GetType(Integer))
+        Next
+        tblCommission.Columns.Add("HandsetCategory", GetType(String))
+        tblCommission.Columns.Add("TariffCategory", GetType(String))
+        tblCommission.Columns.Add("ConnectionCommission", GetType(Decimal))
+        tblCommission.Columns.Add("EffectiveDate", GetType(Date))
+        tblCommission.PrimaryKey = {tblCommission.Columns(0)}
+        tblCommission.Rows.Add(1, 10, 20, 0, "Smartphones", "24 month", 5D, New Date(2024, 1, 1))
+        tblCommission.Rows.Add(2, 10, 21, 0, "Smartphones", "SIM only", 2D, New Date(2024, 1, 1))
+        Dim sDataFile As String = Path.GetTempFileName()
+        dsServer.WriteXml(sDataFile, XmlWriteMode.WriteSchema)
+        Dim oServer As New CalritroServices.Server(sDataFile, {Path.GetDirectoryName(New Uri(GetType(StaffCommissionTests).Assembly.CodeBase).LocalPath)})
+        Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
+        oFreePort.Start()
+        Dim iPort As Integer = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
+        oFreePort.Stop()
+        oServer.Start(iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As New Timer With {.Interval = 100}
+        AddHandler oAnswer.Tick, Sub()
+                                     For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                         Dim fText As Reflection.FieldInfo = oBox.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                         lstMessages.Add(If(fText Is Nothing, oBox.Text, CStr(fText.GetValue(oBox))))
+                                         oBox.Close()
+                                     Next
+                                 End Sub
+        oAnswer.Start()
+        Try
+            cSession.DealerCode = "D1"
+            cSession.ServerPath = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
+            Common.oWS = New ws.wsMain With {.Url = cSession.ServerPath}
+            ' As frmMain's tariff commission button: the form by name from the part's assembly.
+            Dim objType As Type = GetType(Calritro.View.StaffCommission.frmProductCommissionSetup).Assembly.GetType("Calritro.View.StaffCommission.frmTariffCommissionSetup")
+            Dim objForm As Object = Activator.CreateInstance(objType)
+            Try
+                objForm.Com.DealerCode = "D1"
+                objForm.Com.Username = "Administrator"
+                objForm.Com.Password = "secret"
+                objForm.Com.EmployeeID = 7
+                objForm.IsTestSystem = False
+                objForm.StartPosition = FormStartPosition.CenterScreen
+                objForm.Show()
+                Dim frm As Form = CType(objForm, Form)
+                Application.DoEvents()
+                ' "Specified Date": the commission applies from the picked day.
+                CType(frm.Controls.Find("cmbDateOption", True)(0), ComboBox).SelectedIndex = 2
+                CType(frm.Controls.Find("dtpStaffCommissionAsOf", True)(0), DateTimePicker).Value = New Date(2025, 6, 1)
+                CType(frm.Controls.Find("bttSearch", True)(0), Button).PerformClick()
+                Dim dgv As DataGridView = CType(frm.Controls.Find("dgvCommissionSetup", True)(0), DataGridView)
+                Assert.Equal(2, dgv.Rows.Count)
+                Assert.True(dgv.Columns("TariffCategory").ReadOnly)
+                dgv.CurrentCell = dgv.Rows(1).Cells("ConnectionCommission")
+                dgv.BeginEdit(True)
+                dgv.EditingControl.Text = "3.50"
+                CType(frm.Controls.Find("btnSave", True)(0), Button).PerformClick()
+
+                Assert.Equal({"Updated Successfully"}, lstMessages.ToArray)
+                Dim drSaved As DataRow = Common.oWS.HandsetTariffStaffCommissionDetailList(10, 21, Date.Today, False, True, "D1").Tables(0).Rows.Find(2)
+                Assert.Equal(3.5D, CDec(drSaved("ConnectionCommission")))
+                Assert.Equal(New Date(2025, 6, 1), CDate(drSaved("EffectiveDate")))
+                Assert.Equal(7, CInt(drSaved("UpdatedEmployeeID")))
+                Assert.Equal(5D, CDec(Common.oWS.HandsetTariffStaffCommissionDetailList(10, 20, Date.Today, False, True, "D1").Tables(0).Rows.Find(1)("ConnectionCommission")))
+            Finally
+                objForm.Close()
+            End Try
+        Finally
+            oAnswer.Dispose()
+            oServer.Stop()
+            File.Delete(sDataFile)
+            Common.oWS = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
 End Class
