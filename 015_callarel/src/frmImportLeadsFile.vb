@@ -448,7 +448,7 @@ Public Class frmImportLeadsFile
                             If dsImported.Tables(TABLE_LEAD_IMPORT_DETAIL) IsNot Nothing AndAlso _
                                 dsImported.Tables(TABLE_LEAD_IMPORT_DETAIL).Rows.Count() > 0 Then
                                 ' The LeadImportID of the first returned detail row identifies the
-                                ' import for the duplicate search and for frmSuspectDuplicates.
+                                ' import for the duplicate search, whose suspects frmSuspectedDuplicateReview shows.
                                 ' The dialog opens only when at least one suspect is found;
                                 ' otherwise the plain count message is shown below.
                                 Dim importedData2() As Byte = Calritro.View.Common.Common.oWS.ImportedLeadDetailSearch("", _
@@ -464,7 +464,7 @@ Public Class frmImportLeadsFile
 
                                     bCheck = True
 
-                                    Dim frmSuspectDuplicates As New frmSuspectDuplicates(CType(dsImported.Tables(TABLE_LEAD_IMPORT_DETAIL).Rows(0)("LeadImportID"), Integer))
+                                    Dim frmSuspectDuplicates As New frmSuspectedDuplicateReview(dsImported2.Tables(TABLE_LEAD_IMPORT_DETAIL))
                                     '-----0988
                                     frmSuspectDuplicates.CustomerTypeID = CType(cmbCustomerType.SelectedValue, Integer)
                                     frmSuspectDuplicates.SalestarOwner = Me

@@ -15,8 +15,8 @@ Partial Public Class frmMain
             Me.Cursor = Cursors.WaitCursor
             ' Exit Sub inside Try still runs Finally, so the wait cursor is reset even when the
             ' screen is already open.
-            If Me.FormLoaded("frmSuspectDuplicates") Then Exit Sub
-            Dim frm As New frmSuspectDuplicates
+            If Me.FormLoaded("frmSuspectedDuplicateReview") Then Exit Sub
+            Dim frm As New frmSuspectedDuplicateReview
             frm.CalritroOwner = Me
             frm.StartPosition = FormStartPosition.CenterScreen
             frm.WindowState = FormWindowState.Normal

@@ -20,6 +20,15 @@ Partial Public Class frmSuspectedDuplicateReview
         dtLeads = dtLeadList
     End Sub
 
+    ''' <summary>
+    ''' The lead import's customer type; each pair shown sets the one of its lead.
+    ''' </summary>
+    Public WriteOnly Property CustomerTypeID() As Integer
+        Set(ByVal value As Integer)
+            intCustomerTypeID = value
+        End Set
+    End Property
+
 
     ''' <summary>
     ''' These are set by MoveRowData for the pair on screen and read by GetCurrentData and

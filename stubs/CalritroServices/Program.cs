@@ -161,7 +161,9 @@ namespace CalritroServices
                 else if (customerSave)
                     result = WithSearchRow(sentData);
                 else if (method.ReturnType == typeof(DataSet))
-                    result = sentData ?? TablesNamedIn(method.Name);
+                    // A sent DataSet comes back, unless a held table's Methods property names the method (a preview worked out from it).
+                    result = sentData != null && !heldData.Tables.Cast<DataTable>().Any(held => ((held.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name))
+                        ? sentData : TablesNamedIn(method.Name);
                 else if (method.ReturnType == typeof(byte[]))
                     result = Compress(TablesNamedIn(method.Name));
                 else

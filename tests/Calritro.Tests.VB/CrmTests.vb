@@ -72,15 +72,15 @@ Public Class CrmTests
     End Function
 
     ''' <summary>
-    ''' Answers each message box the screen shows with OK and keeps its text.
+    ''' Answers each message box the screen shows with OK (or eAnswer) and keeps its text.
     ''' </summary>
-    Private Shared Function AnswerMessages(ByVal lstMessages As List(Of String)) As Timer
+    Private Shared Function AnswerMessages(ByVal lstMessages As List(Of String), Optional ByVal eAnswer As DialogResult = DialogResult.OK) As Timer
         Dim oTimer As New Timer With {.Interval = 100}
         AddHandler oTimer.Tick, Sub()
                                     For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
                                         Dim fText As FieldInfo = oBox.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
                                         lstMessages.Add(If(fText Is Nothing, oBox.Text, CStr(fText.GetValue(oBox))))
-                                        oBox.DialogResult = DialogResult.OK
+                                        oBox.DialogResult = eAnswer
                                         oBox.Close()
                                     Next
                                 End Sub
@@ -325,6 +325,67 @@ Public Class CrmTests
                 Dim drProspect As DataRow = Common.oWS.GetNextProspectToCall(4, 1, 1, 11, False, "D1").Tables("tblCampaignProspectList").Rows(0)
                 Assert.False(CBool(drProspect("bProcessed")))
                 Assert.Equal(dtTomorrow.AddHours(10).AddMinutes(30), CDate(drProspect("CallBackAfter")))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the lead import opens it when suspects are found: the suspects of import 6 go to the
+    ''' review, which shows each suspect lead beside the customer it may duplicate; the second lead
+    ''' rejected (Discard) sends that lead and customer with action Reject (2).
+    ''' </summary>
+    <Fact>
+    Public Sub SuspectedDuplicateReview_RejectsTheLeadOnScreen()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblLeadImportDetail", "LeadImportDetailID,LeadImportID,LeadID,CustomerID,Selected,ObjectType", , "FirstName").ExtendedProperties("Methods") = "ImportedLeadDetailSearch"
+        dsServer.Tables("tblLeadImportDetail").Rows.Add(1, 6, 21, DBNull.Value, DBNull.Value, DBNull.Value, "Ann")
+        dsServer.Tables("tblLeadImportDetail").Rows.Add(2, 6, 22, DBNull.Value, DBNull.Value, DBNull.Value, "Bob")
+        Dim sFields As String = "FirstName,MiddleName,LastName,Address1,Address2,Address3,Address4,Address5,City,Country,PostCode,Mobile,Telephone,Fax,Reference"
+        Dim tblLeads As DataTable = Table(dsServer, "tblSuspectedDuplicateLeadList", "LeadID,DuplicateWithCustomerID,CustomerTypeID", , sFields)
+        Dim tblCustomers As DataTable = Table(dsServer, "tblSuspectedDuplicateCustomerList", "CustomerID,ObjectType,CustomerTypeID,LeadID", , sFields)
+        For Each tbl As DataTable In {tblLeads, tblCustomers}
+            tbl.Columns.Add("ConnectionDate", GetType(Date))
+            tbl.Columns.Add("UpdatedDate", GetType(Date))
+            tbl.ExtendedProperties("Methods") = "ProspectDuplicatePreviewList"
+        Next
+        tblLeads.Rows.Add(21, 8, 1, "Ann", "", "Lee")
+        tblLeads.Rows.Add(22, 9, 1, "Bob", "", "Ray", "1 High St")
+        tblCustomers.Rows.Add(8, 1, 1, 0, "Ann", "", "Leigh")
+        tblCustomers.Rows.Add(9, 1, 1, 0, "Bob", "", "Ray")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            Dim iRows As Integer
+            Dim dsImported2 As DataSet = callarel.mCommon.DecompressDataSet(Common.oWS.ImportedLeadDetailSearch("", 6, "", cSession.DealerCode), iRows)
+            Using frm As New callarel.frmSuspectedDuplicateReview(dsImported2.Tables("tblLeadImportDetail"))
+                frm.CustomerTypeID = 1
+                frm.StartPosition = FormStartPosition.CenterParent
+                frm.Show()
+                Application.DoEvents()
+                Assert.Equal("Leigh", Control(Of TextBox)(frm, "txtLastName").Text)
+                Assert.Equal("Lee", Control(Of TextBox)(frm, "txtLastNameSelected").Text)
+                Assert.Contains("ProspectDuplicatePreviewList Leads=DataSet[tblDuplicateSuspects(2)]", oLog.ToString())
+
+                Control(Of Button)(frm, "btnNext").PerformClick()
+                Assert.Equal("1 High St", Control(Of TextBox)(frm, "txtAddressLine1Selected").Text)
+                Control(Of Button)(frm, "btnDiscardChanges").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Are you sure you want to discard the changes?"}, lstMessages)
+                Assert.Contains("ProcessSuspectedDuplicateAction data=DataSet[tblLeadImportDetail(1)] iProcessSuspectedDuplicateActionID=2 UpdateLeadSource=False", oLog.ToString())
+                Dim drSent As DataRow = callarel.mCommon.DecompressDataSet(Common.oWS.ImportedLeadDetailSearch("", 6, "", "D1"), iRows).Tables("tblLeadImportDetail").Select("CustomerID IS NOT NULL").Single()
+                Assert.Equal({22, 9, 1, 1}, {drSent("LeadID"), drSent("CustomerID"), drSent("Selected"), drSent("ObjectType")}.Select(Function(o) CInt(o)))
                 frm.Close()
             End Using
         Finally
