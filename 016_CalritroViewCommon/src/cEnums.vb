@@ -47,9 +47,10 @@ Public Class cEnums
         Sim = 2
     End Enum
 
+    ''' <summary>The charges a customer replacement puts on a repair order (wsRepairOrderAPI.iCharge): the replacement sold (ReplacedItem) and the original taken back (Model).</summary>
     Public Enum RepairChargeTypes
-        CustomerItemReplaced = 1
-        CustomerItemReplacedLabour = 2
+        CustomerItemReplaced = 2
+        CustomerItemReplacedLabour = 3
     End Enum
 
     Public Enum SaleOrderTypes

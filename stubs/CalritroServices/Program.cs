@@ -261,7 +261,7 @@ namespace CalritroServices
                 if (!heldData.Tables.Contains(table.TableName)) heldData.Tables.Add(table);
                 foreach (var pair in flat.Where(pair => !table.Columns.Contains(pair.Key)))
                     table.Columns.Add(pair.Key, pair.Value.GetType().IsEnum ? typeof(string) : pair.Value.GetType());
-                DataRow row = table.Rows.Cast<DataRow>().FirstOrDefault(held => Equals(held["ObjectID"].ToString(), flat["ObjectID"].ToString())) ?? table.Rows.Add();
+                DataRow row = table.Rows.Cast<DataRow>().FirstOrDefault(held => flat.ContainsKey("ObjectID") && Equals(held["ObjectID"].ToString(), flat["ObjectID"].ToString())) ?? table.Rows.Add();
                 foreach (DataColumn column in table.Columns)
                     row[column] = flat.TryGetValue(column.ColumnName, out object value) ? (value.GetType().IsEnum ? value.ToString() : value) : DBNull.Value;
                 table.AcceptChanges();
@@ -336,19 +336,38 @@ namespace CalritroServices
             return instance;
         }
 
-        /// <summary>Numbers each object of the tree whose ObjectState is Add and whose ObjectID is not yet set.</summary>
-        private static void Number(object value, ref int last)
+        /// <summary>Numbers each object of the tree whose ObjectState is Add and whose ObjectID is not yet set; a value named
+        /// after such an object's type (RepairOrderItemID) that held its temporary negative number then holds the new one.</summary>
+        private static void Number(object item, ref int last)
+        {
+            var numbered = new Dictionary<string, object>();
+            int next = last;
+            Walk(item, value =>
+            {
+                PropertyInfo id = value.GetType().GetProperty("ObjectID"), state = value.GetType().GetProperty("ObjectState");
+                if (id == null || state == null || !Equals(state.GetValue(value)?.ToString(), "Add") || Convert.ToInt64(id.GetValue(value)) > 0) return;
+                object number = Convert.ChangeType(++next, id.PropertyType);
+                if (Convert.ToInt64(id.GetValue(value)) < 0) numbered[value.GetType().Name + "ID=" + id.GetValue(value)] = number;
+                id.SetValue(value, number);
+            });
+            Walk(item, value =>
+            {
+                foreach (PropertyInfo property in Settable(value.GetType()).Where(property => IsSimple(property.PropertyType)))
+                    if (numbered.TryGetValue(property.Name + "=" + property.GetValue(value), out object number)) property.SetValue(value, number);
+            });
+            last = next;
+        }
+
+        private static void Walk(object value, Action<object> visit)
         {
             if (value == null || IsSimple(value.GetType()) || value is DataSet || value is XmlNode) return;
             if (value is Array array)
             {
-                foreach (object item in array) Number(item, ref last);
+                foreach (object item in array) Walk(item, visit);
                 return;
             }
-            PropertyInfo id = value.GetType().GetProperty("ObjectID"), state = value.GetType().GetProperty("ObjectState");
-            if (id != null && state != null && Equals(state.GetValue(value)?.ToString(), "Add") && Convert.ToInt64(id.GetValue(value)) <= 0)
-                id.SetValue(value, Convert.ChangeType(++last, id.PropertyType));
-            foreach (PropertyInfo property in Settable(value.GetType())) Number(property.GetValue(value), ref last);
+            visit(value);
+            foreach (PropertyInfo property in Settable(value.GetType())) Walk(property.GetValue(value), visit);
         }
 
         /// <summary>Merges the sent tables; like a database, a table already held keeps its columns (a form's display columns are dropped).</summary>
@@ -367,13 +386,14 @@ namespace CalritroServices
             }
         }
 
-        /// <summary>The held tables whose name, less its tbl prefix, occurs in the method's name (SiteListNew: tblSite),
+        /// <summary>The held tables whose name, less its tbl prefix and any number after it, occurs in the method's name
+        /// (SiteListNew: tblSite; ProductAvailabilityList: tblProductAvailability and tblProductAvailability1),
         /// and those whose extended property "Methods" names the method among others ("LeadDataList,LeadList").</summary>
         private DataSet TablesNamedIn(string methodName)
         {
             var answer = new DataSet(heldData.DataSetName);
             foreach (DataTable table in heldData.Tables)
-                if (table.TableName.StartsWith("tbl") && methodName.Contains(table.TableName.Substring(3))
+                if (table.TableName.StartsWith("tbl") && methodName.Contains(table.TableName.Substring(3).TrimEnd("0123456789".ToCharArray()))
                     || ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName))
                     answer.Tables.Add(table.Copy());
             return answer;

@@ -15,7 +15,7 @@ Imports Calritro.View.Commission
 <Collection("Sign-in settings")>
 Public Class PriceBookTests
 
-    ''' <summary>Closes each message box shown meanwhile and keeps its text (Mono's message box form).</summary>
+    ''' <summary>Answers each message box shown meanwhile and keeps its text (Mono's message box form).</summary>
     Private Shared Function CloseMessageBoxes(ByVal lstShown As List(Of String)) As Timer
         Dim oTimer As New Timer With {.Interval = 100}
         AddHandler oTimer.Tick, Sub()
@@ -23,7 +23,8 @@ Public Class PriceBookTests
                                         If oOpen.GetType.Name.Contains("MessageBox") Then
                                             Dim oText As FieldInfo = oOpen.GetType.GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).FirstOrDefault(Function(f) f.FieldType Is GetType(String) AndAlso f.Name.Contains("text"))
                                             lstShown.Add(If(oText Is Nothing, oOpen.Text, CStr(oText.GetValue(oOpen))))
-                                            oOpen.Close()
+                                            ' A question is answered Yes.
+                                            oOpen.DialogResult = DialogResult.Yes
                                         End If
                                     Next
                                 End Sub
@@ -31,9 +32,9 @@ Public Class PriceBookTests
         Return oTimer
     End Function
 
-    Private Shared Function StartServer() As CalritroServices.Server
+    Private Shared Function StartServer(ByVal sDataFile As String) As CalritroServices.Server
         Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)
-        Dim oServer As New CalritroServices.Server(Path.Combine(sFolder, "data.xml"), {sFolder})
+        Dim oServer As New CalritroServices.Server(sDataFile, {sFolder})
         Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
         oFreePort.Start()
         Dim iPort As Integer = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
@@ -41,13 +42,27 @@ Public Class PriceBookTests
         oServer.Start(iPort)
         cSession.ServerPath = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
         Common.oWS = New ws.wsMain With {.Url = cSession.ServerPath}
+        Common.SetAPIServiceURL(APIServices.Utility)
         Return oServer
     End Function
 
     <Fact>
     Public Sub PriceBookSetUp_AppliesTheEnteredCommissionDefaultsToEveryElementButTheCategoryHeaders()
+        ' The commission rules (reference data 82) the server offers; 2, network based, is not
+        ' offered on this screen.
+        Dim dsServer As New DataSet
+        With dsServer.Tables.Add("tblReferenceData")
+            .Columns.Add("ID", GetType(Integer))
+            .Columns.Add("Name")
+            .Columns.Add("DataType", GetType(Integer))
+            .Rows.Add(2, "Network based", 82)
+            .Rows.Add(3, "Retention", 82)
+            .Rows.Add(4, "Tiered", 82)
+        End With
+        Dim sDataFile As String = Path.GetTempFileName()
+        dsServer.WriteXml(sDataFile, XmlWriteMode.WriteSchema)
         Dim lstShown As New List(Of String)
-        Dim oServer As CalritroServices.Server = StartServer()
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
         Dim oCloser As Timer = CloseMessageBoxes(lstShown)
         Try
             Using oForm As New frmPriceBookSetUp
@@ -59,7 +74,17 @@ Public Class PriceBookTests
                     New PriceBookCommissionStructure With {.ProductCategoryID = 1, .ProductCategoryName = "Contracts", .NetworkProductCategoryCommissionElementID = 12, .NetworkProductCategoryCommissionElementName = "Bonus", .CommissionMargin = 0D, .CommissionRetentionRuleID = 0},
                     New PriceBookCommissionStructure With {.ProductCategoryID = 2, .ProductCategoryName = "Upgrades", .NetworkProductCategoryCommissionElementID = 21, .NetworkProductCategoryCommissionElementName = "Upgrade", .CommissionMargin = 7D, .CommissionRetentionRuleID = 2}}
 
-                oForm.ApplyCommonValues(3, 12.5, True, False)
+                ' The user opens More>>, enters a margin and picks a rule, applies them and says Yes.
+                GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(oForm.Controls.Find("llAdvance", True)(0), {EventArgs.Empty})
+                Dim cboRule As ComboBox = CType(oForm.Controls.Find("cboCommRetentionRuleApply", True)(0), ComboBox)
+                Dim txtMargin As TextBox = CType(oForm.Controls.Find("txtCommMarginApply", True)(0), TextBox)
+                Dim btnApply As Button = CType(oForm.Controls.Find("btnApply", True)(0), Button)
+                Assert.Equal({0, 3, 4}, CType(cboRule.DataSource, IEnumerable(Of Calritro.View.Common.wsUtilityAPI.ReferenceData)).Select(Function(r) r.ID))
+                txtMargin.Text = "12.50"
+                cboRule.SelectedValue = 3
+                btnApply.PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Equal({"Do you wish to apply entered values?"}, lstShown.ToArray())
 
                 Dim lstElements As List(Of PriceBookCommissionStructure) = oForm.CommissionStructureElementList
                 Assert.Equal(3, lstElements.Count)
@@ -68,7 +93,10 @@ Public Class PriceBookTests
                 Assert.All(lstElements, Sub(oElement) Assert.Equal(3, oElement.CommissionMarginTypeID))
 
                 ' A margin of 0 is "not entered": only the rule changes.
-                oForm.ApplyCommonValues(4, 0, True, False)
+                txtMargin.Text = ""
+                cboRule.SelectedValue = 4
+                btnApply.PerformClick()
+                System.Windows.Forms.Application.DoEvents()
                 Assert.All(oForm.CommissionStructureElementList, Sub(oElement) Assert.Equal(12.5D, oElement.CommissionMargin))
                 Assert.All(oForm.CommissionStructureElementList, Sub(oElement) Assert.Equal(4, oElement.CommissionMarginTypeID))
                 oForm.Close()
@@ -76,7 +104,9 @@ Public Class PriceBookTests
         Finally
             oCloser.Stop()
             oServer.Stop()
+            File.Delete(sDataFile)
             Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
             cSession.ServerPath = Nothing
         End Try
     End Sub

@@ -172,7 +172,8 @@ Public Class SaleDialogsTests
         tblOrder.Columns.Add("DealerTaxRate", GetType(Decimal))
         tblOrder.Rows.Add(DBNull.Value, DBNull.Value)
 
-        Using oForm As New Calritro.View.Sale.frmSaleQtyAdjustment()
+        ' callarel's screen, the program's fuller class of the dialog (it adds the exchange rate edit).
+        Using oForm As New callarel.frmSaleQtyAdjustment()
             oForm.SaleData = dsSale
             oForm.IsExcludeVAT = True
             oForm.AvailableToSpend = 700D

@@ -3314,13 +3314,13 @@ namespace Calritro.View.Common.wsRepairOrderAPI {
     public enum iCharge {
         
         /// <remarks/>
-        Model,
+        Model = 3,
         
         /// <remarks/>
-        ReplacedItem,
+        ReplacedItem = 2,
         
         /// <remarks/>
-        RefundItem,
+        RefundItem = 5,
     }
     
     /// <remarks/>
