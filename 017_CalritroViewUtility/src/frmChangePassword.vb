@@ -29,7 +29,7 @@ Public Class frmChangePassword
                 Exit Sub
             End If
             Me.Cursor = Cursors.WaitCursor
-            Common.oWS.ChangePassword(TaskID, txtUserName.Text.Trim(), txtNewPassword.Text, cSession.DealerCode)
+            Common.oWS.ChangePassword(TaskID, txtUserName.Text.Trim(), Common.EncodePassword(txtNewPassword.Text), cSession.DealerCode)
             Me.Cursor = Cursors.Default
             MessageBox.Show("The password has been changed.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.DialogResult = DialogResult.OK

@@ -75,6 +75,7 @@ Public Class frmDataExport
         Try
             If SelectedCommandID() = 0 Then Exit Sub
             dgvParams.EndEdit()
+            If dgvParams.DataSource IsNot Nothing Then Me.BindingContext(dgvParams.DataSource).EndCurrentEdit()
             Me.Cursor = Cursors.WaitCursor
             Dim dsRequest As New DataSet
             Dim tblCommand As DataTable = mdsCommands.Tables(0).Clone()

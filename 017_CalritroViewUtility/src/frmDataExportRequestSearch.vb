@@ -45,6 +45,7 @@ Public Class frmDataExportRequestSearch
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Try
             dgvCommands.EndEdit()
+            If dgvCommands.DataSource IsNot Nothing Then Me.BindingContext(dgvCommands.DataSource).EndCurrentEdit()
             If mds Is Nothing OrElse Not mds.HasChanges Then Exit Sub
             Common.oWS.ExportDataCommandSave(mds.GetChanges(), cSession.DealerCode)
             ListCommands()

@@ -167,7 +167,7 @@ namespace CalritroServices
                 else if (method.ReturnType == typeof(byte[]))
                     result = Compress(TablesNamedIn(method.Name));
                 else
-                    result = HeldValue(method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name, method.ReturnType) ?? HeldObjects(method.ReturnType, values.Values) ?? Empty(method.ReturnType);
+                    result = HeldValue(method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name, method.ReturnType) ?? HeldObjects(method.ReturnType, values.Values, method.Name) ?? Empty(method.ReturnType);
             }
 
             var answered = new List<object>();
@@ -240,15 +240,25 @@ namespace CalritroServices
         /// <summary>An answer that carries a BusinessObjectList of objects E (the API services): a sent E is held as a row of
         /// tblE whose columns are the paths of its values (Customer.ObjectID, RepairOrderItems.1.Product.ObjectID), what it
         /// holds with ObjectState Add numbered after the held numbers, and it comes back; else the rows of tblE that fit each
-        /// sent value (by column name, XID as ObjectID, a string with no column of its name as any column's value) come back as E's.</summary>
-        private object HeldObjects(Type answerType, IEnumerable<object> sent)
+        /// sent value (by column name, XID as ObjectID, a string with no column of its name as any column's value) come back as E's.
+        /// A sent list of E (QuickLinkSave) is held item by item; a lookup (a method named ...List, ...Select, ...Search) holds nothing.</summary>
+        private object HeldObjects(Type answerType, IEnumerable<object> sent, string methodName)
         {
+            bool lookup = new[] { "List", "Select", "Search" }.Any(methodName.EndsWith);
             PropertyInfo list = answerType.GetProperty("BusinessObjectList");
             Type itemType = list == null ? null : list.PropertyType.GetElementType();
             if (itemType == null || IsSimple(itemType)) return null;
             DataTable table = heldData.Tables["tbl" + itemType.Name] ?? new DataTable("tbl" + itemType.Name);
             var found = new List<object>();
-            object item = sent.FirstOrDefault(itemType.IsInstanceOfType);
+            Array items = sent.OfType<Array>().FirstOrDefault(array => array.GetType().GetElementType() == itemType);
+            if (items != null && items.Length > 0 && !lookup)
+            {
+                foreach (object one in items) HeldObjects(answerType, new[] { one }, methodName);
+                object whole = Empty(answerType);
+                list.SetValue(whole, items);
+                return whole;
+            }
+            object item = lookup ? null : sent.FirstOrDefault(itemType.IsInstanceOfType);
             if (item != null)
             {
                 var flat = new Dictionary<string, object>();
@@ -291,9 +301,10 @@ namespace CalritroServices
             return answer;
         }
 
+        /// <summary>A value held in one column; bytes (a stored file) too.</summary>
         private static bool IsSimple(Type type)
         {
-            return type.IsPrimitive || type.IsEnum || type == typeof(string) || type == typeof(decimal) || type == typeof(DateTime);
+            return type.IsPrimitive || type.IsEnum || type == typeof(string) || type == typeof(decimal) || type == typeof(DateTime) || type == typeof(byte[]);
         }
 
         private static IEnumerable<PropertyInfo> Settable(Type type)
@@ -336,7 +347,7 @@ namespace CalritroServices
             return instance;
         }
 
-        /// <summary>Numbers each object of the tree whose ObjectState is Add and whose ObjectID is not yet set; a value named
+        /// <summary>Numbers each object of the tree whose ObjectState is Add or Added and whose ObjectID is not yet set; a value named
         /// after such an object's type (RepairOrderItemID) that held its temporary negative number then holds the new one.</summary>
         private static void Number(object item, ref int last)
         {
@@ -345,7 +356,7 @@ namespace CalritroServices
             Walk(item, value =>
             {
                 PropertyInfo id = value.GetType().GetProperty("ObjectID"), state = value.GetType().GetProperty("ObjectState");
-                if (id == null || state == null || !Equals(state.GetValue(value)?.ToString(), "Add") || Convert.ToInt64(id.GetValue(value)) > 0) return;
+                if (id == null || state == null || !new[] { "Add", "Added" }.Contains(state.GetValue(value)?.ToString()) || Convert.ToInt64(id.GetValue(value)) > 0) return;
                 object number = Convert.ChangeType(++next, id.PropertyType);
                 if (Convert.ToInt64(id.GetValue(value)) < 0) numbered[value.GetType().Name + "ID=" + id.GetValue(value)] = number;
                 id.SetValue(value, number);

@@ -426,4 +426,127 @@ Public Class CustomerFormsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The wizards' Fetch Offer: the network's offers for the number (through the network
+    ''' integration service at e-business process 11's address) are listed, and the offer the user
+    ''' picks is handed back with its price plan.
+    ''' </summary>
+    <Fact>
+    Public Sub FetchOffer_ListsTheOffersForTheNumberAndHandsBackThePickedOne()
+        Dim dsServer As New DataSet("Server")
+        With dsServer.Tables.Add("tblOffer")
+            .Columns.Add("OfferID", GetType(Integer))
+            .Columns.Add("OfferDescription", GetType(String))
+            .Columns.Add("OfferValue", GetType(Decimal))
+            .Columns.Add("IsHandSetAllowed", GetType(Boolean))
+            .Columns.Add("PricePlan.Code", GetType(String))
+            .Columns.Add("MSISDN", GetType(String))
+            .Rows.Add(1, "SIM only 12 months", 10D, False, "SIM12", "07700900123")
+            .Rows.Add(2, "Handset 24 months", 30D, True, "HS24", "07700900123")
+            .Rows.Add(3, "Another number's offer", 20D, True, "HS12", "07700900999")
+        End With
+        Dim oServer As CalritroServices.Server = StartServer(dsServer)
+        Dim lstMessages As New List(Of String)
+        Dim lstListed As New List(Of String)
+        Dim oTimer As Timer = Drive(Of frmFetchOffer)(lstMessages, Sub(frm)
+                                                                    Dim dgvOffers As DataGridView = Find(Of DataGridView)(frm, "dgvOffers")
+                                                                    lstListed.AddRange(dgvOffers.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("OfferDescription").Value)))
+                                                                    dgvOffers.CurrentCell = dgvOffers.Rows(1).Cells("OfferDescription")
+                                                                    Find(Of Button)(frm, "btnSelect").PerformClick()
+                                                                End Sub)
+        Try
+            SignedIn()
+            cSession.EBusinessProcessList = New DataSet
+            With cSession.EBusinessProcessList.Tables.Add("tblEBusinessProcess")
+                .Columns.Add("EBusinessProcessID", GetType(Integer))
+                .Columns.Add("AddressToSend", GetType(String))
+                .Rows.Add(11, Common.oWS.Url.Replace("wsMain", "wsNetworkIntegration"))
+            End With
+            ' As the connection wizard's Fetch Offer opens it.
+            Dim oOffer As Offer
+            Using frm As New frmFetchOffer()
+                frm.ServiceAuth = New Authentication With {.UserName = "Administrator"}
+                frm.NetworkAuth = New Authentication With {.UserName = "net1"}
+                frm.ContractInfo = New ContractInfo With {.HandsetOption = HandsetOption.SimOnly, .ConnectionInfo = {New ConnectionInfo With {.MSISDN = "07700900123"}}}
+                frm.StartPosition = FormStartPosition.CenterParent
+                Assert.Equal(DialogResult.OK, frm.ShowDialog())
+                oOffer = frm.OfferInfo
+            End Using
+
+            Assert.Empty(lstMessages)
+            Assert.Equal({"SIM only 12 months", "Handset 24 months"}, lstListed.ToArray)
+            Assert.Equal(2, oOffer.OfferID)
+            Assert.Equal("HS24", oOffer.PricePlan.Code)
+            Assert.True(oOffer.IsHandSetAllowed)
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            cSession.EBusinessProcessList = Nothing
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A business customer opened from the corporate customer search (frmCustomerSearchSimple): the
+    ''' customer is read by its ID and shown with its opportunities.
+    ''' </summary>
+    <Fact>
+    Public Sub CustomerB2B_OpensTheBusinessCustomerWithItsOpportunities()
+        Dim dsServer As DataSet = CustomerServer()
+        dsServer.Tables("tblCustomer").Rows.Add(7, "C0007", "01134960000", 1, 1, 1, 30, 1, 1, "", DBNull.Value)
+        dsServer.Tables("Contact").Rows.Add(70, 7, 1, "Cara", "Lee", "Female", New Date(1975, 5, 6), False, False, False, False, False)
+        dsServer.Tables("tblContactCommunication").Rows.Add(700, 7, 70, 1, "01134960000")
+        dsServer.Tables("tblAddress").Rows.Add(80, 7, 1, "Unit 4", "Mill Road", "", "", "", "", "Leeds", "", "LS3 3CC", 1, False, 40)
+        With dsServer.Tables.Add("tblAddressIDList")
+            .ExtendedProperties("Methods") = "CustomerAllDataLoad"
+            .Columns.Add("AddressID", GetType(Integer))
+            .Rows.Add(80)
+        End With
+        With dsServer.Tables.Add("tblCustomerSearch")
+            .ExtendedProperties("Methods") = "CustomerListForSale"
+            .Columns.Add("CustomerID", GetType(Integer))
+            .Columns.Add("CustomerTypeID", GetType(Integer))
+            .Columns.Add("FirstName", GetType(String))
+            .Columns.Add("LastName", GetType(String))
+            .Rows.Add(7, 2, "Cara", "Lee")
+        End With
+        With dsServer.Tables.Add("tblCustomerOpportunity")
+            .Columns.Add("CustomerOpportunityID", GetType(Integer))
+            .Columns.Add("CustomerID", GetType(Integer))
+            .Columns.Add("PhoneNo", GetType(String))
+            .Rows.Add(1, 7, "07700900777")
+        End With
+        ' The stand-in answers CustomerOpportunitySelect with every held table named in it, tblCustomer
+        ' too: the opportunities go first, as the server answers them alone.
+        Dim dsHeld As New DataSet("Server")
+        For Each tbl As DataTable In {dsServer.Tables("tblCustomerOpportunity")}.Concat(dsServer.Tables.Cast(Of DataTable)).Distinct().ToList()
+            dsServer.Tables.Remove(tbl)
+            dsHeld.Tables.Add(tbl)
+        Next
+        dsServer = dsHeld
+        Dim oServer As CalritroServices.Server = StartServer(dsServer)
+        Dim lstMessages As New List(Of String)
+        Dim oCloser As Timer = Drive(Of frmCustomerB2B)(lstMessages, Sub(frm)
+                                                                     End Sub)
+        Try
+            SignedIn()
+            Dim bIsValid As Boolean = True
+            Using frm As New frmCustomerB2B(7, bIsValid)
+                Assert.True(bIsValid)
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Assert.Equal("Cara/Lee/LS3 3CC", String.Join("/", {"txtFirstName", "txtLastName", "txtPostCode"}.Select(Function(c) Find(Of TextBox)(frm, c).Text)))
+                Assert.Equal(7, frm.CustomerID)
+                Assert.Equal("07700900777", Find(Of DataGridView)(frm, "dgvOpportunities").Rows(0).Cells("PhoneNo").Value)
+                frm.Close()
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            oCloser.Dispose()
+            oServer.Stop()
+            SignedOut()
+        End Try
+    End Sub
+
 End Class

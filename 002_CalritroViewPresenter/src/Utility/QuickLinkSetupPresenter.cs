@@ -122,10 +122,10 @@ namespace Calritro.View.Presenter.Utility
 
                 if (duplicate.Count() < quickLinkList.Count)
                 {
-                    return false;
+                    return true;
                 }
                
-                    return true;
+                    return false;
             }
 
             return false;
