@@ -153,9 +153,9 @@ Partial Public Class frmBlindStockTake
     ''' Each form instance builds its own Bitmap objects from the resource images for the bin/bulk
     ''' expand and collapse state.
     ''' </summary>
-    Private PLUS As New Bitmap(WinResourceFile.ss_sub_plus_16)
-    Private MINUS As New Bitmap(WinResourceFile.ss_sub_minus_16)
-    Private BLANK As New Bitmap(WinResourceFile.blank)
+    Private PLUS As Bitmap = If(WinResourceFile.ss_sub_plus_16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ss_sub_plus_16))
+    Private MINUS As Bitmap = If(WinResourceFile.ss_sub_minus_16 Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.ss_sub_minus_16))
+    Private BLANK As Bitmap = If(WinResourceFile.blank Is Nothing, New Bitmap(16, 16), New Bitmap(WinResourceFile.blank))
 
 #End Region
 

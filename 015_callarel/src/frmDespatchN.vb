@@ -176,7 +176,7 @@ Partial Public Class frmDespatchN
 
     Private bRefreshWhenClosing As Boolean
 
-    Private dsData As DataSet
+    Private dsData As New DataSet
     Private dsCompanyData As DataSet
     Private dsSavedInvoice As DataSet
     Private mdsConnetedConnections As DataSet

@@ -155,7 +155,7 @@ namespace CalritroServices
                 bool customerSave = method.Name.StartsWith("CustomerSave") && sentData != null && sentData.Tables.Contains("tblCustomer") &&
                                     sentData.Tables["tblCustomer"].Columns.Contains("CustomerID") && sentData.Tables["tblCustomer"].Rows.Count > 0;
                 if (customerSave) NumberNewCustomer(sentData);
-                foreach (DataSet data in values.Values.OfType<DataSet>()) MergeIntoHeld(data);
+                foreach (DataSet data in values.Values.OfType<DataSet>().Concat(values.Values.OfType<byte[]>().Select(Decompress).Where(data => data != null))) MergeIntoHeld(data);
                 if (method.Name == "EmployeeLoginWithLocking")
                     result = EmployeeLogin(values);
                 else if (customerSave)
@@ -168,6 +168,11 @@ namespace CalritroServices
                     result = Compress(TablesNamedIn(method.Name));
                 else
                     result = HeldValue(method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name, method.ReturnType) ?? HeldObjects(method.ReturnType, values.Values, method.Name) ?? Empty(method.ReturnType);
+                // A ByRef value (a save's success flag) named like a column of a held table the method answers takes its first row's value.
+                foreach (ParameterInfo parameter in parameters.Where(parameter => parameter.ParameterType.IsByRef))
+                    foreach (DataTable table in heldData.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name)
+                                                                                          && table.Columns.Contains(parameter.Name) && table.Rows.Count > 0))
+                        values[parameter] = Convert.ChangeType(table.Rows[0][parameter.Name], parameter.ParameterType.GetElementType());
             }
 
             var answered = new List<object>();
@@ -421,6 +426,17 @@ namespace CalritroServices
             using (var deflate = new DeflateStream(compressed, CompressionMode.Compress))
                 deflate.Write(serialized.ToArray(), 0, (int)serialized.Length);
             return compressed.ToArray();
+        }
+
+        /// <summary>A DataSet the client sent compressed (its CompressDataset: the format of Compress), or null for other bytes.</summary>
+        private static DataSet Decompress(byte[] bytes)
+        {
+            try
+            {
+                using (var inflate = new DeflateStream(new MemoryStream(bytes), CompressionMode.Decompress))
+                    return new BinaryFormatter().Deserialize(inflate) as DataSet;
+            }
+            catch (Exception) { return null; }
         }
 
         private static object Empty(Type type)

@@ -365,4 +365,432 @@ Public Class PurchasingTests
         End Try
     End Sub
 
+    ''' <summary>Answers the next file dialog (Mono's own form: a file name box and a Save button) with sFile.</summary>
+    Private Shared Function SaveAs(ByVal sFile As String) As Timer
+        Dim oTimer As New Timer With {.Interval = 150}
+        AddHandler oTimer.Tick, Sub()
+                                    For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        Dim oControls As New List(Of Control)
+                                        Dim oAll As Action(Of Control) = Nothing
+                                        oAll = Sub(c)
+                                                   oControls.Add(c)
+                                                   For Each cChild As Control In c.Controls : oAll(cChild) : Next
+                                               End Sub
+                                        oAll(oForm)
+                                        Dim oName As ComboBox = oControls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
+                                        Dim oSave As Button = oControls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save")
+                                        If oName Is Nothing OrElse oSave Is Nothing Then Continue For
+                                        oTimer.Stop()
+                                        oName.Text = sFile
+                                        oSave.PerformClick()
+                                        Exit For
+                                    Next
+                                End Sub
+        oTimer.Start()
+        Return oTimer
+    End Function
+
+    <Fact>
+    Public Sub BatchPOExport_TheBatchsFileHoldsEachProductsQuantityPerSite()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "BatchSearch", "SupplierID", , "Name,BatchReference,FirstName").Rows.Add(4, "Fone Distribution", "B-77", "Ann")
+        dsServer.Tables("BatchSearch").ExtendedProperties("Methods") = "PurchaseOrderBatchSearch"
+        ' A batch's details: the quantities per product and site, its sites, its products.
+        Dim tblQuantity As DataTable = Table(dsServer, "BatchQuantity", "PurchaseOrderDetailID,ProductID,SiteID,quantity")
+        tblQuantity.Rows.Add(1, 100, 1, 5)
+        tblQuantity.Rows.Add(2, 100, 2, 3)
+        tblQuantity.Rows.Add(3, 200, 2, 1)
+        Dim tblSites As DataTable = Table(dsServer, "BatchSite", "SiteID", , "Name,SupplierSiteCode")
+        tblSites.Rows.Add(1, "Leeds", "L01")
+        tblSites.Rows.Add(2, "York", "Y02")
+        Dim tblProducts As DataTable = Table(dsServer, "BatchProduct", "ProductID", , "ProductCode,ProductName")
+        tblProducts.Rows.Add(100, "N3310", "Nokia 3310")
+        tblProducts.Rows.Add(200, "CHG1", "Charger")
+        For Each tbl As DataTable In {tblQuantity, tblSites, tblProducts}
+            tbl.ExtendedProperties("Methods") = "PurchaseOrderBatchDetailsSearch"
+        Next
+        ' No export columns are set up for purchase orders.
+        Table(dsServer, "tblExportFileColumn", "ExportFileColumnID")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim sExport As String = Path.Combine(Path.GetTempPath(), "BatchB77.csv")
+        File.Delete(sExport)
+        Dim oSaveAs As Timer = SaveAs(sExport)
+        Try
+            SignedIn(iPort)
+            ' As the main window's Batch PO Export button opens it (frmMain.17).
+            Using frm As New callarel.frmBatchPOExport()
+                frm.Show()
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvPOBatchDetails")
+                Assert.Equal(1, dgv.Rows.Count)
+                ' The row's Export link.
+                dgv.CurrentCell = dgv.Rows(0).Cells(6)
+                GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dgv, {New DataGridViewCellEventArgs(6, 0)})
+                Application.DoEvents()
+            End Using
+            Assert.Contains("PurchaseOrderBatchDetailsSearch SupplierID=4 PurchaseOrderBatchRef=B-77", oLog.ToString())
+            Assert.Equal({"Batch Details Exported Successfully"}, lstMessages)
+            Assert.Equal({"Supplier Product Code,Description,,Leeds,York", ",,,L01,Y02", "N3310,Nokia 3310,5,3,", "CHG1,Charger,,1,"}, File.ReadAllLines(sExport))
+        Finally
+            oSaveAs.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            File.Delete(sExport)
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SupplierReturnNote_AReceivedItemPickedIsSentToTheSupplierWithTheReturn()
+        Dim dsServer As New DataSet("Server")
+        Dim sLookups As String = "SupplierReturnLookupList"
+        Table(dsServer, "tblSupplier", "SupplierID", "bIsActive", "Name").Rows.Add(4, True, "Fone Distribution")
+        Table(dsServer, "tblEmployee", "EmployeeID", , "FirstName,LastName").Rows.Add(1, "Ann", "Admin")
+        Table(dsServer, "tblSupplierReturnReason", "SupplierReturnReasonID", , "Name").Rows.Add(1, "Faulty")
+        Table(dsServer, "tblLocation", "LocationID,SiteID", "isDefaultReturn", "Name").Rows.Add(1, 1, True, "Shop floor")
+        Table(dsServer, "tblDespatchMethod", "DespatchMethodID", , "Name").Rows.Add(1, "Courier")
+        For Each sName As String In {"tblEmployee", "tblSupplierReturnReason", "tblLocation", "tblDespatchMethod"}
+            dsServer.Tables(sName).ExtendedProperties("Methods") = sLookups
+        Next
+        Dim tblReturn As DataTable = Table(dsServer, "tblSupplierReturn", "SupplierReturnID,SupplierReturnStatusID,EmployeeID,CreatedEmployeeID,UpdatedEmployeeID,ReturnSiteID,SupplierID,SendMethod", "bComplete", "CourierName,CourierTrackingNumber,Reference,Note,AuthorizedBy,SupplierAuthorisationReference")
+        tblReturn.Columns("SupplierReturnID").AutoIncrement = True
+        tblReturn.Columns("SupplierReturnID").AutoIncrementSeed = -1
+        tblReturn.Columns("SupplierReturnID").AutoIncrementStep = -1
+        For Each sColumn As String In {"Date", "AuthorizedDate"}
+            tblReturn.Columns.Add(sColumn, GetType(Date))
+        Next
+        For Each sColumn As String In {"TotalValue", "DeliveryCost"}
+            tblReturn.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        Dim tblDetail As DataTable = Table(dsServer, "tblSupplierReturnDetail", "ProductID,SupplierReturnDetailID,SupplierReturnID,Quantity,QtyInReturnPool,CreatedEmployeeID,UpdatedEmployeeID,SupplierReturnReasonID,OriginalQuantity", "bReturned,bTrackable", "ProductCode,ProductName,SupplierProductCode,SupplierReturnPolicy,SupplierAuthorisationReference,ISupplierAuthorisationReference")
+        Dim tblItem As DataTable = Table(dsServer, "tblSupplierReturnItem", "SupplierReturnItemID,SupplierReturnDetailID,SupplierReturnID,ProductID,TrackableItemID,Quantity,OriginalQuantity,CreatedEmployeeID,SupplierReturnReasonID,StockAge,QtyInReturnPool", "bReturned,bTrackable", "TrackableDetails,GRNReference,PurchaseOrderReference,SaleOrderReference,SupplierInvoiceNumber,SupplierAuthorisationReference,ISupplierAuthorisationReference")
+        tblItem.Columns.Add("DateReceived", GetType(Date))
+        For Each tbl As DataTable In {tblDetail, tblItem}
+            For Each sColumn As String In {"ProductPrice", "TaxRate", "TotalValue", "Value", "Total"}
+                tbl.Columns.Add(sColumn, GetType(Decimal))
+            Next
+        Next
+        ' The handset received on GRN-9 and now in the return pool: what the item search finds.
+        tblDetail.Rows.Add(5, -1, -1, 0, 1, 1, 1, 1, 1, False, True, "H1", "Handset", "SUP-H1", "30 days", "", "", 80D, 20D, 0D, 0D, 0D)
+        tblItem.Rows.Add(-1, -1, -1, 5, 51, 0, 1, 1, 1, 12, 1, False, True, "IMEI 356000000000001", "GRN-9", "PO-4", "", "INV-1", "", "", Date.Today, 80D, 20D, 0D, 0D, 0D)
+        Table(dsServer, "tblEventAudit", "EventAuditID,OrderStatusTypeID")
+        For Each tbl As DataTable In {tblDetail, tblItem, dsServer.Tables("tblEventAudit")}
+            tbl.ExtendedProperties("Methods") = "SupplierReturnSelect,SupplierReturnDetailProductSearchWithStartingIDWithItems,SupplierReturnUpdateWithTransactionByte"
+        Next
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        ' Each question is answered Yes, but the offer to view the printed note.
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As New Timer With {.Interval = 100}
+        AddHandler oTimer.Tick, Sub()
+                                    For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                        Dim fText As FieldInfo = oBox.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                        lstMessages.Add(If(fText Is Nothing, oBox.Text, CStr(fText.GetValue(oBox))))
+                                        oBox.DialogResult = If(lstMessages.Last().StartsWith("Do you want to view"), DialogResult.No, DialogResult.Yes)
+                                        oBox.Close()
+                                    Next
+                                End Sub
+        oTimer.Start()
+        ' The items dialog: the handset ticked for return, then OK.
+        Dim oItems As New Timer With {.Interval = 150}
+        AddHandler oItems.Tick, Sub()
+                                    Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.GetType().Name = "frmSupplierReturnNoteDetail" AndAlso o.Visible)
+                                    If f Is Nothing Then Exit Sub
+                                    oItems.Stop()
+                                    Member(Of Button)(f, "btnSearch").PerformClick()
+                                    Dim dgvItems As DataGridView = Member(Of DataGridView)(f, "dgvItems")
+                                    Assert.Equal(1, dgvItems.Rows.Count)
+                                    dgvItems.CurrentCell = dgvItems.Rows(0).Cells("bReturned")
+                                    dgvItems.CurrentCell.Value = True
+                                    ' As leaving the ticked row does: the edit is committed.
+                                    CType(f.BindingContext(dgvItems.DataSource), CurrencyManager).EndCurrentEdit()
+                                    Member(Of Button)(f, "btnOK").PerformClick()
+                                End Sub
+        oItems.Start()
+        Try
+            SignedIn(iPort)
+            cSession.SystemSettings = New DataSet
+            Table(cSession.SystemSettings, "tblSystemSetting", "SystemSettingID", , "Value")
+            cSession.SiteList = New DataSet
+            Table(cSession.SiteList, "tblSite", "SiteID", , "Name").Rows.Add(1, "Leeds")
+            callarel.mCommon.LogedInSiteID = 1
+            cSession.TrackableFormatList = New DataSet
+            Table(cSession.TrackableFormatList, "tblTrackableFormat", "TrackableFormatID", , "Name").Rows.Add(1, "IMEI")
+            cSession.dsCache = New DataSet
+            Table(cSession.dsCache, "tblProduct", "ProductID", , "Name,ProductCode").Rows.Add(5, "Handset", "H1")
+            Table(cSession.dsCache, "tblProductBarcode", "ProductBarcodeID,ProductID", , "Barcode")
+            Table(cSession.dsCache, "tblProductClassTracking", "ProductClassTrackingID")
+            Table(cSession.dsCache, "tblTrackableFormat", "TrackableFormatID", , "Name").Rows.Add(1, "IMEI")
+            ' As the main window's Supplier Return button opens it (frmMain.18).
+            Using frm As New callarel.frmSupplierReturnNote(False)
+                frm.Show()
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnNew").PerformClick()
+                Member(Of ComboBox)(frm, "cmbSupplier").SelectedValue = 4
+                Member(Of Button)(frm, "btnSelectItems").PerformClick()
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnSendForAuthorised").PerformClick()
+                Application.DoEvents()
+            End Using
+            Assert.Equal({"Send supplier return note to supplier?", "Supplier return note successfully updated.", "Do you want to view the supplier return order ?"}, lstMessages)
+            Assert.Contains("SupplierReturnUpdateWithTransactionByte", oLog.ToString())
+            Dim dsHeld As DataSet = Common.oWS.SupplierReturnSelect(-1, "D1")
+            Dim drReturn As DataRow = dsHeld.Tables("tblSupplierReturn").Rows(0)
+            Assert.Equal(4, CInt(drReturn("SupplierID")))
+            Assert.Equal(1, CInt(drReturn("SupplierReturnStatusID")))
+            Assert.Equal(1, CInt(drReturn("ReturnSiteID")))
+            Dim drItem() As DataRow = dsHeld.Tables("tblSupplierReturnItem").Select("TrackableItemID = 51 AND bReturned = True")
+            Assert.NotEmpty(drItem)
+        Finally
+            oItems.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.SystemSettings = Nothing
+            cSession.SiteList = Nothing
+            cSession.TrackableFormatList = Nothing
+            cSession.dsCache = Nothing
+            cSession.SupplierReturnLookups = Nothing
+            cSession.SuppierReturnStructure = Nothing
+            callarel.mCommon.LogedInSiteID = 0
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DespatchN_AQuantityIncreasedAndDecreasedIsWhatTheSavedDespatchSends()
+        Dim dsServer As New DataSet("Server")
+        Dim sLoad As String = "DespatchLoadDataNew"
+        Dim sLookups As String = "SaleDespatchLookupList"
+        ' Sale order 22: three chargers picked at site 1, none despatched yet.
+        Dim tblDespatch As DataTable = Table(dsServer, "tblDespatch", "DespatchID,SaleOrderID,DespatchStatusID,DeliveryMethodID,SiteID,EmployeeID,CreatedEmployeeID,UpdatedEmployeeID,CustomerID,ChannelID,Courier,CustomerDeliveryStatusID,SendingSiteID", "bComplete,bDelivered,bPendingBatchInvoice,bPendingDocumentPrinting", "Reference,Note,Weight,CourierName,CourierTrackingNumber")
+        tblDespatch.Columns("DespatchID").AutoIncrement = True
+        tblDespatch.Columns("DespatchID").AutoIncrementSeed = -1
+        tblDespatch.Columns("DespatchID").AutoIncrementStep = -1
+        For Each sColumn As String In {"DespatchDate", "CollectionDateTime", "CustomerReceivedDate"}
+            tblDespatch.Columns.Add(sColumn, GetType(Date))
+        Next
+        For Each sColumn As String In {"TotalValue", "TotalTax"}
+            tblDespatch.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        Dim tblDetail As DataTable = Table(dsServer, "tblDespatchDetail", "DespatchDetailID,DespatchID,ProductID,SaleOrderDetailID,QtyOutstanding,QtyDespatched,QtyDesregarded,QtyPicked,CreatedEmployeeID,UpdatedEmployeeID,QtyOrdered,QtyOnBackOrder,TempDespatchDetailID,ProductTypeID,AvailableQtyForDisregard,PreDespatchedQty", "bIntangible,IsError,bIsConnectable", "ProductCode,ProductName,ManufacturerName,ProductCategoryName")
+        tblDetail.Rows.Add(9, -1, 7, 31, 3, 0, 0, 3, 1, 1, 3, 0, 0, 1, 0, 0, False, False, False, "CHG1", "Charger", "Acme", "Accessories")
+        Table(dsServer, "tblEventAudit", "EventAuditID,OrderStatusID,OrderStatusTypeID")
+        Dim tblSale As DataTable = Table(dsServer, "tblSaleOrder", "SaleOrderID,ChannelID,SaleOrderTypeID,CustomerID,SiteID,SaleOrderStatusID,DeliveryMethodID,FulfillmentSiteID,CurrencyID,DeliveryAddressID,InvoiceAddressID,EmployeeID,FulfilmentOrderID", "bSingleInvoice,bWithoutVAT", "Reference,SaleOrderRef,OrderStatus,Channel,CustomerDisplayName,InternalNote,LastAccountStatementPrintDate,Note,DeliveryAddress,InvoiceAddress,CustomerName,CustomerPhoneNumber,Country,County,PostCode,Town,DeliveryAddressLine1,DeliveryAddressLine2,DeliveryAddressLine3,DeliveryAddressLine4,DeliveryAddressLine5,DeliveryHouseName,DeliveryInstruction")
+        tblSale.Rows.Add(22, 1, 1, 0, 1, 1, 1, 0, 1, 0, 0, 1, 0, False, False, "SO-22", "SO-22", "Picked")
+        Dim tblSaleDetail As DataTable = Table(dsServer, "tblSaleOrderDetail", "SaleOrderDetailID,SaleOrderID,ProductID,Quantity,AllocatedQty,PickListQty,DispatchedQty,BackOrderQty,CanceledQty,ManuallyUnallocatedQty,ProductTypeID", "bManuallyAllocated,bIsConnectable,bNotPartofStock", "ProductCode,ProductName,ManufacturerName,ProductCategoryName")
+        For Each sColumn As String In {"SellingPrice", "DiscountAmount", "RestockingFee", "TotalTax"}
+            tblSaleDetail.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        tblSaleDetail.Rows.Add(31, 22, 7, 3, 3, 3, 0, 0, 0, 0, 1, False, False, False, "CHG1", "Charger", "Acme", "Accessories", 10D, 0D, 0D, 2D)
+        Table(dsServer, "tblSaleOrderItem", "SaleOrderItemID,SaleOrderDetailID,DespatchDetailID,TrackableItemID")
+        Table(dsServer, "tblInvoice", "InvoiceID,SaleOrderID")
+        Table(dsServer, "tblInvoiceDetail", "InvoiceDetailID,InvoiceID")
+        Dim tblAudit As DataTable = Table(dsServer, "tblInventoryAudit", "InventoryAuditID,OriginalSiteID,OriginalLocationID,ProductID,ObjectTypeID,ObjectID,OldStatusID,NewStatusID,EmployeeID,OriginalContainerID,CreatedEmployeeID,Quantity")
+        tblAudit.Columns.Add("EventDate", GetType(Date))
+        Dim tblAuditDetail As DataTable = Table(dsServer, "tblInventoryAuditDetail", "InventoryAuditDetailID,InventoryAuditID,TrackableItemID")
+        For Each tbl As DataTable In {tblAudit, tblAuditDetail}
+            tbl.Columns(0).AutoIncrement = True
+            tbl.Columns(0).AutoIncrementSeed = -1
+            tbl.Columns(0).AutoIncrementStep = -1
+        Next
+        Table(dsServer, "tblConnection", "ConnectionID,ConnectionStatusID")
+        Table(dsServer, "tblConnectionComponent", "ConnectionComponentID,ConnectionID")
+        For Each sName As String In {"tblDespatch", "tblDespatchDetail", "tblEventAudit", "tblSaleOrder", "tblSaleOrderDetail", "tblSaleOrderItem", "tblInvoice", "tblInvoiceDetail", "tblInventoryAudit", "tblInventoryAuditDetail", "tblConnection", "tblConnectionComponent"}
+            dsServer.Tables(sName).ExtendedProperties("Methods") = sLoad
+        Next
+        Table(dsServer, "tblSiteChannel", "SiteChannelID,SiteID,ChannelID,StockSiteID", "bActive").Rows.Add(1, 1, 1, 1, True)
+        Dim tblStatus As DataTable = Table(dsServer, "tblDespatchStatus", "DespatchStatusID", , "Name")
+        For Each oStatus In {New With {.ID = 1, .Name = "Created"}, New With {.ID = 2, .Name = "Modified"}, New With {.ID = 3, .Name = "Completed"}, New With {.ID = 4, .Name = "Collected"}, New With {.ID = 5, .Name = "Delivered"}, New With {.ID = 6, .Name = "Cancelled"}, New With {.ID = 7, .Name = "Error"}}
+            tblStatus.Rows.Add(oStatus.ID, oStatus.Name)
+        Next
+        Table(dsServer, "tblDeliverymethod", "DeliverymethodID,EBusinessProcessID,ProductID,TimeOut", "bReturns,bSaturdayDelivery", "Name,AddressToSend,ClassCode,RMFromatCode,ServiceEnhancementCode,SupplierProductCode,SystemIdentifier,WeightSize,DefaultMeasuringUnit").Rows.Add(1, 0, 0, 0, False, False, "Courier")
+        Table(dsServer, "tblEmployee", "EmployeeID", , "FirstName,LastName").Rows.Add(1, "Ann", "Admin")
+        Dim tblInventory As DataTable = Table(dsServer, "tblInventory", "InventoryID,SiteID,ProductID,LocationID,QtyInStock,QtyReserved,CreatedEmployeeID,UpdatedEmployeeID", "IsDefault,isAvailableForSale")
+        ' As the server sends it: no key (the despatch adds new inventory rows of its own).
+        tblInventory.PrimaryKey = {}
+        tblInventory.Columns(0).AllowDBNull = True
+        tblInventory.Rows.Add(1, 1, 7, 1, 10, 3, 1, 1, True, True)
+        Table(dsServer, "tblInventoryContainer", "InventoryContainerID,InventoryID")
+        Table(dsServer, "tblCustomerDeliveryStatus", "CustomerDeliveryStatusID", , "Name,Description").Rows.Add(1, "Delivered", "Delivered")
+        For Each sName As String In {"tblDespatchStatus", "tblDeliverymethod", "tblEmployee", "tblInventory", "tblInventoryContainer", "tblCustomerDeliveryStatus"}
+            dsServer.Tables(sName).ExtendedProperties("Methods") = sLookups
+        Next
+        ' The server's answer to a despatch saved: done.
+        Table(dsServer, "DespatchSaved", "DespatchID", "Save").Rows.Add(0, True)
+        dsServer.Tables("DespatchSaved").ExtendedProperties("Methods") = "SaleDespatchSaveByte"
+        ' The sale's stock comes with its containers.
+        dsServer.Tables("tblInventoryContainer").ExtendedProperties("Methods") = sLookups & ",InventoryListBySaleOrderID"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim dsOldSettings As DataSet = cSession.SystemSettings
+        Try
+            SignedIn(iPort)
+            callarel.mCommon.LogedInSiteID = 1
+            ' What sign-in leaves: the settings (copies of each document: 1), sites, channels, company and cache.
+            cSession.SystemSettings = New DataSet
+            Dim tblSetting As DataTable = Table(cSession.SystemSettings, "tblSystemSetting", "SystemSettingID", , "Value")
+            For Each iSetting As Integer In {49, 6, 7, 50, 51, 9}
+                tblSetting.Rows.Add(iSetting, "1")
+            Next
+            cSession.SiteList = New DataSet
+            Table(cSession.SiteList, "tblSite", "SiteID", "bVirtualWareHouse", "Name").Rows.Add(1, False, "Leeds")
+            cSession.ChannelList = New DataSet
+            Table(cSession.ChannelList, "tblChannel", "ChannelID,TaxRuleID,InvoiceStageID,DespatchNoteStageID,CashbackVoucherStageID,ConnectionListStageID,ContractAgreementStageid,LabelStageID,TermsAndConditionsStageID", "bConnectAfterDispatching,bRaiseInvoiceOnConnectedDate", "Name").Rows.Add(1, 1, 1, 1, 1, 1, 1, 1, 1, True, False, "Retail")
+            cSession.dsSiteChannels = New DataSet
+            Table(cSession.dsSiteChannels, "tblSiteChannel", "SiteChannelID,SiteID,ChannelID", "bInvoiceAfterDespatch")
+            cSession.CompanyData = New DataSet
+            Table(cSession.CompanyData, "tblCompany", "CompanyID", "bWithLargeStock", "Name").Rows.Add(1, False, "Calritro Ltd")
+            cSession.EBusinessProcessList = New DataSet
+            Table(cSession.EBusinessProcessList, "tblEBusinessProcess", "EbusinessProcessID,DefaultWeight", , "Name").Rows.Add(0, 1, "None")
+            cSession.dsCache = New DataSet
+            Table(cSession.dsCache, "tblProduct", "ProductID,ProductClassID", , "Name,ProductCode").Rows.Add(7, 2, "Charger", "CHG1")
+            Table(cSession.dsCache, "tblProductClass", "ProductClassID", "bTrackable", "Name").Rows.Add(2, False, "Accessory")
+            Table(cSession.dsCache, "tblProductBarcode", "ProductBarcodeID,ProductID", , "Barcode")
+            Table(cSession.dsCache, "tblTrackableItem", "TrackableItemID,ProductID")
+            Table(cSession.dsCache, "tblProductClassTracking", "ProductClassTrackingID,ProductClassID")
+            ' As the manager's despatch button opens it for a picked sale order (frmManager.17).
+            Using frm As New callarel.frmDespatchN(0, 22)
+                frm.Show()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvDetails")
+                Assert.Equal(1, dgv.Rows.Count)
+                ' Two more chargers despatched, one taken back off, then Save.
+                Member(Of Button)(frm, "btnIncreaseQty").PerformClick()
+                Member(Of Button)(frm, "btnIncreaseQty").PerformClick()
+                Member(Of Button)(frm, "btnDecreaseQty").PerformClick()
+                Assert.Equal(1, CInt(dgv.Rows(0).Cells("QtyDespatched").Value))
+                Member(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+            End Using
+            Assert.Equal({"Successfully Updated"}, lstMessages)
+            Assert.Contains("SaleDespatchSaveByte", oLog.ToString())
+            ' What the saved despatch sent: one charger despatched on the sale's line, and the new despatch for sale 22.
+            Dim dsHeld As DataSet = Common.oWS.DespatchLoadDataNew(0, 22, "D1")
+            Assert.Equal(1, CInt(dsHeld.Tables("tblDespatchDetail").Rows.Find(9)("QtyDespatched")))
+            Assert.Equal(1, CInt(dsHeld.Tables("tblSaleOrderDetail").Rows.Find(31)("DispatchedQty")))
+            Dim drDespatch() As DataRow = dsHeld.Tables("tblDespatch").Select("SaleOrderID = 22")
+            Assert.Single(drDespatch)
+            Assert.Equal(1, CInt(drDespatch(0)("DespatchStatusID")))
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.SystemSettings = dsOldSettings
+            cSession.SiteList = Nothing
+            cSession.ChannelList = Nothing
+            cSession.dsSiteChannels = Nothing
+            cSession.CompanyData = Nothing
+            cSession.dsCache = Nothing
+            cSession.SaleDespatchLookups = Nothing
+            cSession.EBusinessProcessList = Nothing
+            callarel.mCommon.LogedInSiteID = 0
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseOrder_TotalsAddTheLinesTheirVatAndTheDeliveryWithItsVat()
+        Dim dsServer As New DataSet("Server")
+        Dim tblSite As DataTable = Table(dsServer, "tblSite", "SiteID,AddressID,CountryID", "bVirtualWareHouse,bUseSiteDetailsonPO,bIsActive", "Name,GenericSiteCode")
+        tblSite.Rows.Add(1, 11, 1, False, True, True, "Leeds", "LDS")
+        Table(dsServer, "tblAddress", "AddressID,CountryID", , "FullAddress,PostCode").Rows.Add(11, 1, "1 High St, Leeds", "LS1 1AA")
+        Table(dsServer, "tblEBusinessProcess", "EBusinessProcessID,SupplierID", , "Name").Rows.Add(1, 9, "Fulfilment")
+        Table(dsServer, "tblSupplier", "SupplierID", "bIsActive,IsPOIntegratedSupplier", "Name,GenericsupplierCode").Rows.Add(4, True, False, "Fone Distribution", "FD")
+        Table(dsServer, "tblEmployee", "EmployeeID", , "FirstName,LastName").Rows.Add(1, "Ann", "Admin")
+        ' The supplier's e-business setting (31) the server holds.
+        Table(dsServer, "tblSystemSetting", "SystemSettingID", , "Value").Rows.Add(31, "0")
+        Dim tblStatusType As DataTable = Table(dsServer, "PurchaseOrderStatusType", "OrderStatusTypeID", , "Description")
+        For Each oStatus In {New With {.ID = 1, .Name = "Created"}, New With {.ID = 2, .Name = "Modified"}, New With {.ID = 3, .Name = "Pending Authorisation"}, New With {.ID = 4, .Name = "Authorised"}, New With {.ID = 5, .Name = "Finalised"}, New With {.ID = 6, .Name = "Partially Received"}, New With {.ID = 7, .Name = "Fully Received"}, New With {.ID = 8, .Name = "Closed"}, New With {.ID = 9, .Name = "Cancelled"}, New With {.ID = 10, .Name = "Error"}}
+            tblStatusType.Rows.Add(oStatus.ID, oStatus.Name)
+        Next
+        tblStatusType.ExtendedProperties("Methods") = "PurchaseOrderStatusTypeList"
+        Table(dsServer, "PurchaseOrderStatus", "PurchaseOrderStatusID,OrderStatusTypeID", "MandatoryBeforeFinalised", "Description").ExtendedProperties("Methods") = "PurchaseOrderStatusByCountryForTypeSelect"
+        ' Order 41 for Fone Distribution: 3 handsets at 100.00 (VAT 20%) and 4 chargers at 2.50 (no VAT).
+        Dim tblOrder As DataTable = Table(dsServer, "PurchaseOrder", "PurchaseOrderID,CountryID,OrderStatusTypeID,SupplierID,IssuingSiteID,InvoiceSiteID,ReceivingSiteID,SiteID,SupplierRespondStatusID,EmployeeID,DeliveryTermsID,PurchaseOrderStatusID,DeliveryMethodID", "bRejected,bVATNotApplicable,bComplete,bCreatedForSaleOrder,bReserved,bDeliveryCostAgreed", "Reference,Note,DeliveryAddress,InvoiceAddress,ReserveComments,ReversedEmployee,SaleOrderReferences,ContactPerson,InternalNote,SupRespondComments,SupplierAddress,SupplierOrderNo,SupplierRespondComments,fulfillmentSupplierPurchaseOrderNo")
+        For Each sColumn As String In {"OrderDate", "ExpectedDeliveryDate", "ExpiryDate"}
+            tblOrder.Columns.Add(sColumn, GetType(Date))
+        Next
+        For Each sColumn As String In {"DeliveryCost", "TotalAmount", "TotalTaxAmount"}
+            tblOrder.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        tblOrder.Rows.Add(41, 1, 1, 4, 1, 1, 1, 1, 0, 1, 0, 1, 0, False, False, False, False, False, False, "PO-41", "", "1 High St, Leeds", "1 High St, Leeds", "", "", "", "Ann", "", "", "", "", "", "", Date.Today, Date.Today, Date.Today.AddMonths(1), 0D, 310D, 60D)
+        Dim tblLines As DataTable = Table(dsServer, "PurchaseOrderDetail", "ProductID,PurchaseOrderDetailID,PurchaseOrderID,ChosenOrderQty,ProductTypeID,QtyAllocated,QtyAvailable,QtyInStock,QtyInTransit,QtyOnBackorder,QtyOnOrder,SuggestedOrderQty,SupplierAvailableQty,SupplierBackOrderQty", "bActionSelect,bAppliedReverseVATRule,bActionPricePermanent", "ProductName,ProductCode,SupplierProductCode,Description,Note,ProductCategoryName,IntegratedSupplierProductCode")
+        For Each sColumn As String In {"ProductPrice", "TaxRate", "decTotal"}
+            tblLines.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        tblLines.Rows.Add(5, 1, 41, 3, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, True, False, False, "Handset", "H1", "SUP-H1", "Handset", "", "Phones", "", 100D, 20D, 300D)
+        tblLines.Rows.Add(7, 2, 41, 4, 2, 0, 0, 0, 0, 0, 0, 0, 0, 0, True, False, False, "Charger", "CHG1", "SUP-C1", "Charger", "", "Accessories", "", 2.5D, 0D, 10D)
+        Table(dsServer, "PurchaseOrderChannel", "PurchaseOrderChannelID,PurchaseOrderID,ChannelID")
+        Table(dsServer, "tblEventAudit", "EventAuditID,OrderStatusID,OrderStatusTypeID")
+        For Each sName As String In {"PurchaseOrder", "PurchaseOrderDetail", "PurchaseOrderChannel", "tblEventAudit"}
+            dsServer.Tables(sName).ExtendedProperties("Methods") = "PurchaseOrderSelect"
+        Next
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.CountryID = 1
+            ' Delivery VAT at 20% (setting 16), as the sign-in's system settings give it.
+            cSession.SystemSettings = New DataSet
+            Table(cSession.SystemSettings, "tblSystemSetting", "SystemSettingID", , "Value").Rows.Add(16, "20")
+            cSession.ChannelList = New DataSet
+            Table(cSession.ChannelList, "tblChannel", "ChannelID", "bActive", "Name").Rows.Add(1, True, "Retail")
+            cSession.EmployeeFunction = New DataSet
+            Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID", "bIsOverride")
+            cSession.CompanyData = New DataSet
+            Table(cSession.CompanyData, "tblCompany", "CompanyID", , "Name,TradingName").Rows.Add(1, "Calritro Ltd", "Calritro")
+            ' The signed-in site, as frmLogin keeps it.
+            cSession.LoggedInSite = New DataSet
+            Table(cSession.LoggedInSite, "tblSite", "SiteID", "bVirtualWareHouse,bUseSiteDetailsonPO", "Name").Rows.Add(1, False, True, "Leeds")
+            ' As the manager's purchase order list opens the order picked (frmManager.18).
+            Using frm As New callarel.frmPurchaseOrder(41)
+                frm.Show()
+                Application.DoEvents()
+                Dim lblTotals() As Label = {Member(Of Label)(frm, "lblTotalAmount"), Member(Of Label)(frm, "lblTotalTax"), Member(Of Label)(frm, "lblTotalGrand")}
+                ' 3 x 100.00 + 4 x 2.50; VAT 20% of 300.00.
+                Assert.Equal({"£310.00", "£60.00", "£370.00"}, lblTotals.Select(Function(l) l.Text))
+                ' A delivery of 10.00 typed, and the box left: delivery VAT at 20% (setting 16) joins the tax.
+                Member(Of TextBox)(frm, "txtDeliveryCost").Text = "10"
+                GetType(Control).GetMethod("OnLostFocus", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Member(Of TextBox)(frm, "txtDeliveryCost"), {EventArgs.Empty})
+                Assert.Equal({"£320.00", "£62.00", "£382.00"}, lblTotals.Select(Function(l) l.Text))
+            End Using
+            Assert.Contains("PurchaseOrderSelect PurchaseOrderID=41", oLog.ToString())
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.SystemSettings = Nothing
+            cSession.ChannelList = Nothing
+            cSession.CompanyData = Nothing
+            cSession.CountryID = 0
+            cSession.EmployeeFunction = Nothing
+            cSession.LoggedInSite = Nothing
+            SignedOut()
+        End Try
+    End Sub
+
 End Class

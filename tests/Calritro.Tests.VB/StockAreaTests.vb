@@ -458,4 +458,279 @@ Public Class StockAreaTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub BlindStockTake_AFileImportedSendsItsCountsWithANewStockTakeOfTheSiteAndDepartment()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblEmployee", "EmployeeID", , "UserName").Rows.Add(1, "Administrator")
+        Table(dsServer, "tblDepartment", "DepartmentID", , "Name").Rows.Add(2, "Handsets")
+        Table(dsServer, "tblProductCategory", "ProductCategoryID", , "Name").Rows.Add(1, "Phones")
+        Table(dsServer, "tblSiteLocation", "LocationID", , "Name").Rows.Add(1, "Shop floor")
+        Table(dsServer, "tblSite", "SiteID", , "Name").Rows.Add(1, "Leeds")
+        Dim tblStockTake As DataTable = Table(dsServer, "tblStockTake", "StockTakeID,EmployeeID,SiteID,LocationID,TaskID,ProductCategoryID,StockTakeStatusID", "bWithDiscrepancies,bStarted,bBlindStockTake", "Note,Decription")
+        tblStockTake.Columns.Add("StockTakeDate", GetType(Date))
+        ' The server sends a stock take's departments with it.
+        Table(dsServer, "tblStockTakeDepartment", "DepartmentID,StockTakeID,UpdatedUserID").ExtendedProperties("Methods") = "StockTakeListForBindStockTake"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim sCountFile As String = Path.Combine(Path.GetTempPath(), "BlindCount.csv")
+        File.WriteAllLines(sCountFile, {"ProductCode,SerialNumber,BinBulk,Quantity", "N3310,,,4", "IP15,356000000000001,,1"})
+        ' The import dialog: the file chosen, then Import; the stand-in hands back no new stock take, so it stays open.
+        Dim oImport As Timer = WhenOpen("frmBlindStockTakeFileImport", Sub(f)
+                                                                            Member(Of Label)(f, "lblFileName").Text = sCountFile
+                                                                            f.GetType().GetMethod("BindImportedFileData", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, Nothing)
+                                                                            Assert.Equal("2", Member(Of Label)(f, "lblRecordCount").Text)
+                                                                            Member(Of Button)(f, "btnImport").PerformClick()
+                                                                            f.Close()
+                                                                        End Sub)
+        Try
+            SignedIn(iPort)
+            ' What sign-in leaves besides the user: the settings, the user's functions and the cache.
+            cSession.SystemSettings = New DataSet
+            Table(cSession.SystemSettings, "tblSystemSetting", "SystemSettingID", , "Value")
+            cSession.EmployeeFunction = New DataSet
+            Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID")
+            cSession.dsCache = New DataSet
+            ' As the main window's Blind Stock Take button opens it (frmMain.17).
+            Using frm As New callarel.frmBlindStockTake()
+                frm.Show()
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnNew").PerformClick()
+                Assert.Equal(1, CInt(Member(Of ComboBox)(frm, "cmbSite").SelectedValue))
+                Member(Of CheckedListBox)(frm, "chkListProductDepartments").SetItemChecked(0, True)
+                Member(Of Button)(frm, "btnFileImport").PerformClick()
+                Application.DoEvents()
+            End Using
+            Assert.Empty(lstMessages)
+            Assert.Contains("StockTakeFileImportDetailSave dsChanges=DataSet[tblStockTakeFileImportDetail(2),tblStockTake(1),tblStockTakeDepartment(1)] iEmployeeID=1", oLog.ToString())
+            Dim dsHeld As DataSet = Common.oWS.StockTakeListForBindStockTake(-1, "D1")
+            Dim drStockTake As DataRow = dsHeld.Tables("tblStockTake").Rows(0)
+            Assert.Equal(1, CInt(drStockTake("SiteID")))
+            Assert.True(CBool(drStockTake("bBlindStockTake")))
+            Assert.Equal(2, CInt(dsHeld.Tables("tblStockTakeDepartment").Rows(0)("DepartmentID")))
+        Finally
+            oImport.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            File.Delete(sCountFile)
+            cSession.SystemSettings = Nothing
+            cSession.EmployeeFunction = Nothing
+            cSession.dsCache = Nothing
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StockTransfer_ANewTransferIsSentFromTheSignedInSiteToTheSiteChosen()
+        Dim dsServer As New DataSet("Server")
+        Dim tblSite As DataTable = Table(dsServer, "tblSite", "SiteID,CountryID", "bVirtualWareHouse,bIsHeadOffice,bHeadOfficeSiteTransferOnly", "Name")
+        tblSite.Rows.Add(1, 1, False, False, False, "Leeds")
+        tblSite.Rows.Add(2, 1, False, False, False, "York")
+        ' The delivery methods the form lists with a blank first row: a table with no key.
+        Dim tblDelivery As DataTable = Table(dsServer, "tblDeliveryMethod", "DeliveryMethodID", "bSaturdayDelivery", "Name")
+        tblDelivery.PrimaryKey = {}
+        tblDelivery.Columns(0).AllowDBNull = True
+        tblDelivery.Rows.Add(1, False, "Courier")
+        Table(dsServer, "tblEmployee", "EmployeeID", , "FirstName,LastName,UserName").Rows.Add(1, "Ann", "Admin", "Administrator")
+        Dim tblAddress As DataTable = Table(dsServer, "tblSiteAddress", "AddressID,SiteID", "bDefualtAddress", "LineAddress,DisplayAddress")
+        tblAddress.Rows.Add(11, 1, True, "1 High St", "1 High St, Leeds")
+        tblAddress.Rows.Add(12, 2, True, "2 Low St", "2 Low St, York")
+        ' The user may choose the sending site (function 83).
+        Table(dsServer, "tblAccess", "FunctionID", "AccessPermited").Rows.Add(83, True)
+        ' A transfer comes with its lines and history (StockTransferSelect).
+        Dim tblTransfer As DataTable = Table(dsServer, "StockTransfer", "StockTransferID,TransferStatusID,ReceivingStatusID,CreatedEmployeeID,UpdatedEmployeeID,SendingSiteID,ReceivingSiteID,SendingAddressID,ReceivingAddressID,DeliveryMethodID,CountryID,FulfillmentSupplierID,SupplierRespondStatusID", "bCanClose,bIntegrated", "Reference,Note,FulfillmentSupplierSaleOrderNo,DeliveryProductCode")
+        tblTransfer.Columns("StockTransferID").AutoIncrement = True
+        tblTransfer.Columns("StockTransferID").AutoIncrementSeed = -1
+        tblTransfer.Columns("StockTransferID").AutoIncrementStep = -1
+        tblTransfer.Columns.Add("OrderDate", GetType(Date))
+        tblTransfer.Columns.Add("ExpiryDate", GetType(Date))
+        tblTransfer.Columns.Add("TotalValue", GetType(Decimal))
+        tblTransfer.Columns.Add("TotalTaxValue", GetType(Decimal))
+        Dim tblDetail As DataTable = Table(dsServer, "StockTransferDetail", "ProductID,StockTransferID,QuantityOrdered,CreatedEmployeeID,UpdatedEmployeeID,FulfillmentSupplierBackOrderQty", , "SupplierProductCode")
+        tblDetail.Columns.Add("ProductPrice", GetType(Decimal))
+        tblDetail.Columns.Add("TaxRate", GetType(Decimal))
+        Dim tblAudit As DataTable = Table(dsServer, "tblEventAudit", "EventAuditID")
+        For Each tbl As DataTable In {tblTransfer, tblDetail, tblAudit}
+            tbl.ExtendedProperties("Methods") = "StockTransferSelect"
+        Next
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.SystemSettings = New DataSet
+            Table(cSession.SystemSettings, "tblSystemSetting", "SystemSettingID", , "Value")
+            ' As the main window's Stock Transfer button opens it (frmMain.16).
+            Using frm As New callarel.frmStockTransfer()
+                frm.Show()
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnNew").PerformClick()
+                Assert.Equal(1, CInt(Member(Of ComboBox)(frm, "cmbSendingSite").SelectedValue))
+                ' The same site at both ends is refused.
+                Member(Of ComboBox)(frm, "cmbReceivingSite").SelectedValue = 1
+                Member(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("Sending site & receiving site cannot be the same", lstMessages)
+                Assert.DoesNotContain("StockTransferUpdate", oLog.ToString())
+                Member(Of ComboBox)(frm, "cmbReceivingSite").SelectedValue = 2
+                Member(Of TextBox)(frm, "txtNote").Text = "Weekly top-up"
+                Member(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+            End Using
+            Assert.Contains("StockTransferUpdate dsChanges=DataSet[StockTransfer(1)", oLog.ToString())
+            Assert.Equal({"Sending site & receiving site cannot be the same", "Stock Transfer Order successfully updated"}, lstMessages)
+            Dim drSent As DataRow = Common.oWS.StockTransferSelect(-1, "D1").Tables("StockTransfer").Rows(0)
+            Assert.Equal(1, CInt(drSent("SendingSiteID")))
+            Assert.Equal(2, CInt(drSent("ReceivingSiteID")))
+            Assert.Equal(12, CInt(drSent("ReceivingAddressID")))
+            Assert.Equal(1, CInt(drSent("TransferStatusID")))
+            Assert.Equal("Weekly top-up", CStr(drSent("Note")))
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.SystemSettings = Nothing
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GRN_AnOutstandingOrderReceivedIsSavedAndReceivingMoreThanOrderedRefused()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblLocation", "LocationID,SiteID", "isDefaultGRNReceive,isAvailableForSale", "Name").Rows.Add(3, 1, True, True, "Stock room")
+        Table(dsServer, "tblSite", "SiteID,DefaultLocationID", "bVirtualWareHouse", "Name").Rows.Add(1, 3, False, "Leeds")
+        Table(dsServer, "tblSupplier", "SupplierID", "bIsActive", "Name").Rows.Add(4, True, "Fone Distribution")
+        Table(dsServer, "tblEmployee", "EmployeeID", , "FullName,FirstName,LastName").Rows.Add(1, "Ann Admin", "Ann", "Admin")
+        Dim tblGRN As DataTable = Table(dsServer, "tblGRN", "GRNID,PurchaseOrderID,SupplierID,SiteID,EmployeeID,StatusID,CountryID,CourierID,DespatchID,GRNTypeID,UpdatedEmployeeID,GRNCountForPO,OrderStatusID,StatusID1", "bComplete,bPaid,bReserved,bVATNotApplicable", "Reference,Note,CourierName,CourierTrackingNos,DeliveryRef,InvoiceNumber,SupplierInvoiceNote,SupplierInvoiceRef,SupplierInvoiceDate,Courier,EmployeeName,InternalNote,OrderStatus,OrderedProduct,PONote,POReference,ReceivedProduct,ReserveComments,ReservedEmployee,SiteName,SupplierName")
+        For Each sColumn As String In {"DateDespatched", "DateExpected", "DateReceived", "POLastUpdatedDate"}
+            tblGRN.Columns.Add(sColumn, GetType(Date))
+        Next
+        For Each sColumn As String In {"DeliveryCharge", "DeliveryVatAmount", "PaidAmount", "TotalDeliveryChargeWithVat", "TotalRecievedValueWithTax", "TotalRecievedValueWithoutTax", "TotalRejectedValueWithTax", "TotalRejectedValueWithoutTax", "TotalTaxAmount", "TotalValue", "VatOverrideAmount", "ReceivedValue"}
+            tblGRN.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        ' The names and notes the server's view of a GRN fills in.
+        For Each oColumn As DataColumn In tblGRN.Columns.Cast(Of DataColumn).Where(Function(c) c.DataType Is GetType(String) OrElse c.DataType Is GetType(Date))
+            oColumn.DefaultValue = If(oColumn.DataType Is GetType(Date), CObj(Date.Today), "")
+        Next
+        For Each sColumn As String In {"GRNCountForPO", "OrderStatusID", "StatusID1"}
+            tblGRN.Columns(sColumn).DefaultValue = 0
+        Next
+        tblGRN.Columns("GRNID").AutoIncrement = True
+        tblGRN.Columns("GRNID").AutoIncrementSeed = -1
+        tblGRN.Columns("GRNID").AutoIncrementStep = -1
+        ' Order 41: 2 chargers at 2.50 outstanding.
+        Dim tblOrder As DataTable = Table(dsServer, "PurchaseOrder", "PurchaseOrderID,SupplierID,SiteID,ReceivingSiteID,EmployeeID,OrderStatusTypeID", "bReservedForGRN,bVATNotApplicable,bComplete", "Reference,Note,InternalNote,OrderStatus,ReserveComments,ReservedEmployee")
+        For Each sColumn As String In {"ExpectedDeliveryDate", "InsertedTime", "UpdatedTime"}
+            tblOrder.Columns.Add(sColumn, GetType(Date))
+        Next
+        tblOrder.Rows.Add(41, 4, 1, 1, 1, 5, False, False, True, "PO-41", "", "", "Finalised", "", "", Date.Today, Date.Today, Date.Today)
+        Dim tblOrderDetail As DataTable = Table(dsServer, "PurchaseOrderDetail", "PurchaseOrderDetailID,PurchaseOrderID,ProductID,QuantityOrdered")
+        tblOrderDetail.Columns.Add("ProductPrice", GetType(Decimal))
+        tblOrderDetail.Rows.Add(51, 41, 7, 2, 2.5D)
+        For Each tbl As DataTable In {tblOrder, tblOrderDetail}
+            tbl.ExtendedProperties("Methods") = "PurchaseOrderSelect,PurchaseOrderGRNList"
+        Next
+        Dim tblProducts As DataTable = Table(dsServer, "tblProductList", "ProductID,PurchaseOrderDetailID,SupplierID,ProductTypeID,TaxGroupID,QTYOrdered,OrderQuantity,OrderedQTY,QTYReceived,QTYOutstanding,QtyRejected,QtyDisregarded,InvoicedQty,ReceivedQTYFromThisGRN,RemovedQtyFromThisGRN", "bTrackable,bNotInPO", "ProductName,ProductCode,SupplierProductCode,ProductCategory,SupplierInvoiceReference")
+        For Each sColumn As String In {"ProductPrice", "PriceReceived", "Total", "TotalReceived", "TotalRejected", "TotalDisregarded", "TaxRate"}
+            tblProducts.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        tblProducts.Rows.Add(7, 51, 4, 1, 1, 2, 2, 2, 0, 2, 0, 0, 0, 0, 0, False, False, "Charger", "CHG1", "SUP-C1", "Accessories", "", 2.5D, 2.5D, 0D, 0D, 0D, 0D, 20D)
+        Dim tblDetail As DataTable = Table(dsServer, "tblGRNDetail", "GRNDetailID,GRNID,PurchaseOrderDetailID,ProductID,QTYReceived,StoreLocationID,StoreContainerID,UpdatedEmployeeID,SupplierID,ReceivedQtyFromThisGRN,RemovedQtyFromThisGRN,QTYRejected,QtyDisregarded,InvoicedQty,OrderedQTY,ProductTypeID,TaxGroupID", "bNotInPO,bTrackable", "Note,SupplierInvoiceReference")
+        For Each sColumn As String In {"ProductPrice", "TaxRate", "Total"}
+            tblDetail.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        tblDetail.Columns("GRNDetailID").AutoIncrement = True
+        tblDetail.Columns("GRNDetailID").AutoIncrementSeed = -1
+        tblDetail.Columns("GRNDetailID").AutoIncrementStep = -1
+        ' The site's stock and its history come with the receivable products.
+        Dim tblInventory As DataTable = Table(dsServer, "tblInventory", "InventoryID,SiteID,ProductID,LocationID,QtyInStock,QtyInTransit,QtyOnOrder,QtyReserved,QtyAtRepairCenter,QtyOnLoan,QtyReturnPool,CreatedEmployeeID,UpdatedEmployeeID", "isAvailableForSale")
+        tblInventory.Columns.Add("Date", GetType(Date))
+        For Each sColumn As String In {"AtRepairCenterValue", "InStockValue", "InTransitValue", "OnLoanValue", "OnOrderValue", "ReturnPoolValue"}
+            tblInventory.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        tblInventory.PrimaryKey = {}
+        tblInventory.Columns(0).AllowDBNull = True
+        Dim tblAudit As DataTable = Table(dsServer, "tblInventoryAudit", "InventoryAuditID,ProductID,SiteID,LocationID,DestinationLocationID,EmployeeID,CreatedEmployeeID,NewStatusID,OldStatusID,ObjectTypeID,ObjectID,OriginalLocationID,OriginalSiteID,Quantity,QtyInStock,QtyInTransit,QtyOnOrder,QtyReserved,QtyReturnPool")
+        tblAudit.Columns.Add("Date", GetType(Date))
+        tblAudit.Columns.Add("EventDate", GetType(Date))
+        tblAudit.Columns.Add("Value", GetType(Decimal))
+        tblAudit.Columns(0).AutoIncrement = True
+        tblAudit.Columns(0).AutoIncrementSeed = -1
+        tblAudit.Columns(0).AutoIncrementStep = -1
+        Dim tblItems As DataTable = Table(dsServer, "tblTrackableItem", "TrackableItemID,ProductID,SupplierID")
+        For Each sColumn As String In {"ReceivedDate", "DespatchedDate"}
+            tblItems.Columns.Add(sColumn, GetType(Date))
+        Next
+        tblItems.Columns.Add("ActualCost", GetType(Decimal))
+        For Each tbl As DataTable In {tblDetail, tblInventory, tblAudit, tblItems}
+            tbl.ExtendedProperties("Methods") = "GRNReceivableProductList"
+        Next
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        ' The supervisor's sign-in asked for an over-receipt: cancelled.
+        Dim oRights As Timer = WhenOpen("frmUserRightsValidate", Sub(f) f.DialogResult = DialogResult.Cancel)
+        Dim dsOldSettings As DataSet = cSession.SystemSettings
+        Try
+            SignedIn(iPort)
+            callarel.mCommon.LogedInSiteID = 1
+            cSession.SystemSettings = New DataSet
+            Table(cSession.SystemSettings, "tblSystemSetting", "SystemSettingID", , "Value")
+            cSession.dsCache = New DataSet
+            cSession.EmployeeFunction = New DataSet
+            Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID", "bIsOverride")
+            ' As the main window's Receive button opens it (frmMain.18), with the order picked among the outstanding deliveries.
+            Using frm As New callarel.frmGRN(False)
+                frm.Show()
+                Application.DoEvents()
+                frm.OutstandinExternal = 41
+                frm.OpenOutstanding()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvDetails")
+                Assert.Equal(1, dgv.Rows.Count)
+                dgv.CurrentCell = dgv.Rows(0).Cells("ProductCode")
+                Member(Of Button)(frm, "btnIncreaseQty").PerformClick()
+                Member(Of Button)(frm, "btnIncreaseQty").PerformClick()
+                Assert.Equal(2, CInt(dgv.Rows(0).Cells("QTYReceived").Value))
+                ' A third charger is more than the order holds.
+                Member(Of Button)(frm, "btnIncreaseQty").PerformClick()
+                Application.DoEvents()
+                Assert.Equal(2, CInt(dgv.Rows(0).Cells("QTYReceived").Value))
+                Member(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+            End Using
+            Assert.Equal({"Charger fully received.", "User doesn’t have rights to over receive this item.", "GRN successfully updated."}, lstMessages)
+            Assert.Contains("GRNSaveByte", oLog.ToString())
+            ' What the saved GRN sent: the order's GRN and its line of 2 into the default location.
+            Assert.Single(Common.oWS.GRNList(-1, "D1").Tables("tblGRN").Select("PurchaseOrderID = 41"))
+            Dim drLine() As DataRow = Common.oWS.GRNReceivableProductList(-1, True, 41, 4, "D1").Tables("tblGRNDetail").Select("ProductID = 7")
+            Assert.Single(drLine)
+            Assert.Equal(2, CInt(drLine(0)("QTYReceived")))
+            Assert.Equal(3, CInt(drLine(0)("StoreLocationID")))
+        Finally
+            oRights.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.SystemSettings = dsOldSettings
+            cSession.dsCache = Nothing
+            cSession.EmployeeFunction = Nothing
+            callarel.mCommon.LogedInSiteID = 0
+            SignedOut()
+        End Try
+    End Sub
+
 End Class
