@@ -486,7 +486,7 @@ Partial Class frmMain
                     Return
                 End If
                 If pnlKeyIndicatorsLevel1.Visible Or pnlKeyIndicatorsLevel2.Visible Or pnlKeyIndicatorsLevel3.Visible Or pnlKeyIndicatorsLevel4.Visible Or pnlAlerts.Visible Then
-                    btnKeyIndicatorsRefresh.Visible = True
+                    SetVisible(btnKeyIndicatorsRefresh, True)
                 End If
             Catch ex As Exception
 
@@ -573,7 +573,7 @@ Partial Class frmMain
             cSession.DepartmentList = dsdepartment
 
             ' Start shift management
-            EnableShiftMenuItems()
+            Me.Invoke(New MethodInvoker(AddressOf EnableShiftMenuItems))
 
 
             StartOcius()

@@ -472,8 +472,8 @@ Partial Public Class frmMain
             UpdateAppConfig(sender)
 
 
-            objAssembly = Assembly.LoadFrom("Salestar.View.Accounts.dll")
-            objType = objAssembly.GetType("Salestar.View.Accounts.frmGPByTariffCategory")
+            objAssembly = Assembly.LoadFrom("Calritro.View.Accounts.dll")
+            objType = objAssembly.GetType("Calritro.View.Accounts.frmGPByTariffCategory")
             objForm = Activator.CreateInstance(objType)
 
 

@@ -185,7 +185,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' After sign-in (and again after a sign-out and sign-in): the welcome line, the loads of the
     ''' signed-in employee's data in the background (rights, then the navigation's security; key
-    ''' indicators; dashboard; messages, tasks and alerts; business services; idle time), the timers,
+    ''' indicators; sale data; dashboard; messages, tasks and alerts; business services; idle time), the timers,
     ''' and the employee's default screen (cSession.UserDefaultScreen, a button's name).
     ''' </summary>
     Public Sub LoadMain()
@@ -194,9 +194,12 @@ Partial Public Class frmMain
             lblUserName.Text = cSession.LogedInSiteName & " - " & cSession.LogedInWorkstationReference
             HideKeyIndicatorElements()
             bCallingMethodsAtLogin = True
-            InitialiseProgress(2)
+            ' The sale data (cSession.dsCache, which the till reads) loads with them, as RefreshSalesData loads it.
+            cSession.bRefreshDataAfterSaleInProgress = True
+            InitialiseProgress(3)
             BackgroundWorker2.RunWorkerAsync()
             BackgroundWorker1.RunWorkerAsync()
+            BackgroundWorker3.RunWorkerAsync()
             BackgroundWorker4.RunWorkerAsync()
             bgwMessageNew.RunWorkerAsync()
             bgwAlerts.RunWorkerAsync()

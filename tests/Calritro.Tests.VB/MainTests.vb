@@ -16,13 +16,17 @@ Public Class MainTests
 
     Private Shared ReadOnly SettingNames As String() = {"ServerPath", "LastLoginSiteName", "LastLoginSiteID", "LastLoginLanguageName", "LastLoginLanguageID", "LastLoginCultureCode", "bUseLanguageTranslation", "NoAttemptsBeforeLock", "InformUserAccountLocksTo", "AdminID", "bMessageBoxOptions"}
 
-    Private Shared Function StartServer(ByVal dsExtra As DataSet, ByRef iPort As Integer) As CalritroServices.Server
+    ''' <summary>The stand-in on a free port, holding data.xml's tables and dsExtra's (or dsExtra alone when bWhole).</summary>
+    Private Shared Function StartServer(ByVal dsExtra As DataSet, ByRef iPort As Integer, Optional ByVal bWhole As Boolean = False) As CalritroServices.Server
         Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)
         Dim sDataFile As String = Path.Combine(sFolder, "data.xml")
         If dsExtra IsNot Nothing Then
-            Dim dsServer As New DataSet
-            dsServer.ReadXml(sDataFile)
-            dsServer.Merge(dsExtra)
+            Dim dsServer As DataSet = dsExtra
+            If Not bWhole Then
+                dsServer = New DataSet
+                dsServer.ReadXml(sDataFile)
+                dsServer.Merge(dsExtra)
+            End If
             sDataFile = Path.GetTempFileName()
             dsServer.WriteXml(sDataFile, XmlWriteMode.WriteSchema)
         End If
@@ -123,6 +127,244 @@ Public Class MainTests
         Dim lstMessages As List(Of String) = SignIn("admin")
         Assert.Equal({"You don't have license for selected site, Please contact your administrator. "}, lstMessages)
         Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is callarel.frmMainTabbed)
+    End Sub
+
+    ''' <summary>
+    ''' data.xml with what the main window, its background loads and its prompts read after sign-in:
+    ''' the company, site, employee and channel columns, the tables sign-in hands on, a newer version
+    ''' of the program, no messages or tasks, the employee's rights and lists, the last shift (of
+    ''' today, open or closed) and the sale data. The stand-in answers a table by its name, or to
+    ''' the methods its Methods property lists.
+    ''' </summary>
+    Private Shared Function MainWindowData(ByVal iFunctionIDs As Integer(), ByVal bShiftClosed As Boolean) As DataSet
+        Dim ds As New DataSet
+        ds.ReadXml(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim AddColumn = Sub(tbl As DataTable, sName As String, oValue As Object)
+                            tbl.Columns.Add(sName, oValue.GetType())
+                            For Each dr As DataRow In tbl.Rows
+                                dr(sName) = oValue
+                            Next
+                        End Sub
+        Dim AddTable = Function(sName As String, sAnsweredBy As String, sColumns As String()) As DataTable
+                           Dim tbl As DataTable = ds.Tables.Add(sName)
+                           If sAnsweredBy <> "" Then tbl.ExtendedProperties("Methods") = sAnsweredBy
+                           For Each sColumn As String In sColumns
+                               tbl.Columns.Add(sColumn)
+                           Next
+                           Return tbl
+                       End Function
+        AddColumn(ds.Tables("tblCompany"), "bShowTargetsAsPercentageOnly", False)
+        For Each sFlag As String In {"bCompanyManagement", "bSiteManagement", "bSaleStaff", "bAccountManagement", "bSupplierReturnsNotification", "bPendingSupplierCreditNotes", "bStockAgeNortification", "bNoProofNotification", "bPendingCallsNotification", "bUnallocatedRenewalsNotification", "bStockTakeNotification"}
+            AddColumn(ds.Tables("tblEmployee"), sFlag, False)
+        Next
+        AddColumn(ds.Tables("tblSite"), "bVirtualWareHouse", False)
+        AddColumn(ds.Tables("tblSite"), "UsePaymentIntegration", False)
+        AddColumn(ds.Tables("tblAllChannelList"), "bActive", True)
+        For Each sFlag As String In {"IsActive", "isAvailableForSale", "isdefault"}
+            AddColumn(ds.Tables("tblLocation"), sFlag, 1)
+        Next
+        ds.Tables("tblSystemSetting").Rows.Add(74, "Idle time", "0")
+        AddColumn(ds.Tables("tblCampaignCode"), "CampaignStatusID", 0)
+        AddColumn(ds.Tables("tblSiteIntegrationSupplierDetails"), "IntegrationTypeID", 0)
+        AddTable("tblRetailVersion", "", {"RetailLatestVersionNew"}).Rows.Add("9999.0.0.0")
+        AddTable("tblMessage", "", {"MessageID", "bHasRead", "SenderFirstName", "MessageHeader"})
+        AddTable("tblTask", "", {"TaskID", "TaskStatusID", "Description"})
+        For Each sName As String In {"tblTrackableFormat", "tblCustomerMandatoryField", "tblFulfilmentSaleRule", "tblFulfilmentSaleRuleDetail", "tblInventoryAudit", "tblInventoryAuditDetail", "tblLeadMandatoryFields", "tblSupplier", "tblDepartment"}
+            AddTable(sName, "InitialisationRetailSecondaryByteList", {})
+        Next
+        AddTable("tblApplicationPermissions", "InitialisationRetailSecondaryByteList", {"AccessWebApps"}).Rows.Add(False)
+        AddTable("tblEbusinessProcess", "InitialisationRetailSecondaryByteList", {"EbusinessProcessID"})
+        AddTable("tblProductCategory", "InitialisationRetailSecondaryByteList", {"ProductCategoryID"})
+        AddTable("tblPaymentMethod", "InitialisationRetailSecondaryByteList", {"PaymentMethodID"})
+        Dim tblFunction As DataTable = AddTable("tblEmployeeFunction", "InitialisationRetailSecondaryByteList", {"FunctionID", "bIsOverride"})
+        For Each iFunctionID As Integer In iFunctionIDs
+            tblFunction.Rows.Add(iFunctionID, False)
+        Next
+        AddTable("tblLastShift", "ShiftLastSelect", {"ShiftID", "IsClosed", "bShiftNotUse", "ShiftStartedTime", "ShiftStartingTime"}).Rows.Add(5, bShiftClosed, False, Date.Today.ToString("s"), Date.Today.ToString("s"))
+        AddTable("tblProduct", "SaleInitialDataByteList", {"ProductID", "ebusinessprocessid"})
+        AddTable("tblInventory", "SaleInitialDataByteList", {"ProductID", "CreatedDate"})
+        AddTable("tblTrackableItem", "SaleInitialDataByteList", {"ProductID"})
+        AddTable("tblProductClassTracking", "SaleInitialDataByteList", {})
+        AddTable("tblLoyaltyPromotions", "LoadPromotions", {"PromotionID"})
+        Return ds
+    End Function
+
+    ''' <summary>
+    ''' The session as frmLogin's OK leaves it once the licence check has passed (the server's
+    ''' sign-in tables in dsInitData), before it runs mCommon.Main.
+    ''' </summary>
+    Private Shared Sub SignInAsFrmLoginDoes(ByVal dsInitData As DataSet, ByVal iPort As Integer)
+        cSession.DealerCode = "D1"
+        cSession.ServerPath = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
+        Common.oWS = New ws.wsMain With {.Url = cSession.ServerPath}
+        cSession.SystemSettings = New DataSet
+        cSession.SystemSettings.Tables.Add(dsInitData.Tables("tblSystemSetting").Copy())
+        cSession.SiteList = New DataSet
+        cSession.SiteList.Tables.Add(dsInitData.Tables("tblSite").Copy())
+        cSession.LoggedInSite = New DataSet
+        cSession.LoggedInSite.Merge(dsInitData.Tables("tblSite").Select("SiteID = 1"))
+        cSession.LoggedInLanguage = New DataSet
+        cSession.LoggedInLanguage.Merge(dsInitData.Tables("tblLanguage").Select("LanguageID = 1"))
+        cSession.AllChannelList = New DataSet
+        cSession.AllChannelList.Tables.Add(dsInitData.Tables("tblAllChannelList").Copy())
+        cSession.NetworksList = New DataSet
+        cSession.NetworksList.Tables.Add(dsInitData.Tables("tblNetwork").Copy())
+        cSession.bWorkstationRegistered = True
+        cSession.bWorkstationActive = True
+        cSession.LogedInWorkstationID = 1
+        cSession.LogedInWorkstationReference = "T1"
+        cSession.LogedInEmployeeID = 1
+        cSession.UserName = "Administrator"
+        cSession.Password = Common.EncodePassword("admin")
+        cSession.LogedInSiteID = 1
+        cSession.LogedInSiteName = "Head Office"
+        cSession.UserProfileID = 0
+        callarel.mCommon.LoadGlobalInformation(dsInitData)
+    End Sub
+
+    Private Shared Sub SignOutOfTheSession()
+        Common.oWS = Nothing
+        cSession.ServerPath = Nothing
+        cSession.ClearStaticVariables()
+        cSession.SystemSettings = Nothing
+        cSession.CompanyData = Nothing
+        cSession.EmployeeData = Nothing
+        cSession.EmployeeFunction = Nothing
+        cSession.LoggedInSite = Nothing
+        cSession.bRefreshDataAfterSaleInProgress = False
+    End Sub
+
+    ''' <summary>
+    ''' mCommon.Main (what frmLogin runs after the licence check) against a stand-in holding dsServer:
+    ''' each message box is answered No and kept; once the main window has opened and its
+    ''' background loads (rights, shift, sale data) and the prompts after them are done, "main
+    ''' window" is kept and each step runs on it, 2 s apart; then the screens and the window are let
+    ''' go unasked (a screen's own closing questions are no part of this). With cross-thread checks:
+    ''' a control used from a background load throws instead of working by chance. An exception of
+    ''' a step or of the window's thread goes to lstErrors (thrown from a timer it ends the run).
+    ''' </summary>
+    Private Shared Function RunMain(ByVal dsServer As DataSet, ByVal lstErrors As List(Of Exception), ParamArray oSteps As Action(Of callarel.frmMain)()) As List(Of String)
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, iPort, True)
+        Dim lstMessages As New List(Of String)
+        Dim iStep As Integer = -1
+        Dim dtNext As Date = Date.Now.AddSeconds(30)
+        Dim oTimer As New Timer With {.Interval = 100}
+        AddHandler oTimer.Tick, Sub()
+                                    Try
+                                        For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                            If oForm.GetType().Name.Contains("MessageBox") Then
+                                                Dim fText As FieldInfo = oForm.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                                lstMessages.Add(If(fText Is Nothing, oForm.Text, CStr(fText.GetValue(oForm))))
+                                                oForm.DialogResult = DialogResult.No
+                                                oForm.Close()
+                                                Exit Sub
+                                            End If
+                                        Next
+                                        Dim oTabbed As callarel.frmMainTabbed = Application.OpenForms.OfType(Of callarel.frmMainTabbed)().FirstOrDefault(Function(f) f.Visible)
+                                        If oTabbed Is Nothing Then Exit Sub
+                                        Dim oMain As callarel.frmMain = Application.OpenForms.OfType(Of callarel.frmMain)().First()
+                                        If iStep = -1 Then
+                                            If Date.Now < dtNext AndAlso (oMain.Controls.Find("btnShift", True)(0).Text = "Shift" OrElse cSession.bRefreshDataAfterSaleInProgress) Then Exit Sub
+                                            iStep = 0
+                                            dtNext = Date.Now.AddSeconds(1.5)
+                                        ElseIf Date.Now >= dtNext Then
+                                            If iStep = 0 Then lstMessages.Add("main window")
+                                            If iStep < oSteps.Length Then
+                                                iStep += 1
+                                                dtNext = Date.Now.AddSeconds(2)
+                                                oSteps(iStep - 1)(oMain)
+                                            Else
+                                                For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                                    If oForm IsNot oTabbed AndAlso oForm IsNot oMain Then oForm.Dispose()
+                                                Next
+                                                oTabbed.Dispose()
+                                            End If
+                                        End If
+                                    Catch ex As Exception
+                                        lstErrors.Add(ex)
+                                    End Try
+                                End Sub
+        Dim oThreadErrors As Threading.ThreadExceptionEventHandler = Sub(sender, e) lstErrors.Add(e.Exception)
+        Dim bCrossThreadChecks As Boolean = Control.CheckForIllegalCrossThreadCalls
+        Try
+            SignInAsFrmLoginDoes(dsServer, iPort)
+            ' The shift prompt reads the server's last shift from a timer, where an error ends a run
+            ' under Mono: the stand-in must answer it.
+            Assert.True(Common.oWS.ShiftLastSelect(-1, 1, 1, "D1").Tables("tblLastShift") IsNot Nothing, "The stand-in answers no tblLastShift to ShiftLastSelect (Methods).")
+            Control.CheckForIllegalCrossThreadCalls = True
+            AddHandler Application.ThreadException, oThreadErrors
+            oTimer.Start()
+            callarel.mCommon.Main(New DataSet)
+            ' Letting the main window go ends the program (its FormClosing calls Application.Exit):
+            ' the quit message that leaves is taken here, not by the next modal box.
+            Application.DoEvents()
+        Finally
+            oTimer.Dispose()
+            RemoveHandler Application.ThreadException, oThreadErrors
+            Control.CheckForIllegalCrossThreadCalls = bCrossThreadChecks
+            oServer.Stop()
+            SignOutOfTheSession()
+        End Try
+        Return lstMessages
+    End Function
+
+    ''' <summary>
+    ''' The main window, after the newer version's prompt, for an employee with the rights of the
+    ''' till, banking and shift buttons: its background loads leave the open shift's button and no
+    ''' error box; the Accounts band's Banking button opens frmBanking owned by the main window, and
+    ''' the Sales band's Retail button the till.
+    ''' </summary>
+    <Fact>
+    Public Sub MainWindow_LoadsTheShiftAndItsBandsOpenBankingAndTheTill()
+        Dim lstErrors As New List(Of Exception)
+        Dim sShiftButton As String = Nothing
+        Dim oMainShown As callarel.frmMain = Nothing
+        Dim oBanking As callarel.frmBanking = Nothing
+        Dim oTill As callarel.frmRetailNew = Nothing
+        Dim Click = Sub(oMain As callarel.frmMain, sBand As String, sButton As String)
+                        Dim oBar As Object = oMain.Controls.Find("NaviBarButtonLeft", True)(0)
+                        oBar.ActiveBand = oMain.Controls.Find(sBand, True)(0)
+                        oMain.BeginInvoke(New MethodInvoker(AddressOf CType(oMain.Controls.Find(sButton, True)(0), Button).PerformClick))
+                    End Sub
+        Dim lstMessages As List(Of String) = RunMain(MainWindowData({2157, 2065, 2005}, False), lstErrors,
+            Sub(oMain)
+                oMainShown = oMain
+                sShiftButton = oMain.Controls.Find("btnShift", True)(0).Text
+                Click(oMain, "NaviBandAccounts", "btnBanking")
+            End Sub,
+            Sub(oMain)
+                oBanking = Application.OpenForms.OfType(Of callarel.frmBanking)().FirstOrDefault()
+                Click(oMain, "NaviBandSales", "btnRetail")
+            End Sub,
+            Sub(oMain) oTill = Application.OpenForms.OfType(Of callarel.frmRetailNew)().FirstOrDefault())
+        ' The server's newer version is offered (this test's host reports its own version, which
+        ' only a prompt in the first parts' comparison gets past), and No goes on to the window.
+        Assert.StartsWith("New version of ", lstMessages(0))
+        Assert.Equal("main window", lstMessages(1))
+        Assert.Equal("Shift Close", sShiftButton)
+        Assert.NotNull(oBanking)
+        Assert.Same(oMainShown, oBanking.CalritroOwner)
+        Assert.NotNull(oTill)
+    End Sub
+
+    ''' <summary>
+    ''' The main window when the last shift is closed: its background load of the shift (whose
+    ''' buttons it sets on the window's own thread) offers to open a shift and no sale.
+    ''' </summary>
+    <Fact>
+    Public Sub MainWindow_WithTheLastShiftClosed_OffersAShiftAndNoSale()
+        Dim lstErrors As New List(Of Exception)
+        Dim sShiftButton As String = Nothing
+        Dim bRetail As Boolean = True
+        RunMain(MainWindowData({2157, 2065, 2005}, True), lstErrors,
+            Sub(oMain)
+                sShiftButton = oMain.Controls.Find("btnShift", True)(0).Text
+                bRetail = oMain.Controls.Find("btnRetail", True)(0).Enabled
+            End Sub)
+        Assert.Empty(lstErrors)
+        Assert.Equal("Shift Open", sShiftButton)
+        Assert.False(bRetail)
     End Sub
 
     ''' <summary>The session as frmLogin leaves it, against a stand-in holding dsExtra's tables too.</summary>
