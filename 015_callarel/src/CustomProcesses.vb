@@ -12,9 +12,9 @@ Partial Public Class CustomProcesses : Inherits System.Windows.Forms.Panel
     Private _DealGP As String
 
     Private _DealTitleFont As Font
-    Private _DealDescriptionFont As Font
-    Private _DealPriceFont As Font
-    Private _DealGPFont As Font
+    Private _DealDescriptionFont As Font = Control.DefaultFont
+    Private _DealPriceFont As Font = Control.DefaultFont
+    Private _DealGPFont As Font = Control.DefaultFont
 
     Private _HandsetImage As Image
     Private _BackgroundImageOriginal As Image
@@ -211,6 +211,8 @@ Partial Public Class CustomProcesses : Inherits System.Windows.Forms.Panel
     End Sub
 
     Private Sub PaintLink()
+        ' Added once: a link added on every paint paints its panel again and adds another.
+        If Me.Controls.OfType(Of LinkLabel).Any() Then Exit Sub
         Dim linkLabel1 As New LinkLabel()
         linkLabel1.Location = New Point(90, 32)
         linkLabel1.Text = LinkName

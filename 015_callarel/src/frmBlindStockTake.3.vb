@@ -447,7 +447,8 @@ Partial Public Class frmBlindStockTake
             lblDispalyScanedProductName.Text = ""
             bWithDiscrepancies = False
 
-            For Each iIndex As Integer In chkListProductDepartments.CheckedIndices
+            ' A copy of the indices: Mono's CheckedIndices is live, and unticking changes it.
+            For Each iIndex As Integer In chkListProductDepartments.CheckedIndices.Cast(Of Integer).ToList()
                 chkListProductDepartments.SetItemChecked(iIndex, False)
             Next
 

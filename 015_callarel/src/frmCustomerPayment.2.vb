@@ -245,10 +245,11 @@ Partial Public Class frmCustomerPayment
 
             Dim recordToValidate As DataRow
 
-            mdtPayment = Value
+            ' The form edits a copy of the till's payments in a DataSet of its own (the till merges it back).
+            mdtPayment = Value.Copy()
             mdvPayment = mdtPayment.DefaultView
-            ' The till's payments: their DataSet (payments, cards, vouchers) is the one the form edits.
-            If mdspayments Is Nothing Then mdspayments = mdtPayment.DataSet
+            If mdspayments Is Nothing Then mdspayments = New DataSet
+            mdspayments.Tables.Add(mdtPayment)
 
             ' Rows cannot be added or removed through this view, so the total computed here stays
             ' in line with the rows shown.

@@ -73,7 +73,9 @@ Partial Public Class frmCustomerPayment
             Return mdtPaymentCard
         End Get
         Set(ByVal value As DataTable)
-            mdtPaymentCard = value
+            mdtPaymentCard = value.Copy()
+            If mdspayments Is Nothing Then mdspayments = New DataSet
+            mdspayments.Tables.Add(mdtPaymentCard)
         End Set
     End Property
 

@@ -87,16 +87,16 @@ Public Class frmFulfilmentSaleRule
                     Select Case drRule.Item("FulfilmentSaleRuleID")
                         Case 1
                             lvItem.Group = lstRules.Groups("lvgInternet")
-                            Me.lstRules.Groups("lvgInternet").Items.Add(lvItem)
+                            If Not Me.lstRules.Groups("lvgInternet").Items.Contains(lvItem) Then Me.lstRules.Groups("lvgInternet").Items.Add(lvItem)
                         Case 2
                             lvItem.Group = lstRules.Groups("lvgInternet")
-                            Me.lstRules.Groups("lvgInternet").Items.Add(lvItem)
+                            If Not Me.lstRules.Groups("lvgInternet").Items.Contains(lvItem) Then Me.lstRules.Groups("lvgInternet").Items.Add(lvItem)
                         Case 3
                             lvItem.Group = lstRules.Groups("lvgCallCentre")
-                            Me.lstRules.Groups("lvgCallCentre").Items.Add(lvItem)
+                            If Not Me.lstRules.Groups("lvgCallCentre").Items.Contains(lvItem) Then Me.lstRules.Groups("lvgCallCentre").Items.Add(lvItem)
                         Case 4
                             lvItem.Group = lstRules.Groups("lvgCallCentre")
-                            Me.lstRules.Groups("lvgCallCentre").Items.Add(lvItem)
+                            If Not Me.lstRules.Groups("lvgCallCentre").Items.Contains(lvItem) Then Me.lstRules.Groups("lvgCallCentre").Items.Add(lvItem)
                     End Select
                     ' Assigning a group does not display the item; it must also be in
                     ' lstRules.Items.

@@ -102,9 +102,9 @@ Partial Public Class frmInvoice
 
             If Not IsDBNull(drvInvoice("ChannelID2")) And Not IsDBNull(drvInvoice("Name")) Then
 
-                ' The channel ID is held in an Int16, so a value above 32767 overflows and ends in
-                ' the Catch.
-                Dim channelID As Int16 = drvInvoice("ChannelID2")
+                ' Held as an Integer like the list's ChannelID column: Mono selects the list item
+                ' only by a value of the column's own type.
+                Dim channelID As Integer = drvInvoice("ChannelID2")
                 Dim channelName As String = drvInvoice("Name")
 
                 Dim dtChannel As New DataTable

@@ -83,4 +83,29 @@ Partial Public Class frmInvoice
         End Try
     End Sub
 
+    ''' <summary>The Export button itself drops down its choices (Save to Computer).</summary>
+    Private Sub tsSplitbtnExport_ButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles tsSplitbtnExport.ButtonClick
+        tsSplitbtnExport.ShowDropDown()
+    End Sub
+
+    ''' <summary>
+    ''' Saves the shown invoice as a PDF (mInvoicePrinting.ExportInvoice), named by its reference, in the
+    ''' export folder of system setting 1066 (the item is hidden without one).
+    ''' </summary>
+    Private Sub tsmiSaveToLocalPC_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmiSaveToLocalPC.Click
+        Try
+            If DsSelectedInvoice Is Nothing OrElse Not DsSelectedInvoice.Tables.Contains("tblInvoice") OrElse DsSelectedInvoice.Tables("tblInvoice").Rows.Count = 0 Then Exit Sub
+            Dim drInvoice As DataRow = DsSelectedInvoice.Tables("tblInvoice").Rows(0)
+            Dim sFile As String = IO.Path.Combine(mInvoiceExportURLPath, drInvoice("InvoiceReference").ToString() & ".pdf")
+            Me.Cursor = Cursors.WaitCursor
+            If mInvoicePrinting.ExportInvoice(drInvoice, sFile) Then
+                MessageBox.Show("The invoice is saved as " & sFile, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
 End Class

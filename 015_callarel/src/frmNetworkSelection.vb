@@ -5,8 +5,8 @@ Imports Calritro.View.Common
 ''' <summary>
 ''' Adds a connection to the retail sale on the network the user picks (frmRetailNew's Add
 ''' Connection, a scanned connection product): the network is chosen in frmNetworkSelect, then the
-''' connection wizard opens on the sale's own connection, component, insurance, proof and credit
-''' check tables, which it fills. TariffAndOption and CreditClass are the wizard's credit check for
+''' connection wizard (Vodafone's own for Vodafone) opens on the sale's own connection, component,
+''' insurance, proof and credit check tables, which it fills. TariffAndOption and CreditClass are the wizard's credit check for
 ''' the sale to keep; isTMobileIntegration tells whether the connection went to T-Mobile.
 ''' Cancelling the network choice closes without a wizard. Opened from the main window with no sale,
 ''' the chosen network opens a new retail sale for the connection.
@@ -86,6 +86,22 @@ Public Class frmNetworkSelection
             Dim frmSale As New frmRetailNew(True, NetworkID, 0, mCommon.ConnectionTypes.NEW_)
             frmSale.CalritroOwner = CalritroOwner
             frmSale.Show()
+            Exit Sub
+        End If
+        ' Vodafone has a wizard of its own, which lists the tariffs of the network it is given.
+        If NetworkID = Common.NETWORK.VODAFONE Then
+            Using frmVodafone As New frmSaleConnectionWizardVodafone(mdtConnection, mdtConnectionComponent, mdtInsurance, mdtProof, mdtProofConnection, mdtProofCustomer, _
+                                                                     miSaleOrderID, miCustomerID, msSalesPerson, mbShowHandsetTariffMatrix, mdtCreditCheck, True)
+                frmVodafone.NetworkID = NetworkID
+                frmVodafone.CalritroOwner = If(CalritroOwner, CType(Me, Form))
+                frmVodafone.StartPosition = FormStartPosition.CenterParent
+                frmVodafone.AllowViewProofs = mbAllowViewProofs
+                If miProductIDs IsNot Nothing Then frmVodafone.ProductIDs = miProductIDs
+                If miCustomerID <> 0 Then frmVodafone.SaleCustomer = mdrSaleCustomer
+                frmVodafone.ShowDialog()
+                TariffAndOption = frmVodafone.TariffAndOption
+                CreditClass = frmVodafone.CreditClass
+            End Using
             Exit Sub
         End If
         Using frmWizard As New frmSaleConectionWizardNEW(mdtConnection, mdtConnectionComponent, mdtInsurance, mdtProof, mdtProofConnection, mdtProofCustomer, _

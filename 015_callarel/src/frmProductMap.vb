@@ -141,10 +141,9 @@ Public Class frmProductMap
                 ds.Merge(dt)
                 ds = oWS.ProductSupplierCodeUpdate(ds, iNetworkID, cSession.DealerCode)
             End If
-            ' The owner must be a frmConnectionImportNew. Otherwise the cast throws, the catch
-            ' swallows it and the dialog stays open.
-            CType(SalestarOwner, frmConnectionImportNew).dtMapProduct = dtMapProduct
-            CType(SalestarOwner, frmConnectionImportNew).dtProduct = dtProduct
+            ' The connection import that opened the dialog (its owner) takes the mapping back.
+            CObj(Owner).dtMapProduct = dtMapProduct
+            CObj(Owner).dtProduct = dtProduct
             Me.Close()
         Catch ex As Exception
         End Try

@@ -75,6 +75,7 @@ Partial Public Class frmRetailNew
                     End If
                 End If
             End If
+            If lstHotDeals Is Nothing Then lstHotDeals = New List(Of Deal)
             For Each Deal In lstHotDeals
                 ' The label is rebuilt from Name and Total on every bind, so rewriting cached
                 ' deals does not stack text. Example: Name "Gold", symbol "£" and Total 25.5 give

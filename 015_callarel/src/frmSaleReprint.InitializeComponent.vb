@@ -188,6 +188,12 @@ Partial Class frmSaleReprint
         Me.ClientSize = New System.Drawing.Size(672, 456)
         Me.Name = "frmSaleReprint"
         Me.Text = "Sale Reprint"
+        ' The screen's handlers that carry no Handles clause: search, print, cancel and the job boxes.
+        AddHandler Me.btnSearch.Click, AddressOf Me.btnSearch_Click
+        AddHandler Me.btnPrint.Click, AddressOf Me.btnPrint_Click
+        AddHandler Me.btnCancel.Click, AddressOf Me.btnCancel_Click
+        AddHandler Me.chkReceipt.Click, AddressOf Me.chkReceipt_Click
+        AddHandler Me.chkCashbackVoucher.Click, AddressOf Me.chkCashbackVoucher_Click
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub

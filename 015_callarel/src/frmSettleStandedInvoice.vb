@@ -264,6 +264,8 @@ Public Class frmSettleStandedInvoice
     End Sub
 
     Private Sub dgvAccount_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgvAccount.CellValueChanged
+        ' The tick is still an edit of the row until it is ended; the totals read the rows.
+        If dgvAccount.DataSource IsNot Nothing Then BindingContext(dgvAccount.DataSource).EndCurrentEdit()
         CalculateTotals()
     End Sub
 

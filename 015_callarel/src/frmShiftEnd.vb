@@ -420,6 +420,9 @@ Public Class frmShiftEnd
             SetCalculatedAmounts(ds)
             ' Stops the grid from offering a blank new row.
             ds.Tables("tblShiftDetail").DefaultView.AllowNew = False
+            ' Unbound first: Mono's grid keeps the row count it had when the rows were cleared for a
+            ' save and is not refreshed by binding the same view again.
+            dgDetail.DataSource = Nothing
             dgDetail.DataSource = ds.Tables("tblShiftDetail").DefaultView
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")

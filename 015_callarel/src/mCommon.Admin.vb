@@ -17,8 +17,25 @@ Partial Public Module mCommon
         Dim oColumn As DataGridViewColumn = Calritro.View.Common.mCommon.AddDataGridViewColumn(HeaderText, FieldName, Width, Alignment, [ReadOnly], eColumnType, sFormat, ilIcons, DataList, DisplayMember, ValueMember, SortMode, DefaultNewRowValue, cmsContextMenuStrip, IsFrozen, DispalyIndex, IsVisible, MaxLengthofTextBox, defualtImage, IsWrapText)
         ' An icon column leaves the cells without an image blank.
         If ColumnType = GridColumnType.IconOnlyColumn Then oColumn.DefaultCellStyle.NullValue = Nothing
+        If ColumnType = GridColumnType.IconOnlyColumn Then oColumn.CellTemplate = New BlankImageCell
         Return oColumn
     End Function
+
+    ''' <summary>
+    ''' An image cell that shows its style's NullValue image, or nothing, where the row holds no image
+    ''' (DBNull, or the new row), as Windows Forms does; Mono's cell converts the empty value and
+    ''' fails to paint.
+    ''' </summary>
+    Friend Class BlankImageCell
+        Inherits DataGridViewImageCell
+
+        Private Shared ReadOnly imgBlank As Image = New Bitmap(1, 1)
+
+        Protected Overrides Function GetFormattedValue(ByVal value As Object, ByVal rowIndex As Integer, ByRef cellStyle As DataGridViewCellStyle, ByVal valueTypeConverter As System.ComponentModel.TypeConverter, ByVal formattedValueTypeConverter As System.ComponentModel.TypeConverter, ByVal context As DataGridViewDataErrorContexts) As Object
+            If value Is Nothing OrElse IsDBNull(value) Then Return If(TryCast(cellStyle.NullValue, Image), imgBlank)
+            Return MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context)
+        End Function
+    End Class
 
     ''' <summary>
     ''' The items of a web-service list as one table named after the array's element type, one

@@ -40,9 +40,10 @@ Partial Public Module Common
     End Sub
 
     ''' <summary>tblNetwork.NetworkID of the networks the retail screen picks a wizard for (5 T-Mobile,
-    ''' as the connection import and customer panel test it).</summary>
+    ''' 1 Vodafone, as the connection import and customer panel test them).</summary>
     Public Enum NETWORK
         T_MOBILE = 5
+        VODAFONE = 1
     End Enum
 
     ''' <summary>The e-business process of the connections the generic connection wizard makes (13, as

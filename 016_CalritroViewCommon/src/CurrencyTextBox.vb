@@ -22,6 +22,8 @@ Public Class CurrencyTextBox
         lblSymbol.Cursor = Cursors.IBeam
         Me.Controls.Add(lblSymbol)
         ShowSymbol()
+        ' A new box holds an amount of nothing, as the forms parse its text from the start.
+        Me.Text = FormatAmount(0D)
     End Sub
 
     ''' <summary>

@@ -155,7 +155,9 @@ namespace CalritroServices
                 bool customerSave = method.Name.StartsWith("CustomerSave") && sentData != null && sentData.Tables.Contains("tblCustomer") &&
                                     sentData.Tables["tblCustomer"].Columns.Contains("CustomerID") && sentData.Tables["tblCustomer"].Rows.Count > 0;
                 if (customerSave) NumberNewCustomer(sentData);
-                foreach (DataSet data in values.Values.OfType<DataSet>().Concat(values.Values.OfType<byte[]>().Select(Decompress).Where(data => data != null))) MergeIntoHeld(data);
+                var saved = new Dictionary<string, object>();
+                foreach (DataSet data in values.Values.OfType<DataSet>().Concat(values.Values.OfType<byte[]>().Select(Decompress).Where(data => data != null)))
+                    MergeIntoHeld(data, saved);
                 if (method.Name == "EmployeeLoginWithLocking")
                     result = EmployeeLogin(values);
                 else if (customerSave)
@@ -163,7 +165,7 @@ namespace CalritroServices
                 else if (method.ReturnType == typeof(DataSet))
                     // A sent DataSet comes back, unless a held table's Methods property names the method (a preview worked out from it).
                     result = sentData != null && !heldData.Tables.Cast<DataTable>().Any(held => ((held.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name))
-                        ? sentData : TablesNamedIn(method.Name);
+                        ? sentData : TablesNamedIn(method.Name, saved);
                 else if (method.ReturnType == typeof(byte[]))
                     result = Compress(TablesNamedIn(method.Name));
                 else
@@ -386,13 +388,23 @@ namespace CalritroServices
             foreach (PropertyInfo property in Settable(value.GetType())) Walk(property.GetValue(value), visit);
         }
 
-        /// <summary>Merges the sent tables; like a database, a table already held keeps its columns (a form's display columns are dropped).</summary>
-        private void MergeIntoHeld(DataSet data)
+        /// <summary>Merges the sent tables; like a database, a table already held keeps its columns (a form's display columns are dropped).
+        /// The IDs of the rows each table sends are noted in saved.</summary>
+        private void MergeIntoHeld(DataSet data, Dictionary<string, object> saved)
         {
             try
             {
                 foreach (DataTable table in data.Tables)
+                {
+                    // Like a database, a new row without its own ID (none, or a client's negative one) gets the next one.
+                    DataColumn key = table.TableName.StartsWith("tbl") ? table.Columns[table.TableName.Substring(3) + "ID"] : null;
+                    if (key != null && key.DataType == typeof(int))
+                        foreach (DataRow row in table.Select("", "", DataViewRowState.Added).Where(row => row.IsNull(key) || (int)row[key] < 0))
+                            row[key] = Math.Max(MaxID(heldData.Tables[table.TableName], key.ColumnName), MaxID(table, key.ColumnName)) + 1;
+                    if (key != null)
+                        foreach (DataRow row in table.Select("", "", DataViewRowState.CurrentRows)) saved[key.ColumnName] = row[key];
                     heldData.Merge(table, false, heldData.Tables.Contains(table.TableName) ? MissingSchemaAction.Ignore : MissingSchemaAction.Add);
+                }
                 heldData.AcceptChanges();
             }
             catch (Exception ex)
@@ -402,16 +414,29 @@ namespace CalritroServices
             }
         }
 
+        private static int MaxID(DataTable table, string column)
+        {
+            return table == null || !table.Columns.Contains(column) ? 0 : table.Rows.Cast<DataRow>().Where(row => row.RowState != DataRowState.Deleted && !row.IsNull(column)).Select(row => Convert.ToInt32(row[column])).DefaultIfEmpty(0).Max();
+        }
+
         /// <summary>The held tables whose name, less its tbl prefix and any number after it, occurs in the method's name
         /// (SiteListNew: tblSite; ProductAvailabilityList: tblProductAvailability and tblProductAvailability1),
-        /// and those whose extended property "Methods" names the method among others ("LeadDataList,LeadList").</summary>
-        private DataSet TablesNamedIn(string methodName)
+        /// and those whose extended property "Methods" names the method among others ("LeadDataList,LeadList"); in such a
+        /// result table of no tbl prefix (RetailSaleMinimumData), a column named like the ID of a row the call saved gives that ID.</summary>
+        private DataSet TablesNamedIn(string methodName, Dictionary<string, object> saved = null)
         {
             var answer = new DataSet(heldData.DataSetName);
             foreach (DataTable table in heldData.Tables)
-                if (table.TableName.StartsWith("tbl") && methodName.Contains(table.TableName.Substring(3).TrimEnd("0123456789".ToCharArray()))
-                    || ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName))
-                    answer.Tables.Add(table.Copy());
+            {
+                bool listed = ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName);
+                if (!listed && !(table.TableName.StartsWith("tbl") && methodName.Contains(table.TableName.Substring(3).TrimEnd("0123456789".ToCharArray())))) continue;
+                DataTable result = table.Copy();
+                answer.Tables.Add(result);
+                if (listed && saved != null && !table.TableName.StartsWith("tbl"))
+                    foreach (DataRow row in result.Rows)
+                        foreach (DataColumn column in result.Columns)
+                            if (saved.ContainsKey(column.ColumnName)) row[column] = saved[column.ColumnName];
+            }
             return answer;
         }
 

@@ -516,4 +516,123 @@ Public Class AdminTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' As the main window's Company Workflow button opens it: the retail channel shows its
+    ''' placed step; a step dropped after it (its allowed predecessor) goes to the end of the
+    ''' channel, and saving sends it with its channel and position, and shows the saved steps.
+    ''' </summary>
+    <Fact>
+    Public Sub CompanyWorkflowSetup_ADroppedStepIsSavedAtTheEndOfItsChannel()
+        Dim dsServer As New DataSet("Server")
+        Dim tblPlaced As DataTable = Table(dsServer, "tblChannelSaleProcess", "ChannelSaleProcessID,SaleProcessID,ChannelID,Position", "bWithExtraDetail", "ProcessName")
+        tblPlaced.Columns("ChannelSaleProcessID").AutoIncrement = True
+        tblPlaced.Columns("ChannelSaleProcessID").AutoIncrementSeed = -1
+        tblPlaced.Columns("ChannelSaleProcessID").AutoIncrementStep = -1
+        tblPlaced.Columns("bWithExtraDetail").DefaultValue = False
+        tblPlaced.Rows.Add(1, 1, 1, 1, False, "Customer")
+        Table(dsServer, "tblChannel", "ChannelID", "bActive", "Name").Rows.Add(1, True, "Retail")
+        Dim tblProcess As DataTable = Table(dsServer, "tblSaleProcess", "SaleProcessID", "bWithExtraDetail", "Name")
+        tblProcess.ExtendedProperties("Methods") = "ListCompanyWorkflowLookup"
+        tblProcess.Rows.Add(1, False, "Customer")
+        tblProcess.Rows.Add(2, False, "Payment")
+        ' Payment may only follow Customer.
+        Dim tblBefore As DataTable = Table(dsServer, "tblPreviousProcesses", "SaleProcessID,SaleProcessBeforeID", "bMandatory")
+        tblBefore.ExtendedProperties("Methods") = "ListCompanyWorkflowLookup"
+        tblBefore.Rows.Add(2, 1, True)
+        Dim tblAllowed As DataTable = Table(dsServer, "tblSaleProcessChannel", "SaleProcessID,ChannelID", "bMandatory", "FlagToSetasUsedorNot,ProcessName,ChannelName")
+        tblAllowed.ExtendedProperties("Methods") = "ListCompanyWorkflowLookup"
+        tblAllowed.PrimaryKey = Nothing
+        tblAllowed.Rows.Add(1, 1, True, "", "Customer", "Retail")
+        tblAllowed.Rows.Add(2, 1, False, "", "Payment", "Retail")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCompanyWorkflowSetup()
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.WindowState = FormWindowState.Normal
+                frm.Show()
+                Application.DoEvents()
+                Assert.True(lstMessages.Count = 0, String.Join(" | ", lstMessages))
+                Dim flpRetail As FlowLayoutPanel = Control(Of FlowLayoutPanel)(frm, "flpRetailProcesses")
+                Assert.Equal({1}, flpRetail.Controls.OfType(Of callarel.CustomProcesses).Select(Function(c) CInt(c.Tag)).ToArray())
+                Dim lvw As ListView = Control(Of ListView)(frm, "lvwProcess")
+                Assert.Equal({"Customer", "Payment"}, lvw.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+
+                ' Payment dragged from the list onto the retail row.
+                Dim miDrop As MethodInfo = frm.GetType().GetMethod("flpRetailProcesses_DragDrop", BindingFlags.Instance Or BindingFlags.NonPublic)
+                miDrop.Invoke(frm, {flpRetail, New DragEventArgs(New DataObject(lvw.Items(1)), 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move)})
+                Assert.Empty(lstMessages)
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+
+                Assert.Equal({"Successfully saved."}, lstMessages.ToArray())
+                ' The stand-in hands its rows back as new ones, so the shown rows go back with the added one.
+                Assert.Matches("ChannelSaleProcessUpdate ds=DataSet\[tblChannelSaleProcess\(\d\),tblChannel\(1\)\] strDealerCode=D1", oLog.ToString())
+                Dim arrSaved As DataRow() = Common.oWS.ListChannelSaleProcess("D1").Tables("tblChannelSaleProcess").Select("SaleProcessID = 2")
+                Assert.Equal(1, arrSaved.Length)
+                Assert.Equal({1, 2}, {CInt(arrSaved(0)("ChannelID")), CInt(arrSaved(0)("Position"))})
+                ' The steps are shown again as saved.
+                Assert.Equal({1, 2}, flpRetail.Controls.OfType(Of callarel.CustomProcesses).Select(Function(c) CInt(c.Tag)).ToArray())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the marketing campaign's e-mail account button opens it with no account set: the
+    ''' company's sending account is shown; a user name that is no e-mail address is refused, and
+    ''' OK hands the entered account back.
+    ''' </summary>
+    <Fact>
+    Public Sub EmailAccountAuthentication_ShowsTheCompanyAccountAndHandsBackTheEnteredOne()
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            ' The company the main window keeps for the session.
+            cSession.CompanyData = New DataSet
+            Dim tblCompany As DataTable = Table(cSession.CompanyData, "tblCompany", "CompanyID,Port", "bSSL", "EmailSender,PassWord,OutgoingServer,BccEmailAddress")
+            tblCompany.Rows.Add(1, 25, True, "sales@example.com", "pw1", "smtp.example.com", "copy@example.com")
+            Using oCampaign As New Form, f As New callarel.frmEmailAccountAuthentication
+                f.SalestarOwner = oCampaign
+                f.StartPosition = FormStartPosition.CenterParent
+                f.UserName = "from@example.com"
+                f.Show()
+                Application.DoEvents()
+                Assert.Equal({"sales@example.com", "pw1", "smtp.example.com", "25", "copy@example.com"}, {"txtUserName", "txtPassword", "txtOutgoingServer", "txtPort", "txtBccEmail"}.Select(Function(s) Control(Of TextBox)(f, s).Text).ToArray())
+                Assert.True(Control(Of CheckBox)(f, "chkSSL").Checked)
+
+                Control(Of TextBox)(f, "txtUserName").Text = "sales"
+                Control(Of Button)(f, "btnOK").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Please enter valid user name"}, lstMessages.ToArray())
+                Assert.Equal(DialogResult.None, f.DialogResult)
+
+                Control(Of TextBox)(f, "txtUserName").Text = "shop@example.com"
+                Control(Of TextBox)(f, "txtPort").Text = "587"
+                Control(Of CheckBox)(f, "chkBlankPassword").Checked = True
+                Control(Of Button)(f, "btnOK").PerformClick()
+                Application.DoEvents()
+                Assert.Equal(DialogResult.OK, f.DialogResult)
+                Assert.Equal({"shop@example.com", "", "smtp.example.com", "copy@example.com"}, {f.UserName, f.PassWord, f.OutgoingServer, f.BBCEmail})
+                Assert.Equal(587, f.Port)
+                Assert.True(f.BlankPassword)
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.CompanyData = Nothing
+        End Try
+    End Sub
+
 End Class

@@ -52,7 +52,7 @@ Public Class ConnectionPickersTests
     Private Shared Function StartServer(ByVal dsServer As DataSet, ByVal oLog As StringWriter, ByRef sDataFile As String) As CalritroServices.Server
         sDataFile = Path.GetTempFileName()
         dsServer.WriteXml(sDataFile, XmlWriteMode.WriteSchema)
-        Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)
+        Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(ConnectionPickersTests).Assembly.CodeBase).LocalPath)
         Dim oServer As New CalritroServices.Server(sDataFile, {sFolder})
         Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
         oFreePort.Start()
@@ -198,6 +198,60 @@ Public Class ConnectionPickersTests
                 Assert.Equal("AB1 2CD", CStr(oWizard.Customer("PostCode")))
             End Using
         Finally
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The sale's product search checks a product's availability at the T-Point supplier (as
+    ''' frmProductSearchForChannels opens frmCheckAvalibilty): the supplier's code for the product
+    ''' goes to the integration service with the supplier's e-business login, and the answer is
+    ''' listed under the product's own name.
+    ''' </summary>
+    <Fact>
+    Public Sub CheckAvailability_SendsTheSuppliersCodeAndListsWhatTheSupplierHas()
+        Dim dsServer As New DataSet("Server")
+        Dim tblSupplier As DataTable = Table(dsServer, "tblSupplier", "SupplierID,ProductID", "Name,SupplierProductCode,LoginID,password,AddressToSend")
+        tblSupplier.Rows.Add(9, 55, "T-Point", "X55", "tpuser", "tppass", "http://127.0.0.1:1/tpoint")
+        Dim tblAvailability As DataTable = Table(dsServer, "tblProductAvailability", "QtyInStock", "ProductCode")
+        tblAvailability.Columns.Add("CostPrice", GetType(Decimal))
+        tblAvailability.Rows.Add(12, "X55", 99.5D)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        cSession.dsCache = New DataSet
+        Table(cSession.dsCache, "tblProduct", "ProductID", "Name").Rows.Add(55, "Phone X")
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As New Timer With {.Interval = 100}
+        AddHandler oAnswer.Tick, Sub()
+                                     For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                         Dim fText As Reflection.FieldInfo = oBox.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                         lstMessages.Add(If(fText Is Nothing, oBox.Text, CStr(fText.GetValue(oBox))))
+                                         oBox.Close()
+                                     Next
+                                 End Sub
+        oAnswer.Start()
+        Try
+            Using oSearch As New Form, frm As New callarel.frmCheckAvalibilty(9, 55, -1)
+                frm.SalestarOwner = oSearch
+                frm.Channel = "RETAIL"
+                frm.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Dim sCall As String = CallOf(oLog, "GetDSProductAvailability")
+                Assert.Contains("RETAIL", sCall)
+                Assert.Contains("tpuser", sCall)
+                Assert.Equal("T-Point", Control(Of Label)(frm, "lblSupplierName").Text)
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvResults")
+                Assert.Equal(1, dgv.Rows.Count)
+                Assert.Equal("Phone X", dgv.Rows(0).Cells("Name").Value)
+                Assert.Equal("X55", dgv.Rows(0).Cells("ProductCode").Value)
+                Assert.Equal(12, CInt(dgv.Rows(0).Cells("QtyInStock").Value))
+                Assert.False(CBool(dgv.Rows(0).Cells("unrecognised").Value))
+            End Using
+        Finally
+            oAnswer.Dispose()
+            cSession.dsCache = Nothing
             StopServer(oServer, sDataFile)
         End Try
     End Sub

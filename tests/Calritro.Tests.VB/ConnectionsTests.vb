@@ -497,4 +497,56 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Tariff change, as the connection's component screen opens it for the connection's tariff
+    ''' (frmAddRemoveConnectionComponent.SendForExchange): the current tariff is shown; the tariff
+    ''' the product search hands back is refused when it is the same one or of another product
+    ''' class, and shown as the new tariff when it fits; Exchange without a new tariff is refused.
+    ''' </summary>
+    <Fact>
+    Public Sub TariffChange_RefusesTheSameTariffOrAnotherClassAndShowsAFittingOne()
+        cSession.dsCache = New DataSet
+        Dim tblProduct As DataTable = Table(cSession.dsCache, "tblProduct", "ProductID,ProductTypeID,ProductClassID", , "Name")
+        tblProduct.Rows.Add(700, 2, 20, "Red 24m")
+        tblProduct.Rows.Add(701, 2, 20, "Red 12m")
+        tblProduct.Rows.Add(800, 2, 30, "Home broadband")
+        Dim tblComponent As New DataTable("tblConnectionComponent")
+        tblComponent.Columns.Add("ConnectionComponentID", GetType(Integer))
+        tblComponent.Columns.Add("ProductID", GetType(Integer))
+        tblComponent.Columns.Add("ComponentName", GetType(String))
+        Dim drTariff As DataRow = tblComponent.Rows.Add(5, 700, "Red 24m")
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            Using frm As New callarel.frmTariffChange
+                frm.drReturnItems = New DataRow() {drTariff}
+                frm.dtProduct = tblProduct
+                frm.ConnectionDefinition = 0
+                frm.NetworkID = 21
+                frm.Show()
+                Application.DoEvents()
+                Assert.Equal("Red 24m", Control(Of TextBox)(frm, "txtCurrentTariff").Text)
+
+                frm.SelectedProductIDsForExchange = New Integer() {700}
+                Assert.Null(frm.iSelectedProductIDs)
+                frm.SelectedProductIDsForExchange = New Integer() {800}
+                Assert.Null(frm.iSelectedProductIDs)
+                Assert.Equal("", Control(Of TextBox)(frm, "txtNewTariff").Text)
+                Control(Of Button)(frm, "btnExchange").PerformClick()
+                Assert.Equal({"Selected tariff and existing tariff should be different.",
+                              "Selected item does not match with the product class of the original item." & vbCrLf & "Please select another item for exchange.",
+                              "Please select a product to exchange."}, lstMessages.ToArray())
+
+                frm.SelectedProductIDsForExchange = New Integer() {701}
+                Assert.Equal({701}, frm.iSelectedProductIDs)
+                Assert.Equal("Red 12m", Control(Of TextBox)(frm, "txtNewTariff").Text)
+                Assert.Equal(3, lstMessages.Count)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.dsCache = Nothing
+        End Try
+    End Sub
+
 End Class

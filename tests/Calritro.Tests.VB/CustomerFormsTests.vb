@@ -227,9 +227,9 @@ Public Class CustomerFormsTests
     Private Shared Function CustomerServer() As DataSet
         Dim dsServer As New DataSet("Server")
         ' Columns ending in ID and the durations are numbers, those starting with a small b flags.
-        Dim AddTable = Function(sName As String, sAnsweredBy As String, sColumns As String) As DataTable
+        Dim AddTable = Function(sName As String, sMethods As String, sColumns As String) As DataTable
                            Dim tbl As DataTable = dsServer.Tables.Add(sName)
-                           tbl.ExtendedProperties("Methods") = sAnsweredBy
+                           tbl.ExtendedProperties("Methods") = sMethods
                            For Each sColumn As String In sColumns.Split(","c)
                                tbl.Columns.Add(sColumn, If(sColumn.EndsWith("ID") OrElse sColumn = "DurationForm" OrElse sColumn = "TimeWithEmployer", GetType(Integer),
                                                           If(sColumn.StartsWith("b") OrElse sColumn = "isValidated", GetType(Boolean), If(sColumn = "Birthday", GetType(Date), GetType(String)))))

@@ -430,10 +430,11 @@ Public Class DealersTests
     ''' As the main window's Dealer Payments button opens it: the dealers owed up to the cut-off
     ''' date are listed, and posting the ticked ones with bank details sends one refund payment
     ''' each (the amount owed, negative, on the dealer ledger) and hands the batch of dealers and
-    ''' payments to the server to allocate against their invoices.
+    ''' payments to the server to allocate against their invoices; the remittance advice previews
+    ''' the payment ticked in the BACS list.
     ''' </summary>
     <Fact>
-    Public Sub DealerPayments_PostingPaysTheTickedDealersAndAllocatesTheBatch()
+    Public Sub DealerPayments_PostingPaysTheTickedDealersAllocatesTheBatchAndShowsTheRemittanceAdvice()
         Dim dsServer As New DataSet("Server")
         Table(dsServer, "tblCompany", "CompanyID")
         Dim tblOwed As DataTable = Table(dsServer, "tblDealersToBePaid", "DealerID", "ToBePaid,CurAccBal", "Dealer,CustomerReference,AccountNumber,BBMNumber,BankSortCode,ExternalReference,AddressLine1,AddressLine2,AddressLine3,AddressLine4,CustomerFullAddress,State,Country,City,PostCode,AccountCode")
@@ -507,10 +508,37 @@ Public Class DealersTests
                 ' The BACS list shows the two payments.
                 Dim dgvBACS As DataGridView = Control(Of DataGridView)(frm, "dgvBACSpayments")
                 Assert.Equal({"Phones Direct", "Mobile World"}, dgvBACS.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("Dealer").Value)).ToArray())
+
+                ' The remittance advice (rptRemmitenceAdvice) of the payment ticked in the BACS
+                ' list, with the company's logo part (the company the main window keeps).
+                cSession.CompanyData = New DataSet
+                Table(cSession.CompanyData, "tblCompany", "CompanyID", , "Name").Rows.Add(1, "Calritro Phones")
+                dgvBACS.Rows(1).Cells("Selected").Value = True
+                Dim sAdvice As String = Nothing
+                Dim oViewer As New Timer With {.Interval = 150}
+                AddHandler oViewer.Tick, Sub()
+                                             For Each frmView As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) TypeOf f Is callarel.frmReportViewer AndAlso f.Visible).ToList()
+                                                 oViewer.Stop()
+                                                 sAdvice = Control(Of Control)(frmView, "crvReport").Controls(0).Text
+                                                 frmView.Close()
+                                             Next
+                                         End Sub
+                oViewer.Start()
+                Control(Of Button)(frm, "Button5").PerformClick()
+                Application.DoEvents()
+                oViewer.Dispose()
+                Assert.Equal({"Please confirm posting BACS payments to selected dealer(s)"}, lstMessages.ToArray())
+                Assert.NotNull(sAdvice)
+                Assert.StartsWith("rptRemmitenceAdvice", sAdvice)
+                Assert.Contains("Currency: £", sAdvice)
+                Assert.Matches("\n9  Mobile World  .*  80\.5  ", sAdvice)
+                Assert.DoesNotContain("Phones Direct", sAdvice)
+                Assert.Contains("Calritro Phones", sAdvice)
                 frm.Close()
             End Using
         Finally
             oTimer.Dispose()
+            cSession.CompanyData = Nothing
             StopServer(oServer, sDataFile)
         End Try
     End Sub
@@ -589,6 +617,498 @@ Public Class DealersTests
             End Using
         Finally
             oDialogs.Dispose()
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the customer history opens it for a card payment: the payment's history from the
+    ''' server is listed, the card number shows masked to its last five digits, and with setting
+    ''' 106 and right 1117 the full number can be shown, which the server logs for the customer.
+    ''' </summary>
+    <Fact>
+    Public Sub AccountHistory_ShowsTheMaskedCardAndLogsTheFullView()
+        Dim dsServer As New DataSet("Server")
+        Dim tblHistory As DataTable = Table(dsServer, "tblHistory", "HistoryID", , "string")
+        tblHistory.Rows.Add(1, "Payment PAY-7 taken by card")
+        tblHistory.Rows.Add(2, "Allocated to INV-3")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' Setting 106: card numbers are kept; the user may see them in full (1117).
+            cSession.SystemSettings.Tables("tblSystemSetting").Rows.Add(106, "True")
+            cSession.EmployeeFunction = New DataSet
+            Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID").Rows.Add(1117)
+            Dim drPayment As DataRow = Table(New DataSet, "tblCustomerTransaction", "PaymentID", , "PaymentType,Reference,Details,CardNumber,DetailsRef").Rows.Add(7, "Customer Payment", "PAY-7", "Visa", "4111111111111111", "")
+            Using oHistory As New Form, frmHistory As New callarel.frmAccountHistory
+                Dim ds As DataSet = Common.oWS.ShowHistory(7, 2, cSession.DealerCode)
+                frmHistory.SalestarOwner = oHistory
+                frmHistory.intCustomerID = 12
+                frmHistory.StartPosition = FormStartPosition.CenterScreen
+                frmHistory.History = ds
+                frmHistory.SelectedRow = drPayment
+                frmHistory.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Dim dgv As DataGridView = Control(Of DataGridView)(frmHistory, "dgvHistory")
+                Assert.Equal({"Payment PAY-7 taken by card", "Allocated to INV-3"}, dgv.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+                Assert.Equal({"Customer Payment", "PAY-7", "Visa", "***********11111"}, {"lblTransactionType", "lblTransactionref", "lblTRmethod", "lblPaymentRef"}.Select(Function(s) Control(Of Label)(frmHistory, s).Text).ToArray())
+                Dim btnView As Button = Control(Of Button)(frmHistory, "btnViewFullRef")
+                Assert.True(btnView.Visible)
+
+                btnView.PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal("4111111111111111", Control(Of Label)(frmHistory, "lblPaymentRef").Text)
+                Assert.Matches("SaveCardNumberAccessLog \w+=-1 \w+=12 \w+=\S+ \w+=Account History \w+=1 \w+=D1", oLog.ToString())
+                frmHistory.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.EmployeeFunction = Nothing
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window's Currency button opens it: the currencies are listed with their bank
+    ''' codes; a new one without its symbol is refused, and with it saved to the server and shown.
+    ''' </summary>
+    <Fact>
+    Public Sub CurrencySetup_ANewCurrencyNeedsItsSymbolAndIsSaved()
+        Dim dsServer As New DataSet("Server")
+        Dim tblCurrency As DataTable = Table(dsServer, "tblCurrency", "CurrencyID,SLBankAccountCodeID,PLBankAccountCodeID", , "Name,Symbol,Description,ISOCurrencyCode")
+        tblCurrency.Columns.Add("bBaseCurrency", GetType(Boolean))
+        tblCurrency.Columns("CurrencyID").AutoIncrement = True
+        tblCurrency.Columns("CurrencyID").AutoIncrementSeed = -1
+        tblCurrency.Columns("CurrencyID").AutoIncrementStep = -1
+        tblCurrency.Rows.Add(1, 3, DBNull.Value, "Pound", "£", "Sterling", "GBP", True)
+        For Each sCodes As String In {"tblSLBankCode", "tblPLBankCode"}
+            Dim tblCodes As DataTable = Table(dsServer, sCodes, "AccountCodeID", , "AccountCode")
+            tblCodes.ExtendedProperties("Methods") = "CurrencyLookUpList"
+            tblCodes.Rows.Add(3, "1200 Bank")
+            tblCodes.Rows.Add(4, "1210 Euro bank")
+        Next
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCurrencySetup
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.WindowState = FormWindowState.Normal
+                frm.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvCurrency")
+                Assert.Equal("Pound", CStr(dgv.Rows(0).Cells(0).Value))
+                ' The unset purchase ledger bank code is shown as the not defined entry (0).
+                Assert.Equal({3, 0}, {CInt(dgv.Rows(0).Cells(4).Value), CInt(dgv.Rows(0).Cells(5).Value)})
+                Assert.Contains("<<Not Defined>>", CType(CType(dgv.Columns(5), DataGridViewComboBoxColumn).DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CStr(r("AccountCode"))))
+
+                ' A new currency typed in the grid's new row, without its symbol.
+                Dim drNew As DataRow = frm.mdsCurrency.Tables("tblCurrency").NewRow()
+                drNew("Name") = "Euro"
+                drNew("ISOCurrencyCode") = "EUR"
+                drNew("SLBankAccountCodeID") = 4
+                drNew("PLBankAccountCodeID") = 0
+                frm.mdsCurrency.Tables("tblCurrency").Rows.Add(drNew)
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Symbol cannot be blank."}, lstMessages.ToArray())
+                Assert.DoesNotContain("CurrencySave", oLog.ToString())
+
+                lstMessages.Clear()
+                drNew("Symbol") = "€"
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Successfully saved."}, lstMessages.ToArray())
+                Assert.Matches("CurrencySave dsChanges=DataSet\[tblCurrency\(\d\)\] strDealerCode=D1", oLog.ToString())
+                Dim drSaved As DataRow = Common.oWS.CurrencyList("D1").Tables("tblCurrency").Select("Name = 'Euro'")(0)
+                Assert.Equal({"€", "EUR"}, {CStr(drSaved("Symbol")), CStr(drSaved("ISOCurrencyCode"))})
+                Assert.Equal(4, CInt(drSaved("SLBankAccountCodeID")))
+                ' The list is read again and shows it.
+                Assert.Contains("Euro", dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the dealer screen's account link opens it: the dealer's unallocated entries are listed
+    ''' with credits (payments) as negative amounts; the ticked invoice and payment are allocated
+    ''' at the date chosen, and go to the server with the payment's amount as the account gives it.
+    ''' </summary>
+    <Fact>
+    Public Sub CustomerAccount_AllocatesTheTickedPaymentToTheTickedInvoice()
+        Dim dsServer As New DataSet("Server")
+        Dim tblDealer As DataTable = Table(dsServer, "tblCustomerSearch", "CustomerID", , "OrganisationName")
+        tblDealer.ExtendedProperties("Methods") = "DealerListForSale"
+        tblDealer.Rows.Add(4, "Phones Direct")
+        Dim tblAccount As DataTable = Table(dsServer, "tblCustomerAccountDetail", "RowID,PaymentTypeID,InvoiceID,PaymentID", "CreditAmount,DebitAmount,OutstandingAmount", "Reference,PaymentType")
+        tblAccount.Columns.Add("Date", GetType(Date))
+        tblAccount.Rows.Add(1, 1, 31, DBNull.Value, 100D, 0D, 100D, "INV-31", "Invoice", Today.AddDays(-20))
+        tblAccount.Rows.Add(2, 2, DBNull.Value, 57, 0D, 60D, 60D, "PAY-57", "Customer Payment", Today.AddDays(-5))
+        tblAccount.Rows.Add(3, 1, 32, DBNull.Value, 40D, 0D, 40D, "INV-32", "Invoice", Today.AddDays(-2))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim dtAllocation As Date = Today.AddDays(-1)
+        Dim oDialog As New Timer With {.Interval = 150}
+        AddHandler oDialog.Tick, Sub()
+                                     For Each frmDate As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) TypeOf f Is callarel.frmAllocationDate AndAlso f.Visible).ToList()
+                                         oDialog.Stop()
+                                         Control(Of DateTimePicker)(frmDate, "dtpDate").Value = dtAllocation
+                                         Control(Of Button)(frmDate, "btnok").PerformClick()
+                                     Next
+                                 End Sub
+        Try
+            SignedIn(iPort)
+            Using oDealer As New Form, frmSettle As New callarel.frmSettleStandedInvoice
+                frmSettle.CalritroOwner = oDealer
+                frmSettle.FromCustomerScreen = True
+                frmSettle.Customer = Common.oWS.DealerListForSale(4, "D1").Tables("tblCustomerSearch").Rows(0)
+                frmSettle.SetCustomerAccount = 4
+                frmSettle.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Matches("CustomerAccountDetailSelect CustomerID=4 .* bOnlyUnallocated=True bOnlyPurchaseLedger=False bOnlySalesLedger=True strDealerCode=D1", oLog.ToString())
+                Assert.Equal("Phones Direct", Control(Of LinkLabel)(frmSettle, "lnkCustomer").Text)
+                Dim dgv As DataGridView = Control(Of DataGridView)(frmSettle, "dgvAccount")
+                Assert.Equal({100D, -60D, 40D}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CDec(r.Cells(6).Value)).ToArray())
+
+                ' Tick the first invoice and the payment.
+                dgv.Rows(0).Cells(0).Value = True
+                dgv.Rows(1).Cells(0).Value = True
+                Assert.EndsWith("£100.00", Control(Of Label)(frmSettle, "lblSelectedDebit").Text)
+                Assert.EndsWith("£60.00", Control(Of Label)(frmSettle, "lblSelectedCredit").Text)
+                oDialog.Start()
+                Control(Of Button)(frmSettle, "btnAllocate").PerformClick()
+                Application.DoEvents()
+
+                Assert.Empty(lstMessages)
+                Dim oCall As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(oLog.ToString(), "PaymentAllocation dsAllocations=DataSet\[tblCustomerAccountDetail\(2\)\] SiteID=1 EmployeeID=1 CustomerID=4 .* bUnallocated=True bPerchesL=False bSalesL=True bEditPayment=False nDate=(.*) strDealerCode=D1")
+                Assert.True(oCall.Success, oLog.ToString())
+                Assert.Equal(dtAllocation, Date.Parse(oCall.Groups(1).Value).Date)
+                ' The server holds the payment's amount as the account gives it (the stand-in keeps
+                ' what is sent), not as shown.
+                Dim tblHeld As DataTable = Common.oWS.CustomerAccountDetailSelect(4, Today, Today, True, False, True, "D1").Tables("tblCustomerAccountDetail")
+                Assert.Equal({100D, 60D, 40D}, tblHeld.Rows.Cast(Of DataRow).Select(Function(r) CDec(r("OutstandingAmount"))).ToArray())
+                frmSettle.Close()
+            End Using
+        Finally
+            oDialog.Dispose()
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window's Fulfilment Sale Rule button opens it: the rules are listed with their
+    ''' suppliers; ticking the call centre's by-site rule unticks its other call centre rule, and
+    ''' saving sends the rules with which one of each channel is active.
+    ''' </summary>
+    <Fact>
+    Public Sub FulfilmentSaleRule_OneActiveRulePerChannelIsSaved()
+        Dim dsServer As New DataSet("Server")
+        Dim tblRule As DataTable = Table(dsServer, "tblFulfilmentSaleRule", "FulfilmentSaleRuleID", , "Name")
+        tblRule.Columns.Add("bActive", GetType(Boolean))
+        tblRule.Rows.Add(1, "Internet orders to one supplier", True)
+        tblRule.Rows.Add(2, "Internet orders by manufacturer", False)
+        tblRule.Rows.Add(3, "Call centre orders to one supplier", True)
+        tblRule.Rows.Add(4, "Call centre orders by site", False)
+        Dim tblDetail As DataTable = Table(dsServer, "tblFulfilmentSaleRuleDetail", "FulfilmentSaleRuleDetailID,FulfilmentSaleRuleID,SupplierID,ManufacturerID,SiteID,ChannelID,CreatedEmployeeID,UpdatedEmployeeID")
+        tblDetail.ExtendedProperties("Methods") = "FulfilmentSaleRuleList"
+        tblDetail.Rows.Add(1, 1, 9)
+        tblDetail.Rows.Add(2, 3, 9)
+        Table(dsServer, "tblSupplier", "SupplierID", , "Name").Rows.Add(9, "Fulfil Ltd")
+        Table(dsServer, "tblSupplierSearch", "SupplierID", , "Name").Rows.Add(9, "Fulfil Ltd")
+        Table(dsServer, "tblSite", "SiteID", , "Name").Rows.Add(1, "Head Office")
+        Table(dsServer, "tblManufacturer", "ManufacturerID", , "Name").Rows.Add(1, "Nokia")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmFulfilmentSaleRule
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Dim lst As ListView = Control(Of ListView)(frm, "lstRules")
+                Assert.Equal({True, False, True, False}, lst.Items.Cast(Of ListViewItem).Select(Function(i) i.Checked).ToArray())
+                Assert.EndsWith("Fulfil Ltd", Control(Of LinkLabel)(frm, "lnkSupplier1").Text)
+
+                ' The call centre's orders go by site from now on.
+                lst.Items(3).Checked = True
+                Application.DoEvents()
+                Assert.Equal({True, False, False, True}, lst.Items.Cast(Of ListViewItem).Select(Function(i) i.Checked).ToArray())
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+
+                Assert.Equal({"Successfully saved.", "Please re-login to the application to affect the changes."}, lstMessages.ToArray())
+                Assert.Matches("FulfilmentSaleRuleDatailInsert \w+=DataSet\[tblFulfilmentSaleRule\(\d\),tblFulfilmentSaleRuleDetail\(\d\)\] strDealerCode=D1", oLog.ToString())
+                Dim tblHeld As DataTable = Common.oWS.FulfilmentSaleRuleList(0, "D1").Tables("tblFulfilmentSaleRule")
+                Assert.Equal({1, 4}, tblHeld.Select("bActive = True", "FulfilmentSaleRuleID").Select(Function(r) CInt(r("FulfilmentSaleRuleID"))).ToArray())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window's Contra button opens it, with the dealer the dealer search hands back:
+    ''' its sales and purchase ledger entries are listed apart; ticking an invoice and a self-bill
+    ''' gives the contra value, and the contra goes to the server at the chosen date with the
+    ''' self-bill's amount as the ledger gives it.
+    ''' </summary>
+    <Fact>
+    Public Sub Contra_SettlesTheTickedInvoiceAgainstTheTickedSelfBill()
+        Dim dsServer As New DataSet("Server")
+        Dim tblDealer As DataTable = Table(dsServer, "tblCustomerSearch", "CustomerID,CustomerTypeID,CurrencyID", , "OrganisationName")
+        tblDealer.Columns.Add("LastAccountStatementPrintDate", GetType(Date))
+        tblDealer.ExtendedProperties("Methods") = "DealerListForSale"
+        tblDealer.Rows.Add(4, 6, 1, "Phones Direct")
+        Dim tblLedger As DataTable = Table(dsServer, "tblCustomerAccountDetail", "RowID,Ledger,PaymentTypeID,Selecting", "CreditAmount,DebitAmount,OutstandingAmount,WROutstandingAmount,FCROutstandingAmount", "Reference,PaymentType,AdjustmentReason")
+        tblLedger.Columns.Add("Date", GetType(Date))
+        tblLedger.ExtendedProperties("Methods") = "GetContraDetails"
+        tblLedger.Rows.Add(1, 1, 1, 0, 100D, 0D, 100D, 100D, 100D, "INV-31", "Invoice", "", Today.AddDays(-20))
+        tblLedger.Rows.Add(2, 2, 7, 0, 0D, 80D, 80D, 80D, 80D, "SB-8", "Self Bill", "", Today.AddDays(-10))
+        tblLedger.Rows.Add(3, 2, 7, 0, 0D, 15D, 15D, 15D, 15D, "SB-9", "Self Bill", "", Today.AddDays(-3))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            cSession.CurrencyID = 1
+            cSession.EmployeeFunction = New DataSet
+            Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID")
+            Using oMain As New Form, frm As New callarel.frmContra
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                frm.Customer = Common.oWS.DealerListForSale(4, True, "D1").Tables("tblCustomerSearch").Rows(0)
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Matches("GetContraDetails CustomerID=4 .* bOnlyUnallocated=True strDealerCode=D1", oLog.ToString())
+                Dim dgvSL As DataGridView = Control(Of DataGridView)(frm, "dgvSL")
+                Dim dgvPL As DataGridView = Control(Of DataGridView)(frm, "dgvPL")
+                Assert.Equal({"INV-31"}, dgvSL.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Reference").Value)).ToArray())
+                ' Self-bills are credits to the dealer: shown negative.
+                Assert.Equal({-80D, -15D}, dgvPL.Rows.Cast(Of DataGridViewRow).Select(Function(r) CDec(r.Cells("OutstandingAmount").Value)).ToArray())
+
+                dgvSL.Rows(0).Cells("Selecting").Value = True
+                dgvPL.Rows(0).Cells("Selecting").Value = True
+                Application.DoEvents()
+                Assert.Equal(80D, CDec(Control(Of Control)(frm, "txtContravalue").GetType().GetProperty("Amount").GetValue(Control(Of Control)(frm, "txtContravalue"))))
+                Control(Of Button)(frm, "btnFineshSend").PerformClick()
+                Application.DoEvents()
+
+                Assert.Single(lstMessages)
+                Assert.StartsWith("You have selected to contra a total of £ ", lstMessages(0))
+                Dim oCall As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(oLog.ToString(), "PaymentAllocationForContra dsAllocations=DataSet\[tblCustomerAccountDetail\(2\)\] SiteID=1 EmployeeID=1 CustomerID=4 .* nDate=(.*) strDealerCode=D1")
+                Assert.True(oCall.Success, oLog.ToString())
+                Assert.Equal(Today, Date.Parse(oCall.Groups(1).Value).Date)
+                ' The server holds the self-bill's amount as the ledger gives it (the stand-in
+                ' keeps what is sent), not as shown.
+                Dim tblHeld As DataTable = Common.oWS.GetContraDetails(4, Today, Today, True, "D1").Tables("tblCustomerAccountDetail")
+                Assert.Equal({100D, 80D, 15D}, tblHeld.Rows.Cast(Of DataRow).Select(Function(r) CDec(r("OutstandingAmount"))).ToArray())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.EmployeeFunction = Nothing
+            cSession.CurrencyID = 0
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The customer account's statement (as the dealer screen's account link opens the account):
+    ''' the statement layouts of the server are offered with the default one chosen, and the
+    ''' statement shows in that layout with the customer, cut-off date and its entries.
+    ''' </summary>
+    <Fact>
+    Public Sub AccountStatement_ShowsTheAccountInTheDefaultLayout()
+        Dim dsServer As New DataSet("Server")
+        Dim tblDealer As DataTable = Table(dsServer, "tblCustomerSearch", "CustomerID", , "OrganisationName")
+        tblDealer.ExtendedProperties("Methods") = "DealerListForSale"
+        tblDealer.Rows.Add(4, "Phones Direct")
+        Dim tblAccount As DataTable = Table(dsServer, "tblCustomerAccountDetail", "RowID,PaymentTypeID", "OutstandingAmount", "Reference")
+        tblAccount.Rows.Add(1, 1, 100D, "INV-31")
+        Dim tblLayouts As DataTable = Table(dsServer, "tblCustomizableReportTemplate", "CustomizableReportTemplateID,CustomizableReportTypeID,bDefault", , "Name")
+        tblLayouts.Rows.Add(1, 4, 0, "Standard")
+        tblLayouts.Rows.Add(2, 4, 1, "Alternate")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim sLayout As String = Nothing
+        Dim sStatement As String = Nothing
+        Dim oDialogs As New Timer With {.Interval = 150}
+        AddHandler oDialogs.Tick, Sub()
+                                      For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).ToList()
+                                          If TypeOf frmOpen Is callarel.frmAccountStatementSelection Then
+                                              sLayout = Control(Of ComboBox)(frmOpen, "cmbStatementFormat").Text
+                                              Control(Of Button)(frmOpen, "btnOK").PerformClick()
+                                          ElseIf TypeOf frmOpen Is callarel.frmReportViewer Then
+                                              sStatement = Control(Of Control)(frmOpen, "crvReport").Controls(0).Text
+                                              frmOpen.Close()
+                                          End If
+                                      Next
+                                  End Sub
+        Try
+            SignedIn(iPort)
+            ' The site's channels the session keeps: no statement layout of its own.
+            cSession.dsSiteChannels = New DataSet
+            Table(cSession.dsSiteChannels, "tblCustomizableReportSiteChannel", "CustomizableReportSiteChannelID,CustomizableReportTypeID,CustomizableReportTemplateID")
+            Using oDealer As New Form, frmSettle As New callarel.frmSettleStandedInvoice
+                frmSettle.CalritroOwner = oDealer
+                frmSettle.FromCustomerScreen = True
+                frmSettle.Customer = Common.oWS.DealerListForSale(4, "D1").Tables("tblCustomerSearch").Rows(0)
+                frmSettle.SetCustomerAccount = 4
+                frmSettle.Show()
+                Application.DoEvents()
+                oDialogs.Start()
+                Control(Of Button)(frmSettle, "btnStatement").PerformClick()
+                Application.DoEvents()
+
+                Assert.Empty(lstMessages)
+                Assert.Contains("CustomizableReportTemplateByCustomizableReportTypeList", oLog.ToString())
+                Assert.Equal("Alternate", sLayout)
+                Assert.NotNull(sStatement)
+                Assert.StartsWith("rptAccountStatmentAternateFormat1", sStatement)
+                Assert.Contains("Customer: Phones Direct", sStatement)
+                Assert.Contains("CutOffDate: " & Format(Today, "dd/MMM/yyyy"), sStatement)
+                Assert.Contains("INV-31", sStatement)
+                frmSettle.Close()
+            End Using
+        Finally
+            oDialogs.Dispose()
+            oTimer.Dispose()
+            cSession.dsSiteChannels = Nothing
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window's Dealer Return button opens it: a completed return (GRA issued) found
+    ''' by its reference in the open dialog is shown with its dealer and items, an item sold
+    ''' longer ago than its refund period in red; cancelling its GRA saves the return cancelled.
+    ''' </summary>
+    <Fact>
+    Public Sub DealerReturn_AnOpenedGRAIsCancelled()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblDespatchMethod", "DispatchMethodID", , "Name").Rows.Add(1, "Courier")
+        Table(dsServer, "tblCourier", "SupplierID", , "Name").Rows.Add(5, "Parcel Co")
+        Table(dsServer, "tblDealerReturnDetailStatus", "DealerReturnDetailStatusID", , "Name").Rows.Add(1, "Authorised")
+        Table(dsServer, "tblReturnReason", "ReturnReasonID", , "ReturnReason").Rows.Add(1, "Faulty")
+        Table(dsServer, "tblDealerReturnStatus", "DealerReturnStatusID", , "Name").Rows.Add(2, "GRA issued")
+        Table(dsServer, "tblDealerReturnSearchForOpen", "DealerReturnID,DealerID,DealerReturnStatusID", , "Reference,DealerName").Rows.Add(12, 4, 2, "GRA-12", "Phones Direct")
+        Dim tblReturn As DataTable = Table(dsServer, "tblDealerReturn", "DealerReturnID,DealerID,DispatchMethodID,CourierID,DealerReturnStatusID,CreatedEmployeeID,UpdatedEmployeeID,Received", , "Reference,CourierName,RequestSubmittedBy,Notes")
+        For Each sDate As String In {"AuthorizationIssuedDate", "RequestSubmittedDate", "CreatedDate", "UpdatedDate"}
+            tblReturn.Columns.Add(sDate, GetType(Date))
+        Next
+        tblReturn.Columns.Add("bCreditNoteRaised", GetType(Boolean))
+        Dim drReturn As DataRow = tblReturn.Rows.Add(12, 4, 1, 5, 2, 1, 1, DBNull.Value, "GRA-12", "", "Ann Smith", "")
+        For Each sDate As String In {"AuthorizationIssuedDate", "RequestSubmittedDate", "CreatedDate", "UpdatedDate"}
+            drReturn(sDate) = Today.AddDays(-2)
+        Next
+        Dim tblItems As DataTable = Table(dsServer, "tblDealerReturnDetail", "DealerReturnDetailID,DealerReturnID,SaleOrderDetailID,ProductID,Quantity,DealerReturnDetailStatusID,ReturnReasonID,RefundReturnPeriod", , "Name,InvoiceReference,RANumber,TrackableDetail")
+        tblItems.Columns.Add("SoldDate", GetType(Date))
+        tblItems.ExtendedProperties("Methods") = "DealerReturnSelect,ListDealerReturnItems"
+        tblItems.Rows.Add(31, 12, 77, 9, 1, 1, 1, 30, "Handset", "INV-5", "RA-1", "IMEI 3544", Today.AddDays(-40))
+        ' The dealer: its name is the list's 19th column.
+        Dim tblCustomer As DataTable = Table(dsServer, "tblCustomer", "CustomerID")
+        For i As Integer = 1 To 17
+            tblCustomer.Columns.Add("Column" & i, GetType(String))
+        Next
+        tblCustomer.Columns.Add("OrganisationName", GetType(String))
+        tblCustomer.Rows.Add(4)("OrganisationName") = "Phones Direct"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        ' Finds the return by its reference in the open dialog and picks it.
+        Dim oDialog As New Timer With {.Interval = 150}
+        AddHandler oDialog.Tick, Sub()
+                                     For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) TypeOf f Is callarel.frmDealerReturnSearch AndAlso f.Visible).ToList()
+                                         oDialog.Stop()
+                                         Control(Of TextBox)(frmOpen, "txtReference").Text = "GRA-12"
+                                         Control(Of Button)(frmOpen, "btnSearch").PerformClick()
+                                         Control(Of Button)(frmOpen, "btnSelect").PerformClick()
+                                     Next
+                                 End Sub
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmDealerReturnNew
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Assert.True(lstMessages.Count = 0, String.Join(" | ", lstMessages))
+                oDialog.Start()
+                Control(Of Button)(frm, "btnOpen").PerformClick()
+                Application.DoEvents()
+
+                Assert.True(lstMessages.Count = 0, String.Join(" | ", lstMessages))
+                Assert.Matches("DealerReturnSearchForOpen \w+=GRA-12 ", oLog.ToString())
+                Assert.Contains("DealerReturnSelect strDealerCode=D1 DealerReturnID=12 ", oLog.ToString())
+                Assert.Equal("GRA-12", Control(Of TextBox)(frm, "txtGRANo").Text)
+                Assert.Equal("Phones Direct", Control(Of LinkLabel)(frm, "lnklblDealer").Text)
+                Assert.Equal(callarel.mCommon.mstrCompleteText, Control(Of Label)(frm, "lblDealerReturnStatus").Text)
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvAuthorize")
+                Assert.Equal({"Handset"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+                ' Sold 40 days ago with a 30-day refund period.
+                Assert.Equal(Drawing.Color.Red, dgv.Rows(0).DefaultCellStyle.ForeColor)
+                Dim btnCancelGRA As Button = Control(Of Button)(frm, "btnCancelGRA")
+                Assert.True(btnCancelGRA.Enabled)
+
+                btnCancelGRA.PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Saved successfully."}, lstMessages.ToArray())
+                Assert.Matches("SaveDealerReturn DealerReturn=DataSet\[tblDealerReturn\(1\),tblDealerReturnDetail\(1\)\] strDealerCode=D1", oLog.ToString())
+                Dim drSaved As DataRow = Common.oWS.DealerReturnSelect("D1", 12, 0).Tables("tblDealerReturn").Rows(0)
+                Assert.Equal(3, CInt(drSaved("DealerReturnStatusID")))
+                Assert.Equal(1, CInt(drSaved("UpdatedEmployeeID")))
+                Assert.Equal(callarel.mCommon.mstrConcelText, Control(Of Label)(frm, "lblDealerReturnStatus").Text)
+                Assert.False(btnCancelGRA.Enabled)
+                frm.Close()
+            End Using
+        Finally
+            oDialog.Dispose()
             oTimer.Dispose()
             StopServer(oServer, sDataFile)
         End Try

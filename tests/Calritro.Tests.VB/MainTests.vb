@@ -145,9 +145,9 @@ Public Class MainTests
                                 dr(sName) = oValue
                             Next
                         End Sub
-        Dim AddTable = Function(sName As String, sAnsweredBy As String, sColumns As String()) As DataTable
+        Dim AddTable = Function(sName As String, sMethods As String, sColumns As String()) As DataTable
                            Dim tbl As DataTable = ds.Tables.Add(sName)
-                           If sAnsweredBy <> "" Then tbl.ExtendedProperties("Methods") = sAnsweredBy
+                           If sMethods <> "" Then tbl.ExtendedProperties("Methods") = sMethods
                            For Each sColumn As String In sColumns
                                tbl.Columns.Add(sColumn)
                            Next

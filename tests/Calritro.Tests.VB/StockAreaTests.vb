@@ -478,13 +478,12 @@ Public Class StockAreaTests
         Dim oTimer As Timer = AnswerMessages(lstMessages)
         Dim sCountFile As String = Path.Combine(Path.GetTempPath(), "BlindCount.csv")
         File.WriteAllLines(sCountFile, {"ProductCode,SerialNumber,BinBulk,Quantity", "N3310,,,4", "IP15,356000000000001,,1"})
-        ' The import dialog: the file chosen, then Import; the stand-in hands back no new stock take, so it stays open.
+        ' The import dialog: the file chosen, then Import; it closes itself once the new stock take's number comes back.
         Dim oImport As Timer = WhenOpen("frmBlindStockTakeFileImport", Sub(f)
                                                                             Member(Of Label)(f, "lblFileName").Text = sCountFile
                                                                             f.GetType().GetMethod("BindImportedFileData", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, Nothing)
                                                                             Assert.Equal("2", Member(Of Label)(f, "lblRecordCount").Text)
                                                                             Member(Of Button)(f, "btnImport").PerformClick()
-                                                                            f.Close()
                                                                         End Sub)
         Try
             SignedIn(iPort)

@@ -567,4 +567,310 @@ Public Class TillTests
         End Try
     End Sub
 
+    ''' <summary>The till's session after sign-in and the main window's loaders (frmMain.12): site, settings, lists and the product cache.</summary>
+    Private Shared Sub TillSession()
+        cSession.ClearStaticVariables()
+        cSession.CampaignList = New DataSet
+        Table(cSession.CampaignList, "tblCampaignCode", "CampaignCodeID,CampaignStatusID", , "Name")
+        cSession.SystemSettings = New DataSet
+        Dim tblSetting As DataTable = Table(cSession.SystemSettings, "tblSystemSetting", "SystemSettingID", , "Value")
+        ' No VoucherMe process (1082); no copies printed by default of receipts, invoices, cash back vouchers, insurance applications and connections (5-9).
+        For Each iSetting As Integer In {1082, 5, 6, 7, 8, 9}
+            tblSetting.Rows.Add(iSetting, "0")
+        Next
+        cSession.EBusinessProcessList = New DataSet
+        Table(cSession.EBusinessProcessList, "tblEbusinessProcess", "EbusinessProcessID,NetworkID", , "Password,AddressToSend")
+        cSession.LoggedInSite = New DataSet
+        Table(cSession.LoggedInSite, "tblSite", "SiteID", , "Name", "UsePaymentIntegration,bIsPaymentIntegration,bVirtualWareHouse").Rows.Add(1, "Head Office", False, False, False)
+        cSession.SiteList = New DataSet
+        Table(cSession.SiteList, "tblSite", "SiteID", , "Name", "bVirtualWareHouse").Rows.Add(1, "Head Office", False)
+        cSession.LocationList = New DataSet
+        Table(cSession.LocationList, "tblLocation", "LocationID,SiteID", , "Name", "IsActive,IsDefault,isAvailableForSale").Rows.Add(2, 1, "Shop Floor", True, True, True)
+        cSession.dsSiteChannels = New DataSet
+        Table(cSession.dsSiteChannels, "tblSiteChannel", "SiteID,ChannelID", "MinimumMargin", , "bActive").Rows.Add(1, 1, 0D, True)
+        cSession.ChannelList = New DataSet
+        Table(cSession.ChannelList, "tblChannel", "ChannelID", , "Name", "bOrderValidationRequire").Rows.Add(1, "Retail", False)
+        cSession.EmployeeData = New DataSet
+        Table(cSession.EmployeeData, "tblEmployee", "EmployeeID", , "Fullname").Rows.Add(1, "Ann Smith")
+        cSession.EmployeeFunction = New DataSet
+        Dim tblFunction As DataTable = Table(cSession.EmployeeFunction, "tblEmployeeFunction", "EmployeeID,FunctionID,AccessLevel", , , "bIsOverride")
+        ' The till's rights of the signed-in employee: GP, sale date, cash back, proofs, layaway and its cancelling.
+        For Each iFunction As Integer In {79, 80, 1009, 1012, 1046, 1055, 1172}
+            tblFunction.Rows.Add(1, iFunction, 2, False)
+        Next
+        cSession.PaymentMethod = New DataSet
+        Table(cSession.PaymentMethod, "tblPaymentMethod", "PaymentMethodID", , "Name").Rows.Add(1, "Cash")
+        Table(cSession.PaymentMethod, "tblPaymentTerms", "PaymentTermID", , "Name")
+        cSession.ProductCategoryList = New DataSet
+        Table(cSession.ProductCategoryList, "tblProductCategory", "ProductCategoryID", , "Name").Rows.Add(3, "Accessories")
+        cSession.BlankData = New DataSet
+        Table(cSession.BlankData, "tblInventoryAudit", "InventoryAuditID,OriginalSiteID,OriginalLocationID,ProductID,Quantity,ObjectTypeID,ObjectID,OldStatusID,NewStatusID,EmployeeID,CreatedEmployeeID").Columns.Add("EventDate", GetType(Date))
+        Table(cSession.BlankData, "tblInventoryAuditDetail", "InventoryAuditDetailID,InventoryAuditID,TrackableItemID")
+        cSession.SiteIntegrationSuppliers = New DataSet
+        Table(cSession.SiteIntegrationSuppliers, "tblSiteIntegrationSupplierDetails", "IntegrationTypeID,ExternalSupplierID")
+        cSession.dsCache = New DataSet
+        Table(cSession.dsCache, "tblProduct", "ProductID,ProductTypeID,ProductClassID,ProductCategoryID,ProductDepartmentID,ConnectabilityTypeID,QtyInStock", "SellingPrice,RetailPrice,CostPrice,DealerPrice,MonthlyCharge,TaxRate", "ProductCode,Name,SupplierProductCode,Prefix", "bTrackable,bIntangible,bHasPaymentTerm,IsCustomerMandatory").Rows.Add(102, 6, 4, 3, 1, 1, 5, 10D, 10D, 4D, 6D, 0D, 20D, "CASE1", "Nokia 100 Case", "NC-1", "", False, False, False, False)
+        Table(cSession.dsCache, "tblProductBarcode", "ProductID", , "Barcode")
+        Table(cSession.dsCache, "tblTrackableItem", "TrackableItemID,ProductID,ItemStatusID", , "Format1")
+        Table(cSession.dsCache, "tblProductClassTracking", "ProductClassID,TrackableFormatID,TrackableFormatTypeID")
+        ' Five cases in stock at the site, all on the shop floor.
+        Dim tblInventory As DataTable = Table(cSession.dsCache, "tblInventory", "InventoryID,ProductID,SiteID,LocationID,QtyInStock,QtyReserved,QtyReturnPool,CreatedEmployeeID,UpdatedEmployeeID", , , "IsDefault,isAvailableForSale")
+        tblInventory.Rows.Add(1, 102, 1, DBNull.Value, 5, 0, 0, 1, 1, True, True)
+        tblInventory.Rows.Add(2, 102, 1, 2, 5, 0, 0, 1, 1, True, True)
+        Table(cSession.dsCache, "tblProductClass", "ProductClassID", , "Name")
+        Table(cSession.dsCache, "tblPromotionItems", "PromotionID,ProductID", "PromotionPrice")
+        Table(cSession.dsCache, "tblConnectionDefinitionComponentProductClass", "ProductClassID,ConnectionDefinitionComponentID")
+        Table(cSession.dsCache, "tblConnectionDefinitionComponent", "ConnectionDefinitionComponentID,ConnectionDefinitionID")
+        Table(cSession.dsCache, "tblConnectionDefinition", "ConnectionDefinitionID,NetworkID,ServiceProviderID")
+        cSession.dsSaleEmptyCache = SaleSchema()
+    End Sub
+
+    ''' <summary>The blank sale the session caches (cSession.dsSaleEmptyCache): the order, its lines, invoice and payments.</summary>
+    Private Shared Function SaleSchema() As DataSet
+        Dim dsSale As New DataSet
+        Table(dsSale, "tblSaleOrder", "SaleOrderID,CustomerID,EmployeeID,CreatedEmployeeID,UpdatedEmployeeID,FulfillmentSupplierID,SiteID,FulfillmentSiteID,FulfillmentSiteIDNew,SaleOrderStatusID,ChannelID,SaleOrderTypeID,ShiftID,CampaignCodeID,DeliveryMethodID,SupplierRespondStatusID,CurrencyID,DeliveryAddressID,InvoiceAddressID", "Total,TotalAmount,TotalDiscount,TotalPromotionDiscount,TotalTax,TotalCashBackRedemptionDiscount,TotalInvoicedCashBackRedemptionDiscount,KitFundBalance,UtilizedKitFundDiscountFromPreviousKitFund", "SaleOrderRef,Note,InternalNote,ShortNote,WarrantyNotes,InvoiceAddress,SaleOrderStatusName,SalePerson,CustomerEmailAddress,SupplierRespondComments", "bLayaway,bWithoutVat,bAllocateKitFundDiscountFromPreBalance").Columns.Add("SaleDate", GetType(Date))
+        Table(dsSale, "tblSaleOrderDetail", "SaleOrderDetailID,SaleOrderID,ProductID,Quantity,CanceledQty,ProductTypeID,PromotionID,ReturnReasonID,ExistingSaleOrderDetailID,CreatedEmployeeID", "SellingPrice,DiscountAmount,PromotionDiscount,TotalTax,TaxRate,Total,RestockingFee,UnitCashBackRedemptionDiscount,CostPrice,ActualCost,DealerPrice,MRC", "ProductCode,ProductName,SupplierProductCode,ReturnComment", "bIsConnectable,IsTrackable,bIsIntangible,bIsReturn,bBuyback,bHasPaymentTerm")
+        Table(dsSale, "tblSaleOrderItem", "SaleOrderItemID,SaleOrderDetailID,TrackableItemID,ItemStatusID,CreatedEmployeeID", "SellingPrice,Discount,Tax,CostPrice,ActualCost")
+        Table(dsSale, "tblSaleOrderVoucherItem", "SaleOrderVoucherItemID,SaleOrderDetailID", , , "bPosted")
+        Table(dsSale, "tblSaleOrderTemplate", "SaleOrderTemplateID,SaleOrderID,CustomizableReportTemplateID")
+        Table(dsSale, "tblInvoice", "InvoiceID,SaleOrderID,CustomerID,SiteID,CurrencyID,CreatedEmployeeID,InvoiceStatusID,InvoiceTypeID", "InvoiceAmount,InvoiceDiscount,InvoiceTax,InvoiceTotal,PaidAmount,TotalPromotionDiscount", "ContactPerson,DeliveryAddress,InvoiceAddress").Columns.Add("InvoiceDate", GetType(Date))
+        Table(dsSale, "tblInvoiceDetail", "InvoiceDetailID,InvoiceID,ProductID,Quantity,PromotionID,DespatchDetailID,SaleOrderDetailID", "ActualCost,AverageCost,Discount,Price,PromotionDiscount,RestockingFee,Tax,Total", "ProductCode,ProductDescription")
+        Table(dsSale, "tblPayment", "PaymentID,PaymentMethodID,SaleOrderID,SiteID,WorkstationID,ShiftID,EmployeeID,CustomerID,PaymentTypeID,PaymentLedgerTypeID,CurrencyID,CreatedEmployeeID", "Amount,TotalAmountAllocated,ExchangeRate", "PaymentMethod,Reference,Comment,CurrencySymbol,ExternalReference", "IsRefund").Columns.Add("PaymentDate", GetType(Date))
+        Table(dsSale, "tblPaymentCard", "PaymentCardID,PaymentID,CardTypeID", , "CardNumber", "bCardManualAuthentication")
+        Table(dsSale, "tblPaymentVoucher", "PaymentVoucherID,PaymentID", "Amount")
+        Table(dsSale, "tblConnection", "ConnectionID,SaleOrderID,EmployeeID", "FOCAmount,FOCAmountBeforeDeductMargin")
+        Table(dsSale, "tblConnectionComponent", "ConnectionComponentID,ConnectionID,ProductID,SaleOrderDetailID,ReturnOrderDetailID,CreatedEmployeeID,UpdatedEmployeeID", "Price")
+        Table(dsSale, "tblCreditCheck", "CreditCheckID,SaleOrderID", , "NetworkSaleID,msisdn,ErrorMsg")
+        For Each sName As String In {"tblInsurance", "tblProof", "tblProofConnection", "tblProofCustomer", "tblSaleOrderLayaway", "tblSaleOrderLayawayItems"}
+            Table(dsSale, sName, sName.Substring(3) & "ID,SaleOrderID,SaleOrderDetailID")
+        Next
+        ' New rows carry negative IDs until the server gives them theirs.
+        For Each tbl As DataTable In dsSale.Tables
+            With tbl.Columns(0)
+                .AutoIncrement = True
+                .AutoIncrementSeed = -1
+                .AutoIncrementStep = -1
+            End With
+            tbl.PrimaryKey = {tbl.Columns(0)}
+        Next
+        Return dsSale
+    End Function
+
+    ''' <summary>The server's side of a till sale: the open shift, the stock, the payments and what it answers a saved sale with.</summary>
+    Private Shared Function TillServer() As DataSet
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblShift", "ShiftLastestIDSelect").Rows.Add(12)
+        Table(dsServer, "tblLoyaltyPromotions", "PromotionID", , "Name").ExtendedProperties("Methods") = "LoadPromotions"
+        ' Five cases in stock at the site; no trackable items.
+        Table(dsServer, "tblProductAvailability", "ProductID,QtyInStock").Rows.Add(102, 5)
+        Table(dsServer, "tblProductAvailability1", "TrackableItemID,ProductID,ItemStatusID")
+        For Each sName As String In {"tblPayment", "tblPaymentCard"}
+            dsServer.Tables.Add(SaleSchema().Tables(sName).Clone())
+        Next
+        ' A saved sale is answered with its own and its invoice's IDs.
+        Dim tblAnswer As DataTable = Table(dsServer, "RetailSaleMinimumData", "SaleOrderID,InvoiceID", , , "bBuyBackIncluded")
+        tblAnswer.ExtendedProperties("Methods") = "SaleOrderRetailSaveAndReturnMinimum"
+        tblAnswer.Rows.Add(0, 0, False)
+        Return dsServer
+    End Function
+
+    ''' <summary>
+    ''' At the till (frmRetailNew, as the main window's Retail button opens it, signed in): the case
+    ''' scanned by its code, Complete pressed, sCash taken in cash on the payment screen (Cash,
+    ''' amount, OK, Save). Hands back the till's total and whether Complete is still to be pressed.
+    ''' </summary>
+    Private Shared Function SellCaseForCash(ByVal sCash As String, ByVal iPort As Integer, ByVal lstMessages As List(Of String), ByRef sTotal As String) As Boolean
+        Dim oTimer As Timer = Drive(Of callarel.frmCustomerPayment)(lstMessages, Sub(frm)
+                                                                                     Member(Of RadioButton)(frm, "btnCash").PerformClick()
+                                                                                     Member(Of callarel.CurrencyTextBox)(frm, "txtCashAmount").Text = sCash
+                                                                                     Member(Of Button)(frm, "btnOK").PerformClick()
+                                                                                     Member(Of Button)(frm, "btnSave").PerformClick()
+                                                                                 End Sub)
+        Try
+            SignedIn(iPort)
+            Common.SetBusinessServiceURL(1)
+            TillSession()
+            Using frm As New callarel.frmRetailNew()
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Dim txtScan As TextBox = Member(Of TextBox)(frm, "txtProductScan")
+                txtScan.Text = "CASE1"
+                GetType(callarel.frmRetailNew).GetMethod("txtProductScan_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {txtScan, New KeyEventArgs(Keys.Enter)})
+                sTotal = Member(Of Control)(frm, "txtMainTotal").Text
+                Member(Of Button)(frm, "btnComplete").PerformClick()
+                Application.DoEvents()
+                Return Member(Of Button)(frm, "btnComplete").Enabled
+            End Using
+        Finally
+            oTimer.Dispose()
+        End Try
+    End Function
+
+    Private Shared Sub TillSignedOut(ByVal oServer As CalritroServices.Server, ByVal sDataFile As String)
+        oServer.Stop()
+        Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+        File.Delete(sDataFile)
+        SignedOut()
+        cSession.ClearStaticVariables()
+        cSession.SystemSettings = Nothing
+        cSession.EBusinessProcessList = Nothing
+        cSession.LoggedInSite = Nothing
+        cSession.SiteList = Nothing
+        cSession.LocationList = Nothing
+        cSession.dsSiteChannels = Nothing
+        cSession.ChannelList = Nothing
+        cSession.EmployeeData = Nothing
+        cSession.EmployeeFunction = Nothing
+        cSession.PaymentMethod = Nothing
+        cSession.BlankData = Nothing
+        cSession.SiteIntegrationSuppliers = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' A cash sale at the till: the case scanned (10.00 + 20% VAT), paid in cash, completed; the
+    ''' sale, its line, its invoice and the cash payment reach the server, and the till starts
+    ''' the next sale.
+    ''' </summary>
+    <Fact>
+    Public Sub RetailSale_ScannedItemPaidInCashIsSavedWithItsInvoiceAndPayment()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(TillServer(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim sTotal As String = Nothing
+        Try
+            Dim bCompleteStillEnabled As Boolean = SellCaseForCash("12.00", iPort, lstMessages, sTotal)
+
+            Assert.Equal("12.00", sTotal)
+            Assert.Empty(lstMessages)
+            Assert.False(bCompleteStillEnabled)
+            Assert.Contains("SaleOrderRetailSaveAndReturnMinimum", oLog.ToString())
+            ' The payment screen records the payment alone, not the whole sale.
+            Assert.Contains("ReceiveMakePayments dsPayments=DataSet[tblPayment(1),tblPaymentCard(0)]", oLog.ToString())
+            Dim drLine As DataRow = Common.oWS.SaleOrderDetailList(0, "D1").Tables("tblSaleOrderDetail").Rows.Cast(Of DataRow).Single()
+            Assert.Equal(102, CInt(drLine("ProductID")))
+            Assert.Equal(1, CInt(drLine("Quantity")))
+            Assert.Equal(10D, CDec(drLine("SellingPrice")))
+            Assert.Equal(12D, CDec(drLine("Total")))
+            Dim iSaleOrderID As Integer = CInt(drLine("SaleOrderID"))
+            Dim drSale As DataRow = Common.oWS.SaleOrderList(0, "D1").Tables("tblSaleOrder").Select("SaleOrderID=" & iSaleOrderID).Single()
+            Assert.Equal(12D, CDec(drSale("TotalAmount")))
+            Assert.Equal(2D, CDec(drSale("TotalTax")))
+            Assert.Equal(12, CInt(drSale("ShiftID")))
+            Dim drInvoice As DataRow = Common.oWS.InvoiceList(0, "D1").Tables("tblInvoice").Rows.Cast(Of DataRow).Single()
+            Assert.Equal(iSaleOrderID, CInt(drInvoice("SaleOrderID")))
+            Assert.Equal(12D, CDec(drInvoice("InvoiceTotal")))
+            Assert.Equal(12D, CDec(drInvoice("PaidAmount")))
+            Dim drPayments() As DataRow = Common.oWS.PaymentList(0, "D1").Tables("tblPayment").Select("SaleOrderID=" & iSaleOrderID)
+            Assert.NotEmpty(drPayments)
+            Assert.All(drPayments, Sub(dr)
+                                       Assert.Equal(1, CInt(dr("PaymentMethodID")))
+                                       Assert.Equal(12D, CDec(dr("Amount")))
+                                       Assert.Equal(12, CInt(dr("ShiftID")))
+                                   End Sub)
+        Finally
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A payment short of the total does not complete the sale: the till says so and keeps the
+    ''' sale open (Complete still to be pressed); nothing of the sale is saved.
+    ''' </summary>
+    <Fact>
+    Public Sub RetailSale_RefusesToCompleteWhenThePaymentFallsShort()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(TillServer(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim sTotal As String = Nothing
+        Try
+            Dim bCompleteStillEnabled As Boolean = SellCaseForCash("5.00", iPort, lstMessages, sTotal)
+
+            Assert.Equal("12.00", sTotal)
+            Assert.True(bCompleteStillEnabled)
+            Assert.Single(lstMessages)
+            Assert.Equal(callarel.mCommon.GetResourceString("frmSale_PaymentValidate"), lstMessages(0))
+            Assert.DoesNotContain("SaleOrderRetailSaveAndReturnMinimum", oLog.ToString())
+            Assert.Null(Common.oWS.InvoiceList(0, "D1").Tables("tblInvoice"))
+        Finally
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sale reprint (frmSaleReprint, as the main window's Sale Reprint button opens it): the sale the
+    ''' sale search hands back is looked up; with Receipt ticked, Print prints its invoice and
+    ''' payments again on the receipt printer.
+    ''' </summary>
+    <Fact>
+    Public Sub SaleReprint_PrintsTheReceiptOfTheSaleChosenInTheSearch()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblPayment", "PaymentID,InvoiceID", "Amount", "PaymentMethod").Rows.Add(3, 7, 12D, "Cash")
+        Table(dsServer, "tblInvoice", "InvoiceID,Quantity", "Total", "ProductCode,ProductName").Rows.Add(7, 1, 12D, "CASE1", "Nokia 100 Case")
+        Dim tblFound As DataTable = Table(dsServer, "tblSaleOrder", "SaleOrderID,InvoiceID,ChannelID,CustomerTypeID", , "SaleOrderRef,CustomerName,DespatchIDs,InvoiceIDs")
+        tblFound.Columns.Add("SaleDate", GetType(Date))
+        tblFound.Rows.Add(40, 7, 1, 1, "SO40", "Ann Smith", "", "7", #12/2/2026 10:30:00 AM#)
+        Table(dsServer, "tblMailMergeTemplateSearchForChannelCustomerTypeList", "MailMergeTemplateID", , "Name")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        ' The reprint opens the sale search at once; the sale picked there is handed back as the
+        ' search hands it back (frmSaleSearchForChannels.btnSelect), and the search closes.
+        Dim oTimer As Timer = Drive(Of callarel.frmSaleSearchForChannels)(lstMessages, Sub(frm)
+                                                                                          CType(frm.CalritroOwner, callarel.frmSaleReprint).InvoiceReferenceFromSaleSearch = "SO40"
+                                                                                          frm.Close()
+                                                                                      End Sub)
+        Try
+            SignedIn(iPort)
+            cSession.SystemSettings = New DataSet
+            ' One copy of the terms and of the connection list (settings 50, 51).
+            Table(cSession.SystemSettings, "tblSystemSetting", "SystemSettingID", , "Value").Rows.Add(50, "0")
+            cSession.SystemSettings.Tables(0).Rows.Add(51, "0")
+            cSession.EmployeeFunction = New DataSet
+            Table(cSession.EmployeeFunction, "tblEmployeeFunction", "EmployeeID,FunctionID")
+            cSession.dsSiteChannels = New DataSet
+            Table(cSession.dsSiteChannels, "tblSiteChannel", "SiteID,ChannelID", , , "bPrintDespatchLetter").Rows.Add(1, 1, False)
+            cSession.CompanyData = New DataSet
+            Table(cSession.CompanyData, "tblCompany", "CompanyID", , "TradingName,VatRegNumber,ReceiptGreeting").Rows.Add(1, "Calritro Phones", "GB123", "Thank you")
+            cSession.ReceiptPrinter = "Receipt"
+            cSession.bIsDirectPrinting = False
+            Using frm As New callarel.frmSaleReprint()
+                frm.Show()
+                Application.DoEvents()
+                Assert.Equal("SO40", Member(Of Label)(frm, "lblSelectedSO").Text)
+                Assert.Equal("Ann Smith", Member(Of Label)(frm, "lblCustomerName").Text)
+                Member(Of CheckBox)(frm, "chkReceipt").Checked = True
+                Member(Of Button)(frm, "btnPrint").PerformClick()
+
+                Assert.Empty(lstMessages)
+                Assert.Contains("SaleOrderSearchForChannelReturnableOnly sSaleOrderRef=SO40", oLog.ToString())
+                Assert.Contains("InvoicePrinting iInvoiceID=7", oLog.ToString())
+                Assert.Contains("InvoicePayments iInvoiceID=7", oLog.ToString())
+                Dim oModule As Type = GetType(callarel.frmSaleReprint).Assembly.GetType("callarel.mInvoicePrinting")
+                Dim oReceipt As CrystalDecisions.CrystalReports.Engine.ReportDocument = CType(oModule.GetField("g_rptInvoice").GetValue(Nothing), CrystalDecisions.CrystalReports.Engine.ReportDocument)
+                Assert.IsType(Of Calritro.Reports.rptInvoicePrinting)(oReceipt)
+                Assert.Equal("Receipt", oReceipt.PrintOptions.PrinterName)
+                Assert.Equal("Calritro Phones", CType(oReceipt.ParameterFields("CompanyName").CurrentValues(0), CrystalDecisions.Shared.ParameterDiscreteValue).Value)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.ReceiptPrinter = Nothing
+            cSession.SystemSettings = Nothing
+            cSession.dsSiteChannels = Nothing
+            cSession.CompanyData = Nothing
+            cSession.EmployeeFunction = Nothing
+            SignedOut()
+        End Try
+    End Sub
+
 End Class

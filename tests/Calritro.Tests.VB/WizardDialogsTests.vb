@@ -95,6 +95,82 @@ Public Class WizardDialogsTests
         Return CType(oForm.Controls.Find(sName, True)(0), T)
     End Function
 
+    ''' <summary>
+    ''' What sign-in leaves in the session (frmLogin.4, and the cache mCommon loads after it, which
+    ''' the contract wizards read when they are constructed): the company, its settings, channels,
+    ''' networks, the employee's functions and the cached lookup tables. Returns what was there.
+    ''' </summary>
+    Private Shared Function SessionAfterSignIn() As DataSet()
+        Dim dsCompany As New DataSet
+        With dsCompany.Tables.Add("tblCompany")
+            .Columns.Add("SearchCustomerFirst", GetType(Boolean))
+            .Columns.Add("bTestSystem", GetType(Boolean))
+            .Columns.Add("PostCode", GetType(String))
+            .Columns.Add("bConnectionProofMandatory", GetType(Boolean))
+            ' The address and bank look-up services are not used.
+            .Columns.Add("UseBankInfoAutomation", GetType(Boolean))
+            .Columns.Add("UsePostCodeAutomation", GetType(Boolean))
+            .Columns.Add("UsePostCodeInternationalAutomation", GetType(Boolean))
+            For Each sColumn As String In {"BankInfoAccountCode", "BankInfoLicenceNumber", "BankInfoServiceAddress", "BankInfoSystemIdentifier", "PostCodeAccountCode", "PostCodeLicenceNumber", "PostCodeServiceAddress", "PostCodeSystemIdentifier",
+                                           "PostCodeInternationalAccountCode", "PostCodeInternationalLicenceNumber", "PostCodeInternationalServiceAddress", "PostCodeInternationalSystemIdentifier"}
+                .Columns.Add(sColumn, GetType(String))
+            Next
+            .Rows.Add(False, False, "AB1 2CD", False, False, False, False)
+        End With
+        Dim dsSettings As New DataSet
+        With dsSettings.Tables.Add("tblSystemSetting")
+            .Columns.Add("SystemSettingID", GetType(Integer))
+            .Columns.Add("Value", GetType(String))
+        End With
+        Dim dsChannels As New DataSet
+        With dsChannels.Tables.Add("tblChannel")
+            .Columns.Add("ChannelID", GetType(Integer))
+            .Columns.Add("bValidateMandatoryFields", GetType(Boolean))
+            .Rows.Add(1, False)
+        End With
+        Dim dsNetworks As New DataSet
+        With dsNetworks.Tables.Add("tblNetwork")
+            .Columns.Add("NetworkID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Rows.Add(30, "IQ Mobile")
+            .Rows.Add(1, "Vodafone")
+        End With
+        Dim dsFunctions As New DataSet
+        dsFunctions.Tables.Add("tblEmployeeFunction").Columns.Add("FunctionID", GetType(Integer))
+        cSession.dsCache = New DataSet
+        For Each sTable As String In {"tblProduct", "tblProductBarcode", "tblTrackableItem", "tblProductClassTracking", "tblConnectionDefinition", "tblConnectionDefinitionComponentProductClass", "tblConnectionDefinitionComponent", "tblProductClass"}
+            With cSession.dsCache.Tables.Add(sTable)
+                For Each sColumn As String In {"ProductID", "ProductClassID", "ProductTypeID", "ConnectionDefinitionID", "ConnectionTypeID", "NetworkID", "ServiceProviderID", "TrackableItemID", "ItemStatusID"}
+                    .Columns.Add(sColumn, GetType(Integer))
+                Next
+                .Columns.Add("Name", GetType(String))
+                .Columns.Add("bPrePay", GetType(Boolean))
+            End With
+        Next
+        Dim oBefore() As DataSet = {cSession.CompanyData, cSession.SystemSettings, cSession.ChannelList, cSession.NetworksList, cSession.EmployeeFunction}
+        cSession.CompanyData = dsCompany
+        cSession.SystemSettings = dsSettings
+        cSession.ChannelList = dsChannels
+        cSession.NetworksList = dsNetworks
+        cSession.EmployeeFunction = dsFunctions
+        ' The customer fields each level makes mandatory (none here).
+        cSession.CustomerMandetoryFields = New DataSet
+        With cSession.CustomerMandetoryFields.Tables.Add("tblCustomerMandatoryField")
+            .Columns.Add("CustomerMandatoryFieldID", GetType(Integer))
+            .Columns.Add("bIsMandatory", GetType(Boolean))
+        End With
+        Return oBefore
+    End Function
+
+    Private Shared Sub RestoreSession(ByVal oBefore() As DataSet)
+        cSession.CompanyData = oBefore(0)
+        cSession.SystemSettings = oBefore(1)
+        cSession.ChannelList = oBefore(2)
+        cSession.NetworksList = oBefore(3)
+        cSession.EmployeeFunction = oBefore(4)
+        cSession.CustomerMandetoryFields = Nothing
+    End Sub
+
     <Fact>
     Public Sub ProductTrackableSearch_ListsTheSuppliersUnitsInStockHereAndHandsTheScannedOneToTheWizard()
         Dim dsServer As New DataSet("Server")
@@ -276,57 +352,7 @@ Public Class WizardDialogsTests
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
         Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
-        ' What sign-in leaves in the session (frmLogin): the company, its settings, channels,
-        ' networks, the employee's functions and the cached lookup tables.
-        Dim dsCompany As New DataSet
-        With dsCompany.Tables.Add("tblCompany")
-            .Columns.Add("SearchCustomerFirst", GetType(Boolean))
-            .Columns.Add("bTestSystem", GetType(Boolean))
-            .Columns.Add("PostCode", GetType(String))
-            .Columns.Add("bConnectionProofMandatory", GetType(Boolean))
-            ' The address and bank look-up services are not used.
-            .Columns.Add("UseBankInfoAutomation", GetType(Boolean))
-            .Columns.Add("UsePostCodeAutomation", GetType(Boolean))
-            .Columns.Add("UsePostCodeInternationalAutomation", GetType(Boolean))
-            For Each sColumn As String In {"BankInfoAccountCode", "BankInfoLicenceNumber", "BankInfoServiceAddress", "BankInfoSystemIdentifier", "PostCodeAccountCode", "PostCodeLicenceNumber", "PostCodeServiceAddress", "PostCodeSystemIdentifier",
-                                           "PostCodeInternationalAccountCode", "PostCodeInternationalLicenceNumber", "PostCodeInternationalServiceAddress", "PostCodeInternationalSystemIdentifier"}
-                .Columns.Add(sColumn, GetType(String))
-            Next
-            .Rows.Add(False, False, "AB1 2CD", False, False, False, False)
-        End With
-        Dim dsSettings As New DataSet
-        With dsSettings.Tables.Add("tblSystemSetting")
-            .Columns.Add("SystemSettingID", GetType(Integer))
-            .Columns.Add("Value", GetType(String))
-        End With
-        Dim dsChannels As New DataSet
-        With dsChannels.Tables.Add("tblChannel")
-            .Columns.Add("ChannelID", GetType(Integer))
-            .Columns.Add("bValidateMandatoryFields", GetType(Boolean))
-            .Rows.Add(1, False)
-        End With
-        Dim dsNetworks As New DataSet
-        With dsNetworks.Tables.Add("tblNetwork")
-            .Columns.Add("NetworkID", GetType(Integer))
-            .Columns.Add("Name", GetType(String))
-            .Rows.Add(30, "IQ Mobile")
-        End With
-        Dim dsFunctions As New DataSet
-        dsFunctions.Tables.Add("tblEmployeeFunction").Columns.Add("FunctionID", GetType(Integer))
-        cSession.dsCache = New DataSet
-        For Each sTable As String In {"tblProduct", "tblProductBarcode", "tblTrackableItem", "tblProductClassTracking", "tblConnectionDefinition", "tblConnectionDefinitionComponentProductClass", "tblConnectionDefinitionComponent", "tblProductClass"}
-            With cSession.dsCache.Tables.Add(sTable)
-                For Each sColumn As String In {"ProductID", "ProductClassID", "ProductTypeID", "ConnectionDefinitionID", "ConnectionTypeID", "NetworkID", "ServiceProviderID", "TrackableItemID", "ItemStatusID"}
-                    .Columns.Add(sColumn, GetType(Integer))
-                Next
-            End With
-        Next
-        Dim oBefore() As DataSet = {cSession.CompanyData, cSession.SystemSettings, cSession.ChannelList, cSession.NetworksList, cSession.EmployeeFunction}
-        cSession.CompanyData = dsCompany
-        cSession.SystemSettings = dsSettings
-        cSession.ChannelList = dsChannels
-        cSession.NetworksList = dsNetworks
-        cSession.EmployeeFunction = dsFunctions
+        Dim oBefore() As DataSet = SessionAfterSignIn()
         Dim lstMessages As New List(Of String)
         Dim oAnswer As Timer = AnswerMessages(lstMessages)
         Try
@@ -357,11 +383,74 @@ Public Class WizardDialogsTests
             End Using
         Finally
             oAnswer.Stop()
-            cSession.CompanyData = oBefore(0)
-            cSession.SystemSettings = oBefore(1)
-            cSession.ChannelList = oBefore(2)
-            cSession.NetworksList = oBefore(3)
-            cSession.EmployeeFunction = oBefore(4)
+            RestoreSession(oBefore)
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The retail sale's Add Connection (frmRetailNew.43 ShowNetworkSelection): Vodafone chosen in
+    ''' the network list opens Vodafone's own wizard on the sale's tables, which lists the tariffs of
+    ''' that network only.
+    ''' </summary>
+    <Fact>
+    Public Sub NetworkSelection_OpensTheVodafoneWizardWithTheNetworksTariffs()
+        Dim dsServer As New DataSet("Server")
+        With dsServer.Tables.Add("tblNetwork")
+            .Columns.Add("NetworkID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Rows.Add(1, "Vodafone")
+            .Rows.Add(5, "T-Mobile")
+        End With
+        With dsServer.Tables.Add("tblProofCategory")
+            .Columns.Add("ProofCategoryID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Rows.Add(1, "Identity")
+        End With
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        Dim oBefore() As DataSet = SessionAfterSignIn()
+        With cSession.dsCache.Tables("tblProduct")
+            .Rows.Add(700, 20, 2, 0, 1, 1, 9, 0, 0, "Vodafone Red 24m", False)
+            .Rows.Add(800, 20, 2, 0, 1, 5, 9, 0, 0, "T-Mobile Flex 24m", False)
+        End With
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Dim lstTariffs As List(Of String) = Nothing
+        Dim oDrive As New Timer With {.Interval = 150}
+        AddHandler oDrive.Tick, Sub()
+                                    For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If TypeOf frmOpen Is callarel.frmNetworkSelect AndAlso frmOpen.Visible Then
+                                            Control(Of ComboBox)(frmOpen, "cmbNetwork").SelectedValue = 1
+                                        ElseIf TypeOf frmOpen Is callarel.frmSaleConnectionWizardVodafone AndAlso lstTariffs Is Nothing AndAlso Control(Of ComboBox)(frmOpen, "cmbTariffSearch").DataSource IsNot Nothing Then
+                                            lstTariffs = CType(Control(Of ComboBox)(frmOpen, "cmbTariffSearch").DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CStr(r("Name"))).ToList()
+                                            Control(Of Button)(frmOpen, "btnCancel").PerformClick()
+                                        ElseIf TypeOf frmOpen Is callarel.frmSaleConectionWizardNEW AndAlso frmOpen.Visible Then
+                                            Control(Of Button)(frmOpen, "btnCancel").PerformClick()
+                                        End If
+                                    Next
+                                End Sub
+        oDrive.Start()
+        Try
+            ' The sale's tables as the retail screen holds them (empty: the sale's first connection).
+            Dim dsSale As New DataSet
+            dsSale.Tables.Add("tblConnection").Columns.Add("ConnectionID", GetType(Integer))
+            dsSale.Tables.Add("tblProof").Columns.Add("ProofID", GetType(Integer))
+            dsSale.Tables.Add("tblProofConnection").Columns.Add("ConnectionID", GetType(Integer))
+            Using frm As New callarel.frmNetworkSelection(dsSale.Tables("tblConnection"), dsSale.Tables.Add("tblConnectionComponent"), dsSale.Tables.Add("tblInsurance"), dsSale.Tables("tblProof"), _
+                                                          dsSale.Tables("tblProofConnection"), dsSale.Tables.Add("tblProofCustomer"), 0, 0, "Ann", False, dsSale.Tables.Add("tblCreditCheck"), True, True, Nothing, Nothing, 0, "")
+                frm.ShowDialog()
+                Assert.Equal(1, frm.NetworkID)
+            End Using
+            Assert.NotNull(lstTariffs)
+            Assert.Contains("Vodafone Red 24m", lstTariffs)
+            Assert.DoesNotContain("T-Mobile Flex 24m", lstTariffs)
+            Assert.Empty(lstMessages)
+        Finally
+            oDrive.Stop()
+            oAnswer.Stop()
+            RestoreSession(oBefore)
             StopServer(oServer, sDataFile)
         End Try
     End Sub
