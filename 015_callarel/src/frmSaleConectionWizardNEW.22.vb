@@ -25,6 +25,7 @@ Partial Public Class frmSaleConectionWizardNEW
     Public WriteOnly Property ConnectionDefinitionID() As Integer
         Set(value As Integer)
             iConnectionDefinitionID = value
+            If iConnectionDefinitionID > 0 Then SetConnectionDefinitionDetail(iConnectionDefinitionID)
 
         End Set
     End Property

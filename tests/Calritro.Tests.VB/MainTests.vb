@@ -249,6 +249,7 @@ Public Class MainTests
         Dim lstMessages As New List(Of String)
         Dim iStep As Integer = -1
         Dim dtNext As Date = Date.Now.AddSeconds(30)
+        Dim oMainSeen As callarel.frmMain = Nothing
         Dim oTimer As New Timer With {.Interval = 100}
         AddHandler oTimer.Tick, Sub()
                                     Try
@@ -264,6 +265,7 @@ Public Class MainTests
                                         Dim oTabbed As callarel.frmMainTabbed = Application.OpenForms.OfType(Of callarel.frmMainTabbed)().FirstOrDefault(Function(f) f.Visible)
                                         If oTabbed Is Nothing Then Exit Sub
                                         Dim oMain As callarel.frmMain = Application.OpenForms.OfType(Of callarel.frmMain)().First()
+                                        oMainSeen = oMain
                                         If iStep = -1 Then
                                             If Date.Now < dtNext AndAlso (oMain.Controls.Find("btnShift", True)(0).Text = "Shift" OrElse cSession.bRefreshDataAfterSaleInProgress) Then Exit Sub
                                             iStep = 0
@@ -301,6 +303,8 @@ Public Class MainTests
             Application.DoEvents()
         Finally
             oTimer.Dispose()
+            ' The main window's own timers (the memory check, the shift prompt) go with it.
+            If oMainSeen IsNot Nothing Then oMainSeen.Dispose()
             RemoveHandler Application.ThreadException, oThreadErrors
             Control.CheckForIllegalCrossThreadCalls = bCrossThreadChecks
             oServer.Stop()
