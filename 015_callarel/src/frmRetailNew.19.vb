@@ -242,8 +242,8 @@ Partial Public Class frmRetailNew
 
                 ' The network activation path runs only when no detail line has a negative
                 ' quantity and connection components are being saved.
-                If dsChanges.Tables.Contains("tblSaleOrderDetail") AndAlso dsChanges.Tables("tblSaleOrderDetail").Select("Quantity < 0").Length = 0 Then
-                    If Not dsChanges.Tables("tblConnectionComponent") Is Nothing Then
+                If dsChanges.Tables.Contains("tblSaleOrderDetail") Then
+                    If Not dsChanges.Tables("tblConnectionComponent") Is Nothing AndAlso dsChanges.Tables("tblSaleOrderDetail").Select("Quantity < 0").Length = 0 Then
                         Dim hasTpoint As Dictionary(Of String, Integer) = HasTPointRequest(dsChanges)
                         If Not hasTpoint Is Nothing Then
                             If hasTpoint.Count > 0 Then

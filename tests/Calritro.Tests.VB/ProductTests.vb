@@ -84,11 +84,20 @@ Public Class ProductTests
     ''' <summary>Runs the check on each timer tick while a modal dialog of the type named is open, once.</summary>
     Private Shared Function WhenOpen(ByVal sFormName As String, ByVal oAction As Action(Of Form)) As Timer
         Dim oTimer As New Timer With {.Interval = 150}
+        Dim iTries As Integer = 0
         AddHandler oTimer.Tick, Sub()
                                     Dim oForm As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = sFormName AndAlso f.Visible)
                                     If oForm Is Nothing Then Exit Sub
                                     oTimer.Stop()
-                                    oAction(oForm)
+                                    ' A form seen before it is filled is tried again; one that never gets there is closed, so the test fails rather than hangs.
+                                    Try
+                                        oAction(oForm)
+                                    Catch ex As Exception When iTries < 20
+                                        iTries += 1
+                                        oTimer.Start()
+                                    Catch ex As Exception
+                                        oForm.Close()
+                                    End Try
                                 End Sub
         oTimer.Start()
         Return oTimer

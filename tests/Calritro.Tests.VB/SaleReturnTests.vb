@@ -261,6 +261,13 @@ Public Class SaleReturnTests
         Table(dsServer, "tblInventory", "InventoryID,ProductID,SiteID,LocationID,QtyInStock")
         Table(dsServer, "tblTrackableItem", "TrackableItemID,ProductID,ItemStatusID", , "Format1")
         Table(dsServer, "tblExchangeTrackableFormatList", "ProductID").ExtendedProperties("Methods") = "SaleExchangeTrackableItemList"
+        ' The refund's payment and what the server answers the saved return with.
+        For Each sName As String In {"tblPayment", "tblPaymentCard"}
+            dsServer.Tables.Add(dsSale.Tables(sName).Clone())
+        Next
+        Dim tblAnswer As DataTable = Table(dsServer, "RetailSaleMinimumData", "SaleOrderID,InvoiceID", , , "bBuyBackIncluded")
+        tblAnswer.ExtendedProperties("Methods") = "SaleOrderRetailSaveAndReturnMinimum"
+        tblAnswer.Rows.Add(0, 0, False)
         Return dsServer
     End Function
 
@@ -268,7 +275,7 @@ Public Class SaleReturnTests
     ''' A case sold on SO40 returned at the till (Alt+R on frmRetailNew opens frmSaleReturn): the
     ''' sale is found by its invoice reference and its line listed; the case ticked, Return and the
     ''' return options' Return pressed, it is listed for return; Complete hands it to the till as a
-    ''' return line of quantity -1.
+    ''' return line of quantity -1. The till's Complete, the 12.00 refunded in cash, saves the return sale.
     ''' </summary>
     <Fact>
     Public Sub SaleReturn_FindsTheSaleAndHandsTheReturnedCaseToTheTill()
@@ -310,6 +317,7 @@ Public Class SaleReturnTests
                                                                                End Try
                                                                                If frm.Visible Then frm.Close()
                                                                            End Sub)
+        Dim oPayment As Timer = Nothing
         Try
             SignedIn(iPort)
             Common.SetBusinessServiceURL(1)
@@ -342,11 +350,28 @@ Public Class SaleReturnTests
                 Assert.Equal(-1, CInt(drLine("Quantity")))
                 Assert.Equal(401, CInt(drLine("ExistingSaleOrderDetailID")))
                 Assert.Equal("-12.00", Member(Of Control)(frm, "txtMainTotal").Text)
+
+                ' Complete pressed, the 12.00 refunded in cash: the return sale is saved.
+                oPayment = Drive(Of callarel.frmCustomerPayment)(lstMessages, Sub(frmPay)
+                                                                                  Member(Of RadioButton)(frmPay, "btnCash").PerformClick()
+                                                                                  Member(Of callarel.CurrencyTextBox)(frmPay, "txtCashAmount").Text = "12.00"
+                                                                                  Member(Of Button)(frmPay, "btnOK").PerformClick()
+                                                                                  Member(Of Button)(frmPay, "btnSave").PerformClick()
+                                                                              End Sub)
+                Member(Of Button)(frm, "btnComplete").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"sold by Bob Jones", "listed CASE1", "ticked True", "options qty 1", "to return 102 x1"}, lstMessages.ToArray())
+                Assert.Contains("ReceiveMakePayments dsPayments=DataSet[tblPayment(1),tblPaymentCard(0)]", oLog.ToString())
+                Assert.Contains("SaleOrderRetailSaveAndReturnMinimum", oLog.ToString())
+                Dim drReturned As DataRow = Common.oWS.SaleOrderDetailList(0, "D1").Tables("tblSaleOrderDetail").Select("Quantity < 0").Single()
+                Assert.Equal(102, CInt(drReturned("ProductID")))
+                Assert.Equal(-1, CInt(drReturned("Quantity")))
                 frm.Close()
             End Using
         Finally
             oOptions.Dispose()
             oTimer.Dispose()
+            If oPayment IsNot Nothing Then oPayment.Dispose()
             TillSignedOut(oServer, sDataFile)
         End Try
     End Sub
