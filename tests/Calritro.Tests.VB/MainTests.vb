@@ -291,6 +291,9 @@ Public Class MainTests
         Dim bCrossThreadChecks As Boolean = Control.CheckForIllegalCrossThreadCalls
         Try
             SignInAsFrmLoginDoes(dsServer, iPort)
+            ' Mono's performance counter reads no free memory, so the main window's memory warning would come
+            ' up every minute, also in later tests: it is told "do not ask again", as a user can.
+            cSession.bDonotAskMemoryMsg = True
             ' The shift prompt reads the server's last shift from a timer, where an error ends a run
             ' under Mono: the stand-in must answer it.
             Assert.True(Common.oWS.ShiftLastSelect(-1, 1, 1, "D1").Tables("tblLastShift") IsNot Nothing, "The stand-in answers no tblLastShift to ShiftLastSelect (Methods).")
