@@ -12,17 +12,6 @@ Imports Calritro.View.Common
 ''' </summary>
 Public Class AdminTests
 
-    Private Shared Function Table(ByVal ds As DataSet, ByVal sName As String, ByVal sIntegers As String, Optional ByVal sBooleans As String = "", Optional ByVal sTexts As String = "") As DataTable
-        Dim tbl As DataTable = ds.Tables.Add(sName)
-        For Each oKind In {New With {.Names = sIntegers, .Type = GetType(Integer)}, New With {.Names = sBooleans, .Type = GetType(Boolean)}, New With {.Names = sTexts, .Type = GetType(String)}}
-            For Each sColumn As String In oKind.Names.Split(","c).Where(Function(c) c <> "")
-                tbl.Columns.Add(sColumn, oKind.Type)
-            Next
-        Next
-        tbl.PrimaryKey = {tbl.Columns(0)}
-        Return tbl
-    End Function
-
     Private Shared Function Control(Of T As Control)(ByVal oForm As Form, ByVal sName As String) As T
         Return CType(oForm.Controls.Find(sName, True)(0), T)
     End Function

@@ -12,21 +12,6 @@ Imports Calritro.View.Common
 ''' </summary>
 Public Class ProductTests
 
-    Private Shared Function Table(ByVal ds As DataSet, ByVal sName As String, ByVal sIntegers As String, Optional ByVal sBooleans As String = "", Optional ByVal sTexts As String = "") As DataTable
-        Dim tbl As DataTable = ds.Tables.Add(sName)
-        For Each oKind In {New With {.Names = sIntegers, .Type = GetType(Integer)}, New With {.Names = sBooleans, .Type = GetType(Boolean)}, New With {.Names = sTexts, .Type = GetType(String)}}
-            For Each sColumn As String In oKind.Names.Split(","c).Where(Function(c) c <> "")
-                tbl.Columns.Add(sColumn, oKind.Type)
-            Next
-        Next
-        tbl.PrimaryKey = {tbl.Columns(0)}
-        Return tbl
-    End Function
-
-    Private Shared Function Member(Of T)(ByVal oForm As Form, ByVal sName As String) As T
-        Return CType(oForm.GetType().GetProperty(sName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(oForm), T)
-    End Function
-
     ''' <summary>The session as frmLogin leaves it after sign-in (frmLogin.4): user 1 at site 1.</summary>
     Private Shared Sub SignedIn(ByVal iPort As Integer)
         cSession.DealerCode = "D1"
@@ -76,28 +61,6 @@ Public Class ProductTests
                                             oBox.Close()
                                         End If
                                     Next
-                                End Sub
-        oTimer.Start()
-        Return oTimer
-    End Function
-
-    ''' <summary>Runs the check on each timer tick while a modal dialog of the type named is open, once.</summary>
-    Private Shared Function WhenOpen(ByVal sFormName As String, ByVal oAction As Action(Of Form)) As Timer
-        Dim oTimer As New Timer With {.Interval = 150}
-        Dim iTries As Integer = 0
-        AddHandler oTimer.Tick, Sub()
-                                    Dim oForm As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = sFormName AndAlso f.Visible)
-                                    If oForm Is Nothing Then Exit Sub
-                                    oTimer.Stop()
-                                    ' A form seen before it is filled is tried again; one that never gets there is closed, so the test fails rather than hangs.
-                                    Try
-                                        oAction(oForm)
-                                    Catch ex As Exception When iTries < 20
-                                        iTries += 1
-                                        oTimer.Start()
-                                    Catch ex As Exception
-                                        oForm.Close()
-                                    End Try
                                 End Sub
         oTimer.Start()
         Return oTimer
