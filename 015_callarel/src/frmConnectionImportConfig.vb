@@ -104,7 +104,8 @@ Public Class frmConnectionImportConfig
         If Not dgvDetails.CurrentRow Is Nothing Then
             If callarel.mCommon.MsgBox("Remove this network?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "calritro connect") = Windows.Forms.DialogResult.Yes Then
                 Dim ds As DataSet
-                dgvDetails.Rows.Remove(dgvDetails.CurrentRow)
+                ' The bound row itself is deleted: Mono's grid removes only its own row from Rows.Remove.
+                DirectCast(dgvDetails.CurrentRow.DataBoundItem, DataRowView).Delete()
                 ' Removing a grid row bound to a DataTable marks that DataRow Deleted rather than
                 ' dropping it. GetChanges covers the whole DataSet, so every pending change is
                 ' sent, including this deletion. GetChanges returns Nothing when nothing is

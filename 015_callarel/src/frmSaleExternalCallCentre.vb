@@ -462,6 +462,8 @@ Public Class frmSaleExternalCallCentre
 
 
             Dim frmCv2AvsCheck As New frmCv2AvsCheck(dtSaleOrder, dtCv2AvsCheckResult, drSaleCustomer, iInvoiceAddress, miSaleOrderChannel)
+            ' The check hands its result back to this order (RefreshAfterCv2AvsCheck).
+            frmCv2AvsCheck.SalestarOwner = Me
             frmCv2AvsCheck.ShowDialog()
             frmCv2AvsCheck.Dispose()
             ' After the check the status boxes are set with the first flag on, whereas the

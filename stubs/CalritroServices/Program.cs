@@ -38,6 +38,8 @@ namespace CalritroServices
         public Server(string dataFile, IEnumerable<string> proxyDirectories)
         {
             heldData.ReadXml(dataFile, XmlReadMode.ReadSchema);
+            // Held rows are at rest, as a database's: a table the server fills answers them unchanged.
+            heldData.AcceptChanges();
             foreach (string directory in proxyDirectories)
                 foreach (string file in Directory.GetFiles(directory, "*.dll").Concat(Directory.GetFiles(directory, "*.exe")))
                     LoadProxies(file);
@@ -156,8 +158,10 @@ namespace CalritroServices
                                     sentData.Tables["tblCustomer"].Columns.Contains("CustomerID") && sentData.Tables["tblCustomer"].Rows.Count > 0;
                 if (customerSave) NumberNewCustomer(sentData);
                 var saved = new Dictionary<string, object>();
-                foreach (DataSet data in values.Values.OfType<DataSet>().Concat(values.Values.OfType<byte[]>().Select(Decompress).Where(data => data != null)))
-                    MergeIntoHeld(data, saved);
+                // A check (a method named ...Validate) holds nothing of what it is sent.
+                if (!method.Name.EndsWith("Validate"))
+                    foreach (DataSet data in values.Values.OfType<DataSet>().Concat(values.Values.OfType<byte[]>().Select(Decompress).Where(data => data != null)))
+                        MergeIntoHeld(data, saved);
                 if (method.Name == "EmployeeLoginWithLocking")
                     result = EmployeeLogin(values);
                 else if (customerSave)
@@ -396,10 +400,10 @@ namespace CalritroServices
             {
                 foreach (DataTable table in data.Tables)
                 {
-                    // Like a database, a new row without its own ID (none, or a client's negative one) gets the next one.
+                    // Like a database, a new row without its own ID (none, 0 or a client's negative one) gets the next one.
                     DataColumn key = table.TableName.StartsWith("tbl") ? table.Columns[table.TableName.Substring(3) + "ID"] : null;
                     if (key != null && key.DataType == typeof(int))
-                        foreach (DataRow row in table.Select("", "", DataViewRowState.Added).Where(row => row.IsNull(key) || (int)row[key] < 0))
+                        foreach (DataRow row in table.Select("", "", DataViewRowState.Added).Where(row => row.IsNull(key) || (int)row[key] <= 0))
                             row[key] = Math.Max(MaxID(heldData.Tables[table.TableName], key.ColumnName), MaxID(table, key.ColumnName)) + 1;
                     if (key != null)
                         foreach (DataRow row in table.Select("", "", DataViewRowState.CurrentRows)) saved[key.ColumnName] = row[key];

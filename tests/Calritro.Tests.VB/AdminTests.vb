@@ -561,8 +561,8 @@ Public Class AdminTests
                 Application.DoEvents()
 
                 Assert.Equal({"Successfully saved."}, lstMessages.ToArray())
-                ' The stand-in hands its rows back as new ones, so the shown rows go back with the added one.
-                Assert.Matches("ChannelSaleProcessUpdate ds=DataSet\[tblChannelSaleProcess\(\d\),tblChannel\(1\)\] strDealerCode=D1", oLog.ToString())
+                ' Only the added step is sent; the channels are unchanged.
+                Assert.Matches("ChannelSaleProcessUpdate ds=DataSet\[tblChannelSaleProcess\(1\)\] strDealerCode=D1", oLog.ToString())
                 Dim arrSaved As DataRow() = Common.oWS.ListChannelSaleProcess("D1").Tables("tblChannelSaleProcess").Select("SaleProcessID = 2")
                 Assert.Equal(1, arrSaved.Length)
                 Assert.Equal({1, 2}, {CInt(arrSaved(0)("ChannelID")), CInt(arrSaved(0)("Position"))})

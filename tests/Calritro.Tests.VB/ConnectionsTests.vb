@@ -169,7 +169,8 @@ Public Class ConnectionsTests
                 Control(Of Button)(frm, "btnDelete").PerformClick()
                 Application.DoEvents()
                 Assert.Contains("Remove this network?", lstMessages)
-                Assert.Contains("ConnectionImportSettingsSave ds=DataSet[tblConnectionImportSetting(", oLog.ToString())
+                Assert.Contains("ConnectionImportSettingsSave ds=DataSet[tblConnectionImportSetting(1)]", oLog.ToString())
+                Assert.Equal({"EE"}, Common.oWS.ConnectionImportSettingList(0, "D1").Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("NetworkName"))).ToArray())
                 frm.Close()
             End Using
         Finally

@@ -1114,4 +1114,404 @@ Public Class DealersTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' As the main window's Dealer Return button opens it: New picks the dealer in the dealer
+    ''' search; a scanned serial number is looked up among the dealer's items and listed once with
+    ''' quantity 1; with its RA number and reason the return is saved with its item, and shown again
+    ''' as an incomplete return.
+    ''' </summary>
+    <Fact>
+    Public Sub DealerReturnNew_AScannedItemIsListedOnceAndSavedWithTheNewReturn()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblDespatchMethod", "DispatchMethodID", , "Name").Rows.Add(1, "Courier")
+        Table(dsServer, "tblCourier", "SupplierID", , "Name").Rows.Add(5, "Parcel Co")
+        Table(dsServer, "tblDealerReturnDetailStatus", "DealerReturnDetailStatusID", , "Name").Rows.Add(1, "Authorised")
+        Table(dsServer, "tblReturnReason", "ReturnReasonID", , "ReturnReason").Rows.Add(1, "Faulty")
+        Table(dsServer, "tblEmployee", "EmployeeID", , "FirstName,LastName").Rows.Add(1, "Ann", "Smith")
+        ' The items sold to dealers, as the scan finds them: a new return line each (ID 0).
+        Dim sItemColumns As String = "DealerReturnDetailID,DealerReturnID,TrackableItemID,ProductID,Quantity,DealerReturnDetailStatusID,ReturnReasonID,RefundReturnPeriod"
+        Dim tblSold As DataTable = Table(dsServer, "tblDealerReturnItems", sItemColumns, , "Name,InvoiceReference,RANumber,TrackableDetail")
+        tblSold.PrimaryKey = Nothing
+        tblSold.Columns.Add("SoldDate", GetType(Date))
+        tblSold.Rows.Add(0, 0, 88, 9, 3, DBNull.Value, DBNull.Value, 30, "Handset", "INV-5", "", "IMEI 3544", Today.AddDays(-10))
+        Dim tblReturn As DataTable = Table(dsServer, "tblDealerReturn", "DealerReturnID,DealerID,DispatchMethodID,CourierID,DealerReturnStatusID,CreatedEmployeeID,UpdatedEmployeeID,Received", , "Reference,CourierName,RequestSubmittedBy,Notes")
+        For Each sDate As String In {"AuthorizationIssuedDate", "RequestSubmittedDate", "CreatedDate", "UpdatedDate"}
+            tblReturn.Columns.Add(sDate, GetType(Date))
+        Next
+        tblReturn.Columns.Add("bCreditNoteRaised", GetType(Boolean))
+        ' No key, as the server sends it: a new return's row is added before its ID is set.
+        tblReturn.PrimaryKey = Nothing
+        tblReturn.Columns("DealerReturnID").AllowDBNull = True
+        Dim tblItems As DataTable = Table(dsServer, "tblDealerReturnDetail", sItemColumns, , "Name,InvoiceReference,RANumber,TrackableDetail")
+        tblItems.Columns.Add("SoldDate", GetType(Date))
+        tblItems.ExtendedProperties("Methods") = "DealerReturnSelect,ListDealerReturnItems"
+        ' The dealer: its name is the list's 19th column.
+        Dim tblCustomer As DataTable = Table(dsServer, "tblCustomer", "CustomerID")
+        For i As Integer = 1 To 17
+            tblCustomer.Columns.Add("Column" & i, GetType(String))
+        Next
+        tblCustomer.Columns.Add("OrganisationName", GetType(String))
+        tblCustomer.Rows.Add(4)("OrganisationName") = "Phones Direct"
+        Dim tblFound As DataTable = Table(dsServer, "tblCustomerSearch", "CustomerID", , "OrganisationName,CustomerReference")
+        For Each sFlag As String In {"IsApproved", "bActive", "bDeleted", "bOnStop"}
+            tblFound.Columns.Add(sFlag, GetType(Boolean))
+        Next
+        tblFound.ExtendedProperties("Methods") = "DealerSearchWithVatNumberForDisplay,DealerListForSale"
+        tblFound.Rows.Add(4, "Phones Direct", "DL-4", True, True, False, False)
+        Dim tblCount As DataTable = Table(dsServer, "tblCustomerSearch1", "RecordsCount")
+        tblCount.ExtendedProperties("Methods") = "DealerSearchWithVatNumberForDisplay"
+        tblCount.Rows.Add(1)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        ' Finds the dealer by its name in the dealer search and picks it.
+        Dim oDialog As New Timer With {.Interval = 150}
+        AddHandler oDialog.Tick, Sub()
+                                     For Each frmSearch As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) TypeOf f Is callarel.frmDealerSearch AndAlso f.Visible).ToList()
+                                         oDialog.Stop()
+                                         Control(Of TextBox)(frmSearch, "txtName").Text = "Phones"
+                                         Control(Of Button)(frmSearch, "btnSearch").PerformClick()
+                                         Control(Of Button)(frmSearch, "btnSelect").PerformClick()
+                                     Next
+                                 End Sub
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmDealerReturnNew
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                oDialog.Start()
+                Control(Of Button)(frm, "btnNew").PerformClick()
+                Application.DoEvents()
+                Assert.True(lstMessages.Count = 0, String.Join(" | ", lstMessages))
+                Assert.Equal("Phones Direct", Control(Of LinkLabel)(frm, "lnklblDealer").Text)
+                Assert.Equal("Ann Smith", Control(Of TextBox)(frm, "txtRequestSubmittedBy").Text)
+
+                ' The serial number scanned twice: listed once, at quantity 1.
+                Dim txtScan As TextBox = Control(Of TextBox)(frm, "txtScanItem")
+                Dim miScan As MethodInfo = frm.GetType().GetMethod("txtScanItem_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic)
+                For Each sExpected As String In {"", "This item has been added already."}
+                    txtScan.Text = "IMEI 3544"
+                    miScan.Invoke(frm, {txtScan, New KeyEventArgs(Keys.Enter)})
+                    Application.DoEvents()
+                    Assert.Equal(sExpected, String.Join(" | ", lstMessages))
+                Next
+                lstMessages.Clear()
+                Assert.Contains("ListDealerReturnItems iDealerID=4 iDepartmentID=0 sTrackableNumber=IMEI 3544 ", oLog.ToString())
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvAuthorize")
+                Assert.Equal({"Handset"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Name").Value)).ToArray())
+                Assert.Equal(1, CInt(dgv.Rows(0).Cells("Quantity").Value))
+                Assert.False(Control(Of Button)(frm, "btnDealersearch").Enabled)
+
+                ' The line's RA number and reason, then saved.
+                Dim drLine As DataRow = CType(dgv.Rows(0).DataBoundItem, DataRowView).Row
+                drLine("RANumber") = "RA-7"
+                drLine("ReturnReasonID") = 1
+                Control(Of Button)(frm, "btnSaveNew").PerformClick()
+                Application.DoEvents()
+
+                Assert.Equal({"Saved successfully."}, lstMessages.ToArray())
+                Assert.Matches("SaveDealerReturn DealerReturn=DataSet\[tblDealerReturn\(1\),tblDealerReturnDetail\(1\)\] strDealerCode=D1", oLog.ToString())
+                Dim dsSaved As DataSet = Common.oWS.DealerReturnSelect("D1", 1, 0)
+                Dim drSaved As DataRow = dsSaved.Tables("tblDealerReturn").Rows(0)
+                Assert.Equal({4, 1, 1}, {CInt(drSaved("DealerID")), CInt(drSaved("DealerReturnStatusID")), CInt(drSaved("DispatchMethodID"))})
+                Assert.Equal("Ann Smith", CStr(drSaved("RequestSubmittedBy")))
+                Dim drSavedLine As DataRow = dsSaved.Tables("tblDealerReturnDetail").Rows(0)
+                Assert.Equal({"IMEI 3544", "RA-7", "1", "1"}, {CStr(drSavedLine("TrackableDetail")), CStr(drSavedLine("RANumber")), CStr(drSavedLine("Quantity")), CStr(drSavedLine("ReturnReasonID"))})
+                Assert.Equal(callarel.mCommon.mstrIncompleteText, Control(Of Label)(frm, "lblDealerReturnStatus").Text)
+                Assert.Equal("Phones Direct", Control(Of LinkLabel)(frm, "lnklblDealer").Text)
+                frm.Close()
+            End Using
+        Finally
+            oDialog.Dispose()
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window's Exchange Rates button opens it: a rate edited on its effective date
+    ''' goes to the server as an update of the current rate, and a rate given a new effective date
+    ''' as a new history entry, each stamped with the signed-in user.
+    ''' </summary>
+    <Fact>
+    Public Sub CurrencyExchangeRates_AnEditedRateIsUpdatedAndANewEffectiveDateIsAddedToTheHistory()
+        Dim dsServer As New DataSet("Server")
+        Dim tblRates As DataTable = Table(dsServer, "tblCurrencyExchangeRatesToDispalyInGrid", "CurrencyID,CreatedEmployeeID,UpdatedEmployeeID", "Rate", "Name,UpdatedEmployeeName,History")
+        For Each sDate As String In {"EffectiveDate", "UpdatedDate", "CreatedDate"}
+            tblRates.Columns.Add(sDate, GetType(Date))
+        Next
+        tblRates.ExtendedProperties("Methods") = "CurrencyRatelist"
+        tblRates.Rows.Add(2, 1, 1, 1.15D, "Euro", "Admin User", "History", Today, Today.AddDays(-3), Today.AddDays(-3))
+        tblRates.Rows.Add(3, 1, 1, 1.25D, "Dollar", "Admin User", "History", Today.AddDays(-5), Today.AddDays(-5), Today.AddDays(-5))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' Another user than the one who set the rates.
+            cSession.LogedInEmployeeID = 7
+            Using oMain As New Form, frm As New callarel.frmCurrencyExchangeRates
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.WindowState = FormWindowState.Normal
+                frm.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvCurrency")
+                Assert.Equal({"Euro", "Dollar"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Name").Value)).ToArray())
+
+                ' The euro's rate typed in the grid, and the dollar's new rate from tomorrow.
+                dgv.CurrentCell = dgv.Rows(0).Cells("Rate")
+                dgv.BeginEdit(True)
+                dgv.EditingControl.Text = "1.18"
+                dgv.EndEdit()
+                dgv.Rows(1).Cells("EffectiveDate").Value = Today.AddDays(1)
+                dgv.Rows(1).Cells("Rate").Value = 1.3D
+                dgv.CurrentCell = dgv.Rows(0).Cells("Name")
+                dgv.BindingContext(dgv.DataSource).EndCurrentEdit()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+
+                Assert.Equal({"Successfully saved."}, lstMessages.ToArray())
+                Assert.Contains("CurrencyRateSave DS=DataSet[ToBeDeleted(0),ToBeInserted(1),ToBeUpdated(1)] DealerCode1=D1", oLog.ToString())
+                ' What the server was sent.
+                Dim dsHeld As DataSet = CType(GetType(CalritroServices.Server).GetField("heldData", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(oServer), DataSet)
+                Dim drUpdate As DataRow = dsHeld.Tables("ToBeUpdated").Rows(0)
+                Assert.Equal({2, 7}, {CInt(drUpdate("CurrencyID")), CInt(drUpdate("UpdatedEmployeeID"))})
+                Assert.Equal(1.18D, CDec(drUpdate("Rate")))
+                Dim drInsert As DataRow = dsHeld.Tables("ToBeInserted").Rows(0)
+                Assert.Equal({3, 7}, {CInt(drInsert("CurrencyID")), CInt(drInsert("CreatedEmployeeID"))})
+                Assert.Equal(1.3D, CDec(drInsert("Rate")))
+                Assert.Equal(Today.AddDays(1), CDate(drInsert("EffectiveDate")))
+                frm.Close()
+            End Using
+        Finally
+            cSession.LogedInEmployeeID = 1
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As a customer call starts a new external call-centre sale for its customer: the CV2/AVS
+    ''' check of the customer's invoice address is saved with the order, and its result is handed
+    ''' back to the sale screen, which shows the check done.
+    ''' </summary>
+    <Fact>
+    Public Sub SaleExternalCallCentre_TheCv2AvsCheckIsSavedAndHandedBackToTheOrder()
+        ' The blank sale schema the session caches at sign-in.
+        Dim dsBlank As New DataSet
+        Dim tblOrder As DataTable = Table(dsBlank, "tblSaleOrder", "SaleOrderID,CustomerID,ChannelID,SiteID,EmployeeID,SaleOrderStatusID,Cv2AvsCheckResultID,UpdatedEmployeeID,InvoiceAddressID,Cv2AvsApprovedID,IsCv2AvsCheckCompleted", "Total,TotalTax", "SaleOrderRef")
+        tblOrder.Columns.Add("SaleDate", GetType(Date))
+        Table(dsBlank, "tblSaleOrderDetail", "SaleOrderDetailID,SaleOrderID,ProductID,Quantity", "SellingPrice,Total")
+        Dim tblCheck As DataTable = Table(dsBlank, "tblCv2AvsCheckResult", "Cv2AvsCheckResultID,CustomerID,Cv2AvsCheckResultTypeID,CreatedEmployeeID,UpdatedEmployeeID,CardTypeID", , "Reference,CardNumber,IssueNumber,SecurityCode,PostCode")
+        tblCheck.Columns.Add("ValidFrom", GetType(Date))
+        tblCheck.Columns.Add("ValidTo", GetType(Date))
+        With tblCheck.Columns("Cv2AvsCheckResultID")
+            .AutoIncrement = True
+            .AutoIncrementSeed = -1
+            .AutoIncrementStep = -1
+        End With
+        Dim dsServer As DataSet = dsBlank.Clone()
+        dsServer.DataSetName = "Server"
+        dsServer.Tables("tblCv2AvsCheckResult").ExtendedProperties("Methods") = "SaleOrderDataList"
+        Table(dsServer, "tblReferenceData", "ID,DataType", , "Name").Rows.Add(1, 8, "Passed")
+        Table(dsServer, "tblCardType", "CardTypeID", , "Name").Rows.Add(2, "Visa")
+        ' The customer's addresses, as the sale lists them and as the check looks them up.
+        Table(dsServer, "tblCustomerAddress", "AddressID", , "Address").Rows.Add(10, "1 High St, Leeds")
+        dsServer.Tables("tblCustomerAddress").ExtendedProperties("Methods") = "CustomerAddressList"
+        Dim tblCheckAddress As DataTable = Table(dsServer, "tblAddressbyObjectType", "AddressID,Cv2AvsCheckResultID,UpdatedEmployeeID", , "DisplayAddress,PostCode")
+        tblCheckAddress.ExtendedProperties("Methods") = "GetCv2AvsCheckLookUp"
+        tblCheckAddress.Rows.Add(10, DBNull.Value, 1, "1 High St, Leeds", "LS1 1AA")
+        dsServer.Tables("tblCardType").ExtendedProperties("Methods") = "GetCv2AvsCheckLookUp"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        ' The check's card details, a passed result, then Save; a check still open after that is closed.
+        Dim oDialog As New Timer With {.Interval = 150}
+        AddHandler oDialog.Tick, Sub()
+                                     For Each frmCheck As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) TypeOf f Is callarel.frmCv2AvsCheck AndAlso f.Visible).ToList()
+                                         If lstMessages.Any(Function(m) m.StartsWith("address ")) Then
+                                             lstMessages.Add("left open")
+                                             frmCheck.Close()
+                                             Continue For
+                                         End If
+                                         lstMessages.Add("address " & Control(Of TextBox)(frmCheck, "lblAddress").Text)
+                                         Control(Of TextBox)(frmCheck, "txtRefernece").Text = "AUTH-77"
+                                         Control(Of TextBox)(frmCheck, "txtNumber").Text = "4111111111111111"
+                                         Control(Of TextBox)(frmCheck, "txtSecurityCode").Text = "123"
+                                         Control(Of ComboBox)(frmCheck, "cboResult").SelectedValue = 1
+                                         Control(Of Button)(frmCheck, "btnSave").PerformClick()
+                                     Next
+                                 End Sub
+        Try
+            SignedIn(iPort)
+            cSession.dsSaleEmptyCache = dsBlank
+            cSession.CompanyData = New DataSet
+            Table(cSession.CompanyData, "tblCompany", "CompanyID").Columns.Add("UsePaymentIntegration", GetType(Boolean))
+            cSession.CompanyData.Tables(0).Rows.Add(1, False)
+            ' The site sells on the external call-centre channel (7) and has a default location.
+            cSession.dsSiteChannels = New DataSet
+            Table(cSession.dsSiteChannels, "tblSiteChannel", "SiteChannelID,ChannelID,bActive").Rows.Add(1, 7, 1)
+            cSession.LocationList = New DataSet
+            Table(cSession.LocationList, "tblLocation", "LocationID,SiteID,IsActive,isDefault").Rows.Add(1, 1, 1, 1)
+            Dim tblCustomer As DataTable = Table(New DataSet, "tblCustomer", "CustomerID", , "FirstName,LastName")
+            Using oMain As New Form, frm As New callarel.frmSaleExternalCallCentre
+                frm(4, tblCustomer.Rows.Add(4, "Ann", "Smith")) = True
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterParent
+                frm.Show()
+                Application.DoEvents()
+                Assert.True(lstMessages.Count = 0, String.Join(" | ", lstMessages))
+                Dim chkCv2Avs As CheckBox = Control(Of CheckBox)(frm, "chkCv2Avs")
+                Assert.False(chkCv2Avs.Checked)
+
+                oDialog.Start()
+                Control(Of Button)(frm, "btnCv2AvsCheck").PerformClick()
+                Application.DoEvents()
+                oDialog.Stop()
+
+                Assert.Equal({"address 1 High St, Leeds"}, lstMessages.ToArray())
+                Assert.Matches("GetCv2AvsCheckLookUp CountryID=\d+ ChannelID=1 iCusID=4 ", oLog.ToString())
+                Assert.Contains("SaleOrderSave dsChanges=DataSet[tblSaleOrder(1),tblCv2AvsCheckResult(1)] ", oLog.ToString())
+                Dim drSaved As DataRow = Common.oWS.SaleOrderDataList(1, "D1").Tables("tblCv2AvsCheckResult").Rows(0)
+                Assert.Equal({"AUTH-77", "11111", "123", "LS1 1AA"}, {CStr(drSaved("Reference")), CStr(drSaved("CardNumber")), CStr(drSaved("SecurityCode")), CStr(drSaved("PostCode"))})
+                Assert.Equal({4, 1}, {CInt(drSaved("CustomerID")), CInt(drSaved("Cv2AvsCheckResultTypeID"))})
+                ' Handed back: the order shows its check.
+                Assert.True(chkCv2Avs.Checked)
+                frm.Close()
+            End Using
+        Finally
+            oDialog.Dispose()
+            oTimer.Dispose()
+            cSession.dsSaleEmptyCache = Nothing
+            cSession.CompanyData = Nothing
+            cSession.dsSiteChannels = Nothing
+            cSession.LocationList = Nothing
+            cSession.ReferenceData = Nothing
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window's Received Payment Batch button opens it: a cash batch of two payments
+    ''' that add up to the batch total is validated; while one payment's customer is unknown it
+    ''' cannot be posted, and once that customer is picked in the customer search the batch posts
+    ''' one sales-ledger payment per customer under the batch reference.
+    ''' </summary>
+    <Fact>
+    Public Sub ReceivedPaymentBatch_PostsOnePaymentPerCustomerOnceEveryCustomerIsKnown()
+        Dim dsServer As New DataSet("Server")
+        Dim tblCurrency As DataTable = Table(dsServer, "tblCurrency", "CurrencyID", , "Name,Symbol")
+        tblCurrency.Columns.Add("bBaseCurrency", GetType(Boolean))
+        tblCurrency.Rows.Add(1, "Pound", "£", True)
+        Table(dsServer, "tblCurrencyExchangeRatesToDispalyInGrid", "CurrencyID", "Rate").ExtendedProperties("Methods") = "CurrencyRatelist"
+        Dim tblPayment As DataTable = Table(dsServer, "tblPayment", "PaymentID,PaymentMethodID,PaymentLedgerTypeID,PaymentTypeID,SiteID,WorkstationID,ShiftID,EmployeeID,CurrencyID,CreatedEmployeeID,CustomerID,IsRefund", "Amount,ExchangeRate,TotalAmountAllocated", "PaymentMethod,Reference,BatchReference,CurrencySymbol,ExternalReference,Comment")
+        tblPayment.Columns.Add("PaymentDate", GetType(Date))
+        ' No key, as the server sends it: a new payment's row is added before its ID is set.
+        tblPayment.PrimaryKey = Nothing
+        tblPayment.Columns("PaymentID").AllowDBNull = True
+        Table(dsServer, "tblNextReference", "NextReference").Rows.Add(9001)
+        Table(dsServer, "tblShift", "ShiftLastestIDSelect").Rows.Add(12)
+        Dim tblFound As DataTable = Table(dsServer, "tblCustomerSearchAll", "CustomerID", , "CustomerReference,CustomerName")
+        tblFound.ExtendedProperties("Methods") = "CustomerSearchAll"
+        tblFound.Rows.Add(9, "C-9", "Bay Phones")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        ' Picks the found customer in the customer search.
+        Dim oDialog As New Timer With {.Interval = 150}
+        AddHandler oDialog.Tick, Sub()
+                                     For Each frmSearch As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) TypeOf f Is callarel.frmCustomerSearchAll AndAlso f.Visible).ToList()
+                                         oDialog.Stop()
+                                         Control(Of TextBox)(frmSearch, "txtSearch").Text = "C-9"
+                                         Control(Of Button)(frmSearch, "btnSearch").PerformClick()
+                                         Control(Of Button)(frmSearch, "btnSelect").PerformClick()
+                                     Next
+                                 End Sub
+        Try
+            SignedIn(iPort)
+            cSession.PaymentMethod = New DataSet
+            Table(cSession.PaymentMethod, "tblPaymentMethod", "PaymentMethodID", , "Name").Rows.Add(1, "Cash")
+            Using oMain As New Form, frm As New callarel.frmReceivedPaymentBatch
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Assert.True(lstMessages.Count = 0, String.Join(" | ", lstMessages))
+                Assert.Equal("Cash", Control(Of ComboBox)(frm, "cmbPaymentMethod").Text)
+
+                ' The batch and its two payments, typed in the grid: the second customer's reference is not known.
+                Control(Of TextBox)(frm, "txtRefence").Text = "BATCH-1"
+                Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text = "150.00"
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvPayment")
+                Dim tblLines As DataTable = CType(dgv.DataSource, DataView).Table
+                For Each oLine In {New With {.Ref = "C-4", .ID = 4, .Name = "Main St Mobiles", .Amount = 100D}, New With {.Ref = "C-9?", .ID = 0, .Name = "", .Amount = 50D}}
+                    Dim drLine As DataRow = tblLines.NewRow()
+                    drLine("CustomerReference") = oLine.Ref
+                    drLine("CustomerID") = oLine.ID
+                    drLine("CustomerName") = oLine.Name
+                    drLine("Amount") = oLine.Amount
+                    tblLines.Rows.Add(drLine)
+                    ' The grid's row added: the batch total still to allocate (Mono's grid shows no row added after its first).
+                    frm.GetType().GetMethod("dgvPayment_RowsAdded", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {dgv, New DataGridViewRowsAddedEventArgs(tblLines.Rows.Count - 1, 1)})
+                    Application.DoEvents()
+                Next
+                Assert.Equal(0D, CDec(Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text))
+                Dim btnValidate As Button = Control(Of Button)(frm, "btnValidate")
+                Dim btnPost As Button = Control(Of Button)(frm, "btnPost")
+                btnValidate.PerformClick()
+                Application.DoEvents()
+                Assert.Contains("ReceiveMakeBatchPaymentsValidate dsChanges=DataSet[tblPayment(2)] ", oLog.ToString())
+                Assert.False(btnPost.Enabled)
+
+                ' The unknown customer picked with the row's search button, then validated again.
+                oDialog.Start()
+                frm.GetType().GetMethod("dgvPayment_CellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {dgv, New DataGridViewCellEventArgs(2, 1)})
+                Application.DoEvents()
+                Assert.Equal("Bay Phones", CStr(dgv.Rows(1).Cells("CustomerName").Value))
+                btnValidate.PerformClick()
+                Application.DoEvents()
+                Assert.True(btnPost.Enabled)
+                Assert.Empty(lstMessages)
+
+                btnPost.PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Payment details successfully saved."}, lstMessages.ToArray())
+                Assert.Matches("ReceiveMakePayments dsPayments=DataSet\[tblPayment\(2\)\]", oLog.ToString())
+                Dim arrPaid As DataRow() = Common.oWS.PaymentList(-1, "D1").Tables("tblPayment").Select("", "CustomerID")
+                Assert.Equal({4, 9}, arrPaid.Select(Function(r) CInt(r("CustomerID"))).ToArray())
+                Assert.Equal({100D, 50D}, arrPaid.Select(Function(r) CDec(r("Amount"))).ToArray())
+                Assert.All(arrPaid, Sub(r)
+                                        Assert.Equal({"BATCH-1", "9001", "Cash"}, {CStr(r("BatchReference")), CStr(r("Reference")), CStr(r("PaymentMethod"))})
+                                        Assert.Equal({1, 1, 0, 12}, {CInt(r("PaymentLedgerTypeID")), CInt(r("PaymentMethodID")), CInt(r("IsRefund")), CInt(r("ShiftID"))})
+                                    End Sub)
+                ' Ready for the next batch.
+                Assert.Equal("", Control(Of TextBox)(frm, "txtRefence").Text)
+                frm.Close()
+            End Using
+        Finally
+            oDialog.Dispose()
+            oTimer.Dispose()
+            cSession.PaymentMethod = Nothing
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class
