@@ -274,7 +274,7 @@ Partial Public Class frmAddRemoveConnectionComponent
 
             lnkCustomer.Text = ""
             lnkDealer.Text = ""
-            dtpEffectiveDate.Text = Now().Date
+            dtpEffectiveDate.Value = Now().Date
             dtpEffectiveDate.Enabled = False
             btnSave.Enabled = False
             btnCancel.Enabled = False
@@ -337,7 +337,7 @@ Partial Public Class frmAddRemoveConnectionComponent
             txtSimCard.Text = ""
             txtPhoneNumber.Text = ""
             txtConnectionDate.Text = ""
-            dtpEffectiveDate.Text = Now().Date
+            dtpEffectiveDate.Value = Now().Date
             dtpEffectiveDate.Enabled = False
             chkTariffOptions.Items.Clear()
             chkServices.Items.Clear()

@@ -1117,7 +1117,7 @@ Public Class frmAutomatedReconciliation
 
             ' Uses the first displayed column, which is the Mark First Data Row column while it
             ' exists, since ReadExcelFile gives it DisplayIndex 0.
-            iFirstVisibleDataColumnIndex = Me.dgvMapData.Columns.GetFirstColumn(DataGridViewElementStates.Displayed).Index
+            iFirstVisibleDataColumnIndex = Me.dgvMapData.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).First().Index
 
             For Each dgvRow As DataGridViewRow In dgvMapData.Rows
                 ' The map-field row can only be edited once a first data row is marked. Its cell
@@ -1859,7 +1859,7 @@ Public Class frmAutomatedReconciliation
         Try
             Dim iColIdx As Integer
 
-            iColIdx = dgvMapData.Columns.GetFirstColumn(DataGridViewElementStates.Visible).Index
+            iColIdx = dgvMapData.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).First().Index
 
             'Check if first column is of type checkbox diaplayed on the screen
             If TypeOf dgvMapData.Rows(0).Cells(iColIdx) Is DataGridViewCheckBoxCell Then

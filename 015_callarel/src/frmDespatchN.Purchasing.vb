@@ -646,15 +646,11 @@ Partial Public Class frmDespatchN
         blSaveComplete = False
     End Sub
 
+    ''' <summary>
+    ''' Save completes the despatch: AssignDespatchData completes it and Save prints its documents for
+    ''' btnSave with blSaveComplete. The status buttons' Finalise stays hidden for every status.
+    ''' </summary>
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        Try
-            SaveAndReload(False, "btnSave")
-        Catch ex As Exception
-            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
-        End Try
-    End Sub
-
-    Private Sub btnStatusFinalise_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnStatusFinalise.Click
         Try
             If Not CheckPickedItemsDespatched(False) Then Exit Sub
             SaveAndReload(True, "btnSave")

@@ -17,7 +17,8 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function FormLoaded(ByVal FormName As String) As Boolean
         For Each oForm As Form In Application.OpenForms
-            If oForm IsNot Me AndAlso oForm.Name = FormName Then
+            ' A screen that closes itself in its Load stays in Mono's OpenForms, disposed: it is no open screen.
+            If oForm IsNot Me AndAlso oForm.Name = FormName AndAlso Not oForm.IsDisposed Then
                 If oForm.WindowState = FormWindowState.Minimized Then oForm.WindowState = FormWindowState.Normal
                 oForm.BringToFront()
                 Return True
@@ -32,7 +33,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function FormLoaded(ByVal FormName As String, ByVal FormText As String) As Boolean
         For Each oForm As Form In Application.OpenForms
-            If oForm IsNot Me AndAlso oForm.Name = FormName AndAlso oForm.Text = FormText Then
+            If oForm IsNot Me AndAlso oForm.Name = FormName AndAlso oForm.Text = FormText AndAlso Not oForm.IsDisposed Then
                 If oForm.WindowState = FormWindowState.Minimized Then oForm.WindowState = FormWindowState.Normal
                 oForm.BringToFront()
                 Return True

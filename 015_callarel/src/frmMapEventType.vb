@@ -34,9 +34,9 @@ Public Class frmMapEventType
 
     End Sub
     Private Sub btnImpot_Click(sender As Object, e As EventArgs) Handles btnImpot.Click
-        ' Hands back the table the grid edited in place. CalritroOwner must be a
-        ' frmConnectionImportMap, or the cast throws.
-        CType(CalritroOwner, frmConnectionImportMap).dsFields = dsFields
+        ' Hands back the table the grid edited in place to the form that showed this one with
+        ' ShowDialog(Me) (frmConnectionImportMap or frmReceiveItemFromFile, each with its dsFields).
+        CType(Owner, Object).dsFields = dsFields
         Me.Close()
     End Sub
 

@@ -258,6 +258,7 @@ Partial Public Module mCommon
             If dsSite.Tables(0).Rows.Count > 0 Then
 
                 cSession.LogedInCountryID = dsSite.Tables("tblSite").Rows(0)("CountryID")
+                cSession.CountryID = cSession.LogedInCountryID
                 cSession.LogedInSiteName = dsSite.Tables("tblSite").Rows(0)("SiteName")
 
                 If Not dsSite.Tables("tblLanguage") Is Nothing AndAlso dsSite.Tables("tblLanguage").Rows.Count > 0 Then
@@ -547,6 +548,7 @@ Partial Public Module mCommon
         Dim dsSiteDefaults As DataSet = oWS.SiteDefultList(SiteID, cSession.DealerCode)
         cSession.PaymentMethod = oWS.PaymentMethodList(0, cSession.DealerCode)
         cSession.LogedInCountryID = dsSiteDefaults.Tables("tblSite").Rows(0)("CountryID")
+        cSession.CountryID = cSession.LogedInCountryID
         cSession.LogedInSiteName = dsSiteDefaults.Tables("tblSite").Rows(0)("SiteName")
         cSession.CurrencyID = dsSiteDefaults.Tables("tblSite").Rows(0)("DefaultCurrencyID")
         cSession.CurrencySymbol = dsSiteDefaults.Tables("tblSite").Rows(0)("DefaultCurrencySymbol")

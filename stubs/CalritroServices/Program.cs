@@ -166,12 +166,16 @@ namespace CalritroServices
                     result = EmployeeLogin(values);
                 else if (customerSave)
                     result = WithSearchRow(sentData);
+                else if (method.Name == "ValidatePortinDetails")
+                    result = PortingChecked(method.ReturnType, values.Values);
                 else if (method.ReturnType == typeof(DataSet))
                     // A sent DataSet comes back, unless a held table's Methods property names the method (a preview worked out from it).
                     result = sentData != null && !heldData.Tables.Cast<DataTable>().Any(held => ((held.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name))
-                        ? sentData : TablesNamedIn(method.Name, saved);
+                        ? sentData : TablesNamedIn(method.Name, saved, values.Values.OfType<string>());
                 else if (method.ReturnType == typeof(byte[]))
                     result = Compress(TablesNamedIn(method.Name));
+                else if (method.ReturnType == typeof(object[]))
+                    result = CombinedAnswer(method.Name);
                 else
                     result = HeldValue(method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name, method.ReturnType) ?? HeldObjects(method.ReturnType, values.Values, method.Name) ?? Empty(method.ReturnType);
                 // A ByRef value (a save's success flag) named like a column of a held table the method answers takes its first row's value.
@@ -235,6 +239,19 @@ namespace CalritroServices
                     }
             }
             search.Rows.Add(row);
+            return answer;
+        }
+
+        /// <summary>ValidatePortinDetails, as the network checks a port-in request: each PAC sent must have the form porting codes
+        /// have, three letters and six digits. All well formed answers ErrorCode 1; else the Status names the first that is not.</summary>
+        private static object PortingChecked(Type answerType, IEnumerable<object> sent)
+        {
+            object answer = Empty(answerType);
+            string malformed = sent.OfType<Array>().SelectMany(list => list.Cast<object>()).Where(item => item != null && item.GetType().GetProperty("PACNumber") != null)
+                .Select(item => (item.GetType().GetProperty("PACNumber").GetValue(item) as string) ?? "")
+                .FirstOrDefault(pac => !System.Text.RegularExpressions.Regex.IsMatch(pac, "^[A-Za-z]{3}[0-9]{6}$"));
+            if (malformed == null) answerType.GetProperty("ErrorCode").SetValue(answer, 1);
+            else answerType.GetProperty("Status").SetValue(answer, "PAC '" + malformed + "' is malformed: a PAC is three letters and six digits");
             return answer;
         }
 
@@ -425,21 +442,40 @@ namespace CalritroServices
 
         /// <summary>The held tables whose name, less its tbl prefix and any number after it, occurs in the method's name
         /// (SiteListNew: tblSite; ProductAvailabilityList: tblProductAvailability and tblProductAvailability1),
-        /// and those whose extended property "Methods" names the method among others ("LeadDataList,LeadList"); in such a
+        /// those whose extended property "Methods" names the method among others ("LeadDataList,LeadList"), and those a sent
+        /// value names (LoadLookupList's SqltableName "tblSupplier"); in such a
         /// result table of no tbl prefix (RetailSaleMinimumData), a column named like the ID of a row the call saved gives that ID.</summary>
-        private DataSet TablesNamedIn(string methodName, Dictionary<string, object> saved = null)
+        private DataSet TablesNamedIn(string methodName, Dictionary<string, object> saved = null, IEnumerable<string> sentNames = null)
         {
             var answer = new DataSet(heldData.DataSetName);
             foreach (DataTable table in heldData.Tables)
             {
                 bool listed = ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName);
-                if (!listed && !(table.TableName.StartsWith("tbl") && methodName.Contains(table.TableName.Substring(3).TrimEnd("0123456789".ToCharArray())))) continue;
+                if (!listed && !(table.TableName.StartsWith("tbl") && methodName.Contains(table.TableName.Substring(3).TrimEnd("0123456789".ToCharArray())))
+                    && !(sentNames != null && sentNames.Contains(table.TableName))) continue;
                 DataTable result = table.Copy();
                 answer.Tables.Add(result);
                 if (listed && saved != null && !table.TableName.StartsWith("tbl"))
                     foreach (DataRow row in result.Rows)
                         foreach (DataColumn column in result.Columns)
                             if (saved.ContainsKey(column.ColumnName)) row[column] = saved[column.ColumnName];
+            }
+            return answer;
+        }
+
+        /// <summary>A combined call's answer (ManagerListManagerLookUpListLoadLookupListSite: the compressed answers of the calls
+        /// its name joins, in order): element i holds the held tables whose Methods property names the method and i after a #
+        /// ("ManagerListManagerLookUpListLoadLookupListSite#5"); an element that no table names holds an empty DataSet.</summary>
+        private object[] CombinedAnswer(string methodName)
+        {
+            var listed = heldData.Tables.Cast<DataTable>().SelectMany(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',')
+                .Where(name => name.StartsWith(methodName + "#")).Select(name => new { table, index = int.Parse(name.Substring(methodName.Length + 1)) })).ToList();
+            var answer = new object[listed.Select(pair => pair.index + 1).DefaultIfEmpty(0).Max()];
+            for (int i = 0; i < answer.Length; i++)
+            {
+                var data = new DataSet(heldData.DataSetName);
+                foreach (var pair in listed.Where(pair => pair.index == i)) data.Tables.Add(pair.table.Copy());
+                answer[i] = Compress(data);
             }
             return answer;
         }

@@ -133,6 +133,51 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
+    ''' As the main window's month sales button opens the target breakdown: this month's sales of
+    ''' the signed-in employee at the signed-in site are asked of the server and listed with their
+    ''' GP.
+    ''' </summary>
+    <Fact>
+    Public Sub TargetBreakDown_ListsThisMonthsSalesOfTheSignedInEmployee()
+        Dim dsServer As New DataSet("Server")
+        Dim tblBreakdown As DataTable = Table(dsServer, "GPBreakdown", "", , "Name,ProductName")
+        tblBreakdown.Columns.Add("SaleDate", GetType(Date))
+        tblBreakdown.Columns.Add("TotalGP", GetType(Decimal))
+        tblBreakdown.Rows.Add("Head Office", "Galaxy S24", New Date(2024, 5, 2), 85.5D)
+        tblBreakdown.ExtendedProperties("Methods") = "GPKeyIndicatorsBreakdown"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmTargetBreakDown()
+                frm.SalestarOwner = oMain
+                frm.BreakDownType = 3
+                frm.Day = False
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Contains("intChannelID=0 blForMonth=True intSiteID=1 intEmployeeID=1 intloggingEmployeeID=1", oLog.ToString())
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dg_Breakdown")
+                Assert.Equal(1, dgv.Rows.Count)
+                Assert.Equal("Galaxy S24", CStr(dgv.Rows(0).Cells("ProductName").Value))
+                Assert.Equal("£85.50", dgv.Rows(0).Cells("TotalGP").FormattedValue)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window opens it: the company works Monday to Friday; a company target of 12000
     ''' and 240 connections applied evenly to the company alone gives each month a twelfth, and each
     ''' month's days are its weekdays; saving sends the targets and working days to the server.
@@ -199,9 +244,70 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
-    ''' As the main window opens it: the dealers of May 2024 are listed with their connections, and
-    ''' Select All then Calculate sends both dealers and the month to the server's volume bonus
-    ''' calculation.
+    ''' As the main window opens the volume bonus matrix: a network's bonus per connection type
+    ''' and accelerator is shown in pounds; an amount edited in the grid is saved to its volume
+    ''' bonus with the network, accelerator and connection type of its cell.
+    ''' </summary>
+    <Fact>
+    Public Sub VolumeBonusMatrix_SavesTheEditedBonusOfItsCell()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblNetwork", "NetworkID", , "Name").Rows.Add(1, "Network A")
+        ' The matrix as shown (amounts by accelerator) and its volume bonus IDs, cell for cell.
+        Table(dsServer, "dsMatrix", "", , "Connection Type,3").Rows.Add("Consumer", "10")
+        Table(dsServer, "dsMatrixID", "", , "ConnectionTypeID,3").Rows.Add("5", "51")
+        For Each sTable As String In {"dsMatrix", "dsMatrixID"}
+            dsServer.Tables(sTable).ExtendedProperties("Methods") = "VolumeBonusMatrix"
+        Next
+        Dim tblBonus As DataTable = Table(dsServer, "tblVolumeBonus", "VolumeBonusID,AcceleratorID,VolumeBonusConnectionTypeID,NetworkID")
+        tblBonus.Columns.Add("Commission", GetType(Decimal))
+        tblBonus.Rows.Add(51, 3, 5, 1, 10D)
+        tblBonus.PrimaryKey = {tblBonus.Columns("VolumeBonusID")}
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmVolumeBonusMatrixSearch()
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterParent
+                frm.Show()
+                Application.DoEvents()
+                Assert.Contains("VolumeBonusMatrix iNetworkID=1", oLog.ToString())
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvVolumeBonusMatrix")
+                Assert.Equal("£10.00", CStr(dgv.Rows(0).Cells(1).Value))
+
+                dgv.CurrentCell = dgv.Rows(0).Cells(1)
+                dgv.BeginEdit(True)
+                dgv.EditingControl.Text = "12.5"
+                dgv.EndEdit()
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Contains("VolumeBonusMatrixList iVBMatrixID=51", oLog.ToString())
+                Assert.Contains("VolumeBonusMatrixSave dsChanges=DataSet[tblVolumeBonus(1)]", oLog.ToString())
+                Dim drSaved As DataRow = Common.oWS.VolumeBonusMatrixList(51, "D1").Tables("tblVolumeBonus").Rows.Find(51)
+                Assert.Equal(12.5D, CDec(drSaved("Commission")))
+                Assert.Equal(3, CInt(drSaved("AcceleratorID")))
+                Assert.Equal(5, CInt(drSaved("VolumeBonusConnectionTypeID")))
+                Assert.Equal(1, CInt(drSaved("NetworkID")))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window opens it: the dealers of May 2024 are listed with their connections (a
+    ''' dealer's link shows its networks), and Select All then Calculate sends both dealers and the
+    ''' month to the server's volume bonus calculation.
     ''' </summary>
     <Fact>
     Public Sub VolumeBonusCalculate_SendsTheSelectedDealersOfTheMonthToTheCalculation()
@@ -211,6 +317,10 @@ Public Class CommissionTests
         tblDealers.Rows.Add(21, 0, 140, False, "D021", "Northgate Mobiles")
         tblDealers.Rows.Add(22, 0, 35, True, "D022", "Quayside Phones")
         tblDealers.ExtendedProperties("Methods") = "VolumeBonusCaculateDealerList"
+        Dim tblDetails As DataTable = Table(dsServer, "tblValumeBonusDealerDetailsList", "DealerID,Connection", , "network,accelerator")
+        tblDetails.Rows.Add(21, 140, "Network A", "Gold")
+        tblDetails.Rows.Add(22, 35, "Network A", "Silver")
+        tblDetails.ExtendedProperties("Methods") = "VolumeBonusCaculateDealerDetailList"
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
         Dim iPort As Integer
@@ -228,7 +338,8 @@ Public Class CommissionTests
                 Control(Of Button)(frm, "btnSearch").PerformClick()
                 Application.DoEvents()
                 Assert.Contains("VolumeBonusCaculateDealerList Year=2024 month=5", oLog.ToString())
-                Assert.Equal(2, Control(Of DataGridView)(frm, "dgvResults").Rows.Count)
+                Dim dgvDealers As DataGridView = Control(Of DataGridView)(frm, "dgvResults")
+                Assert.Equal(2, dgvDealers.Rows.Count)
 
                 ' Select All is a check box the user clicks.
                 Dim chkSelect As CheckBox = Control(Of CheckBox)(frm, "chkSelect")
@@ -237,6 +348,20 @@ Public Class CommissionTests
                 Application.DoEvents()
                 Assert.Contains("VolumeBonusCaculate ds=DataSet[tblValumeBonusDealerList(2)] Year=2024 month=5", oLog.ToString())
                 Assert.Contains("Successfully calculated volume bonus for month :May  2024", lstMessages)
+
+                ' The first dealer's connections link opens its networks alone.
+                Dim lstDetails As New List(Of String)
+                Dim oDetails As Timer = WhenOpen("frmVolumeBonusCalculateDetails", Sub(f)
+                                                                                        For Each oRow As DataGridViewRow In Control(Of DataGridView)(f, "dgvResults").Rows
+                                                                                            lstDetails.Add(oRow.Cells("accelerator").Value & " " & oRow.Cells("Connection").Value)
+                                                                                        Next
+                                                                                        f.Close()
+                                                                                    End Sub)
+                dgvDealers.CurrentCell = dgvDealers.Rows(0).Cells("Connection")
+                GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dgvDealers, {New DataGridViewCellEventArgs(dgvDealers.Columns("Connection").Index, 0)})
+                oDetails.Dispose()
+                Assert.Contains("VolumeBonusCaculateDealerDetailList iVolumeBonusCaculateDealerID=2024 iVolumeBonusCaculateDealerID1=5 strDealerCode=D1 DealerCategory=0 DealerID=21", oLog.ToString())
+                Assert.Equal({"Gold 140"}, lstDetails.ToArray())
                 frm.Close()
             End Using
         Finally
@@ -244,6 +369,70 @@ Public Class CommissionTests
             oServer.Stop()
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
             File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window opens the network volume bonus: the service providers' networks of May
+    ''' 2024 are listed; with none ticked the calculation asks for one, and the one ticked is sent
+    ''' with the month to the server's calculation.
+    ''' </summary>
+    <Fact>
+    Public Sub NetworkVolumeBonusCalculate_SendsTheTickedNetworkOfTheMonthToTheCalculation()
+        Dim dsServer As New DataSet("Server")
+        Dim tblNetworks As DataTable = Table(dsServer, "tblVolumeBonusNetworkList", "supplierid,networkID,SelectNetWork,ActualConnectionCount", , "serviceprovider,network,DisplayConnectionVolume")
+        tblNetworks.Columns.Add("Bonus", GetType(Decimal))
+        tblNetworks.Rows.Add(8, 1, 0, 140, "Carrier One", "Network A", "140", 700D)
+        tblNetworks.Rows.Add(8, 2, 0, 20, "Carrier One", "Network B", "20", 0D)
+        tblNetworks.ExtendedProperties("Methods") = "VolumeBonusCaculateNetworkList"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' The workstation's report printer, as sign-in takes it (a PDF printer shows no progress window).
+            cSession.ReportPrinter = "PDF Printer"
+            Using oMain As New Form, frm As New callarel.frmNetworkVolumeBornusCalculate()
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbYear").Text = "2024"
+                Control(Of ComboBox)(frm, "cmbMonth").SelectedIndex = 4
+                Control(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("VolumeBonusCaculateNetworkList Year=2024 month=5", oLog.ToString())
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvResults")
+                Assert.Equal(2, dgv.Rows.Count)
+
+                ' The user ticks and unticks the first network: a change, but none selected.
+                Dim drvNetwork As DataRowView = CType(dgv.Rows(0).DataBoundItem, DataRowView)
+                drvNetwork("SelectNetWork") = 1
+                drvNetwork.EndEdit()
+                drvNetwork("SelectNetWork") = 0
+                drvNetwork.EndEdit()
+                Control(Of Button)(frm, "btnSelect").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Please select at least one Service Provider/Network"}, lstMessages.ToArray())
+
+                drvNetwork("SelectNetWork") = 1
+                drvNetwork.EndEdit()
+                Control(Of Button)(frm, "btnSelect").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("VolumeBonusCaculateNetwork ds=DataSet[tblVolumeBonusNetworkList(1)] Year=2024 month=5", oLog.ToString())
+                Assert.Equal("Successfully calculated volume bonus for month :May  2024", lstMessages.Last())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.ReportPrinter = Nothing
             SignedOut()
         End Try
     End Sub
@@ -362,7 +551,7 @@ Public Class CommissionTests
                 Control(Of TextBox)(frmStatement, "txtStatementRef").Text = "CS-0501"
                 Control(Of Button)(frmStatement, "btnAcceptFile").PerformClick()
                 Application.DoEvents()
-                Assert.Contains("Successfully updated.", lstMessages)
+                Assert.Equal({"Do you want to mark this row as first data row?", "Successfully updated."}, lstMessages.ToArray())
                 Assert.Contains("AutoCommissionReconciliationSave", oLog.ToString())
                 Assert.Equal("(1 Connections)", Control(Of Label)(frmStatement, "lblFullyPaidCount").Text)
                 Assert.Equal("(1 Connections)", Control(Of Label)(frmStatement, "lblUnderPaidCount").Text)
@@ -383,6 +572,1150 @@ Public Class CommissionTests
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
             File.Delete(sDataFile)
             File.Delete(sStatementFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window's Clock In button opens it, at a site whose clock-in method is the
+    ''' keyboard: a wrong password is refused and nothing is sent; with the employee's password the
+    ''' clock-in reaches the server with the employee, site and time.
+    ''' </summary>
+    <Fact>
+    Public Sub ClockInOutRegister_ClocksTheEmployeeInWithTheirPassword()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSite", "SiteID,ClockInMethodID", , "Name").Rows.Add(1, 1, "Head Office")
+        Dim tblEmployee As DataTable = Table(dsServer, "tblEmployee", "EmployeeID,ClockInTimeReasonID", , "UserName,Password,FirstName,LastName,Comment")
+        tblEmployee.PrimaryKey = {tblEmployee.Columns("EmployeeID")}
+        tblEmployee.Rows.Add(7, DBNull.Value, "ann", Common.EncodePassword("secret"), "Ann", "Lee", DBNull.Value)
+        tblEmployee.ExtendedProperties("Methods") = "ClockInOutSelect"
+        Table(dsServer, "tblClockInTimeReason", "ClockInTimeReasonID", "bIsClockInReason,bIsClockOutReason,bIsAbsentReason", "Name").ExtendedProperties("Methods") = "ClockInOutSelect"
+        Dim tblClock As DataTable = Table(dsServer, "tblClockInOut", "ClockInOutID,UserID,SiteID,WorkstationID,ClockInMethodID,ClockInTimeReasonID,ClockOutTimeReasonID,CreatedEmployeeID,UpdatedEmployeeID", "bClockOut", "Comment,IPAddress")
+        tblClock.Columns.Add("ClockInOutDate", GetType(Date))
+        tblClock.Columns.Add("ClockInTime", GetType(Date))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim sSentBeforeRightPassword As String = Nothing
+        Dim oRegister As Timer = WhenOpen("frmClockInOutRegister", Sub(f)
+                                                                        Control(Of ComboBox)(f, "cmbUserName").SelectedValue = 7
+                                                                        Control(Of TextBox)(f, "txtPassword").Text = "wrong"
+                                                                        Control(Of Button)(f, "btnOK").PerformClick()
+                                                                        sSentBeforeRightPassword = oLog.ToString()
+                                                                        Control(Of TextBox)(f, "txtPassword").Text = "secret"
+                                                                        Control(Of Button)(f, "btnOK").PerformClick()
+                                                                    End Sub)
+        Try
+            SignedIn(iPort)
+            ' The main window's Clock In (frmMain.14), whose owner is the main window itself.
+            Dim frm As New callarel.frmClockInOutRegister(cSession.LogedInSiteID, False, False)
+            Try
+                Assert.Equal(DialogResult.OK, frm.ShowDialog())
+            Finally
+                frm.Dispose()
+            End Try
+            Assert.Equal({"Invalid password"}, lstMessages.ToArray())
+            Assert.DoesNotContain("ClockInOutUpdate", sSentBeforeRightPassword)
+            Assert.Contains("ClockInOutUpdate oClockInOut=DataSet[", oLog.ToString())
+            Dim drClock As DataRow = Common.oWS.ClockInOutSelect(1, 7, Date.Today, False, "D1").Tables("tblClockInOut").Rows(0)
+            Assert.Equal(7, CInt(drClock("UserID")))
+            Assert.Equal(1, CInt(drClock("SiteID")))
+            Assert.Equal(1, CInt(drClock("ClockInMethodID")))
+            Assert.False(CBool(drClock("bClockOut")))
+            Assert.Equal(Date.Today, CDate(drClock("ClockInTime")).Date)
+        Finally
+            oTimer.Dispose()
+            oRegister.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window's Late/Absent button opens it (over a register that is not shown): the
+    ''' clock-in and absence reasons are offered; a reason needs a comment, and with one the
+    ''' colleague's reason reaches the server with no clock-in time.
+    ''' </summary>
+    <Fact>
+    Public Sub ClockInTimeReason_RecordsAColleaguesAbsenceReason()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSite", "SiteID,ClockInMethodID", , "Name").Rows.Add(1, 1, "Head Office")
+        Dim tblEmployee As DataTable = Table(dsServer, "tblEmployee", "EmployeeID,DefaultSiteID,ClockInTimeReasonID", , "UserName,FullName,FirstName,LastName,Comment")
+        tblEmployee.PrimaryKey = {tblEmployee.Columns("EmployeeID")}
+        tblEmployee.Rows.Add(1, 1, DBNull.Value, "admin", "System Administrator", "System", "Administrator", DBNull.Value)
+        tblEmployee.Rows.Add(7, 1, DBNull.Value, "ann", "Ann Lee", "Ann", "Lee", DBNull.Value)
+        tblEmployee.ExtendedProperties("Methods") = "ClockInOutSelect"
+        Dim tblReason As DataTable = Table(dsServer, "tblClockInTimeReason", "ClockInTimeReasonID", "bIsClockInReason,bIsClockOutReason,bIsAbsentReason", "Name")
+        tblReason.Rows.Add(1, False, False, True, "Sick")
+        tblReason.Rows.Add(2, False, True, False, "Appointment")
+        tblReason.ExtendedProperties("Methods") = "ClockInOutSelect"
+        Dim tblClock As DataTable = Table(dsServer, "tblClockInOut", "ClockInOutID,UserID,SiteID,WorkstationID,ClockInMethodID,ClockInTimeReasonID,ClockOutTimeReasonID,ClockInReasonReportedSiteID,CreatedEmployeeID,UpdatedEmployeeID", "bClockOut", "Comment,IPAddress")
+        tblClock.Columns.Add("ClockInOutDate", GetType(Date))
+        tblClock.Columns.Add("ClockInTime", GetType(Date))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim iReasons As Integer
+        Dim oReason As Timer = WhenOpen("frmClockInTimeReason", Sub(f)
+                                                                     Control(Of ComboBox)(f, "cmbAdvUserName").SelectedValue = 7
+                                                                     iReasons = Control(Of ComboBox)(f, "cmbClockInTimeReason").Items.Count
+                                                                     Control(Of ComboBox)(f, "cmbClockInTimeReason").SelectedValue = 1
+                                                                     Control(Of TextBox)(f, "txtAdvComment").Text = ""
+                                                                     Control(Of Button)(f, "btnOK").PerformClick()
+                                                                     Control(Of TextBox)(f, "txtAdvComment").Text = "Flu"
+                                                                     Control(Of Button)(f, "btnOK").PerformClick()
+                                                                 End Sub)
+        Try
+            SignedIn(iPort)
+            ' The main window's Late/Absent (frmMain.14).
+            Dim frmRegister As New callarel.frmClockInOutRegister(cSession.LogedInSiteID, False, False)
+            frmRegister.Mode = frmRegister.Mode Or callarel.frmClockInOutRegister.TMode.AttendanceReason
+            Using frm As New callarel.frmClockInTimeReason(cSession.LogedInEmployeeID, False)
+                frm.SalestarOwner = frmRegister
+                frm.ShowDialog()
+            End Using
+            frmRegister.Dispose()
+            Assert.Equal(1, iReasons)
+            Assert.Equal({"Please enter a comment"}, lstMessages.ToArray())
+            Assert.Contains("ClockInOutUpdate oClockInOut=DataSet[", oLog.ToString())
+            Dim drClock As DataRow = Common.oWS.ClockInOutSelect(1, 7, Date.Today, False, "D1").Tables("tblClockInOut").Rows(0)
+            Assert.Equal(7, CInt(drClock("UserID")))
+            Assert.Equal(1, CInt(drClock("ClockInTimeReasonID")))
+            Assert.Equal(1, CInt(drClock("ClockInReasonReportedSiteID")))
+            Assert.Equal("Flu", CStr(drClock("Comment")))
+            Assert.True(drClock.IsNull("ClockInTime"))
+        Finally
+            oTimer.Dispose()
+            oReason.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window opens it: the O2 service provider comes preselected and the dates cover
+    ''' last month; Print asks the server for those claims and shows them in the claim report.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionClaimReport_PrintsLastMonthsClaimsOfTheServiceProvider()
+        Dim dsServer As New DataSet("Server")
+        Dim tblSupplier As DataTable = Table(dsServer, "tblSupplier", "SupplierID", , "Name")
+        tblSupplier.Rows.Add(3, "Network One")
+        tblSupplier.Rows.Add(4, "O2 UK")
+        tblSupplier.ExtendedProperties("Methods") = "ActiveServiceProviderList"
+        Table(dsServer, "tblProductType", "ProductTypeID", , "Name").Rows.Add(1, "Tariff")
+        Dim tblClaim As DataTable = Table(dsServer, "tblCommisionClaim", "", , "PhoneNumber,ProductName")
+        tblClaim.Columns.Add("ExpectedCommision", GetType(Decimal))
+        tblClaim.Rows.Add("07700900001", "24 month", 120D)
+        Table(dsServer, "tblCompany", "CompanyID", , "TradingName,FullAddress").Rows.Add(1, "Demo Phones", "1 High Street")
+        Table(dsServer, "tblEmployee", "EmployeeID", , "FullName").Rows.Add(1, "System Administrator")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim sReport As String = Nothing
+        Dim oViewer As Timer = WhenOpen("frmReportViewer", Sub(f)
+                                                                 Dim oReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = CType(Member(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)(f, "crvReport").ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
+                                                                 sReport = oReport.Name & " " & CType(oReport.ParameterFields("CurrencySymbol").CurrentValues(0), CrystalDecisions.Shared.ParameterDiscreteValue).Value.ToString()
+                                                                 f.Close()
+                                                             End Sub)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCommissionClaimReport()
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Assert.Equal("O2 UK", Control(Of ComboBox)(frm, "cmbReordSupplier").Text)
+                Dim dtLastMonth As Date = New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(-1)
+                Assert.Equal(dtLastMonth, Control(Of DateTimePicker)(frm, "dtpFrom").Value.Date)
+                Assert.Equal(dtLastMonth.AddMonths(1).AddDays(-1), Control(Of DateTimePicker)(frm, "dtpTo").Value.Date)
+                Control(Of Button)(frm, "btnPrint").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Contains("CommisionClaimReport iServiceprovider=4 dtStartDate=" & dtLastMonth.ToString("MM/dd/yyyy"), oLog.ToString())
+                Assert.Equal("crptCommissionClaim £", sReport)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oViewer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window opens the dispute report: the connections in dispute with a service
+    ''' provider, then the payments of one of its statements that matched no connection, each sent to
+    ''' the server with the filters chosen and shown in its report.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionDisputeReport_PreviewsTheDisputedConnectionsAndTheUnrecognisedPaymentsOfAStatement()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSupplier", "SupplierID", , "Name").Rows.Add(8, "Carrier One")
+        dsServer.Tables("tblSupplier").ExtendedProperties("Methods") = "ActiveServiceProviderList"
+        Table(dsServer, "tblNetwork", "NetworkID", , "Name").Rows.Add(1, "Network A")
+        Table(dsServer, "tblCommissionStatementSearch", "CommissionStatementID", , "StatementReference").Rows.Add(501, "CS-0501")
+        dsServer.Tables("tblCommissionStatementSearch").ExtendedProperties("Methods") = "CommissionRecentStatementSearch"
+        Table(dsServer, "tblCompany", "CompanyID", , "TradingName,FullAddress,RegisteredName").Rows.Add(1, "Demo Phones", "1 High Street", "Demo Phones Ltd")
+        Dim tblDispute As DataTable = Table(dsServer, "tblDispute", "ConnectionID", , "PhoneNumber")
+        tblDispute.Columns.Add("CommissionDue", GetType(Decimal))
+        tblDispute.Columns.Add("CommissionPaid", GetType(Decimal))
+        tblDispute.Rows.Add(32, "07700900002", 100D, 80D)
+        tblDispute.ExtendedProperties("Methods") = "ReconciliationDisputeReport"
+        Table(dsServer, "tblDisputeElement", "ConnectionID", , "ElementName").Rows.Add(32, "Upfront")
+        Table(dsServer, "tblDisputeHeader", "", , "StatementReference").Rows.Add("CS-0501")
+        Table(dsServer, "tblDisputeHeader1", "", , "DisplayName,Phone,Fax,Email").Rows.Add("Carrier One Dealer Desk", "0800 100 200", "", "desk@carrier.example")
+        For Each sTable As String In {"tblDisputeElement", "tblDisputeHeader", "tblDisputeHeader1"}
+            dsServer.Tables(sTable).ExtendedProperties("Methods") = "ReconciliationDisputeReport"
+        Next
+        Dim tblUnrecognized As DataTable = Table(dsServer, "tblDisputeUnrecognized", "", , "PhoneNumber")
+        tblUnrecognized.Columns.Add("PaymentAmount", GetType(Decimal))
+        tblUnrecognized.Rows.Add("07700900099", 25D)
+        tblUnrecognized.ExtendedProperties("Methods") = "ListCommissionDisputeReportUnrecognized"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim lstReports As New List(Of String)
+        Dim oViewer As New Timer With {.Interval = 150}
+        AddHandler oViewer.Tick, Sub()
+                                     For Each frmView As Form In Application.OpenForms.OfType(Of callarel.frmReportViewer)().Where(Function(f) f.Visible).ToList()
+                                         lstReports.Add(Control(Of Control)(frmView, "crvReport").Controls(0).Text)
+                                         frmView.Close()
+                                     Next
+                                 End Sub
+        oViewer.Start()
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCommissionDisputeReport()
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of RadioButton)(frm, "optCommissionDisputeDetailConnections").Checked = True
+                Assert.Equal("Carrier One", Control(Of ComboBox)(frm, "cmbServiceProvider").Text)
+                Control(Of ComboBox)(frm, "cmbNetwork").SelectedValue = 1
+                Control(Of Button)(frm, "btnPrint").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("ReconciliationDisputeReport iServiceprovider=8 iNetworkID=1", oLog.ToString())
+                Assert.Equal(1, lstReports.Count)
+                Assert.Contains("rptCommissionDispute", lstReports(0))
+                Assert.Contains("07700900002", lstReports(0))
+                Assert.Contains("Upfront", lstReports(0))
+                Assert.Contains("Network A", lstReports(0))
+                Assert.Contains("CS-0501", lstReports(0))
+
+                Control(Of RadioButton)(frm, "optCommissionDisputeDetail").Checked = True
+                Control(Of ComboBox)(frm, "cmbServiceProvider").SelectedValue = 8
+                Control(Of ComboBox)(frm, "cmbStatement").SelectedValue = 501
+                Control(Of Button)(frm, "btnPrint").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("ListCommissionDisputeReportUnrecognized iServiceprovider=8 iNetworkID=0", oLog.ToString())
+                Assert.Contains("StatementID=501", oLog.ToString())
+                Assert.Equal(2, lstReports.Count)
+                Assert.Contains("rptCommissionDisputeUnrecognized", lstReports(1))
+                Assert.Contains("07700900099", lstReports(1))
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oViewer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window opens the discrepancy report: the connections of a service provider,
+    ''' network and channel whose commission differs from what was expected over the dates chosen,
+    ''' sent to the server and shown with their elements in the discrepancy report.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionDescrepencyReport_PreviewsTheDiscrepanciesOfTheChosenProviderNetworkAndChannel()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSupplier", "SupplierID", , "Name").Rows.Add(8, "Carrier One")
+        dsServer.Tables("tblSupplier").ExtendedProperties("Methods") = "ActiveServiceProviderList"
+        Table(dsServer, "tblNetwork", "NetworkID", , "Name").Rows.Add(1, "Network A")
+        Table(dsServer, "tblCompany", "CompanyID", , "TradingName,FullAddress,RegisteredName").Rows.Add(1, "Demo Phones", "1 High Street", "Demo Phones Ltd")
+        Dim tblDescrepency As DataTable = Table(dsServer, "tblDescrepency", "ConnectionID", , "PhoneNumber")
+        tblDescrepency.Columns.Add("CommissionDue", GetType(Decimal))
+        tblDescrepency.Columns.Add("CommissionPaid", GetType(Decimal))
+        tblDescrepency.Rows.Add(32, "07700900002", 100D, 80D)
+        Table(dsServer, "tblDescrepencyElement", "ConnectionID", , "ElementName").Rows.Add(32, "Upfront")
+        Table(dsServer, "tblDescrepencyHeader", "", , "StatementReference").Rows.Add("CS-0501")
+        Table(dsServer, "tblDescrepencyHeader1", "", , "DisplayName,Phone,Fax,Email").Rows.Add("Carrier One Dealer Desk", "0800 100 200", "", "")
+        For Each sTable As String In {"tblDescrepencyElement", "tblDescrepencyHeader", "tblDescrepencyHeader1"}
+            dsServer.Tables(sTable).ExtendedProperties("Methods") = "ReconciliationDescrepencyReport"
+        Next
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim sReport As String = Nothing
+        Dim oViewer As Timer = WhenOpen("frmReportViewer", Sub(f)
+                                                                 sReport = Control(Of Control)(f, "crvReport").Controls(0).Text
+                                                                 f.Close()
+                                                             End Sub)
+        Try
+            SignedIn(iPort)
+            ' The channels frmLogin keeps from the sign-in data.
+            cSession.ChannelList = New DataSet
+            Table(cSession.ChannelList, "tblChannel", "ChannelID", , "Name").Rows.Add(2, "Call Centre")
+            Using oMain As New Form, frm As New callarel.frmCommisionDescrepencyReport()
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbNetwork").SelectedValue = 1
+                Control(Of ComboBox)(frm, "cboChannel").SelectedValue = 2
+                Control(Of Button)(frm, "btnPrint").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Contains("ReconciliationDescrepencyReport iServiceprovider=8 iNetworkID=1 iChannelID=2", oLog.ToString())
+                Assert.Contains("rptCommissionDescrepency", sReport)
+                Assert.Contains("Network: Network A", sReport)
+                Assert.Contains("LastStatement: CS-0501", sReport)
+                Assert.Contains("32  07700900002  100  80", sReport)
+                Assert.Contains("32  Upfront", sReport)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oViewer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.ChannelList = Nothing
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window opens the cash back voucher search: a search by phone number reaches the
+    ''' server with the payment status chosen; a cancelled voucher cannot be chosen, an active one
+    ''' is handed back by its reference.
+    ''' </summary>
+    <Fact>
+    Public Sub CashBackVoucherSearch_FindsTheVouchersOfAPhoneNumberAndHandsBackAnActiveOne()
+        Dim dsServer As New DataSet("Server")
+        Dim tblVoucher As DataTable = Table(dsServer, "tblCashBackVoucher", "", "bActive", "SaleOrderRef,CashBackVoucherRefference,Name")
+        tblVoucher.Columns.Add("CashBackAmount", GetType(Decimal))
+        tblVoucher.Columns.Add("DisconnectedDate", GetType(Date))
+        tblVoucher.Rows.Add(True, "SO-100", "CB-100", "Ann Lee", 50D, DBNull.Value)
+        tblVoucher.Rows.Add(False, "SO-090", "CB-090", "Ann Lee", 30D, New Date(2024, 2, 1))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCashBackVoucherSearch()
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of TextBox)(frm, "txtPhoneNo").Text = "07700900001"
+                Control(Of ComboBox)(frm, "cmbPaymentStatus").SelectedIndex = 1
+                Control(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("CashBackVoucherSearch PhoneNumber=07700900001 Name= PostCode= IMEI= Active=True", oLog.ToString())
+                Assert.Contains("PaymentStatus=1", oLog.ToString())
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgResult")
+                Assert.Equal(2, dgv.Rows.Count)
+
+                dgv.CurrentCell = dgv.Rows(1).Cells(0)
+                Control(Of Button)(frm, "btnSelect").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"This voucher is cancelled."}, lstMessages.ToArray())
+                Assert.True(frm.Visible)
+
+                dgv.CurrentCell = dgv.Rows(0).Cells(0)
+                Control(Of Button)(frm, "btnSelect").PerformClick()
+                Application.DoEvents()
+                Assert.Equal("CB-100", frm.CashBackRef)
+                Assert.False(frm.Visible)
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window opens the B2B cash back claim search: a due date range needs both ends;
+    ''' a search by channel and payment status reaches the server and shows the claims with the
+    ''' totals issued and paid.
+    ''' </summary>
+    <Fact>
+    Public Sub CashBackClaimBySaleOrderSearch_ShowsTheClaimsOfAChannelWithTheirTotals()
+        Dim dsServer As New DataSet("Server")
+        Dim tblClaim As DataTable = Table(dsServer, "tblCashBackClaim", "", , "SaleOrderRef,CustomerName")
+        tblClaim.Columns.Add("CashBackIssued", GetType(Decimal))
+        tblClaim.Columns.Add("CashBackPaid", GetType(Decimal))
+        tblClaim.Rows.Add("SO-200", "Quayside Phones", 1234.5D, 200D)
+        tblClaim.ExtendedProperties("Methods") = "CashBackClaimBySaleOrderVoucherSearch"
+        Dim tblTotal As DataTable = Table(dsServer, "tblCashBackVoucherTotal", "")
+        tblTotal.Columns.Add("TotalCashBackIssued", GetType(Decimal))
+        tblTotal.Columns.Add("TotalCashBackPaid", GetType(Decimal))
+        tblTotal.Rows.Add(1234.5D, 200D)
+        tblTotal.ExtendedProperties("Methods") = "CashBackClaimBySaleOrderVoucherSearch"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' The channels frmLogin keeps from the sign-in data.
+            cSession.ChannelList = New DataSet
+            Table(cSession.ChannelList, "tblChannel", "ChannelID", , "Name").Rows.Add(2, "B2B")
+            Using oMain As New Form, frm As New callarel.frmCashBackClaimbySaleOrderVoucherSearch()
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of DateTimePicker)(frm, "dtpDueDateFrom").Checked = True
+                Control(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Please select the ending due date."}, lstMessages.ToArray())
+                Control(Of DateTimePicker)(frm, "dtpDueDateFrom").Checked = False
+
+                Control(Of ComboBox)(frm, "cmbChannel").SelectedValue = 2
+                Control(Of ComboBox)(frm, "cmbPaymentStatus").SelectedIndex = 2
+                Control(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("ChannelID=2 ", oLog.ToString())
+                Assert.Contains("PaymentStatusID=2 ", oLog.ToString())
+                Assert.Equal(1, Control(Of DataGridView)(frm, "dgResult").Rows.Count)
+                Assert.Equal("£1,234.50", Control(Of Label)(frm, "lblTotalIssued").Text.Trim())
+                Assert.Equal("£200.00", Control(Of Label)(frm, "lblTotalPaid").Text.Trim())
+                Assert.Single(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.ChannelList = Nothing
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the product price screen opens a category's cash back period: the active payment terms
+    ''' are offered; the term chosen shows its schedule and is saved for the category.
+    ''' </summary>
+    <Fact>
+    Public Sub CategoryCashBackPeriod_SavesTheCategorysPaymentTerm()
+        Dim dsServer As New DataSet("Server")
+        Dim tblTerms As DataTable = Table(dsServer, "tblPaymentTerms", "PaymentTermID", "Active", "Name")
+        tblTerms.Rows.Add(1, True, "30 and 60 days")
+        tblTerms.Rows.Add(2, False, "Withdrawn")
+        tblTerms.ExtendedProperties("Methods") = "PaymentTermList"
+        Table(dsServer, "tblProductCategoryCashBackPaymentTerm", "ProductCategoryCashBackPaymentTermID,ProductCategoryID,CountryID,PaymentTermID,CreatedEmployeeID,UpdatedEmployeeID")
+        Dim tblSchedule As DataTable = Table(dsServer, "tblPaymentTermSchedule", "PaymentTermID,Period", , "PaymentPortion")
+        tblSchedule.Rows.Add(1, 30, "50%")
+        tblSchedule.Rows.Add(1, 60, "50%")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim lstTerms As New List(Of String)
+        Dim iScheduleRows As Integer
+        Dim oPeriod As Timer = WhenOpen("frmCategoryCashBackPeriod", Sub(f)
+                                                                          Dim cmbPayment As ComboBox = Control(Of ComboBox)(f, "cmbPayment")
+                                                                          For iItem As Integer = 0 To cmbPayment.Items.Count - 1
+                                                                              lstTerms.Add(cmbPayment.GetItemText(cmbPayment.Items(iItem)))
+                                                                          Next
+                                                                          cmbPayment.SelectedValue = 1
+                                                                          iScheduleRows = Control(Of DataGridView)(f, "dgvResults").Rows.Count
+                                                                          Control(Of Button)(f, "btnSave").PerformClick()
+                                                                          If f.Visible Then f.Close()
+                                                                      End Sub)
+        Try
+            SignedIn(iPort)
+            cSession.LogedInCountryID = 1
+            ' As frmProductPrice's cash back period button (frmProductPrice.3).
+            Using frm As New callarel.frmCategoryCashBackPeriod()
+                frm.ProductCategoryID = 10
+                frm.ProductCategoryName = "24 month"
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.ShowDialog()
+            End Using
+            Assert.Contains("30 and 60 days", lstTerms)
+            Assert.DoesNotContain("Withdrawn", lstTerms)
+            Assert.Equal(2, iScheduleRows)
+            Assert.Equal({"Successfully saved."}, lstMessages.ToArray())
+            Assert.Contains("PaymentTermScheduleList", oLog.ToString())
+            Assert.Contains("ProductCategoryCashBackPaymentTermSave dsChanges=DataSet[tblProductCategoryCashBackPaymentTerm(1)] ProductCategoryID=10 CountryID=1", oLog.ToString())
+            Dim drSaved As DataRow = Common.oWS.ProductCategoryCashBackPaymentTermList(10, 1, "D1").Tables("tblProductCategoryCashBackPaymentTerm").Rows(0)
+            Assert.Equal(10, CInt(drSaved("ProductCategoryID")))
+            Assert.Equal(1, CInt(drSaved("PaymentTermID")))
+        Finally
+            oTimer.Dispose()
+            oPeriod.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.LogedInCountryID = 0
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window opens the cash back export: a site's retail channel is taken from the
+    ''' site's channels, and the search for its outstanding cash back reaches the server and shows
+    ''' the total due and the number of payments.
+    ''' </summary>
+    <Fact>
+    Public Sub CashBackExport_TotalsTheOutstandingCashBackOfASite()
+        Dim dsServer As New DataSet("Server")
+        ' The site's channels come first in the answer (SiteChannelList names the site and channel tables too).
+        Table(dsServer, "tblSiteChannel", "SiteID,ChannelID", "bActive").Rows.Add(1, 1, True)
+        Table(dsServer, "tblSite", "SiteID", , "Name").Rows.Add(1, "Head Office")
+        Table(dsServer, "tblChannel", "ChannelID", , "Name").Rows.Add(1, "Retail")
+        dsServer.Tables("tblChannel").Rows.Add(2, "B2B")
+        For Each sTable As String In {"tblSite", "tblChannel"}
+            dsServer.Tables(sTable).ExtendedProperties("Methods") = "CashBackExportLoadLookups"
+        Next
+        Dim tblExport As DataTable = Table(dsServer, "tblCashBackExport", "RecCount")
+        tblExport.Columns.Add("SumOfAmount", GetType(Decimal))
+        tblExport.Rows.Add(3, 150D)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCashBackExport()
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbSite").SelectedValue = 1
+                Assert.Equal(1, CInt(Control(Of ComboBox)(frm, "cmbChannel").SelectedValue))
+                Control(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Contains("CashBackExport StatusID=1 SiteID=1 ChannelID=1", oLog.ToString())
+                Assert.Equal("Total cash back due amount is £150.00 for 3 payments.", Control(Of Label)(frm, "lblSearch").Text)
+                Assert.True(Control(Of Button)(frm, "btnExport").Enabled)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window opens the manual reconciliation: a service provider's connections are
+    ''' searched and totalled; a payment needs a statement reference, and with one the statement is
+    ''' saved and the ticked connection's expected commission is paid against it; a payment that
+    ''' matches no connection is then registered against the same statement.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionReconciliation_PaysTheExpectedCommissionOfTheTickedConnectionOnANewStatement()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSupplier", "SupplierID", , "Name").Rows.Add(8, "Carrier One")
+        dsServer.Tables("tblSupplier").ExtendedProperties("Methods") = "ActiveServiceProviderList"
+        Table(dsServer, "tblNetwork", "NetworkID", , "Name").Rows.Add(1, "Network A")
+        Table(dsServer, "tblReconciliationStatus", "ReconciliationStatusID", , "Name").Rows.Add(1, "Not paid")
+        Dim tblSearch As DataTable = Table(dsServer, "tblReconciliationSearch", "ConnectionID,ReconciliationStatusID,ConnectionStatusID", "bActive", "PhoneNumber")
+        For Each sColumn As String In {"TotalCommissionDue", "ExpectedCommission", "PaidCommission", "Outstanding"}
+            tblSearch.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        tblSearch.Columns.Add("ActivatedDate", GetType(Date))
+        tblSearch.Rows.Add(31, 1, 1, True, "07700900001", 100D, 100D, 0D, 100D, New Date(2024, 5, 2))
+        tblSearch.Rows.Add(32, 5, 1, True, "07700900002", 50D, 50D, 50D, 0D, New Date(2024, 5, 3))
+        Dim tblStatement As DataTable = Table(dsServer, "tblCommissionStatement", "CommissionStatementID,SeviceProviderID,UpdatedEmployeeID", , "StatementReference,Note")
+        For Each sColumn As String In {"StatementDate", "PeriodStartDate", "PeriodEndDate"}
+            tblStatement.Columns.Add(sColumn, GetType(Date))
+        Next
+        Table(dsServer, "tblCommissionStatementNetwork", "CommissionStatementNetworkID,CommissionStatementID,NetworkID,UpdatedEmployeeID").ExtendedProperties("Methods") = "CommissionStatementWithNetworkList"
+        Dim tblPayment As DataTable = Table(dsServer, "tblCommissionPayment", "CommissionPaymentID,CommissionStatementID,UpdatedEmployeeID", "IsUnrecognised,IsResolved,IsClawBack", "PaymentReference,Note")
+        tblPayment.Columns.Add("PaymentDate", GetType(Date))
+        tblPayment.Columns.Add("PaymentAmount", GetType(Decimal))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim sRegisteredRef As String = Nothing
+        Dim oRegister As Timer = WhenOpen("frmCommissionPaymentRegister", Sub(f)
+                                                                               sRegisteredRef = Control(Of TextBox)(f, "txtPaymentRef").Text
+                                                                               Control(Of Button)(f, "btnSave").PerformClick()
+                                                                               Control(Of CurrencyTextBox)(f, "ctxtAmount").Amount = 25D
+                                                                               Control(Of Button)(f, "btnSave").PerformClick()
+                                                                               f.Close()
+                                                                           End Sub)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCommissionReconciliation()
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbServiceProvider").SelectedValue = 8
+                Control(Of Button)(frm, "btnApply").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("ReconciliationSearch iServiceprovider=8 ", oLog.ToString())
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgConnection")
+                Assert.Equal(2, dgv.Rows.Count)
+                Assert.Equal(100D, Control(Of CurrencyTextBox)(frm, "ctxtOutstanding").Amount)
+                Assert.Equal(100D, Control(Of CurrencyTextBox)(frm, "ctxtDiscrepancy").Amount)
+
+                ' The user ticks the first connection.
+                Dim drvTicked As DataRowView = CType(dgv.Rows(0).DataBoundItem, DataRowView)
+                drvTicked("Select") = True
+                drvTicked.EndEdit()
+                Control(Of Button)(frm, "btnExpectedPaid").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Please select a commission statement."}, lstMessages.ToArray())
+                Assert.DoesNotContain("ReconciliationExpectedPaid", oLog.ToString())
+
+                Control(Of TextBox)(frm, "txtStatementRef").Text = "CS-0600"
+                Control(Of Button)(frm, "btnExpectedPaid").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("tblCommissionStatement(1),tblCommissionStatementNetwork(1)] strDealerCode=D1", oLog.ToString())
+                Assert.Contains("ReconciliationExpectedPaid iConnectionIDs={=31} iCommissionStatementID=1 sPaymentRef=CS-0600", oLog.ToString())
+                Assert.Equal("Commission Paid for 1 Connection(s).", lstMessages.Last())
+                Assert.Equal("CS-0600", frm.StatementRef)
+
+                lstMessages.Clear()
+                Control(Of Button)(frm, "btnRegisterUnrecognised").PerformClick()
+                Application.DoEvents()
+                Assert.Equal("CS-0600", sRegisteredRef)
+                Assert.Equal({"please enter the payment amount.", "Payment successfully saved."}, lstMessages.ToArray())
+                Dim drPayment As DataRow = Common.oWS.ReconciliationCommissionPaymentList(-1, "D1").Tables("tblCommissionPayment").Rows(0)
+                Assert.Equal(1, CInt(drPayment("CommissionStatementID")))
+                Assert.Equal(25D, CDec(drPayment("PaymentAmount")))
+                Assert.True(CBool(drPayment("IsUnrecognised")))
+                frm.Close()
+            End Using
+        Finally
+            oRegister.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window opens the dispute resolution: a service provider's disputes are
+    ''' searched and their disputed amount totalled; the ticked connection is enquired about with
+    ''' the network, the enquiry saved to a file, and the connection marked as enquired.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionReconciliationResolve_EnquiresWithTheNetworkAboutATickedDispute()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSupplier", "SupplierID,QueryMethodID", , "Name,QueryEMail").Rows.Add(8, DBNull.Value, "Carrier One", DBNull.Value)
+        dsServer.Tables("tblSupplier").ExtendedProperties("Methods") = "ActiveServiceProviderList"
+        Table(dsServer, "tblNetwork", "NetworkID", , "Name").Rows.Add(1, "Network A")
+        Table(dsServer, "tblReconciliationStatus", "ReconciliationStatusID", , "Name").Rows.Add(3, "Disputed")
+        Dim tblSearch As DataTable = Table(dsServer, "tblReconciliationSearch", "ConnectionID,ConnectionStatusID", , "PhoneNumber,Description")
+        tblSearch.Columns.Add("DisputeAmt", GetType(Decimal))
+        tblSearch.Columns.Add("ActivatedDate", GetType(Date))
+        tblSearch.Columns.Add("ActivatedDateFiltered", GetType(Date))
+        tblSearch.Rows.Add(32, 1, "07700900002", "Upfront short paid", 20D, New Date(2024, 5, 3), New Date(2024, 5, 3))
+        tblSearch.ExtendedProperties("Methods") = "ReconciliationDisputesSearchByteList"
+        Dim tblEnquiry As DataTable = Table(dsServer, "tblConnectionEnquiry", "ConnectionID", , "PhoneNumber")
+        tblEnquiry.Columns.Add("Amount", GetType(Decimal))
+        tblEnquiry.Rows.Add(32, "07700900002", 20D)
+        tblEnquiry.ExtendedProperties("Methods") = "ReconciliationEnquiryWithNetwork"
+        Dim sEnquiryFile As String = Path.Combine(Path.GetTempPath(), "enquiry" & Guid.NewGuid().ToString("N") & ".csv")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oEnquiry As Timer = WhenOpen("frmCommissionDisputeEnquiry", Sub(f)
+                                                                              Control(Of CheckBox)(f, "chkSaveToFile").Checked = True
+                                                                              Control(Of TextBox)(f, "txtFilePath").Text = sEnquiryFile
+                                                                              Control(Of Button)(f, "btnSaveSend").PerformClick()
+                                                                          End Sub)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCommissionReconciliationResolve()
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbServiceProvider").SelectedValue = 8
+                Control(Of Button)(frm, "btnApply").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("ReconciliationDisputesSearchByteList iServiceprovider=8", oLog.ToString())
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgConnection")
+                Assert.Equal(1, dgv.Rows.Count)
+                Assert.Equal("£20.00", Control(Of Label)(frm, "lblDisputedAmount").Text)
+
+                Dim drvTicked As DataRowView = CType(dgv.Rows(0).DataBoundItem, DataRowView)
+                drvTicked("Select") = True
+                drvTicked.EndEdit()
+                Control(Of Button)(frm, "btnEnquireWithNetwok").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"File saved successfully."}, lstMessages.ToArray())
+                Assert.Contains("ReconciliationEnquiryWithNetwork iServiceProviderID=8 sSelectedConnectionIDs=32 ", oLog.ToString())
+                Assert.Contains("32,07700900002,20", File.ReadAllText(sEnquiryFile))
+                Assert.Contains("ReconciliationMarkEnqWithNetwork iConnectionIDs={=32}", oLog.ToString())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oEnquiry.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            File.Delete(sEnquiryFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The manual reconciliation's over/under payment: with the statement chosen for the service
+    ''' provider, the ticked connection opens in the payment screen; 80.00 received on its 100.00
+    ''' upfront element is saved against the statement, leaving the element and connection short.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionPayment_SavesAShortPaymentOfAnElementAgainstTheStatement()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSupplier", "SupplierID", , "Name").Rows.Add(8, "Carrier One")
+        dsServer.Tables("tblSupplier").ExtendedProperties("Methods") = "ActiveServiceProviderList"
+        Table(dsServer, "tblNetwork", "NetworkID", "Active", "Name").Rows.Add(1, True, "Network A")
+        Table(dsServer, "tblReconciliationStatus", "ReconciliationStatusID", , "Name").Rows.Add(1, "Not paid")
+        Dim tblSearch As DataTable = Table(dsServer, "tblReconciliationSearch", "ConnectionID,ReconciliationStatusID,ConnectionStatusID", "bActive", "PhoneNumber")
+        For Each sColumn As String In {"TotalCommissionDue", "ExpectedCommission", "PaidCommission", "Outstanding"}
+            tblSearch.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        tblSearch.Columns.Add("ActivatedDate", GetType(Date))
+        tblSearch.Rows.Add(31, 1, 1, True, "07700900001", 100D, 100D, 0D, 100D, New Date(2024, 5, 2))
+        Dim tblStatement As DataTable = Table(dsServer, "tblCommissionStatement", "CommissionStatementID,SeviceProviderID,UpdatedEmployeeID", , "StatementReference,Note")
+        For Each sColumn As String In {"StatementDate", "PeriodStartDate", "PeriodEndDate", "CutoffDate"}
+            tblStatement.Columns.Add(sColumn, GetType(Date))
+        Next
+        Table(dsServer, "tblCommissionStatementNetwork", "CommissionStatementNetworkID,CommissionStatementID,NetworkID,UpdatedEmployeeID").ExtendedProperties("Methods") = "CommissionStatementWithNetworkList"
+        Table(dsServer, "tblResolveReason", "ResolveReasonID", , "Name").Rows.Add(1, "Paid late")
+        ' The connection, its tariff component and the component's upfront element.
+        Dim tblConnection As DataTable = Table(dsServer, "tblConnection", "ConnectionID,SaleOrderID,ConnectionStatusID,ReconciliationStatusID,UpdatedEmployeeID", "bActive,bPayDealer", "ServiceProvider,Network,Type,ConnectionReference,PhoneNumber,DesputeNote,ChannelName,SiteName,SalesPerson,DealerCode,DealerName,ReconciliationStatus")
+        For Each sColumn As String In {"TotalCommissionDue", "TotalCommissionPaid", "ExpectedCommission"}
+            tblConnection.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        For Each sColumn As String In {"ActivatedDate", "DisconnectedDate", "LastReconciledDate"}
+            tblConnection.Columns.Add(sColumn, GetType(Date))
+        Next
+        tblConnection.Rows.Add(31, 0, 1, 1, 1, True, False, "Carrier One", "Network A", "New", "C31", "07700900001", "", "Retail", "Head Office", "Ann Lee", "", "", "Not paid", 100D, 0D, 100D, New Date(2024, 5, 2))
+        tblConnection.PrimaryKey = {tblConnection.Columns("ConnectionID")}
+        Table(dsServer, "tblConnection1", "ProductTypeID", "bActive,bClawBacked,bResolved", "ProductName,Format").Rows.Add(2, True, False, False, "24 month", "")
+        dsServer.Tables("tblConnection1").Columns.Add("DespatchedDate", GetType(Date))
+        Dim tblElement As DataTable = Table(dsServer, "tblComponentElements", "ConnectionComponentCommissionID,ConnectionComponentID,ConnectionID,ProductTypeID,ElementTypeID,ProductCategoryCommissionElementID,ReconciledEmployeeID,UpdatedEmployeeID", "bActive,bPayRegardlessofReceived,bManuallyPaid,bReconciled", "ProductName,ElementName")
+        For Each sColumn As String In {"CommissionDue", "PaidCommission", "CommissionPaid", "ExpectedCommission", "DealerCommissionPaid", "DealerCommissionAdjustment"}
+            tblElement.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        For Each sColumn As String In {"CommissionDueDate", "DealerCommissionDueDate", "CommissionPaidDate", "ReconciledDate"}
+            tblElement.Columns.Add(sColumn, GetType(Date))
+        Next
+        tblElement.Rows.Add(51, 41, 31, 2, 1, 5, DBNull.Value, 1, True, False, False, False, "24 month", "Upfront", 100D, 0D, DBNull.Value, 100D, 0D, 0D, New Date(2024, 6, 1))
+        tblElement.PrimaryKey = {tblElement.Columns("ConnectionComponentCommissionID")}
+        tblElement.ExtendedProperties("Methods") = "ReconciliationPaymentElementDetailListForDisplay"
+        Dim tblComponent As DataTable = Table(dsServer, "tblConnectionComponent", "ConnectionComponentID,ConnectionID,ReconciliationStatusID,ResolveReasonID,UpdatedEmployeeID", "bActive,bResolved,bReconciled,IsClawBack")
+        tblComponent.Columns.Add("TotalCommissionDue", GetType(Decimal))
+        tblComponent.Columns.Add("TotalCommissionPaid", GetType(Decimal))
+        tblComponent.Columns.Add("UpdatedDate", GetType(Date))
+        tblComponent.Columns.Add("DisconnectedDate", GetType(Date))
+        tblComponent.Rows.Add(41, 31, 1, DBNull.Value, 1, True, False, False, False, 100D, 0D)
+        tblComponent.PrimaryKey = {tblComponent.Columns("ConnectionComponentID")}
+        tblComponent.ExtendedProperties("Methods") = "SaleOrderConnectionListForReconciliation"
+        Dim tblPayment As DataTable = Table(dsServer, "tblCommissionPayment", "CommissionPaymentID,CommissionStatementID,UpdatedEmployeeID", "IsUnrecognised,IsResolved,IsClawback", "PaymentReference,Note,PhoneNumber")
+        tblPayment.Columns.Add("PaymentDate", GetType(Date))
+        tblPayment.Columns.Add("PaymentAmount", GetType(Decimal))
+        Table(dsServer, "tblCommissionPaymentConnectionComponent", "CommissionPaymentID,ConnectionComponentCommissionID,UpdatedEmployeeID", "IsClawback").Columns.Add("Amount", GetType(Decimal))
+        dsServer.Tables("tblCommissionPaymentConnectionComponent").ExtendedProperties("Methods") = "ReconciliationCommissionPaymentList"
+        Table(dsServer, "tblCommissionPaymentHistory", "", , "StatementReference")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        ' The question whether to save is answered Yes.
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Dim oStatement As Timer = WhenOpen("frmCommissionStatement", Sub(f)
+                                                                          Control(Of TextBox)(f, "txtStatementRef").Text = "CS-0800"
+                                                                          Control(Of CheckedListBox)(f, "clstNetwork").SetItemChecked(0, True)
+                                                                          Control(Of Button)(f, "btnSave").PerformClick()
+                                                                      End Sub)
+        Dim sShortOnScreen As String = Nothing
+        Dim oPayment As Timer = WhenOpen("frmCommissionPayment", Sub(f)
+                                                                      ' The upfront element's row, named by its element ID.
+                                                                      Dim ctrlElement As Control = Control(Of Control)(f, "51")
+                                                                      Dim txtAmount As CurrencyTextBox = CType(ctrlElement.Controls.Find("txtElementPaymentAmt", True)(0), CurrencyTextBox)
+                                                                      txtAmount.Text = "80.00"
+                                                                      CType(ctrlElement.Controls.Find("btnElementPayment", True)(0), Button).PerformClick()
+                                                                      sShortOnScreen = txtAmount.Text
+                                                                      Control(Of Button)(f, "btnOK").PerformClick()
+                                                                      f.Close()
+                                                                  End Sub)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCommissionReconciliation()
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbServiceProvider").SelectedValue = 8
+                Control(Of Button)(frm, "btnApply").PerformClick()
+                Control(Of Button)(frm, "btnNewStatement").PerformClick()
+                Application.DoEvents()
+                Dim drvTicked As DataRowView = CType(Control(Of DataGridView)(frm, "dgConnection").Rows(0).DataBoundItem, DataRowView)
+                drvTicked("Select") = True
+                drvTicked.EndEdit()
+                Control(Of Button)(frm, "btnEnterPayments").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Commission Statement successfully saved.", "Do you want to save changes ?", "Successfully updated."}, lstMessages.ToArray())
+                Assert.Equal("20.00", sShortOnScreen)
+                Assert.Contains("CommissionReconciliationSave dsConnectionComponentCommission=DataSet[tblComponentElements(1)] dsPayment=DataSet[tblCommissionPayment(1),tblCommissionPaymentConnectionComponent(1)", oLog.ToString())
+                Assert.Equal(80D, CDec(Common.oWS.ReconciliationPaymentElementDetailListForDisplay(31, 8, Date.Today, "D1").Tables("tblComponentElements").Rows.Find(51)("CommissionPaid")))
+                Dim dsSaved As DataSet = Common.oWS.SaleOrderConnectionListForReconciliation(0, 31, "D1")
+                Assert.Equal(3, CInt(dsSaved.Tables("tblConnectionComponent").Rows.Find(41)("ReconciliationStatusID")))
+                Assert.Equal(3, CInt(dsSaved.Tables("tblConnection").Rows.Find(31)("ReconciliationStatusID")))
+                Dim drPayment As DataRow = Common.oWS.ReconciliationCommissionPaymentList(-1, "D1").Tables("tblCommissionPayment").Rows(0)
+                Assert.Equal(80D, CDec(drPayment("PaymentAmount")))
+                Assert.Equal(1, CInt(drPayment("CommissionStatementID")))
+                Assert.Equal("CS-0800", CStr(drPayment("PaymentReference")))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oStatement.Dispose()
+            oPayment.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The manual reconciliation's new statement: a statement needs a network of those active;
+    ''' saved, it reaches the server and the reconciliation takes it and its service provider.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionStatement_SavesANewStatementForTheReconciliation()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSupplier", "SupplierID", , "Name").Rows.Add(8, "Carrier One")
+        dsServer.Tables("tblSupplier").ExtendedProperties("Methods") = "ActiveServiceProviderList"
+        Dim tblNetwork As DataTable = Table(dsServer, "tblNetwork", "NetworkID", "Active", "Name")
+        tblNetwork.Rows.Add(1, True, "Network A")
+        tblNetwork.Rows.Add(2, False, "Network B")
+        Table(dsServer, "tblReconciliationStatus", "ReconciliationStatusID", , "Name").Rows.Add(1, "Not paid")
+        Dim tblSearch As DataTable = Table(dsServer, "tblReconciliationSearch", "ConnectionID,ReconciliationStatusID,ConnectionStatusID", "bActive", "PhoneNumber")
+        For Each sColumn As String In {"TotalCommissionDue", "ExpectedCommission", "PaidCommission", "Outstanding"}
+            tblSearch.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        tblSearch.Columns.Add("ActivatedDate", GetType(Date))
+        Dim tblStatement As DataTable = Table(dsServer, "tblCommissionStatement", "CommissionStatementID,SeviceProviderID,UpdatedEmployeeID", , "StatementReference,Note")
+        For Each sColumn As String In {"StatementDate", "PeriodStartDate", "PeriodEndDate", "CutoffDate"}
+            tblStatement.Columns.Add(sColumn, GetType(Date))
+        Next
+        Table(dsServer, "tblCommissionStatementNetwork", "CommissionStatementNetworkID,CommissionStatementID,NetworkID,UpdatedEmployeeID").ExtendedProperties("Methods") = "CommissionStatementWithNetworkList"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim iNetworks As Integer
+        Dim oStatement As Timer = WhenOpen("frmCommissionStatement", Sub(f)
+                                                                          Dim clstNetwork As CheckedListBox = Control(Of CheckedListBox)(f, "clstNetwork")
+                                                                          iNetworks = clstNetwork.Items.Count
+                                                                          Control(Of TextBox)(f, "txtStatementRef").Text = "CS-0700"
+                                                                          Control(Of Button)(f, "btnSave").PerformClick()
+                                                                          clstNetwork.SetItemChecked(0, True)
+                                                                          Control(Of Button)(f, "btnSave").PerformClick()
+                                                                      End Sub)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCommissionReconciliation()
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnNewStatement").PerformClick()
+                Application.DoEvents()
+                Assert.Equal(1, iNetworks)
+                Assert.Equal({"At least one network should be selected.", "Commission Statement successfully saved."}, lstMessages.ToArray())
+                Assert.Contains("tblCommissionStatement(1),tblCommissionStatementNetwork(1)] strDealerCode=D1", oLog.ToString())
+                Dim drSaved As DataRow = Common.oWS.CommissionStatementWithNetworkList(1, "D1").Tables("tblCommissionStatement").Rows(0)
+                Assert.Equal("CS-0700", CStr(drSaved("StatementReference")))
+                Assert.Equal(8, CInt(drSaved("SeviceProviderID")))
+                Assert.Equal(1, frm.CommissionStatementID)
+                Assert.Equal("CS-0700", frm.StatementRef)
+                Assert.Equal(8, frm.ServiceProvider)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oStatement.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window opens the adjustment categories: the built-in General category cannot be
+    ''' edited; a new category, given a name, is saved marked valid for the accounts integration.
+    ''' </summary>
+    <Fact>
+    Public Sub AdjustmentCategorySetUp_SavesANewCategoryForTheAccountsIntegration()
+        Dim dsServer As New DataSet("Server")
+        Dim tblCategory As DataTable = Table(dsServer, "tblAdjustmentCategory", "AdjustmentCategoryID,AccountCodeID", "bValidForAccountIntegration", "Name,Description")
+        tblCategory.Rows.Add(1, 40, True, "General", "General adjustments")
+        tblCategory.Rows.Add(2, 40, False, "Goodwill", "Goodwill credit")
+        Table(dsServer, "tblAccountCode", "AccountCodeID", , "AccountCode").Rows.Add(40, "4000")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmAdjustmentCategorySetUp()
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvAdjustmentCategory")
+                Assert.True(dgv.Rows(0).ReadOnly)
+                Assert.False(dgv.Rows(1).ReadOnly)
+
+                ' The category the user types into the new row.
+                CType(dgv.DataSource, DataTable).Rows.Add(DBNull.Value, 40, DBNull.Value, "Loyalty refund", "")
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Successfully saved."}, lstMessages.ToArray())
+                Assert.Contains("AdjustmentCategoryUpdate", oLog.ToString())
+                Dim drSaved As DataRow = Common.oWS.AdjustmentCategorySelect("D1").Tables(0).Select("Name = 'Loyalty refund'")(0)
+                Assert.True(CBool(drSaved("bValidForAccountIntegration")))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window opens the staff categories: a category with no name is refused; named,
+    ''' the new category is saved and the list comes back from the server.
+    ''' </summary>
+    <Fact>
+    Public Sub EmployeeCategory_SavesANamedCategory()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblEmployeeCategory", "EmployeeCategoryID", "bHasRelatedRecords", "Name,Description").Rows.Add(1, True, "Sales", "Shop floor")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmEmployeeCategory()
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterParent
+                frm.Show()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvResults")
+                Assert.Equal("Sales", CStr(dgv.Rows(0).Cells("Name").Value))
+                ' The category the user types into the new row, first without a name.
+                Dim tblCategory As DataTable = CType(dgv.DataSource, DataView).Table
+                Dim drNew As DataRow = tblCategory.NewRow()
+                drNew("Description") = "Back office"
+                tblCategory.Rows.Add(drNew)
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Name cannot be blank."}, lstMessages.ToArray())
+                Assert.DoesNotContain("EmployeeCategorySave", oLog.ToString())
+
+                drNew("Name") = "Managers"
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal("Saved Successfully", lstMessages.Last())
+                Assert.Contains("EmployeeCategorySave", oLog.ToString())
+                Assert.Equal(1, Common.oWS.EmployeeCategoryList("D1").Tables("tblEmployeeCategory").Select("Name = 'Managers'").Length)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window opens the upfront subsidy claim report: a service provider is required;
+    ''' a department narrows the categories; the not-yet-claimed subsidies are written to the file
+    ''' chosen, with the total, and marked claimed at the server.
+    ''' </summary>
+    <Fact>
+    Public Sub UpfrontSubsidyClaimReport_ExportsTheUnclaimedSubsidiesAndMarksThemClaimed()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSupplier", "SupplierID", , "Name").Rows.Add(8, "Carrier One")
+        dsServer.Tables("tblSupplier").ExtendedProperties("Methods") = "UpfrontSubsidyClaimServiceProviderList"
+        Table(dsServer, "tblDepartment", "DepartmentID", , "Name").Rows.Add(3, "Tariffs")
+        Dim tblCategory As DataTable = Table(dsServer, "tblProductCategory", "ProductCategoryID,DepartmentID", , "Name")
+        tblCategory.Rows.Add(10, 3, "24 month")
+        tblCategory.Rows.Add(11, 4, "Insurance")
+        Dim tblClaim As DataTable = Table(dsServer, "tblUpfrontSubsidyClaimReport", "", , "Product,Code")
+        tblClaim.Columns.Add("Price", GetType(Decimal))
+        tblClaim.Columns.Add("Quantity", GetType(Integer))
+        tblClaim.Columns.Add("Total", GetType(Decimal))
+        tblClaim.Rows.Add("24 month", "T24", 30D, 2, 60D)
+        Dim sExportFile As String = Path.Combine(Path.GetTempPath(), "subsidy" & Guid.NewGuid().ToString("N") & ".csv")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        ' Mono's save dialog: its file name box, then Save.
+        Dim oSaveDialog As New Timer With {.Interval = 100}
+        AddHandler oSaveDialog.Tick, Sub()
+                                         For Each oDialog As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible).ToList()
+                                             Dim cmbFileName As ComboBox = oDialog.Controls.Cast(Of Control).Where(Function(c) c.GetType() Is GetType(ComboBox)).Cast(Of ComboBox).OrderBy(Function(c) c.Top).First()
+                                             cmbFileName.Text = sExportFile
+                                             oDialog.Controls.OfType(Of Button).First(Function(b) b.Top = cmbFileName.Top).PerformClick()
+                                         Next
+                                     End Sub
+        oSaveDialog.Start()
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmUpfrontSubsidyClaimReport()
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnExport").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Please select a service provider."}, lstMessages.ToArray())
+
+                Control(Of ComboBox)(frm, "cmbServiceProvider").SelectedValue = 8
+                Control(Of ComboBox)(frm, "cmbProductDepartment").SelectedValue = 3
+                Assert.Equal(2, Control(Of ComboBox)(frm, "cmbProductCategory").Items.Count)
+                Control(Of Button)(frm, "btnExport").PerformClick()
+                Application.DoEvents()
+                Assert.Equal("Successfully Exported.", lstMessages.Last())
+                Assert.Contains("UpfrontSubsidyClaimReportList Status=1", oLog.ToString())
+                Assert.Contains("UpfrontSubsidyClaimReportUpdate Status=1", oLog.ToString())
+                Assert.Contains("DepartmentID=3 ProductCategoryID=0 ServiceProviderID=8", oLog.ToString())
+                Dim sExported As String = File.ReadAllText(sExportFile)
+                Assert.Contains("Product,Code,Price,Quantity,Total", sExported)
+                Assert.Contains("24 month,T24,£30,2,£60", sExported)
+                Assert.Contains(" Total, , ,2,£60", sExported)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oSaveDialog.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            File.Delete(sExportFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the connection import opens it (ShowDialog over the import screen): the file's event
+    ''' types are mapped to the server's, and Import hands the mapped table back to the import.
+    ''' </summary>
+    <Fact>
+    Public Sub MapEventType_HandsTheMappedEventTypesBackToTheImport()
+        Dim dsServer As New DataSet("Server")
+        Dim tblEventType As DataTable = Table(dsServer, "tblMapEventType", "", , "Description")
+        tblEventType.Rows.Add("<<Not Set>>")
+        tblEventType.Rows.Add("New connection")
+        ' The import screen lists its saved configurations as it is made.
+        Table(dsServer, "tblConnectionConfiguration", "ConfigurationId", , "Name")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oMap As Timer = WhenOpen("frmMapEventType", Sub(f)
+                                                            Dim dgv As DataGridView = Control(Of DataGridView)(f, "dgvMapData")
+                                                            dgv.Rows(0).Cells("MapEventType").Value = "New connection"
+                                                            Control(Of Button)(f, "btnImpot").PerformClick()
+                                                        End Sub)
+        Try
+            SignedIn(iPort)
+            Dim tblFields As New DataTable
+            tblFields.Columns.Add("EventType")
+            tblFields.Columns.Add("MapEventType")
+            tblFields.Rows.Add("ACT", "<<Not Set>>")
+            Using frmImport As New callarel.frmConnectionImportMap(), frm As New callarel.frmMapEventType()
+                frm.dsFields = tblFields
+                frm.ShowDialog(frmImport)
+                Assert.Empty(lstMessages)
+                Assert.Contains("MapEventTypeList", oLog.ToString())
+                Assert.Same(tblFields, frmImport.dsFields)
+                Assert.Equal("New connection", CStr(frmImport.dsFields.Rows(0)("MapEventType")))
+            End Using
+        Finally
+            oTimer.Dispose()
+            oMap.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
             SignedOut()
         End Try
     End Sub

@@ -550,4 +550,107 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The B2B connecting screen as the manager view's pending connections open it
+    ''' (frmManager.22/23: New frmB2BConnecting(sale order, reference, customer), shown modal): the
+    ''' order's pending connections in a tree; a porting line without its PAC is kept back when the
+    ''' user answers No, a line chosen to connect is sent connected today and the screen answers OK.
+    ''' </summary>
+    <Fact>
+    Public Sub B2BConnecting_KeepsBackAPortWithoutPacAndSendsTheChosenConnectionConnected()
+        Const SALE_TABLES As String = "SaleOrderDataListForB2BConnecting,SaleOrderDataList"
+        Dim dsServer As New DataSet("Server")
+        Dim tblConnection As DataTable = Table(dsServer, "tblConnection", "ConnectionID,SaleOrderID,NetworkID,ConnectionStatusID,ConnectionDefinitionID,CustomerID,ConnectionTypeID,UpdatedEmployeeID", "bActive",
+                                               "ConnectionStatus,TariffName,PhoneNumber,UserName,PACNumber,Reference,AlternativeReference,HandsetName,SimCardName,ExistingPhoneNumberForPort", "ActivatedDate,DisconnectedDate,RegisteredDate,RenewalDate,PACExpiryDate")
+        tblConnection.Rows.Add(501, 900, 21, 2, 40, 77, 1, 1, False, "", "EE 24m", "07700900001", "Ann", "", "", "", "Phone X", "", "")
+        tblConnection.Rows.Add(502, 900, 21, 2, 40, 77, 1, 1, False, "", "EE 24m", "07700900002", "Bob", "", "", "", "Phone X", "", "07700900555")
+        Dim tblComponent As DataTable = Table(dsServer, "tblConnectionComponent", "ConnectionComponentID,ConnectionID,ProductID,ProductTypeID,SaleOrderDetailID,TrackableItemID,UpdatedEmployeeID", , "TrackableInfo", "ActivatedDate")
+        tblComponent.Rows.Add(1, 501, 700, 2, 11, 0, 1, "")
+        tblComponent.Rows.Add(2, 501, 600, 1, 12, 3001, 1, "350000000000001")
+        tblComponent.Rows.Add(3, 502, 700, 2, 13, 0, 1, "")
+        tblComponent.Rows.Add(4, 502, 600, 1, 14, 3002, 1, "350000000000002")
+        Table(dsServer, "tblConnectionComponentCommission", "ConnectionComponentCommissionID,ConnectionComponentID,ProductCategoryCommissionElementID", , , "CommissionDueDate")
+        Table(dsServer, "tblSaleOrder", "SaleOrderID,SiteID,PacNumberReceivedID,ConnectionCompletedID,UpdatedEmployeeID").Rows.Add(900, 1, 0, 0, 1)
+        Dim tblDetail As DataTable = Table(dsServer, "tblSaleOrderDetail", "SaleOrderDetailID,SaleOrderID,ProductID")
+        For Each iDetail As Integer In {11, 12, 13, 14}
+            tblDetail.Rows.Add(iDetail, 900, If(iDetail Mod 2 = 1, 700, 600))
+        Next
+        Table(dsServer, "tblSaleOrderItem", "SaleOrderItemID,SaleOrderDetailID")
+        Table(dsServer, "tblDespatch", "DespatchID")
+        Table(dsServer, "tblDespatchDetail", "DespatchDetailID")
+        For Each tbl As DataTable In dsServer.Tables
+            tbl.ExtendedProperties("Methods") = SALE_TABLES
+        Next
+        ' As the server's network list: no key, since the screen adds its "All" row before giving it an ID.
+        Dim tblNetwork As DataTable = Table(dsServer, "tblNetwork", "NetworkID", , "Name")
+        tblNetwork.PrimaryKey = Nothing
+        tblNetwork.Columns("NetworkID").AllowDBNull = True
+        tblNetwork.Rows.Add(21, "EE")
+        tblNetwork.Rows.Add(3, "O2")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages, DialogResult.No)
+        Dim dsCacheBefore As DataSet = cSession.dsCache
+        ' The cached products and connection definitions sign-in loads: a 24-month EE contract.
+        cSession.dsCache = New DataSet
+        Table(cSession.dsCache, "tblProduct", "ProductID,ProductClassID").Rows.Add(700, 20)
+        cSession.dsCache.Tables("tblProduct").Rows.Add(600, 10)
+        Table(cSession.dsCache, "tblProductClass", "ProductClassID,ConnectionDuration").Rows.Add(20, 24)
+        Table(cSession.dsCache, "tblConnectionDefinition", "ConnectionDefinitionID,NetworkID", "bPrePay,bNonMobileConnection,bConnectionRefFormatMandatory,bAlternateRefFormatMandatory").Rows.Add(40, 21, False, False, False, False)
+        Table(cSession.dsCache, "tblConnectionDefinitionComponent", "ConnectionDefinitionComponentID,ConnectionDefinitionID,ProductTypeID,MultiplicityID")
+        Table(cSession.dsCache, "tblConnectionDefinitionComponentProductClass", "ConnectionDefinitionComponentProductClassID,ConnectionDefinitionID,ProductClassID")
+        Dim lstHeaders As New List(Of String)
+        Dim bConnectEnabled As Boolean = True
+        Dim oDrive As New Timer With {.Interval = 150}
+        AddHandler oDrive.Tick, Sub()
+                                    Dim frmOpen As callarel.frmB2BConnecting = Application.OpenForms.OfType(Of callarel.frmB2BConnecting).FirstOrDefault(Function(f) f.Visible)
+                                    If frmOpen Is Nothing Then Exit Sub
+                                    oDrive.Stop()
+                                    Dim tv As TreeView = Control(Of TreeView)(frmOpen, "tvMap")
+                                    Dim tsConnect As ToolStripSplitButton = CType(Control(Of ToolStrip)(frmOpen, "ToolStrip1").Items("tsConnect"), ToolStripSplitButton)
+                                    Dim cms As ContextMenuStrip = tv.ContextMenuStrip
+                                    ' A right click on a connection's heading, then its menu's "To connect".
+                                    Dim ToConnect = Sub(oNode As TreeNode)
+                                                        GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tv, {New TreeNodeMouseClickEventArgs(oNode, MouseButtons.Right, 1, 0, 0)})
+                                                        cms.Items("tsmiHeaderToConnect").PerformClick()
+                                                    End Sub
+                                    ToConnect(tv.Nodes.Cast(Of TreeNode).First(Function(n) n.Text.Contains("07700900002")))
+                                    bConnectEnabled = tsConnect.Enabled
+                                    ToConnect(tv.Nodes.Cast(Of TreeNode).First(Function(n) n.Text.Contains("07700900001")))
+                                    lstHeaders.AddRange(tv.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+                                    tsConnect.PerformButtonClick()
+                                End Sub
+        Try
+            SignedIn(iPort)
+            Using oManager As New callarel.frmManager(), frm As New callarel.frmB2BConnecting(900, "SO900", "Acme Ltd")
+                frm.CalritroOwner = oManager
+                frm.StartPosition = FormStartPosition.CenterScreen
+                oDrive.Start()
+                Assert.Equal(DialogResult.OK, frm.ShowDialog())
+            End Using
+            ' The porting line without its PAC was asked about and kept back.
+            Assert.Contains(lstMessages, Function(m) m.Contains("Do you want to select the record to connect?"))
+            Assert.False(bConnectEnabled)
+            Assert.Equal({"EE 24m/07700900001/Ann/Selected to connect.", "EE 24m/07700900002/Bob"}, lstHeaders.OrderBy(Function(h) h).ToArray())
+            Assert.Contains(" SaleOrderSaveByte ", oLog.ToString())
+            ' What the server holds now: the chosen line connected today on a 24-month term, the other still pending.
+            Dim dsHeld As DataSet = Common.oWS.SaleOrderDataList(900, "D1")
+            Dim drConnected As DataRow = dsHeld.Tables("tblConnection").Select("ConnectionID=501")(0)
+            Assert.Equal(3, CInt(drConnected("ConnectionStatusID")))
+            Assert.Equal(Date.Today, CDate(drConnected("ActivatedDate")).Date)
+            Assert.Equal(Date.Today.AddMonths(24), CDate(drConnected("RenewalDate")))
+            Assert.Equal(2, CInt(dsHeld.Tables("tblConnection").Select("ConnectionID=502")(0)("ConnectionStatusID")))
+            ' One of two lines connected: the order's connection is partly completed (SaleOrderCommonStatus 3).
+            Assert.Equal(3, CInt(dsHeld.Tables("tblSaleOrder").Rows(0)("ConnectionCompletedID")))
+        Finally
+            oDrive.Stop()
+            oAnswer.Dispose()
+            cSession.dsCache = dsCacheBefore
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class

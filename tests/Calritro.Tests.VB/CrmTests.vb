@@ -139,6 +139,48 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
+    ''' As the main window's Lead Source button opens it, against the stand-in's own data (data.xml): a
+    ''' source added in the grid is saved with the employee who saved it and listed again.
+    ''' </summary>
+    <Fact>
+    Public Sub LeadSource_SavesANewSourceAndListsItAgain()
+        Dim dsServer As New DataSet
+        dsServer.ReadXml(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmLeadSource()
+                frm.Show()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvResults")
+                Dim tblShown As DataTable = CType(dgv.DataSource, DataView).Table
+                tblShown.Rows.Add(tblShown.NewRow())
+                tblShown.Rows(0)("Name") = "Walk-in"
+                tblShown.Rows(0)("Description") = "Came into the shop"
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Successfully saved."}, lstMessages)
+                Dim dvShown As DataView = CType(dgv.DataSource, DataView)
+                Assert.Equal({"Walk-in"}, dvShown.Cast(Of DataRowView).Select(Function(r) CStr(r("Name"))).ToArray())
+                Assert.Equal(1, CInt(dvShown(0)("UpdatedEmployeeID")))
+                Assert.False(dvShown.Table.DataSet.HasChanges())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the campaign screen's New Query button opens it: a customer filter "First Name starts with
     ''' Smi" added in the query builder goes into the query text after the base query, and the
     ''' record count sends that query to the server and shows what it answers.

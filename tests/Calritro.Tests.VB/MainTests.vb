@@ -134,25 +134,35 @@ Public Class MainTests
     ''' the company, site, employee and channel columns, the tables sign-in hands on, a newer version
     ''' of the program, no messages or tasks, the employee's rights and lists, the last shift (of
     ''' today, open or closed) and the sale data. The stand-in answers a table by its name, or to
-    ''' the methods its Methods property lists.
+    ''' the methods its Methods property lists. A column or table data.xml already holds is kept and
+    ''' given these values (its other methods and rows stay), but for the rows this test states: the
+    ''' version, the rights, the last shift and the web apps permission.
     ''' </summary>
     Private Shared Function MainWindowData(ByVal iFunctionIDs As Integer(), ByVal bShiftClosed As Boolean) As DataSet
         Dim ds As New DataSet
         ds.ReadXml(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
         Dim AddColumn = Sub(tbl As DataTable, sName As String, oValue As Object)
-                            tbl.Columns.Add(sName, oValue.GetType())
+                            If Not tbl.Columns.Contains(sName) Then tbl.Columns.Add(sName, oValue.GetType())
                             For Each dr As DataRow In tbl.Rows
                                 dr(sName) = oValue
                             Next
                         End Sub
         Dim AddTable = Function(sName As String, sMethods As String, sColumns As String()) As DataTable
-                           Dim tbl As DataTable = ds.Tables.Add(sName)
-                           If sMethods <> "" Then tbl.ExtendedProperties("Methods") = sMethods
-                           For Each sColumn As String In sColumns
+                           Dim tbl As DataTable = If(ds.Tables(sName), ds.Tables.Add(sName))
+                           Dim sHeld As String = CStr(tbl.ExtendedProperties("Methods"))
+                           If sMethods <> "" Then tbl.ExtendedProperties("Methods") = If(String.IsNullOrEmpty(sHeld), sMethods, sHeld & "," & sMethods)
+                           For Each sColumn As String In sColumns.Where(Function(c) Not tbl.Columns.Contains(c))
                                tbl.Columns.Add(sColumn)
                            Next
                            Return tbl
                        End Function
+        Dim AddRow = Sub(tbl As DataTable, sColumns As String(), oValues As Object())
+                         Dim dr As DataRow = tbl.NewRow()
+                         For i As Integer = 0 To sColumns.Length - 1
+                             dr(sColumns(i)) = oValues(i)
+                         Next
+                         tbl.Rows.Add(dr)
+                     End Sub
         AddColumn(ds.Tables("tblCompany"), "bShowTargetsAsPercentageOnly", False)
         For Each sFlag As String In {"bCompanyManagement", "bSiteManagement", "bSaleStaff", "bAccountManagement", "bSupplierReturnsNotification", "bPendingSupplierCreditNotes", "bStockAgeNortification", "bNoProofNotification", "bPendingCallsNotification", "bUnallocatedRenewalsNotification", "bStockTakeNotification"}
             AddColumn(ds.Tables("tblEmployee"), sFlag, False)
@@ -163,24 +173,34 @@ Public Class MainTests
         For Each sFlag As String In {"IsActive", "isAvailableForSale", "isdefault"}
             AddColumn(ds.Tables("tblLocation"), sFlag, 1)
         Next
-        ds.Tables("tblSystemSetting").Rows.Add(74, "Idle time", "0")
+        If ds.Tables("tblSystemSetting").Select("SystemSettingID = 74").Length = 0 Then AddRow(ds.Tables("tblSystemSetting"), {"SystemSettingID", "Name", "Value"}, {74, "Idle time", "0"})
         AddColumn(ds.Tables("tblCampaignCode"), "CampaignStatusID", 0)
         AddColumn(ds.Tables("tblSiteIntegrationSupplierDetails"), "IntegrationTypeID", 0)
-        AddTable("tblRetailVersion", "", {"RetailLatestVersionNew"}).Rows.Add("9999.0.0.0")
+        Dim tblVersion As DataTable = AddTable("tblRetailVersion", "", {"RetailLatestVersionNew"})
+        tblVersion.Rows.Clear()
+        AddRow(tblVersion, {"RetailLatestVersionNew"}, {"9999.0.0.0"})
         AddTable("tblMessage", "", {"MessageID", "bHasRead", "SenderFirstName", "MessageHeader"})
         AddTable("tblTask", "", {"TaskID", "TaskStatusID", "Description"})
-        For Each sName As String In {"tblTrackableFormat", "tblCustomerMandatoryField", "tblFulfilmentSaleRule", "tblFulfilmentSaleRuleDetail", "tblInventoryAudit", "tblInventoryAuditDetail", "tblLeadMandatoryFields", "tblSupplier", "tblDepartment"}
+        For Each sName As String In {"tblTrackableFormat", "tblCustomerMandatoryField", "tblFulfilmentSaleRule", "tblFulfilmentSaleRuleDetail", "tblInventoryAudit", "tblInventoryAuditDetail", "tblLeadMandatoryFields"}
             AddTable(sName, "InitialisationRetailSecondaryByteList", {})
         Next
-        AddTable("tblApplicationPermissions", "InitialisationRetailSecondaryByteList", {"AccessWebApps"}).Rows.Add(False)
+        Dim tblPermissions As DataTable = AddTable("tblApplicationPermissions", "InitialisationRetailSecondaryByteList", {"AccessWebApps"})
+        tblPermissions.Rows.Clear()
+        AddRow(tblPermissions, {"AccessWebApps"}, {False})
         AddTable("tblEbusinessProcess", "InitialisationRetailSecondaryByteList", {"EbusinessProcessID"})
-        AddTable("tblProductCategory", "InitialisationRetailSecondaryByteList", {"ProductCategoryID"})
         AddTable("tblPaymentMethod", "InitialisationRetailSecondaryByteList", {"PaymentMethodID"})
-        Dim tblFunction As DataTable = AddTable("tblEmployeeFunction", "InitialisationRetailSecondaryByteList", {"FunctionID", "bIsOverride"})
+        ' The rights are numbers, as the client's Select("FunctionID=...") compares them.
+        Dim tblFunction As DataTable = AddTable("tblEmployeeFunction", "InitialisationRetailSecondaryByteList", {})
+        tblFunction.Rows.Clear()
+        If Not tblFunction.Columns.Contains("FunctionID") Then tblFunction.Columns.Add("FunctionID", GetType(Integer))
+        If Not tblFunction.Columns.Contains("bIsOverride") Then tblFunction.Columns.Add("bIsOverride", GetType(Boolean))
         For Each iFunctionID As Integer In iFunctionIDs
-            tblFunction.Rows.Add(iFunctionID, False)
+            AddRow(tblFunction, {"FunctionID", "bIsOverride"}, {iFunctionID, False})
         Next
-        AddTable("tblLastShift", "ShiftLastSelect", {"ShiftID", "IsClosed", "bShiftNotUse", "ShiftStartedTime", "ShiftStartingTime"}).Rows.Add(5, bShiftClosed, False, Date.Today.ToString("s"), Date.Today.ToString("s"))
+        Dim sShiftColumns As String() = {"ShiftID", "IsClosed", "bShiftNotUse", "ShiftStartedTime", "ShiftStartingTime"}
+        Dim tblShift As DataTable = AddTable("tblLastShift", "ShiftLastSelect", sShiftColumns)
+        tblShift.Rows.Clear()
+        AddRow(tblShift, sShiftColumns, {5, bShiftClosed, False, Date.Today.ToString("s"), Date.Today.ToString("s")})
         AddTable("tblProduct", "SaleInitialDataByteList", {"ProductID", "ebusinessprocessid"})
         AddTable("tblInventory", "SaleInitialDataByteList", {"ProductID", "CreatedDate"})
         AddTable("tblTrackableItem", "SaleInitialDataByteList", {"ProductID"})
@@ -372,6 +392,88 @@ Public Class MainTests
         Assert.Empty(lstErrors)
         Assert.Equal("Shift Open", sShiftButton)
         Assert.False(bRetail)
+    End Sub
+
+    ''' <summary>
+    ''' A sale screen that closes itself in its Load (the external call centre, which Head Office
+    ''' may not sell from) stays, disposed, among Mono's open forms: the main window still opens
+    ''' the till after it, as no other sale screen is open.
+    ''' </summary>
+    <Fact>
+    Public Sub MainWindow_ASaleScreenClosedInItsLoadLeavesTheTillFree()
+        Dim lstErrors As New List(Of Exception)
+        Dim oExternal As callarel.frmSaleExternalCallCentre = Nothing
+        Dim oTill As callarel.frmRetailNew = Nothing
+        Dim Click = Sub(oMain As callarel.frmMain, sButton As String)
+                        Dim oBar As Object = oMain.Controls.Find("NaviBarButtonLeft", True)(0)
+                        oBar.ActiveBand = oMain.Controls.Find("NaviBandSales", True)(0)
+                        oMain.BeginInvoke(New MethodInvoker(AddressOf CType(oMain.Controls.Find(sButton, True)(0), Button).PerformClick))
+                    End Sub
+        RunMain(MainWindowData({2157, 2174, 2005}, False), lstErrors,
+            Sub(oMain) Click(oMain, "btnExternalCallCentre"),
+            Sub(oMain)
+                oExternal = Application.OpenForms.OfType(Of callarel.frmSaleExternalCallCentre)().FirstOrDefault()
+                Click(oMain, "btnRetail")
+            End Sub,
+            Sub(oMain) oTill = Application.OpenForms.OfType(Of callarel.frmRetailNew)().FirstOrDefault())
+        Assert.NotNull(oExternal)
+        Assert.True(oExternal.IsDisposed)
+        Assert.NotNull(oTill)
+    End Sub
+
+    ''' <summary>
+    ''' The Management band opens the manager window, as the main window does (its band is not
+    ''' shown): the combined load call (ManagerListManagerLookUpListLoadLookupListSite) hands it the
+    ''' server's states, lookups and sites, and the dealer categories it reads for a distributor
+    ''' site come from the server; it lists the states with no error box.
+    ''' </summary>
+    <Fact>
+    Public Sub MainWindow_ManagementBandOpensTheManagerWithTheServersStates()
+        Dim lstErrors As New List(Of Exception)
+        Dim oManager As callarel.frmManager = Nothing
+        Dim lstStates As String() = Nothing
+        Dim lstMessages As List(Of String) = RunMain(MainWindowData({127, 2005}, False), lstErrors,
+            Sub(oMain)
+                Dim oBar As Object = oMain.Controls.Find("NaviBarButtonLeft", True)(0)
+                oMain.BeginInvoke(New MethodInvoker(Sub() oBar.ActiveBand = oMain.Controls.Find("NaviBandManagement", True)(0)))
+            End Sub,
+            Sub(oMain)
+                oManager = Application.OpenForms.OfType(Of callarel.frmManager)().FirstOrDefault()
+                If oManager IsNot Nothing Then lstStates = CType(oManager.Controls.Find("lvwState", True)(0), ListView).Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
+            End Sub)
+        Assert.Empty(lstErrors)
+        Assert.Equal({"main window"}, lstMessages.Skip(1))
+        Assert.NotNull(oManager)
+        Assert.Equal({"Incomplete sales", "Pick lists pending"}, lstStates)
+    End Sub
+
+    ''' <summary>
+    ''' The Accounts band's Employee Performance button opens the dashboard on the server's
+    ''' performance tables (employees, each day's and the month's GP and connections): the
+    ''' employee is ranked first with the month's GP.
+    ''' </summary>
+    <Fact>
+    Public Sub MainWindow_EmployeePerformanceShowsTheServersRanking()
+        Dim lstErrors As New List(Of Exception)
+        Dim sEmployee As String = Nothing
+        Dim sTotalGP As String = Nothing
+        Dim lstMessages As List(Of String) = RunMain(MainWindowData({2075, 2005}, False), lstErrors,
+            Sub(oMain)
+                Dim oBar As Object = oMain.Controls.Find("NaviBarButtonLeft", True)(0)
+                oBar.ActiveBand = oMain.Controls.Find("NaviBandAccounts", True)(0)
+                oMain.BeginInvoke(New MethodInvoker(AddressOf CType(oMain.Controls.Find("btnEmployeePerformance", True)(0), Button).PerformClick))
+            End Sub,
+            Sub(oMain)
+                Dim oDashboard As callarel.frmDashboard = Application.OpenForms.OfType(Of callarel.frmDashboard)().FirstOrDefault()
+                If oDashboard Is Nothing Then Exit Sub
+                Dim oRow As DataGridViewRow = CType(oDashboard.Controls.Find("dgvTopFive", True)(0), DataGridView).Rows(2)
+                sEmployee = CStr(oRow.Cells("tEmployee").Value)
+                sTotalGP = CStr(oRow.Cells("tTotalGP").Value)
+            End Sub)
+        Assert.Empty(lstErrors)
+        Assert.Equal({"main window"}, lstMessages.Skip(1))
+        Assert.Equal("System", sEmployee)
+        Assert.EndsWith("2451", sTotalGP)
     End Sub
 
     ''' <summary>The session as frmLogin leaves it, against a stand-in holding dsExtra's tables too.</summary>

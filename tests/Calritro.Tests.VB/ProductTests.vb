@@ -37,13 +37,18 @@ Public Class ProductTests
         dsServer.WriteXml(sDataFile, XmlWriteMode.WriteSchema)
         Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)
         Dim oServer As New CalritroServices.Server(sDataFile, {sFolder})
-        Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
-        oFreePort.Start()
-        iPort = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
-        oFreePort.Stop()
+        ' A port chosen beforehand (FreePort) is kept, so the data can name the server's own address.
+        If iPort = 0 Then iPort = FreePort()
         Console.SetOut(TextWriter.Synchronized(oLog))
         oServer.Start(iPort)
         Return oServer
+    End Function
+
+    Private Shared Function FreePort() As Integer
+        Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
+        oFreePort.Start()
+        FreePort = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
+        oFreePort.Stop()
     End Function
 
     ''' <summary>Answers each message box the screen shows with OK and keeps its text.</summary>
@@ -689,6 +694,99 @@ Public Class ProductTests
         Finally
             oTimer.Dispose()
             oList.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ProductDownloadSchedule_ANewScheduleOfTheProductsChosenIsSavedAndOneBeforeTheServiceStartsRefused()
+        ' The repository is the stand-in too: the company's Salestar address names it.
+        Dim iPort As Integer = FreePort()
+        Dim sRepository As String = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblCompany", "CompanyID", , "SalestarIPAddress").Rows.Add(1, sRepository)
+        Dim tblDealer As DataTable = Table(dsServer, "tblDealer", "DealerID,MaxNoOfDailyScheduling", "IsSynchronizeNewProductsOnly,IsSynchronizeWithRRP,AllowOnlineSynchronizing", "DealerCode")
+        tblDealer.Columns.Add("ServiceStatingTimeFrom", GetType(Date))
+        tblDealer.Rows.Add(1, 3, False, True, True, "D1", Date.Today.AddHours(6))
+        Table(dsServer, "tblProductType", "ProductTypeID", , "Name").Rows.Add(1, "Handset")
+        Table(dsServer, "tblSupplier", "SupplierID", , "Name").Rows.Add(4, "Nokia UK")
+        Unkeyed(Table(dsServer, "tblDepartment", "DepartmentID", , "Name")).Rows.Add(2, "Mobile")
+        Unkeyed(Table(dsServer, "tblProductCategory", "ProductCategoryID,DepartmentID", , "Name")).Rows.Add(5, 2, "Smartphones")
+        ' The repository's products found, and none of them held here yet.
+        Dim tblFound As DataTable = Table(dsServer, "SynchronisingProduct", "ProductID,DepartmentID,ProductCategoryID", "bisActive", "Name,ProductCode,Description")
+        tblFound.ExtendedProperties("Methods") = "ProductSynchronisingSearch"
+        tblFound.Rows.Add(7, 2, 5, True, "Nokia 3310", "N3310", "Classic")
+        tblFound.Rows.Add(8, 2, 5, True, "Galaxy S24", "GS24", "Android")
+        Unkeyed(Table(dsServer, "LocalProduct", "SalestarProductID,AutoRefreshFinancialDetail,AutoRefreshProductDetail")).ExtendedProperties("Methods") = "ProductListForGlobalListID"
+        For Each sVersion As String In {"tblRepositoryVersion", "tblDealerVersion"}
+            Dim tblVersion As DataTable = Unkeyed(Table(dsServer, sVersion, "", , "VersionNo"))
+            tblVersion.ExtendedProperties("Methods") = "DbVersion"
+            tblVersion.Rows.Add("1.0")
+        Next
+        Dim tblSchedule As DataTable = Table(dsServer, "tblProductDownLoadSchedule", "ProductDownLoadScheduleID,EmployeeID", "FinancialDetailFilteringType,bDownloadRRP,bDownLoadingCompleted", "UserNAme,Password,RepositoryURL,RepositoryDealerCode,DownLoadingComments")
+        tblSchedule.Columns("ProductDownLoadScheduleID").AutoIncrement = True
+        tblSchedule.Columns("ProductDownLoadScheduleID").AutoIncrementSeed = -1
+        tblSchedule.Columns("ProductDownLoadScheduleID").AutoIncrementStep = -1
+        tblSchedule.Columns.Add("ScheduleDateTime", GetType(Date))
+        tblSchedule.Columns.Add("FinancialDetailEffectiveDate", GetType(Date))
+        Unkeyed(Table(dsServer, "tblProductDownLoadScheduleDetail", "ProductDownLoadScheduleID,ProductID,DepartmentID,CategoryID", , "ProductNAme,ProductCode")).ExtendedProperties("Methods") = "ProductDownLoadScheduleList"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim dtTomorrow As Date = Date.Today.AddDays(1)
+        ' The schedule: a time before the dealer's service starts, then one after.
+        Dim oSchedule As Timer = WhenOpen("frmproductdownloadingschedule", Sub(f)
+                                                                               Member(Of TextBox)(f, "txtUsername").Text = "nightly"
+                                                                               Member(Of MaskedTextBox)(f, "txtpassword").Text = "s3cret"
+                                                                               Member(Of MaskedTextBox)(f, "txtpasswordConfirm").Text = "s3cret"
+                                                                               Member(Of DateTimePicker)(f, "dtpDate").Value = dtTomorrow
+                                                                               Member(Of DateTimePicker)(f, "dtpTime").Value = Date.Today.AddHours(5)
+                                                                               Member(Of Button)(f, "btnShedule").PerformClick()
+                                                                               Member(Of DateTimePicker)(f, "dtpTime").Value = Date.Today.AddHours(21).AddMinutes(30)
+                                                                               Member(Of Button)(f, "btnShedule").PerformClick()
+                                                                           End Sub)
+        Try
+            SignedIn(iPort)
+            ' As the main window's product download button opens it (frmMain.19).
+            Dim bCanDownload As Boolean
+            Using frm As New callarel.frmSynchronize(bCanDownload)
+                Assert.True(bCanDownload)
+                frm.Show()
+                Application.DoEvents()
+                Member(Of CheckedListBox)(frm, "chlServiceProviders").SetItemChecked(0, True)
+                Member(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvResults")
+                Assert.Equal(2, dgv.Rows.Count)
+                ' The Galaxy ticked.
+                CType(dgv.DataSource, DataView)(1)("bIsSelected") = 1
+                Member(Of Button)(frm, "btnShedule").PerformClick()
+                Application.DoEvents()
+                ' Scheduled, the search is cleared.
+                Assert.Equal(0, dgv.Rows.Count)
+            End Using
+            Assert.Equal({"You cannot schedule product downloading before 06:00.", "Sucessfully saved"}, lstMessages)
+            Assert.Contains("ProductDownLoadScheduleSave DS=DataSet[tblProductDownLoadSchedule(1),tblProductDownLoadScheduleDetail(1)]", oLog.ToString())
+            Dim dsSaved As DataSet = Common.oWS.ProductDownLoadScheduleList(-1, "D1")
+            Dim drSaved As DataRow = dsSaved.Tables("tblProductDownLoadSchedule").Rows(0)
+            Assert.Equal(1, CInt(drSaved("ProductDownLoadScheduleID")))
+            Assert.Equal("nightly", CStr(drSaved("UserNAme")))
+            Assert.Equal("s3cret", CStr(drSaved("Password")))
+            Assert.Equal(dtTomorrow.AddHours(21).AddMinutes(30), CDate(drSaved("ScheduleDateTime")))
+            Assert.Equal(sRepository, CStr(drSaved("RepositoryURL")))
+            Assert.True(CBool(drSaved("bDownloadRRP")))
+            Assert.False(CBool(drSaved("bDownLoadingCompleted")))
+            Dim drProduct As DataRow = dsSaved.Tables("tblProductDownLoadScheduleDetail").Rows(0)
+            Assert.Equal({8, 2, 5}, {CInt(drProduct("ProductID")), CInt(drProduct("DepartmentID")), CInt(drProduct("CategoryID"))})
+            Assert.Equal("GS24", CStr(drProduct("ProductCode")))
+        Finally
+            oTimer.Dispose()
+            oSchedule.Dispose()
             oServer.Stop()
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
             File.Delete(sDataFile)

@@ -540,7 +540,7 @@ Public Class PurchasingTests
     End Sub
 
     <Fact>
-    Public Sub DespatchN_AQuantityIncreasedAndDecreasedIsWhatTheSavedDespatchSends()
+    Public Sub DespatchN_AQuantityIncreasedAndDecreasedIsWhatTheFinalisedDespatchSends()
         Dim dsServer As New DataSet("Server")
         Dim sLoad As String = "DespatchLoadDataNew"
         Dim sLookups As String = "SaleDespatchLookupList"
@@ -558,20 +558,29 @@ Public Class PurchasingTests
         Dim tblDetail As DataTable = Table(dsServer, "tblDespatchDetail", "DespatchDetailID,DespatchID,ProductID,SaleOrderDetailID,QtyOutstanding,QtyDespatched,QtyDesregarded,QtyPicked,CreatedEmployeeID,UpdatedEmployeeID,QtyOrdered,QtyOnBackOrder,TempDespatchDetailID,ProductTypeID,AvailableQtyForDisregard,PreDespatchedQty", "bIntangible,IsError,bIsConnectable", "ProductCode,ProductName,ManufacturerName,ProductCategoryName")
         tblDetail.Rows.Add(9, -1, 7, 31, 3, 0, 0, 3, 1, 1, 3, 0, 0, 1, 0, 0, False, False, False, "CHG1", "Charger", "Acme", "Accessories")
         Table(dsServer, "tblEventAudit", "EventAuditID,OrderStatusID,OrderStatusTypeID")
-        Dim tblSale As DataTable = Table(dsServer, "tblSaleOrder", "SaleOrderID,ChannelID,SaleOrderTypeID,CustomerID,SiteID,SaleOrderStatusID,DeliveryMethodID,FulfillmentSiteID,CurrencyID,DeliveryAddressID,InvoiceAddressID,EmployeeID,FulfilmentOrderID", "bSingleInvoice,bWithoutVAT", "Reference,SaleOrderRef,OrderStatus,Channel,CustomerDisplayName,InternalNote,LastAccountStatementPrintDate,Note,DeliveryAddress,InvoiceAddress,CustomerName,CustomerPhoneNumber,Country,County,PostCode,Town,DeliveryAddressLine1,DeliveryAddressLine2,DeliveryAddressLine3,DeliveryAddressLine4,DeliveryAddressLine5,DeliveryHouseName,DeliveryInstruction")
-        tblSale.Rows.Add(22, 1, 1, 0, 1, 1, 1, 0, 1, 0, 0, 1, 0, False, False, "SO-22", "SO-22", "Picked")
+        Dim tblSale As DataTable = Table(dsServer, "tblSaleOrder", "SaleOrderID,ChannelID,SaleOrderTypeID,CustomerID,SiteID,SaleOrderStatusID,DeliveryMethodID,FulfillmentSiteID,CurrencyID,DeliveryAddressID,InvoiceAddressID,EmployeeID,FulfilmentOrderID,DispatchCompletedID,FulfillmentSupplierOrderStatusID", "bSingleInvoice,bWithoutVAT", "Reference,SaleOrderRef,OrderStatus,POReferences,Channel,CustomerDisplayName,InternalNote,LastAccountStatementPrintDate,Note,DeliveryAddress,InvoiceAddress,CustomerName,CustomerPhoneNumber,Country,County,PostCode,Town,DeliveryAddressLine1,DeliveryAddressLine2,DeliveryAddressLine3,DeliveryAddressLine4,DeliveryAddressLine5,DeliveryHouseName,DeliveryInstruction")
+        tblSale.Rows.Add(22, 1, 1, 5, 1, 1, 1, 0, 1, 0, 0, 1, 0, 0, 0, False, False, "SO-22", "SO-22", "Picked", "")
         Dim tblSaleDetail As DataTable = Table(dsServer, "tblSaleOrderDetail", "SaleOrderDetailID,SaleOrderID,ProductID,Quantity,AllocatedQty,PickListQty,DispatchedQty,BackOrderQty,CanceledQty,ManuallyUnallocatedQty,ProductTypeID", "bManuallyAllocated,bIsConnectable,bNotPartofStock", "ProductCode,ProductName,ManufacturerName,ProductCategoryName")
         For Each sColumn As String In {"SellingPrice", "DiscountAmount", "RestockingFee", "TotalTax"}
             tblSaleDetail.Columns.Add(sColumn, GetType(Decimal))
         Next
         tblSaleDetail.Rows.Add(31, 22, 7, 3, 3, 3, 0, 0, 0, 0, 1, False, False, False, "CHG1", "Charger", "Acme", "Accessories", 10D, 0D, 0D, 2D)
         Table(dsServer, "tblSaleOrderItem", "SaleOrderItemID,SaleOrderDetailID,DespatchDetailID,TrackableItemID")
-        Table(dsServer, "tblInvoice", "InvoiceID,SaleOrderID")
-        Table(dsServer, "tblInvoiceDetail", "InvoiceDetailID,InvoiceID")
+        ' The invoice the finalised despatch raises.
+        Dim tblInvoice As DataTable = Table(dsServer, "tblInvoice", "InvoiceID,SaleOrderID,CustomerID,InvoiceAddressID,DeliveryAddressID,CurrencyID,CreatedEmployeeID,InvoiceStatusID,DespatchID,ChannelID,InvoiceTypeID,SiteID", , "InvoiceAddress,DeliveryAddress,ContactPerson,Note,InvoiceReference")
+        tblInvoice.Columns.Add("InvoiceDate", GetType(Date))
+        Dim tblInvoiceDetail As DataTable = Table(dsServer, "tblInvoiceDetail", "InvoiceDetailID,InvoiceID,DespatchDetailID,ProductID,Quantity,SaleOrderDetailID,TaxGroupID", "bAppliedReverseVATRule", "ProductCode,ProductDescription")
+        For Each oMoney In {New With {.Table = tblInvoice, .Names = "InvoiceDiscount,InvoiceTax,InvoiceAmount,InvoiceTotal,TotalinForiegnCurrency,InvoiceTaxinForiegnCurrency,InvoiceAmountinForiegnCurrency,InvoiceDiscountinForiegnCurrency,InvoiceRestockingFeeinForiegnCurrency,PaidAmount"},
+                            New With {.Table = tblInvoiceDetail, .Names = "AverageCost,Discount,ExchangeRate,Price,ProductTAXRate,RestockingFee,Tax,TaxRate,Total,TotalTax,TotalinForiegnCurrency"},
+                            New With {.Table = tblSaleDetail, .Names = "CostPrice,ExchangeRate,TaxRate"}}
+            For Each sColumn As String In oMoney.Names.Split(","c)
+                oMoney.Table.Columns.Add(sColumn, GetType(Decimal))
+            Next
+        Next
         Dim tblAudit As DataTable = Table(dsServer, "tblInventoryAudit", "InventoryAuditID,OriginalSiteID,OriginalLocationID,ProductID,ObjectTypeID,ObjectID,OldStatusID,NewStatusID,EmployeeID,OriginalContainerID,CreatedEmployeeID,Quantity")
         tblAudit.Columns.Add("EventDate", GetType(Date))
         Dim tblAuditDetail As DataTable = Table(dsServer, "tblInventoryAuditDetail", "InventoryAuditDetailID,InventoryAuditID,TrackableItemID")
-        For Each tbl As DataTable In {tblAudit, tblAuditDetail}
+        For Each tbl As DataTable In {tblAudit, tblAuditDetail, tblInvoice, tblInvoiceDetail}
             tbl.Columns(0).AutoIncrement = True
             tbl.Columns(0).AutoIncrementSeed = -1
             tbl.Columns(0).AutoIncrementStep = -1
@@ -586,7 +595,7 @@ Public Class PurchasingTests
         For Each oStatus In {New With {.ID = 1, .Name = "Created"}, New With {.ID = 2, .Name = "Modified"}, New With {.ID = 3, .Name = "Completed"}, New With {.ID = 4, .Name = "Collected"}, New With {.ID = 5, .Name = "Delivered"}, New With {.ID = 6, .Name = "Cancelled"}, New With {.ID = 7, .Name = "Error"}}
             tblStatus.Rows.Add(oStatus.ID, oStatus.Name)
         Next
-        Table(dsServer, "tblDeliverymethod", "DeliverymethodID,EBusinessProcessID,ProductID,TimeOut", "bReturns,bSaturdayDelivery", "Name,AddressToSend,ClassCode,RMFromatCode,ServiceEnhancementCode,SupplierProductCode,SystemIdentifier,WeightSize,DefaultMeasuringUnit").Rows.Add(1, 0, 0, 0, False, False, "Courier")
+        Table(dsServer, "tblDeliverymethod", "DeliverymethodID,EBusinessProcessID,ProductID,TimeOut", "bReturns,bSaturdayDelivery,bCreateAtDespatch", "Name,AddressToSend,ClassCode,RMFromatCode,ServiceEnhancementCode,SupplierProductCode,SystemIdentifier,WeightSize,DefaultMeasuringUnit").Rows.Add(1, 0, 0, 0, False, False, False, "Courier")
         Table(dsServer, "tblEmployee", "EmployeeID", , "FirstName,LastName").Rows.Add(1, "Ann", "Admin")
         Dim tblInventory As DataTable = Table(dsServer, "tblInventory", "InventoryID,SiteID,ProductID,LocationID,QtyInStock,QtyReserved,CreatedEmployeeID,UpdatedEmployeeID", "IsDefault,isAvailableForSale")
         ' As the server sends it: no key (the despatch adds new inventory rows of its own).
@@ -598,6 +607,12 @@ Public Class PurchasingTests
         For Each sName As String In {"tblDespatchStatus", "tblDeliverymethod", "tblEmployee", "tblInventory", "tblInventoryContainer", "tblCustomerDeliveryStatus"}
             dsServer.Tables(sName).ExtendedProperties("Methods") = sLookups
         Next
+        Table(dsServer, "tblProductCountryAverageCost", "ProductID,CountryID").Columns.Add("AverageCost", GetType(Decimal))
+        dsServer.Tables("tblProductCountryAverageCost").Rows.Add(7, 0, 6D)
+        ' What the despatch's documents print with.
+        Table(dsServer, "tblCompany", "CompanyID", , "Name").Rows.Add(1, "Calritro Ltd")
+        dsServer.Tables("tblCompany").ExtendedProperties("Methods") = "DespatchPrintLoadData"
+        dsServer.Tables("tblDeliverymethod").ExtendedProperties("Methods") = sLookups & ",DespatchPrintLoadData"
         ' The server's answer to a despatch saved: done.
         Table(dsServer, "DespatchSaved", "DespatchID", "Save").Rows.Add(0, True)
         dsServer.Tables("DespatchSaved").ExtendedProperties("Methods") = "SaleDespatchSaveByte"
@@ -646,18 +661,32 @@ Public Class PurchasingTests
                 Member(Of Button)(frm, "btnIncreaseQty").PerformClick()
                 Member(Of Button)(frm, "btnDecreaseQty").PerformClick()
                 Assert.Equal(1, CInt(dgv.Rows(0).Cells("QtyDespatched").Value))
+                ' Save finalises: two of the three picked are left, which it warns of, and the finalised despatch can't be changed.
                 Member(Of Button)(frm, "btnSave").PerformClick()
                 Application.DoEvents()
+                Assert.False(Member(Of Button)(frm, "btnSave").Enabled)
+                Assert.False(Member(Of Button)(frm, "btnIncreaseQty").Enabled)
             End Using
-            Assert.Equal({"Successfully Updated"}, lstMessages)
+            Assert.Equal(2, lstMessages.Count)
+            Assert.StartsWith("Warning: All picked items are not despatched.", lstMessages(0))
+            Assert.Equal("Successfully Updated", lstMessages(1))
             Assert.Contains("SaleDespatchSaveByte", oLog.ToString())
-            ' What the saved despatch sent: one charger despatched on the sale's line, and the new despatch for sale 22.
+            ' What the finalised despatch sent: one charger despatched on the sale's line, the new despatch for sale 22
+            ' completed, the sale part despatched (6), and its invoice of the one charger (10 and its VAT 2).
             Dim dsHeld As DataSet = Common.oWS.DespatchLoadDataNew(0, 22, "D1")
             Assert.Equal(1, CInt(dsHeld.Tables("tblDespatchDetail").Rows.Find(9)("QtyDespatched")))
             Assert.Equal(1, CInt(dsHeld.Tables("tblSaleOrderDetail").Rows.Find(31)("DispatchedQty")))
             Dim drDespatch() As DataRow = dsHeld.Tables("tblDespatch").Select("SaleOrderID = 22")
             Assert.Single(drDespatch)
-            Assert.Equal(1, CInt(drDespatch(0)("DespatchStatusID")))
+            Assert.Equal(3, CInt(drDespatch(0)("DespatchStatusID")))
+            Assert.True(CBool(drDespatch(0)("bComplete")))
+            Assert.Equal(6, CInt(dsHeld.Tables("tblSaleOrder").Rows.Find(22)("SaleOrderStatusID")))
+            Dim drInvoice() As DataRow = dsHeld.Tables("tblInvoice").Select("SaleOrderID = 22")
+            Assert.Single(drInvoice)
+            Assert.Equal(12D, CDec(drInvoice(0)("InvoiceTotal")))
+            Dim drLine() As DataRow = dsHeld.Tables("tblInvoiceDetail").Select("DespatchDetailID = 9")
+            Assert.Single(drLine)
+            Assert.Equal(1, CInt(drLine(0)("Quantity")))
         Finally
             oTimer.Dispose()
             oServer.Stop()
@@ -672,6 +701,7 @@ Public Class PurchasingTests
             cSession.SaleDespatchLookups = Nothing
             cSession.EBusinessProcessList = Nothing
             callarel.mCommon.LogedInSiteID = 0
+            callarel.frmDespatchN.blCurrentCompletionStatus = False
             SignedOut()
         End Try
     End Sub
@@ -759,6 +789,49 @@ Public Class PurchasingTests
             cSession.CountryID = 0
             cSession.EmployeeFunction = Nothing
             cSession.LoggedInSite = Nothing
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SupplierCreditNotePendingExport_ListsActiveSuppliersAndSearchSendsTheCriteriaAndOffersTheExport()
+        Dim dsServer As New DataSet("Server")
+        ' The supplier lookup the server answers (LoadLookupList of tblSupplier): one active, one not.
+        Dim tblSupplier As DataTable = Table(dsServer, "tblSupplier", "SupplierID", "bIsActive", "Name")
+        tblSupplier.Rows.Add(11, True, "Acme Mobile")
+        tblSupplier.Rows.Add(12, False, "Old Parts")
+        Dim tblItem As DataTable = Table(dsServer, "tblSupplierReturnItem", "SupplierReturnItemID,ExpectedQuantity", , "SRNRef,DespatchRef,ProductCode,SupplierProductCode,IMEI,SIMSerial,PhoneNumber")
+        tblItem.Rows.Add(1, 2, "SRN-1", "DS-1", "CHG1", "AC-CHG", "", "", "")
+        tblItem.ExtendedProperties("Methods") = "SupplierCreditNoteSearchExport"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' As the manager's supplier credit notes pending export button opens it (frmManager.36).
+            Using frm As New callarel.frmSupplierCreditNotePendingExport
+                frm.Show()
+                Application.DoEvents()
+                Dim cmb As ComboBox = Member(Of ComboBox)(frm, "cmbSupplier")
+                Assert.Equal(1, cmb.Items.Count)
+                Assert.Equal(11, CInt(cmb.SelectedValue))
+                Assert.False(Member(Of Button)(frm, "btnExport").Enabled)
+                Member(Of TextBox)(frm, "txtSupplierRef").Text = " SRN-1 "
+                Member(Of TextBox)(frm, "txtDespatchRef").Text = "DS-1"
+                Member(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("SupplierCreditNoteSearchExport Reference=SRN-1 SupplierID=11 DespatchRef=DS-1 SiteID=1", oLog.ToString())
+                Assert.True(Member(Of Button)(frm, "btnExport").Enabled)
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
             SignedOut()
         End Try
     End Sub

@@ -689,4 +689,52 @@ Public Class StockAreaTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TransferAndReturns_OpenAsTheMainWindowOpensThemWithTheStandInsOwnData()
+        Dim dsServer As New DataSet
+        dsServer.ReadXml(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oFailed As Threading.ThreadExceptionEventHandler = Sub(sender, e) lstMessages.Add(e.Exception.Message)
+        AddHandler Application.ThreadException, oFailed
+        Try
+            SignedIn(iPort)
+            ' As frmLogin keeps the settings it signed in with.
+            cSession.SystemSettings = New DataSet
+            cSession.SystemSettings.Tables.Add(dsServer.Tables("tblSystemSetting").Copy())
+            ' As the main window's Stock Transfer, HO Return and HO Return Receive buttons open them (frmMain.16).
+            Using frm As New callarel.frmStockTransfer()
+                frm.Show()
+                Application.DoEvents()
+                Assert.Equal(1, CInt(Member(Of ComboBox)(frm, "cmbSendingSite").SelectedValue))
+            End Using
+            Using frm As New callarel.frmHeadOfficeReturn()
+                frm.Show()
+                Application.DoEvents()
+                ' The stand-in's head office, active and of a type that receives returns.
+                Assert.NotEqual(0, Member(Of ComboBox)(frm, "cmbReceivingSite").Items.Count)
+            End Using
+            Using frm As New callarel.frmStockReturnGRN()
+                frm.Show()
+                Application.DoEvents()
+                ' Its default location for returns.
+                Assert.NotEqual(0, Member(Of ComboBox)(frm, "cmbLocation").Items.Count)
+            End Using
+            Assert.Empty(lstMessages)
+            Assert.Contains("StockReturnGRNSelect GRNID=-1", oLog.ToString())
+        Finally
+            RemoveHandler Application.ThreadException, oFailed
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.SystemSettings = Nothing
+            SignedOut()
+        End Try
+    End Sub
+
 End Class

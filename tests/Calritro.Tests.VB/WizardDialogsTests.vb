@@ -455,4 +455,109 @@ Public Class WizardDialogsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The EE wizard's Validate Port-In Details button (frmSaleConnectionWizardEE.53): the dialog
+    ''' sends the number and PAC typed to the network service the EE eBusiness process names; a
+    ''' malformed PAC is refused with the network's status and leaves the wizard's porting fields
+    ''' empty, a good one fills them.
+    ''' </summary>
+    <Fact>
+    Public Sub EEWizard_PortValidationRefusesAMalformedPacAndHandsAGoodOneToTheWizard()
+        Dim dsServer As New DataSet("Server")
+        ' The dealer's login at EE (GetNetworkIntegratePassword).
+        With dsServer.Tables.Add("tblNetworkIntegDetail")
+            .ExtendedProperties("Methods") = "GetNetworkIntegratePassword"
+            .Columns.Add("UserName", GetType(String))
+            .Columns.Add("Password", GetType(String))
+            .Columns.Add("DealerID", GetType(String))
+            .Rows.Add("ee-dealer", "secret", "EE77")
+        End With
+        ' The networks a customer may come from (GetNetworkList).
+        With dsServer.Tables.Add("tblNetwork")
+            .Columns.Add("NetworkID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Columns.Add("UpgradeMigrateType", GetType(String))
+            .Rows.Add(21, "EE", "EE")
+            .Rows.Add(4, "O2", "O2 to EE")
+        End With
+        With dsServer.Tables.Add("tblProofCategory")
+            .Columns.Add("ProofCategoryID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Rows.Add(1, "Identity")
+        End With
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        Dim oBefore() As DataSet = SessionAfterSignIn()
+        cSession.CompanyData.Tables("tblCompany").Columns.Add("RegisteredName", GetType(String))
+        cSession.CompanyData.Tables("tblCompany").Rows(0)("RegisteredName") = "Acme Phones"
+        ' The EE eBusiness process (14) as sign-in lists it, pointing at the network integration service.
+        cSession.EBusinessProcessList = New DataSet
+        With cSession.EBusinessProcessList.Tables.Add("tblEBusinessProcess")
+            .Columns.Add("EBusinessProcessID", GetType(Integer))
+            .Columns.Add("AddressToSend", GetType(String))
+            .Columns.Add("LoginID", GetType(String))
+            .Columns.Add("Password", GetType(String))
+            .Rows.Add(14, cSession.ServerPath.Replace("wsMain.asmx", "wsNetworkIntegration.asmx"), "calritro", "pw")
+        End With
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Dim lstStatus As New List(Of String)
+        Dim oDrive As New Timer With {.Interval = 150}
+        AddHandler oDrive.Tick, Sub()
+                                    Dim frmPort As callarel.frmValidatePortRequest = Application.OpenForms.OfType(Of callarel.frmValidatePortRequest).FirstOrDefault(Function(f) f.Visible)
+                                    If frmPort Is Nothing Then Exit Sub
+                                    oDrive.Stop()
+                                    Control(Of TextBox)(frmPort, "txtExistingPortPhoneNo").Text = "07700900123"
+                                    For Each sPac As String In {"12AB-34", "ABC123456"}
+                                        Control(Of TextBox)(frmPort, "txtPACNumber").Text = sPac
+                                        Control(Of Button)(frmPort, "btnValidate").PerformClick()
+                                        ' The progress window (on a thread of its own) closes within its half-second poll.
+                                        For i As Integer = 1 To 100
+                                            Application.DoEvents()
+                                            Threading.Thread.Sleep(50)
+                                            If i > 20 AndAlso Not Application.OpenForms.OfType(Of callarel.frmLoadingProgress).Any() Then Exit For
+                                        Next
+                                        lstStatus.Add(Control(Of TextBox)(frmPort, "txtPACResponse").Text)
+                                        ' The wizard's own porting fields, which the wizard handed the dialog.
+                                        lstStatus.Add(frmPort.PACNumber.Text & "/" & frmPort.ExistingPortPhoneNo.Text)
+                                    Next
+                                    frmPort.Close()
+                                End Sub
+        Try
+            ' As frmRetailNew.7.vb opens it for a new EE connection (network 21, connection type 1).
+            Dim dtConnection As New DataTable("tblConnection")
+            dtConnection.Columns.Add("ConnectionID", GetType(Integer))
+            Using frm As New callarel.frmSaleConnectionWizardEE(21, 1, dtConnection, New DataTable("tblConnectionComponent"), New DataTable("tblInsurance"), _
+                                                                New DataTable("tblProof"), New DataTable("tblProofConnection"), New DataTable("tblProofCustomer"), _
+                                                                0, 0, "", 7, False, Nothing, True, Nothing)
+                frm.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                ' The button sits on the credit check tab, which the customer tab's checks guard; it is clicked as that tab would.
+                oDrive.Start()
+                GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Control(Of Button)(frm, "btnValidatePortDetails"), {EventArgs.Empty})
+                Assert.Equal(4, lstStatus.Count)
+                Assert.Contains("malformed", lstStatus(0))
+                Assert.Equal("/", lstStatus(1))
+                Assert.Equal("Success", lstStatus(2))
+                Assert.Equal("ABC123456/07700900123", lstStatus(3))
+                Assert.Equal("07700900123 Successful ", Control(Of TextBox)(frm, "txtNumberPortingStatus").Text)
+                Dim lstCalls As List(Of String) = oLog.ToString().Split({vbLf}, StringSplitOptions.None).Where(Function(l) l.Contains(" ValidatePortinDetails ")).ToList()
+                Assert.Equal(2, lstCalls.Count)
+                Assert.Contains("PACNumber=ABC123456", lstCalls(1))
+                Assert.Contains("MSISDN=07700900123", lstCalls(1))
+                Assert.Contains("pNetworkID=21", lstCalls(1))
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oDrive.Stop()
+            oAnswer.Stop()
+            cSession.EBusinessProcessList = Nothing
+            RestoreSession(oBefore)
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class

@@ -171,4 +171,160 @@ Public Class WizardSaleTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The till's Connection button (frmRetailNew.52 tsbtnConnection, with a sale open and no
+    ''' customer): the network chosen in the network list opens the contract wizard owned by the
+    ''' till; the customer, tariff, handset from stock and number filled and OK hand the till the
+    ''' tariff and the handset, which become the sale's lines with the handset at the tariff's price.
+    ''' </summary>
+    <Fact>
+    Public Sub Till_ConnectionWizardHandsTheTariffAndHandsetToTheSale()
+        Dim tTill As Type = GetType(TillTests)
+        Dim Helper = Function(sName As String, oValues As Object()) tTill.GetMethod(sName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, oValues)
+        ' The till's server (TillTests) with the network list and the handset's price on the tariff.
+        Dim dsServer As DataSet = CType(Helper("TillServer", {}), DataSet)
+        With Table(dsServer, "tblNetwork", "NetworkID", , "Name")
+            .Rows.Add(21, "EE")
+        End With
+        Table(dsServer, "tblProductCommission", "ProductID,SupplierID", "Commission").Rows.Add(700, 9, 10D)
+        Dim tblPrice As DataTable = Table(dsServer, "tblHandsetTariffPriceCommissionCashBack", "", "HandsetTariffPrice,HandsetTariffCommission,TariffCountryCommission,TariffCategoryCommission,TariffCategoryNonStaffCommission,TariffCountryNonStaffCommission,HandsetTariffNonStaffCommission,HandsetTariffCommissionForGP,TariffCountryCommissionForGP,HandsetTariffNonSaleStaffCommissionForGP,TariffCountryNonSaleStaffCommissionForGP,HandsetTariffCashBack,HandsetCountryCommission,HandsetCategoryCommission,HandsetCategoryNonStaffCommission,HandsetCountryNonStaffCommission,HandsetCountryCommissionForGP")
+        Dim drPrice As DataRow = tblPrice.NewRow()
+        For Each c As DataColumn In tblPrice.Columns : drPrice(c) = 0D : Next
+        drPrice("HandsetTariffPrice") = 49.99D
+        tblPrice.Rows.Add(drPrice)
+        ' The customer's address and kit fund, which the till shows once it has the customer.
+        With Table(dsServer, "tblCustomerAddress", "AddressID,CustomerID", , "FullAddress,LineAddress,DisplayAddress")
+            .PrimaryKey = {.Columns("AddressID")}
+            .Rows.Add(8, 42, "1 High Street, AB1 2CD", "1 High Street", "1 High Street, AB1 2CD")
+        End With
+        Table(dsServer, "tblCustomerKitFundSummary", "CustomerID", "Balance").Rows.Add(42, 0D)
+        Dim oLog As New StringWriter
+        Dim oArgs As Object() = {dsServer, oLog, Nothing, 0}
+        Dim oServer As CalritroServices.Server = CType(Helper("StartServer", oArgs), CalritroServices.Server)
+        Dim lstMessages As New List(Of String)
+        Dim lstWizards As New List(Of Form)
+        Dim lstSeen As New List(Of Form)
+        Dim lstOkMessages As New List(Of String)
+        Dim lstShown As New List(Of Form)
+        ' Message boxes are answered by a timer of their own, so that one shown while the wizard is filled is answered too.
+        Dim oAnswer As New Timer With {.Interval = 100}
+        AddHandler oAnswer.Tick, Sub()
+                                     For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                         Dim fText As Reflection.FieldInfo = oBox.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                         lstMessages.Add(If(fText Is Nothing, oBox.Text, CStr(fText.GetValue(oBox))))
+                                         oBox.Close()
+                                     Next
+                                 End Sub
+        oAnswer.Start()
+        Dim oTimer As New Timer With {.Interval = 150}
+        AddHandler oTimer.Tick, Sub()
+                                    For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If TypeOf oForm Is callarel.frmNetworkSelect AndAlso oForm.Visible Then
+                                            CType(oForm.Controls.Find("cmbNetwork", True)(0), ComboBox).SelectedValue = 21
+                                        ElseIf TypeOf oForm Is callarel.frmSaleConectionWizardNEW AndAlso Not lstSeen.Contains(oForm) Then
+                                            ' Filled once it has loaded and shown (its Load may wait on a box, during which this timer runs).
+                                            lstSeen.Add(oForm)
+                                            AddHandler oForm.Shown, Sub() lstShown.Add(oForm)
+                                        ElseIf lstShown.Contains(oForm) AndAlso Not lstWizards.Contains(oForm) Then
+                                            lstWizards.Add(oForm)
+                                            Dim frm As callarel.frmSaleConectionWizardNEW = CType(oForm, callarel.frmSaleConectionWizardNEW)
+                                            ' The customer found in the wizard's search, the tariff, then the handset from stock.
+                                            Dim dtCustomer As DataTable = Table(New DataSet, "tblCustomerSearch", "CustomerID,CustomerTypeID,InvoiceAddressID,DeliveryAddressID", "AccountBalance", "LastName,CustomerDispayName,CustomerReference,LoyaltyGroup,Email", "bMarkAsVatExempt")
+                                            dtCustomer.Rows.Add(42, 1, 0, 0, 0D, "Jones", "Ann Jones", "C42", "", "", False)
+                                            frm.SaleCustomer = dtCustomer.Rows(0)
+                                            frm.ServiceProviderID = 9
+                                            frm.ConnectionDefinitionID = 12
+                                            frm.ProductIDs = New Integer() {700}
+                                            frm.TrackableItemIDs = New Integer() {5001}
+                                            CType(frm.Controls.Find("txtPhoneNo", True)(0), TextBox).Text = "07700900123"
+                                            CType(frm.Controls.Find("txtRePhoneNo", True)(0), TextBox).Text = "07700900123"
+                                            lstMessages.Clear()
+                                            Dim ucSearch As Control = frm.Controls.Find("UcCustomerSearch1", True)(0)
+                                            CType(frm.Controls.Find("btnOK", True).First(Function(c) Not ucSearch.Contains(c)), Button).PerformClick()
+                                            lstOkMessages.AddRange(lstMessages)
+                                            ' A wizard its checks keep open is let go, so that the test ends and tells why.
+                                            If frm.Visible Then frm.Close()
+                                        End If
+                                    Next
+                                End Sub
+        oTimer.Start()
+        Try
+            Helper("SignedIn", {oArgs(3)})
+            Common.SetBusinessServiceURL(1)
+            Helper("TillSession", {})
+            ' The employee may also take the customer's proofs (function 1022), which the wizard asks on opening.
+            cSession.EmployeeFunction.Tables(0).Rows.Add(1, 1022, 2, False)
+            ' What sign-in caches for the wizard (as the retail sale's wizard test has it): the EE
+            ' tariff 700, the handset 55 with unit 5001 in stock, and the connection definition of both.
+            Dim dsWizard As New DataSet
+            Table(dsWizard, "tblProduct", "ProductID,ProductTypeID,ProductClassID,EBusinessProcessID,PaymentTermID,HandsetOption,NetworkID,ConnectionTypeID,ProductCategoryID,ProductDepartmentID,ConnectabilityTypeID,QtyInStock", "DealerPrice,RetailPrice,CostPrice,CashBack,TaxRate,SellingPrice,MonthlyCharge", "ProductCode,Name,Make,Model,Networksupplierproductcode,SupplierProductCode,Prefix", "bHasSupplier,bTrackable,bprepay,bIntangible,bHasPaymentTerm,IsCustomerMandatory")
+            dsWizard.Tables("tblProduct").Rows.Add(700, 2, 20, 0, 0, 0, 21, 1, 3, 1, 2, 0, 0D, 0D, 0D, 0D, 20D, 0D, 0D, "T700", "Unlimited 24m", "", "", "", "", "", True, False, False, True, False, False)
+            dsWizard.Tables("tblProduct").Rows.Add(55, 1, 10, 0, 0, 0, 21, 1, 3, 1, 2, 1, 150D, 200D, 150D, 0D, 20D, 200D, 0D, "H55", "Phone X", "Acme", "X", "", "", "", True, True, False, False, False, False)
+            Table(dsWizard, "tblProductClass", "ProductClassID,ConnectionDuration,ProductTypeID").Rows.Add(20, 24, 2)
+            dsWizard.Tables("tblProductClass").Rows.Add(10, 0, 1)
+            Dim tblStock As DataTable = Table(dsWizard, "tblTrackableItem", "TrackableItemID,ProductID,ProductClassID,SupplierID,SiteID,ItemStatusID", "ActualCost", "Format1")
+            tblStock.Rows.Add(5001, 55, 10, 9, 1, 1, 150D, "356000000000001")
+            Table(dsWizard, "tblProductClassTracking", "ProductClassID,TrackableFormatTypeID,TrackableFormatID").Rows.Add(10, 1, 1)
+            Table(dsWizard, "tblConnectionDefinition", "ConnectionDefinitionID,NetworkID,ServiceProviderID,ConnectionTypeID,ConnectionCategoryID,IdentityProof,BillingProof", , "Name", "bPrePay,bCreditCheckMandatory,bConnectionRefFormatMandatory,bAlternateRefFormatMandatory,bCustomerMandatory,bNonMobileConnection,IsNetworkAssignsPhoneNumber").Rows.Add(12, 21, 9, 1, 1, 0, 0, "EE new 24m", False, False, False, False, False, False, False)
+            Table(dsWizard, "tblConnectionDefinitionComponent", "ConnectionDefinitionComponentID,ConnectionDefinitionID,ProductTypeID,MultiplicityID,SupplierID", , , "bCommissionPaidByServiceProvider").Rows.Add(1, 12, 1, 2, 9, True)
+            dsWizard.Tables("tblConnectionDefinitionComponent").Rows.Add(2, 12, 2, 4, 9, True)
+            Table(dsWizard, "tblConnectionDefinitionComponentProductClass", "ConnectionDefinitionComponentID,ProductClassID,ConnectionDefinitionID").Rows.Add(1, 10, 12)
+            dsWizard.Tables("tblConnectionDefinitionComponentProductClass").Rows.Add(2, 20, 12)
+            cSession.dsCache.Merge(dsWizard, False, MissingSchemaAction.Add)
+            cSession.dsCache.Tables("tblTrackableItem").Columns("Format1").ExtendedProperties("TrackableFormatTypeID") = 1
+            cSession.CompanyData = New DataSet
+            Table(cSession.CompanyData, "tblCompany", "CompanyID", , "postcode,RegisteredName", "SearchCustomerFirst,bConnectionProofMandatory,bTestSystem,UseBankInfoAutomation,UsePostCodeAutomation,UsePostCodeInternationalAutomation").Rows.Add(1, "AB1 2CD", "Acme Phones", False, False, False, False, False, False)
+            cSession.ChannelList.Tables("tblChannel").Columns.Add("bValidateMandatoryFields", GetType(Boolean)).DefaultValue = False
+            cSession.ChannelList.Tables("tblChannel").Rows(0)("bValidateMandatoryFields") = False
+            cSession.NetworksList = New DataSet
+            Table(cSession.NetworksList, "tblNetwork", "NetworkID", , "Name").Rows.Add(21, "EE")
+            ' The blank sale's connection tables hold the columns the wizard writes (as the retail sale's wizard test has them), its units their product.
+            Dim dsConnectionColumns As New DataSet
+            Table(dsConnectionColumns, "tblConnection", "ConnectionID,SaleOrderID,NetworkID,ConnectionDefinitionID,ConnectionTypeID,SiteID,EmployeeID,CustomerID,MainTariffID,ConnectionStatusID,PortExsistingNetworkID,ProofReviewStatusID,ProofQualityID,CreditCheckID", "Deposit", "CreditCheckReference,Reference,AlternativeReference,PhoneNumber,ExistingPhoneNumberForPort,PACNumber,ExistingPhoneNumberForUpgrade,UserName,NetworkSaleID,PortExsistingTariffType,NetworkVendorTransactionID,Note", "bPrePay,bActive,bOverridenHandsetTariffRestriction")
+            For Each sDate As String In {"PACExpiryDate", "PortEstimatedActivationDate", "RenewalDate", "BillingDate", "RegisteredDate", "ActivatedDate"}
+                dsConnectionColumns.Tables("tblConnection").Columns.Add(sDate, GetType(Date))
+            Next
+            Table(dsConnectionColumns, "tblConnectionComponent", "ConnectionComponentID,ConnectionID,ProductID,ProductTypeID,TrackableItemID,CommissionProviderID,Quantity,DealItemID,PaymentTermID", "Cost,Price,Commission,CashBack,ActualCost,DealerPrice,TotalCommissionDueForGP,TotalNonSaleStaffCommission,TotalNonSaleStaffCommissionForGP", , "bActive,FOCAmountForSale,HandsetSubsidyCommissionForGP").Columns.Add("ActivatedDate", GetType(Date))
+            Table(dsConnectionColumns, "tblSaleOrderItem", "SaleOrderItemID,ProductID")
+            Table(dsConnectionColumns, "tblInsurance", "InsuranceID,ConnectionID,ConnectionComponentID")
+            Table(dsConnectionColumns, "tblProof", "ProofID,ProofTypeID")
+            Table(dsConnectionColumns, "tblProofConnection", "ProofConnectionID,ProofID,ConnectionID,CreatedEmployeeID")
+            Table(dsConnectionColumns, "tblProofCustomer", "ProofCustomerID,ProofID,CustomerID")
+            For Each tbl As DataTable In dsConnectionColumns.Tables
+                For Each oColumn As DataColumn In tbl.Columns
+                    If Not cSession.dsSaleEmptyCache.Tables(tbl.TableName).Columns.Contains(oColumn.ColumnName) Then cSession.dsSaleEmptyCache.Tables(tbl.TableName).Columns.Add(oColumn.ColumnName, oColumn.DataType)
+                Next
+            Next
+            ' As the main window's Retail button opens the till.
+            Using frmTill As New callarel.frmRetailNew()
+                frmTill.StartPosition = FormStartPosition.CenterScreen
+                frmTill.Show()
+                Application.DoEvents()
+                Dim tsbtn As ToolStripSplitButton = CType(CType(frmTill.Controls.Find("tsConnectionButtons", True)(0), ToolStrip).Items("tsbtnConnection"), ToolStripSplitButton)
+                tsbtn.PerformButtonClick()
+                For i As Integer = 1 To 20
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(20)
+                Next
+                Assert.Single(lstWizards)
+                Assert.Same(frmTill, CType(lstWizards(0), callarel.frmSaleConectionWizardNEW).CalritroOwner)
+                Assert.Equal(DialogResult.OK, lstWizards(0).DialogResult)
+                ' The sale's lines as the till lists them (its view of the order's detail rows).
+                Dim dvLines As DataView = CType(GetType(callarel.frmRetailNew).GetField("dvSOD", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frmTill), DataView)
+                Dim lstLines As List(Of String) = dvLines.Cast(Of DataRowView).Select(Function(r) CStr(r("ProductID")) & " @ " & CDec(r("SellingPrice")).ToString("0.00")).ToList()
+                Assert.Equal({"55 @ 49.99", "700 @ 0.00"}, lstLines.OrderBy(Function(s) s).ToArray())
+                ' OK handed over without a message.
+                Assert.Empty(lstOkMessages)
+                frmTill.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oAnswer.Dispose()
+            Helper("TillSignedOut", {oServer, oArgs(2)})
+            cSession.dsCache = Nothing
+            cSession.CompanyData = Nothing
+            cSession.NetworksList = Nothing
+        End Try
+    End Sub
+
 End Class
