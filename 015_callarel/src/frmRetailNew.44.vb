@@ -445,9 +445,9 @@ Partial Public Class frmRetailNew
                 End If
             End If
 
-            ' Unlike the status checks below, dtSaleOrder is read here without a Nothing check, so
-            ' it must be loaded before this runs.
-            If dtSaleOrder.Rows.Count > 0 Then
+            ' Before the sale is loaded there is no status to lock on (under Mono a message box shown
+            ' during Load disables the form and so raises btnApplyPrice.EnabledChanged early).
+            If Not dtSaleOrder Is Nothing AndAlso dtSaleOrder.Rows.Count > 0 Then
                 Dim iSaleOrderStatusId As Integer = dtSaleOrder.Rows(0)("SaleOrderStatusID")
 
                 ' A layaway sale opened under the layaway flag, or any cancelled sale, locks

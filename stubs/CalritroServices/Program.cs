@@ -451,6 +451,8 @@ namespace CalritroServices
             foreach (DataTable table in heldData.Tables)
             {
                 bool listed = ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName);
+                // "-Method" in Methods keeps a table out of that method's answer though its name occurs in it (tblShift: -ShiftLastSelect).
+                if (((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains("-" + methodName)) continue;
                 if (!listed && !(table.TableName.StartsWith("tbl") && methodName.Contains(table.TableName.Substring(3).TrimEnd("0123456789".ToCharArray())))
                     && !(sentNames != null && sentNames.Contains(table.TableName))) continue;
                 DataTable result = table.Copy();

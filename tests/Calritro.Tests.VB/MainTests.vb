@@ -373,6 +373,10 @@ Public Class MainTests
         Assert.NotNull(oBanking)
         Assert.Same(oMainShown, oBanking.CalritroOwner)
         Assert.NotNull(oTill)
+        ' The till loads its site's channel margin, channel flags and blank sale with no error box
+        ' or exception: the only boxes after the window's are the rights this employee lacks.
+        Assert.All(lstMessages.Skip(2), Sub(sMessage) Assert.Equal("You are not authorised to access this function.", sMessage))
+        Assert.Empty(lstErrors)
     End Sub
 
     ''' <summary>
