@@ -224,6 +224,7 @@ Partial Public Class frmManager
         If bDistributor = True Then
             ' Copy gives this form its own dataset, so changes here do not reach the session's
             ' category list.
+            If cSession.DealerCategoryList Is Nothing Then cSession.DealerCategoryList = Common.oWS.CustomerCategoryList(-1, "Dealer", cSession.DealerCode)
             dsDealerCategory = Calritro.View.Common.cSession.DealerCategoryList.Copy
         End If
     End Sub

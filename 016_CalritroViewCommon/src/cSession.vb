@@ -19,17 +19,7 @@ Public Class cSession
     Public Shared Property CompanyData As DataSet
     Public Shared Property CountryList As DataSet
     Public Shared Property CustomerMandetoryFields As DataSet
-    ''' <summary>The dealer categories (the customer categories of type Dealer, as frmDealerCategory lists them), read from the server when first asked for.</summary>
     Public Shared Property DealerCategoryList As DataSet
-        Get
-            If mdsDealerCategoryList Is Nothing AndAlso Common.oWS IsNot Nothing Then mdsDealerCategoryList = Common.oWS.CustomerCategoryList(-1, "Dealer", DealerCode)
-            Return mdsDealerCategoryList
-        End Get
-        Set(ByVal value As DataSet)
-            mdsDealerCategoryList = value
-        End Set
-    End Property
-    Private Shared mdsDealerCategoryList As DataSet
     Public Shared Property DepartmentList As DataSet
     Public Shared Property DespatchStatusList As DataSet
     Public Shared Property dsBusinessUrl As DataSet
