@@ -233,11 +233,16 @@ Partial Public Class frmSaleBase
 #End Region
 
 #Region "Order"
-    ''' <summary>Loads miSaleOrderID from the server and points the order's tables at it.</summary>
+    ''' <summary>Loads miSaleOrderID from the server (or takes the tables handed in) and points the order's tables at it.</summary>
     Protected Friend Sub OpenSaleOrder()
         Try
-            ds = Common.oWS.SaleOrderDataList(miSaleOrderID, cSession.DealerCode)
-            SetOrderTables()
+            ' Tables a caller handed in (mbLoadingOnly: the consumer return's order) are shown as they are.
+            If mbLoadingOnly AndAlso dtSaleOrder IsNot Nothing AndAlso dtSaleOrder.Rows.Count > 0 Then
+                BindOrderLines()
+            Else
+                ds = Common.oWS.SaleOrderDataList(miSaleOrderID, cSession.DealerCode)
+                SetOrderTables()
+            End If
             If dtSaleOrder IsNot Nothing AndAlso dtSaleOrder.Rows.Count > 0 Then
                 Dim drOrder As DataRow = dtSaleOrder.Rows(0)
                 If dtSaleOrder.Columns.Contains("SaleOrderStatusID") AndAlso Not IsDBNull(drOrder("SaleOrderStatusID")) Then miSaleStatusID = CInt(drOrder("SaleOrderStatusID"))
@@ -313,6 +318,10 @@ Partial Public Class frmSaleBase
             dtInventoryAuditDetail = cSession.BlankData.Tables("tblInventoryAuditDetail").Copy
         End If
         If dtInventory IsNot Nothing Then dtInventoryClone = dtInventory.Clone
+        BindOrderLines()
+    End Sub
+
+    Private Sub BindOrderLines()
         If dtSaleOrderDetail Is Nothing Then dtSaleOrderDetail = New DataTable("tblSaleOrderDetail")
         dvSOD = dtSaleOrderDetail.DefaultView
         dvSOD.AllowNew = False
@@ -359,7 +368,7 @@ Partial Public Class frmSaleBase
             For Each dr As DataRow In dtSaleOrderDetail.Select(Nothing, Nothing, DataViewRowState.CurrentRows)
                 Dim dQuantity As Decimal = NumberOf(dr, "Quantity")
                 dTotalPrice += NumberOf(dr, "SellingPrice") * dQuantity
-                dTotalCost += NumberOf(dr, "Cost") * dQuantity
+                dTotalCost += NumberOf(dr, "CostPrice") * dQuantity
                 dTotalDiscount += NumberOf(dr, "DiscountAmount")
             Next
         End If
@@ -586,8 +595,8 @@ Partial Public Class frmSaleBase
             Dim dr As DataRow = drChannel(0)
             SaleLimit = NumberOf(dr, "SaleLimit")
             MinimumMargin = NumberOf(dr, "MinimumMargin")
-            IsCv2AvsMandetory = dr.Table.Columns.Contains("IsCv2AvsMandetory") AndAlso Not IsDBNull(dr("IsCv2AvsMandetory")) AndAlso CBool(dr("IsCv2AvsMandetory"))
-            IsConnectionProofMandatory = dr.Table.Columns.Contains("IsConnectionProofMandatory") AndAlso Not IsDBNull(dr("IsConnectionProofMandatory")) AndAlso CBool(dr("IsConnectionProofMandatory"))
+            IsCv2AvsMandetory = dr.Table.Columns.Contains("bCv2AvsMandatory") AndAlso Not IsDBNull(dr("bCv2AvsMandatory")) AndAlso CBool(dr("bCv2AvsMandatory"))
+            IsConnectionProofMandatory = dr.Table.Columns.Contains("bConnectionProofMandatory") AndAlso Not IsDBNull(dr("bConnectionProofMandatory")) AndAlso CBool(dr("bConnectionProofMandatory"))
             If dr.Table.Columns.Contains("StockSiteID") AndAlso Not IsDBNull(dr("StockSiteID")) AndAlso CInt(dr("StockSiteID")) > 0 Then Return CInt(dr("StockSiteID"))
             Return cSession.LogedInSiteID
         Catch ex As Exception

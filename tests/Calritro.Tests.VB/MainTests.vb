@@ -413,7 +413,9 @@ Public Class MainTests
                         oBar.ActiveBand = oMain.Controls.Find("NaviBandSales", True)(0)
                         oMain.BeginInvoke(New MethodInvoker(AddressOf CType(oMain.Controls.Find(sButton, True)(0), Button).PerformClick))
                     End Sub
-        RunMain(MainWindowData({2157, 2174, 2005}, False), lstErrors,
+        Dim dsServer As DataSet = MainWindowData({2157, 2174, 2005}, False)
+        dsServer.Tables("tblSiteChannel").Select("ChannelID = 7")(0)("bActive") = False
+        RunMain(dsServer, lstErrors,
             Sub(oMain) Click(oMain, "btnExternalCallCentre"),
             Sub(oMain)
                 oExternal = Application.OpenForms.OfType(Of callarel.frmSaleExternalCallCentre)().FirstOrDefault()
