@@ -273,6 +273,8 @@ Partial Class frmConsumerReturn
         Me.btnUndoReturn.Location = New System.Drawing.Point(562, 1464)
         Me.btnUndoReturn.Size = New System.Drawing.Size(100, 26)
         Me.btnUndoReturn.Text = "Undo Return"
+        ' ChooseUndoOptions fills in Return or Exchange.
+        Me.btnUndoReturn.Tag = "Undo {0}"
         Me.Controls.Add(Me.btnUndoReturn)
         Me.btnExchange.Name = "btnExchange"
         Me.btnExchange.Location = New System.Drawing.Point(12, 1496)

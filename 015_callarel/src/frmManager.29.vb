@@ -298,6 +298,8 @@ Partial Public Class frmManager
         ' the Else branch. Under Option Compare Text the comparison ignores case.
         If Me.ToolStripMenuItem1.Text = "Schedule auto refresh" Then
             Dim frmMRS As New frmManagerRefreshSchedule
+            ' Its Save flips this menu item through CalritroOwner.
+            frmMRS.CalritroOwner = Me
             frmMRS.ShowDialog(Me)
             ' The saved value is in minutes and Timer.Interval takes milliseconds, so "5" gives
             ' 300000. Zero disables the timer. Above 35791 minutes, the Integer product overflows.

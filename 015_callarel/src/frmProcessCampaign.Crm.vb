@@ -31,6 +31,8 @@ Partial Public Class frmProcessCampaign
             ElseIf bLoadedWithSpecificProspect Then
                 LoadCampaignAndProspectDetails(iCampaignProspectID)
             End If
+            ' Filling the lookups and the prospect raised the edit events: nothing is edited yet.
+            bUserEdited = False
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -235,6 +235,8 @@ Partial Public Class frmRetailNew
                 dPriceWithVAT = Decimal.Round(FiguresWithVAT(dTempPrice), 8)
             End If
             cm = CType(BindingContext(dvSOD), CurrencyManager)
+            ' With no sale line (Mono validates the box as an empty till closes) there is no line to price.
+            If cm.Count = 0 Then Exit Sub
 
             Dim dr() As DataRow
             dr = dtSaleOrderDetail.Select("SaleOrderDetailID=" & CType(cm.Current, DataRowView)("SaleOrderDetailID"))

@@ -574,4 +574,64 @@ Public Class MainTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The manager window's Schedule auto refresh (its menu item): the schedule dialog's Save, 15
+    ''' minutes chosen, starts the refresh every 15 minutes and offers to stop it; Stop auto refresh
+    ''' stops it.
+    ''' </summary>
+    <Fact>
+    Public Sub Manager_SchedulesItsAutoRefreshAndStopsIt()
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As New Timer With {.Interval = 100}
+        AddHandler oTimer.Tick, Sub()
+                                    For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If oForm.GetType().Name.Contains("MessageBox") Then
+                                            Dim fText As FieldInfo = oForm.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                            lstMessages.Add(If(fText Is Nothing, oForm.Text, CStr(fText.GetValue(oForm))))
+                                            oForm.Close()
+                                        ElseIf TypeOf oForm Is callarel.frmManagerRefreshSchedule AndAlso oForm.Visible Then
+                                            oTimer.Stop()
+                                            oForm.BeginInvoke(New MethodInvoker(Sub()
+                                                                                    Try
+                                                                                        oForm.Controls.Find("cmbMin", True)(0).Text = "15"
+                                                                                        CType(oForm.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                                                                                    Catch ex As Exception
+                                                                                        lstMessages.Add(ex.Message)
+                                                                                        oForm.Close()
+                                                                                    End Try
+                                                                                End Sub))
+                                        End If
+                                    Next
+                                End Sub
+        Dim iPort As Integer
+        Dim dsServer As DataSet = MainWindowData({127}, False)
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, iPort, True)
+        Try
+            SignInAsFrmLoginDoes(dsServer, iPort)
+            ' The employee's rights, as the main window's loaders keep them.
+            cSession.EmployeeFunction = New DataSet
+            cSession.EmployeeFunction.Tables.Add(dsServer.Tables("tblEmployeeFunction").Copy())
+            oTimer.Start()
+            ' Made as the main window's Management band makes it (its menu item alone is used).
+            Using frm As New callarel.frmManager
+                Dim tsmiRefresh As ToolStripMenuItem = CType(GetType(callarel.frmManager).GetProperty("ToolStripMenuItem1", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(frm), ToolStripMenuItem)
+                Dim tmrRefresh As Timer = CType(GetType(callarel.frmManager).GetProperty("Timer1", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(frm), Timer)
+                tsmiRefresh.PerformClick()
+
+                Assert.Empty(lstMessages)
+                Assert.Equal("Stop auto refresh", tsmiRefresh.Text)
+                Assert.True(tmrRefresh.Enabled)
+                Assert.Equal(15 * 60000, tmrRefresh.Interval)
+
+                tsmiRefresh.PerformClick()
+                Assert.Equal("Schedule auto refresh", tsmiRefresh.Text)
+                Assert.False(tmrRefresh.Enabled)
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            SignOutOfTheSession()
+        End Try
+    End Sub
+
 End Class

@@ -376,4 +376,140 @@ Public Class SaleReturnTests
         End Try
     End Sub
 
+    ''' <summary>The stand-in's own data (data.xml) and the sale SO40 the consumer return finds: one case sold two days ago, refundable within 30 days.</summary>
+    Private Shared Function ConsumerReturnServer() As DataSet
+        Dim dsServer As New DataSet
+        dsServer.ReadXml(Path.Combine(Path.GetDirectoryName(New Uri(GetType(SaleReturnTests).Assembly.CodeBase).LocalPath), "data.xml"))
+        With dsServer.Tables("tblInvoiceSearch").Rows.Add()
+            .Item("InvoiceID") = 55
+            .Item("SaleOrderID") = 40
+            .Item("CustomerID") = 7
+            .Item("ChannelID") = 1
+            .Item("CustomerName") = "Ann Smith"
+            .Item("ChannelName") = "Retail"
+            .Item("SaleEmployee") = "Bob Jones"
+            .Item("InvoiceDate") = Today.AddDays(-2)
+            .Item("SaleDate") = Today.AddDays(-2)
+            .Item("InvoiceReference") = "SO40"
+            .Item("SaleOrderDetailID") = 401
+            .Item("ProductID") = 102
+            .Item("ProductTypeID") = 6
+            .Item("Quantity") = 1
+            .Item("ReturnTypeID") = 1
+            .Item("RefundReturnPeriod") = 30
+            .Item("SellingPrice") = 10D
+            .Item("DiscountAmount") = 0D
+            .Item("TotalTax") = 2D
+            .Item("RestockingFeeRate") = 0D
+            .Item("ProductCode") = "CASE1"
+            .Item("ProductName") = "Nokia 100 Case"
+            .Item("customerReturnPolicy") = "Refund"
+            .Item("bSelect") = False
+            .Item("bIntangible") = False
+            .Item("bIsConnectable") = False
+            .Item("bRefund") = True
+            .Item("bRefundReturnPeriod") = True
+            .Item("ExchangeReturnPeriod") = 0
+            .Item("UpgradeOptionReturnPeriod") = 0
+            .Item("AverageCost") = 4D
+            .Item("DealerPrice") = 6D
+            .Item("StaffCommission") = 0D
+            .Item("ProductCategory") = "Accessories"
+            .Item("PhoneNumber") = ""
+            .Item("TrackableItemDetails") = ""
+            .Item("bHasPaymentTerm") = False
+            .Item("bExchange") = False
+            .Item("bUpgradeOption") = False
+            .Item("bExchangeReturnPeriod") = False
+            .Item("bUpgradeOptionReturnPeriod") = False
+        End With
+        dsServer.Tables("tblReturnedItems").Rows.Add(401, 1, 0)
+        With dsServer.Tables("tblSaleOrder").Rows.Add(40)
+            .Item("SaleOrderRef") = "SO40"
+            .Item("CustomerID") = 7
+            .Item("ChannelID") = 1
+            .Item("SiteID") = 1
+            .Item("SaleOrderStatusID") = 3
+            .Item("TotalAmount") = 12D
+            .Item("TotalTax") = 2D
+            .Item("SaleDate") = Today.AddDays(-2)
+        End With
+        With dsServer.Tables("tblSaleOrderDetail").Rows.Add(401, 40, 102)
+            .Item("Quantity") = 1
+            .Item("SellingPrice") = 10D
+            .Item("Total") = 12D
+            .Item("ProductTypeID") = 6
+            .Item("TotalTax") = 2D
+            .Item("TaxRate") = 20D
+            .Item("DiscountAmount") = 0D
+            .Item("CostPrice") = 4D
+            .Item("ProductCode") = "CASE1"
+            .Item("ProductName") = "Nokia 100 Case"
+            .Item("bIsConnectable") = False
+            .Item("IsTrackable") = False
+            .Item("bIntangible") = False
+        End With
+        Return dsServer
+    End Function
+
+    ''' <summary>
+    ''' A consumer return (frmConsumerReturn, as the main window's Consumer Return button opens it):
+    ''' the sale SO40 is found by its invoice reference, its case returned for a refund (the return
+    ''' options' Return) and the return saved to the server.
+    ''' </summary>
+    <Fact>
+    Public Sub ConsumerReturn_FindsTheSaleReturnsItsCaseAndSavesTheReturn()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ConsumerReturnServer(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oOptions As Timer = Drive(Of callarel.frmConsumerReturnOptions)(lstMessages, Sub(frm)
+                                                                                            Try
+                                                                                                lstMessages.Add("options")
+                                                                                                Member(Of ComboBox)(frm, "cmbReturnReason").SelectedValue = 1
+                                                                                                Member(Of Button)(frm, "btnReturn").PerformClick()
+                                                                                            Catch ex As Exception
+                                                                                                lstMessages.Add(ex.ToString)
+                                                                                            End Try
+                                                                                            If frm.Visible Then frm.Close()
+                                                                                        End Sub)
+        Try
+            SignedIn(iPort)
+            TillSession()
+            cSession.ChannelList.Tables("tblChannel").Columns.Add("bRaiseInvoiceOnConnectedDate", GetType(Boolean))
+            cSession.ChannelList.Tables("tblChannel").Columns.Add("TaxRuleID", GetType(Integer))
+            cSession.CompanyData = New DataSet
+            Table(cSession.CompanyData, "tblCompany", "CompanyID", , "TradingName", "bWithLargeStock").Rows.Add(1, "Calritro Phones", False)
+            Using frm As New callarel.frmConsumerReturn
+                ' As the main window's Consumer Return button opens it.
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnNew").PerformClick()
+                Member(Of TextBox)(frm, "txtSearchInvoiceRef").Text = "SO40"
+                Member(Of Button)(frm, "btnSearch1").PerformClick()
+                Dim dgvPrimary As DataGridView = Member(Of DataGridView)(frm, "dgvPrimary")
+                lstMessages.Add("listed " & String.Join(",", dgvPrimary.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("ProductCode").Value.ToString)))
+                Member(Of Button)(frm, "btnReturn").PerformClick()
+                Dim dgvSecondary As DataGridView = Member(Of DataGridView)(frm, "dgvSecondary")
+                lstMessages.Add("returned " & String.Join(",", dgvSecondary.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("ProductCode").Value.ToString)))
+                Member(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+
+                Assert.Equal({"listed CASE1", "options", "returned CASE1", "Successfuly Saved"}, lstMessages.ToArray())
+                Dim dsHeld As DataSet = Common.oWS.SaleOrderDataList(0, "D1")
+                Dim drReturned As DataRow = dsHeld.Tables("tblSaleOrderDetail").Select("Quantity < 0").Single()
+                Assert.Equal(102, CInt(drReturned("ProductID")))
+                Assert.Equal(-1, CInt(drReturned("Quantity")))
+                Assert.Equal(401, CInt(drReturned("ExistingSaleOrderDetailID")))
+                Assert.Equal(1, CInt(drReturned("ReturnReasonID")))
+                frm.Close()
+            End Using
+        Finally
+            oOptions.Dispose()
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class

@@ -314,6 +314,58 @@ Public Class ShiftTests
     End Sub
 
     ''' <summary>
+    ''' Shift end against the stand-in's own data (data.xml, as ./run.sh serves it): its open shift 5,
+    ''' which has taken 100.00 in cash (no float), is loaded; the cash counted closes it
+    ''' with no discrepancy, and the server holds it closed with the count.
+    ''' </summary>
+    <Fact>
+    Public Sub ShiftEnd_ClosesTheOpenShiftOfTheStandInsOwnData()
+        Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(ShiftTests).Assembly.CodeBase).LocalPath)
+        Dim oServer As New CalritroServices.Server(Path.Combine(sFolder, "data.xml"), {sFolder})
+        Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
+        oFreePort.Start()
+        Dim iPort As Integer = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
+        oFreePort.Stop()
+        oServer.Start(iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of Form)(lstMessages, Sub(frm)
+                                                             If TypeOf frm Is callarel.frmShiftEnd Then
+                                                                 lstMessages.Add("shift opened by " & Member(Of TextBox)(frm, "txtOpenedBy").Text)
+                                                                 Member(Of Button)(frm, "btnCountCash").PerformClick()
+                                                                 Member(Of Button)(frm, "btnClose").PerformClick()
+                                                             ElseIf TypeOf frm Is callarel.frmShiftCash Then
+                                                                 CType(frm, callarel.frmShiftCash).dsMain.Tables("tblShiftCashDetail").Select("LabelName = '£20'")(0)("QuantityCounted") = 5
+                                                                 Member(Of Button)(frm, "btnClose").PerformClick()
+                                                             End If
+                                                         End Sub)
+        Try
+            SignedIn(iPort)
+            TillSession()
+            Using frmOwner As New callarel.frmMain
+                frmOwner.EnableShiftMenuItems()
+                Using frm As New callarel.frmShiftEnd
+                    frm.SalestarOwner = frmOwner
+                    frm.ShowDialog()
+                End Using
+            End Using
+
+            Assert.Equal({"shift opened by System Administrator"}, lstMessages.ToArray())
+            Dim dsHeld As DataSet = Common.oWS.ShiftEndSelect_Au(5, 1, 3, "D1")
+            Dim drShift As DataRow = dsHeld.Tables("tblShift").Rows.Cast(Of DataRow).Single()
+            Assert.True(CBool(drShift("IsClosed")))
+            Assert.Equal(100D, CDec(drShift("ClosingBalance")))
+            Dim drCash As DataRow = dsHeld.Tables("tblShiftDetail").Select("PaymentMethodID = 1").Single()
+            Assert.Equal(100D, CDec(drCash("CountedAmount")))
+            Assert.Equal(0D, CDec(drCash("DiscrepancyAmount")))
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            TillSessionEnded()
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Shift end's cheques (frmShiftCheque, from the Cheques button): a cheque the till does not hold
     ''' needs a discrepancy reason; one held but not listed is added (frmShiftAddPaymentItem, which
     ''' refuses it without an amount); the held cheques are what the server gets counted.

@@ -802,6 +802,39 @@ Public Class TillTests
     End Sub
 
     ''' <summary>
+    ''' The till closed with no sale line (Mono validates its price box as the form closes): it
+    ''' closes with no error box.
+    ''' </summary>
+    <Fact>
+    Public Sub RetailSale_ClosesWithNoSaleLineAndNoErrorBox()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(TillServer(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of callarel.frmRetailNew)(lstMessages, Sub(frm)
+                                                                           End Sub)
+        Try
+            SignedIn(iPort)
+            Common.SetBusinessServiceURL(1)
+            TillSession()
+            Using frm As New callarel.frmRetailNew()
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                frm.Close()
+                Application.DoEvents()
+
+                Assert.True(frm.IsDisposed)
+                Assert.Empty(lstMessages)
+            End Using
+        Finally
+            oTimer.Dispose()
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Sale reprint (frmSaleReprint, as the main window's Sale Reprint button opens it): the sale the
     ''' sale search hands back is looked up; with Receipt ticked, Print prints its invoice and
     ''' payments again on the receipt printer.
