@@ -171,9 +171,9 @@ namespace CalritroServices
                 else if (method.ReturnType == typeof(DataSet))
                     // A sent DataSet comes back, unless a held table's Methods property names the method (a preview worked out from it).
                     result = sentData != null && !heldData.Tables.Cast<DataTable>().Any(held => ((held.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name))
-                        ? sentData : TablesNamedIn(method.Name, saved, values.Values.OfType<string>());
+                        ? sentData : OfRecord(TablesNamedIn(method.Name, saved, values.Values.OfType<string>()), method.Name, values);
                 else if (method.ReturnType == typeof(byte[]))
-                    result = Compress(TablesNamedIn(method.Name));
+                    result = Compress(OfRecord(TablesNamedIn(method.Name), method.Name, values));
                 else if (method.ReturnType == typeof(object[]))
                     result = CombinedAnswer(method.Name);
                 else
@@ -415,13 +415,28 @@ namespace CalritroServices
         {
             try
             {
+                // Like a database, a new row without its own ID (none, 0 or a client's negative one) gets the next one,
+                // and the new rows sent with it that hold its former ID in a column of that name take the new one.
+                var numbered = new Dictionary<string, Dictionary<string, int>>();
                 foreach (DataTable table in data.Tables)
                 {
-                    // Like a database, a new row without its own ID (none, 0 or a client's negative one) gets the next one.
                     DataColumn key = table.TableName.StartsWith("tbl") ? table.Columns[table.TableName.Substring(3) + "ID"] : null;
                     if (key != null && key.DataType == typeof(int))
                         foreach (DataRow row in table.Select("", "", DataViewRowState.Added).Where(row => row.IsNull(key) || (int)row[key] <= 0))
+                        {
+                            string former = Convert.ToString(row[key]);
                             row[key] = Math.Max(MaxID(heldData.Tables[table.TableName], key.ColumnName), MaxID(table, key.ColumnName)) + 1;
+                            if (!numbered.ContainsKey(key.ColumnName)) numbered[key.ColumnName] = new Dictionary<string, int>();
+                            if (!numbered[key.ColumnName].ContainsKey(former)) numbered[key.ColumnName][former] = (int)row[key];
+                        }
+                }
+                foreach (DataTable table in data.Tables)
+                    foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => numbered.ContainsKey(column.ColumnName) && table.TableName != "tbl" + column.ColumnName.Substring(0, column.ColumnName.Length - 2)))
+                        foreach (DataRow row in table.Select("", "", DataViewRowState.Added).Where(row => numbered[column.ColumnName].ContainsKey(Convert.ToString(row[column]))))
+                            row[column] = numbered[column.ColumnName][Convert.ToString(row[column])];
+                foreach (DataTable table in data.Tables)
+                {
+                    DataColumn key = table.TableName.StartsWith("tbl") ? table.Columns[table.TableName.Substring(3) + "ID"] : null;
                     if (key != null)
                         foreach (DataRow row in table.Select("", "", DataViewRowState.CurrentRows)) saved[key.ColumnName] = row[key];
                     heldData.Merge(table, false, heldData.Tables.Contains(table.TableName) ? MissingSchemaAction.Ignore : MissingSchemaAction.Add);
@@ -462,6 +477,18 @@ namespace CalritroServices
                         foreach (DataColumn column in result.Columns)
                             if (saved.ContainsKey(column.ColumnName)) row[column] = saved[column.ColumnName];
             }
+            return answer;
+        }
+
+        /// <summary>A call for one record (SaleOrderDataList's SaleOrderID: a value above 0 named after a subject of the method's
+        /// name and ID) answers, like a database, only that record's rows of each table that has its column.</summary>
+        private static DataSet OfRecord(DataSet answer, string methodName, Dictionary<ParameterInfo, object> values)
+        {
+            foreach (var pair in values.Where(pair => pair.Value is int id && id > 0 && pair.Key.Name.EndsWith("ID") && pair.Key.Name.Length > 2
+                                                      && methodName.Contains(pair.Key.Name.Substring(0, pair.Key.Name.Length - 2))))
+                foreach (DataTable table in answer.Tables.Cast<DataTable>().Where(table => table.Columns.Contains(pair.Key.Name)))
+                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => Convert.ToString(row[pair.Key.Name]) != pair.Value.ToString()).ToList())
+                        table.Rows.Remove(row);
             return answer;
         }
 

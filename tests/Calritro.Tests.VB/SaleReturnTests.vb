@@ -504,6 +504,8 @@ Public Class SaleReturnTests
                 Assert.Equal(-1, CInt(drReturned("Quantity")))
                 Assert.Equal(401, CInt(drReturned("ExistingSaleOrderDetailID")))
                 Assert.Equal(1, CInt(drReturned("ReturnReasonID")))
+                ' On a return order of its own, not on the sale it returns.
+                Assert.NotEqual(40, CInt(drReturned("SaleOrderID")))
                 frm.Close()
             End Using
         Finally
