@@ -43,8 +43,8 @@ Partial Public Class frmManager
             dgvDetails.AutoGenerateColumns = False
             dgvDetails.EnableHeadersVisualStyles = False
 
-            ' Only the queues named in a Case get columns. Any other value leaves the grid with no
-            ' columns, because both clears have already run. RowHeadersVisible, MultiSelect,
+            ' Only the queues named in a Case get columns of their own. Any other value shows the
+            ' columns its data brings (Case Else). RowHeadersVisible, MultiSelect,
             ' SelectionMode, AllowUserToAddRows, RowTemplate.Height, pnlInnerBottom and the
             ' activation date controls are set only by some branches. A branch that skips one of
             ' them keeps whatever the queue shown before it left.
@@ -1063,6 +1063,9 @@ Partial Public Class frmManager
                         .Add(mCommon.AddDataGridViewColumn("Status", "Name", 100, DataGridViewContentAlignment.TopLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, ContextMenuStrip1))
 
                     End With
+                Case Else
+                    ' A queue with no layout here shows the columns its list brings.
+                    dgvDetails.AutoGenerateColumns = True
             End Select
 
         Catch ex As Exception

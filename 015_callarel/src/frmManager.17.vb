@@ -369,7 +369,7 @@ Partial Public Class frmManager
             ' A failed despatch sets the flag but the loop carries on, so one message covers every
             ' failure.
             For Each dr As DataRow In drsSelected
-                If Not DespatchMarkAsDelivered(dr("DespatchID")) Then
+                If DespatchMarkAsDelivered(dr("DespatchID")) Then
                     bMarkAsDelivered = True
                 End If
             Next dr
@@ -378,7 +378,7 @@ Partial Public Class frmManager
             If bExcludedCurrentCell = True Then
                 Dim drSelected As DataRow = tblDetails.Select("DespatchID = " + dgvDetails.CurrentCell.OwningRow.Cells("DespatchID").Value.ToString())(0)
 
-                If Not DespatchMarkAsDelivered(drSelected("DespatchID")) Then
+                If DespatchMarkAsDelivered(drSelected("DespatchID")) Then
                     bMarkAsDelivered = True
                 End If
             End If

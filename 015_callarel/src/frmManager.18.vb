@@ -169,11 +169,11 @@ Partial Public Class frmManager
 
             ' dgvDetails.Tag identifies which list is on screen, and only these three PO lists are
             ' reloaded here.
-            If CInt(dgvDetails.Tag) = CompanyDepartmentFunction.Warehouse_POPurchaseOrderApprovalPending Then
+            If CInt(dgvDetails.Tag) = CompanyDepartmentFunction.Warehouse_POApprovalPending Then
                 ListPendingPOApproval()
             ElseIf CInt(dgvDetails.Tag) = CompanyDepartmentFunction.Warehouse_POSupplierDeliveryPending Then
                 ListPendingPOSupplierDelivery()
-            ElseIf CInt(dgvDetails.Tag) = CompanyDepartmentFunction.Warehouse_PORejected Then
+            ElseIf CInt(dgvDetails.Tag) = CompanyDepartmentFunction.Warehouse_RejectedPO Then
                 ListPendingPORejected()
             End If
 

@@ -171,7 +171,7 @@ Partial Public Class frmManager
         Try
 
             dv = dgvDetails.DataSource
-            If CInt(lviCurrentItem.Tag) = CompanyDepartmentFunction.BackOrderAllocation Then
+            If CInt(lviCurrentItem.Tag) = CompanyDepartmentFunction.Warehouse_PickListPending Then
                 ' When no row is ticked, this branch ends without a message.
                 If dv.Table IsNot Nothing AndAlso dv.Table.Select("bActionSelect=1").Length > 0 Then
                     Dim iNoOfItems As Integer = 0
@@ -217,7 +217,7 @@ Partial Public Class frmManager
                     End If
                 End If
 
-            ElseIf CInt(lviCurrentItem.Tag) = CompanyDepartmentFunction.DespatchConfirmation Then
+            ElseIf CInt(lviCurrentItem.Tag) = CompanyDepartmentFunction.Warehouse_DespatchPending Then
                 If IsNothing(dgvDetails.SelectedRows) Then
                     MsgBox("No despatch selected.", MsgBoxStyle.Information, "salestar connect")
                     Exit Sub
@@ -252,7 +252,7 @@ Partial Public Class frmManager
 
                 End If
                 frmAssignSite.Dispose()
-            ElseIf CInt(lviCurrentItem.Tag) = CompanyDepartmentFunction.AssignedToDespatch Then
+            ElseIf CInt(lviCurrentItem.Tag) = CompanyDepartmentFunction.Fullfilment_Despatch_Pending Then
                 If IsNothing(dgvDetails.SelectedRows) Then
                     MsgBox("No despatch selected.", MsgBoxStyle.Information, "salestar connect")
                     Exit Sub
@@ -313,7 +313,7 @@ Partial Public Class frmManager
                 End If
                 frmAssignSite.Dispose()
 
-            ElseIf CInt(lviCurrentItem.Tag) = CompanyDepartmentFunction.BackOrders Then
+            ElseIf CInt(lviCurrentItem.Tag) = CompanyDepartmentFunction.Warehouse_StockAllocationPending Then
                 If IsNothing(dgvDetails.SelectedRows) Then
                     MsgBox("No orders selected.", MsgBoxStyle.Information, "salestar connect")
                     Exit Sub

@@ -1107,7 +1107,7 @@ Partial Class frmManager
         Me.FlowLayoutPanel1.Controls.Add(Me.Panel2)
         Me.GroupBox1.Tag = 0
         Me.GroupBox1.Size = New System.Drawing.Size(60, 44)
-        Me.FlowLayoutPanel1.Controls.Add(Me.GroupBox1)
+        Me.Panel2.Controls.Add(Me.GroupBox1)
         Me.Label5.AutoSize = True
         Me.Label5.Location = New System.Drawing.Point(6, 9)
         Me.pnlListConnections.Controls.Add(Me.Label5)
@@ -1914,6 +1914,7 @@ Partial Class frmManager
         Me.pnlInnerTop.Controls.Add(Me.pnlExport)
         Me.txtDisplayRecords.Location = New System.Drawing.Point(6, 6)
         Me.txtDisplayRecords.Size = New System.Drawing.Size(60, 21)
+        Me.txtDisplayRecords.Text = "100"
         Me.grpSearchGroup.Controls.Add(Me.txtDisplayRecords)
         Me.lblDisplayRecords.AutoSize = True
         Me.lblDisplayRecords.Location = New System.Drawing.Point(72, 9)

@@ -158,10 +158,11 @@ namespace CalritroServices
                                     sentData.Tables["tblCustomer"].Columns.Contains("CustomerID") && sentData.Tables["tblCustomer"].Rows.Count > 0;
                 if (customerSave) NumberNewCustomer(sentData);
                 var saved = new Dictionary<string, object>();
+                int heldRows = 0;
                 // A check (a method named ...Validate) holds nothing of what it is sent.
                 if (!method.Name.EndsWith("Validate"))
                     foreach (DataSet data in values.Values.OfType<DataSet>().Concat(values.Values.OfType<byte[]>().Select(Decompress).Where(data => data != null)))
-                        MergeIntoHeld(data, saved);
+                        heldRows += MergeIntoHeld(data, saved);
                 if (method.Name == "EmployeeLoginWithLocking")
                     result = EmployeeLogin(values);
                 else if (customerSave)
@@ -176,6 +177,9 @@ namespace CalritroServices
                     result = Compress(OfRecord(TablesNamedIn(method.Name), method.Name, values));
                 else if (method.ReturnType == typeof(object[]))
                     result = CombinedAnswer(method.Name);
+                else if ((method.ReturnType == typeof(int) || method.ReturnType == typeof(bool)) && heldRows > 0 && HeldValue(method.Name, method.ReturnType) == null)
+                    // A save answering a number or a flag (SaleOrderDetailSaveWarehouseStatus, UpdateInvoiceStatusID) answers the rows it held.
+                    result = Convert.ChangeType(heldRows, method.ReturnType);
                 else
                     result = HeldValue(method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name, method.ReturnType) ?? HeldObjects(method.ReturnType, values.Values, method.Name) ?? Empty(method.ReturnType);
                 // A ByRef value (a save's success flag) named like a column of a held table the method answers takes its first row's value.
@@ -410,14 +414,15 @@ namespace CalritroServices
         }
 
         /// <summary>Merges the sent tables; like a database, a table already held keeps its columns (a form's display columns are dropped).
-        /// The IDs of the rows each table sends are noted in saved.</summary>
-        private void MergeIntoHeld(DataSet data, Dictionary<string, object> saved)
+        /// The IDs of the rows each table sends are noted in saved. Answers the number of rows held.</summary>
+        private int MergeIntoHeld(DataSet data, Dictionary<string, object> saved)
         {
             try
             {
                 // Like a database, a new row without its own ID (none, 0 or a client's negative one) gets the next one,
                 // and the new rows sent with it that hold its former ID in a column of that name take the new one.
                 var numbered = new Dictionary<string, Dictionary<string, int>>();
+                int rows = data.Tables.Cast<DataTable>().Sum(table => table.Select("", "", DataViewRowState.CurrentRows).Length);
                 foreach (DataTable table in data.Tables)
                 {
                     DataColumn key = table.TableName.StartsWith("tbl") ? table.Columns[table.TableName.Substring(3) + "ID"] : null;
@@ -442,11 +447,13 @@ namespace CalritroServices
                     heldData.Merge(table, false, heldData.Tables.Contains(table.TableName) ? MissingSchemaAction.Ignore : MissingSchemaAction.Add);
                 }
                 heldData.AcceptChanges();
+                return rows;
             }
             catch (Exception ex)
             {
                 heldData.RejectChanges();
                 Console.WriteLine("merge skipped: " + ex.Message);
+                return 0;
             }
         }
 
@@ -476,6 +483,14 @@ namespace CalritroServices
                     foreach (DataRow row in result.Rows)
                         foreach (DataColumn column in result.Columns)
                             if (saved.ContainsKey(column.ColumnName)) row[column] = saved[column.ColumnName];
+            }
+            // A table whose Relation property names its parent (SaleToDetail:tblSaleByWarehouseStatus.SaleOrderID, a list and its
+            // detail rows) comes related to it, by the column of that name, when both are answered.
+            foreach (DataTable child in answer.Tables.Cast<DataTable>().ToList())
+            {
+                string[] relation = ((child.ExtendedProperties["Relation"] as string) ?? "").Split(':', '.');
+                if (relation.Length == 3 && answer.Tables.Contains(relation[1]))
+                    answer.Relations.Add(relation[0], answer.Tables[relation[1]].Columns[relation[2]], child.Columns[relation[2]], false);
             }
             return answer;
         }

@@ -1,0 +1,177 @@
+Option Compare Text
+
+Imports System.IO
+Imports System.Reflection
+Imports Calritro.View.Common
+
+''' <summary>
+''' The manager window's warehouse, purchasing, accounts and repair states (frmManager), opened as
+''' the main window's Management band opens it, behind the licence check: each state lists the
+''' server's rows, and a ticked row's action reaches the server with its IDs.
+''' </summary>
+Partial Public Class MainTests
+
+    ''' <summary>
+    ''' The manager window as the main window opens it, once its background load has set the
+    ''' employee's rights and the server's lists in cSession (frmMain.12's BackgroundWorker2).
+    ''' </summary>
+    Private Shared Function OpenManagerAsMainDoes(ByVal dsServer As DataSet) As callarel.frmManager
+        cSession.EmployeeFunction = New DataSet
+        cSession.EmployeeFunction.Tables.Add(dsServer.Tables("tblEmployeeFunction").Copy())
+        cSession.SupplierList = New DataSet
+        cSession.SupplierList.Tables.Add(dsServer.Tables("tblSupplier").Copy())
+        cSession.LocationList = New DataSet
+        cSession.LocationList.Tables.Add(dsServer.Tables("tblLocation").Copy())
+        Dim frm As New callarel.frmManager()
+        frm.StartPosition = FormStartPosition.CenterScreen
+        frm.Show()
+        Return frm
+    End Function
+
+    ''' <summary>
+    ''' The manager window on the stand-in (data.xml) listing iState alone: the state is selected, the
+    ''' first row of its list ticked and made current, and sButton clicked; each message box is kept and
+    ''' answered (Yes to a question), each screen opened is noted by type and let go. Returns the boxes;
+    ''' sLog gets the stand-in's calls and lstForms the screens.
+    ''' </summary>
+    Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing) As List(Of String)
+        Dim dsServer As DataSet = MainWindowData({127, 1029, 2005}, False)
+        Dim tblStates As DataTable = dsServer.Tables("tblManagerSummary")
+        tblStates.Rows.Clear()
+        tblStates.Rows.Add(iState, 2, "Warehouse", "State " & iState, "", "1 item")
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, iPort, True)
+        Dim oLog As New StringWriter
+        Dim oOut As TextWriter = Console.Out
+        Dim lstMessages As New List(Of String)
+        Dim oSeen As New List(Of Form)
+        Dim frm As callarel.frmManager = Nothing
+        Dim oTimer As New Timer With {.Interval = 100}
+        AddHandler oTimer.Tick, Sub()
+                                    For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If oForm Is frm Then Continue For
+                                        If oForm.GetType().Name.Contains("MessageBox") Then
+                                            Dim fText As FieldInfo = oForm.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                            Dim sText As String = If(fText Is Nothing, oForm.Text, CStr(fText.GetValue(oForm)))
+                                            lstMessages.Add(sText)
+                                            oForm.DialogResult = If(sText.Contains("?"), DialogResult.Yes, DialogResult.OK)
+                                            oForm.Close()
+                                        ElseIf Not oSeen.Contains(oForm) Then
+                                            oSeen.Add(oForm)
+                                            If lstForms IsNot Nothing Then lstForms.Add(oForm.GetType().Name)
+                                            oForm.Dispose()
+                                        End If
+                                    Next
+                                End Sub
+        Try
+            Console.SetOut(oLog)
+            SignInAsFrmLoginDoes(dsServer, iPort)
+            cSession.PickListPrinter = "Printer 1"
+            frm = OpenManagerAsMainDoes(dsServer)
+            oTimer.Start()
+            Wait(0.5)
+            Dim lvw As ListView = CType(frm.Controls.Find("lvwState", True)(0), ListView)
+            Dim dgv As DataGridView = CType(frm.Controls.Find("dgvDetails", True)(0), DataGridView)
+            ' The user picks the state, ticks the first row and clicks the action.
+            lvw.Items(0).Selected = True
+            Wait(0.5)
+            Dim dv As DataView = CType(dgv.DataSource, DataView)
+            For Each sTick As String In {"bActionSelect", "bSelect", "IsSelected"}
+                If dv.Table.Columns.Contains(sTick) Then dv(0)(sTick) = True
+            Next
+            dv(0).EndEdit()
+            dgv.CurrentCell = dgv.Rows(0).Cells(0)
+            dgv.Rows(0).Selected = True
+            Dim oButton As Object = GetType(callarel.frmManager).GetField("_" & sButton, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm)
+            GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
+            Wait(1)
+        Finally
+            oTimer.Dispose()
+            Console.SetOut(oOut)
+            If frm IsNot Nothing Then frm.Dispose()
+            oServer.Stop()
+            cSession.PickListPrinter = Nothing
+            cSession.EmployeeFunction = Nothing
+            cSession.SupplierList = Nothing
+            cSession.LocationList = Nothing
+            SignOutOfTheSession()
+        End Try
+        sLog = oLog.ToString()
+        Return lstMessages
+    End Function
+
+    ''' <summary>
+    ''' Pick lists pending: the ticked order's pick list is printed, its picked quantities saved first
+    ''' (the list brings each order's lines related to it), with no error box.
+    ''' </summary>
+    <Fact>
+    Public Sub PickListsPending_TheTickedOrdersPickListIsSavedAndPrinted()
+        Dim sLog As String = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(10, "btnWarehouse_PickListPending_PrintPickLists", sLog)
+        Assert.Empty(lstMessages)
+        Assert.Contains("SaleOrderDetailSaveWarehouseStatus dsChanges=DataSet[tblSaleByWarehouseStatusDetail(1)]", sLog)
+        Assert.Contains("SaleOrderList iSaleOrderID=41", sLog)
+    End Sub
+
+    ''' <summary>Despatch pending: the ticked order's pick list is undone and saved.</summary>
+    <Fact>
+    Public Sub DespatchPending_TheTickedOrdersPickListIsUndone()
+        Dim sLog As String = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(11, "btnWarehouse_DespatchPending_UndoPickLists", sLog)
+        Assert.Equal({"Are you sure you want to undo pick list?", "Successfully updated"}, lstMessages)
+        Assert.Contains("DespatchListBySaleOrderID SaleOrderID=41", sLog)
+        Assert.Contains("SaleOrderDetailSaveWarehouseStatus", sLog)
+    End Sub
+
+    ''' <summary>Despatch pending: the site allocation button offers the ticked order to a site (frmAssignSite).</summary>
+    <Fact>
+    Public Sub DespatchPending_SiteAllocationOpensTheAssignSiteScreen()
+        Dim sLog As String = Nothing
+        Dim lstForms As New List(Of String)
+        Dim lstMessages As List(Of String) = ClickOnManagerState(11, "btnSiteAllocateDespatch", sLog, lstForms)
+        Assert.Empty(lstMessages)
+        Assert.Contains("frmAssignSite", lstForms)
+    End Sub
+
+    ''' <summary>
+    ''' Delivery pending: the ticked despatch is saved as delivered (status 7) and the user is told it
+    ''' succeeded.
+    ''' </summary>
+    <Fact>
+    Public Sub DeliveryPending_TheTickedDespatchIsMarkedDelivered()
+        Dim sLog As String = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(17, "btnWarehouse_DespatchDeliver", sLog)
+        Assert.Equal({"Successfully Marked as delivered."}, lstMessages)
+        Assert.Contains("DespatchList DespatchID=51", sLog)
+        Assert.Contains("DespatchSave", sLog)
+    End Sub
+
+    ''' <summary>PO approval pending: the ticked purchase order is authorised.</summary>
+    <Fact>
+    Public Sub POApprovalPending_TheTickedOrderIsAuthorised()
+        Dim sLog As String = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(18, "btnWarehouse_Authorized", sLog)
+        Assert.Empty(lstMessages)
+        Assert.Contains("PurchaseOrderSelect PurchaseOrderID=61", sLog)
+        Assert.Contains("PurchaseOrderUpdate dsChanges=DataSet[PurchaseOrder(1)", sLog)
+    End Sub
+
+    ''' <summary>Invoices pending: the ticked invoice is completed.</summary>
+    <Fact>
+    Public Sub InvoicesPending_TheTickedInvoiceIsCompleted()
+        Dim sLog As String = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(20, "btnCompleteInvoices", sLog)
+        Assert.Empty(lstMessages)
+        Assert.Contains("UpdateInvoiceStatusID dsChanges=DataSet[SerchedListOfInvoices(1)] bPrinted=False", sLog)
+    End Sub
+
+    ''' <summary>Repair items receive pending: the ticked item is marked received at the default repair location.</summary>
+    <Fact>
+    Public Sub DefectItemReceivePending_TheTickedItemIsMarkedReceived()
+        Dim sLog As String = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(47, "btnDefeitemReceiPendiMarkasReceived", sLog)
+        Assert.Equal({"Are you sure you want to mark all the selected items as Received?", "Updated Successfully."}, lstMessages)
+        Assert.Contains("RepairOrderStatusUpdate pRepairOrderStatusChange={ItemID=1011 LastUpdatedUserID=1 ObjectID=101 RepairOrderStatus=1 OwnerID=1}", sLog)
+    End Sub
+
+End Class
