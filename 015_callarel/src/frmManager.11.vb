@@ -52,7 +52,7 @@ Partial Public Class frmManager
                 ' These nine queues share one layout, with small differences gated on the queue
                 ' inside. Sale_Return_Tampered is built here, while Sale_Tampered has its own
                 ' branch with IMEI and SIM columns.
-                Case CompanyDepartmentFunction.Sale_ReturnAuthorizationPending, CompanyDepartmentFunction.Sale_AuthorizationPending, CompanyDepartmentFunction.Sale_ValidatePending, CompanyDepartmentFunction.Sale_ValidateFailed, CompanyDepartmentFunction.Sale_ItemDespatched, CompanyDepartmentFunction.Sale_DealerOrder_Backorder, CompanyDepartmentFunction.Sale_ToBeAudited, CompanyDepartmentFunction.Sale_DownloadNow, CompanyDepartmentFunction.Sale_Return_Tampered
+                Case CompanyDepartmentFunction.Sale_ReturnAuthorizationPending, CompanyDepartmentFunction.Sale_AuthorizationPending, CompanyDepartmentFunction.Sale_ValidatePending, CompanyDepartmentFunction.Sale_ValidateFailed, CompanyDepartmentFunction.Sale_ItemDespatched, CompanyDepartmentFunction.Sale_DealerOrder_Backorder, CompanyDepartmentFunction.Sale_ToBeAudited, CompanyDepartmentFunction.Sale_DownloadNow, CompanyDepartmentFunction.Sale_Return_Tampered, CompanyDepartmentFunction.Sale_Incomplete, CompanyDepartmentFunction.Sale_POPending, CompanyDepartmentFunction.Sale_CV2AVSPending, CompanyDepartmentFunction.Sale_QuotationPending, CompanyDepartmentFunction.Sale_IdentityPending, CompanyDepartmentFunction.Sale_RejectedSaleOrders, CompanyDepartmentFunction.Sale_RejectedSaleReturns, CompanyDepartmentFunction.Sale_CreditControlPending
                     ' Row headers, one selected row and full-row selection are set together here.
                     ' Where the bSelect check box is present, its cell values are independent of
                     ' which row is selected.
@@ -64,7 +64,7 @@ Partial Public Class frmManager
                         ' Only these four queues get the leading bSelect check box. In them
                         ' SaleOrderRef is the second column, while in the other five queues of
                         ' this group it is the first. Look columns up by name, not by position.
-                        If enCompanyDepartmentFunctionID = CompanyDepartmentFunction.Sale_ReturnAuthorizationPending OrElse enCompanyDepartmentFunctionID = CompanyDepartmentFunction.Sale_AuthorizationPending OrElse enCompanyDepartmentFunctionID = CompanyDepartmentFunction.Sale_ValidatePending OrElse enCompanyDepartmentFunctionID = CompanyDepartmentFunction.Sale_ValidateFailed Then
+                        If enCompanyDepartmentFunctionID = CompanyDepartmentFunction.Sale_ReturnAuthorizationPending OrElse enCompanyDepartmentFunctionID = CompanyDepartmentFunction.Sale_AuthorizationPending OrElse enCompanyDepartmentFunctionID = CompanyDepartmentFunction.Sale_ValidatePending OrElse enCompanyDepartmentFunctionID = CompanyDepartmentFunction.Sale_ValidateFailed OrElse enCompanyDepartmentFunctionID = CompanyDepartmentFunction.Sale_RejectedSaleOrders OrElse enCompanyDepartmentFunctionID = CompanyDepartmentFunction.Sale_RejectedSaleReturns OrElse enCompanyDepartmentFunctionID = CompanyDepartmentFunction.Sale_CreditControlPending Then
                             .Add(mCommon.AddDataGridViewColumn("", "bSelect", 25, DataGridViewContentAlignment.MiddleCenter, False, mCommon.GridColumnType.BoolColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, ContextMenuStrip1, True)) ' To select the checkbox
                         End If
                         .Add(mCommon.AddDataGridViewColumn("Sale Order Ref.", "SaleOrderRef", 150, DataGridViewContentAlignment.NotSet, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, ContextMenuStrip1, True))
@@ -180,7 +180,7 @@ Partial Public Class frmManager
                 ' Row headers off, multi-select on and the IsSelected check box let several orders
                 ' be ticked at once. This branch does not set pnlInnerBottom, so the panel stays
                 ' as the previous queue left it.
-                Case CompanyDepartmentFunction.Sale_AwaitingCourierConfirmation
+                Case CompanyDepartmentFunction.Sale_AwaitingCourierConfirmation, CompanyDepartmentFunction.Sale_CreditCheckPending, CompanyDepartmentFunction.CustomerService_ConnectionPending, CompanyDepartmentFunction.Equipment_Pending
                     With dgvDetails.Columns
                         dgvDetails.RowHeadersVisible = False ' For Row selection purpose
                         dgvDetails.MultiSelect = True ' For Row selection purpose
@@ -701,7 +701,7 @@ Partial Public Class frmManager
 
                 ' The pending and completed dealer return queues have the bSelect check box, but
                 ' the rejected queue does not. A Columns("bSelect") lookup there gives Nothing.
-                Case CompanyDepartmentFunction.Sale_DealerReturnAuthorizationPending
+                Case CompanyDepartmentFunction.Sale_DealerReturnAuthorizationPending, CompanyDepartmentFunction.Incomplete_Dealer_Returns, CompanyDepartmentFunction.Dealer_Return_Authorization_Pending
                     With dgvDetails.Columns
                         .Clear()
                         .Add(mCommon.AddDataGridViewColumn("", "bSelect", 25, DataGridViewContentAlignment.MiddleCenter, False, mCommon.GridColumnType.BoolColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, ContextMenuStrip1))
@@ -730,7 +730,7 @@ Partial Public Class frmManager
                     pnlInnerBottom.Visible = False
                 ' This layout matches the completed queue except that it has no check box column,
                 ' and the Employee column is headed Rejected Employee.
-                Case CompanyDepartmentFunction.Sale_DealerReturnAuthorizationRejected
+                Case CompanyDepartmentFunction.Sale_DealerReturnAuthorizationRejected, CompanyDepartmentFunction.Rejected_Dealer_Returns, CompanyDepartmentFunction.Dealer_Return_Receive_Pending
                     With dgvDetails.Columns
                         .Clear()
 
@@ -746,7 +746,7 @@ Partial Public Class frmManager
                     pnlInnerBottom.Visible = False
                 ' The key here is ConnectionID, not a sale order ID, so each row stands for a
                 ' connection. IsSelected is the check box column.
-                Case CompanyDepartmentFunction.Sale_DealerOrder_Lost
+                Case CompanyDepartmentFunction.Sale_DealerOrder_Lost, CompanyDepartmentFunction.Suspended_Connections
                     With dgvDetails.Columns
                         .Clear()
                         .Add(mCommon.AddDataGridViewColumn("", "IsSelected", 25, DataGridViewContentAlignment.MiddleCenter, False, mCommon.GridColumnType.BoolColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, ContextMenuStrip1))

@@ -307,17 +307,17 @@ Partial Public Class frmManager
         RepairOrderEntry
         RepairOutsourcing
         RepairSupplierReturns
-        ApproveSalesOrder
-        RejectedSalesOrder
-        RejectedSalesReturn
-        AuthorisePendingCancelledLocalCredit_New
-        AuthorisePendingCreditControl
-        RejectedCancelledLocalCredit
+        ApproveSalesOrder = Sale_AuthorizationPending
+        RejectedSalesOrder = Sale_RejectedSaleOrders
+        RejectedSalesReturn = Sale_RejectedSaleReturns
+        AuthorisePendingCancelledLocalCredit_New = Sale_AuthorizationPending
+        AuthorisePendingCreditControl = Sale_CreditControlPending
+        RejectedCancelledLocalCredit = RepairSupplierReturns + 1
         RejectedCancelledLocalCredit_New
-        IncompleteDealerReturns
-        AuthorisingPendingDealerReturns
-        RejectedDealerReturns
-        BackOrderAllocation
+        IncompleteDealerReturns = Incomplete_Dealer_Returns
+        AuthorisingPendingDealerReturns = Dealer_Return_Authorization_Pending
+        RejectedDealerReturns = Rejected_Dealer_Returns
+        BackOrderAllocation = RejectedCancelledLocalCredit_New + 1
         DespatchConfirmation
         AssignedToDespatch
         BackOrders

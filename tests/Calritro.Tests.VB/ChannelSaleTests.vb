@@ -288,4 +288,182 @@ Public Class ChannelSaleTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A new order on the B2B screen opened empty from the main window: the dealer picked in the
+    ''' customer search (btnCustomerSearch) and a product scanned by its barcode (txtScanItem) whose
+    ''' quantity is raised (btnIncreaseQty); Complete saves the order with that dealer and line.
+    ''' </summary>
+    <Fact>
+    Public Sub B2BSale_ADealerFromTheSearchAndAScannedProductAreSavedByComplete()
+        Dim dsServer As New DataSet("Server")
+        Dim tblFound As DataTable = Table(dsServer, "tblCustomerSearch", "CustomerID", "IsApproved,bActive,bDeleted,bOnStop", "OrganisationName,CustomerReference")
+        tblFound.ExtendedProperties("Methods") = "DealerSearchWithVatNumberForDisplay,DealerListForSale"
+        tblFound.Rows.Add(4, True, True, False, False, "Phones Direct", "DL-4")
+        Dim tblCount As DataTable = Table(dsServer, "tblCustomerSearch1", "RecordsCount")
+        tblCount.ExtendedProperties("Methods") = "DealerSearchWithVatNumberForDisplay"
+        tblCount.Rows.Add(1)
+        ' No order yet: the blank order and its lines.
+        Dim dsOrders As DataSet = OrderOnServer(3, 100D, 80D)
+        dsOrders.Tables("tblSaleOrder").Rows.Clear()
+        dsOrders.Tables("tblSaleOrderDetail").Rows.Clear()
+        dsOrders.Tables("tblSaleOrderDetail").Columns.Add("DealID", GetType(Integer))
+        For Each tbl As DataTable In dsOrders.Tables
+            dsServer.Tables.Add(tbl.Copy())
+        Next
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oSearch As Timer = WhenOpen("frmDealerSearch", Sub(frmSearch)
+                                                                frmSearch.Controls.Find("txtName", True)(0).Text = "Phones"
+                                                                CType(frmSearch.Controls.Find("btnSearch", True)(0), Button).PerformClick()
+                                                                CType(frmSearch.Controls.Find("btnSelect", True)(0), Button).PerformClick()
+                                                            End Sub)
+        Try
+            SignedIn(StartServer(dsServer, oLog, sDataFile), 3, 0D)
+            cSession.dsCache = New DataSet
+            Table(cSession.dsCache, "tblProduct", "ProductID", , "ProductCode,Name").Columns.Add("SellingPrice", GetType(Decimal))
+            cSession.dsCache.Tables("tblProduct").Rows.Add(5, "NOK100", "Nokia 100", 100D)
+            Table(cSession.dsCache, "tblProductBarcode", "ProductBarcodeID,ProductID", , "Barcode").Rows.Add(1, 5, "5012345")
+            Using oMain As New Form, frm As New callarel.frmSaleB2B
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+
+                CType(frm.Controls.Find("btnCustomerSearch", True)(0), Button).PerformClick()
+                Application.DoEvents()
+                Assert.Equal("Phones Direct", frm.Controls.Find("lnkCustomer", True)(0).Text)
+                Dim txtScan As TextBox = CType(frm.Controls.Find("txtScanItem", True)(0), TextBox)
+                txtScan.Text = "5012345"
+                GetType(callarel.frmSaleBase).GetMethod("txtScanItem_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {txtScan, New KeyEventArgs(Keys.Enter)})
+                CType(frm.Controls.Find("btnIncreaseQty", True)(0), Button).PerformClick()
+                Application.DoEvents()
+                Assert.True(txtScan.Text = "", String.Join(" | ", lstMessages))
+                CType(frm.Controls.Find("btnCompleteOrder", True)(0), Button).PerformClick()
+                Application.DoEvents()
+
+                Assert.True(lstMessages.Count = 1 AndAlso lstMessages(0).EndsWith(" is completed."), String.Join(" | ", lstMessages))
+                Assert.Contains("SaleOrderSave dsChanges=DataSet[tblSaleOrder(1),tblSaleOrderDetail(1)] ", oLog.ToString())
+                Dim dsSaved As DataSet = Common.oWS.SaleOrderDataList(0, "D1")
+                Dim drOrder As DataRow = dsSaved.Tables("tblSaleOrder").Rows(0)
+                Assert.Equal({4, 3, CInt(callarel.mCommon.SaleOrderStatus.CompletedOrder)}, {CInt(drOrder("CustomerID")), CInt(drOrder("ChannelID")), CInt(drOrder("SaleOrderStatusID"))})
+                Dim drLine As DataRow = dsSaved.Tables("tblSaleOrderDetail").Rows(0)
+                Assert.Equal({5, 2}, {CInt(drLine("ProductID")), CInt(drLine("Quantity"))})
+                Assert.Equal(200D, CDec(drLine("Total")))
+                frm.Close()
+            End Using
+        Finally
+            oSearch.Dispose()
+            oTimer.Dispose()
+            SignedOut(sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' An order of the channel opened on the screen (btnOpen): the sale search finds it by its
+    ''' reference and hands it back, and the screen shows it with its dealer and line.
+    ''' </summary>
+    <Fact>
+    Public Sub B2BSale_OpenShowsTheOrderPickedInTheSaleSearch()
+        Dim dsServer As DataSet = OrderOnServer(3, 100D, 80D)
+        Table(dsServer, "tblCustomer", "CustomerID", , "OrganisationName").Rows.Add(4, "Phones Direct")
+        Table(dsServer, "tblSalesOrderStatus", "SaleOrderStatusID", , "Name").Rows.Add(1, "Incomplete")
+        Table(dsServer, "tblSite", "SiteID", , "Name").Rows.Add(1, "Head Office")
+        Table(dsServer, "tblEmployee", "EmployeeID", , "FullName").Rows.Add(1, "Admin User")
+        Dim tblSearch As DataTable = Table(dsServer, "tblSaleOrderSearch", "SaleOrderID,SaleOrderStatusID,SaleOrderTypeID,ChannelID", , "SaleOrderRef,CustomerName,OrderStatus,Channel,UserName,InvoiceReference")
+        tblSearch.ExtendedProperties("Methods") = "SaleOrderSearchChannelByteWithNoteforAllType"
+        tblSearch.Rows.Add(42, 1, 1, 3, "SO42", "Phones Direct", "Incomplete", "B2B", "Admin User", "")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oSearch As Timer = WhenOpen("frmSaleSearchForChannels", Sub(frmSearch)
+                                                                         frmSearch.Controls.Find("txtSaleRef", True)(0).Text = "SO42"
+                                                                         CType(frmSearch.Controls.Find("btnSearch", True)(0), Button).PerformClick()
+                                                                         ' The order ticked in the list.
+                                                                         CType(CType(frmSearch.Controls.Find("dgvDetails", True)(0), DataGridView).Rows(0).DataBoundItem, DataRowView).Row("bSelect") = True
+                                                                         CType(frmSearch.Controls.Find("btnSelect", True)(0), Button).PerformClick()
+                                                                         ' A search that did not hand the order back is closed, so the test fails rather than waits.
+                                                                         If frmSearch.Visible Then frmSearch.Close()
+                                                                     End Sub)
+        Try
+            SignedIn(StartServer(dsServer, oLog, sDataFile), 3, 0D)
+            cSession.ChannelList = New DataSet
+            Table(cSession.ChannelList, "tblChannel", "ChannelID", "AllowQuickModeSales", "Name").Rows.Add(3, False, "B2B")
+            Using oMain As New Form, frm As New callarel.frmSaleB2B
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                CType(frm.Controls.Find("btnOpen", True)(0), Button).PerformClick()
+                Application.DoEvents()
+
+                Assert.True(lstMessages.Count = 0, String.Join(" | ", lstMessages))
+                Assert.Matches("SaleOrderSearchChannelByteWithNoteforAllType sSaleOrderRef=SO42 .* ChannelID=3 ", oLog.ToString())
+                Assert.Equal("SO42", frm.Controls.Find("lblSaleNo", True)(0).Text)
+                Assert.Equal("Phones Direct", frm.Controls.Find("lnkCustomer", True)(0).Text)
+                Assert.Equal(1, CType(frm.Controls.Find("dgvSaleOrderDetail", True)(0), DataGridView).Rows.Count)
+                Assert.True(frm.Controls.Find("btnCompleteOrder", True)(0).Enabled)
+                frm.Close()
+            End Using
+        Finally
+            oSearch.Dispose()
+            oTimer.Dispose()
+            cSession.ChannelList = Nothing
+            SignedOut(sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The order opened on the call centre screen cancelled (btnCancel, confirmed, by a user with the
+    ''' cancel right, for an order the server may cancel) through the service; it can then be
+    ''' completed no more, and Close (btnClose) closes the screen.
+    ''' </summary>
+    <Fact>
+    Public Sub CallCentreSale_CancelCancelsTheOpenOrderOnTheServerAndCloseClosesTheScreen()
+        Dim dsServer As DataSet = OrderOnServer(2, 100D, 80D)
+        ' The server's answers: the user may cancel, and the order may be cancelled.
+        Table(dsServer, "tblAnswer", "AnswerID", "AccessPermited,SaleOrderCancelValidate,SaleOrderCancel").Rows.Add(1, True, True, True)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim lstMessages As New List(Of String)
+        ' Each box answered Yes (the cancel's confirmation) and its text kept.
+        Dim oTimer As New Timer With {.Interval = 100}
+        AddHandler oTimer.Tick, Sub()
+                                    For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                        Dim fText As FieldInfo = oBox.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                        lstMessages.Add(If(fText Is Nothing, oBox.Text, CStr(fText.GetValue(oBox))))
+                                        oBox.DialogResult = DialogResult.Yes
+                                        oBox.Close()
+                                    Next
+                                End Sub
+        oTimer.Start()
+        Try
+            SignedIn(StartServer(dsServer, oLog, sDataFile), 2, 0D)
+            Using oMain As New Form, frm As New callarel.frmSaleCallCentre
+                frm.SaleOrderID = 42
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Dim btnComplete As Button = CType(frm.Controls.Find("btnCompleteOrder", True)(0), Button)
+                Assert.True(btnComplete.Enabled, String.Join(" | ", lstMessages))
+
+                CType(frm.Controls.Find("btnCancel", True)(0), Button).PerformClick()
+                Application.DoEvents()
+                Assert.Contains("SaleOrderCancel iSaleOrderID=42 ", oLog.ToString())
+                Assert.Contains("Sale order cancelled.", lstMessages)
+                Assert.False(btnComplete.Enabled)
+
+                CType(frm.Controls.Find("btnClose", True)(0), Button).PerformClick()
+                Application.DoEvents()
+                Assert.False(frm.Visible)
+            End Using
+        Finally
+            oTimer.Dispose()
+            SignedOut(sDataFile)
+        End Try
+    End Sub
+
 End Class
