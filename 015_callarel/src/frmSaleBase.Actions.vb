@@ -154,6 +154,11 @@ Partial Public Class frmSaleBase
             Dim dTotal As Decimal = 0
             If dtSaleOrder IsNot Nothing AndAlso dtSaleOrder.Rows.Count > 0 AndAlso dtSaleOrder.Columns.Contains("Total") AndAlso Not IsDBNull(dtSaleOrder.Rows(0)("Total")) Then dTotal = CDec(dtSaleOrder.Rows(0)("Total"))
             Dim frm As New frmCustomerPayment(CType(miSaleOrderChannel, mCommon.SaleOrderChannel), mCommon.DocumentType.CustomerPayments, Nothing, iCustomerID, Math.Round(dTotal * mdExchangeRate, 2), CStr(miSaleOrderID))
+            ' As the till hands it its sale: the order's payments (the screen adds to a copy of them) and the order they are for.
+            frm.Payment = ds.Tables("tblPayment")
+            frm.PaymentCard = ds.Tables("tblPaymentCard")
+            frm.TotalAmount = Math.Round(dTotal * mdExchangeRate, 2)
+            frm.SaleOrderID = miSaleOrderID
             frm.SalestarOwner = Me
             frm.StartPosition = FormStartPosition.CenterParent
             frm.ShowDialog()

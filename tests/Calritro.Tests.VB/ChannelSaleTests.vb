@@ -466,4 +466,131 @@ Public Class ChannelSaleTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A product added to a new B2B order through Browse (btnBrowse): the product search finds it
+    ''' on the server, and the product ticked there comes back to the screen as a line.
+    ''' </summary>
+    <Fact>
+    Public Sub B2BSale_AProductTickedInTheBrowseSearchIsAddedAsALine()
+        Dim dsServer As DataSet = OrderOnServer(3, 100D, 80D)
+        dsServer.Tables("tblSaleOrder").Rows.Clear()
+        dsServer.Tables("tblSaleOrderDetail").Rows.Clear()
+        dsServer.Tables("tblSaleOrderDetail").Columns.Add("DealID", GetType(Integer))
+        ' The search's lookups: suppliers, networks and departments led by their "All" rows, and a category (the search adds its "All").
+        For Each sLookUp As String In {"tblSupplier,SupplierID,0,<< All >>", "tblNetwork,NetworkID,0,<< All >>", "tblDepartment,DepartmentID,0,<< All >>", "tblProductCategory,ProductCategoryID,1,Handsets"}
+            Dim sParts() As String = sLookUp.Split(","c)
+            Dim tblLookUp As DataTable = Table(dsServer, sParts(0), sParts(1), , "Name")
+            tblLookUp.ExtendedProperties("Methods") = "ProductSearchForChannelsLookUp"
+            tblLookUp.Rows.Add(CInt(sParts(2)), sParts(3))
+        Next
+        Dim tblFound As DataTable = Table(dsServer, "tblProductSearch", "ProductID,ProductTypeID,QtyInStock", "bIntangible", "ProductCode,Name")
+        tblFound.ExtendedProperties("Methods") = "ProductSearchChannelByte"
+        tblFound.Columns.Add("SellingPrice", GetType(Decimal))
+        tblFound.Columns.Add("CostPrice", GetType(Decimal))
+        tblFound.Rows.Add(5, 0, 3, False, "NOK100", "Nokia 100", 100D, 80D)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oSearch As Timer = WhenOpen("frmProductSearchForChannels", Sub(frmSearch)
+                                                                            frmSearch.Controls.Find("txtProductCode", True)(0).Text = "NOK100"
+                                                                            CType(frmSearch.Controls.Find("btnSearch", True)(0), Button).PerformClick()
+                                                                            CType(CType(frmSearch.Controls.Find("dgvDetails", True)(0), DataGridView).Rows(0).DataBoundItem, DataRowView).Row("Selected") = True
+                                                                            CType(frmSearch.Controls.Find("btnSelect", True)(0), Button).PerformClick()
+                                                                            If frmSearch.Visible Then frmSearch.Close()
+                                                                        End Sub)
+        Try
+            SignedIn(StartServer(dsServer, oLog, sDataFile), 3, 0D)
+            cSession.dsCache = New DataSet
+            Dim tblProduct As DataTable = Table(cSession.dsCache, "tblProduct", "ProductID", , "ProductCode,Name")
+            tblProduct.Columns.Add("SellingPrice", GetType(Decimal))
+            tblProduct.Columns.Add("RetailPrice", GetType(Decimal))
+            tblProduct.Rows.Add(5, "NOK100", "Nokia 100", 100D, 100D)
+            Table(cSession.dsCache, "tblProductPrice", "ProductID").Columns.Add("RetailPrice", GetType(Decimal))
+            Using oMain As New Form, frm As New callarel.frmSaleB2B
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                CType(frm.Controls.Find("btnBrowse", True)(0), Button).PerformClick()
+                Application.DoEvents()
+
+                Assert.True(lstMessages.Count = 0, String.Join(" | ", lstMessages))
+                Assert.Matches("ProductSearchChannelByte .*sProductCode=NOK100 ", oLog.ToString())
+                Dim dgvLines As DataGridView = CType(frm.Controls.Find("dgvSaleOrderDetail", True)(0), DataGridView)
+                Assert.Equal(1, dgvLines.Rows.Count)
+                Assert.Equal(5, CInt(CType(dgvLines.Rows(0).DataBoundItem, DataRowView)("ProductID")))
+                frm.Close()
+            End Using
+        Finally
+            oSearch.Dispose()
+            oTimer.Dispose()
+            SignedOut(sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A cash payment taken for the order opened on the B2B screen (btnPayment): the payment screen
+    ''' adds it (Cash, amount, OK) and saves it (Save) on the server for the order's dealer, and the
+    ''' sale screen, still open, holds the payment taken.
+    ''' </summary>
+    <Fact>
+    Public Sub B2BSale_APaymentTakenThroughPaymentIsSavedAndComesBackToTheSaleScreen()
+        Dim dsServer As DataSet = OrderOnServer(3, 100D, 80D)
+        Dim tblPayment As DataTable = Table(dsServer, "tblPayment", "PaymentID,PaymentMethodID,SaleOrderID,SiteID,WorkstationID,ShiftID,EmployeeID,CustomerID,PaymentTypeID,PaymentLedgerTypeID,CurrencyID,CreatedEmployeeID,IsRefund", , "PaymentMethod,Reference,Comment,CurrencySymbol,ExternalReference")
+        For Each sColumn As String In {"Amount", "TotalAmountAllocated", "ExchangeRate"}
+            tblPayment.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        tblPayment.Columns.Add("PaymentDate", GetType(Date))
+        ' A new payment has no ID until the server saves it.
+        tblPayment.PrimaryKey = Nothing
+        tblPayment.Columns("PaymentID").AllowDBNull = True
+        ' The order comes with its payments (none yet), as the till's order does.
+        tblPayment.ExtendedProperties("Methods") = "SaleOrderDataList"
+        Table(dsServer, "tblPaymentCard", "PaymentCardID,PaymentID,CardTypeID", , "CardNumber").ExtendedProperties("Methods") = "SaleOrderDataList"
+        Table(dsServer, "tblCustomer", "CustomerID", , "OrganisationName").Columns.Add("LastAccountStatementPrintDate", GetType(Date))
+        dsServer.Tables("tblCustomer").Rows.Add(4, "Phones Direct")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oPayment As Timer = WhenOpen("frmCustomerPayment", Sub(frmPay)
+                                                                   CType(frmPay.Controls.Find("btnCash", True)(0), RadioButton).PerformClick()
+                                                                   frmPay.Controls.Find("txtCashAmount", True)(0).Text = "150"
+                                                                   CType(frmPay.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                                                                   CType(frmPay.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                                                                   If frmPay.Visible Then frmPay.Close()
+                                                               End Sub)
+        Try
+            SignedIn(StartServer(dsServer, oLog, sDataFile), 3, 0D)
+            cSession.LoggedInSite.Tables("tblSite").Columns.Add("bIsPaymentIntegration", GetType(Boolean)).DefaultValue = False
+            cSession.LoggedInSite.Tables("tblSite").Rows(0)("bIsPaymentIntegration") = False
+            cSession.PaymentMethod = New DataSet
+            Table(cSession.PaymentMethod, "tblPaymentMethod", "PaymentMethodID", , "Name").Rows.Add(1, "Cash")
+            Using oMain As New Form, frm As New callarel.frmSaleB2B
+                frm.SaleOrderID = 42
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                CType(frm.Controls.Find("btnPayment", True)(0), Button).PerformClick()
+                Application.DoEvents()
+
+                Assert.True(lstMessages.Count = 0, String.Join(" | ", lstMessages))
+                Assert.Matches("ReceiveMakePayments dsPayments=DataSet\[tblPayment\(1\),tblPaymentCard\(0\)\] .*CustomerID=4 ", oLog.ToString())
+                Dim drSaved As DataRow = Common.oWS.PaymentList(0, "D1").Tables("tblPayment").Rows(0)
+                Assert.Equal({42, 1, 4}, {CInt(drSaved("SaleOrderID")), CInt(drSaved("PaymentMethodID")), CInt(drSaved("CustomerID"))})
+                Assert.Equal(150D, CDec(drSaved("Amount")))
+                Assert.True(frm.Visible)
+                Assert.Equal(150D, CDec(frm.drPayments.Single()("Amount")))
+                frm.Close()
+            End Using
+        Finally
+            oPayment.Dispose()
+            oTimer.Dispose()
+            cSession.PaymentMethod = Nothing
+            SignedOut(sDataFile)
+        End Try
+    End Sub
+
 End Class
