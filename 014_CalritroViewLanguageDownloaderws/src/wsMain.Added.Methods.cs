@@ -2345,13 +2345,13 @@ namespace Calritro.View.Common.ws {
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/ProofReviewPendingList1", RequestElementName="ProofReviewPendingList1", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseElementName="ProofReviewPendingList1Response", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
         [System.Web.Services.WebMethodAttribute(MessageName="ProofReviewPendingList1")]
         [return: System.Xml.Serialization.XmlElementAttribute("ProofReviewPendingList1Result", DataType="base64Binary")]
-        public byte[] ProofReviewPendingList(int iSiteID, int iEmployeeID, int iReviewStatusID, System.DateTime dtSaleFromDate, int iProofReviewPendingID, int iChannelID, bool bShowOnlyInAdequate, string strDealerCode, int ProofReviewQuality) {
+        public byte[] ProofReviewPendingList(int iSiteID, int iEmployeeID, int iReviewStatusID, System.DateTime dtSaleFromDate, System.DateTime dtSaleToDate, int iChannelID, bool bShowOnlyInAdequate, string strDealerCode, int ProofReviewQuality) {
             object[] results = this.Invoke("ProofReviewPendingList1", new object[] {
                         iSiteID,
                         iEmployeeID,
                         iReviewStatusID,
                         dtSaleFromDate,
-                        iProofReviewPendingID,
+                        dtSaleToDate,
                         iChannelID,
                         bShowOnlyInAdequate,
                         strDealerCode,

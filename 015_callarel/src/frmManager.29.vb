@@ -196,7 +196,7 @@ Partial Public Class frmManager
     End Sub
 
     Private Sub tsmiWarehouse_OpenGrnInvoicePayment_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiWarehouse_OpenGrnInvoicePayment.Click, _
-                                                                                                                    btnWarehouse_SupplierInvoicePending_OpenGRN.Click, btnWarehouse_GRN.Click
+                                                                                                                    btnWarehouse_SupplierInvoicePending_OpenGRN.Click
         Try
             ' SelectGRN reads the current row, so an empty grid is skipped.
             If dgvDetails.Rows.Count > 0 Then

@@ -200,6 +200,26 @@ Partial Public Class frmManager
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Receives the current PO of the supplier delivery list: a new GRN of it (frmGRN, which goes
+    ''' straight to the outstanding order when the manager owns it).
+    ''' </summary>
+    Private Sub btnWarehouse_GRN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWarehouse_GRN.Click
+        Try
+            If dgvDetails.CurrentRow Is Nothing OrElse Not dgvDetails.Columns.Contains("PurchaseOrderID") Then
+                mCommon.MsgBox("No PO selected.", MsgBoxStyle.Information, msgTitle)
+                Exit Sub
+            End If
+            If FormLoaded("frmGRN") Then Exit Sub
+            Dim frm As New frmGRN(False)
+            frm.SalestarOwner = Me
+            frm.OutstandinExternal = dgvDetails.CurrentRow.Cells("PurchaseOrderID").Value
+            frm.Show()
+        Catch ex As Exception
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Exclamation, msgTitle)
+        End Try
+    End Sub
+
     ''' <summary>Raises the invoices of the ticked orders of the single invoice (requirement pending) list.</summary>
     Private Sub btnRequirementPending_RaiseInvoices_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRequirementPending_RaiseInvoices.Click, tsmiAccounts_RequirementsPending.Click
         Try

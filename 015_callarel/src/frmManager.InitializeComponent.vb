@@ -682,7 +682,7 @@ Partial Class frmManager
         Me.pnlTop.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlTop.Height = 34
         Me.pnlBottom.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.pnlBottom.Height = 44
+        Me.pnlBottom.Height = 52
         Me.pnlLeft.Dock = System.Windows.Forms.DockStyle.Left
         Me.pnlLeft.Width = 250
         Me.pnlCenter.Dock = System.Windows.Forms.DockStyle.Fill
@@ -1296,7 +1296,7 @@ Partial Class frmManager
         Me.pnlWarehouseOpenGrnInvoicePayment.Controls.Add(Me.btnWarehouse_SupplierInvoicePending_OpenGRN)
         Me.btnWarehouse_GRN.Location = New System.Drawing.Point(130, 6)
         Me.btnWarehouse_GRN.Size = New System.Drawing.Size(118, 34)
-        Me.pnlWarehouseOpenGrnInvoicePayment.Controls.Add(Me.btnWarehouse_GRN)
+        Me.pnlWarehousePOPending.Controls.Add(Me.btnWarehouse_GRN)
         Me.pnlWarehouseOpenGrnInvoicePayment.Tag = CInt(CompanyDepartmentFunction.Warehouse_SupplierInvoicePending)
         Me.pnlWarehouseOpenGrnInvoicePayment.Size = New System.Drawing.Size(254, 48)
         Me.FlowLayoutPanel1.Controls.Add(Me.pnlWarehouseOpenGrnInvoicePayment)
@@ -1340,10 +1340,10 @@ Partial Class frmManager
         Me.pnlDespatchCollectionPending.Height = 75
         Me.pnlInnerTop.Controls.Add(Me.pnlDespatchCollectionPending)
         Me.btnWarehouse_PO.Location = New System.Drawing.Point(6, 6)
-        Me.btnWarehouse_PO.Size = New System.Drawing.Size(118, 34)
+        Me.btnWarehouse_PO.Size = New System.Drawing.Size(90, 34)
         Me.pnlWarehousePOPending.Controls.Add(Me.btnWarehouse_PO)
         Me.pnlWarehousePOPending.Tag = CInt(CompanyDepartmentFunction.Warehouse_POApprovalPending)
-        Me.pnlWarehousePOPending.Size = New System.Drawing.Size(130, 48)
+        Me.pnlWarehousePOPending.Size = New System.Drawing.Size(225, 48)
         Me.FlowLayoutPanel1.Controls.Add(Me.pnlWarehousePOPending)
         Me.txtinvoicereference.Location = New System.Drawing.Point(6, 6)
         Me.txtinvoicereference.Size = New System.Drawing.Size(120, 21)
@@ -2716,7 +2716,7 @@ Partial Class frmManager
         Me.pnlInnerTop.Controls.Add(Me.btnHideFilter)
         Me.pnlInnerCenter.Controls.Add(Me.dgvDetails)
         Me.pnlInnerBottom.Controls.Add(Me.chkSelectAll)
-        Me.pnlInnerBottom.Controls.Add(Me.FlowLayoutPanel1)
+        Me.pnlBottom.Controls.Add(Me.FlowLayoutPanel1)
         Me.pnlLeft.Controls.Add(Me.GroupBox2)
         Me.pnlLeft.Controls.Add(Me.lvwState)
         Me.pnlTop.Controls.Add(Me.tsSaleOrder)
@@ -2727,7 +2727,10 @@ Partial Class frmManager
         Me.pnlTop.Controls.Add(Me.ComboBox2)
         Me.pnlBottom.Controls.Add(Me.btnClose)
         Me.pnlInnerCenter.Controls.Add(Me.dgvDetails)
-        Me.pnlInnerBottom.Controls.Add(Me.FlowLayoutPanel1)
+        Me.pnlBottom.Controls.Add(Me.FlowLayoutPanel1)
+        ' The state's action buttons sit in the bottom bar beside Close: CreateGridColumn hides
+        ' pnlInnerBottom for lists whose actions are among them.
+        Me.FlowLayoutPanel1.BringToFront()
         Me.pnlInnerBottom.Controls.Add(Me.chkSelectAll)
         Me.pnlLeft.Controls.Add(Me.lvwState)
         Me.pnlLeft.Controls.Add(Me.GroupBox2)

@@ -475,6 +475,8 @@ namespace CalritroServices
                 bool listed = ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName);
                 // "-Method" in Methods keeps a table out of that method's answer though its name occurs in it (tblShift: -ShiftLastSelect).
                 if (((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains("-" + methodName)) continue;
+                // A table under a number that names its methods (tblSaleOrderSearch1) is those methods' list alone.
+                if (!listed && table.TableName != table.TableName.TrimEnd("0123456789".ToCharArray()) && table.ExtendedProperties["Methods"] is string) continue;
                 if (!listed && !(table.TableName.StartsWith("tbl") && methodName.Contains(table.TableName.Substring(3).TrimEnd("0123456789".ToCharArray())))
                     && !(sentNames != null && sentNames.Contains(table.TableName))) continue;
                 DataTable result = table.Copy();
@@ -483,6 +485,17 @@ namespace CalritroServices
                     foreach (DataRow row in result.Rows)
                         foreach (DataColumn column in result.Columns)
                             if (saved.ContainsKey(column.ColumnName)) row[column] = saved[column.ColumnName];
+            }
+            // A table a method's Methods names under a number (tblSaleOrderSearch1) is that method's list of the table of its name
+            // less the number (a server list of other columns, with its tick column bSelect), and answers in its stead where
+            // that table comes only by its name (one the method names too stays, with its numbered companion).
+            foreach (DataTable table in answer.Tables.Cast<DataTable>().ToList())
+            {
+                string plain = table.TableName.TrimEnd("0123456789".ToCharArray());
+                if (plain == table.TableName || !((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName)) continue;
+                if (answer.Tables.Contains(plain) && ((answer.Tables[plain].ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName)) continue;
+                if (answer.Tables.Contains(plain)) answer.Tables.Remove(plain);
+                table.TableName = plain;
             }
             // A table whose Relation property names its parent (SaleToDetail:tblSaleByWarehouseStatus.SaleOrderID, a list and its
             // detail rows) comes related to it, by the column of that name, when both are answered.

@@ -140,4 +140,19 @@ Partial Public Class MainTests
         Assert.Matches("DealerReturnListForManagerByte .* iProductCategoryID=1 ", oLog.ToString())
     End Sub
 
+    ''' <summary>
+    ''' Requirement pending (single invoice orders): the server's list carries its tick column; the
+    ''' ticked order's invoice is raised (CreateInvoicesForSaleOrder) and the list read again.
+    ''' </summary>
+    <Fact>
+    Public Sub Manager_RequirementPending_RaisesTheTickedOrdersInvoice()
+        Dim lstMessages As New List(Of String)
+        Dim oLog As New StringWriter
+        RunManagerState(30, "bSelect", lstMessages, oLog, Sub(frm) Click(frm, "btnRequirementPending_RaiseInvoices"), "CreateInvoicesForSaleOrder")
+        Assert.Equal({"Successfully updated."}, lstMessages.Take(1))
+        Dim sLog As String = oLog.ToString()
+        Assert.Contains("CreateInvoicesForSaleOrder ", sLog)
+        Assert.Contains("SingleInvoiceSaleOrderSearch ", sLog.Substring(sLog.IndexOf("CreateInvoicesForSaleOrder")))
+    End Sub
+
 End Class

@@ -174,4 +174,17 @@ Partial Public Class MainTests
         Assert.Contains("RepairOrderStatusUpdate pRepairOrderStatusChange={ItemID=1011 LastUpdatedUserID=1 ObjectID=101 RepairOrderStatus=1 OwnerID=1}", sLog)
     End Sub
 
+    ''' <summary>
+    ''' PO supplier delivery pending: the Grn button receives the current PO in a new GRN (frmGRN, which
+    ''' reads that order).
+    ''' </summary>
+    <Fact>
+    Public Sub POSupplierDeliveryPending_GrnReceivesTheCurrentPO()
+        Dim sLog As String = Nothing
+        Dim lstForms As New List(Of String)
+        ClickOnManagerState(19, "btnWarehouse_GRN", sLog, lstForms)
+        Assert.Contains("frmGRN", lstForms)
+        Assert.Contains("PurchaseOrderSelect PurchaseOrderID=61 ", sLog)
+    End Sub
+
 End Class
