@@ -163,6 +163,7 @@ namespace CalritroServices
                 if (!method.Name.EndsWith("Validate"))
                     foreach (DataSet data in values.Values.OfType<DataSet>().Concat(values.Values.OfType<byte[]>().Select(Decompress).Where(data => data != null)))
                         heldRows += MergeIntoHeld(data, saved);
+                string valueName = method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name;
                 if (method.Name == "EmployeeLoginWithLocking")
                     result = EmployeeLogin(values);
                 else if (customerSave)
@@ -177,11 +178,11 @@ namespace CalritroServices
                     result = Compress(OfRecord(TablesNamedIn(method.Name), method.Name, values));
                 else if (method.ReturnType == typeof(object[]))
                     result = CombinedAnswer(method.Name);
-                else if ((method.ReturnType == typeof(int) || method.ReturnType == typeof(bool)) && heldRows > 0 && HeldValue(method.Name, method.ReturnType) == null)
+                else if ((method.ReturnType == typeof(int) || method.ReturnType == typeof(bool)) && heldRows > 0 && HeldValue(valueName, method.ReturnType) == null)
                     // A save answering a number or a flag (SaleOrderDetailSaveWarehouseStatus, UpdateInvoiceStatusID) answers the rows it held.
                     result = Convert.ChangeType(heldRows, method.ReturnType);
                 else
-                    result = HeldValue(method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name, method.ReturnType) ?? HeldObjects(method.ReturnType, values.Values, method.Name) ?? Empty(method.ReturnType);
+                    result = HeldValue(valueName, method.ReturnType) ?? HeldObjects(method.ReturnType, values.Values, method.Name) ?? Empty(method.ReturnType);
                 // A ByRef value (a save's success flag) named like a column of a held table the method answers takes its first row's value.
                 foreach (ParameterInfo parameter in parameters.Where(parameter => parameter.ParameterType.IsByRef))
                     foreach (DataTable table in heldData.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name)
