@@ -31,11 +31,15 @@ Partial Public Class MainTests
     ''' <summary>
     ''' The manager window on the stand-in (data.xml) listing iState alone: the state is selected, the
     ''' first row of its list ticked and made current, and sButton clicked; each message box is kept and
-    ''' answered (Yes to a question), each screen opened is noted by type and let go. Returns the boxes;
-    ''' sLog gets the stand-in's calls and lstForms the screens.
+    ''' answered (Yes to a question); each screen opened is let show for a second, noted by type in
+    ''' lstForms, its controls' texts kept in sShown, and let go (the boxes of its closing are not
+    ''' kept). A server that carries sDoneMethod out
+    ''' answers it True (the stand-in's value of a column named after the method). Returns the boxes;
+    ''' sLog gets the stand-in's calls.
     ''' </summary>
-    Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing) As List(Of String)
-        Dim dsServer As DataSet = MainWindowData({127, 1029, 2005}, False)
+    Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing) As List(Of String)
+        Dim dsServer As DataSet = MainWindowData({62, 127, 151, 1029, 1030, 1114, 1115, 2005, 10031}, False)
+        If sDoneMethod <> "" Then dsServer.Tables.Add("Done").Columns.Add(sDoneMethod, GetType(Boolean)).Table.Rows.Add(True)
         Dim tblStates As DataTable = dsServer.Tables("tblManagerSummary")
         tblStates.Rows.Clear()
         tblStates.Rows.Add(iState, 2, "Warehouse", "State " & iState, "", "1 item")
@@ -44,8 +48,17 @@ Partial Public Class MainTests
         Dim oLog As New StringWriter
         Dim oOut As TextWriter = Console.Out
         Dim lstMessages As New List(Of String)
-        Dim oSeen As New List(Of Form)
+        Dim oShown As New Text.StringBuilder
+        Dim dicSeen As New Dictionary(Of Form, Integer)
+        Dim bLetGo As Boolean = False
         Dim frm As callarel.frmManager = Nothing
+        Dim CollectTexts As Action(Of Control) = Nothing
+        CollectTexts = Sub(c As Control)
+                           oShown.Append(c.Text).Append("|")
+                           For Each cChild As Control In c.Controls
+                               CollectTexts(cChild)
+                           Next
+                       End Sub
         Dim oTimer As New Timer With {.Interval = 100}
         AddHandler oTimer.Tick, Sub()
                                     For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -53,13 +66,22 @@ Partial Public Class MainTests
                                         If oForm.GetType().Name.Contains("MessageBox") Then
                                             Dim fText As FieldInfo = oForm.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
                                             Dim sText As String = If(fText Is Nothing, oForm.Text, CStr(fText.GetValue(oForm)))
-                                            lstMessages.Add(sText)
+                                            If Not bLetGo Then lstMessages.Add(sText)
                                             oForm.DialogResult = If(sText.Contains("?"), DialogResult.Yes, DialogResult.OK)
                                             oForm.Close()
-                                        ElseIf Not oSeen.Contains(oForm) Then
-                                            oSeen.Add(oForm)
-                                            If lstForms IsNot Nothing Then lstForms.Add(oForm.GetType().Name)
-                                            oForm.Dispose()
+                                        ElseIf Not dicSeen.ContainsKey(oForm) Then
+                                            dicSeen(oForm) = 0
+                                        ElseIf dicSeen(oForm) >= 0 Then
+                                            ' Let go once it has shown for a second with no box over it.
+                                            dicSeen(oForm) += 1
+                                            If dicSeen(oForm) >= 10 Then
+                                                dicSeen(oForm) = -1
+                                                bLetGo = True
+                                                If lstForms IsNot Nothing Then lstForms.Add(oForm.GetType().Name)
+                                                oShown.Append(oForm.GetType().Name).Append(":")
+                                                CollectTexts(oForm)
+                                                oForm.Dispose()
+                                            End If
                                         End If
                                     Next
                                 End Sub
@@ -84,7 +106,7 @@ Partial Public Class MainTests
             dgv.Rows(0).Selected = True
             Dim oButton As Object = GetType(callarel.frmManager).GetField("_" & sButton, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm)
             GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
-            Wait(1)
+            Wait(2)
         Finally
             oTimer.Dispose()
             Console.SetOut(oOut)
@@ -97,6 +119,7 @@ Partial Public Class MainTests
             SignOutOfTheSession()
         End Try
         sLog = oLog.ToString()
+        sShown = oShown.ToString()
         Return lstMessages
     End Function
 
