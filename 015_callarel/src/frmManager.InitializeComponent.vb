@@ -1728,6 +1728,7 @@ Partial Class frmManager
         Me.pnlAllocate.Controls.Add(Me.cmbFulfillment)
         Me.pnlAllocate.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlAllocate.Height = 48
+        Me.pnlAllocate.Visible = False
         Me.pnlInnerTop.Controls.Add(Me.pnlAllocate)
         Me.btnSaleOrderFulfilment.Location = New System.Drawing.Point(6, 6)
         Me.btnSaleOrderFulfilment.Size = New System.Drawing.Size(118, 34)
@@ -1911,6 +1912,7 @@ Partial Class frmManager
         Me.pnlExport.Controls.Add(Me.rbnAll)
         Me.pnlExport.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlExport.Height = 48
+        Me.pnlExport.Visible = False
         Me.pnlInnerTop.Controls.Add(Me.pnlExport)
         Me.txtDisplayRecords.Location = New System.Drawing.Point(6, 6)
         Me.txtDisplayRecords.Size = New System.Drawing.Size(60, 21)
@@ -2011,6 +2013,7 @@ Partial Class frmManager
         Me.pnlDealerApprovalButton.Controls.Add(Me.lblDealerCategory3)
         Me.pnlDealerApprovalButton.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlDealerApprovalButton.Height = 75
+        Me.pnlDealerApprovalButton.Visible = False
         Me.pnlInnerTop.Controls.Add(Me.pnlDealerApprovalButton)
         Me.btnWarehouse_PickListPending_UndoAllocate.Location = New System.Drawing.Point(6, 6)
         Me.btnWarehouse_PickListPending_UndoAllocate.Size = New System.Drawing.Size(118, 34)
@@ -2476,6 +2479,7 @@ Partial Class frmManager
         Me.pnlProofReviewPendingAdvance.Controls.Add(Me.Label51)
         Me.pnlProofReviewPendingAdvance.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlProofReviewPendingAdvance.Height = 75
+        Me.pnlProofReviewPendingAdvance.Visible = False
         Me.pnlInnerTop.Controls.Add(Me.pnlProofReviewPendingAdvance)
         Me.Label60.AutoSize = True
         Me.Label60.Location = New System.Drawing.Point(6, 9)
@@ -2620,6 +2624,7 @@ Partial Class frmManager
         Me.pnlIdentityCheck.Controls.Add(Me.cmbDealerCategory4)
         Me.pnlIdentityCheck.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlIdentityCheck.Height = 48
+        Me.pnlIdentityCheck.Visible = False
         Me.pnlInnerTop.Controls.Add(Me.pnlIdentityCheck)
         Me.lblExpiry.AutoSize = True
         Me.lblExpiry.Location = New System.Drawing.Point(6, 9)

@@ -13,9 +13,14 @@ Partial Public Class MainTests
 
     ''' <summary>
     ''' The manager window as the main window opens it, once its background load has set the
-    ''' employee's rights and the server's lists in cSession (frmMain.12's BackgroundWorker2).
+    ''' employee's rights, the server's lists and the product cache in cSession (frmMain.12's
+    ''' BackgroundWorker2).
     ''' </summary>
     Private Shared Function OpenManagerAsMainDoes(ByVal dsServer As DataSet) As callarel.frmManager
+        cSession.dsCache = New DataSet
+        For Each sName As String In {"tblProduct", "tblProductBarcode", "tblTrackableItem", "tblProductClassTracking", "tblProductClass"}
+            cSession.dsCache.Tables.Add(sName)
+        Next
         cSession.EmployeeFunction = New DataSet
         cSession.EmployeeFunction.Tables.Add(dsServer.Tables("tblEmployeeFunction").Copy())
         cSession.SupplierList = New DataSet
@@ -116,6 +121,7 @@ Partial Public Class MainTests
             cSession.EmployeeFunction = Nothing
             cSession.SupplierList = Nothing
             cSession.LocationList = Nothing
+            cSession.dsCache = Nothing
             SignOutOfTheSession()
         End Try
         sLog = oLog.ToString()
