@@ -124,7 +124,7 @@ Public Class frmProductCommissionSetup
                     ' A category with no department is stored under DepartmentID 0. It is
                     ' therefore listed only in the unfiltered list, never under a specific
                     ' department.
-                    drProductCategory("DepartmentID") = IIf(Not productCategory.ProductDepartment Is Nothing, productCategory.ProductDepartment.ObjectID, 0)
+                    drProductCategory("DepartmentID") = If(Not productCategory.ProductDepartment Is Nothing, productCategory.ProductDepartment.ObjectID, 0)
                     dtProductCategory.Rows.Add(drProductCategory)
                 Next
             End If

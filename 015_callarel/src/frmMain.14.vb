@@ -470,7 +470,9 @@ Partial Public Class frmMain
             End If
         Else
             ' Outside tabbed mode this form must have a parent form for this check to run.
-            If Me.ParentForm.OwnedForms.Length > 0 Then
+            ' Under Mono a message box that has closed stays among its owner's owned forms: only
+            ' the forms still shown count.
+            If Me.ParentForm.OwnedForms.Count(Function(f) f.Visible) > 0 Then
                 mCommon.MsgBox("sign out not allowed while screens are still open.", MsgBoxStyle.OkOnly, Nothing)
                 Exit Sub
             End If

@@ -480,7 +480,7 @@ Partial Public Module mCommon
                 dsSiteChannels.Tables(0).TableName = "tblSiteChannel"
 
                 Dim dsRepackagesAndHoldingSites As DataSet = oWS.CustomizableReportSiteChannelList(siteID, cSession.DealerCode)
-                dsSiteChannels.Merge(dsRepackagesAndHoldingSites.Tables(0))
+                dsSiteChannels.Merge(dsRepackagesAndHoldingSites)
                 ' The session's site channel set is replaced on every call that finds channel
                 ' rows, including calls that return the unfiltered list.
                 cSession.dsSiteChannels = dsSiteChannels

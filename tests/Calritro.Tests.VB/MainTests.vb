@@ -244,6 +244,7 @@ Public Class MainTests
 
     Private Shared Sub SignOutOfTheSession()
         Common.oWS = Nothing
+        Common.oWsExternalUtilityAPI = Nothing
         cSession.ServerPath = Nothing
         cSession.ClearStaticVariables()
         cSession.SystemSettings = Nothing

@@ -13,14 +13,11 @@ Partial Public Class MainTests
 
     ''' <summary>
     ''' The manager window as the main window opens it, once its background load has set the
-    ''' employee's rights, the server's lists and the product cache in cSession (frmMain.12's
+    ''' employee's rights, the server's lists and the sale cache in cSession (frmMain.12's
     ''' BackgroundWorker2).
     ''' </summary>
     Private Shared Function OpenManagerAsMainDoes(ByVal dsServer As DataSet) As callarel.frmManager
-        cSession.dsCache = New DataSet
-        For Each sName As String In {"tblProduct", "tblProductBarcode", "tblTrackableItem", "tblProductClassTracking", "tblProductClass"}
-            cSession.dsCache.Tables.Add(sName)
-        Next
+        callarel.mCommon.SaleInitialDataList()
         cSession.EmployeeFunction = New DataSet
         cSession.EmployeeFunction.Tables.Add(dsServer.Tables("tblEmployeeFunction").Copy())
         cSession.SupplierList = New DataSet
@@ -39,11 +36,12 @@ Partial Public Class MainTests
     ''' answered (Yes to a question); each screen opened is let show for a second, noted by type in
     ''' lstForms, its controls' texts kept in sShown, and let go (the boxes of its closing are not
     ''' kept). A server that carries sDoneMethod out
-    ''' answers it True (the stand-in's value of a column named after the method). Returns the boxes;
-    ''' sLog gets the stand-in's calls.
+    ''' answers it True (the stand-in's value of a column named after the method); iSettingOn is a
+    ''' system setting turned on. Returns the boxes; sLog gets the stand-in's calls.
     ''' </summary>
-    Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing) As List(Of String)
+    Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal iSettingOn As Integer = 0) As List(Of String)
         Dim dsServer As DataSet = MainWindowData({62, 127, 151, 1029, 1030, 1114, 1115, 2005, 10031}, False)
+        If iSettingOn > 0 Then dsServer.Tables("tblSystemSetting").Rows.Add(iSettingOn, "Setting " & iSettingOn, "True")
         If sDoneMethod <> "" Then dsServer.Tables.Add("Done").Columns.Add(sDoneMethod, GetType(Boolean)).Table.Rows.Add(True)
         Dim tblStates As DataTable = dsServer.Tables("tblManagerSummary")
         tblStates.Rows.Clear()
@@ -94,6 +92,9 @@ Partial Public Class MainTests
             Console.SetOut(oLog)
             SignInAsFrmLoginDoes(dsServer, iPort)
             cSession.PickListPrinter = "Printer 1"
+            ' A PDF printer: mCommon.workInit shows no progress window for it (its window's thread
+            ' suspends itself for good, which would keep the test run from exiting).
+            cSession.ReportPrinter = "PDF Printer 1"
             frm = OpenManagerAsMainDoes(dsServer)
             oTimer.Start()
             Wait(0.5)
@@ -109,7 +110,8 @@ Partial Public Class MainTests
             dv(0).EndEdit()
             dgv.CurrentCell = dgv.Rows(0).Cells(0)
             dgv.Rows(0).Selected = True
-            Dim oButton As Object = GetType(callarel.frmManager).GetField("_" & sButton, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm)
+            Dim oButton As Control = CType(GetType(callarel.frmManager).GetField("_" & sButton, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), Control)
+            Assert.True(oButton.Visible, sButton & " is not shown in state " & iState)
             GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
             Wait(2)
         Finally
@@ -118,10 +120,13 @@ Partial Public Class MainTests
             If frm IsNot Nothing Then frm.Dispose()
             oServer.Stop()
             cSession.PickListPrinter = Nothing
+            cSession.ReportPrinter = Nothing
             cSession.EmployeeFunction = Nothing
             cSession.SupplierList = Nothing
             cSession.LocationList = Nothing
             cSession.dsCache = Nothing
+            cSession.dsSaleEmptyCache = Nothing
+            cSession.SaleDespatchLookups = Nothing
             SignOutOfTheSession()
         End Try
         sLog = oLog.ToString()
@@ -157,7 +162,7 @@ Partial Public Class MainTests
     Public Sub DespatchPending_SiteAllocationOpensTheAssignSiteScreen()
         Dim sLog As String = Nothing
         Dim lstForms As New List(Of String)
-        Dim lstMessages As List(Of String) = ClickOnManagerState(11, "btnSiteAllocateDespatch", sLog, lstForms)
+        Dim lstMessages As List(Of String) = ClickOnManagerState(11, "btnSiteAllocateDespatch", sLog, lstForms, "", Nothing, 94)
         Assert.Empty(lstMessages)
         Assert.Contains("frmAssignSite", lstForms)
     End Sub

@@ -1,0 +1,41 @@
+Option Compare Text
+
+''' <summary>
+''' The main window's buttons, clicked as a user clicks them behind the licence check.
+''' </summary>
+Partial Public Class MainTests
+
+    ''' <summary>
+    ''' The Accounts band's Product Commission Setup, with the staff commission module on (setting
+    ''' 118): the screen opens on the stock service's product categories, which come with no
+    ''' department, and lists them with no error box.
+    ''' </summary>
+    <Fact>
+    Public Sub MainWindow_ProductCommissionSetupListsTheServersCategories()
+        Dim lstErrors As New List(Of Exception)
+        Dim lstCategories As List(Of String) = Nothing
+        Dim dsServer As DataSet = MainWindowData({2084, 2005}, False)
+        Dim drSetting As DataRow = dsServer.Tables("tblSystemSetting").NewRow()
+        drSetting("SystemSettingID") = 118
+        drSetting("Name") = "Staff commission"
+        drSetting("Value") = "True"
+        dsServer.Tables("tblSystemSetting").Rows.Add(drSetting)
+        Dim lstMessages As List(Of String) = RunMain(dsServer, lstErrors,
+            Sub(oMain)
+                Dim oBar As Object = oMain.Controls.Find("NaviBarButtonLeft", True)(0)
+                oBar.ActiveBand = oMain.Controls.Find("NaviBandAccounts", True)(0)
+                oMain.BeginInvoke(New MethodInvoker(AddressOf CType(oMain.Controls.Find("btnProductCommissionSetup", True)(0), Button).PerformClick))
+            End Sub,
+            Sub(oMain)
+                Dim frm As Form = Application.OpenForms.OfType(Of Calritro.View.StaffCommission.frmProductCommissionSetup)().FirstOrDefault()
+                If frm Is Nothing Then Exit Sub
+                Dim cmb As ComboBox = CType(frm.Controls.Find("cmbProductCategory", True)(0), ComboBox)
+                lstCategories = cmb.Items.Cast(Of Object).Select(Function(o) cmb.GetItemText(o)).ToList()
+            End Sub)
+        Assert.Empty(lstErrors)
+        Assert.Equal({"main window"}, lstMessages.Skip(1))
+        Assert.NotNull(lstCategories)
+        Assert.Contains("Mobile Phones", lstCategories)
+    End Sub
+
+End Class

@@ -1,0 +1,58 @@
+Option Compare Text
+
+Imports Calritro.View.Common
+
+''' <summary>
+''' The manager window's despatch states (frmManager, opened as the main window's Management band
+''' opens it, behind the licence check): the ticked row's despatch opens in the despatch screen
+''' (frmDespatchN) on the stand-in's despatch DN51 of sale order SO41, and the collection
+''' pending state's collect buttons record the ticked despatch as collected.
+''' </summary>
+Partial Public Class MainTests
+
+    ''' <summary>Despatch pending: the despatch screen opens on the ticked order's despatch and shows it.</summary>
+    <Fact>
+    Public Sub DespatchPending_TheDespatchScreenShowsTheTickedOrdersDespatch()
+        Dim sShown As String = Nothing
+        Dim lstMessages As List(Of String) = OpenScreenFromManagerState(11, "btnWarehouse_DespatchPending_Despatch", sShown)
+        Assert.Empty(lstMessages)
+        Assert.Contains("frmDespatchN:", sShown)
+        Assert.Contains("|DN51|", sShown)
+        Assert.Contains("|SO41|", sShown)
+        Assert.Contains("|Acme Ltd|", sShown)
+    End Sub
+
+    ''' <summary>Despatch collection pending: the despatch screen opens on the ticked despatch.</summary>
+    <Fact>
+    Public Sub DespatchCollectionPending_TheDespatchScreenShowsTheTickedDespatch()
+        Dim sShown As String = Nothing
+        Dim lstMessages As List(Of String) = OpenScreenFromManagerState(16, "btnWarehouse_DespatchCollect", sShown)
+        Assert.Empty(lstMessages)
+        Assert.Contains("frmDespatchN:", sShown)
+        Assert.Contains("|DN51|", sShown)
+    End Sub
+
+    ''' <summary>
+    ''' Despatch collection pending: the ticked despatch is sent as collected and its collection
+    ''' notice data read (no mail server is set, so no mail goes).
+    ''' </summary>
+    <Fact>
+    Public Sub DespatchCollectionPending_CollectSelectedRecordsTheTickedDespatch()
+        Dim sLog As String = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(16, "BtnCollectSelected", sLog)
+        Assert.Empty(lstMessages)
+        Assert.Contains("DespatchStatusUpdate DespatchStatusData=DataSet[tblDespatchByWarehouseStatus(1)]", sLog)
+        Assert.Contains("DeapatchCollectionPendingEmailDataList DespatchID=51 SaleOrderID=41", sLog)
+    End Sub
+
+    ''' <summary>Despatch collection pending: collect without e-mail sends the ticked despatch as collected.</summary>
+    <Fact>
+    Public Sub DespatchCollectionPending_CollectWithoutEmailRecordsTheTickedDespatch()
+        Dim sLog As String = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(16, "btnCollectWithoutEmail", sLog)
+        Assert.Empty(lstMessages)
+        Assert.Contains("DespatchStatusUpdate DespatchStatusData=DataSet[tblDespatchByWarehouseStatus(1)]", sLog)
+        Assert.DoesNotContain("DeapatchCollectionPendingEmailDataList", sLog)
+    End Sub
+
+End Class
