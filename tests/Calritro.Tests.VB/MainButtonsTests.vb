@@ -38,4 +38,28 @@ Partial Public Class MainTests
         Assert.Contains("Mobile Phones", lstCategories)
     End Sub
 
+    ''' <summary>
+    ''' Sign Out after the main window has shown a message box (Product Commission Setup with the
+    ''' module off) and no screen is open: it opens the sign-in form, with no "screens are still
+    ''' open" refusal.
+    ''' </summary>
+    <Fact>
+    Public Sub MainWindow_SignOutAfterAMessageBoxOpensTheSignIn()
+        Dim lstErrors As New List(Of Exception)
+        Dim bSignIn As Boolean = False
+        Dim Click = Sub(oMain As callarel.frmMain, sBand As String, sButton As String)
+                        Dim oBar As Object = oMain.Controls.Find("NaviBarButtonLeft", True)(0)
+                        If sBand <> "" Then oBar.ActiveBand = oMain.Controls.Find(sBand, True)(0)
+                        oMain.BeginInvoke(New MethodInvoker(AddressOf CType(oMain.Controls.Find(sButton, True)(0), Button).PerformClick))
+                    End Sub
+        Dim lstMessages As List(Of String) = RunMain(MainWindowData({2084, 2005, 2006}, False), lstErrors,
+            Sub(oMain) Click(oMain, "NaviBandAccounts", "btnProductCommissionSetup"),
+            Sub(oMain) Click(oMain, "", "btnSignOut"),
+            Sub(oMain) bSignIn = Application.OpenForms.OfType(Of callarel.frmLogin)().Any(Function(f) f.Visible))
+        Assert.Empty(lstErrors)
+        Assert.StartsWith("This module has not yet been enabled.", lstMessages(2))
+        Assert.Equal(3, lstMessages.Count)
+        Assert.True(bSignIn)
+    End Sub
+
 End Class
