@@ -509,15 +509,22 @@ namespace CalritroServices
             return answer;
         }
 
-        /// <summary>A call for one record (SaleOrderDataList's SaleOrderID: a value above 0 named after a subject of the method's
-        /// name and ID) answers, like a database, only that record's rows of each table that has its column.</summary>
+        /// <summary>A call for one record answers, like a database, only that record's rows of each table that has its column: a
+        /// value above 0 named after a subject of the method's name and ID (SaleOrderDataList's SaleOrderID), or, under a type
+        /// prefix of up to three small letters, after the method's name less its last word (InvoiceList's iInvoiceID; a search's
+        /// iProductID, ConnectionProductSearchByConnectionTypeAndPrepay's, names no record of it).</summary>
         private static DataSet OfRecord(DataSet answer, string methodName, Dictionary<ParameterInfo, object> values)
         {
-            foreach (var pair in values.Where(pair => pair.Value is int id && id > 0 && pair.Key.Name.EndsWith("ID") && pair.Key.Name.Length > 2
-                                                      && methodName.Contains(pair.Key.Name.Substring(0, pair.Key.Name.Length - 2))))
-                foreach (DataTable table in answer.Tables.Cast<DataTable>().Where(table => table.Columns.Contains(pair.Key.Name)))
-                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => Convert.ToString(row[pair.Key.Name]) != pair.Value.ToString()).ToList())
+            foreach (var pair in values.Where(pair => pair.Value is int id && id > 0 && pair.Key.Name.EndsWith("ID")))
+            {
+                string column = System.Text.RegularExpressions.Regex.Replace(pair.Key.Name, "^[a-z]{1,3}(?=[A-Z])", "");
+                string subject = column.Substring(0, column.Length - 2);
+                if (subject.Length == 0 || !(column == pair.Key.Name ? methodName.Contains(subject)
+                                                                     : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "[A-Z][a-z]*$"))) continue;
+                foreach (DataTable table in answer.Tables.Cast<DataTable>().Where(table => table.Columns.Contains(column)))
+                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => Convert.ToString(row[column]) != pair.Value.ToString()).ToList())
                         table.Rows.Remove(row);
+            }
             return answer;
         }
 

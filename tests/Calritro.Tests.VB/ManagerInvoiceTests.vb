@@ -12,7 +12,8 @@ Partial Public Class MainTests
 
     ''' <summary>
     ''' Fulfilment invoices pending: Raise builds the invoice from the ticked fulfilment order's lines,
-    ''' saves it and opens the invoice screen on the invoice the server numbered.
+    ''' saves it under the server's next reference and opens the invoice screen on the invoice the
+    ''' server numbered (its reference, not the held INV71's).
     ''' </summary>
     <Fact>
     Public Sub FulfilmentInvoicePending_RaiseSavesTheTickedOrdersInvoice()
@@ -24,6 +25,8 @@ Partial Public Class MainTests
         Assert.Contains("InvoiceSave dsChanges=DataSet[tblSaleOrderSearch(1),tblFulfilmentOrder(1),tblInvoice(1),tblInvoiceDetail(1)", sLog)
         Assert.Contains("InvoiceList iInvoiceID=72 ", sLog)
         Assert.Contains("frmInvoice:", sShown)
+        Assert.Contains("|REF1001|", sShown)
+        Assert.DoesNotContain("|INV71|", sShown)
     End Sub
 
     ''' <summary>

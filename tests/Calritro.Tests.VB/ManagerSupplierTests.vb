@@ -24,7 +24,8 @@ Partial Public Class MainTests
 
     ''' <summary>
     ''' Supplier credit notes pending: on the new note the user credits the returned item in full,
-    ''' gives a reference and completes it; the stand-in receives the note with its line.
+    ''' gives a reference and completes it; the stand-in receives the note with its line, and the
+    ''' note read back from it shows as completed.
     ''' </summary>
     <Fact>
     Public Sub SupplierCreditNotePending_TheCreditedNoteIsCompleted()
@@ -39,10 +40,13 @@ Partial Public Class MainTests
                                                               End Sub)
         Try
             Dim sLog As String = Nothing
-            Dim lstMessages As List(Of String) = ClickOnManagerState(14, "btnAccounts_SupplierCreditNotePending_CreditNote", sLog)
+            Dim sShown As String = Nothing
+            Dim lstMessages As List(Of String) = ClickOnManagerState(14, "btnAccounts_SupplierCreditNotePending_CreditNote", sLog, Nothing, "", sShown)
             Assert.Equal({"Successfully updated."}, lstMessages)
             Assert.Contains("SupplierCreditNoteReferenceValidation sReference=SCN1 ", sLog)
             Assert.Contains("SupplierCreditNoteSave dsChanges=DataSet[tblSupplierCreditNote(1),tblSupplierCreditNoteDetail(1)]", sLog)
+            Assert.Contains("SupplierCreditNoteSelect SupplierCredtiNoteID=1 ", sLog)
+            Assert.Contains("frmSupplierCreditNote:supplier credit note||Completed|", sShown)
         Finally
             oNote.Dispose()
         End Try
