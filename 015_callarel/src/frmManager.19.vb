@@ -133,8 +133,9 @@ Partial Public Class frmManager
         Return False
     End Function
     Public Function FormLoadedInTabbed(ByVal FormName As String) As Boolean
-        ' The parent must be a frmMainTabbed whose tab keys are form names.
+        ' Tab keys are form names; a window opened on its own (not in frmMainTabbed) has no tabs.
         Dim frm As frmMainTabbed = ParentForm
+        If frm Is Nothing Then Return False
         If frm.tcMain.TabPages.ContainsKey(FormName) Then
             ' Selecting the tab is what brings the form forward in the tabbed layout.
             frm.tcMain.SelectedIndex = frm.tcMain.TabPages.IndexOfKey(FormName)

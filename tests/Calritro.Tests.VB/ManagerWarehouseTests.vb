@@ -14,7 +14,7 @@ Partial Public Class MainTests
     ''' <summary>
     ''' The manager window as the main window opens it, once its background load has set the
     ''' employee's rights, the server's lists and the sale cache in cSession (frmMain.12's
-    ''' BackgroundWorker2).
+    ''' BackgroundWorker2) and its business service URLs (bgwSetBusinessServiceURLs).
     ''' </summary>
     Private Shared Function OpenManagerAsMainDoes(ByVal dsServer As DataSet) As callarel.frmManager
         callarel.mCommon.SaleInitialDataList()
@@ -24,6 +24,16 @@ Partial Public Class MainTests
         cSession.SupplierList.Tables.Add(dsServer.Tables("tblSupplier").Copy())
         cSession.LocationList = New DataSet
         cSession.LocationList.Tables.Add(dsServer.Tables("tblLocation").Copy())
+        cSession.EBusinessProcessList = New DataSet
+        cSession.EBusinessProcessList.Tables.Add(dsServer.Tables("tblEbusinessProcess").Copy())
+        cSession.BlankData = New DataSet
+        cSession.BlankData.Tables.Add(dsServer.Tables("tblInventoryAudit").Copy())
+        cSession.BlankData.Tables.Add(dsServer.Tables("tblInventoryAuditDetail").Copy())
+        cSession.PaymentMethod = New DataSet
+        cSession.PaymentMethod.Tables.Add(dsServer.Tables("tblPaymentMethod").Copy())
+        cSession.ProductCategoryList = New DataSet
+        cSession.ProductCategoryList.Tables.Add(dsServer.Tables("tblProductCategory").Copy())
+        Common.SetBusinessServiceURL(1)
         Dim frm As New callarel.frmManager()
         frm.StartPosition = FormStartPosition.CenterScreen
         frm.Show()
@@ -40,7 +50,7 @@ Partial Public Class MainTests
     ''' system setting turned on. Returns the boxes; sLog gets the stand-in's calls.
     ''' </summary>
     Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal iSettingOn As Integer = 0) As List(Of String)
-        Dim dsServer As DataSet = MainWindowData({62, 127, 151, 1029, 1030, 1114, 1115, 2005, 10031}, False)
+        Dim dsServer As DataSet = MainWindowData({38, 62, 127, 151, 1029, 1030, 1114, 1115, 2005, 10031}, False)
         If iSettingOn > 0 Then dsServer.Tables("tblSystemSetting").Rows.Add(iSettingOn, "Setting " & iSettingOn, "True")
         If sDoneMethod <> "" Then dsServer.Tables.Add("Done").Columns.Add(sDoneMethod, GetType(Boolean)).Table.Rows.Add(True)
         Dim tblStates As DataTable = dsServer.Tables("tblManagerSummary")
@@ -124,6 +134,10 @@ Partial Public Class MainTests
             cSession.EmployeeFunction = Nothing
             cSession.SupplierList = Nothing
             cSession.LocationList = Nothing
+            cSession.EBusinessProcessList = Nothing
+            cSession.BlankData = Nothing
+            cSession.PaymentMethod = Nothing
+            cSession.ProductCategoryList = Nothing
             cSession.dsCache = Nothing
             cSession.dsSaleEmptyCache = Nothing
             cSession.SaleDespatchLookups = Nothing
