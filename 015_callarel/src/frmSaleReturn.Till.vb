@@ -49,4 +49,13 @@ Partial Public Class frmSaleReturn
         Return False
     End Function
 
+    ''' <summary>
+    ''' Under Mono, ShowDialog disables every open form, itself among them when it was shown and
+    ''' hidden before (as the manager's incomplete returns open it): it would take no click and no
+    ''' Close. It is enabled as it shows.
+    ''' </summary>
+    Private Sub frmSaleReturn_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+        If Me.Visible Then Me.Enabled = True
+    End Sub
+
 End Class
