@@ -16,7 +16,7 @@ Public Class MainTests
 
     Private Shared ReadOnly SettingNames As String() = {"ServerPath", "LastLoginSiteName", "LastLoginSiteID", "LastLoginLanguageName", "LastLoginLanguageID", "LastLoginCultureCode", "bUseLanguageTranslation", "NoAttemptsBeforeLock", "InformUserAccountLocksTo", "AdminID", "bMessageBoxOptions"}
 
-    ''' <summary>The stand-in on a free port, holding data.xml's tables and dsExtra's (or dsExtra alone when bWhole).</summary>
+    ''' <summary>The stand-in on iPort (a free one when 0), holding data.xml's tables and dsExtra's (or dsExtra alone when bWhole).</summary>
     Private Shared Function StartServer(ByVal dsExtra As DataSet, ByRef iPort As Integer, Optional ByVal bWhole As Boolean = False) As CalritroServices.Server
         Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)
         Dim sDataFile As String = Path.Combine(sFolder, "data.xml")
@@ -31,10 +31,12 @@ Public Class MainTests
             dsServer.WriteXml(sDataFile, XmlWriteMode.WriteSchema)
         End If
         Dim oServer As New CalritroServices.Server(sDataFile, {sFolder})
-        Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
-        oFreePort.Start()
-        iPort = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
-        oFreePort.Stop()
+        If iPort = 0 Then
+            Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
+            oFreePort.Start()
+            iPort = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
+            oFreePort.Stop()
+        End If
         oServer.Start(iPort)
         Return oServer
     End Function

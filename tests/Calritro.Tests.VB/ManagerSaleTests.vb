@@ -17,7 +17,7 @@ Partial Public Class MainTests
     <Fact>
     Public Sub Manager_AuthorisePending_AuthorisesTheTickedSaleOrder()
         Dim sLog As String = Nothing
-        Dim lstMessages As List(Of String) = ClickOnManagerState(7, "btnSale_Authorized", sLog, Nothing, "SaleOrderAuthorise")
+        Dim lstMessages As List(Of String) = ClickOnManagerState(7, "btnSale_Authorized", sLog)
         Assert.Equal({"Are you sure you want to authorise the selected order(s)?", "Successfully updated."}, lstMessages.Take(2))
         Assert.Contains("SaleOrderAuthorise SOIDs={=900} ", sLog)
         Assert.Contains(" SalorderTypeID=1 ", sLog)

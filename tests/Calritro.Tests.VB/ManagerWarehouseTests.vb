@@ -1,6 +1,8 @@
 Option Compare Text
 
 Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
 Imports System.Reflection
 Imports Calritro.View.Common
 
@@ -47,16 +49,25 @@ Partial Public Class MainTests
     ''' lstForms, its controls' texts kept in sShown, and let go (the boxes of its closing are not
     ''' kept). A server that carries sDoneMethod out
     ''' answers it True (the stand-in's value of a column named after the method); iSettingOn is a
-    ''' system setting turned on. Returns the boxes; sLog gets the stand-in's calls.
+    ''' system setting turned on. With no sButton the state is only listed; a screen is handed to
+    ''' oOnScreen, once it has shown, instead of being let go; tblListed gets the rows listed. The
+    ''' dealers' connections name the stand-in as their own server. Returns the boxes; sLog gets the
+    ''' stand-in's calls.
     ''' </summary>
-    Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal iSettingOn As Integer = 0) As List(Of String)
-        Dim dsServer As DataSet = MainWindowData({38, 62, 127, 151, 1029, 1030, 1114, 1115, 2005, 10031}, False)
+    Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal iSettingOn As Integer = 0, Optional ByRef tblListed As DataTable = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing) As List(Of String)
+        Dim dsServer As DataSet = MainWindowData({38, 62, 120, 127, 151, 1029, 1030, 1114, 1115, 2005, 10031}, False)
         If iSettingOn > 0 Then dsServer.Tables("tblSystemSetting").Rows.Add(iSettingOn, "Setting " & iSettingOn, "True")
         If sDoneMethod <> "" Then dsServer.Tables.Add("Done").Columns.Add(sDoneMethod, GetType(Boolean)).Table.Rows.Add(True)
         Dim tblStates As DataTable = dsServer.Tables("tblManagerSummary")
         tblStates.Rows.Clear()
         tblStates.Rows.Add(iState, 2, "Warehouse", "State " & iState, "", "1 item")
-        Dim iPort As Integer
+        Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
+        oFreePort.Start()
+        Dim iPort As Integer = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
+        oFreePort.Stop()
+        For Each drDealer As DataRow In dsServer.Tables("tblDealerConnections").Rows
+            drDealer("ServerURL") = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
+        Next
         Dim oServer As CalritroServices.Server = StartServer(dsServer, iPort, True)
         Dim oLog As New StringWriter
         Dim oOut As TextWriter = Console.Out
@@ -89,8 +100,12 @@ Partial Public Class MainTests
                                             dicSeen(oForm) += 1
                                             If dicSeen(oForm) >= 10 Then
                                                 dicSeen(oForm) = -1
-                                                bLetGo = True
                                                 If lstForms IsNot Nothing Then lstForms.Add(oForm.GetType().Name)
+                                                If oOnScreen IsNot Nothing Then
+                                                    oForm.BeginInvoke(oOnScreen, oForm)
+                                                    Continue For
+                                                End If
+                                                bLetGo = True
                                                 oShown.Append(oForm.GetType().Name).Append(":")
                                                 CollectTexts(oForm)
                                                 oForm.Dispose()
@@ -99,7 +114,7 @@ Partial Public Class MainTests
                                     Next
                                 End Sub
         Try
-            Console.SetOut(oLog)
+            Console.SetOut(TextWriter.Synchronized(oLog))
             SignInAsFrmLoginDoes(dsServer, iPort)
             cSession.PickListPrinter = "Printer 1"
             ' A PDF printer: mCommon.workInit shows no progress window for it (its window's thread
@@ -114,19 +129,25 @@ Partial Public Class MainTests
             lvw.Items(0).Selected = True
             Wait(0.5)
             Dim dv As DataView = CType(dgv.DataSource, DataView)
-            For Each sTick As String In {"bActionSelect", "bSelect", "IsSelected"}
-                If dv.Table.Columns.Contains(sTick) Then dv(0)(sTick) = True
-            Next
-            dv(0).EndEdit()
-            dgv.CurrentCell = dgv.Rows(0).Cells(0)
-            dgv.Rows(0).Selected = True
-            Dim oButton As Control = CType(GetType(callarel.frmManager).GetField("_" & sButton, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), Control)
-            Assert.True(oButton.Visible, sButton & " is not shown in state " & iState)
-            GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
-            Wait(2)
+            If sButton <> "" Then
+                For Each sTick As String In {"bActionSelect", "bSelect", "IsSelected"}
+                    If dv.Table.Columns.Contains(sTick) Then dv(0)(sTick) = True
+                Next
+                dv(0).EndEdit()
+                dgv.CurrentCell = dgv.Rows(0).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+                dgv.Rows(0).Selected = True
+                Dim oButton As Control = CType(GetType(callarel.frmManager).GetField("_" & sButton, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), Control)
+                Assert.True(oButton.Visible, sButton & " is not shown in state " & iState)
+                GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
+                Wait(2)
+            End If
+            tblListed = CType(dgv.DataSource, DataView).ToTable()
         Finally
             oTimer.Dispose()
             Console.SetOut(oOut)
+            For Each oForm As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot frm AndAlso f.Visible).ToList()
+                oForm.Dispose()
+            Next
             If frm IsNot Nothing Then frm.Dispose()
             oServer.Stop()
             cSession.PickListPrinter = Nothing
