@@ -25,7 +25,7 @@ Partial Public Class frmDealerReturnReceiveNew
             Select Case Status
                 ' ClearAll also clears the text fields and unbinds the grid, so a later state must
                 ' rebind the data before the grid shows rows.
-                Case FormStatus.ClearAll
+                Case FormStatus.ClearAll, FormStatus.Initial
                     btnNew.Enabled = True
                     btnOpen.Enabled = True
                     btnPrint.Enabled = False
@@ -81,7 +81,7 @@ Partial Public Class frmDealerReturnReceiveNew
                     lblTax.Text = ""
                     lblReceivedValue.Text = ""
 
-                Case FormStatus.IncomDealerReturnRec
+                Case FormStatus.IncomDealerReturnRec, FormStatus.NewReturn
                     btnNew.Enabled = False
                     btnOpen.Enabled = False
                     btnPrint.Enabled = False
@@ -131,7 +131,7 @@ Partial Public Class frmDealerReturnReceiveNew
 
                 ' A saved return stays fully editable, unlike an incomplete one, which keeps New
                 ' and Open disabled until it is saved or cancelled.
-                Case FormStatus.SavedDealerReturnRec
+                Case FormStatus.SavedDealerReturnRec, FormStatus.SavedReturn
                     btnNew.Enabled = True
                     btnOpen.Enabled = True
                     btnPrint.Enabled = False
@@ -178,7 +178,7 @@ Partial Public Class frmDealerReturnReceiveNew
 
                 ' A completed return is locked for editing and printing is enabled. The currency
                 ' toggle and Show All Products stay active because they only change the view.
-                Case FormStatus.CompDealerReturnRec
+                Case FormStatus.CompDealerReturnRec, FormStatus.CompletedReturn
                     btnNew.Enabled = False
                     btnOpen.Enabled = False
                     btnPrint.Enabled = True

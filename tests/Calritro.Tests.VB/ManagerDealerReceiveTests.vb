@@ -25,4 +25,27 @@ Partial Public Class MainTests
         Assert.Contains("|Dealer One|DR1|SO1|", sShown)
     End Sub
 
+    ''' <summary>
+    ''' Dealer returns to receive: on the receive screen Receive All takes the returned item into the
+    ''' default return location and Complete saves the receipt with its credit note
+    ''' (DealerReturnSaleOrderSaveWithTransactionByte, completed, with the invoice), after which the
+    ''' screen shows the return completed.
+    ''' </summary>
+    <Fact>
+    Public Sub Manager_DealerReturnReceivePending_ReceiveAllAndCompleteSavesTheReceipt()
+        Dim sLog As String = Nothing, sStatus As String = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(44, "btnDealerReturnReceive", sLog, Nothing, "", Nothing, 0, Nothing,
+                                                                 Sub(oForm)
+                                                                     CType(oForm.Controls.Find("btnReceiveAll", True)(0), Button).PerformClick()
+                                                                     CType(oForm.Controls.Find("btnComplete", True)(0), Button).PerformClick()
+                                                                     sStatus = oForm.Controls.Find("lblStatus", True)(0).Text
+                                                                     oForm.Close()
+                                                                 End Sub)
+        Assert.Equal({"All items will be receive to Shop Floor.", "Once completed you cannot make changes to this record. " & vbNewLine & "Do you wish to proceed?",
+                      "Do you want to print credit note ?", "Saved successfully."}, lstMessages)
+        Assert.Contains("DealerReturnSaleOrderSaveWithTransactionByte Temporary=byte[", sLog)
+        Assert.Contains(" bDealerReturnSaleOrderSaveWithTransactionByte=True IscompleteInvoice=True ", sLog)
+        Assert.Equal("Completed", sStatus)
+    End Sub
+
 End Class
