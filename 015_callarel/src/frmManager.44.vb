@@ -256,8 +256,8 @@ Partial Public Class frmManager
         repair_repairinprogres
         repair_Loanphonereturnpending
         repair_Defectitemcheckout
-        Sales_AgentApprovalRoute
-        Sales_LayawayHold
+        Sales_AgentApprovalRoute = DealerApproval_Process
+        Sales_LayawayHold = repair_Defectitemcheckout + 2
         Warehouse_POPurchaseOrderApprovalPending
         Warehouse_PORejected
         Extcallcentre_UnapprovedOrder
