@@ -15,6 +15,9 @@ Public Class frmCallCentreConnectionWizard
     Private mdrNonConnectableItems As DataRow()
     Private mbSeachCompleted As Boolean
     Private mbSaleStockAutoAllocation As Boolean
+    Private mdtOrderTables As DataTable()
+    Private miOrderSiteID As Integer
+    Private mbReadOnly As Boolean
 
     ''' <summary>The deal the products come from (their order lines carry it).</summary>
     Public Property DealID As Integer
@@ -43,11 +46,21 @@ Public Class frmCallCentreConnectionWizard
             EditConnection(dtConnection, dtConnectionComponent, dtSaleOrderDetail, dtSaleOrderItem, dtInsurance, dtProof, dtProofConnection, dtProofCustomer, drCustomer, iConnectionID, dtCreditCheck)
         End If
         btnOK.Enabled = Not bReadOnly
+        mbReadOnly = bReadOnly
+    End Sub
+
+    ''' <summary>
+    ''' The wizard's load opens a saved connection (a positive ID) for viewing only; one of an order
+    ''' that can still be changed keeps its OK.
+    ''' </summary>
+    Private Sub frmCallCentreConnectionWizard_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        btnOK.Enabled = Not mbReadOnly
     End Sub
 
     ''' <summary>
     ''' The manager's order list: the order's tables with its inventory audit, VAT and channel;
-    ''' bReadOnly for an order that can no longer be changed.
+    ''' bReadOnly for an order that can no longer be changed. No sale screen saves the order here:
+    ''' the wizard's OK saves it (SaveOrder).
     ''' </summary>
     Public Sub New(ByVal eConnectionStatus As mCommon.ConnectionStatus, ByVal iStockSiteID As Integer, _
                    ByRef dtSaleOrder As DataTable, ByRef dtSaleOrderDetail As DataTable, ByRef dtSaleOrderItem As DataTable, _
@@ -61,6 +74,8 @@ Public Class frmCallCentreConnectionWizard
         Me.New(eConnectionStatus, iStockSiteID, False, dtSaleOrder, dtSaleOrderDetail, dtSaleOrderItem, dtConnection, dtConnectionComponent, _
                dtConnectionComponentCommission, dtConnectionCommission, dtInsurance, dtProof, dtProofConnection, dtProofCustomer, _
                dsCustomer, dtCreditCheck, dtSaleOrderMem, 0, iConnectionID, False, bReadOnly, 0, iFulfilmentSiteID, False)
+        mdtOrderTables = New DataTable() {dtSaleOrder, dtSaleOrderDetail, dtSaleOrderItem, dtConnection, dtConnectionComponent, dtInsurance, dtProof, dtProofConnection, dtProofCustomer, dtCreditCheck}
+        miOrderSiteID = FirstInteger(dtSaleOrder, "SiteID")
     End Sub
 
     Private Shared Function FirstInteger(ByVal dt As DataTable, ByVal sColumn As String) As Integer
@@ -135,7 +150,32 @@ Public Class frmCallCentreConnectionWizard
     ''' answers then closes it, as it does a dialog.
     ''' </summary>
     Private Sub btnOK_ClickChannel(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
+        If Me.DialogResult = DialogResult.OK AndAlso mdtOrderTables IsNot Nothing Then SaveOrder()
         If Me.DialogResult = DialogResult.OK AndAlso Not Me.Modal Then Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The order's changes as the wizard left them (the connection, its components, proofs,
+    ''' insurance and credit check) saved through SaleOrderSave, less the wizard's working columns
+    ''' (as the retail screen sends them); a failed save keeps the wizard open.
+    ''' </summary>
+    Private Sub SaveOrder()
+        Try
+            Dim dsChanges As New DataSet
+            For Each dt As DataTable In mdtOrderTables
+                If dt IsNot Nothing AndAlso dt.GetChanges() IsNot Nothing Then dsChanges.Merge(dt.GetChanges())
+            Next
+            If dsChanges.Tables.Contains("tblConnection") Then
+                For Each sColumn As String In New String() {"ResultedTariffs", "ResultedServices", "ResultedTariffsList", "ResultedServicesTable"}
+                    If dsChanges.Tables("tblConnection").Columns.Contains(sColumn) Then dsChanges.Tables("tblConnection").Columns.Remove(sColumn)
+                Next
+            End If
+            If dsChanges.Tables.Count = 0 Then Exit Sub
+            Common.oWS.SaleOrderSave(dsChanges, miOrderSiteID, False, cSession.DealerCode)
+        Catch ex As Exception
+            Me.DialogResult = DialogResult.None
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+        End Try
     End Sub
 
     ''' <summary>

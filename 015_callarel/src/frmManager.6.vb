@@ -1276,9 +1276,9 @@ Partial Public Class frmManager
                     Dim newdr = dsTariff.Tables(0).NewRow
                     ' The blank entry (ProductID -1) is appended last. Setting SelectedValue to -1
                     ' after the bindings makes it the starting pick, so the combo opens empty.
-                    dsTariff.Tables(0).Rows.Add(newdr)
                     newdr("Name") = ""
                     newdr("ProductID") = -1
+                    dsTariff.Tables(0).Rows.Add(newdr)
 
                     txtTariffSearch.DataSource = dsTariff.Tables(0).DefaultView
                     txtTariffSearch.DisplayMember = "Name"

@@ -283,7 +283,8 @@ Partial Public Class frmSaleConnectionWizardEE
 
 
             bIsPrePay = dCCRow("bPrePay")
-            dRow("ApplyMRCThreashold") = Me.ApplyMRCThreshold
+            ' A threshold no network credit check has set is the Char's NUL, which no saved row can carry.
+            dRow("ApplyMRCThreashold") = IIf(Me.ApplyMRCThreshold = ControlChars.NullChar, DBNull.Value, Me.ApplyMRCThreshold)
             dRow("CurrentStackID") = Me.mCurrentStackID
             dRow("ExistingNetowrkID") = cmbUpgradeType.SelectedValue
             dRow("isExistingCustomerToNetwrok") = chkExistingCustomerf.Checked

@@ -40,7 +40,7 @@ Partial Public Class frmSaleConnectionWizardEE
         btnOK.Tag = True
         ' The threshold is passed to the owner before any validation, so it is set even if confirm
         ' stops early.
-        CType(CalritroOwner, frmRetailNew).cApplyMRCThreshold = ApplyMRCThreshold
+        If TypeOf CalritroOwner Is frmRetailNew Then CType(CalritroOwner, frmRetailNew).cApplyMRCThreshold = ApplyMRCThreshold
         If ValidateTabsOnChange() = False Then
             Exit Sub
         End If

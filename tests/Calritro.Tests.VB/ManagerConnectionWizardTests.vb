@@ -1,0 +1,43 @@
+Option Compare Text
+
+Imports Calritro.View.Common
+
+''' <summary>
+''' The manager window's suspended connections (frmManager state 45, opened as the main window's
+''' Management band opens it, behind the licence check): the connection wizard opened on the ticked
+''' connection's order saves the order's connection when it is finished.
+''' </summary>
+Partial Public Class MainTests
+
+    ''' <summary>
+    ''' Suspended connections: the Connection Wizard button opens the channel's wizard on the ticked
+    ''' connection's order (no sale screen behind it); its OK saves the customer and then the order's
+    ''' connection through SaleOrderSave.
+    ''' </summary>
+    <Fact>
+    Public Sub SuspendedConnections_FinishingTheWizardSavesTheOrdersConnection()
+        Dim sLog As String = Nothing, tblListed As DataTable = Nothing
+        Dim lstScreens As New List(Of String)
+        ' The main window's sign-in load leaves the customer fields the company makes mandatory (none).
+        cSession.CustomerMandetoryFields = New DataSet
+        cSession.CustomerMandetoryFields.Tables.Add("tblCustomerMandatoryField").Columns.Add("CustomerMandatoryFieldID", GetType(Integer))
+        cSession.CustomerMandetoryFields.Tables(0).Columns.Add("bIsMandatory", GetType(Boolean))
+        Try
+            ListOnManagerState(45, "btnConnectionWizard", sLog, tblListed, lstScreens,
+                               Sub(oForm)
+                                   ' The user answers the customer's marketing question (Mono's combo shows no stored
+                                   ' answer: its SelectedValue finds no text value by a number) and clicks OK.
+                                   CType(oForm.Controls.Find("cmbMarketing", True)(0), ComboBox).SelectedIndex = 1
+                                   CType(oForm.Controls.Find("pnlFotter", True)(0).Controls("btnOK"), Button).PerformClick()
+                                   If oForm.DialogResult <> DialogResult.OK Then oForm.Close()
+                               End Sub)
+        Finally
+            cSession.CustomerMandetoryFields = Nothing
+        End Try
+        Assert.Equal({"frmCallCentreConnectionWizard"}, lstScreens)
+        Assert.Contains("CustomerSave dsChanges=DataSet[tblCustomer(1),", sLog)
+        Assert.Contains("SaleOrderSave dsChanges=DataSet[tblConnection(1),", sLog)
+        Assert.DoesNotContain("fault", sLog)
+    End Sub
+
+End Class
