@@ -17,6 +17,10 @@ Partial Public Class frmLogin
         If bgwInitializeOWS.IsBusy Then Exit Sub
         isOWSInitializedLogin = False
         mbOWSInitializeDone = False
+        ' The saved server path, read on the form's thread: the constructor reads it only after
+        ' starting the worker, and btnSetServiceAddress saves it before. Read on the worker while
+        ' the constructor reads the same key, Mono's registry may hand one of the two the default.
+        cSession.ServerPath = GetSetting("salestar", "Retail", "ServerPath", "http://localhost/salestarservices/wsMain.asmx")
         bgwInitializeOWS.RunWorkerAsync()
     End Sub
 
@@ -26,9 +30,6 @@ Partial Public Class frmLogin
     Private mbOWSInitializeDone As Boolean
 
     Private Sub bgwInitializeOWS_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles bgwInitializeOWS.DoWork
-        ' The saved server path: the constructor reads it only after starting the worker, and
-        ' btnSetServiceAddress saves it before.
-        cSession.ServerPath = GetSetting("salestar", "Retail", "ServerPath", "http://localhost/salestarservices/wsMain.asmx")
         Try
             InitializeOWS()
             isOWSInitializedLogin = True

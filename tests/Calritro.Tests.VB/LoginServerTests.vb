@@ -34,27 +34,16 @@ Public Class LoginServerTests
             Calritro.View.Common.Common.oWS = Nothing
             Calritro.View.Common.cSession.ServerPath = Nothing
 
-            ' frmLogin_Load swallows any failure (its Catch shows the info panel instead); in one full
-            ' run of the suite the form once came up having called no server at all, which no run of
-            ' this test alone repeats. A second opening tells that apart from a fault in the load.
-            For iTry As Integer = 1 To 2
-                Using oLogin As New callarel.frmLogin()
-                    oLogin.Show()
-                    Application.DoEvents()
-                    Dim cboSite As ComboBox = CType(oLogin.Controls.Find("cboSite", True)(0), ComboBox)
-                    If iTry = 1 AndAlso cboSite.Items.Count = 0 Then
-                        oLogin.Hide()
-                        Calritro.View.Common.Common.oWS = Nothing
-                        Continue For
-                    End If
-                    Dim cmbLanguage As ComboBox = CType(oLogin.Controls.Find("cmbLanguage", True)(0), ComboBox)
-                    Assert.Equal({"Head Office"}, cboSite.Items.Cast(Of Object).Select(Function(oItem) cboSite.GetItemText(oItem)))
-                    Assert.Equal(1, cboSite.SelectedValue)
-                    Assert.Equal({"English", "French"}, cmbLanguage.Items.Cast(Of Object).Select(Function(oItem) cmbLanguage.GetItemText(oItem)))
-                    oLogin.Hide()
-                End Using
-                Exit For
-            Next
+            Using oLogin As New callarel.frmLogin()
+                oLogin.Show()
+                Application.DoEvents()
+                Dim cboSite As ComboBox = CType(oLogin.Controls.Find("cboSite", True)(0), ComboBox)
+                Dim cmbLanguage As ComboBox = CType(oLogin.Controls.Find("cmbLanguage", True)(0), ComboBox)
+                Assert.Equal({"Head Office"}, cboSite.Items.Cast(Of Object).Select(Function(oItem) cboSite.GetItemText(oItem)))
+                Assert.Equal(1, cboSite.SelectedValue)
+                Assert.Equal({"English", "French"}, cmbLanguage.Items.Cast(Of Object).Select(Function(oItem) cmbLanguage.GetItemText(oItem)))
+                oLogin.Hide()
+            End Using
         Finally
             oServer.Stop()
             Calritro.View.Common.Common.oWS = Nothing
