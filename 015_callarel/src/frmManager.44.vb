@@ -108,9 +108,13 @@ Partial Public Class frmManager
 
 
     ''' <summary>
-    ''' Values count up from 1 in declaration order. The explicit 11 matches its position, so
-    ''' inserting a member above it makes two members share 11. Reordering members changes their
-    ''' numbers.
+    ''' The states, Sale_Incomplete to LayAway_Sales, count up from 1 to 53 in declaration order
+    ''' (a state list item's Tag holds one). The explicit 11 matches its position, so inserting a
+    ''' member above it makes two members share 11. The members after LayAway_Sales are the other
+    ''' names the code uses: one given a state's value is that state under another name; the rest
+    ''' keep numbers of their own above 53, which no state has, so their Case arms never run. A
+    ''' member after an explicit value counts on from it, so each one kept after an alias states
+    ''' its own number.
     ''' </summary>
     Public Enum CompanyDepartmentFunction As Integer
         Sale_Incomplete = 1
@@ -240,40 +244,40 @@ Partial Public Class frmManager
         New_ConnectionByService
         New_ConnectionByReport
         Suspended_NotExportedSuspendedConnections
-        Warehouse_POSupplierConfirmationPending
-        Warehouse_ReturnRejectConformation
-        Warehouse_DistributionInvoicePending
-        Warehouse_FulfilmentInvoicePending
-        Warehouse_InvoiceCreditNotePrintPending
-        Employee_Commisssions
-        Warehouse_DealerRequestRecieved
-        Warehouse_IncompleteDealerReturns
-        Warehouse_DealerReturnAuthorizePending
-        Warehouse_RejectedDealerReturns
-        Pending_SetEquipment
-        repair_Defectitemrecievepending
-        repair_Repairiteminspectionpending
-        repair_repairinprogres
-        repair_Loanphonereturnpending
-        repair_Defectitemcheckout
+        Warehouse_POSupplierConfirmationPending = Warehouse_POApprovalPending
+        Warehouse_ReturnRejectConformation = Sale_Confirmationpendingrejectedreturneditems
+        Warehouse_DistributionInvoicePending = Accounts_DistributionInvoicePending
+        Warehouse_FulfilmentInvoicePending = 131
+        Warehouse_InvoiceCreditNotePrintPending = Accounts_InvoiceCreditNotePrintPending
+        Employee_Commisssions = 133
+        Warehouse_DealerRequestRecieved = Dealer_Return_Receive_Pending
+        Warehouse_IncompleteDealerReturns = Incomplete_Dealer_Returns
+        Warehouse_DealerReturnAuthorizePending = Dealer_Return_Authorization_Pending
+        Warehouse_RejectedDealerReturns = Rejected_Dealer_Returns
+        Pending_SetEquipment = Equipment_Pending
+        repair_Defectitemrecievepending = Defect_item_receive_pending
+        repair_Repairiteminspectionpending = Defect_item_inspection_pending
+        repair_repairinprogres = Repair_inprogress
+        repair_Loanphonereturnpending = Loanphone_return_pending
+        repair_Defectitemcheckout = Defectitem_checkedOut
         Sales_AgentApprovalRoute = DealerApproval_Process
-        Sales_LayawayHold = repair_Defectitemcheckout + 2
-        Warehouse_POPurchaseOrderApprovalPending
+        Sales_LayawayHold = LayAway_Sales
+        Warehouse_POPurchaseOrderApprovalPending = 146
         Warehouse_PORejected
-        Extcallcentre_UnapprovedOrder
-        Accounts_CreditCheck
-        Accounts_AVSpending
-        CustomerServiceNew_RepPending
-        CustomerService_PACCodePending
-        Fullfilment_POPPending
-        Fullfilment_ProofPending
-        Sales_Quoted
-        Fullfilment_StockPending
-        RetCallCentre_RetUnapprovedOrder
-        SingleInvoice
-        sale_OrderValidatePending
-        sale_OrderValidating_Failed
-        Renewals
+        Extcallcentre_UnapprovedOrder = Sale_AuthorizationPending
+        Accounts_CreditCheck = Sale_CreditCheckPending
+        Accounts_AVSpending = Sale_CV2AVSPending
+        CustomerServiceNew_RepPending = Sale_Incomplete
+        CustomerService_PACCodePending = Sale_PackNumberPending
+        Fullfilment_POPPending = Sale_POPending
+        Fullfilment_ProofPending = Sale_ProofsPending
+        Sales_Quoted = Sale_QuotationPending
+        Fullfilment_StockPending = Warehouse_StockAllocationPending
+        RetCallCentre_RetUnapprovedOrder = Sale_ReturnAuthorizationPending
+        SingleInvoice = Accounts_Requirementpending
+        sale_OrderValidatePending = Sale_ValidatePending
+        sale_OrderValidating_Failed = Sale_ValidateFailed
+        Renewals = 161
         SalesTelesales
         Accounts_DealerPayment
         PickListGeneration

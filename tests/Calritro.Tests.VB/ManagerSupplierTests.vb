@@ -53,13 +53,13 @@ Partial Public Class MainTests
     End Sub
 
     ''' <summary>
-    ''' POs pending approval: the Grn button receives the ticked order in a new GRN, which shows the
-    ''' order's reference, supplier and status.
+    ''' POs pending supplier delivery: the Grn button (shown in this state alone) receives the ticked
+    ''' order in a new GRN, which shows the order's reference, supplier and status.
     ''' </summary>
     <Fact>
-    Public Sub POApprovalPending_GrnShowsTheTickedOrder()
+    Public Sub POSupplierDeliveryPending_GrnShowsTheTickedOrder()
         Dim sShown As String = Nothing
-        Dim lstMessages As List(Of String) = OpenScreenFromManagerState(18, "btnWarehouse_GRN", sShown)
+        Dim lstMessages As List(Of String) = OpenScreenFromManagerState(19, "btnWarehouse_GRN", sShown)
         Assert.Empty(lstMessages)
         Assert.Contains("frmGRN:", sShown)
         Assert.Contains("|Created|PO61|Main supplier|", sShown)
