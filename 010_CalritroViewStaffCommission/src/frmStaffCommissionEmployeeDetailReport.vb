@@ -1,63 +1,40 @@
 Imports Calritro.View.Common
 
 ''' <summary>
-''' Staff commission employee detail report: the staff commission and GP of one employee's sales
-''' between two dates (StaffCommissionGPBreakDownReport in its detail view, all products), shown in
-''' the grid as the server returns it. The employee combo lists the server's employees
-''' (EmployeeList) and starts on the signed-in one. The main window opens it from
-''' Calritro.View.StaffCommission.dll by name (setting 118).
+''' Staff commission employee detail report: the summary report (StaffCommissionGPBreakDownReport)
+''' in its detail view, of one employee's sales between two dates, all products. The employee combo
+''' lists the server's employees (EmployeeList) and starts on the signed-in one. The main window
+''' opens it from Calritro.View.StaffCommission.dll by name (setting 118).
 ''' </summary>
 Public Class frmStaffCommissionEmployeeDetailReport
-    Public Com As New cCommon
 
     ''' <summary>The report's employee detail view; the code never states the number, so it is picked here.</summary>
     Private Const VIEW_MODE_EMPLOYEE_DETAIL As Integer = 2
 
+    Protected Overrides ReadOnly Property ViewMode() As Integer
+        Get
+            Return VIEW_MODE_EMPLOYEE_DETAIL
+        End Get
+    End Property
+
+    ''' <summary>The employee picked; with none listed, the signed-in one.</summary>
+    Protected Overrides Function ReportEmployeeID() As Integer
+        If cmbEmployee.SelectedValue IsNot Nothing Then Return CInt(cmbEmployee.SelectedValue)
+        Return CInt(Com.EmployeeID)
+    End Function
+
     Private Sub frmStaffCommissionEmployeeDetailReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            dtpFromDate.Value = New Date(Now.Year, Now.Month, 1)
-            dtpToDate.Value = Now
-            mCommon.GridStyling(dgvReport)
-            FillEmployees()
+            Dim dsEmployee As New DataSet
+            dsEmployee.Merge(Calritro.View.Common.Common.oWS.EmployeeList(Com.DealerCode))
+            With cmbEmployee
+                .DisplayMember = "FullName"
+                .ValueMember = "EmployeeID"
+                .DataSource = dsEmployee.Tables("tblEmployee")
+                .SelectedValue = CInt(Com.EmployeeID)
+            End With
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
-    End Sub
-
-    Private Sub FillEmployees()
-        Dim dsEmployee As New DataSet
-        dsEmployee.Merge(Calritro.View.Common.Common.oWS.EmployeeList(Com.DealerCode))
-        With cmbEmployee
-            .DisplayMember = "FullName"
-            .ValueMember = "EmployeeID"
-            .DataSource = dsEmployee.Tables("tblEmployee")
-            .SelectedValue = CInt(Com.EmployeeID)
-        End With
-    End Sub
-
-    Private Sub bttSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttSearch.Click
-        Try
-            Me.Cursor = Cursors.WaitCursor
-            ' With no employee listed, the report is of the signed-in one.
-            Dim iEmployeeID As Integer = CInt(Com.EmployeeID)
-            If cmbEmployee.SelectedValue IsNot Nothing Then iEmployeeID = CInt(cmbEmployee.SelectedValue)
-            Dim ds As DataSet = Calritro.View.Common.Common.oWS.StaffCommissionGPBreakDownReport(dtpFromDate.Value.Date, dtpToDate.Value.Date, VIEW_MODE_EMPLOYEE_DETAIL, iEmployeeID, CInt(Com.EmployeeID), 0, Com.DealerCode)
-            If ds Is Nothing OrElse ds.Tables.Count = 0 Then
-                MessageBox.Show("Service not returning any data", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Exit Sub
-            End If
-            dgvReport.DataSource = ds.Tables(0)
-            For Each col As DataGridViewColumn In dgvReport.Columns
-                col.Visible = Not col.Name.EndsWith("ID")
-            Next
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Finally
-            Me.Cursor = Cursors.Default
-        End Try
-    End Sub
-
-    Private Sub bttClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttClose.Click
-        Me.Close()
     End Sub
 End Class

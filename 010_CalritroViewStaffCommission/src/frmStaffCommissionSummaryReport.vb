@@ -12,6 +12,18 @@ Public Class frmStaffCommissionSummaryReport
     ''' <summary>The report's summary view; the code never states the number, so it is picked here.</summary>
     Private Const VIEW_MODE_SUMMARY As Integer = 1
 
+    ''' <summary>The report's view: the summary of all employees.</summary>
+    Protected Overridable ReadOnly Property ViewMode() As Integer
+        Get
+            Return VIEW_MODE_SUMMARY
+        End Get
+    End Property
+
+    ''' <summary>The employee the report is of: 0, all of them.</summary>
+    Protected Overridable Function ReportEmployeeID() As Integer
+        Return 0
+    End Function
+
     Private Sub frmStaffCommissionSummaryReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             dtpFromDate.Value = New Date(Now.Year, Now.Month, 1)
@@ -25,7 +37,7 @@ Public Class frmStaffCommissionSummaryReport
     Private Sub bttSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttSearch.Click
         Try
             Me.Cursor = Cursors.WaitCursor
-            Dim ds As DataSet = Calritro.View.Common.Common.oWS.StaffCommissionGPBreakDownReport(dtpFromDate.Value.Date, dtpToDate.Value.Date, VIEW_MODE_SUMMARY, 0, CInt(Com.EmployeeID), 0, Com.DealerCode)
+            Dim ds As DataSet = Calritro.View.Common.Common.oWS.StaffCommissionGPBreakDownReport(dtpFromDate.Value.Date, dtpToDate.Value.Date, ViewMode, ReportEmployeeID(), CInt(Com.EmployeeID), 0, Com.DealerCode)
             If ds Is Nothing OrElse ds.Tables.Count = 0 Then
                 MessageBox.Show("Service not returning any data", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
