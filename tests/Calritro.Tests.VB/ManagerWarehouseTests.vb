@@ -89,9 +89,10 @@ Partial Public Class MainTests
                                         If oForm Is frm Then Continue For
                                         If oForm.GetType().Name.Contains("MessageBox") Then
                                             Dim fText As FieldInfo = oForm.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
-                                            Dim sText As String = If(fText Is Nothing, oForm.Text, CStr(fText.GetValue(oForm)))
+                                            Dim sText As String = If(If(fText Is Nothing, oForm.Text, CStr(fText.GetValue(oForm))), "")
                                             If Not bLetGo Then lstMessages.Add(sText)
-                                            oForm.DialogResult = If(sText.Contains("?"), DialogResult.Yes, DialogResult.OK)
+                                            ' A box with no text asks a question whose resource string the .resx lacks.
+                                            oForm.DialogResult = If(sText.Contains("?") OrElse sText = "", DialogResult.Yes, DialogResult.OK)
                                             oForm.Close()
                                         ElseIf Not dicSeen.ContainsKey(oForm) Then
                                             dicSeen(oForm) = 0
