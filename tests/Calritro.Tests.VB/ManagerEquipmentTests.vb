@@ -138,7 +138,8 @@ Partial Public Class MainTests
     ''' <summary>
     ''' Incomplete returns: the return raised on SR42's invoice INV71 (the charger ticked, Return and
     ''' the return options' Return pressed) is completed, and Complete hands it to the till: the retail
-    ''' screen opens as a return for the original sale's customer, the charger refunded (-12.00).
+    ''' screen opens as a return for the original sale's customer, the charger refunded (-12.00), and
+    ''' closes on Yes to its close question (no text: the .resx holds no strings) with no error box.
     ''' The user holds the till's rights that it checks as it opens (GP 79, sale date 80, cash back 1009,
     ''' proofs 1046, layaway 1055 and its cancel 1172).
     ''' </summary>
@@ -146,6 +147,7 @@ Partial Public Class MainTests
     Public Sub IncompleteReturns_CompleteHandsTheReturnToTheTill()
         Dim sLog As String = Nothing, tblListed As DataTable = Nothing
         Dim lstScreens As New List(Of String), lstShown As New List(Of String)
+        Dim oTill As Form = Nothing
         Dim oRights As Timer = WithRights({79, 80, 1009, 1046, 1055, 1172})
         Dim lstMessages As List(Of String)
         Try
@@ -167,12 +169,15 @@ Partial Public Class MainTests
                         Dim dvLines As DataView = CType(GetType(callarel.frmRetailNew).GetField("dvSOD", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), DataView)
                         lstShown.Add(frm.Text & ": " & frm.Controls.Find("txtCustomerName", True)(0).Text & " " & frm.Controls.Find("txtMainTotal", True)(0).Text)
                         lstShown.Add(String.Join(",", dvLines.Cast(Of DataRowView).Select(Function(r) r("ProductID") & " x" & r("Quantity"))))
+                        oTill = frm
+                        Member(Of Button)(frm, "btnClose").PerformClick()
                     End If
                 End Sub)
         Finally
             oRights.Dispose()
         End Try
-        Assert.Empty(lstMessages)
+        Assert.Equal({""}, lstMessages)
+        Assert.True(oTill.IsDisposed)
         Assert.Equal({"frmSaleReturn", "frmSaleReturnOptions", "frmSale"}, lstScreens)
         Assert.Equal({"sale order - retail: Acme Ltd -12.00", "7 x-1"}, lstShown)
         Assert.Contains("SaleOrderList iSaleOrderID=41 ", sLog)
