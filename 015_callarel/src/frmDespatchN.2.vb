@@ -387,7 +387,7 @@ Partial Public Class frmDespatchN
 
 #Region " Events "
 
-    Private Sub frmDespatchN_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmDespatchN_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Try
             ' Exceptions are swallowed so that closing the form never fails here.
             CallGarbageCollector()
@@ -401,7 +401,7 @@ Partial Public Class frmDespatchN
     ''' are shown but never cancel the close, and the refresh-in-progress flag is cleared in Finally
     ''' even if unlocking fails.
     ''' </summary>
-    Private Sub frmDespatchN_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmDespatchN_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim iSaleId As Integer
         Dim sErrMessage As String
         Try

@@ -22,6 +22,15 @@ Partial Public Class MainTests
         Assert.Contains("|Acme Ltd|", sShown)
     End Sub
 
+    ''' <summary>Despatch pending: closing the despatch screen releases the order it locked on opening.</summary>
+    <Fact>
+    Public Sub DespatchPending_ClosingTheDespatchScreenReleasesTheOrder()
+        Dim sLog As String = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(11, "btnWarehouse_DespatchPending_Despatch", sLog, Nothing, "", Nothing, 0, Nothing, Sub(frm As Form) frm.Close())
+        Assert.Empty(lstMessages)
+        Assert.Contains("LockSaleOrderForDespatch SaleOrderID=41 EmployeeID=1 IsLockOrReleale=False ", sLog)
+    End Sub
+
     ''' <summary>Despatch collection pending: the despatch screen opens on the ticked despatch.</summary>
     <Fact>
     Public Sub DespatchCollectionPending_TheDespatchScreenShowsTheTickedDespatch()
