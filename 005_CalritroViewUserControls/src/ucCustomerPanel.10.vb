@@ -3,7 +3,7 @@ Imports Calritro.View.Common
 Partial Public Class ucCustomerPanel
     Inherits System.Windows.Forms.UserControl
 
-    Private Sub dtpBirthDate_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub dtpBirthDate_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles dtpBirthDate.Validating
         Dim logPrevDate As DateTime
         Dim logDefaultMinDate As DateTime
         Try
@@ -29,7 +29,7 @@ Partial Public Class ucCustomerPanel
             Throw ex
         End Try
     End Sub
-    Private Sub dtpBirthDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub dtpBirthDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpBirthDate.ValueChanged
         Try
 
         Catch ex As Exception
@@ -37,12 +37,12 @@ Partial Public Class ucCustomerPanel
         End Try
     End Sub
 
-    Private Sub txtYearsEmp_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtYearsEmp_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtYearsEmp.KeyPress
         ' Any key that is not a digit is swallowed, so the box takes digits only.
         e.Handled = Not Char.IsDigit(e.KeyChar)
     End Sub
 
-    Private Sub txtMonthsEmp_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtMonthsEmp_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMonthsEmp.KeyPress
         e.Handled = Not Char.IsDigit(e.KeyChar)
     End Sub
 
@@ -59,7 +59,7 @@ Partial Public Class ucCustomerPanel
     End Sub
 
     'Timings Phone
-    Private Sub txtPhone_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtPhone_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPhone.KeyPress
         Dim sPhone As String
         Try
             ' Chr(8) is backspace and is listed so it passes; any other key outside this set
@@ -87,7 +87,7 @@ Partial Public Class ucCustomerPanel
         End Try
     End Sub
 
-    Private Sub txtPhone_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtPhone_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPhone.Validating
         Try
             ' A disabled or read-only box is never checked.
             If txtPhone.Enabled = False OrElse txtPhone.ReadOnly = True Then Exit Sub
@@ -156,7 +156,7 @@ Partial Public Class ucCustomerPanel
         End Try
     End Sub
 
-    Private Sub txtExistingPhone_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtExistingPhone_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtExistingPhone.KeyPress
         Dim sPhone As String
         Try
             If InStr("1234567890+" & Chr(8), e.KeyChar) <= 0 Then
@@ -177,7 +177,7 @@ Partial Public Class ucCustomerPanel
         End Try
     End Sub
 
-    Private Sub txtExistingPhone_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtExistingPhone_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtExistingPhone.Validating
         Try
             ' Runs only while ShowExistingMobileNumber is True and txtPhone is enabled and
             ' editable.
@@ -206,11 +206,11 @@ Partial Public Class ucCustomerPanel
         End Try
     End Sub
     'Bank
-    Private Sub txtYearsBank_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtYearsBank_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtYearsBank.KeyPress
         e.Handled = Not Char.IsDigit(e.KeyChar)
     End Sub
 
-    Private Sub txtMonthsBank_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtMonthsBank_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMonthsBank.KeyPress
         e.Handled = Not Char.IsDigit(e.KeyChar)
     End Sub
 

@@ -372,7 +372,7 @@ Partial Public Class ucCustomerPanel
     Private Sub btnCustomerSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         RaiseEvent CustomerSearch(Me, e)
     End Sub
-    Private Sub btnCustomerEdit2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCustomerEdit2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCustomerEdit2.Click
         RaiseEvent NewCustomer(Me, e)
     End Sub
     Public Sub New()

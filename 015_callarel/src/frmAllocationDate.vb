@@ -140,7 +140,7 @@ Public Class frmAllocationDate
         Check_LastAccountStatementPrintDate()
     End Sub
 
-    Private Sub txtAmount_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtAmount_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAmount.TextChanged
 
     End Sub
 End Class

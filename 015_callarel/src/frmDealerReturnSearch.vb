@@ -179,7 +179,7 @@ Public Class frmDealerReturnSearch
 
     End Sub
 
-    Private Sub dgvResults_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub dgvResults_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dgvResults.MouseUp
 
     End Sub
 

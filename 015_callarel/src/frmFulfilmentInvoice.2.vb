@@ -123,7 +123,7 @@ Partial Public Class frmFulfilmentInvoice
         End Try
     End Sub
 
-    Private Sub lnklFulfilmentOrderRef_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnklFulfilmentOrderRef_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnklFulfilmentOrderRef.LinkClicked
         Try
             If IsNothing(mdsMain) Then Exit Sub
             If mdsMain.Tables("tblFulfilmentOrder").Rows.Count <= 0 Then Exit Sub

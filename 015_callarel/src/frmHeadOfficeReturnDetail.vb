@@ -555,7 +555,7 @@ Public Class frmHeadOfficeReturnDetail
         Next
     End Sub
 
-    Private Sub dgSRItem_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dgSRItem_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgSRItem.Validated
 
     End Sub
 

@@ -171,7 +171,7 @@ Partial Public Class frmInvoice
         ' Preview is disabled because the cleared form has no invoice to show.
         Me.btnPreview.Enabled = False
     End Sub
-    Private Sub btnPrtOrSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrtOrSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrtOrSend.Click
 
         Dim bCurrencyBase As Boolean
         Try
@@ -222,7 +222,7 @@ Partial Public Class frmInvoice
 
 
 
-    Private Sub dgvDetail_UserAddedRow(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs)
+    Private Sub dgvDetail_UserAddedRow(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles dgvDetail.UserAddedRow
         Try
             ' New lines start with Qty and Price at 0, which CheckGridNumericColmuns rejects, so
             ' each added line needs both filled in before it can be saved.
@@ -268,7 +268,7 @@ Partial Public Class frmInvoice
         End Try
     End Sub
 
-    Private Sub dgvDetail_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub dgvDetail_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvDetail.KeyDown
         Try
             Select Case e.KeyCode
                 Case Keys.Enter

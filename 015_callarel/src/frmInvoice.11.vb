@@ -313,7 +313,7 @@ Partial Public Class frmInvoice
         End If
     End Sub
 
-    Private Sub btnAddFreeTextProduct_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnAddFreeTextProduct_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddFreeTextProduct.Click
         Try
             ' Products cannot be added once the order is complete, and a customer and a sales
             ' channel are also required.

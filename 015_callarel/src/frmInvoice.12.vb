@@ -212,7 +212,7 @@ Partial Public Class frmInvoice
         End If
     End Sub
 
-    Private Sub dtpDate_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dtpDate_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpDate.LostFocus
         ' The date is corrected before the rates are fetched, so setCurrencyDetails receives the
         ' adjusted date.
         Check_LastAccountStatementPrintDate()

@@ -306,7 +306,7 @@ Partial Public Class frmInvoice
     End Sub
 
 
-    Private Sub btnShowHide_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnShowHide_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShowHide.Click
 
     End Sub
     Private Sub btnAddNewLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

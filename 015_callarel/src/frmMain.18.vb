@@ -384,7 +384,7 @@ Partial Public Class frmMain
     ''' Redraws only after the key indicators have loaded, so a resize during startup draws nothing.
     ''' The flag chooses connection targets over the general indicators.
     ''' </summary>
-    Private Sub pnlKeyIndicatorsContainer_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub pnlKeyIndicatorsContainer_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pnlKeyIndicatorsContainer.Resize
         Try
             If blKeyIndicatorsLoaded Then
                 If bShowConnectionTargetes = True Then

@@ -37,7 +37,7 @@ Partial Public Class frmMarketingCampaign
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
-    Private Sub txtEstimateCost_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtEstimateCost_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtEstimateCost.KeyPress
         Try
             ' The check is made per key. Digits, '.' and backspace (Chr(8)) pass and any other key
             ' is suppressed. A second '.' is still accepted.
@@ -46,14 +46,14 @@ Partial Public Class frmMarketingCampaign
         End Try
     End Sub
 
-    Private Sub txtEstimateGP_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtEstimateGP_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtEstimateGP.KeyPress
         Try
             If InStr("1234567890." & Chr(8), e.KeyChar) <= 0 Then e.KeyChar = ""
         Catch ex As Exception
         End Try
     End Sub
 
-    Private Sub txtEstimateRevenue_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtEstimateRevenue_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtEstimateRevenue.KeyPress
         Try
             If InStr("1234567890." & Chr(8), e.KeyChar) <= 0 Then e.KeyChar = ""
         Catch ex As Exception

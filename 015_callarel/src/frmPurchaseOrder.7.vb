@@ -8,7 +8,7 @@ Partial Public Class frmPurchaseOrder
 #Region " Routine/function Specific Events "
 
 #Region "Button and control click events"
-    Private Sub lblTotalAmount_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lblTotalAmount_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblTotalAmount.TextChanged
 
     End Sub
 

@@ -193,14 +193,14 @@ Partial Public Class frmReceive
         End Try
     End Sub
 
-    Private Sub dgTrackableInfo_CurrentCellChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub dgTrackableInfo_CurrentCellChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgTrackableInfo.CurrentCellChanged
         Try
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
-    Private Sub dgTrackableInfo_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dgTrackableInfo_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgTrackableInfo.Leave
         Try
 
         Catch ex As Exception
@@ -296,7 +296,7 @@ Partial Public Class frmReceive
         End Try
     End Sub
 
-    Private Sub dgSelected_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dgSelected_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgSelected.CurrentCellChanged
         Try
             Console.WriteLine("Current cell changed")
             If dgSelected.CurrentCell.ColumnNumber = dgSelected.TableStyles("Table1").GridColumnStyles.Count Then

@@ -226,7 +226,7 @@ Partial Public Class frmReceiveInternal
 
     End Sub
 
-    Private Sub txtNonTrackableUndoDisregard_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtNonTrackableUndoDisregard_TextChanged(sender As Object, e As EventArgs) Handles txtNonTrackableUndoDisregard.TextChanged
 
     End Sub
 

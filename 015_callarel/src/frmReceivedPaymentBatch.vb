@@ -1086,7 +1086,7 @@ Public Class frmReceivedPaymentBatch
 
     End Sub
 
-    Private Sub txtAmount_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtAmount_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAmount.KeyPress
         e.Handled = TrapKey(Asc(e.KeyChar))
     End Sub
 

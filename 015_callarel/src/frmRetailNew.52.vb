@@ -474,7 +474,7 @@ Partial Public Class frmRetailNew
         End Try
     End Sub
 
-    Private Sub tsbtnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsbtnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbtnNext.Click
         Try
             Me.Cursor = Cursors.WaitCursor
             ' Advancing stops once the index equals Length - 2, so from here the last element of

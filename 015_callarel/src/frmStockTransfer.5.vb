@@ -226,14 +226,14 @@ Partial Public Class frmStockTransfer
     End Sub
 #End Region
 #Region "dgSTDetail_Validate"
-    Private Sub dgSTDetail_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub dgSTDetail_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles dgSTDetail.Validating
 
     End Sub
     Private Sub dgSTDetail_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' -1 marks that no previous row is held once the grid has validated.
         PrevRowIndex = -1
     End Sub
-    Private Sub dgSTDetail_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dgSTDetail_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgSTDetail.CurrentCellChanged
 
 
     End Sub
