@@ -11,23 +11,6 @@ Imports Calritro.View.Common
 Partial Public Class MainTests
 
     ''' <summary>
-    ''' A timer that, once sign-in has set the session's server and eBusiness processes, points the
-    ''' processes held at data.xml's stand-in address (127.0.0.1:8731) at the stand-in of this run.
-    ''' </summary>
-    Private Shared Function NetworkServiceOnThisStandIn() As Timer
-        Dim oTimer As New Timer With {.Interval = 50}
-        AddHandler oTimer.Tick, Sub()
-                                    If cSession.ServerPath Is Nothing OrElse cSession.EBusinessProcessList Is Nothing Then Exit Sub
-                                    Dim sHere As String = New Uri(cSession.ServerPath).Authority
-                                    For Each dr As DataRow In cSession.EBusinessProcessList.Tables("tblEBusinessProcess").Rows
-                                        dr("AddressToSend") = dr("AddressToSend").ToString().Replace("127.0.0.1:8731", sHere)
-                                    Next
-                                End Sub
-        oTimer.Start()
-        Return oTimer
-    End Function
-
-    ''' <summary>
     ''' Equipment pending: Set Equipment registers the ticked connection's handset with the network
     ''' service the eBusiness process names, and saves the network's answer as the connection's
     ''' transaction.
@@ -35,13 +18,7 @@ Partial Public Class MainTests
     <Fact>
     Public Sub EquipmentPending_SetEquipmentRegistersTheTickedConnection()
         Dim sLog As String = Nothing
-        Dim oTimer As Timer = NetworkServiceOnThisStandIn()
-        Dim lstMessages As List(Of String)
-        Try
-            lstMessages = ClickOnManagerState(46, "btnSetEquipment", sLog)
-        Finally
-            oTimer.Dispose()
-        End Try
+        Dim lstMessages As List(Of String) = ClickOnManagerState(46, "btnSetEquipment", sLog)
         Assert.Empty(lstMessages)
         Assert.Contains("wsNetworkIntegration SetEquipment pNetworkID=1 pEquipment={IMEI=350000000000001 SIMSerial=8944000000000000001 TransactionID=} pAuthentication={UserName=calritro ", sLog)
         Assert.Contains("SaveNetworkIntegTransaction dsChanges=DataSet[tblNetworkIntegTransaction(1)]", sLog)
@@ -52,7 +29,7 @@ Partial Public Class MainTests
     ''' state is picked, the user clicks sSearch and, where the list ticks by its Select column, ticks
     ''' the first row; then sButton is clicked on that row as ClickOnManagerState clicks it.
     ''' </summary>
-    Private Shared Function ClickAfterSearchOnManagerState(ByVal iState As Integer, ByVal sSearch As String, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing) As List(Of String)
+    Private Shared Function ClickAfterSearchOnManagerState(ByVal iState As Integer, ByVal sSearch As String, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing, Optional ByVal iMoreRights As Integer() = Nothing) As List(Of String)
         Dim bSearched As Boolean = False
         Dim oTimer As New Timer With {.Interval = 50}
         AddHandler oTimer.Tick, Sub()
@@ -65,7 +42,7 @@ Partial Public Class MainTests
                                 End Sub
         oTimer.Start()
         Try
-            Return ClickOnManagerState(iState, sButton, sLog, lstForms, sDoneMethod, sShown, 0, Nothing, oOnScreen)
+            Return ClickOnManagerState(iState, sButton, sLog, lstForms, sDoneMethod, sShown, 0, Nothing, oOnScreen, iMoreRights)
         Finally
             oTimer.Dispose()
         End Try
@@ -118,23 +95,6 @@ Partial Public Class MainTests
         Assert.Contains("UpdateRejectedDealer DealerID=1 Reason=No trade references RejectUser=System Administrator strDealerCode=D1 bUpdateRejectedDealer=False", sLog)
     End Sub
 
-    ''' <summary>A timer that, once the manager window's load has set the employee's rights, grants iFunctionIDs too.</summary>
-    Private Shared Function WithRights(ByVal iFunctionIDs As Integer()) As Timer
-        Dim oTimer As New Timer With {.Interval = 50}
-        AddHandler oTimer.Tick, Sub()
-                                    If cSession.EmployeeFunction Is Nothing Then Exit Sub
-                                    oTimer.Stop()
-                                    For Each iFunctionID As Integer In iFunctionIDs
-                                        Dim dr As DataRow = cSession.EmployeeFunction.Tables(0).NewRow()
-                                        dr("FunctionID") = iFunctionID
-                                        dr("bIsOverride") = False
-                                        cSession.EmployeeFunction.Tables(0).Rows.Add(dr)
-                                    Next
-                                End Sub
-        oTimer.Start()
-        Return oTimer
-    End Function
-
     ''' <summary>
     ''' Incomplete returns: the return raised on SR42's invoice INV71 (the charger ticked, Return and
     ''' the return options' Return pressed) is completed, and Complete hands it to the till: the retail
@@ -148,34 +108,28 @@ Partial Public Class MainTests
         Dim sLog As String = Nothing, tblListed As DataTable = Nothing
         Dim lstScreens As New List(Of String), lstShown As New List(Of String)
         Dim oTill As Form = Nothing
-        Dim oRights As Timer = WithRights({79, 80, 1009, 1046, 1055, 1172})
-        Dim lstMessages As List(Of String)
-        Try
-            lstMessages = ListOnManagerState(21, "btnCunsumer_IncomplteReturns_Raise", sLog, tblListed, lstScreens,
-                Sub(frm As Form)
-                    If TypeOf frm Is callarel.frmSaleReturnOptions Then
-                        Member(Of TextBox)(frm, "txtRANumber").Text = "RA42"
-                        Member(Of Button)(frm, "btnReturn").PerformClick()
-                    ElseIf TypeOf frm Is callarel.frmSaleReturn Then
-                        Dim dg As DataGrid = Member(Of DataGrid)(frm, "dgSearchresult")
-                        Dim dvFound As DataView = CType(dg.DataSource, DataView)
-                        dg.CurrentRowIndex = 0
-                        Dim rCell As Drawing.Rectangle = dg.GetCellBounds(0, 0)
-                        GetType(Control).GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dg, {New MouseEventArgs(MouseButtons.Left, 1, rCell.X + 5, rCell.Y + 5, 0)})
-                        frm.BindingContext(dvFound).EndCurrentEdit()
-                        Member(Of Button)(frm, "btnReturn").PerformClick()
-                        Member(Of Button)(frm, "btnComplete").PerformClick()
-                    ElseIf TypeOf frm Is callarel.frmSale Then
-                        Dim dvLines As DataView = CType(GetType(callarel.frmRetailNew).GetField("dvSOD", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), DataView)
-                        lstShown.Add(frm.Text & ": " & frm.Controls.Find("txtCustomerName", True)(0).Text & " " & frm.Controls.Find("txtMainTotal", True)(0).Text)
-                        lstShown.Add(String.Join(",", dvLines.Cast(Of DataRowView).Select(Function(r) r("ProductID") & " x" & r("Quantity"))))
-                        oTill = frm
-                        Member(Of Button)(frm, "btnClose").PerformClick()
-                    End If
-                End Sub)
-        Finally
-            oRights.Dispose()
-        End Try
+        Dim lstMessages As List(Of String) = ListOnManagerState(21, "btnCunsumer_IncomplteReturns_Raise", sLog, tblListed, lstScreens,
+            Sub(frm As Form)
+                If TypeOf frm Is callarel.frmSaleReturnOptions Then
+                    Member(Of TextBox)(frm, "txtRANumber").Text = "RA42"
+                    Member(Of Button)(frm, "btnReturn").PerformClick()
+                ElseIf TypeOf frm Is callarel.frmSaleReturn Then
+                    Dim dg As DataGrid = Member(Of DataGrid)(frm, "dgSearchresult")
+                    Dim dvFound As DataView = CType(dg.DataSource, DataView)
+                    dg.CurrentRowIndex = 0
+                    Dim rCell As Drawing.Rectangle = dg.GetCellBounds(0, 0)
+                    GetType(Control).GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dg, {New MouseEventArgs(MouseButtons.Left, 1, rCell.X + 5, rCell.Y + 5, 0)})
+                    frm.BindingContext(dvFound).EndCurrentEdit()
+                    Member(Of Button)(frm, "btnReturn").PerformClick()
+                    Member(Of Button)(frm, "btnComplete").PerformClick()
+                ElseIf TypeOf frm Is callarel.frmSale Then
+                    Dim dvLines As DataView = CType(GetType(callarel.frmRetailNew).GetField("dvSOD", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), DataView)
+                    lstShown.Add(frm.Text & ": " & frm.Controls.Find("txtCustomerName", True)(0).Text & " " & frm.Controls.Find("txtMainTotal", True)(0).Text)
+                    lstShown.Add(String.Join(",", dvLines.Cast(Of DataRowView).Select(Function(r) r("ProductID") & " x" & r("Quantity"))))
+                    oTill = frm
+                    Member(Of Button)(frm, "btnClose").PerformClick()
+                End If
+            End Sub, {79, 80, 1009, 1046, 1055, 1172})
         Assert.Equal({""}, lstMessages)
         Assert.True(oTill.IsDisposed)
         Assert.Equal({"frmSaleReturn", "frmSaleReturnOptions", "frmSale"}, lstScreens)

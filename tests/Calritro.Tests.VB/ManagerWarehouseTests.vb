@@ -50,12 +50,13 @@ Partial Public Class MainTests
     ''' kept). A server that carries sDoneMethod out
     ''' answers it True (the stand-in's value of a column named after the method); iSettingOn is a
     ''' system setting turned on. With no sButton the state is only listed; a screen is handed to
-    ''' oOnScreen, once it has shown, instead of being let go; tblListed gets the rows listed. The
-    ''' dealers' connections name the stand-in as their own server. Returns the boxes; sLog gets the
+    ''' oOnScreen, once it has shown, instead of being let go; tblListed gets the rows listed; the user
+    ''' also holds iMoreRights. The
+    ''' dealers' connections and the eBusiness processes name the stand-in as their own server. Returns the boxes; sLog gets the
     ''' stand-in's calls.
     ''' </summary>
-    Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal iSettingOn As Integer = 0, Optional ByRef tblListed As DataTable = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing) As List(Of String)
-        Dim dsServer As DataSet = MainWindowData({38, 62, 120, 127, 151, 1029, 1030, 1114, 1115, 2005, 10031}, False)
+    Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal iSettingOn As Integer = 0, Optional ByRef tblListed As DataTable = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing, Optional ByVal iMoreRights As Integer() = Nothing) As List(Of String)
+        Dim dsServer As DataSet = MainWindowData({38, 62, 120, 127, 151, 1029, 1030, 1114, 1115, 2005, 10031}.Concat(If(iMoreRights, {})).ToArray(), False)
         If iSettingOn > 0 Then dsServer.Tables("tblSystemSetting").Rows.Add(iSettingOn, "Setting " & iSettingOn, "True")
         If sDoneMethod <> "" Then dsServer.Tables.Add("Done").Columns.Add(sDoneMethod, GetType(Boolean)).Table.Rows.Add(True)
         Dim tblStates As DataTable = dsServer.Tables("tblManagerSummary")
@@ -67,6 +68,9 @@ Partial Public Class MainTests
         oFreePort.Stop()
         For Each drDealer As DataRow In dsServer.Tables("tblDealerConnections").Rows
             drDealer("ServerURL") = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
+        Next
+        For Each drProcess As DataRow In dsServer.Tables("tblEBusinessProcess").Rows
+            drProcess("AddressToSend") = drProcess("AddressToSend").ToString().Replace("127.0.0.1:8731", "127.0.0.1:" & iPort)
         Next
         Dim oServer As CalritroServices.Server = StartServer(dsServer, iPort, True)
         Dim oLog As New StringWriter
