@@ -18,6 +18,10 @@ Partial Public Class MainTests
         Return ds
     End Function
 
+    ''' <summary>A step that waits: the alerts load on a background worker after the main window shows.</summary>
+    Private Shared ReadOnly WhileAlertsLoad As Action(Of callarel.frmMain) = Sub(oMain)
+                                                                           End Sub
+
     ''' <summary>Clicks the alert picture as a user does (a picture box has no PerformClick).</summary>
     Private Shared Sub ClickAlert(ByVal oMain As callarel.frmMain, ByVal sPicture As String)
         Dim pic As Control = oMain.Controls.Find(sPicture, True)(0)
@@ -33,7 +37,7 @@ Partial Public Class MainTests
     Public Sub MainAlerts_ShowTheServersTotals()
         Dim lstErrors As New List(Of Exception)
         Dim sTexts As New Dictionary(Of String, String)
-        Dim lstMessages As List(Of String) = RunMain(AlertsData("bSupplierReturnsNotification", "bPendingSupplierCreditNotes", "bNoProofNotification", "bStockAgeNortification"), lstErrors,
+        Dim lstMessages As List(Of String) = RunMain(AlertsData("bSupplierReturnsNotification", "bPendingSupplierCreditNotes", "bNoProofNotification", "bStockAgeNortification"), lstErrors, WhileAlertsLoad, WhileAlertsLoad,
             Sub(oMain)
                 For Each sLabel As String In {"lblPendingSR", "lblPendingCN", "lblNoProof", "lblStockAge"}
                     Dim lbl As Control = oMain.Controls.Find(sLabel, True)(0)
@@ -58,7 +62,7 @@ Partial Public Class MainTests
         Dim lstErrors As New List(Of Exception)
         Dim sCount As String = Nothing
         Dim sShown As String = Nothing
-        Dim lstMessages As List(Of String) = RunMain(AlertsData("bPendingCallsNotification"), lstErrors,
+        Dim lstMessages As List(Of String) = RunMain(AlertsData("bPendingCallsNotification"), lstErrors, WhileAlertsLoad, WhileAlertsLoad,
             Sub(oMain)
                 sCount = oMain.Controls.Find("lblPendingCalls", True)(0).Text
                 ' The call screen shows its progress window on a thread of its own, which Mono's
@@ -85,7 +89,7 @@ Partial Public Class MainTests
         Dim lstErrors As New List(Of Exception)
         Dim sCount As String = Nothing
         Dim sReport As String = Nothing
-        Dim lstMessages As List(Of String) = RunMain(AlertsData("bUnallocatedRenewalsNotification"), lstErrors,
+        Dim lstMessages As List(Of String) = RunMain(AlertsData("bUnallocatedRenewalsNotification"), lstErrors, WhileAlertsLoad, WhileAlertsLoad,
             Sub(oMain)
                 sCount = oMain.Controls.Find("lblUnAllocated", True)(0).Text
                 ClickAlert(oMain, "pctUnAllocated")
@@ -113,7 +117,7 @@ Partial Public Class MainTests
         Dim lstErrors As New List(Of Exception)
         Dim sCount As String = Nothing
         Dim sRows As String() = Nothing
-        Dim lstMessages As List(Of String) = RunMain(AlertsData("bStockTakeNotification"), lstErrors,
+        Dim lstMessages As List(Of String) = RunMain(AlertsData("bStockTakeNotification"), lstErrors, WhileAlertsLoad, WhileAlertsLoad,
             Sub(oMain)
                 sCount = oMain.Controls.Find("lblStockTake", True)(0).Text.Replace(vbNewLine, " / ")
                 ClickAlert(oMain, "pctStockTake")
