@@ -28,7 +28,7 @@ namespace CalritroServices
     {
         private const string SoapNamespace = "http://schemas.xmlsoap.org/soap/envelope/";
 
-        private readonly DataSet heldData = new DataSet();
+        private readonly DataSet heldData;
         private readonly Dictionary<string, List<MethodInfo>> methodsByAction = new Dictionary<string, List<MethodInfo>>();
         private readonly Dictionary<MethodInfo, XmlSerializer[]> serializers = new Dictionary<MethodInfo, XmlSerializer[]>();
         private readonly HashSet<string> scannedAssemblies = new HashSet<string>();
@@ -37,12 +37,34 @@ namespace CalritroServices
         /// <summary>Loads the held tables from dataFile and the proxy methods from the assemblies in proxyDirectories.</summary>
         public Server(string dataFile, IEnumerable<string> proxyDirectories)
         {
-            heldData.ReadXml(dataFile, XmlReadMode.ReadSchema);
+            heldData = ReadData(dataFile);
             // Held rows are at rest, as a database's: a table the server fills answers them unchanged.
             heldData.AcceptChanges();
             foreach (string directory in proxyDirectories)
                 foreach (string file in Directory.GetFiles(directory, "*.dll").Concat(Directory.GetFiles(directory, "*.exe")))
                     LoadProxies(file);
+        }
+
+        /// <summary>The held tables: dataFile's, and where it is data.xml, those of each data.*.xml beside it (an area's data), merged
+        /// in name order: a table with a primary key takes their rows by key, others add them; new columns and Methods join in.</summary>
+        public static DataSet ReadData(string dataFile)
+        {
+            var data = new DataSet();
+            data.ReadXml(dataFile, XmlReadMode.ReadSchema);
+            if (Path.GetFileName(dataFile) != "data.xml") return data;
+            foreach (string file in Directory.GetFiles(Path.GetDirectoryName(Path.GetFullPath(dataFile)), "data.*.xml").OrderBy(name => name, StringComparer.Ordinal))
+            {
+                var area = new DataSet();
+                area.ReadXml(file, XmlReadMode.ReadSchema);
+                foreach (DataTable table in area.Tables)
+                {
+                    DataTable held = data.Tables[table.TableName];
+                    string methods = held == null ? null : string.Join(",", new[] { held.ExtendedProperties["Methods"] as string, table.ExtendedProperties["Methods"] as string }.Where(list => !string.IsNullOrEmpty(list)));
+                    data.Merge(table, false, MissingSchemaAction.Add);
+                    if (!string.IsNullOrEmpty(methods)) held.ExtendedProperties["Methods"] = methods;
+                }
+            }
+            return data;
         }
 
         public int MethodCount

@@ -254,8 +254,7 @@ Public Class ChannelSaleTests
         Dim oTimer As Timer = AnswerMessages(lstMessages)
         Try
             Dim iPort As Integer = StartServer(Nothing, oLog, sDataFile)
-            Dim dsInitData As New DataSet
-            dsInitData.ReadXml(sDataFile)
+            Dim dsInitData As DataSet = CalritroServices.Server.ReadData(sDataFile)
             SignedIn(iPort, 1, 0D)
             cSession.SystemSettings = New DataSet
             cSession.SystemSettings.Tables.Add(dsInitData.Tables("tblSystemSetting").Copy())

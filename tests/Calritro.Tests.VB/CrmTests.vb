@@ -144,8 +144,7 @@ Public Class CrmTests
     ''' </summary>
     <Fact>
     Public Sub LeadSource_SavesANewSourceAndListsItAgain()
-        Dim dsServer As New DataSet
-        dsServer.ReadXml(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
         Dim iPort As Integer

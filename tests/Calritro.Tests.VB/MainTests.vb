@@ -23,8 +23,7 @@ Public Class MainTests
         If dsExtra IsNot Nothing Then
             Dim dsServer As DataSet = dsExtra
             If Not bWhole Then
-                dsServer = New DataSet
-                dsServer.ReadXml(sDataFile)
+                dsServer = CalritroServices.Server.ReadData(sDataFile)
                 dsServer.Merge(dsExtra)
             End If
             sDataFile = Path.GetTempFileName()
@@ -141,8 +140,7 @@ Public Class MainTests
     ''' version, the rights, the last shift and the web apps permission.
     ''' </summary>
     Private Shared Function MainWindowData(ByVal iFunctionIDs As Integer(), ByVal bShiftClosed As Boolean) As DataSet
-        Dim ds As New DataSet
-        ds.ReadXml(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim ds As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
         Dim AddColumn = Sub(tbl As DataTable, sName As String, oValue As Object)
                             If Not tbl.Columns.Contains(sName) Then tbl.Columns.Add(sName, oValue.GetType())
                             For Each dr As DataRow In tbl.Rows

@@ -691,8 +691,7 @@ Public Class StockAreaTests
 
     <Fact>
     Public Sub TransferAndReturns_OpenAsTheMainWindowOpensThemWithTheStandInsOwnData()
-        Dim dsServer As New DataSet
-        dsServer.ReadXml(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
         Dim iPort As Integer
