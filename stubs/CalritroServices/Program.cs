@@ -203,6 +203,11 @@ namespace CalritroServices
                 else if ((method.ReturnType == typeof(int) || method.ReturnType == typeof(bool)) && heldRows > 0 && HeldValue(valueName, method.ReturnType) == null)
                     // A save answering a number or a flag (SaleOrderDetailSaveWarehouseStatus, UpdateInvoiceStatusID) answers the rows it held.
                     result = Convert.ChangeType(heldRows, method.ReturnType);
+                else if (method.ReturnType == typeof(bool) && sentData == null && HeldValue(valueName, method.ReturnType) == null
+                         && System.Text.RegularExpressions.Regex.IsMatch(method.Name, "Update|Save|Delete|Approve|Reject|Cancel|Complete"))
+                    // A change to one record answering a success flag (UpdateRejectedDealer's DealerID) succeeds where that record is held.
+                    result = values.Any(pair => pair.Value is int id && id > 0 && pair.Key.Name.EndsWith("ID") && heldData.Tables.Cast<DataTable>().Any(table =>
+                        table.Columns.Contains(pair.Key.Name) && table.Rows.Cast<DataRow>().Any(row => Convert.ToString(row[pair.Key.Name]) == id.ToString())));
                 else
                     result = HeldValue(valueName, method.ReturnType) ?? HeldObjects(method.ReturnType, values.Values, method.Name) ?? Empty(method.ReturnType);
                 // A ByRef value (a save's success flag) named like a column of a held table the method answers takes its first row's value.
@@ -402,7 +407,7 @@ namespace CalritroServices
             return instance;
         }
 
-        /// <summary>Numbers each object of the tree whose ObjectState is Add or Added and whose ObjectID is not yet set; a value named
+        /// <summary>Numbers each object of the tree whose ObjectState is Add, Added or Insert and whose ObjectID is not yet set; a value named
         /// after such an object's type (RepairOrderItemID) that held its temporary negative number then holds the new one.</summary>
         private static void Number(object item, ref int last)
         {
@@ -411,7 +416,7 @@ namespace CalritroServices
             Walk(item, value =>
             {
                 PropertyInfo id = value.GetType().GetProperty("ObjectID"), state = value.GetType().GetProperty("ObjectState");
-                if (id == null || state == null || !new[] { "Add", "Added" }.Contains(state.GetValue(value)?.ToString()) || Convert.ToInt64(id.GetValue(value)) > 0) return;
+                if (id == null || state == null || !new[] { "Add", "Added", "Insert" }.Contains(state.GetValue(value)?.ToString()) || Convert.ToInt64(id.GetValue(value)) > 0) return;
                 object number = Convert.ChangeType(++next, id.PropertyType);
                 if (Convert.ToInt64(id.GetValue(value)) < 0) numbered[value.GetType().Name + "ID=" + id.GetValue(value)] = number;
                 id.SetValue(value, number);
@@ -448,7 +453,7 @@ namespace CalritroServices
                 int rows = data.Tables.Cast<DataTable>().Sum(table => table.Select("", "", DataViewRowState.CurrentRows).Length);
                 foreach (DataTable table in data.Tables)
                 {
-                    DataColumn key = table.TableName.StartsWith("tbl") ? table.Columns[table.TableName.Substring(3) + "ID"] : null;
+                    DataColumn key = Key(table);
                     if (key != null && key.DataType == typeof(int))
                         foreach (DataRow row in table.Select("", "", DataViewRowState.Added).Where(row => row.IsNull(key) || (int)row[key] <= 0))
                         {
@@ -460,13 +465,23 @@ namespace CalritroServices
                 }
                 foreach (DataTable table in data.Tables)
                     foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => numbered.ContainsKey(column.ColumnName) && table.TableName != "tbl" + column.ColumnName.Substring(0, column.ColumnName.Length - 2)))
-                        foreach (DataRow row in table.Select("", "", DataViewRowState.Added).Where(row => numbered[column.ColumnName].ContainsKey(Convert.ToString(row[column]))))
+                        // (and the changed rows that hold it where it was a client's negative one)
+                        foreach (DataRow row in table.Select("", "", DataViewRowState.Added | DataViewRowState.ModifiedCurrent).Where(row => numbered[column.ColumnName].ContainsKey(Convert.ToString(row[column]))
+                                                                                                     && (row.RowState == DataRowState.Added || Convert.ToString(row[column]).StartsWith("-"))))
                             row[column] = numbered[column.ColumnName][Convert.ToString(row[column])];
                 foreach (DataTable table in data.Tables)
                 {
-                    DataColumn key = table.TableName.StartsWith("tbl") ? table.Columns[table.TableName.Substring(3) + "ID"] : null;
+                    DataColumn key = Key(table);
                     if (key != null)
                         foreach (DataRow row in table.Select("", "", DataViewRowState.CurrentRows)) saved[key.ColumnName] = row[key];
+                    // A sent row of a held ID stands in the held row's place (a table held with a primary key merges so by itself).
+                    DataTable held = heldData.Tables[table.TableName];
+                    if (key != null && held != null && held.PrimaryKey.Length == 0 && held.Columns.Contains(key.ColumnName))
+                    {
+                        var sentIDs = new HashSet<string>(table.Rows.Cast<DataRow>().Select(row => Convert.ToString(row[key, row.RowState == DataRowState.Deleted ? DataRowVersion.Original : DataRowVersion.Current])));
+                        foreach (DataRow row in held.Rows.Cast<DataRow>().Where(row => !row.IsNull(key.ColumnName) && sentIDs.Contains(Convert.ToString(row[key.ColumnName]))).ToList())
+                            held.Rows.Remove(row);
+                    }
                     heldData.Merge(table, false, heldData.Tables.Contains(table.TableName) ? MissingSchemaAction.Ignore : MissingSchemaAction.Add);
                 }
                 heldData.AcceptChanges();
@@ -478,6 +493,12 @@ namespace CalritroServices
                 Console.WriteLine("merge skipped: " + ex.Message);
                 return 0;
             }
+        }
+
+        /// <summary>A table's own ID column: its name less the tbl prefix, and ID (tblStockTransfer or StockTransfer: StockTransferID).</summary>
+        private static DataColumn Key(DataTable table)
+        {
+            return table.Columns[(table.TableName.StartsWith("tbl") ? table.TableName.Substring(3) : table.TableName) + "ID"];
         }
 
         private static int MaxID(DataTable table, string column)
@@ -509,6 +530,17 @@ namespace CalritroServices
                         foreach (DataColumn column in result.Columns)
                             if (saved.ContainsKey(column.ColumnName)) row[column] = saved[column.ColumnName];
             }
+            // A table found by a name that stands in the method's name only inside a longer one's (tblEmployee in EmployeeCategoryList,
+            // beside tblEmployeeCategory) comes after the others, so that a list bound to the first table shows the one the method names.
+            Func<DataTable, string> named = table => table.TableName.StartsWith("tbl") ? table.TableName.Substring(3).TrimEnd("0123456789".ToCharArray()) : "";
+            Func<string, IEnumerable<int>> at = name => Enumerable.Range(0, Math.Max(0, methodName.Length - name.Length + 1)).Where(index => name.Length > 0 && string.CompareOrdinal(methodName, index, name, 0, name.Length) == 0);
+            var byName = answer.Tables.Cast<DataTable>().Where(table => at(named(table)).Any()).ToList();
+            foreach (DataTable table in byName.Where(table => at(named(table)).All(index => byName.Any(longer => named(longer).Length > named(table).Length
+                         && at(named(longer)).Any(start => start <= index && index + named(table).Length <= start + named(longer).Length)))).ToList())
+            {
+                answer.Tables.Remove(table);
+                answer.Tables.Add(table);
+            }
             // A table a method's Methods names under a number (tblSaleOrderSearch1) is that method's list of the table of its name
             // less the number (a server list of other columns, with its tick column bSelect), and answers in its stead where
             // that table comes only by its name (one the method names too stays, with its numbered companion).
@@ -531,19 +563,33 @@ namespace CalritroServices
             return answer;
         }
 
-        /// <summary>A call for one record answers, like a database, only that record's rows of each table that has its column: a
-        /// value above 0 named after a subject of the method's name and ID (SaleOrderDataList's SaleOrderID), or, under a type
+        /// <summary>A call for one record answers, like a database, only that record's rows of each table that has its column (none
+        /// for a new record, ID -1): a value above 0 named after a subject of the method's name and ID (SaleOrderDataList's SaleOrderID), or, under a type
         /// prefix of up to three small letters, after the method's name less its last word (InvoiceList's iInvoiceID; a search's
         /// iProductID, ConnectionProductSearchByConnectionTypeAndPrepay's, names no record of it).</summary>
         private static DataSet OfRecord(DataSet answer, string methodName, Dictionary<ParameterInfo, object> values)
         {
-            foreach (var pair in values.Where(pair => pair.Value is int id && id > 0 && pair.Key.Name.EndsWith("ID")))
+            Func<DataTable, string> plain = table => (table.TableName.StartsWith("tbl") ? table.TableName.Substring(3) : table.TableName).TrimEnd("0123456789".ToCharArray());
+            foreach (var pair in values.Where(pair => pair.Value is int id && (id > 0 || id == -1) && pair.Key.Name.EndsWith("ID")))
             {
                 string column = System.Text.RegularExpressions.Regex.Replace(pair.Key.Name, "^[a-z]{1,3}(?=[A-Z])", "");
+                // A bare ID (CustomerList's iID) is the record of the table the method's name begins with.
+                if (column == "ID") column = answer.Tables.Cast<DataTable>().Where(table => plain(table).Length > 0 && methodName.StartsWith(plain(table)) && table.Columns.Contains(plain(table) + "ID"))
+                                                   .Select(table => plain(table) + "ID").FirstOrDefault() ?? column;
                 string subject = column.Substring(0, column.Length - 2);
-                if (subject.Length == 0 || !(column == pair.Key.Name ? methodName.Contains(subject)
-                                                                     : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "[A-Z][a-z]*$"))) continue;
-                foreach (DataTable table in answer.Tables.Cast<DataTable>().Where(table => table.Columns.Contains(column)))
+                if (subject.Length == 0) continue;
+                // ID -1 is a new record in a read of one (PurchaseOrderSelect, SiteData, GetEmployee), elsewhere all of them (SupplierList).
+                if ((int)pair.Value == -1 && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*))$")) continue;
+                IEnumerable<DataTable> tables = answer.Tables.Cast<DataTable>().Where(table => table.Columns.Contains(column));
+                // Not named in the method's name, the ID still picks the rows of its own table (DealerListForSale's CustomerID: tblCustomer).
+                bool bare = column == pair.Key.Name || pair.Key.Name == "iID" || pair.Key.Name == "ID";
+                if (!(bare ? methodName.Contains(subject) : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "[A-Z][a-z]*$")))
+                {
+                    if (!bare) continue;
+                    tables = tables.Where(table => plain(table) == subject);
+                }
+                // A new record (ID -1) is none of the held ones: its tables come with no rows.
+                foreach (DataTable table in tables.ToList())
                     foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => Convert.ToString(row[column]) != pair.Value.ToString()).ToList())
                         table.Rows.Remove(row);
             }

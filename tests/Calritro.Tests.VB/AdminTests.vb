@@ -483,7 +483,7 @@ Public Class AdminTests
                 Assert.Equal({"Successfully saved."}, lstMessages.ToArray())
                 Assert.Contains("CheckSiteName iSiteID=-1 strSiteCode=LDS strSiteName=Leeds Store ", oLog.ToString())
                 Assert.Contains("SiteDetailSave dsSite=DataSet[tblSite(1),tblAddress(1),tblSiteAddress(0)] iSiteID=-1 ", oLog.ToString())
-                Dim dsSaved As DataSet = Common.oWS.SiteData(-1, "D1")
+                Dim dsSaved As DataSet = Common.oWS.SiteData(1, "D1")
                 Dim drSite As DataRow = dsSaved.Tables("tblSite").Rows(0)
                 Assert.Equal({"Leeds Store", "LDS", "12"}, {CStr(drSite("Name")), CStr(drSite("SiteCode")), CStr(drSite("MarginWarning"))})
                 Assert.True(CBool(drSite("bIsActive")))

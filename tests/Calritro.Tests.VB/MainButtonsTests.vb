@@ -52,7 +52,10 @@ Partial Public Class MainTests
                         If sBand <> "" Then oBar.ActiveBand = oMain.Controls.Find(sBand, True)(0)
                         oMain.BeginInvoke(New MethodInvoker(AddressOf CType(oMain.Controls.Find(sButton, True)(0), Button).PerformClick))
                     End Sub
-        Dim lstMessages As List(Of String) = RunMain(MainWindowData({2084, 2005, 2006}, False), lstErrors,
+        ' The staff commission module (setting 118) is off.
+        Dim dsServer As DataSet = MainWindowData({2084, 2005, 2006}, False)
+        dsServer.Tables("tblSystemSetting").Select("SystemSettingID = 118")(0)("Value") = "False"
+        Dim lstMessages As List(Of String) = RunMain(dsServer, lstErrors,
             Sub(oMain) Click(oMain, "NaviBandAccounts", "btnProductCommissionSetup"),
             Sub(oMain) Click(oMain, "", "btnSignOut"),
             Sub(oMain) bSignIn = Application.OpenForms.OfType(Of callarel.frmLogin)().Any(Function(f) f.Visible))

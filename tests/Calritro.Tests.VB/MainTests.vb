@@ -131,22 +131,13 @@ Public Class MainTests
     End Sub
 
     ''' <summary>
-    ''' data.xml with what the main window, its background loads and its prompts read after sign-in:
-    ''' the company, site, employee and channel columns, the tables sign-in hands on, a newer version
-    ''' of the program, no messages or tasks, the employee's rights and lists, the last shift (of
-    ''' today, open or closed) and the sale data. The stand-in answers a table by its name, or to
-    ''' the methods its Methods property lists. A column or table data.xml already holds is kept and
-    ''' given these values (its other methods and rows stay), but for the rows this test states: the
-    ''' version, the rights, the last shift and the web apps permission.
+    ''' The shipped data (which holds what the main window reads after sign-in) with this test's
+    ''' case: a newer version of the program, only the rights given, and the last shift (of today,
+    ''' open or closed). The stand-in answers a table by its name, or to the methods its Methods
+    ''' property lists.
     ''' </summary>
     Private Shared Function MainWindowData(ByVal iFunctionIDs As Integer(), ByVal bShiftClosed As Boolean) As DataSet
         Dim ds As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
-        Dim AddColumn = Sub(tbl As DataTable, sName As String, oValue As Object)
-                            If Not tbl.Columns.Contains(sName) Then tbl.Columns.Add(sName, oValue.GetType())
-                            For Each dr As DataRow In tbl.Rows
-                                dr(sName) = oValue
-                            Next
-                        End Sub
         Dim AddTable = Function(sName As String, sMethods As String, sColumns As String()) As DataTable
                            Dim tbl As DataTable = If(ds.Tables(sName), ds.Tables.Add(sName))
                            Dim sHeld As String = CStr(tbl.ExtendedProperties("Methods"))
@@ -163,32 +154,9 @@ Public Class MainTests
                          Next
                          tbl.Rows.Add(dr)
                      End Sub
-        AddColumn(ds.Tables("tblCompany"), "bShowTargetsAsPercentageOnly", False)
-        For Each sFlag As String In {"bCompanyManagement", "bSiteManagement", "bSaleStaff", "bAccountManagement", "bSupplierReturnsNotification", "bPendingSupplierCreditNotes", "bStockAgeNortification", "bNoProofNotification", "bPendingCallsNotification", "bUnallocatedRenewalsNotification", "bStockTakeNotification"}
-            AddColumn(ds.Tables("tblEmployee"), sFlag, False)
-        Next
-        AddColumn(ds.Tables("tblSite"), "bVirtualWareHouse", False)
-        AddColumn(ds.Tables("tblSite"), "UsePaymentIntegration", False)
-        AddColumn(ds.Tables("tblAllChannelList"), "bActive", True)
-        For Each sFlag As String In {"IsActive", "isAvailableForSale", "isdefault"}
-            AddColumn(ds.Tables("tblLocation"), sFlag, 1)
-        Next
-        If ds.Tables("tblSystemSetting").Select("SystemSettingID = 74").Length = 0 Then AddRow(ds.Tables("tblSystemSetting"), {"SystemSettingID", "Name", "Value"}, {74, "Idle time", "0"})
-        AddColumn(ds.Tables("tblCampaignCode"), "CampaignStatusID", 0)
-        AddColumn(ds.Tables("tblSiteIntegrationSupplierDetails"), "IntegrationTypeID", 0)
         Dim tblVersion As DataTable = AddTable("tblRetailVersion", "", {"RetailLatestVersionNew"})
         tblVersion.Rows.Clear()
         AddRow(tblVersion, {"RetailLatestVersionNew"}, {"9999.0.0.0"})
-        AddTable("tblMessage", "", {"MessageID", "bHasRead", "SenderFirstName", "MessageHeader"})
-        AddTable("tblTask", "", {"TaskID", "TaskStatusID", "Description"})
-        For Each sName As String In {"tblTrackableFormat", "tblCustomerMandatoryField", "tblFulfilmentSaleRule", "tblFulfilmentSaleRuleDetail", "tblInventoryAudit", "tblInventoryAuditDetail", "tblLeadMandatoryFields"}
-            AddTable(sName, "InitialisationRetailSecondaryByteList", {})
-        Next
-        Dim tblPermissions As DataTable = AddTable("tblApplicationPermissions", "InitialisationRetailSecondaryByteList", {"AccessWebApps"})
-        tblPermissions.Rows.Clear()
-        AddRow(tblPermissions, {"AccessWebApps"}, {False})
-        AddTable("tblEbusinessProcess", "InitialisationRetailSecondaryByteList", {"EbusinessProcessID"})
-        AddTable("tblPaymentMethod", "InitialisationRetailSecondaryByteList", {"PaymentMethodID"})
         ' The rights are numbers, as the client's Select("FunctionID=...") compares them.
         Dim tblFunction As DataTable = AddTable("tblEmployeeFunction", "InitialisationRetailSecondaryByteList", {})
         tblFunction.Rows.Clear()
@@ -201,11 +169,6 @@ Public Class MainTests
         Dim tblShift As DataTable = AddTable("tblLastShift", "ShiftLastSelect", sShiftColumns)
         tblShift.Rows.Clear()
         AddRow(tblShift, sShiftColumns, {5, bShiftClosed, False, Date.Today.ToString("s"), Date.Today.ToString("s")})
-        AddTable("tblProduct", "SaleInitialDataByteList", {"ProductID", "ebusinessprocessid"})
-        AddTable("tblInventory", "SaleInitialDataByteList", {"ProductID", "CreatedDate"})
-        AddTable("tblTrackableItem", "SaleInitialDataByteList", {"ProductID"})
-        AddTable("tblProductClassTracking", "SaleInitialDataByteList", {})
-        AddTable("tblLoyaltyPromotions", "LoadPromotions", {"PromotionID"})
         Return ds
     End Function
 

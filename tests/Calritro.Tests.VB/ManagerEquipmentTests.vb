@@ -129,7 +129,7 @@ Partial Public Class MainTests
                     oTill = frm
                     Member(Of Button)(frm, "btnClose").PerformClick()
                 End If
-            End Sub, {79, 80, 1009, 1046, 1055, 1172})
+            End Sub, {79, 80, 1009, 1046, 1055, 1149, 1172})
         Assert.Equal({""}, lstMessages)
         Assert.True(oTill.IsDisposed)
         Assert.Equal({"frmSaleReturn", "frmSaleReturnOptions", "frmSale"}, lstScreens)

@@ -515,7 +515,7 @@ Public Class PurchasingTests
             End Using
             Assert.Equal({"Send supplier return note to supplier?", "Supplier return note successfully updated.", "Do you want to view the supplier return order ?"}, lstMessages)
             Assert.Contains("SupplierReturnUpdateWithTransactionByte", oLog.ToString())
-            Dim dsHeld As DataSet = Common.oWS.SupplierReturnSelect(-1, "D1")
+            Dim dsHeld As DataSet = Common.oWS.SupplierReturnSelect(1, "D1")
             Dim drReturn As DataRow = dsHeld.Tables("tblSupplierReturn").Rows(0)
             Assert.Equal(4, CInt(drReturn("SupplierID")))
             Assert.Equal(1, CInt(drReturn("SupplierReturnStatusID")))

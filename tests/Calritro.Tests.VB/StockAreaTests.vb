@@ -543,7 +543,7 @@ Public Class StockAreaTests
             End Using
             Assert.Contains("StockTransferUpdate dsChanges=DataSet[StockTransfer(1)", oLog.ToString())
             Assert.Equal({"Sending site & receiving site cannot be the same", "Stock Transfer Order successfully updated"}, lstMessages)
-            Dim drSent As DataRow = Common.oWS.StockTransferSelect(-1, "D1").Tables("StockTransfer").Rows(0)
+            Dim drSent As DataRow = Common.oWS.StockTransferSelect(1, "D1").Tables("StockTransfer").Rows(0)
             Assert.Equal(1, CInt(drSent("SendingSiteID")))
             Assert.Equal(2, CInt(drSent("ReceivingSiteID")))
             Assert.Equal(12, CInt(drSent("ReceivingAddressID")))
