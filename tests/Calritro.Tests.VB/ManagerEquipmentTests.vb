@@ -99,7 +99,7 @@ Partial Public Class MainTests
     ''' Incomplete returns: the return raised on SR42's invoice INV71 (the charger ticked, Return and
     ''' the return options' Return pressed) is completed, and Complete hands it to the till: the retail
     ''' screen opens as a return for the original sale's customer, the charger refunded (-12.00), and
-    ''' closes on Yes to its close question (no text: the .resx holds no strings) with no error box.
+    ''' closes on Yes to its close question with no error box.
     ''' The user holds the till's rights that it checks as it opens (GP 79, sale date 80, cash back 1009,
     ''' proofs 1046, layaway 1055 and its cancel 1172).
     ''' </summary>
@@ -130,7 +130,7 @@ Partial Public Class MainTests
                     Member(Of Button)(frm, "btnClose").PerformClick()
                 End If
             End Sub, {79, 80, 1009, 1046, 1055, 1172})
-        Assert.Equal({""}, lstMessages)
+        Assert.Equal({callarel.mCommon.GetResourceString("frmSale_CloseConfirm")}, lstMessages)
         Assert.True(oTill.IsDisposed)
         Assert.Equal({"frmSaleReturn", "frmSaleReturnOptions", "frmSale"}, lstScreens)
         Assert.Equal({"sale order - retail: Acme Ltd -12.00", "7 x-1"}, lstShown)
