@@ -206,6 +206,8 @@ Public Class MainTests
     End Sub
 
     Private Shared Sub SignOutOfTheSession()
+        ' A test's Sign Out leaves the flag its logout call set: the next start is a first one.
+        callarel.mCommon.gblnSignOut = False
         Common.oWS = Nothing
         Common.oWsExternalUtilityAPI = Nothing
         cSession.ServerPath = Nothing
