@@ -531,10 +531,10 @@ namespace CalritroServices
                             if (saved.ContainsKey(column.ColumnName)) row[column] = saved[column.ColumnName];
             }
             // A table found by a name that stands in the method's name only inside a longer one's (tblEmployee in EmployeeCategoryList,
-            // beside tblEmployeeCategory) comes after the others, so that a list bound to the first table shows the one the method names.
+            // beside tblEmployeeCategory), and not listed for it, comes after the others, so that a list bound to the first table shows the one the method names.
             Func<DataTable, string> named = table => table.TableName.StartsWith("tbl") ? table.TableName.Substring(3).TrimEnd("0123456789".ToCharArray()) : "";
             Func<string, IEnumerable<int>> at = name => Enumerable.Range(0, Math.Max(0, methodName.Length - name.Length + 1)).Where(index => name.Length > 0 && string.CompareOrdinal(methodName, index, name, 0, name.Length) == 0);
-            var byName = answer.Tables.Cast<DataTable>().Where(table => at(named(table)).Any()).ToList();
+            var byName = answer.Tables.Cast<DataTable>().Where(table => at(named(table)).Any() && !((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName)).ToList();
             foreach (DataTable table in byName.Where(table => at(named(table)).All(index => byName.Any(longer => named(longer).Length > named(table).Length
                          && at(named(longer)).Any(start => start <= index && index + named(table).Length <= start + named(longer).Length)))).ToList())
             {
