@@ -180,11 +180,13 @@ namespace CalritroServices
                                     sentData.Tables["tblCustomer"].Columns.Contains("CustomerID") && sentData.Tables["tblCustomer"].Rows.Count > 0;
                 if (customerSave) NumberNewCustomer(sentData);
                 var saved = new Dictionary<string, object>();
+                var numbered = new Dictionary<string, Dictionary<string, int>>();
                 int heldRows = 0;
                 // A check (a method named ...Validate) holds nothing of what it is sent.
+                List<DataSet> sentCompressed = values.Values.OfType<byte[]>().Select(Decompress).Where(data => data != null).ToList();
                 if (!method.Name.EndsWith("Validate"))
-                    foreach (DataSet data in values.Values.OfType<DataSet>().Concat(values.Values.OfType<byte[]>().Select(Decompress).Where(data => data != null)))
-                        heldRows += MergeIntoHeld(data, saved);
+                    foreach (DataSet data in values.Values.OfType<DataSet>().Concat(sentCompressed))
+                        heldRows += MergeIntoHeld(data, saved, numbered);
                 string valueName = method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name;
                 if (method.Name == "EmployeeLoginWithLocking")
                     result = EmployeeLogin(values);
@@ -197,7 +199,9 @@ namespace CalritroServices
                     result = sentData != null && !heldData.Tables.Cast<DataTable>().Any(held => ((held.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name))
                         ? sentData : OfRecord(TablesNamedIn(method.Name, saved, values.Values.OfType<string>()), method.Name, values);
                 else if (method.ReturnType == typeof(byte[]))
-                    result = Compress(OfRecord(TablesNamedIn(method.Name), method.Name, values));
+                    // Like a sent DataSet, one sent compressed comes back (SaveSelfBillByte's, with the numbers it was given).
+                    result = Compress(sentCompressed.Count > 0 && !heldData.Tables.Cast<DataTable>().Any(held => ((held.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name))
+                        ? sentCompressed[0] : OfRecord(TablesNamedIn(method.Name), method.Name, values));
                 else if (method.ReturnType == typeof(object[]))
                     result = CombinedAnswer(method.Name);
                 else if ((method.ReturnType == typeof(int) || method.ReturnType == typeof(bool)) && heldRows > 0 && HeldValue(valueName, method.ReturnType) == null)
@@ -243,8 +247,9 @@ namespace CalritroServices
         {
             Func<DataRow, bool> unnumbered = row => row.RowState != DataRowState.Deleted && (row.IsNull("CustomerID") || Convert.ToInt64(row["CustomerID"]) == 0);
             if (!unnumbered(sent.Tables["tblCustomer"].Rows[0])) return;
-            DataTable held = heldData.Tables["tblCustomer"];
-            long id = 1 + (held == null || !held.Columns.Contains("CustomerID") ? 0 : held.Rows.Cast<DataRow>().Where(row => !row.IsNull("CustomerID")).Select(row => Convert.ToInt64(row["CustomerID"])).DefaultIfEmpty(0).Max());
+            // The next number after those of every held customer table (tblCustomer, tblCustomer52 ...).
+            long id = 1 + heldData.Tables.Cast<DataTable>().Where(held => System.Text.RegularExpressions.Regex.IsMatch(held.TableName, "^tblCustomer[0-9]*$") && held.Columns.Contains("CustomerID"))
+                .SelectMany(held => held.Rows.Cast<DataRow>()).Where(row => !row.IsNull("CustomerID")).Select(row => Convert.ToInt64(row["CustomerID"])).DefaultIfEmpty(0).Max();
             foreach (DataTable table in sent.Tables)
             {
                 if (!table.Columns.Contains("CustomerID")) table.Columns.Add("CustomerID", typeof(int));
@@ -442,14 +447,14 @@ namespace CalritroServices
         }
 
         /// <summary>Merges the sent tables; like a database, a table already held keeps its columns (a form's display columns are dropped).
-        /// The IDs of the rows each table sends are noted in saved. Answers the number of rows held.</summary>
-        private int MergeIntoHeld(DataSet data, Dictionary<string, object> saved)
+        /// The IDs of the rows each table sends are noted in saved, and the numbers given in numbered (former ID: new one), which
+        /// the other DataSets of the same call take too (LeadSave's contacts the new LeadID). Answers the number of rows held.</summary>
+        private int MergeIntoHeld(DataSet data, Dictionary<string, object> saved, Dictionary<string, Dictionary<string, int>> numbered)
         {
             try
             {
                 // Like a database, a new row without its own ID (none, 0 or a client's negative one) gets the next one,
-                // and the new rows sent with it that hold its former ID in a column of that name take the new one.
-                var numbered = new Dictionary<string, Dictionary<string, int>>();
+                // and the new rows sent with it that hold its former ID in a column of that name take the new one (none and 0 alike).
                 int rows = data.Tables.Cast<DataTable>().Sum(table => table.Select("", "", DataViewRowState.CurrentRows).Length);
                 foreach (DataTable table in data.Tables)
                 {
@@ -457,7 +462,7 @@ namespace CalritroServices
                     if (key != null && key.DataType == typeof(int))
                         foreach (DataRow row in table.Select("", "", DataViewRowState.Added).Where(row => row.IsNull(key) || (int)row[key] <= 0))
                         {
-                            string former = Convert.ToString(row[key]);
+                            string former = row.IsNull(key) ? "0" : Convert.ToString(row[key]);
                             row[key] = Math.Max(MaxID(heldData.Tables[table.TableName], key.ColumnName), MaxID(table, key.ColumnName)) + 1;
                             if (!numbered.ContainsKey(key.ColumnName)) numbered[key.ColumnName] = new Dictionary<string, int>();
                             if (!numbered[key.ColumnName].ContainsKey(former)) numbered[key.ColumnName][former] = (int)row[key];
@@ -466,9 +471,9 @@ namespace CalritroServices
                 foreach (DataTable table in data.Tables)
                     foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => numbered.ContainsKey(column.ColumnName) && table.TableName != "tbl" + column.ColumnName.Substring(0, column.ColumnName.Length - 2)))
                         // (and the changed rows that hold it where it was a client's negative one)
-                        foreach (DataRow row in table.Select("", "", DataViewRowState.Added | DataViewRowState.ModifiedCurrent).Where(row => numbered[column.ColumnName].ContainsKey(Convert.ToString(row[column]))
-                                                                                                     && (row.RowState == DataRowState.Added || Convert.ToString(row[column]).StartsWith("-"))))
-                            row[column] = numbered[column.ColumnName][Convert.ToString(row[column])];
+                        foreach (DataRow row in table.Select("", "", DataViewRowState.Added | DataViewRowState.ModifiedCurrent).Where(row => numbered[column.ColumnName].ContainsKey(Former(row, column))
+                                                                                                     && (row.RowState == DataRowState.Added || Former(row, column).StartsWith("-"))))
+                            row[column] = numbered[column.ColumnName][Former(row, column)];
                 foreach (DataTable table in data.Tables)
                 {
                     DataColumn key = Key(table);
@@ -493,6 +498,11 @@ namespace CalritroServices
                 Console.WriteLine("merge skipped: " + ex.Message);
                 return 0;
             }
+        }
+
+        private static string Former(DataRow row, DataColumn column)
+        {
+            return row.IsNull(column) ? "0" : Convert.ToString(row[column]);
         }
 
         /// <summary>A table's own ID column: its name less the tbl prefix, and ID (tblStockTransfer or StockTransfer: StockTransferID).</summary>
@@ -570,6 +580,7 @@ namespace CalritroServices
         private static DataSet OfRecord(DataSet answer, string methodName, Dictionary<ParameterInfo, object> values)
         {
             Func<DataTable, string> plain = table => (table.TableName.StartsWith("tbl") ? table.TableName.Substring(3) : table.TableName).TrimEnd("0123456789".ToCharArray());
+            Func<ParameterInfo, bool> bareID = parameter => parameter.Name == "iID" || parameter.Name == "ID";
             foreach (var pair in values.Where(pair => pair.Value is int id && (id > 0 || id == -1) && pair.Key.Name.EndsWith("ID")))
             {
                 string column = System.Text.RegularExpressions.Regex.Replace(pair.Key.Name, "^[a-z]{1,3}(?=[A-Z])", "");
@@ -582,7 +593,7 @@ namespace CalritroServices
                 if ((int)pair.Value == -1 && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*))$")) continue;
                 IEnumerable<DataTable> tables = answer.Tables.Cast<DataTable>().Where(table => table.Columns.Contains(column));
                 // Not named in the method's name, the ID still picks the rows of its own table (DealerListForSale's CustomerID: tblCustomer).
-                bool bare = column == pair.Key.Name || pair.Key.Name == "iID" || pair.Key.Name == "ID";
+                bool bare = column == pair.Key.Name || bareID(pair.Key);
                 if (!(bare ? methodName.Contains(subject) : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "[A-Z][a-z]*$")))
                 {
                     if (!bare) continue;
