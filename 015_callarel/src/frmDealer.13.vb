@@ -46,7 +46,7 @@ Partial Public Class frmDealer
             drD("OrganisationName") = txtOrganisationName.Text.Trim
             drD("CompanyRegNo") = txtCompanyRegNo.Text.Trim
             drD("CompanyVATNo") = txtCompanyVatNo.Text.Trim
-            drD("Logo") = IIf(IsNothing(pbLogo.Image), DBNull.Value, BelraTix.Images.ConvertImage(pbLogo.Image))
+            drD("Logo") = If(IsNothing(pbLogo.Image), DBNull.Value, BelraTix.Images.ConvertImage(pbLogo.Image))
             drD("TurnoverID") = IIf(cmbTurnover.SelectedValue = 0, DBNull.Value, cmbTurnover.SelectedValue)
             drD("EmployeeCountID") = IIf(cmbEmployeeCount.SelectedValue = 0, DBNull.Value, cmbEmployeeCount.SelectedValue)
             drD("CreditLimit") = IIf(IsNumeric(txtCreditLimit.Text), txtCreditLimit.Text, DBNull.Value)

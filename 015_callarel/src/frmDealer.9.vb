@@ -499,6 +499,8 @@ Partial Public Class frmDealer
             LoadType()
             LoadContact()
             LoadContactCommunication()
+            mdsOtherContact = Common.oWS.ContactSelectAllWithoutPrimaryContact(miDealerID, 2, cSession.DealerCode)
+            mdsOtherCommunication = Common.oWS.ContactCommunicationForOwner(miDealerID, 2, cSession.DealerCode)
             LoadBankDetails()
             ' A new dealer has no record, so sales and despatch are hidden and the dealer-only
             ' binding is skipped.

@@ -48,14 +48,21 @@ Partial Public Class frmDealer
     ''' <summary>The dealers in alDealerIDs (Integers), one at a time, the first shown first.</summary>
     Public Sub New(ByVal alDealerIDs As ArrayList)
         Me.New()
+        SetDealerList(alDealerIDs, 0)
+    End Sub
+
+    ''' <summary>The dealers in alDealerIDs (a search's result list), the one at iIndex shown.</summary>
+    Friend Sub SetDealerList(ByVal alDealerIDs As ArrayList, ByVal iIndex As Integer)
         malDealerIDs = alDealerIDs
-        miDealerIndex = 0
-        If malDealerIDs IsNot Nothing AndAlso malDealerIDs.Count > 0 Then miDealerID = CInt(malDealerIDs(0))
+        miDealerIndex = iIndex
+        If malDealerIDs IsNot Nothing AndAlso iIndex < malDealerIDs.Count Then miDealerID = CInt(malDealerIDs(iIndex))
         SetNavigation()
     End Sub
 
     Private Sub SetNavigation()
         Dim iCount As Integer = If(malDealerIDs Is Nothing, 0, malDealerIDs.Count)
+        btnNavigatePrevious.Visible = iCount > 1
+        btnNavigateNext.Visible = iCount > 1
         btnNavigatePrevious.Enabled = miDealerIndex > 0
         btnNavigateNext.Enabled = miDealerIndex < iCount - 1
     End Sub

@@ -301,6 +301,12 @@ Public Class frmDealerSearch
                     If Integer.TryParse(drDealer("CustomerID").ToString, iCustomerID) Then
                         frm.DealerID = CInt(drDealer("CustomerID").ToString)
                     End If
+                    ' Previous and Next step through the search's result list, in the grid's order.
+                    Dim alDealerIDs As New ArrayList
+                    For Each drvDealer As DataRowView In CType(dgvDetails.DataSource, DataView)
+                        alDealerIDs.Add(CInt(drvDealer("CustomerID")))
+                    Next
+                    frm.SetDealerList(alDealerIDs, cmCurrent.Position)
                     frm.SalestarOwner = Me
                     frm.StartPosition = FormStartPosition.CenterParent
                     frm.ShowDialog()

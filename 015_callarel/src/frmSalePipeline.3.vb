@@ -22,7 +22,7 @@ Partial Public Class frmSalePipeline
     ''' miFromRowIndex to miToRowIndex and leaves the totals alone. The running totals are form
     ''' fields that this handler only ever adds to and never resets.
     ''' </summary>
-    Private Sub dgvDetails_RowsAdded(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles dgvDetails.RowsAdded
+    Private Sub dgvDetails_RowsAdded(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs)
         Try
             ' Starts at zero on every event, so column 8 holds only the current row's pipeline
             ' sum. The dXxxGP fields carry totals across events.
