@@ -23,12 +23,12 @@ Public Class DealersTests
         Return tbl
     End Function
 
-    Private Shared Function Control(Of T As Control)(ByVal oForm As Form, ByVal sName As String) As T
+    Friend Shared Function Control(Of T As Control)(ByVal oForm As Form, ByVal sName As String) As T
         Return CType(oForm.Controls.Find(sName, True)(0), T)
     End Function
 
     ''' <summary>The session as frmLogin leaves it after sign-in (frmLogin.4): user 1 at site 1.</summary>
-    Private Shared Sub SignedIn(ByVal iPort As Integer)
+    Friend Shared Sub SignedIn(ByVal iPort As Integer)
         cSession.DealerCode = "D1"
         cSession.UserName = "Administrator"
         cSession.Password = Common.EncodePassword("admin")
@@ -42,7 +42,7 @@ Public Class DealersTests
         Common.oWS = New ws.wsMain With {.Url = cSession.ServerPath}
     End Sub
 
-    Private Shared Sub SignedOut()
+    Friend Shared Sub SignedOut()
         callarel.mCommon.LogedInEmployeeID = 0
         cSession.ServerPath = Nothing
         cSession.SystemSettings = Nothing
@@ -53,6 +53,11 @@ Public Class DealersTests
     Private Shared Function StartServer(ByVal dsServer As DataSet, ByVal oLog As StringWriter, ByRef sDataFile As String, ByRef iPort As Integer) As CalritroServices.Server
         sDataFile = Path.GetTempFileName()
         dsServer.WriteXml(sDataFile, XmlWriteMode.WriteSchema)
+        Return StartOn(sDataFile, oLog, iPort)
+    End Function
+
+    ''' <summary>Starts the stand-in on a free port with the data of sDataFile (data.xml: the shipped data); its call log goes to oLog.</summary>
+    Friend Shared Function StartOn(ByVal sDataFile As String, ByVal oLog As StringWriter, ByRef iPort As Integer) As CalritroServices.Server
         Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)
         Dim oServer As New CalritroServices.Server(sDataFile, {sFolder})
         Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
@@ -72,7 +77,7 @@ Public Class DealersTests
     End Sub
 
     ''' <summary>Answers each message box the screen shows (with OK or the answer given) and keeps its text.</summary>
-    Private Shared Function AnswerMessages(ByVal lstMessages As List(Of String), Optional ByVal eAnswer As DialogResult = DialogResult.OK) As Timer
+    Friend Shared Function AnswerMessages(ByVal lstMessages As List(Of String), Optional ByVal eAnswer As DialogResult = DialogResult.OK) As Timer
         Dim oTimer As New Timer With {.Interval = 100}
         AddHandler oTimer.Tick, Sub()
                                     For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()

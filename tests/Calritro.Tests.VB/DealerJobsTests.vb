@@ -1,0 +1,141 @@
+Option Compare Text
+
+Imports System.IO
+Imports Calritro.View.Common
+
+''' <summary>
+''' The dealer and account jobs as the main window opens them, on the stand-in's shipped data
+''' (data.xml with data.dealers.xml), signed in as frmLogin leaves the session.
+''' </summary>
+Public Class DealerJobsTests
+
+    ''' <summary>Runs oJob signed in on the shipped data; the stand-in's call log goes to oLog and the message boxes' texts to lstMessages.</summary>
+    Private Shared Sub OnShippedData(ByVal oJob As Action(Of StringWriter, List(Of String)))
+        Dim oLog As New StringWriter
+        Dim iPort As Integer
+        Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)
+        Dim oServer As CalritroServices.Server = DealersTests.StartOn(Path.Combine(sFolder, "data.xml"), oLog, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = DealersTests.AnswerMessages(lstMessages, DialogResult.No)
+        Try
+            DealersTests.SignedIn(iPort)
+            ' May view (275) and edit (128) dealers; the countries and company the main window keeps.
+            cSession.EmployeeFunction = New DataSet
+            Dim tblRights As DataTable = Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID", "bIsOverride")
+            tblRights.Rows.Add(275, False)
+            tblRights.Rows.Add(128, False)
+            cSession.CountryList = New DataSet
+            Table(cSession.CountryList, "tblCountry", "CountryID", "bPostcodeNotMandatory", "Name").Rows.Add(1, False, "United Kingdom")
+            cSession.CompanyData = Common.oWS.CompanyList("D1")
+            cSession.ChannelList = Common.oWS.ChannelList("D1")
+            cSession.CurrencyID = 1
+            oJob(oLog, lstMessages)
+        Finally
+            oTimer.Dispose()
+            cSession.EmployeeFunction = Nothing
+            cSession.CountryList = Nothing
+            cSession.CompanyData = Nothing
+            cSession.ChannelList = Nothing
+            cSession.CurrencyID = 0
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            DealersTests.SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>Acme, opened from the dealer search, is saved with its new registration number (no logo) and closes.</summary>
+    <Fact>
+    Public Sub Dealer_AnOpenedDealerIsEditedSavedAndClosed()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frmSearch As New callarel.frmDealerSearch(), frm As New callarel.frmDealer(1, True)
+                              frm.SalestarOwner = frmSearch
+                              frm.Show()
+                              Application.DoEvents()
+                              Assert.Empty(lstMessages)
+                              Assert.Equal("Acme Ltd", DealersTests.Control(Of TextBox)(frm, "txtOrganisationName").Text)
+                              Assert.Equal("1 High St", DealersTests.Control(Of TextBox)(frm, "txtAddressLine4").Text)
+                              DealersTests.Control(Of TextBox)(frm, "txtCompanyRegNo").Text = "12345678"
+                              DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
+                              Application.DoEvents()
+
+                              Assert.Equal({"Successfully saved dealer's information."}, lstMessages.ToArray())
+                              Assert.Matches("CustomerSavewithTransection dsChanges=DataSet\[tblCustomer\(1\),", oLog.ToString())
+                              lstMessages.Clear()
+                              frm.Close()
+                              Application.DoEvents()
+                              Assert.All(lstMessages, Sub(sMessage) Assert.Equal("Do you want to save the changes?", sMessage))
+                              Assert.False(frm.Visible)
+                          End Using
+                      End Sub)
+    End Sub
+
+    ''' <summary>The dealer picked in the main window's dealer search opens with Previous and Next over the dealers found.</summary>
+    <Fact>
+    Public Sub DealerSearch_PreviousAndNextStepThroughTheDealersFound()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Dim sSeen As String = Nothing
+                          Using frmOwner As New callarel.frmMain, frmSearch As New callarel.frmDealerSearch()
+                              frmSearch.SalestarOwner = frmOwner
+                              frmSearch.Show()
+                              Application.DoEvents()
+                              DealersTests.Control(Of Button)(frmSearch, "btnSearch").PerformClick()
+                              Application.DoEvents()
+                              Dim dgv As DataGridView = DealersTests.Control(Of DataGridView)(frmSearch, "dgvDetails")
+                              Assert.Equal(2, dgv.Rows.Count)
+                              dgv.CurrentCell = dgv.Rows(1).Cells("OrganisationName")
+                              Using oDialog As Timer = WhenOpen("frmDealer", Sub(frm)
+                                                                                 Dim btnPrevious As Button = DealersTests.Control(Of Button)(frm, "btnNavigatePrevious")
+                                                                                 Dim btnNext As Button = DealersTests.Control(Of Button)(frm, "btnNavigateNext")
+                                                                                 sSeen = btnPrevious.Visible & " " & btnPrevious.Enabled & " " & btnNext.Enabled
+                                                                                 btnPrevious.PerformClick()
+                                                                                 sSeen &= " / " & btnPrevious.Enabled & " " & btnNext.Enabled
+                                                                                 frm.Close()
+                                                                             End Sub)
+                                  DealersTests.Control(Of Button)(frmSearch, "btnSelect").PerformClick()
+                              End Using
+                              Assert.Equal("True True False / False True", sSeen)
+                              Dim sCalls As String = oLog.ToString()
+                              Assert.True(sCalls.IndexOf("DealerAllDataLoadByte miDealerID=2 ") < sCalls.IndexOf("DealerAllDataLoadByte miDealerID=1 "), sCalls)
+                              Assert.True(sCalls.IndexOf("DealerAllDataLoadByte miDealerID=2 ") >= 0, sCalls)
+                          End Using
+                      End Sub)
+    End Sub
+
+    ''' <summary>The account statement's Dealer button opens the dealer search, whose pick shows that dealer's account.</summary>
+    <Fact>
+    Public Sub AccountStatement_ShowsTheAccountOfTheDealerPicked()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frm As New callarel.frmAccStatement()
+                              frm.Show()
+                              Using oDialog As Timer = WhenOpen("frmDealerSearch", Sub(frmSearch)
+                                                                                       DealersTests.Control(Of Button)(frmSearch, "btnSearch").PerformClick()
+                                                                                       DealersTests.Control(Of Button)(frmSearch, "btnSelect").PerformClick()
+                                                                                   End Sub)
+                                  DealersTests.Control(Of Button)(frm, "btnDealer").PerformClick()
+                              End Using
+                              Application.DoEvents()
+                              Assert.Empty(lstMessages)
+                              Assert.Contains("CustomerAccountDetails CustomerID=1 ", oLog.ToString())
+                              Assert.Equal("Customer: Acme Ltd", DealersTests.Control(Of Label)(frm, "lblCustomer").Text)
+                              Assert.Equal({"INV-31", "PAY-57", "SB-8"}, DealersTests.Control(Of DataGridView)(frm, "dgvStatement").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Reference").Value)).ToArray())
+                          End Using
+                      End Sub)
+    End Sub
+
+    ''' <summary>The sale pipeline's TOTAL row adds each channel's gross profit once (Retail £10 and B2B £30 incomplete).</summary>
+    <Fact>
+    Public Sub SalePipeline_TheTotalRowAddsEachChannelOnce()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frm As New callarel.frmSalePipeline()
+                              frm.Show()
+                              Application.DoEvents()
+                              DealersTests.Control(Of Button)(frm, "btnSearch").PerformClick()
+                              Application.DoEvents()
+                              Assert.Empty(lstMessages)
+                              Dim drTotal As DataGridViewRow = DealersTests.Control(Of DataGridView)(frm, "dgvSummary").Rows(0)
+                              Assert.Equal({"TOTAL", "£40", "£20", "£5", "£80"}, {drTotal.Cells(1).Value, drTotal.Cells(2).Value, drTotal.Cells(3).Value, drTotal.Cells(4).Value, drTotal.Cells(8).Value})
+                          End Using
+                      End Sub)
+    End Sub
+
+End Class
