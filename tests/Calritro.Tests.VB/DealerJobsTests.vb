@@ -9,14 +9,14 @@ Imports Calritro.View.Common
 ''' </summary>
 Public Class DealerJobsTests
 
-    ''' <summary>Runs oJob signed in on the shipped data; the stand-in's call log goes to oLog and the message boxes' texts to lstMessages.</summary>
-    Private Shared Sub OnShippedData(ByVal oJob As Action(Of StringWriter, List(Of String)))
+    ''' <summary>Runs oJob signed in on the shipped data; the stand-in's call log goes to oLog and the message boxes' texts (answered eAnswer) to lstMessages.</summary>
+    Private Shared Sub OnShippedData(ByVal oJob As Action(Of StringWriter, List(Of String)), Optional ByVal eAnswer As DialogResult = DialogResult.No)
         Dim oLog As New StringWriter
         Dim iPort As Integer
         Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)
         Dim oServer As CalritroServices.Server = DealersTests.StartOn(Path.Combine(sFolder, "data.xml"), oLog, iPort)
         Dim lstMessages As New List(Of String)
-        Dim oTimer As Timer = DealersTests.AnswerMessages(lstMessages, DialogResult.No)
+        Dim oTimer As Timer = DealersTests.AnswerMessages(lstMessages, eAnswer)
         Try
             DealersTests.SignedIn(iPort)
             ' May view (275) and edit (128) dealers; the countries and company the main window keeps.
@@ -134,6 +134,78 @@ Public Class DealerJobsTests
                               Assert.Empty(lstMessages)
                               Dim drTotal As DataGridViewRow = DealersTests.Control(Of DataGridView)(frm, "dgvSummary").Rows(0)
                               Assert.Equal({"TOTAL", "£40", "£20", "£5", "£80"}, {drTotal.Cells(1).Value, drTotal.Cells(2).Value, drTotal.Cells(3).Value, drTotal.Cells(4).Value, drTotal.Cells(8).Value})
+                          End Using
+                      End Sub)
+    End Sub
+
+    ''' <summary>Self bills: the search lists each dealer owed with its commission, VAT and total.</summary>
+    <Fact>
+    Public Sub SelfBill_ListsTheDealersOwed()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frm As New callarel.frmSelfBill()
+                              frm.Show()
+                              Application.DoEvents()
+                              DealersTests.Control(Of Button)(frm, "btnPrivireSelfBills").PerformClick()
+                              Application.DoEvents()
+                              Assert.Empty(lstMessages)
+                              Dim dgv As DataGridView = DealersTests.Control(Of DataGridView)(frm, "dgvResults")
+                              Assert.Equal({"Acme Ltd £96.00", "Phones Direct £180.00"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("OrganisationName").Value & " " & r.Cells("Total").FormattedValue).ToArray())
+                          End Using
+                      End Sub)
+    End Sub
+
+    ''' <summary>The self-bill search lists the self-bills raised in the period.</summary>
+    <Fact>
+    Public Sub SelfbillSearch_ListsTheSelfBillsRaised()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frm As New callarel.frmSelfbillSearch()
+                              frm.Show()
+                              Application.DoEvents()
+                              DealersTests.Control(Of Button)(frm, "btnSearch").PerformClick()
+                              Application.DoEvents()
+                              Assert.Empty(lstMessages)
+                              Assert.Equal({"SB-8"}, DealersTests.Control(Of DataGridView)(frm, "dgvResults").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("SelfBillReferance").Value)).ToArray())
+                          End Using
+                      End Sub)
+    End Sub
+
+    ''' <summary>The sales and connection summary lists the server's lines for the period.</summary>
+    <Fact>
+    Public Sub SalesAndConnectionSummary_ListsTheLinesOfThePeriod()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frm As New callarel.frmSalesAndConnectionSummary()
+                              frm.Show()
+                              Application.DoEvents()
+                              DealersTests.Control(Of Button)(frm, "btnSearch").PerformClick()
+                              Application.DoEvents()
+                              Assert.Empty(lstMessages)
+                              Assert.Equal({"All networks", "Vodafone"}, DealersTests.Control(Of DataGridView)(frm, "dgvResults").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ColumnName").Value)).ToArray())
+                          End Using
+                      End Sub)
+    End Sub
+
+    ''' <summary>Handset price protection lists the set-up of the supplier's handset.</summary>
+    <Fact>
+    Public Sub PriceProtectSetup_ListsTheHandsetsProtection()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frm As New callarel.frmPriceProtectSetup()
+                              frm.Show()
+                              Application.DoEvents()
+                              Assert.Empty(lstMessages)
+                              Assert.Equal({"Price drop on the handset"}, DealersTests.Control(Of DataGridView)(frm, "dgvDetails").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Comment").Value)).ToArray())
+                          End Using
+                      End Sub)
+    End Sub
+
+    ''' <summary>The account code set-up lists the nominal codes with their types.</summary>
+    <Fact>
+    Public Sub AccountCodeSetup_ListsTheNominalCodes()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frm As New callarel.frmAccountCodeSetup()
+                              frm.Show()
+                              Application.DoEvents()
+                              Assert.Empty(lstMessages)
+                              Assert.Equal({"1200", "4000"}, DealersTests.Control(Of DataGridView)(frm, "dgvAccCodes").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
                           End Using
                       End Sub)
     End Sub
