@@ -210,4 +210,48 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
+    ''' <summary>Insurance review, as the T-point selection opens it, lists the insurances of the status and supplier chosen.</summary>
+    <Fact>
+    Public Sub InsuranceReview_ListsTheInsurancesFound()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frmSelection As New callarel.frmTpointSelection()
+                              frmSelection.Show()
+                              Application.DoEvents()
+                              DealersTests.Control(Of RadioButton)(frmSelection, "rbInsuranceReview").Checked = True
+                              DealersTests.Control(Of Button)(frmSelection, "btnOk").PerformClick()
+                              Application.DoEvents()
+                          End Using
+                          Using frm As callarel.frmInsuranceReview = Application.OpenForms.OfType(Of callarel.frmInsuranceReview)().Single()
+                              DealersTests.Control(Of Button)(frm, "btnSearch").PerformClick()
+                              Application.DoEvents()
+                              Assert.Empty(lstMessages)
+                              Assert.Contains("InsuranceSearch ID=0 ", oLog.ToString())
+                              Dim dvFound As DataView = CType(DealersTests.Control(Of DataGrid)(frm, "dgResult").DataSource, DataView)
+                              Assert.Equal({"Brown 354400000000011"}, dvFound.Cast(Of DataRowView).Select(Function(r) r("pSurname") & " " & r("IMEI")).ToArray())
+                          End Using
+                      End Sub)
+    End Sub
+
+    ''' <summary>The price protection report shows the handsets the supplier's price drop covers.</summary>
+    <Fact>
+    Public Sub PriceProtectionReport_ShowsTheHandsetsCovered()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Dim sReport As String = Nothing
+                          Using frm As New callarel.frmPriceProtectionReport()
+                              frm.Show()
+                              Application.DoEvents()
+                              Using oViewer As Timer = WhenOpen("frmReportViewer", Sub(frmViewer)
+                                                                                      sReport = DealersTests.Control(Of Control)(frmViewer, "crvReport").Controls(0).Text
+                                                                                      frmViewer.Close()
+                                                                                  End Sub)
+                                  DealersTests.Control(Of Button)(frm, "btnPrint").PerformClick()
+                              End Using
+                              Assert.Empty(lstMessages)
+                              Assert.Contains("PriceProtectionReport SupplierID=1 ProductID=1 ", oLog.ToString())
+                              Assert.NotNull(sReport)
+                              Assert.Contains("354400000000011", sReport)
+                          End Using
+                      End Sub)
+    End Sub
+
 End Class
