@@ -8,16 +8,19 @@ Imports Calritro.View.Common
 ''' </summary>
 Partial Public Class frmCustomerCall
 
-    ''' <summary>The states of a campaign prospect SetProspectStatus tells apart.</summary>
+    ''' <summary>
+    ''' The states of a campaign prospect SetProspectStatus tells apart, numbered as the call
+    ''' results' CampaignProspectStatusID (frmProcessCampaign's ProspectStatus): 2 is a call back.
+    ''' </summary>
     Enum Campaignstatus As Short
-        InProgress = 1
-        NoResponse = 2
-        Accepted = 3
+        InProgress = 2
+        NoResponse = 3
         NotInterested = 4
-        UnQualified = 5
-        Approved = 6
-        Assigned = 7
-        Logged = 8
+        Accepted = 5
+        Approved = 11
+        Assigned = 12
+        UnQualified = 13
+        Logged = 14
     End Enum
 
     ''' <summary>

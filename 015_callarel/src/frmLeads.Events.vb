@@ -123,9 +123,9 @@ Partial Public Class frmLeads
     Private Sub cboTitle_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTitle.SelectedIndexChanged
         Select Case cboTitle.Text.Trim.TrimEnd("."c)
             Case "Mr"
-                If cboSex.Items.Count > 1 Then cboSex.SelectedIndex = 1
+                If cboSex.FindStringExact("Male") >= 0 Then cboSex.SelectedIndex = cboSex.FindStringExact("Male")
             Case "Mrs", "Miss", "Ms"
-                If cboSex.Items.Count > 2 Then cboSex.SelectedIndex = 2
+                If cboSex.FindStringExact("Female") >= 0 Then cboSex.SelectedIndex = cboSex.FindStringExact("Female")
         End Select
     End Sub
 

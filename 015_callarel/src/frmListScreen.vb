@@ -95,6 +95,7 @@ Public MustInherit Class frmListScreen
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Try
             dgvList.EndEdit()
+            If dgvList.DataSource IsNot Nothing Then Me.BindingContext(dgvList.DataSource).EndCurrentEdit()
             If mds Is Nothing OrElse Not mds.HasChanges Then Exit Sub
             Me.Cursor = Cursors.WaitCursor
             SaveData(mds.GetChanges())

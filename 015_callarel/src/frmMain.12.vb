@@ -24,7 +24,7 @@ Partial Class frmMain
     Private Function GetAppConfigAll() As System.Collections.ArrayList
         Dim listSetting As New ArrayList
 
-        For Each setting In System.Configuration.ConfigurationManager.AppSettings.Keys
+        For Each setting In System.Configuration.ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None).AppSettings.Settings.AllKeys
             Dim setName As String = CType(setting, String)
             Dim enTity As RecentValue = New RecentValue
             enTity.sName = setName

@@ -16,7 +16,8 @@ Partial Public Class frmMain
             ' Exit Sub inside Try still runs Finally, so the wait cursor is reset even when the
             ' screen is already open.
             If Me.FormLoaded("frmSuspectedDuplicateReview") Then Exit Sub
-            Dim frm As New frmSuspectedDuplicateReview
+            ' The leads the lead search marks as suspected duplicates.
+            Dim frm As New frmSuspectedDuplicateReview(Common.oWS.SearchLeadForDisplaying("", "", "", "", "", "", "", "", "", "", 1, 0, "", "", "", 0, "", cSession.DealerCode, 0, 0, 1).Tables(0))
             frm.CalritroOwner = Me
             frm.StartPosition = FormStartPosition.CenterScreen
             frm.WindowState = FormWindowState.Normal

@@ -504,11 +504,12 @@ Partial Public Class frmMain
     Private Sub btnCampaign_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCampaign.Click
         Try
             Me.Cursor = Windows.Forms.Cursors.WaitCursor
-            If FormLoaded("frmCampaign") Then Exit Sub
+            If FormLoaded("frmMarketingCampaign") Then Exit Sub
 
             mCommon.UpdateAppConfig(sender)
 
             Dim objfrmCampaign As New frmMarketingCampaign()
+            objfrmCampaign.SetMode = frmMarketingCampaign.Mode.NewBlank
             objfrmCampaign.SalestarOwner = Me
             objfrmCampaign.StartPosition = FormStartPosition.CenterParent
 

@@ -509,7 +509,7 @@ Partial Public Class frmMain
             ' The wait cursor is set before the check, and Finally restores it whether the handler
             ' returns early, opens the screen or throws.
             Cursor = Cursors.WaitCursor
-            If FormLoaded("frmChangePassword.vb") Then Exit Sub
+            If FormLoaded("frmChangePassword") Then Exit Sub
 
             Dim frm As New Calritro.View.Utility.frmChangePassword
             frm.SalestarOwner = Me
@@ -526,7 +526,7 @@ Partial Public Class frmMain
             ' The same cursor rule applies here: Finally runs on the early return as well as after
             ' Show.
             Cursor = Cursors.WaitCursor
-            If FormLoaded("frmNewTask.vb") Then Exit Sub
+            If FormLoaded("frmNewTask") Then Exit Sub
 
             Dim frm As New Calritro.View.Utility.frmNewTask
             frm.SalestarOwner = Me

@@ -213,8 +213,8 @@ Partial Public Class frmUserDetails
             DsAllEmp.Tables("tblEmployee").Rows(0)("JobTitle") = txtjobTitle.Text.Trim()
             DsAllEmp.Tables("tblEmployee").Rows(0)("Barcode") = txtBarcode.Text.Trim()
 
-            DsAllEmp.Tables("tblEmployee").Rows(0)("Picture") = IIf(IsNothing(pbLogo.Image) = True, DBNull.Value, BelraTix.Images.ConvertImage(pbLogo.Image))
-            DsAllEmp.Tables("tblEmployee").Rows(0)("Signature") = IIf(IsNothing(pbSignature.Image) = True, DBNull.Value, BelraTix.Images.ConvertImage(pbSignature.Image))
+            DsAllEmp.Tables("tblEmployee").Rows(0)("Picture") = If(IsNothing(pbLogo.Image) = True, DBNull.Value, CObj(BelraTix.Images.ConvertImage(pbLogo.Image)))
+            DsAllEmp.Tables("tblEmployee").Rows(0)("Signature") = If(IsNothing(pbSignature.Image) = True, DBNull.Value, CObj(BelraTix.Images.ConvertImage(pbSignature.Image)))
 
             ' This check must stay after the field assignments, because for an existing row those
             ' assignments are what set the Modified state.
@@ -325,8 +325,8 @@ Partial Public Class frmUserDetails
             Else
                 mdsEmp = DsAllEmp
 
-                ' Roles are saved only when mEmpId is positive. For a new employee, role edits are
-                ' not sent here.
+                ' A new employee's roles are saved under the ID the server gave it.
+                If mEmpId <= 0 Then mEmpId = CInt(mdsEmp.Tables("tblEmployee").Rows(0)("EmployeeID"))
                 If mEmpId > 0 Then SaveEmployeePermission() 'Method to Save Role permisson. 
                 ' The session password is taken from the row returned by the server, so a re-login
                 ' by the current user uses the saved value.

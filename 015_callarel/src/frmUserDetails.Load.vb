@@ -49,6 +49,10 @@ Partial Public Class frmUserDetails
         BindList(cmbEmpCat, Common.oWS.EmployeeCategoryList(cSession.DealerCode), "Name", "EmployeeCategoryID")
         BindList(cmbDefSalesChannel, Common.oWS.ChannelList(cSession.DealerCode), "Name", "ChannelID")
         BindList(cmbCountry, Common.oWS.CountryList(cSession.DealerCode), "Name", "CountryID")
+        BindList(cmbWorkstation, Common.oWS.WorkstationList("", cSession.DealerCode), "Name", "WorkstationID")
+        cmbProfile.DisplayMember = "Name"
+        cmbProfile.ValueMember = "ProfileID"
+        cmbProfile.DataSource = New Calritro.View.Model.Utility.UserProfileModel().ProfileList()
 
         mdsEmp = Common.oWS.GetEmployee(mEmpId, cSession.DealerCode)
         dsPasswordRefData = Common.oWS.PasswordRefDataSelect(245, cSession.DealerCode)
@@ -70,6 +74,8 @@ Partial Public Class frmUserDetails
             If Not IsDBNull(drEmp("DefaultSiteID")) Then cmbdefSite.SelectedValue = drEmp("DefaultSiteID")
             If Not IsDBNull(drEmp("EmployeeCategoryID")) Then cmbEmpCat.SelectedValue = drEmp("EmployeeCategoryID")
             If Not IsDBNull(drEmp("DefaultChannelID")) Then cmbDefSalesChannel.SelectedValue = drEmp("DefaultChannelID")
+            If Not IsDBNull(drEmp("DefaultWorkstationID")) Then cmbWorkstation.SelectedValue = drEmp("DefaultWorkstationID")
+            If Not IsDBNull(drEmp("ProfileID")) Then cmbProfile.SelectedValue = drEmp("ProfileID")
             isLockedUser = mdsEmp.Tables("tblEmployee").Columns.Contains("bAccountLocked") AndAlso Not IsDBNull(drEmp("bAccountLocked")) AndAlso CBool(drEmp("bAccountLocked"))
             btnUnlock.Enabled = isLockedUser
             If mdsEmp.Tables.Contains("tblAddress") AndAlso mdsEmp.Tables("tblAddress").Rows.Count > 0 Then

@@ -259,7 +259,9 @@ Partial Public Module mCommon
         ConfigurationManager.RefreshSection("appSettings")
     End Sub
     Public Function GetAppConfig(ByVal sKey As String) As String
-        Return System.Configuration.ConfigurationManager.AppSettings(sKey)
+        ' The exe's configuration is opened again: Mono's AppSettings keeps the values read at start.
+        Dim element As KeyValueConfigurationElement = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None).AppSettings.Settings(sKey)
+        Return If(element Is Nothing, Nothing, element.Value)
     End Function
     ''' <summary>
     ''' Never returns normally. The message text is matched against resource strings, and the

@@ -173,7 +173,7 @@ namespace Calritro.View.Presenter.Utility
                 {
                     if (item.QuicklinkShortcutKey.Trim() != "")
                     {
-                        if (quickLinkList.Exists(x => x.QuicklinkID != item.QuicklinkID &&
+                        if (quickLinkList.Exists(x => !ReferenceEquals(x, item) &&
                                                      x.QuicklinkShortcutKey != null &&
                                                      x.QuicklinkShortcutKey.ToUpper() ==
                                                      item.QuicklinkShortcutKey.ToUpper()))
