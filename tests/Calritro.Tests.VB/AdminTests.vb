@@ -624,4 +624,88 @@ Public Class AdminTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The stand-in's own data (data.xml and each data.*.xml beside it) as a test's server starts on it.
+    ''' </summary>
+    Private Shared Function ShippedData() As DataSet
+        Return CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+    End Function
+
+    ''' <summary>
+    ''' As the user search opens the signed-in user, on the shipped data: the workstation and profile
+    ''' lists are filled, and the user is saved with the chosen profile and the default workstation.
+    ''' </summary>
+    <Fact>
+    Public Sub UserDetails_AnEditedUserIsSavedWithItsWorkstationAndProfile()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' The profiles come from the utility service at the server's address.
+            Common.oWsUtilityAPI = Nothing
+            Using frm As New callarel.frmUserDetails()
+                frm.EmployeeID = 1
+                frm.Show()
+                Application.DoEvents()
+                Assert.Equal("Till 1", Control(Of ComboBox)(frm, "cmbWorkstation").Text)
+                Dim cmbProfile As ComboBox = Control(Of ComboBox)(frm, "cmbProfile")
+                cmbProfile.SelectedIndex = cmbProfile.FindStringExact("Managers")
+                Control(Of TextBox)(frm, "txtjobTitle").Text = "Director"
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Contains("EmployeeSave dsEmployee=DataSet[tblEmployee(1)", oLog.ToString())
+                Dim drSaved As DataRow = Common.oWS.GetEmployee(1, "D1").Tables("tblEmployee").Rows(0)
+                Assert.Equal({"Director", "2", "1"}, {CStr(drSaved("JobTitle")), CStr(drSaved("ProfileID")), CStr(drSaved("DefaultWorkstationID"))})
+            End Using
+        Finally
+            Common.oWsUtilityAPI = Nothing
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The main window's Company Information, on the shipped data: a phone number typed into the grid
+    ''' is sent with Save and listed again.
+    ''' </summary>
+    <Fact>
+    Public Sub CompanyInformation_AnEditedRowIsSaved()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmCompanyInformation()
+                frm.Show()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvList")
+                dgv.CurrentCell = dgv.Rows(0).Cells("Phone")
+                dgv.BeginEdit(True)
+                dgv.EditingControl.Text = "01234 999999"
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Contains("CompanySave DSChanges=DataSet[tblCompany(1)]", oLog.ToString())
+                Assert.Contains("01234 999999", Common.oWS.CompanyList("D1").Tables("tblCompany").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Phone"))))
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
 End Class

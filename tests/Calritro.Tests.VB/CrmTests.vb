@@ -438,4 +438,102 @@ Public Class CrmTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The stand-in's own data (data.xml and each data.*.xml beside it) as a test's server starts on it.
+    ''' </summary>
+    Private Shared Function ShippedData() As DataSet
+        Return CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+    End Function
+
+    ''' <summary>
+    ''' As the task list opens a customer's call for a campaign, on the shipped data: the call result
+    ''' "Call back" (prospect status 2) opens the call-back window and ticks the task, and the call is
+    ''' saved with its call-back date.
+    ''' </summary>
+    <Fact>
+    Public Sub CustomerCall_ACallBackIsSavedWithItsDate()
+        Dim dsServer As DataSet = ShippedData()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' The rights to make an outbound call and to assign its task.
+            cSession.EmployeeFunction.Tables(0).Rows.Add(248, False)
+            cSession.EmployeeFunction.Tables(0).Rows.Add(1116, False)
+            Using frm As New callarel.frmCustomerCall(True, callarel.frmCustomerCall.ProspectType.Customer, 9, 4)
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbCallResult").SelectedIndex = Control(Of ComboBox)(frm, "cmbCallResult").FindStringExact("Call back")
+                Application.DoEvents()
+                Assert.True(Control(Of Control)(frm, "pnlCallBack").Enabled, "call-back window")
+                Assert.True(Control(Of CheckBox)(frm, "chkCreateTask").Checked)
+                Dim dtpAfter As DateTimePicker = Control(Of DateTimePicker)(frm, "dtpCallBackAfterDate")
+                dtpAfter.Value = #12/21/2026#
+                dtpAfter.Checked = True
+                Control(Of Button)(frm, "btnSaveNClose").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("Successfully saved", lstMessages)
+                Assert.Contains("CallSave dsChanges=DataSet[tblCall(1),", oLog.ToString())
+                Dim drCall As DataRow = Common.oWS.CallList(-1, "D1").Tables("tblCall").Rows.Cast(Of DataRow).Last()
+                Assert.Equal(9, CInt(drCall("CustomerID")))
+                Assert.Equal(#12/21/2026#, CDate(drCall("CallBackAfter")).Date)
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A new lead from the lead search, on the shipped data: the title Mr sets the sex Male, and the
+    ''' lead is saved with its name and sex.
+    ''' </summary>
+    <Fact>
+    Public Sub Leads_ANewLeadIsSavedWithTheSexItsTitleTells()
+        Dim dsServer As DataSet = ShippedData()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmLeads
+                frm.CustomerType = 1
+                frm.Show()
+                Application.DoEvents()
+                Dim cboTitle As ComboBox = Control(Of ComboBox)(frm, "cboTitle")
+                cboTitle.SelectedIndex = cboTitle.FindStringExact("Mr")
+                Assert.Equal("Male", Control(Of ComboBox)(frm, "cboSex").Text)
+                cboTitle.SelectedIndex = cboTitle.FindStringExact("Mrs")
+                Assert.Equal("Female", Control(Of ComboBox)(frm, "cboSex").Text)
+                cboTitle.SelectedIndex = cboTitle.FindStringExact("Mr")
+                Control(Of TextBox)(frm, "txtFirstName").Text = "Peter"
+                Control(Of TextBox)(frm, "txtLastName").Text = "Jones"
+                Control(Of TextBox)(frm, "txtPostCode").Text = "DT1 2BB"
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("Lead successfully saved", lstMessages)
+                Dim drContact As DataRow = Common.oWS.LeadDataList(1, "D1").Tables("tblLeadContact").Rows(0)
+                Assert.Equal({"Peter", "Jones"}, {CStr(drContact("FirstName")), CStr(drContact("LastName"))})
+                Assert.Equal(2, CInt(drContact("Sex")))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
 End Class
