@@ -422,8 +422,8 @@ Partial Public Class frmRepairOrder
     End Sub
 
     ''' <summary>
-    ''' These overridable members do nothing by default and the functions return True. A derived
-    ''' form supplies the real behaviour.
+    ''' The screens these members open belong to the program that opens the repair order (callarel's
+    ''' frmRepairOrder, which overrides them); here they do nothing and the functions return True.
     ''' </summary>
     Public Overridable Sub Invoice_Click(ByVal invoiceID As Integer)
 

@@ -121,7 +121,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub cbtnRepairOrder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbtnRepairOrder.Click
-        OpenScreen(sender, "frmRepairOrder", Function() New Calritro.View.Repair.frmRepairOrder())
+        OpenScreen(sender, "frmRepairOrder", Function() New frmRepairOrder())
     End Sub
 #End Region
 

@@ -25,13 +25,15 @@ Partial Public Class frmManager
                         End If
                         dgvDetails.BeginEdit(True)
                         ' The toggle reads FormattedValue and writes Value, inside
-                        ' BeginEdit/EndEdit, so the flip is committed to the bound row at once.
+                        ' BeginEdit/EndEdit; the bound row's edit is ended too, so the actions'
+                        ' Select of the ticked rows sees the flip at once.
                         If dgvDetails.Rows(e.RowIndex).Cells(e.ColumnIndex).FormattedValue = True Then
                             dgvDetails.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = False
                         Else
                             dgvDetails.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = True
                         End If
                         dgvDetails.EndEdit()
+                        If TypeOf dgvDetails.Rows(e.RowIndex).DataBoundItem Is DataRowView Then CType(dgvDetails.Rows(e.RowIndex).DataBoundItem, DataRowView).EndEdit()
                         ' Moves focus off the grid after the toggle.
                         lvwState.Focus()
                         ' The pending credit note colouring is called after this, so its colours

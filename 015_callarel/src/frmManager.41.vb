@@ -529,7 +529,7 @@ Partial Public Class frmManager
                 End If
 
                 If repairorderlist.Count > 0 Then
-                    Dim frmRepairOrder As New Calritro.View.Repair.frmRepairOrder
+                    Dim frmRepairOrder As New frmRepairOrder
                     frmRepairOrder.SalestarOwner = Me
                     ' The earliest checked order by Date is loaded first. The full checked list
                     ' goes to the form's binding source.

@@ -71,7 +71,7 @@ Partial Public Class frmManager
                     Next
                 End If
                 If objListRepairOrder.Count > 0 Then
-                    Dim ofrm As New Calritro.View.Repair.frmRepairOrder
+                    Dim ofrm As New frmRepairOrder
                     ofrm.CalritroOwner = Me
                     ' The earliest-dated ticked order is loaded first. The binding source gets the
                     ' whole list.
@@ -109,7 +109,7 @@ Partial Public Class frmManager
                     Next
                 End If
                 If objListRepairOrder.Count > 0 Then
-                    Dim ofrm As New Calritro.View.Repair.frmRepairOrder
+                    Dim ofrm As New frmRepairOrder
                     ofrm.CalritroOwner = Me
                     ofrm.SelectedRepairOrderIDToLoad = objListRepairOrder.Item(0).ObjectID
                     ofrm.repairOrderBindingSource.DataSource = objListRepairOrder
@@ -203,7 +203,7 @@ Partial Public Class frmManager
                     Next
                 End If
                 If objListRepairOrder.Count > 0 Then
-                    Dim ofrm As New Calritro.View.Repair.frmRepairOrder
+                    Dim ofrm As New frmRepairOrder
                     ofrm.CalritroOwner = Me
                     ofrm.SelectedRepairOrderIDToLoad = objListRepairOrder.Item(0).ObjectID
                     ofrm.repairOrderBindingSource.DataSource = objListRepairOrder
@@ -248,7 +248,7 @@ Partial Public Class frmManager
                     Next
                 End If
                 If objListRepairOrder.Count > 0 Then
-                    Dim ofrm As New Calritro.View.Repair.frmRepairOrder
+                    Dim ofrm As New frmRepairOrder
                     ofrm.CalritroOwner = Me
                     ofrm.SelectedRepairOrderIDToLoad = objListRepairOrder.Item(0).ObjectID
                     ofrm.repairOrderBindingSource.DataSource = objListRepairOrder

@@ -77,7 +77,9 @@ Partial Public Class frmManager
                             MessageBox.Show(ex.ToString)
                         End Try
                     Next
-                    If iApprovedCount = objectiveslist.Count Then
+                    ' Only dealers whose details are incomplete are offered to the dealer screen;
+                    ' with none, the box tells whether every approval call went through.
+                    If collecteddealerId.Count = 0 Then
                         If bDealerStatus = False Then
                             MessageBox.Show("Dealer approved successfully!", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Else

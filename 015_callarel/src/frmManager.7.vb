@@ -206,7 +206,7 @@ Partial Public Class frmManager : Inherits ReportPageBase
         End If
 
         Dim vElement As ListViewItem
-        For Each vElement In Me.lvwState.Items
+        For Each vElement In Me.lvwState.Items.Cast(Of ListViewItem).ToList()
             lvwState.Items.Remove(vElement)
         Next
 

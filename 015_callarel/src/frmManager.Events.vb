@@ -15,10 +15,14 @@ Partial Public Class frmManager
         Return dv.Table.Select("bSelect=1", sColumn).Select(Function(r) CInt(r(sColumn))).Distinct().ToArray()
     End Function
 
-    ''' <summary>Reloads the list shown and the counts of the states it touches.</summary>
+    ''' <summary>
+    ''' Reloads the list shown and the counts of the states it touches: the state stays selected,
+    ''' so its list is loaded again as selecting it loads it.
+    ''' </summary>
     Private Sub RefreshCurrentState()
-        If lviCurrentItem IsNot Nothing Then DisplayOnlyEffectedState(CType(lviCurrentItem.Tag, CompanyDepartmentFunction), True)
-        SelectCurrentStatus()
+        If lviCurrentItem Is Nothing Then Exit Sub
+        DisplayOnlyEffectedState(CType(lviCurrentItem.Tag, CompanyDepartmentFunction), True)
+        lvwState_ItemSelectionChanged(lvwState, New ListViewItemSelectionChangedEventArgs(lviCurrentItem, lviCurrentItem.Index, True))
         chkSelectAll.Checked = False
     End Sub
 
@@ -34,7 +38,6 @@ Partial Public Class frmManager
             Me.Cursor = Cursors.WaitCursor
             If Common.oWS.SaleOrderCreditControlApproved(arrSaleOrderIDs, cSession.LogedInEmployeeID, cSession.LogedInSiteID, cSession.LogedInWorkstationID, cSession.CountryID, cSession.DealerCode) Then
                 mCommon.MsgBox(msgSuccessUpdate, MsgBoxStyle.Information, msgTitle)
-                ListPendingCreditControl()
                 RefreshCurrentState()
             Else
                 mCommon.MsgBox("Process was not completed successfully.", MsgBoxStyle.Information, msgTitle)
@@ -185,6 +188,8 @@ Partial Public Class frmManager
                 If Not oCell.ReadOnly Then oCell.Value = If(sValue.Trim() = "", CObj(DBNull.Value), sValue.Trim())
                 iColumn += 1
             Next
+            ' The row's edit is ended so that the actions' Select of its ticks and dates sees it.
+            If TypeOf dgvDetails.Rows(iRow).DataBoundItem Is DataRowView Then CType(dgvDetails.Rows(iRow).DataBoundItem, DataRowView).EndEdit()
             iRow += 1
         Next
     End Sub
@@ -237,7 +242,6 @@ Partial Public Class frmManager
             Me.Cursor = Cursors.WaitCursor
             If Common.oWS.CreateInvoicesForSaleOrder(cSession.LogedInSiteID, cSession.LogedInWorkstationID, dsSaleOrderIDs, cSession.DealerCode) Then
                 mCommon.MsgBox(msgSuccessUpdate, MsgBoxStyle.Information, msgTitle)
-                ListSingleInvoiceSaleOrders()
                 RefreshCurrentState()
             Else
                 mCommon.MsgBox("Process was not completed successfully.", MsgBoxStyle.Information, msgTitle)
