@@ -14,6 +14,12 @@ Imports Calritro.View.RepairView
 Public Class frmRepairOrder
     Inherits Calritro.View.Repair.frmRepairOrder
 
+    ''' <summary>The customer's sales history the screen shows comes from the customer service, as the till's repair mode has it.</summary>
+    Public Sub New()
+        MyBase.New()
+        Calritro.View.Common.Common.SetAPIServiceURL(APIServices.Customer)
+    End Sub
+
     ''' <summary>The Customer button finds the order's customer; the others act as the base form has them.</summary>
     Public Overrides Sub tsMenu_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs)
         If e.ClickedItem Is tsbtnCustomer Then
