@@ -25,13 +25,16 @@ Partial Public Class MainTests
     End Sub
 
     ''' <summary>
-    ''' Validate pending: the ticked sale order is validated (SaleOrderValidate, passed).
+    ''' Validate pending: the sale order ticked by a click on the row the list opens on is validated
+    ''' (SaleOrderValidate, passed; the row's edit is ended before the ticks are read), and the list is
+    ''' read again.
     ''' </summary>
     <Fact>
     Public Sub Manager_ValidatePending_ValidatesTheTickedSaleOrder()
         Dim sLog As String = Nothing
-        Dim lstMessages As List(Of String) = ClickOnManagerState(34, "btnOrderValidate", sLog)
+        Dim lstMessages As List(Of String) = ClickOnManagerState(34, "btnOrderValidate", sLog, bTickByClick:=True)
         Assert.Contains("SaleOrderValidate SOIDs={=900} EmployeeID=1 OrderValidateID=1 ", sLog)
+        Assert.Contains("SaleOrderSearchForManagerImprovedByte iSiteID=1 iOrderStatusID=16 ", sLog.Substring(sLog.IndexOf("SaleOrderValidate")))
     End Sub
 
     ''' <summary>

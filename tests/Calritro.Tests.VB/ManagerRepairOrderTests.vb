@@ -1,0 +1,68 @@
+Option Compare Text
+
+Imports System.Reflection
+Imports Calritro.View.Common
+
+''' <summary>
+''' The manager window's actions on its lists and the repair order it opens (callarel's
+''' frmRepairOrder, which gives the repair part's form its screens), on the stand-in's shipped data
+''' (data.xml and data.manager.xml).
+''' </summary>
+Partial Public Class MainTests
+
+    ''' <summary>The user's click on a control of a screen (found by its name, or by the member path of a pane's own box).</summary>
+    Private Shared Sub Press(ByVal frm As Form, ByVal sName As String)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.Controls.Find(sName, True)(0), {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Dealer approval: approving a listed dealer sends its ID and tells the outcome; the dealer
+    ''' screen is offered only for dealers whose details are incomplete, so no empty new dealer opens.
+    ''' </summary>
+    <Fact>
+    Public Sub DealerApproval_ApprovingAListedDealerOpensNoEmptyDealerScreen()
+        Dim sLog As String = Nothing
+        Dim lstForms As New List(Of String)
+        Dim lstMessages As List(Of String) = ClickAfterSearchOnManagerState(52, "ButtonSearch26", "ButtonDealer2", sLog, lstForms, "", Nothing, Nothing, {275, 128})
+        Assert.Contains("UpdateRejectedDealer DealerID=4201 ", sLog)
+        Assert.Single(lstMessages, Function(s) s.StartsWith("Dealer approved successfully!") OrElse s.StartsWith("Error in dealer approval!"))
+        Assert.DoesNotContain("frmDealer", lstForms)
+    End Sub
+
+    ''' <summary>
+    ''' Repair in progress: the ticked item's repair order RO101 opens in callarel's repair order; a
+    ''' screen repair charge is added from the repair charge search and the order is checked out with
+    ''' its cash payment taken in the payment screen.
+    ''' </summary>
+    <Fact>
+    Public Sub RepairInProgress_TheOpenedOrderTakesAChargeAndItsPayment()
+        Dim sLog As String = Nothing
+        Dim lstForms As New List(Of String)
+        Dim OnScreen As Action(Of Form) = Sub(frm As Form)
+                                              Select Case frm.GetType().Name
+                                                  Case "frmRepairOrder"
+                                                      Press(frm, "btnAddMoreCharges")
+                                                      Press(frm, "btnCheckout")
+                                                      frm.Close()
+                                                  Case "frmProductSearchForChannels"
+                                                      Press(frm, "btnSearch")
+                                                      Dim dgv As DataGridView = CType(frm.Controls.Find("dgvDetails", True)(0), DataGridView)
+                                                      CType(dgv.DataSource, DataView).Table.Select("ProductCode='RC-1'")(0)("Selected") = 1
+                                                      Press(frm, "btnSelect")
+                                                  Case "frmCustomerPayment"
+                                                      Press(frm, "btnCash")
+                                                      frm.Controls.Find("txtCashAmount", True)(0).Text = "48.00"
+                                                      Press(frm, "btnOK")
+                                                      Press(frm, "btnSave")
+                                              End Select
+                                          End Sub
+        Dim lstMessages As List(Of String) = ClickOnManagerState(49, "btnRepairInprogressOpenDefectOrder", sLog, lstForms, "", Nothing, 0, Nothing, OnScreen, {331})
+        Assert.Equal({"frmRepairOrder", "frmProductSearchForChannels", "frmCustomerPayment"}, lstForms)
+        Assert.Contains("RepairOrderSelect pSelectParam={RepairOrderID=101} ", sLog)
+        Dim sCheckout As String = sLog.Substring(sLog.IndexOf("RepairOrderCheckout "))
+        Assert.Matches("RepairOrderCharges\.1\.Product\.ObjectID=41 ", sCheckout)
+        Assert.Contains(" SaleOrder.Payments.Amount=48.00 ", sCheckout)
+        Assert.Contains("Checkout Successfully Completed", lstMessages)
+    End Sub
+
+End Class
