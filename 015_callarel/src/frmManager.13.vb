@@ -509,6 +509,10 @@ Partial Public Class frmManager
 
                     Me.pnlWarehousePOPending.Visible = True
 
+                Case CompanyDepartmentFunction.Fullfilment_Despatch_Pending
+                    ' Its Sale order fulfilment button opens the ticked order through btnSaleOrder's
+                    ' handler, which reads the state from btnSaleOrder.Tag.
+                    btnSaleOrder.Tag = enCompanyDepartmentFunctionID
                 Case CompanyDepartmentFunction.Warehouse_ReturnRejectConformation
                     Me.pnlReturnRejectConform.Visible = True
 

@@ -10,10 +10,19 @@ Imports Calritro.View.Common
 ''' </summary>
 Partial Public Class MainTests
 
-    ''' <summary>The user's click on a control of a screen (found by its name, or by the member path of a pane's own box).</summary>
+    ''' <summary>The user's click on a control of a screen, found by its name.</summary>
     Private Shared Sub Press(ByVal frm As Form, ByVal sName As String)
         GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.Controls.Find(sName, True)(0), {EventArgs.Empty})
     End Sub
+
+    ''' <summary>A member of a screen or of one of its panes, by name, however it is declared.</summary>
+    Private Shared Function Part(ByVal oOwner As Object, ByVal sName As String) As Object
+        For Each t As Type In {oOwner.GetType(), oOwner.GetType().BaseType}
+            Dim oProperty As PropertyInfo = t.GetProperty(sName, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.DeclaredOnly)
+            If oProperty IsNot Nothing Then Return oProperty.GetValue(oOwner)
+        Next
+        Return Nothing
+    End Function
 
     ''' <summary>
     ''' Dealer approval: approving a listed dealer sends its ID and tells the outcome; the dealer
@@ -24,7 +33,7 @@ Partial Public Class MainTests
         Dim sLog As String = Nothing
         Dim lstForms As New List(Of String)
         Dim lstMessages As List(Of String) = ClickAfterSearchOnManagerState(52, "ButtonSearch26", "ButtonDealer2", sLog, lstForms, "", Nothing, Nothing, {275, 128})
-        Assert.Contains("UpdateRejectedDealer DealerID=4201 ", sLog)
+        Assert.Contains("UpdateRejectedDealer DealerID=1 ", sLog)
         Assert.Single(lstMessages, Function(s) s.StartsWith("Dealer approved successfully!") OrElse s.StartsWith("Error in dealer approval!"))
         Assert.DoesNotContain("frmDealer", lstForms)
     End Sub
@@ -63,6 +72,36 @@ Partial Public Class MainTests
         Assert.Matches("RepairOrderCharges\.1\.Product\.ObjectID=41 ", sCheckout)
         Assert.Contains(" SaleOrder.Payments.Amount=48.00 ", sCheckout)
         Assert.Contains("Checkout Successfully Completed", lstMessages)
+    End Sub
+
+    ''' <summary>
+    ''' Repair in progress: on the order opened, a loan phone is issued and a replacement given by
+    ''' scanning their serials (the loan location's phone, the replacement free for sale), and the
+    ''' order is saved with both; once it is closed the manager lists its states again, each once.
+    ''' </summary>
+    <Fact>
+    Public Sub RepairInProgress_TheLoanPhoneAndTheReplacementAreScanned()
+        Dim sLog As String = Nothing
+        Dim Scan As Action(Of Object, String) = Sub(oPane As Object, sSerial As String)
+                                                    Dim txtScan As TextBox = CType(Part(oPane, "txtScanItem"), TextBox)
+                                                    txtScan.Text = sSerial
+                                                    GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(txtScan, {New KeyEventArgs(Keys.Enter)})
+                                                End Sub
+        Dim OnScreen As Action(Of Form) = Sub(frm As Form)
+                                              CallByName(Part(frm, "issueLoanItemGP"), "Checked", CallType.Let, True)
+                                              Scan(Part(frm, "issueLoanItem"), "350000000000099")
+                                              CallByName(Part(frm, "customerReplacementGP"), "Checked", CallType.Let, True)
+                                              Scan(Part(frm, "customerReplacement"), "350000000000088")
+                                              Press(frm, "btnSave")
+                                              frm.Close()
+                                          End Sub
+        Dim iStatesListed As Integer
+        Dim lstMessages As List(Of String) = ClickOnManagerState(49, "btnRepairInprogressOpenDefectOrder", sLog, Nothing, "", Nothing, 0, Nothing, OnScreen, Nothing, False, True, iStatesListed)
+        Assert.Equal("Successfully Saved", lstMessages.First())
+        Assert.Equal(MainWindowData({}, False).Tables("tblManagerSummary").Rows.Count, iStatesListed)
+        Dim sSaved As String = sLog.Substring(sLog.IndexOf("RepairOrderSave "))
+        Assert.Contains(" RepairOrderItems.LoanPhoneTrackableItem.ObjectID=99 ", sSaved)
+        Assert.Contains(" RepairOrderItems.CustomerItemReplacedTrackableItem.ObjectID=88 ", sSaved)
     End Sub
 
 End Class

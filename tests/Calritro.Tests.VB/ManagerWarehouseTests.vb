@@ -51,17 +51,20 @@ Partial Public Class MainTests
     ''' answers it True (the stand-in's value of a column named after the method); iSettingOn is a
     ''' system setting turned on. With no sButton the state is only listed; a screen is handed to
     ''' oOnScreen, once it has shown, instead of being let go; tblListed gets the rows listed; the user
-    ''' also holds iMoreRights; bTickByClick ticks the row by a click on its tick box. The
+    ''' also holds iMoreRights; bTickByClick ticks the row by a click on its tick box; bAllStates lists
+    ''' every state the server holds, and iStatesListed gets the states listed at the end. The
     ''' dealers' connections and the eBusiness processes name the stand-in as their own server. Returns the boxes; sLog gets the
     ''' stand-in's calls.
     ''' </summary>
-    Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal iSettingOn As Integer = 0, Optional ByRef tblListed As DataTable = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing, Optional ByVal iMoreRights As Integer() = Nothing, Optional ByVal bTickByClick As Boolean = False) As List(Of String)
+    Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal iSettingOn As Integer = 0, Optional ByRef tblListed As DataTable = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing, Optional ByVal iMoreRights As Integer() = Nothing, Optional ByVal bTickByClick As Boolean = False, Optional ByVal bAllStates As Boolean = False, Optional ByRef iStatesListed As Integer = 0) As List(Of String)
         Dim dsServer As DataSet = MainWindowData({38, 62, 120, 127, 151, 1029, 1030, 1114, 1115, 2005, 10031}.Concat(If(iMoreRights, {})).ToArray(), False)
         If iSettingOn > 0 Then dsServer.Tables("tblSystemSetting").Rows.Add(iSettingOn, "Setting " & iSettingOn, "True")
         If sDoneMethod <> "" Then dsServer.Tables.Add("Done").Columns.Add(sDoneMethod, GetType(Boolean)).Table.Rows.Add(True)
         Dim tblStates As DataTable = dsServer.Tables("tblManagerSummary")
-        tblStates.Rows.Clear()
-        tblStates.Rows.Add(iState, 2, "Warehouse", "State " & iState, "", "1 item")
+        If Not bAllStates Then
+            tblStates.Rows.Clear()
+            tblStates.Rows.Add(iState, 2, "Warehouse", "State " & iState, "", "1 item")
+        End If
         Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
         oFreePort.Start()
         Dim iPort As Integer = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
@@ -131,7 +134,7 @@ Partial Public Class MainTests
             Dim lvw As ListView = CType(frm.Controls.Find("lvwState", True)(0), ListView)
             Dim dgv As DataGridView = CType(frm.Controls.Find("dgvDetails", True)(0), DataGridView)
             ' The user picks the state, ticks the first row and clicks the action.
-            lvw.Items(0).Selected = True
+            lvw.Items.Cast(Of ListViewItem).First(Function(i) CInt(i.Tag) = iState).Selected = True
             Wait(0.5)
             Dim dv As DataView = CType(dgv.DataSource, DataView)
             If sButton <> "" Then
@@ -153,6 +156,7 @@ Partial Public Class MainTests
                 Wait(2)
             End If
             tblListed = CType(dgv.DataSource, DataView).ToTable()
+            iStatesListed = lvw.Items.Count
         Finally
             oTimer.Dispose()
             Console.SetOut(oOut)
