@@ -435,7 +435,7 @@ Public Class frmConnectionViewSearch
 
     ''' <summary>
     ''' Looks for a form by Name among the forms owned by this form, then up to three levels of
-    ''' SalestarOwner. It stops at the first owner that is Nothing.
+    ''' SalestarOwner. It stops at the first owner that is Nothing or no frmBase (the tabbed main window).
     ''' </summary>
     Private Function FormLoaded(ByVal FormName As String) As Boolean
         Dim oScreen As Form
@@ -456,7 +456,7 @@ Public Class frmConnectionViewSearch
             Next
         End If
 
-        If (CType(SalestarOwner, frmBase)).SalestarOwner Is Nothing Then
+        If Not TypeOf SalestarOwner Is frmBase OrElse (CType(SalestarOwner, frmBase)).SalestarOwner Is Nothing Then
             Return False
         Else
             For Each oScreen In (CType(SalestarOwner, frmBase)).SalestarOwner.OwnedForms
@@ -466,7 +466,7 @@ Public Class frmConnectionViewSearch
             Next
         End If
 
-        If (CType((CType(SalestarOwner, frmBase)).SalestarOwner, frmBase)).SalestarOwner Is Nothing Then
+        If Not TypeOf (CType(SalestarOwner, frmBase)).SalestarOwner Is frmBase OrElse (CType((CType(SalestarOwner, frmBase)).SalestarOwner, frmBase)).SalestarOwner Is Nothing Then
             Return False
         Else
             For Each oScreen In (CType((CType(SalestarOwner, frmBase)).SalestarOwner, frmBase)).SalestarOwner.OwnedForms

@@ -100,3 +100,51 @@ Partial Public Class frmFulfilmentSales
         End Set
     End Property
 End Class
+
+Partial Public Class frmFulfilmentSales
+    ' The screen's own handlers: a new import on load and on New, the dealer from the dealer
+    ' search (it sets SaleDealer), the file read into frmValidateFile (ReadExcelFile).
+    Private Sub frmFulfilmentSales_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            setDefualtControls()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+        End Try
+    End Sub
+
+    Private Sub btnNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNew.Click
+        ClearControl()
+    End Sub
+
+    Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        Me.Close()
+    End Sub
+
+    Private Sub btnDealer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDealer.Click, lnklblDealer.LinkClicked
+        Using frm As New frmDealerSearch
+            frm.SalestarOwner = Me
+            frm.StartPosition = FormStartPosition.CenterParent
+            frm.ShowDialog()
+        End Using
+    End Sub
+
+    Private Sub lnkShowHide_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkShowHide.LinkClicked
+        Dim bShow As Boolean = CStr(lnkShowHide.Tag) = "Show Advanced >>"
+        lnkShowHide.Tag = If(bShow, "<< Hide Advanced", "Show Advanced >>")
+        lnkShowHide.Text = Calritro.View.Common.mCommon.TranslateText(CStr(lnkShowHide.Tag), "")
+        pnlAddress.Visible = bShow
+        lblFile.Visible = bShow
+        txtFilePath.Visible = bShow
+        btnFile.Visible = bShow
+    End Sub
+
+    Private Sub btnFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFile.Click
+        Using fdlg As New OpenFileDialog()
+            fdlg.Filter = "Excel Files (*.xls)|*.xls"
+            If fdlg.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+            sXlsFilepath = fdlg.FileName
+            txtFilePath.Text = sXlsFilepath
+        End Using
+        ReadExcelFile()
+    End Sub
+End Class

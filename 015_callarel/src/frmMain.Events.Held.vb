@@ -86,7 +86,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub btnConnectionImport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnConnectionImport.Click
-        OpenScreen(sender, "frmConnectionImport", Function() New frmConnectionImport())
+        OpenScreen(sender, "frmConnectionImportMap", Function() New frmConnectionImportMap())
     End Sub
 
     Private Sub btnDealerPayment_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDealerPayment.Click

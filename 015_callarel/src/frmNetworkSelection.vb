@@ -20,6 +20,7 @@ Public Class frmNetworkSelection
     Private ReadOnly mbShowHandsetTariffMatrix, mbAllowViewProofs As Boolean
     Private ReadOnly miProductIDs() As Integer
     Private ReadOnly mdrSaleCustomer As DataRow
+    Private miServiceProviderID As Integer
 
     Public iFullFillmentSiteID As Integer
     Public MVNONetworkID As Integer
@@ -69,6 +70,11 @@ Public Class frmNetworkSelection
                 frmSelect.StartPosition = FormStartPosition.CenterParent
                 frmSelect.ShowDialog(Me)
                 NetworkID = frmSelect.NetworkID
+                ' The network's default service provider is the one its connections are made with.
+                Dim drvNetwork As DataRowView = TryCast(frmSelect.cmbNetwork.SelectedItem, DataRowView)
+                If drvNetwork IsNot Nothing AndAlso drvNetwork.Row.Table.Columns.Contains("DefaultServiceProviderID") Then
+                    miServiceProviderID = CInt(Val(drvNetwork("DefaultServiceProviderID") & ""))
+                End If
             End Using
             If NetworkID <> 0 Then ShowWizard()
         Catch ex As Exception
@@ -83,7 +89,7 @@ Public Class frmNetworkSelection
         ' Opened from the main window, with no sale: the retail sale opens for a new connection on
         ' the network chosen (frmRetailNew's network selection entry), and its wizard follows.
         If mdtConnection Is Nothing Then
-            Dim frmSale As New frmRetailNew(True, NetworkID, 0, mCommon.ConnectionTypes.NEW_)
+            Dim frmSale As New frmRetailNew(True, NetworkID, miServiceProviderID, mCommon.ConnectionTypes.NEW_)
             frmSale.CalritroOwner = CalritroOwner
             frmSale.Show()
             Exit Sub
@@ -104,8 +110,8 @@ Public Class frmNetworkSelection
             End Using
             Exit Sub
         End If
-        Using frmWizard As New frmSaleConectionWizardNEW(mdtConnection, mdtConnectionComponent, mdtInsurance, mdtProof, mdtProofConnection, mdtProofCustomer, _
-                                                         miSaleOrderID, miCustomerID, msSalesPerson, mbShowHandsetTariffMatrix, mdtCreditCheck, True)
+        Using frmWizard As New frmSaleConectionWizardNEW(NetworkID, mCommon.ConnectionTypes.NEW_, mdtConnection, mdtConnectionComponent, mdtInsurance, mdtProof, mdtProofConnection, mdtProofCustomer, _
+                                                         miSaleOrderID, miCustomerID, 0, msSalesPerson, miServiceProviderID, mbShowHandsetTariffMatrix, mdtCreditCheck, True, mdrSaleCustomer, iFullFillmentSiteID, Nothing)
             frmWizard.CalritroOwner = If(CalritroOwner, CType(Me, Form))
             frmWizard.StartPosition = FormStartPosition.CenterParent
             frmWizard.iFullFillmentSiteID = iFullFillmentSiteID

@@ -223,6 +223,8 @@ Partial Public Class frmSaleBase
                     For Each sColumn As String In New String() {"ProductCode", "ProductName", "SellingPrice", "Cost"}
                         If drProduct.Table.Columns.Contains(sColumn) Then SetIfColumn(dr, sColumn, drProduct(sColumn))
                     Next
+                    ' A product of the cache (scan, deal, wizard) holds its price as RetailPrice.
+                    If Not drProduct.Table.Columns.Contains("SellingPrice") AndAlso drProduct.Table.Columns.Contains("RetailPrice") Then SetIfColumn(dr, "SellingPrice", drProduct("RetailPrice"))
                     SetIfColumn(dr, "UpdatedEmployeeID", cSession.LogedInEmployeeID)
                     SetLineTotal(dr)
                     dtSaleOrderDetail.Rows.Add(dr)

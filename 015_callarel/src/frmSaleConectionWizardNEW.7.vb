@@ -336,9 +336,9 @@ continuseNoRestriction:
             If ds.Tables(0).Select("ProductID=" & CType(cmbTariffSearch.Tag, Product).pProductID).Length = 0 Then
                 If ds.Tables(0).Select("ProductID=-1").Length = 0 Then
                     Dim dr As DataRow = ds.Tables(0).NewRow
-                    ds.Tables(0).Rows.Add(dr)
                     dr("Name") = ""
                     dr("ProductID") = -1
+                    ds.Tables(0).Rows.Add(dr)
                 End If
                 ' Sorting by Name puts the placeholder row first even though it was added last,
                 ' because an empty name sorts ahead of any non-empty one. Dropping the sort would
@@ -352,9 +352,9 @@ continuseNoRestriction:
 
                 If ds.Tables(0).Select("ProductID=-1").Length = 0 Then
                     Dim dr1 As DataRow = ds.Tables(0).NewRow
-                    ds.Tables(0).Rows.Add(dr1)
                     dr1("Name") = ""
                     dr1("ProductID") = -1
+                    ds.Tables(0).Rows.Add(dr1)
                 End If
                 ds.Tables(0).DefaultView.Sort = "Name"
                 cmbTariffSearch.DataSource = ds.Tables(0).DefaultView
@@ -366,9 +366,9 @@ continuseNoRestriction:
         Else
             If ds.Tables(0).Select("ProductID=-1").Length = 0 Then
                 Dim dr As DataRow = ds.Tables(0).NewRow
-                ds.Tables(0).Rows.Add(dr)
                 dr("Name") = ""
                 dr("ProductID") = -1
+                ds.Tables(0).Rows.Add(dr)
             End If
             ds.Tables(0).DefaultView.Sort = "Name"
             cmbTariffSearch.DataSource = ds.Tables(0).DefaultView

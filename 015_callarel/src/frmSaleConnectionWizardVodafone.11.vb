@@ -347,9 +347,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
                         ' so it shows after the tariffs in the unsorted view.
                         If dsTariffs.Tables(0).Select("ProductID=-1").Length = 0 Then
                             Dim drNewMSISDN As DataRow = dsTariffs.Tables(0).NewRow()
-                            dsTariffs.Tables(0).Rows.Add(drNewMSISDN)
                             drNewMSISDN("Name") = ""
                             drNewMSISDN("ProductID") = -1
+                            dsTariffs.Tables(0).Rows.Add(drNewMSISDN)
                         End If
 
                         Me.cmbTariffSearch.DataSource = dsTariffs.Tables(0).DefaultView
@@ -361,9 +361,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
                     Else
                         If dsTariffs.Tables(0).Select("ProductID=-1").Length = 0 Then
                             Dim drNewMSISDN As DataRow = dsTariffs.Tables(0).NewRow()
-                            dsTariffs.Tables(0).Rows.Add(drNewMSISDN)
                             drNewMSISDN("Name") = ""
                             drNewMSISDN("ProductID") = -1
+                            dsTariffs.Tables(0).Rows.Add(drNewMSISDN)
                         End If
 
                         Me.cmbTariffSearch.DataSource = dsTariffs.Tables(0).DefaultView
@@ -375,9 +375,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
                 Else
                     If dsTariffs.Tables(0).Select("ProductID=-1").Length = 0 Then
                         Dim drNewMSISDN As DataRow = dsTariffs.Tables(0).NewRow()
-                        dsTariffs.Tables(0).Rows.Add(drNewMSISDN)
                         drNewMSISDN("Name") = ""
                         drNewMSISDN("ProductID") = -1
+                        dsTariffs.Tables(0).Rows.Add(drNewMSISDN)
                     End If
 
                     Me.cmbTariffSearch.DataSource = dsTariffs.Tables(0).DefaultView
@@ -422,9 +422,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
             ' Same blank placeholder as in the filtered path.
             If dsTariffs1.Tables(0).Select("ProductID=-1").Length = 0 Then
                 Dim drNewMSISDN As DataRow = dsTariffs1.Tables(0).NewRow()
-                dsTariffs1.Tables(0).Rows.Add(drNewMSISDN)
                 drNewMSISDN("Name") = ""
                 drNewMSISDN("ProductID") = -1
+                dsTariffs1.Tables(0).Rows.Add(drNewMSISDN)
             End If
 
             Me.cmbTariffSearch.DataSource = dsTariffs1.Tables(0).DefaultView
