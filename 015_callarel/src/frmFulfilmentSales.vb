@@ -29,7 +29,7 @@ Partial Public Class frmFulfilmentSales
 
     Protected Friend mdrSaleDealer As DataRow
 #Region " Properties "
-    Private mdtInvoiceDtl, mdtInvoiceHD As DataTable
+    Private mdtInvoiceDtl As New DataTable, mdtInvoiceHD As New DataTable
     Private IsDataBind As Boolean
     Private iSalePersonID As Integer
     Private mdsProductDetails As DataSet

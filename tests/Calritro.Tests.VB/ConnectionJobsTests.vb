@@ -1,0 +1,87 @@
+Option Compare Text
+
+Imports System.IO
+Imports Calritro.View.Common
+
+''' <summary>
+''' The connection jobs' own steps on the stand-in's shipped data: a product of the sale cache
+''' priced on a channel sale, the connection view search's look for open screens under the tabbed
+''' main window, the NEW wizard's definition for a network, the fulfilment sale's load.
+''' </summary>
+<Collection("Sign-in settings")>
+Public Class ConnectionJobsTests
+
+    Private Shared Function ShippedData() As DataSet
+        Return CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+    End Function
+
+    Private Shared Function Member(ByVal oType As Type, ByVal sName As String) As Reflection.MemberInfo
+        Return oType.GetMember(sName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)(0)
+    End Function
+
+    <Fact>
+    Public Sub AScannedProductOfTheSaleCacheIsSoldAtItsRetailPrice()
+        cSession.dsSaleEmptyCache = New DataSet
+        cSession.dsSaleEmptyCache.Tables.Add("tblSaleOrder").Columns.Add("SaleOrderID", GetType(Integer))
+        cSession.dsSaleEmptyCache.Tables("tblSaleOrder").Columns.Add("Total", GetType(Decimal))
+        With cSession.dsSaleEmptyCache.Tables.Add("tblSaleOrderDetail").Columns
+            .Add("SaleOrderDetailID", GetType(Integer))
+            .Add("ProductID", GetType(Integer))
+            .Add("DealID", GetType(Integer))
+            .Add("Quantity", GetType(Integer))
+            .Add("SellingPrice", GetType(Decimal))
+            .Add("Total", GetType(Decimal))
+        End With
+        ' The charger as the sale cache holds it (SaleInitialDataByteList's tblProduct: RetailPrice 10.00).
+        Dim drCharger As DataRow = ShippedData().Tables("tblProduct").Select("ProductCode='CHG1'")(0)
+        Try
+            Using oForm As New callarel.frmSaleBase
+                CType(Member(GetType(callarel.frmSaleBase), "NewSaleOrder"), Reflection.MethodInfo).Invoke(oForm, Nothing)
+                oForm.SelectedProducts(2, 0, 0) = New DataRow() {drCharger}
+                Dim dtLines As DataTable = CType(CType(Member(GetType(callarel.frmSaleBase), "dtSaleOrderDetail"), Reflection.FieldInfo).GetValue(oForm), DataTable)
+                Assert.Equal(10D, CDec(dtLines.Rows(0)("SellingPrice")))
+                Assert.Equal(20D, CDec(dtLines.Rows(0)("Total")))
+            End Using
+        Finally
+            cSession.dsSaleEmptyCache = Nothing
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheConnectionViewSearchLooksForOpenScreensUpToTheTabbedMainWindow()
+        ' Opened from the main window: its owner is the tabbed main window, a plain Form, which owns
+        ' the connection view already open.
+        Using oMain As New Form, oView As New Form, frm As New callarel.frmConnectionViewSearch
+            oView.Name = "frmConnectionView"
+            oView.Owner = oMain
+            frm.SalestarOwner = oMain
+            Dim oFormLoaded As Reflection.MethodInfo = CType(Member(GetType(callarel.frmConnectionViewSearch), "FormLoaded"), Reflection.MethodInfo)
+            Assert.True(CBool(oFormLoaded.Invoke(frm, New Object() {"frmConnectionView"})))
+            Assert.False(CBool(oFormLoaded.Invoke(frm, New Object() {"frmConnectionViewHistory"})))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheNewWizardOnANetworkFindsItsDefinitionAndTariffs()
+        ' The sale cache as SaleInitialDataByteList gives it from the shipped data.
+        Dim dsServer As DataSet = ShippedData()
+        cSession.dsCache = New DataSet
+        For Each sTable As String In {"tblProduct", "tblProductClass", "tblConnectionDefinition", "tblConnectionDefinitionComponent", "tblConnectionDefinitionComponentProductClass"}
+            cSession.dsCache.Merge(dsServer.Tables(sTable))
+        Next
+        Try
+            Dim dsSale As New DataSet
+            Dim dtConnection As DataTable = dsSale.Tables.Add("tblConnection")
+            ' As frmNetworkSelection opens it for Network Two, whose default service provider is 1.
+            Using frm As New callarel.frmSaleConectionWizardNEW(2, callarel.mCommon.ConnectionTypes.NEW_, dtConnection, New DataTable, New DataTable, New DataTable, New DataTable, New DataTable, 0, 0, 0, "", 1, False, Nothing, True, Nothing, 0, Nothing)
+                CType(Member(GetType(callarel.frmSaleConectionWizardNEW), "GetConnectionDefinitionOnNWSelection"), Reflection.MethodInfo).Invoke(frm, Nothing)
+                Assert.Equal(2, CInt(CType(Member(GetType(callarel.frmSaleConectionWizardNEW), "iConnectionDefinitionID"), Reflection.FieldInfo).GetValue(frm)))
+                Dim dsTariffs As DataSet = CType(CType(Member(GetType(callarel.frmSaleConectionWizardNEW), "GetProductsByType"), Reflection.MethodInfo).Invoke(frm, New Object() {2}), DataSet)
+                Assert.Contains("Network Two 24m tariff", dsTariffs.Tables(0).Rows.Cast(Of DataRow).Select(Function(dr) CStr(dr("Name"))))
+            End Using
+        Finally
+            cSession.dsCache = Nothing
+        End Try
+    End Sub
+
+End Class
