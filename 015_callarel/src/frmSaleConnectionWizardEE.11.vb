@@ -365,9 +365,9 @@ Partial Public Class frmSaleConnectionWizardEE
                             Dim row As DataRow = ds.Tables(0).NewRow()
                             ' Here the blank row is appended, so in the tariff combo it comes
                             ' after the real tariffs, whereas in the handset combo it is first.
-                            ds.Tables(0).Rows.Add(row)
                             row("Name") = ""
                             row("ProductID") = -1
+                            ds.Tables(0).Rows.Add(row)
                         End If
                         cmbTariffSearch.DataSource = ds.Tables(0).DefaultView
                         cmbTariffSearch.DisplayMember = "Name"
@@ -376,9 +376,9 @@ Partial Public Class frmSaleConnectionWizardEE
                     Else
                         If ds.Tables(0).Select("ProductID=-1").Length = 0 Then
                             Dim row As DataRow = ds.Tables(0).NewRow()
-                            ds.Tables(0).Rows.Add(row)
                             row("Name") = ""
                             row("ProductID") = -1
+                            ds.Tables(0).Rows.Add(row)
                         End If
                         cmbTariffSearch.DataSource = ds.Tables(0).DefaultView
                         cmbTariffSearch.DisplayMember = "Name"
@@ -388,9 +388,9 @@ Partial Public Class frmSaleConnectionWizardEE
                 Else
                     If ds.Tables(0).Select("ProductID=-1").Length = 0 Then
                         Dim row As DataRow = ds.Tables(0).NewRow()
-                        ds.Tables(0).Rows.Add(row)
                         row("Name") = ""
                         row("ProductID") = -1
+                        ds.Tables(0).Rows.Add(row)
                     End If
                     cmbTariffSearch.DataSource = ds.Tables(0).DefaultView
                     cmbTariffSearch.DisplayMember = "Name"

@@ -302,9 +302,9 @@ Partial Public Class frmSaleConnectionWizardEE
             ' A blank entry with ProductID -1 is appended, so the list offers an empty choice at
             ' the end.
             dr = dsProducts.Tables(0).NewRow()
-            dsProducts.Tables(0).Rows.Add(dr)
             dr("Name") = ""
             dr("ProductID") = -1
+            dsProducts.Tables(0).Rows.Add(dr)
 
             cmbTariffSearch.DataSource = dsProducts.Tables(0).DefaultView
             cmbTariffSearch.DisplayMember = "Name"

@@ -314,9 +314,9 @@ Partial Public Class frmSaleConnectionWizardMVNO
                     If dsConnectionDefinitionTariff.Tables(0).Select("ProductID=" & CType(cmbTariffSearch.Tag, Product).pProductID).Length = 0 Then
                         If dsConnectionDefinitionTariff.Tables(0).Select("ProductID=-1").Length = 0 Then
                             Dim dr1 As DataRow = dsConnectionDefinitionTariff.Tables(0).NewRow
-                            dsConnectionDefinitionTariff.Tables(0).Rows.Add(dr1)
                             dr1.Item("Name") = ""
                             dr1.Item("ProductID") = -1
+                            dsConnectionDefinitionTariff.Tables(0).Rows.Add(dr1)
                         End If
 
                         cmbTariffSearch.DataSource = dsConnectionDefinitionTariff.Tables(0).DefaultView
@@ -326,9 +326,9 @@ Partial Public Class frmSaleConnectionWizardMVNO
                     Else
                         If dsConnectionDefinitionTariff.Tables(0).Select("ProductID=-1").Length = 0 Then
                             Dim dr As DataRow = dsConnectionDefinitionTariff.Tables(0).NewRow
-                            dsConnectionDefinitionTariff.Tables(0).Rows.Add(dr)
                             dr.Item("Name") = ""
                             dr.Item("ProductID") = -1
+                            dsConnectionDefinitionTariff.Tables(0).Rows.Add(dr)
                         End If
 
                         cmbTariffSearch.DataSource = dsConnectionDefinitionTariff.Tables(0).DefaultView
@@ -339,9 +339,9 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 Else
                     If dsConnectionDefinitionTariff.Tables(0).Select("ProductID=-1").Length = 0 Then
                         Dim dr As DataRow = dsConnectionDefinitionTariff.Tables(0).NewRow
-                        dsConnectionDefinitionTariff.Tables(0).Rows.Add(dr)
                         dr.Item("Name") = ""
                         dr.Item("ProductID") = -1
+                        dsConnectionDefinitionTariff.Tables(0).Rows.Add(dr)
                     End If
 
                     cmbTariffSearch.DataSource = dsConnectionDefinitionTariff.Tables(0).DefaultView

@@ -309,9 +309,9 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
             'Add blank to select row
             rowNew = dsTariff.Tables(0).NewRow()
-            dsTariff.Tables(0).Rows.Add(rowNew)
             rowNew("Name") = ""
             rowNew("ProductID") = -1
+            dsTariff.Tables(0).Rows.Add(rowNew)
 
             Me.cmbTariffSearch.DataSource = dsTariff.Tables(0).DefaultView
             Me.cmbTariffSearch.DisplayMember = "Name"

@@ -120,9 +120,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
                         If dsHandsets.Tables(0).Select("ProductID=-1").Length = 0 Then
                             Dim dr3 As DataRow
                             dr3 = dsHandsets.Tables(0).NewRow
-                            dsHandsets.Tables(0).Rows.Add(dr3)
                             dr3("Name") = ""
                             dr3("ProductID") = -1
+                            dsHandsets.Tables(0).Rows.Add(dr3)
                         End If
 
                         Me.cmbPhoneSearch.DataSource = dsHandsets.Tables(0).DefaultView
@@ -133,9 +133,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
                         If dsHandsets.Tables(0).Select("ProductID=-1").Length = 0 Then
                             Dim dr2 As DataRow
                             dr2 = dsHandsets.Tables(0).NewRow
-                            dsHandsets.Tables(0).Rows.Add(dr2)
                             dr2("Name") = ""
                             dr2("ProductID") = -1
+                            dsHandsets.Tables(0).Rows.Add(dr2)
                         End If
                         Me.cmbPhoneSearch.DataSource = dsHandsets.Tables(0).DefaultView
                         Me.cmbPhoneSearch.DisplayMember = "Name"
@@ -146,9 +146,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
                     If dsHandsets.Tables(0).Select("ProductID=-1").Length = 0 Then
                         Dim dr1 As DataRow
                         dr1 = dsHandsets.Tables(0).NewRow
-                        dsHandsets.Tables(0).Rows.Add(dr1)
                         dr1("Name") = ""
                         dr1("ProductID") = -1
+                        dsHandsets.Tables(0).Rows.Add(dr1)
                     End If
                     Me.cmbPhoneSearch.DataSource = dsHandsets.Tables(0).DefaultView
                     Me.cmbPhoneSearch.DisplayMember = "Name"
@@ -169,9 +169,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
             dsHandsets.Merge(drHandsets)
             If dsHandsets.Tables(0).Select("ProductID=-1").Length = 0 Then
                 dr = dsHandsets.Tables(0).NewRow
-                dsHandsets.Tables(0).Rows.Add(dr)
                 dr("Name") = ""
                 dr("ProductID") = -1
+                dsHandsets.Tables(0).Rows.Add(dr)
             End If
             Me.cmbPhoneSearch.DataSource = dsHandsets.Tables(0).DefaultView
             Me.cmbPhoneSearch.DisplayMember = "Name"

@@ -38,9 +38,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
                         ' The blank row with ProductID -1 lets the combo show no selection.
                         ' Setting SelectedValue to -1 selects it.
                         NewTarRow = dsNewProducts.Tables(0).NewRow()
-                        dsNewProducts.Tables(0).Rows.Add(NewTarRow)
                         NewTarRow("Name") = ""
                         NewTarRow("ProductID") = -1
+                        dsNewProducts.Tables(0).Rows.Add(NewTarRow)
 
                         cmbTariffSearch.DataSource = dsNewProducts.Tables(0).DefaultView
                         cmbTariffSearch.DisplayMember = "Name"
@@ -56,9 +56,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
                         dsNewProducts.Merge(rowsPhone)
 
                         Nrow = dsNewProducts.Tables(0).NewRow()
-                        dsNewProducts.Tables(0).Rows.Add(Nrow)
                         Nrow("Name") = ""
                         Nrow("ProductID") = -1
+                        dsNewProducts.Tables(0).Rows.Add(Nrow)
 
                         cmbPhoneSearch.DataSource = dsNewProducts.Tables(0).DefaultView
                         cmbPhoneSearch.DisplayMember = "Name"
@@ -72,9 +72,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
                         dsNewProducts.Merge(rowsTariff)
 
                         NewTarRow = dsNewProducts.Tables(0).NewRow()
-                        dsNewProducts.Tables(0).Rows.Add(NewTarRow)
                         NewTarRow("Name") = ""
                         NewTarRow("ProductID") = -1
+                        dsNewProducts.Tables(0).Rows.Add(NewTarRow)
 
                         cmbTariffSearch.DataSource = dsNewProducts.Tables(0).DefaultView
                         cmbTariffSearch.DisplayMember = "Name"
@@ -91,9 +91,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
                         dsNewpacages.Merge(rowsPhone)
 
                         Nrow = dsNewpacages.Tables(0).NewRow()
-                        dsNewpacages.Tables(0).Rows.Add(Nrow)
                         Nrow("Name") = ""
                         Nrow("ProductID") = -1
+                        dsNewpacages.Tables(0).Rows.Add(Nrow)
 
                         cmbPhoneSearch.DataSource = dsNewpacages.Tables(0).DefaultView
                         cmbPhoneSearch.DisplayMember = "Name"
@@ -295,9 +295,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
             dsNewProducts.Merge(rowsTariff)
 
             NewTarRow = dsNewProducts.Tables(0).NewRow()
-            dsNewProducts.Tables(0).Rows.Add(NewTarRow)
             NewTarRow("Name") = ""
             NewTarRow("ProductID") = -1
+            dsNewProducts.Tables(0).Rows.Add(NewTarRow)
 
             cmbTariffSearch.DataSource = dsNewProducts.Tables(0).DefaultView
             cmbTariffSearch.DisplayMember = "Name"
