@@ -84,4 +84,36 @@ Public Class ConnectionJobsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheVodafoneWizardListsItsNetworksTariffsBehindABlankChoice()
+        Dim dsServer As DataSet = ShippedData()
+        cSession.dsCache = New DataSet
+        For Each sTable As String In {"tblProduct", "tblProductClass", "tblConnectionDefinition", "tblConnectionDefinitionComponent", "tblConnectionDefinitionComponentProductClass"}
+            cSession.dsCache.Merge(dsServer.Tables(sTable))
+        Next
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As New Timer With {.Interval = 100}
+        AddHandler oTimer.Tick, Sub()
+                                    For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                        lstMessages.Add(String.Join(" ", oBox.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                        oBox.Close()
+                                    Next
+                                End Sub
+        oTimer.Start()
+        Try
+            Using frm As New callarel.frmSaleConnectionWizardVodafone(New DataTable("tblConnection"), New DataTable, New DataTable, New DataTable, New DataTable, New DataTable, 0, 0)
+                frm.NetworkID = 1
+                Dim oFill As Reflection.MethodInfo = CType(Member(GetType(callarel.frmSaleConnectionWizardVodafone), "FillOtherProductToProductSerach"), Reflection.MethodInfo)
+                oFill.Invoke(frm, New Object() {[Enum].ToObject(oFill.GetParameters()(0).ParameterType, 1)})
+                Dim cmbTariff As ComboBox = CType(frm.Controls.Find("cmbTariffSearch", True)(0), ComboBox)
+                Dim dvTariffs As DataView = CType(cmbTariff.DataSource, DataView)
+                Assert.Equal({"", "Standard 24m tariff"}, dvTariffs.Cast(Of DataRowView).Select(Function(drv) CStr(drv("Name"))).OrderBy(Function(s) s).ToArray())
+                Assert.Empty(lstMessages)
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.dsCache = Nothing
+        End Try
+    End Sub
+
 End Class

@@ -653,4 +653,41 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>Fulfilment sales (the main window's Ful Fil Sales) opens on a new import for the signed-in user, its file picker behind Show Advanced.</summary>
+    <Fact>
+    Public Sub FulfilmentSales_OpensOnANewImportForTheSignedInUser()
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.dsSaleEmptyCache = New DataSet
+            Table(cSession.dsSaleEmptyCache, "tblSaleOrderDetail", "SaleOrderDetailID")
+            Table(cSession.dsSaleEmptyCache, "tblInventoryAudit", "InventoryAuditID")
+            cSession.dsCache = New DataSet
+            Table(cSession.dsCache, "tblInventory", "InventoryID")
+            Using frm As New callarel.frmFulfilmentSales
+                frm.Show()
+                Application.DoEvents()
+                Dim tstSalePerson As ToolStripTextBox = CType(GetType(callarel.frmFulfilmentSales).GetProperty("tstSalePerson", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm, Nothing), ToolStripTextBox)
+                Assert.Equal("Administrator", tstSalePerson.Text)
+                Assert.Contains("FulFilmentList ", oLog.ToString())
+                Assert.False(Control(Of Button)(frm, "btnPayment").Enabled)
+                Dim lnkShowHide As LinkLabel = Control(Of LinkLabel)(frm, "lnkShowHide")
+                Assert.False(Control(Of TextBox)(frm, "txtFilePath").Visible)
+                GetType(callarel.frmFulfilmentSales).GetMethod("lnkShowHide_LinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {lnkShowHide, New LinkLabelLinkClickedEventArgs(lnkShowHide.Links(0))})
+                Assert.True(Control(Of TextBox)(frm, "txtFilePath").Visible)
+                frm.Close()
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+            cSession.dsSaleEmptyCache = Nothing
+            cSession.dsCache = Nothing
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class
