@@ -92,14 +92,7 @@ Public Class ConnectionJobsTests
             cSession.dsCache.Merge(dsServer.Tables(sTable))
         Next
         Dim lstMessages As New List(Of String)
-        Dim oTimer As New Timer With {.Interval = 100}
-        AddHandler oTimer.Tick, Sub()
-                                    For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
-                                        lstMessages.Add(String.Join(" ", oBox.Controls.Cast(Of Control).Select(Function(c) c.Text)))
-                                        oBox.Close()
-                                    Next
-                                End Sub
-        oTimer.Start()
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
         Try
             Using frm As New callarel.frmSaleConnectionWizardVodafone(New DataTable("tblConnection"), New DataTable, New DataTable, New DataTable, New DataTable, New DataTable, 0, 0)
                 frm.NetworkID = 1
