@@ -233,7 +233,7 @@ Partial Public Class frmCustomerHistory
                     Dim iChannelID As Integer = CType(dgvSummaryDetail.Rows(e.RowIndex).Cells("ChannelID").Value, Integer)
                     OpenSaleOrder(iSaleOrderID, iChannelID)
                 Else
-                    Dim frm As New Calritro.View.Repair.frmRepairOrder()
+                    Dim frm As New frmRepairOrder()
                     frm.SalestarOwner = Me
                     Dim lst As New List(Of wsRepairOrderAPI.RepairOrder)
                     ' Only ObjectID is set. The repair form loads the order from
@@ -287,7 +287,7 @@ Partial Public Class frmCustomerHistory
                     OpenSaleOrder(saleOrderID, channelID)
                 ElseIf TypeID = 0 Then
                     Dim RepairOrderID As Integer = CType(dgvDetail.Rows(e.RowIndex).Cells("ID").Value, Integer)
-                    Dim frm As New Calritro.View.Repair.frmRepairOrder()
+                    Dim frm As New frmRepairOrder()
                     frm.SalestarOwner = Me
                     Dim lst As New List(Of wsRepairOrderAPI.RepairOrder)
                     lst.Add(New wsRepairOrderAPI.RepairOrder() With {.ObjectID = RepairOrderID})

@@ -224,7 +224,7 @@ Partial Public Class frmSaleBase
                         If drProduct.Table.Columns.Contains(sColumn) Then SetIfColumn(dr, sColumn, drProduct(sColumn))
                     Next
                     ' A product of the cache (scan, deal, wizard) holds its price as RetailPrice.
-                    If Not drProduct.Table.Columns.Contains("SellingPrice") AndAlso drProduct.Table.Columns.Contains("RetailPrice") Then SetIfColumn(dr, "SellingPrice", drProduct("RetailPrice"))
+                    If (Not drProduct.Table.Columns.Contains("SellingPrice") OrElse IsDBNull(drProduct("SellingPrice"))) AndAlso drProduct.Table.Columns.Contains("RetailPrice") Then SetIfColumn(dr, "SellingPrice", drProduct("RetailPrice"))
                     SetIfColumn(dr, "UpdatedEmployeeID", cSession.LogedInEmployeeID)
                     SetLineTotal(dr)
                     dtSaleOrderDetail.Rows.Add(dr)

@@ -404,7 +404,8 @@ Public Class MainTests
         Dim lstErrors As New List(Of Exception)
         Dim oManager As callarel.frmManager = Nothing
         Dim lstStates As String() = Nothing
-        Dim lstMessages As List(Of String) = RunMain(MainWindowData({127, 2005}, False), lstErrors,
+        Dim dsServer As DataSet = MainWindowData({127, 2005}, False)
+        Dim lstMessages As List(Of String) = RunMain(dsServer, lstErrors,
             Sub(oMain)
                 Dim oBar As Object = oMain.Controls.Find("NaviBarButtonLeft", True)(0)
                 oMain.BeginInvoke(New MethodInvoker(Sub() oBar.ActiveBand = oMain.Controls.Find("NaviBandManagement", True)(0)))
@@ -416,7 +417,7 @@ Public Class MainTests
         Assert.Empty(lstErrors)
         Assert.Equal({"main window"}, lstMessages.Skip(1))
         Assert.NotNull(oManager)
-        Assert.Equal({"Incomplete sales", "Pick lists pending"}, lstStates)
+        Assert.Equal(dsServer.Tables("tblManagerSummary").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Name"))).ToArray(), lstStates)
     End Sub
 
     ''' <summary>
