@@ -332,6 +332,8 @@ Public Class frmProductCommissionSetup
         Try
             Me.Cursor = Cursors.WaitCursor
             dgvCommissionSetup.Update()
+            ' The grid's current row keeps its edit open until that edit ends; GetChanges reads the table.
+            Me.BindingContext(dtdgvCommissionSetupBind).EndCurrentEdit()
             ' GetChanges returns Nothing when nothing was edited. Save then does nothing and shows
             ' no message.
             dtdgvCommissionSetupBindChange = dtdgvCommissionSetupBind.GetChanges

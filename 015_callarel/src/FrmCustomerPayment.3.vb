@@ -138,8 +138,9 @@ Partial Public Class frmCustomerPayment
             btnDebitCard.BackgroundImage = WinResourceFile.ss_inner_button_active
             btnCreditCard.BackgroundImage = WinResourceFile.ss_inner_button_click
 
+            txtCashAmount.Text = mdDueAmount
             ' When site payment integration is on, the manual line controls are hidden. Supplier 9
-            ' starts CommideaPayment.
+            ' starts CommideaPayment on the due amount.
             If IIf(IsDBNull(cSession.LoggedInSite.Tables("tblSite").Rows(0).Item("bIsPaymentIntegration")), False, cSession.LoggedInSite.Tables("tblSite").Rows(0).Item("bIsPaymentIntegration")) Then
                 btnOK.Visible = False
                 btnDelete.Visible = False
@@ -152,7 +153,6 @@ Partial Public Class frmCustomerPayment
                 btnDelete.Visible = True
                 dgvPayment.Visible = True
             End If
-            txtCashAmount.Text = mdDueAmount
         End If
     End Sub
 

@@ -436,9 +436,8 @@ Partial Public Class frmBlindStockTake
                         col.HeaderText = "Actual Bin/Bulk"
                         col.ReadOnly = True
                         col.HeaderCell.Style = dgvCellStyleHeaderDefault
-                        ' With bin/bulk not expanded, the column is both zero width and hidden.
+                        ' With bin/bulk not expanded, the column is hidden (a width below its minimum would throw).
                         If Not bExpandBinBulk Then
-                            col.Width = 0
                             col.Visible = False
                         End If
                     Case "Note"
@@ -448,7 +447,6 @@ Partial Public Class frmBlindStockTake
                         col.Visible = True
                         col.HeaderCell.Style = dgvCellStyleHeaderDefault
                         If Not bCompleted Then
-                            col.Width = 0
                             col.Visible = False
                         End If
                     ' Any bound column not listed above is hidden. This includes ID columns and

@@ -382,6 +382,9 @@ Partial Public Class frmCommissionReconciliation
             For iRow = 0 To mdvSearchData.Count - 1
                 mdvSearchData(iRow)("Select") = 1
             Next
+            ' The grid's current row keeps its tick in an open edit until that edit ends; the
+            ' buttons read the ticks from the table.
+            Me.BindingContext(mdvSearchData).EndCurrentEdit()
             dgConnection.Focus()
 
         Catch ex As Exception

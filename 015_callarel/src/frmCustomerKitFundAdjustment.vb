@@ -61,7 +61,7 @@ Public Class frmCustomerKitFundAdjustment
             Return Me.dtpAdjustmentDate.Value
         End Get
         Set(ByVal value As Date)
-            Me.dtpAdjustmentDate.Text = value
+            Me.dtpAdjustmentDate.Value = value
         End Set
     End Property
 

@@ -3,7 +3,8 @@ Partial Public Class frmCustomerPayment
     ''' <summary>
     ''' The payment methods of tblPayment.PaymentMethodID (1 cash, 2 cheque, 3 debit card, 4 credit
     ''' card, 6 BACS, 7 voucher, as tblShiftDetail and frmPaymentView number them). Load is no
-    ''' method: it resets the screen.
+    ''' method: it resets the screen. The credit card taken on the site's terminal is the credit card
+    ''' (4) under the name AcceptPaymentWithoutSave gives it.
     ''' </summary>
     Private Enum PaymentMethods
         Load = 0
@@ -18,7 +19,7 @@ Partial Public Class frmCustomerPayment
         BankTransfer = 8
         Contra = 9
         CreditDebitCard = 11
-        CreditCardByPaymentOffice = 12
+        CreditCardByPaymentOffice = 4
     End Enum
 
     ''' <summary>
@@ -153,7 +154,7 @@ Partial Public Class frmCustomerPayment
 
     ''' <summary>
     ''' Shows the details the payment method takes (the amount for every method; the cheque number;
-    ''' the card's type, holder, dates, issue number, authorisation and security codes; the account
+    ''' the card's type (of the channel's card types), holder, dates, issue number, authorisation and security codes; the account
     ''' codes for BACS; the voucher panel) and hides the others. Load shows none: no method chosen.
     ''' </summary>
     Private Sub DisplayControlsForPaymentMethod(ByVal iMethod As PaymentMethods)
@@ -175,6 +176,8 @@ Partial Public Class frmCustomerPayment
             ctl.Visible = bAccount
         Next
         pnlVoucher.Visible = bVoucher
+        ' A card's type is picked from the channel's card types, as frmPaymentView loads them.
+        If bCard Then LoadCardType(False)
         For Each ctl As Control In New Control() {lblAmount, Label3, txtCashAmount}
             ctl.Visible = (iMethod <> PaymentMethods.Load)
         Next

@@ -234,7 +234,7 @@ Partial Public Class frmCustomerPayment
     ''' dataset for invoice infromation
     ''' </summary>
     ''' <remarks></remarks>
-    Private dsInvoice As DataSet
+    Private dsInvoice As New DataSet
 
     ''' <summary>
     ''' selected currency rate

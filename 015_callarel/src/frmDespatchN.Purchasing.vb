@@ -723,7 +723,7 @@ Partial Public Class frmDespatchN
 
     Private Sub btnOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpen.Click
         Try
-            Using frm As New frmDespatchSearch
+            Using frm As New frmDespatchSearch(2)
                 frm.CalritroOwner = Me
                 frm.StartPosition = FormStartPosition.CenterScreen
                 frm.ShowDialog()
@@ -738,6 +738,12 @@ Partial Public Class frmDespatchN
     Private Sub btnPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         Try
             If iDespatchID <= 0 Then Exit Sub
+            If dsSavedInvoice Is Nothing Then
+                ' An opened despatch prints the invoice that its loaded data holds, as a save keeps it.
+                dsSavedInvoice = New DataSet
+                If dsDespatch.Tables("tblInvoice") IsNot Nothing Then dsSavedInvoice.Merge(dsDespatch.Tables("tblInvoice"))
+                If dsDespatch.Tables("tblInvoiceDetail") IsNot Nothing Then dsSavedInvoice.Merge(dsDespatch.Tables("tblInvoiceDetail"))
+            End If
             blSaveComplete = True
             GetDataForPrint()
             IfNeededPrintDespatchNote()

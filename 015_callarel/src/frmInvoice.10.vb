@@ -165,7 +165,7 @@ Partial Public Class frmInvoice
         End Try
 
     End Sub
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ClearForm()
         ResetForm()
         ' Preview is disabled because the cleared form has no invoice to show.
@@ -238,7 +238,7 @@ Partial Public Class frmInvoice
             mCommon.MsgBox(ex.Message & ex.StackTrace)
         End Try
     End Sub
-    Private Sub btnOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpen.Click
         ' Any earlier report view is disposed before a different invoice can be chosen.
         If Not oReportView Is Nothing Then oReportView.Dispose()
 
@@ -289,7 +289,7 @@ Partial Public Class frmInvoice
         End Try
     End Sub
 
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Try
             Me.Close()
         Catch ex As Exception

@@ -89,7 +89,7 @@ Partial Public Class frmInvoice
             MsgBox(ex.Message + ex.StackTrace, MsgBoxStyle.OkOnly, Nothing)
         End Try
     End Function
-    Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
         Try
 
             Dim blnDisplayInCustomoerCurrency As Boolean = False

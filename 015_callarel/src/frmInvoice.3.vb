@@ -167,40 +167,40 @@ Partial Public Class frmInvoice
         Set(ByVal value As DataRow)
             drAddedProduct = value
 
-            dgvDetail.Rows.Add()
-            ' GetLastRow with None returns the row just added by Rows.Add.
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("ProductCode").Value = drAddedProduct.Item("ProductCode")
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("Description").Value = drAddedProduct.Item("Name")
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("Price").Value = drAddedProduct.Item("SellingPrice")
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("Qty").Value = 1
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("Discount").Value = 0
+            Dim iAddedRow As Integer = dgvDetail.Rows.Add()
+            ' iAddedRow is the row just added by Rows.Add.
+            dgvDetail.Rows(iAddedRow).Cells("ProductCode").Value = drAddedProduct.Item("ProductCode")
+            dgvDetail.Rows(iAddedRow).Cells("Description").Value = drAddedProduct.Item("Name")
+            dgvDetail.Rows(iAddedRow).Cells("Price").Value = drAddedProduct.Item("SellingPrice")
+            dgvDetail.Rows(iAddedRow).Cells("Qty").Value = 1
+            dgvDetail.Rows(iAddedRow).Cells("Discount").Value = 0
             ' Vat is TotalTax percent of SellingPrice rounded to 2 places, and the Tag keeps the
             ' unrounded amount. For example, price 19.99 at 20 gives 3.998, so Vat is 4.00 and the
             ' Tag is 3.998.
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("Vat").Value = Math.Round((drAddedProduct.Item("TotalTax") * drAddedProduct.Item("SellingPrice")) / 100, 2)
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("Vat").Tag = ((drAddedProduct.Item("TotalTax") * drAddedProduct.Item("SellingPrice")) / 100)
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("RestockingFee").Value = 0
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("TotalTax").Value = IIf(IsDBNull(drAddedProduct.Item("TotalTax")), 0, drAddedProduct.Item("TotalTax"))
+            dgvDetail.Rows(iAddedRow).Cells("Vat").Value = Math.Round((drAddedProduct.Item("TotalTax") * drAddedProduct.Item("SellingPrice")) / 100, 2)
+            dgvDetail.Rows(iAddedRow).Cells("Vat").Tag = ((drAddedProduct.Item("TotalTax") * drAddedProduct.Item("SellingPrice")) / 100)
+            dgvDetail.Rows(iAddedRow).Cells("RestockingFee").Value = 0
+            dgvDetail.Rows(iAddedRow).Cells("TotalTax").Value = IIf(IsDBNull(drAddedProduct.Item("TotalTax")), 0, drAddedProduct.Item("TotalTax"))
 
             ' Total adds the unrounded tax before rounding. For example, 19.99 + 3.998 = 23.988,
             ' which rounds to 23.99.
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("Total").Value = Math.Round(drAddedProduct.Item("SellingPrice") + ((drAddedProduct.Item("TotalTax") * drAddedProduct.Item("SellingPrice")) / 100), 2)
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("ProductID").Value = drAddedProduct.Item("ProductID")
+            dgvDetail.Rows(iAddedRow).Cells("Total").Value = Math.Round(drAddedProduct.Item("SellingPrice") + ((drAddedProduct.Item("TotalTax") * drAddedProduct.Item("SellingPrice")) / 100), 2)
+            dgvDetail.Rows(iAddedRow).Cells("ProductID").Value = drAddedProduct.Item("ProductID")
             ' A 0 marks a line added here rather than from a sale order, which is what lets
             ' btnDelete remove it.
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("SaleOrderDetailID").Value = 0
+            dgvDetail.Rows(iAddedRow).Cells("SaleOrderDetailID").Value = 0
 
             ' Expects rdoCurrecyCustomer.Tag to already hold a CurrencyDetails, even when the
             ' customer uses the session currency.
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("ExchangePrice").Value = drAddedProduct.Item("SellingPrice") * CType(rdoCurrecyCustomer.Tag, frmInvoice.CurrencyDetails).ExchangeRate
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("ExchangeDiscount").Value = 0
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("ExchangeRestockingFee").Value = 0
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("ExchangeTax").Value = Math.Round((((drAddedProduct.Item("TotalTax") * drAddedProduct.Item("SellingPrice")) / 100) * CType(rdoCurrecyCustomer.Tag, frmInvoice.CurrencyDetails).ExchangeRate), 2)
+            dgvDetail.Rows(iAddedRow).Cells("ExchangePrice").Value = drAddedProduct.Item("SellingPrice") * CType(rdoCurrecyCustomer.Tag, frmInvoice.CurrencyDetails).ExchangeRate
+            dgvDetail.Rows(iAddedRow).Cells("ExchangeDiscount").Value = 0
+            dgvDetail.Rows(iAddedRow).Cells("ExchangeRestockingFee").Value = 0
+            dgvDetail.Rows(iAddedRow).Cells("ExchangeTax").Value = Math.Round((((drAddedProduct.Item("TotalTax") * drAddedProduct.Item("SellingPrice")) / 100) * CType(rdoCurrecyCustomer.Tag, frmInvoice.CurrencyDetails).ExchangeRate), 2)
             ' Price and tax are converted and rounded separately, then added. For example, price
             ' 10 and tax 2 at rate 1.5 give 15 + 3 = 18.
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("ExchangeTotal").Value = Math.Round(drAddedProduct.Item("SellingPrice") * CType(rdoCurrecyCustomer.Tag, frmInvoice.CurrencyDetails).ExchangeRate, 2) + Math.Round((((drAddedProduct.Item("TotalTax") * drAddedProduct.Item("SellingPrice")) / 100) * CType(rdoCurrecyCustomer.Tag, frmInvoice.CurrencyDetails).ExchangeRate), 2)
+            dgvDetail.Rows(iAddedRow).Cells("ExchangeTotal").Value = Math.Round(drAddedProduct.Item("SellingPrice") * CType(rdoCurrecyCustomer.Tag, frmInvoice.CurrencyDetails).ExchangeRate, 2) + Math.Round((((drAddedProduct.Item("TotalTax") * drAddedProduct.Item("SellingPrice")) / 100) * CType(rdoCurrecyCustomer.Tag, frmInvoice.CurrencyDetails).ExchangeRate), 2)
 
-            dgvDetail.Rows(dgvDetail.Rows.GetLastRow(DataGridViewElementStates.None)).Cells("ActualPrice").Value = drAddedProduct.Item("SellingPrice")
+            dgvDetail.Rows(iAddedRow).Cells("ActualPrice").Value = drAddedProduct.Item("SellingPrice")
             ' Totals are recomputed after each added line so the labels match the grid.
             setTotals(False)
 
@@ -313,7 +313,7 @@ Partial Public Class frmInvoice
 
     End Sub
 
-    Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
 
         btnPreview.Enabled = False
         ' ClearForm and ResetForm run first, so the values set below are not overwritten.
@@ -329,7 +329,7 @@ Partial Public Class frmInvoice
 
     End Sub
 
-    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
 
         Try
             ' Lines of a completed invoice are never removed.

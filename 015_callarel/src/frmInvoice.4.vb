@@ -185,9 +185,9 @@ Partial Public Class frmInvoice
                     dRestockingFee = Double.Parse(dgvDetail.Rows(iDetailCounter).Cells("RestockingFee").Value.ToString.Replace(cSession.CurrencySymbol, ""))
                     dPrice = Double.Parse(dgvDetail.Rows(iDetailCounter).Cells("Price").Value.ToString.Replace(cSession.CurrencySymbol, ""))
                     dQty = Val(IIf(dgvDetail.Rows(iDetailCounter).Cells("Qty").Value Is Nothing, 0, dgvDetail.Rows(iDetailCounter).Cells("Qty").Value).ToString.Replace(cSession.CurrencySymbol, ""))
-                    ' The Tag must hold a CurrencyDetails even when grCurrency is hidden, because
-                    ' every free-text detail row reads it here.
-                    SelectedCurrency = DirectCast(rdoCurrecyCustomer.Tag, CurrencyDetails)
+                    ' A customer in the session currency has no CurrencyDetails in the Tag: its
+                    ' rate reads as 0, which is taken as 1 below.
+                    SelectedCurrency = CType(rdoCurrecyCustomer.Tag, CurrencyDetails)
                     dExchangerate = SelectedCurrency.ExchangeRate
 
                     ' A rate of 0 is treated as 1, the same as the session currency.
@@ -212,7 +212,7 @@ Partial Public Class frmInvoice
 
                     End If
 
-                    SelectedCurrency = DirectCast(rdoCurrecyCustomer.Tag, CurrencyDetails)
+                    SelectedCurrency = CType(rdoCurrecyCustomer.Tag, CurrencyDetails)
                     Dim strSymbol As String = SelectedCurrency.Symbol
 
                     ' For a foreign rate, the stored foreign total comes from the grid's

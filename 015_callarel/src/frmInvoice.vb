@@ -221,7 +221,7 @@ Partial Public Class frmInvoice
     ''' Unlike dsInvoice, this has no New and stays Nothing until assigned, so code using it must
     ''' check it first.
     ''' </summary>
-    Private DsSelectedInvoice As DataSet
+    Friend DsSelectedInvoice As DataSet
     Private blnReadOnly As Boolean
     Private iCustOrDealerID As Integer
     Private iCustTypeID As Integer

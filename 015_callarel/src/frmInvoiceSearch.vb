@@ -56,6 +56,7 @@ Public Class frmInvoiceSearch
                 oInvoice.CalritroOwner = CalritroOwner
                 oInvoice.Show()
             End If
+            oInvoice.DsSelectedInvoice = dsInvoice
             oInvoice.DisplayInvoice(dsInvoice)
             Me.Close()
         Catch ex As Exception

@@ -149,7 +149,7 @@ Partial Class frmPettyCashAdd
         Me.btnOK.BackColor = System.Drawing.Color.Transparent
         Me.btnOK.BackgroundImage = CType(resources.GetObject("btnOK.BackgroundImage"), System.Drawing.Image)
         Me.btnOK.BackgroundImageLayout = My.MySettings.Default.ButtonBackgroundImageLayout
-        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnOK.FlatStyle = My.MySettings.Default.ButtonFlatStyle
         Me.btnOK.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnOK.Image = WinResourceFile.ss_sub_ok

@@ -443,7 +443,8 @@ Partial Public Class frmRetailNew
     Private Sub CallPaymentScreen()
         Try
             Dim decTotalAmount As Decimal
-            Dim display As New frmCustomerPayment
+            ' The payment screen is due what the sale's total leaves unpaid (negative for a refund).
+            Dim display As New frmCustomerPayment(mCommon.SaleOrderChannel.Retail, mCommon.DocumentType.CustomerPayments, Nothing, iCustomerID, Math.Round(dTotal - mdecAmountPaid, 2))
 
             ' A blank total leaves decTotalAmount at 0, so the dialog opens for 0.
             If Trim(txtMainTotal.Text) <> "" Then

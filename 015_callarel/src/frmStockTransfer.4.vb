@@ -129,7 +129,7 @@ Partial Public Class frmStockTransfer
             If IsDBNull(dr("ExpiryDate")) Then
                 dtpExpiryDate.Text = ""
             Else
-                dtpExpiryDate.Text = Format(dr("ExpiryDate"), "dd-MMM-yyyy")
+                dtpExpiryDate.Value = dr("ExpiryDate")
             End If
             txtNote.Text = IIf(IsDBNull(dr("Note")), "", dr("Note"))
             If IsDBNull(dr("ReceivingStatusID")) OrElse StatusTypeList.IndexOfValue(CInt(dr("ReceivingStatusID"))) < 0 Then

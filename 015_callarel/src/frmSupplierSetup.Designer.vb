@@ -80,6 +80,7 @@ Partial Class frmSupplierSetup
         Me.Label32 = New System.Windows.Forms.Label()
         Me.txtCommissionQueryEmailAddress = New System.Windows.Forms.TextBox()
         Me.txtCalritroGlobalID = New callarel.IntegerTextBox()
+        Me.txtSalestarGlobalID = Me.txtCalritroGlobalID
         Me.txtStockCreditPeriod = New callarel.IntegerTextBox()
         Me.txtCreditNoteLeadTime = New callarel.IntegerTextBox()
         Me.Label29 = New System.Windows.Forms.Label()

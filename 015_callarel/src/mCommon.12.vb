@@ -47,6 +47,8 @@ Partial Module mCommon
 
             Dim thr As Threading.Thread
             thr = New Threading.Thread(t)
+            ' The worker suspends itself once stopped: as a background thread it lets the program end.
+            thr.IsBackground = True
             Work.thr = thr
             ' Cleared before Start so that an earlier StopProg does not make the new window close
             ' on its first pass.

@@ -70,12 +70,12 @@ Public Class cSession
     Public Shared Property OciusPassword As String
     Public Shared Property OciusUserName As String
     Public Shared Property Password As String
-    Public Shared Property PickListPrinter As String
+    Public Shared Property PickListPrinter As String = ""
     Public Shared Property PinPadIPAddress As String
     Public Shared Property PinPadPort As String
-    Public Shared Property ReceiptPrinter As String
-    Public Shared Property RepairTokenPrinter As String
-    Public Shared Property ReportPrinter As String
+    Public Shared Property ReceiptPrinter As String = ""
+    Public Shared Property RepairTokenPrinter As String = ""
+    Public Shared Property ReportPrinter As String = ""
     Public Shared Property SalesPerson As String
     Public Shared Property ServerPath As String
     Public Shared Property SitePostCode As String

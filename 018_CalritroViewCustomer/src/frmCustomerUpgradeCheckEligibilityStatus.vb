@@ -58,6 +58,7 @@ Public Class frmCustomerUpgradeCheckEligibilityStatus
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         dgvConnections.EndEdit()
+        If mdtConnections IsNot Nothing Then BindingContext(mdtConnections).EndCurrentEdit()
         Dim drSelected As DataRow() = If(mdtConnections Is Nothing, New DataRow() {}, mdtConnections.Select("bSelect = True"))
         If drSelected.Length = 0 Then
             MessageBox.Show("Please select the connections to upgrade.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -71,6 +71,21 @@ Public Class CommissionTests
     End Function
 
     ''' <summary>
+    ''' Starts the stand-in on a free port with the shipped data (data.xml and each data.*.xml beside it).
+    ''' </summary>
+    Private Shared Function StartShippedServer(ByVal oLog As StringWriter, ByRef iPort As Integer) As CalritroServices.Server
+        Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)
+        Dim oServer As New CalritroServices.Server(Path.Combine(sFolder, "data.xml"), {sFolder})
+        Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
+        oFreePort.Start()
+        iPort = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
+        oFreePort.Stop()
+        Console.SetOut(TextWriter.Synchronized(oLog))
+        oServer.Start(iPort)
+        Return oServer
+    End Function
+
+    ''' <summary>
     ''' Answers each message box the screen shows with OK and keeps its text.
     ''' </summary>
     Private Shared Function AnswerMessages(ByVal lstMessages As List(Of String), Optional ByVal eAnswer As DialogResult = DialogResult.OK) As Timer
@@ -394,8 +409,6 @@ Public Class CommissionTests
         Dim oTimer As Timer = AnswerMessages(lstMessages)
         Try
             SignedIn(iPort)
-            ' The workstation's report printer, as sign-in takes it (a PDF printer shows no progress window).
-            cSession.ReportPrinter = "PDF Printer"
             Using oMain As New Form, frm As New callarel.frmNetworkVolumeBornusCalculate()
                 frm.CalritroOwner = oMain
                 frm.StartPosition = FormStartPosition.CenterScreen
@@ -432,7 +445,6 @@ Public Class CommissionTests
             oServer.Stop()
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
             File.Delete(sDataFile)
-            cSession.ReportPrinter = Nothing
             SignedOut()
         End Try
     End Sub
@@ -1716,6 +1728,168 @@ Public Class CommissionTests
             oServer.Stop()
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
             File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' On the shipped data: Select All ticks both listed connections of the service provider, and Full
+    ''' Payment pays both on a new statement.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionReconciliation_SelectAllThenFullPaymentPaysEveryListedConnection()
+        Dim oLog As New StringWriter
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartShippedServer(oLog, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCommissionReconciliation()
+                frm.CalritroOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbServiceProvider").SelectedValue = 1
+                Control(Of Button)(frm, "btnApply").PerformClick()
+                Application.DoEvents()
+                Assert.Equal(2, Control(Of DataGridView)(frm, "dgConnection").Rows.Count)
+                GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Control(Of LinkLabel)(frm, "lnkSelectAll"), {EventArgs.Empty})
+                Control(Of TextBox)(frm, "txtStatementRef").Text = "CS-1"
+                Control(Of Button)(frm, "btnFullyPaid").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("ReconciliationFullyPaid iConnectionIDs={=31 .1=32} ", oLog.ToString())
+                Assert.Equal({"Commission Paid for 2 Connection(s)."}, lstMessages.ToArray())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' On the shipped data: the company target applied evenly is saved, and the screen is rebuilt from
+    ''' the company, site, employee and working day targets TargetSave answers.
+    ''' </summary>
+    <Fact>
+    Public Sub Target_SavesTheAppliedTargetsAndShowsWhatTheServerAnswers()
+        Dim oLog As New StringWriter
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartShippedServer(oLog, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.No)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmTarget()
+                frm.Show()
+                Application.DoEvents()
+                Control(Of RadioButton)(frm, "rbtnCompanyEqual").Checked = True
+                Control(Of Control)(frm, "txtCompanyTarget").Text = "12000"
+                Control(Of TextBox)(frm, "txtCompanyTargetConnection").Text = "240"
+                Control(Of Button)(frm, "btnApply").PerformClick()
+                Application.DoEvents()
+                lstMessages.Clear()
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("dsSiteTargets=DataSet[tblSiteChannelTarget(12)]", oLog.ToString())
+                Assert.Equal({"Successfully saved."}, lstMessages.ToArray())
+                Assert.Equal(1000D, CDec(Control(Of DataGridView)(frm, "dgvCompany").Rows(0).Cells("Jan").Value))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' On the shipped data: a statement file of the two connections' commission (100.00 and 80.00) is
+    ''' mapped and accepted; its lines are matched to the connections' elements and the payments saved.
+    ''' </summary>
+    <Fact>
+    Public Sub AutomatedReconciliation_AcceptsAStatementOfTheShippedConnections()
+        Dim sStatementFile As String = Path.Combine(Path.GetTempPath(), "statement" & Guid.NewGuid().ToString("N") & ".csv")
+        File.WriteAllText(sStatementFile, "07700900001,100.00" & vbLf & "07700900002,80.00" & vbLf)
+        Dim oLog As New StringWriter
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartShippedServer(oLog, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmAutomatedReconciliation()
+                frm.Show()
+                Application.DoEvents()
+                frm.sXlsFilepath = sStatementFile
+                frm.sXlsFileName = Path.GetFileName(sStatementFile)
+                Control(Of TextBox)(frm, "txtFileName").Text = frm.sXlsFileName
+                Control(Of Button)(frm, "btnLoad").PerformClick()
+                Application.DoEvents()
+                Dim dgvMap As DataGridView = Control(Of DataGridView)(frm, "dgvMapData")
+                dgvMap.Rows(0).Cells("FirstDataRow").Value = True
+                Application.DoEvents()
+                For Each oMap In {New With {.Column = "Column0", .MapField = 4}, New With {.Column = "Column1", .MapField = 2}}
+                    dgvMap.CurrentCell = dgvMap.Rows(10).Cells(oMap.Column)
+                    dgvMap.CurrentCell.Value = oMap.MapField
+                Next
+                Control(Of ComboBox)(frm, "cboConfiguration").Text = "Monthly statement"
+                Control(Of Button)(frm, "btnOK").PerformClick()
+                Application.DoEvents()
+                Dim frmStatement As Form = Application.OpenForms.OfType(Of callarel.frmAutomatedReconciliationComStatement)().Single()
+                Control(Of TextBox)(frmStatement, "txtStatementRef").Text = "CS-0601"
+                Control(Of Button)(frmStatement, "btnAcceptFile").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Do you want to mark this row as first data row?", "Successfully updated."}, lstMessages.ToArray())
+                Assert.Contains("AutoCommissionReconciliationSave dsConnectionComponentCommission=DataSet[tblConnectionComponentCommission(2)]", oLog.ToString())
+                Assert.Equal("£180.00", Control(Of Label)(frmStatement, "lblCommissionPaid").Text)
+                frmStatement.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sStatementFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' On the shipped data: a new accelerator needs its name; with a name, one of the server's
+    ''' accelerator types and a network it is saved with that network.
+    ''' </summary>
+    <Fact>
+    Public Sub Accelerator_SavesANamedAcceleratorOfATypeForATickedNetwork()
+        Dim oLog As New StringWriter
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartShippedServer(oLog, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmAccelerator()
+                frm.Show()
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Please enter the accelerator name."}, lstMessages.ToArray())
+                Control(Of TextBox)(frm, "txtName").Text = "Gold"
+                Dim cmbType As ComboBox = Control(Of ComboBox)(frm, "cmbAcceleratorType")
+                Assert.Equal(2, cmbType.Items.Count)
+                cmbType.SelectedValue = 1
+                Control(Of NumericUpDown)(frm, "nudMinConnection").Value = 100
+                Control(Of CheckedListBox)(frm, "clbNetworks").SetItemChecked(0, True)
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("AcceleratorSave dsAccelerator=DataSet[tblAccelerator(1),tblAcceleratorNetwork(1)]", oLog.ToString())
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
             SignedOut()
         End Try
     End Sub

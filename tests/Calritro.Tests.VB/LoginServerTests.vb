@@ -39,7 +39,7 @@ Public Class LoginServerTests
                 Application.DoEvents()
                 Dim cboSite As ComboBox = CType(oLogin.Controls.Find("cboSite", True)(0), ComboBox)
                 Dim cmbLanguage As ComboBox = CType(oLogin.Controls.Find("cmbLanguage", True)(0), ComboBox)
-                Assert.Equal({"Head Office"}, cboSite.Items.Cast(Of Object).Select(Function(oItem) cboSite.GetItemText(oItem)))
+                Assert.Equal({"Head Office", "Town Branch"}, cboSite.Items.Cast(Of Object).Select(Function(oItem) cboSite.GetItemText(oItem)))
                 Assert.Equal(1, cboSite.SelectedValue)
                 Assert.Equal({"English", "French"}, cmbLanguage.Items.Cast(Of Object).Select(Function(oItem) cmbLanguage.GetItemText(oItem)))
                 oLogin.Hide()

@@ -165,8 +165,8 @@ Partial Public Class MainTests
             Next
             If frm IsNot Nothing Then frm.Dispose()
             oServer.Stop()
-            cSession.PickListPrinter = Nothing
-            cSession.ReportPrinter = Nothing
+            cSession.PickListPrinter = ""
+            cSession.ReportPrinter = ""
             cSession.EmployeeFunction = Nothing
             cSession.SupplierList = Nothing
             cSession.LocationList = Nothing

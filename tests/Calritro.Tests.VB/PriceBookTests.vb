@@ -111,4 +111,36 @@ Public Class PriceBookTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' On the shipped data: the Network list holds the server's networks (reference data 48); the network
+    ''' chosen is searched and its commission elements fill the grid under their category.
+    ''' </summary>
+    <Fact>
+    Public Sub PriceBookSetUp_SearchesTheCommissionElementsOfANetworkOfTheServer()
+        Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmPriceBookSetUp
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Dim cboNetwork As ComboBox = CType(oForm.Controls.Find("cboNetwork", True)(0), ComboBox)
+                Assert.Equal({"<<Not Set>>", "Network One", "Network Two"}, cboNetwork.Items.Cast(Of Object).Select(Function(o) cboNetwork.GetItemText(o)))
+                cboNetwork.SelectedIndex = 1
+                CType(oForm.Controls.Find("btnSearch", True)(0), Button).PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Empty(lstShown)
+                Assert.Equal({11, 12}, oForm.CommissionStructureElementList.Select(Function(e) e.NetworkProductCategoryCommissionElementID))
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
 End Class

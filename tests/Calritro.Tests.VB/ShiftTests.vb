@@ -306,7 +306,7 @@ Public Class ShiftTests
             oServer.Stop()
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
             File.Delete(sDataFile)
-            cSession.ReceiptPrinter = Nothing
+            cSession.ReceiptPrinter = ""
             cSession.CompanyData = Nothing
             TillSessionEnded()
             SignedOut()

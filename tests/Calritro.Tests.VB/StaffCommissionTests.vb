@@ -158,4 +158,68 @@ Public Class StaffCommissionTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' On the shipped data: the product's connection commission edited in the grid is saved, the
+    ''' question for today answered Yes, without leaving the row first.
+    ''' </summary>
+    <Fact>
+    Public Sub ProductCommissionSetup_SavesTheEditedCommissionOfTheSearchedProduct()
+        Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(StaffCommissionTests).Assembly.CodeBase).LocalPath)
+        Dim oServer As New CalritroServices.Server(Path.Combine(sFolder, "data.xml"), {sFolder})
+        Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
+        oFreePort.Start()
+        Dim iPort As Integer = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
+        oFreePort.Stop()
+        Dim oLog As New StringWriter
+        Dim oOut As TextWriter = Console.Out
+        Console.SetOut(TextWriter.Synchronized(oLog))
+        oServer.Start(iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As New Timer With {.Interval = 100}
+        AddHandler oAnswer.Tick, Sub()
+                                     For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                         Dim fText As Reflection.FieldInfo = oBox.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                         lstMessages.Add(If(fText Is Nothing, oBox.Text, CStr(fText.GetValue(oBox))))
+                                         oBox.DialogResult = DialogResult.Yes
+                                         oBox.Close()
+                                     Next
+                                 End Sub
+        oAnswer.Start()
+        Try
+            cSession.DealerCode = "D1"
+            cSession.ServerPath = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
+            Common.oWS = New ws.wsMain With {.Url = cSession.ServerPath}
+            cSession.CurrencySymbol = "£"
+            ' As the main window points the business services at the server after sign-in.
+            Common.SetBusinessServiceURL(1)
+            Using frm As New Calritro.View.StaffCommission.frmProductCommissionSetup
+                frm.Com.DealerCode = "D1"
+                frm.Com.EmployeeID = 1
+                frm.Show()
+                Application.DoEvents()
+                CType(frm.Controls.Find("bttSearch", True)(0), Button).PerformClick()
+                Application.DoEvents()
+                Dim dgv As DataGridView = CType(frm.Controls.Find("dgvCommissionSetup", True)(0), DataGridView)
+                Assert.Equal(1, dgv.Rows.Count)
+                dgv.CurrentCell = dgv.Rows(0).Cells(3)
+                dgv.BeginEdit(True)
+                dgv.EditingControl.Text = "7.50"
+                dgv.NotifyCurrentCellDirty(True)
+                dgv.EndEdit()
+                CType(frm.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                Application.DoEvents()
+                Assert.Contains("ProductStaffCommissionSave pProductStaffCommissionList={ConnectionCommission=7.50 ", oLog.ToString())
+                Assert.Equal("Updated Successfully", lstMessages.Last())
+                frm.Close()
+            End Using
+        Finally
+            oAnswer.Dispose()
+            oServer.Stop()
+            Console.SetOut(oOut)
+            Common.oWS = Nothing
+            Common.oWsCommission = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
 End Class

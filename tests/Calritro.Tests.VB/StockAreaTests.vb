@@ -12,7 +12,7 @@ Imports Calritro.View.Common
 Public Class StockAreaTests
 
     ''' <summary>The session as frmLogin leaves it after sign-in (frmLogin.4): user 1 at site 1.</summary>
-    Private Shared Sub SignedIn(ByVal iPort As Integer)
+    Friend Shared Sub SignedIn(ByVal iPort As Integer)
         cSession.DealerCode = "D1"
         cSession.UserName = "Administrator"
         cSession.Password = Common.EncodePassword("admin")
@@ -24,14 +24,14 @@ Public Class StockAreaTests
         Common.oWS = New ws.wsMain With {.Url = cSession.ServerPath}
     End Sub
 
-    Private Shared Sub SignedOut()
+    Friend Shared Sub SignedOut()
         callarel.mCommon.LogedInEmployeeID = 0
         cSession.ServerPath = Nothing
         Common.oWS = Nothing
     End Sub
 
     ''' <summary>Starts the stand-in on a free port with the tables of dsServer; its call log goes to oLog.</summary>
-    Private Shared Function StartServer(ByVal dsServer As DataSet, ByVal oLog As StringWriter, ByRef sDataFile As String, ByRef iPort As Integer) As CalritroServices.Server
+    Friend Shared Function StartServer(ByVal dsServer As DataSet, ByVal oLog As StringWriter, ByRef sDataFile As String, ByRef iPort As Integer) As CalritroServices.Server
         sDataFile = Path.GetTempFileName()
         dsServer.WriteXml(sDataFile, XmlWriteMode.WriteSchema)
         Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)

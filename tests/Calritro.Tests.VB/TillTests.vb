@@ -242,7 +242,7 @@ Public Class TillTests
             oServer.Stop()
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
             File.Delete(sDataFile)
-            cSession.ReceiptPrinter = Nothing
+            cSession.ReceiptPrinter = ""
             cSession.SiteList = Nothing
             cSession.SystemSettings = Nothing
             cSession.CompanyData = Nothing
@@ -635,9 +635,11 @@ Public Class TillTests
         Table(dsSale, "tblSaleOrderTemplate", "SaleOrderTemplateID,SaleOrderID,CustomizableReportTemplateID")
         Table(dsSale, "tblInvoice", "InvoiceID,SaleOrderID,CustomerID,SiteID,CurrencyID,CreatedEmployeeID,InvoiceStatusID,InvoiceTypeID", "InvoiceAmount,InvoiceDiscount,InvoiceTax,InvoiceTotal,PaidAmount,TotalPromotionDiscount", "ContactPerson,DeliveryAddress,InvoiceAddress").Columns.Add("InvoiceDate", GetType(Date))
         Table(dsSale, "tblInvoiceDetail", "InvoiceDetailID,InvoiceID,ProductID,Quantity,PromotionID,DespatchDetailID,SaleOrderDetailID", "ActualCost,AverageCost,Discount,Price,PromotionDiscount,RestockingFee,Tax,Total", "ProductCode,ProductDescription")
-        Table(dsSale, "tblPayment", "PaymentID,PaymentMethodID,SaleOrderID,SiteID,WorkstationID,ShiftID,EmployeeID,CustomerID,PaymentTypeID,PaymentLedgerTypeID,CurrencyID,CreatedEmployeeID", "Amount,TotalAmountAllocated,ExchangeRate", "PaymentMethod,Reference,Comment,CurrencySymbol,ExternalReference", "IsRefund").Columns.Add("PaymentDate", GetType(Date))
-        Table(dsSale, "tblPaymentCard", "PaymentCardID,PaymentID,CardTypeID", , "CardNumber", "bCardManualAuthentication")
-        Table(dsSale, "tblPaymentVoucher", "PaymentVoucherID,PaymentID", "Amount")
+        Table(dsSale, "tblPayment", "PaymentID,PaymentMethodID,SaleOrderID,SiteID,WorkstationID,ShiftID,EmployeeID,CustomerID,PaymentTypeID,PaymentLedgerTypeID,CurrencyID,CreatedEmployeeID", "Amount,TotalAmountAllocated,ExchangeRate", "PaymentMethod,Reference,Comment,CurrencySymbol,ExternalReference,ExternalSupplierInternalReference", "IsRefund").Columns.Add("PaymentDate", GetType(Date))
+        Dim tblPaymentCard As DataTable = Table(dsSale, "tblPaymentCard", "PaymentCardID,PaymentID,CardTypeID,CreatedEmployeeID", , "CardNumber,HoldersName,IssueNumber,AuthCode,PaymentTransactionID,SecurityKey,SalestarUniqueKey,SecurityCode", "bCardManualAuthentication")
+        tblPaymentCard.Columns.Add("StartDate", GetType(Date))
+        tblPaymentCard.Columns.Add("ExpiryDate", GetType(Date))
+        Table(dsSale, "tblPaymentVoucher", "PaymentVoucherID,PaymentID,TrackableItemID,CreatedEmployeeID", "Amount,VoucherAmount,PaidAmount", "VoucherReference").Columns.Add("ExpiryDate", GetType(Date))
         Table(dsSale, "tblConnection", "ConnectionID,SaleOrderID,EmployeeID", "FOCAmount,FOCAmountBeforeDeductMargin")
         Table(dsSale, "tblConnectionComponent", "ConnectionComponentID,ConnectionID,ProductID,SaleOrderDetailID,ReturnOrderDetailID,CreatedEmployeeID,UpdatedEmployeeID", "Price")
         Table(dsSale, "tblCreditCheck", "CreditCheckID,SaleOrderID", , "NetworkSaleID,msisdn,ErrorMsg")
@@ -674,26 +676,33 @@ Public Class TillTests
         Return dsServer
     End Function
 
-    ''' <summary>
-    ''' At the till (frmRetailNew, as the main window's Retail button opens it, signed in): the case
-    ''' scanned by its code, Complete pressed, sCash taken in cash on the payment screen (Cash,
-    ''' amount, OK, Save). Hands back the till's total and whether Complete is still to be pressed.
-    ''' </summary>
     Private Shared Function SellCaseForCash(ByVal sCash As String, ByVal iPort As Integer, ByVal lstMessages As List(Of String), ByRef sTotal As String) As Boolean
-        Dim oTimer As Timer = Drive(Of callarel.frmCustomerPayment)(lstMessages, Sub(frm)
-                                                                                     Member(Of RadioButton)(frm, "btnCash").PerformClick()
-                                                                                     Member(Of callarel.CurrencyTextBox)(frm, "txtCashAmount").Text = sCash
-                                                                                     Member(Of Button)(frm, "btnOK").PerformClick()
-                                                                                     Member(Of Button)(frm, "btnSave").PerformClick()
-                                                                                 End Sub)
+        Return SellCase(Sub(frm)
+                            Member(Of RadioButton)(frm, "btnCash").PerformClick()
+                            Member(Of callarel.CurrencyTextBox)(frm, "txtCashAmount").Text = sCash
+                            Member(Of Button)(frm, "btnOK").PerformClick()
+                            Member(Of Button)(frm, "btnSave").PerformClick()
+                        End Sub, iPort, lstMessages, sTotal)
+    End Function
+
+    ''' <summary>
+    ''' At the till (frmRetailNew, as the main window's Retail button opens it, signed in): the
+    ''' customer drCustomer (if any) chosen, the case scanned by its code, Complete pressed and the
+    ''' payment screen handed to oPay. Hands back the till's total and whether Complete is still to
+    ''' be pressed.
+    ''' </summary>
+    Private Shared Function SellCase(ByVal oPay As Action(Of callarel.frmCustomerPayment), ByVal iPort As Integer, ByVal lstMessages As List(Of String), ByRef sTotal As String, Optional ByVal drCustomer As DataRow = Nothing, Optional ByVal oSession As Action = Nothing) As Boolean
+        Dim oTimer As Timer = Drive(Of callarel.frmCustomerPayment)(lstMessages, oPay)
         Try
             SignedIn(iPort)
             Common.SetBusinessServiceURL(1)
             TillSession()
+            If oSession IsNot Nothing Then oSession()
             Using frm As New callarel.frmRetailNew()
                 frm.StartPosition = FormStartPosition.CenterScreen
                 frm.Show()
                 Application.DoEvents()
+                If drCustomer IsNot Nothing Then frm.SaleCustomer = drCustomer
                 Dim txtScan As TextBox = Member(Of TextBox)(frm, "txtProductScan")
                 txtScan.Text = "CASE1"
                 GetType(callarel.frmRetailNew).GetMethod("txtProductScan_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {txtScan, New KeyEventArgs(Keys.Enter)})
@@ -801,6 +810,240 @@ Public Class TillTests
         End Try
     End Sub
 
+    ''' <summary>The site's card terminal (Commidea, external supplier 9) on this machine at iTerminalPort, as sign-in loads it.</summary>
+    Private Shared Sub CardTerminalSession(ByVal iTerminalPort As Integer)
+        cSession.LoggedInSite.Tables("tblSite").Rows(0)("bIsPaymentIntegration") = True
+        cSession.SiteIntegrationSuppliers = New DataSet
+        Table(cSession.SiteIntegrationSuppliers, "tblSiteIntegrationSupplierDetails", "IntegrationTypeID,ExternalSupplierID", , "ServiceAddress,PortNo,AccountCode,UserName,Password").Rows.Add(1, 9, "127.0.0.1", iTerminalPort.ToString(), "1", "", "")
+        cSession.CompanyData = New DataSet
+        Table(cSession.CompanyData, "tblCompany", "CompanyID,PaymentIntegrationSupplierID").Rows.Add(1, 9)
+    End Sub
+
+    ''' <summary>The sale's customer as the till's customer search hands it on.</summary>
+    Private Shared Function SaleCustomer() As DataRow
+        Return Table(New DataSet, "tblCustomerSearch", "CustomerID,CustomerTypeID,InvoiceAddressID,DeliveryAddressID", "AccountBalance,OutstandingAmount,CreditLimit", "CustomerDispayName,CustomerReference,Email,LoyaltyGroup", "bMarkAsVatExempt").Rows.Add(7, 1, 1, 1, 0D, 0D, 0D, "Ann Smith", "C7", "", "", False)
+    End Function
+
+    ''' <summary>
+    ''' A card payment at the till: Card on the payment screen sends what the sale leaves unpaid
+    ''' (12.00) to the site's terminal; the authorised payment is saved with its card and the sale
+    ''' completes.
+    ''' </summary>
+    <Fact>
+    Public Sub RetailSale_CardPaymentSendsTheDueAmountToTheTerminalAndSavesIt()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim dsServer As DataSet = TillServer()
+        Table(dsServer, "tblCardType", "CardTypeID", , "Name").Rows.Add(1, "Visa")
+        Dim tblCustomer As DataTable = Table(dsServer, "tblCustomer1", "CustomerID")
+        tblCustomer.ExtendedProperties("Methods") = "CustomerListForSale"
+        tblCustomer.Columns.Add("LastAccountStatementPrintDate", GetType(Date))
+        tblCustomer.Rows.Add(7)
+        Dim tblAddress As DataTable = Table(dsServer, "tblAddress", "AddressID", , "FullAddress,PostCode,DisplayAddress")
+        tblAddress.PrimaryKey = {tblAddress.Columns("AddressID")}
+        tblAddress.Rows.Add(1, "1 High Street", "DT1 1AA", "1 High Street")
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim sTotal As String = Nothing
+        Using oTerminal As New CommideaTerminal.Terminal(0, 1000D)
+            Try
+                Dim bCompleteStillEnabled As Boolean = SellCase(Sub(frm) Member(Of RadioButton)(frm, "btnCreditCard").PerformClick(), iPort, lstMessages, sTotal, SaleCustomer(), Sub() CardTerminalSession(oTerminal.Port))
+
+                Assert.Equal({"Payment successfully taken"}, lstMessages)
+                Assert.Equal(12D, Decimal.Parse(oTerminal.Log.Single(Function(sLine) sLine.StartsWith("T,,01,")).Split(","c)(10), Globalization.CultureInfo.InvariantCulture))
+                Assert.False(bCompleteStillEnabled)
+                Assert.Contains("tblPaymentCard(1)", oLog.ToString())
+                Dim drPayments() As DataRow = Common.oWS.PaymentList(0, "D1").Tables("tblPayment").Select()
+                Assert.NotEmpty(drPayments)
+                Assert.All(drPayments, Sub(dr)
+                                           Assert.Equal(4, CInt(dr("PaymentMethodID")))
+                                           Assert.Equal(12D, CDec(dr("Amount")))
+                                       End Sub)
+            Finally
+                TillSignedOut(oServer, sDataFile)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A voucher payment at the till: the voucher found by its reference pays the sale's 12.00; the
+    ''' payment is saved with the voucher it redeems and the sale completes.
+    ''' </summary>
+    <Fact>
+    Public Sub RetailSale_VoucherFoundByItsReferencePaysTheSale()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim dsServer As DataSet = TillServer()
+        Dim tblVoucher As DataTable = Table(dsServer, "tblVoucher1", "VoucherID", "VoucherAmount", "VoucherReference")
+        tblVoucher.ExtendedProperties("Methods") = "SearchVoucher"
+        tblVoucher.Rows.Add(1, 12D, "GV1")
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim sTotal As String = Nothing
+        Try
+            Dim bCompleteStillEnabled As Boolean = SellCase(Sub(frm)
+                                                                Member(Of RadioButton)(frm, "btnVoucher").PerformClick()
+                                                                Dim txtReference As TextBox = Member(Of TextBox)(frm, "txtVoucherReference")
+                                                                txtReference.Text = "GV1"
+                                                                GetType(callarel.frmCustomerPayment).GetMethod("txtVoucherReference_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {txtReference, New KeyEventArgs(Keys.Enter)})
+                                                                Member(Of Button)(frm, "btnOK").PerformClick()
+                                                                Member(Of Button)(frm, "btnSave").PerformClick()
+                                                            End Sub, iPort, lstMessages, sTotal)
+
+            Assert.Empty(lstMessages)
+            Assert.False(bCompleteStillEnabled)
+            Assert.Contains("dsInvoice=DataSet[tblPaymentVoucher(1)]", oLog.ToString())
+            Dim drPayments() As DataRow = Common.oWS.PaymentList(0, "D1").Tables("tblPayment").Select()
+            Assert.NotEmpty(drPayments)
+            Assert.All(drPayments, Sub(dr)
+                                       Assert.Equal(7, CInt(dr("PaymentMethodID")))
+                                       Assert.Equal(12D, CDec(dr("Amount")))
+                                   End Sub)
+        Finally
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>The session's lists as sign-in loads them from the stand-in's own data (dsShipped): rights, channels, settings, company, site.</summary>
+    Private Shared Sub ShippedSession(ByVal dsShipped As DataSet)
+        cSession.EmployeeFunction = ShippedList(dsShipped, "tblEmployeeFunction")
+        cSession.ChannelList = ShippedList(dsShipped, "tblChannel")
+        cSession.SystemSettings = ShippedList(dsShipped, "tblSystemSetting")
+        cSession.CompanyData = ShippedList(dsShipped, "tblCompany")
+        cSession.dsSiteChannels = ShippedList(dsShipped, "tblSiteChannel")
+    End Sub
+
+    Private Shared Function ShippedList(ByVal dsShipped As DataSet, ByVal sTable As String) As DataSet
+        Dim dsList As New DataSet
+        dsList.Tables.Add(dsShipped.Tables(sTable).Copy())
+        Return dsList
+    End Function
+
+    ''' <summary>The stand-in's own data (data.xml and the areas' data files beside it).</summary>
+    Private Shared Function ShippedData() As DataSet
+        Return CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(TillTests).Assembly.CodeBase).LocalPath), "data.xml"))
+    End Function
+
+    ''' <summary>
+    ''' Invoice search (as the main window's Invoice Search button opens it): the invoice selected in
+    ''' the search opens in the invoice screen, whose Export, Save to Computer writes it as a PDF in
+    ''' the export folder (setting 1066).
+    ''' </summary>
+    <Fact>
+    Public Sub InvoiceSearch_SelectedInvoiceIsSavedToTheExportFolder()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim sFolder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(sFolder)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of Form)(lstMessages, Sub(frm)
+                                                          End Sub)
+        Try
+            SignedIn(iPort)
+            TillSession()
+            ShippedSession(ShippedData())
+            cSession.CurrencyID = 1
+            Table(cSession.dsSiteChannels, "tblCustomizableReportSiteChannel", "ChannelID,CustomizableReportTypeID")
+            cSession.SystemSettings.Tables(0).Select("SystemSettingID=1066")(0)("Value") = sFolder
+            Using frmSearch As New callarel.frmInvoiceSearch()
+                frmSearch.Show()
+                Member(Of Button)(frmSearch, "btnSearch").PerformClick()
+                Dim dgvInvoice As DataGridView = Member(Of DataGridView)(frmSearch, "dgvInvoice")
+                dgvInvoice.CurrentCell = dgvInvoice.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("InvoiceReference").Value) = "INV71").Cells("InvoiceReference")
+                Member(Of Button)(frmSearch, "btnSelect").PerformClick()
+                Application.DoEvents()
+            End Using
+            Using frmInvoice As callarel.frmInvoice = Application.OpenForms.OfType(Of callarel.frmInvoice).Single()
+                ' Save to Computer of the Export button's drop-down.
+                GetType(callarel.frmInvoice).GetMethod("tsmiSaveToLocalPC_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frmInvoice, {Nothing, EventArgs.Empty})
+
+                Assert.Equal({"The invoice is saved as " & Path.Combine(sFolder, "INV71.pdf")}, lstMessages)
+                Assert.True(File.Exists(Path.Combine(sFolder, "INV71.pdf")))
+                frmInvoice.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            TillSignedOut(oServer, sDataFile)
+            Directory.Delete(sFolder, True)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The free-text invoice (as the main window's Txt Inv button opens it): each product chosen
+    ''' in the product search is a line of its own with its code, name, price and VAT, and the
+    ''' totals add them up.
+    ''' </summary>
+    <Fact>
+    Public Sub FreeTextInvoice_EachProductAddedIsALineOfItsOwn()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of Form)(lstMessages, Sub(frm)
+                                                          End Sub)
+        Try
+            SignedIn(iPort)
+            TillSession()
+            ShippedSession(ShippedData())
+            Dim tblProduct As DataTable = ShippedData().Tables("tblProduct")
+            Using frm As New callarel.frmInvoice()
+                frm.Show()
+                Application.DoEvents()
+                For Each sCode As String In {"CHG1", "CASE1"}
+                    frm.SelectedProduct = tblProduct.Select("ProductCode='" & sCode & "'").Single()
+                Next
+                Dim dgvDetail As DataGridView = Member(Of DataGridView)(frm, "dgvDetail")
+                Dim lstLines As List(Of String) = dgvDetail.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("ProductCode").Value & " " & r.Cells("Description").Value & " " & r.Cells("Price").Value & " " & r.Cells("Vat").Value)).ToList()
+
+                Assert.Equal({"CHG1 Charger 10 2.00", "CASE1 Phone Case 15 3.00"}, lstLines)
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Upgrade eligibility (the main window's Retail Upgrade Eligibility): the customer's active
+    ''' connections are listed; the one ticked in the grid (its row still being edited) is handed
+    ''' on to the upgrade when OK is pressed.
+    ''' </summary>
+    <Fact>
+    Public Sub UpgradeEligibility_HandsOnTheConnectionTickedInTheGrid()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of Form)(lstMessages, Sub(frm)
+                                                          End Sub)
+        Try
+            SignedIn(iPort)
+            Using frm As New Calritro.View.Customer.frmCustomerUpgradeCheckEligibilityStatus()
+                frm.CustomerDataRow = ShippedData().Tables("tblCustomerSearch32").Select("CustomerID=2").Single()
+                frm.Show()
+                frm.CustomerConnectionSelect()
+                Dim dgvConnections As DataGridView = Member(Of DataGridView)(frm, "dgvConnections")
+                dgvConnections.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("PhoneNumber").Value) = "07700900123").Cells("bSelect").Value = True
+                Member(Of Button)(frm, "btnOK").PerformClick()
+
+                Assert.Empty(lstMessages)
+                Assert.Equal(DialogResult.OK, frm.DialogResult)
+                Assert.Equal("07700900123", CStr(frm.ConnectionsTobeMade.Rows.Cast(Of DataRow).Single()("PhoneNumber")))
+            End Using
+        Finally
+            oTimer.Dispose()
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' The till closed with no sale line (Mono validates its price box as the form closes): it
     ''' closes with no error box.
@@ -897,7 +1140,7 @@ Public Class TillTests
             oServer.Stop()
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
             File.Delete(sDataFile)
-            cSession.ReceiptPrinter = Nothing
+            cSession.ReceiptPrinter = ""
             cSession.SystemSettings = Nothing
             cSession.dsSiteChannels = Nothing
             cSession.CompanyData = Nothing

@@ -4,14 +4,15 @@ namespace Calritro.Enumerators
     /// Reference data types the models ask the utility service for
     /// (Common.ReferenceDataSelectFromAPI); each item comes back with its type as DataType, which
     /// the presenters filter on. The screens name the same types in several ways, so one type can
-    /// stand under more than one member here (81 is the price book categories, 48 the networks,
-    /// 36 the product categories, 58 the trackable number formats, 76 the object types, 82 the commission rules and 83 the members, as the
+    /// stand under more than one member here (81 is the price book categories, 48 the networks and
+    /// the members, 36 the product categories, 58 the trackable number formats, 76 the object types, 82 the commission rules, as the
     /// utility service's ReferenceType numbers them).
     /// </summary>
     public enum ReferenceTypes
     {
         NotSet = 0,
         Network = 48,
+        Member = Network,
         PriceBook = 81,
         PriceBookCategory = PriceBook,
         ProductCategory = 36,
@@ -26,7 +27,6 @@ namespace Calritro.Enumerators
         PriceBookCopyOption = 82,
         CommissionRule = PriceBookCopyOption,
         PriceBookTransaction = 83,
-        Member = PriceBookTransaction,
         IncludeInPriceBook = 85,
         AccountStatus = 86,
         PriceBookProductType = 87,

@@ -1,0 +1,325 @@
+Option Compare Text
+
+Imports System.IO
+Imports System.Reflection
+Imports Calritro.View.Common
+
+''' <summary>
+''' The purchasing and stock jobs as the main window opens them, on the stand-in's shipped data (data.xml with
+''' data.purchasing.xml and data.stock.xml), signed in as frmLogin leaves the session.
+''' </summary>
+Public Class StockJobsTests
+
+    ''' <summary>Runs the job on the shipped data with each message box answered Yes; hands it the call log and the messages.</summary>
+    Private Shared Sub OnShippedData(ByVal oJob As Action(Of StringWriter, List(Of String)))
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StockAreaTests.StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As New Timer With {.Interval = 100}
+        AddHandler oTimer.Tick, Sub()
+                                    For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                        Dim fText As FieldInfo = oBox.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                        lstMessages.Add(If(fText Is Nothing, oBox.Text, CStr(fText.GetValue(oBox))))
+                                        oBox.DialogResult = DialogResult.Yes
+                                        oBox.Close()
+                                    Next
+                                End Sub
+        oTimer.Start()
+        Try
+            StockAreaTests.SignedIn(iPort)
+            callarel.mCommon.LogedInSiteID = 1
+            cSession.CountryID = 1
+            cSession.LogedInCountryID = 1
+            ' What sign-in keeps: the settings, the signed-in site, the company, the channels and the product cache.
+            cSession.SystemSettings = New DataSet
+            cSession.SystemSettings.Tables.Add(dsServer.Tables("tblSystemSetting").Copy())
+            cSession.LoggedInSite = New DataSet
+            cSession.LoggedInSite.Tables.Add(dsServer.Tables("tblSite").Copy())
+            cSession.CompanyData = New DataSet
+            cSession.CompanyData.Tables.Add(dsServer.Tables("tblCompany").Copy())
+            cSession.ChannelList = New DataSet
+            cSession.ChannelList.Tables.Add(dsServer.Tables("tblChannel").Copy())
+            cSession.EmployeeFunction = New DataSet
+            cSession.EmployeeFunction.Tables.Add(dsServer.Tables("tblEmployeeFunction").Copy())
+            cSession.dsCache = New DataSet
+            cSession.dsCache.Tables.Add(dsServer.Tables("tblProduct").Copy())
+            cSession.dsCache.Tables.Add(dsServer.Tables("tblProductClass").Copy())
+            cSession.SiteList = New DataSet
+            cSession.SiteList.Tables.Add(dsServer.Tables("tblSite").Copy())
+            cSession.SaleDespatchLookups = Nothing
+            cSession.dsSiteChannels = New DataSet
+            cSession.dsSiteChannels.Tables.Add(dsServer.Tables("tblSiteChannel").Copy())
+            oJob(oLog, lstMessages)
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            For Each oForm As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList()
+                oForm.Close()
+            Next
+            cSession.SystemSettings = Nothing
+            cSession.LoggedInSite = Nothing
+            cSession.CompanyData = Nothing
+            cSession.ChannelList = Nothing
+            cSession.EmployeeFunction = Nothing
+            cSession.dsCache = Nothing
+            cSession.SiteList = Nothing
+            cSession.SaleDespatchLookups = Nothing
+            cSession.dsSiteChannels = Nothing
+            cSession.CountryID = 0
+            cSession.LogedInCountryID = 0
+            callarel.mCommon.LogedInSiteID = 0
+            StockAreaTests.SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseOrder_ANewOrderOfTwoProductsIsSavedAndPrinted()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' The products dialog: both products of the search ticked, 3 chargers and 2 phones.
+                          Dim oProducts As Timer = WhenOpen("frmPurchaseOrderDetails", Sub(f)
+                                                                                           Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                           Dim dgv As DataGridView = Member(Of DataGridView)(f, "dgvDetails")
+                                                                                           For Each oLine In {New With {.Row = 0, .Qty = 3}, New With {.Row = 1, .Qty = 2}}
+                                                                                               Dim dr As DataRow = CType(dgv.Rows(oLine.Row).DataBoundItem, DataRowView).Row
+                                                                                               dr("bActionSelect") = True
+                                                                                               dr("ChosenOrderQty") = oLine.Qty
+                                                                                           Next
+                                                                                           Member(Of Button)(f, "btnOK").PerformClick()
+                                                                                       End Sub)
+                          Try
+                              ' As the main window's Purchase button opens it (frmMain.18).
+                              Using frm As New callarel.frmPurchaseOrder()
+                                  frm.Show()
+                                  Application.DoEvents()
+                                  Member(Of Button)(frm, "btnNew").PerformClick()
+                                  Member(Of ComboBox)(frm, "cmbSupplier").SelectedValue = 1
+                                  Member(Of ComboBox)(frm, "cmbDeliveryMethod").SelectedValue = 1
+                                  Member(Of Button)(frm, "btnProducts").PerformClick()
+                                  Application.DoEvents()
+                                  Assert.Equal(2, Member(Of DataGridView)(frm, "dgvDetails").Rows.Count)
+                                  Member(Of CheckedListBox)(frm, "chklbChannels").SetItemChecked(0, True)
+                                  Member(Of Button)(frm, "btnSaveIncomplete").PerformClick()
+                                  Application.DoEvents()
+                                  Member(Of Button)(frm, "btnPrint").PerformClick()
+                                  Application.DoEvents()
+                              End Using
+                          Finally
+                              oProducts.Dispose()
+                          End Try
+                          Assert.Contains("PurchaseOrderDetailProductSearchByte", oLog.ToString())
+                          Assert.Matches("PurchaseOrderUpdate dsChanges=DataSet\[PurchaseOrder\(1\),PurchaseOrderDetail\(2\),PurchaseOrderChannel\(\d+\)", oLog.ToString())
+                          Assert.Contains("Successfully Updated.", lstMessages)
+                          Assert.Contains(Application.OpenForms.Cast(Of Form), Function(f) f.GetType().Name = "frmReportViewer")
+                          For Each oViewer As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "frmReportViewer").ToList()
+                              oViewer.Close()
+                          Next
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GRN_TheOutstandingOrderIsReceivedWithItsDeliveryChargeAndCompleted()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' The outstanding deliveries: the order awaiting delivery picked.
+                          Dim oPick As Timer = WhenOpen("frmOutstandingDeliveries", Sub(f)
+                                                                                        Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                        Dim dgv As DataGridView = Member(Of DataGridView)(f, "dgvDetails")
+                                                                                        dgv.CurrentCell = dgv.Rows(0).Cells(0)
+                                                                                        Member(Of Button)(f, "btnReceive").PerformClick()
+                                                                                    End Sub)
+                          Try
+                              ' As the main window's Receive button opens it (frmMain.18).
+                              Using frm As New callarel.frmGRN(False)
+                                  frm.Show()
+                                  Application.DoEvents()
+                                  CType(Member(Of ToolStripSplitButton)(frm, "tssbNew"), ToolStripSplitButton).PerformButtonClick()
+                                  Application.DoEvents()
+                                  Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvDetails")
+                                  Assert.Equal("CHG1", CStr(dgv.Rows(0).Cells("ProductCode").Value))
+                                  dgv.CurrentCell = dgv.Rows(0).Cells("ProductCode")
+                                  Member(Of Button)(frm, "btnIncreaseQty").PerformClick()
+                                  Member(Of Button)(frm, "btnIncreaseQty").PerformClick()
+                                  Member(Of TextBox)(frm, "txtDeliveryCharge").Text = "5"
+                                  Member(Of TextBox)(frm, "TxtDeliveryVat").Text = "1"
+                                  Member(Of TextBox)(frm, "txtDeliveryRef").Text = "DEL-1"
+                                  Member(Of Button)(frm, "btnStatusFinalise").PerformClick()
+                                  Application.DoEvents()
+                              End Using
+                          Finally
+                              oPick.Dispose()
+                          End Try
+                          Assert.Contains("GRNSaveByte", oLog.ToString())
+                          Assert.Contains("GRN successfully updated.", lstMessages)
+                          Assert.DoesNotContain(lstMessages, Function(s) s.Contains("does not belong") OrElse s.Contains("Object reference"))
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StockTransfer_TwoProductsAreSentToTheOtherSite()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' The items dialog: 2 chargers and a phone.
+                          Dim oItems As Timer = WhenOpen("frmStockTransferDetail", Sub(f)
+                                                                                       Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                       Dim dgv As DataGridView = Member(Of DataGridView)(f, "dgSTDetail")
+                                                                                       CType(dgv.Rows(0).DataBoundItem, DataRowView).Row("QuantityOrdered") = 2
+                                                                                       CType(dgv.Rows(1).DataBoundItem, DataRowView).Row("QuantityOrdered") = 1
+                                                                                       Member(Of Button)(f, "btnClose").PerformClick()
+                                                                                   End Sub)
+                          Try
+                              ' As the main window's Stock Transfer button opens it (frmMain.16).
+                              Using frm As New callarel.frmStockTransfer()
+                                  frm.Show()
+                                  Application.DoEvents()
+                                  Member(Of Button)(frm, "btnNew").PerformClick()
+                                  Member(Of ComboBox)(frm, "cmbReceivingSite").SelectedValue = 2
+                                  Member(Of Button)(frm, "btnSelectItems").PerformClick()
+                                  Application.DoEvents()
+                                  Member(Of TextBox)(frm, "txtNote").Text = "Weekly top-up"
+                                  Member(Of Button)(frm, "btnSave").PerformClick()
+                                  Application.DoEvents()
+                              End Using
+                          Finally
+                              oItems.Dispose()
+                          End Try
+                          ' The new transfer is saved before its items are picked.
+                          Assert.Contains("StockTransferDetailProductSearch StockTransferID=1 SendingSiteID=1 ReceivingSiteID=2", oLog.ToString())
+                          Assert.Contains("StockTransferUpdate dsChanges=DataSet[StockTransferDetail(2)", oLog.ToString())
+                          ' Shown again after the save with its expiry date, no error.
+                          Assert.Equal("Stock Transfer Order successfully updated", lstMessages.Last())
+                          Assert.DoesNotContain(lstMessages, Function(s) s.Contains("DateTime"))
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BlindStockTake_AScannedCountIsSavedWithItsSiteAndDepartment()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' As the main window's Blind Stock Take button opens it.
+                          Using frm As New callarel.frmBlindStockTake()
+                              frm.Show()
+                              Application.DoEvents()
+                              Member(Of Button)(frm, "btnNew").PerformClick()
+                              Member(Of CheckedListBox)(frm, "chkListProductDepartments").SetItemChecked(0, True)
+                              Member(Of Button)(frm, "btnStart").PerformClick()
+                              Application.DoEvents()
+                              Dim txtScan As TextBox = Member(Of TextBox)(frm, "txtScanItem")
+                              txtScan.Text = "CHG1"
+                              GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(txtScan, {New KeyEventArgs(Keys.Enter)})
+                              Application.DoEvents()
+                              Assert.Equal("CHG1", CStr(Member(Of DataGridView)(frm, "dgvDetails").Rows(0).Cells("ProductCode").Value))
+                              Member(Of Button)(frm, "btnSave").PerformClick()
+                              Application.DoEvents()
+                          End Using
+                          Assert.Contains("SaveBlindStockTake dsChanges=DataSet[tblStockTake(1),tblStockTakeDepartment(1),tblStockTakeDetail(1)]", oLog.ToString())
+                          Assert.Equal({"Successfully saved."}, lstMessages.Where(Function(s) Not s.StartsWith("Entered item")))
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProductSearch_ListsTheProductsAndSelectOpensThePickedOneInTheWebApplication()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' As the main window's Product button opens it (frmMain.19).
+                          Using frm As New callarel.frmProductSearchNew()
+                              frm.Show()
+                              Application.DoEvents()
+                              Member(Of Button)(frm, "btnSearch").PerformClick()
+                              Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvResults")
+                              Dim lstCodes As List(Of String) = dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductCode").Value)).ToList()
+                              Assert.Contains("CHG1", lstCodes)
+                              dgv.CurrentCell = dgv.Rows(lstCodes.IndexOf("PHX1")).Cells("ProductCode")
+                              Member(Of Button)(frm, "btnSelect").PerformClick()
+                              Application.DoEvents()
+                          End Using
+                          Assert.Contains("ProductSearchForProductSetup", oLog.ToString())
+                          ' The web application's address (tblApplication 9) is read; opening it needs a browser.
+                          Assert.Contains("ApplicationList", oLog.ToString())
+                          Assert.DoesNotContain(lstMessages, Function(s) s.Contains("Object reference"))
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub InternalTransfer_TwoChargersAreMovedToTheStockRoom()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' As the main window's Stock Internal Transfer button opens it (frmMain.16).
+                          Using frm As New callarel.frmInternalTransfer()
+                              frm.Show()
+                              Application.DoEvents()
+                              Member(Of Button)(frm, "btnSearch").PerformClick()
+                              Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvResults")
+                              Dim dr As DataRow = CType(dgv.Rows(0).DataBoundItem, DataRowView).Row
+                              dr("bIsSelect") = True
+                              dr("TranferQuantity") = 2
+                              dr("NewLocation") = 3
+                              Member(Of Button)(frm, "btnApply").PerformClick()
+                              Application.DoEvents()
+                          End Using
+                          Assert.Matches("InternalTransferItemUpdate dsTrackableItem=null dsInventory=DataSet\[tblInventory\(2\)\] dsInventoryAudit=DataSet\[[^]]*tblInventoryAudit\(1\)", oLog.ToString())
+                          Assert.Equal({"Successfully Transfered."}, lstMessages)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProductStockLevels_ANewMaximumIsSavedWithTheUser()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' As the main window's Product Stock Levels button opens it (frmMain.20).
+                          Using oMain As New Form, frm As New callarel.frmProductStockLevels()
+                              frm.SalestarOwner = oMain
+                              frm.Show()
+                              Application.DoEvents()
+                              Member(Of Button)(frm, "btnSearch").PerformClick()
+                              Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvResults")
+                              dgv.CurrentCell = dgv.Rows(0).Cells("MaxQty_2")
+                              dgv.BeginEdit(True)
+                              dgv.EditingControl.Text = "7"
+                              dgv.EndEdit()
+                              Member(Of Button)(frm, "btnSave").PerformClick()
+                              Application.DoEvents()
+                          End Using
+                          Assert.Contains("ProductSiteLevelStockUpdate dsSource=DataSet[tblSite(0),tblProduct(0),tblProductSiteStockLevel(", oLog.ToString())
+                          Assert.Equal({"Successfully saved."}, lstMessages)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Despatch_OpenListsSaleDespatchesAndTheOpenedOnePrintsAndShowsItsHistory()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Dim iType As Integer = 0
+                          ' The search of saved despatches: its type, then the despatch of the sale order picked.
+                          Dim oSearch As Timer = WhenOpen("frmDespatchSearch", Sub(f)
+                                                                                   iType = CInt(f.GetType().GetField("iDespatchType", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f))
+                                                                                   Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                   Dim dgv As DataGridView = Member(Of DataGridView)(f, "dgvResult")
+                                                                                   dgv.CurrentCell = dgv.Rows(0).Cells("Reference")
+                                                                                   dgv.Rows(0).Selected = True
+                                                                                   Member(Of Button)(f, "btnSelect").PerformClick()
+                                                                               End Sub)
+                          Dim oHistory As Timer = WhenOpen("frmHistory", Sub(f) f.Close())
+                          Try
+                              ' As the main window's Despatch button opens it (frmMain.18).
+                              Using frm As New callarel.frmDespatchN()
+                                  frm.Show()
+                                  Application.DoEvents()
+                                  Member(Of Button)(frm, "btnOpen").PerformClick()
+                                  Application.DoEvents()
+                                  Assert.Equal("DN51", Member(Of Label)(frm, "lblDespatchReference").Text)
+                                  Member(Of Button)(frm, "btnPrint").PerformClick()
+                                  Member(Of Button)(frm, "btnHistory").PerformClick()
+                                  Application.DoEvents()
+                              End Using
+                          Finally
+                              oSearch.Dispose()
+                              oHistory.Dispose()
+                          End Try
+                          ' Sale-order despatches (type 2), not stock transfers (1).
+                          Assert.Equal(2, iType)
+                          Assert.Contains("DespatchSearchWithEmployee", oLog.ToString())
+                          Assert.Contains("DespatchLoadDataNew iDespatchID=51", oLog.ToString())
+                          Assert.Contains("HistoryListForDisplay ObjectTypeID=9 ObjectID=51", oLog.ToString())
+                          Assert.Equal(New String() {}, lstMessages)
+                      End Sub)
+    End Sub
+
+End Class
