@@ -409,6 +409,8 @@ Public Class CommissionTests
         Dim oTimer As Timer = AnswerMessages(lstMessages)
         Try
             SignedIn(iPort)
+            ' The workstation's report printer, as sign-in takes it (a PDF printer shows no progress window).
+            cSession.ReportPrinter = "PDF Printer"
             Using oMain As New Form, frm As New callarel.frmNetworkVolumeBornusCalculate()
                 frm.CalritroOwner = oMain
                 frm.StartPosition = FormStartPosition.CenterScreen
@@ -445,6 +447,7 @@ Public Class CommissionTests
             oServer.Stop()
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
             File.Delete(sDataFile)
+            cSession.ReportPrinter = ""
             SignedOut()
         End Try
     End Sub
