@@ -1027,7 +1027,7 @@ Public Class TillTests
         Try
             SignedIn(iPort)
             Using frm As New Calritro.View.Customer.frmCustomerUpgradeCheckEligibilityStatus()
-                frm.CustomerDataRow = ShippedData().Tables("tblCustomerSearch32").Select("CustomerID=2").Single()
+                frm.CustomerDataRow = ShippedData().Tables("tblCustomerSearch4").Select("CustomerID=2").Single()
                 frm.Show()
                 frm.CustomerConnectionSelect()
                 Dim dgvConnections As DataGridView = Member(Of DataGridView)(frm, "dgvConnections")
