@@ -379,6 +379,7 @@ Public Class SaleReturnTests
     ''' <summary>The stand-in's own data (data.xml) and the sale SO40 the consumer return finds: one case sold two days ago, refundable within 30 days.</summary>
     Private Shared Function ConsumerReturnServer() As DataSet
         Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(SaleReturnTests).Assembly.CodeBase).LocalPath), "data.xml"))
+        dsServer.Tables("tblInvoiceSearch").Rows.Clear()
         With dsServer.Tables("tblInvoiceSearch").Rows.Add()
             .Item("InvoiceID") = 55
             .Item("SaleOrderID") = 40

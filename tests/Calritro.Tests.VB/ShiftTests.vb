@@ -490,21 +490,26 @@ Public Class ShiftTests
     End Sub
 
     ''' <summary>
-    ''' Banking (as the main window's Banking button opens it) on the stand-in's own data: its shift
-    ''' still to bank is listed; the cash counted by denomination (frmShiftCash for banking) gives the
-    ''' cash to bank, and the cheque ticked (frmShiftCheque for banking) the cheques to bank.
+    ''' Banking (as the main window's Banking button opens it): the shifts still to bank are listed;
+    ''' the cash counted by denomination (frmShiftCash for banking) gives the cash to bank, and the
+    ''' cheques ticked (frmShiftCheque for banking) the cheques to bank.
     ''' </summary>
     <Fact>
     Public Sub Banking_TotalsTheCashCountedAndTheChequesTickedToBank()
-        Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(ShiftTests).Assembly.CodeBase).LocalPath)
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblShiftToBeBanked", "ShiftID", "CashPutAway", "Site,Workstation,EmployeeFullName").Rows.Add(11, 62D, "Head Office", "TILL1", "Bob Jones")
+        Dim tblDenomination As DataTable = Table(dsServer, "tblCurrencyDenomination", "CurrencyDenominationID,QuantityCounted", "DenominationValue", "LabelName", "IsNote,IsCoin")
+        tblDenomination.Rows.Add(1, DBNull.Value, 20D, "£20", True, False)
+        tblDenomination.Rows.Add(2, DBNull.Value, 1D, "£1", False, True)
+        tblDenomination.ExtendedProperties("Methods") = "ShiftToBeBanked"
+        Dim tblCheque As DataTable = Table(dsServer, "tblShiftChequeDetail", "ShiftChequeDetailID,ShiftID", "Amount", "ChequeNo,SaleOrderRef,Customer,Comments", "IsExist,IsBanked")
+        tblCheque.Rows.Add(7, 11, 50D, "100201", "SO-31", "Ann Smith", DBNull.Value, True, False)
+        tblCheque.Rows.Add(8, 11, 20D, "100202", "SO-32", "Bob Jones", DBNull.Value, True, False)
+        tblCheque.ExtendedProperties("Methods") = "ChequeToBeBanked"
         Dim oLog As New StringWriter
-        Dim oServer As New CalritroServices.Server(Path.Combine(sFolder, "data.xml"), {sFolder})
-        Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
-        oFreePort.Start()
-        Dim iPort As Integer = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
-        oFreePort.Stop()
-        Console.SetOut(TextWriter.Synchronized(oLog))
-        oServer.Start(iPort)
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
         Dim lstMessages As New List(Of String)
         Dim oTimer As Timer = Drive(Of Form)(lstMessages, Sub(frm)
                                                              If TypeOf frm Is callarel.frmShiftCash Then
@@ -513,7 +518,7 @@ Public Class ShiftTests
                                                                  tblCash.Select("LabelName = '£1'")(0)("QuantityCounted") = 2
                                                                  Member(Of Button)(frm, "btnClose").PerformClick()
                                                              ElseIf TypeOf frm Is callarel.frmShiftCheque Then
-                                                                 CType(frm, callarel.frmShiftCheque).dsMain.Tables("tblShiftChequeDetail").Select("ChequeNo = '100234'")(0)("IsBanked") = True
+                                                                 CType(frm, callarel.frmShiftCheque).dsMain.Tables("tblShiftChequeDetail").Select("ChequeNo = '100202'")(0)("IsBanked") = True
                                                                  Member(Of Button)(frm, "btnClose").PerformClick()
                                                              End If
                                                          End Sub)
@@ -522,14 +527,14 @@ Public Class ShiftTests
             Using frm As New callarel.frmBanking
                 frm.Show()
                 Application.DoEvents()
-                Assert.Contains(Member(Of DataGridView)(frm, "dgvShifts").Rows.Cast(Of DataGridViewRow), Function(r) CInt(r.Cells("ShiftID").Value) = 1)
+                Assert.Equal(1, Member(Of DataGridView)(frm, "dgvShifts").Rows.Count)
                 Assert.Contains("ShiftToBeBanked SiteID=1", oLog.ToString())
 
                 Member(Of Button)(frm, "btnCountCash").PerformClick()
                 Member(Of Button)(frm, "btnCheques").PerformClick()
 
                 Assert.Equal(62D, CDec(Member(Of TextBox)(frm, "txtBankCash").Text))
-                Assert.Equal("Cheques to bank: 1 (£45.50)", Member(Of Label)(frm, "lblCheques").Text)
+                Assert.Equal("Cheques to bank: 1 (£20.00)", Member(Of Label)(frm, "lblCheques").Text)
                 Assert.Empty(lstMessages)
                 frm.Close()
             End Using
@@ -537,6 +542,7 @@ Public Class ShiftTests
             oTimer.Dispose()
             oServer.Stop()
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
             SignedOut()
         End Try
     End Sub
