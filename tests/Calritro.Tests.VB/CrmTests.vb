@@ -536,4 +536,75 @@ Public Class CrmTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A lead the server holds, found by the lead search (its rows added to the shipped data): Select opens it with its name,
+    ''' phone and address, and an edited name and mobile number are saved under its own ID.
+    ''' </summary>
+    <Fact>
+    Public Sub LeadSearch_AFoundLeadOpensWithItsValuesAndItsEditIsSaved()
+        Dim dsServer As DataSet = ShippedData()
+        For Each sRow As String In {"tblLead:LeadID=1|LeadReference=L0001|CustomerTypeID=1|DateRegistered=2026-11-02", "tblLeadOpportunity:LeadOpportunityID=1|LeadID=1",
+                                    "tblLeadContact:LeadContactID=1|LeadID=1|TitleID=3|FirstName=Anna|LastName=Green|Sex=1|ObjectTypeID=30|bPrimaryContact=true|bMainContact=true",
+                                    "tblLeadContactAddress:LeadContactAddressID=1|LeadContactID=1|AddressTypeID=1|AddressLine1=5 Park Row|City=Demotown|PostCode=DT1 4DD|CountryID=1|ObjectTypeID=30|bDefault=true",
+                                    "tblLeadContactCommunication:LeadContactCommunicationID=1|LeadContactID=1|CommunicationTypeID=1|CommunicationData=01234555666|bActive=true",
+                                    "tblLeadSearchList:LeadID=1|LeadReference=L0001|DisplayName=Anna Green|CustomerTypeID=1"}
+            Dim drNew As DataRow = dsServer.Tables(sRow.Split(":"c)(0)).NewRow()
+            For Each oColumn As DataColumn In drNew.Table.Columns.Cast(Of DataColumn).Where(Function(c) c.DataType Is GetType(String) OrElse c.DataType Is GetType(Boolean))
+                drNew(oColumn) = If(oColumn.DataType Is GetType(String), "", CObj(False))
+            Next
+            For Each sPair As String In sRow.Split(":"c)(1).Split("|"c)
+                drNew(sPair.Split("="c)(0)) = sPair.Split("="c)(1)
+            Next
+            drNew.Table.Rows.Add(drNew)
+        Next
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Dim lstShown As New List(Of String)
+        Dim oLeadTimer As New Timer With {.Interval = 200}
+        Dim iTicks As Integer
+        AddHandler oLeadTimer.Tick, Sub()
+                                        Dim fLead As Form = Application.OpenForms.OfType(Of callarel.frmLeads).FirstOrDefault()
+                                        iTicks += 1
+                                        If fLead Is Nothing OrElse (Control(Of TextBox)(fLead, "txtLastName").Text = "" AndAlso iTicks < 50) Then Exit Sub
+                                        oLeadTimer.Stop()
+                                        For Each sName As String In {"txtFirstName", "txtLastName", "txtComunicationType1", "txtPostCode"}
+                                            lstShown.Add(Control(Of TextBox)(fLead, sName).Text)
+                                        Next
+                                        Control(Of TextBox)(fLead, "txtFirstName").Text = "Annie"
+                                        Control(Of TextBox)(fLead, "txtComunicationType2").Text = "07700900111"
+                                        Control(Of Button)(fLead, "btnSave").PerformClick()
+                                        fLead.Close()
+                                    End Sub
+        Try
+            SignedIn(iPort)
+            cSession.CompanyData = New DataSet
+            Using frm As New callarel.frmLeadSearch
+                frm.Show()
+                Application.DoEvents()
+                Control(Of TextBox)(frm, "txtName").Text = "Green"
+                Control(Of Button)(frm, "btnSearch").PerformClick()
+                Assert.Equal(1, Control(Of DataGridView)(frm, "dgvResults").Rows.Count)
+                oLeadTimer.Start()
+                Control(Of Button)(frm, "btnOK").PerformClick()
+                Assert.Equal({"Anna", "Green", "01234555666", "DT1 4DD"}, lstShown)
+                Assert.Contains("Lead successfully saved", lstMessages)
+                Dim dsLead As DataSet = Common.oWS.LeadDataList(1, "D1")
+                Assert.Equal("Annie", CStr(dsLead.Tables("tblLeadContact").Rows(0)("FirstName")))
+                Assert.Contains("07700900111", dsLead.Tables("tblLeadContactCommunication").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("CommunicationData"))))
+                frm.Close()
+            End Using
+        Finally
+            oLeadTimer.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
 End Class
