@@ -673,6 +673,48 @@ Public Class AdminTests
     End Sub
 
     ''' <summary>
+    ''' A new user from the user search, on the shipped data: the user is saved, and the group ticked
+    ''' for it is saved under the ID the server gave the new user.
+    ''' </summary>
+    <Fact>
+    Public Sub UserDetails_ANewUserIsSavedWithItsTickedGroup()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Common.oWsUtilityAPI = Nothing
+            Using frm As New callarel.frmUserDetails()
+                frm.EmployeeID = -1
+                frm.Show()
+                Application.DoEvents()
+                For Each sField As String In {"txtUserName=psmith", "txtfristName=Pat", "txtLastName=Smith", "txtAddress1=3 Mill Lane", "txtPostCode=DT1 3CC"}
+                    Control(Of TextBox)(frm, sField.Split("="c)(0)).Text = sField.Split("="c)(1)
+                Next
+                Dim cmbProfile As ComboBox = Control(Of ComboBox)(frm, "cmbProfile")
+                cmbProfile.SelectedIndex = cmbProfile.FindStringExact("Managers")
+                Dim dvRoles As DataView = CType(Control(Of DataGridView)(frm, "dgvRoles").DataSource, DataView)
+                dvRoles.Cast(Of DataRowView).First(Function(r) CStr(r("Name")) = "Sales")("Allowed") = True
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal("psmith", CStr(Common.oWS.GetEmployee(2, "D1").Tables("tblEmployee").Rows(0)("UserName")))
+                Assert.Contains("EmployeeRoleSave EmployeeID=2 dsEmployeeRole=DataSet[tblEmployeeRole(1)", oLog.ToString())
+            End Using
+        Finally
+            Common.oWsUtilityAPI = Nothing
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The main window's Company Information, on the shipped data: a phone number typed into the grid
     ''' is sent with Save and listed again.
     ''' </summary>
