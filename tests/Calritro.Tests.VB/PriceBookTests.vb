@@ -143,4 +143,42 @@ Public Class PriceBookTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' On the shipped data: the price book categories list the server's; a category added to the grid is
+    ''' saved, and the list read again holds it under the ID the server gave it.
+    ''' </summary>
+    <Fact>
+    Public Sub PriceBookCategorySetup_SavesANewCategoryBesideTheServersOwn()
+        Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmPriceBookCategorySetup
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Dim dgv As DataGridView = CType(oForm.Controls.Find("dgvPriceBookCategory", True)(0), DataGridView)
+                Dim tbl As DataTable = CType(dgv.DataSource, DataTable)
+                Assert.Contains("Premium", tbl.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("PriceBookCategoryName"))))
+                Dim drNew As DataRow = tbl.NewRow()
+                drNew("PriceBookCategoryName") = "Budget"
+                drNew("PriceBookCategoryDescription") = "Budget prices"
+                drNew("IsActive") = True
+                tbl.Rows.Add(drNew)
+                CType(oForm.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Equal({"Successfully Saved"}, lstShown.ToArray())
+                Dim drSaved As DataRow = CType(dgv.DataSource, DataTable).Select("PriceBookCategoryName = 'Budget'").Single()
+                Assert.True(CInt(drSaved("ObjectID")) > 2)
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
 End Class
