@@ -340,7 +340,7 @@ Public Class frmDealerPriceBookCategory
                 ' Must stay directly before the History column. Code elsewhere finds it by
                 ' position as Columns.Count - 2.
                 .Add(AddDataGridViewColumn("Dealer ID", "DealerID", 0, DataGridViewContentAlignment.NotSet, True, GridColumnType.ColumnText, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, -1, False, 0, Nothing, False))
-                .Add(AddDataGridViewColumn("History", "Details", 80, DataGridViewContentAlignment.MiddleLeft, False, GridColumnType.ColumnImage, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, -1, True, 0, Nothing, False))
+                .Add(AddDataGridViewColumn("History", "Details", 80, DataGridViewContentAlignment.MiddleLeft, False, GridColumnType.Link, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, -1, True, 0, Nothing, False))
             End With
             GridStyling(dgvDealerPriceBookCategory)
         Catch ex As Exception

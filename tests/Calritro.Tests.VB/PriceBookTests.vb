@@ -181,4 +181,35 @@ Public Class PriceBookTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' On the shipped data: Search lists the dealers with their price book category of each network, and
+    ''' each row's History column shows the link the presenter writes.
+    ''' </summary>
+    <Fact>
+    Public Sub DealerPriceBookCategory_ListsTheDealersWithTheirHistoryLink()
+        Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmDealerPriceBookCategory
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                CType(oForm.Controls.Find("btnSearch", True)(0), Button).PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Dim dgv As DataGridView = CType(oForm.Controls.Find("dgvDealerPriceBookCategory", True)(0), DataGridView)
+                Dim oRow As DataGridViewRow = dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("DealerName").Value) = "Northgate Mobiles")
+                Assert.Equal("Show", oRow.Cells("Details").FormattedValue)
+                Assert.Empty(lstShown)
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
 End Class
