@@ -6,7 +6,8 @@ Imports Calritro.View.Common
 ''' <summary>
 ''' The connection jobs' own steps on the stand-in's shipped data: a product of the sale cache
 ''' priced on a channel sale, the connection view search's look for open screens under the tabbed
-''' main window, the NEW wizard's definition for a network, the fulfilment sale's load.
+''' main window, the NEW wizard's definition for a network and its connection handed to the sale,
+''' the fulfilment sale's load.
 ''' </summary>
 <Collection("Sign-in settings")>
 Public Class ConnectionJobsTests
@@ -70,14 +71,18 @@ Public Class ConnectionJobsTests
             cSession.dsCache.Merge(dsServer.Tables(sTable))
         Next
         Try
-            Dim dsSale As New DataSet
-            Dim dtConnection As DataTable = dsSale.Tables.Add("tblConnection")
+            ' The sale's connection table as SaleOrderDataList(-1) gives it to the till.
+            Dim dtConnection As DataTable = dsServer.Tables("tblConnection").Clone()
             ' As frmNetworkSelection opens it for Network Two, whose default service provider is 1.
             Using frm As New callarel.frmSaleConectionWizardNEW(2, callarel.mCommon.ConnectionTypes.NEW_, dtConnection, New DataTable, New DataTable, New DataTable, New DataTable, New DataTable, 0, 0, 0, "", 1, False, Nothing, True, Nothing, 0, Nothing)
                 CType(Member(GetType(callarel.frmSaleConectionWizardNEW), "GetConnectionDefinitionOnNWSelection"), Reflection.MethodInfo).Invoke(frm, Nothing)
                 Assert.Equal(2, CInt(CType(Member(GetType(callarel.frmSaleConectionWizardNEW), "iConnectionDefinitionID"), Reflection.FieldInfo).GetValue(frm)))
                 Dim dsTariffs As DataSet = CType(CType(Member(GetType(callarel.frmSaleConectionWizardNEW), "GetProductsByType"), Reflection.MethodInfo).Invoke(frm, New Object() {2}), DataSet)
                 Assert.Contains("Network Two 24m tariff", dsTariffs.Tables(0).Rows.Cast(Of DataRow).Select(Function(dr) CStr(dr("Name"))))
+                ' OK hands the connection on the chosen tariff to the sale's table.
+                frm.Controls.Find("cmbTariffSearch", True)(0).Tag = New callarel.frmSaleConectionWizardNEW.Product With {.pProductID = 46}
+                CType(Member(GetType(callarel.frmSaleConectionWizardNEW), "SetConnectionData"), Reflection.MethodInfo).Invoke(frm, Nothing)
+                Assert.Equal(46, CInt(dtConnection.Rows(0)("MainTariffID")))
             End Using
         Finally
             cSession.dsCache = Nothing
