@@ -197,7 +197,7 @@ namespace CalritroServices
                 else if (method.ReturnType == typeof(DataSet))
                     // A sent DataSet comes back, unless a held table's Methods property names the method (a preview worked out from it).
                     result = sentData != null && !heldData.Tables.Cast<DataTable>().Any(held => ((held.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name))
-                        ? sentData : OfRecord(TablesNamedIn(method.Name, saved, values.Values.OfType<string>()), method.Name, values);
+                        ? WithSelect(method, sentData, saved) : OfRecord(TablesNamedIn(method.Name, saved, values.Values.OfType<string>()), method.Name, values);
                 else if (method.ReturnType == typeof(byte[]))
                     // Like a sent DataSet, one sent compressed comes back (SaveSelfBillByte's, with the numbers it was given).
                     result = Compress(sentCompressed.Count > 0 && !heldData.Tables.Cast<DataTable>().Any(held => ((held.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name))
@@ -225,6 +225,22 @@ namespace CalritroServices
             if (method.ReturnType != typeof(void)) answered.Add(result);
             answered.AddRange(parameters.Where(parameter => parameter.ParameterType.IsByRef).Select(parameter => values[parameter]));
             return Envelope(writer => pair[1].Serialize(writer, answered.ToArray()));
+        }
+
+        /// <summary>An update of one record (PurchaseOrderUpdate) answers the saved record as its subject's read of one record gives
+        /// it (PurchaseOrderSelect of the saved PurchaseOrderID): the sent tables as saved, and the read's tables the update did not send
+        /// (its tblEventAudit). Other calls answer the sent DataSet.</summary>
+        private DataSet WithSelect(MethodInfo method, DataSet sent, Dictionary<string, object> saved)
+        {
+            string subject = method.Name.EndsWith("Update") ? method.Name.Substring(0, method.Name.Length - 6) : "";
+            MethodInfo select = method.DeclaringType.GetMethods().FirstOrDefault(candidate => candidate.Name == subject + "Select" && candidate.ReturnType == typeof(DataSet)
+                                                                                              && candidate.GetParameters().Any(parameter => parameter.Name == subject + "ID"));
+            if (subject.Length == 0 || select == null || !saved.ContainsKey(subject + "ID")) return sent;
+            DataSet answer = sent.Copy();
+            var values = select.GetParameters().ToDictionary(parameter => parameter, parameter => parameter.Name == subject + "ID" ? Convert.ToInt32(saved[subject + "ID"]) : Empty(parameter.ParameterType));
+            foreach (DataTable table in OfRecord(TablesNamedIn(select.Name), select.Name, values).Tables)
+                if (!answer.Tables.Contains(table.TableName)) answer.Tables.Add(table.Copy());
+            return answer;
         }
 
         /// <summary>Checks the user name and encoded password against tblEmployee; on a match answers every held table,

@@ -114,6 +114,7 @@ Public Class StockJobsTests
                           Assert.Contains("PurchaseOrderDetailProductSearchByte", oLog.ToString())
                           Assert.Matches("PurchaseOrderUpdate dsChanges=DataSet\[PurchaseOrder\(1\),PurchaseOrderDetail\(2\),PurchaseOrderChannel\(\d+\)", oLog.ToString())
                           Assert.Contains("Successfully Updated.", lstMessages)
+                          Assert.DoesNotContain(lstMessages, Function(s) s.Contains("Object reference"))
                           Assert.Contains(Application.OpenForms.Cast(Of Form), Function(f) f.GetType().Name = "frmReportViewer")
                           For Each oViewer As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "frmReportViewer").ToList()
                               oViewer.Close()
