@@ -590,14 +590,14 @@ namespace CalritroServices
         }
 
         /// <summary>A call for one record answers, like a database, only that record's rows of each table that has its column (none
-        /// for a new record, ID -1): a value above 0 named after a subject of the method's name and ID (SaleOrderDataList's SaleOrderID), or, under a type
+        /// for a new record, ID -1 in a read of one, 0 in a load of one for its form, DespatchLoadDataNew): a value above 0 named after a subject of the method's name and ID (SaleOrderDataList's SaleOrderID), or, under a type
         /// prefix of up to three small letters, after the method's name less its last word (InvoiceList's iInvoiceID; a search's
         /// iProductID, ConnectionProductSearchByConnectionTypeAndPrepay's, names no record of it).</summary>
         private static DataSet OfRecord(DataSet answer, string methodName, Dictionary<ParameterInfo, object> values)
         {
             Func<DataTable, string> plain = table => (table.TableName.StartsWith("tbl") ? table.TableName.Substring(3) : table.TableName).TrimEnd("0123456789".ToCharArray());
             Func<ParameterInfo, bool> bareID = parameter => parameter.Name == "iID" || parameter.Name == "ID";
-            foreach (var pair in values.Where(pair => pair.Value is int id && (id > 0 || id == -1) && pair.Key.Name.EndsWith("ID")))
+            foreach (var pair in values.Where(pair => pair.Value is int id && id >= -1 && pair.Key.Name.EndsWith("ID")))
             {
                 string column = System.Text.RegularExpressions.Regex.Replace(pair.Key.Name, "^[a-z]{1,3}(?=[A-Z])", "");
                 // A bare ID (CustomerList's iID) is the record of the table the method's name begins with.
@@ -607,10 +607,13 @@ namespace CalritroServices
                 if (subject.Length == 0) continue;
                 // ID -1 is a new record in a read of one (PurchaseOrderSelect, SiteData, GetEmployee), elsewhere all of them (SupplierList).
                 if ((int)pair.Value == -1 && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*))$")) continue;
+                // ID 0 is a new record in a load of the subject's record for its form (DespatchLoadDataNew's iDespatchID; elsewhere 0 is all, TitleList).
+                bool none = (int)pair.Value == 0;
+                if (none && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "LoadData[A-Za-z]*$")) continue;
                 IEnumerable<DataTable> tables = answer.Tables.Cast<DataTable>().Where(table => table.Columns.Contains(column));
                 // Not named in the method's name, the ID still picks the rows of its own table (DealerListForSale's CustomerID: tblCustomer).
                 bool bare = column == pair.Key.Name || bareID(pair.Key);
-                if (!(bare ? methodName.Contains(subject) : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "[A-Z][a-z]*$")))
+                if (!none && !(bare ? methodName.Contains(subject) : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "[A-Z][a-z]*$")))
                 {
                     if (!bare) continue;
                     tables = tables.Where(table => plain(table) == subject);
