@@ -219,6 +219,9 @@ namespace CalritroServices
                     foreach (DataTable table in heldData.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name)
                                                                                           && table.Columns.Contains(parameter.Name) && table.Rows.Count > 0))
                         values[parameter] = Convert.ChangeType(table.Rows[0][parameter.Name], parameter.ParameterType.GetElementType());
+                // A ByRef ID of a record the call saved (SaleDespatchSaveByte's DespatchID) comes back as the server numbered it.
+                foreach (ParameterInfo parameter in parameters.Where(parameter => parameter.ParameterType == typeof(int).MakeByRefType() && saved.ContainsKey(parameter.Name)))
+                    values[parameter] = Convert.ToInt32(saved[parameter.Name]);
             }
 
             var answered = new List<object>();
@@ -607,20 +610,21 @@ namespace CalritroServices
                 if (subject.Length == 0) continue;
                 // ID -1 is a new record in a read of one (PurchaseOrderSelect, SiteData, GetEmployee), elsewhere all of them (SupplierList).
                 if ((int)pair.Value == -1 && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*))$")) continue;
-                // ID 0 is a new record in a load of the subject's record for its form (DespatchLoadDataNew's iDespatchID; elsewhere 0 is all, TitleList).
-                bool none = (int)pair.Value == 0;
-                if (none && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "LoadData[A-Za-z]*$")) continue;
+                // ID 0 is a new record in a load of the subject's record for its form (DespatchLoadDataNew's iDespatchID; elsewhere 0 is all, TitleList):
+                // none of the saved ones, only rows held under no saved ID yet (0 or below).
+                bool load = System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "LoadData[A-Za-z]*$"), none = (int)pair.Value == 0;
+                if (none && !load) continue;
                 IEnumerable<DataTable> tables = answer.Tables.Cast<DataTable>().Where(table => table.Columns.Contains(column));
                 // Not named in the method's name, the ID still picks the rows of its own table (DealerListForSale's CustomerID: tblCustomer).
                 bool bare = column == pair.Key.Name || bareID(pair.Key);
-                if (!none && !(bare ? methodName.Contains(subject) : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "[A-Z][a-z]*$")))
+                if (!load && !(bare ? methodName.Contains(subject) : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "[A-Z][a-z]*$")))
                 {
                     if (!bare) continue;
                     tables = tables.Where(table => plain(table) == subject);
                 }
                 // A new record (ID -1) is none of the held ones: its tables come with no rows.
                 foreach (DataTable table in tables.ToList())
-                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => Convert.ToString(row[column]) != pair.Value.ToString()).ToList())
+                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => none ? !row.IsNull(column) && Convert.ToInt64(row[column]) > 0 : Convert.ToString(row[column]) != pair.Value.ToString()).ToList())
                         table.Rows.Remove(row);
             }
             return answer;

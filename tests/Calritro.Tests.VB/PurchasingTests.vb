@@ -672,8 +672,8 @@ Public Class PurchasingTests
             Assert.Equal("Successfully Updated", lstMessages(1))
             Assert.Contains("SaleDespatchSaveByte", oLog.ToString())
             ' What the finalised despatch sent: one charger despatched on the sale's line, the new despatch for sale 22
-            ' completed, the sale part despatched (6), and its invoice of the one charger (10 and its VAT 2).
-            Dim dsHeld As DataSet = Common.oWS.DespatchLoadDataNew(0, 22, "D1")
+            ' completed, the sale part despatched (6), and its invoice of the one charger (10 and its VAT 2); the new despatch is the server's first.
+            Dim dsHeld As DataSet = Common.oWS.DespatchLoadDataNew(1, 22, "D1")
             Assert.Equal(1, CInt(dsHeld.Tables("tblDespatchDetail").Rows.Find(9)("QtyDespatched")))
             Assert.Equal(1, CInt(dsHeld.Tables("tblSaleOrderDetail").Rows.Find(31)("DispatchedQty")))
             Dim drDespatch() As DataRow = dsHeld.Tables("tblDespatch").Select("SaleOrderID = 22")

@@ -285,6 +285,43 @@ Public Class StockJobsTests
     End Sub
 
     <Fact>
+    Public Sub Despatch_TheNewDespatchOfAPendingSaleIsSavedUnderItsOwnNumber()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' The pending sale despatches: the sale picked.
+                          Dim oPending As Timer = WhenOpen("frmDespatchNSearchPending", Sub(f)
+                                                                                            Dim dgv As DataGridView = Member(Of DataGridView)(f, "dgvDetails")
+                                                                                            dgv.CurrentCell = dgv.Rows(0).Cells(0)
+                                                                                            dgv.Rows(0).Selected = True
+                                                                                            Member(Of Button)(f, "btnSelect").PerformClick()
+                                                                                        End Sub)
+                          Try
+                              ' As the main window's Despatch button opens it (frmMain.18).
+                              Using frm As New callarel.frmDespatchN()
+                                  frm.Show()
+                                  Application.DoEvents()
+                                  Member(Of Button)(frm, "btnNew").PerformClick()
+                                  Application.DoEvents()
+                                  ' A new despatch, not the sale's earlier one (DN51).
+                                  Assert.NotEqual("DN51", Member(Of Label)(frm, "lblDespatchReference").Text)
+                                  Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvDetails")
+                                  dgv.CurrentCell = dgv.Rows(0).Cells(0)
+                                  Member(Of Button)(frm, "btnIncreaseQty").PerformClick()
+                                  Member(Of Button)(frm, "btnIncreaseQty").PerformClick()
+                                  Member(Of Button)(frm, "btnSave").PerformClick()
+                                  Application.DoEvents()
+                              End Using
+                          Finally
+                              oPending.Dispose()
+                          End Try
+                          Assert.Contains("DespatchLoadDataNew iDespatchID=0 iSaleID=41", oLog.ToString())
+                          Assert.Contains("SaleDespatchSaveByte", oLog.ToString())
+                          Assert.Matches("DespatchLoadDataNew iDespatchID=(?!0 |51 )\d+ iSaleID=41", oLog.ToString())
+                          Assert.Contains("Successfully Updated", lstMessages)
+                          Assert.DoesNotContain(lstMessages, Function(m) m.Contains("does not belong") OrElse m.Contains("Object reference") OrElse m.Contains("no row"))
+                      End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Despatch_OpenListsSaleDespatchesAndTheOpenedOnePrintsAndShowsItsHistory()
         OnShippedData(Sub(oLog, lstMessages)
                           Dim iType As Integer = 0
