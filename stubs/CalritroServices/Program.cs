@@ -197,7 +197,7 @@ namespace CalritroServices
                 else if (method.ReturnType == typeof(DataSet))
                     // A sent DataSet comes back, unless a held table's Methods property names the method (a preview worked out from it).
                     result = sentData != null && !heldData.Tables.Cast<DataTable>().Any(held => ((held.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name))
-                        ? sentData : OfRecord(TablesNamedIn(method.Name, saved, values.Values.OfType<string>()), method.Name, values);
+                        ? WithSelect(method, sentData, saved) : OfRecord(TablesNamedIn(method.Name, saved, values.Values.OfType<string>()), method.Name, values);
                 else if (method.ReturnType == typeof(byte[]))
                     // Like a sent DataSet, one sent compressed comes back (SaveSelfBillByte's, with the numbers it was given).
                     result = Compress(sentCompressed.Count > 0 && !heldData.Tables.Cast<DataTable>().Any(held => ((held.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name))
@@ -219,12 +219,31 @@ namespace CalritroServices
                     foreach (DataTable table in heldData.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name)
                                                                                           && table.Columns.Contains(parameter.Name) && table.Rows.Count > 0))
                         values[parameter] = Convert.ChangeType(table.Rows[0][parameter.Name], parameter.ParameterType.GetElementType());
+                // A ByRef ID of a record the call saved (SaleDespatchSaveByte's DespatchID) comes back as the server numbered it.
+                foreach (ParameterInfo parameter in parameters.Where(parameter => parameter.ParameterType == typeof(int).MakeByRefType() && saved.ContainsKey(parameter.Name)))
+                    values[parameter] = Convert.ToInt32(saved[parameter.Name]);
             }
 
             var answered = new List<object>();
             if (method.ReturnType != typeof(void)) answered.Add(result);
             answered.AddRange(parameters.Where(parameter => parameter.ParameterType.IsByRef).Select(parameter => values[parameter]));
             return Envelope(writer => pair[1].Serialize(writer, answered.ToArray()));
+        }
+
+        /// <summary>An update of one record (PurchaseOrderUpdate) answers the saved record as its subject's read of one record gives
+        /// it (PurchaseOrderSelect of the saved PurchaseOrderID): the sent tables as saved, and the read's tables the update did not send
+        /// (its tblEventAudit). Other calls answer the sent DataSet.</summary>
+        private DataSet WithSelect(MethodInfo method, DataSet sent, Dictionary<string, object> saved)
+        {
+            string subject = method.Name.EndsWith("Update") ? method.Name.Substring(0, method.Name.Length - 6) : "";
+            MethodInfo select = method.DeclaringType.GetMethods().FirstOrDefault(candidate => candidate.Name == subject + "Select" && candidate.ReturnType == typeof(DataSet)
+                                                                                              && candidate.GetParameters().Any(parameter => parameter.Name == subject + "ID"));
+            if (subject.Length == 0 || select == null || !saved.ContainsKey(subject + "ID")) return sent;
+            DataSet answer = sent.Copy();
+            var values = select.GetParameters().ToDictionary(parameter => parameter, parameter => parameter.Name == subject + "ID" ? Convert.ToInt32(saved[subject + "ID"]) : Empty(parameter.ParameterType));
+            foreach (DataTable table in OfRecord(TablesNamedIn(select.Name), select.Name, values).Tables)
+                if (!answer.Tables.Contains(table.TableName)) answer.Tables.Add(table.Copy());
+            return answer;
         }
 
         /// <summary>Checks the user name and encoded password against tblEmployee; on a match answers every held table,
@@ -574,14 +593,14 @@ namespace CalritroServices
         }
 
         /// <summary>A call for one record answers, like a database, only that record's rows of each table that has its column (none
-        /// for a new record, ID -1): a value above 0 named after a subject of the method's name and ID (SaleOrderDataList's SaleOrderID), or, under a type
+        /// for a new record, ID -1 in a read of one, 0 in a load of one for its form, DespatchLoadDataNew): a value above 0 named after a subject of the method's name and ID (SaleOrderDataList's SaleOrderID), or, under a type
         /// prefix of up to three small letters, after the method's name less its last word (InvoiceList's iInvoiceID; a search's
         /// iProductID, ConnectionProductSearchByConnectionTypeAndPrepay's, names no record of it).</summary>
         private static DataSet OfRecord(DataSet answer, string methodName, Dictionary<ParameterInfo, object> values)
         {
             Func<DataTable, string> plain = table => (table.TableName.StartsWith("tbl") ? table.TableName.Substring(3) : table.TableName).TrimEnd("0123456789".ToCharArray());
             Func<ParameterInfo, bool> bareID = parameter => parameter.Name == "iID" || parameter.Name == "ID";
-            foreach (var pair in values.Where(pair => pair.Value is int id && (id > 0 || id == -1) && pair.Key.Name.EndsWith("ID")))
+            foreach (var pair in values.Where(pair => pair.Value is int id && id >= -1 && pair.Key.Name.EndsWith("ID")))
             {
                 string column = System.Text.RegularExpressions.Regex.Replace(pair.Key.Name, "^[a-z]{1,3}(?=[A-Z])", "");
                 // A bare ID (CustomerList's iID) is the record of the table the method's name begins with.
@@ -591,17 +610,21 @@ namespace CalritroServices
                 if (subject.Length == 0) continue;
                 // ID -1 is a new record in a read of one (PurchaseOrderSelect, SiteData, GetEmployee), elsewhere all of them (SupplierList).
                 if ((int)pair.Value == -1 && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*))$")) continue;
+                // ID 0 is a new record in a load of the subject's record for its form (DespatchLoadDataNew's iDespatchID; elsewhere 0 is all, TitleList):
+                // none of the saved ones, only rows held under no saved ID yet (0 or below).
+                bool load = System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "LoadData[A-Za-z]*$"), none = (int)pair.Value == 0;
+                if (none && !load) continue;
                 IEnumerable<DataTable> tables = answer.Tables.Cast<DataTable>().Where(table => table.Columns.Contains(column));
                 // Not named in the method's name, the ID still picks the rows of its own table (DealerListForSale's CustomerID: tblCustomer).
                 bool bare = column == pair.Key.Name || bareID(pair.Key);
-                if (!(bare ? methodName.Contains(subject) : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "[A-Z][a-z]*$")))
+                if (!load && !(bare ? methodName.Contains(subject) : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "[A-Z][a-z]*$")))
                 {
                     if (!bare) continue;
                     tables = tables.Where(table => plain(table) == subject);
                 }
                 // A new record (ID -1) is none of the held ones: its tables come with no rows.
                 foreach (DataTable table in tables.ToList())
-                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => Convert.ToString(row[column]) != pair.Value.ToString()).ToList())
+                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => none ? !row.IsNull(column) && Convert.ToInt64(row[column]) > 0 : Convert.ToString(row[column]) != pair.Value.ToString()).ToList())
                         table.Rows.Remove(row);
             }
             return answer;

@@ -114,6 +114,7 @@ Public Class StockJobsTests
                           Assert.Contains("PurchaseOrderDetailProductSearchByte", oLog.ToString())
                           Assert.Matches("PurchaseOrderUpdate dsChanges=DataSet\[PurchaseOrder\(1\),PurchaseOrderDetail\(2\),PurchaseOrderChannel\(\d+\)", oLog.ToString())
                           Assert.Contains("Successfully Updated.", lstMessages)
+                          Assert.DoesNotContain(lstMessages, Function(s) s.Contains("Object reference"))
                           Assert.Contains(Application.OpenForms.Cast(Of Form), Function(f) f.GetType().Name = "frmReportViewer")
                           For Each oViewer As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "frmReportViewer").ToList()
                               oViewer.Close()
@@ -280,6 +281,43 @@ Public Class StockJobsTests
                           End Using
                           Assert.Contains("ProductSiteLevelStockUpdate dsSource=DataSet[tblSite(0),tblProduct(0),tblProductSiteStockLevel(", oLog.ToString())
                           Assert.Equal({"Successfully saved."}, lstMessages)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Despatch_TheNewDespatchOfAPendingSaleIsSavedUnderItsOwnNumber()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' The pending sale despatches: the sale picked.
+                          Dim oPending As Timer = WhenOpen("frmDespatchNSearchPending", Sub(f)
+                                                                                            Dim dgv As DataGridView = Member(Of DataGridView)(f, "dgvDetails")
+                                                                                            dgv.CurrentCell = dgv.Rows(0).Cells(0)
+                                                                                            dgv.Rows(0).Selected = True
+                                                                                            Member(Of Button)(f, "btnSelect").PerformClick()
+                                                                                        End Sub)
+                          Try
+                              ' As the main window's Despatch button opens it (frmMain.18).
+                              Using frm As New callarel.frmDespatchN()
+                                  frm.Show()
+                                  Application.DoEvents()
+                                  Member(Of Button)(frm, "btnNew").PerformClick()
+                                  Application.DoEvents()
+                                  ' A new despatch, not the sale's earlier one (DN51).
+                                  Assert.NotEqual("DN51", Member(Of Label)(frm, "lblDespatchReference").Text)
+                                  Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvDetails")
+                                  dgv.CurrentCell = dgv.Rows(0).Cells(0)
+                                  Member(Of Button)(frm, "btnIncreaseQty").PerformClick()
+                                  Member(Of Button)(frm, "btnIncreaseQty").PerformClick()
+                                  Member(Of Button)(frm, "btnSave").PerformClick()
+                                  Application.DoEvents()
+                              End Using
+                          Finally
+                              oPending.Dispose()
+                          End Try
+                          Assert.Contains("DespatchLoadDataNew iDespatchID=0 iSaleID=41", oLog.ToString())
+                          Assert.Contains("SaleDespatchSaveByte", oLog.ToString())
+                          Assert.Matches("DespatchLoadDataNew iDespatchID=(?!0 |51 )\d+ iSaleID=41", oLog.ToString())
+                          Assert.Contains("Successfully Updated", lstMessages)
+                          Assert.DoesNotContain(lstMessages, Function(m) m.Contains("does not belong") OrElse m.Contains("Object reference") OrElse m.Contains("no row"))
                       End Sub)
     End Sub
 
