@@ -167,6 +167,8 @@ Public Class StockJobsTests
                                                                                        Dim dgv As DataGridView = Member(Of DataGridView)(f, "dgSTDetail")
                                                                                        CType(dgv.Rows(0).DataBoundItem, DataRowView).Row("QuantityOrdered") = 2
                                                                                        CType(dgv.Rows(1).DataBoundItem, DataRowView).Row("QuantityOrdered") = 1
+                                                                                       ' The sending site's stock shows, less what is picked.
+                                                                                       Assert.Equal(8, CInt(dgv.Rows(0).Cells("SendingSiteQtyAvailable").Value))
                                                                                        Member(Of Button)(f, "btnClose").PerformClick()
                                                                                    End Sub)
                           Try
@@ -280,6 +282,47 @@ Public Class StockJobsTests
                           End Using
                           Assert.Contains("ProductSiteLevelStockUpdate dsSource=DataSet[tblSite(0),tblProduct(0),tblProductSiteStockLevel(", oLog.ToString())
                           Assert.Equal({"Successfully saved."}, lstMessages)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProductPrice_SearchListsTheProductsPrices()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' As the main window's Product Price button opens it (frmMain.19).
+                          Using oMain As New Form, frm As New callarel.frmProductPrice()
+                              frm.SalestarOwner = oMain
+                              frm.Show()
+                              Application.DoEvents()
+                              Member(Of Button)(frm, "btnSearch").PerformClick()
+                              Application.DoEvents()
+                              Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvResults")
+                              Dim drCharger As DataGridViewRow = dgv.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("ProductCode").Value) = "CHG1")
+                              Assert.Equal(10D, CDec(drCharger.Cells("SellingPrice").Value))
+                          End Using
+                          Assert.Empty(lstMessages)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StockLists_ListTheServersRows()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' As the main window's stock buttons open them (frmMain.16, .17, .19, .20).
+                          Using frmTake As New callarel.frmStockTake(), frmBins As New callarel.frmBinBulkSetup(), frmMakers As New callarel.frmManufacturer(), _
+                                frmMove As New callarel.frmProductMovement() With {.ProductID = 7}, frmStock As New callarel.frmStockInventory()
+                              For Each frm As Form In {frmTake, frmBins, frmMakers, frmMove, frmStock}
+                                  frm.Show()
+                              Next
+                              Application.DoEvents()
+                              Member(Of Button)(frmStock, "btnSearch").PerformClick()
+                              Application.DoEvents()
+                              Dim Texts = Function(frm As Form, sGrid As String) Member(Of DataGridView)(frm, sGrid).Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell).Select(Function(c) Convert.ToString(c.FormattedValue))).ToList()
+                              Assert.Contains("Monthly count", Texts(frmTake, "dgvList"))
+                              Assert.Contains("Bin A1", Texts(frmBins, "dgvList"))
+                              Assert.Contains("Demo Devices", Texts(frmMakers, "dgvResults"))
+                              Assert.Contains("GRN91", Texts(frmMove, "dgvProductMovement"))
+                              Assert.Contains("CHG1 - Charger", Texts(frmStock, "dgvDetails"))
+                          End Using
+                          Assert.Empty(lstMessages)
                       End Sub)
     End Sub
 
