@@ -162,13 +162,13 @@ Public Class StockJobsTests
     Public Sub StockTransfer_TwoProductsAreSentToTheOtherSite()
         OnShippedData(Sub(oLog, lstMessages)
                           ' The items dialog: 2 chargers and a phone.
+                          Dim iAvailable As Integer = -1
                           Dim oItems As Timer = WhenOpen("frmStockTransferDetail", Sub(f)
                                                                                        Member(Of Button)(f, "btnSearch").PerformClick()
                                                                                        Dim dgv As DataGridView = Member(Of DataGridView)(f, "dgSTDetail")
                                                                                        CType(dgv.Rows(0).DataBoundItem, DataRowView).Row("QuantityOrdered") = 2
                                                                                        CType(dgv.Rows(1).DataBoundItem, DataRowView).Row("QuantityOrdered") = 1
-                                                                                       ' The sending site's stock shows, less what is picked.
-                                                                                       Assert.Equal(8, CInt(dgv.Rows(0).Cells("SendingSiteQtyAvailable").Value))
+                                                                                       iAvailable = Convert.ToInt32(dgv.Rows(0).Cells("SendingSiteQtyAvailable").Value)
                                                                                        Member(Of Button)(f, "btnClose").PerformClick()
                                                                                    End Sub)
                           Try
@@ -187,6 +187,8 @@ Public Class StockJobsTests
                           Finally
                               oItems.Dispose()
                           End Try
+                          ' The sending site's stock of chargers shows, less the two picked.
+                          Assert.Equal(8, iAvailable)
                           ' The new transfer is saved before its items are picked.
                           Assert.Contains("StockTransferDetailProductSearch StockTransferID=1 SendingSiteID=1 ReceivingSiteID=2", oLog.ToString())
                           Assert.Contains("StockTransferUpdate dsChanges=DataSet[StockTransferDetail(2)", oLog.ToString())
@@ -299,6 +301,28 @@ Public Class StockJobsTests
                               Dim drCharger As DataGridViewRow = dgv.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("ProductCode").Value) = "CHG1")
                               Assert.Equal(10D, CDec(drCharger.Cells("SellingPrice").Value))
                           End Using
+                          Assert.Empty(lstMessages)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProductDownload_ListsTheDPointsProductsOfTheServiceProviderTicked()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' As the main window's Product Download button opens it (frmMain.19), the company's d-point being this server.
+                          Dim bCanDownload As Boolean
+                          Using oMain As New Form, frm As New callarel.frmSynchronize(bCanDownload)
+                              Assert.True(bCanDownload)
+                              GetType(callarel.frmSynchronize).GetField("msIPAddress", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, Common.oWS.Url)
+                              frm.SalestarOwner = oMain
+                              frm.Show()
+                              Application.DoEvents()
+                              Member(Of CheckedListBox)(frm, "chlServiceProviders").SetItemChecked(0, True)
+                              Member(Of Button)(frm, "btnSearch").PerformClick()
+                              Application.DoEvents()
+                              Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvResults")
+                              Assert.Contains("CHG1", dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductCode").Value)))
+                          End Using
+                          Assert.Contains("ProductSynchronisingSearch sNameORProductCode= sSupplierIDList=1", oLog.ToString())
                           Assert.Empty(lstMessages)
                       End Sub)
     End Sub
