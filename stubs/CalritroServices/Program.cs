@@ -627,6 +627,15 @@ namespace CalritroServices
                     foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => none ? !row.IsNull(column) && Convert.ToInt64(row[column]) > 0 : Convert.ToString(row[column]) != pair.Value.ToString()).ToList())
                         table.Rows.Remove(row);
             }
+            // A list of IDs (ProductAvailabilityList's TrackableItemIDs) answers, of each table keyed by that ID (its first column), the rows listed.
+            foreach (var pair in values.Where(pair => pair.Value is int[] && pair.Key.Name.EndsWith("IDs")))
+            {
+                string column = System.Text.RegularExpressions.Regex.Replace(pair.Key.Name, "^[a-z]{1,3}(?=[A-Z])", "").TrimEnd('s');
+                var ids = ((int[])pair.Value).Select(id => id.ToString()).ToList();
+                foreach (DataTable table in answer.Tables.Cast<DataTable>().Where(table => table.Columns.Count > 0 && table.Columns[0].ColumnName == column))
+                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => !ids.Contains(Convert.ToString(row[column]))).ToList())
+                        table.Rows.Remove(row);
+            }
             return answer;
         }
 
