@@ -154,6 +154,60 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
+    ''' <summary>Self bills: Finish raises the self-bills of the dealers ticked and prints their statements.</summary>
+    <Fact>
+    Public Sub SelfBill_FinishRaisesTheSelfBillsTicked()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frm As New callarel.frmSelfBill()
+                              frm.Show()
+                              Application.DoEvents()
+                              DealersTests.Control(Of Button)(frm, "btnPrivireSelfBills").PerformClick()
+                              Application.DoEvents()
+                              ' Select All clicked: it ticks itself and every dealer listed.
+                              GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(DealersTests.Control(Of CheckBox)(frm, "chkSelect"), {EventArgs.Empty})
+                              DealersTests.Control(Of Button)(frm, "btnFineshSend").PerformClick()
+                              Application.DoEvents()
+                              Assert.Equal({"Do you want to Create Self Bills"}, lstMessages.ToArray())
+                              Assert.Contains("SaveSelfBillByte ", oLog.ToString())
+                              Assert.Contains("SelfBillCommissionStatmentDetailsRePrint ", oLog.ToString())
+                          End Using
+                      End Sub, DialogResult.Yes)
+    End Sub
+
+    ''' <summary>A received payment batch: its payment to the customer picked is validated and posted.</summary>
+    <Fact>
+    Public Sub ReceivedPaymentBatch_PostsTheValidatedPayment()
+        OnShippedData(Sub(oLog, lstMessages)
+                          cSession.PaymentMethod = New DataSet
+                          Table(cSession.PaymentMethod, "tblPaymentMethod", "PaymentMethodID", , "Name").Rows.Add(1, "Cash")
+                          Using oMain As New Form, frm As New callarel.frmReceivedPaymentBatch
+                              frm.SalestarOwner = oMain
+                              frm.Show()
+                              Application.DoEvents()
+                              DealersTests.Control(Of TextBox)(frm, "txtRefence").Text = "BATCH-1"
+                              DealersTests.Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text = "50.00"
+                              Dim dgv As DataGridView = DealersTests.Control(Of DataGridView)(frm, "dgvPayment")
+                              ' The payment's line as the customer search, opened from its reference, leaves it (Mono's grid edits no new row).
+                              Dim tblLines As DataTable = CType(dgv.DataSource, DataView).Table
+                              Dim drLine As DataRow = tblLines.NewRow()
+                              drLine("CustomerReference") = "ACME1"
+                              drLine("CustomerID") = 1
+                              drLine("CustomerName") = "Acme Ltd"
+                              drLine("Amount") = 50D
+                              tblLines.Rows.Add(drLine)
+                              frm.GetType().GetMethod("dgvPayment_RowsAdded", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {dgv, New DataGridViewRowsAddedEventArgs(0, 1)})
+                              Application.DoEvents()
+                              DealersTests.Control(Of Button)(frm, "btnValidate").PerformClick()
+                              Application.DoEvents()
+                              DealersTests.Control(Of Button)(frm, "btnPost").PerformClick()
+                              Application.DoEvents()
+                              Assert.Equal({"Payment details successfully saved."}, lstMessages.ToArray())
+                              Assert.Contains("ReceiveMakePayments ", oLog.ToString())
+                          End Using
+                          cSession.PaymentMethod = Nothing
+                      End Sub)
+    End Sub
+
     ''' <summary>The self-bill search lists the self-bills raised in the period.</summary>
     <Fact>
     Public Sub SelfbillSearch_ListsTheSelfBillsRaised()
