@@ -94,6 +94,7 @@ Public Class DealerJobsTests
                                   DealersTests.Control(Of Button)(frmSearch, "btnSelect").PerformClick()
                               End Using
                               Assert.Equal("True True False / False True", sSeen)
+                              Assert.All(lstMessages, Sub(sMessage) Assert.Equal("Do you want to save the changes?", sMessage))
                               Dim sCalls As String = oLog.ToString()
                               Assert.True(sCalls.IndexOf("DealerAllDataLoadByte miDealerID=2 ") < sCalls.IndexOf("DealerAllDataLoadByte miDealerID=1 "), sCalls)
                               Assert.True(sCalls.IndexOf("DealerAllDataLoadByte miDealerID=2 ") >= 0, sCalls)
