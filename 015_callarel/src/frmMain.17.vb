@@ -179,7 +179,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub btnManager_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnManager.Click
+    Private Sub btnManager_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnManager.Click, NaviBandManagement.Click
         Try
             Cursor = Cursors.WaitCursor
             If FormLoaded("frmManager") Then Exit Sub
