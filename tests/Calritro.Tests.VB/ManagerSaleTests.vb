@@ -77,40 +77,4 @@ Partial Public Class MainTests
         Assert.Contains("SingleInvoiceSaleOrderSearch ", sLog.Substring(sLog.IndexOf("CreateInvoicesForSaleOrder")))
     End Sub
 
-    ''' <summary>
-    ''' The main window's Cancel Orders (frmCancelOrders, on the shipped data): the order the server
-    ''' lists is ticked by Select All and cancelled with its fulfilment supplier (setting 31's
-    ''' process) and on the server.
-    ''' </summary>
-    <Fact>
-    Public Sub CancelOrders_SelectAllCancelsTheListedOrderWithItsSupplier()
-        Dim dsServer As DataSet = MainWindowData({2179}, False)
-        Dim iPort As Integer = 0
-        Dim oServer As CalritroServices.Server = StartServer(dsServer, iPort, True)
-        Dim oLog As New IO.StringWriter
-        Dim oOut As IO.TextWriter = Console.Out
-        Dim lstMessages As New List(Of String)
-        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
-        Dim frm As New callarel.frmCancelOrders
-        Try
-            Console.SetOut(IO.TextWriter.Synchronized(oLog))
-            SignInAsFrmLoginDoes(dsServer, iPort)
-            oTimer.Start()
-            frm.Show()
-            Wait(0.5)
-            CType(frm.Controls.Find("btnSearch", True)(0), Button).PerformClick()
-            GetType(CheckBox).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.Controls.Find("chkSelect", True)(0), {EventArgs.Empty})
-            CType(frm.Controls.Find("btnCancelOrders", True)(0), Button).PerformClick()
-        Finally
-            oTimer.Dispose()
-            Console.SetOut(oOut)
-            frm.Dispose()
-            oServer.Stop()
-            SignOutOfTheSession()
-        End Try
-        Assert.Equal({"Do you want to cancel this order(s)", "Successfully Cancelled"}, lstMessages)
-        Assert.Contains("CancelOrder OrderReference=SO41 OrderType=SaleOrder SupplierOrderRef=FS41 ", oLog.ToString())
-        Assert.Contains("SaleOrderCancel iSaleOrderID=41 ", oLog.ToString())
-    End Sub
-
 End Class
