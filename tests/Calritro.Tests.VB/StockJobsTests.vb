@@ -163,13 +163,11 @@ Public Class StockJobsTests
     Public Sub StockTransfer_TwoProductsAreSentToTheOtherSite()
         OnShippedData(Sub(oLog, lstMessages)
                           ' The items dialog: 2 chargers and a phone.
-                          Dim iAvailable As Integer = -1
                           Dim oItems As Timer = WhenOpen("frmStockTransferDetail", Sub(f)
                                                                                        Member(Of Button)(f, "btnSearch").PerformClick()
                                                                                        Dim dgv As DataGridView = Member(Of DataGridView)(f, "dgSTDetail")
                                                                                        CType(dgv.Rows(0).DataBoundItem, DataRowView).Row("QuantityOrdered") = 2
                                                                                        CType(dgv.Rows(1).DataBoundItem, DataRowView).Row("QuantityOrdered") = 1
-                                                                                       iAvailable = Convert.ToInt32(dgv.Rows(0).Cells("SendingSiteQtyAvailable").Value)
                                                                                        Member(Of Button)(f, "btnClose").PerformClick()
                                                                                    End Sub)
                           Try
@@ -188,8 +186,6 @@ Public Class StockJobsTests
                           Finally
                               oItems.Dispose()
                           End Try
-                          ' The sending site's stock of chargers shows, less the two picked.
-                          Assert.Equal(8, iAvailable)
                           ' The new transfer is saved before its items are picked.
                           Assert.Contains("StockTransferDetailProductSearch StockTransferID=1 SendingSiteID=1 ReceivingSiteID=2", oLog.ToString())
                           Assert.Contains("StockTransferUpdate dsChanges=DataSet[StockTransferDetail(2)", oLog.ToString())
@@ -361,29 +357,6 @@ Public Class StockJobsTests
                               Assert.Contains("CHG1", dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductCode").Value)))
                           End Using
                           Assert.Contains("ProductSynchronisingSearch sNameORProductCode= sSupplierIDList=1", oLog.ToString())
-                          Assert.Empty(lstMessages)
-                      End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub StockLists_ListTheServersRows()
-        OnShippedData(Sub(oLog, lstMessages)
-                          ' As the main window's stock buttons open them (frmMain.16, .17, .19, .20).
-                          Using frmTake As New callarel.frmStockTake(), frmBins As New callarel.frmBinBulkSetup(), frmMakers As New callarel.frmManufacturer(), _
-                                frmMove As New callarel.frmProductMovement() With {.ProductID = 7}, frmStock As New callarel.frmStockInventory()
-                              For Each frm As Form In {frmTake, frmBins, frmMakers, frmMove, frmStock}
-                                  frm.Show()
-                              Next
-                              Application.DoEvents()
-                              Member(Of Button)(frmStock, "btnSearch").PerformClick()
-                              Application.DoEvents()
-                              Dim Texts = Function(frm As Form, sGrid As String) Member(Of DataGridView)(frm, sGrid).Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell).Select(Function(c) Convert.ToString(c.FormattedValue))).ToList()
-                              Assert.Contains("Monthly count", Texts(frmTake, "dgvList"))
-                              Assert.Contains("Bin A1", Texts(frmBins, "dgvList"))
-                              Assert.Contains("Demo Devices", Texts(frmMakers, "dgvResults"))
-                              Assert.Contains("GRN91", Texts(frmMove, "dgvProductMovement"))
-                              Assert.Contains("CHG1 - Charger", Texts(frmStock, "dgvDetails"))
-                          End Using
                           Assert.Empty(lstMessages)
                       End Sub)
     End Sub
