@@ -1149,4 +1149,86 @@ Public Class TillTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Cancel Orders (as the main window's Cancel Orders button opens it, on the shipped data): the
+    ''' order the server lists is ticked by Select All and cancelled with the fulfilment supplier of
+    ''' setting 31's process and on the server.
+    ''' </summary>
+    <Fact>
+    Public Sub CancelOrders_SelectAllCancelsTheListedOrderWithItsSupplier()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of Form)(lstMessages, Sub(frm)
+                                                          End Sub, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmCancelOrders()
+                frm.Show()
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnSearch").PerformClick()
+                ' Select All clicked.
+                GetType(CheckBox).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Member(Of CheckBox)(frm, "chkSelect"), {EventArgs.Empty})
+                Member(Of Button)(frm, "btnCancelOrders").PerformClick()
+
+                Assert.Equal({"Do you want to cancel this order(s)", "Successfully Cancelled"}, lstMessages)
+                Assert.Contains("CancelOrder OrderReference=SO41 OrderType=SaleOrder SupplierOrderRef=FS41 ", oLog.ToString())
+                Assert.Contains("SaleOrderCancel iSaleOrderID=41 ", oLog.ToString())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Customer Kit Fund Adjustment (as the main window's button opens it, on the shipped data): the
+    ''' customer chosen in the customer search, the adjustment typed and saved as a kit fund credit
+    ''' note, whose reference the server answers.
+    ''' </summary>
+    <Fact>
+    Public Sub KitFundAdjustment_SavesTheAdjustmentAsACreditNoteOfTheChosenCustomer()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of callarel.frmCustomerSearchSimple)(lstMessages, Sub(frm)
+                                                                                          Member(Of TextBox)(frm, "txtName").Text = "Smith"
+                                                                                          Member(Of Button)(frm, "btnSearch").PerformClick()
+                                                                                          Dim dgvResults As DataGridView = Member(Of DataGridView)(frm, "dgvResults")
+                                                                                          dgvResults.CurrentCell = dgvResults.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("CustomerReference").Value) = "C2").Cells("CustomerReference")
+                                                                                          Member(Of Button)(frm, "btnSelect").PerformClick()
+                                                                                      End Sub)
+        Try
+            SignedIn(iPort)
+            cSession.CurrencyID = 1
+            ' The products and classes sign-in caches, the kit fund product among them.
+            Dim dsShipped As DataSet = ShippedData()
+            cSession.dsCache = ShippedList(dsShipped, "tblProduct")
+            cSession.dsCache.Tables.Add(dsShipped.Tables("tblProductClass").Copy())
+            Using frm As New callarel.frmCustomerKitFundAdjustment()
+                frm.Show()
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnCustomerSearch").PerformClick()
+                Dim txtAdjustment As Control = Member(Of Control)(frm, "txtKitFundAdjustment")
+                txtAdjustment.Text = "25.00"
+                GetType(callarel.frmCustomerKitFundAdjustment).GetMethod("txtKitFundAdjustment_Leave", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {txtAdjustment, EventArgs.Empty})
+                Member(Of Button)(frm, "btnSave").PerformClick()
+
+                Assert.Equal({"Successfully saved."}, lstMessages)
+                Assert.Contains("KitFundCreditNoteSave KitFund=DataSet[tblKitFundCreditNote(1)]", oLog.ToString())
+                Assert.Contains("CustomerKitFundSummary CustomerID=2 ", oLog.ToString())
+                Assert.Equal("KCN1", Member(Of Label)(frm, "lblReference").Text)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class
