@@ -124,9 +124,9 @@ Partial Public Class frmRetailNew
 
             ' isFromGrids chooses which ShowConnectionWizardScreen overload is called. Each
             ' overload takes a different set of tariff and handset values.
-            If bShwConnectionWizard = True And isFromGrids = False Then
+            If bShwConnectionWizard = 1 And isFromGrids = False Then
                 ShowConnectionWizardScreen(iConnDefinitionID, dTariffPrice, dTariffCashBack, iSelectedProductIDss, dHandsetPrice, iTrackableItemIDss, dSIMPrice, mstrSIMNoz, mdsNonConnectableTrackableItems, dsDeals, Nothing, False, Nothing, False)
-            ElseIf bShwConnectionWizard = True And isFromGrids = True Then
+            ElseIf bShwConnectionWizard = 1 And isFromGrids = True Then
                 ShowConnectionWizardScreen(True, iConnDefinitionID, dTariffCommission, dTariffPrice, dTariffCashBack, dTariffNonStaffCommission, iSelectedProductIDss, dHandsetCommission, dHandsetPrice, iTrackableItemIDss, Nothing, False, Nothing)
             End If
             If isFromUpgradeEligibility Then

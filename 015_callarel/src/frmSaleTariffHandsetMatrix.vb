@@ -41,7 +41,7 @@ Public Class frmSaleTariffHandsetMatrix
     Public Property TariffCashBack As Decimal
     Public Property HandsetPrice As Decimal
     Public Property SIMPrice As Decimal
-    Public Property SIMSerialNumber As String = ""
+    Public Property SIMSerialNumber As String
     Public Property NonConnectableTrackableItem As DataSet
 
     ''' <summary>The network whose deals and matrix are listed; setting it lists them again.</summary>
