@@ -605,7 +605,6 @@ Partial Public Class frmRepairOrder
         Me.dgvSummary.Size = New System.Drawing.Size(440, 150)
         Me.dgvSummary.AllowUserToAddRows = False
         Me.dgvSummary.AllowUserToDeleteRows = False
-        Me.dgvSummary.ReadOnly = True
         Me.dgvSummary.RowHeadersVisible = False
         Me.dgvSummary.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         '

@@ -122,6 +122,8 @@ Public Class frmCustomerSearchSimple
                 CallByName(oOwner, "SelectedCustOrDealer", CallType.Let, drCustomer)
             Case "frmContra", "frmCustomerCashBack", "frmCustomerCall", "frmSettleStandedInvoice"
                 CallByName(oOwner, "Customer", CallType.Let, drCustomer)
+            Case "frmRepairOrder"
+                CallByName(oOwner, "CustomerID", CallType.Let, CInt(drCustomer("CustomerID")))
             Case Else
                 CallByName(oOwner, "SaleCustomer", CallType.Let, drCustomer)
         End Select

@@ -186,9 +186,9 @@ Partial Public Class frmSaleConnectionWizardEE
                 dsTariff.Tables(0).Rows.InsertAt(drNew, 0)
 
                 ' When editing a connection whose ConnectionTypeID is not 2, the tariff and
-                ' service results stored on that connection row are reused. A missing row throws
-                ' and ends in the message box below.
-                If (bIsEditConnection = True AndAlso iConnectionTypeID <> 2) Then
+                ' service results stored on that connection row are reused (a connection read from
+                ' the server holds none). A missing row throws and ends in the message box below.
+                If (bIsEditConnection = True AndAlso iConnectionTypeID <> 2 AndAlso dtConnection.Columns.Contains("ResultedTariffs")) Then
                     dtTariffPub = CType(dtConnection.Select("ConnectionID =" & iConnectionID)(0)("ResultedTariffs"), DataTable)
                     pubResultTariff = CType(dtConnection.Select("ConnectionID =" & iConnectionID)(0)("ResultedTariffsList"), List(Of Calritro.View.Common.wsNetworkIntegration.PricePlan))
                     listDictionaryServiceOption = CType(dtConnection.Select("ConnectionID =" & iConnectionID)(0)("ResultedServices"), Dictionary(Of String, List(Of Calritro.View.Common.wsNetworkIntegration.ServiceOption)))

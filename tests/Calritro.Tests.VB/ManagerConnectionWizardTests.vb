@@ -17,13 +17,13 @@ Partial Public Class MainTests
     <Fact>
     Public Sub SuspendedConnections_FinishingTheWizardSavesTheOrdersConnection()
         Dim sLog As String = Nothing, tblListed As DataTable = Nothing
-        Dim lstScreens As New List(Of String)
+        Dim lstScreens As New List(Of String), lstMessages As List(Of String)
         ' The main window's sign-in load leaves the customer fields the company makes mandatory (none).
         cSession.CustomerMandetoryFields = New DataSet
         cSession.CustomerMandetoryFields.Tables.Add("tblCustomerMandatoryField").Columns.Add("CustomerMandatoryFieldID", GetType(Integer))
         cSession.CustomerMandetoryFields.Tables(0).Columns.Add("bIsMandatory", GetType(Boolean))
         Try
-            ListOnManagerState(45, "btnConnectionWizard", sLog, tblListed, lstScreens,
+            lstMessages = ListOnManagerState(45, "btnConnectionWizard", sLog, tblListed, lstScreens,
                                Sub(oForm)
                                    ' The user answers the customer's marketing question (Mono's combo shows no stored
                                    ' answer: its SelectedValue finds no text value by a number) and clicks OK.
@@ -35,6 +35,8 @@ Partial Public Class MainTests
             cSession.CustomerMandetoryFields = Nothing
         End Try
         Assert.Equal({"frmCallCentreConnectionWizard"}, lstScreens)
+        ' The connection read from the server holds no tariff results of an earlier wizard.
+        Assert.DoesNotContain(lstMessages, Function(sMessage) sMessage.Contains("ResultedTariffs"))
         Assert.Contains("CustomerSave dsChanges=DataSet[tblCustomer(1),", sLog)
         Assert.Contains("SaleOrderSave dsChanges=DataSet[tblConnection(1),", sLog)
         Assert.DoesNotContain("fault", sLog)

@@ -244,6 +244,57 @@ Public Class RepairTests
     End Sub
 
     ''' <summary>
+    ''' A new order on the main window's Repair Order screen (callarel's): the customer found by
+    ''' company in the customer search is taken as the order's customer, and once the phone sold to
+    ''' them is scanned the order offers its charges (Add more charges).
+    ''' </summary>
+    <Fact>
+    Public Sub RepairOrder_NewOrderTakesTheSearchedCustomerAndOffersItsCharges()
+        Dim dsServer As New DataSet
+        Table(dsServer, "tblCustomerSearch", "CustomerID,CustomerTypeID", "CustomerReference,OrganisationName").Rows.Add(9, 2, "C9", "Acme Ltd")
+        Dim sDataFile As String = ServerData(dsServer)
+        SignedIn()
+        Dim oLog As New StringWriter
+        Dim oOut As TextWriter = Console.Out
+        Console.SetOut(TextWriter.Synchronized(oLog))
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        ' The customer search: the company is searched, and the customer found taken.
+        Dim oPicker As New Timer With {.Interval = 150}
+        AddHandler oPicker.Tick, Sub()
+                                     Dim frmSearch As callarel.frmCustomerSearchSimple = System.Windows.Forms.Application.OpenForms.OfType(Of callarel.frmCustomerSearchSimple)().FirstOrDefault()
+                                     If frmSearch Is Nothing OrElse Not frmSearch.Visible Then Exit Sub
+                                     oPicker.Stop()
+                                     frmSearch.Controls.Find("txtCompany", True)(0).Text = "Acme"
+                                     CType(frmSearch.Controls.Find("btnSearch", True)(0), Button).PerformClick()
+                                     CType(frmSearch.Controls.Find("btnSelect", True)(0), Button).PerformClick()
+                                 End Sub
+        Try
+            Using oForm As New callarel.frmRepairOrder
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                oPicker.Start()
+                oForm.lnklblCustomer_LinkClicked(Member(Of LinkLabel)(oForm, "lnklblCustomer"), Nothing)
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Equal(9, oForm.CustomerID)
+                Assert.Equal("Acme Ltd", Member(Of LinkLabel)(oForm, "lnklblCustomer").Text)
+                Scan(oForm.txtScanItem, SoldSerial)
+                Assert.True(Member(Of Button)(oForm, "btnAddMoreCharges").Enabled)
+                Assert.Empty(lstShown)
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oPicker.Stop()
+            oServer.Stop()
+            Console.SetOut(oOut)
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The customer waiting on a repair takes a loan phone from the shop floor and a replacement
     ''' phone from stock, each by scanning its serial in its stage; the order is saved with both and
     ''' with the charges of the exchange (the original returned, the replacement sold).
