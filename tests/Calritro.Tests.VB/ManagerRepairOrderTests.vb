@@ -39,6 +39,24 @@ Partial Public Class MainTests
     End Sub
 
     ''' <summary>
+    ''' Dealer approval: rejecting a listed dealer takes the reason in the rejection screen and sends
+    ''' it with the dealer's ID, and tells the outcome.
+    ''' </summary>
+    <Fact>
+    Public Sub DealerApproval_RejectingAListedDealerSendsTheReason()
+        Dim sLog As String = Nothing
+        Dim lstForms As New List(Of String)
+        Dim lstMessages As List(Of String) = ClickAfterSearchOnManagerState(52, "ButtonSearch26", "ButtonDealer3", sLog, lstForms, "", Nothing,
+                                                                             Sub(frm As Form)
+                                                                                 frm.Controls.Find("txtReason", True)(0).Text = "Incomplete trading details"
+                                                                                 Press(frm, "btnSave")
+                                                                             End Sub)
+        Assert.Equal({"frmRejectionReason"}, lstForms)
+        Assert.Contains("UpdateRejectedDealer DealerID=1 Reason=Incomplete trading details ", sLog)
+        Assert.Equal({"Dealer rejected successfully!"}, lstMessages)
+    End Sub
+
+    ''' <summary>
     ''' Repair in progress: the ticked item's repair order RO101 opens in callarel's repair order; a
     ''' screen repair charge is added from the repair charge search and the order is checked out with
     ''' its cash payment taken in the payment screen.
