@@ -133,8 +133,9 @@ Partial Public Class frmGlobalPurchaseOrder
                         Dim sSupplier As Integer = IIf(System.DBNull.Value.Equals(dgvDetails.Rows(e.RowIndex).Cells("SupplierID").Value), False, dgvDetails.Rows(e.RowIndex).Cells("SupplierID").Value)
                         For Each gridrow As DataGridViewRow In dgvDetails.Rows
                             ' The displayed text is compared with the id string. Under Option
-                            ' Compare Text this comparison ignores case.
-                            If gridrow.Cells("SupplierID").FormattedValue = sSupplier.ToString Then
+                            ' Compare Text this comparison ignores case. A cell already holding the
+                            ' value is left (Mono raises CellValueChanged for an unchanged value too).
+                            If gridrow.Cells("SupplierID").FormattedValue = sSupplier.ToString AndAlso Not Object.Equals(gridrow.Cells("chkExcludeVAT").Value, bValue) Then
                                 gridrow.Cells("chkExcludeVAT").Value = bValue
                             End If
                         Next
