@@ -11,7 +11,7 @@ Imports Calritro.View.Common
 Public Class StockJobsTests
 
     ''' <summary>Runs the job on the shipped data with each message box answered Yes; hands it the call log and the messages.</summary>
-    Private Shared Sub OnShippedData(ByVal oJob As Action(Of StringWriter, List(Of String)))
+    Friend Shared Sub OnShippedData(ByVal oJob As Action(Of StringWriter, List(Of String)))
         Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
