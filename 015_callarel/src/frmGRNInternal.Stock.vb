@@ -1126,11 +1126,15 @@ Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventA
       dr("UpdatedEmployeeID") = cSession.LogedInEmployeeID
       dr("DateReceived") = Now
       dr("bComplete") = False
+      dr("SiteName") = cSession.LogedInSiteName
+      dr("EmployeeName") = cSession.UserName
+      dr("StatusID1") = 0
       dt.Rows.Add(dr)
       SetReleventLableNames()
       lblReceivedAt.Tag = cSession.LogedInSiteID
       ReceivingSite = cSession.LogedInSiteID
       lblDespatchRef.Tag = iDespatchID
+      lblPO.Tag = iDespatchID
       lblEmployee.Tag = cSession.LogedInEmployeeID
       dtpReceived.Value = Now
       LoadDespatchDetail()

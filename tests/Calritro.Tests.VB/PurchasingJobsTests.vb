@@ -1,6 +1,7 @@
 Option Compare Text
 
 Imports System.Reflection
+Imports Calritro.View.Common
 
 ''' <summary>
 ''' The purchasing jobs as the main window opens them, on the stand-in's shipped data, signed in as frmLogin leaves the session.
@@ -29,6 +30,44 @@ Public Class PurchasingJobsTests
                                          Assert.Contains("GlobalPurchaseOrderScanItemDetailList ProductBarCode=CHG1", oLog.ToString())
                                          Assert.Contains("GlobalPurchaseOrderpdate dsGlobalPo=DataSet[PurchaseOrder(1),PurchaseOrderDetail(1),", oLog.ToString())
                                          Assert.DoesNotContain(lstMessages, Function(s) s.Contains("not found") OrElse s.Contains("overflow") OrElse s.Contains("does not belong"))
+                                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GRNInternal_TheTransferDespatchedToThisSiteIsReceivedAndCompleted()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         ' The outstanding deliveries: the stock transfer's despatch DSP81 picked.
+                                         Dim oPick As Timer = WhenOpen("frmOutstandingDeliveries", Sub(f)
+                                                                                                       Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                                       Dim dgv As DataGridView = Member(Of DataGridView)(f, "dgvDetails")
+                                                                                                       dgv.CurrentCell = dgv.Rows(1).Cells(0)
+                                                                                                       Member(Of Button)(f, "btnReceive").PerformClick()
+                                                                                                   End Sub)
+                                         ' The signed-in site's name, as frmLogin keeps it.
+                                         cSession.LogedInSiteName = "Head Office"
+                                         Try
+                                             ' As the main window's Receive button opens it (frmMain.18); an internal delivery opens the internal receipt.
+                                             Dim frm As New callarel.frmGRN(False)
+                                             frm.Show()
+                                             Application.DoEvents()
+                                             Member(Of ToolStripSplitButton)(frm, "tssbNew").PerformButtonClick()
+                                             Application.DoEvents()
+                                         Finally
+                                             oPick.Dispose()
+                                         End Try
+                                         Using frmInternal As Form = Application.OpenForms.Cast(Of Form).Single(Function(f) f.GetType().Name = "frmGRNInternal")
+                                             Dim dgv As DataGridView = Member(Of DataGridView)(frmInternal, "dgvDetails")
+                                             Assert.Equal("CHG1", CStr(dgv.Rows(0).Cells("ProductCode").Value))
+                                             CType(dgv.Rows(0).DataBoundItem, DataRowView).Row("QTYReceived") = 3
+                                             Member(Of TextBox)(frmInternal, "txtDeliveryRef").Text = "DSP81"
+                                             Member(Of Button)(frmInternal, "btnStatusFinalise").PerformClick()
+                                             Application.DoEvents()
+                                         End Using
+                                         cSession.LogedInSiteName = Nothing
+                                         Assert.Contains("DespatchProductListforGRN iDespathID=81", oLog.ToString())
+                                         Assert.Contains("InternalGRNSave dsChanges=DataSet[tblGRN(1)]", oLog.ToString())
+                                         Assert.Contains("GRN successfully updated.", lstMessages)
+                                         Assert.DoesNotContain(lstMessages, Function(s) s.Contains("valid Purchase Order") OrElse s.Contains("does not belong") OrElse s.Contains("DBNull"))
                                      End Sub)
     End Sub
 
