@@ -39,18 +39,18 @@ Public Class PurchasingJobsTests
                                          ' The outstanding deliveries: the stock transfer's despatch DSP81 picked.
                                          Dim oPick As Timer = WhenOpen("frmOutstandingDeliveries", Sub(f)
                                                                                                        Member(Of Button)(f, "btnSearch").PerformClick()
-                                                                                                       Dim dgv As DataGridView = Member(Of DataGridView)(f, "dgvDetails")
-                                                                                                       dgv.CurrentCell = dgv.Rows(1).Cells(0)
+                                                                                                       With Member(Of DataGridView)(f, "dgvDetails")
+                                                                                                           .CurrentCell = .Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(0).Value) = "DSP81").Cells(0)
+                                                                                                       End With
                                                                                                        Member(Of Button)(f, "btnReceive").PerformClick()
                                                                                                    End Sub)
                                          ' The signed-in site's name, as frmLogin keeps it.
                                          cSession.LogedInSiteName = "Head Office"
                                          Try
                                              ' As the main window's Receive button opens it (frmMain.18); an internal delivery opens the internal receipt.
-                                             Dim frm As New callarel.frmGRN(False)
-                                             frm.Show()
-                                             Application.DoEvents()
-                                             Member(Of ToolStripSplitButton)(frm, "tssbNew").PerformButtonClick()
+                                             Dim frmReceive As Form = New callarel.frmGRN(False)
+                                             frmReceive.Show()
+                                             Member(Of ToolStripSplitButton)(frmReceive, "tssbNew").PerformButtonClick()
                                              Application.DoEvents()
                                          Finally
                                              oPick.Dispose()
@@ -64,8 +64,8 @@ Public Class PurchasingJobsTests
                                              Application.DoEvents()
                                          End Using
                                          cSession.LogedInSiteName = Nothing
-                                         Assert.Contains("DespatchProductListforGRN iDespathID=81", oLog.ToString())
-                                         Assert.Contains("InternalGRNSave dsChanges=DataSet[tblGRN(1)]", oLog.ToString())
+                                         ' The despatch's lines read, then the receipt sent with its header.
+                                         Assert.Matches("DespatchProductListforGRN iDespathID=81[\s\S]*InternalGRNSave dsChanges=DataSet\[tblGRN\(1\)\]", oLog.ToString())
                                          Assert.Contains("GRN successfully updated.", lstMessages)
                                          Assert.DoesNotContain(lstMessages, Function(s) s.Contains("valid Purchase Order") OrElse s.Contains("does not belong") OrElse s.Contains("DBNull"))
                                      End Sub)
