@@ -29,7 +29,8 @@ Public Class PurchasingJobsTests
                                          End Using
                                          Assert.Contains("GlobalPurchaseOrderScanItemDetailList ProductBarCode=CHG1", oLog.ToString())
                                          Assert.Contains("GlobalPurchaseOrderpdate dsGlobalPo=DataSet[PurchaseOrder(1),PurchaseOrderDetail(1),", oLog.ToString())
-                                         Assert.DoesNotContain(lstMessages, Function(s) s.Contains("not found") OrElse s.Contains("overflow") OrElse s.Contains("does not belong"))
+                                         ' The approval asked for the order over the limit, and no error box.
+                                         Assert.Equal({"One or more purchase order(s) over limit, Do you want to approve ?"}, lstMessages.ToArray())
                                      End Sub)
     End Sub
 
@@ -66,8 +67,37 @@ Public Class PurchasingJobsTests
                                          cSession.LogedInSiteName = Nothing
                                          ' The despatch's lines read, then the receipt sent with its header.
                                          Assert.Matches("DespatchProductListforGRN iDespathID=81[\s\S]*InternalGRNSave dsChanges=DataSet\[tblGRN\(1\)\]", oLog.ToString())
-                                         Assert.Contains("GRN successfully updated.", lstMessages)
-                                         Assert.DoesNotContain(lstMessages, Function(s) s.Contains("valid Purchase Order") OrElse s.Contains("does not belong") OrElse s.Contains("DBNull"))
+                                         ' The question and the success alone: no error box on the way.
+                                         Assert.Equal(2, lstMessages.Count)
+                                         Assert.Equal("GRN successfully updated.", lstMessages.Last())
+                                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HeadOfficeReturn_TwoChargersOfTheReturnPoolAreSentToTheOtherSite()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         ' The items dialog: two of the three chargers in the return pool, then closed.
+                                         Dim oItems As Timer = WhenOpen("frmHeadOfficeReturnDetail", Sub(f)
+                                                                                                         Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                                         CType(Member(Of DataGridView)(f, "dgSRDetail").Rows(0).DataBoundItem, DataRowView).Row("Quantity") = 2
+                                                                                                         f.Close()
+                                                                                                     End Sub)
+                                         Try
+                                             ' As the main window's HO Return button opens it (frmMain.16): New, the other site, its items, Save.
+                                             Using frm As New callarel.frmHeadOfficeReturn()
+                                                 frm.Show()
+                                                 Member(Of Button)(frm, "btnNew").PerformClick()
+                                                 Member(Of ComboBox)(frm, "cmbReceivingSite").SelectedValue = 2
+                                                 For Each sButton As String In {"btnSelectItems", "btnSave"}
+                                                     Member(Of Button)(frm, sButton).PerformClick()
+                                                 Next
+                                             End Using
+                                         Finally
+                                             oItems.Dispose()
+                                         End Try
+                                         ' The pool searched, then the return sent with its line and the line's item.
+                                         Assert.Matches("HeadOfficeReturnDetailProductSearch[\s\S]*HeadOfficeReturnUpdate dsChanges=DataSet\[[^\]]*tblHeadOfficeReturnDetail\(1\),tblHeadOfficeReturnItem\(1\)", oLog.ToString())
+                                         Assert.Equal({"Stock Return Note successfully updated"}, lstMessages.ToArray())
                                      End Sub)
     End Sub
 
