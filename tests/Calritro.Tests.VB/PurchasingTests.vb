@@ -836,4 +836,30 @@ Public Class PurchasingTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub DespatchDetailsExport_TheFileHoldsTheHeaderAndEachDespatchFound()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "despatch-details-" & Guid.NewGuid().ToString("N") & ".csv")
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         Dim oSave As Timer = SaveAs(sFile)
+                                         Try
+                                             ' As the main window's Export Despatch Details button opens it (frmMain.17).
+                                             Using frm As New callarel.frmDespatchDetailsExport()
+                                                 frm.Show()
+                                                 Member(Of Button)(frm, "btnSearch").PerformClick()
+                                                 Assert.Equal("[1] despatches were found.", Member(Of Label)(frm, "lblRecordDisplay").Text)
+                                                 Member(Of Button)(frm, "btnExport").PerformClick()
+                                             End Using
+                                         Finally
+                                             oSave.Dispose()
+                                         End Try
+                                         Assert.Contains("CouriorTrackingNumbrsExportSearch", oLog.ToString())
+                                         Assert.Equal({"Successfully Exported"}, lstMessages.ToArray())
+                                     End Sub)
+        Try
+            Assert.Equal({"Despatch Reference,Sale Order Reference,Courier,Tracking Number,Despatch Date", "DN51,SO41,Courier,TRK1,14/12/2026"}, File.ReadAllLines(sFile))
+        Finally
+            File.Delete(sFile)
+        End Try
+    End Sub
+
 End Class
