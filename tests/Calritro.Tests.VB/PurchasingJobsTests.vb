@@ -1,0 +1,104 @@
+Option Compare Text
+
+Imports System.Reflection
+Imports Calritro.View.Common
+
+''' <summary>
+''' The purchasing jobs as the main window opens them, on the stand-in's shipped data, signed in as frmLogin leaves the session.
+''' </summary>
+Public Class PurchasingJobsTests
+
+    <Fact>
+    Public Sub GeneratePO_AScannedProductIsOrderedForEachSiteOfItsSuggestion()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         ' As the main window's Generate PO button opens it (frmMain.18).
+                                         Using frm As New callarel.frmGlobalPurchaseOrder()
+                                             frm.Show()
+                                             Application.DoEvents()
+                                             Member(Of TextBox)(frm, "txtScanItem").Text = "CHG1"
+                                             ' The scanner's Enter.
+                                             frm.GetType().GetMethod("txtScanItem_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {frm, New KeyEventArgs(Keys.Enter)})
+                                             Application.DoEvents()
+                                             ' The charger's row and its site's row, 5 suggested at 4.00.
+                                             Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvDetails")
+                                             Assert.Equal(2, dgv.Rows.Count)
+                                             Assert.Equal("CHG1", CStr(dgv.Rows(0).Cells("ProductCode").Value))
+                                             Assert.Equal(5, CInt(dgv.Rows(0).Cells("PurchaseQty").Value))
+                                             Member(Of Button)(frm, "btnGeneratePO").PerformClick()
+                                             Application.DoEvents()
+                                         End Using
+                                         Assert.Contains("GlobalPurchaseOrderScanItemDetailList ProductBarCode=CHG1", oLog.ToString())
+                                         Assert.Contains("GlobalPurchaseOrderpdate dsGlobalPo=DataSet[PurchaseOrder(1),PurchaseOrderDetail(1),", oLog.ToString())
+                                         ' The approval asked for the order over the limit, and no error box.
+                                         Assert.Equal({"One or more purchase order(s) over limit, Do you want to approve ?"}, lstMessages.ToArray())
+                                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GRNInternal_TheTransferDespatchedToThisSiteIsReceivedAndCompleted()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         ' The outstanding deliveries: the stock transfer's despatch DSP81 picked.
+                                         Dim oPick As Timer = WhenOpen("frmOutstandingDeliveries", Sub(f)
+                                                                                                       Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                                       With Member(Of DataGridView)(f, "dgvDetails")
+                                                                                                           .CurrentCell = .Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(0).Value) = "DSP81").Cells(0)
+                                                                                                       End With
+                                                                                                       Member(Of Button)(f, "btnReceive").PerformClick()
+                                                                                                   End Sub)
+                                         ' The signed-in site's name, as frmLogin keeps it.
+                                         cSession.LogedInSiteName = "Head Office"
+                                         Try
+                                             ' As the main window's Receive button opens it (frmMain.18); an internal delivery opens the internal receipt.
+                                             Dim frmReceive As Form = New callarel.frmGRN(False)
+                                             frmReceive.Show()
+                                             Member(Of ToolStripSplitButton)(frmReceive, "tssbNew").PerformButtonClick()
+                                             Application.DoEvents()
+                                         Finally
+                                             oPick.Dispose()
+                                         End Try
+                                         Using frmInternal As Form = Application.OpenForms.Cast(Of Form).Single(Function(f) f.GetType().Name = "frmGRNInternal")
+                                             Dim dgv As DataGridView = Member(Of DataGridView)(frmInternal, "dgvDetails")
+                                             Assert.Equal("CHG1", CStr(dgv.Rows(0).Cells("ProductCode").Value))
+                                             CType(dgv.Rows(0).DataBoundItem, DataRowView).Row("QTYReceived") = 3
+                                             Member(Of TextBox)(frmInternal, "txtDeliveryRef").Text = "DSP81"
+                                             Member(Of Button)(frmInternal, "btnStatusFinalise").PerformClick()
+                                             Application.DoEvents()
+                                         End Using
+                                         cSession.LogedInSiteName = Nothing
+                                         ' The despatch's lines read, then the receipt sent with its header.
+                                         Assert.Matches("DespatchProductListforGRN iDespathID=81[\s\S]*InternalGRNSave dsChanges=DataSet\[tblGRN\(1\)\]", oLog.ToString())
+                                         ' The question and the success alone: no error box on the way.
+                                         Assert.Equal(2, lstMessages.Count)
+                                         Assert.Equal("GRN successfully updated.", lstMessages.Last())
+                                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HeadOfficeReturn_TwoChargersOfTheReturnPoolAreSentToTheOtherSite()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         ' The items dialog: two of the three chargers in the return pool, then closed.
+                                         Dim oItems As Timer = WhenOpen("frmHeadOfficeReturnDetail", Sub(f)
+                                                                                                         Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                                         CType(Member(Of DataGridView)(f, "dgSRDetail").Rows(0).DataBoundItem, DataRowView).Row("Quantity") = 2
+                                                                                                         f.Close()
+                                                                                                     End Sub)
+                                         Try
+                                             ' As the main window's HO Return button opens it (frmMain.16): New, the other site, its items, Save.
+                                             Using frm As New callarel.frmHeadOfficeReturn()
+                                                 frm.Show()
+                                                 Member(Of Button)(frm, "btnNew").PerformClick()
+                                                 Member(Of ComboBox)(frm, "cmbReceivingSite").SelectedValue = 2
+                                                 For Each sButton As String In {"btnSelectItems", "btnSave"}
+                                                     Member(Of Button)(frm, sButton).PerformClick()
+                                                 Next
+                                             End Using
+                                         Finally
+                                             oItems.Dispose()
+                                         End Try
+                                         ' The pool searched, then the return sent with its line and the line's item.
+                                         Assert.Matches("HeadOfficeReturnDetailProductSearch[\s\S]*HeadOfficeReturnUpdate dsChanges=DataSet\[[^\]]*tblHeadOfficeReturnDetail\(1\),tblHeadOfficeReturnItem\(1\)", oLog.ToString())
+                                         Assert.Equal({"Stock Return Note successfully updated"}, lstMessages.ToArray())
+                                     End Sub)
+    End Sub
+
+End Class
