@@ -95,8 +95,8 @@ Public Class frmStockTakeRequest
                 ' The placeholder row and rows missing a site or user are skipped, so each saved
                 ' row has both.
                 If Not dgr.Cells(0).Value Is Nothing AndAlso Not dgr.Cells(1).Value Is Nothing Then
-                    drStockTakeRequestSiteUser("SiteID") = dgr.Cells(0).Value
-                    drStockTakeRequestSiteUser("UserID") = dgr.Cells(1).Value
+                    drStockTakeRequestSiteUser("SiteID") = CellID(dgr.Cells(0))
+                    drStockTakeRequestSiteUser("UserID") = CellID(dgr.Cells(1))
                     drStockTakeRequestSiteUser("CreatedDate") = Date.Now.ToShortDateString
                     drStockTakeRequestSiteUser("UpdatedDate") = DBNull.Value
                     drStockTakeRequestSiteUser("CreatedEmployeeID") = cSession.LogedInEmployeeID
@@ -323,7 +323,7 @@ Public Class frmStockTakeRequest
                                 Dim dgr As DataGridViewRow
                                 For Each dgr In dgvSiteUser.Rows
                                     If dgr IsNot dgvSiteUser.CurrentRow Then
-                                        If iSiteID = dgr.Cells(0).Value Then
+                                        If iSiteID = CellID(dgr.Cells(0)) Then
                                             Call mCommon.MsgBox("You have already selected this site.", MsgBoxStyle.Information, "calritro connect")
                                             combo.SelectedIndex = -1
                                             Exit Sub
@@ -345,7 +345,7 @@ Public Class frmStockTakeRequest
                 If siteSame Then
                     Dim dgr As DataGridViewRow
                     For Each dgr In dgvSiteUser.Rows
-                        If iSiteID = dgr.Cells(0).Value Then
+                        If iSiteID = CellID(dgr.Cells(0)) Then
                             Call mCommon.MsgBox("You have already selected this site.", MsgBoxStyle.Information, "calritro connect")
                             combo.SelectedIndex = -1
                             Exit Sub
@@ -423,4 +423,20 @@ Public Class frmStockTakeRequest
     Private Sub dgvSiteUser_CellEndEdit(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvSiteUser.CellEndEdit
 
     End Sub
+    ''' <summary>
+    ''' The ID a site or user cell holds. Under Mono a combo cell keeps the name shown as its
+    ''' value: the ID of that name in its list (the site column's, or the user cell's own) is
+    ''' given, as .NET's combo cell holds it.
+    ''' </summary>
+    Private Function CellID(ByVal cell As DataGridViewCell) As Object
+        Dim cbc As DataGridViewComboBoxCell = CType(cell, DataGridViewComboBoxCell)
+        If Not TypeOf cbc.Value Is String Then Return cbc.Value
+        Dim col As DataGridViewComboBoxColumn = CType(cbc.OwningColumn, DataGridViewComboBoxColumn)
+        Dim oSource As Object = If(cbc.DataSource, col.DataSource)
+        Dim dv As DataView = If(TypeOf oSource Is DataTable, CType(oSource, DataTable).DefaultView, CType(oSource, DataView))
+        For Each drv As DataRowView In dv
+            If drv(If(cbc.DisplayMember = "", col.DisplayMember, cbc.DisplayMember)).ToString = cbc.Value Then Return drv(If(cbc.ValueMember = "", col.ValueMember, cbc.ValueMember))
+        Next
+        Return cbc.Value
+    End Function
 End Class

@@ -74,6 +74,12 @@ namespace CalritroServices
 
         public void Start(int port)
         {
+            // Addresses the data holds for this machine (127.0.0.1:8731, the default port) are the stand-in's own: they follow its port.
+            foreach (DataTable table in heldData.Tables)
+                foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(c => c.DataType == typeof(string)))
+                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(r => r[column].ToString().Contains("127.0.0.1:8731")))
+                        row[column] = row[column].ToString().Replace("127.0.0.1:8731", "127.0.0.1:" + port);
+            heldData.AcceptChanges();
             listener = new HttpListener();
             listener.Prefixes.Add("http://127.0.0.1:" + port + "/");
             listener.Start();

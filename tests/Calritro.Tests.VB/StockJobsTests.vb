@@ -346,7 +346,6 @@ Public Class StockJobsTests
                           Dim bCanDownload As Boolean
                           Using oMain As New Form, frm As New callarel.frmSynchronize(bCanDownload)
                               Assert.True(bCanDownload)
-                              GetType(callarel.frmSynchronize).GetField("msIPAddress", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, Common.oWS.Url)
                               frm.SalestarOwner = oMain
                               frm.Show()
                               Application.DoEvents()
@@ -357,6 +356,129 @@ Public Class StockJobsTests
                               Assert.Contains("CHG1", dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductCode").Value)))
                           End Using
                           Assert.Contains("ProductSynchronisingSearch sNameORProductCode= sSupplierIDList=1", oLog.ToString())
+                          Assert.Empty(lstMessages)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StockTracker_ListsTheHistoryOfTheProductCodeEntered()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' As the main window's Stock Tracker button opens it (frmMain.16).
+                          Using frm As New callarel.frmStockTracker()
+                              frm.Show()
+                              Application.DoEvents()
+                              Member(Of TextBox)(frm, "txtProductCode").Text = "CHG1"
+                              Member(Of Button)(frm, "btnList").PerformClick()
+                              Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvList")
+                              Assert.Contains("GRN91", dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Reference").Value)))
+                          End Using
+                          Assert.Contains("StockHistoryReport SupplierID=0 Category=0 Department=0 SupplierProductCode= ProductCode=CHG1 ProductName= CurrentStatus=0 SiteId=1", oLog.ToString())
+                          Assert.Empty(lstMessages)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StockTake_AChangedStockTakeIsSaved()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' As the main window's Stock Take button opens it (frmMain.16).
+                          Using frm As New callarel.frmStockTake()
+                              frm.Show()
+                              Application.DoEvents()
+                              Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvList")
+                              CType(dgv.Rows(0).DataBoundItem, DataRowView).Row("Decription") = "Monthly count, shop floor"
+                              Member(Of Button)(frm, "btnSave").PerformClick()
+                          End Using
+                          Assert.Contains("SaveStockTake DsChanges=DataSet[tblStockTake(1)]", oLog.ToString())
+                          Assert.Empty(lstMessages)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StockDiscrepancy_AResolvedDiscrepancyIsSaved()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' As the main window's Stock Discrepancy button opens it (frmMain.16).
+                          Using frm As New callarel.frmStockDiscrepancy()
+                              frm.Show()
+                              Application.DoEvents()
+                              Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvList")
+                              CType(dgv.Rows(0).DataBoundItem, DataRowView).Row("Status") = "Resolved"
+                              Member(Of Button)(frm, "btnSave").PerformClick()
+                          End Using
+                          Assert.Contains("StockDiscrepancySave dsHeader=DataSet[tblStockDiscrepancy(1)]", oLog.ToString())
+                          Assert.Empty(lstMessages)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StockForecast_TheReportOfTheSiteChosenShowsTheServersStockStatus()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Dim bViewer As Boolean
+                          Dim oViewer As Timer = WhenOpen("frmReportViewer", Sub(f)
+                                                                                 bViewer = True
+                                                                                 f.Close()
+                                                                             End Sub)
+                          Try
+                              ' As the main window's Stock Forecast button opens it (frmMain.16).
+                              Using frm As New callarel.frmStockForcast()
+                                  frm.Show()
+                                  Application.DoEvents()
+                                  Member(Of ComboBox)(frm, "cmbReordSite").SelectedValue = 1
+                                  Member(Of Button)(frm, "btnPrint").PerformClick()
+                                  Application.DoEvents()
+                              End Using
+                          Finally
+                              oViewer.Dispose()
+                          End Try
+                          Assert.True(bViewer)
+                          Assert.Matches("StockStatusDetails_Reordering .* intSiteID=1 ", oLog.ToString())
+                          Assert.Empty(lstMessages)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StockTakeRequest_TheSitesAndUsersChosenAreSentWithTheDepartments()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' As the main window's Stock Take Request button opens it (frmMain.17).
+                          Using frm As New callarel.frmStockTakeRequest()
+                              frm.Show()
+                              Application.DoEvents()
+                              Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvSiteUser")
+                              ' A site and then its user picked in the row's combos, as a user picks them.
+                              For Each oPick As String() In {New String() {"Site", "Town Branch"}, New String() {"User", "Administrator"}}
+                                  dgv.Focus()
+                                  dgv.CurrentCell = dgv.Rows(0).Cells(oPick(0))
+                                  dgv.BeginEdit(True)
+                                  Dim cbo As ComboBox = CType(dgv.EditingControl, ComboBox)
+                                  cbo.SelectedIndex = cbo.FindStringExact(oPick(1))
+                                  dgv.NotifyCurrentCellDirty(True)
+                                  dgv.EndEdit()
+                              Next
+                              CType(Member(Of ToolStrip)(frm, "tsSales").Items("tssbGenerate"), ToolStripSplitButton).PerformButtonClick()
+                              Application.DoEvents()
+                          End Using
+                          Assert.Contains("EmployeeList SiteID=2", oLog.ToString())
+                          Assert.Contains("StockTakeRequestSave dsChanges=DataSet[tblStockTakeRequest(1),tblStockTakeRequestDepartment(1),tblStockTakeRequestSiteUser(1)", oLog.ToString())
+                          Assert.Equal({"Successfully saved."}, lstMessages)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TrackItems_TheNumbersPastedAreLookedUpAndAnItemsDetailsShown()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' As the main window's Track Items button opens it (frmMain.17).
+                          Using frm As New callarel.frmTrackItems()
+                              frm.Show()
+                              Application.DoEvents()
+                              Clipboard.SetText("356938035643809" & vbLf)
+                              Member(Of Button)(frm, "btnPasteTrackableNumbers").PerformClick()
+                              Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvResults")
+                              dgv.CurrentCell = dgv.Rows(0).Cells(0)
+                              Member(Of Button)(frm, "btnDisplayDetails").PerformClick()
+                              Application.DoEvents()
+                              Dim frmDetails As Form = Application.OpenForms.OfType(Of callarel.frmTrackableItemDetails)().Single()
+                              frmDetails.Close()
+                          End Using
+                          Assert.Contains("TrackItemsList TrackableNumbers={=356938035643809}", oLog.ToString())
                           Assert.Empty(lstMessages)
                       End Sub)
     End Sub
