@@ -484,6 +484,26 @@ Public Class StockJobsTests
     End Sub
 
     <Fact>
+    Public Sub BinBulk_ANewBinIsSavedAndListed()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' As the main window's Bin Bulk button opens it (frmMain.20).
+                          Using frm As New callarel.frmBinBulkSetup()
+                              frm.Show()
+                              Application.DoEvents()
+                              Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvList")
+                              Dim tbl As DataTable = CType(dgv.DataSource, DataTable)
+                              Dim dr As DataRow = tbl.NewRow()
+                              dr("Name") = "Bin B2"
+                              tbl.Rows.Add(dr)
+                              Member(Of Button)(frm, "btnSave").PerformClick()
+                              Assert.Contains("Bin B2", dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Name").FormattedValue)))
+                          End Using
+                          Assert.Contains("BinBulkUpdate ds=DataSet[tblBinBulk(1)]", oLog.ToString())
+                          Assert.Empty(lstMessages)
+                      End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Despatch_OpenListsSaleDespatchesAndTheOpenedOnePrintsAndShowsItsHistory()
         OnShippedData(Sub(oLog, lstMessages)
                           Dim iType As Integer = 0
