@@ -594,7 +594,7 @@ namespace CalritroServices
 
         /// <summary>A call for one record answers, like a database, only that record's rows of each table that has its column (none
         /// for a new record, ID -1 in a read of one, 0 in a load of one for its form, DespatchLoadDataNew): a value above 0 named after a subject of the method's name and ID (SaleOrderDataList's SaleOrderID), or, under a type
-        /// prefix of up to three small letters, after the method's name less its last word (InvoiceList's iInvoiceID; a search's
+        /// prefix of up to three small letters, after the method's name less its last word or its Data (InvoiceList's iInvoiceID, LeadDataList's iLeadID; a search's
         /// iProductID, ConnectionProductSearchByConnectionTypeAndPrepay's, names no record of it).</summary>
         private static DataSet OfRecord(DataSet answer, string methodName, Dictionary<ParameterInfo, object> values)
         {
@@ -608,8 +608,9 @@ namespace CalritroServices
                                                    .Select(table => plain(table) + "ID").FirstOrDefault() ?? column;
                 string subject = column.Substring(0, column.Length - 2);
                 if (subject.Length == 0) continue;
-                // ID -1 is a new record in a read of one (PurchaseOrderSelect, SiteData, GetEmployee), elsewhere all of them (SupplierList).
-                if ((int)pair.Value == -1 && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*))$")) continue;
+                // ID -1 is a new record in a read of one (PurchaseOrderSelect, SiteData, GetEmployee; under a type prefix a DataList too,
+                // LeadDataList's iLeadID), elsewhere all of them (SupplierList).
+                if ((int)pair.Value == -1 && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*" + (column != pair.Key.Name ? "|DataList" : "") + "))$")) continue;
                 // ID 0 is a new record in a load of the subject's record for its form (DespatchLoadDataNew's iDespatchID; elsewhere 0 is all, TitleList):
                 // none of the saved ones, only rows held under no saved ID yet (0 or below).
                 bool load = System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "LoadData[A-Za-z]*$"), none = (int)pair.Value == 0;
@@ -617,14 +618,19 @@ namespace CalritroServices
                 IEnumerable<DataTable> tables = answer.Tables.Cast<DataTable>().Where(table => table.Columns.Contains(column));
                 // Not named in the method's name, the ID still picks the rows of its own table (DealerListForSale's CustomerID: tblCustomer).
                 bool bare = column == pair.Key.Name || bareID(pair.Key);
-                if (!load && !(bare ? methodName.Contains(subject) : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "[A-Z][a-z]*$")))
+                if (!load && !(bare ? methodName.Contains(subject) : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "(Data)?[A-Z][a-z]*$")))
                 {
                     if (!bare) continue;
                     tables = tables.Where(table => plain(table) == subject);
                 }
                 // A new record (ID -1) is none of the held ones: its tables come with no rows.
                 foreach (DataTable table in tables.ToList())
-                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => none ? !row.IsNull(column) && Convert.ToInt64(row[column]) > 0 : Convert.ToString(row[column]) != pair.Value.ToString()).ToList())
+                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => none ? !row.IsNull(column) && Convert.ToInt64(row[column]) > 0 : !row.IsNull(column) && Convert.ToString(row[column]) != pair.Value.ToString()).ToList())
+                        table.Rows.Remove(row);
+                // A row of no such ID is the record's through a row of it that it names (a new phone of a lead's contact: its LeadContactID).
+                foreach (DataTable table in tables.Where(table => !none).ToList())
+                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => row.IsNull(column) && !tables.Any(other => other != table && Key(other) != null && table.Columns.Contains(Key(other).ColumnName)
+                                                                                 && other.Rows.Cast<DataRow>().Any(kept => Convert.ToString(kept[Key(other)]) == Convert.ToString(row[Key(other).ColumnName])))).ToList())
                         table.Rows.Remove(row);
             }
             // A list of IDs (ProductAvailabilityList's TrackableItemIDs) answers, of each table keyed by that ID (its first column), the rows listed.

@@ -522,7 +522,7 @@ Public Class CrmTests
                 Control(Of Button)(frm, "btnSave").PerformClick()
                 Application.DoEvents()
                 Assert.Contains("Lead successfully saved", lstMessages)
-                Dim drContact As DataRow = Common.oWS.LeadDataList(1, "D1").Tables("tblLeadContact").Rows(0)
+                Dim drContact As DataRow = Common.oWS.LeadDataList(2, "D1").Tables("tblLeadContact").Rows(0)
                 Assert.Equal({"Peter", "Jones"}, {CStr(drContact("FirstName")), CStr(drContact("LastName"))})
                 Assert.Equal(2, CInt(drContact("Sex")))
                 frm.Close()
@@ -537,26 +537,12 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
-    ''' A lead the server holds, found by the lead search (its rows added to the shipped data): Select opens it with its name,
+    ''' The lead the server holds (the shipped L0001), found by the lead search: Select opens it with its name,
     ''' phone and address, and an edited name and mobile number are saved under its own ID.
     ''' </summary>
     <Fact>
     Public Sub LeadSearch_AFoundLeadOpensWithItsValuesAndItsEditIsSaved()
         Dim dsServer As DataSet = ShippedData()
-        For Each sRow As String In {"tblLead:LeadID=1|LeadReference=L0001|CustomerTypeID=1|DateRegistered=2026-11-02", "tblLeadOpportunity:LeadOpportunityID=1|LeadID=1",
-                                    "tblLeadContact:LeadContactID=1|LeadID=1|TitleID=3|FirstName=Anna|LastName=Green|Sex=1|ObjectTypeID=30|bPrimaryContact=true|bMainContact=true",
-                                    "tblLeadContactAddress:LeadContactAddressID=1|LeadContactID=1|AddressTypeID=1|AddressLine1=5 Park Row|City=Demotown|PostCode=DT1 4DD|CountryID=1|ObjectTypeID=30|bDefault=true",
-                                    "tblLeadContactCommunication:LeadContactCommunicationID=1|LeadContactID=1|CommunicationTypeID=1|CommunicationData=01234555666|bActive=true",
-                                    "tblLeadSearchList:LeadID=1|LeadReference=L0001|DisplayName=Anna Green|CustomerTypeID=1"}
-            Dim drNew As DataRow = dsServer.Tables(sRow.Split(":"c)(0)).NewRow()
-            For Each oColumn As DataColumn In drNew.Table.Columns.Cast(Of DataColumn).Where(Function(c) c.DataType Is GetType(String) OrElse c.DataType Is GetType(Boolean))
-                drNew(oColumn) = If(oColumn.DataType Is GetType(String), "", CObj(False))
-            Next
-            For Each sPair As String In sRow.Split(":"c)(1).Split("|"c)
-                drNew(sPair.Split("="c)(0)) = sPair.Split("="c)(1)
-            Next
-            drNew.Table.Rows.Add(drNew)
-        Next
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
         Dim iPort As Integer
