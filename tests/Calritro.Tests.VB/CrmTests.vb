@@ -593,4 +593,48 @@ Public Class CrmTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' As the main window's View Tasks opens it, on the shipped data: the task due (T0001) is listed, and Select on it
+    ''' opens campaign processing on its campaign and prospect.
+    ''' </summary>
+    <Fact>
+    Public Sub Tasks_TheTaskDueOpensItsProspectInCampaignProcessing()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim sShown As String = Nothing
+        Dim oCampaignTimer As New Timer With {.Interval = 200}
+        AddHandler oCampaignTimer.Tick, Sub()
+                                            Dim fCampaign As Form = Application.OpenForms.OfType(Of callarel.frmProcessCampaign).FirstOrDefault()
+                                            If fCampaign Is Nothing OrElse Not fCampaign.Visible Then Exit Sub
+                                            oCampaignTimer.Stop()
+                                            sShown = Control(Of TextBox)(fCampaign, "txtCampaignCode").Text & "/" & Control(Of ComboBox)(fCampaign, "cmbContact").Text
+                                            fCampaign.Close()
+                                        End Sub
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmTasks
+                frm.Show()
+                Application.DoEvents()
+                Dim dgvResult As DataGridView = Control(Of DataGridView)(frm, "dgvResult")
+                Assert.Equal("T0001", CStr(dgvResult.Rows(0).Cells(1).Value))
+                dgvResult.Rows(0).Cells(0).Value = True
+                oCampaignTimer.Start()
+                Control(Of Button)(frm, "btnSelect").PerformClick()
+                Assert.Equal("SU/Ann Lee", sShown)
+                frm.Close()
+            End Using
+        Finally
+            oCampaignTimer.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
 End Class
