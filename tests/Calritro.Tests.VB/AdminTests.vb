@@ -750,4 +750,32 @@ Public Class AdminTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ProofCategory_ANewCategoryIsSavedAndListed()
+        Dim sResult As String = CrmTests.AddedAndSaved(New callarel.frmProofCategory, "dgvResults", "Name,Description", "Income", "Proof of income")
+        Assert.Contains("ProofCategorySave dsChanges=DataSet[tblProofCategory(1)", sResult)
+        Assert.Contains("Income/Proof of income", sResult)
+    End Sub
+
+    <Fact>
+    Public Sub SaleSource_ANewSourceIsSavedAndListed()
+        Dim sResult As String = CrmTests.AddedAndSaved(New callarel.frmSaleSource, "dgvResults", "Name,Description", "Phone", "Sales by phone")
+        Assert.Contains("SaleSourceSave dsChanges=DataSet[tblSaleSource(1)]", sResult)
+        Assert.Contains("Phone/Sales by phone", sResult)
+    End Sub
+
+    <Fact>
+    Public Sub SuspendedReason_ANewReasonIsSavedAndListed()
+        Dim sResult As String = CrmTests.AddedAndSaved(New callarel.frmSuspendedReason, "dgvResults", "Name,Description", "Unpaid", "Payment overdue")
+        Assert.Contains("SuspendedReasonUpdate ds=DataSet[tblSuspendedReason(1)]", sResult)
+        Assert.Contains("Unpaid/Payment overdue", sResult)
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryMethod_ANewMethodIsSavedAndListed()
+        Dim sResult As String = CrmTests.AddedAndSaved(New callarel.frmDeliveryMethod, "dgvResults", "Name,Description", "Post", "Royal Mail")
+        Assert.Contains("DeliveryMethodsSave ds=DataSet[tblDeliveryMethod(1)]", sResult)
+        Assert.Contains("Post/Royal Mail", sResult)
+    End Sub
+
 End Class

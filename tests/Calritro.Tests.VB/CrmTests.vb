@@ -637,4 +637,79 @@ Public Class CrmTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A set-up list screen opened on the shipped data: a row of the given columns and values is added to its grid's table,
+    ''' as the grid's new row adds it, and Save pressed (its questions answered Yes). Gives the messages shown, the stand-in's
+    ''' log and, after the save, the grid's rows as the screen lists them again (cells joined by "/").
+    ''' </summary>
+    Friend Shared Function AddedAndSaved(ByVal frm As Form, ByVal sGrid As String, ByVal sColumns As String, ParamArray aValues() As Object) As String
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            frm.Show()
+            Application.DoEvents()
+            Dim dgv As DataGridView = Control(Of DataGridView)(frm, sGrid)
+            Dim dv As DataView = CType(CType(frm.BindingContext(dgv.DataSource, dgv.DataMember), CurrencyManager).List, DataView)
+            Dim drNew As DataRow = dv.Table.NewRow()
+            For i As Integer = 0 To aValues.Length - 1
+                drNew(sColumns.Split(","c)(i)) = aValues(i)
+            Next
+            dv.Table.Rows.Add(drNew)
+            Control(Of Button)(frm, "btnSave").PerformClick()
+            Application.DoEvents()
+            Dim sRows As String = String.Join(vbLf, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("/", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) Convert.ToString(c.Value)))))
+            Return String.Join(vbLf, lstMessages) & vbLf & oLog.ToString() & vbLf & sRows
+        Finally
+            frm.Close()
+            frm.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub ActivityType_ANewTypeIsSavedAndListed()
+        Dim sResult As String = AddedAndSaved(New callarel.frmActivityType, "dgvResults", "Name,Description", "Visit", "Shop visit")
+        Assert.Contains("ActivityTypeSave dsChanges=DataSet[tblActivityType(1)]", sResult)
+        Assert.Contains("Visit/Shop visit", sResult)
+    End Sub
+
+    <Fact>
+    Public Sub CallResult_ANewResultIsSavedWithItsProspectStatusAndListed()
+        Dim sResult As String = AddedAndSaved(New callarel.frmCallResult, "dgvResults", "Name,Description,CampaignProspectStatusID", "No answer", "Nobody answered", 1)
+        Assert.Contains("CallResultSave dsChanges=DataSet[tblCallResult(1)", sResult)
+        Assert.Contains("No answer/Nobody answered/1", sResult)
+    End Sub
+
+    <Fact>
+    Public Sub CustomerCategory_ANewCategoryIsSavedAndListed()
+        Dim sResult As String = AddedAndSaved(New callarel.frmCustomerCategory, "dgvResults", "Name,Description", "Silver", "Silver customers")
+        Assert.Contains("CustomerCategorySave dsChanges=DataSet[tblCustomerCategory(1)]", sResult)
+        Assert.Contains("Silver/Silver customers", sResult)
+    End Sub
+
+    <Fact>
+    Public Sub CustomerSource_ANewSourceIsSavedForItsCustomerTypeAndListed()
+        Dim sResult As String = AddedAndSaved(New callarel.frmCustomerSource, "dgvResults", "CustomerTypeID,Name,Description", 1, "Web", "Found us online")
+        Assert.Contains("SourceUpdate oSource=DataSet[tblCustomerSource(1)]", sResult)
+        Assert.Contains("1/Web/Found us online", sResult)
+    End Sub
+
+    <Fact>
+    Public Sub CustomerDeliveryStatus_ANewStatusIsSavedWithItsTypeAndOneWithoutRefused()
+        Dim sResult As String = AddedAndSaved(New callarel.frmCustomerDeliveryStatus, "dgvDetails", "Name,Description,CustomerDeliveryStatusTypeID", "Returned", "Sent back by the courier", 2)
+        Assert.Contains("CustomerDeliveryStatusUpdate dsChanges=DataSet[tblCustomerDeliveryStatus(1)]", sResult)
+        sResult = AddedAndSaved(New callarel.frmCustomerDeliveryStatus, "dgvDetails", "Name,Description", "Returned", "Sent back by the courier")
+        Assert.Contains("Delivery status type(s) cannot be blank.", sResult)
+        Assert.DoesNotContain("CustomerDeliveryStatusUpdate", sResult)
+    End Sub
+
 End Class
