@@ -594,15 +594,17 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
-    ''' As the main window's View Tasks opens it, on the shipped data: the task due (T0001) is listed, and Select on it
-    ''' opens campaign processing on its campaign and prospect.
+    ''' As the main window's View Tasks opens it, on the shipped data with a task due (T0001) on the shipped campaign's
+    ''' prospect: the task is listed, and Select on it opens campaign processing on its campaign and prospect.
     ''' </summary>
     <Fact>
     Public Sub Tasks_TheTaskDueOpensItsProspectInCampaignProcessing()
+        Dim dsServer As DataSet = ShippedData()
+        dsServer.Tables("tblTask1").Rows.Add(False, 1, "T0001", Date.Today, "Call Ann Lee back", "Ann Lee", "Due", 1, 1, 1, DBNull.Value, DBNull.Value, DBNull.Value, DBNull.Value, 1, 4, "Spring upgrades", "SU")
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
         Dim iPort As Integer
-        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
         Dim lstMessages As New List(Of String)
         Dim oTimer As Timer = AnswerMessages(lstMessages)
         Dim sShown As String = Nothing
