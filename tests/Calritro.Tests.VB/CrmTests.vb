@@ -714,4 +714,51 @@ Public Class CrmTests
         Assert.DoesNotContain("CustomerDeliveryStatusUpdate", sResult)
     End Sub
 
+    ''' <summary>
+    ''' As the main window's Message Compose opens it, on the shipped data: To lists the users, the one ticked is the
+    ''' recipient, Send saves the message with its recipient, and the sender's search finds it.
+    ''' </summary>
+    <Fact>
+    Public Sub MessageComposer_AMessageToAUserIsSentAndFound()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oRecipientTimer As New Timer With {.Interval = 200}
+        AddHandler oRecipientTimer.Tick, Sub()
+                                             Dim fRecipient As Form = Application.OpenForms.OfType(Of callarel.frmMessageRecipient).FirstOrDefault()
+                                             If fRecipient Is Nothing OrElse Not fRecipient.Visible Then Exit Sub
+                                             oRecipientTimer.Stop()
+                                             Control(Of ComboBox)(fRecipient, "cmbRecipientType").SelectedValue = 1
+                                             Control(Of DataGridView)(fRecipient, "dgvRecipient").Rows(0).Cells(0).Value = True
+                                             Control(Of Button)(fRecipient, "btnOK").PerformClick()
+                                         End Sub
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmMessageComposer
+                frm.Show()
+                Application.DoEvents()
+                oRecipientTimer.Start()
+                Control(Of Button)(frm, "btnTo").PerformClick()
+                Assert.Equal("System Administrator", Control(Of TextBox)(frm, "txtRecipient").Text)
+                Control(Of TextBox)(frm, "txtSubject").Text = "Stock take on Friday"
+                Control(Of TextBox)(frm, "txtMessage").Text = "Please count the chargers."
+                Control(Of Button)(frm, "btnSend").PerformClick()
+                Assert.Contains("tblMessageRecipient(1)", oLog.ToString())
+                Dim dtFound As DataTable = Common.oWS.MessageSearchSelect(1, 0, 1, "", "", #1/1/1800#, #1/1/1800#, False, False, False, True, "D1").Tables("tblMessage")
+                Assert.Contains("Stock take on Friday", dtFound.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("MessageHeader"))))
+                Assert.Empty(lstMessages)
+            End Using
+        Finally
+            oRecipientTimer.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
 End Class
