@@ -761,4 +761,49 @@ Public Class CrmTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' As the main window's Campaign button opens it, on the shipped data with a campaign category the user has made: the
+    ''' shipped campaign is shown in that category, and its edited objective is saved.
+    ''' </summary>
+    <Fact>
+    Public Sub MarketingCampaign_TheEditedCampaignIsSaved()
+        Dim dsServer As DataSet = ShippedData()
+        Dim drCategory As DataRow = dsServer.Tables("tblCampaignCategory").NewRow()
+        drCategory("CampaignCategoryID") = 1
+        drCategory("Name") = "Retention"
+        dsServer.Tables("tblCampaignCategory").Rows.Add(drCategory)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            ' The right to the marketing campaign screen, and the channels as the sign-in keeps them.
+            cSession.EmployeeFunction.Tables(0).Rows.Add(240, False)
+            cSession.ChannelList = Common.oWS.ChannelList("D1")
+            Using frm As New callarel.frmMarketingCampaign With {.SetMode = callarel.frmMarketingCampaign.Mode.NewBlank}
+                frm.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal("Spring upgrades", Control(Of TextBox)(frm, "txtCampaignName").Text)
+                Assert.Equal("Retention", Control(Of ComboBox)(frm, "cbCompaignCategory").Text)
+                Control(Of TextBox)(frm, "txtObjective").Text = "Renew every contract due"
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("Successfully saved.", lstMessages)
+                Assert.Contains("Renew every contract due", Common.oWS.CampaignList(-1, "D1").Tables("tblCampaign").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Objective"))))
+                frm.Close()
+            End Using
+        Finally
+            cSession.ChannelList = Nothing
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
 End Class
