@@ -522,7 +522,7 @@ Public Class CrmTests
                 Control(Of Button)(frm, "btnSave").PerformClick()
                 Application.DoEvents()
                 Assert.Contains("Lead successfully saved", lstMessages)
-                Dim drContact As DataRow = Common.oWS.LeadDataList(1, "D1").Tables("tblLeadContact").Rows(0)
+                Dim drContact As DataRow = Common.oWS.LeadDataList(2, "D1").Tables("tblLeadContact").Rows(0)
                 Assert.Equal({"Peter", "Jones"}, {CStr(drContact("FirstName")), CStr(drContact("LastName"))})
                 Assert.Equal(2, CInt(drContact("Sex")))
                 frm.Close()
@@ -537,26 +537,12 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
-    ''' A lead the server holds, found by the lead search (its rows added to the shipped data): Select opens it with its name,
+    ''' The lead the server holds (the shipped L0001), found by the lead search: Select opens it with its name,
     ''' phone and address, and an edited name and mobile number are saved under its own ID.
     ''' </summary>
     <Fact>
     Public Sub LeadSearch_AFoundLeadOpensWithItsValuesAndItsEditIsSaved()
         Dim dsServer As DataSet = ShippedData()
-        For Each sRow As String In {"tblLead:LeadID=1|LeadReference=L0001|CustomerTypeID=1|DateRegistered=2026-11-02", "tblLeadOpportunity:LeadOpportunityID=1|LeadID=1",
-                                    "tblLeadContact:LeadContactID=1|LeadID=1|TitleID=3|FirstName=Anna|LastName=Green|Sex=1|ObjectTypeID=30|bPrimaryContact=true|bMainContact=true",
-                                    "tblLeadContactAddress:LeadContactAddressID=1|LeadContactID=1|AddressTypeID=1|AddressLine1=5 Park Row|City=Demotown|PostCode=DT1 4DD|CountryID=1|ObjectTypeID=30|bDefault=true",
-                                    "tblLeadContactCommunication:LeadContactCommunicationID=1|LeadContactID=1|CommunicationTypeID=1|CommunicationData=01234555666|bActive=true",
-                                    "tblLeadSearchList:LeadID=1|LeadReference=L0001|DisplayName=Anna Green|CustomerTypeID=1"}
-            Dim drNew As DataRow = dsServer.Tables(sRow.Split(":"c)(0)).NewRow()
-            For Each oColumn As DataColumn In drNew.Table.Columns.Cast(Of DataColumn).Where(Function(c) c.DataType Is GetType(String) OrElse c.DataType Is GetType(Boolean))
-                drNew(oColumn) = If(oColumn.DataType Is GetType(String), "", CObj(False))
-            Next
-            For Each sPair As String In sRow.Split(":"c)(1).Split("|"c)
-                drNew(sPair.Split("="c)(0)) = sPair.Split("="c)(1)
-            Next
-            drNew.Table.Rows.Add(drNew)
-        Next
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
         Dim iPort As Integer
@@ -599,6 +585,219 @@ Public Class CrmTests
             End Using
         Finally
             oLeadTimer.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window's View Tasks opens it, on the shipped data with a task due (T0001) on the shipped campaign's
+    ''' prospect: the task is listed, and Select on it opens campaign processing on its campaign and prospect.
+    ''' </summary>
+    <Fact>
+    Public Sub Tasks_TheTaskDueOpensItsProspectInCampaignProcessing()
+        Dim dsServer As DataSet = ShippedData()
+        dsServer.Tables("tblTask1").Rows.Add(False, 1, "T0001", Date.Today, "Call Ann Lee back", "Ann Lee", "Due", 1, 1, 1, DBNull.Value, DBNull.Value, DBNull.Value, DBNull.Value, 1, 4, "Spring upgrades", "SU")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim sShown As String = Nothing
+        Dim oCampaignTimer As New Timer With {.Interval = 200}
+        AddHandler oCampaignTimer.Tick, Sub()
+                                            Dim fCampaign As Form = Application.OpenForms.OfType(Of callarel.frmProcessCampaign).FirstOrDefault()
+                                            If fCampaign Is Nothing OrElse Not fCampaign.Visible Then Exit Sub
+                                            oCampaignTimer.Stop()
+                                            sShown = Control(Of TextBox)(fCampaign, "txtCampaignCode").Text & "/" & Control(Of ComboBox)(fCampaign, "cmbContact").Text
+                                            fCampaign.Close()
+                                        End Sub
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmTasks
+                frm.Show()
+                Application.DoEvents()
+                Dim dgvResult As DataGridView = Control(Of DataGridView)(frm, "dgvResult")
+                Assert.Equal("T0001", CStr(dgvResult.Rows(0).Cells(1).Value))
+                dgvResult.Rows(0).Cells(0).Value = True
+                oCampaignTimer.Start()
+                Control(Of Button)(frm, "btnSelect").PerformClick()
+                Assert.Equal("SU/Ann Lee", sShown)
+                frm.Close()
+            End Using
+        Finally
+            oCampaignTimer.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A set-up list screen opened on the shipped data: a row of the given columns and values is added to its grid's table,
+    ''' as the grid's new row adds it, and Save pressed (its questions answered Yes). Gives the messages shown, the stand-in's
+    ''' log and, after the save, the grid's rows as the screen lists them again (cells joined by "/").
+    ''' </summary>
+    Friend Shared Function AddedAndSaved(ByVal frm As Form, ByVal sGrid As String, ByVal sColumns As String, ParamArray aValues() As Object) As String
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            frm.Show()
+            Application.DoEvents()
+            Dim dgv As DataGridView = Control(Of DataGridView)(frm, sGrid)
+            Dim dv As DataView = CType(CType(frm.BindingContext(dgv.DataSource, dgv.DataMember), CurrencyManager).List, DataView)
+            Dim drNew As DataRow = dv.Table.NewRow()
+            For i As Integer = 0 To aValues.Length - 1
+                drNew(sColumns.Split(","c)(i)) = aValues(i)
+            Next
+            dv.Table.Rows.Add(drNew)
+            Control(Of Button)(frm, "btnSave").PerformClick()
+            Application.DoEvents()
+            Dim sRows As String = String.Join(vbLf, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("/", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) Convert.ToString(c.Value)))))
+            Return String.Join(vbLf, lstMessages) & vbLf & oLog.ToString() & vbLf & sRows
+        Finally
+            frm.Close()
+            frm.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub ActivityType_ANewTypeIsSavedAndListed()
+        Dim sResult As String = AddedAndSaved(New callarel.frmActivityType, "dgvResults", "Name,Description", "Visit", "Shop visit")
+        Assert.Contains("ActivityTypeSave dsChanges=DataSet[tblActivityType(1)]", sResult)
+        Assert.Contains("Visit/Shop visit", sResult)
+    End Sub
+
+    <Fact>
+    Public Sub CallResult_ANewResultIsSavedWithItsProspectStatusAndListed()
+        Dim sResult As String = AddedAndSaved(New callarel.frmCallResult, "dgvResults", "Name,Description,CampaignProspectStatusID", "No answer", "Nobody answered", 1)
+        Assert.Contains("CallResultSave dsChanges=DataSet[tblCallResult(1)", sResult)
+        Assert.Contains("No answer/Nobody answered/1", sResult)
+    End Sub
+
+    <Fact>
+    Public Sub CustomerCategory_ANewCategoryIsSavedAndListed()
+        Dim sResult As String = AddedAndSaved(New callarel.frmCustomerCategory, "dgvResults", "Name,Description", "Silver", "Silver customers")
+        Assert.Contains("CustomerCategorySave dsChanges=DataSet[tblCustomerCategory(1)]", sResult)
+        Assert.Contains("Silver/Silver customers", sResult)
+    End Sub
+
+    <Fact>
+    Public Sub CustomerSource_ANewSourceIsSavedForItsCustomerTypeAndListed()
+        Dim sResult As String = AddedAndSaved(New callarel.frmCustomerSource, "dgvResults", "CustomerTypeID,Name,Description", 1, "Web", "Found us online")
+        Assert.Contains("SourceUpdate oSource=DataSet[tblCustomerSource(1)]", sResult)
+        Assert.Contains("1/Web/Found us online", sResult)
+    End Sub
+
+    <Fact>
+    Public Sub CustomerDeliveryStatus_ANewStatusIsSavedWithItsTypeAndOneWithoutRefused()
+        Dim sResult As String = AddedAndSaved(New callarel.frmCustomerDeliveryStatus, "dgvDetails", "Name,Description,CustomerDeliveryStatusTypeID", "Returned", "Sent back by the courier", 2)
+        Assert.Contains("CustomerDeliveryStatusUpdate dsChanges=DataSet[tblCustomerDeliveryStatus(1)]", sResult)
+        sResult = AddedAndSaved(New callarel.frmCustomerDeliveryStatus, "dgvDetails", "Name,Description", "Returned", "Sent back by the courier")
+        Assert.Contains("Delivery status type(s) cannot be blank.", sResult)
+        Assert.DoesNotContain("CustomerDeliveryStatusUpdate", sResult)
+    End Sub
+
+    ''' <summary>
+    ''' As the main window's Message Compose opens it, on the shipped data: To lists the users, the one ticked is the
+    ''' recipient, Send saves the message with its recipient, and the sender's search finds it.
+    ''' </summary>
+    <Fact>
+    Public Sub MessageComposer_AMessageToAUserIsSentAndFound()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oRecipientTimer As New Timer With {.Interval = 200}
+        AddHandler oRecipientTimer.Tick, Sub()
+                                             Dim fRecipient As Form = Application.OpenForms.OfType(Of callarel.frmMessageRecipient).FirstOrDefault()
+                                             If fRecipient Is Nothing OrElse Not fRecipient.Visible Then Exit Sub
+                                             oRecipientTimer.Stop()
+                                             Control(Of ComboBox)(fRecipient, "cmbRecipientType").SelectedValue = 1
+                                             Control(Of DataGridView)(fRecipient, "dgvRecipient").Rows(0).Cells(0).Value = True
+                                             Control(Of Button)(fRecipient, "btnOK").PerformClick()
+                                         End Sub
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmMessageComposer
+                frm.Show()
+                Application.DoEvents()
+                oRecipientTimer.Start()
+                Control(Of Button)(frm, "btnTo").PerformClick()
+                Assert.Equal("System Administrator", Control(Of TextBox)(frm, "txtRecipient").Text)
+                Control(Of TextBox)(frm, "txtSubject").Text = "Stock take on Friday"
+                Control(Of TextBox)(frm, "txtMessage").Text = "Please count the chargers."
+                Control(Of Button)(frm, "btnSend").PerformClick()
+                Assert.Contains("tblMessageRecipient(1)", oLog.ToString())
+                Dim dtFound As DataTable = Common.oWS.MessageSearchSelect(1, 0, 1, "", "", #1/1/1800#, #1/1/1800#, False, False, False, True, "D1").Tables("tblMessage")
+                Assert.Contains("Stock take on Friday", dtFound.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("MessageHeader"))))
+                Assert.Empty(lstMessages)
+            End Using
+        Finally
+            oRecipientTimer.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the main window's Campaign button opens it, on the shipped data with a campaign category the user has made: the
+    ''' shipped campaign is shown in that category, and its edited objective is saved.
+    ''' </summary>
+    <Fact>
+    Public Sub MarketingCampaign_TheEditedCampaignIsSaved()
+        Dim dsServer As DataSet = ShippedData()
+        Dim drCategory As DataRow = dsServer.Tables("tblCampaignCategory").NewRow()
+        drCategory("CampaignCategoryID") = 1
+        drCategory("Name") = "Retention"
+        dsServer.Tables("tblCampaignCategory").Rows.Add(drCategory)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            ' The right to the marketing campaign screen, and the channels as the sign-in keeps them.
+            cSession.EmployeeFunction.Tables(0).Rows.Add(240, False)
+            cSession.ChannelList = Common.oWS.ChannelList("D1")
+            Using frm As New callarel.frmMarketingCampaign With {.SetMode = callarel.frmMarketingCampaign.Mode.NewBlank}
+                frm.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal("Spring upgrades", Control(Of TextBox)(frm, "txtCampaignName").Text)
+                Assert.Equal("Retention", Control(Of ComboBox)(frm, "cbCompaignCategory").Text)
+                Control(Of TextBox)(frm, "txtObjective").Text = "Renew every contract due"
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("Successfully saved.", lstMessages)
+                Assert.Contains("Renew every contract due", Common.oWS.CampaignList(-1, "D1").Tables("tblCampaign").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Objective"))))
+                frm.Close()
+            End Using
+        Finally
+            cSession.ChannelList = Nothing
             oTimer.Dispose()
             oServer.Stop()
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
