@@ -165,7 +165,7 @@ Partial Public Class frmRetailNew
 
             If dvSOD.Count > 0 Then
                 ' Keeps the grid index inside dvSOD before it is used as a row index.
-                If dgvProducts.CurrentRow.Index >= 0 And dgvProducts.CurrentRow.Index < dvSOD.Count Then
+                If dgvProducts.CurrentRow IsNot Nothing AndAlso (dgvProducts.CurrentRow.Index >= 0 And dgvProducts.CurrentRow.Index < dvSOD.Count) Then
                     Dim drHandset As DataRow
 
 

@@ -313,8 +313,9 @@ Public Class WizardSaleTests
                 Dim dvLines As DataView = CType(GetType(callarel.frmRetailNew).GetField("dvSOD", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frmTill), DataView)
                 Dim lstLines As List(Of String) = dvLines.Cast(Of DataRowView).Select(Function(r) CStr(r("ProductID")) & " @ " & CDec(r("SellingPrice")).ToString("0.00")).ToList()
                 Assert.Equal({"55 @ 49.99", "700 @ 0.00"}, lstLines.OrderBy(Function(s) s).ToArray())
-                ' OK handed over without a message.
+                ' OK handed over without a message, and the till took the connection without one.
                 Assert.Empty(lstOkMessages)
+                Assert.Empty(lstMessages)
                 frmTill.Close()
             End Using
         Finally
