@@ -690,4 +690,35 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>Handset/tariff restriction on the shipped data: Network Two's tariff class, clicked, lists its handset category, which ticked is saved.</summary>
+    <Fact>
+    Public Sub HandsetTariffRestriction_ListsTheNetworksTariffClassesAndSavesTheTickedHandsetCategory()
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New Calritro.View.Stock.frmHansetTariffRestriction
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbNetwork").SelectedValue = 2
+                Dim dgvTariffClass As DataGridView = Control(Of DataGridView)(frm, "dgvTariffClass")
+                Assert.Equal("Tariffs", CStr(dgvTariffClass.Rows(0).Cells("ProductClassName").Value))
+                GetType(Calritro.View.Stock.frmHansetTariffRestriction).GetMethod("dgvTariffClass_CellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {dgvTariffClass, New DataGridViewCellEventArgs(0, 0)})
+                Dim dgvHandsetCategory As DataGridView = Control(Of DataGridView)(frm, "dgvHandsetCategory")
+                Assert.Equal("Mobile Phones", CStr(dgvHandsetCategory.Rows(0).Cells("ProductCategoryName").Value))
+                dgvHandsetCategory.Rows(0).Cells("bActive").Value = True
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                frm.Close()
+            End Using
+            Assert.Contains("ProductClassProductCategorySave AllProductCategory=DataSet[tblProductClassProductCategory(1)]", oLog.ToString())
+            Assert.Equal({"Saved Successfully"}, lstMessages.ToArray())
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class
