@@ -268,6 +268,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
                 Dim cli As New cListItems(sItemName, dr1("ProductID"))
                 Me.cmbInsurance.Items.Add(cli)
             Next
+            ' The "<<None>>" entry goes first and is selected, as ValidateInsurance reads index 0 as no insurance.
+            Me.cmbInsurance.Items.Insert(0, New cListItems("<<None>>", 0))
+            Me.cmbInsurance.SelectedIndex = 0
         Catch ex As Exception
             ' On any failure the message is shown and the lists may stay partly filled.
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")

@@ -395,7 +395,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
             ' Both assignments can run: trackable items go in first, then product IDs for the
             ' current service provider.
             If Not iSelectedTrackableItemIDs Is Nothing Then
-                ProductIDs = iSelectedTrackableItemIDs
+                TrackableItemIDs = iSelectedTrackableItemIDs
             End If
             If Not iSelectedProductIDs Is Nothing Then
                 ProductIDs(, , , iServiceProviderID) = iSelectedProductIDs

@@ -924,7 +924,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
             End If
             If cmbTariffSearch.Tag IsNot Nothing Then
                 ' The handset rule is checked only once a tariff is selected.
-                If EnumHandsetOption = HandsetOption.HandsetRequired AndAlso cmbPhoneSearch.Tag Is Nothing Then
+                If EnumHandsetOption = HandsetOption.HandsetRequired AndAlso txtSelectedDevice.Tag Is Nothing Then
                     MsgBox("Please select a handset to continue with this connection.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "calritro connect")
                     tcConectionWizard.SelectedTab = tpgProduct
                     cmbPhoneSearch.Focus()
@@ -953,7 +953,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
             End If
 
             'Check Phone 
-            dr = cmbPhoneSearch.Tag
+            dr = txtSelectedDevice.Tag
             If dr.pProductTypeID = iProductTypeID Then
                 Return 1
             End If
