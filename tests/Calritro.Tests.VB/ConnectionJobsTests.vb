@@ -114,4 +114,27 @@ Public Class ConnectionJobsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheVodafoneWizardTakesAConnectionWithoutInsuranceWhereItsDefinitionOffersNone()
+        Dim dsServer As DataSet = ShippedData()
+        cSession.dsCache = New DataSet
+        For Each sTable As String In {"tblProduct", "tblProductClass", "tblConnectionDefinition", "tblConnectionDefinitionComponent", "tblConnectionDefinitionComponentProductClass"}
+            cSession.dsCache.Merge(dsServer.Tables(sTable))
+        Next
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            Using frm As New callarel.frmSaleConnectionWizardVodafone(New DataTable("tblConnection"), New DataTable, New DataTable, New DataTable, New DataTable, New DataTable, 0, 0)
+                frm.NetworkID = 1
+                ' Definition 1's services and insurance, as the wizard lists them once its definition is known.
+                CType(Member(GetType(callarel.frmSaleConnectionWizardVodafone), "ListServiceItem"), Reflection.MethodInfo).Invoke(frm, New Object() {1})
+                Assert.True(CBool(CType(Member(GetType(callarel.frmSaleConnectionWizardVodafone), "ValidateInsurance"), Reflection.MethodInfo).Invoke(frm, Nothing)))
+                Assert.Empty(lstMessages)
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.dsCache = Nothing
+        End Try
+    End Sub
+
 End Class
