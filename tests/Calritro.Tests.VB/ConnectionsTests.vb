@@ -721,4 +721,41 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>Connection view on the shipped data: the search lists the connection, and the ticked one opens in the view with its sale order.</summary>
+    <Fact>
+    Public Sub ConnectionView_OpensTheTickedConnectionOfTheSearch()
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmConnectionViewSearch
+                frm.SalestarOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnSearch").PerformClick()
+                Dim dgResult As DataGridView = Control(Of DataGridView)(frm, "dgResult")
+                CType(dgResult.DataSource, DataView)(0)("bSelect") = True
+                dgResult.CurrentCell = dgResult.Rows(0).Cells(0)
+                Control(Of Button)(frm, "btnSelect").PerformClick()
+                Application.DoEvents()
+                Dim oView As Form = Application.OpenForms.OfType(Of callarel.frmConnectionView).Single()
+                Assert.Contains("ConnectionViewList iConnectionID=45 ", oLog.ToString())
+                Assert.Contains(Descendants(oView).OfType(Of LinkLabel), Function(l) l.Text = "SO45")
+                oView.Close()
+                frm.Close()
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    Private Shared Function Descendants(ByVal oParent As Control) As IEnumerable(Of Control)
+        Return oParent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Descendants(c)))
+    End Function
+
 End Class
