@@ -754,6 +754,38 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>Import config's Add on the shipped data: the network's tariffs are offered as its unknown tariffs, and Add sends the network's setting.</summary>
+    <Fact>
+    Public Sub ConnectionImportConfig_AddOffersTheNetworksTariffsAndSendsTheSetting()
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frmConfig As New callarel.frmConnectionImportConfig, frm As New callarel.frmConnectionImportConfigEdit
+                frmConfig.Show()
+                frm.CalritroOwner = frmConfig
+                frm.setMode(callarel.frmConnectionImportConfigEdit.Mode.Add)
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cboNetwork").SelectedValue = 1
+                Dim cboMain As ComboBox = Control(Of ComboBox)(frm, "cboUnknownContractMainTarif")
+                cboMain.SelectedValue = 45
+                Assert.Equal("Standard 24m tariff", cboMain.Text)
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                frm.Close()
+                frmConfig.Close()
+            End Using
+            Assert.Contains("ConnectionImportSettingsSave ds=DataSet[tblConnectionImportSetting(1)]", oLog.ToString())
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
     Private Shared Function Descendants(ByVal oParent As Control) As IEnumerable(Of Control)
         Return oParent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Descendants(c)))
     End Function
