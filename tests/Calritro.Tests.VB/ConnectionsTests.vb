@@ -690,4 +690,104 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>Handset/tariff restriction on the shipped data: Network Two's tariff class, clicked, lists its handset category, which ticked is saved.</summary>
+    <Fact>
+    Public Sub HandsetTariffRestriction_ListsTheNetworksTariffClassesAndSavesTheTickedHandsetCategory()
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New Calritro.View.Stock.frmHansetTariffRestriction
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbNetwork").SelectedValue = 2
+                Dim dgvTariffClass As DataGridView = Control(Of DataGridView)(frm, "dgvTariffClass")
+                Assert.Equal("Tariffs", CStr(dgvTariffClass.Rows(0).Cells("ProductClassName").Value))
+                GetType(Calritro.View.Stock.frmHansetTariffRestriction).GetMethod("dgvTariffClass_CellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {dgvTariffClass, New DataGridViewCellEventArgs(0, 0)})
+                Dim dgvHandsetCategory As DataGridView = Control(Of DataGridView)(frm, "dgvHandsetCategory")
+                Assert.Equal("Mobile Phones", CStr(dgvHandsetCategory.Rows(0).Cells("ProductCategoryName").Value))
+                dgvHandsetCategory.Rows(0).Cells("bActive").Value = True
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                frm.Close()
+            End Using
+            Assert.Contains("ProductClassProductCategorySave AllProductCategory=DataSet[tblProductClassProductCategory(1)]", oLog.ToString())
+            Assert.Equal({"Saved Successfully"}, lstMessages.ToArray())
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>Connection view on the shipped data: the search lists the connection, and the ticked one opens in the view with its sale order.</summary>
+    <Fact>
+    Public Sub ConnectionView_OpensTheTickedConnectionOfTheSearch()
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmConnectionViewSearch
+                frm.SalestarOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnSearch").PerformClick()
+                Dim dgResult As DataGridView = Control(Of DataGridView)(frm, "dgResult")
+                CType(dgResult.DataSource, DataView)(0)("bSelect") = True
+                dgResult.CurrentCell = dgResult.Rows(0).Cells(0)
+                Control(Of Button)(frm, "btnSelect").PerformClick()
+                Application.DoEvents()
+                Dim oView As Form = Application.OpenForms.OfType(Of callarel.frmConnectionView).Single()
+                Assert.Contains("ConnectionViewList iConnectionID=45 ", oLog.ToString())
+                Assert.Contains(Descendants(oView).OfType(Of LinkLabel), Function(l) l.Text = "SO45")
+                oView.Close()
+                frm.Close()
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>Import config's Add on the shipped data: the network's tariffs are offered as its unknown tariffs, and Add sends the network's setting.</summary>
+    <Fact>
+    Public Sub ConnectionImportConfig_AddOffersTheNetworksTariffsAndSendsTheSetting()
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frmConfig As New callarel.frmConnectionImportConfig, frm As New callarel.frmConnectionImportConfigEdit
+                frmConfig.Show()
+                frm.CalritroOwner = frmConfig
+                frm.setMode(callarel.frmConnectionImportConfigEdit.Mode.Add)
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cboNetwork").SelectedValue = 1
+                Dim cboMain As ComboBox = Control(Of ComboBox)(frm, "cboUnknownContractMainTarif")
+                cboMain.SelectedValue = 45
+                Assert.Equal("Standard 24m tariff", cboMain.Text)
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                frm.Close()
+                frmConfig.Close()
+            End Using
+            Assert.Contains("ConnectionImportSettingsSave ds=DataSet[tblConnectionImportSetting(1)]", oLog.ToString())
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    Private Shared Function Descendants(ByVal oParent As Control) As IEnumerable(Of Control)
+        Return oParent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Descendants(c)))
+    End Function
+
 End Class
