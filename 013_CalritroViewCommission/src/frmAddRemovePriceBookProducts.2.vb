@@ -237,6 +237,7 @@ Partial Public Class frmAddRemovePriceBookProducts
                 lData.ForEach(Sub(p As PriceBookCommission)
                                 Dim dr As DataRow = mDS.Tables.Item(strTable).NewRow
                                 dr("ProductID") = p.ProductID
+                                dr("ProductName") = If(bHandset, p.HandsetName, p.ProductName)
                                 ' Every new row starts with the same selection state.
                                 dr("IsSelect") = bIsSelect
                                 mDS.Tables.Item(strTable).Rows.Add(dr)

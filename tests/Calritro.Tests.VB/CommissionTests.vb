@@ -1897,4 +1897,33 @@ Public Class CommissionTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' On the shipped data: the accelerator search opens on the server's networks under "<< All >>" and lists
+    ''' the server's accelerators, with no error.
+    ''' </summary>
+    <Fact>
+    Public Sub AcceleratorSearch_ListsTheAcceleratorsOfAllTheServersNetworks()
+        Dim oLog As New StringWriter
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartShippedServer(oLog, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmAcceleratorSearch()
+                frm.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Dim cmbNetwork As ComboBox = Control(Of ComboBox)(frm, "cmbNetwork")
+                Assert.Equal({"<< All >>", "Network One", "Network Two", "Network Three"}, cmbNetwork.Items.Cast(Of Object).Select(Function(o) cmbNetwork.GetItemText(o)))
+                Assert.Equal(1, Control(Of DataGridView)(frm, "dgvAccelerator").Rows.Count)
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            SignedOut()
+        End Try
+    End Sub
+
 End Class

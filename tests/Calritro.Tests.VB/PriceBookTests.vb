@@ -212,4 +212,43 @@ Public Class PriceBookTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' On the shipped data: a saved book's Add / Rem. Products lists the server's products by name; Add All
+    ''' moves both into the book and Save sends them.
+    ''' </summary>
+    <Fact>
+    Public Sub AddRemovePriceBookProducts_ListsTheServersProductsByNameAndSavesBothInTheBook()
+        Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmAddRemovePriceBookProducts
+                ' As frmPriceBookSetUp hands over its saved book.
+                oForm.PriceBook = New Dictionary(Of Integer, String) From {{1, "Summer Book"}}
+                oForm.PriceBookCategory = New Dictionary(Of Integer, String) From {{1, "Standard"}}
+                oForm.Network = New Dictionary(Of Integer, String) From {{1, "Network One"}}
+                oForm.EffectiveFrom = Date.Today
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Dim dgvNotIn As DataGridView = CType(oForm.Controls.Find("dgvProductsNotInPriceBook", True)(0), DataGridView)
+                Dim dgvIn As DataGridView = CType(oForm.Controls.Find("dgvProductsInPriceBook", True)(0), DataGridView)
+                Assert.Equal({"Charger", "Phone Case"}, dgvNotIn.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductName").Value)))
+                CType(oForm.Controls.Find("btnAddAll", True)(0), Button).PerformClick()
+                CType(oForm.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Equal({"Successfully Saved"}, lstShown.ToArray())
+                Assert.Equal({"Charger", "Phone Case"}, dgvIn.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductName").Value)))
+                Assert.Equal(0, dgvNotIn.Rows.Count)
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
 End Class
