@@ -251,4 +251,40 @@ Public Class PriceBookTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' On the shipped data: a saved selling price book's Products lists the server's products;
+    ''' Add All and Save send both to the book.
+    ''' </summary>
+    <Fact>
+    Public Sub AddRemoveSellingPriceBookProducts_SavesTheServersProductsInTheBook()
+        Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmAddRemoveSellingPriceBookProducts
+                ' As frmSellingPriceBookSetup hands over its saved book.
+                oForm.PriceBook = New Dictionary(Of Integer, String) From {{1, "Retail Book"}}
+                oForm.PriceBookCategory = New Dictionary(Of Integer, String) From {{2, "Premium"}}
+                oForm.EffectiveFrom = Date.Today
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Dim dgvNotIn As DataGridView = CType(oForm.Controls.Find("dgvProductsNotInPriceBook", True)(0), DataGridView)
+                Assert.Equal({"Charger", "Phone Case"}, dgvNotIn.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductName").Value)))
+                CType(oForm.Controls.Find("btnAddAll", True)(0), Button).PerformClick()
+                CType(oForm.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Equal({"Successfully Saved"}, lstShown.ToArray())
+                Assert.True(oForm.IsProductsSaved)
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
 End Class
