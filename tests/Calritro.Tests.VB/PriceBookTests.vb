@@ -287,4 +287,72 @@ Public Class PriceBookTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' On the shipped data: the application listed with its selling price book category is moved, as the
+    ''' selected row, to another category from the effective date; Apply saves it.
+    ''' </summary>
+    <Fact>
+    Public Sub ApplicationPriceBookCategory_AppliesTheChosenCategoryToTheSelectedApplication()
+        Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmApplicationPriceBookCategory
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Dim dgv As DataGridView = CType(oForm.Controls.Find("dgvDetails", True)(0), DataGridView)
+                Assert.Equal({"Sales"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ApplicationName").Value)))
+                dgv.ClearSelection()
+                dgv.Rows(0).Cells("PriceBookCategoryName").Selected = True
+                CType(oForm.Controls.Find("rbSelected", True)(0), RadioButton).PerformClick()
+                CType(oForm.Controls.Find("cboChangePriceBookCategoryTo", True)(0), ComboBox).SelectedValue = 2
+                CType(oForm.Controls.Find("btnApply", True)(0), Button).PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Equal("Successfully Saved", lstShown.Last())
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' On the shipped data: Search lists the dealers with their selling price book category; all of them
+    ''' searched are moved to another category and saved.
+    ''' </summary>
+    <Fact>
+    Public Sub DealerSellingPriceBookCategory_AppliesTheChosenCategoryToAllSearchedDealers()
+        Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmDealerSellingPriceBookCategory
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                CType(oForm.Controls.Find("btnSearch", True)(0), Button).PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Dim dgv As DataGridView = CType(oForm.Controls.Find("dgvDealerPriceBookCategory", True)(0), DataGridView)
+                Assert.Equal(2, dgv.Rows.Count)
+                CType(oForm.Controls.Find("rbAllSelected", True)(0), RadioButton).PerformClick()
+                CType(oForm.Controls.Find("cboChangePriceBookCategoryTo", True)(0), ComboBox).SelectedValue = 2
+                CType(oForm.Controls.Find("btnApply", True)(0), Button).PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Equal("Successfully Saved", lstShown.Last())
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
 End Class
