@@ -1926,4 +1926,84 @@ Public Class CommissionTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' On the shipped data: Search asks for a customer first; the customer picked in the customer search
+    ''' shows their voucher balance, and Search lists their cash back vouchers.
+    ''' </summary>
+    <Fact>
+    Public Sub CustomerCashBack_ListsThePickedCustomersVouchersAndBalance()
+        Dim oLog As New StringWriter
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartShippedServer(oLog, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmCustomerCashBack()
+                frm.Show()
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnSelectionSearch").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Please select a customer."}, lstMessages.ToArray())
+                ' As Select Customer opens the customer search for it.
+                Using frmSearch As New callarel.frmCustomerSearchSimple(False, 0)
+                    frmSearch.CalritroOwner = frm
+                    frmSearch.Show()
+                    Control(Of TextBox)(frmSearch, "txtName").Text = "Smith"
+                    Control(Of Button)(frmSearch, "btnSearch").PerformClick()
+                    Application.DoEvents()
+                    Control(Of Button)(frmSearch, "btnSelect").PerformClick()
+                End Using
+                Application.DoEvents()
+                Assert.Equal("50.00", Control(Of Control)(frm, "txtVoucherBalance").Text)
+                Control(Of Button)(frm, "btnSelectionSearch").PerformClick()
+                Application.DoEvents()
+                Assert.Single(lstMessages)
+                Assert.Equal({"CB-100"}, Control(Of DataGridView)(frm, "dgvVouchers").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' On the shipped data: GP by tariff category, with the sites, channels and networks the sign-in
+    ''' keeps, reports this month's GP of each tariff category as the report service gives it.
+    ''' </summary>
+    <Fact>
+    Public Sub GPByTariffCategory_ReportsThisMonthsGPOfTheServer()
+        Dim oLog As New StringWriter
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartShippedServer(oLog, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.SiteList = Common.oWS.SiteListNew(0, "D1")
+            cSession.ChannelList = Common.oWS.ChannelList("D1")
+            cSession.NetworksList = Common.oWS.NetworkSelect(0, "D1")
+            Common.SetBusinessServiceURL(0)
+            Using frm As New Calritro.View.Accounts.frmGPByTariffCategory()
+                frm.Show()
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Contains("GPbyTariffCategoryReport pFromDate=" & New Date(Date.Today.Year, Date.Today.Month, 1).ToString("MM/dd/yyyy"), oLog.ToString())
+                Assert.Equal({"Head Office"}, Control(Of DataGridView)(frm, "dgvGPbyTariffCategory").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible).FormattedValue)))
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            cSession.SiteList = Nothing
+            cSession.ChannelList = Nothing
+            cSession.NetworksList = Nothing
+            SignedOut()
+        End Try
+    End Sub
+
 End Class
