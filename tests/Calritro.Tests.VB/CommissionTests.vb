@@ -1980,12 +1980,14 @@ Public Class CommissionTests
         Dim oServer As CalritroServices.Server = StartShippedServer(oLog, iPort)
         Dim lstMessages As New List(Of String)
         Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim dsSites As DataSet = cSession.SiteList, dsChannels As DataSet = cSession.ChannelList, dsNetworks As DataSet = cSession.NetworksList
+        Dim oReports As wsReports.ReportsService = Common.oWsReports
         Try
             SignedIn(iPort)
             cSession.SiteList = Common.oWS.SiteListNew(0, "D1")
             cSession.ChannelList = Common.oWS.ChannelList("D1")
             cSession.NetworksList = Common.oWS.NetworkSelect(0, "D1")
-            Common.SetBusinessServiceURL(0)
+            Common.oWsReports = New wsReports.ReportsService With {.Url = Common.APIServiceURL("wsReports")}
             Using frm As New Calritro.View.Accounts.frmGPByTariffCategory()
                 frm.Show()
                 Application.DoEvents()
@@ -1999,9 +2001,10 @@ Public Class CommissionTests
             oTimer.Dispose()
             oServer.Stop()
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
-            cSession.SiteList = Nothing
-            cSession.ChannelList = Nothing
-            cSession.NetworksList = Nothing
+            cSession.SiteList = dsSites
+            cSession.ChannelList = dsChannels
+            cSession.NetworksList = dsNetworks
+            Common.oWsReports = oReports
             SignedOut()
         End Try
     End Sub
