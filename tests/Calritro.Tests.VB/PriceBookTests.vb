@@ -212,4 +212,147 @@ Public Class PriceBookTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' On the shipped data: a saved book's Add / Rem. Products lists the server's products by name; Add All
+    ''' moves both into the book and Save sends them.
+    ''' </summary>
+    <Fact>
+    Public Sub AddRemovePriceBookProducts_ListsTheServersProductsByNameAndSavesBothInTheBook()
+        Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmAddRemovePriceBookProducts
+                ' As frmPriceBookSetUp hands over its saved book.
+                oForm.PriceBook = New Dictionary(Of Integer, String) From {{1, "Summer Book"}}
+                oForm.PriceBookCategory = New Dictionary(Of Integer, String) From {{1, "Standard"}}
+                oForm.Network = New Dictionary(Of Integer, String) From {{1, "Network One"}}
+                oForm.EffectiveFrom = Date.Today
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Dim dgvNotIn As DataGridView = CType(oForm.Controls.Find("dgvProductsNotInPriceBook", True)(0), DataGridView)
+                Dim dgvIn As DataGridView = CType(oForm.Controls.Find("dgvProductsInPriceBook", True)(0), DataGridView)
+                Assert.Equal({"Charger", "Phone Case"}, dgvNotIn.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductName").Value)))
+                CType(oForm.Controls.Find("btnAddAll", True)(0), Button).PerformClick()
+                CType(oForm.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Equal({"Successfully Saved"}, lstShown.ToArray())
+                Assert.Equal({"Charger", "Phone Case"}, dgvIn.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductName").Value)))
+                Assert.Equal(0, dgvNotIn.Rows.Count)
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' On the shipped data: a saved selling price book's Products lists the server's products;
+    ''' Add All and Save send both to the book.
+    ''' </summary>
+    <Fact>
+    Public Sub AddRemoveSellingPriceBookProducts_SavesTheServersProductsInTheBook()
+        Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmAddRemoveSellingPriceBookProducts
+                ' As frmSellingPriceBookSetup hands over its saved book.
+                oForm.PriceBook = New Dictionary(Of Integer, String) From {{1, "Retail Book"}}
+                oForm.PriceBookCategory = New Dictionary(Of Integer, String) From {{2, "Premium"}}
+                oForm.EffectiveFrom = Date.Today
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Dim dgvNotIn As DataGridView = CType(oForm.Controls.Find("dgvProductsNotInPriceBook", True)(0), DataGridView)
+                Assert.Equal({"Charger", "Phone Case"}, dgvNotIn.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductName").Value)))
+                CType(oForm.Controls.Find("btnAddAll", True)(0), Button).PerformClick()
+                CType(oForm.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Equal({"Successfully Saved"}, lstShown.ToArray())
+                Assert.True(oForm.IsProductsSaved)
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' On the shipped data: the application listed with its selling price book category is moved, as the
+    ''' selected row, to another category from the effective date; Apply saves it.
+    ''' </summary>
+    <Fact>
+    Public Sub ApplicationPriceBookCategory_AppliesTheChosenCategoryToTheSelectedApplication()
+        Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmApplicationPriceBookCategory
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Dim dgv As DataGridView = CType(oForm.Controls.Find("dgvDetails", True)(0), DataGridView)
+                Assert.Equal({"Sales"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ApplicationName").Value)))
+                dgv.ClearSelection()
+                dgv.Rows(0).Cells("PriceBookCategoryName").Selected = True
+                CType(oForm.Controls.Find("rbSelected", True)(0), RadioButton).PerformClick()
+                CType(oForm.Controls.Find("cboChangePriceBookCategoryTo", True)(0), ComboBox).SelectedValue = 2
+                CType(oForm.Controls.Find("btnApply", True)(0), Button).PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Equal("Successfully Saved", lstShown.Last())
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' On the shipped data: Search lists the dealers with their selling price book category; all of them
+    ''' searched are moved to another category and saved.
+    ''' </summary>
+    <Fact>
+    Public Sub DealerSellingPriceBookCategory_AppliesTheChosenCategoryToAllSearchedDealers()
+        Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmDealerSellingPriceBookCategory
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                CType(oForm.Controls.Find("btnSearch", True)(0), Button).PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Dim dgv As DataGridView = CType(oForm.Controls.Find("dgvDealerPriceBookCategory", True)(0), DataGridView)
+                Assert.Equal(2, dgv.Rows.Count)
+                CType(oForm.Controls.Find("rbAllSelected", True)(0), RadioButton).PerformClick()
+                CType(oForm.Controls.Find("cboChangePriceBookCategoryTo", True)(0), ComboBox).SelectedValue = 2
+                CType(oForm.Controls.Find("btnApply", True)(0), Button).PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Equal("Successfully Saved", lstShown.Last())
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
 End Class
