@@ -32,6 +32,8 @@ namespace CalritroServices
         private readonly Dictionary<string, List<MethodInfo>> methodsByAction = new Dictionary<string, List<MethodInfo>>();
         private readonly Dictionary<MethodInfo, XmlSerializer[]> serializers = new Dictionary<MethodInfo, XmlSerializer[]>();
         private readonly HashSet<string> scannedAssemblies = new HashSet<string>();
+        /// <summary>The tables first held from a client's DataSet (a new dealer's tblCustomer): each row a record saved.</summary>
+        private readonly HashSet<string> savedTables = new HashSet<string>();
         private HttpListener listener;
 
         /// <summary>Loads the held tables from dataFile and the proxy methods from the assemblies in proxyDirectories.</summary>
@@ -506,7 +508,12 @@ namespace CalritroServices
                         foreach (DataRow row in held.Rows.Cast<DataRow>().Where(row => !row.IsNull(key.ColumnName) && sentIDs.Contains(Convert.ToString(row[key.ColumnName]))).ToList())
                             held.Rows.Remove(row);
                     }
-                    heldData.Merge(table, false, heldData.Tables.Contains(table.TableName) ? MissingSchemaAction.Ignore : MissingSchemaAction.Add);
+                    object listedFor = held?.ExtendedProperties["Methods"];
+                    if (held == null) savedTables.Add(table.TableName);
+                    heldData.Merge(table, false, held != null ? MissingSchemaAction.Ignore : MissingSchemaAction.Add);
+                    // The held table keeps its own Methods, not those of the answer the client's table came in (they come back with it).
+                    heldData.Tables[table.TableName].ExtendedProperties.Remove("Methods");
+                    if (listedFor != null) heldData.Tables[table.TableName].ExtendedProperties["Methods"] = listedFor;
                 }
                 heldData.AcceptChanges();
                 return rows;
@@ -578,7 +585,23 @@ namespace CalritroServices
                 string plain = table.TableName.TrimEnd("0123456789".ToCharArray());
                 if (plain == table.TableName || !((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName)) continue;
                 if (answer.Tables.Contains(plain) && ((answer.Tables[plain].ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName)) continue;
-                if (answer.Tables.Contains(plain)) answer.Tables.Remove(plain);
+                if (answer.Tables.Contains(plain))
+                {
+                    // The records saved under its plain name where the table holds only those (a new dealer's tblCustomer) are in the list, as saved.
+                    DataColumn key = Key(answer.Tables[plain]);
+                    if (key != null && table.Columns.Contains(key.ColumnName) && savedTables.Contains(plain))
+                    {
+                        var savedIDs = new HashSet<string>(answer.Tables[plain].Rows.Cast<DataRow>().Select(row => Convert.ToString(row[key])));
+                        foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => savedIDs.Contains(Convert.ToString(row[key.ColumnName]))).ToList()) table.Rows.Remove(row);
+                        var listed = table.Rows.Cast<DataRow>().ToList();
+                        table.Merge(answer.Tables[plain], false, MissingSchemaAction.Ignore);
+                        // with the empty value (0, "", false) where the list's own rows have a value and the saved one none, as a server's select reads it
+                        foreach (DataRow row in table.Rows.Cast<DataRow>().Except(listed))
+                            foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => row.IsNull(column) && listed.Any(other => !other.IsNull(column))))
+                                row[column] = column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);
+                    }
+                    answer.Tables.Remove(plain);
+                }
                 table.TableName = plain;
             }
             // A table whose Relation property names its parent (SaleToDetail:tblSaleByWarehouseStatus.SaleOrderID, a list and its
@@ -605,7 +628,9 @@ namespace CalritroServices
                 string column = System.Text.RegularExpressions.Regex.Replace(pair.Key.Name, "^[a-z]{1,3}(?=[A-Z])", "");
                 // A bare ID (CustomerList's iID) is the record of the table the method's name begins with.
                 if (column == "ID") column = answer.Tables.Cast<DataTable>().Where(table => plain(table).Length > 0 && methodName.StartsWith(plain(table)) && table.Columns.Contains(plain(table) + "ID"))
-                                                   .Select(table => plain(table) + "ID").FirstOrDefault() ?? column;
+                                                   .Select(table => plain(table) + "ID").FirstOrDefault()
+                                                   // (or of the word it begins with, where a table holds its ID: CustomerContactList's CustomerID)
+                                                   ?? new[] { System.Text.RegularExpressions.Regex.Match(methodName, "^[A-Z][a-z]+").Value + "ID" }.FirstOrDefault(name => answer.Tables.Cast<DataTable>().Any(table => table.Columns.Contains(name))) ?? column;
                 string subject = column.Substring(0, column.Length - 2);
                 if (subject.Length == 0) continue;
                 // ID -1 is a new record in a read of one (PurchaseOrderSelect, SiteData, GetEmployee), elsewhere all of them (SupplierList).
@@ -613,8 +638,9 @@ namespace CalritroServices
                 // ID 0 is a new record in a load of the subject's record for its form (DespatchLoadDataNew's iDespatchID; elsewhere 0 is all, TitleList):
                 // none of the saved ones, only rows held under no saved ID yet (0 or below).
                 bool load = System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "LoadData[A-Za-z]*$"), none = (int)pair.Value == 0;
-                if (none && !load) continue;
                 IEnumerable<DataTable> tables = answer.Tables.Cast<DataTable>().Where(table => table.Columns.Contains(column));
+                // Elsewhere ID 0 of a list's owner owns no rows yet of the tables not named after it (CustomerContactList(0): a new dealer's contacts).
+                if (none && !load) tables = tables.Where(table => !plain(table).StartsWith(subject));
                 // Not named in the method's name, the ID still picks the rows of its own table (DealerListForSale's CustomerID: tblCustomer).
                 bool bare = column == pair.Key.Name || bareID(pair.Key);
                 if (!load && !(bare ? methodName.Contains(subject) : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "[A-Z][a-z]*$")))

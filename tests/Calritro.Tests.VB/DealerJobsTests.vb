@@ -43,6 +43,32 @@ Public Class DealerJobsTests
         End Try
     End Sub
 
+    ''' <summary>A new dealer, from the dealer search's New, is saved with its trading address and main contact and reloads under its new number.</summary>
+    <Fact>
+    Public Sub Dealer_ANewDealerIsSavedWithItsAddressAndContact()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frmSearch As New callarel.frmDealerSearch(), frm As New callarel.frmDealer(0, True)
+                              frm.SalestarOwner = frmSearch
+                              frm.Show()
+                              Application.DoEvents()
+                              DealersTests.Control(Of TextBox)(frm, "txtOrganisationName").Text = "Mobile World Ltd"
+                              DealersTests.Control(Of TextBox)(frm, "txtAddressLine1").Text = "12"
+                              DealersTests.Control(Of TextBox)(frm, "txtAddressLine4").Text = "Market Street"
+                              DealersTests.Control(Of TextBox)(frm, "txtCity").Text = "Leeds"
+                              DealersTests.Control(Of TextBox)(frm, "txtPostCode").Text = "LS1 4AB"
+                              DealersTests.Control(Of TextBox)(frm, "txtFirstName").Text = "John"
+                              DealersTests.Control(Of TextBox)(frm, "txtLastName").Text = "Carter"
+                              DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
+                              Application.DoEvents()
+
+                              Assert.Equal({"Successfully saved dealer's information."}, lstMessages.ToArray())
+                              Assert.Matches("CustomerSavewithTransection dsChanges=DataSet\[tblCustomer\(1\),Contact\(1\),tblAddress\(1\),", oLog.ToString())
+                              Assert.Contains("CustomerList iID=3 ", oLog.ToString())
+                              Assert.Equal("dealer - Mobile World Ltd", frm.Text)
+                          End Using
+                      End Sub)
+    End Sub
+
     ''' <summary>Acme, opened from the dealer search, is saved with its new registration number (no logo) and closes.</summary>
     <Fact>
     Public Sub Dealer_AnOpenedDealerIsEditedSavedAndClosed()
