@@ -69,6 +69,44 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
+    ''' <summary>A free-text invoice to the dealer picked, of two products as the product search hands them, is saved as one new invoice with its two lines.</summary>
+    <Fact>
+    Public Sub FreeTextInvoice_TwoProductsAreSavedAsANewInvoice()
+        OnShippedData(Sub(oLog, lstMessages)
+                          cSession.ReportPrinter = "PDF Printer"
+                          cSession.ReceiptPrinter = "PDF Printer"
+                          cSession.EmployeeFunction.Tables(0).Rows.Add(10031, False)
+                          ' The invoices' server printer (setting 82).
+                          cSession.SystemSettings.Tables(0).Rows.Add(82, "PDF Printer")
+                          Dim tblProduct As DataTable = Table(New DataSet, "tblProduct", "ProductID", , "ProductCode,Name")
+                          tblProduct.Columns.Add("SellingPrice", GetType(Decimal))
+                          tblProduct.Columns.Add("TotalTax", GetType(Decimal))
+                          tblProduct.Rows.Add(7, "CHG1", "Charger", 10D, 20D)
+                          tblProduct.Rows.Add(8, "CASE1", "Phone Case", 15D, 20D)
+                          cSession.dsCache = tblProduct.DataSet
+                          Using frm As New callarel.frmInvoice()
+                              frm.Show()
+                              Application.DoEvents()
+                              Using oDialog As Timer = WhenOpen("frmDealerSearch", Sub(frmSearch)
+                                                                                       DealersTests.Control(Of Button)(frmSearch, "btnSearch").PerformClick()
+                                                                                       DealersTests.Control(Of Button)(frmSearch, "btnSelect").PerformClick()
+                                                                                   End Sub)
+                                  DealersTests.Control(Of Button)(frm, "btnDealerSearch").PerformClick()
+                              End Using
+                              frm.SelectedProduct = tblProduct.Rows(0)
+                              frm.SelectedProduct = tblProduct.Rows(1)
+                              DealersTests.Control(Of Button)(frm, "btnPrtOrSend").PerformClick()
+                              Application.DoEvents()
+
+                              Assert.True(lstMessages.Contains("Saved successfully."), String.Join(" | ", lstMessages))
+                              Assert.Matches("InvoiceSave dsChanges=DataSet\[tblInvoice\(1\),tblInvoiceDetail\(2\)\]", oLog.ToString())
+                              Assert.Equal("£30.00", DealersTests.Control(Of Label)(frm, "lblGross").Text)
+                          End Using
+                          cSession.ReceiptPrinter = Nothing
+                          cSession.dsCache = Nothing
+                      End Sub)
+    End Sub
+
     ''' <summary>Acme, opened from the dealer search, is saved with its new registration number (no logo) and closes.</summary>
     <Fact>
     Public Sub Dealer_AnOpenedDealerIsEditedSavedAndClosed()
