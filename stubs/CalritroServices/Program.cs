@@ -196,6 +196,8 @@ namespace CalritroServices
                     result = WithSearchRow(sentData);
                 else if (method.Name == "ValidatePortinDetails")
                     result = PortingChecked(method.ReturnType, values.Values);
+                else if (method.ReturnType == typeof(DataSet) && sentData != null && method.Name.EndsWith("Validate"))
+                    result = Checked(sentData, method.Name);
                 else if (method.ReturnType == typeof(DataSet))
                     // A sent DataSet comes back, unless a held table's Methods property names the method (a preview worked out from it).
                     result = sentData != null && !heldData.Tables.Cast<DataTable>().Any(held => ((held.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name))
@@ -245,6 +247,25 @@ namespace CalritroServices
             var values = select.GetParameters().ToDictionary(parameter => parameter, parameter => parameter.Name == subject + "ID" ? Convert.ToInt32(saved[subject + "ID"]) : Empty(parameter.ParameterType));
             foreach (DataTable table in OfRecord(TablesNamedIn(select.Name), select.Name, values).Tables)
                 if (!answer.Tables.Contains(table.TableName)) answer.Tables.Add(table.Copy());
+            return answer;
+        }
+
+        /// <summary>A check (ReceiveMakeBatchPaymentsValidate) answers the rows sent, their empty columns filled from the held row, of a
+        /// table whose Methods lists it, that shares the row's reference (CustomerReference: the customer's ID and name), else with
+        /// their empty values (0, ""), as a server's lookup of each reference gives them.</summary>
+        private DataSet Checked(DataSet sent, string methodName)
+        {
+            DataSet answer = sent.Copy();
+            var lists = heldData.Tables.Cast<DataTable>().Where(held => ((held.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName)).ToList();
+            foreach (DataTable table in answer.Tables)
+                foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => row.RowState != DataRowState.Deleted))
+                {
+                    DataColumn reference = table.Columns.Cast<DataColumn>().FirstOrDefault(column => column.ColumnName.EndsWith("Reference") && !row.IsNull(column));
+                    DataRow found = reference == null ? null : lists.Where(held => held.Columns.Contains(reference.ColumnName)).SelectMany(held => held.Rows.Cast<DataRow>())
+                        .FirstOrDefault(held => Convert.ToString(held[reference.ColumnName]) == Convert.ToString(row[reference]));
+                    foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => row.IsNull(column) && lists.Any(held => held.Columns.Contains(column.ColumnName))))
+                        row[column] = found != null && found.Table.Columns.Contains(column.ColumnName) && !found.IsNull(column.ColumnName) ? found[column.ColumnName] : column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);
+                }
             return answer;
         }
 

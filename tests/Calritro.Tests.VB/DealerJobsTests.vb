@@ -239,7 +239,7 @@ Public Class DealerJobsTests
                       End Sub, DialogResult.Yes)
     End Sub
 
-    ''' <summary>A received payment batch: its payment to the customer picked is validated and posted.</summary>
+    ''' <summary>A received payment batch: its payment to a customer's reference is validated (the check names the customer) and posted.</summary>
     <Fact>
     Public Sub ReceivedPaymentBatch_PostsTheValidatedPayment()
         OnShippedData(Sub(oLog, lstMessages)
@@ -252,18 +252,17 @@ Public Class DealerJobsTests
                               DealersTests.Control(Of TextBox)(frm, "txtRefence").Text = "BATCH-1"
                               DealersTests.Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text = "50.00"
                               Dim dgv As DataGridView = DealersTests.Control(Of DataGridView)(frm, "dgvPayment")
-                              ' The payment's line as the customer search, opened from its reference, leaves it (Mono's grid edits no new row).
+                              ' The payment's line as typed (Mono's grid edits no new row): the customer's reference and the amount.
                               Dim tblLines As DataTable = CType(dgv.DataSource, DataView).Table
                               Dim drLine As DataRow = tblLines.NewRow()
                               drLine("CustomerReference") = "ACME1"
-                              drLine("CustomerID") = 1
-                              drLine("CustomerName") = "Acme Ltd"
                               drLine("Amount") = 50D
                               tblLines.Rows.Add(drLine)
                               frm.GetType().GetMethod("dgvPayment_RowsAdded", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {dgv, New DataGridViewRowsAddedEventArgs(0, 1)})
                               Application.DoEvents()
                               DealersTests.Control(Of Button)(frm, "btnValidate").PerformClick()
                               Application.DoEvents()
+                              Assert.Equal("Acme Ltd", CType(dgv.DataSource, DataView)(0)("CustomerName"))
                               DealersTests.Control(Of Button)(frm, "btnPost").PerformClick()
                               Application.DoEvents()
                               Assert.Equal({"Payment details successfully saved."}, lstMessages.ToArray())
