@@ -328,6 +328,33 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
+    ''' <summary>The dealer source set-up lists the sources dealers come from.</summary>
+    <Fact>
+    Public Sub DealerSource_ListsTheSources()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frm As New callarel.frmDealerSource()
+                              frm.Show()
+                              Application.DoEvents()
+                              Assert.Empty(lstMessages)
+                              Assert.Equal({"Walk-in", "Referral"}, DealersTests.Control(Of DataGridView)(frm, "dgvResults").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+                          End Using
+                      End Sub)
+    End Sub
+
+    ''' <summary>The invoice report lists the invoices of the last month.</summary>
+    <Fact>
+    Public Sub InvoiceReport_ListsTheInvoicesOfThePeriod()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frm As New callarel.frmInvoiceReport()
+                              frm.Show()
+                              Application.DoEvents()
+                              Assert.Empty(lstMessages)
+                              Assert.Contains("InvoiceReport FromDate=", oLog.ToString())
+                              Assert.Equal({"INV71"}, DealersTests.Control(Of DataGridView)(frm, "dgvList").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("InvoiceReference").Value)).ToArray())
+                          End Using
+                      End Sub)
+    End Sub
+
     ''' <summary>Insurance review, as the T-point selection opens it, lists the insurances of the status and supplier chosen.</summary>
     <Fact>
     Public Sub InsuranceReview_ListsTheInsurancesFound()
