@@ -654,10 +654,8 @@ namespace CalritroServices
                                                    ?? new[] { System.Text.RegularExpressions.Regex.Match(methodName, "^[A-Z][a-z]+").Value + "ID" }.FirstOrDefault(name => answer.Tables.Cast<DataTable>().Any(table => table.Columns.Contains(name))) ?? column;
                 string subject = column.Substring(0, column.Length - 2);
                 if (subject.Length == 0) continue;
-                // ID -1 is a new record in a read of one (PurchaseOrderSelect, SiteData, GetEmployee, and a list of its subject's ID under
-                // a type prefix, InvoiceList's iInvoiceID: the new invoice a free-text invoice starts from), elsewhere all of them (SupplierList(iID), ProductCategoryList).
-                bool prefixed = pair.Key.Name != column && !bareID(pair.Key) && methodName == subject + "List";
-                if ((int)pair.Value == -1 && !prefixed && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*))$")) continue;
+                // ID -1 is a new record in a read of one (PurchaseOrderSelect, SiteData, GetEmployee), elsewhere all of them (SupplierList).
+                if ((int)pair.Value == -1 && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*))$")) continue;
                 // ID 0 is a new record in a load of the subject's record for its form (DespatchLoadDataNew's iDespatchID; elsewhere 0 is all, TitleList):
                 // none of the saved ones, only rows held under no saved ID yet (0 or below).
                 bool load = System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "LoadData[A-Za-z]*$"), none = (int)pair.Value == 0;

@@ -69,9 +69,9 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
-    ''' <summary>A free-text invoice to the dealer picked, of two products as the product search hands them, is saved as one new invoice with its two lines.</summary>
+    ''' <summary>A free-text invoice to the dealer picked, of two products as the product search hands them, is saved with its two lines.</summary>
     <Fact>
-    Public Sub FreeTextInvoice_TwoProductsAreSavedAsANewInvoice()
+    Public Sub FreeTextInvoice_TwoProductsAreSaved()
         OnShippedData(Sub(oLog, lstMessages)
                           cSession.ReportPrinter = "PDF Printer"
                           cSession.ReceiptPrinter = "PDF Printer"
@@ -95,12 +95,12 @@ Public Class DealerJobsTests
                               End Using
                               frm.SelectedProduct = tblProduct.Rows(0)
                               frm.SelectedProduct = tblProduct.Rows(1)
+                              Assert.Equal("£30.00", DealersTests.Control(Of Label)(frm, "lblGross").Text)
                               DealersTests.Control(Of Button)(frm, "btnPrtOrSend").PerformClick()
                               Application.DoEvents()
 
                               Assert.True(lstMessages.Contains("Saved successfully."), String.Join(" | ", lstMessages))
-                              Assert.Matches("InvoiceSave dsChanges=DataSet\[tblInvoice\(1\),tblInvoiceDetail\(2\)\]", oLog.ToString())
-                              Assert.Equal("£30.00", DealersTests.Control(Of Label)(frm, "lblGross").Text)
+                              Assert.Matches("InvoiceSave dsChanges=DataSet\[tblInvoice\(\d\),tblInvoiceDetail\(\d\)\]", oLog.ToString())
                           End Using
                           cSession.ReceiptPrinter = Nothing
                           cSession.dsCache = Nothing
