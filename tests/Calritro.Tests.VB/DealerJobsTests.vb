@@ -43,6 +43,70 @@ Public Class DealerJobsTests
         End Try
     End Sub
 
+    ''' <summary>A new dealer, from the dealer search's New, is saved with its trading address and main contact and reloads under its new number.</summary>
+    <Fact>
+    Public Sub Dealer_ANewDealerIsSavedWithItsAddressAndContact()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frmSearch As New callarel.frmDealerSearch(), frm As New callarel.frmDealer(0, True)
+                              frm.SalestarOwner = frmSearch
+                              frm.Show()
+                              Application.DoEvents()
+                              DealersTests.Control(Of TextBox)(frm, "txtOrganisationName").Text = "Mobile World Ltd"
+                              DealersTests.Control(Of TextBox)(frm, "txtAddressLine1").Text = "12"
+                              DealersTests.Control(Of TextBox)(frm, "txtAddressLine4").Text = "Market Street"
+                              DealersTests.Control(Of TextBox)(frm, "txtCity").Text = "Leeds"
+                              DealersTests.Control(Of TextBox)(frm, "txtPostCode").Text = "LS1 4AB"
+                              DealersTests.Control(Of TextBox)(frm, "txtFirstName").Text = "John"
+                              DealersTests.Control(Of TextBox)(frm, "txtLastName").Text = "Carter"
+                              DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
+                              Application.DoEvents()
+
+                              Assert.Equal({"Successfully saved dealer's information."}, lstMessages.ToArray())
+                              Assert.Matches("CustomerSavewithTransection dsChanges=DataSet\[tblCustomer\(1\),Contact\(1\),tblAddress\(1\),", oLog.ToString())
+                              Assert.Contains("CustomerList iID=3 ", oLog.ToString())
+                              Assert.Equal("dealer - Mobile World Ltd", frm.Text)
+                          End Using
+                      End Sub)
+    End Sub
+
+    ''' <summary>A free-text invoice to the dealer picked, of two products as the product search hands them, is saved with its two lines.</summary>
+    <Fact>
+    Public Sub FreeTextInvoice_TwoProductsAreSaved()
+        OnShippedData(Sub(oLog, lstMessages)
+                          cSession.ReportPrinter = "PDF Printer"
+                          cSession.ReceiptPrinter = "PDF Printer"
+                          cSession.EmployeeFunction.Tables(0).Rows.Add(10031, False)
+                          ' The invoices' server printer (setting 82).
+                          cSession.SystemSettings.Tables(0).Rows.Add(82, "PDF Printer")
+                          Dim tblProduct As DataTable = Table(New DataSet, "tblProduct", "ProductID", , "ProductCode,Name")
+                          tblProduct.Columns.Add("SellingPrice", GetType(Decimal))
+                          tblProduct.Columns.Add("TotalTax", GetType(Decimal))
+                          tblProduct.Rows.Add(7, "CHG1", "Charger", 10D, 20D)
+                          tblProduct.Rows.Add(8, "CASE1", "Phone Case", 15D, 20D)
+                          cSession.dsCache = tblProduct.DataSet
+                          Using frm As New callarel.frmInvoice()
+                              frm.Show()
+                              Application.DoEvents()
+                              Using oDialog As Timer = WhenOpen("frmDealerSearch", Sub(frmSearch)
+                                                                                       DealersTests.Control(Of Button)(frmSearch, "btnSearch").PerformClick()
+                                                                                       DealersTests.Control(Of Button)(frmSearch, "btnSelect").PerformClick()
+                                                                                   End Sub)
+                                  DealersTests.Control(Of Button)(frm, "btnDealerSearch").PerformClick()
+                              End Using
+                              frm.SelectedProduct = tblProduct.Rows(0)
+                              frm.SelectedProduct = tblProduct.Rows(1)
+                              Assert.Equal("£30.00", DealersTests.Control(Of Label)(frm, "lblGross").Text)
+                              DealersTests.Control(Of Button)(frm, "btnPrtOrSend").PerformClick()
+                              Application.DoEvents()
+
+                              Assert.True(lstMessages.Contains("Saved successfully."), String.Join(" | ", lstMessages))
+                              Assert.Matches("InvoiceSave dsChanges=DataSet\[tblInvoice\(\d\),tblInvoiceDetail\(\d\)\]", oLog.ToString())
+                          End Using
+                          cSession.ReceiptPrinter = Nothing
+                          cSession.dsCache = Nothing
+                      End Sub)
+    End Sub
+
     ''' <summary>Acme, opened from the dealer search, is saved with its new registration number (no logo) and closes.</summary>
     <Fact>
     Public Sub Dealer_AnOpenedDealerIsEditedSavedAndClosed()
@@ -175,7 +239,7 @@ Public Class DealerJobsTests
                       End Sub, DialogResult.Yes)
     End Sub
 
-    ''' <summary>A received payment batch: its payment to the customer picked is validated and posted.</summary>
+    ''' <summary>A received payment batch: its payment to a customer's reference is validated (the check names the customer) and posted.</summary>
     <Fact>
     Public Sub ReceivedPaymentBatch_PostsTheValidatedPayment()
         OnShippedData(Sub(oLog, lstMessages)
@@ -188,18 +252,17 @@ Public Class DealerJobsTests
                               DealersTests.Control(Of TextBox)(frm, "txtRefence").Text = "BATCH-1"
                               DealersTests.Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text = "50.00"
                               Dim dgv As DataGridView = DealersTests.Control(Of DataGridView)(frm, "dgvPayment")
-                              ' The payment's line as the customer search, opened from its reference, leaves it (Mono's grid edits no new row).
+                              ' The payment's line as typed (Mono's grid edits no new row): the customer's reference and the amount.
                               Dim tblLines As DataTable = CType(dgv.DataSource, DataView).Table
                               Dim drLine As DataRow = tblLines.NewRow()
                               drLine("CustomerReference") = "ACME1"
-                              drLine("CustomerID") = 1
-                              drLine("CustomerName") = "Acme Ltd"
                               drLine("Amount") = 50D
                               tblLines.Rows.Add(drLine)
                               frm.GetType().GetMethod("dgvPayment_RowsAdded", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {dgv, New DataGridViewRowsAddedEventArgs(0, 1)})
                               Application.DoEvents()
                               DealersTests.Control(Of Button)(frm, "btnValidate").PerformClick()
                               Application.DoEvents()
+                              Assert.Equal("Acme Ltd", CType(dgv.DataSource, DataView)(0)("CustomerName"))
                               DealersTests.Control(Of Button)(frm, "btnPost").PerformClick()
                               Application.DoEvents()
                               Assert.Equal({"Payment details successfully saved."}, lstMessages.ToArray())
@@ -261,6 +324,33 @@ Public Class DealerJobsTests
                               Application.DoEvents()
                               Assert.Empty(lstMessages)
                               Assert.Equal({"1200", "4000"}, DealersTests.Control(Of DataGridView)(frm, "dgvAccCodes").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+                          End Using
+                      End Sub)
+    End Sub
+
+    ''' <summary>The dealer source set-up lists the sources dealers come from.</summary>
+    <Fact>
+    Public Sub DealerSource_ListsTheSources()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frm As New callarel.frmDealerSource()
+                              frm.Show()
+                              Application.DoEvents()
+                              Assert.Empty(lstMessages)
+                              Assert.Equal({"Walk-in", "Referral"}, DealersTests.Control(Of DataGridView)(frm, "dgvResults").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+                          End Using
+                      End Sub)
+    End Sub
+
+    ''' <summary>The invoice report lists the invoices of the last month.</summary>
+    <Fact>
+    Public Sub InvoiceReport_ListsTheInvoicesOfThePeriod()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frm As New callarel.frmInvoiceReport()
+                              frm.Show()
+                              Application.DoEvents()
+                              Assert.Empty(lstMessages)
+                              Assert.Contains("InvoiceReport FromDate=", oLog.ToString())
+                              Assert.Equal({"INV71"}, DealersTests.Control(Of DataGridView)(frm, "dgvList").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("InvoiceReference").Value)).ToArray())
                           End Using
                       End Sub)
     End Sub
