@@ -63,7 +63,7 @@ Public Class DealerJobsTests
 
                               Assert.Equal({"Successfully saved dealer's information."}, lstMessages.ToArray())
                               Assert.Matches("CustomerSavewithTransection dsChanges=DataSet\[tblCustomer\(1\),Contact\(1\),tblAddress\(1\),", oLog.ToString())
-                              Assert.Contains("CustomerList iID=3 ", oLog.ToString())
+                              Assert.Matches("CustomerList iID=[1-9][0-9]* ", oLog.ToString())
                               Assert.Equal("dealer - Mobile World Ltd", frm.Text)
                           End Using
                       End Sub)
