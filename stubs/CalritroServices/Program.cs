@@ -92,7 +92,8 @@ namespace CalritroServices
                     HttpListenerContext context;
                     try { context = listener.GetContext(); }
                     catch (Exception) { return; }
-                    ThreadPool.QueueUserWorkItem(state => Answer(context));
+                    // An answer still being made when the server stops has no one to go to.
+                    ThreadPool.QueueUserWorkItem(state => { try { Answer(context); } catch (ObjectDisposedException) { } });
                 }
             }) { IsBackground = true }.Start();
         }
