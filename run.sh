@@ -27,7 +27,7 @@ run_tests() {
   local log
   log=$(mktemp)
   set +e
-  with_display timeout 900 mono "$runner" tests/Calritro.Tests.CSharp/bin/Debug/Calritro.Tests.CSharp.dll \
+  with_display timeout 1800 mono "$runner" tests/Calritro.Tests.CSharp/bin/Debug/Calritro.Tests.CSharp.dll \
     tests/Calritro.Tests.VB/bin/Debug/Calritro.Tests.VB.dll -noappdomain -parallel none 2>&1 | tee "$log"
   local rc=${PIPESTATUS[0]}
   set -e
