@@ -263,6 +263,9 @@ Public Class MainTests
                                                 dtNext = Date.Now.AddSeconds(2)
                                                 oSteps(iStep - 1)(oMain)
                                             Else
+                                                ' The window's background loads end first: one still running when the window or
+                                                ' the server goes shows its error box from its own thread, in a later test.
+                                                If oMain.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Select(Function(f) TryCast(f.GetValue(oMain), ComponentModel.BackgroundWorker)).Any(Function(w) w IsNot Nothing AndAlso w.IsBusy) AndAlso Date.Now < dtNext.AddSeconds(30) Then Exit Sub
                                                 For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
                                                     If oForm IsNot oTabbed AndAlso oForm IsNot oMain Then oForm.Dispose()
                                                 Next
