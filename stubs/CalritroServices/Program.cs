@@ -662,8 +662,9 @@ namespace CalritroServices
                 string subject = column.Substring(0, column.Length - 2);
                 if (subject.Length == 0) continue;
                 // ID -1 is a new record in a read of one (PurchaseOrderSelect, SiteData, GetEmployee; under a type prefix a DataList too,
-                // LeadDataList's iLeadID), elsewhere all of them (SupplierList).
-                if ((int)pair.Value == -1 && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*" + (column != pair.Key.Name ? "|DataList" : "") + "))$")) continue;
+                // LeadDataList's iLeadID) and where a table's Methods lists the method with (-1) (tblInvoice: InvoiceList(-1)), elsewhere all of them (SupplierList).
+                if ((int)pair.Value == -1 && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*" + (column != pair.Key.Name ? "|DataList" : "") + "))$")
+                    && !answer.Tables.Cast<DataTable>().Any(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName + "(-1)"))) continue;
                 // ID 0 is a new record in a load of the subject's record for its form (DespatchLoadDataNew's iDespatchID; elsewhere 0 is all, TitleList):
                 // none of the saved ones, only rows held under no saved ID yet (0 or below).
                 bool load = System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "LoadData[A-Za-z]*$"), none = (int)pair.Value == 0;

@@ -69,7 +69,7 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
-    ''' <summary>A free-text invoice to the dealer picked, of two products as the product search hands them, is saved with its two lines.</summary>
+    ''' <summary>A free-text invoice to the dealer picked, of two products as the product search hands them, is saved alone with its two lines.</summary>
     <Fact>
     Public Sub FreeTextInvoice_TwoProductsAreSaved()
         OnShippedData(Sub(oLog, lstMessages)
@@ -100,7 +100,8 @@ Public Class DealerJobsTests
                               Application.DoEvents()
 
                               Assert.True(lstMessages.Contains("Saved successfully."), String.Join(" | ", lstMessages))
-                              Assert.Matches("InvoiceSave dsChanges=DataSet\[tblInvoice\(\d\),tblInvoiceDetail\(\d\)\]", oLog.ToString())
+                              ' The new invoice alone, not the held ones beside it.
+                              Assert.Contains("InvoiceSave dsChanges=DataSet[tblInvoice(1),tblInvoiceDetail(2)]", oLog.ToString())
                           End Using
                           cSession.ReceiptPrinter = Nothing
                           cSession.dsCache = Nothing
