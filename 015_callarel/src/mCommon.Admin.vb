@@ -39,7 +39,8 @@ Partial Public Module mCommon
 
     ''' <summary>
     ''' The items of a web-service list as one table named after the array's element type, one
-    ''' column per public property of that type (Nothing when there is no list).
+    ''' column per public property of that type (Nothing when there is no list); an enum's column
+    ''' holds its names, as the screens compare them ("ObjectState = 'Modified'").
     ''' </summary>
     Public Function ToDataSet(ByVal arrItems As Array) As DataSet
         If arrItems Is Nothing Then Return Nothing
@@ -49,6 +50,7 @@ Partial Public Module mCommon
         Dim tbl As DataTable = ds.Tables.Add(oType.Name)
         For Each oProperty As Reflection.PropertyInfo In arrProperties
             Dim oColumnType As Type = If(Nullable.GetUnderlyingType(oProperty.PropertyType), oProperty.PropertyType)
+            If oColumnType.IsEnum Then oColumnType = GetType(String)
             If Not (oColumnType.IsPrimitive OrElse oColumnType Is GetType(String) OrElse oColumnType Is GetType(Decimal) OrElse oColumnType Is GetType(DateTime)) Then oColumnType = GetType(Object)
             tbl.Columns.Add(oProperty.Name, oColumnType)
         Next

@@ -34,6 +34,8 @@ namespace CalritroServices
         private readonly HashSet<string> scannedAssemblies = new HashSet<string>();
         /// <summary>The tables first held from a client's DataSet (a new dealer's tblCustomer): each row a record saved.</summary>
         private readonly HashSet<string> savedTables = new HashSet<string>();
+        /// <summary>The IDs of the new records a client's save made, by table (a new user's EmployeeID in tblEmployee).</summary>
+        private readonly Dictionary<string, HashSet<string>> savedRecords = new Dictionary<string, HashSet<string>>();
         private HttpListener listener;
 
         /// <summary>Loads the held tables from dataFile and the proxy methods from the assemblies in proxyDirectories.</summary>
@@ -64,6 +66,10 @@ namespace CalritroServices
                     string methods = held == null ? null : string.Join(",", new[] { held.ExtendedProperties["Methods"] as string, table.ExtendedProperties["Methods"] as string }.Where(list => !string.IsNullOrEmpty(list)));
                     data.Merge(table, false, MissingSchemaAction.Add);
                     if (!string.IsNullOrEmpty(methods)) held.ExtendedProperties["Methods"] = methods;
+                    // Other properties an area gives a held table (Lists) join it too.
+                    if (held != null)
+                        foreach (System.Collections.DictionaryEntry property in table.ExtendedProperties)
+                            if (!held.ExtendedProperties.ContainsKey(property.Key)) held.ExtendedProperties[property.Key] = property.Value;
                 }
             }
             return data;
@@ -361,6 +367,21 @@ namespace CalritroServices
             bool lookup = new[] { "List", "Select", "Search" }.Any(methodName.EndsWith);
             PropertyInfo list = answerType.GetProperty("BusinessObjectList");
             Type itemType = list == null ? null : list.PropertyType.GetElementType();
+            // An answer object of other lists (GetChannelConfigControls' ScreenFunctionDetail) answers each list of E with the rows of a held tblE.
+            var lists = list != null || answerType.IsArray ? new List<PropertyInfo>() : Settable(answerType).Where(property => property.PropertyType.IsArray
+                                                                                      && heldData.Tables.Contains("tbl" + property.PropertyType.GetElementType().Name)).ToList();
+            if (lists.Count > 0)
+            {
+                object whole = Empty(answerType);
+                foreach (PropertyInfo property in lists)
+                {
+                    DataRow[] rows = heldData.Tables["tbl" + property.PropertyType.GetElementType().Name].Select();
+                    Array heldItems = Array.CreateInstance(property.PropertyType.GetElementType(), rows.Length);
+                    for (int i = 0; i < rows.Length; i++) heldItems.SetValue(Build(property.PropertyType.GetElementType(), rows[i], ""), i);
+                    property.SetValue(whole, heldItems);
+                }
+                return whole;
+            }
             if (itemType == null || IsSimple(itemType)) return null;
             DataTable table = heldData.Tables["tbl" + itemType.Name] ?? new DataTable("tbl" + itemType.Name);
             var found = new List<object>();
@@ -513,6 +534,8 @@ namespace CalritroServices
                         {
                             string former = row.IsNull(key) ? "0" : Convert.ToString(row[key]);
                             row[key] = Math.Max(MaxID(heldData.Tables[table.TableName], key.ColumnName), MaxID(table, key.ColumnName)) + 1;
+                            if (!savedRecords.ContainsKey(table.TableName)) savedRecords[table.TableName] = new HashSet<string>();
+                            savedRecords[table.TableName].Add(Convert.ToString(row[key]));
                             if (!numbered.ContainsKey(key.ColumnName)) numbered[key.ColumnName] = new Dictionary<string, int>();
                             if (!numbered[key.ColumnName].ContainsKey(former)) numbered[key.ColumnName][former] = (int)row[key];
                         }
@@ -631,6 +654,23 @@ namespace CalritroServices
                     answer.Tables.Remove(plain);
                 }
                 table.TableName = plain;
+            }
+            // A list whose Lists property names a table (tblEmployeeSearch: tblEmployee) lists too the new records a client saved
+            // in it, by the columns they share, the others empty (0, "", false), as a server's search of its records finds them.
+            foreach (DataTable list in answer.Tables.Cast<DataTable>().Where(table => heldData.Tables.Contains(table.ExtendedProperties["Lists"] as string ?? "")))
+            {
+                DataTable records = heldData.Tables[(string)list.ExtendedProperties["Lists"]];
+                DataColumn key = Key(records);
+                if (key == null || !savedRecords.ContainsKey(records.TableName) || !list.Columns.Contains(key.ColumnName)) continue;
+                foreach (DataRow record in records.Rows.Cast<DataRow>().Where(row => savedRecords[records.TableName].Contains(Convert.ToString(row[key]))
+                                                                                 && !list.Rows.Cast<DataRow>().Any(listed => Convert.ToString(listed[key.ColumnName]) == Convert.ToString(row[key]))))
+                {
+                    DataRow row = list.Rows.Add();
+                    foreach (DataColumn column in list.Columns)
+                        row[column] = records.Columns.Contains(column.ColumnName) && !record.IsNull(column.ColumnName) ? record[column.ColumnName]
+                                    : column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);
+                }
+                list.AcceptChanges();
             }
             // A table whose Relation property names its parent (SaleToDetail:tblSaleByWarehouseStatus.SaleOrderID, a list and its
             // detail rows) comes related to it, by the column of that name, when both are answered.
