@@ -667,8 +667,11 @@ namespace CalritroServices
                 {
                     DataRow row = list.Rows.Add();
                     foreach (DataColumn column in list.Columns)
-                        row[column] = records.Columns.Contains(column.ColumnName) && !record.IsNull(column.ColumnName) ? record[column.ColumnName]
-                                    : column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);
+                    {
+                        // (a column named after the record's subject, SiteName, by its plain name, Name, where the record has no such column)
+                        string name = records.Columns.Contains(column.ColumnName) && !record.IsNull(column.ColumnName) ? column.ColumnName : column.ColumnName.StartsWith(key.ColumnName.Substring(0, key.ColumnName.Length - 2)) ? column.ColumnName.Substring(key.ColumnName.Length - 2) : "";
+                        row[column] = records.Columns.Contains(name) && !record.IsNull(name) ? record[name] : column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);
+                    }
                 }
                 list.AcceptChanges();
             }
