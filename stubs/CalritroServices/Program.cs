@@ -401,6 +401,9 @@ namespace CalritroServices
                 int last = table.Columns.Cast<DataColumn>().Where(column => column.ColumnName.EndsWith("ObjectID")).SelectMany(column => table.Rows.Cast<DataRow>()
                     .Where(row => !row.IsNull(column)).Select(row => Convert.ToInt32(row[column]))).Concat(flat.Where(pair => pair.Key.EndsWith("ObjectID")).Select(pair => Convert.ToInt32(pair.Value))).DefaultIfEmpty(0).Max();
                 Number(item, ref last);
+                // A sent E of no ObjectID yet (a new quick link, in no Add state) is a new record too: it takes the next number.
+                PropertyInfo objectID = itemType.GetProperty("ObjectID");
+                if (objectID != null && objectID.PropertyType == typeof(int) && (int)objectID.GetValue(item) == 0) objectID.SetValue(item, ++last);
                 flat.Clear();
                 Flatten(item, "", flat);
                 if (!heldData.Tables.Contains(table.TableName)) heldData.Tables.Add(table);
