@@ -703,9 +703,86 @@ Public Class AdminTests
                 Assert.Empty(lstMessages)
                 Assert.Equal("psmith", CStr(Common.oWS.GetEmployee(2, "D1").Tables("tblEmployee").Rows(0)("UserName")))
                 Assert.Contains("EmployeeRoleSave EmployeeID=2 dsEmployeeRole=DataSet[tblEmployeeRole(1)", oLog.ToString())
+                ' The user search finds the new user.
+                Assert.Contains("psmith", Common.oWS.EmployeeSearch("", 0, 0, True, "D1").Tables("tblEmployeeSearch").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("UserName"))))
             End Using
         Finally
             Common.oWsUtilityAPI = Nothing
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The main window's Screen Configuration, on the shipped data: the channel picked shows its
+    ''' screen's functions, and Save sends them.
+    ''' </summary>
+    <Fact>
+    Public Sub ScreenConfiguration_ShowsTheChannelsScreenFunctionsAndSavesThem()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oReferenceData = cSession.ReferenceData
+        Try
+            SignedIn(iPort)
+            Common.oWsUtilityAPI = Nothing
+            cSession.ReferenceData = Nothing
+            Using frm As New callarel.frmScreenConfiguration()
+                frm.Show()
+                Application.DoEvents()
+                Dim cmbChannel As ComboBox = Control(Of ComboBox)(frm, "cmbChannel")
+                cmbChannel.SelectedIndex = cmbChannel.FindStringExact("Retail")
+                Application.DoEvents()
+                Assert.Equal("Retail Sale", Control(Of TabControl)(frm, "tbScreens").TabPages(0).Text)
+                Assert.Equal(2, Control(Of TreeView)(frm, "tvScreenFunctions").Nodes.Count)
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Saved Successfully."}, lstMessages.ToArray())
+                Assert.Contains("ScreenFunctionGroupControlSave", oLog.ToString())
+            End Using
+        Finally
+            cSession.ReferenceData = oReferenceData
+            Common.oWsUtilityAPI = Nothing
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The main window's Fulfilment Sale Rule, on the shipped data: the four rules are listed with
+    ''' their suppliers, and Save sends them.
+    ''' </summary>
+    <Fact>
+    Public Sub FulfilmentSaleRule_ListsTheRulesAndSavesThem()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmFulfilmentSaleRule()
+                frm.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal(4, Control(Of ListView)(frm, "lstRules").Items.Count)
+                Assert.EndsWith("Main supplier", Control(Of LinkLabel)(frm, "lnkSupplier1").Text)
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("Successfully saved.", lstMessages)
+                Assert.Contains("FulfilmentSaleRuleDatailInsert dsSource=DataSet[tblFulfilmentSaleRule(4),tblFulfilmentSaleRuleDetail(3)]", oLog.ToString())
+            End Using
+        Finally
             oTimer.Dispose()
             oServer.Stop()
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
