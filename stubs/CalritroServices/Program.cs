@@ -481,6 +481,8 @@ namespace CalritroServices
             {
                 string key = path.Length == 0 ? property.Name : path + "." + property.Name;
                 if (holds(key)) property.SetValue(instance, Build(property.PropertyType, row, key));
+                // A file the row does not hold (a template not uploaded) is none, not an empty one.
+                else if (property.PropertyType == typeof(byte[])) property.SetValue(instance, null);
             }
             return instance;
         }
