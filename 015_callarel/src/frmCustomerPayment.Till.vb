@@ -242,13 +242,15 @@ Partial Public Class frmCustomerPayment
         If e.KeyCode <> Keys.Enter OrElse txtVoucherReference.Text.Trim = "" Then Exit Sub
         Try
             Dim dsVoucher As DataSet = Common.oWS.SearchVoucher(txtVoucherReference.Text.Trim, True, cSession.DealerCode)
-            If dsVoucher Is Nothing OrElse dsVoucher.Tables.Count = 0 OrElse dsVoucher.Tables(0).Rows.Count = 0 Then
+            ' The voucher is the one of the reference typed.
+            Dim drVouchers() As DataRow = If(dsVoucher Is Nothing OrElse dsVoucher.Tables.Count = 0, New DataRow() {}, dsVoucher.Tables(0).Select("VoucherReference = '" & txtVoucherReference.Text.Trim.Replace("'", "''") & "'"))
+            If drVouchers.Length = 0 Then
                 mDecCurrentVoucherAmount = 0
                 txtVoucherAmount.Text = "0.00"
                 MsgBox("Voucher not found.", MsgBoxStyle.Information, "calritro connect")
                 Exit Sub
             End If
-            Dim drVoucher As DataRow = dsVoucher.Tables(0).Rows(0)
+            Dim drVoucher As DataRow = drVouchers(0)
             mDecCurrentVoucherAmount = CDec(drVoucher("VoucherAmount"))
             txtVoucherAmount.Text = Format(mDecCurrentVoucherAmount, "#0.00")
             If drVoucher.Table.Columns.Contains("TrackableItemID") AndAlso Not IsDBNull(drVoucher("TrackableItemID")) Then iTrackableItemID = CInt(drVoucher("TrackableItemID"))

@@ -867,8 +867,9 @@ Public Class TillTests
     End Sub
 
     ''' <summary>
-    ''' A voucher payment at the till: the voucher found by its reference pays the sale's 12.00; the
-    ''' payment is saved with the voucher it redeems and the sale completes.
+    ''' A voucher payment at the till: a reference of no voucher is not found; the voucher found by
+    ''' its reference pays the sale's 12.00; the payment is saved with the voucher it redeems and the
+    ''' sale completes.
     ''' </summary>
     <Fact>
     Public Sub RetailSale_VoucherFoundByItsReferencePaysTheSale()
@@ -886,13 +887,16 @@ Public Class TillTests
             Dim bCompleteStillEnabled As Boolean = SellCase(Sub(frm)
                                                                 Member(Of RadioButton)(frm, "btnVoucher").PerformClick()
                                                                 Dim txtReference As TextBox = Member(Of TextBox)(frm, "txtVoucherReference")
+                                                                ' A reference of no voucher first: the till says so.
+                                                                txtReference.Text = "GV9"
+                                                                GetType(callarel.frmCustomerPayment).GetMethod("txtVoucherReference_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {txtReference, New KeyEventArgs(Keys.Enter)})
                                                                 txtReference.Text = "GV1"
                                                                 GetType(callarel.frmCustomerPayment).GetMethod("txtVoucherReference_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {txtReference, New KeyEventArgs(Keys.Enter)})
                                                                 Member(Of Button)(frm, "btnOK").PerformClick()
                                                                 Member(Of Button)(frm, "btnSave").PerformClick()
                                                             End Sub, iPort, lstMessages, sTotal)
 
-            Assert.Empty(lstMessages)
+            Assert.Equal({"Voucher not found."}, lstMessages)
             Assert.False(bCompleteStillEnabled)
             Assert.Contains("dsInvoice=DataSet[tblPaymentVoucher(1)]", oLog.ToString())
             Dim drPayments() As DataRow = Common.oWS.PaymentList(0, "D1").Tables("tblPayment").Select()
