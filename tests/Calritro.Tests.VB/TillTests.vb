@@ -910,6 +910,56 @@ Public Class TillTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The retail deal of the stand-in's own data (Deals and Matrix, deal 1): its handset and SIM,
+    ''' scanned by their numbers on the deal's scan screen, are handed back to the matrix with the
+    ''' deal's tariff and handset price, as the connection wizard's deal load needs them.
+    ''' </summary>
+    <Fact>
+    Public Sub RetailDeal_ScannedHandsetAndSimOfTheShippedDealGoBackToTheMatrix()
+        Dim dsShipped As DataSet = ShippedData()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsShipped, oLog, sDataFile, iPort)
+        Dim dsCache As DataSet = cSession.dsCache
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of callarel.frmAddDealTrackableItem)(lstMessages, Sub(frm)
+                                                                                         For Each oScan In {New With {.Box = "txtHandsetTrackableItemID", .Number = "350000000004602"}, New With {.Box = "txtSIMTrackableItemID", .Number = "8944000000000004901"}}
+                                                                                             Dim txtScan As TextBox = Member(Of TextBox)(frm, oScan.Box)
+                                                                                             txtScan.Text = oScan.Number
+                                                                                             GetType(callarel.frmAddDealTrackableItem).GetMethod(oScan.Box & "_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {txtScan, New KeyEventArgs(Keys.Enter)})
+                                                                                         Next
+                                                                                         Member(Of Button)(frm, "btnOK").PerformClick()
+                                                                                     End Sub)
+        Try
+            SignedIn(iPort)
+            cSession.dsCache = New DataSet
+            For Each sName As String In {"tblProduct", "tblTrackableItem", "tblProductClassTracking", "tblProductClass", "tblConnectionDefinitionComponent", "tblConnectionDefinitionComponentProductClass"}
+                cSession.dsCache.Tables.Add(dsShipped.Tables(sName).Copy())
+            Next
+            Dim dsDeal As DataSet = Common.oWS.DealList("D1", 1)
+            Using frmMatrix As New callarel.frmSaleTariffHandsetMatrix(0, False)
+                With cSession.dsCache.Tables
+                    Using frm As New callarel.frmAddDealTrackableItem(dsDeal, .Item("tblProduct"), .Item("tblTrackableItem"), .Item("tblProductClassTracking"), 1, 1, .Item("tblConnectionDefinitionComponent"), .Item("tblConnectionDefinitionComponentProductClass"), .Item("tblProductClass"))
+                        frm.CalritroOwner = frmMatrix
+                        Assert.Equal(DialogResult.OK, frm.ShowDialog())
+                    End Using
+                End With
+                Assert.Empty(lstMessages)
+                Assert.Equal(45, frmMatrix.TariffID)
+                Assert.Equal(48, frmMatrix.HandsetID)
+                Assert.Equal({4602}, frmMatrix.TrackableItemIDs)
+                Assert.Equal(49D, frmMatrix.HandsetPrice)
+                Assert.Equal("8944000000000004901", frmMatrix.SIMSerialNumber)
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.dsCache = dsCache
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
     ''' <summary>The session's lists as sign-in loads them from the stand-in's own data (dsShipped): rights, channels, settings, company, site.</summary>
     Private Shared Sub ShippedSession(ByVal dsShipped As DataSet)
         cSession.EmployeeFunction = ShippedList(dsShipped, "tblEmployeeFunction")
