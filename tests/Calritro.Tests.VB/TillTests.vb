@@ -867,8 +867,9 @@ Public Class TillTests
     End Sub
 
     ''' <summary>
-    ''' A voucher payment at the till: the voucher found by its reference pays the sale's 12.00; the
-    ''' payment is saved with the voucher it redeems and the sale completes.
+    ''' A voucher payment at the till: a reference of no voucher is not found; the voucher found by
+    ''' its reference pays the sale's 12.00; the payment is saved with the voucher it redeems and the
+    ''' sale completes.
     ''' </summary>
     <Fact>
     Public Sub RetailSale_VoucherFoundByItsReferencePaysTheSale()
@@ -886,13 +887,16 @@ Public Class TillTests
             Dim bCompleteStillEnabled As Boolean = SellCase(Sub(frm)
                                                                 Member(Of RadioButton)(frm, "btnVoucher").PerformClick()
                                                                 Dim txtReference As TextBox = Member(Of TextBox)(frm, "txtVoucherReference")
+                                                                ' A reference of no voucher first: the till says so.
+                                                                txtReference.Text = "GV9"
+                                                                GetType(callarel.frmCustomerPayment).GetMethod("txtVoucherReference_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {txtReference, New KeyEventArgs(Keys.Enter)})
                                                                 txtReference.Text = "GV1"
                                                                 GetType(callarel.frmCustomerPayment).GetMethod("txtVoucherReference_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {txtReference, New KeyEventArgs(Keys.Enter)})
                                                                 Member(Of Button)(frm, "btnOK").PerformClick()
                                                                 Member(Of Button)(frm, "btnSave").PerformClick()
                                                             End Sub, iPort, lstMessages, sTotal)
 
-            Assert.Empty(lstMessages)
+            Assert.Equal({"Voucher not found."}, lstMessages)
             Assert.False(bCompleteStillEnabled)
             Assert.Contains("dsInvoice=DataSet[tblPaymentVoucher(1)]", oLog.ToString())
             Dim drPayments() As DataRow = Common.oWS.PaymentList(0, "D1").Tables("tblPayment").Select()
@@ -902,6 +906,56 @@ Public Class TillTests
                                        Assert.Equal(12D, CDec(dr("Amount")))
                                    End Sub)
         Finally
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The retail deal of the stand-in's own data (Deals and Matrix, deal 1): its handset and SIM,
+    ''' scanned by their numbers on the deal's scan screen, are handed back to the matrix with the
+    ''' deal's tariff and handset price, as the connection wizard's deal load needs them.
+    ''' </summary>
+    <Fact>
+    Public Sub RetailDeal_ScannedHandsetAndSimOfTheShippedDealGoBackToTheMatrix()
+        Dim dsShipped As DataSet = ShippedData()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsShipped, oLog, sDataFile, iPort)
+        Dim dsCache As DataSet = cSession.dsCache
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of callarel.frmAddDealTrackableItem)(lstMessages, Sub(frm)
+                                                                                         For Each oScan In {New With {.Box = "txtHandsetTrackableItemID", .Number = "350000000004602"}, New With {.Box = "txtSIMTrackableItemID", .Number = "8944000000000004901"}}
+                                                                                             Dim txtScan As TextBox = Member(Of TextBox)(frm, oScan.Box)
+                                                                                             txtScan.Text = oScan.Number
+                                                                                             GetType(callarel.frmAddDealTrackableItem).GetMethod(oScan.Box & "_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {txtScan, New KeyEventArgs(Keys.Enter)})
+                                                                                         Next
+                                                                                         Member(Of Button)(frm, "btnOK").PerformClick()
+                                                                                     End Sub)
+        Try
+            SignedIn(iPort)
+            cSession.dsCache = New DataSet
+            For Each sName As String In {"tblProduct", "tblTrackableItem", "tblProductClassTracking", "tblProductClass", "tblConnectionDefinitionComponent", "tblConnectionDefinitionComponentProductClass"}
+                cSession.dsCache.Tables.Add(dsShipped.Tables(sName).Copy())
+            Next
+            Dim dsDeal As DataSet = Common.oWS.DealList("D1", 1)
+            Using frmMatrix As New callarel.frmSaleTariffHandsetMatrix(0, False)
+                With cSession.dsCache.Tables
+                    Using frm As New callarel.frmAddDealTrackableItem(dsDeal, .Item("tblProduct"), .Item("tblTrackableItem"), .Item("tblProductClassTracking"), 1, 1, .Item("tblConnectionDefinitionComponent"), .Item("tblConnectionDefinitionComponentProductClass"), .Item("tblProductClass"))
+                        frm.CalritroOwner = frmMatrix
+                        Assert.Equal(DialogResult.OK, frm.ShowDialog())
+                    End Using
+                End With
+                Assert.Empty(lstMessages)
+                Assert.Equal(45, frmMatrix.TariffID)
+                Assert.Equal(48, frmMatrix.HandsetID)
+                Assert.Equal({4602}, frmMatrix.TrackableItemIDs)
+                Assert.Equal(49D, frmMatrix.HandsetPrice)
+                Assert.Equal("8944000000000004901", frmMatrix.SIMSerialNumber)
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.dsCache = dsCache
             TillSignedOut(oServer, sDataFile)
         End Try
     End Sub
