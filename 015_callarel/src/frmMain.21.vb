@@ -199,6 +199,12 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub ShowNotificationAlerts()
+        ' The background loads call this too; under Mono the balloon is a form of the thread that
+        ' shows it, so it is shown on the window's own thread.
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New MethodInvoker(AddressOf ShowNotificationAlerts))
+            Exit Sub
+        End If
         ' Messages appear in a fixed order: alerts, then tasks, then messages, separated by vbCr.
         ' With alerts and messages set, the balloon shows two lines.
         If bMessagesAvailable OrElse bTasksAvailable OrElse bAlertsAvailable Then

@@ -439,6 +439,45 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
+    ''' As the main window's Suspected Duplicate View opens it, on the shipped data: the suspected leads are shown beside
+    ''' the customers they may duplicate; Ignore (action 0) and, on the next pair, Accept (action 3) send the lead and its
+    ''' customer to the server.
+    ''' </summary>
+    <Fact>
+    Public Sub SuspectedDuplicateReview_IgnoresAndAcceptsTheShippedSuspects()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmSuspectedDuplicateReview(Common.oWS.SearchLeadForDisplaying("", "", "", "", "", "", "", "", "", "", 1, 0, "", "", "", 0, "", cSession.DealerCode, 0, 0, 1).Tables(0))
+                frm.Show()
+                Application.DoEvents()
+                Assert.Equal("Green/Lee", Control(Of TextBox)(frm, "txtLastNameSelected").Text & "/" & Control(Of TextBox)(frm, "txtLastName").Text)
+                Control(Of Button)(frm, "btnIgnore").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("ProcessSuspectedDuplicateAction data=DataSet[tblLeadImportDetail(1)] iProcessSuspectedDuplicateActionID=0 ", oLog.ToString())
+                Control(Of Button)(frm, "btnNext").PerformClick()
+                Assert.Equal("Acme Trading Ltd", Control(Of TextBox)(frm, "txtCompanyNameCor").Text)
+                Control(Of Button)(frm, "btnAccesptChanges").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Are you sure you want to ignore the changes?", "Are you sure you want to update existing customer information?"}, lstMessages)
+                Assert.Contains("ProcessSuspectedDuplicateAction data=DataSet[tblLeadImportDetail(1)] iProcessSuspectedDuplicateActionID=3 ", oLog.ToString())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The stand-in's own data (data.xml and each data.*.xml beside it) as a test's server starts on it.
     ''' </summary>
     Private Shared Function ShippedData() As DataSet
@@ -594,17 +633,15 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
-    ''' As the main window's View Tasks opens it, on the shipped data with a task due (T0001) on the shipped campaign's
-    ''' prospect: the task is listed, and Select on it opens campaign processing on its campaign and prospect.
+    ''' As the main window's View Tasks opens it, on the shipped data: the task due (T0001) is listed, and Select on it
+    ''' opens campaign processing on its campaign and prospect.
     ''' </summary>
     <Fact>
     Public Sub Tasks_TheTaskDueOpensItsProspectInCampaignProcessing()
-        Dim dsServer As DataSet = ShippedData()
-        dsServer.Tables("tblTask1").Rows.Add(False, 1, "T0001", Date.Today, "Call Ann Lee back", "Ann Lee", "Due", 1, 1, 1, DBNull.Value, DBNull.Value, DBNull.Value, DBNull.Value, 1, 4, "Spring upgrades", "SU")
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
         Dim iPort As Integer
-        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
         Dim lstMessages As New List(Of String)
         Dim oTimer As Timer = AnswerMessages(lstMessages)
         Dim sShown As String = Nothing

@@ -427,6 +427,51 @@ Public Class CustomerFormsTests
     End Sub
 
     ''' <summary>
+    ''' On the shipped data, as the main window's customer searches hand the chosen customer on: the search lists the
+    ''' CRM's personal and corporate customers, the business customer opens on its own row, and the personal customer
+    ''' opens and saves an edited phone under its own ID.
+    ''' </summary>
+    <Fact>
+    Public Sub CustomerSearch_TheListedCustomersOpenAndThePersonalOneIsSaved()
+        Dim oServer As CalritroServices.Server = StartServer(CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CustomerFormsTests).Assembly.CodeBase).LocalPath), "data.xml")))
+        Dim lstMessages As New List(Of String)
+        Dim sTitle As String = Nothing
+        Dim oTimer As Timer = Drive(Of frmCustomer)(lstMessages, Sub(frm)
+                                                                  sTitle = frm.Text
+                                                                  Find(Of TextBox)(frm, "txtPhone").Text = "01234 555666"
+                                                                  Find(Of Button)(frm, "btnSave").PerformClick()
+                                                              End Sub)
+        Try
+            SignedIn()
+            Using frmSearch As New callarel.frmCustomerSearchSimple(True, 1)
+                frmSearch.Show()
+                Find(Of Button)(frmSearch, "btnSearch").PerformClick()
+                Dim sListed As String() = Find(Of DataGridView)(frmSearch, "dgvResults").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("CustomerReference").Value)).ToArray()
+                Assert.Contains("C000009", sListed)
+                Assert.Contains("C000010", sListed)
+            End Using
+            Dim bIsValid As Boolean = True
+            Using frmB2B As New frmCustomerB2B(10, bIsValid)
+                Assert.True(bIsValid)
+                Assert.Equal("Acme Trading Ltd", CStr(frmB2B.CustomerDataRow("OrganisationName")))
+            End Using
+            Dim oResult As DialogResult
+            Using frm As New frmCustomer()
+                frm.CustomerID = 9
+                oResult = frm.ShowDialog()
+            End Using
+            Assert.Empty(lstMessages)
+            Assert.Equal("Customer", sTitle)
+            Assert.Equal(DialogResult.OK, oResult)
+            Assert.Single(Common.oWS.CustomerAllDataLoad(9, "D1").Tables("tblCustomer").Select("CustomerID = 9 AND MainPhone = '01234 555666'"))
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The wizards' Fetch Offer: the network's offers for the number (through the network
     ''' integration service at e-business process 11's address) are listed, and the offer the user
     ''' picks is handed back with its price plan.

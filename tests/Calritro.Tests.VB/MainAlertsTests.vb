@@ -134,4 +134,24 @@ Partial Public Class MainTests
         Assert.Equal({"Monthly count Pending"}, sRows)
     End Sub
 
+    ''' <summary>
+    ''' The task due the stand-in holds (T0001) is listed in the Tasks band; its notification balloon, which the background
+    ''' load shows, is the window's own, so a message box shown after it opens over it.
+    ''' </summary>
+    <Fact>
+    Public Sub MainTasks_TheTaskDueIsListedInTheTasksBand()
+        Dim lstErrors As New List(Of Exception)
+        Dim sTasks As String() = Nothing
+        Dim lstMessages As List(Of String) = RunMain(MainWindowData({2005}, False), lstErrors, WhileAlertsLoad,
+            Sub(oMain)
+                Dim oBar As Object = oMain.Controls.Find("NaviBarRight", True)(0)
+                oBar.ActiveBand = oMain.Controls.Find("NaviBandTasks", True)(0)
+                sTasks = oMain.Controls.Find("flpTasks", True)(0).Controls.Cast(Of Control).SelectMany(Function(p) p.Controls.OfType(Of LinkLabel)()).Select(Function(l) l.Text).ToArray()
+                oMain.BeginInvoke(New MethodInvoker(Sub() MessageBox.Show(oMain, "A box after the balloon")))
+            End Sub)
+        Assert.Empty(lstErrors)
+        Assert.Equal({"Task: Call Ann Lee back about the s..."}, sTasks)
+        Assert.Equal({"main window", "A box after the balloon"}, lstMessages.Skip(1))
+    End Sub
+
 End Class
