@@ -478,6 +478,35 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
+    ''' As the main window's Mail Merge button opens it, on the shipped data: the server's mail merge documents are listed.
+    ''' </summary>
+    <Fact>
+    Public Sub MailMerge_ListsTheServersDocuments()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmMailMergeSearch
+                frm.Show()
+                Application.DoEvents()
+                Assert.Equal({"Upgrade letter"}, Control(Of DataGridView)(frm, "dgvList").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("TemplateName").Value)))
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The stand-in's own data (data.xml and each data.*.xml beside it) as a test's server starts on it.
     ''' </summary>
     Private Shared Function ShippedData() As DataSet
