@@ -307,8 +307,8 @@ namespace CalritroServices
         }
 
         /// <summary>The saved customer's tables and its search row (tblCustomerSearch): the columns of the customer, its first
-        /// contact and its first address.</summary>
-        private static DataSet WithSearchRow(DataSet sent)
+        /// contact and its first address, and the held search list's other columns with their empty values (0, "", false).</summary>
+        private DataSet WithSearchRow(DataSet sent)
         {
             DataSet answer = sent.Copy();
             DataTable search = answer.Tables.Add("tblCustomerSearch");
@@ -324,6 +324,13 @@ namespace CalritroServices
                         row[column.ColumnName] = first[column];
                     }
             }
+            foreach (DataColumn column in heldData.Tables.Cast<DataTable>().Where(table => table.TableName.TrimEnd("0123456789".ToCharArray()) == "tblCustomerSearch").SelectMany(table => table.Columns.Cast<DataColumn>()))
+                if (!search.Columns.Contains(column.ColumnName))
+                {
+                    search.Columns.Add(column.ColumnName, column.DataType);
+                    if (column.DataType == typeof(string) || column.DataType.IsPrimitive || column.DataType == typeof(decimal))
+                        row[column.ColumnName] = column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);
+                }
             search.Rows.Add(row);
             return answer;
         }
