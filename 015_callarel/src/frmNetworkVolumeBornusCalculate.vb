@@ -259,6 +259,8 @@ Public Class frmNetworkVolumeBornusCalculate
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
         Try
             If dgvResults.Rows.Count = 0 Then Exit Sub
+            ' The grid's current row keeps its tick in an open edit until that edit ends.
+            Me.BindingContext(dvSearchData).EndCurrentEdit()
             ' With no edited row since the last load, the button does nothing and shows no
             ' message. Changes are never accepted, so ticking a row and then unticking it still
             ' counts as a change.

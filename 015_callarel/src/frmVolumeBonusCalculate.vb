@@ -335,6 +335,8 @@ Public Class frmVolumeBonusCalculate
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
         Try
             If dgvResults.Rows.Count = 0 Then Exit Sub
+            ' The grid's current row keeps its tick in an open edit until that edit ends.
+            Me.BindingContext(dvSearchData).EndCurrentEdit()
             ' If no row has changed since loading, the click does nothing and shows no message.
             If Not mDealers.GetChanges() Is Nothing Then
                 Dim drSelectedCommission As DataRow() = mDealers.Tables(0).Select("SelectDealer = 1")

@@ -321,8 +321,8 @@ Public Class CommissionTests
 
     ''' <summary>
     ''' As the main window opens it: the dealers of May 2024 are listed with their connections (a
-    ''' dealer's link shows its networks), and Select All then Calculate sends both dealers and the
-    ''' month to the server's volume bonus calculation.
+    ''' dealer's link shows its networks), and the dealer ticked in the grid is sent with the month
+    ''' to the server's volume bonus calculation.
     ''' </summary>
     <Fact>
     Public Sub VolumeBonusCalculate_SendsTheSelectedDealersOfTheMonthToTheCalculation()
@@ -356,12 +356,12 @@ Public Class CommissionTests
                 Dim dgvDealers As DataGridView = Control(Of DataGridView)(frm, "dgvResults")
                 Assert.Equal(2, dgvDealers.Rows.Count)
 
-                ' Select All is a check box the user clicks.
-                Dim chkSelect As CheckBox = Control(Of CheckBox)(frm, "chkSelect")
-                GetType(CheckBox).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(chkSelect, {EventArgs.Empty})
+                ' The user ticks the first dealer in the grid: its row's edit is still open.
+                dgvDealers.CurrentCell = dgvDealers.Rows(0).Cells("SelectDealer")
+                dgvDealers.CurrentCell.Value = 1
                 Control(Of Button)(frm, "btnSelect").PerformClick()
                 Application.DoEvents()
-                Assert.Contains("VolumeBonusCaculate ds=DataSet[tblValumeBonusDealerList(2)] Year=2024 month=5", oLog.ToString())
+                Assert.Contains("VolumeBonusCaculate ds=DataSet[tblValumeBonusDealerList(1)] Year=2024 month=5", oLog.ToString())
                 Assert.Contains("Successfully calculated volume bonus for month :May  2024", lstMessages)
 
                 ' The first dealer's connections link opens its networks alone.
@@ -390,8 +390,8 @@ Public Class CommissionTests
 
     ''' <summary>
     ''' As the main window opens the network volume bonus: the service providers' networks of May
-    ''' 2024 are listed; with none ticked the calculation asks for one, and the one ticked is sent
-    ''' with the month to the server's calculation.
+    ''' 2024 are listed; the one ticked in the grid is sent with the month to the server's
+    ''' calculation, and with none ticked the calculation asks for one.
     ''' </summary>
     <Fact>
     Public Sub NetworkVolumeBonusCalculate_SendsTheTickedNetworkOfTheMonthToTheCalculation()
@@ -424,22 +424,21 @@ Public Class CommissionTests
                 Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvResults")
                 Assert.Equal(2, dgv.Rows.Count)
 
-                ' The user ticks and unticks the first network: a change, but none selected.
+                ' The user ticks the first network in the grid: its row's edit is still open.
+                dgv.CurrentCell = dgv.Rows(0).Cells(0)
+                dgv.CurrentCell.Value = 1
+                Control(Of Button)(frm, "btnSelect").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("VolumeBonusCaculateNetwork ds=DataSet[tblVolumeBonusNetworkList(1)] Year=2024 month=5", oLog.ToString())
+                Assert.Equal({"Successfully calculated volume bonus for month :May  2024"}, lstMessages.ToArray())
+
+                ' Unticked, none is selected.
                 Dim drvNetwork As DataRowView = CType(dgv.Rows(0).DataBoundItem, DataRowView)
-                drvNetwork("SelectNetWork") = 1
-                drvNetwork.EndEdit()
                 drvNetwork("SelectNetWork") = 0
                 drvNetwork.EndEdit()
                 Control(Of Button)(frm, "btnSelect").PerformClick()
                 Application.DoEvents()
-                Assert.Equal({"Please select at least one Service Provider/Network"}, lstMessages.ToArray())
-
-                drvNetwork("SelectNetWork") = 1
-                drvNetwork.EndEdit()
-                Control(Of Button)(frm, "btnSelect").PerformClick()
-                Application.DoEvents()
-                Assert.Contains("VolumeBonusCaculateNetwork ds=DataSet[tblVolumeBonusNetworkList(1)] Year=2024 month=5", oLog.ToString())
-                Assert.Equal("Successfully calculated volume bonus for month :May  2024", lstMessages.Last())
+                Assert.Equal("Please select at least one Service Provider/Network", lstMessages.Last())
                 frm.Close()
             End Using
         Finally
