@@ -48,7 +48,7 @@ Partial Public Module mCommon
         DropDownList = ComboColumn
         Link = LinkLabelColumn
         Icon = ImageColumn
-        ImageText = ImageColumn
+        ImageText = TextColumn
         ColumnImage = ImageColumn
         ColumnCollapseExpand = ImageColumn
     End Enum

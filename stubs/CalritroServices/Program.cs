@@ -353,8 +353,10 @@ namespace CalritroServices
 
         /// <summary>An answer that carries a BusinessObjectList of objects E (the API services): a sent E is held as a row of
         /// tblE whose columns are the paths of its values (Customer.ObjectID, RepairOrderItems.1.Product.ObjectID), what it
-        /// holds with ObjectState Add numbered after the held numbers, and it comes back; else the rows of tblE that fit each
-        /// sent value (by column name, XID as ObjectID, a string with no column of its name as any column's value) come back as E's.
+        /// holds with ObjectState Add (or New) numbered after the held numbers, in place of the held row of its ObjectID or of the
+        /// table's key, its missing columns at their defaults, and it comes back; else the rows of tblE that fit each sent value (by
+        /// column name, XID as ObjectID, a string with no column of its name as any column's value, a query's (...Param) flag also
+        /// when false) come back as E's.
         /// A sent list of E (QuickLinkSave) is held item by item; a lookup (a method named ...List, ...Select, ...Search) holds nothing.</summary>
         private object HeldObjects(Type answerType, IEnumerable<object> sent, string methodName)
         {
@@ -385,9 +387,10 @@ namespace CalritroServices
                 if (!heldData.Tables.Contains(table.TableName)) heldData.Tables.Add(table);
                 foreach (var pair in flat.Where(pair => !table.Columns.Contains(pair.Key)))
                     table.Columns.Add(pair.Key, pair.Value.GetType().IsEnum ? typeof(string) : pair.Value.GetType());
-                DataRow row = table.Rows.Cast<DataRow>().FirstOrDefault(held => flat.ContainsKey("ObjectID") && Equals(held["ObjectID"].ToString(), flat["ObjectID"].ToString())) ?? table.Rows.Add();
+                DataRow row = table.Rows.Cast<DataRow>().FirstOrDefault(held => flat.ContainsKey("ObjectID") && Equals(held["ObjectID"].ToString(), flat["ObjectID"].ToString()))
+                    ?? (table.PrimaryKey.Length == 1 && flat.TryGetValue(table.PrimaryKey[0].ColumnName, out object key) ? table.Rows.Find(key) : null) ?? table.Rows.Add();
                 foreach (DataColumn column in table.Columns)
-                    row[column] = flat.TryGetValue(column.ColumnName, out object value) ? (value.GetType().IsEnum ? value.ToString() : value) : DBNull.Value;
+                    row[column] = flat.TryGetValue(column.ColumnName, out object value) ? (value.GetType().IsEnum ? value.ToString() : value) : column.DefaultValue;
                 table.AcceptChanges();
                 found.Add(item);
             }
@@ -400,7 +403,8 @@ namespace CalritroServices
                     if (wanted.All(pair =>
                     {
                         string name = pair.Key.Split('.').Last(), text = pair.Value.ToString();
-                        if (text == "" || pair.Value.GetType().IsValueType && pair.Value.Equals(Activator.CreateInstance(pair.Value.GetType()))) return true;
+                        bool condition = pair.Value is bool && pair.Key.Split('.')[0].EndsWith("Param") && table.Columns.Contains(name);
+                        if (text == "" || !condition && pair.Value.GetType().IsValueType && pair.Value.Equals(Activator.CreateInstance(pair.Value.GetType()))) return true;
                         if (name == itemType.Name + "ID") name = "ObjectID";
                         if (table.Columns.Contains(name)) return row[name].ToString() == text;
                         return !(pair.Value is string) || row.ItemArray.Any(held => string.Equals(held.ToString(), text, StringComparison.OrdinalIgnoreCase));
@@ -461,7 +465,7 @@ namespace CalritroServices
             return instance;
         }
 
-        /// <summary>Numbers each object of the tree whose ObjectState is Add, Added or Insert and whose ObjectID is not yet set; a value named
+        /// <summary>Numbers each object of the tree whose ObjectState is Add, Added, Insert or New and whose ObjectID is not yet set; a value named
         /// after such an object's type (RepairOrderItemID) that held its temporary negative number then holds the new one.</summary>
         private static void Number(object item, ref int last)
         {
@@ -470,7 +474,7 @@ namespace CalritroServices
             Walk(item, value =>
             {
                 PropertyInfo id = value.GetType().GetProperty("ObjectID"), state = value.GetType().GetProperty("ObjectState");
-                if (id == null || state == null || !new[] { "Add", "Added", "Insert" }.Contains(state.GetValue(value)?.ToString()) || Convert.ToInt64(id.GetValue(value)) > 0) return;
+                if (id == null || state == null || !new[] { "Add", "Added", "Insert", "New" }.Contains(state.GetValue(value)?.ToString()) || Convert.ToInt64(id.GetValue(value)) > 0) return;
                 object number = Convert.ChangeType(++next, id.PropertyType);
                 if (Convert.ToInt64(id.GetValue(value)) < 0) numbered[value.GetType().Name + "ID=" + id.GetValue(value)] = number;
                 id.SetValue(value, number);

@@ -253,7 +253,7 @@ Public Class PriceBookTests
 
     ''' <summary>
     ''' On the shipped data: a saved selling price book's Products lists the server's products;
-    ''' Add All and Save send both to the book.
+    ''' Add All and Save send both to the book, where the book's Products shows them again.
     ''' </summary>
     <Fact>
     Public Sub AddRemoveSellingPriceBookProducts_SavesTheServersProductsInTheBook()
@@ -276,6 +276,17 @@ Public Class PriceBookTests
                 System.Windows.Forms.Application.DoEvents()
                 Assert.Equal({"Successfully Saved"}, lstShown.ToArray())
                 Assert.True(oForm.IsProductsSaved)
+                oForm.Close()
+            End Using
+            Using oForm As New frmAddRemoveSellingPriceBookProducts
+                oForm.PriceBook = New Dictionary(Of Integer, String) From {{1, "Retail Book"}}
+                oForm.PriceBookCategory = New Dictionary(Of Integer, String) From {{2, "Premium"}}
+                oForm.EffectiveFrom = Date.Today
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Dim dgvIn As DataGridView = CType(oForm.Controls.Find("dgvProductsInPriceBook", True)(0), DataGridView)
+                Assert.Equal({"Charger", "Phone Case"}, dgvIn.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductName").Value)))
+                Assert.Equal(0, CType(oForm.Controls.Find("dgvProductsNotInPriceBook", True)(0), DataGridView).Rows.Count)
                 oForm.Close()
             End Using
         Finally
