@@ -1217,10 +1217,9 @@ Public Class CommissionTests
                 Assert.Equal(100D, Control(Of CurrencyTextBox)(frm, "ctxtOutstanding").Amount)
                 Assert.Equal(100D, Control(Of CurrencyTextBox)(frm, "ctxtDiscrepancy").Amount)
 
-                ' The user ticks the first connection.
-                Dim drvTicked As DataRowView = CType(dgv.Rows(0).DataBoundItem, DataRowView)
-                drvTicked("Select") = True
-                drvTicked.EndEdit()
+                ' The user ticks the first connection in the grid.
+                dgv.CurrentCell = dgv.Rows(0).Cells("Select")
+                dgv.CurrentCell.Value = True
                 Control(Of Button)(frm, "btnExpectedPaid").PerformClick()
                 Application.DoEvents()
                 Assert.Equal({"Please select a commission statement."}, lstMessages.ToArray())
