@@ -399,10 +399,10 @@ Partial Public Class frmSaleConnectionWizardEE
 
                 ' This searches a copy of the bound view for names that begin with the tariff name
                 ' followed by "Migratefrom". When none match, the saved tariff row is appended to
-                ' the list.
+                ' the list, unless the list (sorted by ProductID above) holds it already.
                 Dim migrateRows() As DataRow = CType(cmbTariffSearch.DataSource, DataView).ToTable.AsEnumerable().Where(Function(ro) ro.Field(Of String)("Name").StartsWith(oTariff.pName & "Migratefrom") = True).ToArray()
 
-                If migrateRows.Length = 0 Then
+                If migrateRows.Length = 0 AndAlso CType(cmbTariffSearch.DataSource, DataView).Find(oTariff.pProductID) < 0 Then
 
                     If dtProduct IsNot Nothing AndAlso dtProduct.Rows.Count > 0 Then
                         Dim drvItem As DataRow
@@ -427,8 +427,9 @@ Partial Public Class frmSaleConnectionWizardEE
 
                 ' For every type except UPGRADE, the list is rebound to dtTariffPub's default view
                 ' before the saved tariff is selected. The rows appended above therefore take
-                ' effect only through whichever table that view covers.
-                If Not tConnectionType = ConnectionTypes.UPGRADE Then
+                ' effect only through whichever table that view covers (none for a connection read
+                ' from the server, which holds no stored tariff results).
+                If Not tConnectionType = ConnectionTypes.UPGRADE AndAlso dtTariffPub IsNot Nothing Then
                     cmbTariffSearch.DataSource = dtTariffPub.DefaultView
                     cmbTariffSearch.DisplayMember = "Name"
                     cmbTariffSearch.ValueMember = "ProductID"

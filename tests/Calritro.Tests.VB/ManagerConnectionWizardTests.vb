@@ -37,6 +37,8 @@ Partial Public Class MainTests
         Assert.Equal({"frmCallCentreConnectionWizard"}, lstScreens)
         ' The connection read from the server holds no tariff results of an earlier wizard.
         Assert.DoesNotContain(lstMessages, Function(sMessage) sMessage.Contains("ResultedTariffs"))
+        ' Its saved tariff, already in the tariff list, is not added to it a second time.
+        Assert.DoesNotContain(lstMessages, Function(sMessage) sMessage.Contains("unique"))
         Assert.Contains("CustomerSave dsChanges=DataSet[tblCustomer(1),", sLog)
         Assert.Contains("SaleOrderSave dsChanges=DataSet[tblConnection(1),", sLog)
         Assert.DoesNotContain("fault", sLog)
