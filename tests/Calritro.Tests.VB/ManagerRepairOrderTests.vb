@@ -122,4 +122,47 @@ Partial Public Class MainTests
         Assert.Contains(" RepairOrderItems.CustomerItemReplacedTrackableItem.ObjectID=88 ", sSaved)
     End Sub
 
+    ''' <summary>
+    ''' Repair in progress: on the screen opened, a new order for Acme's sold handset (found by its serial) is
+    ''' saved, and the screen's Open (F5) finds it by that serial among the server's repair orders and loads it.
+    ''' </summary>
+    <Fact>
+    Public Sub RepairInProgress_ANewOrderSavedIsOpenedAgain()
+        Dim sLog As String = Nothing
+        Dim lstForms As New List(Of String)
+        Dim KeyDown As Action(Of Form, Keys) = Sub(frm As Form, k As Keys) GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {New KeyEventArgs(k)})
+        Dim OnScreen As Action(Of Form) = Sub(frm As Form)
+                                              Select Case frm.GetType().Name
+                                                  Case "frmRepairOrder"
+                                                      KeyDown(frm, Keys.F4)
+                                                      KeyDown(frm, Keys.F6)
+                                                      Dim txtScan As TextBox = CType(Part(frm, "txtScanItem"), TextBox)
+                                                      txtScan.Text = "350000000000002"
+                                                      GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(txtScan, {New KeyEventArgs(Keys.Enter)})
+                                                      Press(frm, "btnSave")
+                                                      KeyDown(frm, Keys.F5)
+                                                      frm.Close()
+                                                  Case "frmCustomerSearchSimple"
+                                                      frm.Controls.Find("txtCompany", True)(0).Text = "Acme"
+                                                      Press(frm, "btnSearch")
+                                                      Dim dgv As DataGridView = CType(frm.Controls.Find("dgvResults", True)(0), DataGridView)
+                                                      dgv.CurrentCell = dgv.Rows(0).Cells(dgv.Columns("OrganisationName").Index)
+                                                      Press(frm, "btnSelect")
+                                                  Case "frmRepairOrderSearch"
+                                                      frm.Controls.Find("txtTrackableNo", True)(0).Text = "350000000000002"
+                                                      Press(frm, "btnSearch")
+                                                      For Each oOrder As Object In CType(CType(frm.Controls.Find("dgvDetails", True)(0), DataGridView).DataSource, IEnumerable)
+                                                          oOrder.IsSelected = (oOrder.ObjectID <> 101)
+                                                      Next
+                                                      Press(frm, "btnOK")
+                                              End Select
+                                          End Sub
+        Dim lstMessages As List(Of String) = ClickOnManagerState(49, "btnRepairInprogressOpenDefectOrder", sLog, lstForms, "", Nothing, 0, Nothing, OnScreen)
+        Assert.Equal({"frmRepairOrder", "frmCustomerSearchSimple", "frmRepairOrderSearch"}, lstForms)
+        Assert.Contains("Successfully Saved", lstMessages)
+        Dim sReopened As String = sLog.Substring(sLog.IndexOf("RepairOrderSave "))
+        Assert.Matches("RepairOrderSearch .*TrackableNo=350000000000002", sReopened)
+        Assert.Matches("RepairOrderSelect pSelectParam=\{RepairOrderID=(?!101\})\d+\}", sReopened)
+    End Sub
+
 End Class
