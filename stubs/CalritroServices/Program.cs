@@ -193,7 +193,8 @@ namespace CalritroServices
                 int heldRows = 0;
                 // A check (a method named ...Validate) holds nothing of what it is sent.
                 List<DataSet> sentCompressed = values.Values.OfType<byte[]>().Select(Decompress).Where(data => data != null).ToList();
-                if (!method.Name.EndsWith("Validate"))
+                DataSet results = sentData == null ? null : Results(sentData, method.Name);
+                if (!method.Name.EndsWith("Validate") && results == null)
                     foreach (DataSet data in values.Values.OfType<DataSet>().Concat(sentCompressed))
                         heldRows += MergeIntoHeld(data, saved, numbered);
                 string valueName = method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name;
@@ -203,6 +204,8 @@ namespace CalritroServices
                     result = WithSearchRow(sentData);
                 else if (method.Name == "ValidatePortinDetails")
                     result = PortingChecked(method.ReturnType, values.Values);
+                else if (results != null)
+                    result = results;
                 else if (method.ReturnType == typeof(DataSet) && sentData != null && method.Name.EndsWith("Validate"))
                     result = Checked(sentData, method.Name);
                 else if (method.ReturnType == typeof(DataSet))
@@ -255,6 +258,36 @@ namespace CalritroServices
             foreach (DataTable table in OfRecord(TablesNamedIn(select.Name), select.Name, values).Tables)
                 if (!answer.Tables.Contains(table.TableName)) answer.Tables.Add(table.Copy());
             return answer;
+        }
+
+        /// <summary>Rows sent by a reference whose result table (no tbl prefix) the method's Methods names with that column (UpdateDespatchTrakingNo's
+        /// dtExecuteResults, by DespatchRef) answer a result a row: the reference, the ID of the held record of that Reference (tblDespatch's, for the
+        /// result's DespatchID) and, in its flags (UpdateSuccess), whether one is held. Else null.</summary>
+        private DataSet Results(DataSet sent, string methodName)
+        {
+            foreach (DataTable held in heldData.Tables.Cast<DataTable>().Where(table => !table.TableName.StartsWith("tbl") && ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName)))
+            {
+                DataColumn reference = held.Columns.Cast<DataColumn>().FirstOrDefault(column => (column.ColumnName.EndsWith("Ref") || column.ColumnName.EndsWith("Reference"))
+                                                                                             && sent.Tables.Cast<DataTable>().Any(table => table.Columns.Contains(column.ColumnName)));
+                DataColumn id = held.Columns.Cast<DataColumn>().FirstOrDefault(column => column.ColumnName.EndsWith("ID") && heldData.Tables.Contains("tbl" + column.ColumnName.Substring(0, column.ColumnName.Length - 2)));
+                if (reference == null || id == null) continue;
+                DataTable records = heldData.Tables["tbl" + id.ColumnName.Substring(0, id.ColumnName.Length - 2)];
+                var answer = new DataSet(heldData.DataSetName);
+                DataTable result = held.Clone();
+                answer.Tables.Add(result);
+                foreach (DataRow row in sent.Tables.Cast<DataTable>().Where(table => table.Columns.Contains(reference.ColumnName)).SelectMany(table => table.Select()))
+                {
+                    DataRow found = records.Columns.Contains("Reference") ? records.Rows.Cast<DataRow>().FirstOrDefault(record => Convert.ToString(record["Reference"]) == Convert.ToString(row[reference.ColumnName])) : null;
+                    DataRow answered = result.NewRow();
+                    answered[reference.ColumnName] = row[reference.ColumnName];
+                    answered[id.ColumnName] = found != null ? found[id.ColumnName] : 0;
+                    foreach (DataColumn flag in result.Columns.Cast<DataColumn>().Where(column => column.DataType == typeof(bool))) answered[flag] = found != null;
+                    result.Rows.Add(answered);
+                }
+                answer.AcceptChanges();
+                return answer;
+            }
+            return null;
         }
 
         /// <summary>A check (ReceiveMakeBatchPaymentsValidate) answers the rows sent, their empty columns filled from the held row, of a
@@ -661,16 +694,18 @@ namespace CalritroServices
                                                    ?? new[] { System.Text.RegularExpressions.Regex.Match(methodName, "^[A-Z][a-z]+").Value + "ID" }.FirstOrDefault(name => answer.Tables.Cast<DataTable>().Any(table => table.Columns.Contains(name))) ?? column;
                 string subject = column.Substring(0, column.Length - 2);
                 if (subject.Length == 0) continue;
+                // An ID that a table's Methods names with the method (DespatchList(-1), a new despatch's structure; SupplierList(0), a new supplier) is a new record there too.
+                bool marked = answer.Tables.Cast<DataTable>().Any(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName + "(" + pair.Value + ")"));
                 // ID -1 is a new record in a read of one (PurchaseOrderSelect, SiteData, GetEmployee; under a type prefix a DataList too,
                 // LeadDataList's iLeadID), elsewhere all of them (SupplierList).
-                if ((int)pair.Value == -1 && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*" + (column != pair.Key.Name ? "|DataList" : "") + "))$")) continue;
+                if ((int)pair.Value == -1 && !marked && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*" + (column != pair.Key.Name ? "|DataList" : "") + "))$")) continue;
                 // ID 0 is a new record in a load of the subject's record for its form (DespatchLoadDataNew's iDespatchID; elsewhere 0 is all, TitleList):
                 // none of the saved ones, only rows held under no saved ID yet (0 or below).
                 bool load = System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "LoadData[A-Za-z]*$"), none = (int)pair.Value == 0;
                 IEnumerable<DataTable> tables = answer.Tables.Cast<DataTable>().Where(table => table.Columns.Contains(column));
                 // Elsewhere ID 0 is all (a search's ChannelID), but a bare one of a list's owner owns no rows yet of the tables not named after it (CustomerContactList(0): a new dealer's contacts).
-                if (none && !load && !bareID(pair.Key)) continue;
-                if (none && !load) tables = tables.Where(table => !plain(table).StartsWith(subject));
+                if (none && !load && !marked && !bareID(pair.Key)) continue;
+                if (none && !load && !marked) tables = tables.Where(table => !plain(table).StartsWith(subject));
                 // Not named in the method's name, the ID still picks the rows of its own table (DealerListForSale's CustomerID: tblCustomer).
                 bool bare = column == pair.Key.Name || bareID(pair.Key);
                 if (!load && !(bare ? methodName.Contains(subject) : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "(Data)?[A-Z][a-z]*$")))

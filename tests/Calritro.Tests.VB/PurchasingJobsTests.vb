@@ -1,5 +1,7 @@
 Option Compare Text
 
+Imports System.Drawing
+Imports System.IO
 Imports System.Reflection
 Imports Calritro.View.Common
 
@@ -99,6 +101,53 @@ Public Class PurchasingJobsTests
                                          Assert.Matches("HeadOfficeReturnDetailProductSearch[\s\S]*HeadOfficeReturnUpdate dsChanges=DataSet\[[^\]]*tblHeadOfficeReturnDetail\(1\),tblHeadOfficeReturnItem\(1\)", oLog.ToString())
                                          Assert.Equal({"Stock Return Note successfully updated"}, lstMessages.ToArray())
                                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SupplierSetup_ANewSupplierIsSavedAndReloadedUnderItsNumber()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         ' The suppliers the main window keeps (frmMain.12).
+                                         cSession.SupplierList = Common.oWS.SupplierList(-1, cSession.DealerCode)
+                                         Try
+                                             ' As the supplier search's New opens it: the empty supplier, its reference and name typed, Save.
+                                             Using frm As New callarel.frmSupplierSetup()
+                                                 frm.SetMode = callarel.frmSupplierSetup.Mode.AddNew
+                                                 frm.Show()
+                                                 Application.DoEvents()
+                                                 Member(Of TextBox)(frm, "txtSupplierReference").Text = "SUP9"
+                                                 Member(Of TextBox)(frm, "txtName").Text = "Northern Parts"
+                                                 Member(Of Button)(frm, "btnSave").PerformClick()
+                                                 Application.DoEvents()
+                                                 Assert.EndsWith("Northern Parts", frm.Text)
+                                             End Using
+                                         Finally
+                                             cSession.SupplierList = Nothing
+                                         End Try
+                                         ' The new supplier read as none of the held ones, sent with its contact and address, then read under its number.
+                                         Assert.Matches("SupplierList iID=0 [\s\S]*SupplierSetupSaveWithTransection dsChanges=DataSet\[tblSupplier\(1\),[^\]]*Contact\(1\)[^\]]*tblAddress\(1\)\][\s\S]*SupplierList iID=[1-9]", oLog.ToString())
+                                         Assert.Equal("Successfully saved.", lstMessages.Last())
+                                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ImportDespatchDetails_EachDespatchsTrackingNumberIsSentAndTheUnknownOneCounted()
+        Dim sFile As String = Path.GetTempFileName()
+        File.WriteAllLines(sFile, {"DN51,TRK9", "DN99,TRK10"})
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         ' As the main window's Import Despatch Details button opens it (frmMain.16); the file as Browse reads it.
+                                         Using frm As New callarel.frmImportDespatchDetails()
+                                             frm.Show()
+                                             frm.GetType().GetMethod("openFile", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {sFile})
+                                             Member(Of Button)(frm, "btnImport").PerformClick()
+                                             Application.DoEvents()
+                                             ' The despatch the server does not hold is marked.
+                                             Assert.Equal(Color.OrangeRed, Member(Of DataGridView)(frm, "dgImport").Rows(1).DefaultCellStyle.BackColor)
+                                         End Using
+                                         ' Both lines sent, then the held despatch DN51 read for its mail.
+                                         Assert.Matches("UpdateDespatchTrakingNo Despatch=DataSet\[tblDespatch\(2\)\][\s\S]*DespatchList DespatchID=51 ", oLog.ToString())
+                                         Assert.Equal({"1 out of 2 despatches were successfully imported."}, lstMessages.ToArray())
+                                     End Sub)
+        File.Delete(sFile)
     End Sub
 
 End Class
