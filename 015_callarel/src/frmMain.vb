@@ -23,6 +23,16 @@ Partial Public Class frmMain
     ''' </summary>
     Private components As System.ComponentModel.IContainer
 
+    'Form overrides dispose to clean up the component list: the main window's timers (key
+    'indicators, banking, idle time) stop with it, also when a sign-out closes it.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
 
 
 
