@@ -81,9 +81,8 @@ Partial Public Class frmSaleConnectionWizardEE
             Dim dt As DataTable = DirectCast(Me.cmbTariffSearch.DataSource, DataView).ToTable
 
 
-            ' Uses the first tariff row whose ISDeal is null or False. If no row matches, the code
-            ' is Nothing and no cached entry can match it.
-            Dim strTariffCode As String = (From r As DataRow In dt.AsEnumerable() Where r.Field(Of Boolean?)("ISDeal") Is Nothing OrElse r.Field(Of Boolean?)("ISDeal") = False Select r.Field(Of String)("CustomerCode")).FirstOrDefault
+            ' Uses the selected tariff's row when its ISDeal is null or False.
+            Dim strTariffCode As String = (From r As DataRow In dt.AsEnumerable() Where r.Field(Of Integer)("ProductID") = CInt(cmbTariffSearch.SelectedValue) AndAlso (r.Field(Of Boolean?)("ISDeal") Is Nothing OrElse r.Field(Of Boolean?)("ISDeal") = False) Select r.Field(Of String)("CustomerCode")).FirstOrDefault
 
             pricePlan.Code = strTariffCode
 

@@ -39,6 +39,8 @@ Partial Public Class MainTests
         Assert.DoesNotContain(lstMessages, Function(sMessage) sMessage.Contains("ResultedTariffs"))
         ' Its saved tariff, already in the tariff list, is not added to it a second time.
         Assert.DoesNotContain(lstMessages, Function(sMessage) sMessage.Contains("unique"))
+        ' The network is asked for the services of the connection's own tariff (not the list's blank row).
+        Assert.Contains("GetAvailableServices pNetworkID=21 pPricePlan={Code=EE24}", sLog)
         Assert.Contains("CustomerSave dsChanges=DataSet[tblCustomer(1),", sLog)
         Assert.Contains("SaleOrderSave dsChanges=DataSet[tblConnection(1),", sLog)
         Assert.DoesNotContain("fault", sLog)
