@@ -191,9 +191,10 @@ namespace CalritroServices
                 var saved = new Dictionary<string, object>();
                 var numbered = new Dictionary<string, Dictionary<string, int>>();
                 int heldRows = 0;
-                // A check (a method named ...Validate) holds nothing of what it is sent.
+                // A check (a method named ...Validate) or a lookup (...Find..., TariffProductFindProductClass) holds nothing of what it is sent.
+                bool check = method.Name.EndsWith("Validate") || method.Name.Contains("Find");
                 List<DataSet> sentCompressed = values.Values.OfType<byte[]>().Select(Decompress).Where(data => data != null).ToList();
-                if (!method.Name.EndsWith("Validate"))
+                if (!check)
                     foreach (DataSet data in values.Values.OfType<DataSet>().Concat(sentCompressed))
                         heldRows += MergeIntoHeld(data, saved, numbered);
                 string valueName = method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name;
@@ -203,7 +204,7 @@ namespace CalritroServices
                     result = WithSearchRow(sentData);
                 else if (method.Name == "ValidatePortinDetails")
                     result = PortingChecked(method.ReturnType, values.Values);
-                else if (method.ReturnType == typeof(DataSet) && sentData != null && method.Name.EndsWith("Validate"))
+                else if (method.ReturnType == typeof(DataSet) && sentData != null && check)
                     result = Checked(sentData, method.Name);
                 else if (method.ReturnType == typeof(DataSet))
                     // A sent DataSet comes back, unless a held table's Methods property names the method (a preview worked out from it).
@@ -257,8 +258,9 @@ namespace CalritroServices
             return answer;
         }
 
-        /// <summary>A check (ReceiveMakeBatchPaymentsValidate) answers the rows sent, their empty columns filled from the held row, of a
-        /// table whose Methods lists it, that shares the row's reference (CustomerReference: the customer's ID and name), else with
+        /// <summary>A check (ReceiveMakeBatchPaymentsValidate) or lookup (TariffProductFindProductClass) answers the rows sent, their empty columns
+        /// filled from the held row, of a table whose Methods lists it, that shares the row's reference (CustomerReference: the customer's ID and
+        /// name) or, with no reference, agrees with the row on the columns both fill, else with
         /// their empty values (0, ""), as a server's lookup of each reference gives them.</summary>
         private DataSet Checked(DataSet sent, string methodName)
         {
@@ -268,7 +270,10 @@ namespace CalritroServices
                 foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => row.RowState != DataRowState.Deleted))
                 {
                     DataColumn reference = table.Columns.Cast<DataColumn>().FirstOrDefault(column => column.ColumnName.EndsWith("Reference") && !row.IsNull(column));
-                    DataRow found = reference == null ? null : lists.Where(held => held.Columns.Contains(reference.ColumnName)).SelectMany(held => held.Rows.Cast<DataRow>())
+                    // With no reference, the held row that agrees with the row on every column both fill (a tariff's class by its type and duration).
+                    DataRow found = reference == null ? lists.SelectMany(held => held.Rows.Cast<DataRow>()).FirstOrDefault(held => held.Table.Columns.Cast<DataColumn>().All(column =>
+                                        held.IsNull(column) || !table.Columns.Contains(column.ColumnName) || row.IsNull(column.ColumnName) || Convert.ToString(held[column]) == Convert.ToString(row[column.ColumnName])))
+                        : lists.Where(held => held.Columns.Contains(reference.ColumnName)).SelectMany(held => held.Rows.Cast<DataRow>())
                         .FirstOrDefault(held => Convert.ToString(held[reference.ColumnName]) == Convert.ToString(row[reference]));
                     foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => row.IsNull(column) && lists.Any(held => held.Columns.Contains(column.ColumnName))))
                         row[column] = found != null && found.Table.Columns.Contains(column.ColumnName) && !found.IsNull(column.ColumnName) ? found[column.ColumnName] : column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);

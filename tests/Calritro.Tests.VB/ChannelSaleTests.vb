@@ -18,7 +18,7 @@ Public Class ChannelSaleTests
     Private Shared ReadOnly ServerFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)
 
     ''' <summary>The stand-in on a free port with the tables of dsServer (data.xml when Nothing); its call log goes to oLog.</summary>
-    Private Shared Function StartServer(ByVal dsServer As DataSet, ByVal oLog As StringWriter, ByRef sDataFile As String) As Integer
+    Friend Shared Function StartServer(ByVal dsServer As DataSet, ByVal oLog As StringWriter, ByRef sDataFile As String) As Integer
         sDataFile = Path.Combine(ServerFolder, "data.xml")
         If dsServer IsNot Nothing Then
             sDataFile = Path.GetTempFileName()
@@ -38,7 +38,7 @@ Public Class ChannelSaleTests
     Private Shared ReadOnly oServers As New List(Of CalritroServices.Server)
 
     ''' <summary>The session as frmLogin leaves it (user 1 at site 1), with the site's channel given and a default location.</summary>
-    Private Shared Sub SignedIn(ByVal iPort As Integer, ByVal iChannelID As Integer, ByVal dMinimumMargin As Decimal)
+    Friend Shared Sub SignedIn(ByVal iPort As Integer, ByVal iChannelID As Integer, ByVal dMinimumMargin As Decimal)
         cSession.DealerCode = "D1"
         cSession.UserName = "Administrator"
         cSession.Password = Common.EncodePassword("admin")
@@ -63,7 +63,7 @@ Public Class ChannelSaleTests
         Table(cSession.LoggedInSite, "tblSite", "SiteID", "bVirtualWareHouse").Rows.Add(1, False)
     End Sub
 
-    Private Shared Sub SignedOut(ByVal sDataFile As String)
+    Friend Shared Sub SignedOut(ByVal sDataFile As String)
         For Each oServer As CalritroServices.Server In oServers
             oServer.Stop()
         Next

@@ -7,7 +7,7 @@ Imports Calritro.View.Common
 ''' The connection jobs' own steps on the stand-in's shipped data: a product of the sale cache
 ''' priced on a channel sale, the connection view search's look for open screens under the tabbed
 ''' main window, the NEW wizard's definition for a network and its connection handed to the sale,
-''' the fulfilment sale's load.
+''' the fulfilment sale's load, a new tariff's product class.
 ''' </summary>
 <Collection("Sign-in settings")>
 Public Class ConnectionJobsTests
@@ -134,6 +134,39 @@ Public Class ConnectionJobsTests
         Finally
             oTimer.Dispose()
             cSession.dsCache = Nothing
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ANewTariffTakesTheProductClassTheServerFindsForIt()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim sClass As String = Nothing
+        Dim oView As Timer = WhenOpen("frmTariffView", Sub(frmView)
+                                                            sClass = CStr(CType(frmView.Controls.Find("dgvDetails", True)(0), DataGridView).Rows(0).Cells("ProductClassName").Value)
+                                                            frmView.Close()
+                                                        End Sub)
+        Try
+            ChannelSaleTests.SignedIn(ChannelSaleTests.StartServer(Nothing, oLog, sDataFile), 1, 0D)
+            Using frm As New callarel.frmTariffAdd
+                frm.Show()
+                Application.DoEvents()
+                CType(frm.Controls.Find("cmbNetwork", True)(0), ComboBox).SelectedValue = 2
+                frm.Controls.Find("txtName", True)(0).Text = "Unlimited"
+                CType(frm.Controls.Find("clstDuration", True)(0), CheckedListBox).SetItemChecked(2, True)
+                CType(frm.Controls.Find("clstContractType", True)(0), CheckedListBox).SetItemChecked(1, True)
+                CType(frm.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                ' Network Two's new 24-month consumer tariff is of the class Tariffs.
+                Assert.Equal("Tariffs", sClass)
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oView.Dispose()
+            oTimer.Dispose()
+            ChannelSaleTests.SignedOut(sDataFile)
         End Try
     End Sub
 
