@@ -402,7 +402,7 @@ Partial Public Class frmSaleBase
             If drsInventory.Length = 0 Then Continue For
             Dim dAvailable As Decimal = 0
             For Each drInventory As DataRow In drsInventory
-                dAvailable += NumberOf(drInventory, "Quantity")
+                dAvailable += NumberOf(drInventory, "QtyInStock")
             Next
             If dAvailable < NumberOf(dr, "Quantity") Then
                 sUnavailable &= vbCrLf & dr("ProductID").ToString

@@ -175,7 +175,7 @@ Public Class ChannelSaleTests
             SignedIn(StartServer(OrderOnServer(4, 100D, 80D), oLog, sDataFile), 4, 0D)
             ' The stock site holds one of product 5; the line asks for two.
             cSession.dsCache = New DataSet
-            Table(cSession.dsCache, "tblInventory", "InventoryID,ProductID,Quantity").Rows.Add(1, 5, 1)
+            Table(cSession.dsCache, "tblInventory", "InventoryID,ProductID,QtyInStock").Rows.Add(1, 5, 1)
             Using frm As New callarel.frmSaleDistribution
                 Dim btnComplete As Button = CompleteOrder42(frm, lstMessages)
 
@@ -218,7 +218,7 @@ Public Class ChannelSaleTests
         Try
             SignedIn(StartServer(dsServer, oLog, sDataFile), 3, 0D)
             cSession.dsCache = New DataSet
-            Table(cSession.dsCache, "tblInventory", "InventoryID,ProductID,Quantity").Rows.Add(1, 5, 10)
+            Table(cSession.dsCache, "tblInventory", "InventoryID,ProductID,QtyInStock").Rows.Add(1, 5, 10)
             Using oReturn As New Form, frm As New callarel.frmSaleReturnForChannel(dsReturn, False)
                 frm.CalritroOwner = oReturn
                 frm.StartPosition = FormStartPosition.CenterScreen
