@@ -48,7 +48,10 @@ Partial Public Class frmConnectionImportMap
             For Each dr As DataRow In dtData.Rows
                 ' Prepay previews only the first 10 rows, as ReadExcelFile does.
                 If rdoprepay.Checked AndAlso iInCount > 10 Then Exit For
-                dgvMapData.Rows.Add(dr.ItemArray)
+                ' A row made whole before it is added: Mono raises CellValueChanged for the values of Rows.Add(values), whose handler (the map row's edit) then breaks the row being added.
+                Dim oRow As New DataGridViewRow
+                oRow.CreateCells(dgvMapData, dr.ItemArray)
+                dgvMapData.Rows.Add(oRow)
                 iInCount += 1
             Next
 

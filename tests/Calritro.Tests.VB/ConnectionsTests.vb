@@ -786,6 +786,46 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>Connection import of a CSV file on the shipped data: its rows are read under Network Three's saved configuration and sent to the network's insert.</summary>
+    <Fact>
+    Public Sub ConnectionImport_ACsvFileIsMappedAndSentToTheNetworksInsert()
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oList As Timer = WhenOpen("frmConnectionImportNew", Sub(frmList) frmList.Close())
+        Dim sFile As String = Path.GetTempFileName()
+        File.WriteAllText(sFile, "Phone Number,Tariff,Connection Date" & vbLf & "07700900200,TAR24,01/12/2026" & vbLf & "07700900201,TAR24,02/12/2026" & vbLf)
+        Try
+            SignedIn(iPort)
+            ' The sale cache the import list reads its products and definitions from.
+            cSession.dsCache = New DataSet
+            For Each sTable As String In {"tblProduct", "tblConnectionDefinition", "tblConnectionDefinitionComponent", "tblConnectionDefinitionComponentProductClass"}
+                cSession.dsCache.Merge(dsServer.Tables(sTable))
+            Next
+            Using frm As New callarel.frmConnectionImportMap
+                frm.Show()
+                Application.DoEvents()
+                frm.sXlsFilepath = sFile
+                GetType(callarel.frmConnectionImportMap).GetMethod("ReadTextFile", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, Nothing)
+                ' As the file search leaves the grid after reading the file.
+                Control(Of DataGridView)(frm, "dgvMapData").AllowUserToAddRows = False
+                Control(Of ComboBox)(frm, "cmbConfiguration").SelectedValue = 1
+                Control(Of Button)(frm, "btnImpot").PerformClick()
+                frm.Close()
+            End Using
+            Assert.Contains("ThreeConnectionFileInsert ds=DataSet[tblImportData(2)]", oLog.ToString())
+            Assert.Empty(lstMessages)
+        Finally
+            oList.Dispose()
+            oTimer.Dispose()
+            cSession.dsCache = Nothing
+            File.Delete(sFile)
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
     Private Shared Function Descendants(ByVal oParent As Control) As IEnumerable(Of Control)
         Return oParent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Descendants(c)))
     End Function
