@@ -152,7 +152,8 @@ Partial Public Class frmSaleConectionWizardNEW
                    Optional ByVal bShowMatrix As Boolean = False, Optional ByRef dtCreditCheckTable As DataTable = Nothing, Optional ByVal NewConnection As Boolean = True)
         LoadCachedTables()
         SetSaleTables(dtConnectionTable, dtConnectionComponentTable, dtInsuranceTable, dtProofTable, dtProofConnectionTable, dtProofCustomerTable, SaleOrderID, CustomerID, sSalesmanName, bShowMatrix, dtCreditCheckTable, NewConnection)
-        bshwTrackableNos = True
+        ' The grid's products are shown with their numbers; the main window's Connection Sale hands none.
+        bshwTrackableNos = iSelectedProductIDs IsNot Nothing
         Me.ConnectionDefinitionID = iConnectionDefinitionID
         Me.ProductIDs(dTariffCommission, dTariffPrice, dTariffCashBack, 0, False, -1, dTariffNonStaffCommission, -1, -1, Nothing) = iSelectedProductIDs
         Me.TrackableItemIDs(dHandsetCommission, dHandsetPrice, -1, False, -1, -1, -1, -1, -1, Nothing) = iTrackableItemIDs
