@@ -518,6 +518,10 @@ namespace CalritroServices
                         {
                             string former = row.IsNull(key) ? "0" : Convert.ToString(row[key]);
                             row[key] = Math.Max(MaxID(heldData.Tables[table.TableName], key.ColumnName), MaxID(table, key.ColumnName)) + 1;
+                            // and, where its reference is empty (a sale order's SaleOrderRef), the reference of that number
+                            string reference = key.ColumnName.EndsWith("ID") ? key.ColumnName.Substring(0, key.ColumnName.Length - 2) + "Ref" : "";
+                            if (table.Columns.Contains(reference) && table.Columns[reference].DataType == typeof(string) && string.IsNullOrEmpty(row[reference] as string))
+                                row[reference] = Convert.ToString(row[key]);
                             if (!numbered.ContainsKey(key.ColumnName)) numbered[key.ColumnName] = new Dictionary<string, int>();
                             if (!numbered[key.ColumnName].ContainsKey(former)) numbered[key.ColumnName][former] = (int)row[key];
                         }
