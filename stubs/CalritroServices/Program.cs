@@ -197,10 +197,11 @@ namespace CalritroServices
                 var saved = new Dictionary<string, object>();
                 var numbered = new Dictionary<string, Dictionary<string, int>>();
                 int heldRows = 0;
-                // A check (a method named ...Validate) holds nothing of what it is sent.
+                // A check (a method named ...Validate) or a lookup (...Find..., TariffProductFindProductClass) holds nothing of what it is sent.
+                bool check = method.Name.EndsWith("Validate") || method.Name.Contains("Find");
                 List<DataSet> sentCompressed = values.Values.OfType<byte[]>().Select(Decompress).Where(data => data != null).ToList();
                 DataSet results = sentData == null ? null : Results(sentData, method.Name);
-                if (!method.Name.EndsWith("Validate") && results == null)
+                if (!check && results == null)
                     foreach (DataSet data in values.Values.OfType<DataSet>().Concat(sentCompressed))
                         heldRows += MergeIntoHeld(data, saved, numbered);
                 string valueName = method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name;
@@ -212,7 +213,7 @@ namespace CalritroServices
                     result = PortingChecked(method.ReturnType, values.Values);
                 else if (results != null)
                     result = results;
-                else if (method.ReturnType == typeof(DataSet) && sentData != null && method.Name.EndsWith("Validate"))
+                else if (method.ReturnType == typeof(DataSet) && sentData != null && check)
                     result = Checked(sentData, method.Name);
                 else if (method.ReturnType == typeof(DataSet))
                     // A sent DataSet comes back, unless a held table's Methods property names the method (a preview worked out from it).
@@ -296,8 +297,9 @@ namespace CalritroServices
             return null;
         }
 
-        /// <summary>A check (ReceiveMakeBatchPaymentsValidate) answers the rows sent, their empty columns filled from the held row, of a
-        /// table whose Methods lists it, that shares the row's reference (CustomerReference: the customer's ID and name), else with
+        /// <summary>A check (ReceiveMakeBatchPaymentsValidate) or lookup (TariffProductFindProductClass) answers the rows sent, their empty columns
+        /// filled from the held row, of a table whose Methods lists it, that shares the row's reference (CustomerReference: the customer's ID and
+        /// name) or, with no reference, agrees with the row on the columns both fill, else with
         /// their empty values (0, ""), as a server's lookup of each reference gives them.</summary>
         private DataSet Checked(DataSet sent, string methodName)
         {
@@ -307,7 +309,10 @@ namespace CalritroServices
                 foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => row.RowState != DataRowState.Deleted))
                 {
                     DataColumn reference = table.Columns.Cast<DataColumn>().FirstOrDefault(column => column.ColumnName.EndsWith("Reference") && !row.IsNull(column));
-                    DataRow found = reference == null ? null : lists.Where(held => held.Columns.Contains(reference.ColumnName)).SelectMany(held => held.Rows.Cast<DataRow>())
+                    // With no reference, the held row that agrees with the row on every column both fill (a tariff's class by its type and duration).
+                    DataRow found = reference == null ? lists.SelectMany(held => held.Rows.Cast<DataRow>()).FirstOrDefault(held => held.Table.Columns.Cast<DataColumn>().All(column =>
+                                        held.IsNull(column) || !table.Columns.Contains(column.ColumnName) || row.IsNull(column.ColumnName) || Convert.ToString(held[column]) == Convert.ToString(row[column.ColumnName])))
+                        : lists.Where(held => held.Columns.Contains(reference.ColumnName)).SelectMany(held => held.Rows.Cast<DataRow>())
                         .FirstOrDefault(held => Convert.ToString(held[reference.ColumnName]) == Convert.ToString(row[reference]));
                     foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => row.IsNull(column) && lists.Any(held => held.Columns.Contains(column.ColumnName))))
                         row[column] = found != null && found.Table.Columns.Contains(column.ColumnName) && !found.IsNull(column.ColumnName) ? found[column.ColumnName] : column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);
@@ -585,6 +590,10 @@ namespace CalritroServices
                             row[key] = Math.Max(MaxID(heldData.Tables[table.TableName], key.ColumnName), MaxID(table, key.ColumnName)) + 1;
                             if (!savedRecords.ContainsKey(table.TableName)) savedRecords[table.TableName] = new HashSet<string>();
                             savedRecords[table.TableName].Add(Convert.ToString(row[key]));
+                            // and, where its reference is empty (a sale order's SaleOrderRef), the reference of that number
+                            string reference = key.ColumnName.EndsWith("ID") ? key.ColumnName.Substring(0, key.ColumnName.Length - 2) + "Ref" : "";
+                            if (table.Columns.Contains(reference) && table.Columns[reference].DataType == typeof(string) && string.IsNullOrEmpty(row[reference] as string))
+                                row[reference] = Convert.ToString(row[key]);
                             if (!numbered.ContainsKey(key.ColumnName)) numbered[key.ColumnName] = new Dictionary<string, int>();
                             if (!numbered[key.ColumnName].ContainsKey(former)) numbered[key.ColumnName][former] = (int)row[key];
                         }
