@@ -296,6 +296,8 @@ Public Class MainTests
         Finally
             oTimer.Dispose()
             ' The main window's own timers (the memory check, the shift prompt) go with it.
+            ' The banking prompt's timer asks again a minute on (the window disposes no components): stopped.
+            If oMainSeen IsNot Nothing Then CType(oMainSeen.GetType().GetProperty("tmrBanking", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(oMainSeen), Timer).Stop()
             If oMainSeen IsNot Nothing Then oMainSeen.Dispose()
             RemoveHandler Application.ThreadException, oThreadErrors
             Control.CheckForIllegalCrossThreadCalls = bCrossThreadChecks
@@ -337,14 +339,16 @@ Public Class MainTests
         ' The server's newer version is offered (this test's host reports its own version, which
         ' only a prompt in the first parts' comparison gets past), and No goes on to the window.
         Assert.StartsWith("New version of ", lstMessages(0))
-        Assert.Equal("main window", lstMessages(1))
+        ' The shipped shift still to bank: the employee with the banking right is asked, and No goes on.
+        Assert.Equal("There are shifts waiting to be banked. Do you want to do the banking now?", lstMessages(1))
+        Assert.Equal("main window", lstMessages(2))
         Assert.Equal("Shift Close", sShiftButton)
         Assert.NotNull(oBanking)
         Assert.Same(oMainShown, oBanking.CalritroOwner)
         Assert.NotNull(oTill)
         ' The till loads its site's channel margin, channel flags and blank sale with no error box
         ' or exception: the only boxes after the window's are the rights this employee lacks.
-        Assert.All(lstMessages.Skip(2), Sub(sMessage) Assert.Equal("You are not authorised to access this function.", sMessage))
+        Assert.All(lstMessages.Skip(3), Sub(sMessage) Assert.Equal("You are not authorised to access this function.", sMessage))
         Assert.Empty(lstErrors)
     End Sub
 
