@@ -295,9 +295,7 @@ Public Class MainTests
             Application.DoEvents()
         Finally
             oTimer.Dispose()
-            ' The main window's own timers (the memory check, the shift prompt) go with it.
-            ' The banking prompt's timer asks again a minute on (the window disposes no components): stopped.
-            If oMainSeen IsNot Nothing Then CType(oMainSeen.GetType().GetProperty("tmrBanking", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(oMainSeen), Timer).Stop()
+            ' The main window's own timers (the memory check, the shift and banking prompts) go with it.
             If oMainSeen IsNot Nothing Then oMainSeen.Dispose()
             RemoveHandler Application.ThreadException, oThreadErrors
             Control.CheckForIllegalCrossThreadCalls = bCrossThreadChecks

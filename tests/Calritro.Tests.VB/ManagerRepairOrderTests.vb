@@ -74,7 +74,7 @@ Partial Public Class MainTests
                                                   Case "frmProductSearchForChannels"
                                                       Press(frm, "btnSearch")
                                                       Dim dgv As DataGridView = CType(frm.Controls.Find("dgvDetails", True)(0), DataGridView)
-                                                      CType(dgv.DataSource, DataView).Table.Select("ProductCode='RC-1'")(0)("Selected") = 1
+                                                      CType(dgv.DataSource, DataView).Table.Select("ProductCode='RC-1'")(0)("Selected") = True
                                                       Press(frm, "btnSelect")
                                                   Case "frmCustomerPayment"
                                                       Press(frm, "btnCash")
