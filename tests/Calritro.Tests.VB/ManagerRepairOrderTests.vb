@@ -71,8 +71,6 @@ Partial Public Class MainTests
                                                       Press(frm, "btnAddMoreCharges")
                                                       Press(frm, "btnCheckout")
                                                       frm.Close()
-                                                      ' A close its own question kept open ends the test's screen all the same.
-                                                      If Not frm.IsDisposed Then frm.Dispose()
                                                   Case "frmProductSearchForChannels"
                                                       Press(frm, "btnSearch")
                                                       Dim dgv As DataGridView = CType(frm.Controls.Find("dgvDetails", True)(0), DataGridView)
