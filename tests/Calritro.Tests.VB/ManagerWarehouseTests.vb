@@ -110,7 +110,17 @@ Partial Public Class MainTests
                                                 dicSeen(oForm) = -1
                                                 If lstForms IsNot Nothing Then lstForms.Add(oForm.GetType().Name)
                                                 If oOnScreen IsNot Nothing Then
-                                                    oForm.BeginInvoke(oOnScreen, oForm)
+                                                    ' A step that throws fails the test instead of hanging it: its error
+                                                    ' counts as a box and the screen is let go.
+                                                    Dim oScreen As Form = oForm
+                                                    oForm.BeginInvoke(Sub()
+                                                                          Try
+                                                                              oOnScreen(oScreen)
+                                                                          Catch ex As Exception
+                                                                              lstMessages.Add(ex.ToString())
+                                                                              oScreen.Dispose()
+                                                                          End Try
+                                                                      End Sub)
                                                     Continue For
                                                 End If
                                                 bLetGo = True
