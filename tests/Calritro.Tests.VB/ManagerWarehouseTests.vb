@@ -103,6 +103,12 @@ Partial Public Class MainTests
                                             oForm.Close()
                                         ElseIf Not dicSeen.ContainsKey(oForm) Then
                                             dicSeen(oForm) = 0
+                                        ElseIf dicSeen(oForm) <= -100 Then
+                                            dicSeen(oForm) -= 1
+                                            If dicSeen(oForm) = -130 Then
+                                                lstMessages.Add(oForm.GetType().Name & " stayed open")
+                                                oForm.Dispose()
+                                            End If
                                         ElseIf dicSeen(oForm) >= 0 Then
                                             ' Let go once it has shown for a second with no box over it.
                                             dicSeen(oForm) += 1
@@ -116,6 +122,8 @@ Partial Public Class MainTests
                                                     oForm.BeginInvoke(Sub()
                                                                           Try
                                                                               oOnScreen(oScreen)
+                                                                              ' Its steps done, it has 3 seconds to close.
+                                                                              dicSeen(oScreen) = -100
                                                                           Catch ex As Exception
                                                                               lstMessages.Add(ex.ToString())
                                                                               oScreen.Dispose()

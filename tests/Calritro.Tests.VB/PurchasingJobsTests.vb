@@ -49,9 +49,9 @@ Public Class PurchasingJobsTests
                                                                                                    End Sub)
                                          ' The signed-in site's name, as frmLogin keeps it.
                                          cSession.LogedInSiteName = "Head Office"
+                                         ' As the main window's Receive button opens it (frmMain.18); an internal delivery opens the internal receipt.
+                                         Dim frmReceive As Form = New callarel.frmGRN(False)
                                          Try
-                                             ' As the main window's Receive button opens it (frmMain.18); an internal delivery opens the internal receipt.
-                                             Dim frmReceive As Form = New callarel.frmGRN(False)
                                              frmReceive.Show()
                                              Member(Of ToolStripSplitButton)(frmReceive, "tssbNew").PerformButtonClick()
                                              Application.DoEvents()
@@ -66,6 +66,7 @@ Public Class PurchasingJobsTests
                                              Member(Of Button)(frmInternal, "btnStatusFinalise").PerformClick()
                                              Application.DoEvents()
                                          End Using
+                                         frmReceive.Dispose()
                                          cSession.LogedInSiteName = Nothing
                                          ' The despatch's lines read, then the receipt sent with its header.
                                          Assert.Matches("DespatchProductListforGRN iDespathID=81[\s\S]*InternalGRNSave dsChanges=DataSet\[tblGRN\(1\)\]", oLog.ToString())
