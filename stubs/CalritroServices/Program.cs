@@ -714,7 +714,7 @@ namespace CalritroServices
                 table.TableName = plain;
             }
             // A list whose Lists property names a table (tblEmployeeSearch: tblEmployee) lists too the new records a client saved
-            // in it, by the columns they share, the others empty (0, "", false), as a server's search of its records finds them.
+            // in it, by the columns they share, the others empty (0, "", false; none for a picture), as a server's search of its records finds them.
             foreach (DataTable list in answer.Tables.Cast<DataTable>().Where(table => heldData.Tables.Contains(table.ExtendedProperties["Lists"] as string ?? "")))
             {
                 DataTable records = heldData.Tables[(string)list.ExtendedProperties["Lists"]];
@@ -728,10 +728,25 @@ namespace CalritroServices
                     {
                         // (a column named after the record's subject, SiteName, by its plain name, Name, where the record has no such column)
                         string name = records.Columns.Contains(column.ColumnName) && !record.IsNull(column.ColumnName) ? column.ColumnName : column.ColumnName.StartsWith(key.ColumnName.Substring(0, key.ColumnName.Length - 2)) ? column.ColumnName.Substring(key.ColumnName.Length - 2) : "";
-                        row[column] = records.Columns.Contains(name) && !record.IsNull(name) ? record[name] : column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);
+                        row[column] = records.Columns.Contains(name) && !record.IsNull(name) ? record[name] : column.DataType == typeof(string) ? "" : column.DataType.IsValueType ? Activator.CreateInstance(column.DataType) : DBNull.Value;
                     }
                 }
                 list.AcceptChanges();
+            }
+            // A cross-tab whose Cells property names its table of IDs and the held records' column (dsMatrix: dsMatrixID:tblVolumeBonus.Commission)
+            // answers each cell after its first column with that column of the record whose ID the same cell of the IDs holds, as a server builds it.
+            foreach (DataTable table in answer.Tables.Cast<DataTable>())
+            {
+                string[] cells = ((table.ExtendedProperties["Cells"] as string) ?? "").Split(':', '.');
+                if (cells.Length != 3 || !answer.Tables.Contains(cells[0]) || !heldData.Tables.Contains(cells[1])) continue;
+                DataTable ids = answer.Tables[cells[0]], records = heldData.Tables[cells[1]];
+                for (int row = 0; row < Math.Min(table.Rows.Count, ids.Rows.Count); row++)
+                    for (int column = 1; column < Math.Min(table.Columns.Count, ids.Columns.Count); column++)
+                    {
+                        DataRow record = records.Rows.Cast<DataRow>().FirstOrDefault(held => Convert.ToString(held[Key(records)]) == Convert.ToString(ids.Rows[row][column]));
+                        if (record != null) table.Rows[row][column] = record.IsNull(cells[2]) ? DBNull.Value : Convert.ChangeType(record[cells[2]], table.Columns[column].DataType);
+                    }
+                table.AcceptChanges();
             }
             // A table whose Relation property names its parent (SaleToDetail:tblSaleByWarehouseStatus.SaleOrderID, a list and its
             // detail rows) comes related to it, by the column of that name, when both are answered.
