@@ -8,7 +8,7 @@ Imports Calritro.View.Common
 ''' 0 frmCommissionStatement, 1 frmCommissionReconciliation, 2 frmCommissionReconciliationResolve,
 ''' 3 frmCommissionReconciliationStatement, 4 frmCommissionPayment (which then loads it),
 ''' 5 frmCommissionDisputeReport, 7 frmCommissionReconciliation's statement filter. Opened by no
-''' form, Open shows the statement (frmCommissionStatement) and New starts one.
+''' form or by the main window (no Screen), Open shows the statement (frmCommissionStatement) and New starts one.
 ''' </summary>
 Public Class frmCommissionStatementSearch
     Inherits frmBase
@@ -75,7 +75,7 @@ Public Class frmCommissionStatementSearch
 
     Private Sub frmCommissionStatementSearch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
-            If CalritroOwner Is Nothing Then btnSelect.Text = "Open"
+            If CalritroOwner Is Nothing OrElse Screen = -1 Then btnSelect.Text = "Open"
             mdsLookUp = Common.oWS.ActiveServiceProviderList(cSession.DealerCode)
             Dim dtSupplier As DataTable = mdsLookUp.Tables("tblSupplier").Copy()
             Dim drAll As DataRow = dtSupplier.NewRow()
@@ -123,7 +123,7 @@ Public Class frmCommissionStatementSearch
         Try
             If dgvStatements.CurrentRow Is Nothing Then Exit Sub
             Dim iStatementID As Integer = CInt(CType(dgvStatements.CurrentRow.DataBoundItem, DataRowView)("CommissionStatementID"))
-            If CalritroOwner Is Nothing Then
+            If CalritroOwner Is Nothing OrElse Screen = -1 Then
                 ShowStatement(iStatementID, 5)
                 FindStatements()
                 Exit Sub

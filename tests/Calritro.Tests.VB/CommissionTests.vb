@@ -1449,6 +1449,56 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
+    ''' As the main window opens the commission statement search (an owner that sets no Screen):
+    ''' Open shows the chosen statement, not an error of a member the main window lacks.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionStatementSearch_FromTheMainWindowOpensTheChosenStatement()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSupplier", "SupplierID", , "Name").Rows.Add(8, "Carrier One")
+        dsServer.Tables("tblSupplier").ExtendedProperties("Methods") = "ActiveServiceProviderList"
+        Table(dsServer, "tblNetwork", "NetworkID", "Active", "Name").Rows.Add(1, True, "Network A")
+        Dim tblStatement As DataTable = Table(dsServer, "tblCommissionStatement", "CommissionStatementID,SeviceProviderID,UpdatedEmployeeID", , "StatementReference,Note")
+        For Each sColumn As String In {"StatementDate", "PeriodStartDate", "PeriodEndDate", "CutoffDate"}
+            tblStatement.Columns.Add(sColumn, GetType(Date))
+        Next
+        tblStatement.Rows.Add(501, 8, 1, "CS-0501", "", #11/30/2026#, #11/1/2026#, #11/30/2026#, #11/30/2026#)
+        Table(dsServer, "tblCommissionStatementNetwork", "CommissionStatementNetworkID,CommissionStatementID,NetworkID,UpdatedEmployeeID").ExtendedProperties("Methods") = "CommissionStatementWithNetworkList"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim sShown As String = Nothing
+        Dim oStatement As Timer = WhenOpen("frmCommissionStatement", Sub(f)
+                                                                          sShown = Control(Of TextBox)(f, "txtStatementRef").Text
+                                                                          f.Close()
+                                                                      End Sub)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCommissionStatementSearch()
+                frm.CalritroOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                ' (the search's controls have no names; its Select reads Open where it shows the statement itself)
+                frm.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Open").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal("CS-0501", sShown)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oStatement.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The manual reconciliation's new statement: a statement needs a network of those active;
     ''' saved, it reaches the server and the reconciliation takes it and its service provider.
     ''' </summary>
