@@ -770,6 +770,10 @@ namespace CalritroServices
             foreach (var pair in values.Where(pair => pair.Value is int id && id >= -1 && pair.Key.Name.EndsWith("ID")))
             {
                 string column = System.Text.RegularExpressions.Regex.Replace(pair.Key.Name, "^[a-z]{1,3}(?=[A-Z])", "");
+                // An argument that a table's Of property names sends that table's ID under another name (tblCommissionStatement:
+                // CommissionStatementWithNetworkList's iConnectionStatementID): it reads that one record, -1 a new one.
+                DataTable of = answer.Tables.Cast<DataTable>().FirstOrDefault(table => table.ExtendedProperties["Of"] as string == pair.Key.Name && Key(table) != null);
+                if (of != null) column = Key(of).ColumnName;
                 // A bare ID (CustomerList's iID) is the record of the table the method's name begins with.
                 if (column == "ID") column = answer.Tables.Cast<DataTable>().Where(table => plain(table).Length > 0 && methodName.StartsWith(plain(table)) && table.Columns.Contains(plain(table) + "ID"))
                                                    .Select(table => plain(table) + "ID").FirstOrDefault()
@@ -778,7 +782,7 @@ namespace CalritroServices
                 string subject = column.Substring(0, column.Length - 2);
                 if (subject.Length == 0) continue;
                 // An ID that a table's Methods names with the method (DespatchList(-1), a new despatch's structure; SupplierList(0), a new supplier) is a new record there too.
-                bool marked = answer.Tables.Cast<DataTable>().Any(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName + "(" + pair.Value + ")"));
+                bool marked = of != null || answer.Tables.Cast<DataTable>().Any(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName + "(" + pair.Value + ")"));
                 // ID -1 is a new record in a read of one (PurchaseOrderSelect, SiteData, GetEmployee; under a type prefix a DataList too,
                 // LeadDataList's iLeadID), elsewhere all of them (SupplierList); InvoiceList(-1), the free-text invoice's new one, is so marked.
                 if ((int)pair.Value == -1 && !marked && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*" + (column != pair.Key.Name ? "|DataList" : "") + "))$")) continue;
@@ -790,7 +794,7 @@ namespace CalritroServices
                 if (none && !load && !marked && !bareID(pair.Key)) continue;
                 if (none && !load && !marked) tables = tables.Where(table => !plain(table).StartsWith(subject));
                 // Not named in the method's name, the ID still picks the rows of its own table (DealerListForSale's CustomerID: tblCustomer).
-                bool bare = column == pair.Key.Name || bareID(pair.Key);
+                bool bare = column == pair.Key.Name || bareID(pair.Key) || of != null;
                 if (!load && !(bare ? methodName.Contains(subject) : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "(Data)?[A-Z][a-z]*$")))
                 {
                     if (!bare) continue;
