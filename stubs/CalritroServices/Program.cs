@@ -714,7 +714,7 @@ namespace CalritroServices
                 table.TableName = plain;
             }
             // A list whose Lists property names a table (tblEmployeeSearch: tblEmployee) lists too the new records a client saved
-            // in it, by the columns they share, the others empty (0, "", false), as a server's search of its records finds them.
+            // in it, by the columns they share, the others empty (0, "", false; none for a picture), as a server's search of its records finds them.
             foreach (DataTable list in answer.Tables.Cast<DataTable>().Where(table => heldData.Tables.Contains(table.ExtendedProperties["Lists"] as string ?? "")))
             {
                 DataTable records = heldData.Tables[(string)list.ExtendedProperties["Lists"]];
@@ -728,10 +728,25 @@ namespace CalritroServices
                     {
                         // (a column named after the record's subject, SiteName, by its plain name, Name, where the record has no such column)
                         string name = records.Columns.Contains(column.ColumnName) && !record.IsNull(column.ColumnName) ? column.ColumnName : column.ColumnName.StartsWith(key.ColumnName.Substring(0, key.ColumnName.Length - 2)) ? column.ColumnName.Substring(key.ColumnName.Length - 2) : "";
-                        row[column] = records.Columns.Contains(name) && !record.IsNull(name) ? record[name] : column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);
+                        row[column] = records.Columns.Contains(name) && !record.IsNull(name) ? record[name] : column.DataType == typeof(string) ? "" : column.DataType.IsValueType ? Activator.CreateInstance(column.DataType) : DBNull.Value;
                     }
                 }
                 list.AcceptChanges();
+            }
+            // A cross-tab whose Cells property names its table of IDs and the held records' column (dsMatrix: dsMatrixID:tblVolumeBonus.Commission)
+            // answers each cell after its first column with that column of the record whose ID the same cell of the IDs holds, as a server builds it.
+            foreach (DataTable table in answer.Tables.Cast<DataTable>())
+            {
+                string[] cells = ((table.ExtendedProperties["Cells"] as string) ?? "").Split(':', '.');
+                if (cells.Length != 3 || !answer.Tables.Contains(cells[0]) || !heldData.Tables.Contains(cells[1])) continue;
+                DataTable ids = answer.Tables[cells[0]], records = heldData.Tables[cells[1]];
+                for (int row = 0; row < Math.Min(table.Rows.Count, ids.Rows.Count); row++)
+                    for (int column = 1; column < Math.Min(table.Columns.Count, ids.Columns.Count); column++)
+                    {
+                        DataRow record = records.Rows.Cast<DataRow>().FirstOrDefault(held => Convert.ToString(held[Key(records)]) == Convert.ToString(ids.Rows[row][column]));
+                        if (record != null) table.Rows[row][column] = record.IsNull(cells[2]) ? DBNull.Value : Convert.ChangeType(record[cells[2]], table.Columns[column].DataType);
+                    }
+                table.AcceptChanges();
             }
             // A table whose Relation property names its parent (SaleToDetail:tblSaleByWarehouseStatus.SaleOrderID, a list and its
             // detail rows) comes related to it, by the column of that name, when both are answered.
@@ -755,6 +770,10 @@ namespace CalritroServices
             foreach (var pair in values.Where(pair => pair.Value is int id && id >= -1 && pair.Key.Name.EndsWith("ID")))
             {
                 string column = System.Text.RegularExpressions.Regex.Replace(pair.Key.Name, "^[a-z]{1,3}(?=[A-Z])", "");
+                // An argument that a table's Of property names sends that table's ID under another name (tblCommissionStatement:
+                // CommissionStatementWithNetworkList's iConnectionStatementID): it reads that one record, -1 a new one.
+                DataTable of = answer.Tables.Cast<DataTable>().FirstOrDefault(table => table.ExtendedProperties["Of"] as string == pair.Key.Name && Key(table) != null);
+                if (of != null) column = Key(of).ColumnName;
                 // A bare ID (CustomerList's iID) is the record of the table the method's name begins with.
                 if (column == "ID") column = answer.Tables.Cast<DataTable>().Where(table => plain(table).Length > 0 && methodName.StartsWith(plain(table)) && table.Columns.Contains(plain(table) + "ID"))
                                                    .Select(table => plain(table) + "ID").FirstOrDefault()
@@ -763,7 +782,7 @@ namespace CalritroServices
                 string subject = column.Substring(0, column.Length - 2);
                 if (subject.Length == 0) continue;
                 // An ID that a table's Methods names with the method (DespatchList(-1), a new despatch's structure; SupplierList(0), a new supplier) is a new record there too.
-                bool marked = answer.Tables.Cast<DataTable>().Any(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName + "(" + pair.Value + ")"));
+                bool marked = of != null || answer.Tables.Cast<DataTable>().Any(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName + "(" + pair.Value + ")"));
                 // ID -1 is a new record in a read of one (PurchaseOrderSelect, SiteData, GetEmployee; under a type prefix a DataList too,
                 // LeadDataList's iLeadID), elsewhere all of them (SupplierList); InvoiceList(-1), the free-text invoice's new one, is so marked.
                 if ((int)pair.Value == -1 && !marked && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*" + (column != pair.Key.Name ? "|DataList" : "") + "))$")) continue;
@@ -775,7 +794,7 @@ namespace CalritroServices
                 if (none && !load && !marked && !bareID(pair.Key)) continue;
                 if (none && !load && !marked) tables = tables.Where(table => !plain(table).StartsWith(subject));
                 // Not named in the method's name, the ID still picks the rows of its own table (DealerListForSale's CustomerID: tblCustomer).
-                bool bare = column == pair.Key.Name || bareID(pair.Key);
+                bool bare = column == pair.Key.Name || bareID(pair.Key) || of != null;
                 if (!load && !(bare ? methodName.Contains(subject) : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "(Data)?[A-Z][a-z]*$")))
                 {
                     if (!bare) continue;
