@@ -176,6 +176,7 @@ Partial Public Class frmCustomerPayment
             ctl.Visible = bAccount
         Next
         pnlVoucher.Visible = bVoucher
+        pnlVoucher.Enabled = bVoucher
         ' A card's type is picked from the channel's card types, as frmPaymentView loads them.
         If bCard Then LoadCardType(False)
         For Each ctl As Control In New Control() {lblAmount, Label3, txtCashAmount}

@@ -867,7 +867,7 @@ Public Class TillTests
     End Sub
 
     ''' <summary>
-    ''' A voucher payment at the till: a reference of no voucher is not found; the voucher found by
+    ''' A voucher payment at the till: the voucher's reference can be typed; a reference of no voucher is not found; the voucher found by
     ''' its reference pays the sale's 12.00; the payment is saved with the voucher it redeems and the
     ''' sale completes.
     ''' </summary>
@@ -883,10 +883,12 @@ Public Class TillTests
         Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
         Dim lstMessages As New List(Of String)
         Dim sTotal As String = Nothing
+        Dim bReferenceEnabled As Boolean
         Try
             Dim bCompleteStillEnabled As Boolean = SellCase(Sub(frm)
                                                                 Member(Of RadioButton)(frm, "btnVoucher").PerformClick()
                                                                 Dim txtReference As TextBox = Member(Of TextBox)(frm, "txtVoucherReference")
+                                                                bReferenceEnabled = txtReference.Enabled
                                                                 ' A reference of no voucher first: the till says so.
                                                                 txtReference.Text = "GV9"
                                                                 GetType(callarel.frmCustomerPayment).GetMethod("txtVoucherReference_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {txtReference, New KeyEventArgs(Keys.Enter)})
@@ -896,6 +898,7 @@ Public Class TillTests
                                                                 Member(Of Button)(frm, "btnSave").PerformClick()
                                                             End Sub, iPort, lstMessages, sTotal)
 
+            Assert.True(bReferenceEnabled)
             Assert.Equal({"Voucher not found."}, lstMessages)
             Assert.False(bCompleteStillEnabled)
             Assert.Contains("dsInvoice=DataSet[tblPaymentVoucher(1)]", oLog.ToString())
