@@ -2,7 +2,8 @@ Partial Class frmSaleReturn
 
     ''' <summary>
     ''' The form's controls (its designer file is not in the first commit): each control the pieces
-    ''' declare, labelled from its name, top to bottom in two columns, the buttons along the foot.
+    ''' declare, labelled from its name, top to bottom in two columns, the buttons along the foot, which the
+    ''' form scrolls to (it is 900 high, to fit a screen of 1024 lines).
     ''' </summary>
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
@@ -173,7 +174,8 @@ Partial Class frmSaleReturn
         Me.btnBarcodeSearch.Size = New System.Drawing.Size(100, 26)
         Me.btnBarcodeSearch.Text = "Barcode Search"
         Me.Controls.Add(Me.btnBarcodeSearch)
-        Me.ClientSize = New System.Drawing.Size(672, 1328)
+        Me.AutoScroll = True
+        Me.ClientSize = New System.Drawing.Size(689, 900)
         Me.Name = "frmSaleReturn"
         Me.Text = "Sale Return"
         Me.ResumeLayout(False)
