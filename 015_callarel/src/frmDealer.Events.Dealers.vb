@@ -75,6 +75,15 @@ Partial Public Class frmDealer
         bAdvancedTabAddressesLoaded = False
         bDealerPriceBookLoaded = False
         Reload()
+        ' As after a save, the dealer shown is what a close compares with.
+        mdsDealerCopy = mdsDealer.Copy
+        mdsContactCopy = mdsContact.Copy
+        mdsAddressCopy = mdsAddress.Copy
+        mdsContactComunicationCopy = mdsContactComunication.Copy
+        mdsDealerNerworkCopy = mdsDealerNerwork.Copy
+        mdsTypeCopy = mdsType.Copy
+        mdsSharedAccountManagerCopy = mdsSharedAccountManager.Copy
+        mdsBankCopy = mdsBank.Copy
         SetNavigation()
     End Sub
 

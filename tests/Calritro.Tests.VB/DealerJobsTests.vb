@@ -134,7 +134,7 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
-    ''' <summary>The dealer picked in the main window's dealer search opens with Previous and Next over the dealers found.</summary>
+    ''' <summary>The dealer picked in the main window's dealer search opens with Previous and Next over the dealers found, and closes unedited asking nothing.</summary>
     <Fact>
     Public Sub DealerSearch_PreviousAndNextStepThroughTheDealersFound()
         OnShippedData(Sub(oLog, lstMessages)
@@ -159,7 +159,7 @@ Public Class DealerJobsTests
                                   DealersTests.Control(Of Button)(frmSearch, "btnSelect").PerformClick()
                               End Using
                               Assert.Equal("True True False / False True", sSeen)
-                              Assert.All(lstMessages, Sub(sMessage) Assert.Equal("Do you want to save the changes?", sMessage))
+                              Assert.Empty(lstMessages)
                               Dim sCalls As String = oLog.ToString()
                               Assert.True(sCalls.IndexOf("DealerAllDataLoadByte miDealerID=2 ") < sCalls.IndexOf("DealerAllDataLoadByte miDealerID=1 "), sCalls)
                               Assert.True(sCalls.IndexOf("DealerAllDataLoadByte miDealerID=2 ") >= 0, sCalls)
