@@ -218,7 +218,7 @@ namespace CalritroServices
                 else if (method.ReturnType == typeof(DataSet))
                     // A sent DataSet comes back, unless a held table's Methods property names the method (a preview worked out from it).
                     result = sentData != null && !heldData.Tables.Cast<DataTable>().Any(held => ((held.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name))
-                        ? WithSelect(method, sentData, saved) : OfRecord(TablesNamedIn(method.Name, saved, values.Values.OfType<string>()), method.Name, values);
+                        ? WithSelect(method, sentData, saved) : WithSavedRecord(OfRecord(TablesNamedIn(method.Name, saved, values.Values.OfType<string>()), method.Name, values), method.Name, values);
                 else if (method.ReturnType == typeof(byte[]))
                     // Like a sent DataSet, one sent compressed comes back (SaveSelfBillByte's, with the numbers it was given).
                     result = Compress(sentCompressed.Count > 0 && !heldData.Tables.Cast<DataTable>().Any(held => ((held.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name))
@@ -235,6 +235,16 @@ namespace CalritroServices
                         table.Columns.Contains(pair.Key.Name) && table.Rows.Cast<DataRow>().Any(row => Convert.ToString(row[pair.Key.Name]) == id.ToString())));
                 else
                     result = HeldValue(valueName, method.ReturnType) ?? HeldObjects(method.ReturnType, values.Values, method.Name) ?? Empty(method.ReturnType);
+                // A column named like an ID column and a number (ChannelID2, a joined select's repeat of ChannelID, as a data adapter names it) holds its value.
+                foreach (DataTable table in (result as DataSet)?.Tables.Cast<DataTable>() ?? Enumerable.Empty<DataTable>())
+                    foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => System.Text.RegularExpressions.Regex.IsMatch(column.ColumnName, "ID[0-9]+$")
+                                                                                                  && table.Columns.Contains(column.ColumnName.TrimEnd("0123456789".ToCharArray()))))
+                        foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => row.RowState != DataRowState.Deleted && row.IsNull(column)))
+                        {
+                            bool atRest = row.RowState == DataRowState.Unchanged;
+                            row[column] = row[column.ColumnName.TrimEnd("0123456789".ToCharArray())];
+                            if (atRest) row.AcceptChanges();
+                        }
                 // A ByRef value (a save's success flag) named like a column of a held table the method answers takes its first row's value.
                 foreach (ParameterInfo parameter in parameters.Where(parameter => parameter.ParameterType.IsByRef))
                     foreach (DataTable table in heldData.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name)
@@ -264,6 +274,33 @@ namespace CalritroServices
             var values = select.GetParameters().ToDictionary(parameter => parameter, parameter => parameter.Name == subject + "ID" ? Convert.ToInt32(saved[subject + "ID"]) : Empty(parameter.ParameterType));
             foreach (DataTable table in OfRecord(TablesNamedIn(select.Name), select.Name, values).Tables)
                 if (!answer.Tables.Contains(table.TableName)) answer.Tables.Add(table.Copy());
+            return answer;
+        }
+
+        /// <summary>A print of one record (InvoicePrinting's iInvoiceID) that a client saved and its held view (tblInvoice5) does not list answers, as a
+        /// server's view of it, a row for each of the record's lines (tblInvoiceDetail by InvoiceID): each column from the line's of that name, else the
+        /// record's (tblInvoice; ChannelID2 by ChannelID), else its empty value (0, "", false).</summary>
+        private DataSet WithSavedRecord(DataSet answer, string methodName, Dictionary<ParameterInfo, object> values)
+        {
+            string subject = methodName.EndsWith("Printing") ? methodName.Substring(0, methodName.Length - 8) : "", key = subject + "ID";
+            DataTable view = answer.Tables["tbl" + subject], records = heldData.Tables["tbl" + subject], lines = heldData.Tables["tbl" + subject + "Detail"];
+            object id = values.FirstOrDefault(pair => pair.Value is int && System.Text.RegularExpressions.Regex.Replace(pair.Key.Name, "^[a-z]{1,3}(?=[A-Z])", "") == key).Value;
+            if (subject.Length == 0 || view == null || records == null || lines == null || id == null || !view.Columns.Contains(key) || !records.Columns.Contains(key)
+                || !lines.Columns.Contains(key) || view.Select(key + " = " + id).Length > 0) return answer;
+            DataRow record = records.Select(key + " = " + id).FirstOrDefault();
+            foreach (DataRow line in record == null ? new DataRow[0] : lines.Select(key + " = " + id))
+            {
+                DataRow row = view.NewRow();
+                foreach (DataColumn column in view.Columns)
+                {
+                    // (a joined select's repeat of an ID, ChannelID2, by that ID)
+                    string name = System.Text.RegularExpressions.Regex.IsMatch(column.ColumnName, "ID[0-9]+$") ? column.ColumnName.TrimEnd("0123456789".ToCharArray()) : column.ColumnName;
+                    DataRow from = new[] { line, record }.FirstOrDefault(source => source.Table.Columns.Contains(name) && !source.IsNull(name));
+                    row[column] = from != null ? Convert.ChangeType(from[name], column.DataType) : column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);
+                }
+                view.Rows.Add(row);
+            }
+            view.AcceptChanges();
             return answer;
         }
 

@@ -36,6 +36,7 @@ Public Class DealerJobsTests
             cSession.CountryList = Nothing
             cSession.CompanyData = Nothing
             cSession.ChannelList = Nothing
+            cSession.dsSiteChannels = Nothing
             cSession.CurrencyID = 0
             oServer.Stop()
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
@@ -69,21 +70,26 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
-    ''' <summary>A free-text invoice to the dealer picked, of two products as the product search hands them, is saved alone with its two lines.</summary>
+    ''' <summary>A free-text invoice to the dealer picked, of two products as the product search hands them, is saved alone with its two lines and printed.</summary>
     <Fact>
     Public Sub FreeTextInvoice_TwoProductsAreSaved()
         OnShippedData(Sub(oLog, lstMessages)
                           cSession.ReportPrinter = "PDF Printer"
                           cSession.ReceiptPrinter = "PDF Printer"
                           cSession.EmployeeFunction.Tables(0).Rows.Add(10031, False)
-                          ' The invoices' server printer (setting 82).
+                          ' The invoices' server printer (setting 82), no professional print (63).
                           cSession.SystemSettings.Tables(0).Rows.Add(82, "PDF Printer")
+                          cSession.SystemSettings.Tables(0).Rows.Add(63, "False")
                           Dim tblProduct As DataTable = Table(New DataSet, "tblProduct", "ProductID", , "ProductCode,Name")
                           tblProduct.Columns.Add("SellingPrice", GetType(Decimal))
                           tblProduct.Columns.Add("TotalTax", GetType(Decimal))
                           tblProduct.Rows.Add(7, "CHG1", "Charger", 10D, 20D)
                           tblProduct.Rows.Add(8, "CASE1", "Phone Case", 15D, 20D)
                           cSession.dsCache = tblProduct.DataSet
+                          ' The site's channels: no invoice layout of their own, no discount column.
+                          cSession.dsSiteChannels = New DataSet
+                          Table(cSession.dsSiteChannels, "tblSiteChannel", "ChannelID", "bDisplayInvoiceDiscount")
+                          Table(cSession.dsSiteChannels, "tblCustomizableReportSiteChannel", "ChannelID,CustomizableReportTypeID,CustomizableReportTemplateID")
                           Using frm As New callarel.frmInvoice()
                               frm.Show()
                               Application.DoEvents()
@@ -99,9 +105,10 @@ Public Class DealerJobsTests
                               DealersTests.Control(Of Button)(frm, "btnPrtOrSend").PerformClick()
                               Application.DoEvents()
 
-                              Assert.True(lstMessages.Contains("Saved successfully."), String.Join(" | ", lstMessages))
-                              ' The new invoice alone, not the held ones beside it.
+                              Assert.Equal({"Saved successfully."}, lstMessages.ToArray())
+                              ' The new invoice alone, not the held ones beside it, printed as saved.
                               Assert.Contains("InvoiceSave dsChanges=DataSet[tblInvoice(1),tblInvoiceDetail(2)]", oLog.ToString())
+                              Assert.Matches("InvoicePrinting iInvoiceID=[1-9][0-9]* ", oLog.ToString())
                           End Using
                           cSession.ReceiptPrinter = Nothing
                           cSession.dsCache = Nothing
