@@ -235,10 +235,12 @@ namespace CalritroServices
                         table.Columns.Contains(pair.Key.Name) && table.Rows.Cast<DataRow>().Any(row => Convert.ToString(row[pair.Key.Name]) == id.ToString())));
                 else
                     result = HeldValue(valueName, method.ReturnType) ?? HeldObjects(method.ReturnType, values.Values, method.Name) ?? Empty(method.ReturnType);
-                // A column named like an ID column and a number (ChannelID2, a joined select's repeat of ChannelID, as a data adapter names it) holds its value.
+                // A column named like the key of a held table and a number (ChannelID2, a select's repeat of ChannelID where it joined tblChannel by it,
+                // as a data adapter names it) holds that key's value.
                 foreach (DataTable table in (result as DataSet)?.Tables.Cast<DataTable>() ?? Enumerable.Empty<DataTable>())
                     foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => System.Text.RegularExpressions.Regex.IsMatch(column.ColumnName, "ID[0-9]+$")
-                                                                                                  && table.Columns.Contains(column.ColumnName.TrimEnd("0123456789".ToCharArray()))))
+                                                                                                  && table.Columns.Contains(column.ColumnName.TrimEnd("0123456789".ToCharArray()))
+                                                                                                  && heldData.Tables.Contains("tbl" + System.Text.RegularExpressions.Regex.Replace(column.ColumnName, "ID[0-9]+$", ""))))
                         foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => row.RowState != DataRowState.Deleted && row.IsNull(column)))
                         {
                             bool atRest = row.RowState == DataRowState.Unchanged;
