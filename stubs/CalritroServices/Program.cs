@@ -694,22 +694,25 @@ namespace CalritroServices
                 string plain = table.TableName.TrimEnd("0123456789".ToCharArray());
                 if (plain == table.TableName || !((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName)) continue;
                 if (answer.Tables.Contains(plain) && ((answer.Tables[plain].ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName)) continue;
-                if (answer.Tables.Contains(plain))
+                // (in a load of one record for its form also where that table does not come by its name: a customer's saved tblContactCommunication, for CustomerAllDataLoad)
+                bool load = System.Text.RegularExpressions.Regex.IsMatch(methodName, "(LoadData[A-Za-z]*|AllDataLoad)$");
+                DataTable savedPlain = answer.Tables.Contains(plain) ? answer.Tables[plain] : load && savedTables.Contains(plain) ? heldData.Tables[plain] : null;
+                if (savedPlain != null)
                 {
                     // The records saved under its plain name where the table holds only those (a new dealer's tblCustomer) are in the list, as saved.
-                    DataColumn key = Key(answer.Tables[plain]);
+                    DataColumn key = Key(savedPlain);
                     if (key != null && table.Columns.Contains(key.ColumnName) && savedTables.Contains(plain))
                     {
-                        var savedIDs = new HashSet<string>(answer.Tables[plain].Rows.Cast<DataRow>().Select(row => Convert.ToString(row[key])));
+                        var savedIDs = new HashSet<string>(savedPlain.Rows.Cast<DataRow>().Select(row => Convert.ToString(row[key])));
                         foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => savedIDs.Contains(Convert.ToString(row[key.ColumnName]))).ToList()) table.Rows.Remove(row);
                         var listed = table.Rows.Cast<DataRow>().ToList();
-                        table.Merge(answer.Tables[plain], false, MissingSchemaAction.Ignore);
+                        table.Merge(savedPlain, false, MissingSchemaAction.Ignore);
                         // with the empty value (0, "", false) where the list's own rows have a value and the saved one none, as a server's select reads it
                         foreach (DataRow row in table.Rows.Cast<DataRow>().Except(listed))
                             foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => row.IsNull(column) && listed.Any(other => !other.IsNull(column))))
                                 row[column] = column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);
                     }
-                    answer.Tables.Remove(plain);
+                    if (answer.Tables.Contains(plain)) answer.Tables.Remove(plain);
                 }
                 table.TableName = plain;
             }
@@ -767,9 +770,9 @@ namespace CalritroServices
                 // ID -1 is a new record in a read of one (PurchaseOrderSelect, SiteData, GetEmployee; under a type prefix a DataList too,
                 // LeadDataList's iLeadID), elsewhere all of them (SupplierList); InvoiceList(-1), the free-text invoice's new one, is so marked.
                 if ((int)pair.Value == -1 && !marked && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*" + (column != pair.Key.Name ? "|DataList" : "") + "))$")) continue;
-                // ID 0 is a new record in a load of the subject's record for its form (DespatchLoadDataNew's iDespatchID; elsewhere 0 is all, TitleList):
-                // none of the saved ones, only rows held under no saved ID yet (0 or below).
-                bool load = System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "LoadData[A-Za-z]*$"), none = (int)pair.Value == 0;
+                // ID 0 is a new record in a load of the subject's record for its form (DespatchLoadDataNew's iDespatchID, CustomerAllDataLoad's
+                // iCustomerID; elsewhere 0 is all, TitleList): none of the saved ones, only rows held under no saved ID yet (0 or below).
+                bool load = System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "(LoadData[A-Za-z]*|AllDataLoad)$"), none = (int)pair.Value == 0;
                 IEnumerable<DataTable> tables = answer.Tables.Cast<DataTable>().Where(table => table.Columns.Contains(column));
                 // Elsewhere ID 0 is all (a search's ChannelID), but a bare one of a list's owner owns no rows yet of the tables not named after it (CustomerContactList(0): a new dealer's contacts).
                 if (none && !load && !marked && !bareID(pair.Key)) continue;

@@ -429,15 +429,17 @@ Public Class CustomerFormsTests
     ''' <summary>
     ''' On the shipped data, as the main window's customer searches hand the chosen customer on: the search lists the
     ''' CRM's personal and corporate customers, the business customer opens on its own row, and the personal customer
-    ''' opens and saves an edited phone under its own ID.
+    ''' opens on its own details and saves an edited phone under its own ID, where its screen reads it back.
     ''' </summary>
     <Fact>
     Public Sub CustomerSearch_TheListedCustomersOpenAndThePersonalOneIsSaved()
         Dim oServer As CalritroServices.Server = StartServer(CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CustomerFormsTests).Assembly.CodeBase).LocalPath), "data.xml")))
         Dim lstMessages As New List(Of String)
         Dim sTitle As String = Nothing
+        Dim sShown As String = ""
         Dim oTimer As Timer = Drive(Of frmCustomer)(lstMessages, Sub(frm)
                                                                   sTitle = frm.Text
+                                                                  sShown = String.Join("/", {"txtFirstName", "txtLastName", "txtPhone", "txtComunicationType2"}.Select(Function(c) Find(Of TextBox)(frm, c).Text))
                                                                   Find(Of TextBox)(frm, "txtPhone").Text = "01234 555666"
                                                                   Find(Of Button)(frm, "btnSave").PerformClick()
                                                               End Sub)
@@ -462,8 +464,11 @@ Public Class CustomerFormsTests
             End Using
             Assert.Empty(lstMessages)
             Assert.Equal("Customer", sTitle)
+            Assert.Equal("Ann/Lee/01234 111222/ann.lee@example.com", sShown)
             Assert.Equal(DialogResult.OK, oResult)
-            Assert.Single(Common.oWS.CustomerAllDataLoad(9, "D1").Tables("tblCustomer").Select("CustomerID = 9 AND MainPhone = '01234 555666'"))
+            Dim dsHeld As DataSet = Common.oWS.CustomerAllDataLoad(9, "D1")
+            Assert.Single(dsHeld.Tables("tblCustomer").Select("CustomerID = 9 AND MainPhone = '01234 555666'"))
+            Assert.Equal({"01234 555666"}, dsHeld.Tables("tblContactCommunication").Select("CommunicationTypeId = 1").Select(Function(dr) CStr(dr("CommunicationData"))).ToArray)
         Finally
             oTimer.Dispose()
             oServer.Stop()
