@@ -66,10 +66,12 @@ namespace CalritroServices
                     string methods = held == null ? null : string.Join(",", new[] { held.ExtendedProperties["Methods"] as string, table.ExtendedProperties["Methods"] as string }.Where(list => !string.IsNullOrEmpty(list)));
                     data.Merge(table, false, MissingSchemaAction.Add);
                     if (!string.IsNullOrEmpty(methods)) held.ExtendedProperties["Methods"] = methods;
-                    // Other properties an area gives a held table (Lists) join it too.
+                    // Other properties an area gives a held table (Lists) or its columns (Path) join them too.
                     if (held != null)
-                        foreach (System.Collections.DictionaryEntry property in table.ExtendedProperties)
-                            if (!held.ExtendedProperties.ContainsKey(property.Key)) held.ExtendedProperties[property.Key] = property.Value;
+                        foreach (var pair in new[] { Tuple.Create(table.ExtendedProperties, held.ExtendedProperties) }.Concat(table.Columns.Cast<DataColumn>()
+                                     .Select(column => Tuple.Create(column.ExtendedProperties, held.Columns[column.ColumnName].ExtendedProperties))))
+                            foreach (System.Collections.DictionaryEntry property in pair.Item1)
+                                if (!pair.Item2.ContainsKey(property.Key)) pair.Item2[property.Key] = property.Value;
                 }
             }
             return data;
@@ -461,6 +463,8 @@ namespace CalritroServices
                 foreach (DataColumn column in table.Columns)
                     row[column] = flat.TryGetValue(column.ColumnName, out object value) ? (value.GetType().IsEnum ? value.ToString() : value) : column.DefaultValue;
                 table.AcceptChanges();
+                if (!savedRecords.ContainsKey(table.TableName)) savedRecords[table.TableName] = new HashSet<string>();
+                if (table.Columns.Contains("ObjectID")) savedRecords[table.TableName].Add(Convert.ToString(row["ObjectID"]));
                 found.Add(item);
             }
             else
@@ -714,22 +718,27 @@ namespace CalritroServices
                 table.TableName = plain;
             }
             // A list whose Lists property names a table (tblEmployeeSearch: tblEmployee) lists too the new records a client saved
-            // in it, by the columns they share, the others empty (0, "", false), as a server's search of its records finds them.
+            // in it, by the columns they share, the others empty (0, "", false), as a server's search of its records finds them; a
+            // list's column whose Path property names a column of the records (an API object's, the repair list's Reference: OrderReference,
+            // its RepairOrderID: ObjectID) takes that one.
             foreach (DataTable list in answer.Tables.Cast<DataTable>().Where(table => heldData.Tables.Contains(table.ExtendedProperties["Lists"] as string ?? "")))
             {
                 DataTable records = heldData.Tables[(string)list.ExtendedProperties["Lists"]];
-                DataColumn key = Key(records);
-                if (key == null || !savedRecords.ContainsKey(records.TableName) || !list.Columns.Contains(key.ColumnName)) continue;
+                DataColumn key = Key(records) ?? records.Columns["ObjectID"];
+                Func<DataColumn, string> path = column => column.ExtendedProperties["Path"] as string;
+                DataColumn listKey = key == null ? null : list.Columns.Cast<DataColumn>().FirstOrDefault(column => path(column) == key.ColumnName) ?? list.Columns[key.ColumnName];
+                if (key == null || !savedRecords.ContainsKey(records.TableName) || listKey == null) continue;
                 foreach (DataRow record in records.Rows.Cast<DataRow>().Where(row => savedRecords[records.TableName].Contains(Convert.ToString(row[key]))
-                                                                                 && !list.Rows.Cast<DataRow>().Any(listed => Convert.ToString(listed[key.ColumnName]) == Convert.ToString(row[key]))))
+                                                                                 && !list.Rows.Cast<DataRow>().Any(listed => Convert.ToString(listed[listKey]) == Convert.ToString(row[key]))))
                 {
-                    DataRow row = list.Rows.Add();
+                    DataRow row = list.NewRow();
                     foreach (DataColumn column in list.Columns)
                     {
                         // (a column named after the record's subject, SiteName, by its plain name, Name, where the record has no such column)
-                        string name = records.Columns.Contains(column.ColumnName) && !record.IsNull(column.ColumnName) ? column.ColumnName : column.ColumnName.StartsWith(key.ColumnName.Substring(0, key.ColumnName.Length - 2)) ? column.ColumnName.Substring(key.ColumnName.Length - 2) : "";
+                        string name = path(column) ?? (records.Columns.Contains(column.ColumnName) && !record.IsNull(column.ColumnName) ? column.ColumnName : column.ColumnName.StartsWith(key.ColumnName.Substring(0, key.ColumnName.Length - 2)) ? column.ColumnName.Substring(key.ColumnName.Length - 2) : "");
                         row[column] = records.Columns.Contains(name) && !record.IsNull(name) ? record[name] : column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);
                     }
+                    list.Rows.Add(row);
                 }
                 list.AcceptChanges();
             }
