@@ -65,6 +65,10 @@ namespace CalritroServices
                     DataTable held = data.Tables[table.TableName];
                     string methods = held == null ? null : string.Join(",", new[] { held.ExtendedProperties["Methods"] as string, table.ExtendedProperties["Methods"] as string }.Where(list => !string.IsNullOrEmpty(list)));
                     data.Merge(table, false, MissingSchemaAction.Add);
+                    // A column an area computes (msdata:Expression: tblImportData's ConnectedDate, as the insert holds the file's
+                    // ConnectionDate) stays computed, which Mono's Merge leaves out.
+                    foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => column.Expression != ""))
+                        data.Tables[table.TableName].Columns[column.ColumnName].Expression = column.Expression;
                     if (!string.IsNullOrEmpty(methods)) held.ExtendedProperties["Methods"] = methods;
                     // Other properties an area gives a held table (Lists) join it too.
                     if (held != null)
@@ -719,17 +723,21 @@ namespace CalritroServices
             {
                 DataTable records = heldData.Tables[(string)list.ExtendedProperties["Lists"]];
                 DataColumn key = Key(records);
-                if (key == null || !savedRecords.ContainsKey(records.TableName) || !list.Columns.Contains(key.ColumnName)) continue;
-                foreach (DataRow record in records.Rows.Cast<DataRow>().Where(row => savedRecords[records.TableName].Contains(Convert.ToString(row[key]))
+                // (records of no ID column are all listed: a file's rows an import inserted, tblImportData)
+                bool made = key == null;
+                if (!made && (key == null || !savedRecords.ContainsKey(records.TableName) || !list.Columns.Contains(key.ColumnName))) continue;
+                foreach (DataRow record in records.Rows.Cast<DataRow>().Where(row => made || savedRecords[records.TableName].Contains(Convert.ToString(row[key]))
                                                                                  && !list.Rows.Cast<DataRow>().Any(listed => Convert.ToString(listed[key.ColumnName]) == Convert.ToString(row[key]))))
                 {
                     DataRow row = list.Rows.Add();
                     foreach (DataColumn column in list.Columns)
                     {
                         // (a column named after the record's subject, SiteName, by its plain name, Name, where the record has no such column)
-                        string name = records.Columns.Contains(column.ColumnName) && !record.IsNull(column.ColumnName) ? column.ColumnName : column.ColumnName.StartsWith(key.ColumnName.Substring(0, key.ColumnName.Length - 2)) ? column.ColumnName.Substring(key.ColumnName.Length - 2) : "";
-                        row[column] = records.Columns.Contains(name) && !record.IsNull(name) ? record[name] : column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);
+                        string name = records.Columns.Contains(column.ColumnName) && !record.IsNull(column.ColumnName) ? column.ColumnName : key != null && column.ColumnName.StartsWith(key.ColumnName.Substring(0, key.ColumnName.Length - 2)) ? column.ColumnName.Substring(key.ColumnName.Length - 2) : "";
+                        row[column] = records.Columns.Contains(name) && !record.IsNull(name) && (column.DataType == typeof(string) || Convert.ToString(record[name]) != "") ? record[name] : column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);
                     }
+                    // (numbered in the list, as the server's table numbers the rows it inserts)
+                    if (made && Key(list) != null && Key(list).DataType == typeof(int)) row[Key(list)] = MaxID(list, Key(list).ColumnName) + 1;
                 }
                 list.AcceptChanges();
             }
