@@ -604,6 +604,15 @@ namespace CalritroServices
                         foreach (DataRow row in table.Select("", "", DataViewRowState.Added | DataViewRowState.ModifiedCurrent).Where(row => numbered[column.ColumnName].ContainsKey(Former(row, column))
                                                                                                      && (row.RowState == DataRowState.Added || Former(row, column).StartsWith("-"))))
                             row[column] = numbered[column.ColumnName][Former(row, column)];
+                // A held table's Takes ("PurchaseOrderAddressID:AddressID") gives that column of its new rows, left empty or at a client's
+                // negative ID, the ID the call gave a new row of the other key (a new supplier's purchase-order address, and its contact).
+                foreach (DataTable table in data.Tables)
+                {
+                    string[] takes = ((heldData.Tables[table.TableName]?.ExtendedProperties["Takes"] as string) ?? "").Split(':');
+                    if (takes.Length == 2 && table.Columns.Contains(takes[0]) && numbered.ContainsKey(takes[1]))
+                        foreach (DataRow row in table.Select("", "", DataViewRowState.Added).Where(row => Former(row, table.Columns[takes[0]]) == "0" || Former(row, table.Columns[takes[0]]).StartsWith("-")))
+                            row[takes[0]] = numbered[takes[1]].Values.First();
+                }
                 foreach (DataTable table in data.Tables)
                 {
                     DataColumn key = Key(table);
