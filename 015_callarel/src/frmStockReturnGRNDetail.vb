@@ -301,6 +301,10 @@ Public Class frmStockReturnGRNDetail
     End Function
 
     Private Sub frmStockReturnGRNDetail_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' The owner saves these tables: the grids' current rows keep their ticks and quantities in an
+        ' open edit until that edit ends.
+        Me.BindingContext(dgSRDetail.DataSource).EndCurrentEdit()
+        Me.BindingContext(dgSRItem.DataSource).EndCurrentEdit()
         ' The handlers sit on the owner's dataset tables, which outlive this form. They must be
         ' removed here, or later edits to those tables would still call into the closed form.
         RemoveHandler dsMain.Tables("tblGRNDetail").ColumnChanged, AddressOf SRDetail_ColumnChanged

@@ -104,6 +104,43 @@ Public Class PurchasingJobsTests
     End Sub
 
     <Fact>
+    Public Sub HeadOfficeReturnReceive_TheChargersTickedInTheGridAreReceived()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         ' The return awaiting receipt, HOR21: its row clicked (which enables Select New), then picked.
+                                         Dim oPick As Timer = WhenOpen("frmStockReturnOutstandingSearch", Sub(f)
+                                                                                                              GetType(Control).GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Member(Of Control)(f, "dgOSRSearch"), {New MouseEventArgs(MouseButtons.Left, 1, 5, 30, 0)})
+                                                                                                              Assert.True(Member(Of Button)(f, "btnSelectNew").Enabled)
+                                                                                                              Member(Of Button)(f, "btnSelectNew").PerformClick()
+                                                                                                          End Sub)
+                                         ' The items dialog: Receive All ticked on the charger's row in the grid (its row's edit left open), then Close.
+                                         Dim oItems As Timer = WhenOpen("frmStockReturnGRNDetail", Sub(f)
+                                                                                                       Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                                       With Member(Of DataGridView)(f, "dgSRDetail")
+                                                                                                           .CurrentCell = .Rows(0).Cells("bSelected")
+                                                                                                           .CurrentCell.Value = True
+                                                                                                           .EndEdit()
+                                                                                                       End With
+                                                                                                       Member(Of Button)(f, "btnClose").PerformClick()
+                                                                                                   End Sub)
+                                         Try
+                                             ' As the main window's HO Return Receive button opens it (frmMain.16): New, its items, Save.
+                                             Using frm As New callarel.frmStockReturnGRN()
+                                                 frm.Show()
+                                                 For Each sButton As String In {"btnNew", "btnSelectItems", "btnSave"}
+                                                     Member(Of Button)(frm, sButton).PerformClick()
+                                                 Next
+                                             End Using
+                                         Finally
+                                             oPick.Dispose()
+                                             oItems.Dispose()
+                                         End Try
+                                         ' The return's items searched, then the receipt sent with the charger's line and item.
+                                         Assert.Matches("StockReturnGRNDetailProductSearch[\s\S]*StockReturnGRNUpdate dsChanges=DataSet\[[^\]]*tblGRNDetail\(1\),tblGRNItem\(1\)", oLog.ToString())
+                                         Assert.Equal({"Good Receive Note successfully updated"}, lstMessages.ToArray())
+                                     End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SupplierSetup_ANewSupplierIsSavedAndReloadedUnderItsNumber()
         StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
                                          ' The suppliers the main window keeps (frmMain.12).
