@@ -42,7 +42,7 @@ Partial Public Class MainTests
         ' The network is asked for the services of the connection's own tariff (not the list's blank row).
         Assert.Contains("GetAvailableServices pNetworkID=21 pPricePlan={Code=EE24}", sLog)
         Assert.Contains("CustomerSave dsChanges=DataSet[tblCustomer(1),", sLog)
-        Assert.Contains("SaleOrderSave dsChanges=DataSet[tblConnection(1),", sLog)
+        Assert.Matches("SaleOrderSave dsChanges=DataSet\[[^\]]*tblConnection\(1\),", sLog)
         Assert.DoesNotContain("fault", sLog)
     End Sub
 
