@@ -377,6 +377,7 @@ Partial Public Class frmMain
         Dim settings As Guifreaks.NavigationBar.NaviBarSettings
 
         settings = DirectCast(xmlSerializer.Deserialize(reader), Guifreaks.NavigationBar.NaviBarSettings)
+        reader.Close()
 
         ' When deserialization yields Nothing, the bar keeps its current settings, but width and
         ' active band below are still applied.
