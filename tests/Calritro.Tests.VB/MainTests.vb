@@ -224,7 +224,7 @@ Public Class MainTests
     ''' mCommon.Main (what frmLogin runs after the licence check) against a stand-in holding dsServer:
     ''' each message box is answered No and kept; once the main window has opened and its
     ''' background loads (rights, shift, sale data) and the prompts after them are done, "main
-    ''' window" is kept and each step runs on it, 2 s apart; then the screens and the window are let
+    ''' window" is kept and each step runs on it, 2 s apart and once its background loads are done; then the screens and the window are let
     ''' go unasked (a screen's own closing questions are no part of this). With cross-thread checks:
     ''' a control used from a background load throws instead of working by chance. An exception of
     ''' a step or of the window's thread goes to lstErrors (thrown from a timer it ends the run).
@@ -257,15 +257,16 @@ Public Class MainTests
                                             iStep = 0
                                             dtNext = Date.Now.AddSeconds(1.5)
                                         ElseIf Date.Now >= dtNext Then
+                                            ' Each step, and the end, waits for the window's background loads (up to 30 s more): one
+                                            ' still running when the window or the server goes shows its error box from its own thread,
+                                            ' in a later test, and a step reads what they load.
+                                            If oMain.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Select(Function(f) TryCast(f.GetValue(oMain), ComponentModel.BackgroundWorker)).Any(Function(w) w IsNot Nothing AndAlso w.IsBusy) AndAlso Date.Now < dtNext.AddSeconds(30) Then Exit Sub
                                             If iStep = 0 Then lstMessages.Add("main window")
                                             If iStep < oSteps.Length Then
                                                 iStep += 1
                                                 dtNext = Date.Now.AddSeconds(2)
                                                 oSteps(iStep - 1)(oMain)
                                             Else
-                                                ' The window's background loads end first: one still running when the window or
-                                                ' the server goes shows its error box from its own thread, in a later test.
-                                                If oMain.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Select(Function(f) TryCast(f.GetValue(oMain), ComponentModel.BackgroundWorker)).Any(Function(w) w IsNot Nothing AndAlso w.IsBusy) AndAlso Date.Now < dtNext.AddSeconds(30) Then Exit Sub
                                                 For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
                                                     If oForm IsNot oTabbed AndAlso oForm IsNot oMain Then oForm.Dispose()
                                                 Next
