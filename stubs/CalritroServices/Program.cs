@@ -205,11 +205,16 @@ namespace CalritroServices
                 int heldRows = 0;
                 // A check (a method named ...Validate) or a lookup (...Find..., TariffProductFindProductClass) holds nothing of what it is sent.
                 bool check = method.Name.EndsWith("Validate") || method.Name.Contains("Find");
-                List<DataSet> sentCompressed = values.Values.OfType<byte[]>().Select(Decompress).Where(data => data != null).ToList();
+                List<object> unpacked = values.Values.OfType<byte[]>().Select(Decompress).Where(data => data != null).ToList();
+                List<DataSet> sentCompressed = unpacked.OfType<DataSet>().ToList();
                 DataSet results = sentData == null ? null : Results(sentData, method.Name);
                 if (!check && results == null)
+                {
                     foreach (DataSet data in values.Values.OfType<DataSet>().Concat(sentCompressed))
                         heldRows += MergeIntoHeld(data, saved, numbered);
+                    foreach (string text in unpacked.OfType<string>())
+                        heldRows += HoldLines(text, method.Name);
+                }
                 string valueName = method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name;
                 if (method.Name == "EmployeeLoginWithLocking")
                     result = EmployeeLogin(values);
@@ -920,15 +925,47 @@ namespace CalritroServices
             return compressed.ToArray();
         }
 
-        /// <summary>A DataSet the client sent compressed (its CompressDataset: the format of Compress), or null for other bytes.</summary>
-        private static DataSet Decompress(byte[] bytes)
+        /// <summary>A DataSet the client sent compressed (its CompressDataset: the format of Compress), or a string (PriceBookModel.Compress's lines), or null for other bytes.</summary>
+        private static object Decompress(byte[] bytes)
         {
             try
             {
                 using (var inflate = new DeflateStream(new MemoryStream(bytes), CompressionMode.Decompress))
-                    return new BinaryFormatter().Deserialize(inflate) as DataSet;
+                {
+                    object data = new BinaryFormatter().Deserialize(inflate);
+                    return data is DataSet || data is string ? data : null;
+                }
             }
             catch (Exception) { return null; }
+        }
+
+        /// <summary>Records sent compressed as lines (a string, PriceBookCommissionSaveWithCompression's products: a record a line, its values split
+        /// by '|') are held in the table whose Lines property names the method and, after a colon, the columns of the values in order; each in place
+        /// of the held row of the table's primary key, its other columns kept (a new row's at their defaults; values of columns the table lacks or
+        /// computes are dropped), as a server's save of each line. Answers the number of rows held.</summary>
+        private int HoldLines(string text, string methodName)
+        {
+            foreach (DataTable table in heldData.Tables)
+            {
+                string[] lines = ((table.ExtendedProperties["Lines"] as string) ?? "").Split(':');
+                if (lines.Length != 2 || lines[0] != methodName) continue;
+                string[] columns = lines[1].Split('|');
+                int held = 0;
+                foreach (string[] values in text.Split(new[] { '\r', '\n' }, StringSplitOptions.RemoveEmptyEntries).Select(line => line.Split('|')))
+                {
+                    Func<DataColumn, object> value = column => Array.IndexOf(columns, column.ColumnName) is int i && i >= 0 && i < values.Length && values[i] != ""
+                        ? Convert.ChangeType(values[i], column.DataType) : null;
+                    object[] key = table.PrimaryKey.Select(value).ToArray();
+                    DataRow row = (key.Length > 0 && key.All(part => part != null) ? table.Rows.Find(key) : null) ?? table.NewRow();
+                    foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => column.Expression == "" && value(column) != null))
+                        row[column] = value(column);
+                    if (row.RowState == DataRowState.Detached) table.Rows.Add(row);
+                    held++;
+                }
+                table.AcceptChanges();
+                return held;
+            }
+            return 0;
         }
 
         private static object Empty(Type type)
