@@ -405,6 +405,14 @@ Partial Public Class frmCommissionReconciliationResolve
 
     End Sub
 
+    ''' <summary>
+    ''' A tick stays in the grid's open row edit until that edit ends; the buttons read the ticks
+    ''' from the table, so the edit ends as the tick reaches the row.
+    ''' </summary>
+    Private Sub dgConnection_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgConnection.CellValueChanged
+        If Not mdvSearchData Is Nothing Then Me.BindingContext(mdvSearchData).EndCurrentEdit()
+    End Sub
+
     Private Sub dgConnection_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgConnection.SelectionChanged
         Try
             Call DisplayCount()

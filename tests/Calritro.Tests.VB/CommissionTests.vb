@@ -1326,6 +1326,56 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
+    ''' Resolve disputes: a dispute ticked in the grid's current row is closed (Ignore/Close) on the
+    ''' server, the tick reaching the list the button reads.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionReconciliationResolve_ClosesTheDisputeTickedInTheGrid()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSupplier", "SupplierID,QueryMethodID", , "Name,QueryEMail").Rows.Add(8, DBNull.Value, "Carrier One", DBNull.Value)
+        dsServer.Tables("tblSupplier").ExtendedProperties("Methods") = "ActiveServiceProviderList"
+        Table(dsServer, "tblNetwork", "NetworkID", , "Name").Rows.Add(1, "Network A")
+        Table(dsServer, "tblReconciliationStatus", "ReconciliationStatusID", , "Name").Rows.Add(3, "Disputed")
+        Dim tblSearch As DataTable = Table(dsServer, "tblReconciliationSearch", "ConnectionID,ConnectionStatusID", , "PhoneNumber,Description")
+        tblSearch.Columns.Add("DisputeAmt", GetType(Decimal))
+        tblSearch.Columns.Add("ActivatedDate", GetType(Date))
+        tblSearch.Columns.Add("ActivatedDateFiltered", GetType(Date))
+        tblSearch.Rows.Add(32, 1, "07700900002", "Upfront short paid", 20D, New Date(2024, 5, 3), New Date(2024, 5, 3))
+        tblSearch.ExtendedProperties("Methods") = "ReconciliationDisputesSearchByteList"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCommissionReconciliationResolve()
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbServiceProvider").SelectedValue = 8
+                Control(Of Button)(frm, "btnApply").PerformClick()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgConnection")
+                dgv.CurrentCell = dgv.Rows(0).Cells("PhoneNumber")
+                dgv.Rows(0).Cells("Select").Value = True
+                Control(Of Button)(frm, "btnNoPaymentAdded").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("ReconciliationResolveDisputes iConnectionIDs={=32} iServiceProvider=8 ", oLog.ToString())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The manual reconciliation's over/under payment: with the statement chosen for the service
     ''' provider, the ticked connection opens in the payment screen; 80.00 received on its 100.00
     ''' upfront element is saved against the statement, leaving the element and connection short.
