@@ -36,6 +36,8 @@ namespace CalritroServices
         private readonly HashSet<string> savedTables = new HashSet<string>();
         /// <summary>The IDs of the new records a client's save made, by table (a new user's EmployeeID in tblEmployee).</summary>
         private readonly Dictionary<string, HashSet<string>> savedRecords = new Dictionary<string, HashSet<string>>();
+        /// <summary>The IDs of every record a client's save sent, new or edited, by table (a customer's edited address in tblAddress).</summary>
+        private readonly Dictionary<string, HashSet<string>> sentRecords = new Dictionary<string, HashSet<string>>();
         private HttpListener listener;
 
         /// <summary>Loads the held tables from dataFile and the proxy methods from the assemblies in proxyDirectories.</summary>
@@ -664,7 +666,12 @@ namespace CalritroServices
                 {
                     DataColumn key = Key(table);
                     if (key != null)
-                        foreach (DataRow row in table.Select("", "", DataViewRowState.CurrentRows)) saved[key.ColumnName] = row[key];
+                        foreach (DataRow row in table.Select("", "", DataViewRowState.CurrentRows))
+                        {
+                            saved[key.ColumnName] = row[key];
+                            if (!sentRecords.ContainsKey(table.TableName)) sentRecords[table.TableName] = new HashSet<string>();
+                            sentRecords[table.TableName].Add(Convert.ToString(row[key]));
+                        }
                     // A sent row of a held ID stands in the held row's place (a table held with a primary key merges so by itself).
                     DataTable held = heldData.Tables[table.TableName];
                     if (key != null && held != null && held.PrimaryKey.Length == 0 && held.Columns.Contains(key.ColumnName))
@@ -753,6 +760,17 @@ namespace CalritroServices
                 // (in a load of one record for its form also where that table does not come by its name: a customer's saved tblContactCommunication, for CustomerAllDataLoad)
                 bool load = System.Text.RegularExpressions.Regex.IsMatch(methodName, "(LoadData[A-Za-z]*|AllDataLoad)$");
                 DataTable savedPlain = answer.Tables.Contains(plain) ? answer.Tables[plain] : load && savedTables.Contains(plain) ? heldData.Tables[plain] : null;
+                // In such a load, a row of the list that a client's save sent to its table held before takes the values saved there, in its place
+                // (a customer's edited address, which tblAddress holds beside other areas' addresses; the columns it does not hold stay the list's).
+                DataTable held = heldData.Tables[plain];
+                if (load && held != null && !savedTables.Contains(plain) && sentRecords.ContainsKey(plain) && Key(held) != null && table.Columns.Contains(Key(held).ColumnName))
+                    foreach (DataRow row in table.Rows)
+                    {
+                        DataRow record = held.Rows.Cast<DataRow>().LastOrDefault(other => Convert.ToString(other[Key(held)]) == Convert.ToString(row[Key(held).ColumnName]) && sentRecords[plain].Contains(Convert.ToString(other[Key(held)])));
+                        if (record != null)
+                            foreach (DataColumn column in held.Columns.Cast<DataColumn>().Where(column => table.Columns.Contains(column.ColumnName) && !record.IsNull(column)))
+                                row[column.ColumnName] = record[column];
+                    }
                 if (savedPlain != null)
                 {
                     // The records saved under its plain name where the table holds only those (a new dealer's tblCustomer) are in the list, as saved.

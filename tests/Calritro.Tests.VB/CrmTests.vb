@@ -828,16 +828,12 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
-    ''' As the main window's Campaign button opens it, on the shipped data with a campaign category the user has made: the
-    ''' shipped campaign is shown in that category, and its edited objective is saved.
+    ''' As the main window's Campaign button opens it, on the shipped data: the shipped campaign is shown in the
+    ''' shipped campaign category, and its edited objective is saved.
     ''' </summary>
     <Fact>
     Public Sub MarketingCampaign_TheEditedCampaignIsSaved()
         Dim dsServer As DataSet = ShippedData()
-        Dim drCategory As DataRow = dsServer.Tables("tblCampaignCategory").NewRow()
-        drCategory("CampaignCategoryID") = 1
-        drCategory("Name") = "Retention"
-        dsServer.Tables("tblCampaignCategory").Rows.Add(drCategory)
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
         Dim iPort As Integer

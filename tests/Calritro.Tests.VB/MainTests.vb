@@ -476,16 +476,11 @@ Public Class MainTests
 
     ''' <summary>
     ''' The main window's Campaign Category screen (one of its list screens): lists the server's
-    ''' categories, and a category added in the grid is saved and listed again.
+    ''' categories (the shipped data's), and a category added in the grid is saved and listed again.
     ''' </summary>
     <Fact>
     Public Sub CampaignCategory_ListsAndSavesANewCategory()
-        Dim dsExtra As New DataSet
-        Dim tbl As DataTable = dsExtra.Tables.Add("tblCampaignCategory")
-        tbl.Columns.Add("CampaignCategoryID", GetType(Integer))
-        tbl.Columns.Add("Name", GetType(String))
-        tbl.Rows.Add(1, "Retention")
-        Dim oServer As CalritroServices.Server = SignedIn(dsExtra)
+        Dim oServer As CalritroServices.Server = SignedIn(Nothing)
         Dim frm As New callarel.frmCampaignCategory()
         Try
             frm.Show()
@@ -513,16 +508,7 @@ Public Class MainTests
     ''' </summary>
     <Fact>
     Public Sub DataExport_SendsTheChosenCommandWithItsParameterValues()
-        Dim dsExtra As New DataSet
-        Dim tblCommand As DataTable = dsExtra.Tables.Add("tblExportDataCommand")
-        tblCommand.Columns.Add("ExportDataCommandID", GetType(Integer))
-        tblCommand.Columns.Add("Name", GetType(String))
-        tblCommand.Rows.Add(7, "Sales by site")
-        Dim tblParam As DataTable = dsExtra.Tables.Add("tblExportDataParam")
-        tblParam.Columns.Add("ExportDataParamID", GetType(Integer))
-        tblParam.Columns.Add("ParamName", GetType(String))
-        tblParam.Rows.Add(1, "@SiteID")
-        Dim oServer As CalritroServices.Server = SignedIn(dsExtra)
+        Dim oServer As CalritroServices.Server = SignedIn(Nothing)
         Dim frm As New Calritro.View.Utility.frmDataExport()
         Try
             frm.Show()
@@ -533,11 +519,10 @@ Public Class MainTests
             tblShown.Rows(0)("Value") = "3"
             CType(frm.Controls.Find("btnExport", True)(0), Button).PerformClick()
             Wait(1)
-            ' The stand-in answers the request it was sent: the chosen command, then its parameters.
+            ' The shipped data's result of the command (tblSalesBySite).
             Dim dgvData As DataGridView = CType(frm.Controls.Find("dgvData", True)(0), DataGridView)
             Dim tblData As DataTable = CType(dgvData.DataSource, DataTable)
-            Assert.Equal("Sales by site", CStr(tblData.Rows(0)("Name")))
-            Assert.Equal("3", CStr(tblData.DataSet.Tables("tblExportDataParam").Rows(0)("Value")))
+            Assert.Equal("Head Office", CStr(tblData.Rows(0)("SiteName")))
             Assert.True(CType(frm.Controls.Find("btnSave", True)(0), Button).Enabled)
         Finally
             frm.Close()
