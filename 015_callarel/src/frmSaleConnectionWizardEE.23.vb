@@ -20,11 +20,12 @@ Partial Public Class frmSaleConnectionWizardEE
             dgvServices.MultiSelect = False
             dgvServices.SelectionMode = DataGridViewSelectionMode.FullRowSelect
             GridStyling(dgvServices)
-            dgvServices.DataSource = dtService
 
             ' The loop below styles the grid columns built from dtService's columns, so the
-            ' columns must be added before it runs, or it finds nothing to style.
+            ' columns must be added before it runs, or it finds nothing to style (and before the
+            ' grid is bound: Mono's grid makes no columns for a bound table's later ones).
             AddServiceGridViewColumns()
+            dgvServices.DataSource = dtService
 
             For Each col As DataGridViewColumn In dgvServices.Columns
                 ' Only "Selected" is left editable. "NotExist" has no case here, so it keeps the

@@ -167,7 +167,7 @@ Partial Public Class frmSaleConnectionWizardEE
             If ProductTypeID = 1 Then
                 iProductID = drTrackableItem("ProductID")
                 cmbPhoneSearch.SelectedValue = iProductID
-                cmbPhoneSearch.Tag = drTrackableItem
+                Me.TrackableItemIDs() = New Integer() {CInt(drTrackableItem("TrackableItemID"))}
 
                 Const IMEI_NO As Integer = 1
                 ' A handset must have an IMEI row. Without one, indexing (0) throws, a message is

@@ -451,7 +451,7 @@ namespace CalritroServices
         /// tblE whose columns are the paths of its values (Customer.ObjectID, RepairOrderItems.1.Product.ObjectID), what it
         /// holds with ObjectState Add (or New) numbered after the held numbers, in place of the held row of its ObjectID or of the
         /// table's key, its missing columns at their defaults, and it comes back; else the rows of tblE that fit each sent value (by
-        /// column name, XID as ObjectID, a string with no column of its name as any column's value, a query's (...Param) flag also
+        /// column name, or by the value's whole path where E's table holds it, then by that object's values alone: the services of a price plan by PricePlan.Code, XID as ObjectID, a string with no column of its name as any column's value, a query's (...Param) flag also
         /// when false) come back as E's.
         /// A sent list of E (QuickLinkSave) is held item by item; a lookup (a method named ...List, ...Select, ...Search) holds nothing.</summary>
         private object HeldObjects(Type answerType, IEnumerable<object> sent, string methodName)
@@ -515,12 +515,16 @@ namespace CalritroServices
                 var wanted = new Dictionary<string, object>();
                 foreach (object value in sent.Where(value => value != null && !value.GetType().Name.StartsWith("Authentication")))
                     Flatten(value, value.GetType().Name, wanted);
+                // Where E's table holds a sent object's values under their paths, that object alone picks the rows (the other objects sent with it, a contract's details, do not).
+                var paths = new HashSet<string>(table.Columns.Cast<DataColumn>().Where(column => column.ColumnName.Contains('.')).Select(column => column.ColumnName.Split('.')[0]));
+                if (wanted.Keys.Any(key => paths.Contains(key.Split('.')[0]))) wanted = wanted.Where(pair => paths.Contains(pair.Key.Split('.')[0])).ToDictionary(pair => pair.Key, pair => pair.Value);
                 foreach (DataRow row in table.Rows)
                     if (wanted.All(pair =>
                     {
                         string name = pair.Key.Split('.').Last(), text = pair.Value.ToString();
                         bool condition = pair.Value is bool && pair.Key.Split('.')[0].EndsWith("Param") && table.Columns.Contains(name);
                         if (text == "" || !condition && pair.Value.GetType().IsValueType && pair.Value.Equals(Activator.CreateInstance(pair.Value.GetType()))) return true;
+                        if (table.Columns.Contains(pair.Key)) return row[pair.Key].ToString() == text;
                         if (name == itemType.Name + "ID") name = "ObjectID";
                         if (table.Columns.Contains(name)) return row[name].ToString() == text;
                         return !(pair.Value is string) || row.ItemArray.Any(held => string.Equals(held.ToString(), text, StringComparison.OrdinalIgnoreCase));

@@ -3064,6 +3064,12 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         /// <remarks/>
         NotSet=0,
+        
+        /// <remarks/>
+        Consumer=1,
+        
+        /// <remarks/>
+        Corporate=2,
     }
     
     /// <remarks/>
