@@ -1238,6 +1238,9 @@ Partial Public Class frmManager
                 Me.cboSite.DisplayMember = "Name"
                 Me.cboSite.ValueMember = "SiteID"
                 Me.cboSite.DataSource = dsSite.Tables(0).DefaultView
+                ' The list opens on all sites, as on its first opening (under Mono the combo, bound to
+                ' the sites' view that each state sorts again, loses its pick and filters by its text).
+                Me.cboSite.SelectedIndex = 0
                 Me.txtSalesOrderRef.Text = ""
                 Me.txtCustomer.Text = ""
                 Me.txtPhone.Text = ""
