@@ -8,6 +8,9 @@ Partial Public Class frmCustomerPayment
 
     Private Sub frmCustomerPayment_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim ds As DataSet
+        ' A negative due amount has a "-" in its text. Type 2 then stops the cash button from
+        ' prefilling the amount.
+        If InStr(mdDueAmount.ToString, "-", CompareMethod.Text) Then intTxnType = 2
         bLoading = True
         IniSettings()
         bLoading = False
@@ -16,9 +19,6 @@ Partial Public Class frmCustomerPayment
         If miSaleChannelID = mCommon.SaleOrderChannel.CallCentre And mdDueAmount <> 0 Then
             txtCashAmount.Text = mdDueAmount
         End If
-        ' A negative due amount has a "-" in its text. Type 2 then stops the cash button from
-        ' prefilling the amount.
-        If InStr(mdDueAmount.ToString, "-", CompareMethod.Text) Then intTxnType = 2
         If miCustomerID > 0 Then
             ds = Common.oWS.CustomerListForSale(miCustomerID, cSession.DealerCode)
             If ds.Tables(0).Rows.Count > 0 Then

@@ -113,7 +113,7 @@ Partial Public Class frmCustomerPayment
                 mdrPayment("PaymentDate") = dtpPaymentDate.Value
                 mdrPayment("EmployeeID") = cSession.LogedInEmployeeID
 
-                If miDocumentType = DocumentType.CustomerPayments Or miDocumentType = DocumentType.Invoice Then
+                If (miDocumentType = DocumentType.CustomerPayments Or miDocumentType = DocumentType.Invoice) And Not mbIsRefund Then
                     mdrPayment("IsRefund") = 0
                     drPayment("IsRefund") = 0
                     mdrPayment("PaymentTypeID") = 1

@@ -363,6 +363,9 @@ Public Class SaleReturnTests
                 Assert.Equal({"sold by Bob Jones", "listed CASE1", "ticked True", "options qty 1", "to return 102 x1"}, lstMessages.ToArray())
                 Assert.Contains("ReceiveMakePayments dsPayments=DataSet[tblPayment(1),tblPaymentCard(0)]", oLog.ToString())
                 Assert.Contains("SaleOrderRetailSaveAndReturnMinimum", oLog.ToString())
+                ' The 12.00 reaches the server as a refund.
+                Dim drRefund As DataRow = Common.oWS.PaymentList(0, "D1").Tables("tblPayment").Select("IsRefund = True").Last()
+                Assert.Equal({12D, 2D}, {CDec(drRefund("Amount")), CDec(drRefund("PaymentTypeID"))})
                 Dim drReturned As DataRow = Common.oWS.SaleOrderDetailList(0, "D1").Tables("tblSaleOrderDetail").Select("Quantity < 0").Single()
                 Assert.Equal(102, CInt(drReturned("ProductID")))
                 Assert.Equal(-1, CInt(drReturned("Quantity")))
