@@ -306,6 +306,8 @@ Public Class frmCancelOrders
                 ' With no rows, mds may be Nothing, so this check must come before any table
                 ' lookup.
                 If dgvResults.RowCount = 0 Then Exit Sub
+                ' The grid's current row keeps its tick in an open edit until that edit ends.
+                Me.BindingContext(dvSearchData).EndCurrentEdit()
                 If MsgBox("Do you want to cancel this order(s)", vbQuestion + vbYesNo, "salestar connect") = DialogResult.Yes Then
                     If mds.Tables("tblOrders").Select("SelectOrder = 1").Length = 0 Then
                         MsgBox("Please select Orders", vbInformation, "salestar connect")

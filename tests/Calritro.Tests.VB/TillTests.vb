@@ -1208,11 +1208,11 @@ Public Class TillTests
 
     ''' <summary>
     ''' Cancel Orders (as the main window's Cancel Orders button opens it, on the shipped data): the
-    ''' order the server lists is ticked by Select All and cancelled with the fulfilment supplier of
+    ''' order the server lists is ticked in its Select cell and cancelled with the fulfilment supplier of
     ''' setting 31's process and on the server.
     ''' </summary>
     <Fact>
-    Public Sub CancelOrders_SelectAllCancelsTheListedOrderWithItsSupplier()
+    Public Sub CancelOrders_TheTickedOrderIsCancelledWithItsSupplier()
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
         Dim iPort As Integer
@@ -1226,8 +1226,11 @@ Public Class TillTests
                 frm.Show()
                 Application.DoEvents()
                 Member(Of Button)(frm, "btnSearch").PerformClick()
-                ' Select All clicked.
-                GetType(CheckBox).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Member(Of CheckBox)(frm, "chkSelect"), {EventArgs.Empty})
+                ' The order's Select cell ticked.
+                Dim dgvResults As DataGridView = Member(Of DataGridView)(frm, "dgvResults")
+                dgvResults.CurrentCell = dgvResults.Rows(0).Cells(0)
+                dgvResults.CurrentCell.Value = True
+                dgvResults.EndEdit()
                 Member(Of Button)(frm, "btnCancelOrders").PerformClick()
 
                 Assert.Equal({"Do you want to cancel this order(s)", "Successfully Cancelled"}, lstMessages)
