@@ -12,10 +12,13 @@ Partial Public Class MainTests
     ''' <summary>
     ''' Suspended connections: the Connection Wizard button opens the channel's wizard on the ticked
     ''' connection's order (no sale screen behind it); its OK saves the customer and then the order's
-    ''' connection through SaleOrderSave.
+    ''' connection through SaleOrderSave, for a connection with no handset (row 0) and one whose order
+    ''' holds a sold handset (row 1, read through DispatchedItemDetails).
     ''' </summary>
-    <Fact>
-    Public Sub SuspendedConnections_FinishingTheWizardSavesTheOrdersConnection()
+    <Theory>
+    <InlineData(0, "SaleOrderSave")>
+    <InlineData(1, "DispatchedItemDetails")>
+    Public Sub SuspendedConnections_FinishingTheWizardSavesTheOrdersConnection(ByVal iRow As Integer, ByVal sCall As String)
         Dim sLog As String = Nothing, tblListed As DataTable = Nothing
         Dim lstScreens As New List(Of String), lstMessages As List(Of String)
         ' The main window's sign-in load leaves the customer fields the company makes mandatory (none).
@@ -30,7 +33,7 @@ Partial Public Class MainTests
                                    CType(oForm.Controls.Find("cmbMarketing", True)(0), ComboBox).SelectedIndex = 1
                                    CType(oForm.Controls.Find("pnlFotter", True)(0).Controls("btnOK"), Button).PerformClick()
                                    If oForm.DialogResult <> DialogResult.OK Then oForm.Close()
-                               End Sub)
+                               End Sub, Nothing, iRow)
         Finally
             cSession.CustomerMandetoryFields = Nothing
         End Try
@@ -43,6 +46,7 @@ Partial Public Class MainTests
         Assert.Contains("GetAvailableServices pNetworkID=21 pPricePlan={Code=EE24}", sLog)
         Assert.Contains("CustomerSave dsChanges=DataSet[tblCustomer(1),", sLog)
         Assert.Matches("SaleOrderSave dsChanges=DataSet\[[^\]]*tblConnection\(1\),", sLog)
+        Assert.Contains(sCall, sLog)
         Assert.DoesNotContain("fault", sLog)
     End Sub
 

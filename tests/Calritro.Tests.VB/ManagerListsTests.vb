@@ -12,11 +12,11 @@ Partial Public Class MainTests
 
     ''' <summary>
     ''' The manager window listing iState alone (ClickOnManagerState): when sButton is given, its first
-    ''' row is ticked and the button clicked; each screen opened is noted in lstScreens and handed to
+    ''' row is (or row iRow) ticked and the button clicked; each screen opened is noted in lstScreens and handed to
     ''' oOnScreen once loaded (else let go). Returns the boxes; tblListed gets the rows listed.
     ''' </summary>
-    Private Shared Function ListOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, ByRef tblListed As DataTable, Optional ByVal lstScreens As List(Of String) = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing, Optional ByVal iMoreRights As Integer() = Nothing) As List(Of String)
-        Return ClickOnManagerState(iState, sButton, sLog, lstScreens, "", Nothing, 0, tblListed, oOnScreen, iMoreRights)
+    Private Shared Function ListOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, ByRef tblListed As DataTable, Optional ByVal lstScreens As List(Of String) = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing, Optional ByVal iMoreRights As Integer() = Nothing, Optional ByVal iRow As Integer = 0) As List(Of String)
+        Return ClickOnManagerState(iState, sButton, sLog, lstScreens, "", Nothing, 0, tblListed, oOnScreen, iMoreRights, False, False, 0, iRow)
     End Function
 
     ''' <summary>Incomplete returns: the server's incomplete return order is listed.</summary>

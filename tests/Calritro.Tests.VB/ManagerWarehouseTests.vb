@@ -56,7 +56,7 @@ Partial Public Class MainTests
     ''' dealers' connections and the eBusiness processes name the stand-in as their own server. Returns the boxes; sLog gets the
     ''' stand-in's calls.
     ''' </summary>
-    Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal iSettingOn As Integer = 0, Optional ByRef tblListed As DataTable = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing, Optional ByVal iMoreRights As Integer() = Nothing, Optional ByVal bTickByClick As Boolean = False, Optional ByVal bAllStates As Boolean = False, Optional ByRef iStatesListed As Integer = 0) As List(Of String)
+    Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal iSettingOn As Integer = 0, Optional ByRef tblListed As DataTable = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing, Optional ByVal iMoreRights As Integer() = Nothing, Optional ByVal bTickByClick As Boolean = False, Optional ByVal bAllStates As Boolean = False, Optional ByRef iStatesListed As Integer = 0, Optional ByVal iRow As Integer = 0) As List(Of String)
         Dim dsServer As DataSet = MainWindowData({38, 62, 120, 127, 151, 1029, 1030, 1114, 1115, 2005, 10031}.Concat(If(iMoreRights, {})).ToArray(), False)
         If iSettingOn > 0 Then dsServer.Tables("tblSystemSetting").Rows.Add(iSettingOn, "Setting " & iSettingOn, "True")
         If sDoneMethod <> "" Then dsServer.Tables.Add("Done").Columns.Add(sDoneMethod, GetType(Boolean)).Table.Rows.Add(True)
@@ -160,14 +160,14 @@ Partial Public Class MainTests
                     If Not dv.Table.Columns.Contains(sTick) Then Continue For
                     If bTickByClick Then
                         ' As the user's click on the row's tick box raises it.
-                        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dgv, {New DataGridViewCellEventArgs(dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = sTick OrElse c.Name = sTick).Index, 0)})
+                        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dgv, {New DataGridViewCellEventArgs(dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = sTick OrElse c.Name = sTick).Index, iRow)})
                     Else
-                        dv(0)(sTick) = True
+                        dv(iRow)(sTick) = True
                     End If
                 Next
-                If Not bTickByClick Then dv(0).EndEdit()
-                dgv.CurrentCell = dgv.Rows(0).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
-                dgv.Rows(0).Selected = True
+                If Not bTickByClick Then dv(iRow).EndEdit()
+                dgv.CurrentCell = dgv.Rows(iRow).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+                dgv.Rows(iRow).Selected = True
                 Dim oButton As Control = CType(GetType(callarel.frmManager).GetField("_" & sButton, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), Control)
                 Assert.True(oButton.Visible, sButton & " is not shown in state " & iState)
                 GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
