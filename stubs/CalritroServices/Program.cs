@@ -665,6 +665,11 @@ namespace CalritroServices
                     DataColumn key = Key(table);
                     if (key != null)
                         foreach (DataRow row in table.Select("", "", DataViewRowState.CurrentRows)) saved[key.ColumnName] = row[key];
+                    // Two sent rows of one ID (a record merged again into the set that holds it: a dealer return's lines) are one, the later.
+                    if (key != null)
+                        foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => row.RowState != DataRowState.Deleted && !row.IsNull(key)).GroupBy(row => Convert.ToString(row[key]))
+                                                      .SelectMany(rows => rows.Take(rows.Count() - 1)).ToList())
+                            table.Rows.Remove(row);
                     // A sent row of a held ID stands in the held row's place (a table held with a primary key merges so by itself).
                     DataTable held = heldData.Tables[table.TableName];
                     if (key != null && held != null && held.PrimaryKey.Length == 0 && held.Columns.Contains(key.ColumnName))
@@ -865,6 +870,10 @@ namespace CalritroServices
                 bool bare = column == pair.Key.Name || bareID(pair.Key) || of != null;
                 if (!load && !(bare ? methodName.Contains(subject) : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "(Data)?[A-Z][a-z]*$")))
                 {
+                    // (A new record that a table's Methods marks, ListDealerReturnItems(-1), a new dealer return's lines, holds none of its rows.)
+                    if (!bare && marked && (int)pair.Value == -1)
+                        foreach (DataTable table in answer.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName + "(-1)")))
+                            table.Rows.Clear();
                     if (!bare) continue;
                     tables = tables.Where(table => plain(table) == subject);
                 }
