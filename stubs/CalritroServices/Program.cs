@@ -665,11 +665,16 @@ namespace CalritroServices
                     DataColumn key = Key(table);
                     if (key != null)
                         foreach (DataRow row in table.Select("", "", DataViewRowState.CurrentRows)) saved[key.ColumnName] = row[key];
-                    // Two sent rows of one ID (a record merged again into the set that holds it: a dealer return's lines) are one, the later.
-                    if (key != null)
-                        foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => row.RowState != DataRowState.Deleted && !row.IsNull(key)).GroupBy(row => Convert.ToString(row[key]))
-                                                      .SelectMany(rows => rows.Take(rows.Count() - 1)).ToList())
-                            table.Rows.Remove(row);
+                    // Two sent rows of one ID (a record merged again into the set that holds it: a dealer return's lines) are held as one, the later.
+                    DataTable sent = table;
+                    var earlier = key == null ? new List<int>() : table.Rows.Cast<DataRow>().Select((row, index) => new { row, index })
+                        .Where(pair => pair.row.RowState != DataRowState.Deleted && !pair.row.IsNull(key)).GroupBy(pair => Convert.ToString(pair.row[key]))
+                        .SelectMany(rows => rows.Take(rows.Count() - 1)).Select(pair => pair.index).OrderByDescending(index => index).ToList();
+                    if (earlier.Count > 0)
+                    {
+                        sent = table.Copy();
+                        foreach (int index in earlier) sent.Rows.RemoveAt(index);
+                    }
                     // A sent row of a held ID stands in the held row's place (a table held with a primary key merges so by itself).
                     DataTable held = heldData.Tables[table.TableName];
                     if (key != null && held != null && held.PrimaryKey.Length == 0 && held.Columns.Contains(key.ColumnName))
@@ -680,7 +685,7 @@ namespace CalritroServices
                     }
                     object listedFor = held?.ExtendedProperties["Methods"];
                     if (held == null) savedTables.Add(table.TableName);
-                    heldData.Merge(table, false, held != null ? MissingSchemaAction.Ignore : MissingSchemaAction.Add);
+                    heldData.Merge(sent, false, held != null ? MissingSchemaAction.Ignore : MissingSchemaAction.Add);
                     // The held table keeps its own Methods, not those of the answer the client's table came in (they come back with it).
                     heldData.Tables[table.TableName].ExtendedProperties.Remove("Methods");
                     if (listedFor != null) heldData.Tables[table.TableName].ExtendedProperties["Methods"] = listedFor;
