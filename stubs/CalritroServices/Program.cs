@@ -681,6 +681,16 @@ namespace CalritroServices
                             if (!sentRecords.ContainsKey(table.TableName)) sentRecords[table.TableName] = new HashSet<string>();
                             sentRecords[table.TableName].Add(Convert.ToString(row[key]));
                         }
+                    // Two sent rows of one ID (a record merged again into the set that holds it: a dealer return's lines) are held as one, the later.
+                    DataTable sent = table;
+                    var earlier = key == null ? new List<int>() : table.Rows.Cast<DataRow>().Select((row, index) => new { row, index })
+                        .Where(pair => pair.row.RowState != DataRowState.Deleted && !pair.row.IsNull(key)).GroupBy(pair => Convert.ToString(pair.row[key]))
+                        .SelectMany(rows => rows.Take(rows.Count() - 1)).Select(pair => pair.index).OrderByDescending(index => index).ToList();
+                    if (earlier.Count > 0)
+                    {
+                        sent = table.Copy();
+                        foreach (int index in earlier) sent.Rows.RemoveAt(index);
+                    }
                     // A sent row of a held ID stands in the held row's place (a table held with a primary key merges so by itself).
                     DataTable held = heldData.Tables[table.TableName];
                     if (key != null && held != null && held.PrimaryKey.Length == 0 && held.Columns.Contains(key.ColumnName))
@@ -691,7 +701,7 @@ namespace CalritroServices
                     }
                     object listedFor = held?.ExtendedProperties["Methods"];
                     if (held == null) savedTables.Add(table.TableName);
-                    heldData.Merge(table, false, held != null ? MissingSchemaAction.Ignore : MissingSchemaAction.Add);
+                    heldData.Merge(sent, false, held != null ? MissingSchemaAction.Ignore : MissingSchemaAction.Add);
                     // The held table keeps its own Methods, not those of the answer the client's table came in (they come back with it).
                     heldData.Tables[table.TableName].ExtendedProperties.Remove("Methods");
                     if (listedFor != null) heldData.Tables[table.TableName].ExtendedProperties["Methods"] = listedFor;
@@ -892,6 +902,10 @@ namespace CalritroServices
                 bool bare = column == pair.Key.Name || bareID(pair.Key) || of != null;
                 if (!load && !(bare ? methodName.Contains(subject) : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "(Data)?[A-Z][a-z]*$")))
                 {
+                    // (A new record that a table's Methods marks, ListDealerReturnItems(-1), a new dealer return's lines, holds none of its rows.)
+                    if (!bare && marked && (int)pair.Value == -1)
+                        foreach (DataTable table in answer.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName + "(-1)")))
+                            table.Rows.Clear();
                     if (!bare) continue;
                     tables = tables.Where(table => plain(table) == subject);
                 }
