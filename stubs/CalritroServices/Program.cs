@@ -69,6 +69,14 @@ namespace CalritroServices
                     // ConnectionDate) stays computed, which Mono's Merge leaves out.
                     foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => column.Expression != ""))
                         data.Tables[table.TableName].Columns[column.ColumnName].Expression = column.Expression;
+                    // A key an area numbers as the client's new rows are (msdata:AutoIncrement: tblCreditCheck45's CreditCheckID) is so numbered in the held table too.
+                    foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => column.AutoIncrement))
+                    {
+                        DataColumn numbered = data.Tables[table.TableName].Columns[column.ColumnName];
+                        numbered.AutoIncrementSeed = column.AutoIncrementSeed;
+                        numbered.AutoIncrementStep = column.AutoIncrementStep;
+                        numbered.AutoIncrement = true;
+                    }
                     if (!string.IsNullOrEmpty(methods)) held.ExtendedProperties["Methods"] = methods;
                     // Other properties an area gives a held table (Lists) or its columns (Path) join them too.
                     if (held != null)
@@ -745,10 +753,23 @@ namespace CalritroServices
             // A table a method's Methods names under a number (tblSaleOrderSearch1) is that method's list of the table of its name
             // less the number (a server list of other columns, with its tick column bSelect), and answers in its stead where
             // that table comes only by its name (one the method names too stays, with its numbered companion).
+            var numberedLists = new HashSet<string>();
             foreach (DataTable table in answer.Tables.Cast<DataTable>().ToList())
             {
-                string plain = table.TableName.TrimEnd("0123456789".ToCharArray());
+                // (or under the name its Name property gives: tblConnection6, connection 45's components, as ReconciliationConnectionList's tblConnection1)
+                string plain = table.ExtendedProperties["Name"] as string ?? table.TableName.TrimEnd("0123456789".ToCharArray());
                 if (plain == table.TableName || !((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName)) continue;
+                // A list marked Joins (tblConnection5) answers in another area's list of the same table for the method (tblConnection4:
+                // ReconciliationConnectionList), its columns, rows and properties (Of) added.
+                if (numberedLists.Contains(plain) && table.ExtendedProperties.ContainsKey("Joins"))
+                {
+                    answer.Tables.Remove(table);
+                    table.TableName = plain;
+                    answer.Tables[plain].Merge(table, false, MissingSchemaAction.Add);
+                    foreach (System.Collections.DictionaryEntry property in table.ExtendedProperties)
+                        if (!answer.Tables[plain].ExtendedProperties.ContainsKey(property.Key)) answer.Tables[plain].ExtendedProperties[property.Key] = property.Value;
+                    continue;
+                }
                 if (answer.Tables.Contains(plain) && ((answer.Tables[plain].ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName)) continue;
                 // (in a load of one record for its form also where that table does not come by its name: a customer's saved tblContactCommunication, for CustomerAllDataLoad)
                 bool load = System.Text.RegularExpressions.Regex.IsMatch(methodName, "(LoadData[A-Za-z]*|AllDataLoad)$");
@@ -771,6 +792,7 @@ namespace CalritroServices
                     if (answer.Tables.Contains(plain)) answer.Tables.Remove(plain);
                 }
                 table.TableName = plain;
+                numberedLists.Add(plain);
             }
             // A list whose Lists property names a table (tblEmployeeSearch: tblEmployee) lists too the new records a client saved
             // in it, by the columns they share, the others empty (0, "", false; none for a picture), as a server's search of its records finds them; a
