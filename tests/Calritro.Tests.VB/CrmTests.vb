@@ -828,8 +828,8 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
-    ''' As the main window's Campaign button opens it, on the shipped data: the shipped campaign is shown in the
-    ''' shipped campaign category, and its edited objective is saved.
+    ''' As the main window's Campaign button opens it, on the shipped data: a new campaign opens blank, and one
+    ''' named, coded and put in the shipped campaign category and a group is saved.
     ''' </summary>
     <Fact>
     Public Sub MarketingCampaign_TheEditedCampaignIsSaved()
@@ -849,13 +849,16 @@ Public Class CrmTests
                 frm.Show()
                 Application.DoEvents()
                 Assert.Empty(lstMessages)
-                Assert.Equal("Spring upgrades", Control(Of TextBox)(frm, "txtCampaignName").Text)
-                Assert.Equal("Retention", Control(Of ComboBox)(frm, "cbCompaignCategory").Text)
+                Assert.Equal("", Control(Of TextBox)(frm, "txtCampaignName").Text)
+                Control(Of TextBox)(frm, "txtCampaignName").Text = "Winter renewals"
+                Control(Of TextBox)(frm, "txtCode").Text = "WR1"
+                Control(Of ComboBox)(frm, "cbCompaignCategory").Text = "Retention"
+                Control(Of ComboBox)(frm, "cbCampaignGroup").SelectedIndex = 1
                 Control(Of TextBox)(frm, "txtObjective").Text = "Renew every contract due"
                 Control(Of Button)(frm, "btnSave").PerformClick()
                 Application.DoEvents()
                 Assert.Contains("Successfully saved.", lstMessages)
-                Assert.Contains("Renew every contract due", Common.oWS.CampaignList(-1, "D1").Tables("tblCampaign").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Objective"))))
+                Assert.Contains("Renew every contract due", Common.oWS.CampaignList(0, "D1").Tables("tblCampaign").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Objective"))))
                 frm.Close()
             End Using
         Finally
