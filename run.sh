@@ -33,6 +33,8 @@ run_tests() {
   set -e
   grep -oE "Total: +[0-9]+, Errors: +[0-9]+, Failed: +[0-9]+" "$log" |
     awk -F'[:,] +' '{ t += $2; f += $4 + $6 } END { if (NR) print t - f " passed, " f " failed" }'
+  # The failed tests' names again, after the long output, where the end of a log shows them.
+  grep -F "[FAIL]" "$log" || true
   rm -f "$log"
   return "$rc"
 }

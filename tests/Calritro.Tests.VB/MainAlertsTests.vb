@@ -22,6 +22,12 @@ Partial Public Class MainTests
     Private Shared ReadOnly WhileAlertsLoad As Action(Of callarel.frmMain) = Sub(oMain)
                                                                            End Sub
 
+    ''' <summary>
+    ''' The alerts' refresh button, as a user presses it: the load at sign-in fills the panel only
+    ''' when it ends after the window shows, which on a fast machine it may not.
+    ''' </summary>
+    Private Shared ReadOnly RefreshAlerts As Action(Of callarel.frmMain) = Sub(oMain) ClickAlert(oMain, "btnAlertRefresh")
+
     ''' <summary>Clicks the alert picture as a user does (a picture box has no PerformClick).</summary>
     Private Shared Sub ClickAlert(ByVal oMain As callarel.frmMain, ByVal sPicture As String)
         Dim pic As Control = oMain.Controls.Find(sPicture, True)(0)
@@ -37,7 +43,7 @@ Partial Public Class MainTests
     Public Sub MainAlerts_ShowTheServersTotals()
         Dim lstErrors As New List(Of Exception)
         Dim sTexts As New Dictionary(Of String, String)
-        Dim lstMessages As List(Of String) = RunMain(AlertsData("bSupplierReturnsNotification", "bPendingSupplierCreditNotes", "bNoProofNotification", "bStockAgeNortification"), lstErrors, WhileAlertsLoad, WhileAlertsLoad,
+        Dim lstMessages As List(Of String) = RunMain(AlertsData("bSupplierReturnsNotification", "bPendingSupplierCreditNotes", "bNoProofNotification", "bStockAgeNortification"), lstErrors, RefreshAlerts, WhileAlertsLoad,
             Sub(oMain)
                 For Each sLabel As String In {"lblPendingSR", "lblPendingCN", "lblNoProof", "lblStockAge"}
                     Dim lbl As Control = oMain.Controls.Find(sLabel, True)(0)
@@ -62,7 +68,7 @@ Partial Public Class MainTests
         Dim lstErrors As New List(Of Exception)
         Dim sCount As String = Nothing
         Dim sShown As String = Nothing
-        Dim lstMessages As List(Of String) = RunMain(AlertsData("bPendingCallsNotification"), lstErrors, WhileAlertsLoad, WhileAlertsLoad,
+        Dim lstMessages As List(Of String) = RunMain(AlertsData("bPendingCallsNotification"), lstErrors, RefreshAlerts, WhileAlertsLoad,
             Sub(oMain)
                 sCount = oMain.Controls.Find("lblPendingCalls", True)(0).Text
                 ' The call screen shows its progress window on a thread of its own, which Mono's
@@ -89,7 +95,7 @@ Partial Public Class MainTests
         Dim lstErrors As New List(Of Exception)
         Dim sCount As String = Nothing
         Dim sReport As String = Nothing
-        Dim lstMessages As List(Of String) = RunMain(AlertsData("bUnallocatedRenewalsNotification"), lstErrors, WhileAlertsLoad, WhileAlertsLoad,
+        Dim lstMessages As List(Of String) = RunMain(AlertsData("bUnallocatedRenewalsNotification"), lstErrors, RefreshAlerts, WhileAlertsLoad,
             Sub(oMain)
                 sCount = oMain.Controls.Find("lblUnAllocated", True)(0).Text
                 ClickAlert(oMain, "pctUnAllocated")
@@ -117,7 +123,7 @@ Partial Public Class MainTests
         Dim lstErrors As New List(Of Exception)
         Dim sCount As String = Nothing
         Dim sRows As String() = Nothing
-        Dim lstMessages As List(Of String) = RunMain(AlertsData("bStockTakeNotification"), lstErrors, WhileAlertsLoad, WhileAlertsLoad,
+        Dim lstMessages As List(Of String) = RunMain(AlertsData("bStockTakeNotification"), lstErrors, RefreshAlerts, WhileAlertsLoad,
             Sub(oMain)
                 sCount = oMain.Controls.Find("lblStockTake", True)(0).Text.Replace(vbNewLine, " / ")
                 ClickAlert(oMain, "pctStockTake")
