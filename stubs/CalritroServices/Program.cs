@@ -243,7 +243,7 @@ namespace CalritroServices
                 else if (method.ReturnType == typeof(byte[]))
                     // Like a sent DataSet, one sent compressed comes back (SaveSelfBillByte's, with the numbers it was given).
                     result = Compress(sentCompressed.Count > 0 && !heldData.Tables.Cast<DataTable>().Any(held => ((held.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name))
-                        ? sentCompressed[0] : OfRecord(TablesNamedIn(method.Name), method.Name, values));
+                        ? WithSaved(sentCompressed[0], saved) : OfRecord(TablesNamedIn(method.Name), method.Name, values));
                 else if (method.ReturnType == typeof(object[]))
                     result = CombinedAnswer(method.Name);
                 else if ((method.ReturnType == typeof(int) || method.ReturnType == typeof(bool)) && heldRows > 0 && HeldValue(valueName, method.ReturnType) == null)
@@ -297,6 +297,35 @@ namespace CalritroServices
             var values = select.GetParameters().ToDictionary(parameter => parameter, parameter => parameter.Name == subject + "ID" ? Convert.ToInt32(saved[subject + "ID"]) : Empty(parameter.ParameterType));
             foreach (DataTable table in OfRecord(TablesNamedIn(select.Name), select.Name, values).Tables)
                 if (!answer.Tables.Contains(table.TableName)) answer.Tables.Add(table.Copy());
+            return answer;
+        }
+
+        /// <summary>A save sent compressed answers too, under the name a held table's Saved property gives (tblDealerReturn: tblDealerReturnNew), that
+        /// table's held rows of the record the call saved (by the ID of the first table sent, DealerReturnID), as the server reads them back: an empty
+        /// name column (DealerReturnStatus) the Name of the held tblX of the row's XID, other empty values 0, "" or false.</summary>
+        private DataSet WithSaved(DataSet sent, Dictionary<string, object> saved)
+        {
+            DataColumn key = sent.Tables.Count > 0 ? Key(sent.Tables[0]) : null;
+            if (key == null || !saved.ContainsKey(key.ColumnName)) return sent;
+            DataSet answer = sent.Copy();
+            foreach (DataTable held in heldData.Tables.Cast<DataTable>().Where(table => table.ExtendedProperties["Saved"] is string && table.Columns.Contains(key.ColumnName)))
+            {
+                DataTable read = held.Clone();
+                read.TableName = (string)held.ExtendedProperties["Saved"];
+                foreach (DataRow row in held.Select(key.ColumnName + " = " + saved[key.ColumnName]))
+                {
+                    DataRow copy = read.Rows.Add(row.ItemArray);
+                    foreach (DataColumn column in read.Columns.Cast<DataColumn>().Where(column => copy.IsNull(column) && (column.DataType == typeof(string) || column.DataType.IsPrimitive || column.DataType == typeof(decimal))))
+                    {
+                        DataTable names = heldData.Tables["tbl" + column.ColumnName];
+                        DataRow named = names != null && Key(names) != null && names.Columns.Contains("Name") && read.Columns.Contains(column.ColumnName + "ID") && !copy.IsNull(column.ColumnName + "ID")
+                            ? names.Select(Key(names).ColumnName + " = " + copy[column.ColumnName + "ID"]).FirstOrDefault() : null;
+                        copy[column] = named != null ? named["Name"] : column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);
+                    }
+                }
+                read.AcceptChanges();
+                answer.Tables.Add(read);
+            }
             return answer;
         }
 
