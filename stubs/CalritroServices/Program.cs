@@ -67,10 +67,6 @@ namespace CalritroServices
                     DataTable held = data.Tables[table.TableName];
                     string methods = held == null ? null : string.Join(",", new[] { held.ExtendedProperties["Methods"] as string, table.ExtendedProperties["Methods"] as string }.Where(list => !string.IsNullOrEmpty(list)));
                     data.Merge(table, false, MissingSchemaAction.Add);
-                    // A column an area computes (msdata:Expression: tblImportData's ConnectedDate, as the insert holds the file's
-                    // ConnectionDate) stays computed, which Mono's Merge leaves out.
-                    foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => column.Expression != ""))
-                        data.Tables[table.TableName].Columns[column.ColumnName].Expression = column.Expression;
                     // A key an area numbers as the client's new rows are (msdata:AutoIncrement: tblCreditCheck45's CreditCheckID) is so numbered in the held table too.
                     foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => column.AutoIncrement))
                     {
@@ -87,6 +83,15 @@ namespace CalritroServices
                             foreach (System.Collections.DictionaryEntry property in pair.Item1)
                                 if (!pair.Item2.ContainsKey(property.Key)) pair.Item2[property.Key] = property.Value;
                 }
+                // An area's relations (msdata:Relationship: an imported row's tariff, tblProduct by its code, and that network's
+                // connection definitions) join the held tables, for the columns it computes through them.
+                Func<DataColumn[], DataColumn[]> heldColumns = columns => columns.Select(column => data.Tables[column.Table.TableName].Columns[column.ColumnName]).ToArray();
+                foreach (DataRelation relation in area.Relations)
+                    data.Relations.Add(relation.RelationName, heldColumns(relation.ParentColumns), heldColumns(relation.ChildColumns), false);
+                // A column an area computes (msdata:Expression: tblImportData's ConnectedDate, as the insert holds the file's
+                // ConnectionDate, its ConnectionDefinitionID) stays computed, which Mono's Merge leaves out.
+                foreach (DataColumn column in area.Tables.Cast<DataTable>().SelectMany(table => table.Columns.Cast<DataColumn>()).Where(column => column.Expression != ""))
+                    data.Tables[column.Table.TableName].Columns[column.ColumnName].Expression = column.Expression;
             }
             return data;
         }
