@@ -1051,7 +1051,8 @@ namespace CalritroServices
         {
             if (value == null) return "null";
             if (value is DataSet data) return "DataSet[" + string.Join(",", data.Tables.Cast<DataTable>().Select(table => table.TableName + "(" + table.Rows.Count + ")")) + "]";
-            if (value is byte[] bytes) return "byte[" + bytes.Length + "]";
+            // (a DataSet sent compressed, SaleOrderRetailSaveAndReturnMinimum's sale with its connection, shows its tables too)
+            if (value is byte[] bytes) return "byte[" + bytes.Length + "]" + (Decompress(bytes) is DataSet sent ? Show(sent) : "");
             var flat = new Dictionary<string, object>();
             if (!IsSimple(value.GetType())) Flatten(value, "", flat);
             if (flat.Count > 0) return "{" + string.Join(" ", flat.Where(pair => !(pair.Value is ValueType) || !pair.Value.Equals(Activator.CreateInstance(pair.Value.GetType()))).Select(pair => pair.Key + "=" + pair.Value)) + "}";
