@@ -883,6 +883,25 @@ namespace CalritroServices
                 if (relation.Length == 3 && answer.Tables.Contains(relation[1]))
                     answer.Relations.Add(relation[0], answer.Tables[relation[1]].Columns[relation[2]], child.Columns[relation[2]], false);
             }
+            // A column whose Path joins a held table (SenderID:tblEmployee.FullName, a message's sender; LeadID:tblLeadContact.DisplayName,
+            // a listed lead's name) answers, where empty, that column of the table's row holding the row's value in its column of that name, else its key.
+            foreach (DataTable table in answer.Tables)
+                foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => column.Expression == ""))
+                {
+                    string[] join = ((column.ExtendedProperties["Path"] as string) ?? "").Split(':', '.');
+                    if (join.Length != 3 || !table.Columns.Contains(join[0]) || !heldData.Tables.Contains(join[1])) continue;
+                    DataTable joined = heldData.Tables[join[1]];
+                    DataColumn by = joined.Columns[join[0]] ?? Key(joined);
+                    if (by == null || !joined.Columns.Contains(join[2])) continue;
+                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => row.RowState != DataRowState.Deleted && Convert.ToString(row[column]) == "" && !row.IsNull(join[0])))
+                    {
+                        DataRow record = joined.Rows.Cast<DataRow>().LastOrDefault(other => other.RowState != DataRowState.Deleted && Convert.ToString(other[by]) == Convert.ToString(row[join[0]]));
+                        if (record == null || record.IsNull(join[2])) continue;
+                        bool atRest = row.RowState == DataRowState.Unchanged;
+                        row[column] = record[join[2]];
+                        if (atRest) row.AcceptChanges();
+                    }
+                }
             return answer;
         }
 
