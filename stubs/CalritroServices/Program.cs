@@ -917,9 +917,10 @@ namespace CalritroServices
             {
                 string column = System.Text.RegularExpressions.Regex.Replace(pair.Key.Name, "^[a-z]{1,3}(?=[A-Z])", "");
                 // An argument that a table's Of property names sends that table's ID under another name (tblCommissionStatement:
-                // CommissionStatementWithNetworkList's iConnectionStatementID): it reads that one record, -1 a new one.
-                DataTable of = answer.Tables.Cast<DataTable>().FirstOrDefault(table => table.ExtendedProperties["Of"] as string == pair.Key.Name && Key(table) != null);
-                if (of != null) column = Key(of).ColumnName;
+                // CommissionStatementWithNetworkList's iConnectionStatementID): it reads that one record, -1 a new one; or, after a colon, the
+                // ID of that column (tblCustomerCommunicationHistory, iLeadID:LeadID: LeadCommunicationHistoryList answers that lead's calls).
+                DataTable of = answer.Tables.Cast<DataTable>().FirstOrDefault(table => ((table.ExtendedProperties["Of"] as string) ?? "").Split(':')[0] == pair.Key.Name && (Key(table) != null || ((string)table.ExtendedProperties["Of"]).Contains(":")));
+                if (of != null) column = ((string)of.ExtendedProperties["Of"]).Split(':').Skip(1).FirstOrDefault() ?? Key(of).ColumnName;
                 // A bare ID (CustomerList's iID) is the record of the table the method's name begins with.
                 if (column == "ID") column = answer.Tables.Cast<DataTable>().Where(table => plain(table).Length > 0 && methodName.StartsWith(plain(table)) && table.Columns.Contains(plain(table) + "ID"))
                                                    .Select(table => plain(table) + "ID").FirstOrDefault()
