@@ -664,6 +664,9 @@ namespace CalritroServices
                             if (!numbered[key.ColumnName].ContainsKey(former)) numbered[key.ColumnName][former] = (int)row[key];
                         }
                 }
+                // (and, as a database's default gives it, its empty CreatedDate the time it is saved: a call in the call history)
+                foreach (DataTable table in data.Tables.Cast<DataTable>().Where(table => table.Columns["CreatedDate"]?.DataType == typeof(DateTime) && !table.Columns["CreatedDate"].ReadOnly))
+                    foreach (DataRow row in table.Select("CreatedDate IS NULL", "", DataViewRowState.Added)) row["CreatedDate"] = DateTime.Now;
                 foreach (DataTable table in data.Tables)
                     foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => numbered.ContainsKey(column.ColumnName) && table.TableName != "tbl" + column.ColumnName.Substring(0, column.ColumnName.Length - 2)))
                         // (and the changed rows that hold it where it was a client's negative one)
