@@ -698,6 +698,9 @@ namespace CalritroServices
                             if (!numbered[key.ColumnName].ContainsKey(former)) numbered[key.ColumnName][former] = (int)row[key];
                         }
                 }
+                // (and, as a database's default gives it, its empty CreatedDate the time it is saved: a call in the call history)
+                foreach (DataTable table in data.Tables.Cast<DataTable>().Where(table => table.Columns["CreatedDate"]?.DataType == typeof(DateTime) && !table.Columns["CreatedDate"].ReadOnly))
+                    foreach (DataRow row in table.Select("CreatedDate IS NULL", "", DataViewRowState.Added)) row["CreatedDate"] = DateTime.Now;
                 foreach (DataTable table in data.Tables)
                     foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => numbered.ContainsKey(column.ColumnName) && table.TableName != "tbl" + column.ColumnName.Substring(0, column.ColumnName.Length - 2)))
                         // (and the changed rows that hold it where it was a client's negative one)
@@ -917,6 +920,25 @@ namespace CalritroServices
                 if (relation.Length == 3 && answer.Tables.Contains(relation[1]))
                     answer.Relations.Add(relation[0], answer.Tables[relation[1]].Columns[relation[2]], child.Columns[relation[2]], false);
             }
+            // A column whose Path joins a held table (SenderID:tblEmployee.FullName, a message's sender; LeadID:tblLeadContact.DisplayName,
+            // a listed lead's name) answers, where empty, that column of the table's row holding the row's value in its column of that name, else its key.
+            foreach (DataTable table in answer.Tables)
+                foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => column.Expression == ""))
+                {
+                    string[] join = ((column.ExtendedProperties["Path"] as string) ?? "").Split(':', '.');
+                    if (join.Length != 3 || !table.Columns.Contains(join[0]) || !heldData.Tables.Contains(join[1])) continue;
+                    DataTable joined = heldData.Tables[join[1]];
+                    DataColumn by = joined.Columns[join[0]] ?? Key(joined);
+                    if (by == null || !joined.Columns.Contains(join[2])) continue;
+                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => row.RowState != DataRowState.Deleted && Convert.ToString(row[column]) == "" && !row.IsNull(join[0])))
+                    {
+                        DataRow record = joined.Rows.Cast<DataRow>().LastOrDefault(other => other.RowState != DataRowState.Deleted && Convert.ToString(other[by]) == Convert.ToString(row[join[0]]));
+                        if (record == null || record.IsNull(join[2])) continue;
+                        bool atRest = row.RowState == DataRowState.Unchanged;
+                        row[column] = record[join[2]];
+                        if (atRest) row.AcceptChanges();
+                    }
+                }
             return answer;
         }
 
@@ -932,9 +954,10 @@ namespace CalritroServices
             {
                 string column = System.Text.RegularExpressions.Regex.Replace(pair.Key.Name, "^[a-z]{1,3}(?=[A-Z])", "");
                 // An argument that a table's Of property names sends that table's ID under another name (tblCommissionStatement:
-                // CommissionStatementWithNetworkList's iConnectionStatementID): it reads that one record, -1 a new one.
-                DataTable of = answer.Tables.Cast<DataTable>().FirstOrDefault(table => table.ExtendedProperties["Of"] as string == pair.Key.Name && Key(table) != null);
-                if (of != null) column = Key(of).ColumnName;
+                // CommissionStatementWithNetworkList's iConnectionStatementID): it reads that one record, -1 a new one; or, after a colon, the
+                // ID of that column (tblCustomerCommunicationHistory, iLeadID:LeadID: LeadCommunicationHistoryList answers that lead's calls).
+                DataTable of = answer.Tables.Cast<DataTable>().FirstOrDefault(table => ((table.ExtendedProperties["Of"] as string) ?? "").Split(':')[0] == pair.Key.Name && (Key(table) != null || ((string)table.ExtendedProperties["Of"]).Contains(":")));
+                if (of != null) column = ((string)of.ExtendedProperties["Of"]).Split(':').Skip(1).FirstOrDefault() ?? Key(of).ColumnName;
                 // A bare ID (CustomerList's iID) is the record of the table the method's name begins with.
                 if (column == "ID") column = answer.Tables.Cast<DataTable>().Where(table => plain(table).Length > 0 && methodName.StartsWith(plain(table)) && table.Columns.Contains(plain(table) + "ID"))
                                                    .Select(table => plain(table) + "ID").FirstOrDefault()
