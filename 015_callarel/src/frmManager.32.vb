@@ -267,6 +267,8 @@ Partial Public Class frmManager
                     Exit Sub
                 End If
                 dt = DirectCast(dgvDetails.DataSource, DataView).Table
+                ' The grid's open row edit is ended first, so a tick typed into the current row is read.
+                Me.BindingContext(dgvDetails.DataSource).EndCurrentEdit()
                 ' Selecting on the underlying table rather than the view also picks up checked
                 ' rows that the view's filter hides.
                 Dim dr() As DataRow = dt.Select("Select=1")
