@@ -325,7 +325,7 @@ namespace CalritroServices
                         DataTable names = heldData.Tables["tbl" + column.ColumnName];
                         DataRow named = names != null && Key(names) != null && names.Columns.Contains("Name") && read.Columns.Contains(column.ColumnName + "ID") && !copy.IsNull(column.ColumnName + "ID")
                             ? names.Select(Key(names).ColumnName + " = " + copy[column.ColumnName + "ID"]).FirstOrDefault() : null;
-                        copy[column] = named != null ? named["Name"] : column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);
+                        copy[column] = named != null ? named["Name"] : Empty(column.DataType);
                     }
                 }
                 read.AcceptChanges();
