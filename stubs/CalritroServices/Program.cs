@@ -869,7 +869,7 @@ namespace CalritroServices
                 numberedLists.Add(plain);
             }
             // A list whose Lists property names a table (tblEmployeeSearch: tblEmployee) lists too the new records a client saved
-            // in it, by the columns they share, the others empty (0, "", false; none for a picture), as a server's search of its records finds them; a
+            // in it, by the columns they share, the others empty (0, "", false; none for a date or a picture), as a server's search of its records finds them; a
             // list's column whose Path property names a column of the records (an API object's, the repair list's Reference: OrderReference,
             // its RepairOrderID: ObjectID) takes that one.
             foreach (DataTable list in answer.Tables.Cast<DataTable>().Where(table => heldData.Tables.Contains(table.ExtendedProperties["Lists"] as string ?? "")))
@@ -889,7 +889,7 @@ namespace CalritroServices
                     {
                         // (a column named after the record's subject, SiteName, by its plain name, Name, where the record has no such column)
                         string name = path(column) ?? (records.Columns.Contains(column.ColumnName) && !record.IsNull(column.ColumnName) ? column.ColumnName : key != null && column.ColumnName.StartsWith(key.ColumnName.Substring(0, key.ColumnName.Length - 2)) ? column.ColumnName.Substring(key.ColumnName.Length - 2) : "");
-                        row[column] = records.Columns.Contains(name) && !record.IsNull(name) && (column.DataType == typeof(string) || Convert.ToString(record[name]) != "") ? record[name] : column.DataType == typeof(string) ? "" : column.DataType.IsValueType ? Activator.CreateInstance(column.DataType) : DBNull.Value;
+                        row[column] = records.Columns.Contains(name) && !record.IsNull(name) && (column.DataType == typeof(string) || Convert.ToString(record[name]) != "") ? record[name] : column.DataType == typeof(string) ? "" : column.DataType.IsValueType && column.DataType != typeof(DateTime) ? Activator.CreateInstance(column.DataType) : DBNull.Value;
                     }
                     // (numbered in the list, as the server's table numbers the rows it inserts)
                     if (made && Key(list) != null && Key(list).DataType == typeof(int)) row[Key(list)] = MaxID(list, Key(list).ColumnName) + 1;
