@@ -986,7 +986,8 @@ namespace CalritroServices
                         foreach (DataTable table in answer.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName + "(-1)")))
                             table.Rows.Clear();
                     if (!bare) continue;
-                    tables = tables.Where(table => plain(table) == subject);
+                    // (and the table whose Of names it, where the method's name does not: tblProductSearch3's iNetworkID:NetworkID, a network's tariffs)
+                    tables = tables.Where(table => plain(table) == subject || table == of);
                 }
                 // A new record (ID -1) is none of the held ones: its tables come with no rows.
                 foreach (DataTable table in tables.ToList())
