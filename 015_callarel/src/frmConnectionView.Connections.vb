@@ -522,8 +522,9 @@ Partial Public Class frmConnectionView
             frm.CurrentConnectionID = miCurrentConnectionID
             frm.CalledfromConnectionView = True
             frm.StartPosition = FormStartPosition.CenterScreen
-            frm.ShowDialog()
-            frm.Dispose()
+            frm.Show()
+            ' The screen loads CurrentConnectionID itself only under the tabbed main window.
+            If cSession.isTabbedMain = 0 Then frm.SetConnection(miCurrentConnectionID, Nothing)
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try

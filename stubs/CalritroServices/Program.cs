@@ -291,17 +291,21 @@ namespace CalritroServices
 
         /// <summary>An update of one record (PurchaseOrderUpdate) answers the saved record as its subject's read of one record gives
         /// it (PurchaseOrderSelect of the saved PurchaseOrderID): the sent tables as saved, and the read's tables the update did not send
-        /// (its tblEventAudit). Other calls answer the sent DataSet.</summary>
+        /// (its tblEventAudit). A save of the record its first sent table holds (SaveConnectionOnly's tblConnection) answers it as its
+        /// List{S}Detail reads it (ListConnectionDetail of the saved ConnectionID): each sent table with all the record's rows, as saved,
+        /// and the read's other tables. Other calls answer the sent DataSet.</summary>
         private DataSet WithSelect(MethodInfo method, DataSet sent, Dictionary<string, object> saved)
         {
-            string subject = method.Name.EndsWith("Update") ? method.Name.Substring(0, method.Name.Length - 6) : "";
-            MethodInfo select = method.DeclaringType.GetMethods().FirstOrDefault(candidate => candidate.Name == subject + "Select" && candidate.ReturnType == typeof(DataSet)
+            bool save = method.Name.StartsWith("Save") && sent.Tables.Count > 0 && sent.Tables[0].TableName.StartsWith("tbl");
+            string subject = method.Name.EndsWith("Update") ? method.Name.Substring(0, method.Name.Length - 6) : save ? sent.Tables[0].TableName.Substring(3) : "";
+            MethodInfo select = method.DeclaringType.GetMethods().FirstOrDefault(candidate => candidate.Name == (save ? "List" + subject + "Detail" : subject + "Select") && candidate.ReturnType == typeof(DataSet)
                                                                                               && candidate.GetParameters().Any(parameter => parameter.Name == subject + "ID"));
             if (subject.Length == 0 || select == null || !saved.ContainsKey(subject + "ID")) return sent;
             DataSet answer = sent.Copy();
             var values = select.GetParameters().ToDictionary(parameter => parameter, parameter => parameter.Name == subject + "ID" ? Convert.ToInt32(saved[subject + "ID"]) : Empty(parameter.ParameterType));
             foreach (DataTable table in OfRecord(TablesNamedIn(select.Name), select.Name, values).Tables)
                 if (!answer.Tables.Contains(table.TableName)) answer.Tables.Add(table.Copy());
+                else if (save) { answer.Tables[table.TableName].Clear(); answer.Tables[table.TableName].Merge(table); }
             return answer;
         }
 

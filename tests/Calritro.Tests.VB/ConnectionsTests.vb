@@ -754,6 +754,50 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>Add/remove components from the connection view on the shipped data: Modify opens the screen on the view's connection, and a service of its definition ticked is saved with it.</summary>
+    <Fact>
+    Public Sub ConnectionView_ModifyOpensTheConnectionsComponentsAndSavesAnAddedService()
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages), oComponents As Timer = Nothing
+        ' The sale cache as SaleInitialDataByteList gives it.
+        cSession.dsCache = New DataSet
+        For Each sTable As String In {"tblProduct", "tblProductClass", "tblConnectionDefinition", "tblConnectionDefinitionComponent", "tblConnectionDefinitionComponentProductClass"}
+            cSession.dsCache.Merge(dsServer.Tables(sTable))
+        Next
+        Try
+            SignedIn(iPort)
+            ' The Administrator's connection extension right, which Modify takes.
+            cSession.EmployeeFunction.Tables("tblEmployeeFunction").Rows.Add(1192, False)
+            Dim sTariff As String = Nothing
+            oComponents = WhenOpen("frmAddRemoveConnectionComponent", Sub(frm)
+                                                                           sTariff = Control(Of TextBox)(frm, "txtTariff").Text
+                                                                           Control(Of CheckedListBox)(frm, "chkServices").SetItemChecked(0, True)
+                                                                           Control(Of Button)(frm, "btnSave").PerformClick()
+                                                                       End Sub)
+            Using oView As New callarel.frmConnectionView With {.ConnectionIDs = {45}}
+                oView.Show()
+                Application.DoEvents()
+                Descendants(oView).OfType(Of Button).Single(Function(b) b.Text = "Modify").PerformClick()
+                Dim dtUntil As Date = Now.AddSeconds(10)
+                Do While Not oLog.ToString().Contains(" SaveConnectionOnly ") AndAlso Now < dtUntil
+                    Application.DoEvents()
+                Loop
+                oView.Close()
+            End Using
+            Assert.Equal("Standard 24m tariff", sTariff)
+            Assert.Contains("SaveConnectionOnly ds=DataSet[tblConnection(1),tblConnectionComponent(1)]", oLog.ToString())
+            Assert.Equal({"Saved successfully."}, lstMessages.ToArray())
+        Finally
+            cSession.dsCache = Nothing
+            oComponents?.Dispose()
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
     ''' <summary>Import config's Add on the shipped data: the network's tariffs are offered as its unknown tariffs, and Add sends the network's setting.</summary>
     <Fact>
     Public Sub ConnectionImportConfig_AddOffersTheNetworksTariffsAndSendsTheSetting()
