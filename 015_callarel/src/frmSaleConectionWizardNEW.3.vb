@@ -29,7 +29,7 @@ Partial Public Class frmSaleConectionWizardNEW
 #End Region
 
     Private strTarieffSupplierProductCode As String
-    Private strIMEI As String
+    Private strIMEI As String = ""
     Private strSerialNo As String
     Private strPINNo As String
 

@@ -66,7 +66,7 @@ Public Class frmSaleConnectionSims
             ' Else as the wizards find it: the product class tracking of the SIMs' classes.
             Dim dtTracking As DataTable = If(cSession.dsCache IsNot Nothing, cSession.dsCache.Tables("tblProductClassTracking"), Nothing)
             If msSerialColumn = "" AndAlso dtTracking IsNot Nothing AndAlso mdtSims.Columns.Contains("ProductClassID") Then
-                For Each drSim As DataRow In mdtSims.Rows
+                For Each drSim As DataRow In mdtSims.Select("ProductClassID IS NOT NULL")
                     For Each drFormat As DataRow In dtTracking.Select("ProductClassID=" & CInt(drSim("ProductClassID")) & " AND TrackableFormatTypeID=2")
                         If mdtSims.Columns.Contains("Format" & drFormat("TrackableFormatID").ToString) Then msSerialColumn = "Format" & drFormat("TrackableFormatID").ToString
                     Next

@@ -134,6 +134,8 @@ Public Class ConnectionPickersTests
     Public Sub SimList_ListsTheDefinitionsSimsOfTheProductAndGivesTheSerialToTheDealScreen()
         Dim dsServer As New DataSet("Server")
         Dim tblSim As DataTable = Table(dsServer, "tblTrackableItem", "TrackableItemID,ProductID,ProductClassID", "Name,Format7")
+        ' The list holds the site's other stock too, a handset of no class among it.
+        tblSim.Rows.Add(4, 48, Nothing, "Handset", Nothing)
         tblSim.Rows.Add(1, 300, 5, "EE SIM", "8944000000000000011")
         tblSim.Rows.Add(2, 300, 5, "EE SIM", "8944000000000000029")
         tblSim.Rows.Add(3, 301, 5, "Nano SIM", "8944000000000000037")
