@@ -6,7 +6,7 @@ Imports Calritro.View.Common
 ''' <summary>
 ''' The connection jobs' own steps on the stand-in's shipped data: a product of the sale cache
 ''' priced on a channel sale, the connection view search's look for open screens under the tabbed
-''' main window, the NEW wizard's definition for a network and its connection handed to the sale,
+''' main window, the NEW wizard's definition for a network, its connection handed to the sale and a port-in's credit check,
 ''' the fulfilment sale's load, a new tariff's product class.
 ''' </summary>
 <Collection("Sign-in settings")>
@@ -167,6 +167,36 @@ Public Class ConnectionJobsTests
             oView.Dispose()
             oTimer.Dispose()
             ChannelSaleTests.SignedOut(sDataFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub APortInOfTheNewWizardWithItsSimAndNoHandsetWritesItsCreditCheck()
+        Dim dsServer As DataSet = ShippedData()
+        cSession.dsCache = New DataSet
+        For Each sTable As String In {"tblProduct", "tblProductClass", "tblConnectionDefinition", "tblConnectionDefinitionComponent", "tblConnectionDefinitionComponentProductClass"}
+            cSession.dsCache.Merge(dsServer.Tables(sTable))
+        Next
+        Try
+            Dim dtCreditCheck As DataTable = dsServer.Tables("tblCreditCheck45").Clone()
+            Using frm As New callarel.frmSaleConectionWizardNEW(2, callarel.mCommon.ConnectionTypes.NEW_, dsServer.Tables("tblConnection").Clone(), New DataTable, New DataTable, New DataTable, New DataTable, New DataTable, 0, 0, 0, "", 1, False, dtCreditCheck, True, Nothing, 0, Nothing)
+                CType(Member(GetType(callarel.frmSaleConectionWizardNEW), "GetConnectionDefinitionOnNWSelection"), Reflection.MethodInfo).Invoke(frm, Nothing)
+                ' Network Two's port-in tariff (e-business process 11) with the contract SIM picked and no handset, as OK writes it.
+                CType(Member(GetType(callarel.frmSaleConectionWizardNEW), "intTariffEbusinessProcessID"), Reflection.FieldInfo).SetValue(frm, 11)
+                CType(Member(GetType(callarel.frmSaleConectionWizardNEW), "strSerialNo"), Reflection.FieldInfo).SetValue(frm, "8944000000000004901")
+                ' No credit check made yet: its status stands at 0, as the wizard's load lists it.
+                Dim tblStatus As New DataTable
+                tblStatus.Columns.Add("CreditCheckStatusID", GetType(Integer))
+                tblStatus.Rows.Add(0)
+                Dim cmbCreditStatus As ComboBox = CType(frm.Controls.Find("cmbCreditStatus", True)(0), ComboBox)
+                cmbCreditStatus.BindingContext = New BindingContext
+                cmbCreditStatus.ValueMember = "CreditCheckStatusID"
+                cmbCreditStatus.DataSource = tblStatus
+                CType(Member(GetType(callarel.frmSaleConectionWizardNEW), "setCreditCheckTable"), Reflection.MethodInfo).Invoke(frm, Nothing)
+                Assert.Equal({"8944000000000004901", ""}, {CStr(dtCreditCheck.Rows(0)("iccid")), CStr(dtCreditCheck.Rows(0)("imei"))})
+            End Using
+        Finally
+            cSession.dsCache = Nothing
         End Try
     End Sub
 
