@@ -998,6 +998,11 @@ namespace CalritroServices
                                                                                  && other.Rows.Cast<DataRow>().Any(kept => Convert.ToString(kept[Key(other)]) == Convert.ToString(row[Key(other).ColumnName])))).ToList())
                         table.Rows.Remove(row);
             }
+            // A text that a table's Of property names (tblTrackableNumber1's TrackableNo: TrackableNumberListForNo's) answers its rows of that value.
+            foreach (var pair in values.Where(pair => pair.Value is string))
+                foreach (DataTable table in answer.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["Of"] as string) ?? "").Split(':')[0] == pair.Key.Name))
+                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => Convert.ToString(row[((string)table.ExtendedProperties["Of"]).Split(':').Last()]) != (string)pair.Value).ToList())
+                        table.Rows.Remove(row);
             // A list of IDs (ProductAvailabilityList's TrackableItemIDs) answers, of each table keyed by that ID (its first column), the rows listed.
             foreach (var pair in values.Where(pair => pair.Value is int[] && pair.Key.Name.EndsWith("IDs")))
             {

@@ -737,7 +737,7 @@ Public Class ConnectionsTests
                 Application.DoEvents()
                 Control(Of Button)(frm, "btnSearch").PerformClick()
                 Dim dgResult As DataGridView = Control(Of DataGridView)(frm, "dgResult")
-                CType(dgResult.DataSource, DataView)(0)("bSelect") = True
+                CType(dgResult.DataSource, DataView)(0).Row("bSelect") = True
                 dgResult.CurrentCell = dgResult.Rows(0).Cells(0)
                 Control(Of Button)(frm, "btnSelect").PerformClick()
                 Application.DoEvents()

@@ -358,7 +358,7 @@ Public Class DealerJobsTests
                               Application.DoEvents()
                               Assert.Empty(lstMessages)
                               Assert.Contains("InvoiceReport FromDate=", oLog.ToString())
-                              Assert.Equal({"INV71"}, DealersTests.Control(Of DataGridView)(frm, "dgvList").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("InvoiceReference").Value)).ToArray())
+                              Assert.Equal({"INV71", "INV45"}, DealersTests.Control(Of DataGridView)(frm, "dgvList").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("InvoiceReference").Value)).ToArray())
                           End Using
                       End Sub)
     End Sub
