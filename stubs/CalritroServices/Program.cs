@@ -1002,6 +1002,15 @@ namespace CalritroServices
                     foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => row.IsNull(column) && !tables.Any(other => other != table && Key(other) != null && table.Columns.Contains(Key(other).ColumnName)
                                                                                  && other.Rows.Cast<DataRow>().Any(kept => Convert.ToString(kept[Key(other)]) == Convert.ToString(row[Key(other).ColumnName])))).ToList())
                         table.Rows.Remove(row);
+                // (where an Of names the ID, a table the method lists that has no such column answers the records the kept rows name by its
+                // key: the sale order and the connection of a sale order's line, SaleReturnListExistingSaleOrderBySaleOrderDetailID)
+                foreach (DataTable table in answer.Tables.Cast<DataTable>().Where(table => of != null && !none && !table.Columns.Contains(column) && Key(table) != null
+                             && ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName) && tables.Any(kept => kept.Columns.Contains(Key(table).ColumnName))).ToList())
+                {
+                    var named = new HashSet<string>(tables.Where(kept => kept.Columns.Contains(Key(table).ColumnName)).SelectMany(kept => kept.Rows.Cast<DataRow>()).Select(row => Convert.ToString(row[Key(table).ColumnName])));
+                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => !named.Contains(Convert.ToString(row[Key(table)]))).ToList())
+                        table.Rows.Remove(row);
+                }
             }
             // A list of IDs (ProductAvailabilityList's TrackableItemIDs) answers, of each table keyed by that ID (its first column), the rows listed.
             foreach (var pair in values.Where(pair => pair.Value is int[] && pair.Key.Name.EndsWith("IDs")))
