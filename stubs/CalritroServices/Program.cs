@@ -954,14 +954,26 @@ namespace CalritroServices
         {
             Func<DataTable, string> plain = table => (table.TableName.StartsWith("tbl") ? table.TableName.Substring(3) : table.TableName).TrimEnd("0123456789".ToCharArray());
             Func<ParameterInfo, bool> bareID = parameter => parameter.Name == "iID" || parameter.Name == "ID";
+            // An argument of no ID that a table's Of names with a column (tblProductSearch3's iShowTariff:ShowTariff: the connection product
+            // search's tariffs for 1, its handsets for 0) answers that table's rows of its value there, without that column.
+            foreach (var pair in values.Where(pair => !pair.Key.Name.EndsWith("ID")))
+                foreach (DataTable table in answer.Tables)
+                    foreach (string column in ((table.ExtendedProperties["Of"] as string) ?? "").Split(',').Where(named => named.StartsWith(pair.Key.Name + ":")).Select(named => named.Split(':')[1]).ToList())
+                    {
+                        foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => Convert.ToString(row[column]) != Convert.ToString(pair.Value)).ToList())
+                            table.Rows.Remove(row);
+                        table.Columns.Remove(column);
+                    }
             foreach (var pair in values.Where(pair => pair.Value is int id && id >= -1 && pair.Key.Name.EndsWith("ID")))
             {
                 string column = System.Text.RegularExpressions.Regex.Replace(pair.Key.Name, "^[a-z]{1,3}(?=[A-Z])", "");
                 // An argument that a table's Of property names sends that table's ID under another name (tblCommissionStatement:
                 // CommissionStatementWithNetworkList's iConnectionStatementID): it reads that one record, -1 a new one; or, after a colon, the
                 // ID of that column (tblCustomerCommunicationHistory, iLeadID:LeadID: LeadCommunicationHistoryList answers that lead's calls).
-                DataTable of = answer.Tables.Cast<DataTable>().FirstOrDefault(table => ((table.ExtendedProperties["Of"] as string) ?? "").Split(':')[0] == pair.Key.Name && (Key(table) != null || ((string)table.ExtendedProperties["Of"]).Contains(":")));
-                if (of != null) column = ((string)of.ExtendedProperties["Of"]).Split(':').Skip(1).FirstOrDefault() ?? Key(of).ColumnName;
+                // (Of may name several, split by commas: tblProductSearch3's iNetworkID:NetworkID,iShowTariff:ShowTariff.)
+                Func<DataTable, string> ofPair = table => ((table.ExtendedProperties["Of"] as string) ?? "").Split(',').FirstOrDefault(named => named.Split(':')[0] == pair.Key.Name) ?? "";
+                DataTable of = answer.Tables.Cast<DataTable>().FirstOrDefault(table => ofPair(table) != "" && (Key(table) != null || ofPair(table).Contains(":")));
+                if (of != null) column = ofPair(of).Split(':').Skip(1).FirstOrDefault() ?? Key(of).ColumnName;
                 // A bare ID (CustomerList's iID) is the record of the table the method's name begins with.
                 if (column == "ID") column = answer.Tables.Cast<DataTable>().Where(table => plain(table).Length > 0 && methodName.StartsWith(plain(table)) && table.Columns.Contains(plain(table) + "ID"))
                                                    .Select(table => plain(table) + "ID").FirstOrDefault()
