@@ -105,7 +105,7 @@ Public Class ConnectionJobsTests
                 oFill.Invoke(frm, New Object() {[Enum].ToObject(oFill.GetParameters()(0).ParameterType, 1)})
                 Dim cmbTariff As ComboBox = CType(frm.Controls.Find("cmbTariffSearch", True)(0), ComboBox)
                 Dim dvTariffs As DataView = CType(cmbTariff.DataSource, DataView)
-                Assert.Equal({"", "Standard 24m tariff"}, dvTariffs.Cast(Of DataRowView).Select(Function(drv) CStr(drv("Name"))).OrderBy(Function(s) s).ToArray())
+                Assert.Equal({"", "Standard 12m tariff", "Standard 24m tariff"}, dvTariffs.Cast(Of DataRowView).Select(Function(drv) CStr(drv("Name"))).OrderBy(Function(s) s).ToArray())
                 Assert.Empty(lstMessages)
             End Using
         Finally
