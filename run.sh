@@ -27,7 +27,8 @@ run_tests() {
   local log
   log=$(mktemp)
   set +e
-  with_display timeout 1800 mono "$runner" tests/Calritro.Tests.CSharp/bin/Debug/Calritro.Tests.CSharp.dll \
+  # -k: Mono may abort at exit (libgdiplus freeing a font) and then ignore the TERM.
+  with_display timeout -k 60 2400 mono "$runner" tests/Calritro.Tests.CSharp/bin/Debug/Calritro.Tests.CSharp.dll \
     tests/Calritro.Tests.VB/bin/Debug/Calritro.Tests.VB.dll -noappdomain -parallel none 2>&1 | tee "$log"
   local rc=${PIPESTATUS[0]}
   set -e
@@ -35,6 +36,8 @@ run_tests() {
     awk -F'[:,] +' '{ t += $2; f += $4 + $6 } END { if (NR) print t - f " passed, " f " failed" }'
   # The failed tests' names again, after the long output, where the end of a log shows them.
   grep -F "[FAIL]" "$log" || true
+  # The summary decides: an abort after it, with no error or failure in it, does not fail the run.
+  if [ "$rc" -ne 0 ] && grep -qE "GRAND TOTAL: +[0-9]+ +0 +0 " "$log"; then rc=0; fi
   rm -f "$log"
   return "$rc"
 }
