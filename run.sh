@@ -21,25 +21,39 @@ build() {
   dotnet build Calritro.sln -clp:ErrorsOnly -v q
 }
 
+# Runs one piece of the tests into $piece. Mono here can abort (heap corruption, libgdiplus freeing a
+# font twice) and then hang, ignoring the TERM (hence -k); a piece it ends before its summary runs once more.
+run_piece() {
+  local try
+  for try in 1 2; do
+    with_display timeout -k 60 1800 mono "$runner" "$@" -noappdomain -parallel none 2>&1 | tee "$piece"
+    cat "$piece" >> "$log"
+    if grep -qE "Total: +[0-9]+, Errors:" "$piece"; then return; fi
+  done
+  echo "ABORTED: $*" | tee -a "$log"
+}
+
 run_tests() {
   local runner
   runner="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
-  local log
+  local log piece
   log=$(mktemp)
+  piece=$(mktemp)
+  local vb=tests/Calritro.Tests.VB/bin/Debug/Calritro.Tests.VB.dll
   set +e
-  # -k: Mono may abort at exit (libgdiplus freeing a font) and then ignore the TERM.
-  with_display timeout -k 60 2400 mono "$runner" tests/Calritro.Tests.CSharp/bin/Debug/Calritro.Tests.CSharp.dll \
-    tests/Calritro.Tests.VB/bin/Debug/Calritro.Tests.VB.dll -noappdomain -parallel none 2>&1 | tee "$log"
-  local rc=${PIPESTATUS[0]}
+  run_piece tests/Calritro.Tests.CSharp/bin/Debug/Calritro.Tests.CSharp.dll
+  run_piece "$vb" -class Calritro.Tests.VB.MainTests
+  run_piece "$vb" -noclass Calritro.Tests.VB.MainTests
   set -e
-  grep -oE "Total: +[0-9]+, Errors: +[0-9]+, Failed: +[0-9]+" "$log" |
-    awk -F'[:,] +' '{ t += $2; f += $4 + $6 } END { if (NR) print t - f " passed, " f " failed" }'
+  # The summaries decide: three pieces, none aborted, no error or failure.
+  local tally
+  tally=$(grep -oE "Total: +[0-9]+, Errors: +[0-9]+, Failed: +[0-9]+" "$log" |
+    awk -F'[:,] +' '{ t += $2; f += $4 + $6 } END { print t - f " passed, " f " failed, " NR " pieces" }')
+  echo "$tally"
   # The failed tests' names again, after the long output, where the end of a log shows them.
-  grep -F "[FAIL]" "$log" || true
-  # The summary decides: an abort after it, with no error or failure in it, does not fail the run.
-  if [ "$rc" -ne 0 ] && grep -qE "GRAND TOTAL: +[0-9]+ +0 +0 " "$log"; then rc=0; fi
-  rm -f "$log"
-  return "$rc"
+  grep -F -e "[FAIL]" -e "ABORTED:" "$log" || true
+  rm -f "$log" "$piece"
+  [[ "$tally" == *" 0 failed, 3 pieces" ]]
 }
 
 case "${1:-}" in
