@@ -38,10 +38,9 @@ Partial Public Class MainTests
             cSession.CustomerMandetoryFields = Nothing
         End Try
         Assert.Equal({"frmCallCentreConnectionWizard"}, lstScreens)
-        ' The connection read from the server holds no tariff results of an earlier wizard.
-        Assert.DoesNotContain(lstMessages, Function(sMessage) sMessage.Contains("ResultedTariffs"))
-        ' Its saved tariff, already in the tariff list, is not added to it a second time.
-        Assert.DoesNotContain(lstMessages, Function(sMessage) sMessage.Contains("unique"))
+        ' No box: the connection read from the server holds no tariff results of an earlier wizard, its saved
+        ' tariff is not added to the tariff list a second time, and each tariff listed says whether the MRC threshold applies.
+        Assert.Empty(lstMessages)
         ' The network is asked for the services of the connection's own tariff (not the list's blank row).
         Assert.Contains("GetAvailableServices pNetworkID=21 pPricePlan={Code=EE24}", sLog)
         Assert.Contains("CustomerSave dsChanges=DataSet[tblCustomer(1),", sLog)
