@@ -954,16 +954,6 @@ namespace CalritroServices
         {
             Func<DataTable, string> plain = table => (table.TableName.StartsWith("tbl") ? table.TableName.Substring(3) : table.TableName).TrimEnd("0123456789".ToCharArray());
             Func<ParameterInfo, bool> bareID = parameter => parameter.Name == "iID" || parameter.Name == "ID";
-            // An argument of no ID that a table's Of names with a column (tblProductSearch3's iShowTariff:ShowTariff: the connection product
-            // search's tariffs for 1, its handsets for 0) answers that table's rows of its value there, without that column.
-            foreach (var pair in values.Where(pair => !pair.Key.Name.EndsWith("ID")))
-                foreach (DataTable table in answer.Tables)
-                    foreach (string column in ((table.ExtendedProperties["Of"] as string) ?? "").Split(',').Where(named => named.StartsWith(pair.Key.Name + ":")).Select(named => named.Split(':')[1]).ToList())
-                    {
-                        foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => Convert.ToString(row[column]) != Convert.ToString(pair.Value)).ToList())
-                            table.Rows.Remove(row);
-                        table.Columns.Remove(column);
-                    }
             foreach (var pair in values.Where(pair => pair.Value is int id && id >= -1 && pair.Key.Name.EndsWith("ID")))
             {
                 string column = System.Text.RegularExpressions.Regex.Replace(pair.Key.Name, "^[a-z]{1,3}(?=[A-Z])", "");
@@ -1024,11 +1014,17 @@ namespace CalritroServices
                         table.Rows.Remove(row);
                 }
             }
-            // A text that a table's Of property names (tblTrackableNumber1's TrackableNo: TrackableNumberListForNo's) answers its rows of that value.
-            foreach (var pair in values.Where(pair => pair.Value is string))
-                foreach (DataTable table in answer.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["Of"] as string) ?? "").Split(':')[0] == pair.Key.Name))
-                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => Convert.ToString(row[((string)table.ExtendedProperties["Of"]).Split(':').Last()]) != (string)pair.Value).ToList())
-                        table.Rows.Remove(row);
+            // A text or another argument of no ID that a table's Of property names (tblTrackableNumber1's TrackableNo: TrackableNumberListForNo's;
+            // after a colon a column held only to pick them, which the answer leaves out, tblProductSearch3's iShowTariff:ShowTariff: the
+            // connection product search's tariffs for 1, its handsets for 0) answers its rows of that value.
+            foreach (var pair in values.Where(pair => pair.Value is string || !pair.Key.Name.EndsWith("ID")))
+                foreach (DataTable table in answer.Tables)
+                    foreach (string[] named in ((table.ExtendedProperties["Of"] as string) ?? "").Split(',').Select(named => named.Split(':')).Where(named => named[0] == pair.Key.Name).ToList())
+                    {
+                        foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => Convert.ToString(row[named.Last()]) != Convert.ToString(pair.Value)).ToList())
+                            table.Rows.Remove(row);
+                        if (named.Length > 1) table.Columns.Remove(named[1]);
+                    }
             // A list of IDs (ProductAvailabilityList's TrackableItemIDs) answers, of each table keyed by that ID (its first column), the rows listed.
             foreach (var pair in values.Where(pair => pair.Value is int[] && pair.Key.Name.EndsWith("IDs")))
             {
