@@ -863,29 +863,14 @@ Public Class CommissionTests
     ''' <summary>
     ''' As the main window opens the discrepancy report: the connections of a service provider,
     ''' network and channel whose commission differs from what was expected over the dates chosen,
-    ''' sent to the server and shown with their elements in the discrepancy report.
+    ''' sent to the server and shown with their elements in the discrepancy report, on the shipped
+    ''' data; Preview Payments shows the unrecognised payments.
     ''' </summary>
     <Fact>
-    Public Sub CommissionDescrepencyReport_PreviewsTheDiscrepanciesOfTheChosenProviderNetworkAndChannel()
-        Dim dsServer As New DataSet("Server")
-        Table(dsServer, "tblSupplier", "SupplierID", , "Name").Rows.Add(8, "Carrier One")
-        dsServer.Tables("tblSupplier").ExtendedProperties("Methods") = "ActiveServiceProviderList"
-        Table(dsServer, "tblNetwork", "NetworkID", , "Name").Rows.Add(1, "Network A")
-        Table(dsServer, "tblCompany", "CompanyID", , "TradingName,FullAddress,RegisteredName").Rows.Add(1, "Demo Phones", "1 High Street", "Demo Phones Ltd")
-        Dim tblDescrepency As DataTable = Table(dsServer, "tblDescrepency", "ConnectionID", , "PhoneNumber")
-        tblDescrepency.Columns.Add("CommissionDue", GetType(Decimal))
-        tblDescrepency.Columns.Add("CommissionPaid", GetType(Decimal))
-        tblDescrepency.Rows.Add(32, "07700900002", 100D, 80D)
-        Table(dsServer, "tblDescrepencyElement", "ConnectionID", , "ElementName").Rows.Add(32, "Upfront")
-        Table(dsServer, "tblDescrepencyHeader", "", , "StatementReference").Rows.Add("CS-0501")
-        Table(dsServer, "tblDescrepencyHeader1", "", , "DisplayName,Phone,Fax,Email").Rows.Add("Carrier One Dealer Desk", "0800 100 200", "", "")
-        For Each sTable As String In {"tblDescrepencyElement", "tblDescrepencyHeader", "tblDescrepencyHeader1"}
-            dsServer.Tables(sTable).ExtendedProperties("Methods") = "ReconciliationDescrepencyReport"
-        Next
+    Public Sub CommissionDescrepencyReport_PreviewsTheDiscrepanciesOfTheChosenProviderNetworkAndChannelAndThePayments()
         Dim oLog As New StringWriter
-        Dim sDataFile As String = Nothing
         Dim iPort As Integer
-        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim oServer As CalritroServices.Server = StartShippedServer(oLog, iPort)
         Dim lstMessages As New List(Of String)
         Dim oTimer As Timer = AnswerMessages(lstMessages)
         Dim sReport As String = Nothing
@@ -908,12 +893,20 @@ Public Class CommissionTests
                 Control(Of Button)(frm, "btnPrint").PerformClick()
                 Application.DoEvents()
                 Assert.Empty(lstMessages)
-                Assert.Contains("ReconciliationDescrepencyReport iServiceprovider=8 iNetworkID=1 iChannelID=2", oLog.ToString())
+                Assert.Contains("ReconciliationDescrepencyReport iServiceprovider=1 iNetworkID=1 iChannelID=2", oLog.ToString())
                 Assert.Contains("rptCommissionDescrepency", sReport)
-                Assert.Contains("Network: Network A", sReport)
+                Assert.Contains("Network: Network One", sReport)
                 Assert.Contains("LastStatement: CS-0501", sReport)
                 Assert.Contains("32  07700900002  100  80", sReport)
                 Assert.Contains("32  Upfront", sReport)
+                ' Preview Payments (a button the designer hides): the payments no connection took, for every network.
+                oViewer.Start()
+                GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Control(Of Button)(frm, "btnPrintUnrecognized"), {EventArgs.Empty})
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Contains("ReconciliationDisputeReport iServiceprovider=1 iNetworkID=0", oLog.ToString())
+                Assert.Contains("rptCommissionDisputeUnrecognized", sReport)
+                Assert.Contains("07700900099  25", sReport)
                 frm.Close()
             End Using
         Finally
@@ -921,7 +914,6 @@ Public Class CommissionTests
             oViewer.Dispose()
             oServer.Stop()
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
-            File.Delete(sDataFile)
             cSession.ChannelList = Nothing
             SignedOut()
         End Try
