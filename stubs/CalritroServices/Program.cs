@@ -227,7 +227,10 @@ namespace CalritroServices
                 {
                     foreach (DataSet data in values.Values.OfType<DataSet>().Concat(sentCompressed))
                         heldRows += MergeIntoHeld(data, saved, numbered);
-                    foreach (string text in unpacked.OfType<string>())
+                    // Lines sent compressed inside a sent object (PriceBookSave's PriceBook.SellingPriceBookStructureByte) are held too.
+                    var inObjects = new Dictionary<string, object>();
+                    foreach (object value in values.Values.Where(value => value != null && !IsSimple(value.GetType()))) Flatten(value, "", inObjects);
+                    foreach (string text in unpacked.Concat(inObjects.Values.OfType<byte[]>().Select(Decompress)).OfType<string>())
                         heldRows += HoldLines(text, method.Name);
                 }
                 string valueName = method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name;
@@ -518,13 +521,7 @@ namespace CalritroServices
             if (lists.Count > 0)
             {
                 object whole = Empty(answerType);
-                foreach (PropertyInfo property in lists)
-                {
-                    DataRow[] rows = heldData.Tables["tbl" + property.PropertyType.GetElementType().Name].Select();
-                    Array heldItems = Array.CreateInstance(property.PropertyType.GetElementType(), rows.Length);
-                    for (int i = 0; i < rows.Length; i++) heldItems.SetValue(Build(property.PropertyType.GetElementType(), rows[i], ""), i);
-                    property.SetValue(whole, heldItems);
-                }
+                foreach (PropertyInfo property in lists) HeldList(whole, property, "");
                 return whole;
             }
             if (itemType == null || IsSimple(itemType)) return null;
@@ -582,7 +579,15 @@ namespace CalritroServices
                         if (table.Columns.Contains(name)) return row[name].ToString() == text;
                         return !(pair.Value is string) || row.ItemArray.Any(held => string.Equals(held.ToString(), text, StringComparison.OrdinalIgnoreCase));
                     }))
-                        found.Add(Build(itemType, row, ""));
+                    {
+                        object record = Build(itemType, row, "");
+                        // Its list of F that the row holds nothing of (PriceBookSelect's SellingPriceBookStructures) holds the rows of a held tblF
+                        // that it owns (OwnerID, its ObjectID).
+                        foreach (PropertyInfo property in Settable(itemType).Where(property => property.PropertyType.IsArray && ((Array)property.GetValue(record))?.Length == 0
+                                     && row.Table.Columns.Contains("ObjectID") && !row.IsNull("ObjectID") && heldData.Tables["tbl" + property.PropertyType.GetElementType().Name]?.Columns.Contains("OwnerID") == true))
+                            HeldList(record, property, "OwnerID = " + row["ObjectID"]);
+                        found.Add(record);
+                    }
             }
             object answer = Empty(answerType);
             Array answered = Array.CreateInstance(itemType, found.Count);
@@ -590,6 +595,15 @@ namespace CalritroServices
             list.SetValue(answer, answered);
             answerType.GetProperty("ActualRecordsCount")?.SetValue(answer, found.Count);
             return answer;
+        }
+
+        /// <summary>An object's list of E, with the rows of the held tblE that the filter picks.</summary>
+        private void HeldList(object whole, PropertyInfo property, string filter)
+        {
+            DataRow[] rows = heldData.Tables["tbl" + property.PropertyType.GetElementType().Name].Select(filter);
+            Array heldItems = Array.CreateInstance(property.PropertyType.GetElementType(), rows.Length);
+            for (int i = 0; i < rows.Length; i++) heldItems.SetValue(Build(property.PropertyType.GetElementType(), rows[i], ""), i);
+            property.SetValue(whole, heldItems);
         }
 
         /// <summary>A value held in one column; bytes (a stored file) too.</summary>
@@ -1082,7 +1096,7 @@ namespace CalritroServices
         }
 
         /// <summary>Records sent compressed as lines (a string, PriceBookCommissionSaveWithCompression's products: a record a line, its values split
-        /// by '|') are held in the table whose Lines property names the method and, after a colon, the columns of the values in order; each in place
+        /// by '|') are held in the table whose Lines property names the method and, after a colon, the columns of the values in order (an empty name, a value not held); each in place
         /// of the held row of the table's primary key, its other columns kept (a new row's at their defaults; values of columns the table lacks or
         /// computes are dropped), as a server's save of each line. Answers the number of rows held.</summary>
         private int HoldLines(string text, string methodName)

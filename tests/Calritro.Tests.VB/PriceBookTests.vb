@@ -252,45 +252,49 @@ Public Class PriceBookTests
     End Sub
 
     ''' <summary>
-    ''' On the shipped data: a saved selling price book's Products lists the server's products;
-    ''' Add All and Save send both to the book, where the book's Products shows them again.
+    ''' On the shipped data: a new selling price book is saved; its Products lists the server's
+    ''' products, and Add All and Save send both to the book, which then lists them. Their prices
+    ''' typed and saved, the book reloads with them at those prices.
     ''' </summary>
     <Fact>
-    Public Sub AddRemoveSellingPriceBookProducts_SavesTheServersProductsInTheBook()
+    Public Sub SellingPriceBookSetup_TwoProductsAddedPricedAndSavedShowAgainAtTheirPrices()
         Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
         Dim lstShown As New List(Of String)
         Dim oServer As CalritroServices.Server = StartServer(sDataFile)
         Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Dim lstNotIn As New List(Of String)
+        Dim oProducts As Timer = WhenOpen("frmAddRemoveSellingPriceBookProducts", Sub(f)
+                                                                                       Dim dgvNotIn As DataGridView = CType(f.Controls.Find("dgvProductsNotInPriceBook", True)(0), DataGridView)
+                                                                                       lstNotIn.AddRange(dgvNotIn.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductName").Value)))
+                                                                                       CType(f.Controls.Find("btnAddAll", True)(0), Button).PerformClick()
+                                                                                       CType(f.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                                                                                       f.Close()
+                                                                                   End Sub)
         Try
-            Using oForm As New frmAddRemoveSellingPriceBookProducts
-                ' As frmSellingPriceBookSetup hands over its saved book.
-                oForm.PriceBook = New Dictionary(Of Integer, String) From {{1, "Retail Book"}}
-                oForm.PriceBookCategory = New Dictionary(Of Integer, String) From {{2, "Premium"}}
-                oForm.EffectiveFrom = Date.Today
+            Using oForm As New frmSellingPriceBookSetup
                 oForm.Show()
                 System.Windows.Forms.Application.DoEvents()
-                Dim dgvNotIn As DataGridView = CType(oForm.Controls.Find("dgvProductsNotInPriceBook", True)(0), DataGridView)
-                Assert.Equal({"Charger", "Phone Case"}, dgvNotIn.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductName").Value)))
-                CType(oForm.Controls.Find("btnAddAll", True)(0), Button).PerformClick()
+                CType(oForm.Controls.Find("txtPriceBookName", True)(0), TextBox).Text = "Jan selling book"
+                CType(oForm.Controls.Find("cboPriceBookCategory", True)(0), ComboBox).SelectedIndex = 1
+                CType(oForm.Controls.Find("dtpEffectiveDate", True)(0), DateTimePicker).Value = #1/10/2027#
+                CType(oForm.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                CType(oForm.Controls.Find("btnAddRemoveProducts", True)(0), Button).PerformClick()
+                Assert.Equal({"Charger", "Phone Case"}, lstNotIn.ToArray())
+                Dim dgvDetails As DataGridView = CType(oForm.Controls.Find("dgvDetails", True)(0), DataGridView)
+                Dim ProductRows = Function() dgvDetails.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not CBool(r.Cells("bHeader").Value))
+                Assert.Equal({"Charger", "Phone Case"}, ProductRows().Select(Function(r) CStr(r.Cells("ProductCategoryName").Value)))
+                ProductRows()(0).Cells("ProductSellingPrice").Value = 14.5D
+                ProductRows()(1).Cells("ProductSellingPrice").Value = 8.25D
+                dgvDetails.CurrentCell = dgvDetails.Rows(0).Cells("ProductCategoryName")
                 CType(oForm.Controls.Find("btnSave", True)(0), Button).PerformClick()
                 System.Windows.Forms.Application.DoEvents()
-                Assert.Equal({"Successfully Saved"}, lstShown.ToArray())
-                Assert.True(oForm.IsProductsSaved)
-                oForm.Close()
-            End Using
-            Using oForm As New frmAddRemoveSellingPriceBookProducts
-                oForm.PriceBook = New Dictionary(Of Integer, String) From {{1, "Retail Book"}}
-                oForm.PriceBookCategory = New Dictionary(Of Integer, String) From {{2, "Premium"}}
-                oForm.EffectiveFrom = Date.Today
-                oForm.Show()
-                System.Windows.Forms.Application.DoEvents()
-                Dim dgvIn As DataGridView = CType(oForm.Controls.Find("dgvProductsInPriceBook", True)(0), DataGridView)
-                Assert.Equal({"Charger", "Phone Case"}, dgvIn.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductName").Value)))
-                Assert.Equal(0, CType(oForm.Controls.Find("dgvProductsNotInPriceBook", True)(0), DataGridView).Rows.Count)
+                Assert.Equal({"Successfully Saved", "Successfully Saved", "Successfully Saved"}, lstShown.ToArray())
+                Assert.Equal({14.5D, 8.25D}, ProductRows().Select(Function(r) CDec(r.Cells("ProductSellingPrice").Value)))
                 oForm.Close()
             End Using
         Finally
             oCloser.Stop()
+            oProducts.Dispose()
             oServer.Stop()
             Common.oWS = Nothing
             Common.oWsUtilityAPI = Nothing
