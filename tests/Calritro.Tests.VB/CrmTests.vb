@@ -560,6 +560,58 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
+    ''' As the main window's Make Call opens it, on the shipped data: the customer found by name
+    ''' shows with its number, and the call is saved with its result and note.
+    ''' </summary>
+    <Fact>
+    Public Sub CustomerCall_ACallOnACustomerFoundByNameIsSavedWithItsResultAndNote()
+        Dim dsServer As DataSet = ShippedData()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oSearch As Timer = WhenOpen("frmCustomerSearchSimple", Sub(f)
+                                                                         Control(Of TextBox)(f, "txtName").Text = "Ann"
+                                                                         Control(Of Button)(f, "btnSearch").PerformClick()
+                                                                         Dim dgvResults As DataGridView = Control(Of DataGridView)(f, "dgvResults")
+                                                                         dgvResults.CurrentCell = dgvResults.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("CustomerReference").Value) = "C000009").Cells("FirstName")
+                                                                         Control(Of Button)(f, "btnSelect").PerformClick()
+                                                                     End Sub)
+        Try
+            SignedIn(iPort)
+            ' The right to make an outbound call.
+            cSession.EmployeeFunction.Tables(0).Rows.Add(248, False)
+            Using oMain As New Form, frm As New callarel.frmCustomerCall(True, 0)
+                frm.SalestarOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnCustomerSearch").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal("Ann Lee (C000009)", Control(Of Control)(frm, "txtProspect").Text)
+                Assert.Equal("07700900123", Control(Of Label)(frm, "lblMobile").Text)
+                Control(Of ComboBox)(frm, "cmbCallResult").SelectedIndex = Control(Of ComboBox)(frm, "cmbCallResult").FindStringExact("Not interested")
+                Control(Of RichTextBox)(frm, "txtNotes").Text = "Happy with current contract."
+                Control(Of Button)(frm, "btnSaveNClose").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("Successfully saved", lstMessages)
+                Dim drCall As DataRow = Common.oWS.CallList(-1, "D1").Tables("tblCall").Rows.Cast(Of DataRow).Last()
+                Assert.Equal(9, CInt(drCall("CustomerID")))
+                Assert.Equal("Happy with current contract.", CStr(drCall("Note")))
+            End Using
+        Finally
+            oTimer.Dispose()
+            oSearch.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' A new lead from the lead search, on the shipped data: the title Mr sets the sex Male, and the
     ''' lead is saved with its name and sex.
     ''' </summary>
