@@ -612,7 +612,8 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
-    ''' A new lead from the lead search, on the shipped data: the title Mr sets the sex Male, and the
+    ''' A new lead from the lead search, on the shipped data: saved with no name, it is refused for
+    ''' the first and last name the company makes mandatory; the title Mr sets the sex Male, and the
     ''' lead is saved with its name and sex.
     ''' </summary>
     <Fact>
@@ -623,13 +624,19 @@ Public Class CrmTests
         Dim iPort As Integer
         Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
         Dim lstMessages As New List(Of String)
-        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.No)
         Try
             SignedIn(iPort)
             Using frm As New callarel.frmLeads
                 frm.CustomerType = 1
                 frm.Show()
                 Application.DoEvents()
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("Lead first name, Lead last name have not been defined, do you want to continue?", lstMessages)
+                Assert.DoesNotContain("LeadSave", oLog.ToString())
+                oTimer.Dispose()
+                oTimer = AnswerMessages(lstMessages, DialogResult.Yes)
                 Dim cboTitle As ComboBox = Control(Of ComboBox)(frm, "cboTitle")
                 cboTitle.SelectedIndex = cboTitle.FindStringExact("Mr")
                 Assert.Equal("Male", Control(Of ComboBox)(frm, "cboSex").Text)
