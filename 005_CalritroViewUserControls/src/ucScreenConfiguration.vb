@@ -536,11 +536,12 @@ Public Class ucScreenConfiguration
                 parent.Nodes.Insert(nIndex - 1, node)
             End If
         Else
-            If node.TreeView.Nodes.Contains(node) Then
-                Dim nIndex As Integer = node.TreeView.Nodes.IndexOf(node)
+            Dim tree As System.Windows.Forms.TreeView = node.TreeView
+            If tree.Nodes.Contains(node) Then
+                Dim nIndex As Integer = tree.Nodes.IndexOf(node)
                 If nIndex > 0 Then
-                    node.TreeView.Nodes.RemoveAt(nIndex)
-                    node.TreeView.Nodes.Insert(nIndex - 1, node)
+                    tree.Nodes.RemoveAt(nIndex)
+                    tree.Nodes.Insert(nIndex - 1, node)
                 End If
             End If
         End If
@@ -558,11 +559,12 @@ Public Class ucScreenConfiguration
                 parent.Nodes.Insert(nIndex + 1, node)
             End If
         Else
-            If Not node.TreeView Is Nothing AndAlso node.TreeView.Nodes.Contains(node) Then
-                Dim nIndex As Integer = node.TreeView.Nodes.IndexOf(node)
-                If nIndex < node.TreeView.Nodes.Count - 1 Then
-                    node.TreeView.Nodes.RemoveAt(nIndex)
-                    node.TreeView.Nodes.Insert(nIndex + 1, node)
+            Dim tree As System.Windows.Forms.TreeView = node.TreeView
+            If Not tree Is Nothing AndAlso tree.Nodes.Contains(node) Then
+                Dim nIndex As Integer = tree.Nodes.IndexOf(node)
+                If nIndex < tree.Nodes.Count - 1 Then
+                    tree.Nodes.RemoveAt(nIndex)
+                    tree.Nodes.Insert(nIndex + 1, node)
                 End If
             End If
         End If

@@ -718,7 +718,7 @@ Public Class AdminTests
 
     ''' <summary>
     ''' The main window's Screen Configuration, on the shipped data: the channel picked shows its
-    ''' screen's functions, and Save sends them.
+    ''' screen's functions, the clicked one moves up, and Save sends them in that order.
     ''' </summary>
     <Fact>
     Public Sub ScreenConfiguration_ShowsTheChannelsScreenFunctionsAndSavesThem()
@@ -740,11 +740,16 @@ Public Class AdminTests
                 cmbChannel.SelectedIndex = cmbChannel.FindStringExact("Retail")
                 Application.DoEvents()
                 Assert.Equal("Retail Sale", Control(Of TabControl)(frm, "tbScreens").TabPages(0).Text)
-                Assert.Equal(2, Control(Of TreeView)(frm, "tvScreenFunctions").Nodes.Count)
+                Dim tvFunctions As TreeView = Control(Of TreeView)(frm, "tvScreenFunctions")
+                Assert.Equal({"Payment", "Discount"}, tvFunctions.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+                tvFunctions.SelectedNode = tvFunctions.Nodes(1)
+                GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tvFunctions, {New TreeNodeMouseClickEventArgs(tvFunctions.Nodes(1), MouseButtons.Left, 1, 5, 5)})
+                Control(Of Button)(frm, "btnUp").PerformClick()
+                Assert.Equal({"Discount", "Payment"}, tvFunctions.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
                 Control(Of Button)(frm, "btnSave").PerformClick()
                 Application.DoEvents()
                 Assert.Equal({"Saved Successfully."}, lstMessages.ToArray())
-                Assert.Contains("ScreenFunctionGroupControlSave", oLog.ToString())
+                Assert.Matches("ScreenFunctionID=2 ScreenFunction.ScreenFunctionSequenceNo=1 [^\n]*\n[^\n]*ScreenFunctionID=1 ScreenFunction.ScreenFunctionSequenceNo=2 ", oLog.ToString())
             End Using
         Finally
             cSession.ReferenceData = oReferenceData
