@@ -145,6 +145,8 @@ Public Class frmDeliveryMethod
     End Function
     Public Function SaveChanges() As DataSet
         Try
+            dgvResults.EndEdit()
+            If dgvResults.CurrentRow IsNot Nothing AndAlso Not dgvResults.CurrentRow.IsNewRow Then Me.BindingContext(dgvResults.DataSource).EndCurrentEdit()
             If CheckBlank() = False Then Exit Function
             ' errothrown holds the result of the most recently validated cell only.
             If errothrown = False Then

@@ -132,6 +132,8 @@ Public Class frmSuspendedReason
     'Save Changes
     Private Sub SaveChanges()
         Try
+            dgvResults.EndEdit()
+            If dgvResults.CurrentRow IsNot Nothing AndAlso Not dgvResults.CurrentRow.IsNewRow Then Me.BindingContext(dgvResults.DataSource).EndCurrentEdit()
             If CheckBlank() = False Then Exit Sub
 
             ' GetChanges returns Nothing when no row was added, edited or deleted since the last

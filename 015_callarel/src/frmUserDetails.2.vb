@@ -459,6 +459,8 @@ Partial Public Class frmUserDetails
 
         Dim lngEmployeeId As Integer = mEmpId
         Dim DsEmpRole As DataSet = mdsEmpRole
+        dgvRoles.EndEdit()
+        If dgvRoles.DataSource IsNot Nothing Then Me.BindingContext(dgvRoles.DataSource).EndCurrentEdit()
         ' GetChanges returns Nothing when no role was edited, and then the service is not called.
         ' The DataSet returned by the service is not stored back into mdsEmpRole.
         Dim dstChanges As DataSet = DsEmpRole.GetChanges

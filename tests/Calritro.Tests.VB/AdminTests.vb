@@ -633,7 +633,8 @@ Public Class AdminTests
 
     ''' <summary>
     ''' As the user search opens the signed-in user, on the shipped data: the workstation and profile
-    ''' lists are filled, and the user is saved with the chosen profile and the default workstation.
+    ''' lists are filled, and the user is saved with the chosen profile and the default workstation,
+    ''' and with the first group ticked while its row is still in edit.
     ''' </summary>
     <Fact>
     Public Sub UserDetails_AnEditedUserIsSavedWithItsWorkstationAndProfile()
@@ -655,10 +656,16 @@ Public Class AdminTests
                 Dim cmbProfile As ComboBox = Control(Of ComboBox)(frm, "cmbProfile")
                 cmbProfile.SelectedIndex = cmbProfile.FindStringExact("Managers")
                 Control(Of TextBox)(frm, "txtjobTitle").Text = "Director"
+                Control(Of TabControl)(frm, "tcUser").SelectedIndex = 2
+                Dim dgvRoles As DataGridView = Control(Of DataGridView)(frm, "dgvRoles")
+                dgvRoles.CurrentCell = dgvRoles.Rows(0).Cells(0)
+                dgvRoles.CurrentCell.Value = True
+                dgvRoles.EndEdit()
                 Control(Of Button)(frm, "btnSave").PerformClick()
                 Application.DoEvents()
                 Assert.Empty(lstMessages)
                 Assert.Contains("EmployeeSave dsEmployee=DataSet[tblEmployee(1)", oLog.ToString())
+                Assert.Contains("EmployeeRoleSave EmployeeID=1 dsEmployeeRole=DataSet[tblEmployeeRole(1)", oLog.ToString())
                 Dim drSaved As DataRow = Common.oWS.GetEmployee(1, "D1").Tables("tblEmployee").Rows(0)
                 Assert.Equal({"Director", "2", "1"}, {CStr(drSaved("JobTitle")), CStr(drSaved("ProfileID")), CStr(drSaved("DefaultWorkstationID"))})
             End Using
@@ -851,6 +858,45 @@ Public Class AdminTests
         Dim sResult As String = CrmTests.AddedAndSaved(New callarel.frmSuspendedReason, "dgvResults", "Name,Description", "Unpaid", "Payment overdue")
         Assert.Contains("SuspendedReasonUpdate ds=DataSet[tblSuspendedReason(1)]", sResult)
         Assert.Contains("Unpaid/Payment overdue", sResult)
+    End Sub
+
+    ''' <summary>
+    ''' Delivery method and suspended reason, on the shipped data: a held row edited in the grid is
+    ''' saved by Save while the row is still in edit, and listed again.
+    ''' </summary>
+    <Fact>
+    Public Sub ListScreens_AnEditedRowStillInEditIsSavedAndListed()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            For Each oCase As Tuple(Of Form, String) In {Tuple.Create(Of Form, String)(New callarel.frmDeliveryMethod, "DeliveryMethodsSave ds=DataSet[tblDeliveryMethod(1)]"),
+                                                          Tuple.Create(Of Form, String)(New callarel.frmSuspendedReason, "SuspendedReasonUpdate ds=DataSet[tblSuspendedReason(1)]")}
+                Using frm As Form = oCase.Item1
+                    frm.Show()
+                    Application.DoEvents()
+                    Dim dgvResults As DataGridView = Control(Of DataGridView)(frm, "dgvResults")
+                    dgvResults.CurrentCell = dgvResults.Rows(0).Cells(1)
+                    dgvResults.CurrentCell.Value = "Edited in the grid"
+                    dgvResults.EndEdit()
+                    Control(Of Button)(frm, "btnSave").PerformClick()
+                    Application.DoEvents()
+                    Assert.Contains(oCase.Item2, oLog.ToString())
+                    Assert.Equal("Edited in the grid", CStr(dgvResults.Rows(0).Cells(1).Value))
+                End Using
+            Next
+            Assert.Equal({"Saved successfully.", "Successfully saved."}, lstMessages.ToArray())
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
     End Sub
 
     <Fact>
