@@ -50,7 +50,7 @@ Public Class frmWorkstationList
         oWorkstation.StartPosition = FormStartPosition.CenterScreen
         ' After saving, frmWorkstation disposes itself and opens a fresh list.
         Me.Close()
-        oWorkstation.ShowDialog()
+        oWorkstation.Show()
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEdit.Click

@@ -1014,6 +1014,10 @@ namespace CalritroServices
                         table.Rows.Remove(row);
                 }
             }
+            // A text that a table's Methods names with the method (tblWorkstation's WorkstationList(-1), the key of a workstation new from the list) is a new record: none of its rows.
+            foreach (var pair in values.Where(pair => pair.Value is string))
+                foreach (DataTable table in answer.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName + "(" + pair.Value + ")")))
+                    table.Rows.Clear();
             // A text or another argument of no ID that a table's Of property names (tblTrackableNumber1's TrackableNo: TrackableNumberListForNo's;
             // after a colon a column held only to pick them, which the answer leaves out, tblProductSearch3's iShowTariff:ShowTariff: the
             // connection product search's tariffs for 1, its handsets for 0) answers its rows of that value.

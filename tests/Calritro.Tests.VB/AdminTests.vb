@@ -861,6 +861,57 @@ Public Class AdminTests
     End Sub
 
     ''' <summary>
+    ''' The main window's workstation list, on the shipped data: New registers a workstation, and the
+    ''' list comes back with it beside Till 1, unchanged.
+    ''' </summary>
+    <Fact>
+    Public Sub WorkstationList_ANewWorkstationIsRegisteredAndListed()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim lstListed As New List(Of String)
+        Dim oListTimer As New Timer With {.Interval = 100}
+        AddHandler oListTimer.Tick, Sub()
+                                        For Each frmList As callarel.frmWorkstationList In Application.OpenForms.OfType(Of callarel.frmWorkstationList).Where(Function(f) f.IsNewWorkStationSaved AndAlso f.Visible).ToList()
+                                            lstListed.AddRange(Control(Of DataGridView)(frmList, "dgvWorkstation").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Name").Value & "/" & r.Cells("Reference").Value & "/" & r.Cells("MACAddress").Value)))
+                                            frmList.Close()
+                                        Next
+                                    End Sub
+        Dim iWorkstationID As Integer = cSession.LogedInWorkstationID
+        Dim sWorkstationReference As String = cSession.LogedInWorkstationReference
+        Try
+            SignedIn(iPort)
+            oListTimer.Start()
+            Using frm As New callarel.frmWorkstationList()
+                frm.Show()
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnNew").PerformClick()
+                Application.DoEvents()
+                Dim frmWorkstation As Form = Application.OpenForms.OfType(Of callarel.frmWorkstation).Single()
+                Control(Of TextBox)(frmWorkstation, "txtWorkstationName").Text = "Till 2"
+                Control(Of TextBox)(frmWorkstation, "txtReference").Text = "T2"
+                Control(Of TextBox)(frmWorkstation, "txtMACAddress").Text = "02:00:00:00:00:02"
+                Control(Of Button)(frmWorkstation, "btnRegister").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Workstation Saved/Updated."}, lstMessages.ToArray())
+                Assert.Equal({"Till 1/T1/", "Till 2/T2/02:00:00:00:00:02"}, lstListed.ToArray())
+            End Using
+        Finally
+            cSession.LogedInWorkstationID = iWorkstationID
+            cSession.LogedInWorkstationReference = sWorkstationReference
+            oListTimer.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Delivery method and suspended reason, on the shipped data: a held row edited in the grid is
     ''' saved by Save while the row is still in edit, and listed again.
     ''' </summary>
