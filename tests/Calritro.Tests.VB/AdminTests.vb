@@ -633,7 +633,8 @@ Public Class AdminTests
 
     ''' <summary>
     ''' As the user search opens the signed-in user, on the shipped data: the workstation and profile
-    ''' lists are filled, and the user is saved with the chosen profile and the default workstation.
+    ''' lists are filled, and the user is saved with the chosen profile and the default workstation,
+    ''' and with the first group ticked while its row is still in edit.
     ''' </summary>
     <Fact>
     Public Sub UserDetails_AnEditedUserIsSavedWithItsWorkstationAndProfile()
@@ -655,10 +656,16 @@ Public Class AdminTests
                 Dim cmbProfile As ComboBox = Control(Of ComboBox)(frm, "cmbProfile")
                 cmbProfile.SelectedIndex = cmbProfile.FindStringExact("Managers")
                 Control(Of TextBox)(frm, "txtjobTitle").Text = "Director"
+                Control(Of TabControl)(frm, "tcUser").SelectedIndex = 2
+                Dim dgvRoles As DataGridView = Control(Of DataGridView)(frm, "dgvRoles")
+                dgvRoles.CurrentCell = dgvRoles.Rows(0).Cells(0)
+                dgvRoles.CurrentCell.Value = True
+                dgvRoles.EndEdit()
                 Control(Of Button)(frm, "btnSave").PerformClick()
                 Application.DoEvents()
                 Assert.Empty(lstMessages)
                 Assert.Contains("EmployeeSave dsEmployee=DataSet[tblEmployee(1)", oLog.ToString())
+                Assert.Contains("EmployeeRoleSave EmployeeID=1 dsEmployeeRole=DataSet[tblEmployeeRole(1)", oLog.ToString())
                 Dim drSaved As DataRow = Common.oWS.GetEmployee(1, "D1").Tables("tblEmployee").Rows(0)
                 Assert.Equal({"Director", "2", "1"}, {CStr(drSaved("JobTitle")), CStr(drSaved("ProfileID")), CStr(drSaved("DefaultWorkstationID"))})
             End Using
@@ -718,7 +725,7 @@ Public Class AdminTests
 
     ''' <summary>
     ''' The main window's Screen Configuration, on the shipped data: the channel picked shows its
-    ''' screen's functions, and Save sends them.
+    ''' screen's functions, the clicked one moves up, and Save sends them in that order.
     ''' </summary>
     <Fact>
     Public Sub ScreenConfiguration_ShowsTheChannelsScreenFunctionsAndSavesThem()
@@ -740,11 +747,16 @@ Public Class AdminTests
                 cmbChannel.SelectedIndex = cmbChannel.FindStringExact("Retail")
                 Application.DoEvents()
                 Assert.Equal("Retail Sale", Control(Of TabControl)(frm, "tbScreens").TabPages(0).Text)
-                Assert.Equal(2, Control(Of TreeView)(frm, "tvScreenFunctions").Nodes.Count)
+                Dim tvFunctions As TreeView = Control(Of TreeView)(frm, "tvScreenFunctions")
+                Assert.Equal({"Payment", "Discount"}, tvFunctions.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+                tvFunctions.SelectedNode = tvFunctions.Nodes(1)
+                GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tvFunctions, {New TreeNodeMouseClickEventArgs(tvFunctions.Nodes(1), MouseButtons.Left, 1, 5, 5)})
+                Control(Of Button)(frm, "btnUp").PerformClick()
+                Assert.Equal({"Discount", "Payment"}, tvFunctions.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
                 Control(Of Button)(frm, "btnSave").PerformClick()
                 Application.DoEvents()
                 Assert.Equal({"Saved Successfully."}, lstMessages.ToArray())
-                Assert.Contains("ScreenFunctionGroupControlSave", oLog.ToString())
+                Assert.Matches("ScreenFunctionID=2 ScreenFunction.ScreenFunctionSequenceNo=1 [^\n]*\n[^\n]*ScreenFunctionID=1 ScreenFunction.ScreenFunctionSequenceNo=2 ", oLog.ToString())
             End Using
         Finally
             cSession.ReferenceData = oReferenceData
@@ -846,6 +858,96 @@ Public Class AdminTests
         Dim sResult As String = CrmTests.AddedAndSaved(New callarel.frmSuspendedReason, "dgvResults", "Name,Description", "Unpaid", "Payment overdue")
         Assert.Contains("SuspendedReasonUpdate ds=DataSet[tblSuspendedReason(1)]", sResult)
         Assert.Contains("Unpaid/Payment overdue", sResult)
+    End Sub
+
+    ''' <summary>
+    ''' The main window's workstation list, on the shipped data: New registers a workstation, and the
+    ''' list comes back with it beside Till 1, unchanged.
+    ''' </summary>
+    <Fact>
+    Public Sub WorkstationList_ANewWorkstationIsRegisteredAndListed()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim lstListed As New List(Of String)
+        Dim oListTimer As New Timer With {.Interval = 100}
+        AddHandler oListTimer.Tick, Sub()
+                                        For Each frmList As callarel.frmWorkstationList In Application.OpenForms.OfType(Of callarel.frmWorkstationList).Where(Function(f) f.IsNewWorkStationSaved AndAlso f.Visible).ToList()
+                                            lstListed.AddRange(Control(Of DataGridView)(frmList, "dgvWorkstation").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Name").Value & "/" & r.Cells("Reference").Value & "/" & r.Cells("MACAddress").Value)))
+                                            frmList.Close()
+                                        Next
+                                    End Sub
+        Dim iWorkstationID As Integer = cSession.LogedInWorkstationID
+        Dim sWorkstationReference As String = cSession.LogedInWorkstationReference
+        Try
+            SignedIn(iPort)
+            oListTimer.Start()
+            Using frm As New callarel.frmWorkstationList()
+                frm.Show()
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnNew").PerformClick()
+                Application.DoEvents()
+                Dim frmWorkstation As Form = Application.OpenForms.OfType(Of callarel.frmWorkstation).Single()
+                Control(Of TextBox)(frmWorkstation, "txtWorkstationName").Text = "Till 2"
+                Control(Of TextBox)(frmWorkstation, "txtReference").Text = "T2"
+                Control(Of TextBox)(frmWorkstation, "txtMACAddress").Text = "02:00:00:00:00:02"
+                Control(Of Button)(frmWorkstation, "btnRegister").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Workstation Saved/Updated."}, lstMessages.ToArray())
+                Assert.Equal({"Till 1/T1/", "Till 2/T2/02:00:00:00:00:02"}, lstListed.ToArray())
+            End Using
+        Finally
+            cSession.LogedInWorkstationID = iWorkstationID
+            cSession.LogedInWorkstationReference = sWorkstationReference
+            oListTimer.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Delivery method and suspended reason, on the shipped data: a held row edited in the grid is
+    ''' saved by Save while the row is still in edit, and listed again.
+    ''' </summary>
+    <Fact>
+    Public Sub ListScreens_AnEditedRowStillInEditIsSavedAndListed()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            For Each oCase As Tuple(Of Form, String) In {Tuple.Create(Of Form, String)(New callarel.frmDeliveryMethod, "DeliveryMethodsSave ds=DataSet[tblDeliveryMethod(1)]"),
+                                                          Tuple.Create(Of Form, String)(New callarel.frmSuspendedReason, "SuspendedReasonUpdate ds=DataSet[tblSuspendedReason(1)]")}
+                Using frm As Form = oCase.Item1
+                    frm.Show()
+                    Application.DoEvents()
+                    Dim dgvResults As DataGridView = Control(Of DataGridView)(frm, "dgvResults")
+                    dgvResults.CurrentCell = dgvResults.Rows(0).Cells(1)
+                    dgvResults.CurrentCell.Value = "Edited in the grid"
+                    dgvResults.EndEdit()
+                    Control(Of Button)(frm, "btnSave").PerformClick()
+                    Application.DoEvents()
+                    Assert.Contains(oCase.Item2, oLog.ToString())
+                    Assert.Equal("Edited in the grid", CStr(dgvResults.Rows(0).Cells(1).Value))
+                End Using
+            Next
+            Assert.Equal({"Saved successfully.", "Successfully saved."}, lstMessages.ToArray())
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
     End Sub
 
     <Fact>
