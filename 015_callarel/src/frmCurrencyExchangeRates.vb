@@ -246,6 +246,8 @@ Public Class frmCurrencyExchangeRates
 
             ' GetChanges returns Nothing when there are no matching rows, so both results are
             ' checked before use.
+            dgvCurrency.EndEdit()
+            Me.BindingContext(dgvCurrency.DataSource).EndCurrentEdit()
             dtRateModified = mdsExchangeRates.Tables("tblCurrencyExchangeRatesToDispalyInGrid").GetChanges(DataRowState.Modified)
             dsRateHistoryUpdated = mdsExchangeRates.GetChanges
 

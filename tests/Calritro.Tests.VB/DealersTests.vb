@@ -1273,15 +1273,13 @@ Public Class DealersTests
                 Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvCurrency")
                 Assert.Equal({"Euro", "Dollar"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Name").Value)).ToArray())
 
-                ' The euro's rate typed in the grid, and the dollar's new rate from tomorrow.
+                ' The euro's rate typed in the grid, and the dollar's new rate from tomorrow, its row still in edit as Save is pressed.
                 dgv.CurrentCell = dgv.Rows(0).Cells("Rate")
                 dgv.BeginEdit(True)
                 dgv.EditingControl.Text = "1.18"
                 dgv.EndEdit()
                 dgv.Rows(1).Cells("EffectiveDate").Value = Today.AddDays(1)
                 dgv.Rows(1).Cells("Rate").Value = 1.3D
-                dgv.CurrentCell = dgv.Rows(0).Cells("Name")
-                dgv.BindingContext(dgv.DataSource).EndCurrentEdit()
                 Application.DoEvents()
                 Assert.Empty(lstMessages)
                 Control(Of Button)(frm, "btnSave").PerformClick()
