@@ -349,6 +349,8 @@ namespace CalritroServices
             if (subject.Length == 0 || view == null || records == null || lines == null || id == null || !view.Columns.Contains(key) || !records.Columns.Contains(key)
                 || !lines.Columns.Contains(key) || view.Select(key + " = " + id).Length > 0) return answer;
             DataRow record = records.Select(key + " = " + id).FirstOrDefault();
+            // (two lines of one product are two rows: the view's held key, InvoiceID and ProductCode, is no key of the print)
+            view.PrimaryKey = null;
             foreach (DataRow line in record == null ? new DataRow[0] : lines.Select(key + " = " + id))
             {
                 DataRow row = view.NewRow();
