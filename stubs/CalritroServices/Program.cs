@@ -756,6 +756,14 @@ namespace CalritroServices
                     // The held table keeps its own Methods, not those of the answer the client's table came in (they come back with it).
                     heldData.Tables[table.TableName].ExtendedProperties.Remove("Methods");
                     if (listedFor != null) heldData.Tables[table.TableName].ExtendedProperties["Methods"] = listedFor;
+                    // A held table whose Holds property names the sent one (the rate list's ToBeInserted,ToBeUpdated: a rate save's new and
+                    // changed rates) takes its rows too, each in place of its row of the same first column (the currency's rate) or added.
+                    foreach (DataTable holder in heldData.Tables.Cast<DataTable>().Where(other => ((other.ExtendedProperties["Holds"] as string) ?? "").Split(',').Contains(table.TableName)).ToList())
+                        foreach (DataRow row in sent.Select("", "", DataViewRowState.CurrentRows).Where(row => sent.Columns.Contains(holder.Columns[0].ColumnName)))
+                        {
+                            DataRow heldRow = holder.Rows.Cast<DataRow>().FirstOrDefault(other => Convert.ToString(other[0]) == Convert.ToString(row[holder.Columns[0].ColumnName])) ?? holder.Rows.Add();
+                            foreach (DataColumn column in holder.Columns.Cast<DataColumn>().Where(column => sent.Columns.Contains(column.ColumnName))) heldRow[column] = row[column.ColumnName];
+                        }
                 }
                 heldData.AcceptChanges();
                 return rows;
