@@ -528,6 +528,10 @@ Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventA
 
     End Sub
 
+    Private Sub dgvDetails_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvDetails.Click
+        bClicked = True
+    End Sub
+
     Private Sub btnIncreaseQty_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIncreaseQty.Click
         Try
             If dgvDetails.CurrentRow Is Nothing Then
@@ -540,6 +544,7 @@ Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventA
 
             ' Calls the grid click handler with Nothing for sender and args, so that handler must
             ' not rely on either.
+            dgvDetails_Click(Nothing, Nothing)
 
             ' With no product list there is nothing to receive, so the click does nothing and
             ' shows no message.
@@ -1155,6 +1160,8 @@ Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventA
     mdsReceivableProduct = New DataSet
     mdsReceivableProduct.Merge(Common.oWS.DespatchProductListforGRN(iDespatchID, iGRNID, cSession.DealerCode))
     If Not mdsReceivableProduct.Tables.Contains("tblProductList") Then Exit Sub
+    mdtGRNDetail = New DataTable
+    mdtGRNDetail.Merge(mdsReceivableProduct.Tables("tblGRNDetail"))
     For Each dr As DataRow In mdsReceivableProduct.Tables("tblProductList").Rows
       If dr.Table.Columns.Contains("QTYDespatched") Then dr("QTYOutstanding") = Val(dr("QTYDespatched") & "") - (Val(dr("QTYReceived") & "") + Val(dr("QTYDisregarded") & ""))
       dr("Total") = Val(dr("QTYReceived") & "") * Val(dr("ProductPrice") & "")
