@@ -300,12 +300,30 @@ namespace CalritroServices
             string subject = method.Name.EndsWith("Update") ? method.Name.Substring(0, method.Name.Length - 6) : save ? sent.Tables[0].TableName.Substring(3) : "";
             MethodInfo select = method.DeclaringType.GetMethods().FirstOrDefault(candidate => candidate.Name == (save ? "List" + subject + "Detail" : subject + "Select") && candidate.ReturnType == typeof(DataSet)
                                                                                               && candidate.GetParameters().Any(parameter => parameter.Name == subject + "ID"));
-            if (subject.Length == 0 || select == null || !saved.ContainsKey(subject + "ID")) return sent;
+            if (subject.Length == 0 || select == null || !saved.ContainsKey(subject + "ID")) return WithNamed(method.Name, sent);
             DataSet answer = sent.Copy();
             var values = select.GetParameters().ToDictionary(parameter => parameter, parameter => parameter.Name == subject + "ID" ? Convert.ToInt32(saved[subject + "ID"]) : Empty(parameter.ParameterType));
             foreach (DataTable table in OfRecord(TablesNamedIn(select.Name), select.Name, values).Tables)
                 if (!answer.Tables.Contains(table.TableName)) answer.Tables.Add(table.Copy());
                 else if (save) { answer.Tables[table.TableName].Clear(); answer.Tables[table.TableName].Merge(table); }
+            return answer;
+        }
+
+        /// <summary>A sent DataSet comes back with each held table whose Methods names the method after a "+" (tblSupplier:
+        /// +GlobalPurchaseOrderpdate), its rows that the sent rows name by its key: the suppliers of the generated orders.</summary>
+        private DataSet WithNamed(string methodName, DataSet sent)
+        {
+            var joined = heldData.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains("+" + methodName) && Key(table) != null).ToList();
+            if (joined.Count == 0) return sent;
+            DataSet answer = sent.Copy();
+            foreach (DataTable held in joined.Where(table => !answer.Tables.Contains(table.TableName)))
+            {
+                var named = new HashSet<string>(sent.Tables.Cast<DataTable>().Where(table => table.Columns.Contains(Key(held).ColumnName))
+                                                     .SelectMany(table => table.Select()).Select(row => Convert.ToString(row[Key(held).ColumnName])));
+                DataTable rows = held.Clone();
+                foreach (DataRow row in held.Rows.Cast<DataRow>().Where(row => named.Contains(Convert.ToString(row[Key(held)])))) rows.ImportRow(row);
+                answer.Tables.Add(rows);
+            }
             return answer;
         }
 
@@ -841,10 +859,11 @@ namespace CalritroServices
                 // (in a load of one record for its form also where that table does not come by its name: a customer's saved tblContactCommunication, for CustomerAllDataLoad)
                 bool load = System.Text.RegularExpressions.Regex.IsMatch(methodName, "(LoadData[A-Za-z]*|AllDataLoad)$");
                 DataTable savedPlain = answer.Tables.Contains(plain) ? answer.Tables[plain] : load && savedTables.Contains(plain) ? heldData.Tables[plain] : null;
-                // In such a load, a row of the list that a client's save sent to its table held before takes the values saved there, in its place
-                // (a customer's edited address, which tblAddress holds beside other areas' addresses; the columns it does not hold stay the list's).
+                // In such a load, or a save's answer, a row of the list that a client's save sent to its table held before takes the values saved there, in its place
+                // (a customer's edited address, which tblAddress holds beside other areas' addresses; the columns it does not hold stay the list's;
+                // a dealer return's received quantity, DealerReturnSaleOrderSaveWithTransactionByte's tblDealerReturnDetail44).
                 DataTable held = heldData.Tables[plain];
-                if (load && held != null && !savedTables.Contains(plain) && sentRecords.ContainsKey(plain) && Key(held) != null && table.Columns.Contains(Key(held).ColumnName))
+                if ((load || methodName.Contains("Save")) && held != null && !savedTables.Contains(plain) && sentRecords.ContainsKey(plain) && Key(held) != null && table.Columns.Contains(Key(held).ColumnName))
                     foreach (DataRow row in table.Rows)
                     {
                         DataRow record = held.Rows.Cast<DataRow>().LastOrDefault(other => Convert.ToString(other[Key(held)]) == Convert.ToString(row[Key(held).ColumnName]) && sentRecords[plain].Contains(Convert.ToString(other[Key(held)])));
