@@ -1120,15 +1120,15 @@ Public Class frmImportFulfilmentDespatchOrder
             Me.Cursor = cSession.BusyMousePointer
             Application.DoEvents()
             sXlsFilepath = dlg.FileName
-            ' Only the part after the last backslash is shown, so "C:\in\desp.csv" displays as
+            ' Only the file's name is shown, so "C:\in\desp.csv" displays as
             ' "desp.csv". sXlsFilepath keeps the full path for reading.
-            txtFilePath.Text = StrReverse(Mid(StrReverse(dlg.FileName), 1, InStr(StrReverse(dlg.FileName), "\") - 1))
+            txtFilePath.Text = IO.Path.GetFileName(dlg.FileName)
             sFilter = txtFilePath.Text.Substring(txtFilePath.Text.LastIndexOf(".") + 1)
 
             Application.DoEvents()
             ' The extension is the text after the last dot, so "desp.CSV" gives "CSV", which is
             ' lowercased before the test.
-            Dim sFileExtension As String = StrReverse(Mid(StrReverse(dlg.FileName), 1, InStr(StrReverse(dlg.FileName), ".") - 1))
+            Dim sFileExtension As String = IO.Path.GetExtension(dlg.FileName).TrimStart(".")
             If sFileExtension.ToLower = "csv" Then
                 If Not ReadTextFile() Then
                     txtFilePath.Text = ""
