@@ -196,7 +196,7 @@ Partial Public Class frmDealerReturnReceiveNew
                 txtCourier.Visible = False
                 cmbCourier.Visible = True
                 ' A null CourierID selects value 0.
-                cmbCourier.SelectedValue = IIf(IsDBNull(dsDealerReturnReceive.Tables(sTableName).Rows(0)("CourierID")), 0, dsDealerReturnReceive.Tables(sTableName).Rows(0)("CourierID").ToString())
+                cmbCourier.SelectedValue = IIf(IsDBNull(dsDealerReturnReceive.Tables(sTableName).Rows(0)("CourierID")), 0, dsDealerReturnReceive.Tables(sTableName).Rows(0)("CourierID"))
             End If
             cmbDespatchMethod.SelectedValue = dsDealerReturnReceive.Tables(sTableName).Rows(0)("DispatchMethodID").ToString()
             dgvDealerReturnReceive.DataSource = dsDealerReturnReceive.Tables("tblDealerReturnDetail").DefaultView

@@ -14,23 +14,35 @@ Public Class PurchasingJobsTests
     Public Sub GeneratePO_AScannedProductIsOrderedForEachSiteOfItsSuggestion()
         StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
                                          ' As the main window's Generate PO button opens it (frmMain.18).
+                                         ' The summary of the generated orders, read and closed.
+                                         Dim sSummary As String = ""
+                                         Dim oSummary As Timer = WhenOpen("frmWebSaleMessage", Sub(f)
+                                                                                                   sSummary = CType(f, callarel.frmWebSaleMessage).sText
+                                                                                                   f.Close()
+                                                                                               End Sub)
                                          Using frm As New callarel.frmGlobalPurchaseOrder()
                                              frm.Show()
                                              Application.DoEvents()
-                                             Member(Of TextBox)(frm, "txtScanItem").Text = "CHG1"
-                                             ' The scanner's Enter.
-                                             frm.GetType().GetMethod("txtScanItem_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {frm, New KeyEventArgs(Keys.Enter)})
-                                             Application.DoEvents()
-                                             ' The charger's row and its site's row, 5 suggested at 4.00.
+                                             For Each sCode As String In {"CHG1", "PHX1"}
+                                                 Member(Of TextBox)(frm, "txtScanItem").Text = sCode
+                                                 ' The scanner's Enter.
+                                                 frm.GetType().GetMethod("txtScanItem_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {frm, New KeyEventArgs(Keys.Enter)})
+                                                 Application.DoEvents()
+                                             Next
+                                             ' Each product's row and its site's row: the charger 5 suggested at 4.00, the phone the one scanned after it.
                                              Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvDetails")
-                                             Assert.Equal(2, dgv.Rows.Count)
+                                             Assert.Equal(4, dgv.Rows.Count)
                                              Assert.Equal("CHG1", CStr(dgv.Rows(0).Cells("ProductCode").Value))
                                              Assert.Equal(5, CInt(dgv.Rows(0).Cells("PurchaseQty").Value))
+                                             Assert.Equal("PHX1", CStr(dgv.Rows(2).Cells("ProductCode").Value))
                                              Member(Of Button)(frm, "btnGeneratePO").PerformClick()
                                              Application.DoEvents()
                                          End Using
-                                         Assert.Contains("GlobalPurchaseOrderScanItemDetailList ProductBarCode=CHG1", oLog.ToString())
-                                         Assert.Contains("GlobalPurchaseOrderpdate dsGlobalPo=DataSet[PurchaseOrder(1),PurchaseOrderDetail(1),", oLog.ToString())
+                                         oSummary.Dispose()
+                                         Assert.Contains("GlobalPurchaseOrderScanItemDetailList ProductBarCode=PHX1", oLog.ToString())
+                                         Assert.Contains("GlobalPurchaseOrderpdate dsGlobalPo=DataSet[PurchaseOrder(1),PurchaseOrderDetail(2),", oLog.ToString())
+                                         ' The order's supplier in the summary.
+                                         Assert.Contains("Supplier: Main supplier", sSummary)
                                          ' The approval asked for the order over the limit, and no error box.
                                          Assert.Equal({"One or more purchase order(s) over limit, Do you want to approve ?"}, lstMessages.ToArray())
                                      End Sub)
