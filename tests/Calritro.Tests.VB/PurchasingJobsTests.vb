@@ -73,6 +73,9 @@ Public Class PurchasingJobsTests
                                          Using frmInternal As Form = Application.OpenForms.Cast(Of Form).Single(Function(f) f.GetType().Name = "frmGRNInternal")
                                              Dim dgv As DataGridView = Member(Of DataGridView)(frmInternal, "dgvDetails")
                                              Assert.Equal("CHG1", CStr(dgv.Rows(0).Cells("ProductCode").Value))
+                                             ' One received by Qty+, the rest typed in.
+                                             Member(Of Button)(frmInternal, "btnIncreaseQty").PerformClick()
+                                             Assert.Equal(1, CInt(CType(dgv.Rows(0).DataBoundItem, DataRowView).Row("QTYReceived")))
                                              CType(dgv.Rows(0).DataBoundItem, DataRowView).Row("QTYReceived") = 3
                                              Member(Of TextBox)(frmInternal, "txtDeliveryRef").Text = "DSP81"
                                              Member(Of Button)(frmInternal, "btnStatusFinalise").PerformClick()
