@@ -37,11 +37,13 @@ Partial Public Class MainTests
         Dim lstMessages As List(Of String) = ClickOnManagerState(44, "btnDealerReturnReceive", sLog, Nothing, "", Nothing, 0, Nothing,
                                                                  Sub(oForm)
                                                                      CType(oForm.Controls.Find("btnReceiveAll", True)(0), Button).PerformClick()
+                                                                     ' Saved first, the return reopens from the save's answer with what it received.
+                                                                     CType(oForm.Controls.Find("btnSave", True)(0), Button).PerformClick()
                                                                      CType(oForm.Controls.Find("btnComplete", True)(0), Button).PerformClick()
                                                                      sStatus = oForm.Controls.Find("lblStatus", True)(0).Text
                                                                      oForm.Close()
                                                                  End Sub)
-        Assert.Equal({"All items will be receive to Shop Floor.", "Once completed you cannot make changes to this record. " & vbNewLine & "Do you wish to proceed?",
+        Assert.Equal({"All items will be receive to Shop Floor.", "Saved successfully.", "Once completed you cannot make changes to this record. " & vbNewLine & "Do you wish to proceed?",
                       "Do you want to print credit note ?", "Saved successfully."}, lstMessages)
         Assert.Contains("DealerReturnSaleOrderSaveWithTransactionByte Temporary=byte[", sLog)
         Assert.Contains(" bDealerReturnSaleOrderSaveWithTransactionByte=True IscompleteInvoice=True ", sLog)
