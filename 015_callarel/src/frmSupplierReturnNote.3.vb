@@ -174,9 +174,9 @@ Partial Public Class frmSupplierReturnNote
                 miDialogResult = frmSupplierReturnNoteDetail.ShowDialog()
 
                 If miDialogResult = DialogResult.OK Then
-                    ' The grid is refreshed only when the dataset holds modified rows.
+                    ' The grid is bound again only when the dataset holds modified rows.
                     If Not mdsMain.GetChanges(DataRowState.Modified) Is Nothing Then
-                        Me.dgvDetails.Refresh()
+                        BindProductGrid()
                         Me.cmbSupplier.Enabled = False
                     End If
                 End If

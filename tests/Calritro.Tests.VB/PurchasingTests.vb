@@ -510,6 +510,8 @@ Public Class PurchasingTests
                 Member(Of ComboBox)(frm, "cmbSupplier").SelectedValue = 4
                 Member(Of Button)(frm, "btnSelectItems").PerformClick()
                 Application.DoEvents()
+                ' The item picked shows in the note with its quantity.
+                Assert.Equal(1, CInt(Member(Of DataGridView)(frm, "dgvDetails").Rows(0).Cells("Quantity").Value))
                 Member(Of Button)(frm, "btnSendForAuthorised").PerformClick()
                 Application.DoEvents()
             End Using
