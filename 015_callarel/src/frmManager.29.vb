@@ -289,7 +289,7 @@ Partial Public Class frmManager
 
     Private Sub btnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn18Search.Click, btn2Search.Click, btn19Search.Click, btn20Search.Click, btn3Search.Click, _
     btn4Search.Click, btn5Search.Click, btn6Search.Click, btn8Search.Click, btn9Search.Click, btn10Search.Click, btnSearch.Click, btnSearchCCP.Click, btnSearchDIP.Click, btnDRSearch.Click, btnSearchCallsWithoutAudios.Click, _
-    btnSearchDealerReturnReceivePending.Click, btnSuspendConnectionSearch.Click
+    btnSearchDealerReturnReceivePending.Click, btnSuspendConnectionSearch.Click, Button3.Click
         ' Every state-specific search button shares this handler, so the selected state alone
         ' decides what is listed.
         SearchClick()
