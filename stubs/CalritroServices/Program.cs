@@ -883,17 +883,27 @@ namespace CalritroServices
                 Func<DataColumn, string> path = column => column.ExtendedProperties["Path"] as string;
                 // (records of no ID column are all listed: a file's rows an import inserted, tblImportData)
                 bool made = key == null;
+                // (a record of several items, RepairOrderItems.ObjectID and RepairOrderItems.1.ObjectID, lists a row for each, by the first
+                // Path of a part; a Path after a colon reads that column of a held table's row by its key: Customer.ObjectID:tblCustomer52.CustomerName)
+                Func<string, int, string> nth = (name, item) => item == 0 || name.IndexOf('.') < 0 ? name : name.Insert(name.IndexOf('.'), "." + item);
+                Func<string, int, string> part = (name, item) => records.Columns.Contains(nth(name, item)) ? nth(name, item) : name;
+                string items = list.Columns.Cast<DataColumn>().Select(path).FirstOrDefault(name => name != null && name.Contains(".") && !name.Contains(":"));
                 DataColumn listKey = made ? null : list.Columns.Cast<DataColumn>().FirstOrDefault(column => path(column) == key.ColumnName) ?? list.Columns[key.ColumnName];
                 if (!made && (!savedRecords.ContainsKey(records.TableName) || listKey == null)) continue;
                 foreach (DataRow record in records.Rows.Cast<DataRow>().Where(row => made || savedRecords[records.TableName].Contains(Convert.ToString(row[key]))
                                                                                  && !list.Rows.Cast<DataRow>().Any(listed => Convert.ToString(listed[listKey]) == Convert.ToString(row[key]))))
+                for (int item = 0; item == 0 || items != null && records.Columns.Contains(nth(items, item)) && !record.IsNull(nth(items, item)); item++)
                 {
                     DataRow row = list.NewRow();
                     foreach (DataColumn column in list.Columns)
                     {
                         // (a column named after the record's subject, SiteName, by its plain name, Name, where the record has no such column)
                         string name = path(column) ?? (records.Columns.Contains(column.ColumnName) && !record.IsNull(column.ColumnName) ? column.ColumnName : key != null && column.ColumnName.StartsWith(key.ColumnName.Substring(0, key.ColumnName.Length - 2)) ? column.ColumnName.Substring(key.ColumnName.Length - 2) : "");
-                        row[column] = records.Columns.Contains(name) && !record.IsNull(name) && (column.DataType == typeof(string) || Convert.ToString(record[name]) != "") ? record[name] : column.DataType == typeof(string) ? "" : column.DataType.IsValueType && column.DataType != typeof(DateTime) ? Activator.CreateInstance(column.DataType) : DBNull.Value;
+                        string[] join = name.Split(':', '.');
+                        DataTable joined = name.Contains(":") && heldData.Tables.Contains(join[join.Length - 2]) ? heldData.Tables[join[join.Length - 2]] : null;
+                        DataColumn by = joined == null ? null : joined.PrimaryKey.FirstOrDefault() ?? Key(joined);
+                        object value = by == null ? (records.Columns.Contains(part(name, item)) ? record[part(name, item)] : null) : joined.Rows.Cast<DataRow>().Where(held => records.Columns.Contains(part(name.Split(':')[0], item)) && Convert.ToString(held[by]) == Convert.ToString(record[part(name.Split(':')[0], item)])).Select(held => held[join[join.Length - 1]]).FirstOrDefault();
+                        row[column] = value != null && value != DBNull.Value && (column.DataType == typeof(string) || Convert.ToString(value) != "") ? value : column.DataType == typeof(string) ? "" : column.DataType.IsValueType && column.DataType != typeof(DateTime) ? Activator.CreateInstance(column.DataType) : DBNull.Value;
                     }
                     // (numbered in the list, as the server's table numbers the rows it inserts)
                     if (made && Key(list) != null && Key(list).DataType == typeof(int)) row[Key(list)] = MaxID(list, Key(list).ColumnName) + 1;
