@@ -3351,7 +3351,7 @@ Partial Class frmManager
         Me.ButtonDealer1.Name = "ButtonDealer1"
         Me.ButtonDealer1.Text = "Open"
         Me.ButtonDealer2.Name = "ButtonDealer2"
-        Me.ButtonDealer2.Text = "Authorise"
+        Me.ButtonDealer2.Text = "Approve"
         Me.ButtonDealer3.Name = "ButtonDealer3"
         Me.ButtonDealer3.Text = "Reject"
         Me.txtTrackableNoDefCheckOut.Name = "txtTrackableNoDefCheckOut"
