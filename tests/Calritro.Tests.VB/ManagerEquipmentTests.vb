@@ -60,11 +60,11 @@ Partial Public Class MainTests
         Assert.Contains("ProofList iConnectionID=1 iCustomerID=1 ", sLog)
     End Sub
 
-    ''' <summary>Proofs review pending: Mark as reviewed updates the ticked connection's review and lists again.</summary>
+    ''' <summary>Proofs review pending: the state's own Search lists, and Mark as reviewed updates the ticked connection's review and lists again.</summary>
     <Fact>
     Public Sub ProofsReviewPending_MarkAsReviewedUpdatesTheTickedConnection()
         Dim sLog As String = Nothing
-        Dim lstMessages As List(Of String) = ClickAfterSearchOnManagerState(22, "btn20Search", "btnMarkAsReview", sLog)
+        Dim lstMessages As List(Of String) = ClickAfterSearchOnManagerState(22, "Button3", "btnMarkAsReview", sLog)
         Assert.Empty(lstMessages)
         Assert.Contains("ProofReviewStatusUpdate iConnectionID=1 iProofReviewStatusID=2 ", sLog)
         Assert.Contains("ProofReviewPendingList ", sLog.Substring(sLog.IndexOf("ProofReviewStatusUpdate")))

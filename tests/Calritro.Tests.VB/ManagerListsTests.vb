@@ -89,6 +89,15 @@ Partial Public Class MainTests
         Assert.Contains("SaleOrderIdentityCheck SOIDs={=900} EmployeeID=1 ", sLog)
     End Sub
 
+    ''' <summary>Suspended connections: Connect saves the ticked connection's order with the connection connected.</summary>
+    <Fact>
+    Public Sub SuspendedConnections_ConnectSavesTheTickedConnection()
+        Dim sLog As String = Nothing, tblListed As DataTable = Nothing
+        Dim lstMessages As List(Of String) = ListOnManagerState(45, "btnConnect", sLog, tblListed)
+        Assert.Empty(lstMessages)
+        Assert.Matches("SaleOrderSaveByte bytData=byte\[\d+\]DataSet\[tblSaleOrder\(1\),tblConnection\(1\)", sLog)
+    End Sub
+
     ''' <summary>Suspended connections: the connection wizard opens on the ticked connection's order.</summary>
     <Fact>
     Public Sub SuspendedConnections_TheWizardOpensOnTheTickedConnection()
