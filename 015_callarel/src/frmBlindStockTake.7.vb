@@ -221,7 +221,7 @@ Partial Public Class frmBlindStockTake
             If bHeader = True And bTrackable = False Then
                 lblDispalyScanedProductName.Text = sProductName
                 txtQuantity.Text = CStr(iQuantity)
-                cmbItemStatus.SelectedValue = iItemStatus
+                cmbItemStatus.SelectedValue = CLng(iItemStatus)
                 iCurrentlySelectedDetailID = iStockTakeDetailID
                 iCurrentlySelectedProductID = iProductID
                 btnApply.Enabled = True
@@ -232,7 +232,7 @@ Partial Public Class frmBlindStockTake
                 lblDispalyScanedProductName.Text = sProductName
                 txtQuantity.Text = ""
                 ' The status resets to value 1 whenever the row is not editable.
-                cmbItemStatus.SelectedValue = 1
+                cmbItemStatus.SelectedValue = CLng(1)
             End If
 
             ' A row with no location (0 or DBNull) leaves the combo unchanged, so it still shows

@@ -207,15 +207,19 @@ Public Class StockJobsTests
                               Member(Of Button)(frm, "btnStart").PerformClick()
                               Application.DoEvents()
                               Dim txtScan As TextBox = Member(Of TextBox)(frm, "txtScanItem")
-                              txtScan.Text = "CHG1"
-                              GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(txtScan, {New KeyEventArgs(Keys.Enter)})
-                              Application.DoEvents()
-                              Assert.Equal("CHG1", CStr(Member(Of DataGridView)(frm, "dgvDetails").Rows(0).Cells("ProductCode").Value))
+                              ' CHG1 twice, then CASE1 and PHX1 (distinct products of the shipped data).
+                              For Each sCode As String In {"CHG1", "CHG1", "CASE1", "PHX1"}
+                                  txtScan.Text = sCode
+                                  GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(txtScan, {New KeyEventArgs(Keys.Enter)})
+                                  Application.DoEvents()
+                              Next
+                              Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvDetails")
+                              Assert.Equal({"CHG1 2", "CASE1 1", "PHX1 1"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("ProductCode").Value.ToString & " " & r.Cells("ScannedQty").Value.ToString))
                               Member(Of Button)(frm, "btnSave").PerformClick()
                               Application.DoEvents()
                           End Using
-                          Assert.Contains("SaveBlindStockTake dsChanges=DataSet[tblStockTake(1),tblStockTakeDepartment(1),tblStockTakeDetail(1)]", oLog.ToString())
-                          Assert.Equal({"Successfully saved."}, lstMessages.Where(Function(s) Not s.StartsWith("Entered item")))
+                          Assert.Contains("SaveBlindStockTake dsChanges=DataSet[tblStockTake(1),tblStockTakeDepartment(1),tblStockTakeDetail(3)]", oLog.ToString())
+                          Assert.Equal({"Successfully saved."}, lstMessages)
                       End Sub)
     End Sub
 
