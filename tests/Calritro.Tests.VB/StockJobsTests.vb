@@ -224,6 +224,26 @@ Public Class StockJobsTests
     End Sub
 
     <Fact>
+    Public Sub ProductPrice_TwoChangedSellingPricesAreSaved()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' As the main window's Product Price button opens it.
+                          Using frm As New callarel.frmProductPrice()
+                              frm.Show()
+                              Application.DoEvents()
+                              Member(Of Button)(frm, "btnSearch").PerformClick()
+                              Application.DoEvents()
+                              Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvResults")
+                              dgv.Rows(0).Cells("SellingPrice").Value = 12.5D
+                              dgv.Rows(1).Cells("SellingPrice").Value = 159D
+                              Member(Of Button)(frm, "btnSelect").PerformClick()
+                              Application.DoEvents()
+                          End Using
+                          Assert.Contains("ProductPriceCountrySave dsChanges=DataSet[tblProductPriceCountry(2)]", oLog.ToString())
+                          Assert.DoesNotContain(lstMessages, Function(s) s.Contains("DataColumn"))
+                      End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ProductSearch_ListsTheProductsAndSelectOpensThePickedOneInTheWebApplication()
         OnShippedData(Sub(oLog, lstMessages)
                           ' As the main window's Product button opens it (frmMain.19).
