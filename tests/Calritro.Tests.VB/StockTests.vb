@@ -31,4 +31,27 @@ Public Class StockTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TrackableFormatDetails_ANewFormatIsSavedWithTheTypesOfTheReferenceData()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         ' As the search's New button opens it, the search its owner.
+                                         Using oSearch As New Calritro.View.Stock.TrackableFormatSearch(), oForm As New Calritro.View.Stock.TrackableFormatDetails()
+                                             oSearch.Show()
+                                             CType(oForm, Calritro.View.StockView.ITrackableFormatDetailsView).Owner = oSearch
+                                             oForm.Show()
+                                             Application.DoEvents()
+                                             Member(Of TextBox)(oForm, "txtName").Text = "IMEI 15"
+                                             Member(Of TextBox)(oForm, "txtDescription").Text = "Fifteen digit IMEI"
+                                             Member(Of ComboBox)(oForm, "cmbDataType").SelectedIndex = 1
+                                             Member(Of ComboBox)(oForm, "cmbFormatType").SelectedIndex = 1
+                                             Member(Of NumericUpDown)(oForm, "nudMinLength").Value = 15
+                                             Member(Of NumericUpDown)(oForm, "nudMaxLength").Value = 15
+                                             Member(Of Button)(oForm, "btnSave").PerformClick()
+                                             Application.DoEvents()
+                                         End Using
+                                         Assert.Contains("TrackableFormatsSave pTrackableFormats={Name=IMEI 15 Description=Fifteen digit IMEI DataType.ID=1 TypeID=2 MinLength=15 MaxLength=15", oLog.ToString())
+                                         Assert.Equal({"Successfully Saved"}, lstMessages)
+                                     End Sub)
+    End Sub
+
 End Class
