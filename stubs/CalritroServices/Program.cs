@@ -281,6 +281,25 @@ namespace CalritroServices
                 // A ByRef ID of a record the call saved (SaleDespatchSaveByte's DespatchID) comes back as the server numbered it.
                 foreach (ParameterInfo parameter in parameters.Where(parameter => parameter.ParameterType == typeof(int).MakeByRefType() && saved.ContainsKey(parameter.Name)))
                     values[parameter] = Convert.ToInt32(saved[parameter.Name]);
+                // A ByRef ID sent 0 (ProductSynchronizing's SynchronizingID) starts a run that a held table listing the method numbers by that
+                // column: the run's number comes back, and the table holds the rows of the first table sent under it (tblProduct2: the products
+                // of each download, which ProductListForSyncronisingID answers).
+                foreach (ParameterInfo parameter in parameters.Where(parameter => parameter.ParameterType == typeof(int).MakeByRefType() && sent[Array.IndexOf(parameters.Where(sentOne => !sentOne.IsOut).ToArray(), parameter)] as int? == 0))
+                    foreach (DataTable run in heldData.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name)
+                                                                                        && table.Columns.Contains(parameter.Name) && sentData != null && sentData.Tables.Count > 0).ToList())
+                    {
+                        int number = MaxID(run, parameter.Name) + 1;
+                        foreach (DataRow row in sentData.Tables[0].Rows)
+                        {
+                            DataRow held = run.NewRow();
+                            foreach (DataColumn column in run.Columns.Cast<DataColumn>().Where(column => sentData.Tables[0].Columns.Contains(column.ColumnName)))
+                                held[column] = row[column.ColumnName];
+                            held[parameter.Name] = number;
+                            run.Rows.Add(held);
+                        }
+                        run.AcceptChanges();
+                        values[parameter] = number;
+                    }
             }
 
             var answered = new List<object>();

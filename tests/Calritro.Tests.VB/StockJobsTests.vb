@@ -244,6 +244,38 @@ Public Class StockJobsTests
     End Sub
 
     <Fact>
+    Public Sub ProductDownload_EndsWithTheProductsOfItsRun()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Dim lstDownloaded As New List(Of String)
+                          Dim dtGiveUp As Date = Now.AddSeconds(60)
+                          ' The run's result screen is read and closed; the waiting dialog is closed only if the run never ends.
+                          Dim oTimer As New Timer With {.Interval = 200}
+                          AddHandler oTimer.Tick, Sub()
+                                                      For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(o) o.GetType().Name = "frmSynchconizeDataResualts" OrElse (o.GetType().Name = "frmProductSynchcnizeWaiting" AndAlso Now > dtGiveUp)).ToList()
+                                                          If f.GetType().Name = "frmSynchconizeDataResualts" Then lstDownloaded.AddRange(Member(Of DataGridView)(f, "dgvResults").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
+                                                          f.Close()
+                                                      Next
+                                                  End Sub
+                          oTimer.Start()
+                          ' The shipped dealer settings (tblDealer1) are those of the company's own sign-in, of no dealer code.
+                          cSession.DealerCode = ""
+                          ' As the main window's Product Download button opens it (frmMain.19).
+                          Using frm As New callarel.frmSynchronize(False)
+                              frm.Show()
+                              Application.DoEvents()
+                              Member(Of CheckedListBox)(frm, "chlServiceProviders").SetItemChecked(0, True)
+                              Member(Of Button)(frm, "btnSearch").PerformClick()
+                              Application.DoEvents()
+                              Member(Of CheckBox)(frm, "chkSelectAllProducts").Checked = True
+                              Member(Of Button)(frm, "btnupdate").PerformClick()
+                          End Using
+                          oTimer.Dispose()
+                          Assert.Contains("ProductListForSyncronisingID iSynchronisingID=1 ", oLog.ToString())
+                          Assert.Contains("CHG1", lstDownloaded)
+                      End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ProductSearch_ListsTheProductsAndSelectOpensThePickedOneInTheWebApplication()
         OnShippedData(Sub(oLog, lstMessages)
                           ' As the main window's Product button opens it (frmMain.19).
