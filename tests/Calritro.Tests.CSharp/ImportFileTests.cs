@@ -109,6 +109,30 @@ namespace Calritro.Tests
         }
 
         [Fact]
+        public void AGoodProductFileIsImportedWithTheShippedRightsAndTemplate()
+        {
+            WriteSheet("03 - Manufacturer", new[] { "Name" }, new object[] { "Acme Mobile" });
+            WriteSheet("06 - Product", new[] { "ProductCode", "ProductName", "Manufacturer", "SellingPrice", "IsActive" },
+                       new object[] { "ACM10", "Acme A10", "Acme Mobile", 89.99, "TRUE" });
+            DataSet held = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(typeof(CalritroServices.Server).Assembly.Location), "data.xml"));
+            // The Administrator's rights, as the sign-in keeps them.
+            cSession.EmployeeFunction = new DataSet();
+            cSession.EmployeeFunction.Tables.Add(held.Tables["tblEmployeeFunction"].Copy());
+            using (new StandInServer(held))
+            {
+                // As the main window's Import Product button opens it.
+                ImportFileView view = new ImportFileView { ImportType = ImportExportTypes.Product, FileName = file };
+                ImportFilePresenter presenter = new ImportFilePresenter(view);
+                presenter.OnFind();
+
+                presenter.OnImport();
+
+                Assert.Null(view.ValidationMessage);
+                Assert.Equal(new[] { "1 Manufactures Added/Updated Successfully", "1 Products Added/Updated Successfully" }, view.TasksList.Select(task => task.TaskName));
+            }
+        }
+
+        [Fact]
         public void APriceBookCommissionFileSavesOnlyTheChangedAndTheNewProducts()
         {
             WriteSheet("Product Commission", new[] { "ProductID", "ProductCode", "ProductName", "CommissionValue" },
