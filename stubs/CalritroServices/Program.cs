@@ -273,6 +273,17 @@ namespace CalritroServices
                             row[column] = row[column.ColumnName.TrimEnd("0123456789".ToCharArray())];
                             if (atRest) row.AcceptChanges();
                         }
+                // ProductPriceWithCommissionList answers each product's prices as ProductPriceCountrySave saved them (tblProductPriceCountry:
+                // PriceTypeID 1 the selling, 2 the dealer, 3 the special dealer price), the latest in effect at the date asked.
+                if (method.Name == "ProductPriceWithCommissionList" && result is DataSet prices && prices.Tables.Contains("tblProductPriceWithCommission") && heldData.Tables.Contains("tblProductPriceCountry"))
+                {
+                    DateTime asked = (DateTime)values.First(pair => pair.Key.Name == "EffectiveDate").Value;
+                    foreach (DataRow row in prices.Tables["tblProductPriceWithCommission"].Rows)
+                        foreach (DataRow price in heldData.Tables["tblProductPriceCountry"].Select("ProductID = " + row["ProductID"] + " AND PriceTypeID >= 1 AND PriceTypeID <= 3 AND EffectiveDate <= #"
+                                                                                                     + asked.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) + "#", "EffectiveDate"))
+                            row[new[] { "SellingPrice", "DealerPrice", "DealerPriceSpecial" }[Convert.ToInt32(price["PriceTypeID"]) - 1]] = price["sellingPrice"];
+                    prices.AcceptChanges();
+                }
                 // A ByRef value (a save's success flag) named like a column of a held table the method answers takes its first row's value.
                 foreach (ParameterInfo parameter in parameters.Where(parameter => parameter.ParameterType.IsByRef))
                     foreach (DataTable table in heldData.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name)

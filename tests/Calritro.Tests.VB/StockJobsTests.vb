@@ -224,7 +224,7 @@ Public Class StockJobsTests
     End Sub
 
     <Fact>
-    Public Sub ProductPrice_TwoChangedSellingPricesAreSaved()
+    Public Sub ProductPrice_TwoChangedSellingPricesAreSavedAndShownAgain()
         OnShippedData(Sub(oLog, lstMessages)
                           ' As the main window's Product Price button opens it.
                           Using frm As New callarel.frmProductPrice()
@@ -237,6 +237,8 @@ Public Class StockJobsTests
                               dgv.Rows(1).Cells("SellingPrice").Value = 159D
                               Member(Of Button)(frm, "btnSelect").PerformClick()
                               Application.DoEvents()
+                              ' Shown again as saved.
+                              Assert.Equal({12.5D, 159D}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CDec(r.Cells("SellingPrice").Value)))
                           End Using
                           Assert.Contains("ProductPriceCountrySave dsChanges=DataSet[tblProductPriceCountry(2)]", oLog.ToString())
                           Assert.DoesNotContain(lstMessages, Function(s) s.Contains("DataColumn"))
