@@ -276,6 +276,17 @@ namespace CalritroServices
                             row[column] = row[column.ColumnName.TrimEnd("0123456789".ToCharArray())];
                             if (atRest) row.AcceptChanges();
                         }
+                // ProductPriceWithCommissionList answers each product's prices as ProductPriceCountrySave saved them (tblProductPriceCountry:
+                // PriceTypeID 1 the selling, 2 the dealer, 3 the special dealer price), the latest in effect at the date asked.
+                if (method.Name == "ProductPriceWithCommissionList" && result is DataSet prices && prices.Tables.Contains("tblProductPriceWithCommission") && heldData.Tables.Contains("tblProductPriceCountry"))
+                {
+                    DateTime asked = (DateTime)values.First(pair => pair.Key.Name == "EffectiveDate").Value;
+                    foreach (DataRow row in prices.Tables["tblProductPriceWithCommission"].Rows)
+                        foreach (DataRow price in heldData.Tables["tblProductPriceCountry"].Select("ProductID = " + row["ProductID"] + " AND PriceTypeID >= 1 AND PriceTypeID <= 3 AND EffectiveDate <= #"
+                                                                                                     + asked.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) + "#", "EffectiveDate"))
+                            row[new[] { "SellingPrice", "DealerPrice", "DealerPriceSpecial" }[Convert.ToInt32(price["PriceTypeID"]) - 1]] = price["sellingPrice"];
+                    prices.AcceptChanges();
+                }
                 // A ByRef value (a save's success flag) named like a column of a held table the method answers takes its first row's value.
                 foreach (ParameterInfo parameter in parameters.Where(parameter => parameter.ParameterType.IsByRef))
                     foreach (DataTable table in heldData.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name)
@@ -284,6 +295,25 @@ namespace CalritroServices
                 // A ByRef ID of a record the call saved (SaleDespatchSaveByte's DespatchID) comes back as the server numbered it.
                 foreach (ParameterInfo parameter in parameters.Where(parameter => parameter.ParameterType == typeof(int).MakeByRefType() && saved.ContainsKey(parameter.Name)))
                     values[parameter] = Convert.ToInt32(saved[parameter.Name]);
+                // A ByRef ID sent 0 (ProductSynchronizing's SynchronizingID) starts a run that a held table listing the method numbers by that
+                // column: the run's number comes back, and the table holds the rows of the first table sent under it (tblProduct2: the products
+                // of each download, which ProductListForSyncronisingID answers).
+                foreach (ParameterInfo parameter in parameters.Where(parameter => parameter.ParameterType == typeof(int).MakeByRefType() && sent[Array.IndexOf(parameters.Where(sentOne => !sentOne.IsOut).ToArray(), parameter)] as int? == 0))
+                    foreach (DataTable run in heldData.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name)
+                                                                                        && table.Columns.Contains(parameter.Name) && sentData != null && sentData.Tables.Count > 0).ToList())
+                    {
+                        int number = MaxID(run, parameter.Name) + 1;
+                        foreach (DataRow row in sentData.Tables[0].Rows)
+                        {
+                            DataRow held = run.NewRow();
+                            foreach (DataColumn column in run.Columns.Cast<DataColumn>().Where(column => sentData.Tables[0].Columns.Contains(column.ColumnName)))
+                                held[column] = row[column.ColumnName];
+                            held[parameter.Name] = number;
+                            run.Rows.Add(held);
+                        }
+                        run.AcceptChanges();
+                        values[parameter] = number;
+                    }
             }
 
             var answered = new List<object>();

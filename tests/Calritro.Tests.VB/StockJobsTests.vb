@@ -207,15 +207,73 @@ Public Class StockJobsTests
                               Member(Of Button)(frm, "btnStart").PerformClick()
                               Application.DoEvents()
                               Dim txtScan As TextBox = Member(Of TextBox)(frm, "txtScanItem")
-                              txtScan.Text = "CHG1"
-                              GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(txtScan, {New KeyEventArgs(Keys.Enter)})
-                              Application.DoEvents()
-                              Assert.Equal("CHG1", CStr(Member(Of DataGridView)(frm, "dgvDetails").Rows(0).Cells("ProductCode").Value))
+                              ' CHG1 twice, then CASE1 and PHX1 (distinct products of the shipped data).
+                              For Each sCode As String In {"CHG1", "CHG1", "CASE1", "PHX1"}
+                                  txtScan.Text = sCode
+                                  GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(txtScan, {New KeyEventArgs(Keys.Enter)})
+                                  Application.DoEvents()
+                              Next
+                              Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvDetails")
+                              Assert.Equal({"CHG1 2", "CASE1 1", "PHX1 1"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("ProductCode").Value.ToString & " " & r.Cells("ScannedQty").Value.ToString))
                               Member(Of Button)(frm, "btnSave").PerformClick()
                               Application.DoEvents()
                           End Using
-                          Assert.Contains("SaveBlindStockTake dsChanges=DataSet[tblStockTake(1),tblStockTakeDepartment(1),tblStockTakeDetail(1)]", oLog.ToString())
-                          Assert.Equal({"Successfully saved."}, lstMessages.Where(Function(s) Not s.StartsWith("Entered item")))
+                          Assert.Contains("SaveBlindStockTake dsChanges=DataSet[tblStockTake(1),tblStockTakeDepartment(1),tblStockTakeDetail(3)]", oLog.ToString())
+                          Assert.Equal({"Successfully saved."}, lstMessages)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProductPrice_TwoChangedSellingPricesAreSavedAndShownAgain()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' As the main window's Product Price button opens it.
+                          Using frm As New callarel.frmProductPrice()
+                              frm.Show()
+                              Application.DoEvents()
+                              Member(Of Button)(frm, "btnSearch").PerformClick()
+                              Application.DoEvents()
+                              Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvResults")
+                              dgv.Rows(0).Cells("SellingPrice").Value = 12.5D
+                              dgv.Rows(1).Cells("SellingPrice").Value = 159D
+                              Member(Of Button)(frm, "btnSelect").PerformClick()
+                              Application.DoEvents()
+                              ' Shown again as saved.
+                              Assert.Equal({12.5D, 159D}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CDec(r.Cells("SellingPrice").Value)))
+                          End Using
+                          Assert.Contains("ProductPriceCountrySave dsChanges=DataSet[tblProductPriceCountry(2)]", oLog.ToString())
+                          Assert.DoesNotContain(lstMessages, Function(s) s.Contains("DataColumn"))
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProductDownload_EndsWithTheProductsOfItsRun()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Dim lstDownloaded As New List(Of String)
+                          Dim dtGiveUp As Date = Now.AddSeconds(60)
+                          ' The run's result screen is read and closed; the waiting dialog is closed only if the run never ends.
+                          Dim oTimer As New Timer With {.Interval = 200}
+                          AddHandler oTimer.Tick, Sub()
+                                                      For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(o) o.GetType().Name = "frmSynchconizeDataResualts" OrElse (o.GetType().Name = "frmProductSynchcnizeWaiting" AndAlso Now > dtGiveUp)).ToList()
+                                                          If f.GetType().Name = "frmSynchconizeDataResualts" Then lstDownloaded.AddRange(Member(Of DataGridView)(f, "dgvResults").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
+                                                          f.Close()
+                                                      Next
+                                                  End Sub
+                          oTimer.Start()
+                          ' The shipped dealer settings (tblDealer1) are those of the company's own sign-in, of no dealer code.
+                          cSession.DealerCode = ""
+                          ' As the main window's Product Download button opens it (frmMain.19).
+                          Using frm As New callarel.frmSynchronize(False)
+                              frm.Show()
+                              Application.DoEvents()
+                              Member(Of CheckedListBox)(frm, "chlServiceProviders").SetItemChecked(0, True)
+                              Member(Of Button)(frm, "btnSearch").PerformClick()
+                              Application.DoEvents()
+                              Member(Of CheckBox)(frm, "chkSelectAllProducts").Checked = True
+                              Member(Of Button)(frm, "btnupdate").PerformClick()
+                          End Using
+                          oTimer.Dispose()
+                          Assert.Contains("ProductListForSyncronisingID iSynchronisingID=1 ", oLog.ToString())
+                          Assert.Contains("CHG1", lstDownloaded)
                       End Sub)
     End Sub
 
