@@ -62,6 +62,44 @@ namespace Calritro.View.Common.ws {
         
         private AgeGroupListCompletedEventHandler AgeGroupListCompletedEvent;
         
+        private System.Threading.SendOrPostCallback UpdateBankingOperationCompleted;
+        
+        /// <remarks/>
+        [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/calritroservices/wsMain/UpdateBanking", RequestNamespace="http://tempuri.org/calritroservices/wsMain", ResponseNamespace="http://tempuri.org/calritroservices/wsMain", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
+        public void UpdateBanking(System.Data.DataSet dsCurrency, System.Data.DataSet dsShiftCheque, decimal BankCash, int SiteID, string strDealerCode) {
+            this.Invoke("UpdateBanking", new object[] {
+                        dsCurrency,
+                        dsShiftCheque,
+                        BankCash,
+                        SiteID,
+                        strDealerCode});
+        }
+        
+        /// <remarks/>
+        public void UpdateBankingAsync(System.Data.DataSet dsCurrency, System.Data.DataSet dsShiftCheque, decimal BankCash, int SiteID, string strDealerCode) {
+            this.UpdateBankingAsync(dsCurrency, dsShiftCheque, BankCash, SiteID, strDealerCode, null);
+        }
+        
+        /// <remarks/>
+        public void UpdateBankingAsync(System.Data.DataSet dsCurrency, System.Data.DataSet dsShiftCheque, decimal BankCash, int SiteID, string strDealerCode, object userState) {
+            if ((this.UpdateBankingOperationCompleted == null)) {
+                this.UpdateBankingOperationCompleted = new System.Threading.SendOrPostCallback(this.OnUpdateBankingOperationCompleted);
+            }
+            this.InvokeAsync("UpdateBanking", new object[] {
+                        dsCurrency,
+                        dsShiftCheque,
+                        BankCash,
+                        SiteID,
+                        strDealerCode}, this.UpdateBankingOperationCompleted, userState);
+        }
+        
+        private void OnUpdateBankingOperationCompleted(object arg) {
+            if ((this.UpdateBankingCompletedEvent != null)) {
+                System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
+                this.UpdateBankingCompletedEvent(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+            }
+        }
+        
         public event UpdateBankingCompletedEventHandler UpdateBankingCompleted {
             add {
                 this.UpdateBankingCompletedEvent = ((UpdateBankingCompletedEventHandler)(System.Delegate.Combine(this.UpdateBankingCompletedEvent, value)));

@@ -5,7 +5,8 @@ Imports Calritro.View.Common
 ''' Banking: the site's shifts whose takings are still to be banked (wsMain.ShiftToBeBanked), the
 ''' cash counted to bank by denomination (frmShiftCash for banking: gdsCurrency, total in
 ''' txtBankCash) and the cheques ticked to bank (frmShiftCheque for banking: gdsShiftCheque from
-''' wsMain.ChequeToBeBanked). The main window's Banking button opens it.
+''' wsMain.ChequeToBeBanked). Bank sends them with the site (wsMain.UpdateBanking) and lists the
+''' shifts still to bank. The main window's Banking button opens it.
 ''' </summary>
 Public Class frmBanking
     Inherits frmBase
@@ -21,6 +22,7 @@ Public Class frmBanking
     Friend WithEvents btnCountCash As Button
     Friend WithEvents lblCheques As Label
     Friend WithEvents btnCheques As Button
+    Friend WithEvents btnBank As Button
     Friend WithEvents btnClose As Button
 
     Public Sub New()
@@ -32,8 +34,9 @@ Public Class frmBanking
         btnCountCash = New Button With {.Name = "btnCountCash", .Text = mCommon.TranslateText("Count Cash"), .Location = New Point(250, 282), .Width = 110, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Left}
         lblCheques = New Label With {.Name = "lblCheques", .Location = New Point(12, 322), .AutoSize = True, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Left}
         btnCheques = New Button With {.Name = "btnCheques", .Text = mCommon.TranslateText("Cheques"), .Location = New Point(250, 317), .Width = 110, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Left}
+        btnBank = New Button With {.Name = "btnBank", .Text = mCommon.TranslateText("Bank"), .Location = New Point(402, 360), .Width = 100, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Right}
         btnClose = New Button With {.Name = "btnClose", .Text = mCommon.TranslateText("Close"), .Location = New Point(508, 360), .Width = 100, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Right}
-        Controls.AddRange(New Control() {dgvShifts, lblBankCash, txtBankCash, btnCountCash, lblCheques, btnCheques, btnClose})
+        Controls.AddRange(New Control() {dgvShifts, lblBankCash, txtBankCash, btnCountCash, lblCheques, btnCheques, btnBank, btnClose})
     End Sub
 
     Private Sub frmBanking_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
@@ -88,6 +91,17 @@ Public Class frmBanking
         frm.ShowDialog()
         frm.Dispose()
         ShowCheques()
+    End Sub
+
+    ''' <summary>Banks the counted cash and the ticked cheques of the listed shifts, then lists those still to bank.</summary>
+    Private Sub btnBank_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnBank.Click
+        Try
+            Common.oWS.UpdateBanking(gdsCurrency, gdsShiftCheque, CDec(Val(txtBankCash.Text)), cSession.LogedInSiteID, cSession.DealerCode)
+            txtBankCash.Text = "0"
+            frmBanking_Load(Me, EventArgs.Empty)
+        Catch ex As Exception
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+        End Try
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click

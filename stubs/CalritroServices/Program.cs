@@ -229,6 +229,16 @@ namespace CalritroServices
                         heldRows += MergeIntoHeld(data, saved, numbered);
                     foreach (string text in unpacked.OfType<string>())
                         heldRows += HoldLines(text, method.Name);
+                    // A held list of work to do whose DoneBy names the method that does it (tblShiftToBeBanked: UpdateBanking) no longer holds the rows
+                    // the call sends to its table (by the list's first column), after a colon only those sent with that flag set (UpdateBanking:IsBanked).
+                    foreach (DataTable list in heldData.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["DoneBy"] as string) ?? "").Split(':')[0] == method.Name))
+                    {
+                        string flag = ((string)list.ExtendedProperties["DoneBy"] + ":").Split(':')[1], key = list.Columns[0].ColumnName;
+                        var done = new HashSet<string>(values.Values.OfType<DataSet>().Concat(sentCompressed).Select(data => data.Tables[list.TableName.TrimEnd("0123456789".ToCharArray())])
+                            .Where(table => table != null && table.Columns.Contains(key) && (flag == "" || table.Columns.Contains(flag)))
+                            .SelectMany(table => table.Select(flag == "" ? "" : flag + " = true")).Select(row => Convert.ToString(row[key])));
+                        foreach (DataRow row in list.Select().Where(row => done.Contains(Convert.ToString(row[key]))).ToList()) list.Rows.Remove(row);
+                    }
                 }
                 string valueName = method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name;
                 if (method.Name == "EmployeeLoginWithLocking")

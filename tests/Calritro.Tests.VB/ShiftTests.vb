@@ -492,12 +492,15 @@ Public Class ShiftTests
     ''' <summary>
     ''' Banking (as the main window's Banking button opens it): the shifts still to bank are listed;
     ''' the cash counted by denomination (frmShiftCash for banking) gives the cash to bank, and the
-    ''' cheques ticked (frmShiftCheque for banking) the cheques to bank.
+    ''' cheques ticked (frmShiftCheque for banking) the cheques to bank. Bank sends them with the site
+    ''' (UpdateBanking): the shifts banked and the cheques ticked are no longer to bank, the others are.
     ''' </summary>
     <Fact>
-    Public Sub Banking_TotalsTheCashCountedAndTheChequesTickedToBank()
+    Public Sub Banking_BanksTheCashCountedAndTheChequesTicked()
         Dim dsServer As New DataSet("Server")
-        Table(dsServer, "tblShiftToBeBanked", "ShiftID", "CashPutAway", "Site,Workstation,EmployeeFullName").Rows.Add(11, 62D, "Head Office", "TILL1", "Bob Jones")
+        Dim tblShifts As DataTable = Table(dsServer, "tblShiftToBeBanked", "ShiftID", "CashPutAway", "Site,Workstation,EmployeeFullName")
+        tblShifts.Rows.Add(11, 62D, "Head Office", "TILL1", "Bob Jones")
+        tblShifts.ExtendedProperties("DoneBy") = "UpdateBanking"
         Dim tblDenomination As DataTable = Table(dsServer, "tblCurrencyDenomination", "CurrencyDenominationID,QuantityCounted", "DenominationValue", "LabelName", "IsNote,IsCoin")
         tblDenomination.Rows.Add(1, DBNull.Value, 20D, "£20", True, False)
         tblDenomination.Rows.Add(2, DBNull.Value, 1D, "£1", False, True)
@@ -506,6 +509,7 @@ Public Class ShiftTests
         tblCheque.Rows.Add(7, 11, 50D, "100201", "SO-31", "Ann Smith", DBNull.Value, True, False)
         tblCheque.Rows.Add(8, 11, 20D, "100202", "SO-32", "Bob Jones", DBNull.Value, True, False)
         tblCheque.ExtendedProperties("Methods") = "ChequeToBeBanked"
+        tblCheque.ExtendedProperties("DoneBy") = "UpdateBanking:IsBanked"
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
         Dim iPort As Integer
@@ -535,6 +539,12 @@ Public Class ShiftTests
 
                 Assert.Equal(62D, CDec(Member(Of TextBox)(frm, "txtBankCash").Text))
                 Assert.Equal("Cheques to bank: 1 (£20.00)", Member(Of Label)(frm, "lblCheques").Text)
+
+                Member(Of Button)(frm, "btnBank").PerformClick()
+                Assert.Contains("UpdateBanking dsCurrency=DataSet[tblShiftToBeBanked(1),tblCurrencyDenomination(2)] dsShiftCheque=DataSet[tblShiftChequeDetail(2)] BankCash=62 SiteID=1", oLog.ToString())
+                Assert.Equal(0, Member(Of DataGridView)(frm, "dgvShifts").Rows.Count)
+                Assert.Equal("100201", frm.gdsShiftCheque.Tables("tblShiftChequeDetail").Rows.Cast(Of DataRow)().Single()("ChequeNo"))
+                Assert.Equal("0", Member(Of TextBox)(frm, "txtBankCash").Text)
                 Assert.Empty(lstMessages)
                 frm.Close()
             End Using
