@@ -4,9 +4,10 @@ Imports Calritro.View.Common
 ''' <summary>
 ''' Banking: the site's shifts whose takings are still to be banked (wsMain.ShiftToBeBanked), the
 ''' cash counted to bank by denomination (frmShiftCash for banking: gdsCurrency, total in
-''' txtBankCash) and the cheques ticked to bank (frmShiftCheque for banking: gdsShiftCheque from
-''' wsMain.ChequeToBeBanked). Bank sends them with the site (wsMain.UpdateBanking) and lists the
-''' shifts still to bank. The main window's Banking button opens it.
+''' txtBankCash), the cheques ticked to bank (frmShiftCheque for banking: gdsShiftCheque from
+''' wsMain.ChequeToBeBanked) and its gift vouchers (frmShiftVoucher for banking). Bank sends them
+''' with the site (wsMain.UpdateBanking) and lists the shifts still to bank. The main window's
+''' Banking button opens it.
 ''' </summary>
 Public Class frmBanking
     Inherits frmBase
@@ -22,10 +23,12 @@ Public Class frmBanking
     Friend WithEvents btnCountCash As Button
     Friend WithEvents lblCheques As Label
     Friend WithEvents btnCheques As Button
+    Friend WithEvents btnVouchers As Button
     Friend WithEvents btnBank As Button
     Friend WithEvents btnClose As Button
 
     Public Sub New()
+        Name = "frmBanking"
         Text = "salestar connect - " & mCommon.TranslateText("banking")
         ClientSize = New Size(620, 400)
         dgvShifts = New DataGridView With {.Name = "dgvShifts", .Location = New Point(12, 12), .Size = New Size(596, 260), .ReadOnly = True, .AllowUserToAddRows = False, .Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right}
@@ -34,9 +37,10 @@ Public Class frmBanking
         btnCountCash = New Button With {.Name = "btnCountCash", .Text = mCommon.TranslateText("Count Cash"), .Location = New Point(250, 282), .Width = 110, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Left}
         lblCheques = New Label With {.Name = "lblCheques", .Location = New Point(12, 322), .AutoSize = True, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Left}
         btnCheques = New Button With {.Name = "btnCheques", .Text = mCommon.TranslateText("Cheques"), .Location = New Point(250, 317), .Width = 110, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Left}
+        btnVouchers = New Button With {.Name = "btnVouchers", .Text = mCommon.TranslateText("Vouchers"), .Location = New Point(370, 317), .Width = 110, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Left}
         btnBank = New Button With {.Name = "btnBank", .Text = mCommon.TranslateText("Bank"), .Location = New Point(402, 360), .Width = 100, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Right}
         btnClose = New Button With {.Name = "btnClose", .Text = mCommon.TranslateText("Close"), .Location = New Point(508, 360), .Width = 100, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Right}
-        Controls.AddRange(New Control() {dgvShifts, lblBankCash, txtBankCash, btnCountCash, lblCheques, btnCheques, btnBank, btnClose})
+        Controls.AddRange(New Control() {dgvShifts, lblBankCash, txtBankCash, btnCountCash, lblCheques, btnCheques, btnVouchers, btnBank, btnClose})
     End Sub
 
     Private Sub frmBanking_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
@@ -83,9 +87,9 @@ Public Class frmBanking
         frm.Dispose()
     End Sub
 
-    Private Sub btnCheques_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCheques.Click
-        Dim frm As New frmShiftCheque
-        frm.ForBanking = True
+    Private Sub btnCheques_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCheques.Click, btnVouchers.Click
+        Dim frm As frmBase
+        If sender Is btnVouchers Then frm = New frmShiftVoucher With {.ForBanking = True} Else frm = New frmShiftCheque With {.ForBanking = True}
         frm.CalritroOwner = Me
         frm.StartPosition = FormStartPosition.CenterParent
         frm.ShowDialog()
@@ -93,7 +97,7 @@ Public Class frmBanking
         ShowCheques()
     End Sub
 
-    ''' <summary>Banks the counted cash and the ticked cheques of the listed shifts, then lists those still to bank.</summary>
+    ''' <summary>Banks the counted cash and the ticked cheques and vouchers of the listed shifts, then lists those still to bank.</summary>
     Private Sub btnBank_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnBank.Click
         Try
             Common.oWS.UpdateBanking(gdsCurrency, gdsShiftCheque, CDec(Val(txtBankCash.Text)), cSession.LogedInSiteID, cSession.DealerCode)

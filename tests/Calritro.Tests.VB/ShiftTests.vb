@@ -492,8 +492,9 @@ Public Class ShiftTests
     ''' <summary>
     ''' Banking (as the main window's Banking button opens it): the shifts still to bank are listed;
     ''' the cash counted by denomination (frmShiftCash for banking) gives the cash to bank, and the
-    ''' cheques ticked (frmShiftCheque for banking) the cheques to bank. Bank sends them with the site
-    ''' (UpdateBanking): the shifts banked and the cheques ticked are no longer to bank, the others are.
+    ''' cheques ticked (frmShiftCheque for banking) the cheques to bank. Bank sends them and the vouchers
+    ''' (frmShiftVoucher for banking) with the site (UpdateBanking): the shifts banked and the cheques
+    ''' and vouchers ticked are no longer to bank, the others are.
     ''' </summary>
     <Fact>
     Public Sub Banking_BanksTheCashCountedAndTheChequesTicked()
@@ -510,6 +511,10 @@ Public Class ShiftTests
         tblCheque.Rows.Add(8, 11, 20D, "100202", "SO-32", "Bob Jones", DBNull.Value, True, False)
         tblCheque.ExtendedProperties("Methods") = "ChequeToBeBanked"
         tblCheque.ExtendedProperties("DoneBy") = "UpdateBanking:IsBanked"
+        Dim tblVoucher As DataTable = Table(dsServer, "tblShitPaymentVoucherDetail", "ShiftPaymentVoucherDetailID,ShiftID", "Amount", "TrackableName,SaleOrderRef,Customer,Comments", "IsExist")
+        tblVoucher.Rows.Add(9, 11, 25D, "GV-2001", "SO-31", "Ann Smith", DBNull.Value, True)
+        tblVoucher.ExtendedProperties("Methods") = "ChequeToBeBanked"
+        tblVoucher.ExtendedProperties("DoneBy") = "UpdateBanking:IsExist"
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
         Dim iPort As Integer
@@ -523,6 +528,8 @@ Public Class ShiftTests
                                                                  Member(Of Button)(frm, "btnClose").PerformClick()
                                                              ElseIf TypeOf frm Is callarel.frmShiftCheque Then
                                                                  CType(frm, callarel.frmShiftCheque).dsMain.Tables("tblShiftChequeDetail").Select("ChequeNo = '100202'")(0)("IsBanked") = True
+                                                                 Member(Of Button)(frm, "btnClose").PerformClick()
+                                                             ElseIf TypeOf frm Is callarel.frmShiftVoucher Then
                                                                  Member(Of Button)(frm, "btnClose").PerformClick()
                                                              End If
                                                          End Sub)
@@ -540,10 +547,12 @@ Public Class ShiftTests
                 Assert.Equal(62D, CDec(Member(Of TextBox)(frm, "txtBankCash").Text))
                 Assert.Equal("Cheques to bank: 1 (£20.00)", Member(Of Label)(frm, "lblCheques").Text)
 
+                Member(Of Button)(frm, "btnVouchers").PerformClick()
                 Member(Of Button)(frm, "btnBank").PerformClick()
-                Assert.Contains("UpdateBanking dsCurrency=DataSet[tblShiftToBeBanked(1),tblCurrencyDenomination(2)] dsShiftCheque=DataSet[tblShiftChequeDetail(2)] BankCash=62 SiteID=1", oLog.ToString())
+                Assert.Contains("UpdateBanking dsCurrency=DataSet[tblShiftToBeBanked(1),tblCurrencyDenomination(2)] dsShiftCheque=DataSet[tblShiftChequeDetail(2),tblShitPaymentVoucherDetail(1)] BankCash=62 SiteID=1", oLog.ToString())
                 Assert.Equal(0, Member(Of DataGridView)(frm, "dgvShifts").Rows.Count)
                 Assert.Equal("100201", frm.gdsShiftCheque.Tables("tblShiftChequeDetail").Rows.Cast(Of DataRow)().Single()("ChequeNo"))
+                Assert.Equal(0, frm.gdsShiftCheque.Tables("tblShitPaymentVoucherDetail").Rows.Count)
                 Assert.Equal("0", Member(Of TextBox)(frm, "txtBankCash").Text)
                 Assert.Empty(lstMessages)
                 frm.Close()
