@@ -100,7 +100,7 @@ Public Class frmBanking
     ''' <summary>Banks the counted cash and the ticked cheques and vouchers of the listed shifts, then lists those still to bank.</summary>
     Private Sub btnBank_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnBank.Click
         Try
-            Common.oWS.UpdateBanking(gdsCurrency, gdsShiftCheque, CDec(Val(txtBankCash.Text)), cSession.LogedInSiteID, cSession.DealerCode)
+            Common.oWS.UpdateBanking(gdsCurrency, gdsShiftCheque, CDec(txtBankCash.Text), cSession.LogedInSiteID, cSession.DealerCode)
             txtBankCash.Text = "0"
             frmBanking_Load(Me, EventArgs.Empty)
         Catch ex As Exception
