@@ -22,17 +22,15 @@ Partial Public Class frmConnectionImportMap
 
                 Application.DoEvents()
                 Me.sXlsFilepath = fdlg.FileName
-                ' Takes the text after the last backslash. "C:\data\calls.csv" gives "calls.csv".
-                ' With no backslash, Mid gets a length of -1 and throws, which the Catch below
-                ' reports.
-                txtFileName.Text = StrReverse(Mid(StrReverse(fdlg.FileName), 1, InStr(StrReverse(fdlg.FileName), "\", CompareMethod.Text) - 1))
+                ' The file's name without its folder: "C:\data\calls.csv" gives "calls.csv".
+                txtFileName.Text = IO.Path.GetFileName(fdlg.FileName)
                 Me.sXlsFileName = txtFileName.Text.Trim()
 
                 Application.DoEvents()
 
-                ' Takes the text after the last dot, so "calls.CSV" gives "CSV". The comparison
-                ' lowercases it. A name with no dot throws the same way as the path split.
-                Dim strExtension As String = StrReverse(Mid(StrReverse(Me.sXlsFileName), 1, InStr(StrReverse(Me.sXlsFileName), ".", CompareMethod.Text) - 1))
+                ' The text after the last dot, so "calls.CSV" gives "CSV". The comparison
+                ' lowercases it.
+                Dim strExtension As String = IO.Path.GetExtension(Me.sXlsFileName).TrimStart("."c)
                 cmbWorkSheet.Text = ""
                 cmbWorkSheet.Items.Clear()
                 If strExtension.ToLower = "csv" Or strExtension.ToLower = "ora" Then
