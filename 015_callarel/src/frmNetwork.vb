@@ -205,6 +205,8 @@ Public Class frmNetwork
     End Sub
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Try
+            dgvNetwork.EndEdit()
+            If dgvNetwork.DataSource IsNot Nothing Then Me.BindingContext(dgvNetwork.DataSource).EndCurrentEdit()
             Dim drv As DataGridViewRow
             For Each drv In dgvNetwork.Rows
                 ' A Nothing value passes, as on the empty new-row line. DBNull or an empty string

@@ -841,10 +841,10 @@ namespace CalritroServices
                 // (in a load of one record for its form also where that table does not come by its name: a customer's saved tblContactCommunication, for CustomerAllDataLoad)
                 bool load = System.Text.RegularExpressions.Regex.IsMatch(methodName, "(LoadData[A-Za-z]*|AllDataLoad)$");
                 DataTable savedPlain = answer.Tables.Contains(plain) ? answer.Tables[plain] : load && savedTables.Contains(plain) ? heldData.Tables[plain] : null;
-                // In such a load, a row of the list that a client's save sent to its table held before takes the values saved there, in its place
+                // In such a load, or a list whose Lists names that table (tblNetwork4: a network edited), a row of the list that a client's save sent to its table held before takes the values saved there, in its place
                 // (a customer's edited address, which tblAddress holds beside other areas' addresses; the columns it does not hold stay the list's).
                 DataTable held = heldData.Tables[plain];
-                if (load && held != null && !savedTables.Contains(plain) && sentRecords.ContainsKey(plain) && Key(held) != null && table.Columns.Contains(Key(held).ColumnName))
+                if ((load || Equals(table.ExtendedProperties["Lists"], plain)) && held != null && !savedTables.Contains(plain) && sentRecords.ContainsKey(plain) && Key(held) != null && table.Columns.Contains(Key(held).ColumnName))
                     foreach (DataRow row in table.Rows)
                     {
                         DataRow record = held.Rows.Cast<DataRow>().LastOrDefault(other => Convert.ToString(other[Key(held)]) == Convert.ToString(row[Key(held).ColumnName]) && sentRecords[plain].Contains(Convert.ToString(other[Key(held)])));
