@@ -30,7 +30,7 @@ Partial Public Class frmSaleConectionWizardNEW
 
     Private strTarieffSupplierProductCode As String
     Private strIMEI As String = ""
-    Private strSerialNo As String
+    Private strSerialNo As String = ""
     Private strPINNo As String
 
     Friend WithEvents chkOverrideHTRestrictions As System.Windows.Forms.CheckBox

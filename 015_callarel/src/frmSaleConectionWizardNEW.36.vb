@@ -511,7 +511,8 @@ Partial Public Class frmSaleConectionWizardNEW
     Private Sub cmbTariffSearch_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 
         Try
-            ' The process ID is copied from the current connection each time the tariff changes.
+            ' The process ID is copied from the current connection each time the tariff changes, and
+            ' again once ProductIDs has added the tariff and set the process from it.
             intTariffEbusinessProcessID = intEBusinessProcessID
 
             ' Porting fields are switched only for processes 11 and 13: disabled on an upgrade,

@@ -475,6 +475,7 @@ Partial Public Class frmSaleConectionWizardNEW
                     End If
 
                     cmbTariffSearch.Tag = oProduct
+                    cmbTariffSearch_SelectedIndexChanged(cmbTariffSearch, EventArgs.Empty)
 
                     ' A handset already chosen is priced again for this tariff.
                     If Not bIsLoadingConnection AndAlso cmbPhoneSearch.Tag IsNot Nothing Then
