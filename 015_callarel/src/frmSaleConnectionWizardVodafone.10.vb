@@ -250,6 +250,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                 ' Decimal.Round rounds a midpoint to the even digit, so 12.345 shows as 12.34.
                 sItemName = dr1("Name") & " " & Calritro.View.Common.cSession.CurrencySymbol & Decimal.Round(iPrice, 2)
                 Dim cli As New cListItems(sItemName, dr1("ProductID"))
+                cli.ItemData = AddProduct(dr1("ProductID"), iServiceProviderID)
                 Me.chkTariffOptions.Items.Add(cli)
             Next
             drs = Me.dtProduct.Select("bHasSupplier=1 and ProductTypeID=6 AND (" & sCriteria & ")")
@@ -258,6 +259,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                 iPrice = Me.dtProduct.Select("ProductID=" & dr1("ProductID"))(0)("RetailPrice")
                 sItemName = dr1("Name") & " " & Calritro.View.Common.cSession.CurrencySymbol & Decimal.Round(iPrice, 2)
                 Dim cli As New cListItems(sItemName, dr1("ProductID"))
+                cli.ItemData = AddProduct(dr1("ProductID"), iServiceProviderID)
                 Me.chkServices.Items.Add(cli)
             Next
             drs = Me.dtProduct.Select("bHasSupplier=1 and ProductTypeID=11 AND (" & sCriteria & ")")
