@@ -115,8 +115,11 @@ Public Class ConnectionJobsTests
     End Sub
 
     <Fact>
-    Public Sub TheVodafoneWizardTakesAConnectionWithoutInsuranceWhereItsDefinitionOffersNone()
+    Public Sub TheVodafoneWizardCountsATickedOptionAndTakesNoInsuranceWhereItsDefinitionOffersNone()
         Dim dsServer As DataSet = ShippedData()
+        ' Signed in on the stand-in, which prices the definition's option and service as they are listed.
+        Dim sDataFile As String = Nothing
+        ChannelSaleTests.SignedIn(ChannelSaleTests.StartServer(Nothing, New StringWriter, sDataFile), 1, 0D)
         cSession.dsCache = New DataSet
         For Each sTable As String In {"tblProduct", "tblProductClass", "tblConnectionDefinition", "tblConnectionDefinitionComponent", "tblConnectionDefinitionComponentProductClass"}
             cSession.dsCache.Merge(dsServer.Tables(sTable))
@@ -124,16 +127,20 @@ Public Class ConnectionJobsTests
         Dim lstMessages As New List(Of String)
         Dim oTimer As Timer = AnswerMessages(lstMessages)
         Try
-            Using frm As New callarel.frmSaleConnectionWizardVodafone(New DataTable("tblConnection"), New DataTable, New DataTable, New DataTable, New DataTable, New DataTable, 0, 0)
+            Using frm As New callarel.frmSaleConnectionWizardVodafone(New DataTable("tblConnection"), dsServer.Tables("tblConnectionComponent").Clone(), New DataTable, New DataTable, New DataTable, New DataTable, 0, 0)
                 frm.NetworkID = 1
                 ' Definition 1's services and insurance, as the wizard lists them once its definition is known.
                 CType(Member(GetType(callarel.frmSaleConnectionWizardVodafone), "ListServiceItem"), Reflection.MethodInfo).Invoke(frm, New Object() {1})
                 Assert.True(CBool(CType(Member(GetType(callarel.frmSaleConnectionWizardVodafone), "ValidateInsurance"), Reflection.MethodInfo).Invoke(frm, Nothing)))
+                ' Its tariff option (Extra 5GB data) ticked counts once as a tariff option (product type 4) in the definition's check.
+                CType(frm.Controls.Find("chkTariffOptions", True)(0), CheckedListBox).SetItemChecked(0, True)
+                Assert.Equal(1, CInt(CType(Member(GetType(callarel.frmSaleConnectionWizardVodafone), "IsProductInConnection"), Reflection.MethodInfo).Invoke(frm, New Object() {4})))
                 Assert.Empty(lstMessages)
             End Using
         Finally
             oTimer.Dispose()
             cSession.dsCache = Nothing
+            ChannelSaleTests.SignedOut(sDataFile)
         End Try
     End Sub
 
