@@ -176,9 +176,10 @@ Public Class AdminTests
                 Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvNetwork")
                 Assert.Equal({"Vodafone", "O2"}, dgv.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("Name").Value)).ToArray())
 
-                Dim drv As DataRowView = CType(dgv.Rows(1).DataBoundItem, DataRowView)
-                drv("Description") = "Telefonica"
-                drv.EndEdit()
+                ' Typed into the cell, which is still in edit when Save is pressed.
+                dgv.CurrentCell = dgv.Rows(1).Cells("Description")
+                dgv.BeginEdit(True)
+                dgv.EditingControl.Text = "Telefonica"
                 Member(Of Button)(frm, "btnSave").PerformClick()
                 Application.DoEvents()
 
