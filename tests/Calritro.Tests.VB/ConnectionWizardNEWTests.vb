@@ -64,7 +64,7 @@ Public Class ConnectionWizardNEWTests
             Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID", , , "bIsOverride")
             cSession.dsCache = New DataSet
             Table(cSession.dsCache, "tblProduct", "ProductID,ProductTypeID,ProductClassID,EBusinessProcessID,PaymentTermID,HandsetOption,NetworkID,ConnectionTypeID", "DealerPrice,RetailPrice,CostPrice,CashBack,TaxRate", "ProductCode,Name,Make,Model,Networksupplierproductcode", "bHasSupplier,bTrackable,bprepay")
-            cSession.dsCache.Tables("tblProduct").Rows.Add(700, 2, 20, 0, 0, 0, 21, 1, 0D, 0D, 0D, 0D, 20D, "T700", "Unlimited 24m", "", "", "", True, False, False)
+            cSession.dsCache.Tables("tblProduct").Rows.Add(700, 2, 20, 11, 0, 0, 21, 1, 0D, 0D, 0D, 0D, 20D, "T700", "Unlimited 24m", "", "", "", True, False, False)
             cSession.dsCache.Tables("tblProduct").Rows.Add(55, 1, 10, 0, 0, 0, 21, 1, 150D, 200D, 150D, 0D, 20D, "H55", "Phone X", "Acme", "X", "", True, True, False)
             Table(cSession.dsCache, "tblProductClass", "ProductClassID,ConnectionDuration,ProductTypeID").Rows.Add(20, 24, 2)
             cSession.dsCache.Tables("tblProductClass").Rows.Add(10, 0, 1)
@@ -107,6 +107,8 @@ Public Class ConnectionWizardNEWTests
                 Assert.Contains("iTariffID=700", sCall)
                 ' The handset at the tariff's handset price 49.99 plus 20% VAT; the plan itself costs nothing up front.
                 Assert.EndsWith("£59.99", frm.Controls.Find("lblDealValue", True)(0).Text)
+                ' The tariff's e-business process (11, a port-in) is the one its port-in checks go by.
+                Assert.Equal(11, CInt(GetType(callarel.frmSaleConectionWizardNEW).GetField("intTariffEbusinessProcessID", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
                 frm.Close()
             End Using
         Finally
