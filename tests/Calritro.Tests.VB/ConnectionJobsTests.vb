@@ -7,7 +7,7 @@ Imports Calritro.View.Common
 ''' The connection jobs' own steps on the stand-in's shipped data: a product of the sale cache
 ''' priced on a channel sale, the connection view search's look for open screens under the tabbed
 ''' main window, the NEW wizard's definition for a network, its connection handed to the sale and a port-in's credit check,
-''' the fulfilment sale's load, a new tariff's product class.
+''' the fulfilment sale's load, a new tariff's product class, a deal's contract handset.
 ''' </summary>
 <Collection("Sign-in settings")>
 Public Class ConnectionJobsTests
@@ -140,6 +140,42 @@ Public Class ConnectionJobsTests
         Finally
             oTimer.Dispose()
             cSession.dsCache = Nothing
+            ChannelSaleTests.SignedOut(sDataFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ADealTakesTheContractHandsetAtItsSellingPrice()
+        Dim dsServer As DataSet = ShippedData()
+        Dim sDataFile As String = Nothing
+        ChannelSaleTests.SignedIn(ChannelSaleTests.StartServer(Nothing, New StringWriter, sDataFile), 1, 0D)
+        cSession.dsCache = New DataSet
+        For Each sTable As String In {"tblProduct", "tblProductClass", "tblConnectionDefinition"}
+            cSession.dsCache.Merge(dsServer.Tables(sTable))
+        Next
+        cSession.dsSaleEmptyCache = New DataSet
+        cSession.dsSaleEmptyCache.Merge(dsServer.Tables("tblConnection").Clone())
+        cSession.dsSaleEmptyCache.Merge(dsServer.Tables("tblConnectionComponent").Clone())
+        cSession.ChannelList = New DataSet
+        cSession.ChannelList.Merge(dsServer.Tables("tblChannel"))
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            ' As the deal screen's New opens it; HS-48 as its product search hands it back.
+            Using frm As New callarel.frmDealsDetails(0)
+                frm.Show()
+                Application.DoEvents()
+                frm.SelectedProductFromProduct = New Integer() {48}
+                Assert.Empty(lstMessages)
+                Dim dtItems As DataTable = CType(CType(Member(GetType(callarel.frmDealsDetails), "mdtSelectProduct"), Reflection.FieldInfo).GetValue(frm), DataTable)
+                Assert.Equal(200D, CDec(dtItems.Rows(0)("Price")))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.dsCache = Nothing
+            cSession.dsSaleEmptyCache = Nothing
+            cSession.ChannelList = Nothing
             ChannelSaleTests.SignedOut(sDataFile)
         End Try
     End Sub
