@@ -839,7 +839,13 @@ Public Class ConnectionsTests
         Dim lstMessages As New List(Of String)
         Dim oTimer As Timer = AnswerMessages(lstMessages)
         Dim oList As Timer = WhenOpen("frmConnectionImportNew", Sub(frmList) frmList.Close())
-        Dim sFile As String = Path.GetTempFileName()
+        Dim sFile As String = Path.GetTempFileName() & ".csv"
+        ' The file chosen in the file search's dialog, its name typed and Open pressed.
+        Dim oDialog As Timer = WhenOpen("DialogForm", Sub(frmDialog)
+                                                          Descendants(frmDialog).OfType(Of ComboBox).Last(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = sFile
+                                                          Dim btnOpen As Button = Descendants(frmDialog).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open")
+                                                          frmDialog.BeginInvoke(New MethodInvoker(AddressOf btnOpen.PerformClick))
+                                                      End Sub)
         File.WriteAllText(sFile, "Phone Number,Tariff,Connection Date" & vbLf & "07700900200,TAR24,01/12/2026" & vbLf & "07700900201,TAR24,02/12/2026" & vbLf)
         Try
             SignedIn(iPort)
@@ -851,8 +857,8 @@ Public Class ConnectionsTests
             Using frm As New callarel.frmConnectionImportMap
                 frm.Show()
                 Application.DoEvents()
-                frm.sXlsFilepath = sFile
-                GetType(callarel.frmConnectionImportMap).GetMethod("ReadTextFile", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, Nothing)
+                Control(Of Button)(frm, "btnFileSearch").PerformClick()
+                Application.DoEvents()
                 ' As the file search leaves the grid after reading the file.
                 Control(Of DataGridView)(frm, "dgvMapData").AllowUserToAddRows = False
                 Control(Of ComboBox)(frm, "cmbConfiguration").SelectedValue = 1
@@ -862,6 +868,7 @@ Public Class ConnectionsTests
             Assert.Contains("ThreeConnectionFileInsert ds=DataSet[tblImportData(2)]", oLog.ToString())
             Assert.Empty(lstMessages)
         Finally
+            oDialog.Dispose()
             oList.Dispose()
             oTimer.Dispose()
             cSession.dsCache = Nothing
