@@ -549,6 +549,23 @@ namespace CalritroServices
                 // A sent E of no ObjectID yet (a new quick link, in no Add state) is a new record too: it takes the next number.
                 PropertyInfo objectID = itemType.GetProperty("ObjectID");
                 if (objectID != null && objectID.PropertyType == typeof(int) && (int)objectID.GetValue(item) == 0) objectID.SetValue(item, ++last);
+                // A new object at the path a held table's Of names (tblInvoice's SaleOrder.SaleInvoiceID: a repair order's checkout's sale) raises, as the
+                // server does, that table's record and its lines in tbl...Detail (the sale's SaleOrderDetails), numbered as a client's new rows are; its ID stands at that path.
+                foreach (DataTable raises in heldData.Tables.Cast<DataTable>().Where(held => ((held.ExtendedProperties["Of"] as string) ?? "").Split('.').Length == 2 && Key(held) != null).ToList())
+                {
+                    string[] of = ((string)raises.ExtendedProperties["Of"]).Split('.');
+                    object owner = itemType.GetProperty(of[0])?.GetValue(item);
+                    PropertyInfo raisedID = owner?.GetType().GetProperty(of[1]);
+                    if (raisedID == null || Convert.ToInt32(raisedID.GetValue(owner)) > 0 || !new[] { "Add", "Added", "Insert", "New" }.Contains(owner.GetType().GetProperty("ObjectState")?.GetValue(owner)?.ToString())) continue;
+                    var rows = new DataSet();
+                    Raise(rows, raises, owner);
+                    PropertyInfo lines = owner.GetType().GetProperty(owner.GetType().Name + "Details");
+                    if (lines != null && heldData.Tables.Contains(raises.TableName + "Detail"))
+                        foreach (object line in (lines.GetValue(owner) as Array) ?? new object[0]) Raise(rows, heldData.Tables[raises.TableName + "Detail"], line);
+                    var raised = new Dictionary<string, object>();
+                    MergeIntoHeld(rows, raised, new Dictionary<string, Dictionary<string, int>>());
+                    if (raised.ContainsKey(Key(raises).ColumnName)) raisedID.SetValue(owner, Convert.ChangeType(raised[Key(raises).ColumnName], raisedID.PropertyType));
+                }
                 flat.Clear();
                 Flatten(item, "", flat);
                 if (!heldData.Tables.Contains(table.TableName)) heldData.Tables.Add(table);
@@ -590,6 +607,27 @@ namespace CalritroServices
             list.SetValue(answer, answered);
             answerType.GetProperty("ActualRecordsCount")?.SetValue(answer, found.Count);
             return answer;
+        }
+
+        /// <summary>Adds to rows a new row of the held table for a sent object, its ID empty: each column the object's value of its name, else
+        /// of that name under one of its objects (Product.ProductCode), else, for an XID, X's ObjectID or ID (Customer.ObjectID, Currency.ID)
+        /// or, X its type, its own ObjectID; values left at their defaults (0, "") give none.</summary>
+        private static void Raise(DataSet rows, DataTable held, object sent)
+        {
+            var flat = new Dictionary<string, object>();
+            Flatten(sent, "", flat);
+            foreach (var pair in flat.Where(pair => pair.Value.GetType().IsValueType && pair.Value.Equals(Activator.CreateInstance(pair.Value.GetType())) || "".Equals(pair.Value)).ToList()) flat.Remove(pair.Key);
+            if (!rows.Tables.Contains(held.TableName)) rows.Tables.Add(held.Clone());
+            DataTable table = rows.Tables[held.TableName];
+            DataRow row = table.NewRow();
+            foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => column != Key(table) && column.Expression == ""))
+            {
+                string name = column.ColumnName, subject = name.EndsWith("ID") ? name.Substring(0, name.Length - 2) : "?";
+                string path = new[] { name, subject + ".ObjectID", subject + ".ID", subject == sent.GetType().Name ? "ObjectID" : "" }.FirstOrDefault(flat.ContainsKey)
+                              ?? flat.Keys.FirstOrDefault(key => key.Split('.').Length == 2 && key.EndsWith("." + name) && !(sent.GetType().GetProperty(key.Split('.')[0])?.PropertyType.IsArray ?? true));
+                if (path != null) row[column] = Convert.ChangeType(flat[path] is Enum ? flat[path].ToString() : flat[path], column.DataType);
+            }
+            table.Rows.Add(row);
         }
 
         /// <summary>A value held in one column; bytes (a stored file) too.</summary>

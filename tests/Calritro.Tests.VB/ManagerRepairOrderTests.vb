@@ -59,7 +59,7 @@ Partial Public Class MainTests
     ''' <summary>
     ''' Repair in progress: the ticked item's repair order RO101 opens in callarel's repair order; a
     ''' screen repair charge is added from the repair charge search and the order is checked out with
-    ''' its cash payment taken in the payment screen.
+    ''' its cash payment taken in the payment screen, and the invoice it raised is printed.
     ''' </summary>
     <Fact>
     Public Sub RepairInProgress_TheOpenedOrderTakesAChargeAndItsPayment()
@@ -89,6 +89,8 @@ Partial Public Class MainTests
         Dim sCheckout As String = sLog.Substring(sLog.IndexOf("RepairOrderCheckout "))
         Assert.Matches("RepairOrderCharges\.1\.Product\.ObjectID=41 ", sCheckout)
         Assert.Contains(" SaleOrder.Payments.Amount=48.00 ", sCheckout)
+        ' The invoice the checkout's sale raised is printed.
+        Assert.Matches("InvoicePrinting iInvoiceID=[1-9]", sCheckout)
         Assert.Contains("Checkout Successfully Completed", lstMessages)
     End Sub
 
