@@ -114,8 +114,8 @@ Public Class ImportFileFormTests
                 Assert.False(oForm.ImportFile())
                 System.Windows.Forms.Application.DoEvents()
 
-                ' The stand-in holds no stored template: the user is told, and the file is still read.
-                Assert.Contains("Template not found! Please contact calritro support", lstShown)
+                ' The shipped data holds the product template, so the file is read against it.
+                Assert.DoesNotContain("Template not found! Please contact calritro support", lstShown)
                 Dim sErrors As String = CType(oForm.Controls.Find("txtValidationErrors", True)(0), TextBox).Text
                 Assert.Contains("Duplications found in Product", sErrors)
                 Assert.Contains("H100", sErrors)
