@@ -248,7 +248,7 @@ namespace CalritroServices
                 else if (method.ReturnType == typeof(byte[]))
                     // Like a sent DataSet, one sent compressed comes back (SaveSelfBillByte's, with the numbers it was given).
                     result = Compress(sentCompressed.Count > 0 && !heldData.Tables.Cast<DataTable>().Any(held => ((held.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(method.Name))
-                        ? WithSaved(sentCompressed[0], saved) : OfRecord(TablesNamedIn(method.Name), method.Name, values));
+                        ? Joined(WithSaved(sentCompressed[0], saved)) : OfRecord(TablesNamedIn(method.Name), method.Name, values));
                 else if (method.ReturnType == typeof(object[]))
                     result = CombinedAnswer(method.Name);
                 else if ((method.ReturnType == typeof(int) || method.ReturnType == typeof(bool)) && heldRows > 0 && HeldValue(valueName, method.ReturnType) == null)
@@ -943,8 +943,13 @@ namespace CalritroServices
                 if (relation.Length == 3 && answer.Tables.Contains(relation[1]))
                     answer.Relations.Add(relation[0], answer.Tables[relation[1]].Columns[relation[2]], child.Columns[relation[2]], false);
             }
-            // A column whose Path joins a held table (SenderID:tblEmployee.FullName, a message's sender; LeadID:tblLeadContact.DisplayName,
-            // a listed lead's name) answers, where empty, that column of the table's row holding the row's value in its column of that name, else its key.
+            return Joined(answer);
+        }
+
+        /// <summary>A column whose Path joins a held table (SenderID:tblEmployee.FullName, a message's sender; LeadID:tblLeadContact.DisplayName,
+        /// a listed lead's name) answers, where empty, that column of the table's row holding the row's value in its column of that name, else its key.</summary>
+        private DataSet Joined(DataSet answer)
+        {
             foreach (DataTable table in answer.Tables)
                 foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => column.Expression == ""))
                 {

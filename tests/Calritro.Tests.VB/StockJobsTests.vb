@@ -155,7 +155,8 @@ Public Class StockJobsTests
                           End Try
                           Assert.Contains("GRNSaveByte", oLog.ToString())
                           Assert.Contains("GRN successfully updated.", lstMessages)
-                          Assert.DoesNotContain(lstMessages, Function(s) s.Contains("does not belong") OrElse s.Contains("Object reference"))
+                          ' The screen reloads from the save's answer with no error box.
+                          Assert.DoesNotContain(lstMessages, Function(s) s.Contains("does not belong") OrElse s.Contains("Object reference") OrElse s.Contains("DBNull"))
                       End Sub)
     End Sub
 
