@@ -1156,8 +1156,9 @@ namespace CalritroServices
                     table.Rows.Clear();
             // A text or another argument of no ID that a table's Of property names (tblTrackableNumber1's TrackableNo: TrackableNumberListForNo's;
             // after a colon a column held only to pick them, which the answer leaves out, tblProductSearch3's iShowTariff:ShowTariff: the
-            // connection product search's tariffs for 1, its handsets for 0) answers its rows of that value.
-            foreach (var pair in values.Where(pair => pair.Value is string || !pair.Key.Name.EndsWith("ID")))
+            // connection product search's tariffs for 1, its handsets for 0) answers its rows of that value; an empty text, a search's field left
+            // blank, picks none out (tblCustomerSearch's VATNumber: the dealer's check of its VAT number finds the dealers holding it).
+            foreach (var pair in values.Where(pair => pair.Value is string ? (string)pair.Value != "" : !pair.Key.Name.EndsWith("ID")))
                 foreach (DataTable table in answer.Tables)
                     foreach (string[] named in ((table.ExtendedProperties["Of"] as string) ?? "").Split(',').Select(named => named.Split(':')).Where(named => named[0] == pair.Key.Name).ToList())
                     {
