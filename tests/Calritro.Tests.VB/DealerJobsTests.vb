@@ -59,6 +59,8 @@ Public Class DealerJobsTests
                               DealersTests.Control(Of TextBox)(frm, "txtPostCode").Text = "LS1 4AB"
                               DealersTests.Control(Of TextBox)(frm, "txtFirstName").Text = "John"
                               DealersTests.Control(Of TextBox)(frm, "txtLastName").Text = "Carter"
+                              ' A VAT number no other dealer holds: saved with no warning.
+                              DealersTests.Control(Of TextBox)(frm, "txtCompanyVatNo").Text = "GB123456789"
                               DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
                               Application.DoEvents()
 
