@@ -172,6 +172,11 @@ Partial Public Class MainTests
                 Assert.True(oButton.Visible, sButton & " is not shown in state " & iState)
                 GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
                 Wait(2)
+                ' A slower machine takes longer to show a screen: wait (up to 30 seconds) until each one shown is let go or its steps are done.
+                Dim dtUntil As Date = Date.Now.AddSeconds(30)
+                While Date.Now < dtUntil AndAlso Application.OpenForms.Cast(Of Form).Any(Function(f) f IsNot frm AndAlso f.Visible AndAlso (Not dicSeen.ContainsKey(f) OrElse dicSeen(f) > -100))
+                    Wait(2)
+                End While
             End If
             tblListed = CType(dgv.DataSource, DataView).ToTable()
             iStatesListed = lvw.Items.Count
