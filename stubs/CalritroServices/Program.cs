@@ -635,6 +635,21 @@ namespace CalritroServices
                 table.AcceptChanges();
                 if (!savedRecords.ContainsKey(table.TableName)) savedRecords[table.TableName] = new HashSet<string>();
                 if (table.Columns.Contains("ObjectID")) savedRecords[table.TableName].Add(Convert.ToString(row["ObjectID"]));
+                // A part sent Modified (a control's ScreenFunction: its order and tick) is saved in the held row of its ObjectID in tblX of its
+                // type or of a type it derives from (tblScreenFunctionBase), in its own values: a d... value (dScreenName) is one the server joins in.
+                foreach (object part in Settable(itemType).Select(property => property.GetValue(item)).Where(part => part != null && !IsSimple(part.GetType()) && !(part is Array)))
+                {
+                    if (part.GetType().GetProperty("ObjectState")?.GetValue(part)?.ToString() != "Modified") continue;
+                    DataTable parts = null;
+                    for (Type type = part.GetType(); type != null && parts == null; type = type.BaseType) parts = heldData.Tables["tbl" + type.Name];
+                    DataRow held = parts == null || !parts.Columns.Contains("ObjectID") ? null
+                        : parts.Rows.Cast<DataRow>().FirstOrDefault(partRow => partRow["ObjectID"].ToString() == part.GetType().GetProperty("ObjectID")?.GetValue(part)?.ToString());
+                    if (held == null) continue;
+                    foreach (PropertyInfo property in Settable(part.GetType()).Where(property => IsSimple(property.PropertyType) && parts.Columns.Contains(property.Name)
+                                                                                              && !(property.Name.Length > 1 && property.Name[0] == 'd' && char.IsUpper(property.Name[1]))))
+                        if (property.GetValue(part) != null) held[property.Name] = property.PropertyType.IsEnum ? property.GetValue(part).ToString() : property.GetValue(part);
+                    parts.AcceptChanges();
+                }
                 found.Add(item);
             }
             else

@@ -726,7 +726,8 @@ Public Class AdminTests
 
     ''' <summary>
     ''' The main window's Screen Configuration, on the shipped data: the channel picked shows its
-    ''' screen's functions, the clicked one moves up, and Save sends them in that order.
+    ''' screen's functions, the clicked one moves up, and Save sends them in that order, which the
+    ''' screen shows again.
     ''' </summary>
     <Fact>
     Public Sub ScreenConfiguration_ShowsTheChannelsScreenFunctionsAndSavesThem()
@@ -758,6 +759,8 @@ Public Class AdminTests
                 Application.DoEvents()
                 Assert.Equal({"Saved Successfully."}, lstMessages.ToArray())
                 Assert.Matches("ScreenFunctionID=2 ScreenFunction.ScreenFunctionSequenceNo=1 [^\n]*\n[^\n]*ScreenFunctionID=1 ScreenFunction.ScreenFunctionSequenceNo=2 ", oLog.ToString())
+                ' The tabs are read again from the server: they show the saved order.
+                Assert.Equal({"Discount", "Payment"}, Control(Of TreeView)(frm, "tvScreenFunctions").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
             End Using
         Finally
             cSession.ReferenceData = oReferenceData
