@@ -369,7 +369,7 @@ Partial Public Class ucCustomerPanel
     End Sub
 
 
-    Private Sub btnCustomerSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCustomerSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCustomerSearch.Click
         RaiseEvent CustomerSearch(Me, e)
     End Sub
     Private Sub btnCustomerEdit2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCustomerEdit2.Click

@@ -8,7 +8,7 @@ Imports Calritro.View.UserControls
 Public Class UserControlsTests
 
     <Fact>
-    Public Sub CustomerPanel_ListsTheMissingSurnameAndPassesTheFieldsGiven()
+    Public Sub CustomerPanel_ListsTheMissingSurnameAndPassesTheFieldsGivenAndItsSearchButtonAsksTheWizardToSearch()
         ' No company is signed in (another test may have left one), so the panel loads no defaults.
         Calritro.View.Common.cSession.CompanyData = Nothing
         Using oForm As New Form, oPanel As New ucCustomerPanel
@@ -27,6 +27,12 @@ Public Class UserControlsTests
             ' A field that is not mandatory passes however empty it is.
             Assert.True(oPanel.ValidateMandetoryField(eCustomerFieldID.Email, False, False, sMissing))
             Assert.Equal("Please enter customer surname." & vbCrLf, sMissing)
+
+            ' Its Customer Search button raises the search the wizards handle (frmSaleConnectionWizardMVNO, EE).
+            Dim bSearched As Boolean = False
+            AddHandler oPanel.CustomerSearch, Sub(sender As Object, e As EventArgs) bSearched = True
+            oPanel.btnCustomerSearch.PerformClick()
+            Assert.True(bSearched)
             oForm.Close()
         End Using
     End Sub
