@@ -800,19 +800,24 @@ namespace CalritroServices
                 {
                     DataColumn key = Key(table);
                     if (key != null && key.DataType == typeof(int))
+                    {
                         foreach (DataRow row in table.Select("", "", DataViewRowState.Added).Where(row => row.IsNull(key) || (int)row[key] <= 0))
                         {
                             string former = row.IsNull(key) ? "0" : Convert.ToString(row[key]);
                             row[key] = Math.Max(MaxID(heldData.Tables[table.TableName], key.ColumnName), MaxID(table, key.ColumnName)) + 1;
                             if (!savedRecords.ContainsKey(table.TableName)) savedRecords[table.TableName] = new HashSet<string>();
                             savedRecords[table.TableName].Add(Convert.ToString(row[key]));
-                            // and, where its reference is empty (a sale order's SaleOrderRef), the reference of that number
-                            string reference = key.ColumnName.EndsWith("ID") ? key.ColumnName.Substring(0, key.ColumnName.Length - 2) + "Ref" : "";
-                            if (table.Columns.Contains(reference) && table.Columns[reference].DataType == typeof(string) && string.IsNullOrEmpty(row[reference] as string))
-                                row[reference] = Convert.ToString(row[key]);
                             if (!numbered.ContainsKey(key.ColumnName)) numbered[key.ColumnName] = new Dictionary<string, int>();
                             if (!numbered[key.ColumnName].ContainsKey(former)) numbered[key.ColumnName][former] = (int)row[key];
                         }
+                        // and, where a new row's reference is empty (a sale order's SaleOrderRef, or a column whose Path names the key: a generated
+                        // purchase order's Reference, sent under the client's own number), the reference of its number
+                        DataColumn reference = table.Columns.Cast<DataColumn>().FirstOrDefault(column => column.ColumnName == key.ColumnName.Substring(0, key.ColumnName.Length - 2) + "Ref"
+                                                                                                         || Equals(heldData.Tables[table.TableName]?.Columns[column.ColumnName]?.ExtendedProperties["Path"], key.ColumnName));
+                        if (reference?.DataType == typeof(string))
+                            foreach (DataRow row in table.Select("", "", DataViewRowState.Added).Where(row => string.IsNullOrEmpty(row[reference] as string)))
+                                row[reference] = Convert.ToString(row[key]);
+                    }
                 }
                 // (and, as a database's default gives it, its empty CreatedDate the time it is saved: a call in the call history)
                 foreach (DataTable table in data.Tables.Cast<DataTable>().Where(table => table.Columns["CreatedDate"]?.DataType == typeof(DateTime) && !table.Columns["CreatedDate"].ReadOnly))

@@ -41,7 +41,8 @@ Public Class PurchasingJobsTests
                                          oSummary.Dispose()
                                          Assert.Contains("GlobalPurchaseOrderScanItemDetailList ProductBarCode=PHX1", oLog.ToString())
                                          Assert.Contains("GlobalPurchaseOrderpdate dsGlobalPo=DataSet[PurchaseOrder(1),PurchaseOrderDetail(2),", oLog.ToString())
-                                         ' The order's supplier in the summary.
+                                         ' The order's reference (its number) and its supplier in the summary.
+                                         Assert.Contains("Generated: 1 for Site: ", sSummary)
                                          Assert.Contains("Supplier: Main supplier", sSummary)
                                          ' The approval asked for the order over the limit, and no error box.
                                          Assert.Equal({"One or more purchase order(s) over limit, Do you want to approve ?"}, lstMessages.ToArray())
