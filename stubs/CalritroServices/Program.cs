@@ -1064,7 +1064,7 @@ namespace CalritroServices
         }
 
         /// <summary>A column whose Path joins a held table (SenderID:tblEmployee.FullName, a message's sender; LeadID:tblLeadContact.DisplayName,
-        /// a listed lead's name) answers, where empty, that column of the table's row holding the row's value in its column of that name, else its key.</summary>
+        /// a listed lead's name) answers, where empty or at its default (a despatch line's received 0), that column of the table's row holding the row's value in its column of that name, else its key.</summary>
         private DataSet Joined(DataSet answer)
         {
             foreach (DataTable table in answer.Tables)
@@ -1075,7 +1075,7 @@ namespace CalritroServices
                     DataTable joined = heldData.Tables[join[1]];
                     DataColumn by = joined.Columns[join[0]] ?? Key(joined);
                     if (by == null || !joined.Columns.Contains(join[2])) continue;
-                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => row.RowState != DataRowState.Deleted && Convert.ToString(row[column]) == "" && !row.IsNull(join[0])))
+                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => row.RowState != DataRowState.Deleted && (Convert.ToString(row[column]) == "" || Equals(row[column], column.DefaultValue)) && !row.IsNull(join[0])))
                     {
                         DataRow record = joined.Rows.Cast<DataRow>().LastOrDefault(other => other.RowState != DataRowState.Deleted && Convert.ToString(other[by]) == Convert.ToString(row[join[0]]));
                         if (record == null || record.IsNull(join[2])) continue;

@@ -74,20 +74,23 @@ Public Class PurchasingJobsTests
                                          Using frmInternal As Form = Application.OpenForms.Cast(Of Form).Single(Function(f) f.GetType().Name = "frmGRNInternal")
                                              Dim dgv As DataGridView = Member(Of DataGridView)(frmInternal, "dgvDetails")
                                              Assert.Equal("CHG1", CStr(dgv.Rows(0).Cells("ProductCode").Value))
-                                             ' One received by Qty+, the rest typed in.
-                                             Member(Of Button)(frmInternal, "btnIncreaseQty").PerformClick()
-                                             Assert.Equal(1, CInt(CType(dgv.Rows(0).DataBoundItem, DataRowView).Row("QTYReceived")))
-                                             CType(dgv.Rows(0).DataBoundItem, DataRowView).Row("QTYReceived") = 3
+                                             ' The three despatched received by Qty+.
+                                             For iClick As Integer = 1 To 3
+                                                 Member(Of Button)(frmInternal, "btnIncreaseQty").PerformClick()
+                                             Next
+                                             Assert.Equal(3, CInt(CType(dgv.Rows(0).DataBoundItem, DataRowView).Row("QTYReceived")))
                                              Member(Of TextBox)(frmInternal, "txtDeliveryRef").Text = "DSP81"
                                              Member(Of Button)(frmInternal, "btnStatusFinalise").PerformClick()
                                              Application.DoEvents()
+                                             ' The lines reloaded after the save show what the GRN received.
+                                             Assert.Equal(3, CInt(CType(dgv.Rows(0).DataBoundItem, DataRowView).Row("QTYReceived")))
                                          End Using
                                          frmReceive.Dispose()
                                          cSession.LogedInSiteName = Nothing
                                          ' The despatch's lines read, then the receipt sent with its header.
                                          Assert.Matches("DespatchProductListforGRN iDespathID=81[\s\S]*InternalGRNSave dsChanges=DataSet\[tblGRN\(1\)\]", oLog.ToString())
-                                         ' The question and the success alone: no error box on the way.
-                                         Assert.Equal(2, lstMessages.Count)
+                                         ' The line fully received, the question and the success alone: no error box on the way.
+                                         Assert.Equal(3, lstMessages.Count)
                                          Assert.Equal("GRN successfully updated.", lstMessages.Last())
                                      End Sub)
     End Sub
