@@ -149,6 +149,8 @@ Public Class StockJobsTests
                                   Member(Of TextBox)(frm, "txtDeliveryRef").Text = "DEL-1"
                                   Member(Of Button)(frm, "btnStatusFinalise").PerformClick()
                                   Application.DoEvents()
+                                  ' The lines reload from the saved GRN: the order's two lines, once each.
+                                  Assert.Equal(2, dgv.Rows.Count)
                               End Using
                           Finally
                               oPick.Dispose()
