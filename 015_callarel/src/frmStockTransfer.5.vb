@@ -171,7 +171,7 @@ Partial Public Class frmStockTransfer
             If STSearch.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Me.StockTransferID = STSearch.StockTransferID
                 MergeData(dsMain, LoadData(Me.StockTransferID))
-                Mode = TMode.View
+                Mode = TMode.Confirm
             End If
             STSearch.Dispose()
         Catch ex As Exception

@@ -16,7 +16,7 @@ Partial Public Class frmStockTransfer
         ''' View is 4, not 3, so Add, Edit and View each hold one bit.
         ''' </summary>
         View = 4
-        ' The modes of the other version's pieces (confirm, modify, check, receive); no piece sets them.
+        ' Confirm shows a transfer opened, read-only; the modes of the other version's pieces (modify, check, receive) no piece sets.
         Confirm = 8
         Modify = 16
         Check = 32

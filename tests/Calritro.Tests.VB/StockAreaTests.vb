@@ -103,50 +103,36 @@ Public Class StockAreaTests
     End Sub
 
     <Fact>
-    Public Sub ProductCategory_NewCategoryIsSavedAndABlankNameRefused()
-        Dim dsServer As New DataSet("Server")
-        Table(dsServer, "tblProductCategory", "ProductCategoryID,DepartmentID,ReplenishingFormulaID", "Active", "Name,Description,AccountCode").Rows.Add(1, 1, 0, True, "Handsets", "Phones", "4000")
-        Table(dsServer, "tblDepartment", "DepartmentID", , "Name").Rows.Add(1, "Mobile")
-        Table(dsServer, "tblReplenishingFormula", "ReplenishingFormulaID", , "Name").Rows.Add(3, "Weekly")
-        Dim oLog As New StringWriter
-        Dim sDataFile As String = Nothing
-        Dim iPort As Integer
-        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
-        Dim lstMessages As New List(Of String)
-        Dim oTimer As Timer = AnswerMessages(lstMessages)
-        Try
-            SignedIn(iPort)
-            ' As frmProductCategorySearch's New button opens it.
-            Using frm As New callarel.frmProductCategory()
-                frm.NewProductCategory = True
-                frm.Show()
-                Application.DoEvents()
-                Member(Of Button)(frm, "btnSave").PerformClick()
-                Application.DoEvents()
-                Assert.Contains("Please enter the category name.", lstMessages)
-                Assert.DoesNotContain("ProductCategorySave", oLog.ToString())
+    Public Sub ProductCategory_NewCategoryIsSavedAndListedWithItsDetailsAndABlankNameRefused()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         ' As frmProductCategorySearch's New button opens it.
+                                         Using frm As New callarel.frmProductCategory()
+                                             frm.NewProductCategory = True
+                                             frm.Show()
+                                             Application.DoEvents()
+                                             Member(Of Button)(frm, "btnSave").PerformClick()
+                                             Application.DoEvents()
+                                             Assert.Contains("Please enter the category name.", lstMessages)
+                                             Assert.DoesNotContain("ProductCategorySave", oLog.ToString())
 
-                Member(Of TextBox)(frm, "txtName").Text = "Accessories"
-                Member(Of TextBox)(frm, "txtAccountCode").Text = "4100"
-                Member(Of ComboBox)(frm, "cmbDepartment").SelectedValue = 1
-                Member(Of ComboBox)(frm, "cmbReplenishingFormula").SelectedValue = 3
-                Member(Of Button)(frm, "btnSave").PerformClick()
-                Application.DoEvents()
-                Assert.Contains("ProductCategorySaveAndReturn dsChanges=DataSet[tblProductCategory(1)]", oLog.ToString())
-                Assert.Equal(DialogResult.OK, frm.DialogResult)
-            End Using
-            Dim drSaved() As DataRow = Common.oWS.ProductCategoryList(0, "D1").Tables("tblProductCategory").Select("Name = 'Accessories'")
-            Assert.Single(drSaved)
-            Assert.Equal(1, CInt(drSaved(0)("DepartmentID")))
-            Assert.Equal(3, CInt(drSaved(0)("ReplenishingFormulaID")))
-            Assert.Equal("4100", CStr(drSaved(0)("AccountCode")))
-        Finally
-            oTimer.Dispose()
-            oServer.Stop()
-            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
-            File.Delete(sDataFile)
-            SignedOut()
-        End Try
+                                             Member(Of TextBox)(frm, "txtName").Text = "Cases and Covers"
+                                             Member(Of TextBox)(frm, "txtDescription").Text = "Phone cases"
+                                             Member(Of TextBox)(frm, "txtAccountCode").Text = "4010"
+                                             Member(Of ComboBox)(frm, "cmbDepartment").SelectedValue = 1
+                                             Member(Of ComboBox)(frm, "cmbReplenishingFormula").SelectedValue = 1
+                                             Member(Of Button)(frm, "btnSave").PerformClick()
+                                             Application.DoEvents()
+                                             Assert.Contains("ProductCategorySaveAndReturn dsChanges=DataSet[tblProductCategory(1)", oLog.ToString())
+                                             Assert.Equal(DialogResult.OK, frm.DialogResult)
+                                         End Using
+                                         ' The search lists it again with its department, description, account code and formula.
+                                         Using frm As New callarel.frmProductCategorySearch()
+                                             frm.Show()
+                                             Application.DoEvents()
+                                             Dim dr As DataRowView = CType(Member(Of DataGridView)(frm, "dgvProductCategory").DataSource, DataView).Cast(Of DataRowView).Single(Function(r) CStr(r("Name")) = "Cases and Covers")
+                                             Assert.Equal("Handsets|Phone cases|4010|Steady sellers|True", String.Join("|", {dr("Department"), dr("Description"), dr("AccountCode"), dr("ReplenishingFormula"), dr("Active")}))
+                                         End Using
+                                     End Sub)
     End Sub
 
     <Fact>

@@ -163,7 +163,7 @@ Public Class StockJobsTests
     End Sub
 
     <Fact>
-    Public Sub StockTransfer_TwoProductsAreSentToTheOtherSite()
+    Public Sub StockTransfer_TwoProductsAreSentToTheOtherSiteAndOpenedAgain()
         OnShippedData(Sub(oLog, lstMessages)
                           ' The items dialog: 2 chargers and a phone.
                           Dim oItems As Timer = WhenOpen("frmStockTransferDetail", Sub(f)
@@ -173,6 +173,15 @@ Public Class StockJobsTests
                                                                                        CType(dgv.Rows(1).DataBoundItem, DataRowView).Row("QuantityOrdered") = 1
                                                                                        Member(Of Button)(f, "btnClose").PerformClick()
                                                                                    End Sub)
+                          ' Open's search: the transfer saved is listed and picked.
+                          Dim lstFound As New List(Of String)
+                          Dim oSearch As Timer = WhenOpen("frmStockTransferSearch", Sub(f)
+                                                                                        Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                        Dim dg As DataGrid = Member(Of DataGrid)(f, "dgSTSearch")
+                                                                                        lstFound.AddRange(CType(dg.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CStr(r("Reference") & " " & r("TransferStatus") & " " & r("SendingSite") & " " & r("ReceivingSite"))))
+                                                                                        dg.CurrentRowIndex = 0
+                                                                                        Member(Of Button)(f, "btnSelect").PerformClick()
+                                                                                    End Sub)
                           Try
                               ' As the main window's Stock Transfer button opens it (frmMain.16).
                               Using frm As New callarel.frmStockTransfer()
@@ -185,28 +194,46 @@ Public Class StockJobsTests
                                   Member(Of TextBox)(frm, "txtNote").Text = "Weekly top-up"
                                   Member(Of Button)(frm, "btnSave").PerformClick()
                                   Application.DoEvents()
+                                  Member(Of Button)(frm, "btnOpen").PerformClick()
+                                  Application.DoEvents()
+                                  ' Opened as saved, with its two lines.
+                                  Assert.Equal(lstFound.Single().Split(" "c)(0), Member(Of TextBox)(frm, "txtReference").Text)
+                                  Assert.Equal("Weekly top-up", Member(Of TextBox)(frm, "txtNote").Text)
+                                  Assert.Equal("Town Branch", Member(Of ComboBox)(frm, "cmbReceivingSite").Text)
+                                  Assert.Equal(2, Member(Of DataGridView)(frm, "dgSTDetail").Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
                               End Using
                           Finally
                               oItems.Dispose()
+                              oSearch.Dispose()
                           End Try
+                          Assert.EndsWith(" Modified Head Office Town Branch", lstFound.Single())
                           ' The new transfer is saved before its items are picked.
                           Assert.Contains("StockTransferDetailProductSearch StockTransferID=1 SendingSiteID=1 ReceivingSiteID=2", oLog.ToString())
                           Assert.Contains("StockTransferUpdate dsChanges=DataSet[StockTransferDetail(2)", oLog.ToString())
                           ' Shown again after the save with its expiry date, no error.
                           Assert.Equal("Stock Transfer Order successfully updated", lstMessages.Last())
+                          Assert.Contains("StockTransferSelect StockTransferID=1", oLog.ToString())
                           Assert.DoesNotContain(lstMessages, Function(s) s.Contains("DateTime"))
                       End Sub)
     End Sub
 
     <Fact>
-    Public Sub BlindStockTake_AScannedCountIsSavedWithItsSiteAndDepartment()
+    Public Sub BlindStockTake_AScannedCountIsSavedWithItsSiteAndDepartmentAndFoundByOpen()
         OnShippedData(Sub(oLog, lstMessages)
+                          ' Open's search lists the stock takes.
+                          Dim lstFound As New List(Of String)
+                          Dim oSearch As Timer = WhenOpen("frmBlindStockTakeSearch", Sub(f)
+                                                                                         Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                         lstFound.AddRange(Member(Of DataGridView)(f, "dgvDetails").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(CType(r.DataBoundItem, DataRowView)("Decription"))))
+                                                                                         f.Close()
+                                                                                     End Sub)
                           ' As the main window's Blind Stock Take button opens it.
                           Using frm As New callarel.frmBlindStockTake()
                               frm.Show()
                               Application.DoEvents()
                               Member(Of Button)(frm, "btnNew").PerformClick()
                               Member(Of CheckedListBox)(frm, "chkListProductDepartments").SetItemChecked(0, True)
+                              Member(Of TextBox)(frm, "txtDecription").Text = "December blind count"
                               Member(Of Button)(frm, "btnStart").PerformClick()
                               Application.DoEvents()
                               Dim txtScan As TextBox = Member(Of TextBox)(frm, "txtScanItem")
@@ -220,9 +247,12 @@ Public Class StockJobsTests
                               Assert.Equal({"CHG1 2", "CASE1 1", "PHX1 1"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("ProductCode").Value.ToString & " " & r.Cells("ScannedQty").Value.ToString))
                               Member(Of Button)(frm, "btnSave").PerformClick()
                               Application.DoEvents()
+                              Member(Of Button)(frm, "btnOpenSaleorder").PerformClick()
                           End Using
+                          oSearch.Dispose()
                           Assert.Contains("SaveBlindStockTake dsChanges=DataSet[tblStockTake(1),tblStockTakeDepartment(1),tblStockTakeDetail(3)]", oLog.ToString())
                           Assert.Equal({"Successfully saved."}, lstMessages)
+                          Assert.Equal({"Monthly count", "Year end count", "December blind count"}, lstFound)
                       End Sub)
     End Sub
 
@@ -236,8 +266,15 @@ Public Class StockJobsTests
                               Member(Of Button)(frm, "btnSearch").PerformClick()
                               Application.DoEvents()
                               Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvResults")
-                              dgv.Rows(0).Cells("SellingPrice").Value = 12.5D
-                              dgv.Rows(1).Cells("SellingPrice").Value = 159D
+                              ' Typed into each cell as a user does (its edit begins with the product's price rules).
+                              For Each oPrice In {New With {.Row = 0, .Text = "12.5"}, New With {.Row = 1, .Text = "159"}}
+                                  dgv.Focus()
+                                  dgv.CurrentCell = dgv.Rows(oPrice.Row).Cells("SellingPrice")
+                                  dgv.BeginEdit(True)
+                                  dgv.EditingControl.Text = oPrice.Text
+                                  dgv.NotifyCurrentCellDirty(True)
+                                  dgv.EndEdit()
+                              Next
                               Member(Of Button)(frm, "btnSelect").PerformClick()
                               Application.DoEvents()
                               ' Shown again as saved.
@@ -439,7 +476,7 @@ Public Class StockJobsTests
     End Sub
 
     <Fact>
-    Public Sub StockTake_AChangedStockTakeIsSaved()
+    Public Sub StockTake_AChangedAndANewStockTakeAreSavedAndListedAgain()
         OnShippedData(Sub(oLog, lstMessages)
                           ' As the main window's Stock Take button opens it (frmMain.16).
                           Using frm As New callarel.frmStockTake()
@@ -447,9 +484,18 @@ Public Class StockJobsTests
                               Application.DoEvents()
                               Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvList")
                               CType(dgv.Rows(0).DataBoundItem, DataRowView).Row("Decription") = "Monthly count, shop floor"
+                              Dim tbl As DataTable = CType(dgv.DataSource, DataTable)
+                              Dim dr As DataRow = tbl.NewRow()
+                              dr("Decription") = "Branch spot check"
+                              dr("SiteID") = 2
+                              tbl.Rows.Add(dr)
                               Member(Of Button)(frm, "btnSave").PerformClick()
+                              ' The list read again shows both as saved, the new one with its site.
+                              Dim lstListed As List(Of String) = dgv.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("Decription").Value & " " & r.Cells("SiteName").Value)).ToList()
+                              Assert.Contains("Monthly count, shop floor Head Office", lstListed)
+                              Assert.Contains("Branch spot check Town Branch", lstListed)
                           End Using
-                          Assert.Contains("SaveStockTake DsChanges=DataSet[tblStockTake(1)]", oLog.ToString())
+                          Assert.Contains("SaveStockTake DsChanges=DataSet[tblStockTake(2)]", oLog.ToString())
                           Assert.Empty(lstMessages)
                       End Sub)
     End Sub
@@ -466,6 +512,30 @@ Public Class StockJobsTests
                               Member(Of Button)(frm, "btnSave").PerformClick()
                           End Using
                           Assert.Contains("StockDiscrepancySave dsHeader=DataSet[tblStockDiscrepancy(1)]", oLog.ToString())
+                          Assert.Empty(lstMessages)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StockDiscrepancyOverView_TheProductMovementOfADiscrepancyShowsThatProductsMoves()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Dim lstMoves As New List(Of String)
+                          Dim oMovement As Timer = WhenOpen("frmProductMovement", Sub(f)
+                                                                                       lstMoves.AddRange(Member(Of DataGridView)(f, "dgvProductMovement").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Reference").Value)))
+                                                                                       f.Close()
+                                                                                   End Sub)
+                          ' As the main window's Discrepancy Overview button opens it; PHX1's discrepancy picked.
+                          Using frm As New callarel.frmStockDiscrepancyOverView()
+                              frm.Show()
+                              Application.DoEvents()
+                              Member(Of Button)(frm, "btnSearch").PerformClick()
+                              Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvDiscrepancy")
+                              dgv.CurrentCell = dgv.Rows(0).Cells("ProductCode")
+                              Member(Of Button)(frm, "btnProductMovement").PerformClick()
+                          End Using
+                          oMovement.Dispose()
+                          Assert.Contains("StockMovement ProductID=9", oLog.ToString())
+                          Assert.Equal({"GRN92", "DN52"}, lstMoves)
                           Assert.Empty(lstMessages)
                       End Sub)
     End Sub
