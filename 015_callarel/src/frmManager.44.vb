@@ -206,8 +206,8 @@ Partial Public Class frmManager
         Purchase_PendingDelivery
         Sale_DespatchedToAgent
         Sale_ValidateFailedReturn
-        Sale_GradePending
-        Purchase_Reject
+        Sale_GradePending = CustomerService_ProofsReviewPending
+        Purchase_Reject = 91
         Purchase_BackorderReturn
         Purchase_BackorderReceive
         Purchase_BackorderReceiveAuthorization

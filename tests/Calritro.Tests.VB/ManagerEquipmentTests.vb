@@ -27,7 +27,7 @@ Partial Public Class MainTests
     ''' <summary>
     ''' ClickOnManagerState on a state that lists only when its own Search is clicked (22, 52): once the
     ''' state is picked, the user clicks sSearch and, where the list ticks by its Select column, ticks
-    ''' the first row; then sButton is clicked on that row as ClickOnManagerState clicks it.
+    ''' the first row by a click on its Select cell; then sButton is clicked on that row as ClickOnManagerState clicks it.
     ''' </summary>
     Private Shared Function ClickAfterSearchOnManagerState(ByVal iState As Integer, ByVal sSearch As String, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing, Optional ByVal iMoreRights As Integer() = Nothing) As List(Of String)
         Dim bSearched As Boolean = False
@@ -37,8 +37,8 @@ Partial Public Class MainTests
                                     If bSearched OrElse frm Is Nothing OrElse CType(frm.Controls.Find("lvwState", True)(0), ListView).SelectedItems.Count = 0 Then Exit Sub
                                     bSearched = True
                                     GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.Controls.Find(sSearch, True)(0), {EventArgs.Empty})
-                                    Dim dv As DataView = CType(CType(frm.Controls.Find("dgvDetails", True)(0), DataGridView).DataSource, DataView)
-                                    If dv.Table.Columns.Contains("Select") Then dv(0)("Select") = 1
+                                    Dim dgv As DataGridView = CType(frm.Controls.Find("dgvDetails", True)(0), DataGridView)
+                                    If dgv.Columns.Contains("Select") Then GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dgv, {New DataGridViewCellEventArgs(dgv.Columns("Select").Index, 0)})
                                 End Sub
         oTimer.Start()
         Try
