@@ -239,9 +239,25 @@ namespace CalritroServices
                         string flag = ((string)list.ExtendedProperties["DoneBy"] + ":").Split(':')[1], key = list.Columns[0].ColumnName;
                         var done = new HashSet<string>(values.Values.OfType<DataSet>().Concat(sentCompressed).Select(data => data.Tables[list.TableName.TrimEnd("0123456789".ToCharArray())])
                             .Where(table => table != null && table.Columns.Contains(key) && (flag == "" || table.Columns.Contains(flag)))
-                            .SelectMany(table => table.Select(flag == "" ? "" : flag + " = true")).Select(row => Convert.ToString(row[key])));
+                            .SelectMany(table => table.Select(flag == "" ? "" : flag + " = true")).Select(row => Convert.ToString(row[key]))
+                            // (or the row an ID argument of that column's name names: CancelLayaway's SaleOrderID)
+                            .Concat(values.Where(pair => pair.Key.Name == key && pair.Value is int).Select(pair => Convert.ToString(pair.Value))));
                         foreach (DataRow row in list.Select().Where(row => done.Contains(Convert.ToString(row[key]))).ToList()) list.Rows.Remove(row);
                     }
+                    // A held column whose SetBy names the method and two of its arguments (tblSaleByWarehouseStatusDetail1's FulfillmentSupplierOrderStatusID:
+                    // FulfillmentDespatchpendingUpdate:status:strSaleOrderIds), or a value after "=" and one argument (tblReconciliationSearch's
+                    // ReconciliationStatusID: ReconciliationFullyPaid:=3:iConnectionIDs), takes that value in the rows whose ID the last lists ("41,", {31, 32}).
+                    foreach (DataColumn column in heldData.Tables.Cast<DataTable>().SelectMany(table => table.Columns.Cast<DataColumn>()).ToList())
+                        foreach (string[] setBy in ((column.ExtendedProperties["SetBy"] as string) ?? "").Split(',').Select(entry => entry.Split(':')).Where(entry => entry.Length == 3 && entry[0] == method.Name))
+                        {
+                            var named = values.FirstOrDefault(pair => pair.Key.Name == setBy[2]);
+                            object value = setBy[1].StartsWith("=") ? setBy[1].Substring(1) : values.FirstOrDefault(pair => pair.Key.Name == setBy[1]).Value;
+                            DataColumn by = named.Key == null ? null : column.Table.Columns[System.Text.RegularExpressions.Regex.Replace(named.Key.Name, "^[a-z]{1,3}(?=[A-Z])|s$", "")];
+                            if (value == null || by == null) continue;
+                            var ids = new HashSet<string>(named.Value is Array array ? array.Cast<object>().Select(Convert.ToString) : Convert.ToString(named.Value).Split(',').Select(id => id.Trim()));
+                            foreach (DataRow row in column.Table.Rows.Cast<DataRow>().Where(row => ids.Contains(Convert.ToString(row[by])))) row[column] = Convert.ChangeType(value, column.DataType);
+                            column.Table.AcceptChanges();
+                        }
                 }
                 string valueName = method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name;
                 if (method.Name == "EmployeeLoginWithLocking")
@@ -632,6 +648,23 @@ namespace CalritroServices
                     ?? (table.PrimaryKey.Length == 1 && flat.TryGetValue(table.PrimaryKey[0].ColumnName, out object key) ? table.Rows.Find(key) : null) ?? table.Rows.Add();
                 foreach (DataColumn column in table.Columns)
                     row[column] = flat.TryGetValue(column.ColumnName, out object value) ? (value.GetType().IsEnum ? value.ToString() : value) : column.DefaultValue;
+                // As the server's select joins them, a part the record names by its ObjectID (an item's SaleOrder, 501) takes, in the columns its
+                // table has for it that the save left empty, the values the held tblX of its type X holds for that object under the same paths
+                // (tblSaleOrder's OrderReference, TrackableNo ...: RO101's row); and an empty reference whose Path names ObjectID, the record's number.
+                foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => row.IsNull(column) || "".Equals(row[column])))
+                {
+                    if (Equals(column.ExtendedProperties["Path"], "ObjectID") && table.Columns.Contains("ObjectID")) row[column] = Convert.ChangeType(row["ObjectID"], column.DataType);
+                    string[] parts = column.ColumnName.Split('.');
+                    for (int at = parts.Length - 1; at > 0; at--)
+                    {
+                        string part = string.Join(".", parts, 0, at) + ".ObjectID", rest = string.Join(".", parts, at, parts.Length - at);
+                        DataTable held = heldData.Tables["tbl" + parts[at - 1]];
+                        if (held == null || held == table || !held.Columns.Contains("ObjectID") || !held.Columns.Contains(rest) || !table.Columns.Contains(part) || row.IsNull(part)) continue;
+                        DataRow of = held.Rows.Cast<DataRow>().FirstOrDefault(other => Convert.ToString(other["ObjectID"]) == Convert.ToString(row[part]));
+                        if (of != null && !of.IsNull(rest)) row[column] = Convert.ChangeType(of[rest], column.DataType);
+                        break;
+                    }
+                }
                 table.AcceptChanges();
                 if (!savedRecords.ContainsKey(table.TableName)) savedRecords[table.TableName] = new HashSet<string>();
                 if (table.Columns.Contains("ObjectID")) savedRecords[table.TableName].Add(Convert.ToString(row["ObjectID"]));

@@ -53,12 +53,26 @@ Partial Public Class MainTests
         Dim sLog As String = Nothing
         Dim sShown As String = Nothing
         Dim lstMessages As List(Of String) = ClickOnManagerState(53, "btnRetriveLayaway", sLog, Nothing, "", sShown)
-        Assert.Equal("Do you want to retrieve layaway SO41 ?", lstMessages(0))
+        Assert.Equal("Do you want to retrieve layaway SO47 ?", lstMessages(0))
         Assert.DoesNotContain(lstMessages, Function(s) s.Contains("Exception") OrElse s.Contains("Object reference"))
-        Assert.Contains("SaleOrderDataList SaleOrderID=41 ", sLog)
+        Assert.Contains("SaleOrderDataList SaleOrderID=47 ", sLog)
         Assert.Contains("frmSale:", sShown)
-        Assert.Contains("|SO41|", sShown)
-        Assert.Contains("|24.00|", sShown)
+        Assert.Contains("|SO47|", sShown)
+        Assert.Contains("|12.00|", sShown)
+    End Sub
+
+    ''' <summary>
+    ''' Layaways: the list holds the layaway orders alone; the ticked one is cancelled (answered Yes),
+    ''' and it is listed no more.
+    ''' </summary>
+    <Fact>
+    Public Sub Manager_Layaways_CancelCancelsTheLayaway()
+        Dim sLog As String = Nothing
+        Dim tblListed As DataTable = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(53, "btnCancelLayaway", sLog, Nothing, "", Nothing, 0, tblListed)
+        Assert.Equal({"Do you want to cancel layaway SO47 ?"}, lstMessages)
+        Assert.Contains("CancelLayaway SaleOrderID=47 ", sLog)
+        Assert.Equal(0, tblListed.Rows.Count)
     End Sub
 
 End Class

@@ -54,6 +54,20 @@ Partial Public Class MainTests
         Assert.Contains("DeapatchCollectionPendingEmailDataList DespatchID=51 SaleOrderID=41", sLog)
     End Sub
 
+    ''' <summary>
+    ''' Fulfilment despatch pending: the ticked order, not sent, is suspended (answered Yes), and the list
+    ''' shows it suspended, as Mark as not sent reads it.
+    ''' </summary>
+    <Fact>
+    Public Sub FulfilmentDespatchPending_SuspendListsTheOrderSuspended()
+        Dim sLog As String = Nothing
+        Dim tblListed As DataTable = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(40, "btnSuspend", sLog, Nothing, "", Nothing, 0, tblListed)
+        Assert.Equal({"Do you want to suspend selected sale order(s) to be sent to the supplier?"}, lstMessages)
+        Assert.Contains("FulfillmentDespatchpendingUpdate strSaleOrderIds=41, strPoReferences= status=3 ", sLog)
+        Assert.Equal(3, CInt(tblListed.Rows(0)("FulfillmentSupplierOrderStatusID")))
+    End Sub
+
     ''' <summary>Despatch collection pending: collect without e-mail sends the ticked despatch as collected.</summary>
     <Fact>
     Public Sub DespatchCollectionPending_CollectWithoutEmailRecordsTheTickedDespatch()

@@ -126,12 +126,14 @@ Partial Public Class MainTests
 
     ''' <summary>
     ''' Repair in progress: on the screen opened, a new order for Acme's sold handset (found by its serial) is
-    ''' saved, and the screen's Open (F5) finds it by that serial among the server's repair orders and loads it.
+    ''' saved, and the screen's Open (F5) finds it by that serial among the server's repair orders and loads it,
+    ''' its item by the handset's code and serial and the order by the reference the server gave it.
     ''' </summary>
     <Fact>
     Public Sub RepairInProgress_ANewOrderSavedIsOpenedAgain()
         Dim sLog As String = Nothing
         Dim lstForms As New List(Of String)
+        Dim sItem As String = Nothing, sReference As String = Nothing
         Dim KeyDown As Action(Of Form, Keys) = Sub(frm As Form, k As Keys) GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {New KeyEventArgs(k)})
         Dim OnScreen As Action(Of Form) = Sub(frm As Form)
                                               Select Case frm.GetType().Name
@@ -143,6 +145,8 @@ Partial Public Class MainTests
                                                       GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(txtScan, {New KeyEventArgs(Keys.Enter)})
                                                       Press(frm, "btnSave")
                                                       KeyDown(frm, Keys.F5)
+                                                      sItem = frm.Controls.Find("cmbItem", True)(0).Text
+                                                      sReference = frm.Controls.Find("lblRepairOrderReference", True)(0).Text
                                                       frm.Close()
                                                   Case "frmCustomerSearchSimple"
                                                       frm.Controls.Find("txtCompany", True)(0).Text = "Acme"
@@ -165,6 +169,8 @@ Partial Public Class MainTests
         Dim sReopened As String = sLog.Substring(sLog.IndexOf("RepairOrderSave "))
         Assert.Matches("RepairOrderSearch .*TrackableNo=350000000000002", sReopened)
         Assert.Matches("RepairOrderSelect pSelectParam=\{RepairOrderID=(?!101\})\d+\}", sReopened)
+        Assert.Equal("PH-1 - 350000000000002", sItem)
+        Assert.Contains("RepairOrderSelect pSelectParam={RepairOrderID=" & sReference & "}", sReopened)
     End Sub
 
 End Class
