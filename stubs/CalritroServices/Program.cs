@@ -693,7 +693,15 @@ namespace CalritroServices
                 // Where E's table holds a sent object's values under their paths, that object alone picks the rows (the other objects sent with it, a contract's details, do not).
                 var paths = new HashSet<string>(table.Columns.Cast<DataColumn>().Where(column => column.ColumnName.Contains('.')).Select(column => column.ColumnName.Split('.')[0]));
                 if (wanted.Keys.Any(key => paths.Contains(key.Split('.')[0]))) wanted = wanted.Where(pair => paths.Contains(pair.Key.Split('.')[0])).ToDictionary(pair => pair.Key, pair => pair.Value);
-                foreach (DataRow row in table.Rows)
+                // A table whose InEffect names a date column and the record's ID (tblApplicationPriceBookCategory: EffectiveDate:Application.ID) answers
+                // a search by that date with each record's row in effect at it: the latest dated up to it, or of no date.
+                string[] inEffect = ((table.ExtendedProperties["InEffect"] as string) ?? "").Split(':');
+                object asOf = inEffect.Length != 2 ? null : wanted.Where(pair => pair.Key.Split('.').Last() == inEffect[0] && pair.Value is DateTime date && date != default(DateTime)).Select(pair => pair.Value).FirstOrDefault();
+                Func<DataRow, DateTime> dated = held => table.Columns.Contains(inEffect[0]) && !held.IsNull(inEffect[0]) ? Convert.ToDateTime(held[inEffect[0]]) : DateTime.MinValue;
+                IEnumerable<DataRow> candidates = asOf == null ? table.Rows.Cast<DataRow>().ToList() : table.Rows.Cast<DataRow>().Where(held => dated(held) <= (DateTime)asOf)
+                    .GroupBy(held => Convert.ToString(held[inEffect[1]])).Select(rows => rows.OrderBy(dated).Last()).ToList();
+                if (asOf != null) wanted = wanted.Where(pair => pair.Key.Split('.').Last() != inEffect[0]).ToDictionary(pair => pair.Key, pair => pair.Value);
+                foreach (DataRow row in candidates)
                     if (wanted.All(pair =>
                     {
                         string name = pair.Key.Split('.').Last(), text = pair.Value.ToString();
@@ -1073,10 +1081,21 @@ namespace CalritroServices
                     {
                         // (a column named after the record's subject, SiteName, by its plain name, Name, where the record has no such column)
                         string name = path(column) ?? (records.Columns.Contains(column.ColumnName) && !record.IsNull(column.ColumnName) ? column.ColumnName : key != null && column.ColumnName.StartsWith(key.ColumnName.Substring(0, key.ColumnName.Length - 2)) ? column.ColumnName.Substring(key.ColumnName.Length - 2) : "");
-                        string[] join = name.Split(':', '.');
-                        DataTable joined = name.Contains(":") && heldData.Tables.Contains(join[join.Length - 2]) ? heldData.Tables[join[join.Length - 2]] : null;
-                        DataColumn by = joined == null ? null : joined.PrimaryKey.FirstOrDefault() ?? Key(joined);
-                        object value = by == null ? (records.Columns.Contains(part(name, item)) ? record[part(name, item)] : null) : joined.Rows.Cast<DataRow>().Where(held => records.Columns.Contains(part(name.Split(':')[0], item)) && Convert.ToString(held[by]) == Convert.ToString(record[part(name.Split(':')[0], item)])).Select(held => held[join[join.Length - 1]]).FirstOrDefault();
+                        // (joins in turn, AcceleratorID:tblAcceleratorNetwork.NetworkID:tblNetwork.Name, a table of no key by the column of the
+                        // former's name, list the values of all the rows they reach: an accelerator's networks)
+                        string[] hops = name.Split(':');
+                        object value = hops.Length > 1 || !records.Columns.Contains(part(name, item)) ? null : record[part(name, item)];
+                        IEnumerable<object> reached = hops.Length > 1 && records.Columns.Contains(part(hops[0], item)) ? new[] { record[part(hops[0], item)] } : new object[0];
+                        for (int hop = 1; hop < hops.Length; hop++)
+                        {
+                            string[] next = hops[hop].Split('.');
+                            DataTable joined = heldData.Tables[next[0]];
+                            DataColumn by = joined == null ? null : joined.PrimaryKey.FirstOrDefault() ?? Key(joined) ?? joined.Columns[hops[hop - 1].Split('.').Last()];
+                            var keys = new HashSet<string>(reached.Select(Convert.ToString));
+                            reached = by == null || !joined.Columns.Contains(next[1]) ? new object[0]
+                                : joined.Rows.Cast<DataRow>().Where(held => keys.Contains(Convert.ToString(held[by]))).Select(held => held[next[1]]).Distinct().ToList();
+                            value = reached.Count() > 1 ? string.Join(", ", reached) : reached.FirstOrDefault();
+                        }
                         row[column] = value != null && value != DBNull.Value && (column.DataType == typeof(string) || Convert.ToString(value) != "") ? value : column.DataType == typeof(string) ? "" : column.DataType.IsValueType && column.DataType != typeof(DateTime) ? Activator.CreateInstance(column.DataType) : DBNull.Value;
                     }
                     // (numbered in the list, as the server's table numbers the rows it inserts)

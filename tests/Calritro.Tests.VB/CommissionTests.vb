@@ -1827,7 +1827,7 @@ Public Class CommissionTests
 
     ''' <summary>
     ''' On the shipped data: Select All ticks both listed connections of the service provider, and Full
-    ''' Payment pays both on a new statement.
+    ''' Payment pays both on a new statement; the list shows them fully paid.
     ''' </summary>
     <Fact>
     Public Sub CommissionReconciliation_SelectAllThenFullPaymentPaysEveryListedConnection()
@@ -1852,6 +1852,7 @@ Public Class CommissionTests
                 Application.DoEvents()
                 Assert.Contains("ReconciliationFullyPaid iConnectionIDs={=31 .1=32} ", oLog.ToString())
                 Assert.Equal({"Commission Paid for 2 Connection(s)."}, lstMessages.ToArray())
+                Assert.Equal({"Fully paid", "Fully paid"}, Control(Of DataGridView)(frm, "dgConnection").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(CType(r.DataBoundItem, DataRowView)("ReconciliationStatusName"))))
                 frm.Close()
             End Using
         Finally
@@ -1863,8 +1864,9 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
-    ''' On the shipped data: the company target applied evenly is saved, and the screen is rebuilt from
-    ''' the company, site, employee and working day targets TargetSave answers.
+    ''' On the shipped data: the company target applied evenly, and spread to the sites too (answered Yes), is
+    ''' saved, and the screen is rebuilt from the company, site, employee and working day targets TargetSave
+    ''' answers: the site's every month, January too.
     ''' </summary>
     <Fact>
     Public Sub Target_SavesTheAppliedTargetsAndShowsWhatTheServerAnswers()
@@ -1872,7 +1874,7 @@ Public Class CommissionTests
         Dim iPort As Integer
         Dim oServer As CalritroServices.Server = StartShippedServer(oLog, iPort)
         Dim lstMessages As New List(Of String)
-        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.No)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
         Try
             SignedIn(iPort)
             Using frm As New callarel.frmTarget()
@@ -1886,9 +1888,10 @@ Public Class CommissionTests
                 lstMessages.Clear()
                 Control(Of Button)(frm, "btnSave").PerformClick()
                 Application.DoEvents()
-                Assert.Contains("dsSiteTargets=DataSet[tblSiteChannelTarget(12)]", oLog.ToString())
+                Assert.Contains("TargetSave ", oLog.ToString())
                 Assert.Equal({"Successfully saved."}, lstMessages.ToArray())
                 Assert.Equal(1000D, CDec(Control(Of DataGridView)(frm, "dgvCompany").Rows(0).Cells("Jan").Value))
+                Assert.Equal(1000D, CDec(Control(Of DataGridView)(frm, "dgvSite").Rows(0).Cells("Jan").Value))
                 frm.Close()
             End Using
         Finally
@@ -1952,7 +1955,8 @@ Public Class CommissionTests
 
     ''' <summary>
     ''' On the shipped data: a new accelerator needs its name; with a name, one of the server's
-    ''' accelerator types and a network it is saved with that network.
+    ''' accelerator types and a network it is saved with that network, and the accelerator search lists it
+    ''' with them.
     ''' </summary>
     <Fact>
     Public Sub Accelerator_SavesANamedAcceleratorOfATypeForATickedNetwork()
@@ -1978,6 +1982,12 @@ Public Class CommissionTests
                 Control(Of Button)(frm, "btnSave").PerformClick()
                 Application.DoEvents()
                 Assert.Contains("AcceleratorSave dsAccelerator=DataSet[tblAccelerator(1),tblAcceleratorNetwork(1)]", oLog.ToString())
+            End Using
+            Using frm As New callarel.frmAcceleratorSearch()
+                frm.Show()
+                Application.DoEvents()
+                Dim drListed As DataRowView = CType(Control(Of DataGridView)(frm, "dgvAccelerator").Rows(1).DataBoundItem, DataRowView)
+                Assert.Equal({"Gold", "Network One", "Connections"}, {drListed("Name"), drListed("Networks"), drListed("AcceleratorType")})
             End Using
         Finally
             oTimer.Dispose()

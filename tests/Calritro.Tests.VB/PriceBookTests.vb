@@ -304,7 +304,8 @@ Public Class PriceBookTests
 
     ''' <summary>
     ''' On the shipped data: the application listed with its selling price book category is moved, as the
-    ''' selected row, to another category from the effective date; Apply saves it.
+    ''' selected row, to another category from the effective date; Apply saves it, and the list, as of today,
+    ''' lists the application again.
     ''' </summary>
     <Fact>
     Public Sub ApplicationPriceBookCategory_AppliesTheChosenCategoryToTheSelectedApplication()
@@ -325,6 +326,7 @@ Public Class PriceBookTests
                 CType(oForm.Controls.Find("btnApply", True)(0), Button).PerformClick()
                 System.Windows.Forms.Application.DoEvents()
                 Assert.Equal("Successfully Saved", lstShown.Last())
+                Assert.Equal({"Sales"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ApplicationName").Value)))
                 oForm.Close()
             End Using
         Finally
