@@ -239,9 +239,25 @@ namespace CalritroServices
                         string flag = ((string)list.ExtendedProperties["DoneBy"] + ":").Split(':')[1], key = list.Columns[0].ColumnName;
                         var done = new HashSet<string>(values.Values.OfType<DataSet>().Concat(sentCompressed).Select(data => data.Tables[list.TableName.TrimEnd("0123456789".ToCharArray())])
                             .Where(table => table != null && table.Columns.Contains(key) && (flag == "" || table.Columns.Contains(flag)))
-                            .SelectMany(table => table.Select(flag == "" ? "" : flag + " = true")).Select(row => Convert.ToString(row[key])));
+                            .SelectMany(table => table.Select(flag == "" ? "" : flag + " = true")).Select(row => Convert.ToString(row[key]))
+                            // (or the row an ID argument of that column's name names: CancelLayaway's SaleOrderID)
+                            .Concat(values.Where(pair => pair.Key.Name == key && pair.Value is int).Select(pair => Convert.ToString(pair.Value))));
                         foreach (DataRow row in list.Select().Where(row => done.Contains(Convert.ToString(row[key]))).ToList()) list.Rows.Remove(row);
                     }
+                    // A held column whose SetBy names the method and two of its arguments (tblSaleByWarehouseStatusDetail1's FulfillmentSupplierOrderStatusID:
+                    // FulfillmentDespatchpendingUpdate:status:strSaleOrderIds), or a value after "=" and one argument (tblReconciliationSearch's
+                    // ReconciliationStatusID: ReconciliationFullyPaid:=3:iConnectionIDs), takes that value in the rows whose ID the last lists ("41,", {31, 32}).
+                    foreach (DataColumn column in heldData.Tables.Cast<DataTable>().SelectMany(table => table.Columns.Cast<DataColumn>()).ToList())
+                        foreach (string[] setBy in ((column.ExtendedProperties["SetBy"] as string) ?? "").Split(',').Select(entry => entry.Split(':')).Where(entry => entry.Length == 3 && entry[0] == method.Name))
+                        {
+                            var named = values.FirstOrDefault(pair => pair.Key.Name == setBy[2]);
+                            object value = setBy[1].StartsWith("=") ? setBy[1].Substring(1) : values.FirstOrDefault(pair => pair.Key.Name == setBy[1]).Value;
+                            DataColumn by = named.Key == null ? null : column.Table.Columns[System.Text.RegularExpressions.Regex.Replace(named.Key.Name, "^[a-z]{1,3}(?=[A-Z])|s$", "")];
+                            if (value == null || by == null) continue;
+                            var ids = new HashSet<string>(named.Value is Array array ? array.Cast<object>().Select(Convert.ToString) : Convert.ToString(named.Value).Split(',').Select(id => id.Trim()));
+                            foreach (DataRow row in column.Table.Rows.Cast<DataRow>().Where(row => ids.Contains(Convert.ToString(row[by])))) row[column] = Convert.ChangeType(value, column.DataType);
+                            column.Table.AcceptChanges();
+                        }
                 }
                 string valueName = method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name;
                 if (method.Name == "EmployeeLoginWithLocking")
@@ -632,6 +648,23 @@ namespace CalritroServices
                     ?? (table.PrimaryKey.Length == 1 && flat.TryGetValue(table.PrimaryKey[0].ColumnName, out object key) ? table.Rows.Find(key) : null) ?? table.Rows.Add();
                 foreach (DataColumn column in table.Columns)
                     row[column] = flat.TryGetValue(column.ColumnName, out object value) ? (value.GetType().IsEnum ? value.ToString() : value) : column.DefaultValue;
+                // As the server's select joins them, a part the record names by its ObjectID (an item's SaleOrder, 501) takes, in the columns its
+                // table has for it that the save left empty, the values the held tblX of its type X holds for that object under the same paths
+                // (tblSaleOrder's OrderReference, TrackableNo ...: RO101's row); and an empty reference whose Path names ObjectID, the record's number.
+                foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(column => row.IsNull(column) || "".Equals(row[column])))
+                {
+                    if (Equals(column.ExtendedProperties["Path"], "ObjectID") && table.Columns.Contains("ObjectID")) row[column] = Convert.ChangeType(row["ObjectID"], column.DataType);
+                    string[] parts = column.ColumnName.Split('.');
+                    for (int at = parts.Length - 1; at > 0; at--)
+                    {
+                        string part = string.Join(".", parts, 0, at) + ".ObjectID", rest = string.Join(".", parts, at, parts.Length - at);
+                        DataTable held = heldData.Tables["tbl" + parts[at - 1]];
+                        if (held == null || held == table || !held.Columns.Contains("ObjectID") || !held.Columns.Contains(rest) || !table.Columns.Contains(part) || row.IsNull(part)) continue;
+                        DataRow of = held.Rows.Cast<DataRow>().FirstOrDefault(other => Convert.ToString(other["ObjectID"]) == Convert.ToString(row[part]));
+                        if (of != null && !of.IsNull(rest)) row[column] = Convert.ChangeType(of[rest], column.DataType);
+                        break;
+                    }
+                }
                 table.AcceptChanges();
                 if (!savedRecords.ContainsKey(table.TableName)) savedRecords[table.TableName] = new HashSet<string>();
                 if (table.Columns.Contains("ObjectID")) savedRecords[table.TableName].Add(Convert.ToString(row["ObjectID"]));
@@ -660,7 +693,15 @@ namespace CalritroServices
                 // Where E's table holds a sent object's values under their paths, that object alone picks the rows (the other objects sent with it, a contract's details, do not).
                 var paths = new HashSet<string>(table.Columns.Cast<DataColumn>().Where(column => column.ColumnName.Contains('.')).Select(column => column.ColumnName.Split('.')[0]));
                 if (wanted.Keys.Any(key => paths.Contains(key.Split('.')[0]))) wanted = wanted.Where(pair => paths.Contains(pair.Key.Split('.')[0])).ToDictionary(pair => pair.Key, pair => pair.Value);
-                foreach (DataRow row in table.Rows)
+                // A table whose InEffect names a date column and the record's ID (tblApplicationPriceBookCategory: EffectiveDate:Application.ID) answers
+                // a search by that date with each record's row in effect at it: the latest dated up to it, or of no date.
+                string[] inEffect = ((table.ExtendedProperties["InEffect"] as string) ?? "").Split(':');
+                object asOf = inEffect.Length != 2 ? null : wanted.Where(pair => pair.Key.Split('.').Last() == inEffect[0] && pair.Value is DateTime date && date != default(DateTime)).Select(pair => pair.Value).FirstOrDefault();
+                Func<DataRow, DateTime> dated = held => table.Columns.Contains(inEffect[0]) && !held.IsNull(inEffect[0]) ? Convert.ToDateTime(held[inEffect[0]]) : DateTime.MinValue;
+                IEnumerable<DataRow> candidates = asOf == null ? table.Rows.Cast<DataRow>().ToList() : table.Rows.Cast<DataRow>().Where(held => dated(held) <= (DateTime)asOf)
+                    .GroupBy(held => Convert.ToString(held[inEffect[1]])).Select(rows => rows.OrderBy(dated).Last()).ToList();
+                if (asOf != null) wanted = wanted.Where(pair => pair.Key.Split('.').Last() != inEffect[0]).ToDictionary(pair => pair.Key, pair => pair.Value);
+                foreach (DataRow row in candidates)
                     if (wanted.All(pair =>
                     {
                         string name = pair.Key.Split('.').Last(), text = pair.Value.ToString();
@@ -1040,10 +1081,21 @@ namespace CalritroServices
                     {
                         // (a column named after the record's subject, SiteName, by its plain name, Name, where the record has no such column)
                         string name = path(column) ?? (records.Columns.Contains(column.ColumnName) && !record.IsNull(column.ColumnName) ? column.ColumnName : key != null && column.ColumnName.StartsWith(key.ColumnName.Substring(0, key.ColumnName.Length - 2)) ? column.ColumnName.Substring(key.ColumnName.Length - 2) : "");
-                        string[] join = name.Split(':', '.');
-                        DataTable joined = name.Contains(":") && heldData.Tables.Contains(join[join.Length - 2]) ? heldData.Tables[join[join.Length - 2]] : null;
-                        DataColumn by = joined == null ? null : joined.PrimaryKey.FirstOrDefault() ?? Key(joined);
-                        object value = by == null ? (records.Columns.Contains(part(name, item)) ? record[part(name, item)] : null) : joined.Rows.Cast<DataRow>().Where(held => records.Columns.Contains(part(name.Split(':')[0], item)) && Convert.ToString(held[by]) == Convert.ToString(record[part(name.Split(':')[0], item)])).Select(held => held[join[join.Length - 1]]).FirstOrDefault();
+                        // (joins in turn, AcceleratorID:tblAcceleratorNetwork.NetworkID:tblNetwork.Name, a table of no key by the column of the
+                        // former's name, list the values of all the rows they reach: an accelerator's networks)
+                        string[] hops = name.Split(':');
+                        object value = hops.Length > 1 || !records.Columns.Contains(part(name, item)) ? null : record[part(name, item)];
+                        IEnumerable<object> reached = hops.Length > 1 && records.Columns.Contains(part(hops[0], item)) ? new[] { record[part(hops[0], item)] } : new object[0];
+                        for (int hop = 1; hop < hops.Length; hop++)
+                        {
+                            string[] next = hops[hop].Split('.');
+                            DataTable joined = heldData.Tables[next[0]];
+                            DataColumn by = joined == null ? null : joined.PrimaryKey.FirstOrDefault() ?? Key(joined) ?? joined.Columns[hops[hop - 1].Split('.').Last()];
+                            var keys = new HashSet<string>(reached.Select(Convert.ToString));
+                            reached = by == null || !joined.Columns.Contains(next[1]) ? new object[0]
+                                : joined.Rows.Cast<DataRow>().Where(held => keys.Contains(Convert.ToString(held[by]))).Select(held => held[next[1]]).Distinct().ToList();
+                            value = reached.Count() > 1 ? string.Join(", ", reached) : reached.FirstOrDefault();
+                        }
                         row[column] = value != null && value != DBNull.Value && (column.DataType == typeof(string) || Convert.ToString(value) != "") ? value : column.DataType == typeof(string) ? "" : column.DataType.IsValueType && column.DataType != typeof(DateTime) ? Activator.CreateInstance(column.DataType) : DBNull.Value;
                     }
                     // (numbered in the list, as the server's table numbers the rows it inserts)
