@@ -317,6 +317,14 @@ Partial Public Class ucCustomerPanel
         SetField(drContact, "LastName", txtLastName.Text)
         SetField(drContact, "Sex", cboSex.Text)
         SetField(drContact, "Birthday", If(dtpBirthDate.Checked, CObj(dtpBirthDate.Value.Date), DBNull.Value))
+        ' The marketing box, as BindCustomerLookupsDetails reads it back (any of the five flags ticks
+        ' it): the flags are written when they are empty or tell otherwise.
+        Dim sMarketing() As String = {"bMarketingByPost", "bMarketingByEmail", "bMarketingByText", "bMarketingByPhone", "bMarketingByFax"}
+        If sMarketing.Any(Function(s) Not drContact.Table.Columns.Contains(s) OrElse IsDBNull(drContact(s))) OrElse sMarketing.Any(Function(s) CBool(drContact(s))) <> chkMarketingAllowed.Checked Then
+            For Each sFlag As String In sMarketing
+                SetField(drContact, sFlag, chkMarketingAllowed.Checked)
+            Next
+        End If
 
         ' Communication type 1 is the phone and type 3 the e-mail, as BindCustomerLookupsDetails
         ' reads them back.
@@ -328,9 +336,9 @@ Partial Public Class ucCustomerPanel
             SetField(drCommunication, "CommunicationData", oCommunication.Value)
         Next
 
-        SaveAddress(0, miAddressID, mCurrentHouseName, mCurrentAddressLine1, mCurrentAddressLine2, mCurrentAddressLine3, mCurrentAddressLine4, mCurrentCity, mCurrentState, mCurrentPostCode, mCurrentCountryID, mCurrentFrom, CurrentAddressValidated)
-        SaveAddress(1, miPreviousAddressID, mPreviousHouseName, mPreviousAddressLine1, mPreviousAddressLine2, mPreviousAddressLine3, mPreviousAddressLine4, mPreviousCity, mPreviousState, mPreviousPostCode, mPreviousCountryID, mPreviousFrom, PreviousAddressValidated)
-        SaveAddress(2, miPreviousPreviousAddressID, mPreviousPreviousHouseName, mPreviousPreviousAddressLine1, mPreviousPreviousAddressLine2, mPreviousPreviousAddressLine3, mPreviousPreviousAddressLine4, mPreviousPreviousCity, mPreviousPreviousState, mPreviousPreviousPostCode, mPreviousPreviousCountryID, mPreviousPreviousFrom, PreviousPreviousAddressValidated)
+        SaveAddress(0, miAddressID, mCurrentAddressTypeID, mCurrentHouseName, mCurrentAddressLine1, mCurrentAddressLine2, mCurrentAddressLine3, mCurrentAddressLine4, mCurrentCity, mCurrentState, mCurrentPostCode, mCurrentCountryID, mCurrentFrom, CurrentAddressValidated)
+        SaveAddress(1, miPreviousAddressID, mPreviousAddressTypeID, mPreviousHouseName, mPreviousAddressLine1, mPreviousAddressLine2, mPreviousAddressLine3, mPreviousAddressLine4, mPreviousCity, mPreviousState, mPreviousPostCode, mPreviousCountryID, mPreviousFrom, PreviousAddressValidated)
+        SaveAddress(2, miPreviousPreviousAddressID, mPreviousPreviousAddressTypeID, mPreviousPreviousHouseName, mPreviousPreviousAddressLine1, mPreviousPreviousAddressLine2, mPreviousPreviousAddressLine3, mPreviousPreviousAddressLine4, mPreviousPreviousCity, mPreviousPreviousState, mPreviousPreviousPostCode, mPreviousPreviousCountryID, mPreviousPreviousFrom, PreviousPreviousAddressValidated)
 
         dsCustomerData = New DataSet
         For Each ds As DataSet In New DataSet() {mdsCustomer, mdsContact, mdsContactComunication, mdsAddress}
@@ -349,11 +357,13 @@ Partial Public Class ucCustomerPanel
     ''' The address in row iSlot of tblAddress (0 current, 1 previous, 2 older); a slot with no
     ''' post code and no first line is left out.
     ''' </summary>
-    Private Sub SaveAddress(ByVal iSlot As Integer, ByVal iAddressID As Integer, ByVal sHouseName As String, ByVal sLine1 As String, ByVal sLine2 As String, ByVal sLine3 As String, ByVal sLine4 As String, ByVal sCity As String, ByVal sState As String, ByVal sPostCode As String, ByVal iCountryID As Integer, ByVal iFrom As Integer, ByVal bValidated As Boolean)
+    Private Sub SaveAddress(ByVal iSlot As Integer, ByVal iAddressID As Integer, ByVal iAddressTypeID As Integer, ByVal sHouseName As String, ByVal sLine1 As String, ByVal sLine2 As String, ByVal sLine3 As String, ByVal sLine4 As String, ByVal sCity As String, ByVal sState As String, ByVal sPostCode As String, ByVal iCountryID As Integer, ByVal iFrom As Integer, ByVal bValidated As Boolean)
         If Trim(sPostCode & "") = "" AndAlso Trim(sLine1 & "") = "" Then Exit Sub
         Dim tblAddress As DataTable = mdsAddress.Tables(0)
         Dim drAddress As DataRow = If(tblAddress.Rows.Count > iSlot, tblAddress.Rows(iSlot), FirstOrNewRow(tblAddress, True))
         SetField(drAddress, "AddressID", iAddressID)
+        ' The type BindCustomerLookupsDetails reads back; 1, as it takes for a missing previous address, where none is held yet.
+        SetField(drAddress, "AddressTypeID", If(iAddressTypeID > 0, iAddressTypeID, 1))
         SetField(drAddress, "HouseName", sHouseName)
         SetField(drAddress, "AddressLine1", sLine1)
         SetField(drAddress, "AddressLine2", sLine2)

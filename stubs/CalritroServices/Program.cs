@@ -242,6 +242,21 @@ namespace CalritroServices
                             .SelectMany(table => table.Select(flag == "" ? "" : flag + " = true")).Select(row => Convert.ToString(row[key])));
                         foreach (DataRow row in list.Select().Where(row => done.Contains(Convert.ToString(row[key]))).ToList()) list.Rows.Remove(row);
                     }
+                    // An update of one record sent as values ({S}Update by {S}ID, no DataSet: TaskUpdate's Status and TaskID) sets, in the held rows of
+                    // that ID, each other value's column: the one of the subject, its name and ID (TaskStatusID), else of its name (CallID).
+                    string subject = method.Name.EndsWith("Update") && sentData == null && unpacked.Count == 0 ? method.Name.Substring(0, method.Name.Length - 6) : "";
+                    var record = values.FirstOrDefault(value => subject != "" && value.Key.Name == subject + "ID" && value.Value is int);
+                    foreach (DataRow row in heldData.Tables.Cast<DataTable>().Where(table => record.Key != null && table.Columns.Contains(record.Key.Name))
+                                 .SelectMany(table => table.Rows.Cast<DataRow>().Where(row => Convert.ToString(row[record.Key.Name]) == record.Value.ToString())))
+                    {
+                        foreach (var value in values.Where(value => value.Key != record.Key && value.Value != null && IsSimple(value.Value.GetType())))
+                        {
+                            string column = new[] { subject + value.Key.Name + "ID", value.Key.Name }.FirstOrDefault(row.Table.Columns.Contains);
+                            if (column != null) row[column] = value.Value;
+                        }
+                        heldRows++;
+                    }
+                    if (record.Key != null) heldData.AcceptChanges();
                 }
                 string valueName = method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name;
                 if (method.Name == "EmployeeLoginWithLocking")
@@ -511,8 +526,10 @@ namespace CalritroServices
             }
         }
 
-        /// <summary>The saved customer's tables and its search row (tblCustomerSearch): the columns of the customer, its first
-        /// contact and its first address, and the held search list's other columns with their empty values (0, "", false).</summary>
+        /// <summary>The saved customer's tables and its search row (tblCustomerSearch), as the server's search list reads it back: the columns
+        /// of the customer, its first contact and its first address, its reference (CustomerRef), name (CustomerName, CustomerDispayName: the
+        /// organisation's, else the contact's) and e-mail (its communication of type 3), the held search lists' other columns as their row of
+        /// the customer holds them, else empty (0, "", false). A held list whose Holds names tblCustomerSearch holds that row.</summary>
         private DataSet WithSearchRow(DataSet sent)
         {
             DataSet answer = sent.Copy();
@@ -529,14 +546,28 @@ namespace CalritroServices
                         row[column.ColumnName] = first[column];
                     }
             }
-            foreach (DataColumn column in heldData.Tables.Cast<DataTable>().Where(table => table.TableName.TrimEnd("0123456789".ToCharArray()) == "tblCustomerSearch").SelectMany(table => table.Columns.Cast<DataColumn>()))
-                if (!search.Columns.Contains(column.ColumnName))
+            Func<string, string> text = name => search.Columns.Contains(name) ? Convert.ToString(row[name]).Trim() : "";
+            DataTable communications = sent.Tables["tblContactCommunication"];
+            DataRow email = communications != null && communications.Columns.Contains("CommunicationTypeID") && communications.Columns.Contains("CommunicationData")
+                ? communications.Select("CommunicationTypeID = 3").FirstOrDefault() : null;
+            var read = new Dictionary<string, string> { { "CustomerReference", text("CustomerRef") }, { "CustomerName", text("OrganisationName") != "" ? text("OrganisationName") : (text("FirstName") + " " + text("LastName")).Trim() },
+                                                         { "Email", email == null ? "" : Convert.ToString(email["CommunicationData"]) } };
+            read["CustomerDispayName"] = read["CustomerName"];
+            var lists = heldData.Tables.Cast<DataTable>().Where(table => table.TableName.TrimEnd("0123456789".ToCharArray()) == "tblCustomerSearch").ToList();
+            foreach (DataColumn column in lists.SelectMany(table => table.Columns.Cast<DataColumn>()))
+                if (!search.Columns.Contains(column.ColumnName) || read.ContainsKey(column.ColumnName) && Convert.ToString(row[column.ColumnName]) == "")
                 {
-                    search.Columns.Add(column.ColumnName, column.DataType);
-                    if (column.DataType == typeof(string) || column.DataType.IsPrimitive || column.DataType == typeof(decimal))
+                    if (!search.Columns.Contains(column.ColumnName)) search.Columns.Add(column.ColumnName, column.DataType);
+                    object held = lists.Where(table => table.Columns.Contains("CustomerID") && table.Columns[column.ColumnName]?.DataType == search.Columns[column.ColumnName].DataType).SelectMany(table => table.Rows.Cast<DataRow>())
+                        .Where(listed => Convert.ToString(listed["CustomerID"]) == Convert.ToString(row["CustomerID"]) && Convert.ToString(listed[column.ColumnName]) != "").Select(listed => listed[column.ColumnName]).FirstOrDefault();
+                    if (read.TryGetValue(column.ColumnName, out string value) && value != "") row[column.ColumnName] = value;
+                    else if (held != null) row[column.ColumnName] = held;
+                    else if (column.DataType == typeof(string) || column.DataType.IsPrimitive || column.DataType == typeof(decimal))
                         row[column.ColumnName] = column.DataType == typeof(string) ? "" : Activator.CreateInstance(column.DataType);
                 }
             search.Rows.Add(row);
+            Hold(search);
+            heldData.AcceptChanges();
             return answer;
         }
 
@@ -886,14 +917,7 @@ namespace CalritroServices
                     // The held table keeps its own Methods, not those of the answer the client's table came in (they come back with it).
                     heldData.Tables[table.TableName].ExtendedProperties.Remove("Methods");
                     if (listedFor != null) heldData.Tables[table.TableName].ExtendedProperties["Methods"] = listedFor;
-                    // A held table whose Holds property names the sent one (the rate list's ToBeInserted,ToBeUpdated: a rate save's new and
-                    // changed rates) takes its rows too, each in place of its row of the same first column (the currency's rate) or added.
-                    foreach (DataTable holder in heldData.Tables.Cast<DataTable>().Where(other => ((other.ExtendedProperties["Holds"] as string) ?? "").Split(',').Contains(table.TableName)).ToList())
-                        foreach (DataRow row in sent.Select("", "", DataViewRowState.CurrentRows).Where(row => sent.Columns.Contains(holder.Columns[0].ColumnName)))
-                        {
-                            DataRow heldRow = holder.Rows.Cast<DataRow>().FirstOrDefault(other => Convert.ToString(other[0]) == Convert.ToString(row[holder.Columns[0].ColumnName])) ?? holder.Rows.Add();
-                            foreach (DataColumn column in holder.Columns.Cast<DataColumn>().Where(column => sent.Columns.Contains(column.ColumnName))) heldRow[column] = row[column.ColumnName];
-                        }
+                    Hold(sent);
                 }
                 heldData.AcceptChanges();
                 return rows;
@@ -903,6 +927,24 @@ namespace CalritroServices
                 heldData.RejectChanges();
                 Console.WriteLine("merge skipped: " + ex.Message);
                 return 0;
+            }
+        }
+
+        /// <summary>A held table whose Holds property names the sent one (the rate list's ToBeInserted,ToBeUpdated: a rate save's new and
+        /// changed rates) takes its rows too, each in place of its row of the same first column (the currency's rate) or added; after a colon
+        /// only those holding that column (tblAddress45's tblAddress:CustomerID: a customer's addresses, not a site's or a supplier's).</summary>
+        private void Hold(DataTable sent)
+        {
+            foreach (DataTable holder in heldData.Tables.Cast<DataTable>().ToList())
+            {
+                string[] holds = ((holder.ExtendedProperties["Holds"] as string) ?? "").Split(',').Select(named => named.Split(':')).FirstOrDefault(named => named[0] == sent.TableName);
+                if (holds == null) continue;
+                foreach (DataRow row in sent.Select("", "", DataViewRowState.CurrentRows).Where(row => sent.Columns.Contains(holder.Columns[0].ColumnName)
+                                                                                                       && (holds.Length == 1 || sent.Columns.Contains(holds[1]) && !row.IsNull(holds[1]))))
+                {
+                    DataRow heldRow = holder.Rows.Cast<DataRow>().FirstOrDefault(other => Convert.ToString(other[0]) == Convert.ToString(row[holder.Columns[0].ColumnName])) ?? holder.Rows.Add();
+                    foreach (DataColumn column in holder.Columns.Cast<DataColumn>().Where(column => sent.Columns.Contains(column.ColumnName))) heldRow[column] = row[column.ColumnName];
+                }
             }
         }
 
@@ -1014,7 +1056,8 @@ namespace CalritroServices
                 numberedLists.Add(plain);
             }
             // A list whose Lists property names a table (tblEmployeeSearch: tblEmployee) lists too the new records a client saved
-            // in it, by the columns they share, the others empty (0, "", false; none for a date or a picture), as a server's search of its records finds them; a
+            // in it, by the columns they share, the others at their default (tblProspectDetailList's bLead, a new lead's), else empty (0, "", false; none
+            // for a date or a picture), as a server's search of its records finds them; a
             // list's column whose Path property names a column of the records (an API object's, the repair list's Reference: OrderReference,
             // its RepairOrderID: ObjectID) takes that one.
             foreach (DataTable list in answer.Tables.Cast<DataTable>().Where(table => heldData.Tables.Contains(table.ExtendedProperties["Lists"] as string ?? "")))
@@ -1044,7 +1087,8 @@ namespace CalritroServices
                         DataTable joined = name.Contains(":") && heldData.Tables.Contains(join[join.Length - 2]) ? heldData.Tables[join[join.Length - 2]] : null;
                         DataColumn by = joined == null ? null : joined.PrimaryKey.FirstOrDefault() ?? Key(joined);
                         object value = by == null ? (records.Columns.Contains(part(name, item)) ? record[part(name, item)] : null) : joined.Rows.Cast<DataRow>().Where(held => records.Columns.Contains(part(name.Split(':')[0], item)) && Convert.ToString(held[by]) == Convert.ToString(record[part(name.Split(':')[0], item)])).Select(held => held[join[join.Length - 1]]).FirstOrDefault();
-                        row[column] = value != null && value != DBNull.Value && (column.DataType == typeof(string) || Convert.ToString(value) != "") ? value : column.DataType == typeof(string) ? "" : column.DataType.IsValueType && column.DataType != typeof(DateTime) ? Activator.CreateInstance(column.DataType) : DBNull.Value;
+                        row[column] = value != null && value != DBNull.Value && (column.DataType == typeof(string) || Convert.ToString(value) != "") ? value : column.DefaultValue != DBNull.Value ? column.DefaultValue
+                                     : column.DataType == typeof(string) ? "" : column.DataType.IsValueType && column.DataType != typeof(DateTime) ? Activator.CreateInstance(column.DataType) : DBNull.Value;
                     }
                     // (numbered in the list, as the server's table numbers the rows it inserts)
                     if (made && Key(list) != null && Key(list).DataType == typeof(int)) row[Key(list)] = MaxID(list, Key(list).ColumnName) + 1;
@@ -1148,8 +1192,9 @@ namespace CalritroServices
                         foreach (DataTable table in answer.Tables.Cast<DataTable>().Where(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName + "(-1)")))
                             table.Rows.Clear();
                     if (!bare) continue;
-                    // (and the table whose Of names it, where the method's name does not: tblProductSearch3's iNetworkID:NetworkID, a network's tariffs)
-                    tables = tables.Where(table => plain(table) == subject || table == of);
+                    // (and the tables whose Of names it, where the method's name does not: tblProductSearch3's iNetworkID:NetworkID, a network's tariffs;
+                    // tblProspectDetailList's and tblContact's iOwnerID:OwnerID, a prospect's details and contacts)
+                    tables = tables.Where(table => plain(table) == subject || of != null && ofPair(table) == ofPair(of));
                 }
                 // A new record (ID -1) is none of the held ones: its tables come with no rows.
                 foreach (DataTable table in tables.ToList())
@@ -1177,12 +1222,17 @@ namespace CalritroServices
             // A text or another argument of no ID that a table's Of property names (tblTrackableNumber1's TrackableNo: TrackableNumberListForNo's;
             // after a colon a column held only to pick them, which the answer leaves out, tblProductSearch3's iShowTariff:ShowTariff: the
             // connection product search's tariffs for 1, its handsets for 0) answers its rows of that value; an empty text, a search's field left
-            // blank, picks none out (tblCustomerSearch's VATNumber: the dealer's check of its VAT number finds the dealers holding it).
-            foreach (var pair in values.Where(pair => pair.Value is string ? (string)pair.Value != "" : !pair.Key.Name.EndsWith("ID")))
+            // blank, picks none out (tblCustomerSearch's VATNumber: the dealer's check of its VAT number finds the dealers holding it). So does
+            // an ID above 0 that it names alone, a column of the table (a search's type, tblCustomerSearch4's CustomerTypeID; 0 is all). After a
+            // ~ it names the columns one of which holds the text, in any case, as a search by part of a name finds it (tblLeadSearchList's strName~DisplayName).
+            foreach (var pair in values.Where(pair => pair.Value is string ? (string)pair.Value != "" : !pair.Key.Name.EndsWith("ID") || pair.Value is int id && id > 0))
                 foreach (DataTable table in answer.Tables)
-                    foreach (string[] named in ((table.ExtendedProperties["Of"] as string) ?? "").Split(',').Select(named => named.Split(':')).Where(named => named[0] == pair.Key.Name).ToList())
+                    foreach (string[] named in ((table.ExtendedProperties["Of"] as string) ?? "").Split(',').Select(named => named.Split(':'))
+                                 .Where(named => named[0].Split('~')[0] == pair.Key.Name && (!pair.Key.Name.EndsWith("ID") || named.Length == 1 && table.Columns.Contains(named[0]))).ToList())
                     {
-                        foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => Convert.ToString(row[named.Last()]) != Convert.ToString(pair.Value)).ToList())
+                        string[] holding = named[0].Split('~').Skip(1).ToArray();
+                        foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => holding.Length > 0 ? !holding.Any(column => Convert.ToString(row[column]).IndexOf(Convert.ToString(pair.Value), StringComparison.OrdinalIgnoreCase) >= 0)
+                                                                                                      : Convert.ToString(row[named.Last()]) != Convert.ToString(pair.Value)).ToList())
                             table.Rows.Remove(row);
                         if (named.Length > 1) table.Columns.Remove(named[1]);
                     }

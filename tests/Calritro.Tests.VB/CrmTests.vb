@@ -494,6 +494,10 @@ Public Class CrmTests
                 frm.Show()
                 Application.DoEvents()
                 Assert.Equal({"Upgrade letter"}, Control(Of DataGridView)(frm, "dgvList").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("TemplateName").Value)))
+                ' A search by another template name lists none.
+                CType(frm.GetType().GetProperty("txtTemplateName", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), TextBox).Text = "Welcome"
+                Control(Of Button)(frm, "btnList").PerformClick()
+                Assert.Empty(Control(Of DataGridView)(frm, "dgvList").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow))
                 Assert.Empty(lstMessages)
                 frm.Close()
             End Using
@@ -612,6 +616,60 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
+    ''' As the main window's Make Call opens it, on the shipped data: the lead picked in the lead search and then
+    ''' the customer picked in the customer search each show their own details and call history, not another's.
+    ''' </summary>
+    <Fact>
+    Public Sub CustomerCall_TheLeadAndTheCustomerChosenShowTheirOwnDetailsAndHistory()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oLeads As Timer = WhenOpen("frmLeadSearch", Sub(f)
+                                                             Control(Of TextBox)(f, "txtName").Text = "Green"
+                                                             Control(Of Button)(f, "btnSearch").PerformClick()
+                                                             Control(Of DataGridView)(f, "dgvResults").Rows(0).Selected = True
+                                                             Control(Of Button)(f, "btnOK").PerformClick()
+                                                         End Sub)
+        Dim oCustomers As Timer = WhenOpen("frmCustomerSearchSimple", Sub(f)
+                                                                          Control(Of TextBox)(f, "txtName").Text = "Stone"
+                                                                          Control(Of Button)(f, "btnSearch").PerformClick()
+                                                                          Dim dgvResults As DataGridView = Control(Of DataGridView)(f, "dgvResults")
+                                                                          dgvResults.CurrentCell = dgvResults.Rows(0).Cells("CustomerReference")
+                                                                          Control(Of Button)(f, "btnSelect").PerformClick()
+                                                                      End Sub)
+        Try
+            SignedIn(iPort)
+            ' The right to make an outbound call.
+            cSession.EmployeeFunction.Tables(0).Rows.Add(248, False)
+            Using oMain As New Form, frm As New callarel.frmCustomerCall(True, 0)
+                frm.SalestarOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                Dim Shown = Function() Control(Of Control)(frm, "txtProspect").Text & "/" & Control(Of Label)(frm, "lblNetwork").Text & "/" &
+                                       String.Join(",", Control(Of DataGridView)(frm, "dgvCallHistory").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Contact").Value)))
+                Control(Of Button)(frm, "btnLeadSearch").PerformClick()
+                Application.DoEvents()
+                Assert.Equal("Anna Green (L0001)//Anna Green", Shown())
+                Control(Of Button)(frm, "btnCustomerSearch").PerformClick()
+                Application.DoEvents()
+                Assert.Equal("Acme Trading Ltd (C000010)/O2/", Shown())
+                Assert.Empty(lstMessages)
+            End Using
+        Finally
+            oLeads.Dispose()
+            oCustomers.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' A new lead from the lead search, on the shipped data: saved with no name, it is refused for
     ''' the first and last name the company makes mandatory; the title Mr sets the sex Male, and the
     ''' lead is saved with its name and sex.
@@ -698,6 +756,10 @@ Public Class CrmTests
             Using frm As New callarel.frmLeadSearch
                 frm.Show()
                 Application.DoEvents()
+                ' A name no lead holds lists none.
+                Control(Of TextBox)(frm, "txtName").Text = "Zebedee"
+                Control(Of Button)(frm, "btnSearch").PerformClick()
+                Assert.Equal(0, Control(Of DataGridView)(frm, "dgvResults").Rows.Count)
                 Control(Of TextBox)(frm, "txtName").Text = "Green"
                 Control(Of Button)(frm, "btnSearch").PerformClick()
                 Assert.Equal(1, Control(Of DataGridView)(frm, "dgvResults").Rows.Count)
@@ -756,6 +818,41 @@ Public Class CrmTests
             End Using
         Finally
             oCampaignTimer.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' View Tasks on the shipped data: the task due, ticked and ignored, is no longer listed as due, and the
+    ''' server holds it with its new status.
+    ''' </summary>
+    <Fact>
+    Public Sub Tasks_AnIgnoredTaskIsNoLongerListedAsDue()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmTasks
+                frm.Show()
+                Application.DoEvents()
+                Dim dgvResult As DataGridView = Control(Of DataGridView)(frm, "dgvResult")
+                dgvResult.Rows(0).Cells(0).Value = True
+                Control(Of Button)(frm, "btnIgnore").PerformClick()
+                Assert.Equal(0, dgvResult.Rows.Count)
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+            Dim drTask As DataRow = Common.oWS.TaskList(1, 1, "D1").Tables(0).Select("TaskID = 1")(0)
+            Assert.Equal({"3", "Ignored"}, {CStr(drTask("TaskStatusID")), CStr(drTask("Status"))})
+        Finally
             oTimer.Dispose()
             oServer.Stop()
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})

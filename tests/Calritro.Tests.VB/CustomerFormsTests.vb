@@ -427,8 +427,53 @@ Public Class CustomerFormsTests
     End Sub
 
     ''' <summary>
-    ''' On the shipped data, as the main window's customer searches hand the chosen customer on: the search lists the
-    ''' CRM's personal and corporate customers, the business customer opens on its own row, and the personal customer
+    ''' On the shipped data: a new customer typed and saved (as the customer search's New opens the customer
+    ''' screen) opens again with its values when the screen is opened on its ID, as the main window's search
+    ''' opens the customer it hands on.
+    ''' </summary>
+    <Fact>
+    Public Sub Customer_ANewCustomerOpensAgainWithItsValues()
+        Dim oServer As CalritroServices.Server = StartServer(CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CustomerFormsTests).Assembly.CodeBase).LocalPath), "data.xml")))
+        Dim lstMessages As New List(Of String)
+        Dim sShown As String = Nothing
+        Dim oTimer As Timer = Drive(Of frmCustomer)(lstMessages, Sub(frm)
+                                                                  If frm.CustomerID > 0 Then
+                                                                      sShown = String.Join("/", {"txtFirstName", "txtLastName", "txtPhone", "txtComunicationType2", "txtPostCode", "txtAddressLine1"}.Select(Function(c) Find(Of TextBox)(frm, c).Text))
+                                                                      frm.Close()
+                                                                      Exit Sub
+                                                                  End If
+                                                                  Find(Of TextBox)(frm, "txtFirstName").Text = "Dan"
+                                                                  Find(Of TextBox)(frm, "txtLastName").Text = "Brown"
+                                                                  Find(Of TextBox)(frm, "txtPhone").Text = "07700900555"
+                                                                  Find(Of TextBox)(frm, "txtComunicationType2").Text = "dan.brown@example.com"
+                                                                  Find(Of TextBox)(frm, "txtPostCode").Text = "M1 1AA"
+                                                                  Find(Of TextBox)(frm, "txtAddressLine1").Text = "3 Canal Street"
+                                                                  Find(Of TextBox)(frm, "txtCity").Text = "Manchester"
+                                                                  Find(Of Button)(frm, "btnSave").PerformClick()
+                                                              End Sub)
+        Try
+            SignedIn()
+            Dim iCustomerID As Integer
+            Using frm As New frmCustomer()
+                Assert.Equal(DialogResult.OK, frm.ShowDialog())
+                iCustomerID = frm.CustomerID
+            End Using
+            Using frm As New frmCustomer()
+                frm.CustomerID = iCustomerID
+                frm.ShowDialog()
+            End Using
+            Assert.Empty(lstMessages)
+            Assert.Equal("Dan/Brown/07700900555/dan.brown@example.com/M1 1AA/3 Canal Street", sShown)
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' On the shipped data, as the main window's customer searches hand the chosen customer on: the personal search lists
+    ''' the CRM's personal customer, not the corporate one, and by part of a name only those it names; the business customer opens on its own row, and the personal customer
     ''' opens on its own details and saves an edited phone under its own ID, where its screen reads it back.
     ''' </summary>
     <Fact>
@@ -448,9 +493,12 @@ Public Class CustomerFormsTests
             Using frmSearch As New callarel.frmCustomerSearchSimple(True, 1)
                 frmSearch.Show()
                 Find(Of Button)(frmSearch, "btnSearch").PerformClick()
-                Dim sListed As String() = Find(Of DataGridView)(frmSearch, "dgvResults").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("CustomerReference").Value)).ToArray()
-                Assert.Contains("C000009", sListed)
-                Assert.Contains("C000010", sListed)
+                Dim Listed = Function() Find(Of DataGridView)(frmSearch, "dgvResults").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("CustomerReference").Value)).ToArray()
+                Assert.Contains("C000009", Listed())
+                Assert.DoesNotContain("C000010", Listed())
+                Find(Of TextBox)(frmSearch, "txtName").Text = "Lee"
+                Find(Of Button)(frmSearch, "btnSearch").PerformClick()
+                Assert.Equal({"C000009"}, Listed())
             End Using
             Dim bIsValid As Boolean = True
             Using frmB2B As New frmCustomerB2B(10, bIsValid)

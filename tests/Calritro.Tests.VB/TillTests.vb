@@ -1102,6 +1102,63 @@ Public Class TillTests
     End Sub
 
     ''' <summary>
+    ''' At the till, on the shipped data: a new customer added through the sale's customer search (New, typed
+    ''' and saved) stands in the sale with its name, reference and e-mail.
+    ''' </summary>
+    <Fact>
+    Public Sub RetailSale_ANewCustomerFromTheCustomerSearchStandsInTheSale()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oSearch As Timer = Drive(Of callarel.frmCustomerSearch)(lstMessages, Sub(frm) CType(frm.Controls.Find("btnNew", True)(0), Button).PerformClick())
+        Dim oCustomer As Timer = Drive(Of Calritro.View.Customer.frmCustomer)(lstMessages, Sub(frm)
+                                                                                             For Each oTyped In {New With {.Box = "txtFirstName", .Text = "Erin"}, New With {.Box = "txtLastName", .Text = "Shaw"},
+                                                                                                                 New With {.Box = "txtPhone", .Text = "07700900556"}, New With {.Box = "txtComunicationType2", .Text = "erin.shaw@example.com"},
+                                                                                                                 New With {.Box = "txtPostCode", .Text = "LS2 9JT"}, New With {.Box = "txtAddressLine1", .Text = "12 Briggate"}, New With {.Box = "txtCity", .Text = "Leeds"}}
+                                                                                                 frm.Controls.Find(oTyped.Box, True)(0).Text = oTyped.Text
+                                                                                             Next
+                                                                                             CType(frm.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                                                                                         End Sub)
+        Try
+            SignedIn(iPort)
+            Common.SetBusinessServiceURL(1)
+            TillSession()
+            ' The customer screen's session: the company, the country and the fields it makes mandatory (names, phone, post code).
+            cSession.CompanyData = ShippedList(ShippedData(), "tblCompany")
+            cSession.CountryList = New DataSet
+            With Table(cSession.CountryList, "tblCountry", "CountryID", , "Name", "bPostcodeNotMandatory")
+                .PrimaryKey = {.Columns(0)}
+                .Rows.Add(1, "United Kingdom", False)
+            End With
+            cSession.CountryID = 1
+            cSession.CustomerMandetoryFields = New DataSet
+            Dim tblMandatory As DataTable = Table(cSession.CustomerMandetoryFields, "tblCustomerMandatoryField", "CustomerMandatoryFieldID", , , "bIsMandatory")
+            For Each iField As Integer In {1, 2, 3, 13}
+                tblMandatory.Rows.Add(iField, True)
+            Next
+            Using frm As New callarel.frmRetailNew()
+                frm.Show()
+                Application.DoEvents()
+                Member(Of ToolStripButton)(frm, "tsbtnCustomer").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal({"Erin Shaw", "erin.shaw@example.com"}, {Member(Of LinkLabel)(frm, "lnklblCustomer").Text, Member(Of TextBox)(frm, "txtEmail").Text})
+                Assert.NotEqual("", Member(Of TextBox)(frm, "txtCustomerRef").Text)
+                frm.Close()
+            End Using
+        Finally
+            oSearch.Dispose()
+            oCustomer.Dispose()
+            cSession.CompanyData = Nothing
+            cSession.CountryList = Nothing
+            cSession.CustomerMandetoryFields = Nothing
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The till closed with no sale line (Mono validates its price box as the form closes): it
     ''' closes with no error box.
     ''' </summary>
@@ -1257,10 +1314,10 @@ Public Class TillTests
         Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
         Dim lstMessages As New List(Of String)
         Dim oTimer As Timer = Drive(Of callarel.frmCustomerSearchSimple)(lstMessages, Sub(frm)
-                                                                                          Member(Of TextBox)(frm, "txtName").Text = "Smith"
+                                                                                          Member(Of TextBox)(frm, "txtName").Text = "Acme"
                                                                                           Member(Of Button)(frm, "btnSearch").PerformClick()
                                                                                           Dim dgvResults As DataGridView = Member(Of DataGridView)(frm, "dgvResults")
-                                                                                          dgvResults.CurrentCell = dgvResults.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("CustomerReference").Value) = "C2").Cells("CustomerReference")
+                                                                                          dgvResults.CurrentCell = dgvResults.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("CustomerReference").Value) = "C000010").Cells("CustomerReference")
                                                                                           Member(Of Button)(frm, "btnSelect").PerformClick()
                                                                                       End Sub)
         Try
@@ -1281,7 +1338,7 @@ Public Class TillTests
 
                 Assert.Equal({"Successfully saved."}, lstMessages)
                 Assert.Contains("KitFundCreditNoteSave KitFund=DataSet[tblKitFundCreditNote(1)]", oLog.ToString())
-                Assert.Contains("CustomerKitFundSummary CustomerID=2 ", oLog.ToString())
+                Assert.Contains("CustomerKitFundSummary CustomerID=10 ", oLog.ToString())
                 Assert.Equal("KCN1", Member(Of Label)(frm, "lblReference").Text)
                 frm.Close()
             End Using
