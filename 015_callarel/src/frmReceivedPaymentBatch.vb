@@ -1111,6 +1111,16 @@ Public Class frmReceivedPaymentBatch
         End Try
     End Sub
 
+    Private Sub dgvPayment_UserAddedRow(ByVal sender As Object, ByVal e As DataGridViewRowEventArgs) Handles dgvPayment.UserAddedRow
+        ' Under Mono the grid adds its new line twice as it is entered, the first left blank, and edits the second, which it drops
+        ' as another line is entered: the line is kept as it is added and the blank lines before it dropped.
+        BindingContext(mdvPayment).EndCurrentEdit()
+        Dim arrBlank() As DataRow = mdspaymentsDynamic.Tables(0).Select("CustomerReference IS NULL AND CustomerName IS NULL AND Amount IS NULL")
+        For i As Integer = 0 To arrBlank.Length - 2
+            arrBlank(i).Delete()
+        Next
+    End Sub
+
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Try
             If MessageBox.Show("Do you want to discard the changes?", "calritro connect", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
@@ -1175,7 +1185,8 @@ Public Class frmReceivedPaymentBatch
         End Try
     End Sub
 
-    Private Sub dgvPayment_CellValidated(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgvPayment.CellValidated
+    ' Under Mono the grid raises CellValidated before it sets the value typed: the batch's rest is worked out again as the edit ends.
+    Private Sub dgvPayment_CellValidated(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgvPayment.CellValidated, dgvPayment.CellEndEdit
         Dim iTotal As Decimal
         Dim iCount As Integer
         Dim cellTotalValue As Decimal

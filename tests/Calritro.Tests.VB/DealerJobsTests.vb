@@ -249,9 +249,10 @@ Public Class DealerJobsTests
                       End Sub, DialogResult.Yes)
     End Sub
 
-    ''' <summary>A received payment batch: its payment to a customer's reference is validated (the check names the customer) and posted.</summary>
+    ''' <summary>A received payment batch typed in its grid as a user types it, a line a customer: the reference (the customer search it opens
+    ''' picks the customer) and the amount; validated (the check names the customers) and posted.</summary>
     <Fact>
-    Public Sub ReceivedPaymentBatch_PostsTheValidatedPayment()
+    Public Sub ReceivedPaymentBatch_PostsThePaymentsTypedInItsGrid()
         OnShippedData(Sub(oLog, lstMessages)
                           cSession.PaymentMethod = New DataSet
                           Table(cSession.PaymentMethod, "tblPaymentMethod", "PaymentMethodID", , "Name").Rows.Add(1, "Cash")
@@ -260,23 +261,35 @@ Public Class DealerJobsTests
                               frm.Show()
                               Application.DoEvents()
                               DealersTests.Control(Of TextBox)(frm, "txtRefence").Text = "BATCH-1"
-                              DealersTests.Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text = "50.00"
+                              DealersTests.Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text = "150.00"
                               Dim dgv As DataGridView = DealersTests.Control(Of DataGridView)(frm, "dgvPayment")
-                              ' The payment's line as typed (Mono's grid edits no new row): the customer's reference and the amount.
-                              Dim tblLines As DataTable = CType(dgv.DataSource, DataView).Table
-                              Dim drLine As DataRow = tblLines.NewRow()
-                              drLine("CustomerReference") = "ACME1"
-                              drLine("Amount") = 50D
-                              tblLines.Rows.Add(drLine)
-                              frm.GetType().GetMethod("dgvPayment_RowsAdded", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {dgv, New DataGridViewRowsAddedEventArgs(0, 1)})
-                              Application.DoEvents()
+                              ' A cell clicked, its text typed and Enter pressed.
+                              Dim TypeIn = Sub(iRow As Integer, sColumn As String, sText As String)
+                                               dgv.CurrentCell = dgv.Rows(iRow).Cells(sColumn)
+                                               dgv.BeginEdit(True)
+                                               dgv.EditingControl.Text = sText
+                                               GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dgv, {New KeyEventArgs(Keys.Enter)})
+                                               Application.DoEvents()
+                                           End Sub
+                              For Each arrLine As String() In {({"0", "ACME1", "Acme Ltd", "100"}), ({"1", "PD1", "Phones Direct", "50"})}
+                                  Using oDialog As Timer = WhenOpen("frmCustomerSearchAll", Sub(frmSearch)
+                                                                                                Dim dgvFound As DataGridView = DealersTests.Control(Of DataGridView)(frmSearch, "dgvResults")
+                                                                                                dgvFound.CurrentCell = dgvFound.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("OrganisationName").Value) = arrLine(2)).Cells("OrganisationName")
+                                                                                                DealersTests.Control(Of Button)(frmSearch, "btnSelect").PerformClick()
+                                                                                            End Sub)
+                                      TypeIn(CInt(arrLine(0)), "CustomerReference", arrLine(1))
+                                  End Using
+                                  TypeIn(CInt(arrLine(0)), "Amount", arrLine(3))
+                              Next
+                              Assert.Equal(0D, CDec(DealersTests.Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text))
                               DealersTests.Control(Of Button)(frm, "btnValidate").PerformClick()
                               Application.DoEvents()
-                              Assert.Equal("Acme Ltd", CType(dgv.DataSource, DataView)(0)("CustomerName"))
+                              Assert.Empty(lstMessages)
+                              Assert.Equal({"Acme Ltd 100", "Phones Direct 50"}, CType(dgv.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) r("CustomerName") & " " & CDec(r("Amount"))).ToArray())
                               DealersTests.Control(Of Button)(frm, "btnPost").PerformClick()
                               Application.DoEvents()
                               Assert.Equal({"Payment details successfully saved."}, lstMessages.ToArray())
-                              Assert.Contains("ReceiveMakePayments ", oLog.ToString())
+                              Assert.Contains("ReceiveMakePayments dsPayments=DataSet[tblPayment(2)]", oLog.ToString())
                           End Using
                           cSession.PaymentMethod = Nothing
                       End Sub)
