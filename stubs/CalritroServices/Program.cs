@@ -38,6 +38,8 @@ namespace CalritroServices
         private readonly Dictionary<string, HashSet<string>> savedRecords = new Dictionary<string, HashSet<string>>();
         /// <summary>The IDs of every record a client's save sent, new or edited, by table (a customer's edited address in tblAddress).</summary>
         private readonly Dictionary<string, HashSet<string>> sentRecords = new Dictionary<string, HashSet<string>>();
+        /// <summary>The calls of each number series so far, by method and arguments (GetNextReference of an object type).</summary>
+        private readonly Dictionary<string, long> numberSeries = new Dictionary<string, long>();
         private HttpListener listener;
 
         /// <summary>Loads the held tables from dataFile and the proxy methods from the assemblies in proxyDirectories.</summary>
@@ -274,6 +276,14 @@ namespace CalritroServices
                         table.Columns.Contains(pair.Key.Name) && table.Rows.Cast<DataRow>().Any(row => Convert.ToString(row[pair.Key.Name]) == id.ToString())));
                 else
                     result = HeldValue(valueName, method.ReturnType) ?? HeldObjects(method.ReturnType, values.Values, method.Name) ?? Empty(method.ReturnType);
+                // A number series (GetNextReference's NextReference) moves on with each call of the same arguments: the held number, then one more each time.
+                System.Text.RegularExpressions.Match digits = System.Text.RegularExpressions.Regex.Match(valueName.StartsWith("Next") ? result as string ?? "" : "", "[0-9]+$");
+                if (digits.Success)
+                {
+                    string series = method.Name + " " + string.Join(" ", values.Values.Select(Show));
+                    numberSeries[series] = numberSeries.TryGetValue(series, out long calls) ? calls + 1 : 0;
+                    result = ((string)result).Substring(0, digits.Index) + (long.Parse(digits.Value) + numberSeries[series]).ToString().PadLeft(digits.Length, '0');
+                }
                 // A column named like the key of a held table and a number (ChannelID2, a select's repeat of ChannelID where it joined tblChannel by it,
                 // as a data adapter names it) holds that key's value.
                 foreach (DataTable table in (result as DataSet)?.Tables.Cast<DataTable>() ?? Enumerable.Empty<DataTable>())

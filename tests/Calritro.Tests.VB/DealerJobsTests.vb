@@ -229,7 +229,7 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
-    ''' <summary>Self bills: Finish raises the self-bills of the dealers ticked and prints their statements.</summary>
+    ''' <summary>Self bills: Finish raises the self-bills of the dealers ticked and prints their statements; the self-bill search lists them.</summary>
     <Fact>
     Public Sub SelfBill_FinishRaisesTheSelfBillsTicked()
         OnShippedData(Sub(oLog, lstMessages)
@@ -245,6 +245,16 @@ Public Class DealerJobsTests
                               Assert.Equal({"Do you want to Create Self Bills"}, lstMessages.ToArray())
                               Assert.Contains("SaveSelfBillByte ", oLog.ToString())
                               Assert.Contains("SelfBillCommissionStatmentDetailsRePrint ", oLog.ToString())
+                          End Using
+                          ' The self-bill search lists them, each with its own reference, its dealer and its date.
+                          Using frm As New callarel.frmSelfbillSearch()
+                              frm.Show()
+                              Application.DoEvents()
+                              DealersTests.Control(Of Button)(frm, "btnSearch").PerformClick()
+                              Application.DoEvents()
+                              Dim arrRows() As DataGridViewRow = DealersTests.Control(Of DataGridView)(frm, "dgvResults").Rows.Cast(Of DataGridViewRow).ToArray()
+                              Assert.Equal({"Acme Ltd SB-8", "Acme Ltd REF1001", "Phones Direct REF1002"}, arrRows.Select(Function(r) r.Cells("Dealer").Value & " " & r.Cells("SelfBillReferance").Value).ToArray())
+                              Assert.All(arrRows, Sub(r) Assert.IsType(Of Date)(r.Cells("SelfBillDate").Value))
                           End Using
                       End Sub, DialogResult.Yes)
     End Sub

@@ -1501,8 +1501,10 @@ Public Class DealersTests
                 Dim arrPaid As DataRow() = Common.oWS.PaymentList(-1, "D1").Tables("tblPayment").Select("", "CustomerID")
                 Assert.Equal({4, 9}, arrPaid.Select(Function(r) CInt(r("CustomerID"))).ToArray())
                 Assert.Equal({100D, 50D}, arrPaid.Select(Function(r) CDec(r("Amount"))).ToArray())
+                ' Each payment under the server's next reference.
+                Assert.Equal({"9001", "9002"}, arrPaid.Select(Function(r) CStr(r("Reference"))).OrderBy(Function(sRef) sRef).ToArray())
                 Assert.All(arrPaid, Sub(r)
-                                        Assert.Equal({"BATCH-1", "9001", "Cash"}, {CStr(r("BatchReference")), CStr(r("Reference")), CStr(r("PaymentMethod"))})
+                                        Assert.Equal({"BATCH-1", "Cash"}, {CStr(r("BatchReference")), CStr(r("PaymentMethod"))})
                                         Assert.Equal({1, 1, 0, 12}, {CInt(r("PaymentLedgerTypeID")), CInt(r("PaymentMethodID")), CInt(r("IsRefund")), CInt(r("ShiftID"))})
                                     End Sub)
                 ' Ready for the next batch.
