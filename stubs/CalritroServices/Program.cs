@@ -921,10 +921,12 @@ namespace CalritroServices
             return row.IsNull(column) ? "0" : Convert.ToString(row[column]);
         }
 
-        /// <summary>A table's own ID column: its name less the tbl prefix, and ID (tblStockTransfer or StockTransfer: StockTransferID).</summary>
+        /// <summary>A table's own ID column: its name less the tbl prefix, and ID (tblStockTransfer or StockTransfer: StockTransferID), else the
+        /// column its Key property names (tblCustomerSource: SourceID).</summary>
         private static DataColumn Key(DataTable table)
         {
-            return table.Columns[(table.TableName.StartsWith("tbl") ? table.TableName.Substring(3) : table.TableName) + "ID"];
+            return table.Columns[(table.TableName.StartsWith("tbl") ? table.TableName.Substring(3) : table.TableName) + "ID"]
+                   ?? (table.ExtendedProperties["Key"] is string key ? table.Columns[key] : null);
         }
 
         private static int MaxID(DataTable table, string column)

@@ -335,15 +335,30 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
-    ''' <summary>Handset price protection lists the set-up of the supplier's handset.</summary>
+    ''' <summary>A price drop added to the handset's protection and saved is listed once, beside the drop held, when the set-up opens again.</summary>
     <Fact>
-    Public Sub PriceProtectSetup_ListsTheHandsetsProtection()
+    Public Sub PriceProtectSetup_ADropSavedIsListedOnceBesideTheOthers()
         OnShippedData(Sub(oLog, lstMessages)
                           Using frm As New callarel.frmPriceProtectSetup()
                               frm.Show()
                               Application.DoEvents()
-                              Assert.Empty(lstMessages)
-                              Assert.Equal({"Price drop on the handset"}, DealersTests.Control(Of DataGridView)(frm, "dgvDetails").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Comment").Value)).ToArray())
+                              Using oDialog As Timer = WhenOpen("frmPriceProtectSetupEdit", Sub(frmEdit)
+                                                                                                 DealersTests.Control(Of TextBox)(frmEdit, "txtPriceDrop").Text = "15"
+                                                                                                 DealersTests.Control(Of DateTimePicker)(frmEdit, "dtpPurchasedFrom").Value = #11/1/2026#
+                                                                                                 DealersTests.Control(Of DateTimePicker)(frmEdit, "dtpPurchasedTo").Value = #12/1/2026#
+                                                                                                 DealersTests.Control(Of TextBox)(frmEdit, "txtComments").Text = "Supplier drop"
+                                                                                                 DealersTests.Control(Of Button)(frmEdit, "btnOK").PerformClick()
+                                                                                             End Sub)
+                                  DealersTests.Control(Of Button)(frm, "btnAdd").PerformClick()
+                              End Using
+                              DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
+                              Application.DoEvents()
+                              Assert.Equal({"Successfully Saved"}, lstMessages.ToArray())
+                          End Using
+                          Using frm As New callarel.frmPriceProtectSetup()
+                              frm.Show()
+                              Application.DoEvents()
+                              Assert.Equal({"Supplier drop", "Price drop on the handset"}, DealersTests.Control(Of DataGridView)(frm, "dgvDetails").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Comment").Value)).ToArray())
                           End Using
                       End Sub)
     End Sub
@@ -361,15 +376,57 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
-    ''' <summary>The dealer source set-up lists the sources dealers come from.</summary>
+    ''' <summary>A dealer source renamed in its grid and saved is listed once under its new name when the set-up opens again.</summary>
     <Fact>
-    Public Sub DealerSource_ListsTheSources()
+    Public Sub DealerSource_ARenamedSourceIsSavedInPlace()
         OnShippedData(Sub(oLog, lstMessages)
+                          Dim SourceNames = Function(frm As Form) DealersTests.Control(Of DataGridView)(frm, "dgvResults").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray()
                           Using frm As New callarel.frmDealerSource()
                               frm.Show()
                               Application.DoEvents()
-                              Assert.Empty(lstMessages)
-                              Assert.Equal({"Walk-in", "Referral"}, DealersTests.Control(Of DataGridView)(frm, "dgvResults").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+                              Assert.Equal({"Walk-in", "Referral"}, SourceNames(frm))
+                              Dim dgv As DataGridView = DealersTests.Control(Of DataGridView)(frm, "dgvResults")
+                              dgv.CurrentCell = dgv.Rows(1).Cells(0)
+                              dgv.BeginEdit(True)
+                              dgv.EditingControl.Text = "Trade show"
+                              dgv.EndEdit()
+                              dgv.CurrentCell = dgv.Rows(0).Cells(0)
+                              DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
+                              Application.DoEvents()
+                              Assert.Contains("SourceUpdate oSource=DataSet[tblCustomerSource(1)]", oLog.ToString())
+                          End Using
+                          Using frm As New callarel.frmDealerSource()
+                              frm.Show()
+                              Application.DoEvents()
+                              Assert.Equal({"Walk-in", "Trade show"}, SourceNames(frm))
+                          End Using
+                      End Sub)
+    End Sub
+
+    ''' <summary>A new payment term is saved with the type picked and its schedule line, and shown again with them when it is opened.</summary>
+    <Fact>
+    Public Sub PaymentTerms_ANewTermIsSavedWithItsTypeAndSchedule()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frm As New callarel.frmPaymentTermsSchedule With {.IsNewPaymentTerm = True}
+                              frm.Show()
+                              Application.DoEvents()
+                              Assert.Equal(0, CType(DealersTests.Control(Of DataGridView)(frm, "dgvSchedule").DataSource, DataTable).Rows.Count)
+                              DealersTests.Control(Of TextBox)(frm, "txtName").Text = "60 days"
+                              DealersTests.Control(Of ComboBox)(frm, "cmbPaymentTermType").Text = "End of month"
+                              ' The schedule's line as the grid's new row adds it.
+                              Dim tblSchedule As DataTable = CType(DealersTests.Control(Of DataGridView)(frm, "dgvSchedule").DataSource, DataTable)
+                              tblSchedule.Rows.Add(tblSchedule.NewRow().ItemArray.Select(Function(v, i) If(tblSchedule.Columns(i).ColumnName = "Period", 60, If(tblSchedule.Columns(i).ColumnName = "PaymentPortion", 100, v))).ToArray())
+                              DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
+                              Application.DoEvents()
+                              Assert.Equal({"Saved successfully."}, lstMessages.ToArray())
+                          End Using
+                          Dim drTerm As DataRow = Common.oWS.PaymentTermList(1, 0, "").Tables(0).Select("Name = '60 days'").Single()
+                          Assert.Equal("End of month", drTerm("PaymentTermType"))
+                          Using frm As New callarel.frmPaymentTermsSchedule With {.PaymentTermID = CInt(drTerm("PaymentTermID"))}
+                              frm.Show()
+                              Application.DoEvents()
+                              Assert.Equal("End of month", DealersTests.Control(Of ComboBox)(frm, "cmbPaymentTermType").Text)
+                              Assert.Equal({"60 100"}, CType(DealersTests.Control(Of DataGridView)(frm, "dgvSchedule").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) r("Period") & " " & CDec(r("PaymentPortion"))).ToArray())
                           End Using
                       End Sub)
     End Sub
