@@ -519,6 +519,9 @@ namespace CalritroServices
                 if (!table.Columns.Contains("CustomerID")) table.Columns.Add("CustomerID", typeof(int));
                 foreach (DataRow row in table.Rows.Cast<DataRow>().Where(unnumbered)) row["CustomerID"] = id;
             }
+            // (a record saved in tblCustomer, which a list whose Lists names it lists: the dealer search, a new dealer)
+            if (!savedRecords.ContainsKey("tblCustomer")) savedRecords["tblCustomer"] = new HashSet<string>();
+            savedRecords["tblCustomer"].Add(id.ToString());
         }
 
         /// <summary>The saved customer's tables and its search row (tblCustomerSearch): the columns of the customer, its first

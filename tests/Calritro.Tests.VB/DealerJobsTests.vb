@@ -72,6 +72,40 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
+    ''' <summary>Two new dealers saved in turn are two dealers, both found by the dealer search; a VAT number another dealer holds, the first's or
+    ''' Phone Shack's (GB420101), is warned of, and answered No the dealer is not saved.</summary>
+    <Fact>
+    Public Sub Dealer_TwoNewDealersAreTwoAndAVatNumberHeldIsWarnedOf()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frmOwner As New callarel.frmMain, frmSearch As New callarel.frmDealerSearch()
+                              frmSearch.SalestarOwner = frmOwner
+                              For Each arrDealer As String() In {({"Harbour Phones", "GB111222333"}), ({"Quay Mobiles", "GB111222333", "GB420101", "GB555666777"})}
+                                  Using frm As New callarel.frmDealer(0, True)
+                                      frm.SalestarOwner = frmSearch
+                                      frm.Show()
+                                      Application.DoEvents()
+                                      For Each arrField As String() In {({"txtOrganisationName", arrDealer(0)}), ({"txtAddressLine4", "Quay Street"}), ({"txtCity", "Plymouth"}), ({"txtPostCode", "PL1 2AB"}), ({"txtFirstName", "Eve"}), ({"txtLastName", "Stone"})}
+                                          DealersTests.Control(Of TextBox)(frm, arrField(0)).Text = arrField(1)
+                                      Next
+                                      For Each sVatNumber As String In arrDealer.Skip(1)
+                                          DealersTests.Control(Of TextBox)(frm, "txtCompanyVatNo").Text = sVatNumber
+                                          DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
+                                          Application.DoEvents()
+                                      Next
+                                  End Using
+                              Next
+                              Assert.Equal(2, lstMessages.Where(Function(m) m = "VAT number is already used for other dealer. Do you want to proceed?").Count())
+                              Assert.Equal(2, lstMessages.Where(Function(m) m = "Successfully saved dealer's information.").Count())
+                              Assert.Matches("CustomerList iID=4203 [\s\S]*CustomerList iID=4204 ", oLog.ToString())
+                              frmSearch.Show()
+                              DealersTests.Control(Of Button)(frmSearch, "btnSearch").PerformClick()
+                              Application.DoEvents()
+                              Dim dgv As DataGridView = DealersTests.Control(Of DataGridView)(frmSearch, "dgvDetails")
+                              Assert.Equal({"Harbour Phones", "Quay Mobiles"}, dgv.Rows.Cast(Of DataGridViewRow).Skip(4).Select(Function(r) CStr(r.Cells("OrganisationName").Value)).ToArray())
+                          End Using
+                      End Sub)
+    End Sub
+
     ''' <summary>A free-text invoice to the dealer picked, of two products as the product search hands them, is saved alone with its two lines and printed.</summary>
     <Fact>
     Public Sub FreeTextInvoice_TwoProductsAreSaved()
@@ -117,7 +151,7 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
-    ''' <summary>Acme, opened from the dealer search, is saved with its new registration number (no logo) and closes.</summary>
+    ''' <summary>Acme, opened from the dealer search, is saved with its new registration number (no logo) and city, shown again as saved, and closes.</summary>
     <Fact>
     Public Sub Dealer_AnOpenedDealerIsEditedSavedAndClosed()
         OnShippedData(Sub(oLog, lstMessages)
@@ -129,11 +163,14 @@ Public Class DealerJobsTests
                               Assert.Equal("Acme Ltd", DealersTests.Control(Of TextBox)(frm, "txtOrganisationName").Text)
                               Assert.Equal("1 High St", DealersTests.Control(Of TextBox)(frm, "txtAddressLine4").Text)
                               DealersTests.Control(Of TextBox)(frm, "txtCompanyRegNo").Text = "12345678"
+                              DealersTests.Control(Of TextBox)(frm, "txtCity").Text = "Leeds Centre"
                               DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
                               Application.DoEvents()
 
                               Assert.Equal({"Successfully saved dealer's information."}, lstMessages.ToArray())
                               Assert.Matches("CustomerSavewithTransection dsChanges=DataSet\[tblCustomer\(1\),", oLog.ToString())
+                              Assert.Matches("DefaultAddressList iObjectTypeID=2 iOwnerID=1 [\s\S]*DefaultAddressList iObjectTypeID=2 iOwnerID=1 ", oLog.ToString())
+                              Assert.Equal("Leeds Centre", DealersTests.Control(Of TextBox)(frm, "txtCity").Text)
                               lstMessages.Clear()
                               frm.Close()
                               Application.DoEvents()
@@ -155,7 +192,7 @@ Public Class DealerJobsTests
                               DealersTests.Control(Of Button)(frmSearch, "btnSearch").PerformClick()
                               Application.DoEvents()
                               Dim dgv As DataGridView = DealersTests.Control(Of DataGridView)(frmSearch, "dgvDetails")
-                              Assert.Equal(2, dgv.Rows.Count)
+                              Assert.Equal(4, dgv.Rows.Count)
                               dgv.CurrentCell = dgv.Rows(1).Cells("OrganisationName")
                               Using oDialog As Timer = WhenOpen("frmDealer", Sub(frm)
                                                                                  Dim btnPrevious As Button = DealersTests.Control(Of Button)(frm, "btnNavigatePrevious")
@@ -167,7 +204,7 @@ Public Class DealerJobsTests
                                                                              End Sub)
                                   DealersTests.Control(Of Button)(frmSearch, "btnSelect").PerformClick()
                               End Using
-                              Assert.Equal("True True False / False True", sSeen)
+                              Assert.Equal("True True True / False True", sSeen)
                               Assert.Empty(lstMessages)
                               Dim sCalls As String = oLog.ToString()
                               Assert.True(sCalls.IndexOf("DealerAllDataLoadByte miDealerID=2 ") < sCalls.IndexOf("DealerAllDataLoadByte miDealerID=1 "), sCalls)
