@@ -72,6 +72,40 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
+    ''' <summary>Two new dealers saved in turn are two dealers, both found by the dealer search; a VAT number another dealer holds, the first's or
+    ''' Phone Shack's (GB420101), is warned of, and answered No the dealer is not saved.</summary>
+    <Fact>
+    Public Sub Dealer_TwoNewDealersAreTwoAndAVatNumberHeldIsWarnedOf()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frmOwner As New callarel.frmMain, frmSearch As New callarel.frmDealerSearch()
+                              frmSearch.SalestarOwner = frmOwner
+                              For Each arrDealer As String() In {({"Harbour Phones", "GB111222333"}), ({"Quay Mobiles", "GB111222333", "GB420101", "GB555666777"})}
+                                  Using frm As New callarel.frmDealer(0, True)
+                                      frm.SalestarOwner = frmSearch
+                                      frm.Show()
+                                      Application.DoEvents()
+                                      For Each arrField As String() In {({"txtOrganisationName", arrDealer(0)}), ({"txtAddressLine4", "Quay Street"}), ({"txtCity", "Plymouth"}), ({"txtPostCode", "PL1 2AB"}), ({"txtFirstName", "Eve"}), ({"txtLastName", "Stone"})}
+                                          DealersTests.Control(Of TextBox)(frm, arrField(0)).Text = arrField(1)
+                                      Next
+                                      For Each sVatNumber As String In arrDealer.Skip(1)
+                                          DealersTests.Control(Of TextBox)(frm, "txtCompanyVatNo").Text = sVatNumber
+                                          DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
+                                          Application.DoEvents()
+                                      Next
+                                  End Using
+                              Next
+                              Assert.Equal(2, lstMessages.Where(Function(m) m = "VAT number is already used for other dealer. Do you want to proceed?").Count())
+                              Assert.Equal(2, lstMessages.Where(Function(m) m = "Successfully saved dealer's information.").Count())
+                              Assert.Matches("CustomerList iID=4203 [\s\S]*CustomerList iID=4204 ", oLog.ToString())
+                              frmSearch.Show()
+                              DealersTests.Control(Of Button)(frmSearch, "btnSearch").PerformClick()
+                              Application.DoEvents()
+                              Dim dgv As DataGridView = DealersTests.Control(Of DataGridView)(frmSearch, "dgvDetails")
+                              Assert.Equal({"Harbour Phones", "Quay Mobiles"}, dgv.Rows.Cast(Of DataGridViewRow).Skip(4).Select(Function(r) CStr(r.Cells("OrganisationName").Value)).ToArray())
+                          End Using
+                      End Sub)
+    End Sub
+
     ''' <summary>A free-text invoice to the dealer picked, of two products as the product search hands them, is saved alone with its two lines and printed.</summary>
     <Fact>
     Public Sub FreeTextInvoice_TwoProductsAreSaved()
@@ -117,7 +151,7 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
-    ''' <summary>Acme, opened from the dealer search, is saved with its new registration number (no logo) and closes.</summary>
+    ''' <summary>Acme, opened from the dealer search, is saved with its new registration number (no logo) and city, shown again as saved, and closes.</summary>
     <Fact>
     Public Sub Dealer_AnOpenedDealerIsEditedSavedAndClosed()
         OnShippedData(Sub(oLog, lstMessages)
@@ -129,11 +163,14 @@ Public Class DealerJobsTests
                               Assert.Equal("Acme Ltd", DealersTests.Control(Of TextBox)(frm, "txtOrganisationName").Text)
                               Assert.Equal("1 High St", DealersTests.Control(Of TextBox)(frm, "txtAddressLine4").Text)
                               DealersTests.Control(Of TextBox)(frm, "txtCompanyRegNo").Text = "12345678"
+                              DealersTests.Control(Of TextBox)(frm, "txtCity").Text = "Leeds Centre"
                               DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
                               Application.DoEvents()
 
                               Assert.Equal({"Successfully saved dealer's information."}, lstMessages.ToArray())
                               Assert.Matches("CustomerSavewithTransection dsChanges=DataSet\[tblCustomer\(1\),", oLog.ToString())
+                              Assert.Matches("DefaultAddressList iObjectTypeID=2 iOwnerID=1 [\s\S]*DefaultAddressList iObjectTypeID=2 iOwnerID=1 ", oLog.ToString())
+                              Assert.Equal("Leeds Centre", DealersTests.Control(Of TextBox)(frm, "txtCity").Text)
                               lstMessages.Clear()
                               frm.Close()
                               Application.DoEvents()
@@ -155,7 +192,7 @@ Public Class DealerJobsTests
                               DealersTests.Control(Of Button)(frmSearch, "btnSearch").PerformClick()
                               Application.DoEvents()
                               Dim dgv As DataGridView = DealersTests.Control(Of DataGridView)(frmSearch, "dgvDetails")
-                              Assert.Equal(2, dgv.Rows.Count)
+                              Assert.Equal(4, dgv.Rows.Count)
                               dgv.CurrentCell = dgv.Rows(1).Cells("OrganisationName")
                               Using oDialog As Timer = WhenOpen("frmDealer", Sub(frm)
                                                                                  Dim btnPrevious As Button = DealersTests.Control(Of Button)(frm, "btnNavigatePrevious")
@@ -167,7 +204,7 @@ Public Class DealerJobsTests
                                                                              End Sub)
                                   DealersTests.Control(Of Button)(frmSearch, "btnSelect").PerformClick()
                               End Using
-                              Assert.Equal("True True False / False True", sSeen)
+                              Assert.Equal("True True True / False True", sSeen)
                               Assert.Empty(lstMessages)
                               Dim sCalls As String = oLog.ToString()
                               Assert.True(sCalls.IndexOf("DealerAllDataLoadByte miDealerID=2 ") < sCalls.IndexOf("DealerAllDataLoadByte miDealerID=1 "), sCalls)
@@ -229,7 +266,7 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
-    ''' <summary>Self bills: Finish raises the self-bills of the dealers ticked and prints their statements.</summary>
+    ''' <summary>Self bills: Finish raises the self-bills of the dealers ticked and prints their statements; the self-bill search lists them.</summary>
     <Fact>
     Public Sub SelfBill_FinishRaisesTheSelfBillsTicked()
         OnShippedData(Sub(oLog, lstMessages)
@@ -246,12 +283,23 @@ Public Class DealerJobsTests
                               Assert.Contains("SaveSelfBillByte ", oLog.ToString())
                               Assert.Contains("SelfBillCommissionStatmentDetailsRePrint ", oLog.ToString())
                           End Using
+                          ' The self-bill search lists them, each with its own reference, its dealer and its date.
+                          Using frm As New callarel.frmSelfbillSearch()
+                              frm.Show()
+                              Application.DoEvents()
+                              DealersTests.Control(Of Button)(frm, "btnSearch").PerformClick()
+                              Application.DoEvents()
+                              Dim arrRows() As DataGridViewRow = DealersTests.Control(Of DataGridView)(frm, "dgvResults").Rows.Cast(Of DataGridViewRow).ToArray()
+                              Assert.Equal({"Acme Ltd SB-8", "Acme Ltd REF1001", "Phones Direct REF1002"}, arrRows.Select(Function(r) r.Cells("Dealer").Value & " " & r.Cells("SelfBillReferance").Value).ToArray())
+                              Assert.All(arrRows, Sub(r) Assert.IsType(Of Date)(r.Cells("SelfBillDate").Value))
+                          End Using
                       End Sub, DialogResult.Yes)
     End Sub
 
-    ''' <summary>A received payment batch: its payment to a customer's reference is validated (the check names the customer) and posted.</summary>
+    ''' <summary>A received payment batch typed in its grid as a user types it, a line a customer: the reference (the customer search it opens
+    ''' picks the customer) and the amount; validated (the check names the customers) and posted.</summary>
     <Fact>
-    Public Sub ReceivedPaymentBatch_PostsTheValidatedPayment()
+    Public Sub ReceivedPaymentBatch_PostsThePaymentsTypedInItsGrid()
         OnShippedData(Sub(oLog, lstMessages)
                           cSession.PaymentMethod = New DataSet
                           Table(cSession.PaymentMethod, "tblPaymentMethod", "PaymentMethodID", , "Name").Rows.Add(1, "Cash")
@@ -260,23 +308,35 @@ Public Class DealerJobsTests
                               frm.Show()
                               Application.DoEvents()
                               DealersTests.Control(Of TextBox)(frm, "txtRefence").Text = "BATCH-1"
-                              DealersTests.Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text = "50.00"
+                              DealersTests.Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text = "150.00"
                               Dim dgv As DataGridView = DealersTests.Control(Of DataGridView)(frm, "dgvPayment")
-                              ' The payment's line as typed (Mono's grid edits no new row): the customer's reference and the amount.
-                              Dim tblLines As DataTable = CType(dgv.DataSource, DataView).Table
-                              Dim drLine As DataRow = tblLines.NewRow()
-                              drLine("CustomerReference") = "ACME1"
-                              drLine("Amount") = 50D
-                              tblLines.Rows.Add(drLine)
-                              frm.GetType().GetMethod("dgvPayment_RowsAdded", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {dgv, New DataGridViewRowsAddedEventArgs(0, 1)})
-                              Application.DoEvents()
+                              ' A cell clicked, its text typed and Enter pressed.
+                              Dim TypeIn = Sub(iRow As Integer, sColumn As String, sText As String)
+                                               dgv.CurrentCell = dgv.Rows(iRow).Cells(sColumn)
+                                               dgv.BeginEdit(True)
+                                               dgv.EditingControl.Text = sText
+                                               GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dgv, {New KeyEventArgs(Keys.Enter)})
+                                               Application.DoEvents()
+                                           End Sub
+                              For Each arrLine As String() In {({"0", "ACME1", "Acme Ltd", "100"}), ({"1", "PD1", "Phones Direct", "50"})}
+                                  Using oDialog As Timer = WhenOpen("frmCustomerSearchAll", Sub(frmSearch)
+                                                                                                Dim dgvFound As DataGridView = DealersTests.Control(Of DataGridView)(frmSearch, "dgvResults")
+                                                                                                dgvFound.CurrentCell = dgvFound.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("OrganisationName").Value) = arrLine(2)).Cells("OrganisationName")
+                                                                                                DealersTests.Control(Of Button)(frmSearch, "btnSelect").PerformClick()
+                                                                                            End Sub)
+                                      TypeIn(CInt(arrLine(0)), "CustomerReference", arrLine(1))
+                                  End Using
+                                  TypeIn(CInt(arrLine(0)), "Amount", arrLine(3))
+                              Next
+                              Assert.Equal(0D, CDec(DealersTests.Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text))
                               DealersTests.Control(Of Button)(frm, "btnValidate").PerformClick()
                               Application.DoEvents()
-                              Assert.Equal("Acme Ltd", CType(dgv.DataSource, DataView)(0)("CustomerName"))
+                              Assert.Empty(lstMessages)
+                              Assert.Equal({"Acme Ltd 100", "Phones Direct 50"}, CType(dgv.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) r("CustomerName") & " " & CDec(r("Amount"))).ToArray())
                               DealersTests.Control(Of Button)(frm, "btnPost").PerformClick()
                               Application.DoEvents()
                               Assert.Equal({"Payment details successfully saved."}, lstMessages.ToArray())
-                              Assert.Contains("ReceiveMakePayments ", oLog.ToString())
+                              Assert.Contains("ReceiveMakePayments dsPayments=DataSet[tblPayment(2)]", oLog.ToString())
                           End Using
                           cSession.PaymentMethod = Nothing
                       End Sub)
@@ -312,15 +372,30 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
-    ''' <summary>Handset price protection lists the set-up of the supplier's handset.</summary>
+    ''' <summary>A price drop added to the handset's protection and saved is listed once, beside the drop held, when the set-up opens again.</summary>
     <Fact>
-    Public Sub PriceProtectSetup_ListsTheHandsetsProtection()
+    Public Sub PriceProtectSetup_ADropSavedIsListedOnceBesideTheOthers()
         OnShippedData(Sub(oLog, lstMessages)
                           Using frm As New callarel.frmPriceProtectSetup()
                               frm.Show()
                               Application.DoEvents()
-                              Assert.Empty(lstMessages)
-                              Assert.Equal({"Price drop on the handset"}, DealersTests.Control(Of DataGridView)(frm, "dgvDetails").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Comment").Value)).ToArray())
+                              Using oDialog As Timer = WhenOpen("frmPriceProtectSetupEdit", Sub(frmEdit)
+                                                                                                 DealersTests.Control(Of TextBox)(frmEdit, "txtPriceDrop").Text = "15"
+                                                                                                 DealersTests.Control(Of DateTimePicker)(frmEdit, "dtpPurchasedFrom").Value = #11/1/2026#
+                                                                                                 DealersTests.Control(Of DateTimePicker)(frmEdit, "dtpPurchasedTo").Value = #12/1/2026#
+                                                                                                 DealersTests.Control(Of TextBox)(frmEdit, "txtComments").Text = "Supplier drop"
+                                                                                                 DealersTests.Control(Of Button)(frmEdit, "btnOK").PerformClick()
+                                                                                             End Sub)
+                                  DealersTests.Control(Of Button)(frm, "btnAdd").PerformClick()
+                              End Using
+                              DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
+                              Application.DoEvents()
+                              Assert.Equal({"Successfully Saved"}, lstMessages.ToArray())
+                          End Using
+                          Using frm As New callarel.frmPriceProtectSetup()
+                              frm.Show()
+                              Application.DoEvents()
+                              Assert.Equal({"Supplier drop", "Price drop on the handset"}, DealersTests.Control(Of DataGridView)(frm, "dgvDetails").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Comment").Value)).ToArray())
                           End Using
                       End Sub)
     End Sub
@@ -338,15 +413,57 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
-    ''' <summary>The dealer source set-up lists the sources dealers come from.</summary>
+    ''' <summary>A dealer source renamed in its grid and saved is listed once under its new name when the set-up opens again.</summary>
     <Fact>
-    Public Sub DealerSource_ListsTheSources()
+    Public Sub DealerSource_ARenamedSourceIsSavedInPlace()
         OnShippedData(Sub(oLog, lstMessages)
+                          Dim SourceNames = Function(frm As Form) DealersTests.Control(Of DataGridView)(frm, "dgvResults").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray()
                           Using frm As New callarel.frmDealerSource()
                               frm.Show()
                               Application.DoEvents()
-                              Assert.Empty(lstMessages)
-                              Assert.Equal({"Walk-in", "Referral"}, DealersTests.Control(Of DataGridView)(frm, "dgvResults").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+                              Assert.Equal({"Walk-in", "Referral"}, SourceNames(frm))
+                              Dim dgv As DataGridView = DealersTests.Control(Of DataGridView)(frm, "dgvResults")
+                              dgv.CurrentCell = dgv.Rows(1).Cells(0)
+                              dgv.BeginEdit(True)
+                              dgv.EditingControl.Text = "Trade show"
+                              dgv.EndEdit()
+                              dgv.CurrentCell = dgv.Rows(0).Cells(0)
+                              DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
+                              Application.DoEvents()
+                              Assert.Contains("SourceUpdate oSource=DataSet[tblCustomerSource(1)]", oLog.ToString())
+                          End Using
+                          Using frm As New callarel.frmDealerSource()
+                              frm.Show()
+                              Application.DoEvents()
+                              Assert.Equal({"Walk-in", "Trade show"}, SourceNames(frm))
+                          End Using
+                      End Sub)
+    End Sub
+
+    ''' <summary>A new payment term is saved with the type picked and its schedule line, and shown again with them when it is opened.</summary>
+    <Fact>
+    Public Sub PaymentTerms_ANewTermIsSavedWithItsTypeAndSchedule()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frm As New callarel.frmPaymentTermsSchedule With {.IsNewPaymentTerm = True}
+                              frm.Show()
+                              Application.DoEvents()
+                              Assert.Equal(0, CType(DealersTests.Control(Of DataGridView)(frm, "dgvSchedule").DataSource, DataTable).Rows.Count)
+                              DealersTests.Control(Of TextBox)(frm, "txtName").Text = "60 days"
+                              DealersTests.Control(Of ComboBox)(frm, "cmbPaymentTermType").Text = "End of month"
+                              ' The schedule's line as the grid's new row adds it.
+                              Dim tblSchedule As DataTable = CType(DealersTests.Control(Of DataGridView)(frm, "dgvSchedule").DataSource, DataTable)
+                              tblSchedule.Rows.Add(tblSchedule.NewRow().ItemArray.Select(Function(v, i) If(tblSchedule.Columns(i).ColumnName = "Period", 60, If(tblSchedule.Columns(i).ColumnName = "PaymentPortion", 100, v))).ToArray())
+                              DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
+                              Application.DoEvents()
+                              Assert.Equal({"Saved successfully."}, lstMessages.ToArray())
+                          End Using
+                          Dim drTerm As DataRow = Common.oWS.PaymentTermList(1, 0, "").Tables(0).Select("Name = '60 days'").Single()
+                          Assert.Equal("End of month", drTerm("PaymentTermType"))
+                          Using frm As New callarel.frmPaymentTermsSchedule With {.PaymentTermID = CInt(drTerm("PaymentTermID"))}
+                              frm.Show()
+                              Application.DoEvents()
+                              Assert.Equal("End of month", DealersTests.Control(Of ComboBox)(frm, "cmbPaymentTermType").Text)
+                              Assert.Equal({"60 100"}, CType(DealersTests.Control(Of DataGridView)(frm, "dgvSchedule").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) r("Period") & " " & CDec(r("PaymentPortion"))).ToArray())
                           End Using
                       End Sub)
     End Sub
