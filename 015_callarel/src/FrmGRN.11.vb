@@ -45,7 +45,7 @@ Partial Public Class frmGRN
                 lblPO.Text = row("POReference")
                 dPOLastUpdatedDate = row("POLastUpdatedDate")
                 txtInvoiceRef.Text = row("SupplierInvoiceRef") & ""
-                dtpInvoiceDate.Text = row("SupplierInvoiceDate") & ""
+                If row("SupplierInvoiceDate") & "" = "" Then dtpInvoiceDate.Text = "" Else dtpInvoiceDate.Value = row("SupplierInvoiceDate")
                 ' Appending "" turns DBNull into an empty string, and Val of that gives 0, so a
                 ' missing amount shows as 0.00.
                 txtPaidAmount.Text = Format(Val(row("PaidAmount") & ""), "#0.00")

@@ -151,14 +151,24 @@ Public Class StockJobsTests
                                   Application.DoEvents()
                                   ' The lines reload from the saved GRN: the order's two lines, once each.
                                   Assert.Equal(2, dgv.Rows.Count)
+                                  ' The supplier's invoice on the completed GRN: saved, and shown again as the GRN reloads.
+                                  Member(Of TextBox)(frm, "txtInvoiceRef").Text = "SINV-1"
+                                  Member(Of TextBox)(frm, "txtPaidAmount").Text = "12"
+                                  Member(Of Button)(frm, "btnSave").PerformClick()
+                                  Application.DoEvents()
+                                  Assert.Equal("SINV-1", Member(Of TextBox)(frm, "txtInvoiceRef").Text)
+                                  Assert.Equal("12.00", Member(Of TextBox)(frm, "txtPaidAmount").Text)
+                                  Assert.Equal(Date.Today, Member(Of DateTimePicker)(frm, "dtpInvoiceDate").Value.Date)
                               End Using
                           Finally
                               oPick.Dispose()
                           End Try
                           Assert.Contains("GRNSaveByte", oLog.ToString())
                           Assert.Contains("GRN successfully updated.", lstMessages)
-                          ' The screen reloads from the save's answer with no error box.
-                          Assert.DoesNotContain(lstMessages, Function(s) s.Contains("does not belong") OrElse s.Contains("Object reference") OrElse s.Contains("DBNull"))
+                          Assert.Contains("SaveGRNInvoicePaymentUpdate", oLog.ToString())
+                          Assert.Contains("Invoice payment successfully updated.", lstMessages)
+                          ' The screen reloads from each save's answer with no error box.
+                          Assert.DoesNotContain(lstMessages, Function(s) s.Contains("does not belong") OrElse s.Contains("Object reference") OrElse s.Contains("DBNull") OrElse s.Contains("DateTime"))
                       End Sub)
     End Sub
 
