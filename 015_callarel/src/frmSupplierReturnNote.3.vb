@@ -210,7 +210,7 @@ Partial Public Class frmSupplierReturnNote
 
 
         Try
-
+            Save(False)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -231,6 +231,9 @@ Partial Public Class frmSupplierReturnNote
                     MergeData(mdsMain, LoadData(miSupplierReturnID))
                     'change to edit mode 
                     ChangeMode(TMode.Edit)
+                    ' Bound again, as after Select Items: under Mono the grid's columns show their rows' values
+                    ' only once it is bound after BindProductGrid named their DataPropertyName.
+                    BindProductGrid()
 
                 End If
             Catch ex As Exception

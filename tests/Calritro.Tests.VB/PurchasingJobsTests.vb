@@ -207,4 +207,62 @@ Public Class PurchasingJobsTests
         File.Delete(sFile)
     End Sub
 
+    <Fact>
+    Public Sub SupplierReturnNote_AReturnSavedIsFoundAgainByOpenWithItsLines()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         ' The items dialog: the return pool's charger and phone ticked, as a click on each tick box does.
+                                         Dim oItems As Timer = WhenOpen("frmSupplierReturnNoteDetail", Sub(f)
+                                                                                                          Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                                          Dim dgvItems As DataGridView = Member(Of DataGridView)(f, "dgvItems")
+                                                                                                          For Each oRow As DataGridViewRow In dgvItems.Rows
+                                                                                                              dgvItems.CurrentCell = oRow.Cells("bReturned")
+                                                                                                              dgvItems.CurrentCell.Value = True
+                                                                                                              CType(f.BindingContext(dgvItems.DataSource), CurrencyManager).EndCurrentEdit()
+                                                                                                          Next
+                                                                                                          Member(Of Button)(f, "btnOK").PerformClick()
+                                                                                                      End Sub)
+                                         ' The search: the saved return (the held SRN31 besides) picked.
+                                         Dim oOpen As Timer = WhenOpen("frmSupplierReturnSearch", Sub(f)
+                                                                                                     Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                                     With Member(Of DataGridView)(f, "dgvDetails")
+                                                                                                         .CurrentCell = .Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("Reference").Value) <> "SRN31").Cells("Reference")
+                                                                                                     End With
+                                                                                                     Member(Of Button)(f, "btnSelect").PerformClick()
+                                                                                                 End Sub)
+                                         cSession.TrackableFormatList = New DataSet
+                                         Table(cSession.TrackableFormatList, "tblTrackableFormat", "TrackableFormatID", , "Name")
+                                         Table(cSession.dsCache, "tblProductBarcode", "ProductBarcodeID,ProductID", , "Barcode")
+                                         Table(cSession.dsCache, "tblProductClassTracking", "ProductClassTrackingID")
+                                         Table(cSession.dsCache, "tblTrackableFormat", "TrackableFormatID", , "Name")
+                                         Try
+                                             ' As the main window's Supplier Return button opens it (frmMain.18): a new return saved, then opened again.
+                                             Using frm As New callarel.frmSupplierReturnNote(False)
+                                                 frm.Show()
+                                                 Application.DoEvents()
+                                                 Member(Of Button)(frm, "btnNew").PerformClick()
+                                                 Member(Of ComboBox)(frm, "cmbSupplier").SelectedValue = 1
+                                                 Member(Of Button)(frm, "btnSelectItems").PerformClick()
+                                                 Application.DoEvents()
+                                                 Member(Of Button)(frm, "btnSave").PerformClick()
+                                                 Application.DoEvents()
+                                             End Using
+                                             Using frm As New callarel.frmSupplierReturnNote(False)
+                                                 frm.Show()
+                                                 Application.DoEvents()
+                                                 Member(Of Button)(frm, "btnOpen").PerformClick()
+                                                 Application.DoEvents()
+                                                 Assert.Equal({"CHG1", "PHX1"}, Member(Of DataGridView)(frm, "dgvDetails").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductCode").Value)).ToArray())
+                                             End Using
+                                         Finally
+                                             oItems.Dispose()
+                                             oOpen.Dispose()
+                                             cSession.TrackableFormatList = Nothing
+                                             cSession.SupplierReturnLookups = Nothing
+                                             cSession.SuppierReturnStructure = Nothing
+                                         End Try
+                                         Assert.Matches("SupplierReturnUpdateWithTransactionByte oSupplierReturnUpdateWithTransactionByte=byte\[\d+\]DataSet\[tblSupplierReturn\(1\),tblSupplierReturnDetail\(2\)", oLog.ToString())
+                                         Assert.Equal({"Supplier return note successfully updated."}, lstMessages.ToArray())
+                                     End Sub)
+    End Sub
+
 End Class
