@@ -1075,6 +1075,14 @@ namespace CalritroServices
                 if (relation.Length == 3 && answer.Tables.Contains(relation[1]))
                     answer.Relations.Add(relation[0], answer.Tables[relation[1]].Columns[relation[2]], child.Columns[relation[2]], false);
             }
+            // A table whose Keyless property is set (tblProductList) answers with no key, as the server's list has none: the key the stand-in
+            // holds its rows by (PurchaseOrderDetailID) does not reach the client, which adds rows of its own with none (the box label's "<<Not Set>>").
+            foreach (DataTable table in answer.Tables.Cast<DataTable>().Where(table => table.ExtendedProperties["Keyless"] != null))
+            {
+                DataColumn[] key = table.PrimaryKey;
+                table.PrimaryKey = null;
+                foreach (DataColumn column in key) column.AllowDBNull = true;
+            }
             return Joined(answer);
         }
 

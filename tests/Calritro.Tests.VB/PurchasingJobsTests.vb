@@ -265,4 +265,50 @@ Public Class PurchasingJobsTests
                                      End Sub)
     End Sub
 
+    <Fact>
+    Public Sub BoxLabelPrint_TheGRNPickedListsItsProductsAndPreviewsTheLabel()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         ' The GRN search: GRN91 found and picked.
+                                         Dim oPick As Timer = WhenOpen("frmGRNSearch", Sub(f)
+                                                                                          Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                          With Member(Of DataGridView)(f, "dgvDetails")
+                                                                                              .CurrentCell = .Rows(0).Cells(0)
+                                                                                          End With
+                                                                                          Member(Of Button)(f, "btnSelect").PerformClick()
+                                                                                      End Sub)
+                                         ' The label's preview, shown and closed.
+                                         Dim bPreviewed As Boolean = False
+                                         Dim oPreview As Timer = WhenOpen("frmPDFViewer", Sub(f)
+                                                                                             bPreviewed = True
+                                                                                             f.Close()
+                                                                                         End Sub)
+                                         ' The product cache's barcodes (none held for the GRN's product).
+                                         Table(cSession.dsCache, "tblProductBarcode", "ProductBarcodeID,ProductID", , "Barcode")
+                                         Try
+                                             ' As the main window's Box Label Print button opens it (frmMain.21).
+                                             Using frm As New callarel.frmLabelPrinting()
+                                                 frm.Show()
+                                                 Application.DoEvents()
+                                                 Member(Of Button)(frm, "btnGRNSearch").PerformClick()
+                                                 Application.DoEvents()
+                                                 ' The GRN's product after the form's own "<<Not Set>>" row.
+                                                 Dim cmbProduct As ComboBox = Member(Of ComboBox)(frm, "cmbProduct")
+                                                 Assert.Equal({"<<Not Set>>", "CHG1"}, cmbProduct.Items.Cast(Of DataRowView).Select(Function(r) CStr(r("ProductCode"))).ToArray())
+                                                 cmbProduct.SelectedIndex = 1
+                                                 Member(Of ComboBox)(frm, "cmbLocation").SelectedIndex = 1
+                                                 Member(Of TextBox)(frm, "txtQtyInBox").Text = "12"
+                                                 Member(Of TextBox)(frm, "txtNoOfLabels").Text = "2"
+                                                 Member(Of Button)(frm, "btnPreview").PerformClick()
+                                                 Application.DoEvents()
+                                             End Using
+                                         Finally
+                                             oPick.Dispose()
+                                             oPreview.Dispose()
+                                         End Try
+                                         Assert.Contains("GRNReceivableProductList GRNID=91 ", oLog.ToString())
+                                         Assert.Empty(lstMessages)
+                                         Assert.True(bPreviewed)
+                                     End Sub)
+    End Sub
+
 End Class

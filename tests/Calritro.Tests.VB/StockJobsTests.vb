@@ -33,7 +33,7 @@ Public Class StockJobsTests
             callarel.mCommon.LogedInSiteID = 1
             cSession.CountryID = 1
             cSession.LogedInCountryID = 1
-            ' What sign-in keeps: the settings, the signed-in site, the company, the channels and the product cache.
+            ' What sign-in keeps: the settings, the signed-in site, the company, the channels, the locations and the product cache.
             cSession.SystemSettings = New DataSet
             cSession.SystemSettings.Tables.Add(dsServer.Tables("tblSystemSetting").Copy())
             cSession.LoggedInSite = New DataSet
@@ -42,6 +42,8 @@ Public Class StockJobsTests
             cSession.CompanyData.Tables.Add(dsServer.Tables("tblCompany").Copy())
             cSession.ChannelList = New DataSet
             cSession.ChannelList.Tables.Add(dsServer.Tables("tblChannel").Copy())
+            cSession.LocationList = New DataSet
+            cSession.LocationList.Tables.Add(dsServer.Tables("tblLocation").Copy())
             cSession.EmployeeFunction = New DataSet
             cSession.EmployeeFunction.Tables.Add(dsServer.Tables("tblEmployeeFunction").Copy())
             cSession.dsCache = New DataSet
@@ -65,6 +67,7 @@ Public Class StockJobsTests
             cSession.LoggedInSite = Nothing
             cSession.CompanyData = Nothing
             cSession.ChannelList = Nothing
+            cSession.LocationList = Nothing
             cSession.EmployeeFunction = Nothing
             cSession.dsCache = Nothing
             cSession.SiteList = Nothing
