@@ -33,7 +33,7 @@ Public Class StockJobsTests
             callarel.mCommon.LogedInSiteID = 1
             cSession.CountryID = 1
             cSession.LogedInCountryID = 1
-            ' What sign-in keeps: the settings, the signed-in site, the company, the channels and the product cache.
+            ' What sign-in keeps: the settings, the signed-in site, the company, the channels, the locations and the product cache.
             cSession.SystemSettings = New DataSet
             cSession.SystemSettings.Tables.Add(dsServer.Tables("tblSystemSetting").Copy())
             cSession.LoggedInSite = New DataSet
@@ -42,6 +42,8 @@ Public Class StockJobsTests
             cSession.CompanyData.Tables.Add(dsServer.Tables("tblCompany").Copy())
             cSession.ChannelList = New DataSet
             cSession.ChannelList.Tables.Add(dsServer.Tables("tblChannel").Copy())
+            cSession.LocationList = New DataSet
+            cSession.LocationList.Tables.Add(dsServer.Tables("tblLocation").Copy())
             cSession.EmployeeFunction = New DataSet
             cSession.EmployeeFunction.Tables.Add(dsServer.Tables("tblEmployeeFunction").Copy())
             cSession.dsCache = New DataSet
@@ -65,6 +67,7 @@ Public Class StockJobsTests
             cSession.LoggedInSite = Nothing
             cSession.CompanyData = Nothing
             cSession.ChannelList = Nothing
+            cSession.LocationList = Nothing
             cSession.EmployeeFunction = Nothing
             cSession.dsCache = Nothing
             cSession.SiteList = Nothing
@@ -151,14 +154,24 @@ Public Class StockJobsTests
                                   Application.DoEvents()
                                   ' The lines reload from the saved GRN: the order's two lines, once each.
                                   Assert.Equal(2, dgv.Rows.Count)
+                                  ' The supplier's invoice on the completed GRN: saved, and shown again as the GRN reloads.
+                                  Member(Of TextBox)(frm, "txtInvoiceRef").Text = "SINV-1"
+                                  Member(Of TextBox)(frm, "txtPaidAmount").Text = "12"
+                                  Member(Of Button)(frm, "btnSave").PerformClick()
+                                  Application.DoEvents()
+                                  Assert.Equal("SINV-1", Member(Of TextBox)(frm, "txtInvoiceRef").Text)
+                                  Assert.Equal("12.00", Member(Of TextBox)(frm, "txtPaidAmount").Text)
+                                  Assert.Equal(Date.Today, Member(Of DateTimePicker)(frm, "dtpInvoiceDate").Value.Date)
                               End Using
                           Finally
                               oPick.Dispose()
                           End Try
                           Assert.Contains("GRNSaveByte", oLog.ToString())
                           Assert.Contains("GRN successfully updated.", lstMessages)
-                          ' The screen reloads from the save's answer with no error box.
-                          Assert.DoesNotContain(lstMessages, Function(s) s.Contains("does not belong") OrElse s.Contains("Object reference") OrElse s.Contains("DBNull"))
+                          Assert.Contains("SaveGRNInvoicePaymentUpdate", oLog.ToString())
+                          Assert.Contains("Invoice payment successfully updated.", lstMessages)
+                          ' The screen reloads from each save's answer with no error box.
+                          Assert.DoesNotContain(lstMessages, Function(s) s.Contains("does not belong") OrElse s.Contains("Object reference") OrElse s.Contains("DBNull") OrElse s.Contains("DateTime"))
                       End Sub)
     End Sub
 
