@@ -260,21 +260,6 @@ namespace CalritroServices
                             foreach (DataRow row in column.Table.Rows.Cast<DataRow>().Where(row => ids.Contains(Convert.ToString(row[by])))) row[column] = Convert.ChangeType(value, column.DataType);
                             column.Table.AcceptChanges();
                         }
-                    // An update of one record sent as values ({S}Update by {S}ID, no DataSet: TaskUpdate's Status and TaskID) sets, in the held rows of
-                    // that ID, each other value's column: the one of the subject, its name and ID (TaskStatusID), else of its name (CallID).
-                    string subject = method.Name.EndsWith("Update") && sentData == null && unpacked.Count == 0 ? method.Name.Substring(0, method.Name.Length - 6) : "";
-                    var record = values.FirstOrDefault(value => subject != "" && value.Key.Name == subject + "ID" && value.Value is int);
-                    foreach (DataRow row in heldData.Tables.Cast<DataTable>().Where(table => record.Key != null && table.Columns.Contains(record.Key.Name))
-                                 .SelectMany(table => table.Rows.Cast<DataRow>().Where(row => Convert.ToString(row[record.Key.Name]) == record.Value.ToString())))
-                    {
-                        foreach (var value in values.Where(value => value.Key != record.Key && value.Value != null && IsSimple(value.Value.GetType())))
-                        {
-                            string column = new[] { subject + value.Key.Name + "ID", value.Key.Name }.FirstOrDefault(row.Table.Columns.Contains);
-                            if (column != null) row[column] = value.Value;
-                        }
-                        heldRows++;
-                    }
-                    if (record.Key != null) heldData.AcceptChanges();
                 }
                 string valueName = method.Name.StartsWith("Get") ? method.Name.Substring(3) : method.Name;
                 if (method.Name == "EmployeeLoginWithLocking")
