@@ -68,6 +68,16 @@ Partial Public Class MainTests
         Assert.Equal(3, CInt(tblListed.Rows(0)("FulfillmentSupplierOrderStatusID")))
     End Sub
 
+    ''' <summary>Fulfilment despatch pending: the ticked order sent to the supplier (SO48, on PO61) is cancelled (answered Yes), and the list shows it cancelled.</summary>
+    <Fact>
+    Public Sub FulfilmentDespatchPending_CancelCancelsTheSentOrder()
+        Dim sLog As String = Nothing, tblListed As DataTable = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(40, "btnCancel", sLog, tblListed:=tblListed, iRow:=1)
+        Assert.Equal({"Do you want to cancel the selected purchase order(s) sent to the supplier?"}, lstMessages)
+        Assert.Contains("FulfillmentDespatchpendingUpdate strSaleOrderIds=48, strPoReferences=PO61, status=6 ", sLog)
+        Assert.Equal(6, CInt(tblListed.Select("SaleOrderID = 48")(0)("FulfillmentSupplierOrderStatusID")))
+    End Sub
+
     ''' <summary>Despatch collection pending: collect without e-mail sends the ticked despatch as collected.</summary>
     <Fact>
     Public Sub DespatchCollectionPending_CollectWithoutEmailRecordsTheTickedDespatch()
