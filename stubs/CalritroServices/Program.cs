@@ -254,7 +254,7 @@ namespace CalritroServices
                         {
                             var named = values.FirstOrDefault(pair => pair.Key.Name == setBy[2]);
                             object value = setBy[1].StartsWith("=") ? setBy[1].Substring(1) : values.FirstOrDefault(pair => pair.Key.Name == setBy[1]).Value;
-                            DataColumn by = named.Key == null ? null : column.Table.Columns[System.Text.RegularExpressions.Regex.Replace(named.Key.Name, "^[a-z]{1,3}(?=[A-Z])|s$", "")];
+                            DataColumn by = named.Key == null ? null : column.Table.Columns[ColumnOf(named.Key.Name)];
                             if (value == null || by == null) continue;
                             var ids = new HashSet<string>(named.Value is Array array ? array.Cast<object>().Select(Convert.ToString) : Convert.ToString(named.Value).Split(',').Select(id => id.Trim()));
                             foreach (DataRow row in column.Table.Rows.Cast<DataRow>().Where(row => ids.Contains(Convert.ToString(row[by])))) row[column] = Convert.ChangeType(value, column.DataType);
@@ -287,9 +287,9 @@ namespace CalritroServices
                     result = Convert.ChangeType(heldRows, method.ReturnType);
                 else if (method.ReturnType == typeof(bool) && sentData == null && HeldValue(valueName, method.ReturnType) == null
                          && System.Text.RegularExpressions.Regex.IsMatch(method.Name, "Update|Save|Delete|Approve|Reject|Cancel|Complete"))
-                    // A change to one record answering a success flag (UpdateRejectedDealer's DealerID) succeeds where that record is held.
+                    // A change to one record answering a success flag (UpdateRejectedDealer's DealerID, ProofReviewStatusUpdate's iConnectionID) succeeds where that record is held.
                     result = values.Any(pair => pair.Value is int id && id > 0 && pair.Key.Name.EndsWith("ID") && heldData.Tables.Cast<DataTable>().Any(table =>
-                        table.Columns.Contains(pair.Key.Name) && table.Rows.Cast<DataRow>().Any(row => Convert.ToString(row[pair.Key.Name]) == id.ToString())));
+                        table.Columns.Contains(ColumnOf(pair.Key.Name)) && table.Rows.Cast<DataRow>().Any(row => Convert.ToString(row[ColumnOf(pair.Key.Name)]) == id.ToString())));
                 else
                     result = HeldValue(valueName, method.ReturnType) ?? HeldObjects(method.ReturnType, values.Values, method.Name) ?? Empty(method.ReturnType);
                 // A number series (GetNextReference's NextReference) moves on with each call of the same arguments: the held number, then one more each time.
@@ -998,6 +998,12 @@ namespace CalritroServices
         {
             return table.Columns[(table.TableName.StartsWith("tbl") ? table.TableName.Substring(3) : table.TableName) + "ID"]
                    ?? (table.ExtendedProperties["Key"] is string key ? table.Columns[key] : null);
+        }
+
+        /// <summary>The column an argument names, less its type prefix of up to three small letters and a plural's s (iConnectionIDs: ConnectionID).</summary>
+        private static string ColumnOf(string argument)
+        {
+            return System.Text.RegularExpressions.Regex.Replace(argument, "^[a-z]{1,3}(?=[A-Z])|s$", "");
         }
 
         private static int MaxID(DataTable table, string column)

@@ -27,9 +27,9 @@ Partial Public Class MainTests
     ''' <summary>
     ''' ClickOnManagerState on a state that lists only when its own Search is clicked (22, 52): once the
     ''' state is picked, the user clicks sSearch and, where the list ticks by its Select column, ticks
-    ''' the first row by a click on its Select cell; then sButton is clicked on that row as ClickOnManagerState clicks it.
+    ''' the first row by a click on its Select cell; then sButton is clicked on that row as ClickOnManagerState clicks it (tblListed gets the rows listed at the end).
     ''' </summary>
-    Private Shared Function ClickAfterSearchOnManagerState(ByVal iState As Integer, ByVal sSearch As String, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing, Optional ByVal iMoreRights As Integer() = Nothing) As List(Of String)
+    Private Shared Function ClickAfterSearchOnManagerState(ByVal iState As Integer, ByVal sSearch As String, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing, Optional ByVal iMoreRights As Integer() = Nothing, Optional ByRef tblListed As DataTable = Nothing) As List(Of String)
         Dim bSearched As Boolean = False
         Dim oTimer As New Timer With {.Interval = 50}
         AddHandler oTimer.Tick, Sub()
@@ -42,7 +42,7 @@ Partial Public Class MainTests
                                 End Sub
         oTimer.Start()
         Try
-            Return ClickOnManagerState(iState, sButton, sLog, lstForms, sDoneMethod, sShown, 0, Nothing, oOnScreen, iMoreRights)
+            Return ClickOnManagerState(iState, sButton, sLog, lstForms, sDoneMethod, sShown, 0, tblListed, oOnScreen, iMoreRights)
         Finally
             oTimer.Dispose()
         End Try
@@ -58,6 +58,24 @@ Partial Public Class MainTests
         Assert.Equal({"frmProofReviewPending"}, lstForms)
         Assert.Contains("|Phone number: 07700900001    Site: Head Office|", sShown)
         Assert.Contains("ProofList iConnectionID=1 iCustomerID=1 ", sLog)
+    End Sub
+
+    ''' <summary>Proofs review pending: the review lists the connection's proof, its Save (Reviewed, Good, a comment) is saved, and the list shows the review.</summary>
+    <Fact>
+    Public Sub ProofsReviewPending_TheReviewSavedIsListed()
+        Dim sLog As String = Nothing, tblListed As DataTable = Nothing, iProofs As Integer = -1
+        Dim lstMessages As List(Of String) = ClickAfterSearchOnManagerState(22, "btn20Search", "btnProofsReview", sLog, Nothing, "", Nothing,
+                                                                            Sub(frm As Form)
+                                                                                iProofs = CType(CType(frm.Controls.Find("dgvProofs", True)(0), DataGridView).DataSource, DataTable).Rows.Count
+                                                                                CType(frm.Controls.Find("cmbStatus", True)(0), ComboBox).SelectedValue = 2
+                                                                                CType(frm.Controls.Find("cmbQuality", True)(0), ComboBox).SelectedValue = 1
+                                                                                frm.Controls.Find("txtComment", True)(0).Text = "Passport checked"
+                                                                                CType(frm.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                                                                                frm.Close()
+                                                                            End Sub, Nothing, tblListed)
+        Assert.Equal(1, iProofs)
+        Assert.Equal({"Proof review successfully saved."}, lstMessages)
+        Assert.Equal({"Reviewed", "Good", "Passport checked"}, {tblListed.Rows(0)("ProofReviewStatus"), tblListed.Rows(0)("Quality"), tblListed.Rows(0)("ProofComment")})
     End Sub
 
     ''' <summary>Proofs review pending: the state's own Search lists, and Mark as reviewed updates the ticked connection's review and lists again.</summary>
