@@ -248,7 +248,8 @@ namespace CalritroServices
                     }
                     // A held column whose SetBy names the method and two of its arguments (tblSaleByWarehouseStatusDetail1's FulfillmentSupplierOrderStatusID:
                     // FulfillmentDespatchpendingUpdate:status:strSaleOrderIds), or a value after "=" and one argument (tblReconciliationSearch's
-                    // ReconciliationStatusID: ReconciliationFullyPaid:=3:iConnectionIDs), takes that value in the rows whose ID the last lists ("41,", {31, 32}).
+                    // ReconciliationStatusID: ReconciliationFullyPaid:=3:iConnectionIDs; one naming a column, that column's: its PaidCommission, =ExpectedCommission),
+                    // takes that value in the rows whose ID the last lists ("41,", {31, 32}).
                     foreach (DataColumn column in heldData.Tables.Cast<DataTable>().SelectMany(table => table.Columns.Cast<DataColumn>()).ToList())
                         foreach (string[] setBy in ((column.ExtendedProperties["SetBy"] as string) ?? "").Split(',').Select(entry => entry.Split(':')).Where(entry => entry.Length == 3 && entry[0] == method.Name))
                         {
@@ -257,7 +258,8 @@ namespace CalritroServices
                             DataColumn by = named.Key == null ? null : column.Table.Columns[ColumnOf(named.Key.Name)];
                             if (value == null || by == null) continue;
                             var ids = new HashSet<string>(named.Value is Array array ? array.Cast<object>().Select(Convert.ToString) : Convert.ToString(named.Value).Split(',').Select(id => id.Trim()));
-                            foreach (DataRow row in column.Table.Rows.Cast<DataRow>().Where(row => ids.Contains(Convert.ToString(row[by])))) row[column] = Convert.ChangeType(value, column.DataType);
+                            foreach (DataRow row in column.Table.Rows.Cast<DataRow>().Where(row => ids.Contains(Convert.ToString(row[by]))))
+                                row[column] = Convert.ChangeType(setBy[1].StartsWith("=") && column.Table.Columns.Contains((string)value) ? row[(string)value] : value, column.DataType);
                             column.Table.AcceptChanges();
                         }
                 }

@@ -1827,7 +1827,7 @@ Public Class CommissionTests
 
     ''' <summary>
     ''' On the shipped data: Select All ticks both listed connections of the service provider, and Full
-    ''' Payment pays both on a new statement; the list shows them fully paid.
+    ''' Payment pays both on a new statement; the list shows them fully paid, their expected commission paid and none outstanding.
     ''' </summary>
     <Fact>
     Public Sub CommissionReconciliation_SelectAllThenFullPaymentPaysEveryListedConnection()
@@ -1853,6 +1853,7 @@ Public Class CommissionTests
                 Assert.Contains("ReconciliationFullyPaid iConnectionIDs={=31 .1=32} ", oLog.ToString())
                 Assert.Equal({"Commission Paid for 2 Connection(s)."}, lstMessages.ToArray())
                 Assert.Equal({"Fully paid", "Fully paid"}, Control(Of DataGridView)(frm, "dgConnection").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(CType(r.DataBoundItem, DataRowView)("ReconciliationStatusName"))))
+                Assert.Equal({"100/0", "50/0"}, Control(Of DataGridView)(frm, "dgConnection").Rows.Cast(Of DataGridViewRow).Select(Function(r) CDec(CType(r.DataBoundItem, DataRowView)("PaidCommission")).ToString("0") & "/" & CDec(CType(r.DataBoundItem, DataRowView)("Outstanding")).ToString("0")))
                 frm.Close()
             End Using
         Finally
