@@ -1299,7 +1299,10 @@ namespace CalritroServices
                                  .Where(named => named[0].Split('~')[0] == pair.Key.Name && (!pair.Key.Name.EndsWith("ID") || named.Length == 1 && table.Columns.Contains(named[0]))).ToList())
                     {
                         string[] holding = named[0].Split('~').Skip(1).ToArray();
+                        // (a column of IDs, tblAcceleratorList's Network:NetworkIDs, an accelerator's networks as its Path lists them: the rows listing the ID, 0 all)
+                        bool several = named.Last().EndsWith("IDs");
                         foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => holding.Length > 0 ? !holding.Any(column => Convert.ToString(row[column]).IndexOf(Convert.ToString(pair.Value), StringComparison.OrdinalIgnoreCase) >= 0)
+                                                                                                      : several ? !Equals(pair.Value, 0) && !Convert.ToString(row[named.Last()]).Split(',').Select(id => id.Trim()).Contains(Convert.ToString(pair.Value))
                                                                                                       : Convert.ToString(row[named.Last()]) != Convert.ToString(pair.Value)).ToList())
                             table.Rows.Remove(row);
                         if (named.Length > 1) table.Columns.Remove(named[1]);

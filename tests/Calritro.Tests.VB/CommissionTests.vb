@@ -2000,7 +2000,7 @@ Public Class CommissionTests
 
     ''' <summary>
     ''' On the shipped data: the accelerator search opens on the server's networks under "<< All >>" and lists
-    ''' the server's accelerators, with no error.
+    ''' the server's accelerators, with no error; a search by network lists only that network's.
     ''' </summary>
     <Fact>
     Public Sub AcceleratorSearch_ListsTheAcceleratorsOfAllTheServersNetworks()
@@ -2018,6 +2018,13 @@ Public Class CommissionTests
                 Dim cmbNetwork As ComboBox = Control(Of ComboBox)(frm, "cmbNetwork")
                 Assert.Equal({"<< All >>", "Network One", "Network Two", "Network Three"}, cmbNetwork.Items.Cast(Of Object).Select(Function(o) cmbNetwork.GetItemText(o)))
                 Assert.Equal(1, Control(Of DataGridView)(frm, "dgvAccelerator").Rows.Count)
+                ' Searched by a network, only that network's: none of Network Two, Gold of Network One.
+                Dim Listed As Func(Of Integer, String) = Function(iNetwork)
+                                                            cmbNetwork.SelectedValue = iNetwork
+                                                            Control(Of Button)(frm, "btnSearch").PerformClick()
+                                                            Return String.Join(",", Control(Of DataGridView)(frm, "dgvAccelerator").Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)("Name")))
+                                                        End Function
+                Assert.Equal({"", "Gold"}, {Listed(2), Listed(1)})
             End Using
         Finally
             oTimer.Dispose()
