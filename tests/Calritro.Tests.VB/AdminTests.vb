@@ -507,6 +507,54 @@ Public Class AdminTests
     End Sub
 
     ''' <summary>
+    ''' Head Office as the site search opens it, on the shipped data: a changed margin is saved with no
+    ''' box (the save compares each location's default flags) and shown when the site is opened again.
+    ''' </summary>
+    <Fact>
+    Public Sub SiteSetup_AChangedMarginIsSavedAndShownAgain()
+        Dim dsServer As DataSet = ShippedData()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim lstMargins As New List(Of String)
+        Try
+            SignedIn(iPort)
+            cSession.CompanyData = New DataSet
+            cSession.CompanyData.Tables.Add(dsServer.Tables("tblCompany").Copy())
+            cSession.CountryList = New DataSet
+            cSession.CountryList.Merge(dsServer.Tables("tblCountry"))
+            For Each sMargin As String In {"15", Nothing}
+                Using frmSearch As New Form, frm As New callarel.frmSiteSetup()
+                    frm.SalestarOwner = frmSearch
+                    frm.SiteID = 1
+                    frm.SetMode = callarel.frmSiteSetup.Mode.Edit
+                    frm.Show()
+                    Application.DoEvents()
+                    lstMargins.Add(Control(Of TextBox)(frm, "txtMargin").Text)
+                    If sMargin IsNot Nothing Then
+                        Control(Of TextBox)(frm, "txtMargin").Text = sMargin
+                        Control(Of Button)(frm, "btnSave").PerformClick()
+                        Application.DoEvents()
+                    End If
+                End Using
+            Next
+            Assert.Equal({"Successfully saved."}, lstMessages.ToArray())
+            Assert.Equal({"10", "15"}, lstMargins.ToArray())
+        Finally
+            oTimer.Dispose()
+            cSession.CompanyData = Nothing
+            cSession.CountryList = Nothing
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window's Company Workflow button opens it: the retail channel shows its
     ''' placed step; a step dropped after it (its allowed predecessor) goes to the end of the
     ''' channel, and saving sends it with its channel and position, and shows the saved steps.
