@@ -270,6 +270,54 @@ Public Class StockJobsTests
     End Sub
 
     <Fact>
+    Public Sub BlindStockTake_ASavedCountOpenedOnAFreshScreenShowsItsOwnHeaderAndLinesAndIsSavedAgainAlone()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frm As New callarel.frmBlindStockTake()
+                              frm.Show()
+                              Application.DoEvents()
+                              Member(Of Button)(frm, "btnNew").PerformClick()
+                              Member(Of CheckedListBox)(frm, "chkListProductDepartments").SetItemChecked(0, True)
+                              Member(Of TextBox)(frm, "txtDecription").Text = "Tuesday blind count"
+                              Member(Of Button)(frm, "btnStart").PerformClick()
+                              Application.DoEvents()
+                              Dim txtScan As TextBox = Member(Of TextBox)(frm, "txtScanItem")
+                              For Each sCode As String In {"CHG1", "PHX1"}
+                                  txtScan.Text = sCode
+                                  GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(txtScan, {New KeyEventArgs(Keys.Enter)})
+                                  Application.DoEvents()
+                              Next
+                              Member(Of Button)(frm, "btnSave").PerformClick()
+                          End Using
+                          ' The next day a fresh screen opens it through Open's search (which lists the takes), and saves it again.
+                          Dim lstFound As New List(Of String)
+                          Using frm As New callarel.frmBlindStockTake()
+                              frm.Show()
+                              Application.DoEvents()
+                              For Each bPick As Boolean In {True, False}
+                                  Dim oSearch As Timer = WhenOpen("frmBlindStockTakeSearch", Sub(f)
+                                                                                                 Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                                 Dim dgvFound As DataGridView = Member(Of DataGridView)(f, "dgvDetails")
+                                                                                                 lstFound.Clear()
+                                                                                                 lstFound.AddRange(dgvFound.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(CType(r.DataBoundItem, DataRowView)("Decription"))))
+                                                                                                 If Not bPick Then f.Close() : Exit Sub
+                                                                                                 dgvFound.CurrentCell = dgvFound.Rows(lstFound.IndexOf("Tuesday blind count")).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+                                                                                                 Member(Of Button)(f, "btnSelect").PerformClick()
+                                                                                             End Sub)
+                                  Member(Of Button)(frm, "btnOpenSaleorder").PerformClick()
+                                  oSearch.Dispose()
+                                  If bPick Then
+                                      Assert.Equal("Tuesday blind count", Member(Of TextBox)(frm, "txtDecription").Text)
+                                      Assert.Equal({"CHG1", "PHX1"}, Member(Of DataGridView)(frm, "dgvDetails").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductCode").Value)))
+                                      Member(Of Button)(frm, "btnSave").PerformClick()
+                                  End If
+                              Next
+                          End Using
+                          Assert.Equal({"Successfully saved.", "Successfully saved."}, lstMessages)
+                          Assert.Equal({"Monthly count", "Year end count", "Tuesday blind count"}, lstFound)
+                      End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ProductPrice_TwoChangedSellingPricesAreSavedAndShownAgain()
         OnShippedData(Sub(oLog, lstMessages)
                           ' As the main window's Product Price button opens it.
