@@ -275,6 +275,8 @@ Partial Public Class frmSupplierReturnNote
 
                     Case 2
                         frmSupplierReturnNoteDetail.ScanItemFromOutSide()
+                        ' Bound again, as after Select Items, so that under Mono the scanned item's line shows its values.
+                        BindProductGrid()
                     Case 0
                         MessageBox.Show("Cannot find product.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
 

@@ -829,6 +829,7 @@ Public Class frmSupplierReturnNoteDetail
             If dsMergeData.Tables("tblTrackableItem").Rows.Count > 0 Then
                 Dim dr As DataRow = dsMergeData.Tables("tblTrackableItem").Rows(0)
                 Dim ItemStatusID As Object = dr("ItemStatusID")
+                miProductID = dr("ProductID")
                 If ItemStatusID = enumTrackableItemStatus.InStock Then
                     Return True
                 ElseIf ItemStatusID = enumTrackableItemStatus.Reserved Then

@@ -208,13 +208,13 @@ Public Class PurchasingJobsTests
     End Sub
 
     <Fact>
-    Public Sub SupplierReturnNote_AReturnSavedIsFoundAgainByOpenWithItsLines()
+    Public Sub SupplierReturnNote_AReturnSavedIsFoundAgainByOpenWithItsLinesAndCompletedToItsDespatch()
         StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
                                          ' The items dialog: the return pool's charger and phone ticked, as a click on each tick box does.
                                          Dim oItems As Timer = WhenOpen("frmSupplierReturnNoteDetail", Sub(f)
                                                                                                           Member(Of Button)(f, "btnSearch").PerformClick()
                                                                                                           Dim dgvItems As DataGridView = Member(Of DataGridView)(f, "dgvItems")
-                                                                                                          For Each oRow As DataGridViewRow In dgvItems.Rows
+                                                                                                          For Each oRow As DataGridViewRow In dgvItems.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(CType(r.DataBoundItem, DataRowView)("ProductCode")) <> "PH-2")
                                                                                                               dgvItems.CurrentCell = oRow.Cells("bReturned")
                                                                                                               dgvItems.CurrentCell.Value = True
                                                                                                               CType(f.BindingContext(dgvItems.DataSource), CurrencyManager).EndCurrentEdit()
@@ -252,6 +252,12 @@ Public Class PurchasingJobsTests
                                                  Member(Of Button)(frm, "btnOpen").PerformClick()
                                                  Application.DoEvents()
                                                  Assert.Equal({"CHG1", "PHX1"}, Member(Of DataGridView)(frm, "dgvDetails").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductCode").Value)).ToArray())
+                                                 ' Completed, it hands over to its despatch, which lists its lines to despatch.
+                                                 Member(Of Button)(frm, "btnComplete").PerformClick()
+                                                 Application.DoEvents()
+                                             End Using
+                                             Using frmDespatch As Form = Application.OpenForms.OfType(Of callarel.frmSupplierDespatch).Single()
+                                                 Assert.Equal({"CHG1 Charger 2", "PHX1 Phone X1 1"}, Member(Of DataGridView)(frmDespatch, "dgvDetails").Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)).Select(Function(v) v("ProductCode") & " " & v("ProductName") & " " & v("QtyOutstandingForReturn")).ToArray())
                                              End Using
                                          Finally
                                              oItems.Dispose()
@@ -260,8 +266,54 @@ Public Class PurchasingJobsTests
                                              cSession.SupplierReturnLookups = Nothing
                                              cSession.SuppierReturnStructure = Nothing
                                          End Try
-                                         Assert.Matches("SupplierReturnUpdateWithTransactionByte oSupplierReturnUpdateWithTransactionByte=byte\[\d+\]DataSet\[tblSupplierReturn\(1\),tblSupplierReturnDetail\(2\)", oLog.ToString())
+                                         ' (the pool's handset line, untouched, sent with them at 0)
+                                         Assert.Matches("SupplierReturnUpdateWithTransactionByte oSupplierReturnUpdateWithTransactionByte=byte\[\d+\]DataSet\[tblSupplierReturn\(1\),tblSupplierReturnDetail\(3\)", oLog.ToString())
                                          Assert.Equal({"Supplier return note successfully updated."}, lstMessages.ToArray())
+                                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SupplierReturnNote_AHandsetScannedByItsIMEIIsReturnedAndDespatchedByItsIMEI()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         cSession.TrackableFormatList = New DataSet
+                                         Table(cSession.TrackableFormatList, "tblTrackableFormat", "TrackableFormatID", , "Name")
+                                         Table(cSession.dsCache, "tblProductBarcode", "ProductBarcodeID,ProductID", , "Barcode")
+                                         Table(cSession.dsCache, "tblProductClassTracking", "ProductClassTrackingID,ProductClassID,TrackableFormatID")
+                                         Table(cSession.dsCache, "tblTrackableFormat", "TrackableFormatID", , "Name")
+                                         Table(cSession.dsCache, "tblTrackableItem", "TrackableItemID,ProductID", , "Format1")
+                                         Dim miScan As MethodInfo = GetType(callarel.frmSupplierReturnNote).GetMethod("txtScanItem_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                         Try
+                                             ' PH-2's handset (item 88) scanned into a new return, which is saved and completed.
+                                             Using frm As New callarel.frmSupplierReturnNote(False)
+                                                 frm.Show()
+                                                 Application.DoEvents()
+                                                 Member(Of Button)(frm, "btnNew").PerformClick()
+                                                 Member(Of ComboBox)(frm, "cmbSupplier").SelectedValue = 1
+                                                 Member(Of TextBox)(frm, "txtScanItem").Text = "350000000000088"
+                                                 miScan.Invoke(frm, {frm, New KeyEventArgs(Keys.Enter)})
+                                                 Application.DoEvents()
+                                                 Assert.Equal({"PH-2 350000000000088 1"}, Member(Of DataGridView)(frm, "dgvDetails").Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)).Select(Function(v) v("ProductCode") & " " & v("TrackableDetails") & " " & v("Quantity")).ToArray())
+                                                 Member(Of Button)(frm, "btnSave").PerformClick()
+                                                 Member(Of Button)(frm, "btnComplete").PerformClick()
+                                                 Application.DoEvents()
+                                             End Using
+                                             ' Its despatch: the IMEI scanned despatches the handset, and Complete saves it.
+                                             Using frmDespatch As Form = Application.OpenForms.OfType(Of callarel.frmSupplierDespatch).Single()
+                                                 Member(Of TextBox)(frmDespatch, "txtTrackingNos").Text = "TRK-88"
+                                                 Member(Of TextBox)(frmDespatch, "txtScanItem").Text = "350000000000088"
+                                                 frmDespatch.GetType().GetMethod("txtScanItem_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frmDespatch, {frmDespatch, New KeyEventArgs(Keys.Enter)})
+                                                 Application.DoEvents()
+                                                 Assert.Equal({"PH-2 1 0"}, Member(Of DataGridView)(frmDespatch, "dgvDetails").Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)).Select(Function(v) v("ProductCode") & " " & v("QtyDespatched") & " " & v("QtyOutstandingForReturn")).ToArray())
+                                                 Member(Of Button)(frmDespatch, "btnComplete").PerformClick()
+                                                 Application.DoEvents()
+                                             End Using
+                                         Finally
+                                             cSession.TrackableFormatList = Nothing
+                                             cSession.SupplierReturnLookups = Nothing
+                                             cSession.SuppierReturnStructure = Nothing
+                                         End Try
+                                         Assert.Matches("DespatchSaveByte oDespatchSaveByte=byte\[\d+\]DataSet\[tblDespatch\(1\),tblDespatchDetail\(1\),.*tblSupplierReturnItem\(1\)\]", oLog.ToString())
+                                         Assert.Equal({"Supplier return note successfully updated.", "Warning: Despatch will not be editable if completed." & vbCr & vbCr & "Do you wish to complete ?", "Successfully Updated"}, lstMessages.ToArray())
                                      End Sub)
     End Sub
 
