@@ -296,6 +296,7 @@ Partial Public Class ucCustomerPanel
         Dim drCustomer As DataRow = FirstOrNewRow(mdsCustomer.Tables(0))
         SetField(drCustomer, "CustomerID", iCustomerID)
         If mboolNewCustomer Then SetField(drCustomer, "CustomerRef", mstrCustomerRefNum)
+        If mboolNewCustomer Then SetField(drCustomer, "CustomerTypeID", If(ParentForm IsNot Nothing AndAlso ParentForm.Name = "frmCustomerB2B", 2, 1))
         SetField(drCustomer, "MainPhone", txtPhone.Text)
         SetField(drCustomer, "MaritalStatusID", mintMaritalStatusID)
         SetField(drCustomer, "EmploymentStatusID", mintEmploymentStatusID)

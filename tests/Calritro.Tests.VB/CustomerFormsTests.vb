@@ -647,4 +647,49 @@ Public Class CustomerFormsTests
         End Try
     End Sub
 
+    ''' <summary>The stand-in's own data (data.xml and each data.*.xml beside it), as a test's server starts on it.</summary>
+    Private Shared Function ShippedData() As DataSet
+        Return CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CustomerFormsTests).Assembly.CodeBase).LocalPath), "data.xml"))
+    End Function
+
+    ''' <summary>
+    ''' On the shipped data: a customer made on the customer screen (the till's New) is listed by the personal search only, and
+    ''' one made on the business customer screen (a corporate search's New) by the corporate search only.
+    ''' </summary>
+    <Fact>
+    Public Sub Customer_ANewCustomerIsListedByTheSearchOfItsScreensType()
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData())
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of frmCustomer)(lstMessages, Sub(frm)
+                                                                  Find(Of TextBox)(frm, "txtFirstName").Text = "Finn"
+                                                                  Find(Of TextBox)(frm, "txtLastName").Text = If(TypeOf frm Is frmCustomerB2B, "Gray", "Dunn")
+                                                                  Find(Of TextBox)(frm, "txtPhone").Text = "01135000999"
+                                                                  Find(Of TextBox)(frm, "txtPostCode").Text = "LS9 8AA"
+                                                                  Find(Of Button)(frm, "btnSave").PerformClick()
+                                                              End Sub)
+        Try
+            SignedIn()
+            Using frm As New frmCustomer()
+                Assert.Equal(DialogResult.OK, frm.ShowDialog())
+            End Using
+            Using frm As New frmCustomerB2B(0, True)
+                Assert.Equal(DialogResult.OK, frm.ShowDialog())
+            End Using
+            Dim Listed = Function(iCustomerTypeID As Integer) As String
+                             Using frmSearch As New callarel.frmCustomerSearchSimple(True, iCustomerTypeID)
+                                 frmSearch.Show()
+                                 Find(Of TextBox)(frmSearch, "txtName").Text = "Finn"
+                                 Find(Of Button)(frmSearch, "btnSearch").PerformClick()
+                                 Return String.Join(",", Find(Of DataGridView)(frmSearch, "dgvResults").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("LastName").Value)))
+                             End Using
+                         End Function
+            Assert.Equal("Dunn/Gray", Listed(1) & "/" & Listed(2))
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            SignedOut()
+        End Try
+    End Sub
+
 End Class
