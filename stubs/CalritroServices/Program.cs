@@ -978,11 +978,13 @@ namespace CalritroServices
             {
                 string[] holds = ((holder.ExtendedProperties["Holds"] as string) ?? "").Split(',').Select(named => named.Split(':')).FirstOrDefault(named => named[0] == sent.TableName);
                 if (holds == null) continue;
-                foreach (DataRow row in sent.Select("", "", DataViewRowState.CurrentRows).Where(row => sent.Columns.Contains(holder.Columns[0].ColumnName)
+                // (a column whose Path names a column of the sent rows takes that one: tblContact's OwnerID, the saved customer's CustomerID)
+                Func<DataColumn, string> from = column => sent.Columns.Contains(column.ExtendedProperties["Path"] as string ?? "") ? (string)column.ExtendedProperties["Path"] : column.ColumnName;
+                foreach (DataRow row in sent.Select("", "", DataViewRowState.CurrentRows).Where(row => sent.Columns.Contains(from(holder.Columns[0]))
                                                                                                        && (holds.Length == 1 || sent.Columns.Contains(holds[1]) && !row.IsNull(holds[1]))))
                 {
-                    DataRow heldRow = holder.Rows.Cast<DataRow>().FirstOrDefault(other => Convert.ToString(other[0]) == Convert.ToString(row[holder.Columns[0].ColumnName])) ?? holder.Rows.Add();
-                    foreach (DataColumn column in holder.Columns.Cast<DataColumn>().Where(column => sent.Columns.Contains(column.ColumnName))) heldRow[column] = row[column.ColumnName];
+                    DataRow heldRow = holder.Rows.Cast<DataRow>().FirstOrDefault(other => Convert.ToString(other[0]) == Convert.ToString(row[from(holder.Columns[0])])) ?? holder.Rows.Add();
+                    foreach (DataColumn column in holder.Columns.Cast<DataColumn>().Where(column => sent.Columns.Contains(from(column)))) heldRow[column] = row[from(column)];
                 }
             }
         }
@@ -1050,8 +1052,9 @@ namespace CalritroServices
                 string plain = table.ExtendedProperties["Name"] as string ?? table.TableName.TrimEnd("0123456789".ToCharArray());
                 if (plain == table.TableName || !((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName)) continue;
                 // A list marked Joins (tblConnection5) answers in another area's list of the same table for the method (tblConnection4:
-                // ReconciliationConnectionList), its columns, rows and properties (Of) added.
-                if (numberedLists.Contains(plain) && table.ExtendedProperties.ContainsKey("Joins"))
+                // ReconciliationConnectionList), its columns, rows and properties (Of) added; or in the table its Joins names, which the method
+                // lists under that name (tblProspectDetailList2: tblProspectDetailList, a saved customer's details beside the held prospects').
+                if ((numberedLists.Contains(plain) || Equals(table.ExtendedProperties["Joins"], plain) && answer.Tables.Contains(plain)) && table.ExtendedProperties.ContainsKey("Joins"))
                 {
                     answer.Tables.Remove(table);
                     table.TableName = plain;
@@ -1237,7 +1240,8 @@ namespace CalritroServices
                 // LeadDataList's iLeadID), elsewhere all of them (SupplierList); InvoiceList(-1), the free-text invoice's new one, is so marked.
                 if ((int)pair.Value == -1 && !marked && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*" + (column != pair.Key.Name ? "|DataList" : "") + "))$")) continue;
                 // ID 0 is a new record in a load of the subject's record for its form (DespatchLoadDataNew's iDespatchID, CustomerAllDataLoad's
-                // iCustomerID; elsewhere 0 is all, TitleList): none of the saved ones, only rows held under no saved ID yet (0 or below).
+                // iCustomerID; elsewhere 0 is all, TitleList): none of the saved ones, only rows held under no saved ID yet (0 or below), and of those
+                // none that another owner holds (its OwnerID: a supplier's contact, which Contact holds beside the customers').
                 bool load = System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "(LoadData[A-Za-z]*|AllDataLoad)$"), none = (int)pair.Value == 0;
                 IEnumerable<DataTable> tables = answer.Tables.Cast<DataTable>().Where(table => table.Columns.Contains(column));
                 // Elsewhere ID 0 is all (a search's ChannelID), but a bare one of a list's owner owns no rows yet of the tables not named after it (CustomerContactList(0): a new dealer's contacts).
@@ -1258,7 +1262,7 @@ namespace CalritroServices
                 }
                 // A new record (ID -1) is none of the held ones: its tables come with no rows.
                 foreach (DataTable table in tables.ToList())
-                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => none ? !row.IsNull(column) && Convert.ToInt64(row[column]) > 0 : !row.IsNull(column) && Convert.ToString(row[column]) != pair.Value.ToString()).ToList())
+                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => none ? !row.IsNull(column) && Convert.ToInt64(row[column]) > 0 || table.Columns.Contains("OwnerID") && !row.IsNull("OwnerID") && row.IsNull(column) : !row.IsNull(column) && Convert.ToString(row[column]) != pair.Value.ToString()).ToList())
                         table.Rows.Remove(row);
                 // A row of no such ID is the record's through a row of it that it names (a new phone of a lead's contact: its LeadContactID).
                 foreach (DataTable table in tables.Where(table => !none).ToList())

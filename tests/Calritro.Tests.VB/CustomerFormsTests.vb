@@ -692,4 +692,64 @@ Public Class CustomerFormsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' On the shipped data: a new customer's contact is its own, with none of the supplier contact's (Sam Ward's) owner columns, and
+    ''' Sam Ward stays the supplier's; the call screen shows that contact and its number, as it shows customer C1's, and the call is
+    ''' saved with the contact, which the customer's call history names.
+    ''' </summary>
+    <Fact>
+    Public Sub Customer_ANewCustomersContactIsItsOwnAndTheCallScreenShowsIt()
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData())
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of frmCustomer)(lstMessages, Sub(frm)
+                                                                  Find(Of TextBox)(frm, "txtFirstName").Text = "Cara"
+                                                                  Find(Of TextBox)(frm, "txtLastName").Text = "Dunn"
+                                                                  Find(Of TextBox)(frm, "txtPhone").Text = "01133000777"
+                                                                  Find(Of TextBox)(frm, "txtPostCode").Text = "LS7 3QQ"
+                                                                  Find(Of Button)(frm, "btnSave").PerformClick()
+                                                              End Sub)
+        Try
+            SignedIn()
+            Dim iCustomerID As Integer
+            Using frm As New frmCustomer()
+                frm.ShowDialog()
+                iCustomerID = frm.CustomerID
+            End Using
+            Dim drContact As DataRow = Common.oWS.CustomerAllDataLoad(iCustomerID, "D1").Tables("Contact").Rows(0)
+            Assert.Equal("Cara//", drContact("FirstName") & "/" & drContact("OwnerID").ToString & "/" & drContact("ObjectTypeID").ToString)
+            Dim drWard As DataRow = Common.oWS.ContactSelect(21, "D1").Tables("Contact").Rows(0)
+            Assert.Equal("Sam Ward/1/3", drWard("FirstName") & " " & drWard("LastName") & "/" & drWard("OwnerID") & "/" & drWard("ObjectTypeID"))
+            ' No system settings, and the right to make an outbound call.
+            cSession.SystemSettings = New DataSet
+            cSession.SystemSettings.Tables.Add("tblSystemSetting").Columns.Add("SystemSettingID", GetType(Integer))
+            cSession.EmployeeFunction = New DataSet
+            With cSession.EmployeeFunction.Tables.Add("tblEmployeeFunction")
+                .Columns.Add("FunctionID", GetType(Integer))
+                .Columns.Add("bIsOverride", GetType(Boolean))
+                .Rows.Add(248, False)
+            End With
+            Dim sShown As String = ""
+            For Each iID As Integer In {1, iCustomerID}
+                Using frm As New callarel.frmCustomerCall(True, callarel.frmCustomerCall.ProspectType.Customer, iID, 0)
+                    frm.Show()
+                    Application.DoEvents()
+                    sShown &= Find(Of ComboBox)(frm, "cmbContact").Text & " " & Find(Of ComboBox)(frm, "cmbPhoneNumber").Text & "/"
+                    Find(Of ComboBox)(frm, "cmbCallResult").SelectedIndex = Find(Of ComboBox)(frm, "cmbCallResult").FindStringExact("Not interested")
+                    Find(Of Button)(frm, "btnSaveNClose").PerformClick()
+                    Application.DoEvents()
+                End Using
+            Next
+            Assert.Equal("Ann Lee 07700900045/Cara Dunn 01133000777/", sShown)
+            Assert.Equal({"Successfully saved", "Successfully saved"}, lstMessages.ToArray)
+            Dim drCall As DataRow = Common.oWS.CustomerCommunocationHistoryList(iCustomerID, 0, 0, 0, 0, #1/1/1800#, #1/1/1800#, "", 0, "D1", 1).Tables(0).Rows(0)
+            Assert.Equal(drContact("ContactID") & "/Cara Dunn", drCall("ContactID") & "/" & drCall("Contact"))
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            SignedOut()
+            cSession.SystemSettings = Nothing
+            cSession.EmployeeFunction = Nothing
+        End Try
+    End Sub
+
 End Class
