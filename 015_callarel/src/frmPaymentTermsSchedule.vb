@@ -33,7 +33,7 @@ Public Class frmPaymentTermsSchedule
         txtDescription = New TextBox With {.Name = "txtDescription", .Location = New Point(140, 42), .Width = 400}
         cmbPaymentTermType = New ComboBox With {.Name = "cmbPaymentTermType", .Location = New Point(140, 72), .Width = 200, .DropDownStyle = ComboBoxStyle.DropDownList}
         chkActive = New CheckBox With {.Name = "chkActive", .Text = mCommon.TranslateText("Active"), .Location = New Point(400, 12), .Checked = True}
-        dgvSchedule = New DataGridView With {.Name = "dgvSchedule", .Location = New Point(12, 105), .Size = New Size(536, 245), .AllowUserToAddRows = True}
+        dgvSchedule = New DataGridView With {.Name = "dgvSchedule", .Location = New Point(12, 105), .Size = New Size(536, 245), .AllowUserToAddRows = False}
         btnSave = New Button With {.Name = "btnSave", .Text = mCommon.TranslateText("Save"), .Location = New Point(358, 360), .Width = 90}
         btnCancel = New Button With {.Name = "btnCancel", .Text = mCommon.TranslateText("Cancel"), .Location = New Point(458, 360), .Width = 90}
         Controls.AddRange(New Control() {txtName, txtDescription, cmbPaymentTermType, chkActive, dgvSchedule, btnSave, btnCancel})
@@ -115,6 +115,7 @@ Public Class frmPaymentTermsSchedule
                     miPaymentTermID = CInt(Val(dsSaved.Tables(0).Rows(dsSaved.Tables(0).Rows.Count - 1)("PaymentTermID") & ""))
                 End If
             End If
+            DropBlankLines(ScheduleTable(mdsSchedule))
             Dim dsScheduleChanges As DataSet = mdsSchedule.GetChanges()
             If dsScheduleChanges IsNot Nothing Then
                 For Each dr As DataRow In ScheduleTable(dsScheduleChanges).Rows
@@ -136,6 +137,11 @@ Public Class frmPaymentTermsSchedule
     Private Shared Function ScheduleTable(ByVal ds As DataSet) As DataTable
         Return If(ds.Tables.Contains("tblPaymentTermSchedule"), ds.Tables("tblPaymentTermSchedule"), ds.Tables(0))
     End Function
+
+    ''' <summary>The schedule keeps a blank line, where the next is typed, in place of the grid's new row (see KeepBlankLine).</summary>
+    Private Sub dgvSchedule_DataBindingComplete(ByVal sender As Object, ByVal e As EventArgs) Handles dgvSchedule.DataBindingComplete, dgvSchedule.CellEndEdit
+        KeepBlankLine(ScheduleTable(mdsSchedule).DefaultView)
+    End Sub
 
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
         Close()

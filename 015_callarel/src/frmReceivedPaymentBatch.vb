@@ -151,7 +151,7 @@ Public Class frmReceivedPaymentBatch
 
     Private Sub CreateGridColumnStyle(Optional ByVal IsEditable As Boolean = True)
         Try
-            dgvPayment.AllowUserToAddRows = True
+            dgvPayment.AllowUserToAddRows = False
             dgvPayment.AllowUserToDeleteRows = True
             dgvPayment.AutoGenerateColumns = False
             dgvPayment.MultiSelect = False
@@ -877,7 +877,9 @@ Public Class frmReceivedPaymentBatch
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnValidate.Click
+        DropBlankLines(mdspaymentsDynamic.Tables(0))
         Validate(True)
+        KeepBlankLine(mdvPayment)
     End Sub
 
     Private Sub Validate(Optional ByVal bShowMesage As Boolean = True)
@@ -1021,6 +1023,7 @@ Public Class frmReceivedPaymentBatch
             End With
             dgvPayment.DataSource = mdvPayment
             CreateGridColumnStyle(True)
+            KeepBlankLine(mdvPayment)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -1111,14 +1114,9 @@ Public Class frmReceivedPaymentBatch
         End Try
     End Sub
 
-    Private Sub dgvPayment_UserAddedRow(ByVal sender As Object, ByVal e As DataGridViewRowEventArgs) Handles dgvPayment.UserAddedRow
-        ' Under Mono the grid adds its new line twice as it is entered, the first left blank, and edits the second, which it drops
-        ' as another line is entered: the line is kept as it is added and the blank lines before it dropped.
-        BindingContext(mdvPayment).EndCurrentEdit()
-        Dim arrBlank() As DataRow = mdspaymentsDynamic.Tables(0).Select("CustomerReference IS NULL AND CustomerName IS NULL AND Amount IS NULL")
-        For i As Integer = 0 To arrBlank.Length - 2
-            arrBlank(i).Delete()
-        Next
+    ''' <summary>The payments keep a blank line, where the next is typed, in place of the grid's new row (see KeepBlankLine).</summary>
+    Private Sub dgvPayment_DataBindingComplete(ByVal sender As Object, ByVal e As EventArgs) Handles dgvPayment.DataBindingComplete, dgvPayment.CellEndEdit
+        KeepBlankLine(mdvPayment)
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click

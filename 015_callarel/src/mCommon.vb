@@ -457,6 +457,23 @@ Partial Public Module mCommon
     End Sub
 
     ''' <summary>
+    ''' Under Mono a grid's own new row, entered, is added twice to the lines it is bound to (the first left blank), and after
+    ''' it a row bound to no line may stay, where the next line typed is lost. Such a grid adds no row itself: its lines keep a
+    ''' blank one at their end in place of the new row, while the view takes new rows, and drop the blank ones as they are sent.
+    ''' </summary>
+    Public Sub KeepBlankLine(ByVal dvLines As DataView)
+        If dvLines IsNot Nothing AndAlso dvLines.AllowNew AndAlso Not dvLines.Table.Select().Any(AddressOf IsBlankLine) Then dvLines.Table.Rows.Add(dvLines.Table.NewRow())
+    End Sub
+
+    Public Sub DropBlankLines(ByVal tblLines As DataTable)
+        Array.ForEach(tblLines.Select().Where(AddressOf IsBlankLine).ToArray(), AddressOf tblLines.Rows.Remove)
+    End Sub
+
+    Private Function IsBlankLine(ByVal drLine As DataRow) As Boolean
+        Return drLine.ItemArray.All(Function(oValue) IsDBNull(oValue))
+    End Function
+
+    ''' <summary>
     ''' The names must all be columns of dgv. A missing name, or a Nothing array, throws inside the
     ''' Try, shows a message box and leaves the remaining rows unchanged. An empty array returns at
     ''' once.

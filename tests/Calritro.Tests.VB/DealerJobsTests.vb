@@ -296,10 +296,12 @@ Public Class DealerJobsTests
                       End Sub, DialogResult.Yes)
     End Sub
 
-    ''' <summary>A received payment batch typed in its grid as a user types it, a line a customer: the reference (the customer search it opens
-    ''' picks the customer) and the amount; validated (the check names the customers) and posted.</summary>
-    <Fact>
-    Public Sub ReceivedPaymentBatch_PostsThePaymentsTypedInItsGrid()
+    ''' <summary>A received payment batch typed in its grid as a user types it, a line a customer: the reference, left with Enter or Tab (the
+    ''' customer search it opens picks the customer), and the amount; validated (the check names the customers) and posted.</summary>
+    <Theory>
+    <InlineData(Keys.Enter)>
+    <InlineData(Keys.Tab)>
+    Public Sub ReceivedPaymentBatch_PostsThePaymentsTypedInItsGrid(ByVal eLeave As Keys)
         OnShippedData(Sub(oLog, lstMessages)
                           cSession.PaymentMethod = New DataSet
                           Table(cSession.PaymentMethod, "tblPaymentMethod", "PaymentMethodID", , "Name").Rows.Add(1, "Cash")
@@ -310,12 +312,12 @@ Public Class DealerJobsTests
                               DealersTests.Control(Of TextBox)(frm, "txtRefence").Text = "BATCH-1"
                               DealersTests.Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text = "150.00"
                               Dim dgv As DataGridView = DealersTests.Control(Of DataGridView)(frm, "dgvPayment")
-                              ' A cell clicked, its text typed and Enter pressed.
-                              Dim TypeIn = Sub(iRow As Integer, sColumn As String, sText As String)
+                              ' A cell clicked, its text typed and the key pressed.
+                              Dim TypeIn = Sub(iRow As Integer, sColumn As String, sText As String, eKey As Keys)
                                                dgv.CurrentCell = dgv.Rows(iRow).Cells(sColumn)
                                                dgv.BeginEdit(True)
                                                dgv.EditingControl.Text = sText
-                                               GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dgv, {New KeyEventArgs(Keys.Enter)})
+                                               GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dgv, {New KeyEventArgs(eKey)})
                                                Application.DoEvents()
                                            End Sub
                               For Each arrLine As String() In {({"0", "ACME1", "Acme Ltd", "100"}), ({"1", "PD1", "Phones Direct", "50"})}
@@ -324,9 +326,9 @@ Public Class DealerJobsTests
                                                                                                 dgvFound.CurrentCell = dgvFound.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("OrganisationName").Value) = arrLine(2)).Cells("OrganisationName")
                                                                                                 DealersTests.Control(Of Button)(frmSearch, "btnSelect").PerformClick()
                                                                                             End Sub)
-                                      TypeIn(CInt(arrLine(0)), "CustomerReference", arrLine(1))
+                                      TypeIn(CInt(arrLine(0)), "CustomerReference", arrLine(1), eLeave)
                                   End Using
-                                  TypeIn(CInt(arrLine(0)), "Amount", arrLine(3))
+                                  TypeIn(CInt(arrLine(0)), "Amount", arrLine(3), Keys.Enter)
                               Next
                               Assert.Equal(0D, CDec(DealersTests.Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text))
                               DealersTests.Control(Of Button)(frm, "btnValidate").PerformClick()
@@ -440,22 +442,28 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
-    ''' <summary>A new payment term is saved with the type picked and its schedule line, and shown again with them when it is opened.</summary>
+    ''' <summary>A new payment term is saved with the type picked and the schedule lines typed in its grid, and shown again with them when it is opened.</summary>
     <Fact>
     Public Sub PaymentTerms_ANewTermIsSavedWithItsTypeAndSchedule()
         OnShippedData(Sub(oLog, lstMessages)
                           Using frm As New callarel.frmPaymentTermsSchedule With {.IsNewPaymentTerm = True}
                               frm.Show()
                               Application.DoEvents()
-                              Assert.Equal(0, CType(DealersTests.Control(Of DataGridView)(frm, "dgvSchedule").DataSource, DataTable).Rows.Count)
                               DealersTests.Control(Of TextBox)(frm, "txtName").Text = "60 days"
                               DealersTests.Control(Of ComboBox)(frm, "cmbPaymentTermType").Text = "End of month"
-                              ' The schedule's line as the grid's new row adds it.
-                              Dim tblSchedule As DataTable = CType(DealersTests.Control(Of DataGridView)(frm, "dgvSchedule").DataSource, DataTable)
-                              tblSchedule.Rows.Add(tblSchedule.NewRow().ItemArray.Select(Function(v, i) If(tblSchedule.Columns(i).ColumnName = "Period", 60, If(tblSchedule.Columns(i).ColumnName = "PaymentPortion", 100, v))).ToArray())
+                              ' Each cell of the two lines clicked, typed and left, as a user types them.
+                              Dim dgv As DataGridView = DealersTests.Control(Of DataGridView)(frm, "dgvSchedule")
+                              For Each arrCell As String() In {({"0", "Period", "30"}), ({"0", "PaymentPortion", "40"}), ({"1", "Period", "60"}), ({"1", "PaymentPortion", "60"})}
+                                  dgv.CurrentCell = dgv.Rows(CInt(arrCell(0))).Cells(arrCell(1))
+                                  dgv.BeginEdit(True)
+                                  dgv.EditingControl.Text = arrCell(2)
+                                  dgv.EndEdit()
+                                  Application.DoEvents()
+                              Next
                               DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
                               Application.DoEvents()
                               Assert.Equal({"Saved successfully."}, lstMessages.ToArray())
+                              Assert.Contains("PaymentTermScheduleSave dsChanges=DataSet[tblPaymentTermSchedule(2),", oLog.ToString())
                           End Using
                           Dim drTerm As DataRow = Common.oWS.PaymentTermList(1, 0, "").Tables(0).Select("Name = '60 days'").Single()
                           Assert.Equal("End of month", drTerm("PaymentTermType"))
@@ -463,7 +471,7 @@ Public Class DealerJobsTests
                               frm.Show()
                               Application.DoEvents()
                               Assert.Equal("End of month", DealersTests.Control(Of ComboBox)(frm, "cmbPaymentTermType").Text)
-                              Assert.Equal({"60 100"}, CType(DealersTests.Control(Of DataGridView)(frm, "dgvSchedule").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) r("Period") & " " & CDec(r("PaymentPortion"))).ToArray())
+                              Assert.Equal({"30 40", "60 60"}, CType(DealersTests.Control(Of DataGridView)(frm, "dgvSchedule").DataSource, DataTable).Select("Period IS NOT NULL").Select(Function(r) r("Period") & " " & CDec(r("PaymentPortion"))).ToArray())
                           End Using
                       End Sub)
     End Sub
