@@ -1465,6 +1465,8 @@ Public Class DealersTests
                 Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text = "150.00"
                 Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvPayment")
                 Dim tblLines As DataTable = CType(dgv.DataSource, DataView).Table
+                ' The lines in place of the blank one the batch keeps for the next.
+                tblLines.Rows.Clear()
                 For Each oLine In {New With {.Ref = "C-4", .ID = 4, .Name = "Main St Mobiles", .Amount = 100D}, New With {.Ref = "C-9?", .ID = 0, .Name = "", .Amount = 50D}}
                     Dim drLine As DataRow = tblLines.NewRow()
                     drLine("CustomerReference") = oLine.Ref
