@@ -180,6 +180,31 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
+    ''' <summary>Acme's address edited with a house name and saved reopens with it, and the site's own address stays as it was.</summary>
+    <Fact>
+    Public Sub Dealer_AnEditedAddressReopensWithItsHouseNameAndLeavesTheSitesAddress()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frmSearch As New callarel.frmDealerSearch(), frm As New callarel.frmDealer(1, True)
+                              frm.SalestarOwner = frmSearch
+                              frm.Show()
+                              Application.DoEvents()
+                              DealersTests.Control(Of TextBox)(frm, "txtHouseName").Text = "Park House"
+                              DealersTests.Control(Of TextBox)(frm, "txtAddressLine4").Text = "Park Row"
+                              DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
+                              Application.DoEvents()
+                              Assert.Equal({"Successfully saved dealer's information."}, lstMessages.ToArray())
+                          End Using
+                          Using frmSearch As New callarel.frmDealerSearch(), frm As New callarel.frmDealer(1, True)
+                              frm.SalestarOwner = frmSearch
+                              frm.Show()
+                              Application.DoEvents()
+                              Assert.Equal("Park House, Park Row", DealersTests.Control(Of TextBox)(frm, "txtHouseName").Text & ", " & DealersTests.Control(Of TextBox)(frm, "txtAddressLine4").Text)
+                          End Using
+                          Dim drSite As DataRow = Common.oWS.SiteData(1, "").Tables("tblAddress").Rows(0)
+                          Assert.Equal("High Street, Demotown", drSite("AddressLine4") & ", " & drSite("City"))
+                      End Sub)
+    End Sub
+
     ''' <summary>The dealer picked in the main window's dealer search opens with Previous and Next over the dealers found, and closes unedited asking nothing.</summary>
     <Fact>
     Public Sub DealerSearch_PreviousAndNextStepThroughTheDealersFound()
