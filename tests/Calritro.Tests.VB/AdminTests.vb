@@ -674,13 +674,6 @@ Public Class AdminTests
     End Sub
 
     ''' <summary>
-    ''' The stand-in's own data (data.xml and each data.*.xml beside it) as a test's server starts on it.
-    ''' </summary>
-    Private Shared Function ShippedData() As DataSet
-        Return CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
-    End Function
-
-    ''' <summary>
     ''' As the user search opens the signed-in user, on the shipped data: the workstation and profile
     ''' lists are filled, and the user is saved with the chosen profile and the default workstation,
     ''' and with the first group ticked while its row is still in edit.

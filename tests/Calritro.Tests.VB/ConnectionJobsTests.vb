@@ -12,10 +12,6 @@ Imports Calritro.View.Common
 <Collection("Sign-in settings")>
 Public Class ConnectionJobsTests
 
-    Private Shared Function ShippedData() As DataSet
-        Return CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
-    End Function
-
     Private Shared Function Member(ByVal oType As Type, ByVal sName As String) As Reflection.MemberInfo
         Return oType.GetMember(sName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)(0)
     End Function

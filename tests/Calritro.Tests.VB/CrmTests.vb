@@ -511,13 +511,6 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
-    ''' The stand-in's own data (data.xml and each data.*.xml beside it) as a test's server starts on it.
-    ''' </summary>
-    Private Shared Function ShippedData() As DataSet
-        Return CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
-    End Function
-
-    ''' <summary>
     ''' As the task list opens a customer's call for a campaign, on the shipped data: the call result
     ''' "Call back" (prospect status 2) opens the call-back window and ticks the task, and the call is
     ''' saved with its call-back date.

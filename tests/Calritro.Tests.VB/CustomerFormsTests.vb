@@ -647,11 +647,6 @@ Public Class CustomerFormsTests
         End Try
     End Sub
 
-    ''' <summary>The stand-in's own data (data.xml and each data.*.xml beside it), as a test's server starts on it.</summary>
-    Private Shared Function ShippedData() As DataSet
-        Return CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CustomerFormsTests).Assembly.CodeBase).LocalPath), "data.xml"))
-    End Function
-
     ''' <summary>
     ''' On the shipped data: a customer made on the customer screen (the till's New) is listed by the personal search only, and
     ''' one made on the business customer screen (a corporate search's New) by the corporate search only.

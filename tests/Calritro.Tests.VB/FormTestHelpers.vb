@@ -15,6 +15,11 @@ Friend Module FormTestHelpers
         Return tbl
     End Function
 
+    ''' <summary>The stand-in's own data (data.xml and each data.*.xml beside it) as a test's server starts on it.</summary>
+    Friend Function ShippedData() As DataSet
+        Return CalritroServices.Server.ReadData(IO.Path.Combine(IO.Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+    End Function
+
     Friend Function Member(Of T)(ByVal oForm As Form, ByVal sName As String) As T
         Return CType(oForm.GetType().GetProperty(sName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(oForm), T)
     End Function

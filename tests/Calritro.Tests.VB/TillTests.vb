@@ -978,11 +978,6 @@ Public Class TillTests
         Return dsList
     End Function
 
-    ''' <summary>The stand-in's own data (data.xml and the areas' data files beside it).</summary>
-    Private Shared Function ShippedData() As DataSet
-        Return CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(TillTests).Assembly.CodeBase).LocalPath), "data.xml"))
-    End Function
-
     ''' <summary>
     ''' Invoice search (as the main window's Invoice Search button opens it): the invoice selected in
     ''' the search opens in the invoice screen, whose Export, Save to Computer writes it as a PDF in
