@@ -243,8 +243,8 @@ Public Class frmReceivedPaymentBatch
                 End If
             End If
             If Not (mdspaymentsDynamic Is Nothing) Then
-                For Each dr As DataRow In mdspaymentsDynamic.Tables(0).Rows
-                    If Not dr.RowState = DataRowState.Deleted Then
+                For Each dr As DataRow In mdspaymentsDynamic.Tables(0).Select()
+                    If Not dr.RowState = DataRowState.Deleted AndAlso Not IsBlankLine(dr) Then
                         If dr("CustomerReference").ToString.Trim = "" Then
                             If bDisplayValidationMsg Then
                                 MessageBox.Show("Please enter Customer Reference.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -678,8 +678,8 @@ Public Class frmReceivedPaymentBatch
                     If Not Validatedata(False) Then Exit Sub
                     dsDynamic = mdspaymentsDynamic
                     If Not dsDynamic Is Nothing Then
-                        For Each dr As DataRow In dsDynamic.Tables(0).Rows
-                            If Not dr.RowState = DataRowState.Deleted Then
+                        For Each dr As DataRow In dsDynamic.Tables(0).Select()
+                            If Not dr.RowState = DataRowState.Deleted AndAlso Not IsBlankLine(dr) Then
                                 subtotal -= dr("Amount")
                             End If
                             txtAmount.Text = Format(subtotal, "#0.00")
@@ -1230,7 +1230,8 @@ Public Class frmReceivedPaymentBatch
         End Try
     End Sub
 
-    Private Sub dgvPayment_UserDeletedRow(ByVal sender As Object, ByVal e As DataGridViewRowEventArgs) Handles dgvPayment.UserDeletedRow
+    ' Under Mono the grid raises RowsRemoved alone as a line is deleted: the amount left is worked out again as a row goes.
+    Private Sub dgvPayment_UserDeletedRow(ByVal sender As Object, ByVal e As EventArgs) Handles dgvPayment.UserDeletedRow, dgvPayment.RowsRemoved
         If bBulkSettlementsSysSetting And bAccountSettlement Then
             RefreshTotalForImport()
         Else

@@ -469,7 +469,7 @@ Partial Public Module mCommon
         Array.ForEach(tblLines.Select().Where(AddressOf IsBlankLine).ToArray(), AddressOf tblLines.Rows.Remove)
     End Sub
 
-    Private Function IsBlankLine(ByVal drLine As DataRow) As Boolean
+    Public Function IsBlankLine(ByVal drLine As DataRow) As Boolean
         Return drLine.ItemArray.All(Function(oValue) IsDBNull(oValue))
     End Function
 

@@ -184,26 +184,41 @@ Public Class DealerJobsTests
     <Fact>
     Public Sub Dealer_AnEditedAddressReopensWithItsHouseNameAndLeavesTheSitesAddress()
         OnShippedData(Sub(oLog, lstMessages)
-                          Using frmSearch As New callarel.frmDealerSearch(), frm As New callarel.frmDealer(1, True)
-                              frm.SalestarOwner = frmSearch
-                              frm.Show()
-                              Application.DoEvents()
-                              DealersTests.Control(Of TextBox)(frm, "txtHouseName").Text = "Park House"
-                              DealersTests.Control(Of TextBox)(frm, "txtAddressLine4").Text = "Park Row"
-                              DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
-                              Application.DoEvents()
-                              Assert.Equal({"Successfully saved dealer's information."}, lstMessages.ToArray())
-                          End Using
-                          Using frmSearch As New callarel.frmDealerSearch(), frm As New callarel.frmDealer(1, True)
-                              frm.SalestarOwner = frmSearch
-                              frm.Show()
-                              Application.DoEvents()
-                              Assert.Equal("Park House, Park Row", DealersTests.Control(Of TextBox)(frm, "txtHouseName").Text & ", " & DealersTests.Control(Of TextBox)(frm, "txtAddressLine4").Text)
-                          End Using
+                          Assert.Equal("Park House, Park Row", AcmeSavedAndReopened(lstMessages, "txtHouseName", "Park House", "txtAddressLine4", "Park Row"))
                           Dim drSite As DataRow = Common.oWS.SiteData(1, "").Tables("tblAddress").Rows(0)
                           Assert.Equal("High Street, Demotown", drSite("AddressLine4") & ", " & drSite("City"))
                       End Sub)
     End Sub
+
+    ''' <summary>Acme's bank address edited and saved reopens with the values typed, and the Administrator's own address stays as it was.</summary>
+    <Fact>
+    Public Sub Dealer_AnEditedBankAddressReopensAsTypedAndLeavesTheEmployeesAddress()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Assert.Equal("4, Market Street, LS2 7HY", AcmeSavedAndReopened(lstMessages, "txtBankAddress1", "4", "txtBankAddress4", "Market Street", "txtBankPostCode", "LS2 7HY"))
+                          Assert.Equal("10 Elm Grove", Common.oWS.GetEmployee(1, "").Tables("tblAddress").Rows(0)("AddressLine1"))
+                      End Sub)
+    End Sub
+
+    ''' <summary>Acme opened from the dealer search, each text box named typed (name, text, ...) and saved, then opened again: those boxes' texts, joined by ", ".</summary>
+    Private Shared Function AcmeSavedAndReopened(ByVal lstMessages As List(Of String), ByVal ParamArray arrTyped() As String) As String
+        Using frmSearch As New callarel.frmDealerSearch(), frm As New callarel.frmDealer(1, True)
+            frm.SalestarOwner = frmSearch
+            frm.Show()
+            Application.DoEvents()
+            For i As Integer = 0 To arrTyped.Length - 1 Step 2
+                DealersTests.Control(Of TextBox)(frm, arrTyped(i)).Text = arrTyped(i + 1)
+            Next
+            DealersTests.Control(Of Button)(frm, "btnSave").PerformClick()
+            Application.DoEvents()
+            Assert.Equal({"Successfully saved dealer's information."}, lstMessages.ToArray())
+        End Using
+        Using frmSearch As New callarel.frmDealerSearch(), frm As New callarel.frmDealer(1, True)
+            frm.SalestarOwner = frmSearch
+            frm.Show()
+            Application.DoEvents()
+            Return String.Join(", ", Enumerable.Range(0, arrTyped.Length \ 2).Select(Function(i) DealersTests.Control(Of TextBox)(frm, arrTyped(2 * i)).Text))
+        End Using
+    End Function
 
     ''' <summary>The dealer picked in the main window's dealer search opens with Previous and Next over the dealers found, and closes unedited asking nothing.</summary>
     <Fact>
@@ -322,11 +337,13 @@ Public Class DealerJobsTests
     End Sub
 
     ''' <summary>A received payment batch typed in its grid as a user types it, a line a customer: the reference, left with Enter or Tab (the
-    ''' customer search it opens picks the customer), and the amount; validated (the check names the customers) and posted.</summary>
+    ''' customer search it opens picks the customer), and the amount; validated (the check names the customers) and posted; a third line typed
+    ''' and deleted (its row selected, Delete) is taken off the amount left.</summary>
     <Theory>
-    <InlineData(Keys.Enter)>
-    <InlineData(Keys.Tab)>
-    Public Sub ReceivedPaymentBatch_PostsThePaymentsTypedInItsGrid(ByVal eLeave As Keys)
+    <InlineData(Keys.Enter, False)>
+    <InlineData(Keys.Tab, False)>
+    <InlineData(Keys.Enter, True)>
+    Public Sub ReceivedPaymentBatch_PostsThePaymentsTypedInItsGrid(ByVal eLeave As Keys, ByVal bThirdDeleted As Boolean)
         OnShippedData(Sub(oLog, lstMessages)
                           cSession.PaymentMethod = New DataSet
                           Table(cSession.PaymentMethod, "tblPaymentMethod", "PaymentMethodID", , "Name").Rows.Add(1, "Cash")
@@ -345,7 +362,7 @@ Public Class DealerJobsTests
                                                GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dgv, {New KeyEventArgs(eKey)})
                                                Application.DoEvents()
                                            End Sub
-                              For Each arrLine As String() In {({"0", "ACME1", "Acme Ltd", "100"}), ({"1", "PD1", "Phones Direct", "50"})}
+                              For Each arrLine As String() In {({"0", "ACME1", "Acme Ltd", "100"}), ({"1", "PD1", "Phones Direct", "50"}), ({"2", "ACME1", "Acme Ltd", "40"})}.Take(If(bThirdDeleted, 3, 2))
                                   Using oDialog As Timer = WhenOpen("frmCustomerSearchAll", Sub(frmSearch)
                                                                                                 Dim dgvFound As DataGridView = DealersTests.Control(Of DataGridView)(frmSearch, "dgvResults")
                                                                                                 dgvFound.CurrentCell = dgvFound.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("OrganisationName").Value) = arrLine(2)).Cells("OrganisationName")
@@ -355,6 +372,13 @@ Public Class DealerJobsTests
                                   End Using
                                   TypeIn(CInt(arrLine(0)), "Amount", arrLine(3), Keys.Enter)
                               Next
+                              If bThirdDeleted Then
+                                  Assert.Equal(-40D, CDec(DealersTests.Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text))
+                                  dgv.CurrentCell = dgv.Rows(2).Cells("CustomerReference")
+                                  dgv.Rows(2).Selected = True
+                                  GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dgv, {New KeyEventArgs(Keys.Delete)})
+                                  Application.DoEvents()
+                              End If
                               Assert.Equal(0D, CDec(DealersTests.Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text))
                               DealersTests.Control(Of Button)(frm, "btnValidate").PerformClick()
                               Application.DoEvents()
