@@ -662,7 +662,8 @@ Public Class frmReceivedPaymentBatch
     Private Sub RefreshTotal()
         Dim dsDynamic As DataSet
         Try
-            If Not mdspaymentsDynamic Is Nothing AndAlso mdspaymentsDynamic.Tables.Count > 0 AndAlso mdspaymentsDynamic.Tables(0).Rows.Count > 0 Then
+            ' The blank line kept for the next counts only once the batch's total is taken (its last line deleted: all of it is left).
+            If Not mdspaymentsDynamic Is Nothing AndAlso mdspaymentsDynamic.Tables.Count > 0 AndAlso mdspaymentsDynamic.Tables(0).Select().Any(Function(dr) Not (IsBlankLine(dr) AndAlso txtAmount.Enabled)) Then
                 cmbCurrency.Enabled = False
                 If txtAmount.Enabled = True Then
                     If txtAmount.Text = "" Then

@@ -351,6 +351,8 @@ Public Class DealerJobsTests
                               frm.SalestarOwner = oMain
                               frm.Show()
                               Application.DoEvents()
+                              ' The blank line kept for the next is no line: the currency may still be chosen.
+                              Assert.True(DealersTests.Control(Of ComboBox)(frm, "cmbCurrency").Enabled)
                               DealersTests.Control(Of TextBox)(frm, "txtRefence").Text = "BATCH-1"
                               DealersTests.Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text = "150.00"
                               Dim dgv As DataGridView = DealersTests.Control(Of DataGridView)(frm, "dgvPayment")
