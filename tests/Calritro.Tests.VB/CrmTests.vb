@@ -609,6 +609,47 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
+    ''' As the main window's Make Call opens it, on the shipped data: the till's customer Jane Smith (C2), found by name, shows
+    ''' under her name.
+    ''' </summary>
+    <Fact>
+    Public Sub CustomerCall_TheTillsCustomerShowsUnderHerName()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oSearch As Timer = WhenOpen("frmCustomerSearchSimple", Sub(f)
+                                                                         Control(Of TextBox)(f, "txtName").Text = "Smith"
+                                                                         Control(Of Button)(f, "btnSearch").PerformClick()
+                                                                         Dim dgvResults As DataGridView = Control(Of DataGridView)(f, "dgvResults")
+                                                                         dgvResults.CurrentCell = dgvResults.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("CustomerReference").Value) = "C2").Cells("FirstName")
+                                                                         Control(Of Button)(f, "btnSelect").PerformClick()
+                                                                     End Sub)
+        Try
+            SignedIn(iPort)
+            ' The right to make an outbound call.
+            cSession.EmployeeFunction.Tables(0).Rows.Add(248, False)
+            Using oMain As New Form, frm As New callarel.frmCustomerCall(True, 0)
+                frm.SalestarOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnCustomerSearch").PerformClick()
+                Assert.Equal("Jane Smith (C2)", Control(Of Control)(frm, "txtProspect").Text)
+                Assert.Empty(lstMessages)
+            End Using
+        Finally
+            oTimer.Dispose()
+            oSearch.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window's Make Call opens it, on the shipped data: the lead picked in the lead search and then
     ''' the customer picked in the customer search each show their own details and call history, not another's.
     ''' </summary>

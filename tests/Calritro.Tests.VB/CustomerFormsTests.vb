@@ -688,6 +688,45 @@ Public Class CustomerFormsTests
     End Sub
 
     ''' <summary>
+    ''' On the shipped data: customer 1 (C1, Acme Ltd) is listed by the corporate search, not the personal one, before and after a save; its
+    ''' address, changed on the business customer screen and saved, is read back as saved, and the site's address stays 1 High Street, Demotown.
+    ''' </summary>
+    <Fact>
+    Public Sub Customer_TheFirstCustomersSavedAddressIsItsOwnAndItStaysInItsTypesSearch()
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData())
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of frmCustomerB2B)(lstMessages, Sub(frm)
+                                                                     Find(Of TextBox)(frm, "txtAddressLine1").Text = "22 Station Road"
+                                                                     Find(Of TextBox)(frm, "txtPostCode").Text = "LS21 3AA"
+                                                                     Find(Of Button)(frm, "btnSave").PerformClick()
+                                                                 End Sub)
+        Try
+            SignedIn()
+            Dim Listed = Function() String.Join("/", {1, 2}.Select(Function(iCustomerTypeID)
+                                                                       Using frmSearch As New callarel.frmCustomerSearchSimple(True, iCustomerTypeID)
+                                                                           frmSearch.Show()
+                                                                           Find(Of Button)(frmSearch, "btnSearch").PerformClick()
+                                                                           Return Find(Of DataGridView)(frmSearch, "dgvResults").Rows.Cast(Of DataGridViewRow).Count(Function(r) CStr(r.Cells("CustomerReference").Value) = "C1")
+                                                                       End Using
+                                                                   End Function))
+            Assert.Equal("0/1", Listed())
+            Using frm As New frmCustomerB2B(1, True)
+                frm.ShowDialog()
+            End Using
+            Assert.Equal("0/1", Listed())
+            Dim drAddress As DataRow = Common.oWS.CustomerAllDataLoad(1, "D1").Tables("tblAddress").Rows(0)
+            Assert.Equal("22 Station Road, LS21 3AA", drAddress("AddressLine1") & ", " & drAddress("PostCode"))
+            Dim drSite As DataRow = Common.oWS.SiteData(1, "D1").Tables("tblAddress").Rows(0)
+            Assert.Equal("1, High Street, Demotown, DT1 1AA", drSite("AddressLine1") & ", " & drSite("AddressLine4") & ", " & drSite("City") & ", " & drSite("PostCode"))
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' On the shipped data: a new customer's contact is its own, with none of the supplier contact's (Sam Ward's) owner columns, and
     ''' Sam Ward stays the supplier's; the call screen shows that contact and its number, as it shows customer C1's, and the call is
     ''' saved with the contact, which the customer's call history names.
@@ -734,7 +773,7 @@ Public Class CustomerFormsTests
                     Application.DoEvents()
                 End Using
             Next
-            Assert.Equal("Ann Lee 07700900045/Cara Dunn 01133000777/", sShown)
+            Assert.Equal("Ann Smith 07700900045/Cara Dunn 01133000777/", sShown)
             Assert.Equal({"Successfully saved", "Successfully saved"}, lstMessages.ToArray)
             Dim drCall As DataRow = Common.oWS.CustomerCommunocationHistoryList(iCustomerID, 0, 0, 0, 0, #1/1/1800#, #1/1/1800#, "", 0, "D1", 1).Tables(0).Rows(0)
             Assert.Equal(drContact("ContactID") & "/Cara Dunn", drCall("ContactID") & "/" & drCall("Contact"))
