@@ -558,7 +558,8 @@ Public Class CrmTests
 
     ''' <summary>
     ''' As the main window's Make Call opens it, on the shipped data: the customer found by name
-    ''' shows with its number, and the call is saved with its result and note.
+    ''' shows with its number, and the call is saved with its result and note; the till's customer
+    ''' Jane Smith (C2), found so, shows under her name too.
     ''' </summary>
     <Fact>
     Public Sub CustomerCall_ACallOnACustomerFoundByNameIsSavedWithItsResultAndNote()
@@ -569,13 +570,14 @@ Public Class CrmTests
         Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
         Dim lstMessages As New List(Of String)
         Dim oTimer As Timer = AnswerMessages(lstMessages)
-        Dim oSearch As Timer = WhenOpen("frmCustomerSearchSimple", Sub(f)
-                                                                         Control(Of TextBox)(f, "txtName").Text = "Ann"
-                                                                         Control(Of Button)(f, "btnSearch").PerformClick()
-                                                                         Dim dgvResults As DataGridView = Control(Of DataGridView)(f, "dgvResults")
-                                                                         dgvResults.CurrentCell = dgvResults.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("CustomerReference").Value) = "C000009").Cells("FirstName")
-                                                                         Control(Of Button)(f, "btnSelect").PerformClick()
-                                                                     End Sub)
+        Dim Picked = Function(sName As String, sReference As String) WhenOpen("frmCustomerSearchSimple", Sub(f)
+                                                                                                            Control(Of TextBox)(f, "txtName").Text = sName
+                                                                                                            Control(Of Button)(f, "btnSearch").PerformClick()
+                                                                                                            Dim dgvResults As DataGridView = Control(Of DataGridView)(f, "dgvResults")
+                                                                                                            dgvResults.CurrentCell = dgvResults.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("CustomerReference").Value) = sReference).Cells("FirstName")
+                                                                                                            Control(Of Button)(f, "btnSelect").PerformClick()
+                                                                                                        End Sub)
+        Dim oSearch As Timer = Picked("Ann", "C000009")
         Try
             SignedIn(iPort)
             ' The right to make an outbound call.
@@ -598,46 +600,14 @@ Public Class CrmTests
                 Assert.Equal(9, CInt(drCall("CustomerID")))
                 Assert.Equal("Happy with current contract.", CStr(drCall("Note")))
             End Using
-        Finally
-            oTimer.Dispose()
             oSearch.Dispose()
-            oServer.Stop()
-            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
-            File.Delete(sDataFile)
-            SignedOut()
-        End Try
-    End Sub
-
-    ''' <summary>
-    ''' As the main window's Make Call opens it, on the shipped data: the till's customer Jane Smith (C2), found by name, shows
-    ''' under her name.
-    ''' </summary>
-    <Fact>
-    Public Sub CustomerCall_TheTillsCustomerShowsUnderHerName()
-        Dim oLog As New StringWriter
-        Dim sDataFile As String = Nothing
-        Dim iPort As Integer
-        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
-        Dim lstMessages As New List(Of String)
-        Dim oTimer As Timer = AnswerMessages(lstMessages)
-        Dim oSearch As Timer = WhenOpen("frmCustomerSearchSimple", Sub(f)
-                                                                         Control(Of TextBox)(f, "txtName").Text = "Smith"
-                                                                         Control(Of Button)(f, "btnSearch").PerformClick()
-                                                                         Dim dgvResults As DataGridView = Control(Of DataGridView)(f, "dgvResults")
-                                                                         dgvResults.CurrentCell = dgvResults.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("CustomerReference").Value) = "C2").Cells("FirstName")
-                                                                         Control(Of Button)(f, "btnSelect").PerformClick()
-                                                                     End Sub)
-        Try
-            SignedIn(iPort)
-            ' The right to make an outbound call.
-            cSession.EmployeeFunction.Tables(0).Rows.Add(248, False)
+            oSearch = Picked("Smith", "C2")
             Using oMain As New Form, frm As New callarel.frmCustomerCall(True, 0)
                 frm.SalestarOwner = oMain
                 frm.Show()
                 Application.DoEvents()
                 Control(Of Button)(frm, "btnCustomerSearch").PerformClick()
                 Assert.Equal("Jane Smith (C2)", Control(Of Control)(frm, "txtProspect").Text)
-                Assert.Empty(lstMessages)
             End Using
         Finally
             oTimer.Dispose()

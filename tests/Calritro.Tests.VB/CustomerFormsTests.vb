@@ -17,6 +17,16 @@ Public Class CustomerFormsTests
         Return DirectCast(oForm.Controls.Find(sName, True)(0), T)
     End Function
 
+    ''' <summary>The column given of the customers that the search of a type (1 personal, 2 corporate) lists for a name, joined by ",".</summary>
+    Private Shared Function Listed(ByVal iCustomerTypeID As Integer, ByVal sName As String, ByVal sColumn As String) As String
+        Using frmSearch As New callarel.frmCustomerSearchSimple(True, iCustomerTypeID)
+            frmSearch.Show()
+            Find(Of TextBox)(frmSearch, "txtName").Text = sName
+            Find(Of Button)(frmSearch, "btnSearch").PerformClick()
+            Return String.Join(",", Find(Of DataGridView)(frmSearch, "dgvResults").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(sColumn).Value)))
+        End Using
+    End Function
+
     <Fact>
     Public Sub MultipleAddresses_HandsBackTheAddressTheUserPicks()
         Dim lstAddress As New List(Of Address)
@@ -670,15 +680,7 @@ Public Class CustomerFormsTests
             Using frm As New frmCustomerB2B(0, True)
                 Assert.Equal(DialogResult.OK, frm.ShowDialog())
             End Using
-            Dim Listed = Function(iCustomerTypeID As Integer) As String
-                             Using frmSearch As New callarel.frmCustomerSearchSimple(True, iCustomerTypeID)
-                                 frmSearch.Show()
-                                 Find(Of TextBox)(frmSearch, "txtName").Text = "Finn"
-                                 Find(Of Button)(frmSearch, "btnSearch").PerformClick()
-                                 Return String.Join(",", Find(Of DataGridView)(frmSearch, "dgvResults").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("LastName").Value)))
-                             End Using
-                         End Function
-            Assert.Equal("Dunn/Gray", Listed(1) & "/" & Listed(2))
+            Assert.Equal("Dunn/Gray", Listed(1, "Finn", "LastName") & "/" & Listed(2, "Finn", "LastName"))
             Assert.Empty(lstMessages)
         Finally
             oTimer.Dispose()
@@ -688,7 +690,7 @@ Public Class CustomerFormsTests
     End Sub
 
     ''' <summary>
-    ''' On the shipped data: customer 1 (C1, Acme Ltd) is listed by the corporate search, not the personal one, before and after a save; its
+    ''' On the shipped data: customer 1 (C1, Acme Ltd, contact Ann Smith) is listed by the corporate search, not the personal one, before and after a save; its
     ''' address, changed on the business customer screen and saved, is read back as saved, and the site's address stays 1 High Street, Demotown.
     ''' </summary>
     <Fact>
@@ -702,18 +704,11 @@ Public Class CustomerFormsTests
                                                                  End Sub)
         Try
             SignedIn()
-            Dim Listed = Function() String.Join("/", {1, 2}.Select(Function(iCustomerTypeID)
-                                                                       Using frmSearch As New callarel.frmCustomerSearchSimple(True, iCustomerTypeID)
-                                                                           frmSearch.Show()
-                                                                           Find(Of Button)(frmSearch, "btnSearch").PerformClick()
-                                                                           Return Find(Of DataGridView)(frmSearch, "dgvResults").Rows.Cast(Of DataGridViewRow).Count(Function(r) CStr(r.Cells("CustomerReference").Value) = "C1")
-                                                                       End Using
-                                                                   End Function))
-            Assert.Equal("0/1", Listed())
+            Assert.Equal("C2/C1", Listed(1, "Smith", "CustomerReference") & "/" & Listed(2, "Smith", "CustomerReference"))
             Using frm As New frmCustomerB2B(1, True)
                 frm.ShowDialog()
             End Using
-            Assert.Equal("0/1", Listed())
+            Assert.Equal("C2/C1", Listed(1, "Smith", "CustomerReference") & "/" & Listed(2, "Smith", "CustomerReference"))
             Dim drAddress As DataRow = Common.oWS.CustomerAllDataLoad(1, "D1").Tables("tblAddress").Rows(0)
             Assert.Equal("22 Station Road, LS21 3AA", drAddress("AddressLine1") & ", " & drAddress("PostCode"))
             Dim drSite As DataRow = Common.oWS.SiteData(1, "D1").Tables("tblAddress").Rows(0)
