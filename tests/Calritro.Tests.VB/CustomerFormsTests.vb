@@ -17,6 +17,16 @@ Public Class CustomerFormsTests
         Return DirectCast(oForm.Controls.Find(sName, True)(0), T)
     End Function
 
+    ''' <summary>The column given of the customers that the search of a type (1 personal, 2 corporate) lists for a name, joined by ",".</summary>
+    Private Shared Function Listed(ByVal iCustomerTypeID As Integer, ByVal sName As String, ByVal sColumn As String) As String
+        Using frmSearch As New callarel.frmCustomerSearchSimple(True, iCustomerTypeID)
+            frmSearch.Show()
+            Find(Of TextBox)(frmSearch, "txtName").Text = sName
+            Find(Of Button)(frmSearch, "btnSearch").PerformClick()
+            Return String.Join(",", Find(Of DataGridView)(frmSearch, "dgvResults").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(sColumn).Value)))
+        End Using
+    End Function
+
     <Fact>
     Public Sub MultipleAddresses_HandsBackTheAddressTheUserPicks()
         Dim lstAddress As New List(Of Address)
@@ -670,15 +680,39 @@ Public Class CustomerFormsTests
             Using frm As New frmCustomerB2B(0, True)
                 Assert.Equal(DialogResult.OK, frm.ShowDialog())
             End Using
-            Dim Listed = Function(iCustomerTypeID As Integer) As String
-                             Using frmSearch As New callarel.frmCustomerSearchSimple(True, iCustomerTypeID)
-                                 frmSearch.Show()
-                                 Find(Of TextBox)(frmSearch, "txtName").Text = "Finn"
-                                 Find(Of Button)(frmSearch, "btnSearch").PerformClick()
-                                 Return String.Join(",", Find(Of DataGridView)(frmSearch, "dgvResults").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("LastName").Value)))
-                             End Using
-                         End Function
-            Assert.Equal("Dunn/Gray", Listed(1) & "/" & Listed(2))
+            Assert.Equal("Dunn/Gray", Listed(1, "Finn", "LastName") & "/" & Listed(2, "Finn", "LastName"))
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' On the shipped data: customer 1 (C1, Acme Ltd, contact Ann Smith) is listed by the corporate search, not the personal one, before and after a save; its
+    ''' address, changed on the business customer screen and saved, is read back as saved, and the site's address stays 1 High Street, Demotown.
+    ''' </summary>
+    <Fact>
+    Public Sub Customer_TheFirstCustomersSavedAddressIsItsOwnAndItStaysInItsTypesSearch()
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData())
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of frmCustomerB2B)(lstMessages, Sub(frm)
+                                                                     Find(Of TextBox)(frm, "txtAddressLine1").Text = "22 Station Road"
+                                                                     Find(Of TextBox)(frm, "txtPostCode").Text = "LS21 3AA"
+                                                                     Find(Of Button)(frm, "btnSave").PerformClick()
+                                                                 End Sub)
+        Try
+            SignedIn()
+            Assert.Equal("C2/C1", Listed(1, "Smith", "CustomerReference") & "/" & Listed(2, "Smith", "CustomerReference"))
+            Using frm As New frmCustomerB2B(1, True)
+                frm.ShowDialog()
+            End Using
+            Assert.Equal("C2/C1", Listed(1, "Smith", "CustomerReference") & "/" & Listed(2, "Smith", "CustomerReference"))
+            Dim drAddress As DataRow = Common.oWS.CustomerAllDataLoad(1, "D1").Tables("tblAddress").Rows(0)
+            Assert.Equal("22 Station Road, LS21 3AA", drAddress("AddressLine1") & ", " & drAddress("PostCode"))
+            Dim drSite As DataRow = Common.oWS.SiteData(1, "D1").Tables("tblAddress").Rows(0)
+            Assert.Equal("1, High Street, Demotown, DT1 1AA", drSite("AddressLine1") & ", " & drSite("AddressLine4") & ", " & drSite("City") & ", " & drSite("PostCode"))
             Assert.Empty(lstMessages)
         Finally
             oTimer.Dispose()
@@ -734,7 +768,7 @@ Public Class CustomerFormsTests
                     Application.DoEvents()
                 End Using
             Next
-            Assert.Equal("Ann Lee 07700900045/Cara Dunn 01133000777/", sShown)
+            Assert.Equal("Ann Smith 07700900045/Cara Dunn 01133000777/", sShown)
             Assert.Equal({"Successfully saved", "Successfully saved"}, lstMessages.ToArray)
             Dim drCall As DataRow = Common.oWS.CustomerCommunocationHistoryList(iCustomerID, 0, 0, 0, 0, #1/1/1800#, #1/1/1800#, "", 0, "D1", 1).Tables(0).Rows(0)
             Assert.Equal(drContact("ContactID") & "/Cara Dunn", drCall("ContactID") & "/" & drCall("Contact"))
