@@ -885,10 +885,13 @@ namespace CalritroServices
                 int rows = data.Tables.Cast<DataTable>().Sum(table => table.Select("", "", DataViewRowState.CurrentRows).Length);
                 foreach (DataTable table in data.Tables)
                 {
-                    DataColumn key = Key(table);
+                    DataColumn key = Key(table), owner = table != data.Tables[0] ? Key(data.Tables[0]) : null;
                     if (key != null && key.DataType == typeof(int))
                     {
-                        foreach (DataRow row in table.Select("", "", DataViewRowState.Added).Where(row => row.IsNull(key) || (int)row[key] <= 0))
+                        // (so is a changed row under a client's negative ID that names the record it is saved with, by that record's ID:
+                        // a supplier return's line taken from the return pool; one that names none, a pool line left at 0, is no line of it)
+                        foreach (DataRow row in table.Select("", "", DataViewRowState.Added | DataViewRowState.ModifiedCurrent).Where(row => row.RowState == DataRowState.Added ? row.IsNull(key) || (int)row[key] <= 0
+                                     : !row.IsNull(key) && (int)row[key] < 0 && owner != null && table.Columns.Contains(owner.ColumnName) && Former(row, table.Columns[owner.ColumnName]) != "0"))
                         {
                             string former = row.IsNull(key) ? "0" : Convert.ToString(row[key]);
                             row[key] = Math.Max(MaxID(heldData.Tables[table.TableName], key.ColumnName), MaxID(table, key.ColumnName)) + 1;

@@ -210,17 +210,6 @@ Public Class PurchasingJobsTests
     <Fact>
     Public Sub SupplierReturnNote_AReturnSavedIsFoundAgainByOpenWithItsLinesAndCompletedToItsDespatch()
         StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
-                                         ' The items dialog: the return pool's charger and phone ticked, as a click on each tick box does.
-                                         Dim oItems As Timer = WhenOpen("frmSupplierReturnNoteDetail", Sub(f)
-                                                                                                          Member(Of Button)(f, "btnSearch").PerformClick()
-                                                                                                          Dim dgvItems As DataGridView = Member(Of DataGridView)(f, "dgvItems")
-                                                                                                          For Each oRow As DataGridViewRow In dgvItems.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(CType(r.DataBoundItem, DataRowView)("ProductCode")) <> "PH-2")
-                                                                                                              dgvItems.CurrentCell = oRow.Cells("bReturned")
-                                                                                                              dgvItems.CurrentCell.Value = True
-                                                                                                              CType(f.BindingContext(dgvItems.DataSource), CurrencyManager).EndCurrentEdit()
-                                                                                                          Next
-                                                                                                          Member(Of Button)(f, "btnOK").PerformClick()
-                                                                                                      End Sub)
                                          ' The search: the saved return (the held SRN31 besides) picked.
                                          Dim oOpen As Timer = WhenOpen("frmSupplierReturnSearch", Sub(f)
                                                                                                      Member(Of Button)(f, "btnSearch").PerformClick()
@@ -237,13 +226,7 @@ Public Class PurchasingJobsTests
                                          Try
                                              ' As the main window's Supplier Return button opens it (frmMain.18): a new return saved, then opened again.
                                              Using frm As New callarel.frmSupplierReturnNote(False)
-                                                 frm.Show()
-                                                 Application.DoEvents()
-                                                 Member(Of Button)(frm, "btnNew").PerformClick()
-                                                 Member(Of ComboBox)(frm, "cmbSupplier").SelectedValue = 1
-                                                 Member(Of Button)(frm, "btnSelectItems").PerformClick()
-                                                 Application.DoEvents()
-                                                 Member(Of Button)(frm, "btnSave").PerformClick()
+                                                 SaveANewReturnOfThePoolsChargerAndPhone(frm)
                                                  Application.DoEvents()
                                              End Using
                                              Using frm As New callarel.frmSupplierReturnNote(False)
@@ -260,7 +243,6 @@ Public Class PurchasingJobsTests
                                                  Assert.Equal({"CHG1 Charger 2", "PHX1 Phone X1 1"}, Member(Of DataGridView)(frmDespatch, "dgvDetails").Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)).Select(Function(v) v("ProductCode") & " " & v("ProductName") & " " & v("QtyOutstandingForReturn")).ToArray())
                                              End Using
                                          Finally
-                                             oItems.Dispose()
                                              oOpen.Dispose()
                                              cSession.TrackableFormatList = Nothing
                                              cSession.SupplierReturnLookups = Nothing
@@ -272,15 +254,72 @@ Public Class PurchasingJobsTests
                                      End Sub)
     End Sub
 
+    ''' <summary>A new return of the main supplier, the return pool's charger and phone ticked in its items dialog as a click on each tick box does, saved.</summary>
+    Private Shared Sub SaveANewReturnOfThePoolsChargerAndPhone(ByVal frm As Form)
+        Dim oItems As Timer = WhenOpen("frmSupplierReturnNoteDetail", Sub(f)
+                                                                         Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                         Dim dgvItems As DataGridView = Member(Of DataGridView)(f, "dgvItems")
+                                                                         For Each oRow As DataGridViewRow In dgvItems.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(CType(r.DataBoundItem, DataRowView)("ProductCode")) <> "PH-2")
+                                                                             dgvItems.CurrentCell = oRow.Cells("bReturned")
+                                                                             dgvItems.CurrentCell.Value = True
+                                                                             CType(f.BindingContext(dgvItems.DataSource), CurrencyManager).EndCurrentEdit()
+                                                                         Next
+                                                                         Member(Of Button)(f, "btnOK").PerformClick()
+                                                                     End Sub)
+        Try
+            frm.Show()
+            Application.DoEvents()
+            Member(Of Button)(frm, "btnNew").PerformClick()
+            Member(Of ComboBox)(frm, "cmbSupplier").SelectedValue = 1
+            Member(Of Button)(frm, "btnSelectItems").PerformClick()
+            Application.DoEvents()
+            Member(Of Button)(frm, "btnSave").PerformClick()
+        Finally
+            oItems.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>The trackable lookups that sign-in caches, as a scan by IMEI reads them.</summary>
+    Private Shared Sub CacheTheTrackableLookups()
+        cSession.TrackableFormatList = New DataSet
+        Table(cSession.TrackableFormatList, "tblTrackableFormat", "TrackableFormatID", , "Name")
+        Table(cSession.dsCache, "tblProductBarcode", "ProductBarcodeID,ProductID", , "Barcode")
+        Table(cSession.dsCache, "tblProductClassTracking", "ProductClassTrackingID,ProductClassID,TrackableFormatID")
+        Table(cSession.dsCache, "tblTrackableFormat", "TrackableFormatID", , "Name")
+        Table(cSession.dsCache, "tblTrackableItem", "TrackableItemID,ProductID", , "Format1")
+    End Sub
+
+    <Fact>
+    Public Sub SupplierReturnNote_AHandsetScannedIntoTheSavedReturnIsSavedAgainAndItHandsOverItsLinesEachOnce()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         CacheTheTrackableLookups()
+                                         Try
+                                             ' The charger and phone saved, then PH-2's handset scanned by its IMEI on the same screen and saved again.
+                                             Using frm As New callarel.frmSupplierReturnNote(False)
+                                                 SaveANewReturnOfThePoolsChargerAndPhone(frm)
+                                                 Member(Of TextBox)(frm, "txtScanItem").Text = "350000000000088"
+                                                 frm.GetType().GetMethod("txtScanItem_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {frm, New KeyEventArgs(Keys.Enter)})
+                                                 Application.DoEvents()
+                                                 Member(Of Button)(frm, "btnSave").PerformClick()
+                                                 Application.DoEvents()
+                                             End Using
+                                             ' Saved again, the return is started and hands over to its despatch: its three lines, each once.
+                                             Using frmDespatch As Form = Application.OpenForms.OfType(Of callarel.frmSupplierDespatch).Single()
+                                                 Assert.Equal({"CHG1 2", "PH-2 1", "PHX1 1"}, Member(Of DataGridView)(frmDespatch, "dgvDetails").Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)).Select(Function(v) v("ProductCode") & " " & v("QtyOutstandingForReturn")).ToArray())
+                                             End Using
+                                         Finally
+                                             cSession.TrackableFormatList = Nothing
+                                             cSession.SupplierReturnLookups = Nothing
+                                             cSession.SuppierReturnStructure = Nothing
+                                         End Try
+                                         Assert.Equal({"Supplier return note successfully updated.", "Supplier return note successfully updated."}, lstMessages.ToArray())
+                                     End Sub)
+    End Sub
+
     <Fact>
     Public Sub SupplierReturnNote_AHandsetScannedByItsIMEIIsReturnedAndDespatchedByItsIMEI()
         StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
-                                         cSession.TrackableFormatList = New DataSet
-                                         Table(cSession.TrackableFormatList, "tblTrackableFormat", "TrackableFormatID", , "Name")
-                                         Table(cSession.dsCache, "tblProductBarcode", "ProductBarcodeID,ProductID", , "Barcode")
-                                         Table(cSession.dsCache, "tblProductClassTracking", "ProductClassTrackingID,ProductClassID,TrackableFormatID")
-                                         Table(cSession.dsCache, "tblTrackableFormat", "TrackableFormatID", , "Name")
-                                         Table(cSession.dsCache, "tblTrackableItem", "TrackableItemID,ProductID", , "Format1")
+                                         CacheTheTrackableLookups()
                                          Dim miScan As MethodInfo = GetType(callarel.frmSupplierReturnNote).GetMethod("txtScanItem_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic)
                                          Try
                                              ' PH-2's handset (item 88) scanned into a new return, which is saved and completed.
