@@ -30,7 +30,53 @@ Public Class ConnectionWizardNEWTests
         For Each c As DataColumn In tblPrice.Columns : drPrice(c) = 0D : Next
         drPrice("HandsetTariffPrice") = 49.99D
         tblPrice.Rows.Add(drPrice)
+        OnWizard(dsServer, 42, Sub(frm, drCustomer, oLog, lstMessages)
+                                   ' The load puts the pages in the wizard's order and opens on the customer.
+                                   Dim tcWizard As TabControl = CType(frm.Controls.Find("tcConectionWizard", True)(0), TabControl)
+                                   Assert.Equal({"tpgCustomer", "tpgProduct", "tpgCreditCheck", "tpgBoltons", "tpgProofs"}, tcWizard.TabPages.Cast(Of TabPage).Select(Function(p) p.Name).ToArray())
+                                   Assert.Equal("tpgCustomer", tcWizard.SelectedTab.Name)
+                                   frm.SaleCustomer = drCustomer
+                                   frm.ServiceProviderID = 9
+                                   frm.ConnectionDefinitionID = 12
+                                   frm.ProductIDs = New Integer() {700}
+                                   frm.TrackableItemIDs = New Integer() {5001}
+                                   Application.DoEvents()
+                                   Dim sCall As String = oLog.ToString().Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains(" HandsetTariffPriceCommissionCashBackListRetail "))
+                                   Assert.Contains("iHandsetID=55", sCall)
+                                   Assert.Contains("iTariffID=700", sCall)
+                                   ' The handset at the tariff's handset price 49.99 plus 20% VAT; the plan itself costs nothing up front.
+                                   Assert.EndsWith("£59.99", frm.Controls.Find("lblDealValue", True)(0).Text)
+                                   ' The tariff's e-business process (11, a port-in) is the one its port-in checks go by.
+                                   Assert.Equal(11, CInt(GetType(callarel.frmSaleConectionWizardNEW).GetField("intTariffEbusinessProcessID", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
+                               End Sub)
+    End Sub
 
+    ''' <summary>
+    ''' On the shipped data, the customer's proofs as ProofList answers them (Acme's passport) are
+    ''' listed on the Proofs page with their category, notes and valid-till date (no box of a column
+    ''' the answer lacks).
+    ''' </summary>
+    <Fact>
+    Public Sub Wizard_ListsTheCustomersProofsOnTheShippedData()
+        OnWizard(ShippedData(), 1, Sub(frm, drCustomer, oLog, lstMessages)
+                                       frm.SaleCustomer = drCustomer
+                                       ' The proofs of earlier connections are shown as the user asks for them.
+                                       CType(frm.Controls.Find("chkProofShowPrevious", True)(0), CheckBox).Checked = True
+                                       Application.DoEvents()
+                                       Assert.Contains("ProofList iConnectionID=0 iCustomerID=1 ", oLog.ToString)
+                                       Assert.DoesNotContain(lstMessages, Function(m) m.Contains("tblProof"))
+                                       Dim oRow As DataGridViewRow = CType(frm.Controls.Find("dgvProof", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow).Single()
+                                       Assert.Equal({"Identity", "Description:Passport" & Environment.NewLine & "Notes:Seen in...", "01/Dec/2031"}, {oRow.Cells("ProofCategory").FormattedValue, oRow.Cells("Name").FormattedValue, oRow.Cells("ProofValidTill").FormattedValue})
+                                   End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The wizard as the retail screen opens it for a customer, on a stand-in holding dsServer, signed in
+    ''' as frmLogin leaves the session: oSteps gets the wizard, the row of customer iCustomerID, the stand-in's log
+    ''' and the message boxes shown.
+    ''' </summary>
+    Private Shared Sub OnWizard(ByVal dsServer As DataSet, ByVal iCustomerID As Integer, ByVal oSteps As Action(Of callarel.frmSaleConectionWizardNEW, DataRow, StringWriter, List(Of String)))
+        Dim lstMessages As New List(Of String)
         Dim sDataFile As String = Path.GetTempFileName()
         dsServer.WriteXml(sDataFile, XmlWriteMode.WriteSchema)
         Dim oServer As New CalritroServices.Server(sDataFile, {Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)})
@@ -44,6 +90,7 @@ Public Class ConnectionWizardNEWTests
         Dim oTimer As New Timer With {.Interval = 100}
         AddHandler oTimer.Tick, Sub()
                                     For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                        lstMessages.Add(CStr(If(oBox.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(oBox), oBox.Text)))
                                         oBox.Close()
                                     Next
                                 End Sub
@@ -88,27 +135,11 @@ Public Class ConnectionWizardNEWTests
             Dim dtConnection As DataTable = Table(dsSale, "tblConnection", "ConnectionID,NetworkID,ConnectionDefinitionID,TariffEbusinessProcessID")
             Dim dtComponent As DataTable = Table(dsSale, "tblConnectionComponent", "ConnectionComponentID,ConnectionID,ProductID,ProductTypeID,TrackableItemID,CommissionProviderID", "Cost,Price,Commission,CashBack")
             Dim dtCustomer As DataTable = Table(dsSale, "tblCustomerSearch", "CustomerID,CustomerTypeID", , "LastName", "bMarkAsVatExempt")
-            dtCustomer.Rows.Add(42, 1, "Jones", False)
-            Using frm As New callarel.frmSaleConectionWizardNEW(dtConnection, dtComponent, New DataTable, New DataTable, New DataTable, New DataTable, 0, 42, "Sales", False, Nothing, True)
+            dtCustomer.Rows.Add(iCustomerID, 1, "Jones", False)
+            Using frm As New callarel.frmSaleConectionWizardNEW(dtConnection, dtComponent, New DataTable, New DataTable, Table(dsSale, "tblProofConnection", "ProofID,ConnectionID"), New DataTable, 0, iCustomerID, "Sales", False, Nothing, True)
                 frm.Show()
                 Application.DoEvents()
-                ' The load puts the pages in the wizard's order and opens on the customer.
-                Dim tcWizard As TabControl = CType(frm.Controls.Find("tcConectionWizard", True)(0), TabControl)
-                Assert.Equal({"tpgCustomer", "tpgProduct", "tpgCreditCheck", "tpgBoltons", "tpgProofs"}, tcWizard.TabPages.Cast(Of TabPage).Select(Function(p) p.Name).ToArray())
-                Assert.Equal("tpgCustomer", tcWizard.SelectedTab.Name)
-                frm.SaleCustomer = dtCustomer.Rows(0)
-                frm.ServiceProviderID = 9
-                frm.ConnectionDefinitionID = 12
-                frm.ProductIDs = New Integer() {700}
-                frm.TrackableItemIDs = New Integer() {5001}
-                Application.DoEvents()
-                Dim sCall As String = oLog.ToString().Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains(" HandsetTariffPriceCommissionCashBackListRetail "))
-                Assert.Contains("iHandsetID=55", sCall)
-                Assert.Contains("iTariffID=700", sCall)
-                ' The handset at the tariff's handset price 49.99 plus 20% VAT; the plan itself costs nothing up front.
-                Assert.EndsWith("£59.99", frm.Controls.Find("lblDealValue", True)(0).Text)
-                ' The tariff's e-business process (11, a port-in) is the one its port-in checks go by.
-                Assert.Equal(11, CInt(GetType(callarel.frmSaleConectionWizardNEW).GetField("intTariffEbusinessProcessID", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
+                oSteps(frm, dtCustomer.Rows(0), oLog, lstMessages)
                 frm.Close()
             End Using
         Finally
