@@ -235,11 +235,11 @@ Partial Public Class ucCustomerPanel
             End With
 
             dtMarketing = New DataTable
-            dtMarketing.Columns.Add("Value")
+            dtMarketing.Columns.Add("Value", GetType(Integer))
             dtMarketing.Columns.Add("DisplayValue")
-            dtMarketing.Rows.Add("0", mCommon.TranslateText("<<Not Set>>", ""))
-            dtMarketing.Rows.Add("1", "Yes")
-            dtMarketing.Rows.Add("2", "No")
+            dtMarketing.Rows.Add(0, mCommon.TranslateText("<<Not Set>>", ""))
+            dtMarketing.Rows.Add(1, "Yes")
+            dtMarketing.Rows.Add(2, "No")
             With cmbMarketing
                 .DisplayMember = "DisplayValue"
                 .ValueMember = "Value"
