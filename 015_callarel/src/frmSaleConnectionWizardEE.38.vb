@@ -137,7 +137,9 @@ Partial Public Class frmSaleConnectionWizardEE
                 End If
             End If
 
-            ' The bank details must be both validated and valid before any page change.
+            ' The bank details must be both validated and valid before any page change: checked again, as
+            ' the customer page's validation does, where the customer's reload took the stored flags.
+            If Not (Me.UcCustomerPanel2.mbBankValided And Me.UcCustomerPanel2.mbBankValid) Then ValidateBankDetails()
             If Not (Me.UcCustomerPanel2.mbBankValided And Me.UcCustomerPanel2.mbBankValid) Then
                 Me.tcConectionWizard.TabPages("tpgCustomer").Select()
                 e.Cancel = True
@@ -152,10 +154,10 @@ Partial Public Class frmSaleConnectionWizardEE
                 bExistingCustomerToNetWork = False
             End If
 
-            ' Selecting fires before the switch, so SelectedTab is still the page being left; this
-            ' branch runs when leaving the proofs page, and the customer is saved only if
-            ' validation passes.
-            If CType(sender, TabControl).SelectedTab.Name = tpgProofs.Name Then
+            ' tpPreviousTabPageNew holds the page being left (under Mono SelectedTab is already the page
+            ' being entered); this branch runs when leaving the proofs page, and the customer is saved
+            ' only if validation passes.
+            If tpPreviousTabPageNew = tpgProofs.Name Then
                 If Not ValidateCustomerBeforeSaveUsingControl() Then
                     e.Cancel = True
                     Exit Sub
@@ -166,7 +168,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
             ' Leaving any page other than customer, proofs or credit check is allowed only when
             ' the credit status value is 1 or 3.
-            If Not (CType(sender, TabControl).SelectedTab.Name = tpgCustomer.Name OrElse CType(sender, TabControl).SelectedTab.Name = tpgProofs.Name OrElse CType(sender, TabControl).SelectedTab.Name = tpgCreditCheck.Name) AndAlso cmbCreditStatus.SelectedValue <> 1 AndAlso cmbCreditStatus.SelectedValue <> 3 Then
+            If Not (tpPreviousTabPageNew = tpgCustomer.Name OrElse tpPreviousTabPageNew = tpgProofs.Name OrElse tpPreviousTabPageNew = tpgCreditCheck.Name) AndAlso cmbCreditStatus.SelectedValue <> 1 AndAlso cmbCreditStatus.SelectedValue <> 3 Then
                 MsgBox("Complete credit check to proceed.", MsgBoxStyle.Information, "salestar connect")
                 ' The handlers are detached while SelectedTab is forced to the credit check page,
                 ' so this handler and SelectedIndexChanged do not run again for the forced switch.
