@@ -28,8 +28,7 @@ Partial Public Class MainTests
         Try
             lstMessages = ListOnManagerState(45, "btnConnectionWizard", sLog, tblListed, lstScreens,
                                Sub(oForm)
-                                   ' The user answers the customer's marketing question (Mono's combo shows no stored
-                                   ' answer: its SelectedValue finds no text value by a number) and clicks OK.
+                                   ' The user answers the customer's marketing question Yes and clicks OK.
                                    CType(oForm.Controls.Find("cmbMarketing", True)(0), ComboBox).SelectedIndex = 1
                                    CType(oForm.Controls.Find("pnlFotter", True)(0).Controls("btnOK"), Button).PerformClick()
                                    If oForm.DialogResult <> DialogResult.OK Then oForm.Close()
@@ -47,6 +46,46 @@ Partial Public Class MainTests
         Assert.Matches("SaleOrderSave dsChanges=DataSet\[[^\]]*tblConnection\(1\),", sLog)
         Assert.Contains(sCall, sLog)
         Assert.DoesNotContain("fault", sLog)
+    End Sub
+
+    ''' <summary>
+    ''' SO46's wizard (the suspended connections' second row) moves through every page with Next, as a
+    ''' user does: the customer page shows the customer's stored marketing answer (No) and is left, the
+    ''' customer saved on leaving Proofs keeps the bank checked (no page change is refused), the credit
+    ''' check is not asked for on entering Deal / Package, and Finish on Bolt-ons keeps the connection
+    ''' with its tariff option and service (no "must be added" box).
+    ''' </summary>
+    <Fact>
+    Public Sub SuspendedConnections_TheWizardMovesThroughEveryPageWithNextAndFinishKeepsTheConnection()
+        Dim sLog As String = Nothing, tblListed As DataTable = Nothing
+        Dim lstPages As New List(Of String), iMarketing As Integer = -1
+        Dim lstMessages As List(Of String)
+        cSession.CustomerMandetoryFields = New DataSet
+        cSession.CustomerMandetoryFields.Tables.Add("tblCustomerMandatoryField").Columns.Add("CustomerMandatoryFieldID", GetType(Integer))
+        cSession.CustomerMandetoryFields.Tables(0).Columns.Add("bIsMandatory", GetType(Boolean))
+        Try
+            lstMessages = ListOnManagerState(45, "btnConnectionWizard", sLog, tblListed, Nothing,
+                               Sub(oForm)
+                                   iMarketing = CType(oForm.Controls.Find("cmbMarketing", True)(0), ComboBox).SelectedIndex
+                                   Dim tcWizard As TabControl = CType(oForm.Controls.Find("tcConectionWizard", True)(0), TabControl)
+                                   For i As Integer = 1 To 4
+                                       CType(oForm.Controls.Find("btnNext", True)(0), Button).PerformClick()
+                                       For j As Integer = 1 To 10
+                                           Application.DoEvents()
+                                           Threading.Thread.Sleep(20)
+                                       Next
+                                       lstPages.Add(tcWizard.SelectedTab.Name)
+                                   Next
+                                   CType(oForm.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                                   If oForm.DialogResult <> DialogResult.OK Then oForm.Close()
+                               End Sub, Nothing, 1)
+        Finally
+            cSession.CustomerMandetoryFields = Nothing
+        End Try
+        Assert.Equal(2, iMarketing)
+        Assert.Equal({"tpgProofs", "tpgCreditCheck", "tpgProduct", "tpgBoltons"}, lstPages)
+        Assert.Empty(lstMessages)
+        Assert.Matches("SaleOrderSave dsChanges=DataSet\[[^\]]*tblConnection\(1\),", sLog)
     End Sub
 
 End Class
