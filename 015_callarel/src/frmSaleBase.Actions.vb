@@ -188,11 +188,16 @@ Partial Public Class frmSaleBase
         End Try
     End Sub
 
-    ''' <summary>The products of a deal (frmDealsandMatrix sets SelectedProducts with the deal).</summary>
+    ''' <summary>
+    ''' The products of a deal (frmDealsandMatrix sets SelectedProducts with the deal), or the connection
+    ''' wizard it opens for a connection deal on this screen's order tables.
+    ''' </summary>
     Private Sub btnDeal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeal.Click
         Try
             If dtSaleOrder Is Nothing OrElse dtSaleOrder.Rows.Count = 0 Then NewSaleOrder()
-            Dim frm As New frmDealsandMatrix(CType(miSaleOrderChannel, mCommon.SaleOrderChannel), iCustomerID, mbEdit, iSalePersonID)
+            Dim frm As New frmDealsandMatrix(CType(miSaleOrderChannel, mCommon.SaleOrderChannel), miStcockSiteID, dtSaleOrder, dtSaleOrderDetail, dtSaleOrderItem, dtConnection, dtConnectionComponent, _
+                                             dtConnectionComponentCommission, dtConnectionComponentCashBack, dtInsurance, dtProof, dtProofConnection, dtProofCustomer, dsCustomerDetail, _
+                                             dtCreditCheck, dtSaleOrderDetailsTemp, iCustomerID, False, mbConnectionProofMandatory, iSalePersonID)
             frm.SalestarOwner = Me
             frm.StartPosition = FormStartPosition.CenterScreen
             frm.ShowDialog()

@@ -77,7 +77,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
             ' A DBNull CustomerTypeID becomes 0. Enum.Parse then takes the numeric text as the
             ' enum value.
-            strVCustomerTypeID = IIf(IsDBNull(mdsCustomer.Tables(0).Rows(0).Item("CustomerTypeID")) = True, 0, mdsCustomer.Tables(0).Rows(0).Item("CustomerTypeID"))
+            strVCustomerTypeID = IIf(IsDBNull(UcCustomerPanel2.mdsCustomer.Tables(0).Rows(0).Item("CustomerTypeID")) = True, 0, UcCustomerPanel2.mdsCustomer.Tables(0).Rows(0).Item("CustomerTypeID"))
             contractinfo.ConsumerType = [Enum].Parse(GetType(wsNetworkIntegration.CustomerType), strVCustomerTypeID)
 
             contractinfo.OptOut = False
@@ -133,16 +133,16 @@ Partial Public Class frmSaleConnectionWizardEE
 
 
             Dim cust As New wsNetworkIntegration.Customer
-            cust.FirstName = mstrFirstName
-            cust.LastName = mstrSurName
-            cust.DOB = mstrDateofBirth
+            cust.FirstName = UcCustomerPanel2.mstrFirstName
+            cust.LastName = UcCustomerPanel2.mstrSurName
+            cust.DOB = UcCustomerPanel2.mstrDateofBirth
             ' XmlSerializer writes DOB only when DOBSpecified is True. The other *Specified flags
             ' work the same way.
             cust.DOBSpecified = True
-            cust.Phone = mstrPhoneNumber
+            cust.Phone = UcCustomerPanel2.mstrPhoneNumber
 
             Dim strVEmploymentStatusID As Object
-            strVEmploymentStatusID = IIf(IsDBNull(mintEmploymentStatusID) = True, 0, mintEmploymentStatusID)
+            strVEmploymentStatusID = IIf(IsDBNull(UcCustomerPanel2.mintEmploymentStatusID) = True, 0, UcCustomerPanel2.mintEmploymentStatusID)
             cust.Status = [Enum].Parse(GetType(wsNetworkIntegration.EmploymentStatusType), strVEmploymentStatusID)
 
             cust.Title = GetTitle(UcCustomerPanel2.Title.Trim)
@@ -156,40 +156,40 @@ Partial Public Class frmSaleConnectionWizardEE
 
             ' Row 0 is the current address, row 1 the previous and row 2 the one before that. When
             ' a row is missing but a city was typed, a detached NewRow stands in. The values sent
-            ' always come from the m* fields, not from the row.
-            If mdsAddress.Tables(0).Rows.Count > 0 Then
-                CurrentAddress = mdsAddress.Tables(0).Rows(0)
-            ElseIf mCurrentCity <> "" Then
-                CurrentAddress = mdsAddress.Tables(0).NewRow
+            ' always come from the customer panel's m* fields, not from the row.
+            If UcCustomerPanel2.mdsAddress.Tables(0).Rows.Count > 0 Then
+                CurrentAddress = UcCustomerPanel2.mdsAddress.Tables(0).Rows(0)
+            ElseIf UcCustomerPanel2.mCurrentCity <> "" Then
+                CurrentAddress = UcCustomerPanel2.mdsAddress.Tables(0).NewRow
             End If
-            If mdsAddress.Tables(0).Rows.Count > 1 Then
-                PreviousAddress = mdsAddress.Tables(0).Rows(1)
-            ElseIf mPreviousCity <> "" Then
-                PreviousAddress = mdsAddress.Tables(0).NewRow
+            If UcCustomerPanel2.mdsAddress.Tables(0).Rows.Count > 1 Then
+                PreviousAddress = UcCustomerPanel2.mdsAddress.Tables(0).Rows(1)
+            ElseIf UcCustomerPanel2.mPreviousCity <> "" Then
+                PreviousAddress = UcCustomerPanel2.mdsAddress.Tables(0).NewRow
             End If
-            If mdsAddress.Tables(0).Rows.Count > 2 Then
-                PreviousPreviousAddress = mdsAddress.Tables(0).Rows(2)
-            ElseIf mPreviousPreviousCity <> "" Then
-                PreviousPreviousAddress = mdsAddress.Tables(0).NewRow
+            If UcCustomerPanel2.mdsAddress.Tables(0).Rows.Count > 2 Then
+                PreviousPreviousAddress = UcCustomerPanel2.mdsAddress.Tables(0).Rows(2)
+            ElseIf UcCustomerPanel2.mPreviousPreviousCity <> "" Then
+                PreviousPreviousAddress = UcCustomerPanel2.mdsAddress.Tables(0).NewRow
             End If
 
-            If mCurrentCity <> "" Or Not CurrentAddress Is Nothing Then
+            If UcCustomerPanel2.mCurrentCity <> "" Or Not CurrentAddress Is Nothing Then
                 addr = New wsNetworkIntegration.Address
-                addr.AddressLine1 = mCurrentAddressLine1
-                addr.AddressLine2 = mCurrentAddressLine2
-                addr.PostCode = mCurrentPostCode
-                addr.City = mCurrentCity
-                addr.HouseName = mCurrentHouseName
-                addr.Country = mCurrentCountryID
+                addr.AddressLine1 = UcCustomerPanel2.mCurrentAddressLine1
+                addr.AddressLine2 = UcCustomerPanel2.mCurrentAddressLine2
+                addr.PostCode = UcCustomerPanel2.mCurrentPostCode
+                addr.City = UcCustomerPanel2.mCurrentCity
+                addr.HouseName = UcCustomerPanel2.mCurrentHouseName
+                addr.Country = UcCustomerPanel2.mCurrentCountryID
                 Dim s = UcCustomerPanel2.ResidentialStatus
                 ' ResidentialStatus is parsed by name or number. Text that matches neither throws
                 ' ArgumentException and ends the check in the Catch.
                 addr.Status = [Enum].Parse(GetType(wsNetworkIntegration.ResidentialStatusType), s)
                 addr.StatusSpecified = True
-                If mCurrentFrom > 0 Then
+                If UcCustomerPanel2.mCurrentFrom > 0 Then
                     ' Months at the address become a start date. For example, mCurrentFrom = 26
                     ' gives a date 2 years 2 months before now.
-                    Dim dt As DateTime = DateAdd(DateInterval.Month, -mCurrentFrom, DateTime.Now)
+                    Dim dt As DateTime = DateAdd(DateInterval.Month, -UcCustomerPanel2.mCurrentFrom, DateTime.Now)
                     addr.DateSince = dt
                     addr.DateSinceSpecified = True
                 Else
@@ -202,19 +202,19 @@ Partial Public Class frmSaleConnectionWizardEE
                 contractinfo.CurrentAddress = addr
             End If
 
-            If mPreviousCity <> "" Or Not PreviousAddress Is Nothing Then
+            If UcCustomerPanel2.mPreviousCity <> "" Or Not PreviousAddress Is Nothing Then
                 addr = New wsNetworkIntegration.Address
 
-                addr.AddressLine1 = mPreviousAddressLine1
-                addr.AddressLine2 = mPreviousAddressLine2
-                addr.AddressLine3 = mPreviousAddressLine3
-                addr.AddressLine4 = mPreviousAddressLine4
-                addr.PostCode = mPreviousPostCode
-                addr.City = mPreviousCity
-                addr.Country = mPreviousCountryID
-                addr.HouseName = mPreviousHouseName
-                If mPreviousFrom > 0 Then
-                    Dim dt As DateTime = DateAdd(DateInterval.Month, -mPreviousFrom, DateTime.Now)
+                addr.AddressLine1 = UcCustomerPanel2.mPreviousAddressLine1
+                addr.AddressLine2 = UcCustomerPanel2.mPreviousAddressLine2
+                addr.AddressLine3 = UcCustomerPanel2.mPreviousAddressLine3
+                addr.AddressLine4 = UcCustomerPanel2.mPreviousAddressLine4
+                addr.PostCode = UcCustomerPanel2.mPreviousPostCode
+                addr.City = UcCustomerPanel2.mPreviousCity
+                addr.Country = UcCustomerPanel2.mPreviousCountryID
+                addr.HouseName = UcCustomerPanel2.mPreviousHouseName
+                If UcCustomerPanel2.mPreviousFrom > 0 Then
+                    Dim dt As DateTime = DateAdd(DateInterval.Month, -UcCustomerPanel2.mPreviousFrom, DateTime.Now)
                     addr.DateSince = dt
                     addr.DateSinceSpecified = True
                 Else

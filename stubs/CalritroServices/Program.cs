@@ -270,6 +270,8 @@ namespace CalritroServices
                     result = WithSearchRow(sentData);
                 else if (method.Name == "ValidatePortinDetails")
                     result = PortingChecked(method.ReturnType, values.Values);
+                else if (method.Name == "VetConsumer")
+                    result = Vetted(HeldObjects(method.ReturnType, values.Values, method.Name), values.Values);
                 else if (results != null)
                     result = results;
                 else if (method.ReturnType == typeof(DataSet) && sentData != null && check)
@@ -597,6 +599,23 @@ namespace CalritroServices
                 .FirstOrDefault(pac => !System.Text.RegularExpressions.Regex.IsMatch(pac, "^[A-Za-z]{3}[0-9]{6}$"));
             if (malformed == null) answerType.GetProperty("ErrorCode").SetValue(answer, 1);
             else answerType.GetProperty("Status").SetValue(answer, "PAC '" + malformed + "' is malformed: a PAC is three letters and six digits");
+            return answer;
+        }
+
+        /// <summary>VetConsumer, as a network vets an applicant: the contract sent (held and answered as HeldObjects does) is accepted, ErrorCode 1,
+        /// where it names the applicant, the date of birth, the current address and the bank account; else it is an error whose Status names the first it lacks.</summary>
+        private static object Vetted(object answer, IEnumerable<object> sent)
+        {
+            var flat = new Dictionary<string, object>();
+            Flatten(sent.FirstOrDefault(value => value != null && value.GetType().Name == "ContractInfo"), "", flat);
+            string lacking = new[] { "Applicant.FirstName", "Applicant.LastName", "Applicant.DOB", "CurrentAddress.PostCode", "paymentInformation.BankAccount.AccountNumber" }
+                .FirstOrDefault(path => !flat.TryGetValue(path, out object value) || "".Equals(value) || value is ValueType && value.Equals(Activator.CreateInstance(value.GetType())));
+            if (lacking == null) answer.GetType().GetProperty("ErrorCode").SetValue(answer, 1);
+            else
+            {
+                answer.GetType().GetProperty("IsError").SetValue(answer, true);
+                answer.GetType().GetProperty("Status").SetValue(answer, "The application gives no " + lacking);
+            }
             return answer;
         }
 

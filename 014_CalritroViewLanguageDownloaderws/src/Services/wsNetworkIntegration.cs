@@ -3080,6 +3080,9 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         /// <remarks/>
         NotSet=0,
+        
+        /// <remarks/>
+        Employed=1,
     }
     
     /// <remarks/>
@@ -3090,6 +3093,9 @@ namespace Calritro.View.Common.wsNetworkIntegration {
         
         /// <remarks/>
         NotSet=0,
+        
+        /// <remarks/>
+        HomeOwner=1,
     }
     
     /// <remarks/>
