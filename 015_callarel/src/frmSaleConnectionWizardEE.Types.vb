@@ -5,7 +5,9 @@ Partial Public Class frmSaleConnectionWizardEE
     ''' <summary>
     ''' Tab indexes of tcConectionWizard in the order the form adds them (customer, proofs,
     ''' credit check, product, bolt-ons). The tpg* names that ValidateTabMandetoryFields reads
-    ''' stand for the same tabs; tabs this wizard does not have get indexes past the last one.
+    ''' stand for the tabs holding what each checks: tpgConDetails the handset, tariff, SIM and
+    ''' numbers (the product tab), tpgProduct the tariff options and services (the bolt-ons, where
+    ''' SetErrorTabByProductType sends them); tabs this wizard does not have get indexes past the last one.
     ''' </summary>
     Public Enum TabPages
         tpCustomer = 0
@@ -14,8 +16,8 @@ Partial Public Class frmSaleConnectionWizardEE
         tpProduct = 3
         tpBoltons = 4
         tpgCustomer = tpCustomer
-        tpgProduct = tpProduct
-        tpgConDetails = 5
+        tpgProduct = tpBoltons
+        tpgConDetails = tpProduct
         tpgConDetails1 = 6
         tpgDepItem = 7
         tpgAdditional = 8
