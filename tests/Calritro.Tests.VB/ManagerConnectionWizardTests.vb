@@ -1,11 +1,14 @@
 Option Compare Text
 
+Imports System.IO
+Imports System.Reflection
 Imports Calritro.View.Common
 
 ''' <summary>
 ''' The manager window's suspended connections (frmManager state 45, opened as the main window's
 ''' Management band opens it, behind the licence check): the connection wizard opened on the ticked
-''' connection's order saves the order's connection when it is finished.
+''' connection's order saves the order's connection when it is finished; and the call centre's wizard
+''' opened on a deal for a new connection.
 ''' </summary>
 Partial Public Class MainTests
 
@@ -86,6 +89,64 @@ Partial Public Class MainTests
         Assert.Equal({"tpgProofs", "tpgCreditCheck", "tpgProduct", "tpgBoltons"}, lstPages)
         Assert.Empty(lstMessages)
         Assert.Matches("SaleOrderSave dsChanges=DataSet\[[^\]]*tblConnection\(1\),", sLog)
+    End Sub
+
+    ''' <summary>
+    ''' A new connection from the call centre (Sales band, Call Centre, New, Acme, Deal), as a user makes
+    ''' it on the shipped data: the deal of Network One opens the connection wizard on the order with the
+    ''' deal's network, so Perform Credit Check vets Acme with that network and shows it accepted (with no
+    ''' network the check did nothing).
+    ''' </summary>
+    <Fact>
+    Public Sub CallCentreSale_ADealsNewConnectionIsCreditCheckedWithTheDealsNetwork()
+        Dim lstErrors As New List(Of Exception), oLog As New StringWriter, oOut As TextWriter = Console.Out
+        Dim sStatus As String = Nothing
+        Dim Find = Function(sForm As String, sControl As String) Application.OpenForms.Cast(Of Form).First(Function(f) f.GetType().Name = sForm).Controls.Find(sControl, True)(0)
+        ' A press on a control, as its Click handler takes it (a deal's panel, a button not on the open band).
+        Dim Press = Sub(sForm As String, sControl As String) GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Find(sForm, sControl), {EventArgs.Empty})
+        Dim Later = Sub(oMain As Form, sForm As String, sControl As String) oMain.BeginInvoke(New MethodInvoker(Sub() Press(sForm, sControl)))
+        Console.SetOut(TextWriter.Synchronized(oLog))
+        Try
+            RunMain(MainWindowData({1030, 1031}, False), lstErrors,
+                Sub(oMain) Later(oMain, "frmMain", "btnCallCentre"),
+                Sub(oMain)
+                    Press("frmSaleCallCentre", "btnNew")
+                    Later(oMain, "frmSaleCallCentre", "btnCustomerSearch")
+                End Sub,
+                Sub(oMain) Press("frmDealerSearch", "btnSearch"),
+                Sub(oMain)
+                    CType(Find("frmDealerSearch", "dgvDetails"), DataGridView).CurrentCell = CType(Find("frmDealerSearch", "dgvDetails"), DataGridView).Rows(0).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+                    Press("frmDealerSearch", "btnSelect")
+                End Sub,
+                Sub(oMain) Later(oMain, "frmSaleCallCentre", "btnDeal"),
+                Sub(oMain)
+                    Dim lstNetwork As ListBox = CType(Find("frmDealsandMatrix", "lstNetwork"), ListBox)
+                    lstNetwork.SelectedIndex = Enumerable.Range(0, lstNetwork.Items.Count).First(Function(i) lstNetwork.GetItemText(lstNetwork.Items(i)) = "Network One")
+                End Sub,
+                Sub(oMain)
+                    Press("frmDealsandMatrix", "CustomPanel1")
+                    Later(oMain, "frmDealsandMatrix", "btnOK")
+                End Sub,
+                Sub(oMain) Press("frmCallCentreConnectionWizard", "btnNext"),
+                Sub(oMain)
+                    CType(Find("frmCallCentreConnectionWizard", "chkProofShowPrevious"), CheckBox).Checked = True
+                    CType(Find("frmCallCentreConnectionWizard", "dgvProof"), DataGridView).Rows(0).Cells("Select").Value = True
+                    Press("frmCallCentreConnectionWizard", "btnNext")
+                End Sub,
+                Sub(oMain)
+                    ' The check's progress window runs on a thread of its own, whose dialog Mono lets disable the
+                    ' other windows only with the cross-thread check off.
+                    Control.CheckForIllegalCrossThreadCalls = False
+                    Press("frmCallCentreConnectionWizard", "btnCreditCheck")
+                End Sub,
+                Sub(oMain) sStatus = Find("frmCallCentreConnectionWizard", "cmbCreditStatus").Text)
+        Finally
+            Console.SetOut(oOut)
+        End Try
+        Assert.Empty(lstErrors)
+        Assert.Contains("DealList strDealerCode=D1 DealID=1", oLog.ToString())
+        Assert.Contains("VetConsumer pNetworkID=1 pContractInfo={Applicant.DOBSpecified=True Applicant.Email=ann.lee@acme.example Applicant.FirstName=Ann", oLog.ToString())
+        Assert.Equal("Accepted", sStatus)
     End Sub
 
 End Class
