@@ -155,6 +155,15 @@ Public Class frmCallCentreConnectionWizard
     End Sub
 
     ''' <summary>
+    ''' Under Mono a form's close validates every control of the form, where .NET validates only
+    ''' the active one: the phone number box, which cancels its validation off the Deal / Package
+    ''' page, kept the finished wizard open. A wizard answered OK closes.
+    ''' </summary>
+    Private Sub frmCallCentreConnectionWizard_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult = DialogResult.OK Then e.Cancel = False
+    End Sub
+
+    ''' <summary>
     ''' The order's changes as the wizard left them (the connection, its components, proofs,
     ''' insurance and credit check) saved through SaleOrderSave, less the wizard's working columns
     ''' (as the retail screen sends them); a failed save keeps the wizard open.
