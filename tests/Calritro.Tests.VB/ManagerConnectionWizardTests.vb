@@ -145,7 +145,7 @@ Partial Public Class MainTests
         End Try
         Assert.Empty(lstErrors)
         Assert.Contains("DealList strDealerCode=D1 DealID=1", oLog.ToString())
-        Assert.Contains("VetConsumer pNetworkID=1 pContractInfo={Applicant.DOBSpecified=True Applicant.Email=ann.lee@acme.example Applicant.FirstName=Ann", oLog.ToString())
+        Assert.Contains("VetConsumer pNetworkID=1 pContractInfo={Applicant.DOBSpecified=True Applicant.Email=ann@acme.example Applicant.FirstName=Ann", oLog.ToString())
         Assert.Equal("Accepted", sStatus)
     End Sub
 
