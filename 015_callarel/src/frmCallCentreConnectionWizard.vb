@@ -51,10 +51,12 @@ Public Class frmCallCentreConnectionWizard
 
     ''' <summary>
     ''' The wizard's load opens a saved connection (a positive ID) for viewing only; one of an order
-    ''' that can still be changed keeps its OK.
+    ''' that can still be changed keeps its OK. A deal's tariff, handed before the load filled the
+    ''' tariff list, is shown selected there, as the services and deposit read it from the list.
     ''' </summary>
     Private Sub frmCallCentreConnectionWizard_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         btnOK.Enabled = Not mbReadOnly
+        If cmbTariffSearch.Tag IsNot Nothing Then cmbTariffSearch.SelectedValue = CType(cmbTariffSearch.Tag, Product).pProductID
     End Sub
 
     ''' <summary>

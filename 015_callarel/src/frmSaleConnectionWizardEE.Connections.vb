@@ -318,6 +318,12 @@ Partial Public Class frmSaleConnectionWizardEE
         txtAgreementReferenceNo.ReadOnly = True
         ' Once a check has returned, the number of connections can no longer be changed.
         txtNumberOfConnectionsRequired.Enabled = False
+        ' The answer's Max MRC fills its read-only box (Finish saves it with the credit check), as a
+        ' restored check shows it; any positive threshold hides the N/A marker.
+        If result.BusinessObjectList IsNot Nothing AndAlso result.BusinessObjectList.Length > 0 AndAlso result.BusinessObjectList(0) IsNot Nothing Then
+            txtMaxMRC.Text = cSession.CurrencySymbol & result.BusinessObjectList(0).MaxMRCThreshold.ToString("#0.00")
+            If result.BusinessObjectList(0).MaxMRCThreshold > 0 Then txtMaxMRCNA.Visible = False
+        End If
         Dim dblCreditLimit As Decimal
         ' Code 1 maps to status index 1. Fields are cleared before being filled, so any value the
         ' check does not return stays blank rather than showing an earlier result.

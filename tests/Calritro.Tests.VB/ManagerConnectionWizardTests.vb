@@ -95,19 +95,22 @@ Partial Public Class MainTests
     ''' A new connection from the call centre (Sales band, Call Centre, New, Acme, Deal), as a user makes
     ''' it on the shipped data: the deal of Network One opens the connection wizard on the order with the
     ''' deal's network, so Perform Credit Check vets Acme with that network and shows it accepted (with no
-    ''' network the check did nothing).
+    ''' network the check did nothing). A handset by Browse and a phone number on Deal / Package, then
+    ''' Bolt-ons fetches the services of the deal's tariff; one option and one service, Finish (with the
+    ''' Max MRC the check answered) and Complete save the order with its connection.
     ''' </summary>
     <Fact>
-    Public Sub CallCentreSale_ADealsNewConnectionIsCreditCheckedWithTheDealsNetwork()
+    Public Sub CallCentreSale_ADealsNewConnectionIsCreditCheckedFinishedAndCompleted()
         Dim lstErrors As New List(Of Exception), oLog As New StringWriter, oOut As TextWriter = Console.Out
         Dim sStatus As String = Nothing
+        Dim lstMessages As List(Of String)
         Dim Find = Function(sForm As String, sControl As String) Application.OpenForms.Cast(Of Form).First(Function(f) f.GetType().Name = sForm).Controls.Find(sControl, True)(0)
         ' A press on a control, as its Click handler takes it (a deal's panel, a button not on the open band).
         Dim Press = Sub(sForm As String, sControl As String) GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Find(sForm, sControl), {EventArgs.Empty})
         Dim Later = Sub(oMain As Form, sForm As String, sControl As String) oMain.BeginInvoke(New MethodInvoker(Sub() Press(sForm, sControl)))
         Console.SetOut(TextWriter.Synchronized(oLog))
         Try
-            RunMain(MainWindowData({1030, 1031}, False), lstErrors,
+            lstMessages = RunMain(MainWindowData({1030, 1031}, False), lstErrors,
                 Sub(oMain) Later(oMain, "frmMain", "btnCallCentre"),
                 Sub(oMain)
                     Press("frmSaleCallCentre", "btnNew")
@@ -139,7 +142,28 @@ Partial Public Class MainTests
                     Control.CheckForIllegalCrossThreadCalls = False
                     Press("frmCallCentreConnectionWizard", "btnCreditCheck")
                 End Sub,
-                Sub(oMain) sStatus = Find("frmCallCentreConnectionWizard", "cmbCreditStatus").Text)
+                Sub(oMain)
+                    sStatus = Find("frmCallCentreConnectionWizard", "cmbCreditStatus").Text
+                    Press("frmCallCentreConnectionWizard", "btnNext")
+                    Later(oMain, "frmCallCentreConnectionWizard", "btnPhoneBrowse")
+                End Sub,
+                Sub(oMain)
+                    CType(Find("frmConnectionProductSearch", "dgvProducts"), DataGridView).CurrentCell = CType(Find("frmConnectionProductSearch", "dgvProducts"), DataGridView).Rows(0).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+                    Press("frmConnectionProductSearch", "btnSelect")
+                End Sub,
+                Sub(oMain)
+                    Find("frmCallCentreConnectionWizard", "txtPhoneNo").Text = "07700900123"
+                    Find("frmCallCentreConnectionWizard", "txtRePhoneNo").Text = "07700900123"
+                    Later(oMain, "frmCallCentreConnectionWizard", "btnNext")
+                End Sub,
+                Sub(oMain)
+                    CType(Find("frmCallCentreConnectionWizard", "chkTariffOptions"), CheckedListBox).SetItemChecked(0, True)
+                    CType(Find("frmCallCentreConnectionWizard", "chkServices"), CheckedListBox).SetItemChecked(0, True)
+                    Later(oMain, "frmCallCentreConnectionWizard", "btnOK")
+                End Sub,
+                Sub(oMain) Later(oMain, "frmSaleCallCentre", "btnCompleteOrder"),
+                Sub(oMain)
+                End Sub)
         Finally
             Console.SetOut(oOut)
         End Try
@@ -147,6 +171,9 @@ Partial Public Class MainTests
         Assert.Contains("DealList strDealerCode=D1 DealID=1", oLog.ToString())
         Assert.Contains("VetConsumer pNetworkID=1 pContractInfo={Applicant.DOBSpecified=True Applicant.Email=ann@acme.example Applicant.FirstName=Ann", oLog.ToString())
         Assert.Equal("Accepted", sStatus)
+        Assert.Contains("GetAvailableServices pNetworkID=21 pPricePlan={Code=EE24}", oLog.ToString())
+        Assert.Matches("SaleOrderSave dsChanges=DataSet\[[^\]]*tblConnection\(1\),[^\]]*tblCreditCheck\(1\)", oLog.ToString())
+        Assert.Contains("Sale order 901 is completed.", lstMessages)
     End Sub
 
 End Class
