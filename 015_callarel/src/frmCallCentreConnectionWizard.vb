@@ -176,11 +176,7 @@ Public Class frmCallCentreConnectionWizard
             For Each dt As DataTable In mdtOrderTables
                 If dt IsNot Nothing AndAlso dt.GetChanges() IsNot Nothing Then dsChanges.Merge(dt.GetChanges())
             Next
-            If dsChanges.Tables.Contains("tblConnection") Then
-                For Each sColumn As String In New String() {"ResultedTariffs", "ResultedServices", "ResultedTariffsList", "ResultedServicesTable"}
-                    If dsChanges.Tables("tblConnection").Columns.Contains(sColumn) Then dsChanges.Tables("tblConnection").Columns.Remove(sColumn)
-                Next
-            End If
+            RemoveWorkingColumns(dsChanges)
             If dsChanges.Tables.Count = 0 Then Exit Sub
             Common.oWS.SaleOrderSave(dsChanges, miOrderSiteID, False, cSession.DealerCode)
         Catch ex As Exception

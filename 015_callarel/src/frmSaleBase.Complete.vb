@@ -65,12 +65,7 @@ Partial Public Class frmSaleBase
                                                          dtInsurance, dtProof, dtProofConnection, dtProofCustomer, dtCreditCheck, dtInventoryAudit, dtInventoryAuditDetail}
                 If dt IsNot Nothing AndAlso dt.GetChanges() IsNot Nothing Then dsSave.Merge(dt.GetChanges())
             Next
-            ' The connection wizard's working columns (typed Object) stay out of the payload, as the retail screen drops them.
-            If dsSave.Tables.Contains("tblConnection") Then
-                For Each strColumn As String In New String() {"ResultedTariffs", "ResultedServices", "ResultedTariffsList", "ResultedServicesTable"}
-                    If dsSave.Tables("tblConnection").Columns.Contains(strColumn) Then dsSave.Tables("tblConnection").Columns.Remove(strColumn)
-                Next
-            End If
+            frmSaleConnectionWizardEE.RemoveWorkingColumns(dsSave)
             Dim dsSaved As DataSet = Common.oWS.SaleOrderSave(dsSave, cSession.LogedInSiteID, False, cSession.DealerCode)
             If dsSaved IsNot Nothing AndAlso dsSaved.Tables("tblSaleOrder") IsNot Nothing AndAlso dsSaved.Tables("tblSaleOrder").Rows.Count > 0 Then
                 miSaleOrderID = CInt(dsSaved.Tables("tblSaleOrder").Rows(0)("SaleOrderID"))

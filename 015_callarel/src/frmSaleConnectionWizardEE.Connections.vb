@@ -1534,6 +1534,17 @@ Partial Public Class frmSaleConnectionWizardEE
     End Property
 
     ''' <summary>
+    ''' The wizard's working columns of the connection rows (typed Object), which the SOAP call cannot
+    ''' write, taken out of an order's changes before they are saved, as the retail screen drops them.
+    ''' </summary>
+    Friend Shared Sub RemoveWorkingColumns(ByVal dsChanges As DataSet)
+        If Not dsChanges.Tables.Contains("tblConnection") Then Exit Sub
+        For Each sColumn As String In New String() {"ResultedTariffs", "ResultedServices", "ResultedTariffsList", "ResultedServicesTable"}
+            If dsChanges.Tables("tblConnection").Columns.Contains(sColumn) Then dsChanges.Tables("tblConnection").Columns.Remove(sColumn)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' The EE connection the retail screen opens by itself after an EE credit check (frmRetailNew's
     ''' AutoLaodEECobnectionWizard): the quick link's arguments with the credit check's class set,
     ''' whether the wizard loads it by itself, and the credit check's ID.
