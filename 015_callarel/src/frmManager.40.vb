@@ -228,6 +228,9 @@ Partial Public Class frmManager
                                     mboolWaitResponse = False
                                 End If
                                 gbAbortPregressThread = True
+                                ' Its window closes on its next tick: under Mono, whose X connection both threads
+                                ' share, the lists are reloaded only once its thread has ended.
+                                Progress.Join()
                             End If
                             'Prgoress bar thread ending from here 
                         End If

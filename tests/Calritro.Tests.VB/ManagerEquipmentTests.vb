@@ -22,6 +22,11 @@ Partial Public Class MainTests
         Assert.Empty(lstMessages)
         Assert.Contains("wsNetworkIntegration SetEquipment pNetworkID=1 pEquipment={IMEI=350000000000001 SIMSerial=8944000000000000001 TransactionID=} pAuthentication={UserName=calritro ", sLog)
         Assert.Contains("SaveNetworkIntegTransaction dsChanges=DataSet[tblNetworkIntegTransaction(1)]", sLog)
+        ' The progress window's last tick (which closes it) comes before the lists reload, and none after:
+        ' under Mono its thread, sharing the X connection, would hang the reload.
+        Dim iReload As Integer = sLog.IndexOf("SearchEquipmentPendingConnectionsByte", sLog.IndexOf("wsNetworkIntegration SetEquipment"))
+        Assert.Contains("Timer tiks", sLog.Substring(0, iReload))
+        Assert.DoesNotContain("Timer tiks", sLog.Substring(iReload))
     End Sub
 
     ''' <summary>
