@@ -1272,7 +1272,10 @@ namespace CalritroServices
                 // ID 0 is a new record in a load of the subject's record for its form (DespatchLoadDataNew's iDespatchID, CustomerAllDataLoad's
                 // iCustomerID; elsewhere 0 is all, TitleList): none of the saved ones, only rows held under no saved ID yet (0 or below), and of those
                 // none that another owner holds (its OwnerID: a supplier's contact, which Contact holds beside the customers').
-                bool load = System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "(LoadData[A-Za-z]*|AllDataLoad)$"), none = (int)pair.Value == 0;
+                // So does another record that such a load names by a table's Of (DespatchLoadDataNew's iSaleID, tblSaleOrder's: the sale's rows).
+                bool own = System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "(LoadData[A-Za-z]*|AllDataLoad)$");
+                bool another = !own && of != null && System.Text.RegularExpressions.Regex.IsMatch(methodName, "(LoadData[A-Za-z]*|AllDataLoad)$");
+                bool load = own || another, none = (int)pair.Value == 0;
                 IEnumerable<DataTable> tables = answer.Tables.Cast<DataTable>().Where(table => table.Columns.Contains(column));
                 // Elsewhere ID 0 is all (a search's ChannelID), but a bare one of a list's owner owns no rows yet of the tables not named after it (CustomerContactList(0): a new dealer's contacts).
                 if (none && !load && !marked && !bareID(pair.Key)) continue;
@@ -1299,6 +1302,13 @@ namespace CalritroServices
                     foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => row.IsNull(column) && !tables.Any(other => other != table && Key(other) != null && table.Columns.Contains(Key(other).ColumnName)
                                                                                  && other.Rows.Cast<DataRow>().Any(kept => Convert.ToString(kept[Key(other)]) == Convert.ToString(row[Key(other).ColumnName])))).ToList())
                         table.Rows.Remove(row);
+                // (and of a table without the column the rows that name a kept row by its table's key: the sale's lines' items, its connections' components)
+                foreach (DataTable table in answer.Tables.Cast<DataTable>().Where(table => another && !none && !table.Columns.Contains(column)).ToList())
+                {
+                    var named = tables.Where(kept => Key(kept) != null && table.Columns.Contains(Key(kept).ColumnName)).ToList();
+                    foreach (DataRow row in table.Rows.Cast<DataRow>().Where(row => named.Count > 0 && !named.Any(kept => kept.Rows.Cast<DataRow>().Any(held => Convert.ToString(held[Key(kept)]) == Convert.ToString(row[Key(kept).ColumnName])))).ToList())
+                        table.Rows.Remove(row);
+                }
                 // (where an Of names the ID, a table the method lists that has no such column answers the records the kept rows name by its
                 // key: the sale order and the connection of a sale order's line, SaleReturnListExistingSaleOrderBySaleOrderDetailID)
                 foreach (DataTable table in answer.Tables.Cast<DataTable>().Where(table => of != null && !none && !table.Columns.Contains(column) && Key(table) != null

@@ -462,18 +462,22 @@ Public Class StockJobsTests
                                   Application.DoEvents()
                                   ' A new despatch, not the sale's earlier one (DN51).
                                   Assert.NotEqual("DN51", Member(Of Label)(frm, "lblDespatchReference").Text)
+                                  ' Only the sale's own line (411, CHG1), none of another order's.
                                   Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvDetails")
+                                  Assert.Equal({"CHG1"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductCode").Value)))
                                   dgv.CurrentCell = dgv.Rows(0).Cells(0)
                                   Member(Of Button)(frm, "btnIncreaseQty").PerformClick()
                                   Member(Of Button)(frm, "btnIncreaseQty").PerformClick()
                                   Member(Of Button)(frm, "btnSave").PerformClick()
                                   Application.DoEvents()
+                                  ' Reopened, the saved despatch holds that line alone.
+                                  Assert.Equal(1, dgv.Rows.Count)
                               End Using
                           Finally
                               oPending.Dispose()
                           End Try
                           Assert.Contains("DespatchLoadDataNew iDespatchID=0 iSaleID=41", oLog.ToString())
-                          Assert.Contains("SaleDespatchSaveByte", oLog.ToString())
+                          Assert.Matches("SaleDespatchSaveByte bufIntegSaveByte=\S*tblDespatchDetail\(1\),\S*tblSaleOrderDetail\(1\),tblConnection\(0\),tblConnectionComponent\(0\)", oLog.ToString())
                           Assert.Matches("DespatchLoadDataNew iDespatchID=(?!0 |51 )\d+ iSaleID=41", oLog.ToString())
                           Assert.Contains("Successfully Updated", lstMessages)
                           Assert.DoesNotContain(lstMessages, Function(m) m.Contains("does not belong") OrElse m.Contains("Object reference") OrElse m.Contains("no row"))
