@@ -1249,7 +1249,9 @@ namespace CalritroServices
             Func<ParameterInfo, bool> bareID = parameter => parameter.Name == "iID" || parameter.Name == "ID";
             foreach (var pair in values.Where(pair => pair.Value is int id && id >= -1 && pair.Key.Name.EndsWith("ID")))
             {
-                string column = System.Text.RegularExpressions.Regex.Replace(pair.Key.Name, "^[a-z]{1,3}(?=[A-Z])", "");
+                // (a name in camel case names its column all the same: CurrencyRatelist's currencyID, CurrencyID)
+                string argument = System.Text.RegularExpressions.Regex.Replace(pair.Key.Name, "^[a-z](?=[a-z]{3,}[A-Z])", first => first.Value.ToUpper());
+                string column = System.Text.RegularExpressions.Regex.Replace(argument, "^[a-z]{1,3}(?=[A-Z])", "");
                 // An argument that a table's Of property names sends that table's ID under another name (tblCommissionStatement:
                 // CommissionStatementWithNetworkList's iConnectionStatementID): it reads that one record, -1 a new one; or, after a colon, the
                 // ID of that column (tblCustomerCommunicationHistory, iLeadID:LeadID: LeadCommunicationHistoryList answers that lead's calls).
@@ -1268,7 +1270,7 @@ namespace CalritroServices
                 bool marked = of != null || answer.Tables.Cast<DataTable>().Any(table => ((table.ExtendedProperties["Methods"] as string) ?? "").Split(',').Contains(methodName + "(" + pair.Value + ")"));
                 // ID -1 is a new record in a read of one (PurchaseOrderSelect, SiteData, GetEmployee; under a type prefix a DataList too,
                 // LeadDataList's iLeadID), elsewhere all of them (SupplierList); InvoiceList(-1), the free-text invoice's new one, is so marked.
-                if ((int)pair.Value == -1 && !marked && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*" + (column != pair.Key.Name ? "|DataList" : "") + "))$")) continue;
+                if ((int)pair.Value == -1 && !marked && !System.Text.RegularExpressions.Regex.IsMatch(methodName, "^(Get" + subject + "|" + subject + "(Select|Data|ListForBind[A-Za-z]*" + (column != argument ? "|DataList" : "") + "))$")) continue;
                 // ID 0 is a new record in a load of the subject's record for its form (DespatchLoadDataNew's iDespatchID, CustomerAllDataLoad's
                 // iCustomerID; elsewhere 0 is all, TitleList): none of the saved ones, only rows held under no saved ID yet (0 or below), and of those
                 // none that another owner holds (its OwnerID: a supplier's contact, which Contact holds beside the customers').
@@ -1278,7 +1280,7 @@ namespace CalritroServices
                 if (none && !load && !marked && !bareID(pair.Key)) continue;
                 if (none && !load && !marked) tables = tables.Where(table => !plain(table).StartsWith(subject));
                 // Not named in the method's name, the ID still picks the rows of its own table (DealerListForSale's CustomerID: tblCustomer).
-                bool bare = column == pair.Key.Name || bareID(pair.Key) || of != null;
+                bool bare = column == argument || bareID(pair.Key) || of != null;
                 if (!load && !(bare ? methodName.Contains(subject) : System.Text.RegularExpressions.Regex.IsMatch(methodName, "^" + subject + "(Data)?[A-Z][a-z]*$")))
                 {
                     // (A new record that a table's Methods marks, ListDealerReturnItems(-1), a new dealer return's lines, holds none of its rows.)

@@ -338,12 +338,12 @@ Public Class DealerJobsTests
 
     ''' <summary>A received payment batch typed in its grid as a user types it, a line a customer: the reference, left with Enter or Tab (the
     ''' customer search it opens picks the customer), and the amount; validated (the check names the customers) and posted; a third line typed
-    ''' and deleted (its row selected, Delete) is taken off the amount left.</summary>
+    ''' and deleted (its row selected, Delete) is taken off the amount left. A batch in euros shows € and is posted converted by the held rate.</summary>
     <Theory>
-    <InlineData(Keys.Enter, False)>
-    <InlineData(Keys.Tab, False)>
-    <InlineData(Keys.Enter, True)>
-    Public Sub ReceivedPaymentBatch_PostsThePaymentsTypedInItsGrid(ByVal eLeave As Keys, ByVal bThirdDeleted As Boolean)
+    <InlineData(Keys.Enter, False, "Pound Sterling", "£", 1)>
+    <InlineData(Keys.Tab, False, "Euro", "€", 1.15)>
+    <InlineData(Keys.Enter, True, "Pound Sterling", "£", 1)>
+    Public Sub ReceivedPaymentBatch_PostsThePaymentsTypedInItsGrid(ByVal eLeave As Keys, ByVal bThirdDeleted As Boolean, ByVal sCurrency As String, ByVal sSymbol As String, ByVal dRate As Double)
         OnShippedData(Sub(oLog, lstMessages)
                           cSession.PaymentMethod = New DataSet
                           Table(cSession.PaymentMethod, "tblPaymentMethod", "PaymentMethodID", , "Name").Rows.Add(1, "Cash")
@@ -352,7 +352,9 @@ Public Class DealerJobsTests
                               frm.Show()
                               Application.DoEvents()
                               ' The blank line kept for the next is no line: the currency may still be chosen.
-                              Assert.True(DealersTests.Control(Of ComboBox)(frm, "cmbCurrency").Enabled)
+                              Dim cmbCurrency As ComboBox = DealersTests.Control(Of ComboBox)(frm, "cmbCurrency")
+                              Assert.True(cmbCurrency.Enabled)
+                              cmbCurrency.SelectedIndex = cmbCurrency.FindStringExact(sCurrency)
                               DealersTests.Control(Of TextBox)(frm, "txtRefence").Text = "BATCH-1"
                               DealersTests.Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text = "150.00"
                               Dim dgv As DataGridView = DealersTests.Control(Of DataGridView)(frm, "dgvPayment")
@@ -386,10 +388,15 @@ Public Class DealerJobsTests
                               Application.DoEvents()
                               Assert.Empty(lstMessages)
                               Assert.Equal({"Acme Ltd 100", "Phones Direct 50"}, CType(dgv.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) r("CustomerName") & " " & CDec(r("Amount"))).ToArray())
+                              Assert.Equal({sSymbol & " ", sSymbol & "100.00"}, {DealersTests.Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Symbol, CStr(dgv.Rows(0).Cells("Amount").FormattedValue)})
                               DealersTests.Control(Of Button)(frm, "btnPost").PerformClick()
                               Application.DoEvents()
                               Assert.Equal({"Payment details successfully saved."}, lstMessages.ToArray())
                               Assert.Contains("ReceiveMakePayments dsPayments=DataSet[tblPayment(2)]", oLog.ToString())
+                              ' Sent in the base currency: a batch in another is divided by its rate, which each payment keeps.
+                              Dim arrPaid As DataRow() = CType(frm.GetType().GetField("mdsPaymentAll", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), DataSet).Tables("tblPayment").Select("", "Amount DESC")
+                              Assert.Equal({100D / CDec(dRate), 50D / CDec(dRate)}, arrPaid.Select(Function(r) CDec(r("Amount"))).ToArray())
+                              Assert.All(arrPaid, Sub(r) Assert.Equal(If(dRate = 1, DBNull.Value, CObj(CDec(dRate))), r("ExchangeRate")))
                           End Using
                           cSession.PaymentMethod = Nothing
                       End Sub)
