@@ -615,7 +615,7 @@ Partial Public Class frmSaleBase
             Dim dsAddress As DataSet = Common.oWS.CustomerAddressList(iCustomerID, cSession.DealerCode)
             If dsAddress Is Nothing OrElse dsAddress.Tables.Count = 0 Then Exit Sub
             Dim dtAddress As DataTable = dsAddress.Tables(0)
-            Dim sDisplay As String = If(dtAddress.Columns.Contains("Address"), "Address", dtAddress.Columns(0).ColumnName)
+            Dim sDisplay As String = If(dtAddress.Columns.Contains("FullAddress"), "FullAddress", dtAddress.Columns(0).ColumnName)
             Dim sValue As String = If(dtAddress.Columns.Contains("AddressID"), "AddressID", dtAddress.Columns(0).ColumnName)
             If bDelivery Then
                 cmbDeliveryAddress.DisplayMember = sDisplay

@@ -995,7 +995,8 @@ namespace CalritroServices
 
         /// <summary>A held table whose Holds property names the sent one (the rate list's ToBeInserted,ToBeUpdated: a rate save's new and
         /// changed rates) takes its rows too, each in place of its row of the same first column (the currency's rate) or added; after a colon
-        /// only those holding that column (tblAddress45's tblAddress:CustomerID: a customer's addresses, not a site's or a supplier's).</summary>
+        /// only those holding that column (tblAddress45's tblAddress:CustomerID: a customer's addresses, not a site's or a supplier's); its computed
+        /// columns compute (tblAddress81's DisplayAddress).</summary>
         private void Hold(DataTable sent)
         {
             foreach (DataTable holder in heldData.Tables.Cast<DataTable>().ToList())
@@ -1008,7 +1009,7 @@ namespace CalritroServices
                                                                                                        && (holds.Length == 1 || sent.Columns.Contains(holds[1]) && !row.IsNull(holds[1]))))
                 {
                     DataRow heldRow = holder.Rows.Cast<DataRow>().FirstOrDefault(other => Convert.ToString(other[0]) == Convert.ToString(row[from(holder.Columns[0])])) ?? holder.Rows.Add();
-                    foreach (DataColumn column in holder.Columns.Cast<DataColumn>().Where(column => sent.Columns.Contains(from(column)))) heldRow[column] = row[from(column)];
+                    foreach (DataColumn column in holder.Columns.Cast<DataColumn>().Where(column => column.Expression == "" && sent.Columns.Contains(from(column)))) heldRow[column] = row[from(column)];
                 }
             }
         }

@@ -1331,7 +1331,7 @@ Public Class DealersTests
         Table(dsServer, "tblReferenceData", "ID,DataType", , "Name").Rows.Add(1, 8, "Passed")
         Table(dsServer, "tblCardType", "CardTypeID", , "Name").Rows.Add(2, "Visa")
         ' The customer's addresses, as the sale lists them and as the check looks them up.
-        Table(dsServer, "tblCustomerAddress", "AddressID", , "Address").Rows.Add(10, "1 High St, Leeds")
+        Table(dsServer, "tblCustomerAddress", "AddressID", , "FullAddress").Rows.Add(10, "1 High St, Leeds")
         dsServer.Tables("tblCustomerAddress").ExtendedProperties("Methods") = "CustomerAddressList"
         Dim tblCheckAddress As DataTable = Table(dsServer, "tblAddressbyObjectType", "AddressID,Cv2AvsCheckResultID,UpdatedEmployeeID", , "DisplayAddress,PostCode")
         tblCheckAddress.ExtendedProperties("Methods") = "GetCv2AvsCheckLookUp"

@@ -1098,7 +1098,7 @@ Public Class TillTests
 
     ''' <summary>
     ''' At the till, on the shipped data: a new customer added through the sale's customer search (New, typed
-    ''' and saved) stands in the sale with its name, reference and e-mail.
+    ''' and saved) stands in the sale with its name, reference and e-mail, its address the sale's invoice and delivery address.
     ''' </summary>
     <Fact>
     Public Sub RetailSale_ANewCustomerFromTheCustomerSearchStandsInTheSale()
@@ -1141,6 +1141,10 @@ Public Class TillTests
                 Assert.Empty(lstMessages)
                 Assert.Equal({"Erin Shaw", "erin.shaw@example.com"}, {Member(Of LinkLabel)(frm, "lnklblCustomer").Text, Member(Of TextBox)(frm, "txtEmail").Text})
                 Assert.NotEqual("", Member(Of TextBox)(frm, "txtCustomerRef").Text)
+                ' The address just saved, the customer's only one, is the sale's invoice and delivery address.
+                For Each sAddress As String In {"Invoice", "Delivery"}
+                    Assert.Equal({"12 Briggate, Leeds, LS2 9JT", "1"}, {Member(Of TextBox)(frm, "txt" & sAddress & "Address").Text, CStr(Member(Of ComboBox)(frm, "cmb" & sAddress & "Address").Items.Count)})
+                Next
                 frm.Close()
             End Using
         Finally
