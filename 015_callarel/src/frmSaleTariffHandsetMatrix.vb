@@ -129,10 +129,11 @@ Public Class frmSaleTariffHandsetMatrix
     End Sub
 
     ''' <summary>
-    ''' The network's handset rows against its tariff columns (tblHandsetTariffMatrix): the first
-    ''' six columns describe the handset (ProductID, ProductClassID, QtyInStock, commissions, VAT),
-    ''' each tariff column carries its tariff's ProductID and per-handset Price/CashBack/Commission
-    ''' in its ExtendedProperties.
+    ''' The network's handset rows against its tariff columns (tblHandsetTariffMatrix): the columns
+    ''' before and after the handset's name describe the handset (ProductID, ProductClassID, QtyInStock,
+    ''' commissions, VAT, and the commissions for the GP), each tariff column carries its tariff's
+    ''' ProductID and per-handset Price/CashBack/Commission in its ExtendedProperties; only the name
+    ''' and the tariffs are shown.
     ''' </summary>
     Private Sub HandsetTariffMatrixList()
         Dim iOriginalSize As Integer
@@ -145,8 +146,8 @@ Public Class frmSaleTariffHandsetMatrix
         If ds Is Nothing OrElse ds.Tables("tblHandsetTariffMatrix") Is Nothing Then Exit Sub
         dtMatrix = ds.Tables("tblHandsetTariffMatrix")
         dgvMatrix.DataSource = dtMatrix.DefaultView
-        For i As Integer = 0 To Math.Min(5, dgvMatrix.Columns.Count - 1)
-            dgvMatrix.Columns(i).Visible = False
+        For i As Integer = 0 To dgvMatrix.Columns.Count - 1
+            dgvMatrix.Columns(i).Visible = dtMatrix.Columns(i).ColumnName = "Handset/Tariff" OrElse dtMatrix.Columns(i).ExtendedProperties.ContainsKey("ProductID")
         Next
     End Sub
 

@@ -290,8 +290,9 @@ namespace CalritroServices
                     // A save answering a number or a flag (SaleOrderDetailSaveWarehouseStatus, UpdateInvoiceStatusID) answers the rows it held.
                     result = Convert.ChangeType(heldRows, method.ReturnType);
                 else if (method.ReturnType == typeof(bool) && sentData == null && HeldValue(valueName, method.ReturnType) == null
-                         && System.Text.RegularExpressions.Regex.IsMatch(method.Name, "Update|Save|Delete|Approve|Reject|Cancel|Complete"))
-                    // A change to one record answering a success flag (UpdateRejectedDealer's DealerID, ProofReviewStatusUpdate's iConnectionID) succeeds where that record is held.
+                         && System.Text.RegularExpressions.Regex.IsMatch(method.Name, "Update|Save|Delete|Approve|Reject|Cancel|Complete|Regenerate"))
+                    // A change to one record answering a success flag (UpdateRejectedDealer's DealerID, ProofReviewStatusUpdate's iConnectionID,
+                    // Regeneratecombinations' NetworkID) succeeds where that record is held.
                     result = values.Any(pair => pair.Value is int id && id > 0 && pair.Key.Name.EndsWith("ID") && heldData.Tables.Cast<DataTable>().Any(table =>
                         table.Columns.Contains(ColumnOf(pair.Key.Name)) && table.Rows.Cast<DataRow>().Any(row => Convert.ToString(row[ColumnOf(pair.Key.Name)]) == id.ToString())));
                 else
@@ -1315,14 +1316,16 @@ namespace CalritroServices
                     table.Rows.Clear();
             // A text or another argument of no ID that a table's Of property names (tblTrackableNumber1's TrackableNo: TrackableNumberListForNo's;
             // after a colon a column held only to pick them, which the answer leaves out, tblProductSearch3's iShowTariff:ShowTariff: the
-            // connection product search's tariffs for 1, its handsets for 0) answers its rows of that value; an empty text, a search's field left
+            // connection product search's tariffs for 1, its handsets for 0; so an ID too where that column's name is no ID's, tblHandsetTariffMatrix1's
+            // NetworkID:Network, a network's handset/tariff matrix) answers its rows of that value; an empty text, a search's field left
             // blank, picks none out (tblCustomerSearch's VATNumber: the dealer's check of its VAT number finds the dealers holding it). So does
             // an ID above 0 that it names alone, a column of the table (a search's type, tblCustomerSearch4's CustomerTypeID; 0 is all). After a
             // ~ it names the columns one of which holds the text, in any case, as a search by part of a name finds it (tblLeadSearchList's strName~DisplayName).
             foreach (var pair in values.Where(pair => pair.Value is string ? (string)pair.Value != "" : !pair.Key.Name.EndsWith("ID") || pair.Value is int id && id > 0))
                 foreach (DataTable table in answer.Tables)
                     foreach (string[] named in ((table.ExtendedProperties["Of"] as string) ?? "").Split(',').Select(named => named.Split(':'))
-                                 .Where(named => named[0].Split('~')[0] == pair.Key.Name && (!pair.Key.Name.EndsWith("ID") || named.Length == 1 && table.Columns.Contains(named[0]))).ToList())
+                                 .Where(named => named[0].Split('~')[0] == pair.Key.Name && (!pair.Key.Name.EndsWith("ID") || named.Length == 1 && table.Columns.Contains(named[0])
+                                                                                   || named.Length == 2 && !named[1].EndsWith("ID"))).ToList())
                     {
                         string[] holding = named[0].Split('~').Skip(1).ToArray();
                         // (a column of IDs, tblAcceleratorList's Network:NetworkIDs, an accelerator's networks as its Path lists them: the rows listing the ID, 0 all)

@@ -93,14 +93,17 @@ Partial Public Class MainTests
 
     ''' <summary>
     ''' A new connection from the call centre (Sales band, Call Centre, New, Acme, Deal), as a user makes
-    ''' it on the shipped data: the deal of Network One opens the connection wizard on the order with the
-    ''' deal's network, so Perform Credit Check vets Acme with that network and shows it accepted (with no
-    ''' network the check did nothing). A handset by Browse and a phone number on Deal / Package, then
-    ''' Bolt-ons fetches the services of the deal's tariff; one option and one service, Finish (with the
-    ''' Max MRC the check answered) and Complete save the order with its connection.
+    ''' it on the shipped data: the deal of Network One, or on the Handset &amp; Tariff Matrix tab Network
+    ''' One's first handset on its first tariff (the network's handsets against its tariffs), opens the
+    ''' connection wizard on the order with that network, so Perform Credit Check vets Acme with that
+    ''' network and shows it accepted (with no network the check did nothing). A handset by Browse and a
+    ''' phone number on Deal / Package, then Bolt-ons fetches the services of the tariff; one option and
+    ''' one service, Finish (with the Max MRC the check answered) and Complete save the order with its connection.
     ''' </summary>
-    <Fact>
-    Public Sub CallCentreSale_ADealsNewConnectionIsCreditCheckedFinishedAndCompleted()
+    <Theory>
+    <InlineData("CustomPanel1", "DealList strDealerCode=D1 DealID=1")>
+    <InlineData("dgv", "SaleHandsetTariffMatrixByteList CountryID=1 SiteID=1 NetworkID=1")>
+    Public Sub CallCentreSale_ADealsNewConnectionIsCreditCheckedFinishedAndCompleted(ByVal sPick As String, ByVal sCall As String)
         Dim lstErrors As New List(Of Exception), oLog As New StringWriter, oOut As TextWriter = Console.Out
         Dim sStatus As String = Nothing
         Dim lstMessages As List(Of String)
@@ -108,6 +111,7 @@ Partial Public Class MainTests
         ' A press on a control, as its Click handler takes it (a deal's panel, a button not on the open band).
         Dim Press = Sub(sForm As String, sControl As String) GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Find(sForm, sControl), {EventArgs.Empty})
         Dim Later = Sub(oMain As Form, sForm As String, sControl As String) oMain.BeginInvoke(New MethodInvoker(Sub() Press(sForm, sControl)))
+        Dim sTab As String = GetSetting("SelraroSearchDetails", "frmDealsandMatrix", "Defualt Tab ID", "")
         Console.SetOut(TextWriter.Synchronized(oLog))
         Try
             lstMessages = RunMain(MainWindowData({1030, 1031}, False), lstErrors,
@@ -122,12 +126,21 @@ Partial Public Class MainTests
                     Press("frmDealerSearch", "btnSelect")
                 End Sub,
                 Sub(oMain) Later(oMain, "frmSaleCallCentre", "btnDeal"),
+                Sub(oMain) oMain.BeginInvoke(New MethodInvoker(
+                    Sub()
+                        CType(Find("frmDealsandMatrix", "tcDealsandMatrix"), TabControl).SelectedIndex = If(sPick = "dgv", 1, 0)
+                        Dim lstNetwork As ListBox = CType(Find("frmDealsandMatrix", "lstNetwork"), ListBox)
+                        lstNetwork.SelectedIndex = Enumerable.Range(0, lstNetwork.Items.Count).First(Function(i) lstNetwork.GetItemText(lstNetwork.Items(i)) = "Network One")
+                    End Sub)),
                 Sub(oMain)
-                    Dim lstNetwork As ListBox = CType(Find("frmDealsandMatrix", "lstNetwork"), ListBox)
-                    lstNetwork.SelectedIndex = Enumerable.Range(0, lstNetwork.Items.Count).First(Function(i) lstNetwork.GetItemText(lstNetwork.Items(i)) = "Network One")
-                End Sub,
-                Sub(oMain)
-                    Press("frmDealsandMatrix", "CustomPanel1")
+                    If sPick = "dgv" Then
+                        ' The cell of the first handset and the first tariff (after the handset's eleven columns), clicked.
+                        Dim dgv As DataGridView = CType(Find("frmDealsandMatrix", "dgv"), DataGridView)
+                        dgv.CurrentCell = dgv(11, 0)
+                        oMain.BeginInvoke(New MethodInvoker(Sub() GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dgv, {New DataGridViewCellEventArgs(11, 0)})))
+                    Else
+                        Press("frmDealsandMatrix", sPick)
+                    End If
                     Later(oMain, "frmDealsandMatrix", "btnOK")
                 End Sub,
                 Sub(oMain) Press("frmCallCentreConnectionWizard", "btnNext"),
@@ -166,14 +179,74 @@ Partial Public Class MainTests
                 End Sub)
         Finally
             Console.SetOut(oOut)
+            PutBackDealsTab(sTab)
         End Try
         Assert.Empty(lstErrors)
-        Assert.Contains("DealList strDealerCode=D1 DealID=1", oLog.ToString())
+        Assert.Contains(sCall, oLog.ToString())
         Assert.Contains("VetConsumer pNetworkID=1 pContractInfo={Applicant.DOBSpecified=True Applicant.Email=ann@acme.example Applicant.FirstName=Ann", oLog.ToString())
         Assert.Equal("Accepted", sStatus)
         Assert.Contains("GetAvailableServices pNetworkID=21 pPricePlan={Code=EE24}", oLog.ToString())
         Assert.Matches("SaleOrderSave dsChanges=DataSet\[[^\]]*tblConnection\(1\),[^\]]*tblCreditCheck\(1\)", oLog.ToString())
         Assert.Contains("Sale order 901 is completed.", lstMessages)
+    End Sub
+
+    ''' <summary>
+    ''' The deal picker's Handset &amp; Tariff Matrix tab for Network Two, which the network list flags for
+    ''' a running-total matrix: its handsets against its tariffs come through HandsetTariffMatrixListForPivot
+    ''' with the running table a cell's figures are read from, Regenerate combinations regenerates them, and
+    ''' a cell's OK opens the contract wizard on Network Two with that tariff.
+    ''' </summary>
+    <Fact>
+    Public Sub CallCentreSale_ARunningTotalMatrixCellOpensTheWizardOnItsNetwork()
+        Dim lstErrors As New List(Of Exception), oLog As New StringWriter, oOut As TextWriter = Console.Out
+        Dim sWizard As String = Nothing, lstMessages As List(Of String)
+        Dim Find = Function(sForm As String, sControl As String) Application.OpenForms.Cast(Of Form).First(Function(f) f.GetType().Name = sForm).Controls.Find(sControl, True)(0)
+        Dim Press = Sub(sForm As String, sControl As String) GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Find(sForm, sControl), {EventArgs.Empty})
+        Dim sTab As String = GetSetting("SelraroSearchDetails", "frmDealsandMatrix", "Defualt Tab ID", "")
+        Console.SetOut(TextWriter.Synchronized(oLog))
+        Try
+            lstMessages = RunMain(MainWindowData({1030, 1031}, False), lstErrors,
+                Sub(oMain) oMain.BeginInvoke(New MethodInvoker(Sub() Press("frmMain", "btnCallCentre"))),
+                Sub(oMain)
+                    Press("frmSaleCallCentre", "btnNew")
+                    oMain.BeginInvoke(New MethodInvoker(Sub() Press("frmSaleCallCentre", "btnDeal")))
+                End Sub,
+                Sub(oMain) oMain.BeginInvoke(New MethodInvoker(
+                    Sub()
+                        CType(Find("frmDealsandMatrix", "tcDealsandMatrix"), TabControl).SelectedIndex = 1
+                        CType(Find("frmDealsandMatrix", "lstNetwork"), ListBox).SelectedIndex = 1
+                    End Sub)),
+                Sub(oMain) oMain.BeginInvoke(New MethodInvoker(Sub() Press("frmDealsandMatrix", "btnRegeneratecombinations"))),
+                Sub(oMain)
+                    Dim dgv As DataGridView = CType(Find("frmDealsandMatrix", "dgv"), DataGridView)
+                    dgv.CurrentCell = dgv(3, 0)
+                    oMain.BeginInvoke(New MethodInvoker(Sub() GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dgv, {New DataGridViewCellEventArgs(3, 0)})))
+                    oMain.BeginInvoke(New MethodInvoker(Sub() Press("frmDealsandMatrix", "btnOK")))
+                End Sub,
+                Sub(oMain)
+                    sWizard = Find("frmCallCentreConnectionWizard", "cmbTariffSearch").FindForm().Text & "/" & Find("frmCallCentreConnectionWizard", "cmbTariffSearch").Text
+                    oMain.BeginInvoke(New MethodInvoker(Sub() Press("frmCallCentreConnectionWizard", "btnCancel")))
+                End Sub,
+                Sub(oMain)
+                End Sub)
+        Finally
+            Console.SetOut(oOut)
+            PutBackDealsTab(sTab)
+        End Try
+        Assert.Empty(lstErrors)
+        Assert.Contains("HandsetTariffMatrixListForPivot CountryID=1 SiteID=1 NetworkID=2", oLog.ToString())
+        Assert.Contains("Regeneratecombinations CountryID=1 SiteID=1 NetworkID=2", oLog.ToString())
+        Assert.Equal({"Successfully Generated"}, lstMessages.SkipWhile(Function(m) m <> "main window").Skip(1))
+        Assert.Equal("network two /Network Two 24m tariff", sWizard)
+    End Sub
+
+    ''' <summary>The deal picker keeps the tab last shown (a setting), for the pickers after it: put back as the test found it ("" none).</summary>
+    Private Shared Sub PutBackDealsTab(ByVal sTab As String)
+        If sTab <> "" Then
+            SaveSetting("SelraroSearchDetails", "frmDealsandMatrix", "Defualt Tab ID", sTab)
+        ElseIf GetSetting("SelraroSearchDetails", "frmDealsandMatrix", "Defualt Tab ID", "") <> "" Then
+            DeleteSetting("SelraroSearchDetails", "frmDealsandMatrix", "Defualt Tab ID")
+        End If
     End Sub
 
 End Class
