@@ -22,13 +22,18 @@ build() {
 }
 
 # Runs one piece of the tests into $piece. Mono here can abort (heap corruption, libgdiplus freeing a
-# font twice) and then hang, ignoring the TERM (hence -k); a piece it ends before its summary runs once more.
+# font twice) and then hang, ignoring the TERM (hence -k); a piece it ends before its summary runs again,
+# up to three times, without the tests that passed in it (a theory's cases run again whole).
 run_piece() {
-  local try
-  for try in 1 2; do
-    with_display timeout -k 60 1800 mono "$runner" "$@" -noappdomain -parallel none 2>&1 | tee "$piece"
+  local try name skip=()
+  for try in 1 2 3; do
+    with_display timeout -k 60 1800 mono "$runner" "$@" "${skip[@]}" -noappdomain -parallel none -verbose 2>&1 | tee "$piece"
     cat "$piece" >> "$log"
     if grep -qE "Total: +[0-9]+, Errors:" "$piece"; then return; fi
+    grep -F "[STARTING]" "$piece" | tail -1 | sed "s/^ */ABORTED: try $try at /" | tee -a "$log"
+    for name in $(sed -nE 's/^ +([A-Za-z0-9_.]+) \[FINISHED\].*/\1/p' "$piece"); do
+      grep -qF " $name [FAIL]" "$piece" || { skip+=(-nomethod "$name"); resumed=$((resumed + 1)); }
+    done
   done
   echo "ABORTED: $*" | tee -a "$log"
 }
@@ -36,7 +41,7 @@ run_piece() {
 run_tests() {
   local runner
   runner="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
-  local log piece
+  local log piece resumed=0
   log=$(mktemp)
   piece=$(mktemp)
   local vb=tests/Calritro.Tests.VB/bin/Debug/Calritro.Tests.VB.dll
@@ -45,10 +50,11 @@ run_tests() {
   run_piece "$vb" -class Calritro.Tests.VB.MainTests
   run_piece "$vb" -noclass Calritro.Tests.VB.MainTests
   set -e
-  # The summaries decide: three pieces, none aborted, no error or failure.
+  # The summaries decide, with the tests that passed before an abort: three pieces, none aborted, no
+  # error or failure.
   local tally
   tally=$(grep -oE "Total: +[0-9]+, Errors: +[0-9]+, Failed: +[0-9]+" "$log" |
-    awk -F'[:,] +' '{ t += $2; f += $4 + $6 } END { print t - f " passed, " f " failed, " NR " pieces" }')
+    awk -v r="$resumed" -F'[:,] +' '{ t += $2; f += $4 + $6 } END { print t - f + r " passed, " f " failed, " NR " pieces" }')
   echo "$tally"
   # The failed tests' names again, after the long output, where the end of a log shows them.
   grep -F -e "[FAIL]" -e "ABORTED:" "$log" || true
