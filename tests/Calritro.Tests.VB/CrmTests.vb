@@ -674,6 +674,63 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
+    ''' On the shipped data, as the customer search's New and then Make Call open them: a customer saved
+    ''' through the customer screen and called opens New Sale in the call centre on him and the address just saved.
+    ''' </summary>
+    <Fact>
+    Public Sub CustomerCall_NewSaleOnACustomerJustSavedOpensOnHimAndHisAddress()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim sShown As String = Nothing
+        Dim oCustomer As Timer = WhenOpen("frmCustomer", Sub(f)
+                                                             Control(Of TextBox)(f, "txtFirstName").Text = "Nina"
+                                                             Control(Of TextBox)(f, "txtLastName").Text = "Okafor"
+                                                             Control(Of TextBox)(f, "txtPhone").Text = "01132000888"
+                                                             Control(Of TextBox)(f, "txtPostCode").Text = "LS1 6EN"
+                                                             Control(Of TextBox)(f, "txtAddressLine1").Text = "14 Boar Lane"
+                                                             Control(Of TextBox)(f, "txtCity").Text = "Leeds"
+                                                             Control(Of Button)(f, "btnSave").PerformClick()
+                                                             If f.Visible Then f.Close()
+                                                         End Sub)
+        Dim oSale As Timer = WhenOpen("frmSaleCallCentre", Sub(f)
+                                                               sShown = Control(Of Control)(f, "lnkCustomer").Text & "/" & Control(Of ComboBox)(f, "cmbInvoiceAddress").Text
+                                                               f.Close()
+                                                           End Sub)
+        Try
+            ' The session of the channel sale screens and the customer screen; the rights to make an outbound call and to sell in the call centre.
+            ChannelSaleTests.SignedIn(ChannelSaleTests.StartServer(Nothing, oLog, sDataFile), 2, 0D)
+            CustomerFormsTests.SignedIn()
+            cSession.EmployeeFunction.Tables(0).Rows.Add(248)
+            cSession.EmployeeFunction.Tables(0).Rows.Add(119)
+            cSession.ChannelList = New DataSet
+            Table(cSession.ChannelList, "tblChannel", "ChannelID").Rows.Add(2)
+            Dim iCustomerID As Integer
+            Using frm As New Calritro.View.Customer.frmCustomer()
+                frm.ShowDialog()
+                iCustomerID = frm.CustomerID
+            End Using
+            Using oMain As New Form, frm As New callarel.frmCustomerCall(True, callarel.frmCustomerCall.ProspectType.Customer, iCustomerID, 0)
+                frm.SalestarOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                Member(Of ToolStripMenuItem)(frm, "tsmiCallCentre").PerformClick()
+            End Using
+            Assert.Empty(lstMessages)
+            Assert.Contains("CustomerSearchSaleForID CustomerID=" & iCustomerID & " ", oLog.ToString())
+            Assert.Equal("Nina Okafor/14 Boar Lane, Leeds, LS1 6EN", sShown)
+        Finally
+            oCustomer.Dispose()
+            oSale.Dispose()
+            oTimer.Dispose()
+            cSession.ChannelList = Nothing
+            CustomerFormsTests.SignedOut()
+            ChannelSaleTests.SignedOut(sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' A new lead from the lead search, on the shipped data: saved with no name, it is refused for
     ''' the first and last name the company makes mandatory; the title Mr sets the sex Male, and the
     ''' lead is saved with its name and sex.

@@ -262,7 +262,7 @@ Public Class CustomerFormsTests
     ''' <summary>The session as sign-in leaves it (frmLogin, frmMain's loaders): the company, the
     ''' country list and the customer fields that are mandatory (first name, surname, phone and post
     ''' code).</summary>
-    Private Shared Sub SignedIn()
+    Friend Shared Sub SignedIn()
         cSession.DealerCode = "D1"
         cSession.UserName = "Administrator"
         cSession.LogedInEmployeeID = 1
@@ -299,7 +299,7 @@ Public Class CustomerFormsTests
         End With
     End Sub
 
-    Private Shared Sub SignedOut()
+    Friend Shared Sub SignedOut()
         Common.oWS = Nothing
         cSession.CompanyData = Nothing
         cSession.ServerPath = Nothing
