@@ -41,6 +41,20 @@ Partial Public Class MainTests
         Assert.Contains("|DN51|", sShown)
     End Sub
 
+    ''' <summary>Despatch collection pending: another order's despatch (DN52, of SO45) opens with that order's customer and channel, and Collected saves it.</summary>
+    <Fact>
+    Public Sub DespatchCollectionPending_AnotherOrdersDespatchShowsItsOrderAndIsCollected()
+        Dim sLog As String = Nothing, sHeader As String = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(16, "btnWarehouse_DespatchCollect", sLog, oOnScreen:=Sub(frm As Form)
+                                                                                                                            sHeader = frm.Controls.Find("lblCustomer", True)(0).Text & "|" & frm.Controls.Find("lblChannel", True)(0).Text
+                                                                                                                            Press(frm, "btnStatusCollect")
+                                                                                                                            frm.Close()
+                                                                                                                        End Sub, iRow:=1)
+        Assert.Empty(lstMessages)
+        Assert.Equal("Acme Ltd|External Call Centre", sHeader)
+        Assert.Matches("SaleDespatchSaveByte bufIntegSaveByte=\S+ DespatchID=52 ", sLog)
+    End Sub
+
     ''' <summary>
     ''' Despatch collection pending: the ticked despatch is sent as collected and its collection
     ''' notice data read (no mail server is set, so no mail goes).
