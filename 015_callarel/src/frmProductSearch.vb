@@ -95,7 +95,7 @@ Public Class frmProductSearch
                                             .ReadOnly = True, .AutoGenerateColumns = False, .RowHeadersVisible = False, .MultiSelect = False, _
                                             .SelectionMode = DataGridViewSelectionMode.FullRowSelect}
         dgvProducts.Columns.Add(mCommon.AddDataGridViewColumn("Code", "ProductCode", 120))
-        dgvProducts.Columns.Add(mCommon.AddDataGridViewColumn("Description", "ProductName", 300))
+        dgvProducts.Columns.Add(mCommon.AddDataGridViewColumn("Description", "Name", 300))
         dgvProducts.Columns.Add(mCommon.AddDataGridViewColumn("Price", "SellingPrice", 90, DataGridViewContentAlignment.MiddleRight, sFormat:="#0.00"))
         Me.Controls.Add(New Label With {.Text = mCommon.TranslateText("IMEI / Serial:", ""), .Left = 12, .Top = 359, .Width = 90})
         txtTrackableNo = New TextBox With {.Left = 104, .Top = 356, .Width = 200}
@@ -221,7 +221,7 @@ Public Class frmProductSearch
         Dim sText As String = txtSearch.Text.Trim.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
         If sText <> "" Then
             Dim lstText As New List(Of String)
-            For Each sColumn As String In New String() {"ProductCode", "ProductName"}
+            For Each sColumn As String In New String() {"ProductCode", "Name"}
                 If dtProduct.Columns.Contains(sColumn) Then lstText.Add(sColumn & " LIKE '%" & sText & "%'")
             Next
             If lstText.Count > 0 Then lstFilter.Add("(" & String.Join(" OR ", lstText) & ")")

@@ -151,6 +151,53 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
+    ''' <summary>A free-text invoice of products of the shipped sale cache, each found by its name in the product search, fills each line's VAT and total and is saved.</summary>
+    <Fact>
+    Public Sub FreeTextInvoice_ShippedProductsFoundByNameFillTheirVatAndAreSaved()
+        OnShippedData(Sub(oLog, lstMessages)
+                          cSession.ReportPrinter = "PDF Printer"
+                          cSession.ReceiptPrinter = "PDF Printer"
+                          cSession.EmployeeFunction.Tables(0).Rows.Add(10031, False)
+                          cSession.SystemSettings.Tables(0).Rows.Add(82, "PDF Printer")
+                          cSession.SystemSettings.Tables(0).Rows.Add(63, "False")
+                          Assert.True(callarel.mCommon.SaleInitialDataList())
+                          cSession.dsSiteChannels = New DataSet
+                          Table(cSession.dsSiteChannels, "tblSiteChannel", "ChannelID", "bDisplayInvoiceDiscount")
+                          Table(cSession.dsSiteChannels, "tblCustomizableReportSiteChannel", "ChannelID,CustomizableReportTypeID,CustomizableReportTemplateID")
+                          Using frm As New callarel.frmInvoice()
+                              frm.Show()
+                              Application.DoEvents()
+                              Using oDialog As Timer = WhenOpen("frmDealerSearch", Sub(frmSearch)
+                                                                                       DealersTests.Control(Of Button)(frmSearch, "btnSearch").PerformClick()
+                                                                                       DealersTests.Control(Of Button)(frmSearch, "btnSelect").PerformClick()
+                                                                                   End Sub)
+                                  DealersTests.Control(Of Button)(frm, "btnDealerSearch").PerformClick()
+                              End Using
+                              DealersTests.Control(Of ComboBox)(frm, "txtChannel").SelectedIndex = 0
+                              ' Visual voicemail (SRV-VMAIL, data.conn.xml) and Phone X1 (PHX1, data.stock.xml).
+                              For Each sName As String In {"visual voicemail", "phone x1"}
+                                  Using oDialog As Timer = WhenOpen("frmProductSearch", Sub(frmSearch)
+                                                                                            Member(Of TextBox)(frmSearch, "txtSearch").Text = sName
+                                                                                            Member(Of Button)(frmSearch, "btnSearch").PerformClick()
+                                                                                            Member(Of Button)(frmSearch, "btnSelect").PerformClick()
+                                                                                        End Sub)
+                                      DealersTests.Control(Of Button)(frm, "btnAddFreeTextProduct").PerformClick()
+                                  End Using
+                              Next
+                              Assert.Equal({"2.40", "180.00"}, DealersTests.Control(Of DataGridView)(frm, "dgvDetail").Rows.Cast(Of DataGridViewRow).Select(Function(r) CDec(r.Cells("Total").Value).ToString("0.00")).ToArray())
+                              Assert.Equal("£30.40", DealersTests.Control(Of Label)(frm, "lblVat").Text)
+                              DealersTests.Control(Of Button)(frm, "btnPrtOrSend").PerformClick()
+                              Application.DoEvents()
+
+                              Assert.Equal({"Saved successfully."}, lstMessages.ToArray())
+                              Assert.Contains("InvoiceSave dsChanges=DataSet[tblInvoice(1),tblInvoiceDetail(2)]", oLog.ToString())
+                          End Using
+                          cSession.ReceiptPrinter = Nothing
+                          cSession.dsCache = Nothing
+                          cSession.dsSaleEmptyCache = Nothing
+                      End Sub)
+    End Sub
+
     ''' <summary>Acme, opened from the dealer search, is saved with its new registration number (no logo) and city, shown again as saved, and closes.</summary>
     <Fact>
     Public Sub Dealer_AnOpenedDealerIsEditedSavedAndClosed()

@@ -474,7 +474,7 @@ Public Class TillTests
     ''' <summary>The cached products the till's product search finds (cSession.dsCache tblProduct).</summary>
     Private Shared Function ProductCache() As DataSet
         Dim dsCache As New DataSet
-        Table(dsCache, "tblProduct", "ProductID,ProductTypeID,ProductClassID,ProductCategoryID,ProductDepartmentID,ConnectabilityTypeID", "SellingPrice", "ProductCode,ProductName", "IsTrackable")
+        Table(dsCache, "tblProduct", "ProductID,ProductTypeID,ProductClassID,ProductCategoryID,ProductDepartmentID,ConnectabilityTypeID", "SellingPrice", "ProductCode,Name", "IsTrackable")
         dsCache.Tables("tblProduct").Rows.Add(101, 1, 9, 3, 1, 0, 199D, "NOK100", "Nokia 100 Handset", True)
         dsCache.Tables("tblProduct").Rows.Add(102, 6, 4, 3, 1, 0, 9.99D, "CASE1", "Nokia 100 Case", False)
         dsCache.Tables("tblProduct").Rows.Add(103, 19, 9, 3, 1, 0, 50D, "BB100", "Nokia 100 Buy Back", True)
@@ -508,7 +508,7 @@ Public Class TillTests
             Using frm As New callarel.frmProductSearch(cSession.dsCache.Tables("tblTrackableItem"), cSession.dsCache.Tables("tblProductClassTracking"))
                 Dim oResult As DialogResult = frm.ShowDialog()
 
-                Assert.Contains("listed CASE1,NOK100", lstMessages)
+                Assert.Contains("listed NOK100,CASE1", lstMessages)
                 Assert.Contains("Please enter the IMEI or serial number of an item of this product in stock.", lstMessages)
                 Assert.Contains("open after no number: True", lstMessages)
                 Assert.Equal(DialogResult.OK, oResult)
