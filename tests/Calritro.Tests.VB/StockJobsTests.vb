@@ -355,7 +355,7 @@ Public Class StockJobsTests
                           Dim oTimer As New Timer With {.Interval = 200}
                           AddHandler oTimer.Tick, Sub()
                                                       For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(o) o.GetType().Name = "frmSynchconizeDataResualts" OrElse (o.GetType().Name = "frmProductSynchcnizeWaiting" AndAlso Now > dtGiveUp)).ToList()
-                                                          If f.GetType().Name = "frmSynchconizeDataResualts" Then lstDownloaded.AddRange(Member(Of DataGridView)(f, "dgvResults").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
+                                                          If f.GetType().Name = "frmSynchconizeDataResualts" Then lstDownloaded.AddRange(Member(Of DataGridView)(f, "dgvResults").Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", CStr(r.Cells(1).Value), Convert.ToString(r.Cells(3).Value), Convert.ToString(r.Cells(4).Value))))
                                                           f.Close()
                                                       Next
                                                   End Sub
@@ -374,7 +374,9 @@ Public Class StockJobsTests
                           End Using
                           oTimer.Dispose()
                           Assert.Contains("ProductListForSyncronisingID iSynchronisingID=1 ", oLog.ToString())
-                          Assert.Contains("CHG1", lstDownloaded)
+                          ' Each product with its Active flag and description (TAR24's are held by more than one area's data).
+                          Assert.Contains("CHG1|True|Charger", lstDownloaded)
+                          Assert.Contains("TAR24|True|Standard 24m tariff", lstDownloaded)
                       End Sub)
     End Sub
 
