@@ -298,12 +298,12 @@ Partial Public Class frmSaleConnectionWizardEE
         End If
 
         If Not dtService Is Nothing Then
-            ' Adds PricePerUnit across every enabled service row. Example: a plan at 25.00 plus
-            ' enabled services at 3.50 and 2.00 gives "30.50".
+            ' Adds Rate across every selected service row. Example: a plan at 25.00 plus
+            ' selected services at 3.50 and 2.00 gives "30.50".
             CalculateMRC = dtService.AsEnumerable().Where(Function(row)
-                                                              Return CBool(row("Enabled"))
+                                                              Return CBool(row("Selected"))
                                                           End Function).Select(Function(row)
-                                                                                    Return CDec(row("PricePerUnit"))
+                                                                                    Return CDec(row("Rate"))
                                                                                 End Function).Sum()
         End If
 

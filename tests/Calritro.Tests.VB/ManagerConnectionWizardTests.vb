@@ -94,16 +94,17 @@ Partial Public Class MainTests
     ''' <summary>
     ''' A new connection from the call centre (Sales band, Call Centre, New, Acme, Deal), as a user makes
     ''' it on the shipped data: the deal of Network One, or on the Handset &amp; Tariff Matrix tab Network
-    ''' One's first handset on its first tariff (the network's handsets against its tariffs), opens the
-    ''' connection wizard on the order with that network, so Perform Credit Check vets Acme with that
-    ''' network and shows it accepted (with no network the check did nothing). A handset by Browse and a
-    ''' phone number on Deal / Package, then Bolt-ons fetches the services of the tariff; one option and
+    ''' One's first handset on its first tariff or its second handset on its second tariff (the network's
+    ''' handsets against its tariffs), opens the connection wizard on the order with that network, so Perform Credit Check vets Acme with that
+    ''' network and shows it accepted (with no network the check did nothing). That handset by Browse and a
+    ''' phone number on Deal / Package, then Bolt-ons fetches the services of the tariff's price plan; one option and
     ''' one service, Finish (with the Max MRC the check answered) and Complete save the order with its connection.
     ''' </summary>
     <Theory>
-    <InlineData("CustomPanel1", "DealList strDealerCode=D1 DealID=1")>
-    <InlineData("dgv", "SaleHandsetTariffMatrixByteList CountryID=1 SiteID=1 NetworkID=1")>
-    Public Sub CallCentreSale_ADealsNewConnectionIsCreditCheckedFinishedAndCompleted(ByVal sPick As String, ByVal sCall As String)
+    <InlineData("CustomPanel1", "DealList strDealerCode=D1 DealID=1", 0, "EE24")>
+    <InlineData("dgv", "SaleHandsetTariffMatrixByteList CountryID=1 SiteID=1 NetworkID=1", 0, "EE24")>
+    <InlineData("dgv", "SaleHandsetTariffMatrixByteList CountryID=1 SiteID=1 NetworkID=1", 1, "EE12")>
+    Public Sub CallCentreSale_ADealsNewConnectionIsCreditCheckedFinishedAndCompleted(ByVal sPick As String, ByVal sCall As String, ByVal iHandset As Integer, ByVal sPricePlan As String)
         Dim lstErrors As New List(Of Exception), oLog As New StringWriter, oOut As TextWriter = Console.Out
         Dim sStatus As String = Nothing
         Dim lstMessages As List(Of String)
@@ -134,10 +135,10 @@ Partial Public Class MainTests
                     End Sub)),
                 Sub(oMain)
                     If sPick = "dgv" Then
-                        ' The cell of the first handset and the first tariff (after the handset's eleven columns), clicked.
+                        ' The cell of the handset and its tariff (the first or second after the handset's eleven columns), clicked.
                         Dim dgv As DataGridView = CType(Find("frmDealsandMatrix", "dgv"), DataGridView)
-                        dgv.CurrentCell = dgv(11, 0)
-                        oMain.BeginInvoke(New MethodInvoker(Sub() GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dgv, {New DataGridViewCellEventArgs(11, 0)})))
+                        dgv.CurrentCell = dgv(11 + iHandset, iHandset)
+                        oMain.BeginInvoke(New MethodInvoker(Sub() GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dgv, {New DataGridViewCellEventArgs(11 + iHandset, iHandset)})))
                     Else
                         Press("frmDealsandMatrix", sPick)
                     End If
@@ -161,7 +162,7 @@ Partial Public Class MainTests
                     Later(oMain, "frmCallCentreConnectionWizard", "btnPhoneBrowse")
                 End Sub,
                 Sub(oMain)
-                    CType(Find("frmConnectionProductSearch", "dgvProducts"), DataGridView).CurrentCell = CType(Find("frmConnectionProductSearch", "dgvProducts"), DataGridView).Rows(0).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+                    CType(Find("frmConnectionProductSearch", "dgvProducts"), DataGridView).CurrentCell = CType(Find("frmConnectionProductSearch", "dgvProducts"), DataGridView).Rows(iHandset).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
                     Press("frmConnectionProductSearch", "btnSelect")
                 End Sub,
                 Sub(oMain)
@@ -185,7 +186,7 @@ Partial Public Class MainTests
         Assert.Contains(sCall, oLog.ToString())
         Assert.Contains("VetConsumer pNetworkID=1 pContractInfo={Applicant.DOBSpecified=True Applicant.Email=ann@acme.example Applicant.FirstName=Ann", oLog.ToString())
         Assert.Equal("Accepted", sStatus)
-        Assert.Contains("GetAvailableServices pNetworkID=21 pPricePlan={Code=EE24}", oLog.ToString())
+        Assert.Contains("GetAvailableServices pNetworkID=21 pPricePlan={Code=" & sPricePlan & "}", oLog.ToString())
         Assert.Matches("SaleOrderSave dsChanges=DataSet\[[^\]]*tblConnection\(1\),[^\]]*tblCreditCheck\(1\)", oLog.ToString())
         Assert.Contains("Sale order 901 is completed.", lstMessages)
     End Sub
