@@ -1193,7 +1193,7 @@ namespace Calritro.View.Presenter.PriceBook
                     {
                         // Find collects the matches into a separate list first, so removing items
                         // from the source list inside the loop does not disturb the enumeration.
-                        var combinationsInPriceBook = CombinationsNotInPriceBookSearchList.FindAll(fa => fa.ProductID == fe.ProductID);
+                        var combinationsInPriceBook = CombinationsNotInPriceBookSearchList == null ? null : CombinationsNotInPriceBookSearchList.FindAll(fa => fa.ProductID == fe.ProductID);
 
                         if (combinationsInPriceBook != null && combinationsInPriceBook.Count > 0)
                         {
