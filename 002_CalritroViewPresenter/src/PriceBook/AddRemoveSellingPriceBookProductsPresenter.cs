@@ -722,7 +722,7 @@ using ObjectState = Calritro.View.Common.wsPriceBookAPI.ObjectState;
 
                     // Only the rows that pass the current in-list filters are moved. addList must
                     // not be null while existingIn has rows.
-                    addList.ForEach(fe =>
+                    addList.ToList().ForEach(fe =>
                     {
                         SellingPriceBookStructure fromList = existingIn.Find(f => f.ProductID == fe.ProductID);
 
