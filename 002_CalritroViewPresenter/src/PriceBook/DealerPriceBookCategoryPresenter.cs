@@ -242,8 +242,9 @@ namespace Calritro.View.Presenter.PriceBook
 
                     ConcurrentBag<DataRow> resBag = new ConcurrentBag<DataRow>();
 
-                    // Builds one row per distinct dealer in parallel. Each worker writes only to
-                    // its own row, and finished rows go into a bag. They are added to the table
+                    // Builds one row per distinct dealer in parallel. Each worker fills its own
+                    // row under dtLock, since row values share the table's column storage, and
+                    // finished rows go into a bag. They are added to the table
                     // afterwards on this thread, because DataTable.Rows.Add is not safe across
                     // threads.
                     Parallel.ForEach(dealerIDList, i =>
@@ -251,6 +252,8 @@ namespace Calritro.View.Presenter.PriceBook
                             DataRow dRow;
                             if (!drBag.TryTake(out dRow)) {lock (dtLock) dRow = dt.NewRow();} 
 
+                            lock (dtLock)
+                            {
                             dRow["DealerID"] = i;
                             DealerPriceBookCategory dRowData = (from s in Data.AsParallel().ToList() where (s.Dealer != null && s.Dealer.ID == i) select s).ToList().Find(p => p.Dealer.ID == i);
                             if (dRowData != null)
@@ -281,6 +284,7 @@ namespace Calritro.View.Presenter.PriceBook
                                     }
                                 });
                             dRow["Details"] = show;
+                            }
                             resBag.Add(dRow);
 
                         });
