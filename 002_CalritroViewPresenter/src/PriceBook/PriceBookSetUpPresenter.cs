@@ -533,9 +533,9 @@ namespace Calritro.View.Presenter.PriceBook
                 });
 
                 List<Calritro.View.Common.wsPriceBookAPI.PriceBookCommissionStructure> lcommissions = priceBookSetUpView.CommissionStructureElementList == null ? null : priceBookSetUpView.CommissionStructureElementList.ToList();
-                // Assumes CommissionStructureElementList is not null. A null list leaves
-                // lcommissions null, and FindAll then throws.
-                List<Calritro.View.Common.wsPriceBookAPI.PriceBookCommissionStructure> lcommissionsPro = lcommissions.FindAll(f => (pCategorytype == 0 || f.ProductCategoryID == pCategorytype) && (pDepartment == 0 || f.ProductDepartmentID == pDepartment));
+                // A null CommissionStructureElementList leaves lcommissions and lcommissionsPro
+                // null, so the checks below are skipped.
+                List<Calritro.View.Common.wsPriceBookAPI.PriceBookCommissionStructure> lcommissionsPro = lcommissions == null ? null : lcommissions.FindAll(f => (pCategorytype == 0 || f.ProductCategoryID == pCategorytype) && (pDepartment == 0 || f.ProductDepartmentID == pDepartment));
                 if (lcommissionsPro != null && lcommissionsPro.Count > 0)
                 {
                     //refresh network commission element is utilized
