@@ -594,11 +594,13 @@ namespace Calritro.View.Presenter.PriceBook
         {
             try
             {
-                // Unlike the other filters, the supplier dropdown is not reset here.
+                // The filter dropdowns are reset to only the "<<Not Set>>" entry.
                 if (priceBookSetUpView.ProductDepartmentLookUpList != null && priceBookSetUpView.ProductDepartmentLookUpList.Count > 0)
                     priceBookSetUpView.ProductDepartmentViewList = priceBookSetUpView.ProductDepartmentLookUpList.FindAll(f => f.ID == 0);
                 if (priceBookSetUpView.ProductCategoryLookUpList != null && priceBookSetUpView.ProductCategoryLookUpList.Count > 0)
                     priceBookSetUpView.ProductCategoryViewList = priceBookSetUpView.ProductCategoryLookUpList.FindAll(f => f.ID == 0);
+                if (priceBookSetUpView.ProductSupplierLookUpList != null && priceBookSetUpView.ProductSupplierLookUpList.Count > 0)
+                    priceBookSetUpView.ProductSupplierViewList = priceBookSetUpView.ProductSupplierLookUpList.FindAll(f => f.ID == 0);
                 priceBookSetUpView.PriceBook = null;
                 priceBookSetUpView.SellingPriceBookStructureList = null;
                 // The default effective date is the first day of next month. For example, any day
