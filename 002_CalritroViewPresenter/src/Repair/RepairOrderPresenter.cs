@@ -608,6 +608,10 @@ namespace Calritro.View.Presenter.Repair
                             repairOrderView.SupplierItemReplacedLocationID = 0;
                         }
                     }
+                    else
+                    {
+                        repairOrderView.SupplierItemReplacedLocationID = 0;
+                    }
                 }
                 else
                 {
@@ -1855,11 +1859,11 @@ x.ProductID == (int)roItem.Product.ObjectID
                                         dr["LineRestockingFee"] = decimal.Parse(dr["LineRestockingFee"].ToString()) * decimal.Parse(dr["ExchangeRate"].ToString());
                                         dr["CreditLimit"] = decimal.Parse(dr["CreditLimit"].ToString()) * decimal.Parse(dr["ExchangeRate"].ToString());
                                     }
-                                    if (!(CurrencyID == cSession.CurrencyID))
-                                        CurrencyLocalSymbol = CurrencySymbol;
-                                    else
-                                        CurrencyLocalSymbol = cSession.CurrencySymbol;
                                 }
+                                if (!(CurrencyID == cSession.CurrencyID))
+                                    CurrencyLocalSymbol = CurrencySymbol;
+                                else
+                                    CurrencyLocalSymbol = cSession.CurrencySymbol;
                             }
                         }
 
@@ -2048,10 +2052,10 @@ x.ProductID == (int)roItem.Product.ObjectID
                         }
 
                         // A supplier credit needs a credit note, a non-empty reference, and an
-                        // amount above 0. A null reference passes the empty-string test here.
+                        // amount above 0. A null reference counts as empty here.
                         if (roItem.IsSupplierCredited
                             && (roItem.SupplierCreditNote == null
-                            || roItem.SupplierCreditNote.InvoiceReference == ""                            
+                            || string.IsNullOrEmpty(roItem.SupplierCreditNote.InvoiceReference)
                             || roItem.SupplierCreditedAmount <= 0))
                         {
                             result = "Enter supplier credited amount and credit note reference for :" + Environment.NewLine + roItem.Product.ProductCode + " - " + roItem.TrackableItem.TrackableItemNumbers[0].TrackableNumber;
