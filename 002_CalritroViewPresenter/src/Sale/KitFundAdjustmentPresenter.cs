@@ -67,7 +67,7 @@ namespace Calritro.View.Presenter.Sale
         {
             try
             {
-                Save();
+                return Save();
             }
             catch (Exception ex)
             {
