@@ -3,6 +3,7 @@ using System.Data;
 using Calritro.View.SaleView;
 using Calritro.View.Common;
 using System.Linq;
+using System.Globalization;
 
 namespace Calritro.View.Presenter.Sale
 {
@@ -34,9 +35,8 @@ namespace Calritro.View.Presenter.Sale
             try
             {
                 // Rows are matched by product, price and connectable flag; only the first match is
-                // adjusted. The price is put into the filter text with the current culture's
-                // decimal separator.
-                DataRow[] drAdjustment = view.SaleOrderDetailCopy.Select("ProductID=" + iProductID + " and SellingPrice=" + dSellingPrice + " and  bIsConnectable=" + bIsConnectable + "");
+                // adjusted. The price is put into the filter text in invariant format.
+                DataRow[] drAdjustment = view.SaleOrderDetailCopy.Select("ProductID=" + iProductID + " and SellingPrice=" + dSellingPrice.ToString(CultureInfo.InvariantCulture) + " and  bIsConnectable=" + bIsConnectable + "");
                 if (drAdjustment.Length > 0)
                 {
                     // Free lines, with a price of zero, are left untouched, so they never take
@@ -276,11 +276,11 @@ namespace Calritro.View.Presenter.Sale
                             }
                         }
                         // Tax is per unit: (price − discount) × rate / 100. Example: 100 − 10 at
-                        // 20% gives 18. A null DiscountAmount makes this parse throw.
-                        drDetail["TotalTax"] = ((decimal.Parse(drDetail["SellingPrice"].ToString())) - decimal.Parse(drDetail["DiscountAmount"].ToString())) * (decimal.Parse(drDetail["TaxRate"].ToString()) / 100);
+                        // 20% gives 18. A null DiscountAmount counts as 0.
+                        drDetail["TotalTax"] = ((decimal.Parse(drDetail["SellingPrice"].ToString())) - (drDetail["DiscountAmount"] == DBNull.Value ? 0 : decimal.Parse(drDetail["DiscountAmount"].ToString()))) * (decimal.Parse(drDetail["TaxRate"].ToString()) / 100);
                         // The line total uses the full quantity with canceled units included,
                         // unlike the order totals below.
-                        drDetail["Total"] = (decimal.Parse(drDetail["Quantity"].ToString())) * ((decimal.Parse(drDetail["SellingPrice"].ToString())) + (decimal.Parse(drDetail["TotalTax"].ToString())) - (decimal.Parse(drDetail["DiscountAmount"].ToString())));
+                        drDetail["Total"] = (decimal.Parse(drDetail["Quantity"].ToString())) * ((decimal.Parse(drDetail["SellingPrice"].ToString())) + (decimal.Parse(drDetail["TotalTax"].ToString())) - (drDetail["DiscountAmount"] == DBNull.Value ? 0 : decimal.Parse(drDetail["DiscountAmount"].ToString())));
                     }
                     else
                     {
@@ -301,14 +301,14 @@ namespace Calritro.View.Presenter.Sale
                     // so the order total is a sum of rounded line amounts. Restocking fees are
                     // taken out of the subtotal.
                     view.SubTotal += Math.Round((decimal.Parse(drDetail["SellingPrice"].ToString())) * iQty, 2, MidpointRounding.AwayFromZero) -
-                        Math.Round((decimal.Parse(drDetail["RestockingFee"].ToString())) * iQty, 2, MidpointRounding.AwayFromZero);
+                        Math.Round((drDetail["RestockingFee"] == DBNull.Value ? 0 : decimal.Parse(drDetail["RestockingFee"].ToString())) * iQty, 2, MidpointRounding.AwayFromZero);
                     view.Discount += Math.Round((drDetail["DiscountAmount"] == DBNull.Value ? 0 : decimal.Parse(drDetail["DiscountAmount"].ToString())) * (int.Parse(drDetail["Quantity"].ToString()) - (drDetail["CanceledQty"] == DBNull.Value ? 0 : int.Parse(drDetail["CanceledQty"].ToString()))), 2, MidpointRounding.AwayFromZero);
                     view.Tax += Math.Round((drDetail["TotalTax"] == DBNull.Value ? 0 : decimal.Parse(drDetail["TotalTax"].ToString())) * (int.Parse(drDetail["Quantity"].ToString()) - (drDetail["CanceledQty"] == DBNull.Value ? 0 : int.Parse(drDetail["CanceledQty"].ToString()))), 2, MidpointRounding.AwayFromZero);
 
                     if (view.IsForeignCurrencyDealer && view.IsForeignCurrencySelected)
                     {
                         view.SubTotalInFC += Math.Round((decimal.Parse(drDetail["SellingPrice"].ToString())) * iQty * _ExchangeRate, 2, MidpointRounding.AwayFromZero) -
-                        Math.Round((decimal.Parse(drDetail["RestockingFee"].ToString())) * iQty * _ExchangeRate, 2, MidpointRounding.AwayFromZero);
+                        Math.Round((drDetail["RestockingFee"] == DBNull.Value ? 0 : decimal.Parse(drDetail["RestockingFee"].ToString())) * iQty * _ExchangeRate, 2, MidpointRounding.AwayFromZero);
                         view.DiscountInFC += Math.Round((drDetail["DiscountAmount"] == DBNull.Value ? 0 : decimal.Parse(drDetail["DiscountAmount"].ToString())) * (decimal.Parse(drDetail["Quantity"].ToString()) - (drDetail["CanceledQty"] == DBNull.Value ? 0 : decimal.Parse(drDetail["CanceledQty"].ToString()))) * _ExchangeRate, 2, MidpointRounding.AwayFromZero);
                         view.TaxInFC += Math.Round((drDetail["TotalTax"] == DBNull.Value ? 0 : decimal.Parse(drDetail["TotalTax"].ToString())) * (decimal.Parse(drDetail["Quantity"].ToString()) - (drDetail["CanceledQty"] == DBNull.Value ? 0 : decimal.Parse(drDetail["CanceledQty"].ToString()))) * _ExchangeRate, 2, MidpointRounding.AwayFromZero);
                     }
@@ -418,7 +418,7 @@ namespace Calritro.View.Presenter.Sale
                 // connectable flag, the same key used when adjusting.
                 foreach (DataRow drWorkingRowToAdjust in view.SaleOrderDetailCopy.Select())
                 {
-                    DataRow[] drOriginalRow = dtSaleOrderDetailOriginal.Select("ProductID=" + drWorkingRowToAdjust["ProductID"] + " and SellingPrice=" + drWorkingRowToAdjust["SellingPrice"] + " and  bIsConnectable=" + drWorkingRowToAdjust["bIsConnectable"] + "");
+                    DataRow[] drOriginalRow = dtSaleOrderDetailOriginal.Select("ProductID=" + drWorkingRowToAdjust["ProductID"] + " and SellingPrice=" + Convert.ToString(drWorkingRowToAdjust["SellingPrice"], CultureInfo.InvariantCulture) + " and  bIsConnectable=" + drWorkingRowToAdjust["bIsConnectable"] + "");
                     if (drOriginalRow.Length > 0)
                     {
                         // Only lines that were reduced are changed; increases in the copy are
