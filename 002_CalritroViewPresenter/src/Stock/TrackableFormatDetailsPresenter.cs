@@ -54,8 +54,8 @@ namespace Calritro.View.Presenter.Stock
 
         private void ClearDetails()
         {
-            // CurrentTrackableFormat is set to null here, so Save and OnDelete must not run until
-            // a format is assigned again. Both read its ObjectID directly.
+            // CurrentTrackableFormat is set to null here, so OnDelete must not run until a format
+            // is assigned again. It reads its ObjectID directly.
             trackableFormatDetailsView.CurrentTrackableFormat = null;
             trackableFormatDetailsView.TrackableFormatName = string.Empty;
             trackableFormatDetailsView.Description = string.Empty;
@@ -101,7 +101,9 @@ namespace Calritro.View.Presenter.Stock
                 savedTrackable = new wsStockAPI.TrackableFormats();
                 // An ObjectID of 0 marks a new format and a positive ID marks an update. A
                 // negative ID leaves ObjectState unset.
-                savedTrackable.ObjectID = trackableFormatDetailsView.CurrentTrackableFormat.ObjectID;
+                savedTrackable.ObjectID = trackableFormatDetailsView.CurrentTrackableFormat != null
+                                              ? trackableFormatDetailsView.CurrentTrackableFormat.ObjectID
+                                              : 0;
                 savedTrackable.DataType = new wsStockAPI.ReferenceData { ID = trackableFormatDetailsView.DataTypeID };
                 savedTrackable.Name = trackableFormatDetailsView.TrackableFormatName;
                 savedTrackable.Description = trackableFormatDetailsView.Description;
