@@ -163,7 +163,7 @@ namespace Calritro.View.Presenter.Utility
                                     selectedTemplate.Template = excel.GetByteArrayFromFile(UploadedFileName);
                                 }
                                 else
-                                    selectedTemplate.Template = excel.GetByteArrayFromFile(UploadedFileName);
+                                    return;
                             }
                         }
                         else
@@ -184,7 +184,7 @@ namespace Calritro.View.Presenter.Utility
                                     selectedTemplate.Template = excel.GetByteArrayFromFile(UploadedFileName);
                                 }
                                 else
-                                    selectedTemplate.Template = excel.GetByteArrayFromFile(UploadedFileName);
+                                    return;
                             }
                         }
                     }
