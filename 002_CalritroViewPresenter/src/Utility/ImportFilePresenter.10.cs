@@ -51,7 +51,7 @@ namespace Calritro.View.Presenter.Utility
 
                     if (despatchedDetaildespatchedConnComponent != null)
                     {
-                        despatchedDetaildespatchedConnComponent["QtyDespatched"] = int.Parse(despatchedDetail["QtyDespatched"].ToString()) - 1;
+                        despatchedDetaildespatchedConnComponent["QtyDespatched"] = int.Parse(despatchedDetaildespatchedConnComponent["QtyDespatched"].ToString()) - 1;
                         var saleOrderDetail_ = saleOrderDetails.ToList().Find(f =>
                           f.Field<int>("SaleOrderDetailID") == despatchedDetaildespatchedConnComponent.Field<int>("SaleOrderDetailID"));
                         if (saleOrderDetail_ != null)
@@ -91,7 +91,7 @@ namespace Calritro.View.Presenter.Utility
 
                             if (despatchedDetaildespatchedConnComponentHandset != null)
                             {
-                                despatchedDetaildespatchedConnComponentHandset["QtyDespatched"] = int.Parse(despatchedDetail["QtyDespatched"].ToString()) - 1;
+                                despatchedDetaildespatchedConnComponentHandset["QtyDespatched"] = int.Parse(despatchedDetaildespatchedConnComponentHandset["QtyDespatched"].ToString()) - 1;
                                 var saleOrderDetail_ = saleOrderDetails.ToList().Find(f =>
                            f.Field<int>("SaleOrderDetailID") == despatchedDetaildespatchedConnComponentHandset.Field<int>("SaleOrderDetailID"));
                                 if (saleOrderDetail_ != null)
@@ -120,7 +120,7 @@ namespace Calritro.View.Presenter.Utility
 
                             if (despatchedDetaildespatchedConnComponentSIM != null)
                             {
-                                despatchedDetaildespatchedConnComponentSIM["QtyDespatched"] = int.Parse(despatchedDetail["QtyDespatched"].ToString()) - 1;
+                                despatchedDetaildespatchedConnComponentSIM["QtyDespatched"] = int.Parse(despatchedDetaildespatchedConnComponentSIM["QtyDespatched"].ToString()) - 1;
                                 var saleOrderDetail_ = saleOrderDetails.ToList().Find(f =>
                            f.Field<int>("SaleOrderDetailID") == despatchedDetaildespatchedConnComponentSIM.Field<int>("SaleOrderDetailID"));
                                 if (saleOrderDetail_ != null)
