@@ -128,6 +128,10 @@ namespace Calritro.View.Presenter.Utility
                             if (lResult != null && lResult.ToList().Count > 0) saveList.AddRange(lResult.ToList());
                             if (lNonEditableResult != null && lNonEditableResult.ToList().Count > 0) saveList.AddRange(lNonEditableResult.ToList());
                         }
+                        else
+                        {
+                            saveList.AddRange(tempLst);
+                        }
 
                         // The save returns its exception as the task result instead of throwing
                         // it. Waiting on the task keeps the save blocking, and a non-null result
