@@ -48,8 +48,8 @@ namespace Calritro.View.Presenter.Utility
                     {
                         List<wsPriceBookAPI.SellingPriceBookStructure> saveList = new List<wsPriceBookAPI.SellingPriceBookStructure>();
 
-                        // When the view holds no existing data, saveList stays empty, so the
-                        // reported count is 0.
+                        // When the view holds no existing data, every imported price is new and
+                        // goes into saveList.
                         if (importFileView.ExistingData != null && importFileView.ExistingData.Count > 0)
                         {
                             // ExistingData must contain a List of SellingPriceBookStructure,
@@ -82,6 +82,10 @@ namespace Calritro.View.Presenter.Utility
                             if (updatedPriceLists != null && updatedPriceLists.ToList().Count > 0) saveList.AddRange(updatedPriceLists.ToList());
                             if (newPriceLists != null && newPriceLists.ToList().Count > 0) saveList.AddRange(newPriceLists.ToList());
 
+                        }
+                        else
+                        {
+                            saveList.AddRange(importpriceBookList);
                         }
 
                         Task<Exception> priceBookTask = new Task<Exception>(() =>
@@ -415,9 +419,11 @@ namespace Calritro.View.Presenter.Utility
                                     System.Diagnostics.ProcessStartInfo startFile = new System.Diagnostics.ProcessStartInfo();
                                     startFile.FileName = fi.FullName;
                                     startFile.WindowStyle = System.Diagnostics.ProcessWindowStyle.Normal;
-                                    System.Diagnostics.Process p = new System.Diagnostics.Process();
-                                    p.StartInfo = startFile;
-                                    p.Start();
+                                    using (System.Diagnostics.Process p = new System.Diagnostics.Process())
+                                    {
+                                        p.StartInfo = startFile;
+                                        p.Start();
+                                    }
                                 }
 
                                 // RejectChanges returns these tables to their last accepted state,
@@ -441,9 +447,11 @@ namespace Calritro.View.Presenter.Utility
                                     System.Diagnostics.ProcessStartInfo startFile = new System.Diagnostics.ProcessStartInfo();
                                     startFile.FileName = fi.FullName;
                                     startFile.WindowStyle = System.Diagnostics.ProcessWindowStyle.Normal;
-                                    System.Diagnostics.Process p = new System.Diagnostics.Process();
-                                    p.StartInfo = startFile;
-                                    p.Start();
+                                    using (System.Diagnostics.Process p = new System.Diagnostics.Process())
+                                    {
+                                        p.StartInfo = startFile;
+                                        p.Start();
+                                    }
                                 }
 
                                 dtConnection.RejectChanges();
@@ -477,9 +485,11 @@ namespace Calritro.View.Presenter.Utility
                                             System.Diagnostics.ProcessStartInfo startFile = new System.Diagnostics.ProcessStartInfo();
                                             startFile.FileName = fi.FullName;
                                             startFile.WindowStyle = System.Diagnostics.ProcessWindowStyle.Normal;
-                                            System.Diagnostics.Process p = new System.Diagnostics.Process();
-                                            p.StartInfo = startFile;
-                                            p.Start();
+                                            using (System.Diagnostics.Process p = new System.Diagnostics.Process())
+                                            {
+                                                p.StartInfo = startFile;
+                                                p.Start();
+                                            }
                                         }
 
                                         dtConnection.RejectChanges();
@@ -547,9 +557,11 @@ namespace Calritro.View.Presenter.Utility
                                         System.Diagnostics.ProcessStartInfo startFile = new System.Diagnostics.ProcessStartInfo();
                                         startFile.FileName = fi.FullName;
                                         startFile.WindowStyle = System.Diagnostics.ProcessWindowStyle.Normal;
-                                        System.Diagnostics.Process p = new System.Diagnostics.Process();
-                                        p.StartInfo = startFile;
-                                        p.Start();
+                                        using (System.Diagnostics.Process p = new System.Diagnostics.Process())
+                                        {
+                                            p.StartInfo = startFile;
+                                            p.Start();
+                                        }
                                     }
                                 }
 
@@ -560,6 +572,7 @@ namespace Calritro.View.Presenter.Utility
                             }
                         }
 
+                        saveList.AddRange(importTable.AsEnumerable().Where(r => !failedList.Contains(r)));
                         SetProgress(100);
 
                         // Both branches report the same count. When rows failed, they are also
@@ -580,9 +593,11 @@ namespace Calritro.View.Presenter.Utility
                                 System.Diagnostics.ProcessStartInfo startFile = new System.Diagnostics.ProcessStartInfo();
                                 startFile.FileName = fi.FullName;
                                 startFile.WindowStyle = System.Diagnostics.ProcessWindowStyle.Normal;
-                                System.Diagnostics.Process p = new System.Diagnostics.Process();
-                                p.StartInfo = startFile;
-                                p.Start();
+                                using (System.Diagnostics.Process p = new System.Diagnostics.Process())
+                                {
+                                    p.StartInfo = startFile;
+                                    p.Start();
+                                }
                             }
                         }
                     }
