@@ -124,15 +124,14 @@ namespace Calritro.View.Presenter.Utility
                                          where cc.Field<int>("ProductTypeID") == 1
                                          select cc;
 
-                    // Field<string> gives null for a DBNull cell, and null != "" passes the test,
-                    // so empty cells can reach the Select call below.
+                    // Field<string> gives null for a DBNull cell, so both null and empty cells
+                    // are dropped before the Select call below.
                     var handsetList = from ih in dtImport.AsEnumerable()
-                                      where ih.Field<string>("Handset") != ""
+                                      where !string.IsNullOrEmpty(ih.Field<string>("Handset"))
                                       select ih;
 
-                    // These checks run only when at least one inactive connection has a component
-                    // of ProductTypeID 1; otherwise no handset is checked and none is reported.
-                    if (resultHandsets.ToList().Count > 0 && handsetList.ToList().Count > 0)
+                    // These checks run whenever the import lists at least one handset.
+                    if (handsetList.ToList().Count > 0)
                     {
 
                         handsetList.ToList().ForEach(item =>
@@ -163,9 +162,8 @@ namespace Calritro.View.Presenter.Utility
                                       where isim.Field<string>("SimCard") != ""
                                       select isim;
 
-                    // As with handsets, SIMs are checked only when some inactive connection has a
-                    // component of ProductTypeID 5.
-                    if (resultSims.ToList().Count > 0 && simCardList.ToList().Count > 0)
+                    // As with handsets, SIMs are checked whenever the import lists at least one.
+                    if (simCardList.ToList().Count > 0)
                     {
                         simCardList.ToList().ForEach(item =>
                         {
