@@ -98,8 +98,8 @@ namespace Calritro.View.Presenter.Utility
         );
       drTargetSOItem = awh.dtSaleOrderItem.AsEnumerable().ToList().Find
            (p
-           => p.Field<int>("ConnectionID") == fe.Field<int>("ConnectionID") &&
-           p.Field<Int16>("ConnectionDefinitionItemID") == 1
+           => p.Field<int>("ConnectionID") == drConnectionComponent.Field<int>("ConnectionID") &&
+           p.Field<Int16>("ConnectionDefinitionItemID") == drConnectionComponent.Field<Int16>("ConnectionDefinitionItemID")
            );
       if (drSourceSOItem == null || drTargetSOItem == null)
       {
@@ -164,8 +164,8 @@ namespace Calritro.View.Presenter.Utility
         );
       drTargetSimSOItem = awh.dtSaleOrderItem.AsEnumerable().ToList().Find
            (p
-           => p.Field<int>("ConnectionID") == fe.Field<int>("ConnectionID") &&
-           p.Field<Int16>("ConnectionDefinitionItemID") == 2
+           => p.Field<int>("ConnectionID") == drSimConnectionComponent.Field<int>("ConnectionID") &&
+           p.Field<Int16>("ConnectionDefinitionItemID") == drSimConnectionComponent.Field<Int16>("ConnectionDefinitionItemID")
            );
       if (drSourceSimSOItem == null || drTargetSimSOItem == null)
       {
@@ -186,7 +186,7 @@ namespace Calritro.View.Presenter.Utility
                  (p
                  => p.Field<int>("ConnectionDefinitionItemID") ==
                  (fe["SelectedToConnect"].Equals("Yes") ? Convert.ToInt32(fe["Tariff"].ToString().ToLower().Replace("(building block)", "").Trim()) :
-                 awh.AvailableTariffs.Find(t => t.strName == fe["Tariff"].ToString().Trim() && t.strName == fe["CName"].ToString().Trim()).iConnctionDefinitionItemID)
+                 awh.AvailableTariffs.Find(t => t.strName == fe["Tariff"].ToString().Trim() && t.strName == fe["CName"].ToString().Trim())?.iConnctionDefinitionItemID)
                  );
      if (sourcehsCD == null)
      {
@@ -326,7 +326,7 @@ namespace Calritro.View.Presenter.Utility
       // connect.
       if (drConnectionDefinitionRw != null && !Convert.ToBoolean(drConnectionDefinitionRw["bNonMobileConnection"]))
       {
-       if (drConnectionRw.Field<string>("PhoneNumber").ToString().Trim() == "")
+       if ((drConnectionRw.Field<string>("PhoneNumber") ?? "").Trim() == "")
        {
         fe["Error"] = mCommon.TranslateText("Please enter the phone number for this connection");
         failedList.Add(fe);
