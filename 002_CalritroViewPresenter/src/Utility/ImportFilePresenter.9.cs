@@ -24,7 +24,7 @@ namespace Calritro.View.Presenter.Utility
         private void LinkDespatchedItemToNonTrackaleDespatch(DataTable dtDespatchDetail, DataRow allocatedItem, EnumerableRowCollection<DataRow> saleOrderDetails)
         {
             
-                    DataRow nonTrackabledespatchedDetail = dtDespatchDetail.Select("DespatchDetailID =" + allocatedItem["DespatchDetailID"])[0];
+                    DataRow nonTrackabledespatchedDetail = dtDespatchDetail.Select("DespatchDetailID =" + allocatedItem["DespatchDetailID"]).FirstOrDefault();
 
                     if (nonTrackabledespatchedDetail != null)
                     {
@@ -104,7 +104,7 @@ namespace Calritro.View.Presenter.Utility
             // A newline is appended even when a list is empty.
             despatch.ErrorInfo += "\n" + (!string.IsNullOrEmpty(strHandsetValiErrors) ? "The following handsets are not matched" + "\n" + strHandsetValiErrors + "\n" : "");
             despatch.ErrorInfo += "\n" + (!string.IsNullOrEmpty(strSimValiErrors) ? "The following SIM cards are not matched" + "\n" + strSimValiErrors + "\n" : "");
-            despatch.ErrorInfo = string.IsNullOrEmpty(despatch.ErrorInfo) ? ImportDespatch.NoError : despatch.ErrorInfo;
+            despatch.ErrorInfo = string.IsNullOrWhiteSpace(despatch.ErrorInfo) ? ImportDespatch.NoError : despatch.ErrorInfo;
         }
     }
 }
