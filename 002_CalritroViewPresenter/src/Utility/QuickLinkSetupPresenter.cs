@@ -395,8 +395,8 @@ namespace Calritro.View.Presenter.Utility
                         List<ReferenceData> referenceDataList = quicklinkSetupModel.LookUpList();
 
                         // The type list is re-bound after saving. Its "<<None>>" entry here has ID
-                        // 1, not the 0 used in BindLookups.
-                        referenceDataList.Insert(0, new ReferenceData { ID = 1, Name = "<<None>>", DataType = (int)wsUtilityAPI.ReferenceType.QUICKLINK_TYPE });
+                        // 0, the same as in BindLookups.
+                        referenceDataList.Insert(0, new ReferenceData { ID = 0, Name = "<<None>>", DataType = (int)wsUtilityAPI.ReferenceType.QUICKLINK_TYPE });
 
                         quicklinkSetupView.QuickLinkTypeList = referenceDataList;
                     }
