@@ -19,6 +19,7 @@ namespace Calritro.View.Presenter.Utility
         
         private IUserProfileView userProfileView = null;
         private UserProfileModel userProfileModel = null;
+        private bool saveWithoutMessageFailed = false;
 
         #endregion
 
@@ -486,12 +487,14 @@ namespace Calritro.View.Presenter.Utility
                     List<Profile> profs = userProfileModel.ProfileSave(profile, profIndList, profIndQuickList, profIndUserList);
 
                     // If succesfully created or Update
+                    saveWithoutMessageFailed = (profs == null);
                     if (profs != null)
                     {
 
                     }
                     else
                     {
+                        userProfileView.ErrorMessage = "Failed to save";
                     }
 
                 }
@@ -541,6 +544,8 @@ namespace Calritro.View.Presenter.Utility
                     // Saves the current settings, quick links and users first, so those edits are
                     // stored before the delete is sent.
                     SaveWithoutMessage();
+                    if (saveWithoutMessageFailed)
+                        return;
 
                     Profile profile = new Profile()
                     {
