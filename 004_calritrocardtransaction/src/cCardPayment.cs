@@ -4,13 +4,14 @@ namespace calritro.cardtransaction
 {
     /// <summary>
     /// Routes payment, refund, login and logout requests to a vendor implementation chosen by an
-    /// integer ID. Only ID 1 does any work; any other ID leaves strResponse untouched.
+    /// integer ID. Only ID 1 does any work; any other ID leaves strResponse untouched, except in
+    /// Payment, which clears it first.
     /// </summary>
     public class cCardPayment
     {
         /// <summary>
         /// Shared by all four methods, so an unhandled vendor ID returns whatever the previous call
-        /// on this instance stored, or null on a fresh instance.
+        /// on this instance stored, or null on a fresh instance. Payment returns null in that case.
         /// </summary>
         string[] strResponse;
 
@@ -22,6 +23,7 @@ namespace calritro.cardtransaction
         {
             try
             {
+                strResponse = null;
                 switch (intVendorID)
                 {
                     case 1:
