@@ -9,7 +9,7 @@ namespace calritro.cardtransaction
 {
     /// <summary>
     /// Speaks the comma-separated text protocol of the locally running OciusSentinel service over
-    /// TCP. Each call opens its own connection and never closes the socket or streams.
+    /// TCP. Each call opens its own connection and closes it before returning.
     /// </summary>
     class cCommidea
     {
@@ -30,7 +30,8 @@ namespace calritro.cardtransaction
                 int intRead;
                 char[] chrComma = new char[] { ',' };
                 string[] strReply = new string[18];
-                TcpClient tcpSocket = new TcpClient();
+                using (TcpClient tcpSocket = new TcpClient())
+                {
                 tcpSocket.Connect(strUrl, Convert.ToInt32(strPort));
 
                 NetworkStream stream = tcpSocket.GetStream();
@@ -43,9 +44,9 @@ namespace calritro.cardtransaction
                     strSendString = strSendString + "0000,";
                     strSendString = strSendString + ",,,,,,";
 
-                    // The double is turned into text with the current culture, so under a culture
-                    // that uses a comma as decimal separator the amount would add an extra field.
-                    strSendString = strSendString + dblAmount + ",";
+                    // The double is turned into text with the invariant culture, so a culture that
+                    // uses a comma as decimal separator cannot add an extra field.
+                    strSendString = strSendString + dblAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) + ",";
 
                     strSendString = strSendString + ",,,,,,,,,,,";
                     strSendString = strSendString + strReference + ",";
@@ -86,6 +87,7 @@ namespace calritro.cardtransaction
                 // Only full replies are logged; the two failure paths return before this line.
                 LogPayment(strResponse, "PAYMENT");
                 return strReply;
+                }
             }
             catch (Exception ex)
             {
@@ -108,7 +110,8 @@ namespace calritro.cardtransaction
                 int intRead;
                 char[] chrComma = new char[] { ',' };
                 string[] strReply = new string[18];
-                TcpClient tcpSocket = new TcpClient();
+                using (TcpClient tcpSocket = new TcpClient())
+                {
                 tcpSocket.Connect(strUrl, Convert.ToInt32(strPort));
 
                 NetworkStream stream = tcpSocket.GetStream();
@@ -121,7 +124,7 @@ namespace calritro.cardtransaction
                     strSendString = strSendString + "0000,";
                     strSendString = strSendString + ",,,,,,";
 
-                    strSendString = strSendString + dblAmount + ",";
+                    strSendString = strSendString + dblAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) + ",";
 
                     strSendString = strSendString + ",,,,,,,,,,,";
                     strSendString = strSendString + strReference + ",";
@@ -151,6 +154,7 @@ namespace calritro.cardtransaction
                 LogPayment(strResponse, "REFUND");
 
                 return strReply;
+                }
             }
             catch (Exception ex)
             {
@@ -233,7 +237,8 @@ namespace calritro.cardtransaction
                     // replaced with localhost.
                     strUrl = "localhost";
                 }
-                TcpClient tcpSocket = new TcpClient();
+                using (TcpClient tcpSocket = new TcpClient())
+                {
                 tcpSocket.Connect(strUrl, Convert.ToInt32(strPort));
 
                 NetworkStream stream = tcpSocket.GetStream();
@@ -256,13 +261,19 @@ namespace calritro.cardtransaction
 
                 strResponse = st.ReadLine();
 
-                // Unlike Payment, a null reply is not checked here, so a closed connection makes
-                // Split throw a NullReferenceException.
+                // As in Payment, a null reply means the service closed the connection.
+                if (strResponse == null)
+                {
+                    strReply[0] = "-1";
+                    strReply[17] = "Unable to connect to Ocius Sentinal since it has been shut down. Please restart Ocius Sentinal";
+                    return strReply;
+                }
                 strReply = strResponse.Split(chrComma);
 
                 LogPayment(strResponse, "LOGIN");
 
                 return strReply;
+                }
             }
 
 
@@ -291,7 +302,8 @@ namespace calritro.cardtransaction
 
                 if (ocius.Length > 0)
                 {
-                    TcpClient tcpSocket = new TcpClient();
+                    using (TcpClient tcpSocket = new TcpClient())
+                    {
                     tcpSocket.Connect(strUrl, Convert.ToInt32(strPort));
 
                     NetworkStream stream = tcpSocket.GetStream();
@@ -316,6 +328,12 @@ namespace calritro.cardtransaction
 
                     strReply = st.ReadLine();
 
+                    if (strReply == null)
+                    {
+                        strLogOutResponse[0] = "-1";
+                        strLogOutResponse[17] = "Unable to connect to Ocius Sentinal since it has been shut down. Please restart Ocius Sentinal";
+                        return strLogOutResponse;
+                    }
                     strLogOutResponse = strReply.Split(chrComma);
 
                     LogPayment(strReply, "LOGOFF");
@@ -329,12 +347,14 @@ namespace calritro.cardtransaction
                         // again.
                         Thread.Sleep(2000);
 
-                        // Looks the process up again by name, so indexing [0] throws if it has
-                        // already exited and gone from the list.
-                        if (!Process.GetProcessesByName("OciusSentinel")[0].HasExited)
+                        // Looks the process up again by name and kills it only if it is still
+                        // listed and running.
+                        Process[] ociusLeft = Process.GetProcessesByName("OciusSentinel");
+                        if (ociusLeft.Length > 0 && !ociusLeft[0].HasExited)
                         {
-                            Process.GetProcessesByName("OciusSentinel")[0].Kill();
+                            ociusLeft[0].Kill();
                         }
+                    }
                     }
                 }
                 return strLogOutResponse;
