@@ -297,10 +297,9 @@ namespace Calritro.View.Model.PriceBook
             {
                 var iBo = Common.Common.oWsUtilityAPI.ImportExportTemplatesSelect(
                     new ImportExportTemplates() { ObjectID = pTemplateID }, Auth_wsUtilityAPI);
-                // Index 0 is read without a count check, so an empty list throws here and is
-                // rethrown; null is returned only on an error flag, a null list or a null first
+                // Null is returned on an error flag, a null or empty list, or a null first
                 // item.
-                if (!iBo.IsError && iBo.BusinessObjectList != null && iBo.BusinessObjectList[0] != null)
+                if (!iBo.IsError && iBo.BusinessObjectList != null && iBo.BusinessObjectList.Any() && iBo.BusinessObjectList[0] != null)
                     return iBo.BusinessObjectList[0].Template;
                 return null;
             }
