@@ -82,6 +82,7 @@ namespace BelraTix
                 {
                     // From this line on, imgIMG and imgTemp are the same object, so the two
                     // Dispose calls at the end both land on the same image.
+                    imgIMG.Dispose();
                     imgIMG = imgTemp;
                 }
 
@@ -278,6 +279,7 @@ namespace BelraTix
 
                 //CONVERTS THE IMAGE TO BYTE ARRAY
                 imgResult = ConvertImage(imgIMG2);
+                imgIMG2.Dispose();
                 
                 //DISPOSES THE BITMAP AND GRAPHICS
                 bitImage.Dispose();
