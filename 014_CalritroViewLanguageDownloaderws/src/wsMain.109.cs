@@ -39,11 +39,11 @@ namespace Calritro.View.Common.ws {
             // With no subscriber the result is dropped silently, and that includes a server or
             // transport error carried in invokeArgs.Error. Attach the handler before starting the
             // call.
-            if ((this.ConnectionSearchForConnectAfterDispatchCompleted != null)) {
+            if ((this.ConnectionSearchForConnectAfterDispatchCompleteCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // Error, Cancelled and UserState are passed through unchanged. Handlers should
                 // check Error and Cancelled before reading the returned data.
-                this.ConnectionSearchForConnectAfterDispatchCompleted(this, new ConnectionSearchForConnectAfterDispatchCompleteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ConnectionSearchForConnectAfterDispatchCompleteCompleted(this, new ConnectionSearchForConnectAfterDispatchCompleteCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
