@@ -114,6 +114,7 @@ Public Class frmHansetTariffRestriction
         Try
             If Not listDictionaryProductCategory Is Nothing Then
                 If listDictionaryProductCategory.Count > 0 Then
+                    dsAllProductCategory = New DataSet
                     For Each entry As KeyValuePair(Of Integer, DataSet) In listDictionaryProductCategory
                         Dim dsProductCategory1 As New DataSet
                         dsProductCategory1 = entry.Value
@@ -127,7 +128,7 @@ Public Class frmHansetTariffRestriction
                     Next
 
 
-                    If Not dsAllProductCategory Is Nothing Then
+                    If dsAllProductCategory.Tables("tblProductClassProductCategory") IsNot Nothing Then
                         For Each dr As DataRow In dsAllProductCategory.Tables("tblProductClassProductCategory").Rows
                             ' Every merged row is stamped with the current employee, whether it
                             ' was edited or not.
@@ -153,7 +154,7 @@ Public Class frmHansetTariffRestriction
                 For Each dgvRow As DataGridViewRow In dgvHandsetCategory.Rows
                     dgvRow.Cells("bActive").Value = chkSelectAll.Checked
                 Next
-                dsProductCategory.AcceptChanges()
+                If dsProductCategory IsNot Nothing Then dsProductCategory.AcceptChanges()
                 'code to prevent recurssive call
                 chkDeselectAll.Checked = False
 
