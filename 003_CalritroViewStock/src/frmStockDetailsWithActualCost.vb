@@ -187,6 +187,7 @@ Public Class frmStockDetailsWithActualCost
                         ' The location table is fetched again on collapse too. Its row count is
                         ' how many rows get removed, so it must match the count that was inserted.
                         dtView = TableToView(iSiteID, iProductID, CInt(dgrText.Tag), iItemStatus)
+                        If dtView Is Nothing Then Exit Sub
                         RowIndex = dtView.Rows.Count
                         If RowIndex > 0 Then
                             If dgrImage.Tag = "EXPAND" Then
@@ -241,7 +242,7 @@ Public Class frmStockDetailsWithActualCost
                     For Each row As DataRow In dResult.Tables(0).Rows
                         Dim intColumn As Integer = 0
                         For Each col As DataColumn In dResult.Tables(0).Columns
-                            sw.Write(row(intColumn))
+                            sw.Write(CsvField(row(intColumn)))
                             ' This expects six columns in the same order as the header line. No
                             ' comma is written after index 5.
                             If intColumn <> 5 Then
@@ -273,11 +274,11 @@ Public Class frmStockDetailsWithActualCost
                 ' dsResults.
                 dtColoured = dsResults.Tables(0).Clone
             End If
-            dsResults.Tables.Clear()
             If Not dtColoured Is Nothing AndAlso dtColoured.Select("GRNID=" & GRNID).Length = 0 Then
                 dsResults = Common.Common.oWS.StockActualCostDetailWithLocation(iSiteID, iProductID, GRNID, iItemStatus, cSession.DealerCode)
                 dtColoured.Merge(dsResults.Tables(0))
             Else
+                dsResults.Tables.Clear()
                 dsResults.Merge(dtColoured.Select("GRNID=" & GRNID))
             End If
             Return dsResults.Tables(0)
@@ -285,6 +286,14 @@ Public Class frmStockDetailsWithActualCost
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
             Return Nothing
         End Try
+    End Function
+
+    Private Function CsvField(ByVal value As Object) As String
+        Dim s As String = Convert.ToString(value)
+        If s.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+            Return """" & s.Replace("""", """""") & """"
+        End If
+        Return s
     End Function
 
 #End Region
