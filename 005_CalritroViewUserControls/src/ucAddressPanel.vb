@@ -261,7 +261,7 @@ Public Class ucAddressPanel
             ' With neither automation flag set, the click does nothing after the empty-postcode
             ' check.
             If (mbUsePostCodeAutomation = True Or mbUsePostCodeAutomationInternational = True) Then
-                Dim frmAddre As New frmAddressSearch
+                Using frmAddre As New frmAddressSearch
                 With frmAddre
                     .Postcode = txtPostCode.Text
 
@@ -332,6 +332,7 @@ Public Class ucAddressPanel
                         End If
                     End If
                 End With
+                End Using
             End If
         Catch ex As Exception
             ' Any failure during lookup or fill leaves the panel marked not validated, even if
@@ -377,7 +378,7 @@ Public Class ucAddressPanel
                 End If
             End If
             If (mbUsePostCodeAutomation = True Or mbUsePostCodeAutomationInternational = True) Then
-                Dim frmAddre As New frmAddressSearch
+                Using frmAddre As New frmAddressSearch
                 With frmAddre
                     ' The street text goes through the dialog's Postcode property, and the
                     ' dialog's postcode box is hidden for this mode.
@@ -427,6 +428,7 @@ Public Class ucAddressPanel
                         End If
                     End If
                 End With
+                End Using
             End If
         Catch ex As Exception
             mbAddressValidated = False
@@ -681,12 +683,12 @@ Public Class ucAddressPanel
         End Try
     End Sub
     Private Sub txtyearsAddress_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtyearsAddress.KeyPress
-        ' Only typed digit characters reach the box. With MaxLength 2 the years value is limited
+        ' Only typed digit characters and Backspace reach the box. With MaxLength 2 the years value is limited
         ' to 0–99.
-        e.Handled = Not Char.IsDigit(e.KeyChar)
+        e.Handled = Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> ControlChars.Back
     End Sub
     Private Sub txtMonthsAddress_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMonthsAddress.KeyPress
-        e.Handled = Not Char.IsDigit(e.KeyChar)
+        e.Handled = Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> ControlChars.Back
     End Sub
     ''' <summary>
     ''' e.Cancel is never set and exceptions are swallowed, so focus always leaves the box.
