@@ -107,7 +107,7 @@ Partial Public Class ucCustomerPanel
                     End If
                 Next
             End If
-        Else
+        ElseIf Not dsMandetoryFields Is Nothing AndAlso Not dsMandetoryFields.Tables("tblCustomerMandatoryField") Is Nothing Then
             For Each drMandetory As DataRow In dsMandetoryFields.Tables("tblCustomerMandatoryField").Select("bIsMandatory= 1")
                 Dim bIsManadatory As Boolean = True
                 Dim iMandetoryFieldID As Integer = CInt(IIf(IsDBNull(drMandetory("CustomerMandatoryFieldID")), False, drMandetory("CustomerMandatoryFieldID")))
@@ -279,7 +279,7 @@ Partial Public Class ucCustomerPanel
                     DispayMandetoryLabels(bIsManadatory, iMandetoryFieldID, bIsConnectionNew)
                 Next
             End If
-        Else
+        ElseIf Not dsMandetoryFields Is Nothing AndAlso Not dsMandetoryFields.Tables("tblCustomerMandatoryField") Is Nothing Then
             For Each drMandetory As DataRow In dsMandetoryFields.Tables("tblCustomerMandatoryField").Rows
                 Dim bIsManadatory As Boolean
                 bIsManadatory = CInt(IIf(IsDBNull(drMandetory("bIsMandatory")), False, drMandetory("bIsMandatory")))
