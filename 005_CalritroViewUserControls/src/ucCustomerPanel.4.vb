@@ -57,6 +57,8 @@ Partial Public Class ucCustomerPanel
                 End If
                 If UcAddressPanel1.txtAddressLine2.Text.Length > 0 Then
                     bAddressLine2Validation = False
+                Else
+                    bAddressLine2Validation = True
                 End If
                 If UcAddressPanel1.txtAddressLine3.Text.Length > 0 Then
                     bAddressLine3Validation = False
