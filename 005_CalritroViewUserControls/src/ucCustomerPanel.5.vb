@@ -151,7 +151,7 @@ Partial Public Class ucCustomerPanel
             dsSex.Tables(0).Rows.Add(drSex)
             With cboSex
                 .DisplayMember = "Name"
-                .ValueMember = "SexID"
+                .ValueMember = "Name"
                 .DataSource = dsSex.Tables(0)
                 .SelectedIndex = 0
             End With
