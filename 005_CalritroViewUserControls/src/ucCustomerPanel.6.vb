@@ -318,9 +318,8 @@ Partial Public Class ucCustomerPanel
         ' connectionType 3 skips the age, residential, employment, duration, credit card, address
         ' history and bank checks.
         If Not connectionType = 3 Then
-            ' 6570 = 18 × 365. Leap days are not counted, so the cutoff falls 4 or 5 days before
-            ' the 18th birthday.
-            If Me.dtpBirthDate.Value > Now.AddDays(-6570) Then
+            ' The cutoff is the date exactly 18 calendar years ago, so leap days are counted.
+            If Me.dtpBirthDate.Value.Date > Today.AddYears(-18) Then
                 sMessage = sMessage & vbNewLine & "Customer’s age should be over 18"
             End If
         End If
@@ -338,15 +337,9 @@ Partial Public Class ucCustomerPanel
         If Me.mCurrentAddressLine4 = "" Then
             sMessage = sMessage & vbNewLine & "Street Name"
         End If
-        ' The two duration checks have separate exemptions. Process 13 with an existing customer
-        ' skips this one, and the EE process with an existing customer skips the next.
+        ' An existing customer under process 13 or the EE process skips the duration check.
         If intEBusinessProcessID = 13 AndAlso chkExistingCustomer.Checked Then
-        ElseIf mCurrentFrom < 1 Then
-            If Not connectionType = 3 Then
-                sMessage = sMessage & vbNewLine & "Duration at current address"
-            End If
-        End If
-        If intEBusinessProcessID = EE_EBUSINESS_PROCESS_ID AndAlso chkExistingCustomer.Checked Then
+        ElseIf intEBusinessProcessID = EE_EBUSINESS_PROCESS_ID AndAlso chkExistingCustomer.Checked Then
         ElseIf mCurrentFrom < 1 Then
             If Not connectionType = 3 Then
                 sMessage = sMessage & vbNewLine & "Duration at current address"
