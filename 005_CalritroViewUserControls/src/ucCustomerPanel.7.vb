@@ -7,12 +7,11 @@ Partial Public Class ucCustomerPanel
     Inherits System.Windows.Forms.UserControl
 
     Sub GetCustomerdetails()
-        ' Any exception below ends the copy silently, so the fields after the failing line keep
-        ' their earlier values.
+        ' Any exception below ends the copy and is passed on to the caller, so details that were
+        ' only partly copied are not used.
         Try
-            ' IIf evaluates both branches; when no title is selected, the title is stored as
-            ' DBNull rather than Nothing.
-            mintTitleID = IIf(IsNothing(cboTitle.SelectedValue), DBNull.Value, cboTitle.SelectedValue)
+            ' IIf evaluates both branches; when no title is selected, the title is stored as 0.
+            mintTitleID = IIf(IsNothing(cboTitle.SelectedValue), 0, cboTitle.SelectedValue)
             mstrFirstName = txtFirstName.Text.ToString()
             mstrSurName = txtLastName.Text.ToString()
             mstrInitials = ""
@@ -103,13 +102,14 @@ Partial Public Class ucCustomerPanel
             End If
             mboolPreviousPreviousAddressOverSeas = IIf(mPreviousPreviousCountryID = 0, True, False)
             ' Index 0 means direct debit. Any other index, including none selected, gives
-            ' "BillMe".
-            Paytype = IIf(optDirectDebit.SelectedIndex = 0, "DirectDebit", "BillMe")
+            ' "BillMe". Only the EE wizard hands over its payment combo; without it Paytype is
+            ' left as it is.
+            If optDirectDebit IsNot Nothing Then Paytype = IIf(optDirectDebit.SelectedIndex = 0, "DirectDebit", "BillMe")
             mboolAllowEEtoCommunicateViaText = chkEEViaText.Checked
             mboolAllowEEtoCommunicateViaEmail = chkEEviaEmail.Checked
             mboolbAllowEEtoCommunicateViaUsageInformation = chkViaUsageInfo.Checked
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
@@ -244,7 +244,7 @@ Partial Public Class ucCustomerPanel
     ''' </summary>
     Function ValidateCustomerInformation() As Boolean
         Try
-            Dim objPostCodeValidateForm As New frmUserControlPostCodeValidate
+            Using objPostCodeValidateForm As New frmUserControlPostCodeValidate
             ' And evaluates both sides here; neither side has side effects.
             If iCustomerID = 0 And bPostcodeNotMandatory = False Then
                 Dim dsResult As DataSet = Calritro.View.Common.Common.oWS.CustomerNameAndPostCodeValidate(txtFirstName.Text.ToString().Trim(), UcAddressPanel1.txtPostCode.Text.ToString().Trim.ToUpper(), Calritro.View.Common.cSession.DealerCode, txtLastName.Text.ToString().Trim())
@@ -289,6 +289,7 @@ Partial Public Class ucCustomerPanel
             Else
                 Return True
             End If
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, sApplicationName)
