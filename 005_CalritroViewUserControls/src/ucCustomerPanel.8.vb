@@ -245,7 +245,7 @@ Partial Public Class ucCustomerPanel
                     drSaleCustomer("BankName") = mstrBankName
                     drSaleCustomer("BranchName") = mstrBranchName
                     drSaleCustomer("PhoneNumber") = LogedInEmployeeID
-                    drSaleCustomer("AccountAge") = LogedInEmployeeID
+                    drSaleCustomer("AccountAge") = drBankAccount("AccountAge")
                     drSaleCustomer("IsValidated") = mbBankValided
 
                     drSaleCustomer("Bankpostcode") = mstrBankPostCode
