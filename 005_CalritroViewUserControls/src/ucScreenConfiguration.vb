@@ -92,10 +92,10 @@ Public Class ucScreenConfiguration
 
         UpdateFunctionCheck()
 
-        ' Only a mouse click marks rows as Modified for SaveConfig. Checks set in code arrive here
+        ' Only a mouse click or key press marks rows as Modified for SaveConfig. Checks set in code arrive here
         ' with another action and only mirror IsActive. The active controls ticked while
         ' GenerateTree builds the tree are one example.
-        If e.Action = TreeViewAction.ByMouse Then
+        If e.Action = TreeViewAction.ByMouse OrElse e.Action = TreeViewAction.ByKeyboard Then
             UpdateMouseClickDataset(e.Node, e.Node.Checked)
         Else
             UpdateDataset(e.Node, e.Node.Checked)
@@ -182,10 +182,11 @@ Public Class ucScreenConfiguration
 
     ''' <summary>
     ''' The red node is the function whose controls the right tree shows. It is checked when any
-    ''' group there is checked and unchecked when none is. It assumes a red node exists, which
-    ''' GenerateTree sets through ColorNode.
+    ''' group there is checked and unchecked when none is. Without a red node, which
+    ''' GenerateTree sets through ColorNode, nothing changes.
     ''' </summary>
     Public Sub UpdateFunctionCheck()
+        If Me.tvScreenFunctions.Nodes(getColoredNode.Name) Is Nothing Then Return
         Dim totNode As Integer = Me.tvFuntionControls.Nodes.Count
         Dim countNode As Integer = 0
         For Each n As TreeNode In Me.tvFuntionControls.Nodes
@@ -254,7 +255,7 @@ Public Class ucScreenConfiguration
     ''' </summary>
     Public Sub UpdateMouseClickDataset(ByVal tn As TreeNode, ByVal checkStatus As Boolean)
         DsScreenControls.Tables("ScreenFunctionGroupControlBase").DefaultView.RowFilter = "ScreenFunctionGroupControlID = '" & tn.Name & "'"
-        If DsScreenControls.Tables("ScreenFunctionGroupControlBase").DefaultView.Count > 0 Then
+        If tn.Parent IsNot Nothing AndAlso DsScreenControls.Tables("ScreenFunctionGroupControlBase").DefaultView.Count > 0 Then
             DsScreenControls.Tables("ScreenFunctionGroupControlBase").DefaultView(0).BeginEdit()
             DsScreenControls.Tables("ScreenFunctionGroupControlBase").DefaultView(0)("IsActive") = checkStatus
             DsScreenControls.Tables("ScreenFunctionGroupControlBase").DefaultView(0)("ObjectState") = "Modified"
@@ -263,7 +264,7 @@ Public Class ucScreenConfiguration
         DsScreenControls.Tables("ScreenFunctionGroupControlBase").DefaultView.RowFilter = Nothing
 
         DsScreenFunctionGroup.Tables("ScreenFunctionGroupbase").DefaultView.RowFilter = "ScreenFunctionGroupID = '" & tn.Name & "'"
-        If DsScreenFunctionGroup.Tables("ScreenFunctionGroupbase").DefaultView.Count > 0 Then
+        If tn.Parent Is Nothing AndAlso DsScreenFunctionGroup.Tables("ScreenFunctionGroupbase").DefaultView.Count > 0 Then
             DsScreenFunctionGroup.Tables("ScreenFunctionGroupbase").DefaultView(0).BeginEdit()
             DsScreenFunctionGroup.Tables("ScreenFunctionGroupbase").DefaultView(0)("IsActive") = checkStatus
             DsScreenFunctionGroup.Tables("ScreenFunctionGroupbase").DefaultView(0)("ObjectState") = "Modified"
@@ -282,7 +283,7 @@ Public Class ucScreenConfiguration
     ''' </summary>
     Public Function IsControl(ByVal tn As TreeNode) As Boolean
         Dim toReturn As Boolean = True
-        DsScreenFunctionGroup.Tables("ScreenFunctionGroupBase").DefaultView.RowFilter = "ScreenFunctionGroupID = '" & tn.Name & "' AND ScreenFunctionGroupName = '" & tn.Text & "'"
+        DsScreenFunctionGroup.Tables("ScreenFunctionGroupBase").DefaultView.RowFilter = "ScreenFunctionGroupID = '" & tn.Name & "' AND ScreenFunctionGroupName = '" & tn.Text.Replace("'", "''") & "'"
         If DsScreenFunctionGroup.Tables("ScreenFunctionGroupBase").DefaultView.Count > 0 Then
             toReturn = False
         End If
@@ -377,6 +378,7 @@ Public Class ucScreenConfiguration
                                 tvFuntionControls.Nodes.Add(tvgn)
                                 Dim dsgTemp As DataSet = ds.Copy
 
+                                dsgTemp.Tables("ScreenFunctionGroupControlBase").DefaultView.RowFilter = "dScreenFunctionGroupID = '" & tvgn.Name & "'"
                                 For ii As Integer = 0 To dsgTemp.Tables("ScreenFunctionGroupControlBase").DefaultView.Count - 1
                                     Dim tvc As New TreeNode
                                     Dim drc As DataRow = dsgTemp.Tables("ScreenFunctionGroupControlBase").DefaultView(ii).Row
