@@ -61,13 +61,15 @@ Public Class InhouseRepair
         ' button.
         If (Me.ActiveControl Is Nothing OrElse Me.ActiveControl.Name <> btnApply.Name) AndAlso ctxtCost.Modified Then
             If DialogResult.Yes = MessageBox.Show("The modified cost has not been applied. Do you want to apply it now?", "calritro connect", MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
+                ctxtCost.Modified = False
                 RaiseEvent ctxtCostLeave(ctxtCost, e)
             End If
         Else
-            ' Focus is moving to Apply, so the cost is raised here and the flag makes the
-            ' following Click skip its rights check and its own raise. Click then resets the flag.
+            ' Focus is moving to Apply, so the cost is raised here. On a mouse press the flag makes the
+            ' following Click skip its rights check and its own raise; Click then resets the flag.
             If Not Me.ActiveControl Is Nothing AndAlso Me.ActiveControl.Name = btnApply.Name Then
-                bCkeckingUserRight = True
+                bCkeckingUserRight = (System.Windows.Forms.Control.MouseButtons = System.Windows.Forms.MouseButtons.Left)
+                ctxtCost.Modified = False
                 RaiseEvent ctxtCostLeave(ctxtCost, e)
             End If
         End If
