@@ -260,7 +260,11 @@ Partial Public Class frmRepairOrder
                 ' Unsaved charges get negative IDs so they cannot collide with saved ones, and row
                 ' deletion can match them by ID. For example, with 2 charges already on the order,
                 ' the next two added get -3 and -4.
-                roCharge.ObjectID = -(lstROCharges.Count + 1)
+                Dim iNextChargeID As Integer = -(lstROCharges.Count + 1)
+                While lstROCharges.Exists(Function(c) c.ObjectID = iNextChargeID)
+                    iNextChargeID -= 1
+                End While
+                roCharge.ObjectID = iNextChargeID
                 roCharge.RepairOrderID = CInt(RepairOrder.ObjectID)
                 ' Charges added here belong to the order, not to a repair item.
                 roCharge.RepairOrderItemID = 0
@@ -291,7 +295,7 @@ Partial Public Class frmRepairOrder
     End Sub
 
     Private Sub lnklblNoOfRepairedTimesEarlier_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnklblNoOfRepairedTimesEarlier.LinkClicked
-        If Not obROItems Is Nothing AndAlso obROItems.Count >= 0 AndAlso CurrentItemNo >= 0 Then
+        If Not obROItems Is Nothing AndAlso obROItems.Count > 0 AndAlso CurrentItemNo >= 0 Then
             ShowItemHistoryScreen(obROItems(CurrentItemNo).TrackableNo)
         End If
     End Sub
