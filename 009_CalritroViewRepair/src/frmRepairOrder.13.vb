@@ -94,7 +94,8 @@ Partial Public Class frmRepairOrder
             CalculateTotal()
 
         Catch ex As Exception
-
+            bItemLoaded = True
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
@@ -164,7 +165,7 @@ Partial Public Class frmRepairOrder
                 End If
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
