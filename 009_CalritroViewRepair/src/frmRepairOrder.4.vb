@@ -332,6 +332,8 @@ Partial Public Class frmRepairOrder
                 EnableAction(False)
             End If
         Catch ex As Exception
+            EnableAction(False)
+            ErrorMessage = ex.Message
         End Try
 
     End Sub
