@@ -153,7 +153,7 @@ Partial Public Class frmRepairOrder
 
         ' Drops one trailing comma, which can come from a part that itself ends in a comma.
         If lblTown.Text.Trim().EndsWith(",") = True Then
-            lblTown.Text = lblTown.Text.Remove(lblTown.Text.Length - 1)
+            lblTown.Text = lblTown.Text.TrimEnd().Remove(lblTown.Text.TrimEnd().Length - 1)
         End If
 
 
@@ -237,7 +237,7 @@ Partial Public Class frmRepairOrder
                     lblSalePerson.Text = obROItems.Item(CurrentItemNo).SalePerson + " (" + TranslateText("Sale Person", "") + ")"
                     txtWarranty.Text = obROItems.Item(CurrentItemNo).WarrantyNote
 
-                    If String.IsNullOrEmpty(obROItems.Item(CurrentItemNo).InsuredBy.Trim()) = True Then
+                    If obROItems.Item(CurrentItemNo).InsuredBy Is Nothing OrElse String.IsNullOrEmpty(obROItems.Item(CurrentItemNo).InsuredBy.Trim()) = True Then
                         lblInsuredBy.Text = ""
                     Else
                         lblInsuredBy.Text = obROItems.Item(CurrentItemNo).InsuredBy + " (" + TranslateText("Insured By", "") + ")"
@@ -274,7 +274,10 @@ Partial Public Class frmRepairOrder
                     pnlSelectedItemSupplierDetails.Visible = False
                 End If
             Catch ex As Exception
-
+                pnlSelectedItemSaleDetails.Visible = False
+                pnlSelectedItemSupplierDetails.Visible = False
+                lblInsuredBy.Text = ""
+                txtWarranty.Text = ""
             End Try
         End If
 
@@ -310,7 +313,7 @@ Partial Public Class frmRepairOrder
 
                     ' An item whose trackable ID is already on the order is skipped. lst is
                     ' updated inside the loop, so a duplicate within searchItems is skipped too.
-                    If lst.Any(Function(item) CInt(item.TrackableItem.ObjectID) = obTempTrackableItemID) = False Then
+                    If lst.Any(Function(item) Not item.TrackableItem Is Nothing AndAlso CInt(item.TrackableItem.ObjectID) = obTempTrackableItemID) = False Then
                         Dim obROItem As New RepairOrderItem
                         ' With 2 items already on the order, the new item gets -3. Since lst grows
                         ' after each add, items added in one call get different negative IDs.
@@ -387,7 +390,8 @@ Partial Public Class frmRepairOrder
                 BindROItems()
             End If
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
+            BindROItems()
         End Try
 
     End Sub
