@@ -86,9 +86,9 @@ Partial Public Class frmRepairOrder
         If customerReplacementGP.Checked AndAlso IsSupplierItemReplaced AndAlso iSupplierItemReplacedProductID > 0 AndAlso iSupplierItemReplacedTrackableItemID > 0 AndAlso bItemLoaded Then
             btnSelectSupplierReplacedItem_Click(customerReplacement.btnSelectSupplierReplacedItem, New System.EventArgs)
         End If
-        ' This runs whatever the received and not-expected state is, so return and replacement are
-        ' never enabled together.
-        itemReturnToCustomerGP.Enabled = Not customerReplacementGP.Checked
+        ' This runs whatever the not-expected state is, so return is enabled only for a received
+        ' item and never together with replacement.
+        itemReturnToCustomerGP.Enabled = Not customerReplacementGP.Checked AndAlso itemReceiveFromCustomerGP.Checked
     End Sub
 
     Private Sub itemReturnToCustomerGP_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles itemReturnToCustomerGP.CheckedChanged
@@ -459,7 +459,8 @@ Partial Public Class frmRepairOrder
                 ' the box.
                 txtScanItem.Text = ""
             Catch ex As Exception
-
+                Cursor = Cursors.Default
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
