@@ -351,7 +351,9 @@ Partial Public Class frmRepairOrder
         End If
         ' Once a loan item is set and the current repair item has a saved id, further scans are
         ' ignored.
-        If Me.LoanPhoneTrackableItemID > 0 AndAlso RepairOrder.RepairOrderItems(CurrentItemNo).ObjectID > 0 Then Exit Sub
+        If Me.LoanPhoneTrackableItemID > 0 AndAlso Not RepairOrder Is Nothing AndAlso Not RepairOrder.RepairOrderItems Is Nothing _
+            AndAlso CurrentItemNo >= 0 AndAlso CurrentItemNo < RepairOrder.RepairOrderItems.Length _
+            AndAlso RepairOrder.RepairOrderItems(CurrentItemNo).ObjectID > 0 Then Exit Sub
 
         ' This is cleared so that a trackable item from an earlier scan is not reused. The checks
         ' below read it after ScanItem.
