@@ -16,6 +16,7 @@ Partial Public Class frmRepairOrder
 
     Private Sub txtCustomerReplacementScanItem_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles customerReplacement.txtScanItemKeyUp
 
+        If e.KeyCode <> Keys.Enter Then Exit Sub
         If TryCast(sender, TextBox).Text.Trim.Length = 0 Then Exit Sub
         ' A replacement is already chosen for an item that exists on the saved order, so further
         ' scans are ignored.
