@@ -149,9 +149,8 @@ Public Class frmRepairOrderSearch
                     result.ObjectID = row.ObjectID
                     result.OrderReference = row.OrderReference
                     result.OrderDate = row.OrderDate
-                    ' An order whose Customer is Nothing throws here. The empty Catch then drops
-                    ' that order, so the grid can hold fewer rows than the list passed in.
-                    result.CustomerName = row.Customer.Reference
+                    ' An order whose Customer is Nothing is kept and shows an empty customer name.
+                    result.CustomerName = If(row.Customer IsNot Nothing, row.Customer.Reference, String.Empty)
                     result.EmployeeName = row.EmployeeName
                     result.NoOFItems = row.NoOFItems
                     searchResultList.Add(result)
