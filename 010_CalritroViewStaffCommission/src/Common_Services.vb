@@ -259,7 +259,7 @@ Friend Module mCommon
                         ' A read-only cell is skipped, but the pasted line is still used up and
                         ' the row advances.
                         If Not c.ReadOnly Then
-                            If c.Value.ToString <> DataArray(i) Then
+                            If Convert.ToString(c.Value) <> DataArray(i) Then
                                 ' The text is converted to the column's ValueType. A failed
                                 ' conversion ends the paste through the catch below.
                                 c.Value = Convert.ChangeType(DataArray(i), c.ValueType)
@@ -390,7 +390,7 @@ Friend Module mCommon
             For intColCounter = 0 To intLoopEnd
                 ' Delimiters inside values are removed rather than quoted, so "1,200" exports as
                 ' 1200 with the default comma. Empty cells give empty fields.
-                strLine &= Replace(CType(DataGridView.Rows(intRowCounter).Cells(intColCounter).Value, String), strDelimiter, "") & IIf(intColCounter < intLoopEnd, strDelimiter, "")
+                strLine &= Replace(CType(If(IsDBNull(DataGridView.Rows(intRowCounter).Cells(intColCounter).Value), Nothing, DataGridView.Rows(intRowCounter).Cells(intColCounter).Value), String), strDelimiter, "") & IIf(intColCounter < intLoopEnd, strDelimiter, "")
             Next
             objSB.AppendLine(strLine)
         Next
