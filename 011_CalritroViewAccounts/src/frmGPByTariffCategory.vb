@@ -189,7 +189,9 @@ Public Class frmGPByTariffCategory
                 rectHeader.Width = rectHeader.Width * 2 + 1
                 rectHeader.Height = CInt(rectHeader.Height / 2 + 10) ' the rest of the header height
 
-                e.Graphics.FillRectangle(New SolidBrush(dgvGPbyTariffCategory.ColumnHeadersDefaultCellStyle.BackColor), rectHeader)
+                Using brBack As New SolidBrush(dgvGPbyTariffCategory.ColumnHeadersDefaultCellStyle.BackColor)
+                    e.Graphics.FillRectangle(brBack, rectHeader)
+                End Using
                 ControlPaint.DrawBorder(e.Graphics, rectHeader, Color.RoyalBlue, ButtonBorderStyle.Solid)
 
                 sf = New StringFormat
@@ -209,7 +211,10 @@ Public Class frmGPByTariffCategory
 
                 'Align Right for Total GP and Total Count
                 dgvGPbyTariffCategory.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-                e.Graphics.DrawString(strHeaders(intT), dgvGPbyTariffCategory.ColumnHeadersDefaultCellStyle.Font, New SolidBrush(dgvGPbyTariffCategory.ColumnHeadersDefaultCellStyle.ForeColor), rectHeader, sf)
+                Using brFore As New SolidBrush(dgvGPbyTariffCategory.ColumnHeadersDefaultCellStyle.ForeColor)
+                    e.Graphics.DrawString(strHeaders(intT), dgvGPbyTariffCategory.ColumnHeadersDefaultCellStyle.Font, brFore, rectHeader, sf)
+                End Using
+                sf.Dispose()
                 dgvGPbyTariffCategory.Columns.Item(intI).HeaderText = "GP"
                 dgvGPbyTariffCategory.Columns.Item(intI + 1).HeaderText = "Count"
 
@@ -231,7 +236,9 @@ Public Class frmGPByTariffCategory
 
 
                 'fill back color
-                e.Graphics.FillRectangle(New SolidBrush(dgvGPbyTariffCategory.ColumnHeadersDefaultCellStyle.BackColor), rectTariff)
+                Using brBack As New SolidBrush(dgvGPbyTariffCategory.ColumnHeadersDefaultCellStyle.BackColor)
+                    e.Graphics.FillRectangle(brBack, rectTariff)
+                End Using
 
                 'draw a border
                 ControlPaint.DrawBorder(e.Graphics, rectTariff, Color.RoyalBlue, ButtonBorderStyle.Solid)
@@ -241,7 +248,10 @@ Public Class frmGPByTariffCategory
                 sfr.Alignment = StringAlignment.Center
                 sfr.LineAlignment = StringAlignment.Center
 
-                e.Graphics.DrawString(arrTariff(intK), dgvGPbyTariffCategory.ColumnHeadersDefaultCellStyle.Font, New SolidBrush(dgvGPbyTariffCategory.ColumnHeadersDefaultCellStyle.ForeColor), rectTariff, sfr)
+                Using brFore As New SolidBrush(dgvGPbyTariffCategory.ColumnHeadersDefaultCellStyle.ForeColor)
+                    e.Graphics.DrawString(arrTariff(intK), dgvGPbyTariffCategory.ColumnHeadersDefaultCellStyle.Font, brFore, rectTariff, sfr)
+                End Using
+                sfr.Dispose()
 
                 intK += 1
             Next
@@ -290,7 +300,7 @@ Public Class frmGPByTariffCategory
         Dim ExportDialog As New SaveFileDialog
         Dim selectedIndex As Integer
         Dim fPath As String
-        Dim fOutput As System.IO.StreamWriter
+        Dim fOutput As System.IO.StreamWriter = Nothing
 
         Dim intI As Integer
         Dim dtRow As DataRow
@@ -344,6 +354,7 @@ Public Class frmGPByTariffCategory
                         Continue For
                     End If
                     strData = Replace(IIf(IsDBNull(dtRow(selectedIndex)), 0, dtRow(selectedIndex)).ToString, cSession.CurrencySymbol, "")
+                    If strData.Contains(",") OrElse strData.Contains("""") Then strData = """" & strData.Replace("""", """""") & """"
                     fOutput.Write(String.Format("{0}", strData))
                     fOutput.Write(",")
                     selectedIndex = selectedIndex + 1
@@ -357,6 +368,8 @@ Public Class frmGPByTariffCategory
 
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If fOutput IsNot Nothing Then fOutput.Close()
         End Try
 
     End Sub
