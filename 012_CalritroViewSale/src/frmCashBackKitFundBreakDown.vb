@@ -38,7 +38,7 @@ Public Class frmCashBackKitFundBreakDown
             ' no currency symbol, so Split gives one element and index 1 throws. Every getter
             ' below follows the same rule.
             Dim lszSplitArray() As String = Me.lblSaleCashBackValue.Text.Split(cSession.CurrencySymbol)
-            Return Decimal.Parse(lszSplitArray(1))
+            Return Decimal.Parse(lszSplitArray(0) & lszSplitArray(1))
         End Get
         Set(ByVal value As Decimal)
             ' The value is rounded to two places before formatting. Decimal.Round rounds halves to
@@ -51,7 +51,7 @@ Public Class frmCashBackKitFundBreakDown
     Public Property SaleKitFundBalance As Decimal Implements SaleView.ICashBackKitFundBreakDownView.SaleKitFundBalance
         Get
             Dim lszSplitArray() As String = Me.lblSaleKitFundBalanceValue.Text.Split(cSession.CurrencySymbol)
-            Return Decimal.Parse(lszSplitArray(1))
+            Return Decimal.Parse(lszSplitArray(0) & lszSplitArray(1))
         End Get
         Set(ByVal value As Decimal)
             Me.lblSaleKitFundBalanceValue.Text = Format(Decimal.Round(value, 2), cSession.CurrencySymbol & "#0.00")
@@ -61,7 +61,7 @@ Public Class frmCashBackKitFundBreakDown
     Public Property CustomerPreviousAccountBalance As Decimal Implements SaleView.ICashBackKitFundBreakDownView.CustomerPreviousAccountBalance
         Get
             Dim lszSplitArray() As String = Me.lblPreviousAccountBalanceValue.Text.Split(cSession.CurrencySymbol)
-            Return Decimal.Parse(lszSplitArray(1))
+            Return Decimal.Parse(lszSplitArray(0) & lszSplitArray(1))
         End Get
         Set(ByVal value As Decimal)
             Me.lblPreviousAccountBalanceValue.Text = Format(Decimal.Round(value, 2), cSession.CurrencySymbol & "#0.00")
@@ -71,7 +71,7 @@ Public Class frmCashBackKitFundBreakDown
     Public Property UtilizedAmountFromPreviousAccountBalance As Decimal Implements SaleView.ICashBackKitFundBreakDownView.UtilizedAmountFromPreviousAccountBalance
         Get
             Dim lszSplitArray() As String = Me.lblUtilizedFromPreviousAccountBalanceValue.Text.Split(cSession.CurrencySymbol)
-            Return Decimal.Parse(lszSplitArray(1))
+            Return Decimal.Parse(lszSplitArray(0) & lszSplitArray(1))
         End Get
         Set(ByVal value As Decimal)
             Me.lblUtilizedFromPreviousAccountBalanceValue.Text = Format(Decimal.Round(value, 2), cSession.CurrencySymbol & "#0.00")
@@ -81,7 +81,7 @@ Public Class frmCashBackKitFundBreakDown
     Public Property BalanceAfterUtilizedFromPreviousAccountBalance As Decimal Implements SaleView.ICashBackKitFundBreakDownView.BalanceAfterUtilizedFromPreviousAccountBalance
         Get
             Dim lszSplitArray() As String = Me.lblBalanceAfterUtilizedFromPreviousAccountBalance.Text.Split(cSession.CurrencySymbol)
-            Return Decimal.Parse(lszSplitArray(1))
+            Return Decimal.Parse(lszSplitArray(0) & lszSplitArray(1))
         End Get
         Set(ByVal value As Decimal)
             Me.lblBalanceAfterUtilizedFromPreviousAccountBalance.Text = Format(Decimal.Round(value, 2), cSession.CurrencySymbol & "#0.00")
@@ -92,7 +92,7 @@ Public Class frmCashBackKitFundBreakDown
     Public Property CurrentSaleKitFund As Decimal Implements SaleView.ICashBackKitFundBreakDownView.CurrentSaleKitFund
         Get
             Dim lszSplitArray() As String = Me.lblSalekitFundValue.Text.Split(cSession.CurrencySymbol)
-            Return Decimal.Parse(lszSplitArray(1))
+            Return Decimal.Parse(lszSplitArray(0) & lszSplitArray(1))
         End Get
         Set(ByVal value As Decimal)
             Me.lblSalekitFundValue.Text = Format(Decimal.Round(value, 2), cSession.CurrencySymbol & "#0.00")
@@ -102,7 +102,7 @@ Public Class frmCashBackKitFundBreakDown
     Public Property UtilizedAmountFromCurrentSaleKitFund As Decimal Implements SaleView.ICashBackKitFundBreakDownView.UtilizedAmountFromCurrentSaleKitFund
         Get
             Dim lszSplitArray() As String = Me.lblUtilizedFromCurrentSaleKitFundValue.Text.Split(cSession.CurrencySymbol)
-            Return Decimal.Parse(lszSplitArray(1))
+            Return Decimal.Parse(lszSplitArray(0) & lszSplitArray(1))
         End Get
         Set(ByVal value As Decimal)
             Me.lblUtilizedFromCurrentSaleKitFundValue.Text = Format(Decimal.Round(value, 2), cSession.CurrencySymbol & "#0.00")
@@ -112,7 +112,7 @@ Public Class frmCashBackKitFundBreakDown
     Public Property BalanceAfterUtilizedAmountFromCurrentSaleKitFund As Decimal Implements SaleView.ICashBackKitFundBreakDownView.BalanceAfterUtilizedAmountFromCurrentSaleKitFund
         Get
             Dim lszSplitArray() As String = Me.lblBalanceAfterUtilizedFromCurrentSaleKitFund.Text.Split(cSession.CurrencySymbol)
-            Return Decimal.Parse(lszSplitArray(1))
+            Return Decimal.Parse(lszSplitArray(0) & lszSplitArray(1))
         End Get
         Set(ByVal value As Decimal)
             Me.lblBalanceAfterUtilizedFromCurrentSaleKitFund.Text = Format(Decimal.Round(value, 2), cSession.CurrencySymbol & "#0.00")
@@ -122,7 +122,7 @@ Public Class frmCashBackKitFundBreakDown
     Public Property TotalCashBackKitFundBalance As Decimal Implements SaleView.ICashBackKitFundBreakDownView.TotalCashBackKitFundBalance
         Get
             Dim lszSplitArray() As String = Me.lblTotalCashBackKitFundBalanceValue.Text.Split(cSession.CurrencySymbol)
-            Return Decimal.Parse(lszSplitArray(1))
+            Return Decimal.Parse(lszSplitArray(0) & lszSplitArray(1))
         End Get
         Set(ByVal value As Decimal)
             Me.lblTotalCashBackKitFundBalanceValue.Text = Format(Decimal.Round(value, 2), cSession.CurrencySymbol & "#0.00")
