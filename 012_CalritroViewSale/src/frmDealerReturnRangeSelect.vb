@@ -576,7 +576,7 @@ Public Class frmDealerReturnRangeSelect
             If iFormatID > 0 Then
                 For Each dgvRow As DataGridViewRow In dgvDetails.Rows
                     sFormatname = "Format" & iFormatID
-                    If dgvRow.Cells(sFormatname).Value <> "" AndAlso dgvRow.Cells(sFormatname).Value = txt Then
+                    If Convert.ToString(dgvRow.Cells(sFormatname).Value) <> "" AndAlso Convert.ToString(dgvRow.Cells(sFormatname).Value) = txt Then
                         dgvDetails.Rows(dgvRow.Index).Selected = True
                         dgvDetails.FirstDisplayedScrollingRowIndex = dgvRow.Index
                         Return Nothing
@@ -596,7 +596,7 @@ Public Class frmDealerReturnRangeSelect
                     iVisibleFormats.OrderBy(Function(o) o).ToList.ForEach(Sub(iFormatNo)
                                                                               For Each dgvRow As DataGridViewRow In dgvDetails.Rows
                                                                                   sFormatname = "Format" & iFormatNo
-                                                                                  If dgvRow.Cells(sFormatname).Value <> "" AndAlso dgvRow.Cells(sFormatname).Value = txt Then
+                                                                                  If Convert.ToString(dgvRow.Cells(sFormatname).Value) <> "" AndAlso Convert.ToString(dgvRow.Cells(sFormatname).Value) = txt Then
                                                                                       dgvDetails.Rows(dgvRow.Index).Selected = True
                                                                                       dgvDetails.FirstDisplayedScrollingRowIndex = dgvRow.Index
                                                                                       bFound = True
