@@ -221,10 +221,10 @@ Partial Public Class frmDespatchRangeSelect
             ' IsTrackable stays False.
             If drvProduct.Length > 0 Then
                 ' A DBNull ProductClassID is stored as 0.
-                ProductClassID = CInt(IIf(Not drvProduct(0)("ProductClassID") Is DBNull.Value, Integer.Parse(drvProduct(0)("ProductClassID").ToString), 0))
-                drvProductClass = mdtProductClass.Select("ProductClassID=" & drvProduct(0)("ProductClassID").ToString)
+                ProductClassID = CInt(If(Not drvProduct(0)("ProductClassID") Is DBNull.Value, Integer.Parse(drvProduct(0)("ProductClassID").ToString), 0))
+                drvProductClass = mdtProductClass.Select("ProductClassID=" & ProductClassID.ToString)
                 If drvProductClass.Length > 0 Then
-                    If Not IsNothing(drvProductClass(0)("bTrackable")) Then
+                    If Not IsDBNull(drvProductClass(0)("bTrackable")) Then
                         IsTrackable = CBool(drvProductClass(0)("bTrackable"))
                     Else
                         'Possible missing details
