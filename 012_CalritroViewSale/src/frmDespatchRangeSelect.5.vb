@@ -318,7 +318,9 @@ Partial Public Class frmDespatchRangeSelect
                                 drNew("Tax") = drsSaleOrderDetail(0)("TotalTax")
                                 drNew("Discount") = drsSaleOrderDetail(0)("DiscountAmount")
                                 drNew("CreatedEmployeeID") = cSession.LogedInEmployeeID
-                                drNew("Actualcost") = drsFoundTI("Actualcost")
+                                If Not drsFoundTI Is Nothing Then
+                                    drNew("Actualcost") = drsFoundTI("Actualcost")
+                                End If
                                 If Not dtSaleOrderItemCopy Is Nothing Then
                                     ' Pair the new item with the first return item, in
                                     ' SaleOrderItemID order, that has this product as
@@ -344,8 +346,12 @@ Partial Public Class frmDespatchRangeSelect
                             Return True
                         End If
                         ' Reached when a connectable line found no component for the item. The
-                        ' passed row goes back to status 1.
+                        ' passed row and its copy in mdtTrackableItemDespatch go back to status 1.
                         drsFoundTI("ItemStatusID") = 1
+                        Dim drsTIReset() As DataRow = FindTrackableItemDespatch(CInt(drsFoundTI("TrackableItemID")), mdtTrackableItemDespatch, True)
+                        If Not drsTIReset Is Nothing AndAlso drsTIReset.Length > 0 Then
+                            drsTIReset(0)("ItemStatusID") = 1
+                        End If
                         Return False
                     End If
                 Else
