@@ -186,7 +186,7 @@ Partial Public Class frmDespatchRangeSelect
                                         ' line's own unit is subtracted here explicitly. Example:
                                         ' Quantity 5, DispatchedQty 2, CanceledQty 1, despatched
                                         ' 1, disregarded 0 gives 1 outstanding.
-                                        drNewDespatchDetail.Item("QtyOutstanding") = drSaleDetail(0).Item("Quantity") - drSaleDetail(0).Item("DispatchedQty") - drSaleDetail(0).Item("CanceledQty") - drNewDespatchDetail.Item("QtyDespatched") - drNewDespatchDetail.Item("QtyDesregarded")
+                                        drNewDespatchDetail.Item("QtyOutstanding") = drSaleDetail(0).Item("Quantity") - IIf(IsDBNull(drSaleDetail(0).Item("DispatchedQty")), 0, drSaleDetail(0).Item("DispatchedQty")) - IIf(IsDBNull(drSaleDetail(0).Item("CanceledQty")), 0, drSaleDetail(0).Item("CanceledQty")) - drNewDespatchDetail.Item("QtyDespatched") - drNewDespatchDetail.Item("QtyDesregarded")
                                         drNewDespatchDetail.Item("bIntangible") = 1
                                         drNewDespatchDetail.Item("bIsConnectable") = drSaleDetail(0).Item("bIsConnectable")
                                         drNewDespatchDetail.Item("QtyOutstandingLine") = drNewDespatchDetail.Item("QtyOutstanding")
@@ -200,7 +200,7 @@ Partial Public Class frmDespatchRangeSelect
                             drCurSaleDetail = FindSaleDetail(drProduct.Item("ProductID"), drCurConnectionComponent.Item("SaleOrderDetailID"), dtSaleOrderDetail)
                             If drCurSaleDetail.Length > 0 Then
                                 If IIf(IsDBNull(drCurSaleDetail(0).Item("Quantity")), 0, drCurSaleDetail(0).Item("Quantity")) <> IIf(IsDBNull(drCurSaleDetail(0).Item("DispatchedQty")), 0, drCurSaleDetail(0).Item("DispatchedQty")) Then
-                                    drCurSaleDetail(0).Item("DispatchedQty") += 1
+                                    drCurSaleDetail(0).Item("DispatchedQty") = IIf(IsDBNull(drCurSaleDetail(0).Item("DispatchedQty")), 0, drCurSaleDetail(0).Item("DispatchedQty")) + 1
                                 End If
                             End If
                         End If
@@ -220,6 +220,7 @@ Partial Public Class frmDespatchRangeSelect
 
                                 ' Column names come from dtTrackableItemDespatch, so a row from
                                 ' the web result must carry the same Format columns.
+                                If drTrackableItemDespatch.Length > 0 Then
                                 For Each dcCurColumn In dtTrackableItemDespatch.Columns
                                     If dcCurColumn.ColumnName.StartsWith("Format") Then
                                         ' A column without the TrackableFormatTypeID extended
@@ -238,6 +239,7 @@ Partial Public Class frmDespatchRangeSelect
                                         End If
                                     End If
                                 Next
+                                End If
 
                             End If
 
