@@ -125,7 +125,7 @@ Partial Public Class frmDespatchRangeSelect
                     ' Only the selling price is rounded, to 2 places with halves away from zero.
                     ' For example, a price of 10.005 becomes 10.01. With a discount of 1, tax of
                     ' 0.9, no fee and 3 despatched, the line adds (10.01 - 1 + 0.9) * 3 = 29.73.
-                    CurPrice = IIf(IsDBNull(SDRows(0)("SellingPrice")), 0, System.Math.Round(CDec(SDRows(0)("SellingPrice")), 2, MidpointRounding.AwayFromZero))
+                    CurPrice = If(IsDBNull(SDRows(0)("SellingPrice")), 0D, System.Math.Round(CDec(SDRows(0)("SellingPrice")), 2, MidpointRounding.AwayFromZero))
                     CurDiscount = IIf(IsDBNull(SDRows(0)("DiscountAmount")), 0, SDRows(0)("DiscountAmount"))
                     CurTax = IIf(IsDBNull(SDRows(0)("TotalTax")), 0, SDRows(0)("TotalTax"))
                     CurRestockingFee = IIf(IsDBNull(SDRows(0)("RestockingFee")), 0, SDRows(0)("RestockingFee"))
@@ -194,6 +194,7 @@ Partial Public Class frmDespatchRangeSelect
                     Dim isFind As Boolean = False
 
                     list.OrderBy(Function(f) f).ToList.ForEach(Sub(f)
+                                                                   If isFind Then Exit Sub
                                                                    Dim row As DataGridViewRow
                                                                    For Each row In dgvDetails.Rows
                                                                        colSearchName = "Format" & f
