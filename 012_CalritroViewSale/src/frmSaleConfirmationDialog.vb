@@ -160,6 +160,11 @@ Public Class frmSaleConfirmationDialog
         End Try
     End Sub
 
+    Private Sub frmSaleConfirmationDialog_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        If btnOne.Image IsNot Nothing Then btnOne.Image.Dispose()
+        If btnTwo.Image IsNot Nothing Then btnTwo.Image.Dispose()
+    End Sub
+
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Try
             ' Set before Close so the value is in place when ShowDialog returns.
@@ -206,14 +211,18 @@ Public Class frmSaleConfirmationDialog
             ' A Nothing or empty name removes the designer's picture. Any other value is used as a
             ' key into My.Resources and must name an image resource.
             If Not ButtonOneImage Is Nothing AndAlso Not ButtonOneImage = "" Then
-                btnOne.Image = New Bitmap(CType(My.Resources.ResourceManager.GetObject(ButtonOneImage), Image))
+                Using resImage As Image = CType(My.Resources.ResourceManager.GetObject(ButtonOneImage), Image)
+                    btnOne.Image = New Bitmap(resImage)
+                End Using
             Else
                 btnOne.Image = Nothing
             End If
 
             ' Same rule as the first button's picture.
             If Not ButtonTwoImage Is Nothing AndAlso Not ButtonTwoImage = "" Then
-                btnTwo.Image = New Bitmap(CType(My.Resources.ResourceManager.GetObject(ButtonTwoImage), Image))
+                Using resImage As Image = CType(My.Resources.ResourceManager.GetObject(ButtonTwoImage), Image)
+                    btnTwo.Image = New Bitmap(resImage)
+                End Using
             Else
                 btnTwo.Image = Nothing
             End If
