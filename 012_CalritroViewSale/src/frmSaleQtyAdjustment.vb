@@ -571,11 +571,11 @@ Public Class frmSaleQtyAdjustment
     Private Sub rdoCurrecyBase_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoCurrecyBase.CheckedChanged
         Try
             If rdoCurrecyBase.Checked = True Then
-                rdoCurrecyBase.BackgroundImage = New System.Drawing.Bitmap(CType(My.Resources.ResourceManager.GetObject("ss_inner_button_over"), System.Drawing.Image))
-                rdoCurrecyCustomer.BackgroundImage = New System.Drawing.Bitmap(CType(My.Resources.ResourceManager.GetObject("ss_inner-button-click"), System.Drawing.Image))
+                SetButtonBackground(rdoCurrecyBase, "ss_inner_button_over")
+                SetButtonBackground(rdoCurrecyCustomer, "ss_inner-button-click")
             Else
-                rdoCurrecyCustomer.BackgroundImage = New System.Drawing.Bitmap(CType(My.Resources.ResourceManager.GetObject("ss_inner_button_over"), System.Drawing.Image))
-                rdoCurrecyBase.BackgroundImage = New System.Drawing.Bitmap(CType(My.Resources.ResourceManager.GetObject("ss_inner-button-click"), System.Drawing.Image))
+                SetButtonBackground(rdoCurrecyCustomer, "ss_inner_button_over")
+                SetButtonBackground(rdoCurrecyBase, "ss_inner-button-click")
             End If
             ConvertTOForeignCurrency()
             Presenter.OnCalculateTotal()
@@ -597,6 +597,14 @@ Public Class frmSaleQtyAdjustment
     Protected Overridable Function ShowSaleExchangeRateEdit() As Boolean
         Return True
     End Function
+
+    Private Sub SetButtonBackground(ByVal ctl As Control, ByVal sResourceName As String)
+        Dim imgOld As System.Drawing.Image = ctl.BackgroundImage
+        Using imgResource As System.Drawing.Image = CType(My.Resources.ResourceManager.GetObject(sResourceName), System.Drawing.Image)
+            ctl.BackgroundImage = New System.Drawing.Bitmap(imgResource)
+        End Using
+        If imgOld IsNot Nothing Then imgOld.Dispose()
+    End Sub
 
     Private Sub DgvCellContentClick(ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
         Try
