@@ -236,7 +236,8 @@ Partial Public Class frmAddRemovePriceBookProducts
 
                 lData.ForEach(Sub(p As PriceBookCommission)
                                 Dim dr As DataRow = mDS.Tables.Item(strTable).NewRow
-                                dr("ProductID") = p.ProductID
+                                dr("ProductID") = If(bHandset, p.HandsetProductID, p.ProductID)
+                                If bHandset Then dr("TariffID") = p.ProductID
                                 dr("ProductName") = If(bHandset, p.HandsetName, p.ProductName)
                                 ' Every new row starts with the same selection state.
                                 dr("IsSelect") = bIsSelect
