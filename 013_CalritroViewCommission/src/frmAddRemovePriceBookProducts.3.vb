@@ -199,7 +199,7 @@ Partial Public Class frmAddRemovePriceBookProducts
             ' While bInvalidCheck is True, tick changes are not reported to the presenter. Reports
             ' are also sent only while combinations are shown.
             If bInvalidCheck = False _
-                    AndAlso dgvProductsInPriceBook.Columns(e.ColumnIndex).Name = "IsSelect" _
+                    AndAlso dgvHandsetForTariff.Columns(e.ColumnIndex).Name = "IsSelect" _
                     AndAlso Me.chkShowCombinations.Checked = True _
                     Then
 
