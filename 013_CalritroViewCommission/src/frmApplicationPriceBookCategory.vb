@@ -377,7 +377,7 @@ Public Class frmApplicationPriceBookCategory
                     intApplicationID = Integer.Parse(dgvDetails.Rows(dgvCell.RowIndex).Cells("ApplicationID").Value.ToString())
                     ' The match is made against the stored list, not the grid. Applications left
                     ' out of the grid can still be matched this way if their IDs are selected.
-                    objSelected = mApplicationPriceBookCategoryList.Find(Function(objItem) objItem.Application.ID = intApplicationID)
+                    objSelected = mApplicationPriceBookCategoryList.Find(Function(objItem) objItem.Application IsNot Nothing AndAlso objItem.Application.ID = intApplicationID)
                     If objSelected IsNot Nothing Then lstSelected.Add(objSelected)
                 Next
                 If lstSelected.Count > 0 Then Return lstSelected
@@ -451,7 +451,9 @@ Public Class frmApplicationPriceBookCategory
 
     Public Property ViewConfigurationList() As Dictionary(Of String, String) Implements IApplicationPriceBookCategoryView.ViewConfigurationList
         Get
-            Return CType(cboViewConfigurationAsOf.DataSource, Dictionary(Of String, String))
+            Dim objBinding As BindingSource = TryCast(cboViewConfigurationAsOf.DataSource, BindingSource)
+            If objBinding Is Nothing Then Return Nothing
+            Return CType(objBinding.DataSource, Dictionary(Of String, String))
         End Get
         Set(ByVal value As Dictionary(Of String, String))
             ' The dictionary is wrapped in a BindingSource because a combo box cannot bind to a
