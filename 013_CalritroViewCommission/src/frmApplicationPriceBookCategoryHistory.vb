@@ -57,7 +57,7 @@ Public Class frmApplicationPriceBookCategoryHistory
                     .Add(AddDataGridViewColumn("Application Price Book Category", "PriceBookCategoryName", 275, , True))
                     .Add(AddDataGridViewColumn("PriceBookCategoryID", "PriceBookCategoryID", 0, , True, mCommon.GridColumnType.PlainText, , , , , , DataGridViewColumnSortMode.Automatic, 0, , , , False))
                 End With
-                .Columns(1).DefaultCellStyle.Format = "dd MMM yyyy"
+                .Columns(0).DefaultCellStyle.Format = "dd MMM yyyy"
                 mCommon.GridStyling(dgvHistory)
             End With
         Catch ex As Exception
