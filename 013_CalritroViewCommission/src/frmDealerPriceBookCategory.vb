@@ -131,7 +131,7 @@ Public Class frmDealerPriceBookCategory
         Try
             ' The dealer name is read from column 0 for the history form. The form is disposed
             ' right after its dialog closes.
-            If dgvDealerPriceBookCategory.Columns(e.ColumnIndex).Name = "Details" Then
+            If e.RowIndex >= 0 AndAlso dgvDealerPriceBookCategory.Columns(e.ColumnIndex).Name = "Details" Then
                 Dim frm As New frmDealerPriceBookCategoryHistory
                 frm.CalritroOwner = Me
                 frm.StartPosition = FormStartPosition.CenterScreen
