@@ -656,7 +656,7 @@ Public Class frmDealerSellingPriceBookCategory
                 ' de-duplicated.
                 For Each cell As DataGridViewCell In dgvDealerPriceBookCategory.SelectedCells
                     dealerID = Integer.Parse(dgvDealerPriceBookCategory.Rows(cell.RowIndex).Cells("DealerID").Value.ToString())
-                    item = mDealerPriceBookCategoryList.Find(Function(x As DealerPriceBookCategory) x.Dealer.ID = dealerID)
+                    item = mDealerPriceBookCategoryList.Find(Function(x As DealerPriceBookCategory) x.Dealer IsNot Nothing AndAlso x.Dealer.ID = dealerID)
                     If item IsNot Nothing Then lstApply.Add(item)
                 Next
                 ' Returns Nothing rather than an empty list when no matching cell is selected.
