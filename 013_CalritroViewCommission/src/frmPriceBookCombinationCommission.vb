@@ -106,6 +106,7 @@ Public Class frmPriceBookCombinationCommission
                     .Dispose()
                     Return filename
                 Else
+                    .Dispose()
                     Return String.Empty
                 End If
             End With
@@ -237,10 +238,11 @@ Public Class frmPriceBookCombinationCommission
                         ' Only entries with a HandsetProductID above zero become rows. Entries
                         ' with no handset never appear in the grid, even though their element
                         ' names still create columns.
-                        lstCommission = lData.FindAll(Function(fh) fh.ProductID = x And fh.HandsetProductID > 0)
-                        If Not lstCommission Is Nothing Then
-                            lstCommission.AsParallel.Select(Function(fh) fh.HandsetProductID).Distinct.ToList.ForEach(Sub(hfe)
+                        Dim lstProductCommission As List(Of PriceBookCommission) = lData.FindAll(Function(fh) fh.ProductID = x And fh.HandsetProductID > 0)
+                        If Not lstProductCommission Is Nothing Then
+                            lstProductCommission.AsParallel.Select(Function(fh) fh.HandsetProductID).Distinct.ToList.ForEach(Sub(hfe)
                                 Dim dRow As DataRow = Nothing
+                                SyncLock locker
                                 If Not lDR.TryTake(dRow) Then
                                     ' NewRow is called under the lock so only one thread at a time
                                     ' asks the shared table for a new row.
@@ -285,6 +287,7 @@ Public Class frmPriceBookCombinationCommission
                                 If Not String.IsNullOrEmpty(strProductName) OrElse Not String.IsNullOrEmpty(strHandsetName) Then
                                     rDR.Add(dRow)
                                 End If
+                                End SyncLock
                             End Sub)
                         End If
                     End Sub)
@@ -352,7 +355,7 @@ Public Class frmPriceBookCombinationCommission
 
     Private Sub btnImport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnImport.Click
         Try
-            Dim SFWin As New Utility.frmImportFile
+            Using SFWin As New Utility.frmImportFile
             With SFWin
                 .Owner = Me
                 .CalritroOwner = Me
@@ -370,8 +373,9 @@ Public Class frmPriceBookCombinationCommission
                 End If
                 .Dispose()
             End With
+            End Using
         Catch ex As Exception
-            Throw ex
+            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Me.Cursor = cSession.NormalMousePointer
         End Try
