@@ -301,6 +301,7 @@ Public Class frmPriceBookCommission
                 End If
             End With
 
+            fileDialog.Dispose()
             Return String.Empty
         Catch ex As Exception
             Throw ex
