@@ -58,7 +58,7 @@ Public Class frmPriceBookCommissionHistory
                 .Add(mCommon.AddDataGridViewColumn("Price Book", "PriceBookName", 200, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextBox))
                 .Add(mCommon.AddDataGridViewColumn("Effective Date", "EffectiveDate", 120, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextBox))
                 Dim lCE As List(Of String) = Nothing
-                If lData.FindAll(Function(fa As PriceBookCommission) fa.PriceBookCommissionElementName IsNot Nothing) IsNot Nothing Then
+                If lData IsNot Nothing AndAlso lData.FindAll(Function(fa As PriceBookCommission) fa.PriceBookCommissionElementName IsNot Nothing) IsNot Nothing Then
                     ' Names are upper-cased before Distinct, so elements that differ only in case
                     ' share one column.
                     lCE = (From s In lData.FindAll(Function(fa As PriceBookCommission) fa.PriceBookCommissionElementName IsNot Nothing).AsParallel() Select s.PriceBookCommissionElementName.ToUpper).Distinct().ToList
