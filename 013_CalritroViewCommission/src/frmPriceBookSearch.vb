@@ -12,8 +12,8 @@ Public Class frmPriceBookSearch
         Try
             ' The busy cursor is restored in Finally even when the search throws.
             Me.Cursor = cSession.BusyMousePointer
-            ' This sets IsShowAll the same way the Show All link does before searching.
-            IsShowAll = True
+            ' An ordinary search clears IsShowAll so only the first page of results is shown.
+            IsShowAll = False
             Me.Presenter.OnSearch()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "calritro connect")
@@ -568,7 +568,7 @@ Public Class frmPriceBookSearch
                 If Not IsCopySearch Then
                     ' In non-copy mode only ticked rows are returned, and only their IDs are
                     ' filled in. Rows existing but none ticked give an empty list, not Nothing.
-                    Dim oRows() As DataRow = mdt.Select("bSelect=1")
+                    Dim oRows() As DataRow = mdt.Select("bSelect=True")
 
                     For i As Integer = 0 To oRows.Length - 1
                         Dim dr As DataRow = oRows(i)
