@@ -141,11 +141,11 @@ Partial Public Class frmPriceBookSetUp
                     If frmCopyOptions.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
                     End If
+                    frmCopyOptions.Dispose()
                     If Not PriceBookIDs Is Nothing AndAlso PriceBookIDs.Count > 0 Then
                         ' Only a positive first ID loads. Zero or a negative value leaves the form
                         ' cleared.
                         If PriceBookIDs.Item(0) > 0 Then
-                            frmCopyOptions.Dispose()
                             LoadPriceBook(True)
                         Else
 
