@@ -87,14 +87,16 @@ Partial Public Class frmPriceBookSetUp
     Private Sub dgvDetails_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles dgvDetails.RowsAdded
         Try
             ' Once a new row is added, add drop down list for selection of commission element 
-            If Not dgvDetails.Rows(e.RowIndex).Cells("bHeader").Value AndAlso Not bSearchWithin = True _
-                AndAlso IIf(IsDBNull(dgvDetails.Rows(e.RowIndex).Cells("ObjectID").Value), 0, dgvDetails.Rows(e.RowIndex).Cells("ObjectID").Value) = 0 _
-                AndAlso IIf(IsDBNull(dgvDetails.Rows(e.RowIndex).Cells("NetworkProductCategoryCommissionElementID").Value), 0, dgvDetails.Rows(e.RowIndex).Cells("NetworkProductCategoryCommissionElementID").Value) = 0 Then
-                Dim cb As DataGridViewComboBoxCell = CType(dgvDetails.Rows(e.RowIndex).Cells("NetworkProductCategoryCommissionElementID"), DataGridViewComboBoxCell)
-                cb.DataSource = Presenter.OnLoadNetworkElements(dgvDetails.Rows(e.RowIndex).Cells("ProductCategoryID").Value, True)
-                cb.ValueMember = "ID"
-                cb.DisplayMember = "Name"
-            End If
+            For iRow As Integer = e.RowIndex To e.RowIndex + e.RowCount - 1
+                If Not dgvDetails.Rows(iRow).Cells("bHeader").Value AndAlso Not bSearchWithin = True _
+                    AndAlso IIf(IsDBNull(dgvDetails.Rows(iRow).Cells("ObjectID").Value), 0, dgvDetails.Rows(iRow).Cells("ObjectID").Value) = 0 _
+                    AndAlso IIf(IsDBNull(dgvDetails.Rows(iRow).Cells("NetworkProductCategoryCommissionElementID").Value), 0, dgvDetails.Rows(iRow).Cells("NetworkProductCategoryCommissionElementID").Value) = 0 Then
+                    Dim cb As DataGridViewComboBoxCell = CType(dgvDetails.Rows(iRow).Cells("NetworkProductCategoryCommissionElementID"), DataGridViewComboBoxCell)
+                    cb.DataSource = Presenter.OnLoadNetworkElements(dgvDetails.Rows(iRow).Cells("ProductCategoryID").Value, True)
+                    cb.ValueMember = "ID"
+                    cb.DisplayMember = "Name"
+                End If
+            Next
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "calritro connect")
         End Try
@@ -338,7 +340,7 @@ Partial Public Class frmPriceBookSetUp
     ''' </summary>
     Private Sub txtCommMarginApply_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtCommMarginApply.KeyDown
         Try
-            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) OrElse (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Then
+            If (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 AndAlso Not e.Shift) OrElse (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Then
                 acceptableKey = True
             ElseIf e.KeyCode = Keys.Back Then
                 acceptableKey = True
