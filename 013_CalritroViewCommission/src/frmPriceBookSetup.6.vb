@@ -232,6 +232,11 @@ Partial Public Class frmPriceBookSetUp
                                                                                                                                row.Item("CommissionRetentionRuleID") = wsm.CommissionRetentionRuleID
                                                                                                                                row.Item("IsPayBeforeNetworkCommissionReceived") = wsm.IsPayBeforeNetworGPCommissionReceived
                                                                                                                                row.Item("IsPayRegardlessOfCommissionReceived") = wsm.IsPayRegardlessOfCommissionReceived
+                                                                                                                               row.Item("CommissionMargin") = wsm.CommissionMargin
+                                                                                                                               row.Item("AdvanceDuration") = wsm.AdvanceDuration
+                                                                                                                               row.Item("PaymentDueAfter") = wsm.PaymentDueAfter
+                                                                                                                               row.Item("IsClawbackWhenDisconnected") = wsm.IsClawbackWhenDisconnected
+                                                                                                                               row.Item("IsIncludedToGP") = wsm.IsIncludedToGP
                                                                                                                                row.Item("SerialNumber") = wsm.SerialNumber
                                                                                                                                row.Item("bHeader") = False
                                                                                                                                row.Item("bVisible") = True
