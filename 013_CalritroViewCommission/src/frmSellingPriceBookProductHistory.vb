@@ -67,7 +67,7 @@ Public Class frmSellingPriceBookProductHistory
                 mCalritroOwner = "frmProductSetup"
             End If
 
-            dgvHistory.Columns.Item(1).DefaultCellStyle.Format = "dd MMM yyyy"
+            dgvHistory.Columns.Item(dgvHistory.Columns.Count - 2).DefaultCellStyle.Format = "dd MMM yyyy"
             GridStyling(dgvHistory)
 
         Catch ex As Exception
