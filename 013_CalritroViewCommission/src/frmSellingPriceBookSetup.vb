@@ -36,6 +36,7 @@ Public Class frmSellingPriceBookSetup : Inherits frmBase
     Private mMINUS As New Drawing.Bitmap(CType(My.Resources.ResourceManager.GetObject("ss_sub_minus_16"), Image))
     Private mBLANK As New Drawing.Bitmap(CType(My.Resources.ResourceManager.GetObject("blank"), Image))
     Private mDELETE As New Drawing.Bitmap(CType(My.Resources.ResourceManager.GetObject("delete2"), Image))
+    Private mHeaderFont As New Font("Tahoma", 8, FontStyle.Bold)
     Private mIsAdvanced As Boolean = False
     Private mPublished As Boolean = False
 
@@ -706,6 +707,7 @@ Public Class frmSellingPriceBookSetup : Inherits frmBase
                 saveDialog.Dispose()
             Else
                 GetExportFileName = String.Empty
+                saveDialog.Dispose()
             End If
 
         Catch ex As Exception
@@ -1261,7 +1263,7 @@ Public Class frmSellingPriceBookSetup : Inherits frmBase
             If Not dgvDetails Is Nothing AndAlso dgvDetails.Rows.Count > 0 Then
                 For Each dgvCurrentRow As DataGridViewRow In dgvDetails.Rows
                     If CBool(dgvCurrentRow.Cells("bHeader").Value) Then
-                        dgvCurrentRow.DefaultCellStyle.Font = New Font("Tahoma", 8, FontStyle.Bold)
+                        dgvCurrentRow.DefaultCellStyle.Font = mHeaderFont
                     End If
                 Next
             End If
