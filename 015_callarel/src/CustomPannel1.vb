@@ -37,7 +37,7 @@ Partial Public Class CustomPannel1 : Inherits System.Windows.Forms.Panel
     Private Sub DrawRoundedRectangle(ByVal e As PaintEventArgs)
 
         Dim g As Graphics = e.Graphics
-        Dim r As Rectangle = New Rectangle(e.ClipRectangle.X, e.ClipRectangle.Y, e.ClipRectangle.Width, e.ClipRectangle.Height)
+        Dim r As Rectangle = Me.ClientRectangle
         Dim p As New Pen(Me.ForeColor)
         Dim baseRect As RectangleF
         Dim arcRectangle As RectangleF
@@ -76,6 +76,7 @@ Partial Public Class CustomPannel1 : Inherits System.Windows.Forms.Panel
         g.DrawArc(p, arcRectangle, 90, 90)
 
         g.DrawLine(p, x, y + CInt(d / 2), x, y + h - CInt(d / 2))
+        p.Dispose()
 
     End Sub
 
