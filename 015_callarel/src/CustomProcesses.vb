@@ -228,14 +228,16 @@ Partial Public Class CustomProcesses : Inherits System.Windows.Forms.Panel
     Private Sub PaintTitle(ByVal e As PaintEventArgs)
         Dim deal_title_rect As New Rectangle(New Point(25, 10), New Size(200, 10))
 
-        Dim title_sf As New StringFormat
-        title_sf.Alignment = StringAlignment.Near
-        title_sf.LineAlignment = StringAlignment.Center
-        title_sf.Trimming = StringTrimming.EllipsisCharacter
+        Using title_sf As New StringFormat
+            title_sf.Alignment = StringAlignment.Near
+            title_sf.LineAlignment = StringAlignment.Center
+            title_sf.Trimming = StringTrimming.EllipsisCharacter
 
-        Dim title_brush As New SolidBrush(_DealTitleColor)
+            Using title_brush As New SolidBrush(_DealTitleColor)
 
-        e.Graphics.DrawString(DealTitle, DealTitleFont, title_brush, deal_title_rect, title_sf)
+                e.Graphics.DrawString(DealTitle, DealTitleFont, title_brush, deal_title_rect, title_sf)
+            End Using
+        End Using
     End Sub
 
     ''' <summary>
@@ -245,14 +247,16 @@ Partial Public Class CustomProcesses : Inherits System.Windows.Forms.Panel
     Private Sub PaintDescription(ByVal e As PaintEventArgs)
         Dim deal_description_rect As New Rectangle(New Point(45, 20), New Size(150, 100))
 
-        Dim description_sf As New StringFormat
-        description_sf.Alignment = StringAlignment.Near
-        description_sf.LineAlignment = StringAlignment.Center
-        description_sf.Trimming = StringTrimming.EllipsisCharacter
+        Using description_sf As New StringFormat
+            description_sf.Alignment = StringAlignment.Near
+            description_sf.LineAlignment = StringAlignment.Center
+            description_sf.Trimming = StringTrimming.EllipsisCharacter
 
-        Dim description_brush As New SolidBrush(_DealDescriptionColor)
+            Using description_brush As New SolidBrush(_DealDescriptionColor)
 
-        e.Graphics.DrawString(DealDescription, DealDescriptionFont, description_brush, deal_description_rect, description_sf)
+                e.Graphics.DrawString(DealDescription, DealDescriptionFont, description_brush, deal_description_rect, description_sf)
+            End Using
+        End Using
     End Sub
 
     ''' <summary>
@@ -261,27 +265,31 @@ Partial Public Class CustomProcesses : Inherits System.Windows.Forms.Panel
     Private Sub PaintPrice(ByVal e As PaintEventArgs)
         Dim deal_price_rect As New Rectangle(New Point(45, 130), New Size(150, 10))
 
-        Dim price_sf As New StringFormat
-        price_sf.Alignment = StringAlignment.Near
-        price_sf.LineAlignment = StringAlignment.Center
-        price_sf.Trimming = StringTrimming.EllipsisCharacter
+        Using price_sf As New StringFormat
+            price_sf.Alignment = StringAlignment.Near
+            price_sf.LineAlignment = StringAlignment.Center
+            price_sf.Trimming = StringTrimming.EllipsisCharacter
 
-        Dim price_brush As New SolidBrush(_DealPriceColor)
+            Using price_brush As New SolidBrush(_DealPriceColor)
 
-        e.Graphics.DrawString(DealPrice, DealPriceFont, price_brush, deal_price_rect, price_sf)
+                e.Graphics.DrawString(DealPrice, DealPriceFont, price_brush, deal_price_rect, price_sf)
+            End Using
+        End Using
     End Sub
 
     Private Sub PaintGP(ByVal e As PaintEventArgs)
         Dim deal_gp_rect As New Rectangle(New Point(65, 115), New Size(100, 10))
 
-        Dim gp_sf As New StringFormat
-        gp_sf.Alignment = StringAlignment.Near
-        gp_sf.LineAlignment = StringAlignment.Center
-        gp_sf.Trimming = StringTrimming.EllipsisCharacter
+        Using gp_sf As New StringFormat
+            gp_sf.Alignment = StringAlignment.Near
+            gp_sf.LineAlignment = StringAlignment.Center
+            gp_sf.Trimming = StringTrimming.EllipsisCharacter
 
-        Dim gp_brush As New SolidBrush(_DealGPColor)
+            Using gp_brush As New SolidBrush(_DealGPColor)
 
-        e.Graphics.DrawString(DealGP, DealGPFont, gp_brush, deal_gp_rect, gp_sf)
+                e.Graphics.DrawString(DealGP, DealGPFont, gp_brush, deal_gp_rect, gp_sf)
+            End Using
+        End Using
     End Sub
 
     ''' <summary>
@@ -323,6 +331,7 @@ Partial Public Class CustomProcesses : Inherits System.Windows.Forms.Panel
                 End If
 
                 Dim frm As New frmCompanyWorkflowSettings
+                Try
 
                 frm.Left = Control.MousePosition.X
 
@@ -335,13 +344,14 @@ Partial Public Class CustomProcesses : Inherits System.Windows.Forms.Panel
 
                     Dim intPosition As Integer
 
-                    ' After this loop, selControlName is the last control in the parent and
-                    ' intPosition is the control count. For example, with 4 steps the lookup
-                    ' targets the 4th step at Position = 4.
+                    ' After this loop, selControlName is the clicked step and intPosition is its
+                    ' 1-based place in the parent. For example, clicking the 2nd of 4 steps
+                    ' targets the 2nd step at Position = 2.
                     For Each ctrl As Control In CType(sender, CustomProcesses).Parent.Controls
                         selControlName = ctrl
 
                         intPosition = intPosition + 1
+                        If ctrl Is sender Then Exit For
                     Next
 
                     Dim dr As DataRow()
@@ -361,7 +371,9 @@ Partial Public Class CustomProcesses : Inherits System.Windows.Forms.Panel
                     End If
 
                 End If
-                frm.Dispose()
+                Finally
+                    frm.Dispose()
+                End Try
             End If
         Catch ex As Exception
             Throw ex
