@@ -16,8 +16,8 @@ Public Class DataGridComboBoxColumn : Inherits DataGridTextBoxColumn
         AddHandler ColumnComboBox.SelectionChangeCommitted, AddressOf ComboStartEditing
     End Sub
     ''' <summary>
-    ''' KeyColumn names a column in the bound row that receives the combo's SelectedValue when
-    ''' editing ends. An empty name skips that write.
+    ''' KeyColumn names a column in the bound row that receives the ID of the combo's selected item
+    ''' when editing ends. An empty name skips that write.
     ''' </summary>
     Public Sub New(ByVal KeyColumn As String)
         
@@ -56,8 +56,8 @@ Public Class DataGridComboBoxColumn : Inherits DataGridTextBoxColumn
 
         TextBox.Visible = False
 
-        ' When the column is read-only, the text box is hidden and the combo is not shown either.
-        If Not MyBase.ReadOnly Then
+        ' When the column or cell is read-only, the text box is hidden and the combo is not shown either.
+        If Not readOnly1 AndAlso Not MyBase.ReadOnly Then
             ColumnComboBox.Visible = True
 
             ColumnComboBox.BringToFront()
@@ -74,6 +74,9 @@ Public Class DataGridComboBoxColumn : Inherits DataGridTextBoxColumn
         If _isEditing Then
             _isEditing = False
             SetColumnValueAtRow(dataSource, rowNum, ColumnComboBox.Text)
+            If _KeyColumn <> "" Then
+                dataSource.List(rowNum).Row(_KeyColumn) = CType(ColumnComboBox.SelectedItem, cListItems).ID
+            End If
         End If
         Return True
     End Function
@@ -93,7 +96,7 @@ Public Class DataGridComboBoxColumn : Inherits DataGridTextBoxColumn
             SetColumnValueAtRow(_source, _rowNum, ColumnComboBox.Text)
             If _KeyColumn <> "" Then
 
-                _source.List(_rowNum).Row(_KeyColumn) = ColumnComboBox.SelectedValue
+                _source.List(_rowNum).Row(_KeyColumn) = CType(ColumnComboBox.SelectedItem, cListItems).ID
             End If
             _isEditing = False
             Invalidate()
@@ -118,8 +121,10 @@ Public Class DataGridComboBoxColumn : Inherits DataGridTextBoxColumn
 
                 ColumnComboBox.Items.Add(item)
             Next
-            ' An empty result table makes this throw, because index 0 does not exist.
-            ColumnComboBox.SelectedIndex = 0
+            ' An empty result table leaves nothing selected, because index 0 does not exist.
+            If ColumnComboBox.Items.Count > 0 Then
+                ColumnComboBox.SelectedIndex = 0
+            End If
         Catch ex As Exception
             Throw ex
         End Try
