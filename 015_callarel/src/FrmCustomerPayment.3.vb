@@ -272,6 +272,7 @@ Partial Public Class frmCustomerPayment
             If Not mdtPaymentVoucher Is Nothing AndAlso mdtPaymentVoucher.Rows.Count > 0 Then mdtPaymentVoucher.Clear()
             Me.Cursor = cSession.NormalMousePointer
         Catch ex As Exception
+            Me.Cursor = cSession.NormalMousePointer
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
