@@ -88,7 +88,7 @@ Partial Public Class frmGRN
                 If Not (row("OrderStatus") Is DBNull.Value) Then
                     lblOrderStatus.Text = row("OrderStatus")
                 End If
-                txtCourier.Text = row("CourierName")
+                If Not (row("CourierName") Is DBNull.Value) Then txtCourier.Text = row("CourierName")
                 If Not (row("CourierTrackingNos") Is DBNull.Value) Then
                     lblCourierTrackingNos.Text = row("CourierTrackingNos")
                 End If
@@ -356,8 +356,9 @@ Partial Public Class frmGRN
                             If cSession.dsCache.Tables("tblInventory") IsNot Nothing Then
                                 ' The table is cleared before the merge so that rows for stock no
                                 ' longer returned do not linger in the cache.
+                                Dim dsInventory = oWS.InventoryList(cSession.LogedInSiteID, 0, cSession.DealerCode)
                                 cSession.dsCache.Tables("tblInventory").Clear()
-                                cSession.dsCache.Merge(oWS.InventoryList(cSession.LogedInSiteID, 0, cSession.DealerCode))
+                                cSession.dsCache.Merge(dsInventory)
                             End If
                         End If
                     End If
