@@ -221,12 +221,12 @@ Partial Public Class frmMain
             ' exception goes to the message box and no control changes.
             Dim rowCompany As DataRow = cSession.CompanyData.Tables(0).Rows(0)
             Dim CanShowGPTargets As Boolean = True
-            If rowCompany("bShowTargetsAsPercentageOnly") Is Nothing Then
+            If rowCompany("bShowTargetsAsPercentageOnly") Is Nothing OrElse IsDBNull(rowCompany("bShowTargetsAsPercentageOnly")) Then
                 cSession.CompanyData = Common.oWS.CompanyList(cSession.DealerCode)
+                rowCompany = cSession.CompanyData.Tables(0).Rows(0)
             End If
-            ' CType fails on a DBNull flag. The error then ends in the message box, and every
-            ' label keeps the visibility it had before this call.
-            If CType(rowCompany("bShowTargetsAsPercentageOnly"), Boolean) = True Then CanShowGPTargets = False
+            ' A flag that is still DBNull after the reload leaves the figures shown.
+            If IsDBNull(rowCompany("bShowTargetsAsPercentageOnly")) = False AndAlso CType(rowCompany("bShowTargetsAsPercentageOnly"), Boolean) = True Then CanShowGPTargets = False
 
             ' The same visibility applies at every level, so a company sees either all
             ' gross-profit target figures or none of them.
