@@ -62,6 +62,8 @@ Public Class cImageScanner
                 If bFirstIteration Then
                     'Dispose the original image file
                     DisposeAcquiredImage()
+                    mIMG_Original = Nothing
+                    mIMG_Compressed = Nothing
                     Dim t As Type = GetType(WIALib.ItemClass)
                     ' The enumerator yields untyped COM objects, and wrapping each as ItemClass is
                     ' needed to call Transfer.
@@ -131,7 +133,7 @@ Public Class cImageScanner
     ''' Errors are swallowed without any message.
     ''' </summary>
     Public Sub ImageSave()
-        Dim oBitmap As Bitmap
+        Dim oBitmap As Bitmap = Nothing
 
         Try
             'If image is nothing then exit the sub
@@ -162,6 +164,7 @@ Public Class cImageScanner
                     ' entry becomes the next default.
                     Do Until nQValue >= 0 And nQValue <= 100
                         sQValue = InputBox("Enter jpg quality (0-100)", "JPG Quality", sQValue)
+                        If sQValue = "" Then Exit Sub
                         Try : nQValue = Integer.Parse(sQValue) : Catch : nQValue = -1 : End Try
                     Loop
 
@@ -179,6 +182,8 @@ Public Class cImageScanner
             End Select
         Catch ex As Exception
 
+        Finally
+            If Not Information.IsNothing(oBitmap) Then oBitmap.Dispose()
         End Try
 
     End Sub
@@ -187,7 +192,7 @@ Public Class cImageScanner
     ''' prompting.
     ''' </summary>
     Public Shared Sub ImageSave(ByVal imgExternalImage As Image)
-        Dim oBitmap As Bitmap
+        Dim oBitmap As Bitmap = Nothing
 
         Try
             'If image is nothing then exit the sub
@@ -220,9 +225,10 @@ Public Class cImageScanner
                 Case Else
                     MsgBox("Unrecognized selection!", MsgBoxStyle.Exclamation)
             End Select
-            imgExternalImage.Save(sfdImages.FileName)
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        Finally
+            If Not Information.IsNothing(oBitmap) Then oBitmap.Dispose()
         End Try
 
     End Sub
