@@ -23,7 +23,7 @@ Public Class cNotify
                     ntiIcon.Icon = icon1
                 Case Else
             End Select
-            ntiIcon.Text = strDisplayBaloon
+            ntiIcon.Text = Microsoft.VisualBasic.Left(strDisplayBaloon, 63)
             ntiIcon.Visible = True
         Catch ex As Exception
             Throw
