@@ -258,6 +258,9 @@ Public Class ctrlQueryBuilder
                 strValue = CStr(drSource("FilterValue"))
             End If
 
+            For i As Integer = pnlCtrl.Controls.Count - 1 To 0 Step -1
+                pnlCtrl.Controls(i).Dispose()
+            Next
             pnlCtrl.Controls.Clear()
 
             Select Case nFieldDataType
@@ -672,6 +675,9 @@ Public Class ctrlQueryBuilder
                     strValue = "'" & Replace(strValue, "'", "''") & "'"
 
                 Case mCommon.dateField
+                    If dtpValue IsNot Nothing AndAlso GetFieldRow()("LookUpQuery").ToString.Trim() = "" AndAlso CInt(GetFieldRow()("bDateRange")) = 0 Then
+                        strValue = dtpValue.Value.Date.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture)
+                    End If
                     strValue = "'" & Replace(strValue, "'", "''") & "'"
 
                 Case mCommon.decimalNumber
