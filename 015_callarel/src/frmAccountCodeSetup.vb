@@ -12,14 +12,14 @@ Public Class frmAccountCodeSetup
     End Sub
     Private Sub loadList()
         Try
-            ' Any failure is swallowed and leaves the category list empty.
+            ' Any failure is reported and leaves the category list empty.
             Dim myds As DataSet = Calritro.View.Common.Common.oWS.AccountTypeSelect(Calritro.View.Common.cSession.DealerCode)
             cboAccCat.DataSource = myds.Tables(0)
             cboAccCat.DisplayMember = "Name"
             cboAccCat.ValueMember = "AccountTypeID"
 
         Catch ex As Exception
-
+            mCommon.MsgBox("Unable to load account types. " & ex.Message, MsgBoxStyle.Exclamation, "calritro connect")
         End Try
     End Sub
     Private Sub loadGrid()
@@ -31,7 +31,7 @@ Public Class frmAccountCodeSetup
             Dim myds As DataSet = Calritro.View.Common.Common.oWS.AccountCodeSelect("", "", Calritro.View.Common.cSession.DealerCode)
             dgvAccCodes.DataSource = myds.Tables(0)
         Catch ex As Exception
-
+            mCommon.MsgBox("Unable to load account codes. " & ex.Message, MsgBoxStyle.Exclamation, "calritro connect")
         End Try
 
     End Sub
@@ -75,6 +75,7 @@ Public Class frmAccountCodeSetup
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         ' Nothing changed since the last load, so no rows are checked and the service is not
         ' called.
+        If dgvAccCodes.DataSource Is Nothing Then Exit Sub
         If CType(dgvAccCodes.DataSource, DataTable).GetChanges Is Nothing Then Exit Sub
 
         For Each gridrow As DataGridViewRow In dgvAccCodes.Rows
