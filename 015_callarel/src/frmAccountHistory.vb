@@ -66,7 +66,7 @@ Public Class frmAccountHistory
 
     Private Sub BindTransactionHeader(ByVal dr As DataRow)
         lblTransactionType.Text = CStr(dr("PaymentType"))
-        lblTransactionref.Text = CStr(dr("Reference"))
+        lblTransactionref.Text = dr("Reference").ToString
 
         If (dr("Reference") & "") = "" Then
             lblTransationLable.Visible = False
