@@ -115,7 +115,7 @@ Public Class frmAccountIntegrationInvalidTransactions
             dvBulkInvalidTransactions = dsBulkInvalidTransactions.Tables(0).DefaultView
             dgvInvalidTransaction.DataSource = dvBulkInvalidTransactions
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
