@@ -98,7 +98,7 @@ Public Class frmActivityType
                 MessageBox.Show(ErrorMessage, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
-            Throw ex
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -168,6 +168,8 @@ Public Class frmActivityType
             rs = MessageBox.Show("Are you sure want to delete this record ?", "salestar connect", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
             If rs = Windows.Forms.DialogResult.No Then
                 e.Cancel = True
+            Else
+                errothrown = False
             End If
         End If
     End Sub
