@@ -288,6 +288,7 @@ Partial Public Class frmAddDealTrackableItem
             frm.CalritroOwner = Me
             frm.StartPosition = FormStartPosition.CenterParent
             ShowTrackableItemScreen = frm.ShowDialog()
+            frm.Dispose()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
@@ -707,7 +708,7 @@ Partial Public Class frmAddDealTrackableItem
             ElseIf iSupplierID <> 0 Then
                 Return 0
             ElseIf iSupplierID = 0 Then
-                Dim dialog As New frmSaleHandsetTariffServiceProviders(dtCommissionPaymentBySupplier)
+                Using dialog As New frmSaleHandsetTariffServiceProviders(dtCommissionPaymentBySupplier)
                 dialog.CalritroOwner = Me
                 dialog.StartPosition = FormStartPosition.CenterParent
                 If dialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -717,6 +718,7 @@ Partial Public Class frmAddDealTrackableItem
                 Else
                     Return 0
                 End If
+                End Using
             End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
@@ -863,6 +865,7 @@ Partial Public Class frmAddDealTrackableItem
                 ofrmSaleConnectionSims.StartPosition = FormStartPosition.CenterScreen
                 If ofrmSaleConnectionSims.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     If txtSIMTrackableItemID.Text.Length = 0 Then
+                        ofrmSaleConnectionSims.Dispose()
                         Exit Sub
                     End If
                     If TypeOf CalritroOwner Is frmSaleTariffHandsetMatrix Then
@@ -1008,10 +1011,21 @@ Partial Public Class frmAddDealTrackableItem
     Private Sub dgvNonConnectable_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvNonConnectable.CellEnter
         Try
             Dim iTrackableColumnIndex As Integer = dgvNonConnectable.Columns.IndexOf(dgvNonConnectable.Columns("TrackableNo"))
-            ' The current cell is forced to TrackableNo and F2 is sent so the cell enters edit
-            ' mode straight away. Any error is ignored.
-            dgvNonConnectable.CurrentCell = dgvNonConnectable.Rows(e.RowIndex).Cells(iTrackableColumnIndex)
-            SendKeys.Send("{F2}")
+            ' The current cell is moved to TrackableNo once this entry completes, and F2 is sent
+            ' there so the cell enters edit mode straight away. Any error is ignored.
+            If e.ColumnIndex = iTrackableColumnIndex Then
+                SendKeys.Send("{F2}")
+            Else
+                Me.BeginInvoke(New CellFocusDelegate(AddressOf SetTrackableCell), e.RowIndex, iTrackableColumnIndex)
+            End If
+        Catch ex As Exception
+            Exit Sub
+        End Try
+    End Sub
+    Private Delegate Sub CellFocusDelegate(ByVal iRowIndex As Integer, ByVal iColumnIndex As Integer)
+    Private Sub SetTrackableCell(ByVal iRowIndex As Integer, ByVal iColumnIndex As Integer)
+        Try
+            dgvNonConnectable.CurrentCell = dgvNonConnectable.Rows(iRowIndex).Cells(iColumnIndex)
         Catch ex As Exception
             Exit Sub
         End Try
@@ -1040,6 +1054,9 @@ Partial Public Class frmAddDealTrackableItem
                         If udtProdcut.pTrackableItemID = 0 Then
                             e.ProposedValue = DBNull.Value
                         Else
+                            If Not IsDBNull(drDealItem("TrackableItem")) AndAlso CInt(drDealItem("TrackableItem")) <> udtProdcut.pTrackableItemID Then
+                                UpdateInventory(0, CInt(drDealItem("TrackableItem")), ItemStatusID:=1)
+                            End If
                             drDealItem("TrackableItem") = udtProdcut.pTrackableItemID
                             UpdateInventory(CInt(drDealItem("ProductID")), udtProdcut.pTrackableItemID, 3)
                         End If
