@@ -51,6 +51,7 @@ Partial Public Class frmAddRemoveConnectionComponent
             If dsCurrentSale.GetChanges Is Nothing = False Then
                 bHasChanges = True
                 UpdateInvoice()
+                If dsInvoiceChanges Is Nothing Then Exit Sub
                 Dim bIsImplementEpin As Boolean = False
                 If (cSession.SystemSettings.Tables("tblSystemSetting") IsNot Nothing) Then
                     If (cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=118").Length > 0) Then
@@ -112,8 +113,8 @@ Partial Public Class frmAddRemoveConnectionComponent
                         ' Reset drops the table's columns as well as its rows, so the merged list
                         ' brings its own schema.
                         cSession.dsCache.Tables("tblTrackableItem").Reset()
+                        cSession.dsCache.Tables("tblTrackableItem").Clear()
                     End If
-                    cSession.dsCache.Tables("tblTrackableItem").Clear()
                     cSession.dsCache.Merge(Common.oWS.TrackableItemList(cSession.LogedInSiteID, 0, 0, 1, cSession.DealerCode).Tables("tblTrackableItem"))
                     cSession.dsCache.Tables("tblInventory").Clear()
                     cSession.dsCache.Merge(Common.oWS.InventoryList(cSession.LogedInSiteID, 0, cSession.DealerCode))
@@ -212,6 +213,7 @@ Partial Public Class frmAddRemoveConnectionComponent
             dsInvoiceChanges.Merge(dsCurrentSale.Tables("tblPayment"))
             dsInvoiceChanges.Merge(dsCurrentSale.Tables("tblPaymentCard"))
         Catch ex As Exception
+            dsInvoiceChanges = Nothing
             mCommon.MsgBox(ex.Message)
         End Try
     End Sub
