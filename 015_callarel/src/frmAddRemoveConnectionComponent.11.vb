@@ -199,7 +199,7 @@ Partial Public Class frmAddRemoveConnectionComponent
 
     Private Sub ListServiceItem(ByVal ConnectionDefinitionID As Integer)
         Try
-            Dim sCriteria As String
+            Dim sCriteria As String = ""
             Dim decTotalTariff As Decimal
             Dim drwTariff() As DataRow
             Dim DrwProduct As DataRow
@@ -216,9 +216,11 @@ Partial Public Class frmAddRemoveConnectionComponent
             If sCriteria.Length > 0 Then
                 ' Cuts the trailing "OR " so the criteria can sit inside the brackets.
                 ' "ProductClassID=3 OR ProductClassID=7 OR " becomes "ProductClassID=3 OR
-                ' ProductClassID=7 ". With no product classes, sCriteria stays Nothing, this line
-                ' throws, the Catch shows the message, and both lists keep their old items.
+                ' ProductClassID=7 ". With no product classes, the criteria match no product and
+                ' both lists end up empty.
                 sCriteria = sCriteria.Remove(sCriteria.Length - 3, 3)
+            Else
+                sCriteria = "1=0"
             End If
 
             ' Lists only products that have bHasSupplier = 1, come from the definition's product
