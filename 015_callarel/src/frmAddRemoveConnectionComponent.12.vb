@@ -112,6 +112,7 @@ Partial Public Class frmAddRemoveConnectionComponent
             ' connection's service provider, with quantity 1.
             If cmdAddtionalCommission.SelectedValue > 0 Then
 
+                udtProduct = New Product()
                 udtProduct.pProductID = cmdAddtionalCommission.SelectedValue
                 udtProduct.pProductTypeID = 16
                 udtProduct.pCommissionProviderID = iServiceProviderID
@@ -179,7 +180,9 @@ Partial Public Class frmAddRemoveConnectionComponent
 
                     dsChanges.Tables("tblConnection").Rows(0)("RenewalDate") = renewalDate
                 End If
+                Dim dsBeforeSave As DataSet = dsReturn
                 SaveConnection(dsChanges)
+                If dsReturn Is dsBeforeSave Then Exit Sub
                 bTariffChanged = False
                 If TypeOf CalritroOwner Is frmConnectionView Then
                     CType(CalritroOwner, frmConnectionView).LoadDetails()
@@ -274,6 +277,7 @@ Partial Public Class frmAddRemoveConnectionComponent
                     frmCashBak.Dispose()
                     Return True
                 End If
+                frmCashBak.Dispose()
             Else
                 Return True
             End If
@@ -349,7 +353,7 @@ Partial Public Class frmAddRemoveConnectionComponent
                     iSupplierID = iServiceProviderID
                 Else
                     If iTrackableItemID = 0 Then
-                        iSupplierID = ShowProductSupplierScreen(iProductID, 0, dCommission)
+                        Return ShowProductSupplierScreen(iProductID, 0, dCommission)
                     Else
                         aryDrTrackableItems = dtTrackableItem.Select("TrackableItemID=" & iTrackableItemID)
                         If aryDrTrackableItems.Length > 0 Then
