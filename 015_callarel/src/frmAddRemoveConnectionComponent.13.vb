@@ -43,7 +43,7 @@ Partial Public Class frmAddRemoveConnectionComponent
                 prod.PaymentTermID = CInt(arr(0)("PaymentTermID"))
                 ' The provider of an existing active component takes precedence over
                 ' iCommissionProviderID.
-                If arrComp.Length > 0 Then
+                If Not arrComp Is Nothing AndAlso arrComp.Length > 0 Then
                     prod.pCommissionProviderID = CInt(arrComp(0)("CommissionProviderID"))
                 Else
                     prod.pCommissionProviderID = iCommissionProviderID
@@ -184,6 +184,10 @@ Partial Public Class frmAddRemoveConnectionComponent
             Return Common.oWS.ListProductCategoryCommissionRule(cSession.DealerCode).Tables(0)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Dim dtEmpty As New DataTable
+            dtEmpty.Columns.Add("ProductCategoryCommissionRuleID", GetType(Integer))
+            dtEmpty.Columns.Add("Name", GetType(String))
+            Return dtEmpty
         End Try
     End Function
 
