@@ -26,7 +26,7 @@ Partial Public Class frmAddRemoveConnectionComponent
                 End If
             End If
             Dim dr As DataRow
-            Dim frm As New frmConnectionDateChange
+            Using frm As New frmConnectionDateChange
             frm.CalritroOwner = Me
             frm.ConnectionID = iConnectionID
             ' Select(...)(0) throws when no row matches ConnectionID; the Catch below shows that
@@ -49,8 +49,8 @@ Partial Public Class frmAddRemoveConnectionComponent
 
             frm.StartPosition = FormStartPosition.CenterParent
             frm.ShowDialog()
-            ' A form shown with ShowDialog is not disposed on close, so it is released here.
-            frm.Dispose()
+            ' A form shown with ShowDialog is not disposed on close, so the Using block releases it.
+            End Using
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
@@ -78,6 +78,7 @@ Partial Public Class frmAddRemoveConnectionComponent
     Public Function SaleReturnNew(ByVal dsExchange As DataSet)
 
         Dim dtConnectionComponentImported As DataTable = IIf(dsExchange.Tables("tblConnectionComponent") Is Nothing, Nothing, dsExchange.Tables("tblConnectionComponent"))
+        If dtConnectionComponentImported Is Nothing Then Exit Function
         ' ImportRow copies the row, so these values must be set before the import for the copy to
         ' carry them.
         For Each ImportedConnectionComponentRow As DataRow In dtConnectionComponentImported.Rows
@@ -119,7 +120,7 @@ Partial Public Class frmAddRemoveConnectionComponent
             If Not mCommon.ValidatePhoneNumber(txtPhoneNumber.Text.Trim, True) Then e.Cancel = True
         End If
 
-        txtPhoneNumber.Focus()
+        If e.Cancel Then txtPhoneNumber.SelectAll()
 
     End Sub
 
