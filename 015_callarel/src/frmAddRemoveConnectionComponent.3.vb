@@ -355,11 +355,11 @@ Partial Public Class frmAddRemoveConnectionComponent
     End Function
 
     Private Function SendForExchange()
+        Dim diaTariffChange As New frmTariffChange
         Try
             'At the moment only one handset or one sim can send for exchange
             'so we only take the index = 0
 
-            Dim diaTariffChange As New frmTariffChange
 
             ' A component missing from the fetched sale order is taken from the local connection
             ' table instead.
@@ -488,10 +488,11 @@ Partial Public Class frmAddRemoveConnectionComponent
 
             End If
 
-            diaTariffChange.Dispose()
 
         Catch ex As Exception
             Throw ex
+        Finally
+            diaTariffChange.Dispose()
         End Try
     End Function
 
