@@ -16,6 +16,7 @@ Partial Public Class frmAddRemoveConnectionComponent
         Try
 
             Dim bTrackable As Boolean
+            Dim iPassedTrackableItemID As Integer = iReturningTrackableItemID
             For iIndex As Integer = 0 To drReturnedItes.Length - 1
                 ' Reading fields of a deleted row throws, so such rows are skipped.
                 If Not drReturnedItes(iIndex).RowState = DataRowState.Deleted Then
@@ -24,6 +25,8 @@ Partial Public Class frmAddRemoveConnectionComponent
                     If Not drReturnedItes(iIndex).Table.Columns("TrackableItemID") Is Nothing Then
                         If Not drReturnedItes(iIndex)("TrackableItemID") Is DBNull.Value Then
                             iReturningTrackableItemID = drReturnedItes(iIndex)("TrackableItemID")
+                        Else
+                            iReturningTrackableItemID = iPassedTrackableItemID
                         End If
                     End If
                     Dim iProductID As Object = drReturnedItes(iIndex)("ProductID")
@@ -84,17 +87,19 @@ Partial Public Class frmAddRemoveConnectionComponent
                                 ' A DataTable can belong to only one DataSet, so a copy is needed
                                 ' before adding it to mdsExistingSaleOder.
                                 Dim dtSaleOrderData As DataTable = dsData.Tables("tblSaleorderItem").Copy
-                                ' The fetched table is attached only when no tblSaleOrderItem
-                                ' exists yet; an existing table is left as is.
+                                ' The fetched table is attached when no tblSaleOrderItem
+                                ' exists yet; otherwise its rows are merged into the existing table.
                                 If mdsExistingSaleOder.Tables("tblSaleOrderItem") Is Nothing Then
                                     mdsExistingSaleOder.Tables.Add(dtSaleOrderData)
+                                Else
+                                    mdsExistingSaleOder.Tables("tblSaleOrderItem").Merge(dtSaleOrderData, True)
                                 End If
                                 ' This second lookup filters on TrackableItemID alone, not on the
                                 ' detail id.
                                 drSaleOrderItem = mdsExistingSaleOder.Tables("tblSaleOrderItem").Select("TrackableItemID = " & CStr(iReturningTrackableItemID))
 
                                 If Not drSaleOrderItem.Length = 0 Then
-                                    drSaleOrderItem(0)("ItemStatusID") = drReturnedItes(iIndex)("ReturnItemStatus")
+                                    drSaleOrderItem(0)("ItemStatusID") = IIf(drReturnedItes(iIndex)("ReturnItemStatus") Is DBNull.Value, 6, drReturnedItes(iIndex)("ReturnItemStatus"))
                                     drSaleOrderItem(0)("LocationID") = drReturnedItes(iIndex)("ReturnLocationID")
                                     drSaleOrderItem(0)("SiteID") = cSession.LogedInSiteID
                                     drSaleOrderItem(0)("UpdatedEmployeeID") = cSession.LogedInEmployeeID
@@ -137,30 +142,35 @@ Partial Public Class frmAddRemoveConnectionComponent
                             If bTrackable Then
                                 drExistingReturnOreder(0)("Quantity") = drExistingReturnOreder(0)("Quantity") + 1
                             Else
-                                drExistingReturnOreder(0)("Quantity") = drExistingReturnOreder(0)("Quantity") + drReturnedItes(0)("Quantity")
+                                drExistingReturnOreder(0)("Quantity") = drExistingReturnOreder(0)("Quantity") + drReturnedItes(iIndex)("Quantity")
                             End If
                             drReturnedItes(iIndex)("isTrackable") = bTrackable
                             If bTrackable Then
                                 Dim iOriginalSaleOderDetailID As Integer = mdsExistingSaleOder.Tables("tblSaleOrderDetail").Select("ProductID =" & iProductID & " AND SaleOrderDetailID = " & drOrginal("SaleOrderDetailID"))(0)("SaleOrderDetailID")
-                                Dim drOrginalTrackable As DataRow
+                                Dim drOrginalTrackable As DataRow = Nothing
 
 
                                 ' -1 means no tracked item id is known; the first item line of the
                                 ' original detail is then used.
                                 If Not iReturningTrackableItemID = -1 Then
-                                    drOrginalTrackable = mdsExistingSaleOder.Tables("tblSaleOrderItem").Select("SaleOrderDetailID = " & iOriginalSaleOderDetailID & " AND TrackableItemID = " & iReturningTrackableItemID)(0)
+                                    Dim drMatchingItems() As DataRow = mdsExistingSaleOder.Tables("tblSaleOrderItem").Select("SaleOrderDetailID = " & iOriginalSaleOderDetailID & " AND TrackableItemID = " & iReturningTrackableItemID)
+                                    If Not drMatchingItems.Length = 0 Then
+                                        drOrginalTrackable = drMatchingItems(0)
+                                    End If
                                 Else
 
                                     drOrginalTrackable = mdsExistingSaleOder.Tables("tblSaleOrderItem").Select("SaleOrderDetailID = " & iOriginalSaleOderDetailID)(0)
                                 End If
 
                                 'Handset will come as a trackable qty o 1, simcard will  come as qty 1, now qty will be summ up and entered to the data table.
-                                drOrginalTrackable("ItemStatusID") = drReturnedItes(iIndex)("ReturnItemStatus")
-                                drOrginalTrackable("LocationID") = drReturnedItes(iIndex)("ReturnLocationID")
-                                drOrginalTrackable("SiteID") = cSession.LogedInSiteID
-                                drOrginalTrackable("UpdatedEmployeeID") = cSession.LogedInEmployeeID
-                                drOrginalTrackable("RANumber") = drReturnedItes(iIndex)("RANumber")
-                                mdsSaleReturn.Tables("tblSaleOrderItem").ImportRow(drOrginalTrackable)
+                                If Not drOrginalTrackable Is Nothing Then
+                                    drOrginalTrackable("ItemStatusID") = drReturnedItes(iIndex)("ReturnItemStatus")
+                                    drOrginalTrackable("LocationID") = drReturnedItes(iIndex)("ReturnLocationID")
+                                    drOrginalTrackable("SiteID") = cSession.LogedInSiteID
+                                    drOrginalTrackable("UpdatedEmployeeID") = cSession.LogedInEmployeeID
+                                    drOrginalTrackable("RANumber") = drReturnedItes(iIndex)("RANumber")
+                                    mdsSaleReturn.Tables("tblSaleOrderItem").ImportRow(drOrginalTrackable)
+                                End If
                             End If
 
                         End If
@@ -229,11 +239,11 @@ Partial Public Class frmAddRemoveConnectionComponent
 
                 End With
                 mdsExchangeItem.Tables("tblConnectionComponent").Rows.Add(dr)
-            End If
 
-            txtTariff.Text = dtProduct.Select("ProductID = " & iSelectedProductIDs(0))(0)("Name")
-            ' Tag holds the product id, while Text shows only its name.
-            txtTariff.Tag = iSelectedProductIDs(0)
+                txtTariff.Text = dtProduct.Select("ProductID = " & iSelectedProductIDs(0))(0)("Name")
+                ' Tag holds the product id, while Text shows only its name.
+                txtTariff.Tag = iSelectedProductIDs(0)
+            End If
         Catch ex As Exception
             Throw (ex)
         End Try
@@ -292,7 +302,7 @@ Partial Public Class frmAddRemoveConnectionComponent
                             Return iServiceProviderID
                         ElseIf Not drConnecitonDefinitionComponentforProductType(0)("SupplierID") Is DBNull.Value Then
                             Return drConnecitonDefinitionComponentforProductType(0)("SupplierID")
-                        ElseIf mbTariff Then
+                        ElseIf mbTariff AndAlso Not dtTrackableItem.Rows.Find(iTrackableItemID) Is Nothing Then
                             Dim iSuppplierID As Integer = dtTrackableItem.Rows.Find(iTrackableItemID)("SupplierID")
                             Return iSuppplierID
                         Else
@@ -383,12 +393,12 @@ Partial Public Class frmAddRemoveConnectionComponent
                             ' 0 means GetReleventTariffID found no active tariff on the
                             ' connection.
                             If iTariffID = 0 Then
-                                Exit Function
+                                Continue For
                             ElseIf Not drTariffCoponent.Length = 0 Then
                                 ' If the connection's tariff component is inactive, nothing is
                                 ' returned automatically.
                                 If Not drTariffCoponent(0)("bActive") Then
-                                    Exit Function
+                                    Continue For
                                 End If
                             End If
                             'Auto add the tariff to returenOrder/Partial order
