@@ -395,9 +395,9 @@ Partial Public Class frmAddRemoveConnectionComponent
             End If
 
             dtConnection = dsCurrentSale.Tables("tblConnection")
-            ' Only set on the first call, so later calls keep the component table of the first
-            ' sale loaded while every other table follows the new data set.
-            If dtConnectionComponent Is Nothing Then
+            ' Set whenever it does not already point at the current data set, so the component
+            ' table follows the new data set like every other table.
+            If dtConnectionComponent Is Nothing OrElse dtConnectionComponent IsNot dsCurrentSale.Tables("tblConnectionComponent") Then
                 dtConnectionComponent = dsCurrentSale.Tables("tblConnectionComponent")
             End If
 
