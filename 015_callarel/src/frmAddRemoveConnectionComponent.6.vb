@@ -16,13 +16,13 @@ Partial Public Class frmAddRemoveConnectionComponent
     Public Function SaleReturn(ByVal dsReturn As DataSet, ByVal dsConnection As DataSet, Optional ByVal dsExchange As DataSet = Nothing, Optional ByVal dtExchnageTrackableNumberItem As DataTable = Nothing)
         Dim dtReturn As DataTable = dsReturn.Tables("tblSaleOrderDetail")
         Dim dtExchangeConnectionComponent As DataTable
-        Dim dtExchangeDetail As DataTable = IIf(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblSaleOrderDetail"))
-        Dim dtExchangeItem As DataTable = IIf(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblSaleOrderItem"))
+        Dim dtExchangeDetail As DataTable = If(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblSaleOrderDetail"))
+        Dim dtExchangeItem As DataTable = If(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblSaleOrderItem"))
         Dim dtReturnItem As DataTable = dsReturn.Tables("tblSaleOrderItem")
         Dim dtReturnConnectionComponent As DataTable = dsReturn.Tables("tblConnectionComponent")
 
 
-        dtExchangeConnectionComponent = IIf(dsExchange.Tables("tblConnectionComponent") Is Nothing, Nothing, dsExchange.Tables("tblConnectionComponent"))
+        dtExchangeConnectionComponent = If(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblConnectionComponent"))
 
         ' Merge rather than assignment keeps rows already in dtConnectionComponent. The replaced
         ' components must be in this table for the deactivation loop below to find them by
@@ -52,6 +52,7 @@ Partial Public Class frmAddRemoveConnectionComponent
         End If
 
         'the decision logic for at least copying the item lines the way we need , for either no pfc, or connection components that we brought forward
+        If Not dtExchangeConnectionComponent Is Nothing Then
         For Each drConnectionComponent As DataRow In dtExchangeConnectionComponent.Rows
 
             ' Brought-forward components start on the chosen effective date as single, active,
@@ -63,6 +64,7 @@ Partial Public Class frmAddRemoveConnectionComponent
 
             dtConnectionComponent.ImportRow(drConnectionComponent)
         Next
+        End If
 
         ' Each item row is copied column by column by name, so every column of dtSaleOrderItem
         ' must also exist in the return item table. The copies still carry the original
@@ -164,6 +166,7 @@ Partial Public Class frmAddRemoveConnectionComponent
             ' the logged-in employee and flagged as manually removed. It is then returned at the
             ' original line's discount, fee, price and tax.
             For Each drExchangeConnectionComponents As DataRow In dtExchangeConnectionComponent.Rows
+                If IsDBNull(drExchangeConnectionComponents("ExistingComponentID")) Then Continue For
                 For Each drConnectionComponent As DataRow In dtConnectionComponent.Select("ConnectionComponentID=" & drExchangeConnectionComponents("ExistingComponentID"))
                     drConnectionComponent("bActive") = False
 
@@ -173,7 +176,7 @@ Partial Public Class frmAddRemoveConnectionComponent
 
                     If IsDBNull(drConnectionComponent("TrackableItemID")) Then
                         For Each drReturnNonConnectable As DataRow In dtReturn.Select("SaleOrderDetailID=" & drConnectionComponent("SaleOrderDetailID"))
-                            AddItem(New Integer() {drConnectionComponent("ProductID")}, True, 0, drConnectionComponent("Quantity"), True, drReturnNonConnectable("DiscountAmount"), drReturnNonConnectable("RestockingFee"), drReturnNonConnectable("SellingPrice"), drReturnNonConnectable("TotalTax"), drConnectionComponent("ConnectionComponentID"), drReturnNonConnectable("ReturnReasonID"), drReturnNonConnectable("ReturnComment"), False, 0, False, False, 0, 0)
+                            AddItem(New Integer() {drConnectionComponent("ProductID")}, True, 0, drConnectionComponent("Quantity"), True, drReturnNonConnectable("DiscountAmount"), drReturnNonConnectable("RestockingFee"), drReturnNonConnectable("SellingPrice"), drReturnNonConnectable("TotalTax"), drConnectionComponent("ConnectionComponentID"), drReturnNonConnectable("ReturnReasonID"), drReturnNonConnectable("ReturnComment"), False, drReturnNonConnectable("CostPrice"), False, False, drReturnNonConnectable("DealerPrice"), 0)
 
                         Next
                     Else
@@ -186,7 +189,7 @@ Partial Public Class frmAddRemoveConnectionComponent
                     ' The new connectable line for this product is linked to the original detail
                     ' line of the removed component, unless it is already linked.
                     Dim drReturnExchangeConnectable As DataRow() = dtSaleOrderDetail.Select("ProductID=" & drConnectionComponent("ProductID") & " and bIsConnectable=True")
-                    If IsDBNull(drReturnExchangeConnectable(0)("ExistingSaleOrderDetailID")) Then
+                    If drReturnExchangeConnectable.Length > 0 AndAlso IsDBNull(drReturnExchangeConnectable(0)("ExistingSaleOrderDetailID")) Then
                         If drReturnExchangeConnectable.Length > 0 Then
                             drReturnExchangeConnectable(0)("ExistingSaleOrderDetailID") = drConnectionComponent("SaleOrderDetailID")
                         End If
@@ -207,7 +210,7 @@ Partial Public Class frmAddRemoveConnectionComponent
                             ' The second argument is False for these exchange lines, whereas the
                             ' returned lines above pass True along with their return reason and
                             ' prices. A null ExistingSaleOrderDetailID is passed as 0.
-                            AddItem(New Integer() {drReturnExchangeNonConnectable("ProductID")}, False, 0, 1, False, 0, 0, 0, 0, 0, Nothing, Nothing, False, 0, False, False, IIf(IsDBNull(drReturnExchangeNonConnectable("ExistingSaleOrderDetailID")), 0, drReturnExchangeNonConnectable("ExistingSaleOrderDetailID")), 0)
+                            AddItem(New Integer() {drReturnExchangeNonConnectable("ProductID")}, False, 0, 1, False, 0, 0, 0, 0, 0, Nothing, Nothing, False, 0, False, False, 0, IIf(IsDBNull(drReturnExchangeNonConnectable("ExistingSaleOrderDetailID")), 0, drReturnExchangeNonConnectable("ExistingSaleOrderDetailID")))
                         Else
                             ' A trackable exchange line adds one unit for each of its exchange
                             ' item rows, registering the trackable item first.
