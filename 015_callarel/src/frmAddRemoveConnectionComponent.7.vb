@@ -43,7 +43,14 @@ Partial Public Class frmAddRemoveConnectionComponent
                         drs = Me.dtConnectionComponent.Select("ProductID=" & dr("ProductID"), Nothing, DataViewRowState.Added)
 
                         For Each dr1 As DataRow In drs
-                            GetProductPriceCommissionCashBack(CInt(dr("ProductID")), CInt(dr1("CommissionProviderID")), dPrice, dCommission, dCashBack, dCost)
+                            If Not GetProductPriceCommissionCashBack(CInt(dr("ProductID")), CInt(dr1("CommissionProviderID")), dPrice, dCommission, dCashBack, dCost) Then
+                                ' With no price row the product is priced at zero, not at the figures of the
+                                ' product priced before it.
+                                dPrice = 0
+                                dCommission = 0
+                                dCashBack = 0
+                                dCost = 0
+                            End If
                             dr1("Price") = dPrice
                             dr1("Commission") = dCommission
                             dr1("CashBack") = dCashBack
@@ -164,13 +171,14 @@ Partial Public Class frmAddRemoveConnectionComponent
                 For Each dr1 As DataRow In drs2
                     dr1("Price") = dPrice
                     dr1("Commission") = dCommission
+                    dr1("CashBack") = dCashBack
                     dr1("Cost") = dCost
 
                     ' The order detail keeps the handset's previous selling price, tax and total
                     ' from the most recent existing handset line (highest SaleOrderDetailID). This
-                    ' throws if the existing order has no line for this handset. Price on the
-                    ' component is set before dPrice is replaced here.
-                    dPrice = Me.mdsExistingSaleOder.Tables("tblSaleorderdetail").Select("ProductID=" & ProductID, "SaleOrderDetailID Desc")(0)("SellingPrice")
+                    ' throws if the existing order has no line for this handset. The component's
+                    ' price stays the handset-tariff list price.
+                    Dim dSellingPrice As Decimal = Me.mdsExistingSaleOder.Tables("tblSaleorderdetail").Select("ProductID=" & ProductID, "SaleOrderDetailID Desc")(0)("SellingPrice")
                     nTax = Me.mdsExistingSaleOder.Tables("tblSaleorderdetail").Select("ProductID=" & ProductID, "SaleOrderDetailID Desc")(0)("TotalTax")
                     nTotal = Me.mdsExistingSaleOder.Tables("tblSaleorderdetail").Select("ProductID=" & ProductID, "SaleOrderDetailID Desc")(0)("Total")
 
@@ -179,7 +187,7 @@ Partial Public Class frmAddRemoveConnectionComponent
                     drs3 = Me.dtSaleOrderDetail.Select("SaleOrderDetailID=" & dr1("SaleOrderDetailID"))
 
                     For Each dr2 As DataRow In drs3
-                        dr2("SellingPrice") = dPrice
+                        dr2("SellingPrice") = dSellingPrice
                         dr2("TotalTax") = nTax
                         dr2("Total") = nTotal
                     Next
@@ -209,6 +217,7 @@ Partial Public Class frmAddRemoveConnectionComponent
                 dCommission = IIf(IsDBNull(dr("CountryCommission")), IIf(IsDBNull(dr("CategoryCommission")), 0, dr("CategoryCommission")), dr("CountryCommission"))
                 dCashBack = IIf(IsDBNull(dr("CashBack")), 0, dr("CashBack"))
                 dCost = CDec(dr("CostPrice"))
+                Return True
             End If
 
         Catch ex As Exception
