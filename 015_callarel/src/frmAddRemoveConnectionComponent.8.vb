@@ -85,7 +85,7 @@ Partial Public Class frmAddRemoveConnectionComponent
 
                         If bReturn Then
                             'If get trackable qty for product sure qty one doestn't member another deal
-                            .Item("Quantity") = -IIf(GetTrackableQty(CInt(drProduct("ProductID")), sellingPrice, bReturn) = 0, iReturnQty, GetTrackableQty(CInt(drProduct("ProductID") + iReturnQty), sellingPrice, False))
+                            .Item("Quantity") = -IIf(GetTrackableQty(CInt(drProduct("ProductID")), sellingPrice, bReturn) = 0, iReturnQty, GetTrackableQty(CInt(drProduct("ProductID")), sellingPrice, False) + iReturnQty)
                         Else
                             ' The quantity comes from the trackable quantity for this product and
                             ' price when that is non-zero, and is 1 otherwise. Returns store a
@@ -122,6 +122,7 @@ Partial Public Class frmAddRemoveConnectionComponent
                             .Item("ActualCost") = IIf(IsDBNull(dtTrackableItem.Select("TrackableItemID = " & TrackableItemID)(0).Item("ActualCost")), 0, dtTrackableItem.Select("TrackableItemID = " & TrackableItemID)(0).Item("ActualCost"))
                         End If
 
+                        .Item("TaxRate") = IIf(IsDBNull(drProduct("TaxRate")), 0, drProduct("TaxRate"))
                         If bDepositItem Then
                             ' Deposit tax is the tax share of the gross price, for example 120 /
                             ' 120 * 20 = 20, so net 100 plus tax 20 gives back the gross 120.
@@ -132,17 +133,16 @@ Partial Public Class frmAddRemoveConnectionComponent
                                 ' returns. On a return the tax is the passed tax minus the tax
                                 ' share of the restocking fee. For example, a fee of 12 at rate 20
                                 ' takes 12 * 100 / 120 * 0.2 = 2 off dTax.
-                                .Item("TotalTax") = IIf(bReturn, dTax + dRestockingFee * (100 / (drProduct("TaxRate") + 100)) * (drProduct("TaxRate") / 100) * -1, CalculateTax(sellingPrice, drProduct("TaxRate")))
+                                .Item("TotalTax") = IIf(bReturn, dTax + dRestockingFee * (100 / (.Item("TaxRate") + 100)) * (.Item("TaxRate") / 100) * -1, CalculateTax(sellingPrice, .Item("TaxRate")))
                             ElseIf TaxRuleID = 2 Then
-                                .Item("TotalTax") = IIf(bReturn, dTax + dRestockingFee * (100 / (drProduct("TaxRate") + 100)) * (drProduct("TaxRate") / 100) * -1, GetUnitVAT(sellingPrice, drProduct("TaxRate"), 0D, 0D))
+                                .Item("TotalTax") = IIf(bReturn, dTax + dRestockingFee * (100 / (.Item("TaxRate") + 100)) * (.Item("TaxRate") / 100) * -1, GetUnitVAT(sellingPrice, .Item("TaxRate"), 0D, 0D))
                             End If
                         End If
 
-                        .Item("TaxRate") = IIf(IsDBNull(drProduct("TaxRate")), 0, drProduct("TaxRate"))
                         .Item("DiscountAmount") = IIf(bReturn, dDiscount, 0.0)
                         ' The restocking fee is stored net of tax, for example 12 at rate 20 gives
                         ' 10.
-                        .Item("Restockingfee") = IIf(bReturn, dRestockingFee * 100 / (100 + drProduct("TaxRate")), 0.0)
+                        .Item("Restockingfee") = IIf(bReturn, dRestockingFee * 100 / (100 + .Item("TaxRate")), 0.0)
                         If TaxRuleID = 1 Then
                             .Item("Total") = Decimal.Round(((.Item("SellingPrice") - .Item("RestockingFee") - .Item("DiscountAmount") + .Item("TotalTax")) * .Item("Quantity")), 8)
                         ElseIf TaxRuleID = 2 Then
@@ -227,13 +227,13 @@ Partial Public Class frmAddRemoveConnectionComponent
                         Else
                             drDetail.Item("Quantity") += 1
                         End If
-                        drDetail.Item("Restockingfee") += IIf(bReturn, dRestockingFee * 100 / (100 + drProduct("TaxRate")), 0.0)
+                        drDetail.Item("Restockingfee") += IIf(bReturn, dRestockingFee * 100 / (100 + drDetail.Item("TaxRate")), 0.0)
                         If TaxRuleID = 1 Then
-                            ' The total is recomputed from the stored price, discount and tax at
-                            ' the new quantity.
-                            drDetail.Item("Total") = Decimal.Round(((drDetail.Item("SellingPrice") - drDetail.Item("DiscountAmount") + drDetail.Item("TotalTax")) * drDetail.Item("Quantity")), 8)
+                            ' The total is recomputed from the stored price, restocking fee,
+                            ' discount and tax at the new quantity.
+                            drDetail.Item("Total") = Decimal.Round(((drDetail.Item("SellingPrice") - drDetail.Item("RestockingFee") - drDetail.Item("DiscountAmount") + drDetail.Item("TotalTax")) * drDetail.Item("Quantity")), 8)
                         ElseIf TaxRuleID = 2 Then
-                            drDetail.Item("Total") = ((Math.Round(drDetail.Item("SellingPrice"), 2, MidpointRounding.AwayFromZero) - Math.Round(drDetail.Item("DiscountAmount"), 2, MidpointRounding.AwayFromZero)) + drDetail.Item("TotalTax")) * drDetail.Item("Quantity")
+                            drDetail.Item("Total") = ((Math.Round(drDetail.Item("SellingPrice"), 2, MidpointRounding.AwayFromZero) - Math.Round(drDetail.Item("RestockingFee"), 2, MidpointRounding.AwayFromZero) - Math.Round(drDetail.Item("DiscountAmount"), 2, MidpointRounding.AwayFromZero)) + drDetail.Item("TotalTax")) * drDetail.Item("Quantity")
                         End If
 
                         If bReturn Then
