@@ -72,7 +72,7 @@ Partial Public Class frmAddRemoveConnectionComponent
         If Not bLayaway Then dsSaleChanges.Tables.Remove("tblSaleOrderItem")
 
         If Not (dsSaleChanges.Tables("tblStockDiscrepancy") Is Nothing) Then
-          If dsSaleChanges.Tables("tblStockDiscrepancy").Rows.Count > 0 Then
+          If dsSaleChanges.Tables("tblStockDiscrepancy").Rows.Count > 0 AndAlso dsSaleChanges.Tables.Contains("tblSaleOrderItem") Then
             dsSaleChanges.Tables.Remove("tblSaleOrderItem")
           End If
         End If
