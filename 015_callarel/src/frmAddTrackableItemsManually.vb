@@ -203,7 +203,7 @@ Public Class frmAddTrackableItemsManually
 
             Next
         Catch ex As Exception
-            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+            Throw
         End Try
     End Sub
 
