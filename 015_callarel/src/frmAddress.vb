@@ -471,7 +471,7 @@ Public Class frmAddress
             bIsOK = True
             MissingInfoList = ""
             'Post Code
-            If Not mdtCountry Is Nothing And mdtCountry.Select("CountryID = " & UcAddressPanel1.cboCountry.SelectedValue).Length > 0 Then
+            If Not mdtCountry Is Nothing AndAlso mdtCountry.Select("CountryID = " & UcAddressPanel1.cboCountry.SelectedValue).Length > 0 Then
                 bPostcodeNotMandatory = IIf(IsDBNull(mdtCountry.Select("CountryID = " & UcAddressPanel1.cboCountry.SelectedValue)(0).Item("bPostcodeNotMandatory")), False, mdtCountry.Select("CountryID = " & UcAddressPanel1.cboCountry.SelectedValue)(0).Item("bPostcodeNotMandatory"))
             End If
             If Trim(UcAddressPanel1.txtPostCode.Text) = "" And bPostcodeNotMandatory = False Then
@@ -495,6 +495,7 @@ Public Class frmAddress
             End If
 
         Catch ex As Exception
+            bIsOK = False
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
         Return bIsOK
