@@ -345,6 +345,7 @@ Public Class frmAddressNew
                 Dim dr As DataRow
                 If mdsAddress.Tables("tblAddress").Select("AddressID =" & iAddressID).Length > 0 Then
                     dr = mdsAddress.Tables("tblAddress").Select("AddressID =" & iAddressID)(0)
+                    dr("HouseName") = txtHouseName.Text
                     dr("AddressLine1") = txtAddressLine1.Text
                     dr("AddressLine2") = txtAddressLine2.Text
 
@@ -366,6 +367,7 @@ Public Class frmAddressNew
                     dr = mdsAddress.Tables("tblAddress").NewRow
                     mdsAddress.Tables("tblAddress").Rows.Add(dr)
                     dr("AddressID") = iAddressID
+                    dr("HouseName") = txtHouseName.Text
                     dr("AddressLine1") = txtAddressLine1.Text
                     dr("AddressLine2") = txtAddressLine2.Text
 
@@ -646,7 +648,7 @@ Public Class frmAddressNew
 
                 Dim _address As New frmAddressSearch
                 With _address
-                    .Postcode = txtAddressLine5.Text
+                    .Postcode = txtAddressLine4.Text
                     .PostCodeVisible = False
                     If mbUsePostCodeAutomation Then
                         .PostCodeAccountCode = msPostCodeAccountCode
