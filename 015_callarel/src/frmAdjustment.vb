@@ -205,7 +205,7 @@ Public Class frmAdjustment
             drNewPayment("SiteID") = cSession.LogedInSiteID
             drNewPayment("WorkstationID") = cSession.LogedInWorkstationID
             drNewPayment("ShiftID") = cSession.ShiftID
-            drNewPayment("PaymentDate") = Format(Me.dtpDate.Value, "dd/MMM/yyyy hh:mm:ss")
+            drNewPayment("PaymentDate") = Format(Me.dtpDate.Value, "dd/MMM/yyyy HH:mm:ss")
             drNewPayment("EmployeeID") = cSession.LogedInEmployeeID
             drNewPayment("Comment") = ""
             drNewPayment("CurrencyID") = cSession.CurrencyID
