@@ -50,8 +50,8 @@ Public Class frmAgedDebt
     Private Sub Search()
         Dim dtDate As DateTime = Now()
         Try
-            ' Text is converted implicitly, so non-numeric input throws, the empty catch swallows
-            ' it, and the grid keeps its previous rows.
+            ' Text is converted implicitly, so non-numeric input throws, and the catch clears the
+            ' previous rows and shows the error.
             Dim days As Integer = nddDays.Text
             ' The cutoff counts back from the current date and time, for example 30 days gives now
             ' minus 30 days.
@@ -60,7 +60,9 @@ Public Class frmAgedDebt
             ds = oWS.AgedDebtorGridSelect(0, IIf(txtAgedDebtOver.Text = "", 0, txtAgedDebtOver.Text), dtDate, [cSession].DealerCode)
             Binddataset(ds)
         Catch ex As Exception
-
+            ds = Nothing
+            dgvAgedDebt.DataSource = Nothing
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
 
@@ -191,6 +193,8 @@ Public Class frmAgedDebt
             frmReport.ShowDialog()
             ' ShowDialog does not dispose the form, so it is disposed once the dialog closes.
             frmReport.Dispose()
+            doc.Close()
+            doc.Dispose()
         Catch excep As Exception
             mCommon.MsgBox(excep.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
