@@ -336,9 +336,9 @@ Public Class frmAllocateStock
                         driResult = mdsData.Tables(0).Select("PurchaseOrderDetailID=" & driTemp("PurchaseOrderDetailID"))(0)
                         driResult("AllocatedQty") = driTemp("AllocatedQty")
                         If Not IsDBNull(drSOD("ActualAllocatedQty")) Then
-                            ' When the line has an ActualAllocatedQty, it is added to each matched
-                            ' row's available quantity.
-                            driResult("AvailableQty") += drSOD("ActualAllocatedQty")
+                            ' When the line has an ActualAllocatedQty, each matched row's available
+                            ' quantity gets back the quantity this line holds on that row.
+                            driResult("AvailableQty") += driTemp("AllocatedQty")
                         End If
                         If CInt(driTemp("AllocatedQty")) > 0 Then
                             driResult("bSelect") = True
