@@ -352,17 +352,20 @@ Public Class frmAudio
             sExtention = oImageFile.Extension
 
             strm = oImageFile.OpenRead
-            Dim intLength As Long = strm.Length
-            ' The array is sized to the file length: a 1,048,576-byte file gives indexes 0 to
-            ' 1,048,575, and an empty file gives an empty array. Lengths beyond Integer range make
-            ' CInt throw, which the handler reports.
-            ReDim buffer(CInt(intLength - 1))
-            If intLength > 0 Then
-                strm.Read(buffer, 0, CInt(intLength))
+            Try
+                Dim intLength As Long = strm.Length
+                ' The array is sized to the file length: a 1,048,576-byte file gives indexes 0 to
+                ' 1,048,575, and an empty file gives an empty array. Lengths beyond Integer range make
+                ' CInt throw, which the handler reports.
+                ReDim buffer(CInt(intLength - 1))
+                If intLength > 0 Then
+                    strm.Read(buffer, 0, CInt(intLength))
+                Else
+                    MsgBox("Invalid content in file", MsgBoxStyle.Information, "calritro connect")
+                End If
+            Finally
                 strm.Close()
-            Else
-                MsgBox("Invalid content in file", MsgBoxStyle.Information, "calritro connect")
-            End If
+            End Try
 
             fileData = buffer
             ' The name is the text before the first dot, so "call.final.mp3" becomes "call". The
@@ -439,6 +442,9 @@ Public Class frmAudio
 
                 ' Save
                 If miAudioID <= 0 Then
+
+                    ' Validate Audio Details
+                    If Not Me.ValidateAudioDetails(True) Then Exit Sub
 
                     ' Add Audio
 
@@ -562,7 +568,7 @@ Public Class frmAudio
                             ' e.g. "Call1" and ".wav" give Call1.wav in the user's temp folder.
                             ' FileMode.Create overwrites a file of that name, so two recordings
                             ' with the same name share one temp file.
-                            Dim sFilePath As String = My.Computer.FileSystem.SpecialDirectories.Temp & "\" & Trim(txtAudioName.Text) & Trim(sFileExtention)
+                            Dim sFilePath As String = My.Computer.FileSystem.SpecialDirectories.Temp & "\" & String.Join("_", (Trim(txtAudioName.Text) & Trim(sFileExtention)).Split(Path.GetInvalidFileNameChars()))
                             Dim byAudio As Byte() = CType(drAudio(0)("Media"), Byte())
                             Dim objFileStream As New FileStream(sFilePath, FileMode.Create)
                             objFileStream.Write(byAudio, 0, byAudio.Length)
