@@ -139,18 +139,20 @@ Public Class frmAudioBrowse
             End If
 
             fsFileStream = myFileInfo.OpenRead()
+            Try
+                lFileLength = fsFileStream.Length
+                ' VB array bounds are upper indexes, so a 1000-byte file gives indexes 0 to 999. CInt
+                ' cannot overflow because the size was capped above.
+                ReDim bTempFileData(CInt(lFileLength - 1))
 
-            lFileLength = fsFileStream.Length
-            ' VB array bounds are upper indexes, so a 1000-byte file gives indexes 0 to 999. CInt
-            ' cannot overflow because the size was capped above.
-            ReDim bTempFileData(CInt(lFileLength - 1))
-
-            If lFileLength > 0 Then
-                fsFileStream.Read(bTempFileData, 0, CInt(lFileLength))
+                If lFileLength > 0 Then
+                    fsFileStream.Read(bTempFileData, 0, CInt(lFileLength))
+                Else
+                    MsgBox("Invalid content in file", MsgBoxStyle.Information, "calritro connect")
+                End If
+            Finally
                 fsFileStream.Close()
-            Else
-                MsgBox("Invalid content in file", MsgBoxStyle.Information, "calritro connect")
-            End If
+            End Try
 
             ' The stored clip is replaced only after the read has finished.
             fileData = bTempFileData
