@@ -25,6 +25,7 @@ Public Class frmAudioPlayView
     Private sPreviousAudioFilePath As String
     Private sPreviousFileExtention As String
     Private mdsChanges As DataSet
+    Private moPlayIcon As Bitmap
     Private Sub CreateDataGridStyle()
         Try
             dgvAudio.AutoGenerateColumns = False
@@ -64,11 +65,15 @@ Public Class frmAudioPlayView
     Private Sub SetGridImage()
         Dim oDgr As DataGridViewRow
         Dim ocell As DataGridViewImageCell
+        If moPlayIcon Is Nothing Then
+            Using oRes As Image = My.Resources.WinResourceFile.media_play_green_16X16_
+                moPlayIcon = New Bitmap(oRes)
+            End Using
+        End If
         For Each oDgr In dgvAudio.Rows
             ocell = DirectCast(oDgr.Cells("img"), DataGridViewImageCell)
-            ' Each row gets its own bitmap copy of the play icon.
-            Dim VideoImage As New Bitmap(My.Resources.WinResourceFile.media_play_green_16X16_)
-            ocell.Value = VideoImage
+            ' Every row shows the same shared bitmap copy of the play icon.
+            ocell.Value = moPlayIcon
             ' The tag marks the icon cell's media type.
             ocell.Tag = "wav"
         Next
@@ -97,6 +102,13 @@ Public Class frmAudioPlayView
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
+    End Sub
+
+    Private Sub frmAudioPlayView_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        If moPlayIcon IsNot Nothing Then
+            moPlayIcon.Dispose()
+            moPlayIcon = Nothing
+        End If
     End Sub
 
     Private Sub dgvAudio_CellContentDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvAudio.CellContentDoubleClick
