@@ -217,8 +217,8 @@ Public Class frmAutomatedReconciliation
             ' A name already in the configuration box is applied to the newly loaded file, but
             ' only if it matches a saved configuration name.
             If bFileLoaded Then
-                If mdsLookUp.Tables("tblCommissionStatementConfiguration").Select("ConfigurationName='" & cboConfiguration.Text.Trim & "'").Length > 0 Then
-                    iConfigID = CInt(mdsLookUp.Tables("tblCommissionStatementConfiguration").Select("ConfigurationName='" & cboConfiguration.Text.Trim & "'")(0)("CommissionStatementConfigurationID"))
+                If mdsLookUp.Tables("tblCommissionStatementConfiguration").Select("ServiceProviderID=" & miServiceProviderID & " AND ConfigurationName='" & cboConfiguration.Text.Trim & "'").Length > 0 Then
+                    iConfigID = CInt(mdsLookUp.Tables("tblCommissionStatementConfiguration").Select("ServiceProviderID=" & miServiceProviderID & " AND ConfigurationName='" & cboConfiguration.Text.Trim & "'")(0)("CommissionStatementConfigurationID"))
                     If LoadConfiguration(iConfigID) Then
                         LoadRulesAndElementsToGrid()
                         iLoadedConfigID = cboConfiguration.SelectedValue
@@ -408,9 +408,9 @@ Public Class frmAutomatedReconciliation
 
                 Dim drConfigRow As DataRow
 
-                ' The new map field is stored in the detail row with the same index as the grid
-                ' column. ValidateConfiguration and SetConfigurationDataset read it from there.
-                drConfigRow = mdsConfiguration.Tables("tblCommissionStatementConfigurationDetail").Rows(iColIndex)
+                ' The new map field is stored in the detail row whose FileField is the grid
+                ' column's name. ValidateConfiguration and SetConfigurationDataset read it from there.
+                drConfigRow = mdsConfiguration.Tables("tblCommissionStatementConfigurationDetail").Select("FileField='" & dgvMapData.Columns(iColIndex).Name.Replace("'", "''") & "'")(0)
                 drConfigRow.BeginEdit()
                 drConfigRow("MapFieldID") = dgvMapData.Item(iColIndex, iRowIndex).Value
                 drConfigRow.EndEdit()
@@ -954,7 +954,7 @@ Public Class frmAutomatedReconciliation
             If dst.Tables("tblCommissionStatementConfigurationDetail").Rows.Count > 0 Then
                 If dst.Tables("tblCommissionStatementConfigurationDetail").Rows.Count = mdsConfiguration.Tables("tblCommissionStatementConfigurationDetail").Rows.Count Then
                     For Each drCurrent As DataRow In dst.Tables("tblCommissionStatementConfigurationDetail").Rows
-                        If mdsConfiguration.Tables("tblCommissionStatementConfigurationDetail").Select("FileField='" & drCurrent("FileField") & "'").Length <= 0 Then
+                        If mdsConfiguration.Tables("tblCommissionStatementConfigurationDetail").Select("FileField='" & drCurrent("FileField").ToString.Replace("'", "''") & "'").Length <= 0 Then
                             bConfigDetailExists = False
                         End If
                     Next
@@ -1174,7 +1174,7 @@ Public Class frmAutomatedReconciliation
         Else
             sConnectionString = "provider=Microsoft.Jet.OLEDB.4.0; data source='"
         End If
-        Dim sVersString As String = "8.0"
+        Dim sVersString As String = If(sConnectionString.Contains("ACE"), "12.0 Xml", "8.0")
 
         sSheet = cmbWorksheet.SelectedValue.ToString
         ' Provider names containing "3" use the worksheet value as listed. For other providers a
@@ -1360,7 +1360,7 @@ Public Class frmAutomatedReconciliation
             Else
                 sConnectionString = "provider=Microsoft.Jet.OLEDB.4.0; data source='"
             End If
-            Dim sVersString As String = "8.0"
+            Dim sVersString As String = If(sConnectionString.Contains("ACE"), "12.0 Xml", "8.0")
 
             sBuild = String.Concat(sConnectionString, sPath + " '; Extended Properties=Excel ", sVersString, ";")
 
@@ -1448,6 +1448,7 @@ Public Class frmAutomatedReconciliation
             bFirstRowMarked = False
             bFileLoaded = False
             iLoadedConfigID = -1
+            miConfigurationID = -1
 
             mdsConfiguration = New DataSet
             mdsConfiguration.Merge(Common.oWS.CommissionStatementConfigurationList(-1, cSession.DealerCode))
@@ -1911,7 +1912,7 @@ Public Class frmAutomatedReconciliation
                 Dim sMonthNumber As Integer
 
                 If Int32.TryParse(sDay, sDayNumber) And Int32.TryParse(sMonth, sMonthNumber) Then
-                    sFD = Format(DateSerial(sYear, sDay, sMonth), "dd/MMM/yyyy")
+                    sFD = Format(DateSerial(sYear, sMonth, sDay), "dd/MMM/yyyy")
                 Else
                     sFD = Format(DateTime.Parse(sFileDate), "dd/MMM/yyyy")
                 End If
