@@ -127,7 +127,7 @@ Public Class frmAutomatedReconciliationAddComElement
             Dim drar As DataRow
             If mdsMain.Tables("tblData").Rows.Count > 0 Then
                 For Each dr As DataRow In mdsMain.Tables("tblData").Rows
-                    If Not IsDBNull(dr(cmbRule1Source.Text.Trim())) Or dr(cmbRule1Source.Text.Trim()).ToString() <> "" Then
+                    If Not IsDBNull(dr(cmbRule1Source.Text.Trim())) AndAlso dr(cmbRule1Source.Text.Trim()).ToString() <> "" Then
                         ' Single quotes are doubled so a value like O'Neil gives the filter
                         ' 'O''Neil' instead of breaking the expression.
                         Dim sFilter As String = sTemp & "='" & dr(cmbRule1Source.Text.Trim()).ToString().Replace("'", "''") & "'"
@@ -446,14 +446,20 @@ Public Class frmAutomatedReconciliationAddComElement
                 deletedRows = Me.mdsConfigurationCopy.Tables("tblCommissionStatementConfigurationElement").GetChanges(DataRowState.Deleted).Rows.Count
                 If deletedRows > 0 Then
                     Dim productCommCategoryElementID, commStmtConfigRuleID As Integer
+                    Dim sRuleFilter As String
                     For drIndex As Integer = 0 To deletedRows - 1
                         ' A deleted row throws if its current version is read, so the key values
                         ' come from DataRowVersion.Original.
                         productCommCategoryElementID = Me.mdsConfigurationCopy.Tables("tblCommissionStatementConfigurationElement").GetChanges(DataRowState.Deleted).Rows(drIndex)("ProductCategoryCommissionElementID", DataRowVersion.Original)
-                        commStmtConfigRuleID = Me.mdsConfigurationCopy.Tables("tblCommissionStatementConfigurationElement").GetChanges(DataRowState.Deleted).Rows(drIndex)("CommissionStatementConfigurationRuleID", DataRowVersion.Original)
+                        If IsDBNull(Me.mdsConfigurationCopy.Tables("tblCommissionStatementConfigurationElement").GetChanges(DataRowState.Deleted).Rows(drIndex)("CommissionStatementConfigurationRuleID", DataRowVersion.Original)) Then
+                            sRuleFilter = " IS NULL AND CommissionStatementConfigurationDetailID=" & Me.miConfigDetailID
+                        Else
+                            commStmtConfigRuleID = Me.mdsConfigurationCopy.Tables("tblCommissionStatementConfigurationElement").GetChanges(DataRowState.Deleted).Rows(drIndex)("CommissionStatementConfigurationRuleID", DataRowVersion.Original)
+                            sRuleFilter = "=" & commStmtConfigRuleID
+                        End If
                         ' Only the first owner row with the same element ID and rule ID is
                         ' deleted.
-                        If Me.mdsConfiguration.Tables("tblCommissionStatementConfigurationElement").Select("ProductCategoryCommissionElementID=" & productCommCategoryElementID & " AND CommissionStatementConfigurationRuleID=" & commStmtConfigRuleID).Length > 0 Then Me.mdsConfiguration.Tables("tblCommissionStatementConfigurationElement").Select("ProductCategoryCommissionElementID=" & productCommCategoryElementID & " AND CommissionStatementConfigurationRuleID=" & commStmtConfigRuleID)(0).Delete()
+                        If Me.mdsConfiguration.Tables("tblCommissionStatementConfigurationElement").Select("ProductCategoryCommissionElementID=" & productCommCategoryElementID & " AND CommissionStatementConfigurationRuleID" & sRuleFilter).Length > 0 Then Me.mdsConfiguration.Tables("tblCommissionStatementConfigurationElement").Select("ProductCategoryCommissionElementID=" & productCommCategoryElementID & " AND CommissionStatementConfigurationRuleID" & sRuleFilter)(0).Delete()
                     Next
                 End If
             End If
@@ -504,8 +510,8 @@ Public Class frmAutomatedReconciliationAddComElement
                 Me.txtRule1.Tag = dsTemp.Tables("tblCommissionStatementConfigurationRule").Rows(iRuleCount - 1)("RuleID")
                 ' The source must be selected before the value. Selecting a source rebuilds
                 ' cmbRule1Value's list, so a value chosen first would be lost.
-                Me.cmbRule1Source.SelectedIndex = Me.cmbRule1Source.FindString(drRule("SourceField"))
-                Me.cmbRule1Value.SelectedIndex = Me.cmbRule1Value.FindString(drRule("Value"))
+                Me.cmbRule1Source.SelectedIndex = Me.cmbRule1Source.FindStringExact(drRule("SourceField"))
+                Me.cmbRule1Value.SelectedIndex = Me.cmbRule1Value.FindStringExact(drRule("Value"))
                 Dim dsRuleAndElements As New DataSet
                 dsRuleAndElements.Merge(mdsConfigurationCopy.Tables("tblCommissionStatementConfigurationElement").Select("CommissionStatementConfigurationDetailID=" & Me.miConfigDetailID & " AND CommissionStatementConfigurationRuleID=" & drRule("CommissionStatementConfigurationRuleID")))
 
