@@ -119,9 +119,9 @@ Partial Public Class frmAutomatedReconciliationComStatement
                 'If No IMEI, Phone Number and Agreement No
                 If sIMEI.Trim = "" And sPhoneNumber.Trim = "" And sAgreementNo.Trim = "" Then
                     For i As Integer = 0 To iFileFieldArrayCount - 1
-                        ' The cell is converted implicitly to Decimal. A DBNull or non-numeric
-                        ' value raises, and the import stops in the Catch.
-                        Dim dec As Decimal = dr.Item(oFileFieldArray(i, 1))
+                        ' The cell is converted implicitly to Decimal. An empty cell counts as zero;
+                        ' a non-numeric value raises, and the import stops in the Catch.
+                        Dim dec As Decimal = IIf(IsDBNull(dr.Item(oFileFieldArray(i, 1))) OrElse dr.Item(oFileFieldArray(i, 1)).ToString.Trim = "", 0D, dr.Item(oFileFieldArray(i, 1)))
                         If dec <> 0 Then
                             If dec < 0 Then
                                 ' bIsClawback is set for each amount before the calls that follow,
@@ -169,7 +169,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
                         If Not bRecordFound Then
 
                             For i As Integer = 0 To iFileFieldArrayCount - 1
-                                Dim dec As Decimal = dr.Item(oFileFieldArray(i, 1))
+                                Dim dec As Decimal = IIf(IsDBNull(dr.Item(oFileFieldArray(i, 1))) OrElse dr.Item(oFileFieldArray(i, 1)).ToString.Trim = "", 0D, dr.Item(oFileFieldArray(i, 1)))
                                 If dec <> 0 Then
                                     If dec < 0 Then
                                         bIsClawback = True
@@ -228,7 +228,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
                             ' amounts are paid.
                             LoadConnectionDetail(miCurrentConnectionID)
                             For i As Integer = 0 To iFileFieldArrayCount - 1
-                                Dim dec As Decimal = dr.Item(oFileFieldArray(i, 1))
+                                Dim dec As Decimal = IIf(IsDBNull(dr.Item(oFileFieldArray(i, 1))) OrElse dr.Item(oFileFieldArray(i, 1)).ToString.Trim = "", 0D, dr.Item(oFileFieldArray(i, 1)))
                                 If dec <> 0 Then
                                     If dec < 0 Then
                                         bIsClawback = True
@@ -427,7 +427,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
                         End If
                     Else
                         For i As Integer = 0 To iFileFieldArrayCount - 1
-                            Dim dec As Decimal = dr.Item(oFileFieldArray(i, 1))
+                            Dim dec As Decimal = IIf(IsDBNull(dr.Item(oFileFieldArray(i, 1))) OrElse dr.Item(oFileFieldArray(i, 1)).ToString.Trim = "", 0D, dr.Item(oFileFieldArray(i, 1)))
                             If dec <> 0 Then
                                 If dec < 0 Then
                                     bIsClawback = True
