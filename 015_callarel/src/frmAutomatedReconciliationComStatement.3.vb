@@ -85,6 +85,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
                             If dDifference >= 0 Then
                                 If dDifference < dPositiveDiff Then
                                     dPositiveDiff = dDifference
+                                    iPossibleConnectionElementCount += 1
                                     iResult = drElementPayment("ConnectionComponentCommissionID")
                                     sTableName = mdsConnectionElementPaymentDetail.Tables(iPossibleTable).TableName
 
@@ -94,8 +95,8 @@ Partial Public Class frmAutomatedReconciliationComStatement
                                     dNegativeDiff = dDifference
 
                                     ' A row with a negative difference, the one closest to zero,
-                                    ' is taken only while the counter is zero. Only the first row
-                                    ' can raise the counter.
+                                    ' is taken only while the counter is zero. Any row with a
+                                    ' non-negative difference raises the counter.
                                     If iPossibleConnectionElementCount <= 0 Then
                                         iResult = drElementPayment("ConnectionComponentCommissionID")
                                         sTableName = mdsConnectionElementPaymentDetail.Tables(iPossibleTable).TableName
@@ -463,12 +464,11 @@ Partial Public Class frmAutomatedReconciliationComStatement
 
     Private Function UpdateCommissionStatement() As Boolean
         Try
-            ' Returns False only when validation fails or throws. SaveCommissionStatementChanges
-            ' shows its own errors and does not report them here.
+            ' Returns False when validation fails or throws, or when the save fails.
+            ' SaveCommissionStatementChanges shows its own errors.
             If PageValidate() Then
                 SetValues()
-                SaveCommissionStatementChanges()
-                Return True
+                Return CBool(SaveCommissionStatementChanges())
             Else
                 Return False
             End If
@@ -522,8 +522,10 @@ Partial Public Class frmAutomatedReconciliationComStatement
                 miCommissionStatementID = mdsCommissionStatement.Tables("tblCommissionStatement").Rows(0)("CommissionStatementID")
 
             End If
+            Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
         End Try
     End Function
 
