@@ -15,7 +15,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
     Private Function FindBestCommissionElementMatchForDueDate(ByVal dFileValue As Decimal, _
     ByRef sTableName As String) As Integer
 
-        Dim iPossibleConnectionComponentCommissionID As Integer
+        Dim iPossibleConnectionComponentCommissionID As Integer = -1
         Try
             ' These values mean "nothing found yet". The overpayment test below compares
             ' dBestMatch with this same number, so a real difference of exactly 999999999 would
@@ -140,7 +140,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
                         Next
                     End If
                 Next
-                ' -1 is returned only when the dataset holds no tables.
+                ' -1 is returned when no row was visited or the dataset holds no tables.
                 Return iPossibleConnectionComponentCommissionID
             Else
                 Return -1
@@ -148,6 +148,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return -1
         End Try
     End Function
 
@@ -283,7 +284,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
     Private Function FindBestCommissionElementMatch_ClawBack(ByVal dFileValue As Decimal, _
     ByRef sTableName As String) As Integer
 
-        Dim iPossibleConnectionComponentCommissionID As Integer
+        Dim iPossibleConnectionComponentCommissionID As Integer = -1
         Try
             Dim dBestMatch As Decimal = 999999999
             Dim dBestOverMatch As Decimal = -999999999
