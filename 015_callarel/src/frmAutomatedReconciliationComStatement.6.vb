@@ -376,7 +376,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
                     ' value exactly, with a null CommissionPaid taken as 0. Example: due 25.00 and
                     ' paid 10.00 matches a file value of 15.00. Rows are sorted by due date, so
                     ' row 0 is the earliest in this table.
-                    dsElementTypeElementNameCommissioniDTable.Merge(mdsConnectionElementPaymentDetail.Tables(iCounter).Select("ElementName='" & sElementName & "' AND CommissionDueDate<=#" & Format(Now.Date, "dd/MMM/yyyy") & "#AND (CommissionDue - ISNULL(CommissionPaid,0))= " & dFileValue & "AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC"))
+                    dsElementTypeElementNameCommissioniDTable.Merge(mdsConnectionElementPaymentDetail.Tables(iCounter).Select("ElementName='" & sElementName.Replace("'", "''") & "' AND CommissionDueDate<=#" & Now.Date.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#AND (CommissionDue - ISNULL(CommissionPaid,0))= " & dFileValue.ToString(System.Globalization.CultureInfo.InvariantCulture) & "AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC"))
 
 
                     If dsElementTypeElementNameCommissioniDTable.Tables(0).Rows.Count > 0 Then
@@ -426,7 +426,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
 
                         ' Same as the due-date match, but only for instalments due strictly after
                         ' today.
-                        dsElementTypeElementNameCommissioniDTable.Merge(mdsConnectionElementPaymentDetail.Tables(iCounter).Select("ElementName='" & sElementName & "' AND  CommissionDueDate>#" & Format(Now.Date, "dd/MMM/yyyy") & "#AND (CommissionDue - ISNULL(CommissionPaid,0))= " & dFileValue & "AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC"))
+                        dsElementTypeElementNameCommissioniDTable.Merge(mdsConnectionElementPaymentDetail.Tables(iCounter).Select("ElementName='" & sElementName.Replace("'", "''") & "' AND  CommissionDueDate>#" & Now.Date.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#AND (CommissionDue - ISNULL(CommissionPaid,0))= " & dFileValue.ToString(System.Globalization.CultureInfo.InvariantCulture) & "AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC"))
 
 
                         If dsElementTypeElementNameCommissioniDTable.Tables(0).Rows.Count > 0 Then
@@ -484,7 +484,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
                     dsElementTypeElementNameCommissioniDTable.Tables.Add(mdsConnectionElementPaymentDetail.Tables(iCounter).TableName)
                     ' Unlike the exact matchers there is no amount test here. Every row for this
                     ' element and these components due on or before today is scored below.
-                    dsElementTypeElementNameCommissioniDTable.Merge(mdsConnectionElementPaymentDetail.Tables(iCounter).Select("ElementName='" & sElementName & "' AND  CommissionDueDate<=#" & Format(Now.Date, "dd/MMM/yyyy") & "# AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC"))
+                    dsElementTypeElementNameCommissioniDTable.Merge(mdsConnectionElementPaymentDetail.Tables(iCounter).Select("ElementName='" & sElementName.Replace("'", "''") & "' AND  CommissionDueDate<=#" & Now.Date.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC"))
 
                     If dsElementTypeElementNameCommissioniDTable.Tables(0).Rows.Count > 0 Then
                         For Each dr In dsElementTypeElementNameCommissioniDTable.Tables(0).Rows
