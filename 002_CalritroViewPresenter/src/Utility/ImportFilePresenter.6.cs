@@ -159,7 +159,7 @@ namespace Calritro.View.Presenter.Utility
                                      select cs;
 
                     var simCardList = from isim in dtImport.AsEnumerable()
-                                      where isim.Field<string>("SimCard") != ""
+                                      where !string.IsNullOrEmpty(isim.Field<string>("SimCard"))
                                       select isim;
 
                     // As with handsets, SIMs are checked whenever the import lists at least one.
