@@ -204,6 +204,7 @@ namespace BelraTix
                     imgIMG.PixelFormat == PixelFormat.Format16bppArgb1555 ||
                     imgIMG.PixelFormat == PixelFormat.Format16bppGrayScale )
                 {
+                    imgIMG.Dispose();
                     imgIMG = imgTemp;
                 }
 
