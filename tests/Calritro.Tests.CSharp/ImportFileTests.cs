@@ -162,6 +162,63 @@ namespace Calritro.Tests
         }
 
         [Fact]
+        public void APriceBookCommissionFileIntoABookWithNoCommissionsSavesEveryProduct()
+        {
+            WriteSheet("Product Commission", new[] { "ProductID", "ProductCode", "ProductName", "CommissionValue" },
+                       new object[] { 1, "T1", "Tariff one", 10 },
+                       new object[] { 2, "T2", "Tariff two", 12.5 });
+            using (new StandInServer(new DataSet()))
+            {
+                ImportFileView view = new ImportFileView { ImportType = ImportExportTypes.ImportPriceBookCommission, FileName = file, ObjectID = 7, ExistingData = new List<PriceBookCommission>() };
+                ImportFilePresenter presenter = new ImportFilePresenter(view);
+                presenter.OnFind();
+
+                Assert.True(presenter.OnImport());
+
+                Assert.Equal("2 Price Book Product Commission Details Added Successfully", view.TasksList[0].TaskName);
+            }
+        }
+
+        [Fact]
+        public void AConnectionFileWithASimOnlyAndAHandsetOnlyConnectionPassesTheStockCheck()
+        {
+            // An empty cell is read as DBNull: the SIM-only connection leaves Handset empty,
+            // the handset-only one SimCard.
+            WriteSheet("B2BConnectImportData", new[] { "ConnectionID", "Tariff", "PhoneNumber", "Handset", "SimCard" },
+                       new object[] { 1, "Tariff one", "07700900001", null, "SIM1" },
+                       new object[] { 2, "Tariff one", "07700900002", "H1", null });
+            DataSet data = new DataSet();
+            DataTable connections = data.Tables.Add("tblConnection");
+            connections.Columns.Add("ConnectionID", typeof(int));
+            connections.Columns.Add("bActive", typeof(bool));
+            connections.Columns.Add("SerialNumber", typeof(string));
+            connections.Columns.Add("DeviceSucceed", typeof(int));
+            connections.Rows.Add(1, false, "SIM1", 1);
+            connections.Rows.Add(2, false, "H1", 1);
+            DataTable components = data.Tables.Add("tblConnectionComponent");
+            components.Columns.Add("ConnectionID", typeof(int));
+            components.Columns.Add("ProductTypeID", typeof(int));
+            components.Rows.Add(1, 5);
+            components.Rows.Add(2, 1);
+            DataSet settings = cSession.SystemSettings;
+            cSession.SystemSettings = new DataSet();
+            try
+            {
+                ImportFileView view = new ImportFileView { ImportType = ImportExportTypes.B2BConnection, FileName = file, Data = data };
+                ImportFilePresenter presenter = new ImportFilePresenter(view);
+                presenter.OnFind();
+
+                presenter.OnImport();
+
+                Assert.Null(view.ValidationErrors);
+            }
+            finally
+            {
+                cSession.SystemSettings = settings;
+            }
+        }
+
+        [Fact]
         public void ExportedCommissionsComeBackForTheBookTheyAreImportedInto()
         {
             List<PriceBookCommission> shown = new List<PriceBookCommission>
