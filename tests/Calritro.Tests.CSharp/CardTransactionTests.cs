@@ -62,6 +62,25 @@ namespace Calritro.Tests
         }
 
         [Fact]
+        public void AmountIsSentWithAPointUnderACommaDecimalCulture()
+        {
+            int port;
+            Task<string> sent = Serve( "\x06" + Reply + "\r\n", out port );
+            System.Globalization.CultureInfo culture = System.Threading.Thread.CurrentThread.CurrentCulture;
+            System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo( "de-DE" );
+            try
+            {
+                new cCardPayment().Payment( 1, 12.5, 1234567, "REF1", "127.0.0.1", port.ToString() );
+            }
+            finally
+            {
+                System.Threading.Thread.CurrentThread.CurrentCulture = culture;
+            }
+
+            Assert.Equal( "T,,01,0000,,,,,,,12.5,,,,,,,,,,,,REF1,1234567,,,0", sent.Result );
+        }
+
+        [Fact]
         public void RefundSendsTransactionType02AndLogsItAsRefund()
         {
             int port;
