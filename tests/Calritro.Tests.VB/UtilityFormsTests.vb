@@ -365,6 +365,30 @@ Public Class UtilityFormsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub QuickLinkSetup_AfterASaveTheTypeStaysShownAndNoneClearsTheGrid()
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(QuickLinkServer())
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmQuickLinkSetup
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Dim cmbQuickLinkType As ComboBox = Find(Of ComboBox)(oForm, "cmbQuickLinkType")
+                cmbQuickLinkType.SelectedValue = 1
+                Find(Of Button)(oForm, "btnSave").PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Equal({"Successfully Saved"}, lstShown.ToArray)
+                Assert.Equal("Connection", cmbQuickLinkType.Text)
+                cmbQuickLinkType.SelectedIndex = 0
+                Assert.Equal(0, Find(Of DataGridView)(oForm, "dgvQuickLinks").Rows.Count)
+            End Using
+        Finally
+            oCloser.Stop()
+            StopServer(oServer)
+        End Try
+    End Sub
+
     ''' <summary>Answers each file dialog (Mono's dialog form) with the next file of the queue: its file name box, then Open or Save.</summary>
     Private Shared Function AnswerFileDialogs(ByVal oFiles As Queue(Of String)) As Timer
         Dim oTimer As New Timer With {.Interval = 100}
@@ -441,6 +465,43 @@ Public Class UtilityFormsTests
             StopServer(oServer)
             File.Delete(sUpload)
             File.Delete(sDownload)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ImportExportTemplates_AFileWithDataIsNotTakenWhenClearingIsRefused()
+        Dim sUpload As String = Path.Combine(Path.GetTempPath(), "customers-" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Using oBook As New XLWorkbook()
+            With oBook.Worksheets.Add("Customers")
+                .Cell(1, 1).Value = "Customer Name"
+                .Cell(2, 1).Value = "Jane Smith"
+            End With
+            oBook.SaveAs(sUpload)
+        End Using
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblImportExportTemplates", "ObjectID", "TemplateName").Rows.Add(1, "Customer Template")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(dsServer)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Dim oFiles As New Queue(Of String)
+        Dim oDialogs As Timer = AnswerFileDialogs(oFiles)
+        Try
+            Using oForm As New frmImportExportTemplates
+                oForm.LoadForm(False, 1)
+                System.Windows.Forms.Application.DoEvents()
+                Dim dgvTemplates As DataGridView = Find(Of DataGridView)(oForm, "dgvTemplates")
+                dgvTemplates.CurrentCell = dgvTemplates.Rows(0).Cells(0)
+                oFiles.Enqueue(sUpload)
+                ' The question to clear the data is closed unanswered: the user does not agree.
+                Find(Of Button)(oForm, "btnUpload").PerformClick()
+                Assert.Equal({"Templates cannot be uploaded with data (Except Temp sheet). Do you want to continue by clearing"}, lstShown.ToArray)
+                Assert.Equal("", dgvTemplates.Rows(0).Cells("colStatus").Value)
+            End Using
+        Finally
+            oDialogs.Stop()
+            oCloser.Stop()
+            StopServer(oServer)
+            File.Delete(sUpload)
         End Try
     End Sub
 
