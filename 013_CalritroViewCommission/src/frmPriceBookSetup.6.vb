@@ -284,6 +284,8 @@ Partial Public Class frmPriceBookSetUp
     End Function
 
 
+    Private mHeaderFont As New Font("Tahoma", 8, FontStyle.Bold)
+
     ''' <summary>
     ''' Bold Header Rows Font
     ''' </summary>
@@ -293,7 +295,7 @@ Partial Public Class frmPriceBookSetUp
             If Not dgvDetails Is Nothing AndAlso dgvDetails.Rows.Count > 0 Then
                 For Each gr As DataGridViewRow In dgvDetails.Rows
                     If CBool(gr.Cells("bHeader").Value) Then ' Header
-                        gr.DefaultCellStyle.Font = New Font("Tahoma", 8, FontStyle.Bold)
+                        gr.DefaultCellStyle.Font = mHeaderFont
                     End If
                 Next
             End If
