@@ -463,7 +463,9 @@ Public Class frmDealerPriceBookCategory
 
     Public Property ViewConfigurationList() As System.Collections.Generic.Dictionary(Of String, String) Implements IDealerPriceBookCategoryView.ViewConfigurationList
         Get
-            Return CType(cboViewConfigurationAsOf.DataSource, Dictionary(Of String, String))
+            Dim objBinding As BindingSource = TryCast(cboViewConfigurationAsOf.DataSource, BindingSource)
+            If objBinding Is Nothing Then Return Nothing
+            Return CType(objBinding.DataSource, Dictionary(Of String, String))
         End Get
         Set(ByVal value As System.Collections.Generic.Dictionary(Of String, String))
             ' A Dictionary cannot bind directly, so it is wrapped in a BindingSource. Key is the
