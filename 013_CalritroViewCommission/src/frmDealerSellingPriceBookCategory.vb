@@ -353,7 +353,9 @@ Public Class frmDealerSellingPriceBookCategory
 
     Public Property ViewConfigurationList() As Dictionary(Of String, String) Implements IDealerSellingPriceBookCategoryView.ViewConfigurationList
         Get
-            Return CType(cboViewConfigurationAsOf.DataSource, Dictionary(Of String, String))
+            Dim objBinding As BindingSource = TryCast(cboViewConfigurationAsOf.DataSource, BindingSource)
+            If objBinding Is Nothing Then Return Nothing
+            Return CType(objBinding.DataSource, Dictionary(Of String, String))
         End Get
         Set(ByVal value As Dictionary(Of String, String))
             ' A ComboBox cannot bind a Dictionary directly, so it is wrapped in a
