@@ -144,6 +144,38 @@ Public Class PriceBookTests
     End Sub
 
     ''' <summary>
+    ''' A stored price book's element comes back from the grid with its margin, durations and flags.
+    ''' </summary>
+    <Fact>
+    Public Sub PriceBookSetUp_KeepsTheMarginDurationsAndFlagsOfAStoredElement()
+        Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmPriceBookSetUp
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                oForm.CommissionStructureElementList = New List(Of PriceBookCommissionStructure) From {
+                    New PriceBookCommissionStructure With {.ObjectID = 5, .ProductCategoryID = 1, .ProductCategoryName = "Contracts", .NetworkProductCategoryCommissionElementID = 11, .NetworkProductCategoryCommissionElementName = "Connection", .CommissionMargin = 12.5D, .AdvanceDuration = 3, .PaymentDueAfter = 30, .IsClawbackWhenDisconnected = True, .IsIncludedToGP = True}}
+                Dim oElement As PriceBookCommissionStructure = oForm.CommissionStructureElementList.Single()
+                Assert.Equal(12.5D, oElement.CommissionMargin)
+                Assert.Equal(3, oElement.AdvanceDuration)
+                Assert.Equal(30, oElement.PaymentDueAfter)
+                Assert.True(oElement.IsClawbackWhenDisconnected)
+                Assert.True(oElement.IsIncludedToGP)
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' On the shipped data: the price book categories list the server's; a category added to the grid is
     ''' saved, and the list read again holds it under the ID the server gave it.
     ''' </summary>
