@@ -284,6 +284,52 @@ Public Class PriceBookTests
     End Sub
 
     ''' <summary>
+    ''' On the shipped data: with the pairings shown, a handset ticked under the selected tariff puts that
+    ''' pairing into the book as a new one.
+    ''' </summary>
+    <Fact>
+    Public Sub AddRemovePriceBookProducts_AHandsetTickedUnderATariffPutsThePairingInTheBook()
+        Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmAddRemovePriceBookProducts
+                oForm.PriceBook = New Dictionary(Of Integer, String) From {{1, "Summer Book"}}
+                oForm.PriceBookCategory = New Dictionary(Of Integer, String) From {{1, "Standard"}}
+                oForm.Network = New Dictionary(Of Integer, String) From {{1, "Network One"}}
+                oForm.EffectiveFrom = Date.Today
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                CType(oForm.Controls.Find("btnAddAll", True)(0), Button).PerformClick()
+                ' The pairings as the server lists them for the book: none in it, handset 50 for the tariff 7 (Charger).
+                oForm.CombinationsInPriceBookSearchList = New List(Of PriceBookCommission)
+                oForm.CombinationsNotInPriceBookSearchList = New List(Of PriceBookCommission) From {
+                    New PriceBookCommission With {.ProductID = 7, .ProductName = "Charger", .HandsetProductID = 50, .HandsetName = "Phone X", .IsHandsetActive = True}}
+                CType(oForm.Controls.Find("chkShowCombinations", True)(0), CheckBox).Checked = True
+                Dim dgvIn As DataGridView = CType(oForm.Controls.Find("dgvProductsInPriceBook", True)(0), DataGridView)
+                dgvIn.CurrentCell = dgvIn.Rows(0).Cells("ProductName")
+                CType(oForm.Controls.Find("btnHandsetsForTariffSearch", True)(0), Button).PerformClick()
+                Dim dgvHandsets As DataGridView = CType(oForm.Controls.Find("dgvHandsetForTariff", True)(0), DataGridView)
+                Assert.Equal({"Phone X"}, dgvHandsets.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductName").Value)))
+                ' The user ticks the handset and leaves the cell, which validates it.
+                dgvHandsets.Rows(0).Cells("IsSelect").Value = True
+                GetType(DataGridView).GetMethod("OnCellValidated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dgvHandsets, {New DataGridViewCellEventArgs(dgvHandsets.Columns("IsSelect").Index, 0)})
+                Dim oPair As PriceBookCommission = oForm.CombinationsInPriceBookSearchList.Single()
+                Assert.Equal({7, 50}, {oPair.ProductID, oPair.HandsetProductID})
+                Assert.Equal(ObjectState.New, oPair.ObjectState)
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' On the shipped data: a new selling price book is saved; its Products lists the server's
     ''' products, and Add All and Save send both to the book, which then lists them. Their prices
     ''' typed and saved, the book reloads with them at those prices.
