@@ -87,7 +87,12 @@ Partial Public Class frmAddRemoveConnectionComponent
                 drs = Me.dtConnectionComponent.Select("ProductID=" & TariffProductID, Nothing, DataViewRowState.Added)
 
                 For Each dr1 As DataRow In drs
-                    GetProductPriceCommissionCashBack(TariffProductID, CInt(dr1("CommissionProviderID")), dPrice, dCommission, dCashBack, dCost)
+                    If Not GetProductPriceCommissionCashBack(TariffProductID, CInt(dr1("CommissionProviderID")), dPrice, dCommission, dCashBack, dCost) Then
+                        dPrice = 0
+                        dCommission = 0
+                        dCashBack = 0
+                        dCost = 0
+                    End If
                     dr1("Price") = dPrice
                     dr1("Commission") = dCommission
                     dr1("CashBack") = dCashBack
