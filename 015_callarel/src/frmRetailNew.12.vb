@@ -213,7 +213,7 @@ Partial Public Class frmRetailNew
                         If bReturn Then
                             'Qty = -1 for Return Item
                             'Get Trackbable Item Qty for sell item             
-                            .Item("Quantity") = -IIf(GetTrackableQty(dataRowProduct("ProductID"), dSellingPrice, bReturn) = 0, iReturnQty, GetTrackableQty(dataRowProduct("ProductID") + iReturnQty, dSellingPrice, False))
+                            .Item("Quantity") = -IIf(GetTrackableQty(dataRowProduct("ProductID"), dSellingPrice, bReturn) = 0, iReturnQty, GetTrackableQty(dataRowProduct("ProductID"), dSellingPrice, False) + iReturnQty)
 
                         Else
                             'Qty = 1 for New Product
