@@ -21,7 +21,7 @@ Partial Public Class frmRetailNew
                     dsChanges.Tables.Remove("tblSaleOrderItem")
                 End If
                 If dsChanges.Tables("tblStockDiscrepancy") IsNot Nothing Then
-                    If dsChanges.Tables("tblStockDiscrepancy").Rows.Count > 0 Then
+                    If dsChanges.Tables("tblStockDiscrepancy").Rows.Count > 0 AndAlso dsChanges.Tables.Contains("tblSaleOrderItem") Then
                         dsChanges.Tables.Remove("tblSaleOrderItem")
                     End If
                 End If
