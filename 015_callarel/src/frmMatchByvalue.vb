@@ -325,7 +325,7 @@ Public Class frmMatchByvalue
             dr("SiteID") = LogedInSiteID
             dr("WorkstationID") = LogedInWorkstationID
             dr("ShiftID") = cSession.ShiftID
-            dr("PaymentDate") = Format(dtpDate.Value, "dd/MMM/yyyy hh:mm:ss")
+            dr("PaymentDate") = Format(dtpDate.Value, "dd/MMM/yyyy HH:mm:ss")
             dr("EmployeeID") = LogedInEmployeeID
             dr("Comment") = ""
             dr("CurrencyID") = cSession.CurrencyID
