@@ -271,9 +271,8 @@ Public Class frmAutomatedReconciliation
             If iRowIndex = (miComboRowIndex + 1) Then
                 sMapFieldID = dgvMapData.Item(iColIndex, miComboRowIndex).Value
                 If sMapFieldID = 2 Then
-                    ' Detail rows are read by grid column index, so detail row N must describe
-                    ' grid column N.
-                    iDetailID = mdsConfiguration.Tables("tblCommissionStatementConfigurationDetail").Rows(iColIndex)("CommissionStatementConfigurationDetailID")
+                    ' The detail row is the one whose FileField is the grid column's name.
+                    iDetailID = mdsConfiguration.Tables("tblCommissionStatementConfigurationDetail").Select("FileField='" & dgvMapData.Columns(iColIndex).Name.Replace("'", "''") & "'")(0)("CommissionStatementConfigurationDetailID")
                     frmCommissionElement = New frmAutomatedReconciliationViewComElement(iDetailID)
 
                     frmCommissionElement.CalritroOwner = Me
@@ -371,7 +370,7 @@ Public Class frmAutomatedReconciliation
             ' The map-field combo of a column changed. The matching detail row and the preview
             ' colouring are updated below.
             If iRowIndex = miComboRowIndex Then
-                iDetailID = mdsConfiguration.Tables("tblCommissionStatementConfigurationDetail").Rows(iColIndex)("CommissionStatementConfigurationDetailID")
+                iDetailID = mdsConfiguration.Tables("tblCommissionStatementConfigurationDetail").Select("FileField='" & dgvMapData.Columns(iColIndex).Name.Replace("'", "''") & "'")(0)("CommissionStatementConfigurationDetailID")
 
                 ' A column that already has commission elements must stay mapped to 2. The value
                 ' is set back, which raises this event again with 2, so this check passes on the
