@@ -297,8 +297,8 @@ Public Class frmAutomatedReconciliationAddComElement
                 If drRule("RuleID") = 1 Then
                     Me.txtRule1.Text = drRule("RuleName")
                     Me.txtRule1.Tag = drRule("RuleID")
-                    Me.cmbRule1Source.SelectedIndex = Me.cmbRule1Source.FindString(drRule("SourceField"))
-                    Me.cmbRule1Value.SelectedIndex = Me.cmbRule1Value.FindString(drRule("Value"))
+                    Me.cmbRule1Source.SelectedIndex = Me.cmbRule1Source.FindStringExact(drRule("SourceField"))
+                    Me.cmbRule1Value.SelectedIndex = Me.cmbRule1Value.FindStringExact(drRule("Value"))
                     Dim dsRuleAndElements As New DataSet
                     dsRuleAndElements.Merge(mdsConfigurationCopy.Tables("tblCommissionStatementConfigurationElement").Select("CommissionStatementConfigurationDetailID=" & Me.miConfigDetailID & " AND CommissionStatementConfigurationRuleID=" & drRule("CommissionStatementConfigurationRuleID")))
                     If dsRuleAndElements.Tables("tblCommissionStatementConfigurationElement").Rows.Count > 0 Then
