@@ -407,7 +407,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
                     dsExactMatch = New DataSet
                     dsExactMatch.Tables.Add(mdsConnectionElementPaymentDetail.Tables(table_index).TableName)
                     'AC-85 Remove all sqlhelper calling and run everything inside the class
-                    dsExactMatch.Merge(mdsConnectionElementPaymentDetail.Tables(table_index).Select("CommissionDueDate<=#" & Format(Date.Now.Date, "dd/MMM/yyyy") & "#AND (CommissionDue - ISNULL(CommissionPaid,0))= " & dFileValue & "AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC"))
+                    dsExactMatch.Merge(mdsConnectionElementPaymentDetail.Tables(table_index).Select("CommissionDueDate<=#" & Date.Now.Date.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#AND (CommissionDue - ISNULL(CommissionPaid,0))= " & dFileValue.ToString(System.Globalization.CultureInfo.InvariantCulture) & "AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC"))
 
                     ' Rows were sorted by due date ascending, so row 0 is this table's earliest
                     ' match. The filter treats a null CommissionPaid as 0 and only takes
@@ -472,7 +472,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
                         dsExactMatch.Tables.Add(mdsConnectionElementPaymentDetail.Tables(table_index).TableName)
 
                         'AC-85 Remove all sqlhelper calling and run everything inside the class
-                        dsExactMatch.Merge(mdsConnectionElementPaymentDetail.Tables(table_index).Select("CommissionDueDate>#" & Format(Date.Now.Date, "dd/MMM/yyyy") & "#AND (CommissionDue - ISNULL(CommissionPaid,0))= " & dFileValue & "AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC"))
+                        dsExactMatch.Merge(mdsConnectionElementPaymentDetail.Tables(table_index).Select("CommissionDueDate>#" & Date.Now.Date.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#AND (CommissionDue - ISNULL(CommissionPaid,0))= " & dFileValue.ToString(System.Globalization.CultureInfo.InvariantCulture) & "AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC"))
                         ' As in the due date search, row 0 is this table's earliest exact match,
                         ' and only a strictly earlier date from a later table replaces it.
                         If dsExactMatch.Tables(0).Rows.Count > 0 Then
