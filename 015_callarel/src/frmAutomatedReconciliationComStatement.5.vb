@@ -42,7 +42,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
                     ' kept, oldest due date first. The month is written as a name so the day and
                     ' month cannot be read the wrong way round in the date literal.
                     dsTempTableForSorting.Merge(Me.mdsConnectionElementPaymentDetail.Tables(iCount).Select _
-                    ("CommissionDueDate<=#" & Format(Now.Date, "dd/MMM/yyyy") & "# AND ConnectionComponentID IN(" & _
+                    ("CommissionDueDate<=#" & Now.Date.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# AND ConnectionComponentID IN(" & _
                     sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC"))
 
                     If dsTempTableForSorting.Tables(0).Rows.Count > 0 Then
@@ -181,7 +181,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
                     Dim dsTempTableForSorting As New DataSet
                     dsTempTableForSorting.Tables.Add(Me.mdsConnectionElementPaymentDetail.Tables(iCount).TableName)
                     dsTempTableForSorting.Merge(Me.mdsConnectionElementPaymentDetail.Tables(iCount).Select _
-                    ("CommissionDueDate<=#" & Format(Now.Date, "dd/MMM/yyyy") & "# AND ConnectionComponentID IN(" & _
+                    ("CommissionDueDate<=#" & Now.Date.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# AND ConnectionComponentID IN(" & _
                     sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC"))
 
                     If dsTempTableForSorting.Tables(0).Rows.Count > 0 Then
@@ -438,7 +438,7 @@ ByRef sTableName As String) As Integer
                 dsTempTableForSorting = New DataSet
                 dsTempTableForSorting.Tables.Add(Me.mdsConnectionElementPaymentDetail.Tables(iCount).TableName)
                 dsTempTableForSorting.Merge(Me.mdsConnectionElementPaymentDetail.Tables(iCount).Select _
-                ("CommissionPaidDate<=#" & Format(Now.Date, "dd/MMM/yyyy") & "#AND CommissionPaid = " & dFileValue & _
+                ("CommissionPaidDate<=#" & Now.Date.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#AND CommissionPaid = " & dFileValue.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
                 "AND CommissionPaid IS NOT NULL AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", _
                 "CommissionPaidDate ASC"))
                 If dsTempTableForSorting.Tables(0).Rows.Count > 0 Then
