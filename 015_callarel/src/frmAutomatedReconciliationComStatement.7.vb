@@ -55,7 +55,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
                     dsMatchValueTest.Tables.Add(mdsConnectionElementPaymentDetail.Tables(iLoop).TableName)
                     ' Quotes in the element name are doubled for the filter literal. Only rows due
                     ' by today for the current connection components are candidates.
-                    dsMatchValueTest.Merge(mdsConnectionElementPaymentDetail.Tables(iLoop).Select("ElementName='" & Replace(sElementName, "'", "''") & "' AND  CommissionDueDate<=#" & Format(Now.Date, "dd/MMM/yyyy") & "# AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC")) 'DF Element
+                    dsMatchValueTest.Merge(mdsConnectionElementPaymentDetail.Tables(iLoop).Select("ElementName='" & Replace(sElementName, "'", "''") & "' AND  CommissionDueDate<=#" & Now.Date.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC")) 'DF Element
                     If dsMatchValueTest.Tables(0).Rows.Count > 0 Then
                         For Each drDataRow In dsMatchValueTest.Tables(0).Rows
                             ' A null due or paid amount counts as 0.
@@ -305,7 +305,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
 
                     dsMatchValueTest.Tables.Add(mdsConnectionElementPaymentDetail.Tables(iLoop).TableName)
                     ' Rows with no CommissionPaid are excluded, so null amounts never match.
-                    dsMatchValueTest.Merge(mdsConnectionElementPaymentDetail.Tables(iLoop).Select("ElementName='" & Replace(sElementName, "'", "''") & "' AND  CommissionPaidDate<=#" & Format(Now.Date, "dd/MMM/yyyy") & "#AND CommissionPaid = " & dFileValue & "AND CommissionPaid IS NOT NULL AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", "CommissionPaidDate ASC")) 'DF Element - Confirmed commission rows
+                    dsMatchValueTest.Merge(mdsConnectionElementPaymentDetail.Tables(iLoop).Select("ElementName='" & Replace(sElementName, "'", "''") & "' AND  CommissionPaidDate<=#" & Now.Date.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#AND CommissionPaid = " & dFileValue.ToString(System.Globalization.CultureInfo.InvariantCulture) & "AND CommissionPaid IS NOT NULL AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", "CommissionPaidDate ASC")) 'DF Element - Confirmed commission rows
                     If dsMatchValueTest.Tables(0).Rows.Count > 0 Then
                         drMatchRow = dsMatchValueTest.Tables(0).Rows(0)
                         dtCurrentCommissionPaidDate = drMatchRow("CommissionPaidDate")
