@@ -237,15 +237,18 @@ Partial Public Class frmConsumerReturn
 
         Try
 
+            Dim iPassedTrackableItemID As Integer = iReturningTrackableItemID
             For iCounter As Integer = 0 To drReturnedItes.Length - 1
 
                 Dim bIsTrackable As Boolean
                 If drReturnedItes(iCounter).RowState <> DataRowState.Deleted = True Then
 
                     If drReturnedItes(iCounter).Table.Columns("TrackableItemID") Is Nothing = False AndAlso drReturnedItes(iCounter)("TrackableItemID") IsNot DBNull.Value Then
-                        ' The parameter is overwritten here, so a later row with no
-                        ' TrackableItemID keeps the last value seen.
+                        ' A row's own TrackableItemID is used; a row with none uses the value
+                        ' passed in.
                         iReturningTrackableItemID = drReturnedItes(iCounter)("TrackableItemID")
+                    Else
+                        iReturningTrackableItemID = iPassedTrackableItemID
                     End If
 
                     Dim vProductID As Object = drReturnedItes(iCounter)("ProductID")
@@ -330,19 +333,20 @@ Partial Public Class frmConsumerReturn
 
                                 Dim dtNewItems As DataTable = dsTemp.Tables("tblSaleorderItem").Copy
 
-                                ' The fetched items are used only when the original set has no
-                                ' item table. If one already exists, the retry searches that same
-                                ' table again.
+                                ' The fetched items are attached when the original set has no
+                                ' item table; otherwise they are merged into the existing table.
                                 If dsOriginalSaleOrder.Tables("tblSaleOrderItem") Is Nothing = True Then
                                     dsOriginalSaleOrder.Tables.Add(dtNewItems)
+                                Else
+                                    dsOriginalSaleOrder.Tables("tblSaleOrderItem").Merge(dtNewItems, True)
                                 End If
 
-                                ' The retry matches by TrackableItemID alone and copies
-                                ' ReturnItemStatus as is, with no fallback to 6.
+                                ' The retry matches by TrackableItemID alone; a null
+                                ' ReturnItemStatus falls back to 6 as above.
                                 drOldOrderItems = dsOriginalSaleOrder.Tables("tblSaleOrderItem").Select("TrackableItemID = " & iReturningTrackableItemID)
                                 If drOldOrderItems.Length <> 0 Then
 
-                                    drOldOrderItems(0)("ItemStatusID") = drReturnedItes(iCounter)("ReturnItemStatus")
+                                    drOldOrderItems(0)("ItemStatusID") = IIf(drReturnedItes(iCounter)("ReturnItemStatus") Is System.DBNull.Value, 6, drReturnedItes(iCounter)("ReturnItemStatus"))
                                     drOldOrderItems(0)("LocationID") = drReturnedItes(iCounter)("ReturnLocationID")
                                     drOldOrderItems(0)("SiteID") = cSession.LogedInSiteID
                                     drOldOrderItems(0)("UpdatedEmployeeID") = cSession.LogedInEmployeeID
@@ -388,7 +392,7 @@ Partial Public Class frmConsumerReturn
                                 ' Trackable items count one unit per row; others add a Quantity.
                                 drTemp(0)("Quantity") += 1
                             Else
-                                drTemp(0)("Quantity") += drReturnedItes(0)("Quantity")
+                                drTemp(0)("Quantity") += drReturnedItes(iCounter)("Quantity")
                             End If
 
                             drReturnedItes(iCounter)("isTrackable") = bIsTrackable
@@ -397,20 +401,25 @@ Partial Public Class frmConsumerReturn
 
                                 Dim iSaleOrderDetailID As Integer = dsOriginalSaleOrder.Tables("tblSaleOrderDetail").Select("ProductID =" & vProductID & " AND SaleOrderDetailID = " & drSaleOrderDetail("SaleOrderDetailID"))(0)("SaleOrderDetailID")
 
-                                Dim drOldOrderItem As DataRow
+                                Dim drOldOrderItem As DataRow = Nothing
                                 If iReturningTrackableItemID <> -1 Then
-                                    drOldOrderItem = dsOriginalSaleOrder.Tables("tblSaleOrderItem").Select("SaleOrderDetailID = " & iSaleOrderDetailID & " AND TrackableItemID = " & iReturningTrackableItemID)(0)
+                                    Dim drMatchingItems() As DataRow = dsOriginalSaleOrder.Tables("tblSaleOrderItem").Select("SaleOrderDetailID = " & iSaleOrderDetailID & " AND TrackableItemID = " & iReturningTrackableItemID)
+                                    If drMatchingItems.Length <> 0 Then
+                                        drOldOrderItem = drMatchingItems(0)
+                                    End If
                                 Else
                                     drOldOrderItem = dsOriginalSaleOrder.Tables("tblSaleOrderItem").Select("SaleOrderDetailID = " & iSaleOrderDetailID)(0)
                                 End If
 
 
-                                drOldOrderItem("ItemStatusID") = drReturnedItes(iCounter)("ReturnItemStatus")
-                                drOldOrderItem("LocationID") = drReturnedItes(iCounter)("ReturnLocationID")
-                                drOldOrderItem("SiteID") = cSession.LogedInSiteID
-                                drOldOrderItem("UpdatedEmployeeID") = cSession.LogedInEmployeeID
-                                drOldOrderItem("RANumber") = drReturnedItes(iCounter)("RANumber")
-                                dsReturnOrder.Tables("tblSaleOrderItem").ImportRow(drOldOrderItem)
+                                If drOldOrderItem IsNot Nothing Then
+                                    drOldOrderItem("ItemStatusID") = drReturnedItes(iCounter)("ReturnItemStatus")
+                                    drOldOrderItem("LocationID") = drReturnedItes(iCounter)("ReturnLocationID")
+                                    drOldOrderItem("SiteID") = cSession.LogedInSiteID
+                                    drOldOrderItem("UpdatedEmployeeID") = cSession.LogedInEmployeeID
+                                    drOldOrderItem("RANumber") = drReturnedItes(iCounter)("RANumber")
+                                    dsReturnOrder.Tables("tblSaleOrderItem").ImportRow(drOldOrderItem)
+                                End If
                             End If
 
                         End If
