@@ -106,18 +106,17 @@ Partial Public Class frmConsumerReturn
                                 If Not (dsReturnOrder.Tables("tblConnectionComponent").Columns.Item("DisconnectMsgResult") Is Nothing) Then
                                     If Not drsReturnedComponent(0).Item("DisconnectMsgResult") Is DBNull.Value Then
                                         ' Exit For ends the whole scan, not just this handset, so
-                                        ' later components are not checked. The same applies at
-                                        ' the next two exits.
+                                        ' later components are not checked.
                                         If drsReturnedComponent(0).Item("DisconnectMsgResult") = 1 Then Exit For
                                     End If
                                 End If
                             End If
                             Dim iReleventTariffID As Integer = GetReleventTariffID(rConnectionID, True)
                             Dim drsTariff() As DataRow = dsOriginalSaleOrder.Tables("tblConnectionComponent").Select("ConnectionID = " & rConnectionID & " AND ProductID = " & iReleventTariffID)
-                            If iReleventTariffID = 0 Then Exit For 'Tariff not found
+                            If iReleventTariffID = 0 Then Continue For 'Tariff not found
 
                             If Not drsTariff.Length = 0 Then
-                                If Not drsTariff(0).Item("bActive") Then Exit For 'Already returned
+                                If Not drsTariff(0).Item("bActive") Then Continue For 'Already returned
                             End If
                             Dim iBusinessTypeID As Integer = GetBusinessType(iReleventTariffID, dtProduct, dtProductClass)
                             ' The tariff is returned automatically only for business type 1, or
