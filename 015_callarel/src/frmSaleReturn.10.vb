@@ -536,14 +536,13 @@ Partial Public Class frmSaleReturn
 
                             drExistingConnectionComponents = mdsExistingSaleOder.Tables("tblConnectionComponent").Select("ConnectionID = " & iConnectionID & " AND ProductID = " & iTariffProductID)
 
-                            ' Both exits below also leave the whole function: no active tariff on
-                            ' the connection, or an inactive one, ends the loop for all later
-                            ' rows.
+                            ' No active tariff on the connection, or an inactive one, skips only
+                            ' this component; later rows are still checked.
                             If iTariffProductID = 0 Then
-                                Exit Function
+                                Continue For
                             ElseIf drExistingConnectionComponents.Length <> 0 Then
                                 If Not drExistingConnectionComponents(0)("bActive") Then
-                                    Exit Function
+                                    Continue For
                                 End If
                             End If
 
