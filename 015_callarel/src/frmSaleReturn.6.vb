@@ -23,6 +23,7 @@ Partial Public Class frmSaleReturn
             Dim drCurrentReturningrow As DataRow
 
             Dim iReturningProductID, iReturningLocationID As Object
+            Dim iPassedTrackableItemID As Integer = iReturningTrackableItemID
             ' Deleted rows are skipped, because reading their fields throws.
             For iReturningRow = 0 To drReturnedItes.Length - 1
 
@@ -33,9 +34,10 @@ Partial Public Class frmSaleReturn
                     ' column would throw.
                     If Not drReturnedItes(iReturningRow).Table.Columns("TrackableItemID") Is Nothing Then
                         If Not drReturnedItes(iReturningRow).Item("TrackableItemID") Is DBNull.Value Then
-                            ' A row with a null TrackableItemID keeps the value passed in, or the
-                            ' one left by an earlier row in this loop.
+                            ' A row with a null TrackableItemID uses the value passed in.
                             iReturningTrackableItemID = drReturnedItes(iReturningRow).Item("TrackableItemID")
+                        Else
+                            iReturningTrackableItemID = iPassedTrackableItemID
                         End If
                     End If
                     'getting the product lines
@@ -143,21 +145,23 @@ Partial Public Class frmSaleReturn
                                 ' Reloads every item of the original sale through the web service.
                                 dsResult.Merge(oWS.SaleOrderItemList(iSaleOrderID, cSession.DealerCode))
                                 Dim dt As DataTable = dsResult.Tables("tblSaleorderItem").Copy()
-                                ' The fetched table is added only when none exists. If one exists,
-                                ' the search below runs on that table, and the lookup is by
+                                ' The fetched table is added when none exists; otherwise its rows
+                                ' are merged into the existing table. The lookup below is by
                                 ' TrackableItemID alone, not by detail line.
                                 If mdsExistingSaleOder.Tables("tblSaleOrderItem") Is Nothing Then
                                     mdsExistingSaleOder.Tables.Add(dt)
+                                Else
+                                    mdsExistingSaleOder.Tables("tblSaleOrderItem").Merge(dt, True)
                                 End If
                                 drTrackableItmes = mdsExistingSaleOder.Tables("tblSaleOrderItem").Select("TrackableItemID = " & iReturningTrackableItemID)
                                 If drTrackableItmes.Length <> 0 Then
-                                    drTrackableItmes(0)("ItemStatusID") = drReturnedItes(iReturningRow)("ReturnItemStatus")
+                                    drTrackableItmes(0)("ItemStatusID") = IIf(drReturnedItes(iReturningRow)("ReturnItemStatus") Is DBNull.Value, ItemStatus.Returned, drReturnedItes(iReturningRow)("ReturnItemStatus"))
                                     drTrackableItmes(0)("LocationID") = drReturnedItes(iReturningRow)("ReturnLocationID")
                                     drTrackableItmes(0)("SiteID") = cSession.LogedInSiteID
                                     drTrackableItmes(0)("UpdatedEmployeeID") = cSession.LogedInEmployeeID
                                     drTrackableItmes(0)("RANumber") = drReturnedItes(iReturningRow)("RANumber")
                                     If mdsSaleReturn.Tables("tblSaleOrderItem").Select("SaleOrderItemID = " & drTrackableItmes(0)("SaleOrderItemID")).Length <> 0 Then
-                                        mdsSaleReturn.Tables("tblSaleOrderItem").Select("SaleOrderItemID = " & drTrackableItmes(0)("SaleOrderItemID"))(0)("ItemStatusID") = drReturnedItes(iReturningRow)("ReturnItemStatus")
+                                        mdsSaleReturn.Tables("tblSaleOrderItem").Select("SaleOrderItemID = " & drTrackableItmes(0)("SaleOrderItemID"))(0)("ItemStatusID") = IIf(drReturnedItes(iReturningRow)("ReturnItemStatus") Is DBNull.Value, ItemStatus.Returned, drReturnedItes(iReturningRow)("ReturnItemStatus"))
                                         mdsSaleReturn.Tables("tblSaleOrderItem").Select("SaleOrderItemID = " & drTrackableItmes(0)("SaleOrderItemID"))(0)("LocationID") = drReturnedItes(iReturningRow)("ReturnLocationID")
                                         mdsSaleReturn.Tables("tblSaleOrderItem").Select("SaleOrderItemID = " & drTrackableItmes(0)("SaleOrderItemID"))(0)("SiteID") = cSession.LogedInSiteID
                                         mdsSaleReturn.Tables("tblSaleOrderItem").Select("SaleOrderItemID = " & drTrackableItmes(0)("SaleOrderItemID"))(0)("UpdatedEmployeeID") = cSession.LogedInEmployeeID
@@ -222,31 +226,35 @@ Partial Public Class frmSaleReturn
                                 ' add a quantity instead.
                                 Salereturndetail(0)("Quantity") = Salereturndetail(0)("Quantity") + 1
                             Else
-                                Salereturndetail(0)("Quantity") = Salereturndetail(0)("Quantity") + drReturnedItes(0)("Quantity")
+                                Salereturndetail(0)("Quantity") = Salereturndetail(0)("Quantity") + drReturnedItes(iReturningRow)("Quantity")
                             End If
                             drReturnedItes(iReturningRow)("isTrackable") = bIstrackable
 
                             If bIstrackable Then
                                 Dim iSaleOrderDetailID As Integer = mdsExistingSaleOder.Tables("tblSaleOrderDetail").Select("ProductID =" & iReturningProductID & " AND SaleOrderDetailID = " & drCurrentReturningrow("SaleOrderDetailID"))(0)("SaleOrderDetailID")
-                                Dim drTrackableItem As DataRow
+                                Dim drTrackableItem As DataRow = Nothing
                                 ' -1 means no serial number is known. In that case the first item
                                 ' row of the sale line is used.
                                 If iReturningTrackableItemID <> -1 Then
-                                    ' Indexing (0) throws if no item row matches. The Catch
-                                    ' rethrows it to the caller.
-                                    drTrackableItem = mdsExistingSaleOder.Tables("tblSaleOrderItem").Select("SaleOrderDetailID = " & iSaleOrderDetailID & " AND TrackableItemID = " & iReturningTrackableItemID)(0)
+                                    ' With no matching item row the line is returned without one.
+                                    Dim drMatchingItems() As DataRow = mdsExistingSaleOder.Tables("tblSaleOrderItem").Select("SaleOrderDetailID = " & iSaleOrderDetailID & " AND TrackableItemID = " & iReturningTrackableItemID)
+                                    If drMatchingItems.Length <> 0 Then
+                                        drTrackableItem = drMatchingItems(0)
+                                    End If
                                 Else
                                     drTrackableItem = mdsExistingSaleOder.Tables("tblSaleOrderItem").Select("SaleOrderDetailID = " & iSaleOrderDetailID)(0)
                                 End If
 
-                                drTrackableItem("ItemStatusID") = drReturnedItes(iReturningRow)("ReturnItemStatus")
-                                drTrackableItem("LocationID") = drReturnedItes(iReturningRow)("ReturnLocationID")
-                                drTrackableItem("SiteID") = cSession.LogedInSiteID
-                                drTrackableItem("UpdatedEmployeeID") = cSession.LogedInEmployeeID
-                                drTrackableItem("RANumber") = drReturnedItes(iReturningRow)("RANumber")
-                                ' ImportRow copies the row with its current values, so the fields
-                                ' above must be set before it runs.
-                                mdsSaleReturn.Tables("tblSaleOrderItem").ImportRow(drTrackableItem)
+                                If Not drTrackableItem Is Nothing Then
+                                    drTrackableItem("ItemStatusID") = drReturnedItes(iReturningRow)("ReturnItemStatus")
+                                    drTrackableItem("LocationID") = drReturnedItes(iReturningRow)("ReturnLocationID")
+                                    drTrackableItem("SiteID") = cSession.LogedInSiteID
+                                    drTrackableItem("UpdatedEmployeeID") = cSession.LogedInEmployeeID
+                                    drTrackableItem("RANumber") = drReturnedItes(iReturningRow)("RANumber")
+                                    ' ImportRow copies the row with its current values, so the fields
+                                    ' above must be set before it runs.
+                                    mdsSaleReturn.Tables("tblSaleOrderItem").ImportRow(drTrackableItem)
+                                End If
                             End If
 
                             btnComplete.Enabled = True
