@@ -538,7 +538,7 @@ Public Class frmAddressNew
 
     Private Function ValidateAddress() As Boolean
         Try
-            If Not mdtCountry Is Nothing And mdtCountry.Select("CountryID = " & cboCountry.SelectedValue).Length > 0 Then
+            If Not mdtCountry Is Nothing AndAlso mdtCountry.Select("CountryID = " & cboCountry.SelectedValue).Length > 0 Then
                 ' A DBNull flag counts as False, so the post code stays required. The field is
                 ' only overwritten when the selected country is found in mdtCountry.
                 bPostcodeNotMandatory = IIf(IsDBNull(mdtCountry.Select("CountryID = " & cboCountry.SelectedValue)(0).Item("bPostcodeNotMandatory")), False, mdtCountry.Select("CountryID = " & cboCountry.SelectedValue)(0).Item("bPostcodeNotMandatory"))
