@@ -53,7 +53,7 @@ Partial Public Class frmDealer
         ' The postcode requirement comes from the selected country's row, where DBNull counts as
         ' required. When no row matches, bPostcodeNotMandatory keeps the value from the previous
         ' call, because it is a class field.
-        If Not mdtCountry Is Nothing And mdtCountry.Select("CountryID = " & cmbCountry.SelectedValue).Length > 0 Then
+        If Not mdtCountry Is Nothing AndAlso mdtCountry.Select("CountryID = " & cmbCountry.SelectedValue).Length > 0 Then
             bPostcodeNotMandatory = IIf(IsDBNull(mdtCountry.Select("CountryID = " & cmbCountry.SelectedValue)(0).Item("bPostcodeNotMandatory")), False, mdtCountry.Select("CountryID = " & cmbCountry.SelectedValue)(0).Item("bPostcodeNotMandatory"))
         End If
         If Trim(txtPostCode.Text) = "" And Not bPostcodeNotMandatory Then
