@@ -1955,6 +1955,19 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
+    ''' A statement of service provider 6 gives its dates as day/month/year numbers: the 5th of
+    ''' March is read as the 5th of March, as the file check writes it back into the data.
+    ''' </summary>
+    <Fact>
+    Public Sub AutomatedReconciliation_ReadsProviderSixsDayMonthYearDate()
+        Using frm As New callarel.frmAutomatedReconciliation()
+            frm.miServiceProviderID = 6
+            Dim sDate As String = CStr(GetType(callarel.frmAutomatedReconciliation).GetMethod("SetValidDateFormat", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {"05/03/2024"}))
+            Assert.Equal(Format(New Date(2024, 3, 5), "dd/MMM/yyyy"), sDate)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' On the shipped data: a new accelerator needs its name; with a name, one of the server's
     ''' accelerator types and a network it is saved with that network, and the accelerator search lists it
     ''' with them.
