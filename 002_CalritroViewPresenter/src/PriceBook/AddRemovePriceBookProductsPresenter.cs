@@ -799,7 +799,7 @@ namespace Calritro.View.Presenter.PriceBook
                 {
                     if (existingNotIn == null) existingNotIn = new List<PriceBookCommission>();
                     // Only the filtered view list is removed, matching how "add all" behaves.
-                    productsInPriceBookViewList.ForEach(delegate(PriceBookCommission fe)
+                    productsInPriceBookViewList.ToList().ForEach(delegate(PriceBookCommission fe)
                     {
                         var obj = existingIn.Find(f => f.ProductID == fe.ProductID);
                         if (obj != null)
