@@ -117,7 +117,7 @@ namespace Calritro.View.Presenter.Sale
         {
             try
             {
-                DataRow[] drReset = view.SaleOrderDetailCopy.Select("ProductID=" + iProductID + " and SellingPrice=" + dSellingPrice + " and  bIsConnectable=" + bIsConnectable + "");
+                DataRow[] drReset = view.SaleOrderDetailCopy.Select("ProductID=" + iProductID + " and SellingPrice=" + dSellingPrice.ToString(CultureInfo.InvariantCulture) + " and  bIsConnectable=" + bIsConnectable + "");
                 if (drReset.Length > 0)
                 {
                     // The quantity is restored from the saved order table, which is not changed
