@@ -534,7 +534,7 @@ namespace Calritro.View.Presenter.Sale
                                 }
                                 // The total of the kept line is worked out again from the new
                                 // quantity, with canceled units included.
-                                drOriginalRow[0]["Total"] = decimal.Parse(drOriginalRow[0]["Quantity"].ToString()) * (decimal.Parse(drOriginalRow[0]["SellingPrice"].ToString()) + decimal.Parse(drOriginalRow[0]["TotalTax"].ToString()) - decimal.Parse(drOriginalRow[0]["DiscountAmount"].ToString()));
+                                drOriginalRow[0]["Total"] = decimal.Parse(drOriginalRow[0]["Quantity"].ToString()) * (decimal.Parse(drOriginalRow[0]["SellingPrice"].ToString()) + decimal.Parse(drOriginalRow[0]["TotalTax"].ToString()) - (drOriginalRow[0]["DiscountAmount"] == DBNull.Value ? 0 : decimal.Parse(drOriginalRow[0]["DiscountAmount"].ToString())));
                             }
                             view.IsQtyAdjusted = true;
                         }
