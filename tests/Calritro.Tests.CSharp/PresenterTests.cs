@@ -1,9 +1,11 @@
 using System;
 using System.Collections.Generic;
 using System.Data;
+using System.Globalization;
 using System.IO;
 using System.Net;
 using System.Net.Sockets;
+using System.Threading;
 using System.Windows.Forms;
 using Calritro.View.Common;
 using Calritro.View.Common.wsUtilityAPI;
@@ -261,6 +263,62 @@ namespace Calritro.Tests
             Assert.Equal(1m, Convert.ToDecimal(original.Rows[1]["Quantity"]));
             // One unit at 50 + 10 tax.
             Assert.Equal(60m, original.Rows[1]["Total"]);
+        }
+
+        [Fact]
+        public void AdjustAndCommitFindAFractionalPriceUnderACommaDecimalCulture()
+        {
+            CultureInfo culture = Thread.CurrentThread.CurrentCulture;
+            Thread.CurrentThread.CurrentCulture = new CultureInfo("de-DE");
+            try
+            {
+                // Each unit costs 99.50 + 19.90 tax: 1194 - 4 * 119.40 = 716.40 is the first total within 750.
+                SaleQtyAdjustmentView view = OrderOfTenAt100(750m);
+                view.SaleOrderDetailCopy.Rows.Clear();
+                view.SaleData.Tables[0].Rows.Clear();
+                AddLine(view.SaleOrderDetailCopy, 1, 7, 99.5m, 10);
+                AddLine(view.SaleData.Tables[0], 1, 7, 99.5m, 10);
+                view.Total = 1194m;
+                SaleQtyAdjustmentPresenter presenter = new SaleQtyAdjustmentPresenter(view);
+
+                presenter.OnAdjustQty(7, 99.5m, 0, 0, 0);
+                presenter.OnExecuteQtyAdjustments();
+
+                Assert.Equal(6m, Convert.ToDecimal(view.SaleData.Tables[0].Rows[0]["Quantity"]));
+            }
+            finally
+            {
+                Thread.CurrentThread.CurrentCulture = culture;
+            }
+        }
+
+        [Fact]
+        public void TotalsCountAMissingDiscountAndRestockingFeeAsNone()
+        {
+            SaleQtyAdjustmentView view = OrderOfTenAt100(0m);
+            DataTable copy = view.SaleOrderDetailCopy;
+            copy.Columns.Add("TaxRate", typeof(decimal));
+            copy.Columns.Add("TaxGroupID", typeof(int));
+            copy.Columns.Add("bAppliedReverseVATRule", typeof(bool));
+            copy.Rows[0]["TaxRate"] = 20m;
+            copy.Rows[0]["TaxGroupID"] = 1;
+            copy.Rows[0]["DiscountAmount"] = DBNull.Value;
+            copy.Rows[0]["RestockingFee"] = DBNull.Value;
+            view.DTProduct = new DataTable();
+            view.DTProduct.Columns.Add("ProductID", typeof(int));
+            view.DTProduct.Columns.Add("ProductTypeID", typeof(int));
+            view.DTProduct.Rows.Add(7, 1);
+            DataTable order = view.SaleData.Tables.Add("tblSaleOrder");
+            order.Columns.Add("DealerTaxGroupID", typeof(int));
+            order.Columns.Add("DealerTaxRate", typeof(decimal));
+            order.Rows.Add(DBNull.Value, DBNull.Value);
+
+            new SaleQtyAdjustmentPresenter(view).OnCalculateTotal();
+
+            // Ten units at 100 + 20 tax, nothing taken off.
+            Assert.Equal(1000m, view.SubTotal);
+            Assert.Equal(200m, view.Tax);
+            Assert.Equal(1200m, view.Total);
         }
     }
 
