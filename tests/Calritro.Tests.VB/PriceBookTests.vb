@@ -284,6 +284,43 @@ Public Class PriceBookTests
     End Sub
 
     ''' <summary>
+    ''' On the shipped data, which pairs no handset with a tariff: with both products in the book,
+    ''' Generate All has no pairing left to add and leaves the book as it is.
+    ''' </summary>
+    <Fact>
+    Public Sub AddRemovePriceBookProducts_GenerateAllWithNoPairingLeftAddsNothing()
+        Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmAddRemovePriceBookProducts
+                oForm.PriceBook = New Dictionary(Of Integer, String) From {{1, "Summer Book"}}
+                oForm.PriceBookCategory = New Dictionary(Of Integer, String) From {{1, "Standard"}}
+                oForm.Network = New Dictionary(Of Integer, String) From {{1, "Network One"}}
+                oForm.EffectiveFrom = Date.Today
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                CType(oForm.Controls.Find("btnAddAll", True)(0), Button).PerformClick()
+                ' No pairing is listed, as the presenter leaves it when no tariff pairs with a handset:
+                ' Generate All, through the screen's presenter, has nothing to move.
+                Dim oView As Calritro.View.PriceBook.IAddRemovePriceBookProductsView = oForm
+                Assert.Null(oView.CombinationsNotInPriceBookSearchList)
+                Call New Calritro.View.Presenter.PriceBook.AddRemovePriceBookProductsPresenter(oForm).OnGenerateAllCombinations()
+                Assert.Null(oView.CombinationsInPriceBookSearchList)
+                Assert.Equal(2, oView.ProductsInPriceBookSearchList.Count)
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' On the shipped data: with the pairings shown, a handset ticked under the selected tariff puts that
     ''' pairing into the book as a new one.
     ''' </summary>
