@@ -473,6 +473,45 @@ Public Class RepairTests
     End Sub
 
     ''' <summary>
+    ''' A credit from the supplier ticked with its amount but with no credit note reference: the
+    ''' save is refused with the message that asks for both, and nothing is sent.
+    ''' </summary>
+    <Fact>
+    Public Sub RepairOrder_RefusesASupplierCreditWithoutItsReference()
+        Dim sDataFile As String = ServerData(New DataSet)
+        SignedIn()
+        Dim oLog As New StringWriter
+        Dim oOut As TextWriter = Console.Out
+        Console.SetOut(TextWriter.Synchronized(oLog))
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmRepairOrder
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Scan(oForm.txtScanItem, SoldSerial)
+                Dim oReceive As ItemReceiveFromCustomer = Member(Of ItemReceiveFromCustomer)(oForm, "itemReceiveFromCustomer")
+                Member(Of ComboBox)(oReceive.ucItemLocation, "cmbLocation").SelectedValue = 3
+                oReceive.supplierCreditGP.Checked = True
+                oReceive.supplierCredit.ctxtAmountToAllocate.Text = "10.00"
+                Member(Of Button)(oForm, "btnSave").PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Single(lstShown)
+                Assert.StartsWith("Enter supplier credited amount and credit note reference for :", lstShown(0))
+                Assert.Empty(Received(oLog, "RepairOrderSave"))
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Console.SetOut(oOut)
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' A replacement saved on the order by mistake is removed (Remove, answered Yes): the two charges
     ''' it put on the order, the replacement sold and the original taken back, come off with it.
     ''' </summary>
