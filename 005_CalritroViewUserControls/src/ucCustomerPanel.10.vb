@@ -38,12 +38,12 @@ Partial Public Class ucCustomerPanel
     End Sub
 
     Private Sub txtYearsEmp_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtYearsEmp.KeyPress
-        ' Any key that is not a digit is swallowed, so the box takes digits only.
-        e.Handled = Not Char.IsDigit(e.KeyChar)
+        ' Any key that is not a digit or Backspace is swallowed, so the box takes digits only.
+        e.Handled = Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> ControlChars.Back
     End Sub
 
     Private Sub txtMonthsEmp_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMonthsEmp.KeyPress
-        e.Handled = Not Char.IsDigit(e.KeyChar)
+        e.Handled = Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> ControlChars.Back
     End Sub
 
     Private Sub txtMonthsEmp_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
@@ -207,11 +207,11 @@ Partial Public Class ucCustomerPanel
     End Sub
     'Bank
     Private Sub txtYearsBank_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtYearsBank.KeyPress
-        e.Handled = Not Char.IsDigit(e.KeyChar)
+        e.Handled = Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> ControlChars.Back
     End Sub
 
     Private Sub txtMonthsBank_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMonthsBank.KeyPress
-        e.Handled = Not Char.IsDigit(e.KeyChar)
+        e.Handled = Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> ControlChars.Back
     End Sub
 
     Private Sub btnBank_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
