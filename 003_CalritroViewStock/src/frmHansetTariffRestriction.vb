@@ -174,7 +174,7 @@ Public Class frmHansetTariffRestriction
                     dgvRow.Cells("bActive").Value = False
 
                 Next
-                dsProductCategory.AcceptChanges()
+                If dsProductCategory IsNot Nothing Then dsProductCategory.AcceptChanges()
                 'code to prevent recurssive call
                 chkSelectAll.Checked = False
             End If
