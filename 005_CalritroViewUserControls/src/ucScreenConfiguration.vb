@@ -222,15 +222,15 @@ Public Class ucScreenConfiguration
     End Function
 
     ''' <summary>
-    ''' A node's Name is looked up both as a control ID and as a group ID, because both levels of
-    ''' the tree store raw IDs as names. Each filter is cleared afterwards, since GetGroupName,
-    ''' IsControl and SaveConfig share these views.
+    ''' Both levels of the tree store raw IDs as names, and a group ID can equal a control ID, so a
+    ''' top-level node is looked up as a group and a child node as a control. Each filter is
+    ''' cleared afterwards, since GetGroupName, IsControl and SaveConfig share these views.
     ''' </summary>
     Public Sub UpdateDataset(ByVal tn As TreeNode, ByVal checkStatus As Boolean)
         ' This table name differs in case from the merged one. DataSet lookup falls back to a
         ' case-insensitive match when only one table fits.
         DsScreenControls.Tables("ScreenFunctionGroupControlBase").DefaultView.RowFilter = "ScreenFunctionGroupControlID = '" & tn.Name & "'"
-        If DsScreenControls.Tables("ScreenFunctionGroupControlBase").DefaultView.Count > 0 Then
+        If tn.Parent IsNot Nothing AndAlso DsScreenControls.Tables("ScreenFunctionGroupControlBase").DefaultView.Count > 0 Then
             DsScreenControls.Tables("ScreenFunctionGroupControlBase").DefaultView(0).BeginEdit()
             DsScreenControls.Tables("ScreenFunctionGroupControlBase").DefaultView(0)("IsActive") = checkStatus
             DsScreenControls.Tables("ScreenFunctionGroupControlBase").DefaultView(0).EndEdit()
@@ -238,7 +238,7 @@ Public Class ucScreenConfiguration
         DsScreenControls.Tables("ScreenFunctionGroupControlBase").DefaultView.RowFilter = Nothing
 
         DsScreenFunctionGroup.Tables("ScreenFunctionGroupbase").DefaultView.RowFilter = "ScreenFunctionGroupID = '" & tn.Name & "'"
-        If DsScreenFunctionGroup.Tables("ScreenFunctionGroupbase").DefaultView.Count > 0 Then
+        If tn.Parent Is Nothing AndAlso DsScreenFunctionGroup.Tables("ScreenFunctionGroupbase").DefaultView.Count > 0 Then
             DsScreenFunctionGroup.Tables("ScreenFunctionGroupbase").DefaultView(0).BeginEdit()
             DsScreenFunctionGroup.Tables("ScreenFunctionGroupbase").DefaultView(0)("IsActive") = checkStatus
             DsScreenFunctionGroup.Tables("ScreenFunctionGroupbase").DefaultView(0).EndEdit()
