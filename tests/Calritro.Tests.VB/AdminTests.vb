@@ -815,6 +815,55 @@ Public Class AdminTests
     End Sub
 
     ''' <summary>
+    ''' Screen configuration on the shipped data, where the group Buttons and the control btnPayment
+    ''' share ID 1: the group unticked with the keyboard under Discount saves Discount's control
+    ''' unticked, and btnPayment of the other function is not touched.
+    ''' </summary>
+    <Fact>
+    Public Sub ScreenConfiguration_AGroupUntickedByKeyboardSavesItsOwnControlsOnly()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oReferenceData = cSession.ReferenceData
+        Try
+            SignedIn(iPort)
+            Common.oWsUtilityAPI = Nothing
+            cSession.ReferenceData = Nothing
+            Using frm As New callarel.frmScreenConfiguration()
+                frm.Show()
+                Application.DoEvents()
+                Dim cmbChannel As ComboBox = Control(Of ComboBox)(frm, "cmbChannel")
+                cmbChannel.SelectedIndex = cmbChannel.FindStringExact("Retail")
+                Application.DoEvents()
+                Dim tvFunctions As TreeView = Control(Of TreeView)(frm, "tvScreenFunctions")
+                GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tvFunctions, {New TreeNodeMouseClickEventArgs(tvFunctions.Nodes(1), MouseButtons.Left, 1, 5, 5)})
+                Dim tvControls As TreeView = Control(Of TreeView)(frm, "tvFuntionControls")
+                Assert.Equal("Buttons", tvControls.Nodes(0).Text)
+                Assert.True(tvControls.Nodes(0).Checked)
+                tvControls.SelectedNode = tvControls.Nodes(0)
+                GetType(TreeView).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tvControls, {New KeyEventArgs(Keys.Space)})
+                Assert.False(tvControls.Nodes(0).Checked)
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Saved Successfully."}, lstMessages.ToArray())
+            End Using
+            Assert.Matches("ScreenFunctionGroupControlSave [^\n]*ObjectID=2 ScreenFunctionGroupControlID=2 ObjectState=Modified", oLog.ToString())
+            Assert.DoesNotContain("ScreenFunctionGroupControlID=1 ", oLog.ToString())
+        Finally
+            cSession.ReferenceData = oReferenceData
+            Common.oWsUtilityAPI = Nothing
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The main window's Fulfilment Sale Rule, on the shipped data: the four rules are listed with
     ''' their suppliers, and Save sends them.
     ''' </summary>

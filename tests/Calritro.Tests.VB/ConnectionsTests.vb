@@ -721,6 +721,36 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>Handset/tariff restriction: a second save sends the clicked class's categories once, not again beside those of the first save.</summary>
+    <Fact>
+    Public Sub HandsetTariffRestriction_ASecondSaveSendsTheCategoriesOnce()
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New Calritro.View.Stock.frmHansetTariffRestriction
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbNetwork").SelectedValue = 2
+                Dim dgvTariffClass As DataGridView = Control(Of DataGridView)(frm, "dgvTariffClass")
+                GetType(Calritro.View.Stock.frmHansetTariffRestriction).GetMethod("dgvTariffClass_CellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {dgvTariffClass, New DataGridViewCellEventArgs(0, 0)})
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                frm.Close()
+            End Using
+            Dim sSaves() As String = oLog.ToString().Split({vbLf}, StringSplitOptions.None).Where(Function(l) l.Contains("ProductClassProductCategorySave ")).ToArray()
+            Assert.Equal(2, sSaves.Length)
+            Assert.All(sSaves, Sub(l) Assert.Contains("AllProductCategory=DataSet[tblProductClassProductCategory(1)]", l))
+            Assert.Equal({"Saved Successfully", "Saved Successfully"}, lstMessages.ToArray())
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
     ''' <summary>Connection view on the shipped data: the search lists the connection, and the ticked one opens in the view with its sale order.</summary>
     <Fact>
     Public Sub ConnectionView_OpensTheTickedConnectionOfTheSearch()

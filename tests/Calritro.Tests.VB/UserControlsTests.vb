@@ -69,4 +69,17 @@ Public Class UserControlsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CustomerPanel_PassesTheSaveCheckWhenTheSessionHoldsNoMandatoryFields()
+        Calritro.View.Common.cSession.CompanyData = Nothing
+        Calritro.View.Common.cSession.CustomerMandetoryFields = Nothing
+        Using oForm As New Form, oPanel As New ucCustomerPanel
+            oForm.Controls.Add(oPanel)
+            oForm.Show()
+            Application.DoEvents()
+            Assert.True(oPanel.ValidateCustomerBeforeSave())
+            oForm.Close()
+        End Using
+    End Sub
+
 End Class
