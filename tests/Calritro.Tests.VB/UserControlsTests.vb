@@ -82,4 +82,30 @@ Public Class UserControlsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CustomerPanel_CreditCheckAsksForTheAgeOfACustomerTwoDaysShortOf18()
+        Calritro.View.Common.cSession.CompanyData = Nothing
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            Using oForm As New Form, oTabs As New TabControl, oPanel As New ucCustomerPanel
+                ' The wizards hand the panel their tab control; its customer tab is the fifth.
+                For i As Integer = 0 To 4
+                    oTabs.TabPages.Add(New TabPage)
+                Next
+                oPanel.setTabControl(oTabs)
+                oForm.Controls.Add(oPanel)
+                oForm.Show()
+                Application.DoEvents()
+                oPanel.CustomerID = 1
+                oPanel.dtpBirthDate.Value = Today.AddYears(-18).AddDays(2)
+                Assert.False(oPanel.ValidateCustomerBeforeCreditCheck(True))
+                Assert.Contains("Customer’s age should be over 18", lstMessages.Single())
+                oForm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+        End Try
+    End Sub
+
 End Class
