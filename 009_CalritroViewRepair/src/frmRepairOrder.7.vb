@@ -511,19 +511,19 @@ Partial Public Class frmRepairOrder
 
     Private Sub lnklblSaleOrderRef_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnklblSaleOrderRef.LinkClicked
         ' CurrentItemNo of -1 means no item is selected, so the link does nothing.
-        If Not obROItems Is Nothing AndAlso obROItems.Count >= 0 AndAlso CurrentItemNo >= 0 Then
+        If Not obROItems Is Nothing AndAlso obROItems.Count > 0 AndAlso CurrentItemNo >= 0 Then
             SaleOrder_Click(obROItems(CurrentItemNo).SaleOrderID, obROItems(CurrentItemNo).ChannelID)
         End If
     End Sub
 
     Private Sub lnklblInvoiceReference_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnklblInvoiceReference.LinkClicked
-        If Not obROItems Is Nothing AndAlso obROItems.Count >= 0 AndAlso CurrentItemNo >= 0 Then
+        If Not obROItems Is Nothing AndAlso obROItems.Count > 0 AndAlso CurrentItemNo >= 0 Then
             Invoice_Click(obROItems(CurrentItemNo).InvoiceID)
         End If
     End Sub
 
     Private Sub btnPhoneHostory_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPhoneHostory.Click
-        If Not obROItems Is Nothing AndAlso obROItems.Count >= 0 AndAlso CurrentItemNo >= 0 Then
+        If Not obROItems Is Nothing AndAlso obROItems.Count > 0 AndAlso CurrentItemNo >= 0 Then
             ShowItemHistoryScreen(obROItems(CurrentItemNo).TrackableNo)
         End If
     End Sub
