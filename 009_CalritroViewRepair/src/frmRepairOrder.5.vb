@@ -201,7 +201,7 @@ Partial Public Class frmRepairOrder
 
         ' Same single trailing comma removal as the town line.
         If lblAddressLine.Text.Trim().EndsWith(",") = True Then
-            lblAddressLine.Text = lblAddressLine.Text.Remove(lblAddressLine.Text.Length - 1)
+            lblAddressLine.Text = lblAddressLine.Text.TrimEnd().Remove(lblAddressLine.Text.TrimEnd().Length - 1)
         End If
 
         lblEmail.Text = drSaleCustomer("Email").ToString()
