@@ -139,7 +139,7 @@ Partial Public Class frmRepairOrder
                             ' any earlier add, so the two new lines get different IDs: with 2
                             ' existing charges the return line gets -3 and the replacement line
                             ' gets -4.
-                            oChargForItem.ObjectID = -(lCharges.Count + 1)
+                            oChargForItem.ObjectID = Math.Min(-(lCharges.Count + 1), lCharges.Select(Function(c) c.ObjectID).DefaultIfEmpty(0).Min() - 1)
                             oChargForItem.RepairOrderID = CInt(oCurrentItem.OwnerID)
                             oChargForItem.RepairOrderItemID = CInt(oCurrentItem.ObjectID)
                             oChargForItem.Product = New Common.wsRepairOrderAPI.Product
@@ -165,7 +165,7 @@ Partial Public Class frmRepairOrder
 
                         Dim oCharg As New Common.wsRepairOrderAPI.RepairOrderCharge
 
-                        oCharg.ObjectID = -(lCharges.Count + 1)
+                        oCharg.ObjectID = Math.Min(-(lCharges.Count + 1), lCharges.Select(Function(c) c.ObjectID).DefaultIfEmpty(0).Min() - 1)
                         oCharg.RepairOrderID = CInt(oCurrentItem.OwnerID)
                         oCharg.RepairOrderItemID = CInt(oCurrentItem.ObjectID)
                         oCharg.Product = New Common.wsRepairOrderAPI.Product
@@ -410,7 +410,7 @@ Partial Public Class frmRepairOrder
 
                 If Not bFound Then
                     Dim oCharg As New Common.wsRepairOrderAPI.RepairOrderCharge
-                    oCharg.ObjectID = -(lCharges.Count + 1)
+                    oCharg.ObjectID = Math.Min(-(lCharges.Count + 1), lCharges.Select(Function(c) c.ObjectID).DefaultIfEmpty(0).Min() - 1)
                     oCharg.RepairOrderID = CInt(oCurrentItem.OwnerID)
                     oCharg.RepairOrderItemID = CInt(oCurrentItem.ObjectID)
                     oCharg.Product = New Common.wsRepairOrderAPI.Product
