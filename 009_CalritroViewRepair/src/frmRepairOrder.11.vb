@@ -153,7 +153,7 @@ Partial Public Class frmRepairOrder
                     ' New charges get negative ids so they cannot clash with stored positive
                     ' ids. Example: with 3 charges the credit gets -4, and the sale added
                     ' after it gets -5 because the count has grown.
-                    rOCharge.ObjectID = -(rOCharges.Count + 1)
+                    rOCharge.ObjectID = Math.Min(-(rOCharges.Count + 1), rOCharges.Select(Function(c) c.ObjectID).DefaultIfEmpty(0).Min() - 1)
                     rOCharge.RepairOrderID = CInt(rOItem.OwnerID)
                     rOCharge.RepairOrderItemID = CInt(rOItem.ObjectID)
 
@@ -209,7 +209,7 @@ Partial Public Class frmRepairOrder
             If Not isConnectionCharge Then
                 Dim rOCharge As New RepairOrderCharge()
 
-                rOCharge.ObjectID = -(rOCharges.Count + 1)
+                rOCharge.ObjectID = Math.Min(-(rOCharges.Count + 1), rOCharges.Select(Function(c) c.ObjectID).DefaultIfEmpty(0).Min() - 1)
                 rOCharge.RepairOrderID = CInt(rOItem.OwnerID)
                 rOCharge.RepairOrderItemID = CInt(rOItem.ObjectID)
 
@@ -388,7 +388,7 @@ Partial Public Class frmRepairOrder
 
                         ' Negative temporary id as in the supplier handler. The credit is
                         ' added first, so the sale charge below gets the next lower number.
-                        rOCharge.ObjectID = -(rOCharges.Count + 1)
+                        rOCharge.ObjectID = Math.Min(-(rOCharges.Count + 1), rOCharges.Select(Function(c) c.ObjectID).DefaultIfEmpty(0).Min() - 1)
                         rOCharge.RepairOrderID = CInt(rOItem.OwnerID)
                         rOCharge.RepairOrderItemID = CInt(rOItem.ObjectID)
 
@@ -439,7 +439,7 @@ Partial Public Class frmRepairOrder
                 If Not isConnectionCharge Then
                     Dim rOCharge As New RepairOrderCharge()
 
-                    rOCharge.ObjectID = -(rOCharges.Count + 1)
+                    rOCharge.ObjectID = Math.Min(-(rOCharges.Count + 1), rOCharges.Select(Function(c) c.ObjectID).DefaultIfEmpty(0).Min() - 1)
                     rOCharge.RepairOrderID = CInt(rOItem.OwnerID)
                     rOCharge.RepairOrderItemID = CInt(rOItem.ObjectID)
 
