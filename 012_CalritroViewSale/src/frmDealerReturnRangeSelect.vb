@@ -590,10 +590,10 @@ Public Class frmDealerReturnRangeSelect
                 Dim iVisibleFormats As List(Of Integer) = mVisibleFormatList.FindAll(Function(fnrow) fnrow <> iFormatID)
                 If iVisibleFormats IsNot Nothing AndAlso iVisibleFormats.Count > 0 Then
                     Dim bFound As Boolean = False
-                    ' Exit Sub inside this lambda ends only the pass for one format. ForEach then
-                    ' moves on to the next format, and with MultiSelect off, a later match moves
-                    ' the selection.
+                    ' Exit Sub inside this lambda ends only the pass for one format, so the passes
+                    ' after a match return at once and the first match stays selected.
                     iVisibleFormats.OrderBy(Function(o) o).ToList.ForEach(Sub(iFormatNo)
+                                                                              If bFound Then Exit Sub
                                                                               For Each dgvRow As DataGridViewRow In dgvDetails.Rows
                                                                                   sFormatname = "Format" & iFormatNo
                                                                                   If Convert.ToString(dgvRow.Cells(sFormatname).Value) <> "" AndAlso Convert.ToString(dgvRow.Cells(sFormatname).Value) = txt Then
