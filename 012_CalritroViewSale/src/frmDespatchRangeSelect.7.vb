@@ -178,7 +178,7 @@ Partial Public Class frmDespatchRangeSelect
             If colVisibleIndex > 0 Then
                 For Each rowView In dgvDetails.Rows
                     colSearchName = "Format" & colVisibleIndex
-                    If rowView.Cells(colSearchName).Value <> "" AndAlso (rowView.Cells(colSearchName).Value = txt) Then
+                    If Convert.ToString(rowView.Cells(colSearchName).Value) <> "" AndAlso (Convert.ToString(rowView.Cells(colSearchName).Value) = txt) Then
                         dgvDetails.Rows(rowView.Index).Selected = True
                         dgvDetails.FirstDisplayedScrollingRowIndex = rowView.Index
                         Exit Function
@@ -198,7 +198,7 @@ Partial Public Class frmDespatchRangeSelect
                                                                    Dim row As DataGridViewRow
                                                                    For Each row In dgvDetails.Rows
                                                                        colSearchName = "Format" & f
-                                                                       If row.Cells(colSearchName).Value <> "" AndAlso (row.Cells(colSearchName).Value = txt) Then
+                                                                       If Convert.ToString(row.Cells(colSearchName).Value) <> "" AndAlso (Convert.ToString(row.Cells(colSearchName).Value) = txt) Then
                                                                            dgvDetails.Rows(row.Index).Selected = True
                                                                            dgvDetails.FirstDisplayedScrollingRowIndex = row.Index
                                                                            isFind = True
