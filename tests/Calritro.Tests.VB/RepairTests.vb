@@ -81,9 +81,9 @@ Public Class RepairTests
     ''' 501 to the company customer 9, with the API's objects held by the paths of their values; the
     ''' signed-in user holds every right the screen asks the server about.
     ''' </summary>
-    Private Shared Function ServerData(ByVal dsServer As DataSet) As String
+    Private Shared Function ServerData(ByVal dsServer As DataSet, Optional ByVal oNote As Object = "") As String
         Table(dsServer, "tblSaleOrder", "ObjectID,TrackableItemID,Customer.ObjectID,Customer.TypeID,SaleOrderDetails.ObjectID,SaleOrderDetails.Quantity,SaleOrderDetails.Product.ObjectID",
-              "OrderReference,TrackableNo,Customer.Reference,Customer.CompanyName,SaleOrderDetails.Note,SaleOrderDetails.Product.ProductCode").Rows.Add(501, 77, 9, 2, 601, 1, 11, "SO501", SoldSerial, "C9", "Acme Ltd", "", "PH-1")
+              "OrderReference,TrackableNo,Customer.Reference,Customer.CompanyName,SaleOrderDetails.Note,SaleOrderDetails.Product.ProductCode").Rows.Add(501, 77, 9, 2, 601, 1, 11, "SO501", SoldSerial, "C9", "Acme Ltd", oNote, "PH-1")
         Table(dsServer, "tblCustomer", "CustomerID,CustomerTypeID", "CustomerName,HouseName,AddressLine1,AddressLine2,AddressLine3,AddressLine4,AddressLine5,Town,State,Country,PostCode,Email,Mobile", "bMarkAsVatExempt", GetType(Boolean)).Rows.Add(9, 2, "Acme Ltd")
         Table(dsServer, "tblAccess", "", "", "AccessPermited", GetType(Boolean)).Rows.Add(True)
         Dim sDataFile As String = Path.GetTempFileName()
@@ -599,6 +599,36 @@ Public Class RepairTests
             cSession.ServerPath = Nothing
             cSession.SystemSettings = Nothing
             cSession.EmployeeFunction = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The phone was sold on a sale line with no note (no insurer named): once it is scanned, the
+    ''' item's sale details are shown with its sale order and no insurer.
+    ''' </summary>
+    <Fact>
+    Public Sub RepairOrder_ShowsTheSaleOfAnItemSoldWithNoNote()
+        Dim sDataFile As String = ServerData(New DataSet, DBNull.Value)
+        SignedIn()
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmRepairOrder
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Scan(oForm.txtScanItem, SoldSerial)
+                Assert.True(Member(Of Panel)(oForm, "pnlSelectedItemSaleDetails").Visible)
+                Assert.Equal("SO501", Member(Of LinkLabel)(oForm, "lnklblSaleOrderRef").Text)
+                Assert.Equal("", Member(Of Label)(oForm, "lblInsuredBy").Text)
+                Assert.Empty(lstShown)
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            File.Delete(sDataFile)
+            SignedOut()
         End Try
     End Sub
 
