@@ -54,12 +54,13 @@ Public Class SaleDialogsTests
         Table(cSession.dsCache, "tblProduct", "ProductID,ProductClassID").Rows.Add(11, 3)
         Table(cSession.dsCache, "tblProductClass", "ProductClassID,ProductTypeID", , "bTrackable").Rows.Add(3, 1, True)
 
-        ' The server holds three serials of the handset at location 5.
+        ' The server holds three serials of the handset at location 5; only the third has a
+        ' second number (format 2).
         Dim dsServer As New DataSet("Server")
-        Dim tblServerItems As DataTable = Table(dsServer, "tblTrackableItem", "TrackableItemID,ProductID,SiteID,LocationID,ItemStatusID,SupplierID", "Actualcost", "isAvailableForSale", "Format1")
-        tblServerItems.Rows.Add(101, 11, 1, 5, 1, 0, 90D, True, "3560001")
-        tblServerItems.Rows.Add(102, 11, 1, 5, 1, 0, 92D, True, "3560002")
-        tblServerItems.Rows.Add(103, 11, 1, 5, 1, 0, 94D, True, "3560003")
+        Dim tblServerItems As DataTable = Table(dsServer, "tblTrackableItem", "TrackableItemID,ProductID,SiteID,LocationID,ItemStatusID,SupplierID", "Actualcost", "isAvailableForSale", "Format1,Format2")
+        tblServerItems.Rows.Add(101, 11, 1, 5, 1, 0, 90D, True, "3560001", DBNull.Value)
+        tblServerItems.Rows.Add(102, 11, 1, 5, 1, 0, 92D, True, "3560002", DBNull.Value)
+        tblServerItems.Rows.Add(103, 11, 1, 5, 1, 0, 94D, True, "3560003", "IMSI-3")
         Dim sDataFile As String = Path.GetTempFileName()
         dsServer.WriteXml(sDataFile, XmlWriteMode.WriteSchema)
         Dim sFolder As String = Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath)
@@ -122,6 +123,10 @@ Public Class SaleDialogsTests
                 Assert.Equal(3, oGrid.Rows.Count)
                 Assert.Equal("3", Control(Of Label)(oForm, "lblSearchedQty").Text)
                 Assert.True(oGrid.Rows.Cast(Of DataGridViewRow).All(Function(r) CBool(r.Cells("bActionSelect").Value)))
+
+                ' The third serial is found within the result by its second number.
+                GetType(Calritro.View.Sale.frmDespatchRangeSelect).GetMethod("SearchTrackableNumber", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(oForm, {"IMSI-3"})
+                Assert.True(oGrid.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("TrackableItemID").Value) = 103).Selected)
 
                 ' The user leaves the second serial out and adds the rest to the despatch.
                 oGrid.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("TrackableItemID").Value) = 102).Cells("bActionSelect").Value = False
