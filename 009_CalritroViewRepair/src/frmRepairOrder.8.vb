@@ -137,7 +137,7 @@ Partial Public Class frmRepairOrder
                     rROCharge = New RepairOrderCharge
                     ' A new charge gets a negative id that cannot clash with a positive one. With
                     ' 3 charges already listed, the new one gets -4.
-                    rROCharge.ObjectID = 0 - (ChargesList.Count + 1)
+                    rROCharge.ObjectID = Math.Min(0 - (ChargesList.Count + 1), ChargesList.Select(Function(c) c.ObjectID).DefaultIfEmpty(0).Min() - 1)
                     rROCharge.RepairOrderID = rItem.OwnerID
                     rROCharge.RepairOrderItemID = rItem.ObjectID
 
