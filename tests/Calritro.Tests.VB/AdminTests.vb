@@ -629,6 +629,70 @@ Public Class AdminTests
     End Sub
 
     ''' <summary>
+    ''' A right-click on the first of two retail steps, Delete and Yes: that step is the one
+    ''' taken off the channel and deleted, and the other stays.
+    ''' </summary>
+    <Fact>
+    Public Sub CompanyWorkflowSetup_TheRightClickedStepIsTheOneDeleted()
+        Dim dsServer As New DataSet("Server")
+        Dim tblPlaced As DataTable = Table(dsServer, "tblChannelSaleProcess", "ChannelSaleProcessID,SaleProcessID,ChannelID,Position", "bWithExtraDetail", "ProcessName")
+        tblPlaced.Rows.Add(1, 1, 1, 1, False, "Customer")
+        tblPlaced.Rows.Add(2, 2, 1, 2, False, "Payment")
+        Table(dsServer, "tblChannel", "ChannelID", "bActive", "Name").Rows.Add(1, True, "Retail")
+        Dim tblProcess As DataTable = Table(dsServer, "tblSaleProcess", "SaleProcessID", "bWithExtraDetail", "Name")
+        tblProcess.ExtendedProperties("Methods") = "ListCompanyWorkflowLookup"
+        tblProcess.Rows.Add(1, False, "Customer")
+        tblProcess.Rows.Add(2, False, "Payment")
+        Table(dsServer, "tblPreviousProcesses", "SaleProcessID,SaleProcessBeforeID", "bMandatory").ExtendedProperties("Methods") = "ListCompanyWorkflowLookup"
+        Dim tblAllowed As DataTable = Table(dsServer, "tblSaleProcessChannel", "SaleProcessID,ChannelID", "bMandatory", "FlagToSetasUsedorNot,ProcessName,ChannelName")
+        tblAllowed.ExtendedProperties("Methods") = "ListCompanyWorkflowLookup"
+        tblAllowed.PrimaryKey = Nothing
+        tblAllowed.Rows.Add(1, 1, False, "", "Customer", "Retail")
+        tblAllowed.Rows.Add(2, 1, False, "", "Payment", "Retail")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        ' The step's menu: Delete; the question that follows: Yes.
+        Dim oTimer As New Timer With {.Interval = 100}
+        AddHandler oTimer.Tick, Sub()
+                                    For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If oForm.GetType().Name.Contains("MessageBox") Then
+                                            lstMessages.Add(CStr(oForm.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(oForm)))
+                                            oForm.DialogResult = DialogResult.Yes
+                                            oForm.Close()
+                                        ElseIf TypeOf oForm Is callarel.frmCompanyWorkflowSettings AndAlso oForm.Visible Then
+                                            Control(Of Button)(oForm, "btnDelete").PerformClick()
+                                        End If
+                                    Next
+                                End Sub
+        oTimer.Start()
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCompanyWorkflowSetup()
+                frm.SalestarOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                Dim flpRetail As FlowLayoutPanel = Control(Of FlowLayoutPanel)(frm, "flpRetailProcesses")
+                Dim pnlCustomer As Control = flpRetail.Controls(0)
+                GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(pnlCustomer, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+                Application.DoEvents()
+                Assert.Equal({"Are you sure you want to delete Customer?"}, lstMessages.ToArray())
+                Assert.Equal({2}, flpRetail.Controls.OfType(Of callarel.CustomProcesses).Select(Function(c) CInt(c.Tag)).ToArray())
+                Assert.Equal({2}, callarel.frmCompanyWorkflowSetup.mdtChannelSaleProcess.Select().Select(Function(r) CInt(r("SaleProcessID"))).ToArray())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the marketing campaign's e-mail account button opens it with no account set: the
     ''' company's sending account is shown; a user name that is no e-mail address is refused, and
     ''' OK hands the entered account back.
