@@ -682,6 +682,19 @@ Public Class DealersTests
     End Sub
 
     ''' <summary>
+    ''' A customer transaction that has no reference: the history shows its type, and the
+    ''' reference is left empty.
+    ''' </summary>
+    <Fact>
+    Public Sub AccountHistory_ATransactionWithNoReferenceShowsItsType()
+        Dim drPayment As DataRow = Table(New DataSet, "tblCustomerTransaction", "PaymentID", , "PaymentType,Reference,Details,CardNumber,DetailsRef").Rows.Add(8, "Customer Payment", DBNull.Value, "", "", "")
+        Using frmHistory As New callarel.frmAccountHistory
+            frmHistory.SelectedRow = drPayment
+            Assert.Equal({"Customer Payment", ""}, {"lblTransactionType", "lblTransactionref"}.Select(Function(s) Control(Of Label)(frmHistory, s).Text).ToArray())
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' As the main window's Currency button opens it: the currencies are listed with their bank
     ''' codes; a new one without its symbol is refused, and with it saved to the server and shown.
     ''' </summary>
