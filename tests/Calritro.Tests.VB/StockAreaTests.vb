@@ -401,6 +401,51 @@ Public Class StockAreaTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A GRN received with no courier (the stand-in's GRN91 with no courier name) opens whole:
+    ''' its received count is shown and its line is listed.
+    ''' </summary>
+    <Fact>
+    Public Sub GRN_AGRNWithNoCourierOpensWhole()
+        Dim dsServer As DataSet = ShippedData()
+        dsServer.Tables("tblGRN").Select("GRNID = 91")(0)("CourierName") = DBNull.Value
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim dsOldSettings As DataSet = cSession.SystemSettings
+        Try
+            SignedIn(iPort)
+            cSession.SystemSettings = New DataSet
+            cSession.SystemSettings.Tables.Add(dsServer.Tables("tblSystemSetting").Copy())
+            cSession.dsCache = New DataSet
+            cSession.EmployeeFunction = New DataSet
+            Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID", "bIsOverride")
+            ' As the GRN search opens a listed GRN.
+            Using frm As New callarel.frmGRN(False)
+                frm.Show()
+                Application.DoEvents()
+                GetType(callarel.frmGRN).GetField("iGRNID", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, 91)
+                GetType(callarel.frmGRN).GetMethod("LoadGRN", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, Nothing)
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal("1/1", Member(Of Label)(frm, "lblReceivedProducts").Text)
+                Assert.Equal(1, Member(Of DataGridView)(frm, "dgvDetails").Rows.Count)
+            End Using
+        Finally
+            cSession.SystemSettings = dsOldSettings
+            cSession.dsCache = Nothing
+            cSession.EmployeeFunction = Nothing
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub BlindStockTake_AFileImportedSendsItsCountsWithANewStockTakeOfTheSiteAndDepartment()
         Dim dsServer As New DataSet("Server")
