@@ -71,7 +71,7 @@ Partial Public Class frmGRNInternal
                 txtDeliveryCharge.Text = Format(Val(rowMain.Item("DeliveryCharge") & ""), "#0.00")
                 txtInvoiceNote.Text = rowMain.Item("SupplierInvoiceNote") & ""
                 If rowMain.Item("OrderStatus") IsNot DBNull.Value Then lblOrderStatus.Text = rowMain.Item("OrderStatus")
-                txtCourier.Text = rowMain.Item("CourierName")
+                If rowMain.Item("CourierName") IsNot DBNull.Value Then txtCourier.Text = rowMain.Item("CourierName")
                 If rowMain.Item("CourierTrackingNos") IsNot DBNull.Value Then lblCourierTrackingNos.Text = rowMain.Item("CourierTrackingNos")
                 If rowMain.Item("DeliveryRef") IsNot DBNull.Value Then txtDeliveryRef.Text = rowMain.Item("DeliveryRef")
                 txtInvoiceNo.Text = rowMain.Item("InvoiceNumber")
@@ -94,7 +94,7 @@ Partial Public Class frmGRNInternal
                 dtpReceived.Value = rowMain.Item("DateReceived")
                 lblDespatchRef.Text = rowMain.Item("DespatchRef")
                 lblDespatchRef.Tag = rowMain.Item("DespatchID")
-                txtCourier.Text = rowMain.Item("CourierName")
+                If rowMain.Item("CourierName") IsNot DBNull.Value Then txtCourier.Text = rowMain.Item("CourierName")
                 txtInvoiceNo.Text = rowMain.Item("InvoiceNumber")
 
                 txtGRNNote.Text = rowMain.Item("Note")
