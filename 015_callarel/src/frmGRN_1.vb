@@ -754,7 +754,7 @@ Public Class frmGRN_1
 
                 txtDespatchNote.Text = dr.Item("DespatchNoteNo")
                 txtDespatchReference.Text = dr.Item("DespatchRef")
-                txtCourier.Text = dr.Item("CourierName")
+                If Not dr.Item("CourierName") Is System.DBNull.Value Then txtCourier.Text = dr.Item("CourierName")
                 txtInvoiceNo.Text = dr.Item("InvoiceNumber")
                 Me.Text = "calritro connect - " & Calritro.View.Common.mCommon.TranslateText("goods receive note", "") & " [" & txtReference.Text & "]"
                 ' Shown as received over ordered. Example: 3 of 10 ordered products gives "3/10".
@@ -773,7 +773,7 @@ Public Class frmGRN_1
                 dtpDespatchDate.Value = dr.Item("DateDespatched")
                 txtDespatchRef.Text = dr.Item("DespatchRef")
                 txtDespatchRef.Tag = dr.Item("DespatchID")
-                txtDespatchCourier.Text = dr.Item("CourierName")
+                If Not dr.Item("CourierName") Is System.DBNull.Value Then txtDespatchCourier.Text = dr.Item("CourierName")
                 txtDespatchInvoiceNo.Text = dr.Item("InvoiceNumber")
                 txtNote.Text = dr.Item("Note")
 
