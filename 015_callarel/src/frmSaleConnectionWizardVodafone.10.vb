@@ -231,7 +231,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
             Dim dr As DataRow
             Dim iPrice As Decimal
             Dim dr1 As DataRow
-            Dim sCriteria As String
+            Dim sCriteria As String = ""
             Dim sItemName As String
 
             For Each dr In Me.dtConnectionDefinitionComponentProductClass.Select("ConnectionDefinitionID=" & ConnectionDefinitionID)
@@ -241,6 +241,8 @@ Partial Public Class frmSaleConnectionWizardVodafone
             Next
             If sCriteria.Length > 0 Then
                 sCriteria = sCriteria.Remove(sCriteria.Length - 3, 3)
+            Else
+                sCriteria = "1=0"
             End If
             drs = Me.dtProduct.Select("bHasSupplier=1 and ProductTypeID=4 AND (" & sCriteria & ")")
             ' Each list is cleared first, so repeated calls replace items rather than add to them.
