@@ -164,19 +164,20 @@ Partial Public Class frmSaleConnectionWizardMVNO
     ''' </summary>
     Private Sub ListServiceItem(ByVal ConnectionDefinitionID As Integer)
         Try
-            Dim sFindExpression As String
+            Dim sFindExpression As String = ""
             Dim drConnectionDefinitionComponentProductClass() As DataRow = dtConnectionDefinitionComponentProductClass.Select("ConnectionDefinitionID=" & ConnectionDefinitionID)
             For Each dr As DataRow In drConnectionDefinitionComponentProductClass
                 sFindExpression &= "ProductClassID=" & dr("ProductClassID") & " OR "
             Next
-            ' With no component product class rows for this definition, sFindExpression is still
-            ' Nothing here, so reading Length throws and the Catch reports it before any list has
-            ' been cleared.
+            ' With no component product class rows for this definition, the expression matches no
+            ' product, so the lists end up empty.
             If sFindExpression.Length > 0 Then
                 ' Strips the final "OR " so the expression closes cleanly: classes 5 and 7 give
                 ' "ProductClassID=5 OR ProductClassID=7 ", which is then wrapped in parentheses
                 ' below.
                 sFindExpression = sFindExpression.Remove(sFindExpression.Length - 3, 3)
+            Else
+                sFindExpression = "1=0"
             End If
             'Additional Settings for Dealer
 
