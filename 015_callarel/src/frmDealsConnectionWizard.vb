@@ -891,9 +891,11 @@ Public Class frmDealsConnectionWizard
             Next
             If condition.Length > 0 Then
                 condition = condition.Remove(condition.Length - 3, 3)
+            Else
+                condition = "1=0"
             End If
-            ' Only products with bHasSupplier=1 are listed. With no class rows the filter ends in
-            ' "()", and Select raises before the lists are cleared, so they keep their old items.
+            ' Only products with bHasSupplier=1 are listed. With no class rows the filter matches
+            ' no product, so the lists end up empty.
             rows = dtProduct.Select("bHasSupplier=1 and ProductTypeID=4 AND (" & condition & ")")
             Dim strData As String
             chkTariffOptions.Items.Clear()
