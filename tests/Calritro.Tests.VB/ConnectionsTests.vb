@@ -828,6 +828,54 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Modify on a connection whose definition names no add-on product classes: the components
+    ''' screen opens with no error and offers no tariff options or services.
+    ''' </summary>
+    <Fact>
+    Public Sub ConnectionView_ModifyOfAConnectionWhoseDefinitionHasNoAddOnClassesOffersNone()
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        For Each dr As DataRow In dsServer.Tables("tblConnectionDefinitionComponentProductClass").Select("ConnectionDefinitionID = 1")
+            dr.Delete()
+        Next
+        dsServer.AcceptChanges()
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages), oComponents As Timer = Nothing
+        cSession.dsCache = New DataSet
+        For Each sTable As String In {"tblProduct", "tblProductClass", "tblConnectionDefinition", "tblConnectionDefinitionComponent", "tblConnectionDefinitionComponentProductClass"}
+            cSession.dsCache.Merge(dsServer.Tables(sTable))
+        Next
+        Try
+            SignedIn(iPort)
+            cSession.EmployeeFunction.Tables("tblEmployeeFunction").Rows.Add(1192, False)
+            Dim iOffered As Integer = -1
+            oComponents = WhenOpen("frmAddRemoveConnectionComponent", Sub(frm)
+                                                                           If Control(Of TextBox)(frm, "txtTariff").Text = "" Then Throw New InvalidOperationException("not filled yet")
+                                                                           iOffered = Control(Of CheckedListBox)(frm, "chkTariffOptions").Items.Count + Control(Of CheckedListBox)(frm, "chkServices").Items.Count
+                                                                           frm.Close()
+                                                                       End Sub)
+            Using oView As New callarel.frmConnectionView With {.ConnectionIDs = {45}}
+                oView.Show()
+                Application.DoEvents()
+                Descendants(oView).OfType(Of Button).Single(Function(b) b.Text = "Modify").PerformClick()
+                Dim dtUntil As Date = Now.AddSeconds(10)
+                Do While iOffered < 0 AndAlso Now < dtUntil
+                    Application.DoEvents()
+                Loop
+                oView.Close()
+            End Using
+            Assert.Equal(0, iOffered)
+            Assert.Empty(lstMessages)
+        Finally
+            cSession.dsCache = Nothing
+            oComponents?.Dispose()
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
     ''' <summary>Import config's Add on the shipped data: the network's tariffs are offered as its unknown tariffs, and Add sends the network's setting.</summary>
     <Fact>
     Public Sub ConnectionImportConfig_AddOffersTheNetworksTariffsAndSendsTheSetting()
