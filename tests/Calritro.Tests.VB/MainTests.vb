@@ -371,6 +371,20 @@ Public Class MainTests
     End Sub
 
     ''' <summary>
+    ''' The main window of a company whose "targets as percentage only" flag is not set: its key
+    ''' indicators load with no error box.
+    ''' </summary>
+    <Fact>
+    Public Sub MainWindow_OfACompanyWithNoTargetsFlagLoadsWithNoError()
+        Dim dsServer As DataSet = MainWindowData({2157, 2065, 2005}, False)
+        dsServer.Tables("tblCompany").Rows(0)("bShowTargetsAsPercentageOnly") = DBNull.Value
+        Dim lstErrors As New List(Of Exception)
+        Dim lstMessages As List(Of String) = RunMain(dsServer, lstErrors)
+        Assert.Empty(lstErrors)
+        Assert.DoesNotContain(lstMessages, Function(s) s.Contains("DBNull"))
+    End Sub
+
+    ''' <summary>
     ''' A sale screen that closes itself in its Load (the external call centre, which Head Office
     ''' may not sell from) stays, disposed, among Mono's open forms: the main window still opens
     ''' the till after it, as no other sale screen is open.
