@@ -86,9 +86,9 @@ Partial Public Class frmRepairOrder
         If customerReplacementGP.Checked AndAlso IsSupplierItemReplaced AndAlso iSupplierItemReplacedProductID > 0 AndAlso iSupplierItemReplacedTrackableItemID > 0 AndAlso bItemLoaded Then
             btnSelectSupplierReplacedItem_Click(customerReplacement.btnSelectSupplierReplacedItem, New System.EventArgs)
         End If
-        ' This runs whatever the received and not-expected state is, so return and replacement are
-        ' never enabled together.
-        itemReturnToCustomerGP.Enabled = Not customerReplacementGP.Checked
+        ' This runs whatever the not-expected state is, so return is enabled only for a received
+        ' item and never together with replacement.
+        itemReturnToCustomerGP.Enabled = Not customerReplacementGP.Checked AndAlso itemReceiveFromCustomerGP.Checked
     End Sub
 
     Private Sub itemReturnToCustomerGP_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles itemReturnToCustomerGP.CheckedChanged
@@ -459,7 +459,8 @@ Partial Public Class frmRepairOrder
                 ' the box.
                 txtScanItem.Text = ""
             Catch ex As Exception
-
+                Cursor = Cursors.Default
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
@@ -510,19 +511,19 @@ Partial Public Class frmRepairOrder
 
     Private Sub lnklblSaleOrderRef_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnklblSaleOrderRef.LinkClicked
         ' CurrentItemNo of -1 means no item is selected, so the link does nothing.
-        If Not obROItems Is Nothing AndAlso obROItems.Count >= 0 AndAlso CurrentItemNo >= 0 Then
+        If Not obROItems Is Nothing AndAlso obROItems.Count > 0 AndAlso CurrentItemNo >= 0 Then
             SaleOrder_Click(obROItems(CurrentItemNo).SaleOrderID, obROItems(CurrentItemNo).ChannelID)
         End If
     End Sub
 
     Private Sub lnklblInvoiceReference_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnklblInvoiceReference.LinkClicked
-        If Not obROItems Is Nothing AndAlso obROItems.Count >= 0 AndAlso CurrentItemNo >= 0 Then
+        If Not obROItems Is Nothing AndAlso obROItems.Count > 0 AndAlso CurrentItemNo >= 0 Then
             Invoice_Click(obROItems(CurrentItemNo).InvoiceID)
         End If
     End Sub
 
     Private Sub btnPhoneHostory_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPhoneHostory.Click
-        If Not obROItems Is Nothing AndAlso obROItems.Count >= 0 AndAlso CurrentItemNo >= 0 Then
+        If Not obROItems Is Nothing AndAlso obROItems.Count > 0 AndAlso CurrentItemNo >= 0 Then
             ShowItemHistoryScreen(obROItems(CurrentItemNo).TrackableNo)
         End If
     End Sub

@@ -137,7 +137,7 @@ Partial Public Class frmRepairOrder
                     rROCharge = New RepairOrderCharge
                     ' A new charge gets a negative id that cannot clash with a positive one. With
                     ' 3 charges already listed, the new one gets -4.
-                    rROCharge.ObjectID = 0 - (ChargesList.Count + 1)
+                    rROCharge.ObjectID = Math.Min(0 - (ChargesList.Count + 1), ChargesList.Select(Function(c) c.ObjectID).DefaultIfEmpty(0).Min() - 1)
                     rROCharge.RepairOrderID = rItem.OwnerID
                     rROCharge.RepairOrderItemID = rItem.ObjectID
 
@@ -351,7 +351,9 @@ Partial Public Class frmRepairOrder
         End If
         ' Once a loan item is set and the current repair item has a saved id, further scans are
         ' ignored.
-        If Me.LoanPhoneTrackableItemID > 0 AndAlso RepairOrder.RepairOrderItems(CurrentItemNo).ObjectID > 0 Then Exit Sub
+        If Me.LoanPhoneTrackableItemID > 0 AndAlso Not RepairOrder Is Nothing AndAlso Not RepairOrder.RepairOrderItems Is Nothing _
+            AndAlso CurrentItemNo >= 0 AndAlso CurrentItemNo < RepairOrder.RepairOrderItems.Length _
+            AndAlso RepairOrder.RepairOrderItems(CurrentItemNo).ObjectID > 0 Then Exit Sub
 
         ' This is cleared so that a trackable item from an earlier scan is not reused. The checks
         ' below read it after ScanItem.

@@ -353,7 +353,9 @@ Public Class frmDealerSellingPriceBookCategory
 
     Public Property ViewConfigurationList() As Dictionary(Of String, String) Implements IDealerSellingPriceBookCategoryView.ViewConfigurationList
         Get
-            Return CType(cboViewConfigurationAsOf.DataSource, Dictionary(Of String, String))
+            Dim objBinding As BindingSource = TryCast(cboViewConfigurationAsOf.DataSource, BindingSource)
+            If objBinding Is Nothing Then Return Nothing
+            Return CType(objBinding.DataSource, Dictionary(Of String, String))
         End Get
         Set(ByVal value As Dictionary(Of String, String))
             ' A ComboBox cannot bind a Dictionary directly, so it is wrapped in a
@@ -656,7 +658,7 @@ Public Class frmDealerSellingPriceBookCategory
                 ' de-duplicated.
                 For Each cell As DataGridViewCell In dgvDealerPriceBookCategory.SelectedCells
                     dealerID = Integer.Parse(dgvDealerPriceBookCategory.Rows(cell.RowIndex).Cells("DealerID").Value.ToString())
-                    item = mDealerPriceBookCategoryList.Find(Function(x As DealerPriceBookCategory) x.Dealer.ID = dealerID)
+                    item = mDealerPriceBookCategoryList.Find(Function(x As DealerPriceBookCategory) x.Dealer IsNot Nothing AndAlso x.Dealer.ID = dealerID)
                     If item IsNot Nothing Then lstApply.Add(item)
                 Next
                 ' Returns Nothing rather than an empty list when no matching cell is selected.

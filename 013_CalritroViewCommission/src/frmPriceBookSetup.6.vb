@@ -232,6 +232,11 @@ Partial Public Class frmPriceBookSetUp
                                                                                                                                row.Item("CommissionRetentionRuleID") = wsm.CommissionRetentionRuleID
                                                                                                                                row.Item("IsPayBeforeNetworkCommissionReceived") = wsm.IsPayBeforeNetworGPCommissionReceived
                                                                                                                                row.Item("IsPayRegardlessOfCommissionReceived") = wsm.IsPayRegardlessOfCommissionReceived
+                                                                                                                               row.Item("CommissionMargin") = wsm.CommissionMargin
+                                                                                                                               row.Item("AdvanceDuration") = wsm.AdvanceDuration
+                                                                                                                               row.Item("PaymentDueAfter") = wsm.PaymentDueAfter
+                                                                                                                               row.Item("IsClawbackWhenDisconnected") = wsm.IsClawbackWhenDisconnected
+                                                                                                                               row.Item("IsIncludedToGP") = wsm.IsIncludedToGP
                                                                                                                                row.Item("SerialNumber") = wsm.SerialNumber
                                                                                                                                row.Item("bHeader") = False
                                                                                                                                row.Item("bVisible") = True
@@ -279,6 +284,8 @@ Partial Public Class frmPriceBookSetUp
     End Function
 
 
+    Private mHeaderFont As New Font("Tahoma", 8, FontStyle.Bold)
+
     ''' <summary>
     ''' Bold Header Rows Font
     ''' </summary>
@@ -288,7 +295,7 @@ Partial Public Class frmPriceBookSetUp
             If Not dgvDetails Is Nothing AndAlso dgvDetails.Rows.Count > 0 Then
                 For Each gr As DataGridViewRow In dgvDetails.Rows
                     If CBool(gr.Cells("bHeader").Value) Then ' Header
-                        gr.DefaultCellStyle.Font = New Font("Tahoma", 8, FontStyle.Bold)
+                        gr.DefaultCellStyle.Font = mHeaderFont
                     End If
                 Next
             End If

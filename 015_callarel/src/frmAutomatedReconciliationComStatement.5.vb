@@ -15,7 +15,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
     Private Function FindBestCommissionElementMatchForDueDate(ByVal dFileValue As Decimal, _
     ByRef sTableName As String) As Integer
 
-        Dim iPossibleConnectionComponentCommissionID As Integer
+        Dim iPossibleConnectionComponentCommissionID As Integer = -1
         Try
             ' These values mean "nothing found yet". The overpayment test below compares
             ' dBestMatch with this same number, so a real difference of exactly 999999999 would
@@ -42,7 +42,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
                     ' kept, oldest due date first. The month is written as a name so the day and
                     ' month cannot be read the wrong way round in the date literal.
                     dsTempTableForSorting.Merge(Me.mdsConnectionElementPaymentDetail.Tables(iCount).Select _
-                    ("CommissionDueDate<=#" & Format(Now.Date, "dd/MMM/yyyy") & "# AND ConnectionComponentID IN(" & _
+                    ("CommissionDueDate<=#" & Now.Date.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# AND ConnectionComponentID IN(" & _
                     sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC"))
 
                     If dsTempTableForSorting.Tables(0).Rows.Count > 0 Then
@@ -140,7 +140,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
                         Next
                     End If
                 Next
-                ' -1 is returned only when the dataset holds no tables.
+                ' -1 is returned when no row was visited or the dataset holds no tables.
                 Return iPossibleConnectionComponentCommissionID
             Else
                 Return -1
@@ -148,6 +148,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return -1
         End Try
     End Function
 
@@ -180,7 +181,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
                     Dim dsTempTableForSorting As New DataSet
                     dsTempTableForSorting.Tables.Add(Me.mdsConnectionElementPaymentDetail.Tables(iCount).TableName)
                     dsTempTableForSorting.Merge(Me.mdsConnectionElementPaymentDetail.Tables(iCount).Select _
-                    ("CommissionDueDate<=#" & Format(Now.Date, "dd/MMM/yyyy") & "# AND ConnectionComponentID IN(" & _
+                    ("CommissionDueDate<=#" & Now.Date.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# AND ConnectionComponentID IN(" & _
                     sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC"))
 
                     If dsTempTableForSorting.Tables(0).Rows.Count > 0 Then
@@ -283,7 +284,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
     Private Function FindBestCommissionElementMatch_ClawBack(ByVal dFileValue As Decimal, _
     ByRef sTableName As String) As Integer
 
-        Dim iPossibleConnectionComponentCommissionID As Integer
+        Dim iPossibleConnectionComponentCommissionID As Integer = -1
         Try
             Dim dBestMatch As Decimal = 999999999
             Dim dBestOverMatch As Decimal = -999999999
@@ -437,7 +438,7 @@ ByRef sTableName As String) As Integer
                 dsTempTableForSorting = New DataSet
                 dsTempTableForSorting.Tables.Add(Me.mdsConnectionElementPaymentDetail.Tables(iCount).TableName)
                 dsTempTableForSorting.Merge(Me.mdsConnectionElementPaymentDetail.Tables(iCount).Select _
-                ("CommissionPaidDate<=#" & Format(Now.Date, "dd/MMM/yyyy") & "#AND CommissionPaid = " & dFileValue & _
+                ("CommissionPaidDate<=#" & Now.Date.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#AND CommissionPaid = " & dFileValue.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
                 "AND CommissionPaid IS NOT NULL AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", _
                 "CommissionPaidDate ASC"))
                 If dsTempTableForSorting.Tables(0).Rows.Count > 0 Then

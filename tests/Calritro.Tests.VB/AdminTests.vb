@@ -629,6 +629,70 @@ Public Class AdminTests
     End Sub
 
     ''' <summary>
+    ''' A right-click on the first of two retail steps, Delete and Yes: that step is the one
+    ''' taken off the channel and deleted, and the other stays.
+    ''' </summary>
+    <Fact>
+    Public Sub CompanyWorkflowSetup_TheRightClickedStepIsTheOneDeleted()
+        Dim dsServer As New DataSet("Server")
+        Dim tblPlaced As DataTable = Table(dsServer, "tblChannelSaleProcess", "ChannelSaleProcessID,SaleProcessID,ChannelID,Position", "bWithExtraDetail", "ProcessName")
+        tblPlaced.Rows.Add(1, 1, 1, 1, False, "Customer")
+        tblPlaced.Rows.Add(2, 2, 1, 2, False, "Payment")
+        Table(dsServer, "tblChannel", "ChannelID", "bActive", "Name").Rows.Add(1, True, "Retail")
+        Dim tblProcess As DataTable = Table(dsServer, "tblSaleProcess", "SaleProcessID", "bWithExtraDetail", "Name")
+        tblProcess.ExtendedProperties("Methods") = "ListCompanyWorkflowLookup"
+        tblProcess.Rows.Add(1, False, "Customer")
+        tblProcess.Rows.Add(2, False, "Payment")
+        Table(dsServer, "tblPreviousProcesses", "SaleProcessID,SaleProcessBeforeID", "bMandatory").ExtendedProperties("Methods") = "ListCompanyWorkflowLookup"
+        Dim tblAllowed As DataTable = Table(dsServer, "tblSaleProcessChannel", "SaleProcessID,ChannelID", "bMandatory", "FlagToSetasUsedorNot,ProcessName,ChannelName")
+        tblAllowed.ExtendedProperties("Methods") = "ListCompanyWorkflowLookup"
+        tblAllowed.PrimaryKey = Nothing
+        tblAllowed.Rows.Add(1, 1, False, "", "Customer", "Retail")
+        tblAllowed.Rows.Add(2, 1, False, "", "Payment", "Retail")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        ' The step's menu: Delete; the question that follows: Yes.
+        Dim oTimer As New Timer With {.Interval = 100}
+        AddHandler oTimer.Tick, Sub()
+                                    For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If oForm.GetType().Name.Contains("MessageBox") Then
+                                            lstMessages.Add(CStr(oForm.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(oForm)))
+                                            oForm.DialogResult = DialogResult.Yes
+                                            oForm.Close()
+                                        ElseIf TypeOf oForm Is callarel.frmCompanyWorkflowSettings AndAlso oForm.Visible Then
+                                            Control(Of Button)(oForm, "btnDelete").PerformClick()
+                                        End If
+                                    Next
+                                End Sub
+        oTimer.Start()
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCompanyWorkflowSetup()
+                frm.SalestarOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                Dim flpRetail As FlowLayoutPanel = Control(Of FlowLayoutPanel)(frm, "flpRetailProcesses")
+                Dim pnlCustomer As Control = flpRetail.Controls(0)
+                GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(pnlCustomer, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+                Application.DoEvents()
+                Assert.Equal({"Are you sure you want to delete Customer?"}, lstMessages.ToArray())
+                Assert.Equal({2}, flpRetail.Controls.OfType(Of callarel.CustomProcesses).Select(Function(c) CInt(c.Tag)).ToArray())
+                Assert.Equal({2}, callarel.frmCompanyWorkflowSetup.mdtChannelSaleProcess.Select().Select(Function(r) CInt(r("SaleProcessID"))).ToArray())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the marketing campaign's e-mail account button opens it with no account set: the
     ''' company's sending account is shown; a user name that is no e-mail address is refused, and
     ''' OK hands the entered account back.
@@ -803,6 +867,55 @@ Public Class AdminTests
                 ' The tabs are read again from the server: they show the saved order.
                 Assert.Equal({"Discount", "Payment"}, Control(Of TreeView)(frm, "tvScreenFunctions").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
             End Using
+        Finally
+            cSession.ReferenceData = oReferenceData
+            Common.oWsUtilityAPI = Nothing
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Screen configuration on the shipped data, where the group Buttons and the control btnPayment
+    ''' share ID 1: the group unticked with the keyboard under Discount saves Discount's control
+    ''' unticked, and btnPayment of the other function is not touched.
+    ''' </summary>
+    <Fact>
+    Public Sub ScreenConfiguration_AGroupUntickedByKeyboardSavesItsOwnControlsOnly()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oReferenceData = cSession.ReferenceData
+        Try
+            SignedIn(iPort)
+            Common.oWsUtilityAPI = Nothing
+            cSession.ReferenceData = Nothing
+            Using frm As New callarel.frmScreenConfiguration()
+                frm.Show()
+                Application.DoEvents()
+                Dim cmbChannel As ComboBox = Control(Of ComboBox)(frm, "cmbChannel")
+                cmbChannel.SelectedIndex = cmbChannel.FindStringExact("Retail")
+                Application.DoEvents()
+                Dim tvFunctions As TreeView = Control(Of TreeView)(frm, "tvScreenFunctions")
+                GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tvFunctions, {New TreeNodeMouseClickEventArgs(tvFunctions.Nodes(1), MouseButtons.Left, 1, 5, 5)})
+                Dim tvControls As TreeView = Control(Of TreeView)(frm, "tvFuntionControls")
+                Assert.Equal("Buttons", tvControls.Nodes(0).Text)
+                Assert.True(tvControls.Nodes(0).Checked)
+                tvControls.SelectedNode = tvControls.Nodes(0)
+                GetType(TreeView).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tvControls, {New KeyEventArgs(Keys.Space)})
+                Assert.False(tvControls.Nodes(0).Checked)
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Saved Successfully."}, lstMessages.ToArray())
+            End Using
+            Assert.Matches("ScreenFunctionGroupControlSave [^\n]*ObjectID=2 ScreenFunctionGroupControlID=2 ObjectState=Modified", oLog.ToString())
+            Assert.DoesNotContain("ScreenFunctionGroupControlID=1 ", oLog.ToString())
         Finally
             cSession.ReferenceData = oReferenceData
             Common.oWsUtilityAPI = Nothing

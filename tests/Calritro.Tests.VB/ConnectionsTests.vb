@@ -721,6 +721,36 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>Handset/tariff restriction: a second save sends the clicked class's categories once, not again beside those of the first save.</summary>
+    <Fact>
+    Public Sub HandsetTariffRestriction_ASecondSaveSendsTheCategoriesOnce()
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New Calritro.View.Stock.frmHansetTariffRestriction
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbNetwork").SelectedValue = 2
+                Dim dgvTariffClass As DataGridView = Control(Of DataGridView)(frm, "dgvTariffClass")
+                GetType(Calritro.View.Stock.frmHansetTariffRestriction).GetMethod("dgvTariffClass_CellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {dgvTariffClass, New DataGridViewCellEventArgs(0, 0)})
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                frm.Close()
+            End Using
+            Dim sSaves() As String = oLog.ToString().Split({vbLf}, StringSplitOptions.None).Where(Function(l) l.Contains("ProductClassProductCategorySave ")).ToArray()
+            Assert.Equal(2, sSaves.Length)
+            Assert.All(sSaves, Sub(l) Assert.Contains("AllProductCategory=DataSet[tblProductClassProductCategory(1)]", l))
+            Assert.Equal({"Saved Successfully", "Saved Successfully"}, lstMessages.ToArray())
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
     ''' <summary>Connection view on the shipped data: the search lists the connection, and the ticked one opens in the view with its sale order.</summary>
     <Fact>
     Public Sub ConnectionView_OpensTheTickedConnectionOfTheSearch()
@@ -790,6 +820,54 @@ Public Class ConnectionsTests
             Assert.Equal("Standard 24m tariff", sTariff)
             Assert.Contains("SaveConnectionOnly ds=DataSet[tblConnection(1),tblConnectionComponent(1)]", oLog.ToString())
             Assert.Equal({"Saved successfully."}, lstMessages.ToArray())
+        Finally
+            cSession.dsCache = Nothing
+            oComponents?.Dispose()
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Modify on a connection whose definition names no add-on product classes: the components
+    ''' screen opens with no error and offers no tariff options or services.
+    ''' </summary>
+    <Fact>
+    Public Sub ConnectionView_ModifyOfAConnectionWhoseDefinitionHasNoAddOnClassesOffersNone()
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        For Each dr As DataRow In dsServer.Tables("tblConnectionDefinitionComponentProductClass").Select("ConnectionDefinitionID = 1")
+            dr.Delete()
+        Next
+        dsServer.AcceptChanges()
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages), oComponents As Timer = Nothing
+        cSession.dsCache = New DataSet
+        For Each sTable As String In {"tblProduct", "tblProductClass", "tblConnectionDefinition", "tblConnectionDefinitionComponent", "tblConnectionDefinitionComponentProductClass"}
+            cSession.dsCache.Merge(dsServer.Tables(sTable))
+        Next
+        Try
+            SignedIn(iPort)
+            cSession.EmployeeFunction.Tables("tblEmployeeFunction").Rows.Add(1192, False)
+            Dim iOffered As Integer = -1
+            oComponents = WhenOpen("frmAddRemoveConnectionComponent", Sub(frm)
+                                                                           If Control(Of TextBox)(frm, "txtTariff").Text = "" Then Throw New InvalidOperationException("not filled yet")
+                                                                           iOffered = Control(Of CheckedListBox)(frm, "chkTariffOptions").Items.Count + Control(Of CheckedListBox)(frm, "chkServices").Items.Count
+                                                                           frm.Close()
+                                                                       End Sub)
+            Using oView As New callarel.frmConnectionView With {.ConnectionIDs = {45}}
+                oView.Show()
+                Application.DoEvents()
+                Descendants(oView).OfType(Of Button).Single(Function(b) b.Text = "Modify").PerformClick()
+                Dim dtUntil As Date = Now.AddSeconds(10)
+                Do While iOffered < 0 AndAlso Now < dtUntil
+                    Application.DoEvents()
+                Loop
+                oView.Close()
+            End Using
+            Assert.Equal(0, iOffered)
+            Assert.Empty(lstMessages)
         Finally
             cSession.dsCache = Nothing
             oComponents?.Dispose()

@@ -144,6 +144,38 @@ Public Class PriceBookTests
     End Sub
 
     ''' <summary>
+    ''' A stored price book's element comes back from the grid with its margin, durations and flags.
+    ''' </summary>
+    <Fact>
+    Public Sub PriceBookSetUp_KeepsTheMarginDurationsAndFlagsOfAStoredElement()
+        Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmPriceBookSetUp
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                oForm.CommissionStructureElementList = New List(Of PriceBookCommissionStructure) From {
+                    New PriceBookCommissionStructure With {.ObjectID = 5, .ProductCategoryID = 1, .ProductCategoryName = "Contracts", .NetworkProductCategoryCommissionElementID = 11, .NetworkProductCategoryCommissionElementName = "Connection", .CommissionMargin = 12.5D, .AdvanceDuration = 3, .PaymentDueAfter = 30, .IsClawbackWhenDisconnected = True, .IsIncludedToGP = True}}
+                Dim oElement As PriceBookCommissionStructure = oForm.CommissionStructureElementList.Single()
+                Assert.Equal(12.5D, oElement.CommissionMargin)
+                Assert.Equal(3, oElement.AdvanceDuration)
+                Assert.Equal(30, oElement.PaymentDueAfter)
+                Assert.True(oElement.IsClawbackWhenDisconnected)
+                Assert.True(oElement.IsIncludedToGP)
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' On the shipped data: the price book categories list the server's; a category added to the grid is
     ''' saved, and the list read again holds it under the ID the server gave it.
     ''' </summary>
@@ -240,6 +272,89 @@ Public Class PriceBookTests
                 Assert.Equal({"Successfully Saved"}, lstShown.ToArray())
                 Assert.Equal({"Charger", "Phone Case"}, dgvIn.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductName").Value)))
                 Assert.Equal(0, dgvNotIn.Rows.Count)
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' On the shipped data, which pairs no handset with a tariff: with both products in the book,
+    ''' Generate All has no pairing left to add and leaves the book as it is.
+    ''' </summary>
+    <Fact>
+    Public Sub AddRemovePriceBookProducts_GenerateAllWithNoPairingLeftAddsNothing()
+        Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmAddRemovePriceBookProducts
+                oForm.PriceBook = New Dictionary(Of Integer, String) From {{1, "Summer Book"}}
+                oForm.PriceBookCategory = New Dictionary(Of Integer, String) From {{1, "Standard"}}
+                oForm.Network = New Dictionary(Of Integer, String) From {{1, "Network One"}}
+                oForm.EffectiveFrom = Date.Today
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                CType(oForm.Controls.Find("btnAddAll", True)(0), Button).PerformClick()
+                ' No pairing is listed, as the presenter leaves it when no tariff pairs with a handset:
+                ' Generate All, through the screen's presenter, has nothing to move.
+                Dim oView As Calritro.View.PriceBook.IAddRemovePriceBookProductsView = oForm
+                Assert.Null(oView.CombinationsNotInPriceBookSearchList)
+                Call New Calritro.View.Presenter.PriceBook.AddRemovePriceBookProductsPresenter(oForm).OnGenerateAllCombinations()
+                Assert.Null(oView.CombinationsInPriceBookSearchList)
+                Assert.Equal(2, oView.ProductsInPriceBookSearchList.Count)
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Common.oWS = Nothing
+            Common.oWsUtilityAPI = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' On the shipped data: with the pairings shown, a handset ticked under the selected tariff puts that
+    ''' pairing into the book as a new one.
+    ''' </summary>
+    <Fact>
+    Public Sub AddRemovePriceBookProducts_AHandsetTickedUnderATariffPutsThePairingInTheBook()
+        Dim sDataFile As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml")
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmAddRemovePriceBookProducts
+                oForm.PriceBook = New Dictionary(Of Integer, String) From {{1, "Summer Book"}}
+                oForm.PriceBookCategory = New Dictionary(Of Integer, String) From {{1, "Standard"}}
+                oForm.Network = New Dictionary(Of Integer, String) From {{1, "Network One"}}
+                oForm.EffectiveFrom = Date.Today
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                CType(oForm.Controls.Find("btnAddAll", True)(0), Button).PerformClick()
+                ' The pairings as the server lists them for the book: none in it, handset 50 for the tariff 7 (Charger).
+                oForm.CombinationsInPriceBookSearchList = New List(Of PriceBookCommission)
+                oForm.CombinationsNotInPriceBookSearchList = New List(Of PriceBookCommission) From {
+                    New PriceBookCommission With {.ProductID = 7, .ProductName = "Charger", .HandsetProductID = 50, .HandsetName = "Phone X", .IsHandsetActive = True}}
+                CType(oForm.Controls.Find("chkShowCombinations", True)(0), CheckBox).Checked = True
+                Dim dgvIn As DataGridView = CType(oForm.Controls.Find("dgvProductsInPriceBook", True)(0), DataGridView)
+                dgvIn.CurrentCell = dgvIn.Rows(0).Cells("ProductName")
+                CType(oForm.Controls.Find("btnHandsetsForTariffSearch", True)(0), Button).PerformClick()
+                Dim dgvHandsets As DataGridView = CType(oForm.Controls.Find("dgvHandsetForTariff", True)(0), DataGridView)
+                Assert.Equal({"Phone X"}, dgvHandsets.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductName").Value)))
+                ' The user ticks the handset and leaves the cell, which validates it.
+                dgvHandsets.Rows(0).Cells("IsSelect").Value = True
+                GetType(DataGridView).GetMethod("OnCellValidated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dgvHandsets, {New DataGridViewCellEventArgs(dgvHandsets.Columns("IsSelect").Index, 0)})
+                Dim oPair As PriceBookCommission = oForm.CombinationsInPriceBookSearchList.Single()
+                Assert.Equal({7, 50}, {oPair.ProductID, oPair.HandsetProductID})
+                Assert.Equal(ObjectState.New, oPair.ObjectState)
                 oForm.Close()
             End Using
         Finally

@@ -81,9 +81,9 @@ Public Class RepairTests
     ''' 501 to the company customer 9, with the API's objects held by the paths of their values; the
     ''' signed-in user holds every right the screen asks the server about.
     ''' </summary>
-    Private Shared Function ServerData(ByVal dsServer As DataSet) As String
+    Private Shared Function ServerData(ByVal dsServer As DataSet, Optional ByVal oNote As Object = "") As String
         Table(dsServer, "tblSaleOrder", "ObjectID,TrackableItemID,Customer.ObjectID,Customer.TypeID,SaleOrderDetails.ObjectID,SaleOrderDetails.Quantity,SaleOrderDetails.Product.ObjectID",
-              "OrderReference,TrackableNo,Customer.Reference,Customer.CompanyName,SaleOrderDetails.Note,SaleOrderDetails.Product.ProductCode").Rows.Add(501, 77, 9, 2, 601, 1, 11, "SO501", SoldSerial, "C9", "Acme Ltd", "", "PH-1")
+              "OrderReference,TrackableNo,Customer.Reference,Customer.CompanyName,SaleOrderDetails.Note,SaleOrderDetails.Product.ProductCode").Rows.Add(501, 77, 9, 2, 601, 1, 11, "SO501", SoldSerial, "C9", "Acme Ltd", oNote, "PH-1")
         Table(dsServer, "tblCustomer", "CustomerID,CustomerTypeID", "CustomerName,HouseName,AddressLine1,AddressLine2,AddressLine3,AddressLine4,AddressLine5,Town,State,Country,PostCode,Email,Mobile", "bMarkAsVatExempt", GetType(Boolean)).Rows.Add(9, 2, "Acme Ltd")
         Table(dsServer, "tblAccess", "", "", "AccessPermited", GetType(Boolean)).Rows.Add(True)
         Dim sDataFile As String = Path.GetTempFileName()
@@ -473,6 +473,45 @@ Public Class RepairTests
     End Sub
 
     ''' <summary>
+    ''' A credit from the supplier ticked with its amount but with no credit note reference: the
+    ''' save is refused with the message that asks for both, and nothing is sent.
+    ''' </summary>
+    <Fact>
+    Public Sub RepairOrder_RefusesASupplierCreditWithoutItsReference()
+        Dim sDataFile As String = ServerData(New DataSet)
+        SignedIn()
+        Dim oLog As New StringWriter
+        Dim oOut As TextWriter = Console.Out
+        Console.SetOut(TextWriter.Synchronized(oLog))
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmRepairOrder
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Scan(oForm.txtScanItem, SoldSerial)
+                Dim oReceive As ItemReceiveFromCustomer = Member(Of ItemReceiveFromCustomer)(oForm, "itemReceiveFromCustomer")
+                Member(Of ComboBox)(oReceive.ucItemLocation, "cmbLocation").SelectedValue = 3
+                oReceive.supplierCreditGP.Checked = True
+                oReceive.supplierCredit.ctxtAmountToAllocate.Text = "10.00"
+                Member(Of Button)(oForm, "btnSave").PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Single(lstShown)
+                Assert.StartsWith("Enter supplier credited amount and credit note reference for :", lstShown(0))
+                Assert.Empty(Received(oLog, "RepairOrderSave"))
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Console.SetOut(oOut)
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' A replacement saved on the order by mistake is removed (Remove, answered Yes): the two charges
     ''' it put on the order, the replacement sold and the original taken back, come off with it.
     ''' </summary>
@@ -560,6 +599,36 @@ Public Class RepairTests
             cSession.ServerPath = Nothing
             cSession.SystemSettings = Nothing
             cSession.EmployeeFunction = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The phone was sold on a sale line with no note (no insurer named): once it is scanned, the
+    ''' item's sale details are shown with its sale order and no insurer.
+    ''' </summary>
+    <Fact>
+    Public Sub RepairOrder_ShowsTheSaleOfAnItemSoldWithNoNote()
+        Dim sDataFile As String = ServerData(New DataSet, DBNull.Value)
+        SignedIn()
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmRepairOrder
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Scan(oForm.txtScanItem, SoldSerial)
+                Assert.True(Member(Of Panel)(oForm, "pnlSelectedItemSaleDetails").Visible)
+                Assert.Equal("SO501", Member(Of LinkLabel)(oForm, "lnklblSaleOrderRef").Text)
+                Assert.Equal("", Member(Of Label)(oForm, "lblInsuredBy").Text)
+                Assert.Empty(lstShown)
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            File.Delete(sDataFile)
+            SignedOut()
         End Try
     End Sub
 

@@ -799,7 +799,7 @@ namespace Calritro.View.Presenter.PriceBook
                 {
                     if (existingNotIn == null) existingNotIn = new List<PriceBookCommission>();
                     // Only the filtered view list is removed, matching how "add all" behaves.
-                    productsInPriceBookViewList.ForEach(delegate(PriceBookCommission fe)
+                    productsInPriceBookViewList.ToList().ForEach(delegate(PriceBookCommission fe)
                     {
                         var obj = existingIn.Find(f => f.ProductID == fe.ProductID);
                         if (obj != null)
@@ -1193,7 +1193,7 @@ namespace Calritro.View.Presenter.PriceBook
                     {
                         // Find collects the matches into a separate list first, so removing items
                         // from the source list inside the loop does not disturb the enumeration.
-                        var combinationsInPriceBook = CombinationsNotInPriceBookSearchList.FindAll(fa => fa.ProductID == fe.ProductID);
+                        var combinationsInPriceBook = CombinationsNotInPriceBookSearchList == null ? null : CombinationsNotInPriceBookSearchList.FindAll(fa => fa.ProductID == fe.ProductID);
 
                         if (combinationsInPriceBook != null && combinationsInPriceBook.Count > 0)
                         {
