@@ -11,14 +11,14 @@ Partial Public Class frmAutomatedReconciliationComStatement
 
     ''' <summary>
     ''' Finds the row whose outstanding amount is closest to the statement value, among rows due by
-    ''' today. Returns -1 only when the dataset has no tables.
+    ''' today. Returns -1 when no row matches.
     ''' </summary>
     Private Function FindBestProductCategoryCommissionElementMatchForExpectedDate(ByRef sElementName As String, ByVal dFileValue As Decimal) As Integer
         Try
 
             Dim bFirstMatch As Boolean
             bFirstMatch = True
-            Dim iBestMatchProductCategoryCommissionElementID As Integer
+            Dim iBestMatchProductCategoryCommissionElementID As Integer = -1
             Dim dtBestMatchCommissionPayDate As Date
             dtBestMatchCommissionPayDate = Date.MaxValue
             Dim dMatchDueVaue As Decimal
@@ -137,8 +137,8 @@ Partial Public Class frmAutomatedReconciliationComStatement
                     End If
 
                 Next
-                ' If tables exist but no row passes the filter, the default 0 is returned rather
-                ' than -1, and the caller passes it straight back.
+                ' If tables exist but no row passes the filter, -1 is returned, and the caller
+                ' passes it straight back.
                 Return iBestMatchProductCategoryCommissionElementID
             Else
                 Return -1
@@ -146,6 +146,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return -1
         End Try
     End Function
 
@@ -159,7 +160,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
 
             Dim bFirstMatch As Boolean
             bFirstMatch = True
-            Dim iBestMatchProductCategoryCommissionElementID As Integer
+            Dim iBestMatchProductCategoryCommissionElementID As Integer = -1
             Dim dtBestMatchCommissionPayDate As Date
             dtBestMatchCommissionPayDate = Date.MaxValue
             Dim dMatchDueVaue As Decimal
@@ -275,6 +276,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return -1
         End Try
     End Function
     ''' <summary>
