@@ -432,7 +432,7 @@ Public Class frmAutomatedReconciliationViewComElement
                     End If
                     ' Names are collected as ",A,B" and the leading comma is dropped, giving
                     ' "A,B"; a rule with no element rows gets an empty string.
-                    drArr(i)("CommissionElements") = IIf(sComElementNames.Trim.Length = 0, "", sComElementNames.Remove(0, 1))
+                    drArr(i)("CommissionElements") = If(sComElementNames.Trim.Length = 0, "", sComElementNames.Remove(0, 1))
                 Next
             End If
         Catch ex As Exception
