@@ -213,10 +213,10 @@ Partial Public Class frmB2BConnecting
                         Else
                             bCompleteWithoutRefValidatedForConnect = True
                         End If
+                    Else
+                        sErrMessage = sErrMessage & Calritro.View.Common.mCommon.TranslateText("Agreement reference is mandatory for this connection", "") & "  "
+                        bCompleteWithoutRefValidatedForConnect = False
                     End If
-                Else
-                    sErrMessage = sErrMessage & Calritro.View.Common.mCommon.TranslateText("Agreement reference is mandatory for this connection", "") & "  "
-                    bCompleteWithoutRefValidatedForConnect = False
                 End If
             End If
 
@@ -271,7 +271,7 @@ Partial Public Class frmB2BConnecting
 
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
-            Return False
+            Return ex.Message
         End Try
     End Function
 
