@@ -21,14 +21,14 @@ Partial Public Class frmB2BConnecting
             ' Blank or whitespace-only numbers are excluded before grouping.
             Dim counts As Object = From dr In dtConnection
                        Where (dr("PhoneNumber").ToString().Trim() <> String.Empty)
-                       Group dr By PhoneNumber = dr.Field(Of String)("PhoneNumber") Into g = Group
+                       Group dr By PhoneNumber = dr("PhoneNumber").ToString().Trim() Into g = Group
                        Where g.Count > 1
                        Select New With {.ID = PhoneNumber}
 
             For Each dd As Object In counts
                 DuplicateInfo += "Duplicate phone number found. " & dd.ID.ToString() & " failed to connect.  " & vbNewLine
                 ' Quotes are doubled so the number stays a valid literal in the Select filter.
-                For Each dr As DataRow In dtConnection.Select("PhoneNumber = '" & dd.ID.ToString().Trim().Replace("'", "''") & "'")
+                For Each dr As DataRow In dtConnection.Select("TRIM(PhoneNumber) = '" & dd.ID.ToString().Trim().Replace("'", "''") & "'")
                     ' A null ConnectionID becomes 0 and matches headers whose ConnectionID is 0.
                     Dim iConnectionID As Integer = IIf(IsDBNull(dr("ConnectionID")), 0, dr("ConnectionID"))
                     For Each oTreeNode As TreeNode In tvMap.Nodes
