@@ -375,23 +375,26 @@ Partial Public Class frmB2BConnecting
                 ' Each component row is undone in the same way. Its ConnectionID,
                 ' SaleOrderDetailID and TrackableItemID are put back if they differed, and
                 ' UpdatedEmployeeID is stamped on the connection row rather than on the component.
+                Dim oConnectionComponentID As Object = oConnectionComponentRow("ConnectionComponentID")
                 oConnectionComponentRow.RejectChanges()
 
-                If Not lnConnectionID1 = oConnectionComponentRow("ConnectionID") Then
-                    oConnectionComponentRow("ConnectionID") = lnConnectionID1
-                    dConnectionRow.Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
-                End If
-                If Not lnSaleOrderDetailID1 = oConnectionComponentRow("SaleOrderDetailID") Then
-                    oConnectionComponentRow("SaleOrderDetailID") = lnSaleOrderDetailID1
-                    dConnectionRow.Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
-                End If
-                If Not lnTrackableItemID = IIf(IsDBNull(oConnectionComponentRow("TrackableItemID")), 0, oConnectionComponentRow("TrackableItemID")) Then
-                    oConnectionComponentRow("TrackableItemID") = lnTrackableItemID
-                    dConnectionRow.Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
+                If oConnectionComponentRow.RowState <> DataRowState.Detached Then
+                    If Not lnConnectionID1 = oConnectionComponentRow("ConnectionID") Then
+                        oConnectionComponentRow("ConnectionID") = lnConnectionID1
+                        dConnectionRow.Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
+                    End If
+                    If Not lnSaleOrderDetailID1 = oConnectionComponentRow("SaleOrderDetailID") Then
+                        oConnectionComponentRow("SaleOrderDetailID") = lnSaleOrderDetailID1
+                        dConnectionRow.Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
+                    End If
+                    If Not lnTrackableItemID = IIf(IsDBNull(oConnectionComponentRow("TrackableItemID")), 0, oConnectionComponentRow("TrackableItemID")) Then
+                        oConnectionComponentRow("TrackableItemID") = lnTrackableItemID
+                        dConnectionRow.Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
+                    End If
                 End If
 
                 'Remove commission records.
-                Dim drComponentCommissionRows() As DataRow = dtConnectionComponentCommission.Select(" ConnectionComponentID =" & oConnectionComponentRow("ConnectionComponentID"), Nothing, DataViewRowState.CurrentRows)
+                Dim drComponentCommissionRows() As DataRow = dtConnectionComponentCommission.Select(" ConnectionComponentID =" & oConnectionComponentID, Nothing, DataViewRowState.CurrentRows)
                 ' Pending edits and additions to this component's commission rows are discarded
                 ' too, so no commission is left for a line that will not be connected.
                 For j As Integer = 0 To drComponentCommissionRows.Length - 1
