@@ -248,6 +248,7 @@ Partial Public Class frmB2BConnecting
             End Select
 
             Dim dgInputBox As New frmB2BCommonInputBox(sMsg, mnNode.Text)
+            Try
             dgInputBox.CalritroOwner = Me
             dgInputBox.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
             dgInputBox.ShowDialog()
@@ -301,9 +302,11 @@ Partial Public Class frmB2BConnecting
 
             End If
 
+            Finally
             ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
             dgInputBox.Dispose()
             dgInputBox = Nothing
+            End Try
 
         Catch Ex As Exception
             mCommon.MsgBox(Ex.Message, MsgBoxStyle.Critical, "calritro connect")
