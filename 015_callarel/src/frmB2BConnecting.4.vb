@@ -91,11 +91,12 @@ Partial Public Class frmB2BConnecting
     End Sub
 
     Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
+        Dim _Dialog As frmImportFile = Nothing
         Try
 
 
             Try
-                Dim _Dialog As frmImportFile = New frmImportFile()
+                _Dialog = New frmImportFile()
                 _Dialog.Owner = Me
                 _Dialog.SalestarOwner = Me
                 _Dialog.ImportType = ImportExportTypes.B2BConnection
@@ -119,11 +120,11 @@ Partial Public Class frmB2BConnecting
                     LoadConenction(cboNetworks.SelectedValue, chkPendingConnection.Checked)
 
                 End If
-                _Dialog.Dispose()
             Catch ex As Exception
                 mCommon.MsgBox(ex.Message, MsgBoxStyle.Exclamation, "salestar connect")
             End Try
         Finally
+            If _Dialog IsNot Nothing Then _Dialog.Dispose()
             Me.Cursor = cSession.NormalMousePointer
         End Try
 
@@ -190,7 +191,7 @@ Partial Public Class frmB2BConnecting
         ' The target is the node that DragOver last selected under the cursor.
         Dim node As TreeNode = tvw.SelectedNode
 
-        If node.Level = 1 Then
+        If node IsNot Nothing AndAlso node.Level = 1 Then
 
             Dim _NodeToMove As ChildNodeInfo = CType(nodeMoving.Tag, ChildNodeInfo)
             Dim _NodeToChage As ChildNodeInfo = CType(node.Tag, ChildNodeInfo)
