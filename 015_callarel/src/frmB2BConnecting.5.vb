@@ -92,6 +92,7 @@ Partial Public Class frmB2BConnecting
                         Dim frmcommon As New frmCommonDisplay(dtChangeableItems, Me.mnNode.Parent.Text)
                         frmcommon.CalritroOwner = Me
                         frmcommon.StartPosition = FormStartPosition.CenterScreen
+                        Try
                         If frmcommon.ShowDialog = Windows.Forms.DialogResult.OK Then
                             Dim SelectedChangingID As DataRow = CType(frmcommon.SelectedRow, DataRow)
                             If Not SelectedChangingID Is Nothing Then
@@ -139,9 +140,11 @@ Partial Public Class frmB2BConnecting
 
                             End If
                         End If
+                        Finally
                         ' A form shown with ShowDialog is not disposed when it closes, so it is
                         ' disposed here whatever the result.
                         frmcommon.Dispose()
+                        End Try
                     Else
                         Call mCommon.MsgBox("No item found to change.", MsgBoxStyle.Information, "calritro connect")
                     End If
@@ -214,9 +217,10 @@ Partial Public Class frmB2BConnecting
                 End If
                 netIDs = netIDs & drr("NetworkID")
             Next
-            ' Merging the selected rows creates a "tblNetwork" table in dst with the source
-            ' schema.
-            dst.Merge(oSet.Tables("tblNetwork").Select(" NetworkID in (" & netIDs & ")"))
+            ' Merging an empty clone creates a "tblNetwork" table in dst with the source
+            ' schema; the selected rows are then merged into it.
+            dst.Merge(oSet.Tables("tblNetwork").Clone())
+            If netIDs.Trim <> "" Then dst.Merge(oSet.Tables("tblNetwork").Select(" NetworkID in (" & netIDs & ")"))
             newRow = dst.Tables("tblNetwork").NewRow
             ' The row is inserted first and filled after; NetworkID 0 is the "All" entry and is
             ' always at the top.
