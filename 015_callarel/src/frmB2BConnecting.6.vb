@@ -438,6 +438,8 @@ Partial Public Class frmB2BConnecting
                     dtConnectionComponent.Clear()
                     dtConnectionComponentCommission.Clear()
                     mNotSaveConnectedList.Clear()
+                    dtDespatch.AcceptChanges()
+                    dtDespatchDetail.AcceptChanges()
                     dtSaleOrder.Merge(dsNew.Tables("tblSaleOrder"))
                     dtSaleOrderDetail.Merge(dsNew.Tables("tblSaleOrderDetail"))
                     dtSaleOrderItem.Merge(dsNew.Tables("tblSaleOrderItem"))
