@@ -372,9 +372,9 @@ Partial Public Class frmB2BConnecting
                     dr = dtConnection.Select("ConnectionID =" & nConnectionID, Nothing, DataViewRowState.CurrentRows)
 
 
-                    ' This is the same rule as SelectUnselectAll, so connections that are not
-                    ' active never reach the sheet.
-                    If (Not ((dr IsNot Nothing AndAlso dr.Length > 0) AndAlso Not dr(0).Item("bActive") = True)) Then
+                    ' This follows the rule of SelectUnselectAll, so connections that are not
+                    ' active never reach the sheet. Headers without a current row are skipped.
+                    If (dr IsNot Nothing AndAlso dr.Length > 0) AndAlso (Not ((dr IsNot Nothing AndAlso dr.Length > 0) AndAlso Not dr(0).Item("bActive") = True)) Then
 
                         Dim ExportRow As DataRow = dsExport.Tables("B2BConnectExportData").NewRow
                         ExportRow("ConnectionID") = nConnectionID
