@@ -77,7 +77,9 @@ Partial Public Class frmB2BConnecting
                                 If dtpRenewalDate.Checked Then
                                     drSConnection("RenewalDate") = Me.dtpRenewalDate.Value.Date
                                 Else
-                                    Dim ConnectionDuration As Integer = IIf(IsDBNull(dtProductClass.Select("ProductClassID=" & ProductClassID)(0)("ConnectionDuration")), 0, dtProductClass.Select("ProductClassID=" & ProductClassID)(0)("ConnectionDuration"))
+                                    Dim drProductClass As DataRow() = dtProductClass.Select("ProductClassID=" & ProductClassID)
+                                    Dim ConnectionDuration As Integer = 0
+                                    If drProductClass.Length > 0 AndAlso Not IsDBNull(drProductClass(0)("ConnectionDuration")) Then ConnectionDuration = drProductClass(0)("ConnectionDuration")
                                     ' Month arithmetic clamps to month end, e.g. the 31st plus one
                                     ' month lands on the 28th or 29th of February. A null
                                     ' ConnectionDuration gives 0 months, so the renewal equals the
