@@ -279,7 +279,7 @@ Partial Public Class frmB2BFinancialDetailEdit
                     dPriceWithVAT = Decimal.Round(dPricefigure, 8)
                 End If
             Else
-                If dPriceWithVAT <> dPricefigure Then
+                If dPrice <> dPricefigure Then
 
 
                     dPrice = Decimal.Round(dPricefigure, 8)
@@ -307,7 +307,7 @@ Partial Public Class frmB2BFinancialDetailEdit
                     dDiscountWithVAT = Decimal.Round(dDiscountfigure, 8)
                 End If
             Else
-                If dDiscountWithVAT <> dDiscountfigure Then
+                If dDiscount <> dDiscountfigure Then
 
 
                     dDiscount = Decimal.Round(dDiscountfigure, 8)
