@@ -237,7 +237,7 @@ Partial Public Class frmB2BFinancialDetailEdit
                         chkCashBack.Enabled = True
                     End If
                 End If
-            ElseIf mbIsConnectable Then
+            ElseIf mbIsConnectable AndAlso Not dtConnection Is Nothing AndAlso Not dtConnectionComponent Is Nothing AndAlso dtConnectionComponent.Select("SaleOrderDetailID=" & miSaleOrderDetailID).Length > 0 Then
                 Dim objConnectionID As Object = IIf(IsDBNull(dtConnectionComponent.Select("SaleOrderDetailID=" & miSaleOrderDetailID)(0).Item("ConnectionID")), 0, dtConnectionComponent.Select("SaleOrderDetailID=" & miSaleOrderDetailID)(0).Item("ConnectionID"))
                 If objConnectionID > 0 AndAlso dtConnection.Select("ConnectionID=" & objConnectionID).Length > 0 AndAlso IIf(IsDBNull(dtConnection.Select("ConnectionID=" & objConnectionID)(0).Item("ConnectionStatusID")), 0, dtConnection.Select("ConnectionID=" & objConnectionID)(0).Item("ConnectionStatusID")) = 3 Then
                     txtCashBack.Enabled = False
