@@ -39,7 +39,7 @@ Partial Public Class frmB2BFinancialDetailEdit
                         IsElementFound = False
                     Else
                         For Each drNew As DataRow In dsCommission.Tables(0).Select(Nothing, Nothing, DataViewRowState.CurrentRows)
-                            Dim drTemp As DataRow() = oTemp.Select("Name ='" & drNew("ElementName") & "' or ProductCategoryCommissionElementID =" & drNew("ProductCategoryCommissionElementID"))
+                            Dim drTemp As DataRow() = oTemp.Select("Name ='" & drNew("ElementName").ToString().Replace("'", "''") & "' or ProductCategoryCommissionElementID =" & drNew("ProductCategoryCommissionElementID"))
                             If drTemp IsNot Nothing AndAlso drTemp.Length > 0 Then
                                 drNew("ProductCategoryCommissionElementID") = drTemp(0)("ProductCategoryCommissionElementID")
                             Else
@@ -153,7 +153,7 @@ Partial Public Class frmB2BFinancialDetailEdit
 
                     For Each drComponentCommission As DataRow In dsCommission.Tables(0).Select(Nothing, Nothing, DataViewRowState.CurrentRows)
                         ' Get the existing record from the table 
-                        Dim drSources As DataRow() = dtConnectionComponentCommission.Select("ConnectionComponentID =" & dr("ConnectionComponentID") & " and (ElementName ='" & drComponentCommission("ElementName") & "' or ProductCategoryCommissionElementID =" & drComponentCommission("ProductCategoryCommissionElementID") & ")", Nothing, DataViewRowState.CurrentRows)
+                        Dim drSources As DataRow() = dtConnectionComponentCommission.Select("ConnectionComponentID =" & dr("ConnectionComponentID") & " and (ElementName ='" & drComponentCommission("ElementName").ToString().Replace("'", "''") & "' or ProductCategoryCommissionElementID =" & drComponentCommission("ProductCategoryCommissionElementID") & ")", Nothing, DataViewRowState.CurrentRows)
                         Dim drDest As DataRow
                         If (drSources IsNot Nothing) AndAlso (drSources.Length > 0) Then
                             drDest = drSources(0)
@@ -267,7 +267,7 @@ Partial Public Class frmB2BFinancialDetailEdit
                     Dim decConnectionCommisionGP As Decimal = 0                           'Commission changes 4.6.8 20160329
                     decConnectionComponentCommision = 0
                     For Each drComponentCommission As DataRow In dsCommission.Tables(0).Select(Nothing, Nothing, DataViewRowState.CurrentRows)
-                        Dim drSources As DataRow() = dtConnectionComponentCommission.Select("ConnectionComponentID =" & dr("ConnectionComponentID") & " and (ElementName ='" & drComponentCommission("ElementName") & "' or ProductCategoryCommissionElementID =" & drComponentCommission("ProductCategoryCommissionElementID") & ")", Nothing, DataViewRowState.CurrentRows)
+                        Dim drSources As DataRow() = dtConnectionComponentCommission.Select("ConnectionComponentID =" & dr("ConnectionComponentID") & " and (ElementName ='" & drComponentCommission("ElementName").ToString().Replace("'", "''") & "' or ProductCategoryCommissionElementID =" & drComponentCommission("ProductCategoryCommissionElementID") & ")", Nothing, DataViewRowState.CurrentRows)
                         Dim drDest As DataRow
                         If (drSources IsNot Nothing) AndAlso (drSources.Length > 0) Then
                             drDest = drSources(0)
