@@ -47,7 +47,7 @@ Public Class frmBaseQuery
             ' otherwise the text box is cleared.
             If Not (dsResult Is Nothing OrElse dsResult.Tables(strBaseQueryTable) Is Nothing OrElse dsResult.Tables(strBaseQueryTable).Rows.Count <= 0) Then
                 ViewCurrentText(GetCurrentRowContent(True))
-                iDisplayingRowIndex = 1
+                iDisplayingRowIndex = 0
             Else
                 ViewCurrentText("")
             End If
