@@ -291,6 +291,8 @@ Partial Public Class frmBlindStockTake
                 MessageBox.Show("Authentication failed", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
             ElseIf ex.Message.Contains("Please supply credentials") Then
                 MessageBox.Show("Please supply credentials", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Else
+                Throw
             End If
         Catch ex As Exception
             Throw ex
