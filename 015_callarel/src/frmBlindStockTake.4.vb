@@ -257,11 +257,12 @@ Partial Public Class frmBlindStockTake
             If Me.iBlindStockTakeID <= 0 AndAlso bStarted Then bEnabledChanges = True
             If Not dtStockTakeDetail Is Nothing AndAlso Not dtStockTakeDetail.GetChanges Is Nothing Then bEnabledChanges = True
             If Not dtStockTakeItem Is Nothing AndAlso Not dtStockTakeItem.GetChanges Is Nothing Then bEnabledChanges = True
-            ' Neither answer cancels closing, and an error while saving is only shown by the
-            ' handler below.
+            ' Neither answer cancels closing, but an error while saving keeps the form open and is
+            ' shown by SaveChanges.
             If bEnabledChanges Then
                 If MessageBox.Show("Do you want to save the changes?", "calritro connect", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                    SaveChanges()
+                    e.Cancel = True
+                    If Not SaveChanges() Then Exit Sub
                     MessageBox.Show("Successfully saved.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     e.Cancel = False
                 Else
