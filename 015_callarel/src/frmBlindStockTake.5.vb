@@ -5,7 +5,7 @@ Imports Calritro.View.Common
 Partial Public Class frmBlindStockTake
     Inherits frmBase
 
-    Private Sub SaveChanges()
+    Private Function SaveChanges() As Boolean
         Try
             Me.Cursor = Cursors.WaitCursor
             Dim ds As New DataSet
@@ -40,11 +40,13 @@ Partial Public Class frmBlindStockTake
             If TaskID > 0 Then
                 oWS.TaskUpdate(3, (TaskID), cSession.DealerCode)
             End If
-            Me.Cursor = Cursors.Default
+            Return True
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+        Finally
+            Me.Cursor = Cursors.Default
         End Try
-    End Sub
+    End Function
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
         Try
@@ -278,10 +280,12 @@ Partial Public Class frmBlindStockTake
                                 lblTrackableInfo.Text = txtScanItem.Text.Trim
                             End If
                         Else
-                            PlayAudio(True)
                             'item not scaned
-                            Dim dr() As DataRow = dtStockTakeDetail.Select("ProductID=" & iProduct & " AND ItemStatusID =" & iItemStatusID & "And LocationID=" & cmbLocation2.SelectedValue, Nothing, DataViewRowState.CurrentRows)
-                            If dr.Length > 0 Then
+                            Dim dr() As DataRow = dtStockTakeDetail.Select("ProductID=" & iProduct & " AND ItemStatusID =" & iItemStatusID & "And ISNULL(LocationID,0)=" & iLocationID, Nothing, DataViewRowState.CurrentRows)
+                            If dr.Length <= 0 Then
+                                PlayAudio(False)
+                            Else
+                                PlayAudio(True)
                                 Dim drStockTakeItem As DataRow = dtStockTakeItem.NewRow
                                 drStockTakeItem.Item("StockTakeItemID") = iStockTakeItemID
                                 drStockTakeItem.Item("StockTakeDetailID") = dr(0).Item("StockTakeDetailID")
@@ -337,7 +341,7 @@ Partial Public Class frmBlindStockTake
                                 ' example, a header at 2 shows 3 after a third different serial is
                                 ' scanned.
                                 dr(0).Item("ScannedQty") = IIf(IsDBNull(dr(0).Item("ScannedQty")), 0, dr(0).Item("ScannedQty")) + 1
-                                Dim drDD() As DataRow = dtDetailDisplay.Select("StockTakeDetailID=" & dr(0).Item("StockTakeDetailID") & "And bHeader= 1 And ItemStatusID =" & iItemStatusID & "And LocationID=" & cmbLocation2.SelectedValue, Nothing, DataViewRowState.CurrentRows)
+                                Dim drDD() As DataRow = dtDetailDisplay.Select("StockTakeDetailID=" & dr(0).Item("StockTakeDetailID") & "And bHeader= 1 And ItemStatusID =" & iItemStatusID & "And ISNULL(LocationID,0)=" & iLocationID, Nothing, DataViewRowState.CurrentRows)
                                 If drDD.Length > 0 Then
                                     drDD(0).Item("ScannedQty") = CInt(IIf(IsDBNull(drDD(0).Item("ScannedQty")), 0, drDD(0).Item("ScannedQty"))) + 1
                                 End If
