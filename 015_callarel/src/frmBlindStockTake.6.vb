@@ -130,14 +130,20 @@ Partial Public Class frmBlindStockTake
                         ' Both tables must be updated together so the stored quantity and the
                         ' displayed quantity stay equal. For example, three scans of the same
                         ' product and status leave ScannedQty at 3 in both.
-                        Dim drItem() As DataRow = dtStockTakeDetail.Select("ProductID=" & iProductID & " And ItemStatusID =" & cmbItemStatus.SelectedValue.ToString, Nothing, DataViewRowState.CurrentRows)
+                        Dim sFilter As String = "ProductID=" & iProductID & " And ItemStatusID =" & IIf(cmbItemStatus.Items.Count > 0, cmbItemStatus.SelectedValue, 1)
+                        If bExpandBinBulk AndAlso cmbBinBulk.SelectedIndex = 1 Then
+                            sFilter = sFilter & " AND ISNULL(ContainerID,0)=0"
+                        ElseIf bExpandBinBulk AndAlso cmbBinBulk.SelectedIndex > 1 Then
+                            sFilter = sFilter & " AND ContainerID=" & cmbBinBulk.SelectedValue
+                        End If
+                        Dim drItem() As DataRow = dtStockTakeDetail.Select(sFilter, Nothing, DataViewRowState.CurrentRows)
                         If drItem.Length > 0 Then
                             ' A null quantity counts as 0, so the first increment on such a row
                             ' gives 1.
                             drItem(0).Item("ScannedQty") = CInt(IIf(IsDBNull(drItem(0).Item("ScannedQty")), 0, drItem(0).Item("ScannedQty"))) + 1
                             SetSelecteRow(drItem(0).Item("StockTakeDetailID"), 0)
                         End If
-                        Dim drHeader() As DataRow = dtDetailDisplay.Select("ProductID=" & iProductID & " And ItemStatusID =" & cmbItemStatus.SelectedValue.ToString & " And bHeader = 1", Nothing, DataViewRowState.CurrentRows)
+                        Dim drHeader() As DataRow = dtDetailDisplay.Select(sFilter & " And bHeader = 1", Nothing, DataViewRowState.CurrentRows)
                         If drHeader.Length > 0 Then
                             drHeader(0).Item("ScannedQty") = CInt(IIf(IsDBNull(drHeader(0).Item("ScannedQty")), 0, drHeader(0).Item("ScannedQty"))) + 1
                         End If
@@ -254,7 +260,7 @@ Partial Public Class frmBlindStockTake
 
         Dim dr() As DataRow
         If Not bExpandBinBulk Then
-            dr = dtStockTakeDetail.Select("ProductID=" & iProductID & " AND ItemStatusID=" & cmbItemStatus.SelectedValue.ToString, Nothing, DataViewRowState.CurrentRows)
+            dr = dtStockTakeDetail.Select("ProductID=" & iProductID & " AND ItemStatusID=" & IIf(cmbItemStatus.Items.Count > 0, cmbItemStatus.SelectedValue, 1), Nothing, DataViewRowState.CurrentRows)
         Else
             If bExpandBinBulk AndAlso cmbBinBulk.SelectedIndex = 1 Then
                 ' The "None" entry counts rows with a null container and rows with ContainerID 0
