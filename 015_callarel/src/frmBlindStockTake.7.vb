@@ -36,12 +36,12 @@ Partial Public Class frmBlindStockTake
                                         rw("bVisible") = False
                                     Next
                                     Dim n As Integer
-                                    ' The bound is one past the group, since Select also counts
-                                    ' the header. For a header at grid row 5 with 3 children,
-                                    ' Select returns 4 rows and n runs 5 to 9. Children must sit
+                                    ' The bound is the last row of the group, since Select also
+                                    ' counts the header. For a header at grid row 5 with 3 children,
+                                    ' Select returns 4 rows and n runs 5 to 8. Children must sit
                                     ' directly below their header in grid order, and each row is
                                     ' matched by detail ID before it is hidden.
-                                    For n = e.RowIndex To dt.Select("StockTakeDetailID =" & CInt(dgvDetails.Rows(e.RowIndex).Cells("StockTakeDetailID").Value), Nothing, DataViewRowState.CurrentRows).Length + e.RowIndex
+                                    For n = e.RowIndex To dt.Select("StockTakeDetailID =" & CInt(dgvDetails.Rows(e.RowIndex).Cells("StockTakeDetailID").Value), Nothing, DataViewRowState.CurrentRows).Length + e.RowIndex - 1
                                         ' The header is excluded so the group stays visible as one
                                         ' collapsed line.
                                         If CInt(dgvDetails.Rows(n).Cells("StockTakeDetailID").Value) = CInt(dgvDetails.Rows(e.RowIndex).Cells("StockTakeDetailID").Value) AndAlso CBool(dgvDetails.Rows(n).Cells("bHeader").Value) = False Then
@@ -65,7 +65,7 @@ Partial Public Class frmBlindStockTake
                                     Next
 
                                     Dim n As Integer
-                                    For n = e.RowIndex To dt.Select("StockTakeDetailID =" & CInt(dgvDetails.Rows(e.RowIndex).Cells("StockTakeDetailID").Value), Nothing, DataViewRowState.CurrentRows).Length + e.RowIndex
+                                    For n = e.RowIndex To dt.Select("StockTakeDetailID =" & CInt(dgvDetails.Rows(e.RowIndex).Cells("StockTakeDetailID").Value), Nothing, DataViewRowState.CurrentRows).Length + e.RowIndex - 1
                                         ' Here the header is not excluded, so it is also set
                                         ' visible.
                                         If CInt(dgvDetails.Rows(n).Cells("StockTakeDetailID").Value) = CInt(dgvDetails.Rows(e.RowIndex).Cells("StockTakeDetailID").Value) Then
