@@ -24,13 +24,13 @@ Partial Public Class frmBlindStockTake
                     Exit Sub
                 End If
 
-                ' SelectedIndex 0 matches rows with no container, either null or 0. An index above
-                ' 1 matches that container. Anything else, including index 1 or bin/bulk
+                ' SelectedIndex 1 matches rows with no container, either null or 0. An index above
+                ' 1 matches that container. Anything else, including index 0 or bin/bulk
                 ' collapsed, matches on location instead.
                 If bExpandBinBulk AndAlso cmbBinBulk.SelectedIndex > 1 Then
                     sSearchString = "ProductID=" & iCurrentlySelectedProductID & "And ItemStatusID =" & cmbItemStatus.SelectedValue & " AND ContainerID=" & cmbBinBulk.SelectedValue
                     dtrCurrentDB = dtStockTakeDetail.Select(sSearchString, Nothing, DataViewRowState.CurrentRows)
-                ElseIf bExpandBinBulk AndAlso cmbBinBulk.SelectedIndex = 0 Then
+                ElseIf bExpandBinBulk AndAlso cmbBinBulk.SelectedIndex = 1 Then
                     sSearchString = "ProductID=" & iCurrentlySelectedProductID & "And ItemStatusID =" & cmbItemStatus.SelectedValue & " AND isnull(ContainerID,0)=0"
                     dtrCurrentDB = dtStockTakeDetail.Select(sSearchString, Nothing, DataViewRowState.CurrentRows)
                 Else
