@@ -55,11 +55,13 @@ Partial Public Class frmBlindStockTake
                 Dim _row As DataRow
                 _ds = oWS.BlindStockTakeExportList(iBlindStockTakeID, iDescepancyTypeForExport, cSession.DealerCode)
 
-                For Each _row In _ds.Tables(0).Rows
-                    ' Fields are written with no quoting, so a comma inside a product name would
-                    ' shift every later column of that row.
-                    _row("Product Name") = _row("Product Name").ToString().Replace(",", "")
-                Next
+                If Not _ds Is Nothing AndAlso _ds.Tables.Count > 0 Then
+                    For Each _row In _ds.Tables(0).Rows
+                        ' Fields are written with no quoting, so a comma inside a product name would
+                        ' shift every later column of that row.
+                        _row("Product Name") = _row("Product Name").ToString().Replace(",", "")
+                    Next
+                End If
 
 
                 ' The service result must contain a table named BlindStockTakeExportList with at
