@@ -324,6 +324,10 @@ Public Class frmBlindStockTakeSearch
                 Exit Sub
             End If
 
+            If Not ValidateCriteria() Then
+                Exit Sub
+            End If
+
             Dim dtFromDate As Date
             Dim dtToDate As Date
 
