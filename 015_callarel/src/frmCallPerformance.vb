@@ -590,12 +590,11 @@ Public Class frmCallPerformance
                             For Each drHeader As DataRow In dsResult.Tables(TBL_PRESALESPIPELINE_HEADER).Rows
                                 Dim drTargetHeader As DataRow = tblResult.NewRow
                                 ' The group name goes into EmployeeName so it shows in the
-                                ' Site/Employee column. SalesTaken starts from the header table's
-                                ' own figure while the other counts start at 0. The loop below
-                                ' then adds each member row, so a header SalesTaken of 2 with
-                                ' members at 3 and 4 shows 9.
+                                ' Site/Employee column. All counts start at 0. The loop below
+                                ' then adds each member row, so a header with members at 3 and
+                                ' 4 shows 7.
                                 drTargetHeader("EmployeeName") = drHeader("GroupName").ToString
-                                drTargetHeader("SalesTaken") = drHeader("SalesTaken")
+                                drTargetHeader("SalesTaken") = 0
                                 drTargetHeader("CompletedSales") = 0
                                 drTargetHeader("CancelledSales") = 0
                                 drTargetHeader("ReturnedSales") = 0
@@ -634,9 +633,9 @@ Public Class frmCallPerformance
                             For Each drHeader As DataRow In dsResult.Tables(TBL_PRESALESPIPELINE_HEADER).Rows
                                 Dim drTargetHeader As DataRow = tblResult.NewRow
                                 ' Same layout as the user group branch, keyed by SiteID;
-                                ' SalesTaken again starts from the header table's value.
+                                ' all counts again start at 0.
                                 drTargetHeader("EmployeeName") = drHeader("SiteName").ToString
-                                drTargetHeader("SalesTaken") = drHeader("SalesTaken")
+                                drTargetHeader("SalesTaken") = 0
                                 drTargetHeader("CompletedSales") = 0
                                 drTargetHeader("CancelledSales") = 0
                                 drTargetHeader("ReturnedSales") = 0
