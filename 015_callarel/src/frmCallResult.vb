@@ -35,7 +35,11 @@ Public Class frmCallResult
     Private Sub BindData()
         Dim dvCallResult As DataView
         Try
-            mdsCallResult = GetCallReslutList()
+            Dim dsResult As DataSet = GetCallReslutList()
+            If dsResult Is Nothing Then
+                Exit Sub
+            End If
+            mdsCallResult = dsResult
             dvCallResult = mdsCallResult.Tables("tblCallResult").DefaultView
             With dvCallResult
                 .AllowNew = True
@@ -166,6 +170,9 @@ Public Class frmCallResult
             ' must load before the columns are built. The columns must exist before binding
             ' because AutoGenerateColumns is off.
             GetProspectStatusList()
+            If dsProspectList Is Nothing Then
+                Exit Sub
+            End If
             CreateGridColumnStyle()
             BindData()
         Catch ex As Exception
