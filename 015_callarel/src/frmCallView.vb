@@ -40,6 +40,7 @@ Public Class frmCallView
     Private dsChanges As DataSet = New DataSet
     Private dsCallResult As New DataSet
     Private tProspectType As ProspectType
+    Private mbmpPlay As System.Drawing.Bitmap
 
 #Region " Intialisation "
 
@@ -185,7 +186,8 @@ Public Class frmCallView
         For Each dgvr As DataGridViewRow In dgvCallView.Rows
 
             Dim conimg As DataGridViewImageCell = CType(dgvr.Cells("img"), DataGridViewImageCell)
-            Dim img As System.Drawing.Bitmap = New Bitmap(WinResourceFile.media_play_green_16X16_)
+            If mbmpPlay Is Nothing Then mbmpPlay = New Bitmap(WinResourceFile.media_play_green_16X16_)
+            Dim img As System.Drawing.Bitmap = mbmpPlay
             conimg.Value = img
             conimg.Tag = "wav"
         Next
@@ -209,7 +211,7 @@ Public Class frmCallView
                     ' A null callback date becomes 0. The text "1/1/1800" is treated as "no
                     ' callback date", and the picker then keeps its default value.
                     Dim sCheck As String = IIf(IsDBNull(dr("CallBackAfter")), 0, dr("CallBackAfter"))
-                    If sCheck = "1/1/1800" Then
+                    If IsDBNull(dr("CallBackAfter")) OrElse sCheck = "1/1/1800" Then
                     Else
                         dtpCallBack.Value = IIf(IsDBNull(dr("CallBackAfter")), 0, dr("CallBackAfter"))
                     End If
@@ -367,11 +369,11 @@ Public Class frmCallView
         Dim iCheck As Integer
         Try
             If dsChanges.GetChanges Is Nothing = False Then
-                ' From here on, dsChanges holds only changed rows, so the loop and the update deal
-                ' with edits alone. The FormLoad after a successful save brings the full set back.
-                dsChanges = dsChanges.GetChanges
-                If dsChanges.Tables("tblCustomerCommunicationHistory").Rows.Count > 0 Then
-                    For Each dr In dsChanges.Tables("tblCustomerCommunicationHistory").Rows
+                ' dsDelta holds only changed rows, so the loop and the update deal with edits
+                ' alone, while dsChanges keeps the full set.
+                Dim dsDelta As DataSet = dsChanges.GetChanges
+                If dsDelta.Tables("tblCustomerCommunicationHistory").Rows.Count > 0 Then
+                    For Each dr In dsDelta.Tables("tblCustomerCommunicationHistory").Rows
                         iCheck = IIf(IsDBNull(dr("bAlocated")), 0, dr("bAlocated"))
                         ' A row ticked as allocated with no CallID is linked to this call. A row
                         ' that already carries a CallID keeps it.
@@ -383,12 +385,14 @@ Public Class frmCallView
 
                 ' GetChanges is taken again so the CallID values set just above go out with the
                 ' other edits.
-                bEnabled = oWS.CallViewUpdate(dsChanges.GetChanges, cSession.DealerCode)
+                bEnabled = oWS.CallViewUpdate(dsDelta.GetChanges, cSession.DealerCode)
             End If
             ' If nothing changed, bEnabled stays False and no message is shown.
             If bEnabled Then
                 MsgBox("successfully saved.", MsgBoxStyle.Information, "salestar connect")
                 FormLoad()
+            ElseIf dsChanges.GetChanges Is Nothing = False Then
+                MsgBox("could not be saved.", MsgBoxStyle.Critical, "salestar connect")
             End If
 
         Catch ex As Exception
@@ -423,7 +427,7 @@ Public Class frmCallView
             ElseIf chkAhowAllocated.Checked = True And dtpStartDate.Checked = True And dtpEndDate.Checked = True Then
 
                 sFilter1 = "ConversationDate >= #" & Format(dtpStartDate.Value, "dd/MMM/yyyy") & _
-                "#  and ConversationDate <= #" & Format(dtpEndDate.Value, "dd/MMM/yyyy") & "#"
+                "#  and ConversationDate < #" & Format(dtpEndDate.Value.AddDays(1), "dd/MMM/yyyy") & "#"
                 dataView.RowFilter = sFilter1
                 dgvCallView.DataSource = dataView
 
@@ -436,11 +440,12 @@ Public Class frmCallView
             ElseIf chkAhowAllocated.Checked = False And dtpStartDate.Checked = True And dtpEndDate.Checked = True Then
 
                 sFilter3 = "ConversationDate >= #" & Format(dtpStartDate.Value, "dd/MMM/yyyy") & _
-                            "#  and ConversationDate <= #" & Format(dtpEndDate.Value, "dd/MMM/yyyy") & "#"
+                            "#  and ConversationDate < #" & Format(dtpEndDate.Value.AddDays(1), "dd/MMM/yyyy") & "#"
 
                 dataView.RowFilter = "bAlocated >  0 and " & sFilter3
                 dgvCallView.DataSource = dataView
             End If
+            SetGridImage()
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
