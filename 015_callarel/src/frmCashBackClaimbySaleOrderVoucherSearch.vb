@@ -219,9 +219,9 @@ Public Class frmCashBackClaimbySaleOrderVoucherSearch
                 Return
             End If
 
-            ' This compares the values even when the boxes are unchecked. Both are reset to today
+            ' This compares the values only when both boxes are checked. Both are reset to today
             ' on load and on each mode toggle, so an untouched pair passes.
-            If dtpDueDateFrom.Value > dtpDueDateTo.Value Then
+            If dtpDueDateFrom.Checked AndAlso dtpDueDateTo.Checked AndAlso dtpDueDateFrom.Value > dtpDueDateTo.Value Then
                 MessageBox.Show("Ending due date cannot be less than the starting due date.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 dtpDueDateTo.Focus()
                 Return
