@@ -362,9 +362,9 @@ Public Class frmCashBackExport
 
                 strCustomerName = drExportRow("Customer").ToString.Replace("'", String.Empty)
                 strAddress = drExportRow("CustomerAddress").ToString.Replace("'", String.Empty)
-                ' These four fields are assigned without a DBNull check, so a null value raises an
-                ' exception and stops the export partway through the sheet.
-                strPhoneNum = drExportRow("PhoneNumber")
+                ' These four fields are read through ToString, so a null value is written as an
+                ' empty string.
+                strPhoneNum = drExportRow("PhoneNumber").ToString
                 If IsDBNull(drExportRow("DueDate")) Then
                     strDueDate = ""
                 Else
@@ -382,9 +382,9 @@ Public Class frmCashBackExport
                 Else
                     strAmount = Format(drExportRow("Amount"), cSession.CurrencySymbol & "#0.00")
                 End If
-                strStatus = drExportRow("Status")
-                strVoucherNumber = drExportRow("VoucherNumber")
-                strSaleOrderRef = drExportRow("SaleOrderRef")
+                strStatus = drExportRow("Status").ToString
+                strVoucherNumber = drExportRow("VoucherNumber").ToString
+                strSaleOrderRef = drExportRow("SaleOrderRef").ToString
                 If IsDBNull(drExportRow("IssuedDate")) Then
                     strIssuedDate = ""
                 Else
