@@ -64,6 +64,7 @@ Public Class frmCategoryCashBackPeriod
             Dim dr As DataRow = mdsLookUp.Tables("tblPaymentTerms").NewRow
             dr("PaymentTermID") = -1
             dr("Name") = "<None>"
+            dr("Active") = True
             mdsLookUp.Tables("tblPaymentTerms").Rows.InsertAt(dr, 0)
 
             Dim dt As DataTable
@@ -97,9 +98,9 @@ Public Class frmCategoryCashBackPeriod
                     Dim rows() As DataRow = mdsLookUp.Tables("tblPaymentTerms").Select("PaymentTermID=" & id)
                     Dim drN As DataRow = dt.NewRow
                     Dim Name As String = rows(0)("Name")
-                    dt.Rows.InsertAt(drN, 0)
                     drN("PaymentTermID") = id
                     drN("Name") = Name
+                    dt.Rows.InsertAt(drN, 0)
                 End If
             End If
 
