@@ -35,6 +35,8 @@ Public Class frmCategoryCommission
     Private bExitstingMode As Boolean
     Private bNewModeChanged As Boolean
     Private bFromLoadingForm As Boolean
+    Private mPreviousRuleID As Object
+    Private mPreviousSubsidyRuleID As Object
     Private mDELETE As System.Drawing.Bitmap = If(CType(My.Resources.ResourceManager.GetObject("delete2"), System.Drawing.Image) Is Nothing, New System.Drawing.Bitmap(16, 16), New System.Drawing.Bitmap(CType(My.Resources.ResourceManager.GetObject("delete2"), System.Drawing.Image)))
     Private mBLANK As System.Drawing.Bitmap = If(CType(My.Resources.ResourceManager.GetObject("blank"), System.Drawing.Image) Is Nothing, New System.Drawing.Bitmap(16, 16), New System.Drawing.Bitmap(CType(My.Resources.ResourceManager.GetObject("blank"), System.Drawing.Image)))
     ''' <summary>
@@ -380,7 +382,7 @@ Public Class frmCategoryCommission
                 ' Assigning SelectedValue raises cmbRule_SelectedIndexChanged when the value
                 ' changes, which rebuilds and rebinds the grid.
                 Me.cmbRule.SelectedValue = IIf(IsDBNull(dr("ProductCategoryCommissionRuleID")), 1, dr("ProductCategoryCommissionRuleID"))
-                If Not bDistributor Then Me.dgvResults.Columns("Margin").ReadOnly = IIf((Me.cmbRule.SelectedValue = 1), True, False)
+                Me.dgvResults.Columns("Margin").ReadOnly = IIf((Me.cmbRule.SelectedValue = 1), True, False)
             End If
             ' A null rule falls back to 1 ("None" in FillLookUps), which keeps SubsidyMargin
             ' read-only.
@@ -489,7 +491,7 @@ Public Class frmCategoryCommission
             End If
 
             If dr.RowState = DataRowState.Detached Then Me.mdt.Rows.Add(dr)
-            For i = 0 To Me.mdt.Rows.Count - 1
+            For i = 0 To Me.mdtElement.Rows.Count - 1
 
                 ' Grid row i and mdtElement row i are the same element only because the grid is
                 ' bound to the table's DefaultView, unsorted and unfiltered. Every column is
@@ -1245,6 +1247,9 @@ Public Class frmCategoryCommission
     ''' </summary>
     Private Sub cmbRule_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbRule.SelectedIndexChanged
         Try
+            Dim prevRule As Object = mPreviousRuleID
+            mPreviousRuleID = Me.cmbRule.SelectedValue
+            If prevRule Is Nothing Then prevRule = 2
             If Not bDistributor Then Exit Sub
             If dgvResults.Columns.Count = 0 Then Exit Sub
             If dgvResults.Rows.Count = 0 Then Exit Sub
@@ -1265,8 +1270,8 @@ Public Class frmCategoryCommission
                         Next
                         Me.dgvResults.Columns("Margin").ReadOnly = True
                     Else
-                        ' Reverting to rule 2 raises this handler again.
-                        Me.cmbRule.SelectedValue = 2
+                        ' Reverting to the previous rule raises this handler again.
+                        Me.cmbRule.SelectedValue = prevRule
                         Exit Sub
                     End If
                 Else
@@ -1414,6 +1419,9 @@ Public Class frmCategoryCommission
     ''' </summary>
     Private Sub cmbHansetSubsidyRule_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbHansetSubsidyRule.SelectedIndexChanged
         Try
+            Dim prevSubsidyRule As Object = mPreviousSubsidyRuleID
+            mPreviousSubsidyRuleID = Me.cmbHansetSubsidyRule.SelectedValue
+            If prevSubsidyRule Is Nothing Then prevSubsidyRule = 2
 
             If dgvResults.Columns.Count = 0 Then Exit Sub
             If dgvResults.Rows.Count = 0 Then Exit Sub
@@ -1435,7 +1443,7 @@ Public Class frmCategoryCommission
                         Next
                         Me.dgvResults.Columns("SubsidyMargin").ReadOnly = True
                     Else
-                        Me.cmbHansetSubsidyRule.SelectedValue = 2
+                        Me.cmbHansetSubsidyRule.SelectedValue = prevSubsidyRule
                         Exit Sub
                     End If
                 Else
