@@ -241,7 +241,7 @@ Public Class frmCheckAvalibilty
                 If dsResult.Tables(0).Rows.Count > 0 Then
                     Dim vRows = dsResult.Tables(0).Select
                     For Each rowPrd In vRows
-                        Rows = dtProductSuppiler.Select("SupplierProductCode ='" & rowPrd("ProductCode") & "'")
+                        Rows = dtProductSuppiler.Select("SupplierProductCode ='" & rowPrd("ProductCode").ToString.Replace("'", "''") & "'")
                         If Rows.Length > 0 Then
                             Dim resultrows = cSession.dsCache.Tables("tblProduct").Select("ProductID =" & Rows(0)("ProductID"))
                             If resultrows.Length > 0 Then
@@ -257,12 +257,13 @@ Public Class frmCheckAvalibilty
                 ' quantity or price. It is flagged unrecognised so it shows in red.
                 Dim NewRow As DataRow
                 For Each ProdCode In ProductCode
-                    Rows = dsResult.Tables(0).Select("ProductCode = '" & ProdCode & "'")
+                    If ProdCode Is Nothing Then Continue For
+                    Rows = dsResult.Tables(0).Select("ProductCode = '" & ProdCode.Replace("'", "''") & "'")
                     If Rows.Length <= 0 Then
                         NewRow = dsResult.Tables(0).NewRow()
                         dsResult.Tables(0).Rows.Add(NewRow)
                         Dim Prodrows() As DataRow
-                        Prodrows = dtProductSuppiler.Select("SupplierProductCode ='" & ProdCode & "'")
+                        Prodrows = dtProductSuppiler.Select("SupplierProductCode ='" & ProdCode.Replace("'", "''") & "'")
                         If Prodrows.Length > 0 Then
                             Dim resultrows = cSession.dsCache.Tables("tblProduct").Select("ProductID =" & Prodrows(0)("ProductID"))
                             If resultrows.Length > 0 Then
