@@ -230,6 +230,7 @@ Public Class frmClockInOutRegister
                 ds.Merge(dsReturn, False, MissingSchemaAction.Ignore)
                 Return True
             Catch ex As Exception
+                mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
             End Try
         End If
     End Function
@@ -325,6 +326,7 @@ Public Class frmClockInOutRegister
                     dr("UserID") = Me.UserID
             End Select
         Catch ex As Exception
+            ds.Tables("tblClockInOut").RejectChanges()
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
@@ -463,7 +465,7 @@ Public Class frmClockInOutRegister
             Case Keys.Up, Keys.Down
             Case Else
                 If e.KeyCode = Keys.Enter Then
-                    If Me.Save(Me.dsMain, IsClockOut) Then Me.Close()
+                    e.Handled = True 'Enter on the focused button already raises btnOK.Click
                 End If
         End Select
     End Sub
