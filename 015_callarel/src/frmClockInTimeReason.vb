@@ -222,7 +222,7 @@ Public Class frmClockInTimeReason
     ''' <summary>
     ''' With KeyPreview on, Enter pressed in any control, the comment box included, tries to save.
     ''' </summary>
-    Private Sub frmClockInTimeReason_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
+    Private Sub frmClockInTimeReason_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Select Case e.KeyCode
             Case Keys.Enter
                 btnOK_Click(Me, e)
