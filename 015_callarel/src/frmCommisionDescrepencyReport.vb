@@ -34,8 +34,9 @@ Public Class frmCommisionDescrepencyReport
         Try
             ' A new report object is created on each click, so data and parameters from an earlier
             ' preview are not reused.
+            If oReport IsNot Nothing Then oReport.Close() : oReport.Dispose()
             oReport = New Salestar.Reports.rptCommissionDescrepency
-            Dim oView As New frmReportViewer
+            Using oView As New frmReportViewer
             If LoadReportData() Then
                 ' The subreport takes the second table and the main report the first, by position,
                 ' so the service must keep returning its tables in that order.
@@ -49,7 +50,7 @@ Public Class frmCommisionDescrepencyReport
                 MessageBox.Show("No records found for the selected criteria.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
 
-            oView.Dispose()
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -65,6 +66,7 @@ Public Class frmCommisionDescrepencyReport
                 cmbNetwork.SelectedIndex = 0 '- changed to allow all network
             End If
 
+            If oReportUn IsNot Nothing Then oReportUn.Close() : oReportUn.Dispose()
             oReportUn = New Salestar.Reports.rptCommissionDisputeUnrecognized
             Dim oView As New frmReportViewer
             If LoadReportDataUnrecognized() Then
@@ -266,6 +268,7 @@ Public Class frmCommisionDescrepencyReport
                 Registration = ""
             End If
         Catch ex As Exception
+            Throw ex
         End Try
     End Sub
 
