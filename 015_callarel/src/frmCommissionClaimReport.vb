@@ -129,9 +129,9 @@ Public Class frmCommissionClaimReport
                                                         cmbCommissionPaid.SelectedIndex, chkIncDisComps.Checked, cSession.DealerCode)
             odsCompany = Common.oWS.CompanyList(cSession.DealerCode)
             Dim oAuth As New ws.cSalestarAuthentication
-            ' Credentials are set on the shared service proxy before GetEmployee. An
-            ' authentication SOAP fault shows a message and ends the report. Any other failure is
-            ' reported and building continues.
+            ' Credentials are set on the shared service proxy before GetEmployee. A SOAP fault
+            ' shows a message and ends the report. Any other failure is reported and also ends
+            ' the report.
             Try
                 oAuth.UserName = cSession.UserName
                 oAuth.Password = cSession.Password
@@ -142,10 +142,13 @@ Public Class frmCommissionClaimReport
                     MessageBox.Show("Authentication failed", cProjectName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ElseIf ex.Message.Contains("Please supply credentials") Then
                     MessageBox.Show("Please supply credentials", cProjectName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Else
+                    MessageBox.Show(ex.Message, cProjectName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
                 Return False
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Critical, cProjectName)
+                Return False
             End Try
 
             Dim txtSupplier As String = mCommon.TranslateText("<< All >>")
@@ -217,6 +220,10 @@ Public Class frmCommissionClaimReport
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, cProjectName)
+        Finally
+            objForm.Dispose()
+            oRdDoc.Dispose()
+            crdReportDocument.Dispose()
         End Try
     End Function
     Protected Function GetTextObject(ByVal crdReportDoc As CrystalDecisions.CrystalReports.Engine.ReportDocument, ByVal strReportObjectName As String) As CrystalDecisions.CrystalReports.Engine.TextObject
@@ -251,7 +258,7 @@ Public Class frmCommissionClaimReport
                 Exit Sub
             End If
             With SaveFileDialog1
-                .InitialDirectory = Reflection.Assembly.GetExecutingAssembly().Location
+                .InitialDirectory = System.IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
                 .Filter = "csv (*.csv)|*.csv"
                 .FilterIndex = 0
                 .RestoreDirectory = True
@@ -295,7 +302,7 @@ Public Class frmCommissionClaimReport
                                                                 .Replace("ProductName", "Component Name").Replace("ComminsionClaim", "Commission Claim").Replace("ComponentActivatedDate", "Component Activated Date") _
                                                                 .Replace("ActivatedDate", "Connection Date").Replace("CustomerName", "Customer Name").Replace("CustomerType", "Customer Type") _
                                                                 .Replace("ConnectionType", "Connection Type").Replace("CommissionReference", "BCAD Ref No").Replace("Reference", "Agreement Number") _
-                                                                .Replace("ProductCode", "Component Code").Replace("SupplierProductCode", "Supplier Component Code").Replace("Product Name", "Component Name") _
+                                                                .Replace("SupplierProductCode", "Supplier Component Code").Replace("ProductCode", "Component Code").Replace("Product Name", "Component Name") _
                                                                 .Replace("ExpectedCommision", "Expected Total Commission").Replace("DueCommission", "Expected Due Commission").Replace("PaidCommission", "Paid Commission")) & ",")
                             intLoop += 1
                         End If
@@ -352,9 +359,10 @@ Public Class frmCommissionClaimReport
     Public Shared Function SaveTextToFile(ByVal strData As String, ByVal FullPath As String) As Boolean
         Dim blnResult As Boolean = False
         Try
-            Dim objReader As New System.IO.StreamWriter(FullPath)
-            objReader.Write(strData)
-            objReader.Close()
+            Using objReader As New System.IO.StreamWriter(FullPath)
+                objReader.Write(strData)
+                objReader.Close()
+            End Using
             blnResult = True
         Catch Ex As Exception
             MsgBox(Ex.Message, MsgBoxStyle.Critical, cProjectName)
