@@ -188,7 +188,7 @@ Public Class frmCommissionDisputeEnquiry
                 Call CreateCSV()
                 Call SaveSend()
             Catch ex As Exception
-                MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Throw
             End Try
 
         Finally
@@ -256,7 +256,9 @@ Public Class frmCommissionDisputeEnquiry
                     Console.WriteLine(row.ToString)
                     ' Values are trimmed and line breaks become spaces so that each record stays
                     ' on one CSV line.
-                    row.Append(dr).Append(oRow(oColumn.ColumnName).ToString().Trim().Replace(vbCrLf, " "))
+                    Dim sValue As String = oRow(oColumn.ColumnName).ToString().Trim().Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ")
+                    If sValue.Contains(",") OrElse sValue.Contains("""") Then sValue = """" & sValue.Replace("""", """""") & """"
+                    row.Append(dr).Append(sValue)
                     dr = Delimiter
                     Console.WriteLine(row.ToString)
                 Next
