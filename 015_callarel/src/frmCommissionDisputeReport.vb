@@ -250,6 +250,8 @@ Public Class frmCommissionDisputeReport
                 ' The viewer is created before the data check, so it is disposed whether or not
                 ' the report was shown.
                 oReportViewer.Dispose()
+                oReport.Close()
+                oReport.Dispose()
             Else
                 ' Index 0 is the << All >> row with NetworkID 0 that LoadLookUps always inserts,
                 ' so this preview covers every network. It also changes cmbNetwork.Text, which
@@ -650,6 +652,7 @@ Public Class frmCommissionDisputeReport
 
             Dim Values(5) As ParameterDiscreteValue
             Dim dsCommissionSummary As DataSet = LoadCommissionDisputeSummary()
+            If dsCommissionSummary Is Nothing Then Exit Sub
             Dim sMessage As String = ""
             Dim sCompany As String
             Dim sRegistrationNo As String
