@@ -214,6 +214,7 @@ Partial Public Class frmCommissionPayment
                 If iCommissioPaymentID.Length > 2 Then
                     LoadCommissionPaymentDetails(True)
                 Else
+                    LoadCommissionPaymentDetails(True)
                     btnNavigateNext.Enabled = False
                     btnNavigatePrevious.Enabled = False
                 End If
