@@ -182,7 +182,7 @@ Partial Public Class frmCommissionPayment
             ' One blank entry is added first. Each distinct statement reference from the payment
             ' history is then added once, in the order it is first seen.
             For Each drInput In ds.Tables("tblCommissionPaymentHistory").Rows
-                drOutput = dtStatement.Select("StatementReference = '" & drInput("StatementReference") & "'")
+                drOutput = dtStatement.Select("StatementReference = '" & drInput("StatementReference").ToString().Replace("'", "''") & "'")
                 If drOutput.Length = 0 Then
                     dr = dtStatement.NewRow
                     dr("StatementReference") = drInput("StatementReference")
@@ -242,7 +242,7 @@ Partial Public Class frmCommissionPayment
             mdsLookUp.Merge(oWS.ActiveServiceProviderList(cSession.DealerCode))
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
 
@@ -267,6 +267,8 @@ Partial Public Class frmCommissionPayment
             txtChannel.Text = ""
             txtSite.Text = ""
             txtSalesPerson.Text = ""
+            txtHandsetDespatched.Text = ""
+            txtSIMDespatched.Text = ""
             dtConnectionDetail = mdsConnectionDetail.Tables("tblConnection")
             txtServiceProvider.Text = dtConnectionDetail.Rows(0)("ServiceProvider")
             txtNetwork.Text = dtConnectionDetail.Rows(0)("Network")
