@@ -77,6 +77,7 @@ Partial Public Class frmCommissionPayment
             ttCommissionPayment.SetToolTip(ctrlButtonComponent, "Commission Payment History")
 
             AddHandler ctrlButtonComponent.Click, AddressOf btnConnectionComponent_Click
+            ctrlPanelComponent.Controls.Add(ctrlButtonComponent)
             flpnlComponentData.Controls.Add(ctrlPanelComponent)
 
             ' Each header adds 32 to the running panel height, and each element row adds 24. Two
@@ -167,7 +168,12 @@ Partial Public Class frmCommissionPayment
     Private Function ClearMainPannel() As Boolean
 
         Try
+            Dim ctrlsRemoved(flpnlComponentData.Controls.Count - 1) As Control
+            flpnlComponentData.Controls.CopyTo(ctrlsRemoved, 0)
             flpnlComponentData.Controls.Clear()
+            For Each ctrlRemoved As Control In ctrlsRemoved
+                ctrlRemoved.Dispose()
+            Next
         Catch ex As Exception
             Throw ex
         End Try
@@ -264,7 +270,7 @@ Partial Public Class frmCommissionPayment
             End With
             dtCommissionPayment.Rows.Add(drCommissionPayment)
         Catch ex As Exception
-
+            Throw ex
         End Try
     End Function
 #End Region
@@ -458,7 +464,8 @@ Partial Public Class frmCommissionPayment
             Dim dsCommissionPayment As DataSet = mdsConnectionCommissionPayment.GetChanges
             ' When there are no pending changes, nothing is sent and the function returns False.
             If Not dsCommissionPayment Is Nothing Then
-                If MessageBox.Show("Do you want to save changes ?", "calritro connect", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
+                Dim dlgSaveResult As Windows.Forms.DialogResult = MessageBox.Show("Do you want to save changes ?", "calritro connect", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+                If dlgSaveResult = Windows.Forms.DialogResult.Yes Then
                     ' If the disconnect step fails, the save stops before anything is sent to the
                     ' service.
                     If Not DisconnectConnection() Then
@@ -502,11 +509,11 @@ Partial Public Class frmCommissionPayment
                 Else
 
 
-                    If Me.DialogResult = Windows.Forms.DialogResult.No Then
+                    If dlgSaveResult = Windows.Forms.DialogResult.No Then
                         Return False
                     End If
 
-                    If Me.DialogResult = Windows.Forms.DialogResult.Cancel Then
+                    If dlgSaveResult = Windows.Forms.DialogResult.Cancel Then
                         btnUndo_Click(Nothing, Nothing)
                         Return False
                     End If
