@@ -92,9 +92,9 @@ Partial Public Class frmCommissionPayment
                 End If
 
                 'connection - component - when we action the component avising we are concurrently  action the parent
-                For Each drConnectionComponent In dtConnectionComponent.Rows
-                    ' Every row of tblConnectionComponent gets the same disconnection, not only
-                    ' rows of the current connection.
+                For Each drConnectionComponent In dtConnectionComponent.Select("ConnectionID = " & iCurrentConnectionID)
+                    ' Only rows of tblConnectionComponent for the current connection get the
+                    ' disconnection.
                     With drConnectionComponent
                         .Item("bActive") = 0
                         .Item("DisconnectedDate") = dtpDisconnect.Value
@@ -195,6 +195,8 @@ Partial Public Class frmCommissionPayment
                 If drSearchResults.Item("IsClawback") Is DBNull.Value = False Then
                     If drSearchResults.Item("IsClawback") = True Then
                         IsClawBack = True
+                    Else
+                        IsClawBack = False
                     End If
                 Else
                     IsClawBack = False
