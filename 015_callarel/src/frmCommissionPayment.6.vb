@@ -37,7 +37,7 @@ Partial Public Class frmCommissionPayment
                         mdsTempConnectionElementPaymentDetail.Merge(mdsConnectionElementPaymentDetail.Tables(iCount).Select("ConnectionID =" & ConnectionID))
                         If mdsTempConnectionElementPaymentDetail.Tables(0).Rows.Count > 0 Then
                             For Each dtRecords In mdsTempConnectionElementPaymentDetail.Tables(0).Rows
-                                Dim ElementTypeID As Integer = dtRecords("ElementTypeID")
+                                Dim ElementTypeID As Integer = If(IsDBNull(dtRecords("ElementTypeID")), 1, CInt(dtRecords("ElementTypeID")))
 
                                 If CBool(ElementTypeID = 4) Then
                                     ' A type 4 element with no due date, or one due after today,
