@@ -39,7 +39,9 @@ Public Class frmCommissionPaymentHistory
             ' whether the dealer group is visible.
             LoadHeader()
             LoadDetails()
-            BindDetails()
+            If mdsHistory IsNot Nothing Then
+                BindDetails()
+            End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -58,6 +60,7 @@ Public Class frmCommissionPaymentHistory
             ' tblCommissionPaymentHistory1, so they must match what the service returns here.
             mdsHistory.Merge(Common.oWS.CommissionPaymentHistory(miConnectionID, miConnectionComponentID, cSession.DealerCode))
         Catch ex As Exception
+            mdsHistory = Nothing
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
