@@ -8,7 +8,7 @@ Partial Public Class frmCommissionReconciliation
     Inherits callarel.frmBase
 
 #Region "Class Level Variables"
-
+    Private mbBindingFilteredView As Boolean
 #End Region
     Private Function BindSearchResult()
         Try
@@ -78,13 +78,17 @@ Partial Public Class frmCommissionReconciliation
             ' DefaultView.
             If Not chkView.Checked Then
                 mdvSearchData = mdsReconciliationSearch.Tables("tblReconciliationSearch").DefaultView
-            Else
+            ElseIf Not mbBindingFilteredView Then
                 FilterConnectionsByViewState(True)
             End If
             ' Rows with status 5 are dropped from the view when only outstanding connections are
             ' wanted.
             If chkOutStanding.Checked Then
-                mdvSearchData.RowFilter = "ReconciliationStatusID <> 5"
+                If String.IsNullOrEmpty(mdvSearchData.RowFilter) Then
+                    mdvSearchData.RowFilter = "ReconciliationStatusID <> 5"
+                ElseIf Not mdvSearchData.RowFilter.Contains("ReconciliationStatusID <> 5") Then
+                    mdvSearchData.RowFilter = "(" & mdvSearchData.RowFilter & ") AND ReconciliationStatusID <> 5"
+                End If
             End If
             With mdvSearchData
                 .AllowDelete = False
@@ -216,12 +220,15 @@ Partial Public Class frmCommissionReconciliation
                 Case 2
                     If bIsForward Then
                         If dtCurrentViewStateDate.Date <= dtSearchResultEndDate Then
-                            ' The next period starts the day after the current end date, but the
-                            ' start date is what is compared when deciding whether to move.
-                            dtCurrentViewStateDate = DateAdd(DateInterval.Day, 1 * iDirection, dtCurrentViewEndDate)
+                            ' The next period starts the day after the later of the current start
+                            ' and end dates, but the start date is what is compared when deciding
+                            ' whether to move.
+                            dtCurrentViewStateDate = DateAdd(DateInterval.Day, 1 * iDirection, If(dtCurrentViewEndDate > dtCurrentViewStateDate, dtCurrentViewEndDate, dtCurrentViewStateDate))
                             If dtCurrentViewStateDate >= dtSearchResultEndDate Then
                                 dtCurrentViewEndDate = dtSearchResultEndDate
                                 dtCurrentViewStateDate = dtSearchResultEndDate
+                                CreateFrilteredView(dtCurrentViewStateDate, dtCurrentViewEndDate)
+                                lblFilterPeriod.Text = ((Format(dtCurrentViewStateDate.Date, "dd MMM yyyy") & " ") + mCommon.TranslateText("to") & " ") + Format(dtCurrentViewEndDate.Date, "dd MMM yyyy")
                             Else
                                 ' In a forward step, a view ending 1 Mar moves to start 2 Mar and
                                 ' end 9 Mar, with the end clamped to the last search date.
@@ -273,7 +280,12 @@ Partial Public Class frmCommissionReconciliation
             ' carries no date filter.
             mdvSearchData = New DataView(mdsReconciliationSearch.Tables("tblReconciliationSearch"), sRowFilter, "", DataViewRowState.CurrentRows)
 
-            BindSearchResult()
+            mbBindingFilteredView = True
+            Try
+                BindSearchResult()
+            Finally
+                mbBindingFilteredView = False
+            End Try
 
         Catch ex As Exception
             Throw ex
