@@ -129,7 +129,7 @@ Partial Public Class frmCommissionReconciliationResolve
                 Exit Sub
             End If
 
-            drSelected = mdsReconciliationSearch.Tables("tblReconciliationSearch").Select("Select = True")
+            drSelected = mdsReconciliationSearch.Tables("tblReconciliationSearch").Select("Select = 1")
 
             If drSelected.Length = 0 Then
                 MessageBox.Show("No connections selected.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -222,10 +222,11 @@ Partial Public Class frmCommissionReconciliationResolve
 
             ' drRec stays Nothing when no row has this payment ID. Every branch that fills the
             ' payment form checks it first.
+            iMappedPhoneNumber = Nothing
             If mdsReconciliationSearch.Tables("tblReconciliationSearch").Select("CommissionPaymentID = " & iSelectedPayments(0)).Length > 0 Then
                 drRec = mdsReconciliationSearch.Tables("tblReconciliationSearch").Select("CommissionPaymentID = " & iSelectedPayments(0))(0)
-                ' The field is only overwritten when the row has a phone number. On a null it
-                ' keeps the value from the previous match.
+                ' The field is only filled when the row has a phone number. On a null it
+                ' stays Nothing.
                 If drRec("PhoneNumber") IsNot Convert.DBNull Then
                     iMappedPhoneNumber = CStr(drRec("PhoneNumber"))
                 End If
@@ -280,6 +281,7 @@ Partial Public Class frmCommissionReconciliationResolve
             Dim strActivated As String
             Dim strAmount As String
 
+            dTotalPayAmount = 0
             If iMappedPhoneNumber IsNot Nothing AndAlso iMappedPhoneNumber.Trim <> "" Then
                 ' This looks for other rows with the same phone number but a different payment ID.
                 ' The row being matched is excluded so that it alone does not trigger the prompt.
