@@ -92,7 +92,9 @@ Partial Public Class frmCommissionReconciliationResolve
             ' This sums only the rows in the current view, so the label follows the active date
             ' filter.
             For Each drSingleRow As DataRowView In mdvSearchData
-                dTotalCost += drSingleRow.Item("DisputeAmt")
+                If Not IsDBNull(drSingleRow.Item("DisputeAmt")) Then
+                    dTotalCost += drSingleRow.Item("DisputeAmt")
+                End If
             Next
             ' Decimal.Round uses banker's rounding by default. For example, 12.345 + 7.5 = 19.845
             ' is shown as 19.84.
@@ -332,10 +334,11 @@ Partial Public Class frmCommissionReconciliationResolve
                         End If
                     Else
                         If dtCurrentViewStateDate.Date >= dtSearchResultStartDate Then
-                            ' Moving back, the new start is the old end minus 1, and the end is
-                            ' set 7 days earlier than that. For example, from 9 to 16 Mar this
-                            ' gives start 15 and end 8. The end field then holds the earlier date.
-                            dtCurrentViewStateDate = DateAdd(DateInterval.Day, 1 * iDateOffset, dtCurrentViewEndDate)
+                            ' Moving back, the new start is the earlier of the old dates minus 1,
+                            ' and the end is set 7 days earlier than that. For example, from 9 to
+                            ' 16 Mar this gives start 8 and end 1. The end field then holds the
+                            ' earlier date.
+                            dtCurrentViewStateDate = DateAdd(DateInterval.Day, 1 * iDateOffset, If(dtCurrentViewStateDate < dtCurrentViewEndDate, dtCurrentViewStateDate, dtCurrentViewEndDate))
                             If dtCurrentViewStateDate <= dtSearchResultStartDate Then
                                 dtCurrentViewEndDate = dtSearchResultStartDate
                                 dtCurrentViewStateDate = dtSearchResultStartDate
@@ -348,7 +351,7 @@ Partial Public Class frmCommissionReconciliationResolve
                             ' The arguments are swapped so that the earlier date stays the lower
                             ' bound of the filter.
                             CreateFrilteredView(dtCurrentViewEndDate, dtCurrentViewStateDate)
-                            lblFilterPeriod.Text = Format(dtCurrentViewStateDate.Date, "dd MMM yyyy") & " " & mCommon.TranslateText("to", "") & " " & Format(dtCurrentViewEndDate.Date, "dd MMM yyyy")
+                            lblFilterPeriod.Text = Format(dtCurrentViewEndDate.Date, "dd MMM yyyy") & " " & mCommon.TranslateText("to", "") & " " & Format(dtCurrentViewStateDate.Date, "dd MMM yyyy")
                         End If
                     End If
                 Case Else
