@@ -380,6 +380,10 @@ Public Class frmCommissionStatement
                     End If
                 Next
 
+                For i As Integer = 0 To clstNetwork.Items.Count - 1
+                    clstNetwork.SetItemChecked(i, False)
+                Next
+
                 If dtCommissionStatementNetwork.Rows.Count > 0 Then
 
                     Dim iNetwork As Integer
@@ -451,7 +455,11 @@ Public Class frmCommissionStatement
 
             If iCommissionStatementID = -1 Then
                 'commission statement
-                drCommissionStatement = mdsCommissionStatment.Tables("tblCommissionStatement").NewRow
+                If mdsCommissionStatment.Tables("tblCommissionStatement").Rows.Count > 0 Then
+                    drCommissionStatement = mdsCommissionStatment.Tables("tblCommissionStatement").Rows(0)
+                Else
+                    drCommissionStatement = mdsCommissionStatment.Tables("tblCommissionStatement").NewRow
+                End If
                 ' The new row gets no CommissionStatementID here. The saved ID is read back from
                 ' the service's reply in SaveChanges.
                 With drCommissionStatement
@@ -464,7 +472,9 @@ Public Class frmCommissionStatement
                     .Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
                     .Item("CutoffDate") = dtpCutoffDate.Value
                 End With
-                mdsCommissionStatment.Tables("tblCommissionStatement").Rows.Add(drCommissionStatement)
+                If drCommissionStatement.RowState = DataRowState.Detached Then
+                    mdsCommissionStatment.Tables("tblCommissionStatement").Rows.Add(drCommissionStatement)
+                End If
 
                 'networks
                 For i As Integer = 0 To clstNetwork.Items.Count - 1
