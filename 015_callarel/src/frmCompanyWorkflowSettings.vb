@@ -227,7 +227,7 @@ Public Class frmCompanyWorkflowSettings
                         For iDataCount = 0 To oDataColor.Length - 1
                             oPreviousDataColor = (oDataColor(iDataCount))
 
-                            oDataRow = _SaleProcessChannel.Select("ChannelID = " & oChannel.Tag & " And SaleProcessID = " & iSaleProcessID)
+                            oDataRow = _SaleProcessChannel.Select("ChannelID = " & oChannel.Tag & " And SaleProcessID = " & oPreviousDataColor.Item("SaleProcessBeforeID"))
 
                             If oDataRow.Length > 0 Then
 
@@ -257,8 +257,8 @@ Public Class frmCompanyWorkflowSettings
                 For iDataCount = 0 To oDataColor.Length - 1
                     oPreviousDataColor = (oDataColor(iDataCount))
 
-                    ' bExist is reset for each mandatory row, so the value tested after the loop
-                    ' comes from the last row only.
+                    ' bExist is reset for each mandatory row, and the loop stops at the first row
+                    ' whose predecessor is missing from the channel.
                     bExist = False
                     For Each oControl In oChannel.Controls
                         If oControl.Tag = oPreviousDataColor.Item("SaleProcessBeforeID") Then
@@ -266,6 +266,7 @@ Public Class frmCompanyWorkflowSettings
                             Exit For
                         End If
                     Next
+                    If Not bExist Then Exit For
 
                 Next
 
