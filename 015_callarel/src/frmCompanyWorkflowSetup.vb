@@ -74,7 +74,7 @@ ByVal e As System.EventArgs) Handles MyBase.Load
         End Try
     End Sub
 
-    Private Sub flpRetailProcesses_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles flpCallCenterProcesses.DragDrop, flpB2B.DragDrop, flpRetailProcesses.DragDrop, flpDistribution.DragDrop
+    Private Sub flpRetailProcesses_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles flpCallCenterProcesses.DragDrop, flpB2B.DragDrop, flpRetailProcesses.DragDrop, flpDistribution.DragDrop, flpInternet.DragDrop
         Dim lvwItem As ListViewItem
         Try
 
@@ -90,7 +90,7 @@ ByVal e As System.EventArgs) Handles MyBase.Load
         End Try
     End Sub
 
-    Private Sub flpRetailProcesses_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles flpCallCenterProcesses.DragEnter, flpB2B.DragEnter, flpRetailProcesses.DragEnter, flpDistribution.DragEnter
+    Private Sub flpRetailProcesses_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles flpCallCenterProcesses.DragEnter, flpB2B.DragEnter, flpRetailProcesses.DragEnter, flpDistribution.DragEnter, flpInternet.DragEnter
         Try
             e.Effect = DragDropEffects.Move
         Catch ex As Exception
@@ -391,12 +391,12 @@ ByVal e As System.EventArgs) Handles MyBase.Load
                     For Each drCh In rows
                         Try
                             If Not drCh.Item("FlagToSetasUsedorNot").ToString = "" Then
-                                ' A flag is set True only when the step occurs more than once in
-                                ' that channel. For example, a step placed twice gives True, and a
-                                ' step placed once or not at all gives False.
+                                ' A flag is set True when the step occurs at least once in
+                                ' that channel. For example, a step placed once or twice gives True, and a
+                                ' step not placed at all gives False.
                                 If mdtChannelSaleProcess.Select("SaleProcessID = " & _
                                                             drCh.Item("SaleProcessID") & " And ChannelID = " & _
-                                                            drCh.Item("ChannelID")).Length > 1 Then
+                                                            drCh.Item("ChannelID")).Length > 0 Then
                                     row.Item(drCh.Item("FlagToSetasUsedorNot")) = True
                                 Else : row.Item(drCh.Item("FlagToSetasUsedorNot")) = False
                                 End If
@@ -425,9 +425,9 @@ ByVal e As System.EventArgs) Handles MyBase.Load
             ' missing.
             rows = mdtSaleProcessChannel.Select("bMandatory = True")
             For Each row In rows
-                ' Mandatory rows for channels not in mdtChannels are skipped. The bActive flag is
-                ' not checked here.
-                If mdtChannels.Select("ChannelID = " & row.Item("ChannelID")).Length > 0 Then 'show in the intrface
+                ' Mandatory rows for channels not in mdtChannels, or for inactive channels, are
+                ' skipped.
+                If mdtChannels.Select("ChannelID = " & row.Item("ChannelID") & " And bActive = True").Length > 0 Then 'show in the intrface
                     If mdtChannelSaleProcess.Select("SaleProcessID = " & row.Item("SaleProcessID") & _
                                                     " And ChannelID = " & row.Item("ChannelID")).Length = 0 Then 'not exis then mandatory
                         MessageBox.Show(row.Item("ProcessName") & " process missing in channel " & row.Item("ChannelName"), "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
