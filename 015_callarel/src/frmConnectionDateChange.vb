@@ -72,10 +72,11 @@ Public Class frmConnectionDateChange
     End Property
 #End Region
     Private Sub frmConnectionDateChange_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        Try
         If mMainTraifID <> 0 Then
             Dim ds As DataSet = oWS.TariffProductList(mMainTraifID, cSession.DealerCode)
-            ' Only the first row of each result is used. An empty table throws here, and this
-            ' handler has no Catch.
+            ' Only the first row of each result is used. An empty table throws here, and the
+            ' Catch below reports it.
             Dim ds1 As DataSet = oWS.ProductClassList(CInt(ds.Tables(0).Rows(0)("ProductclassID")), False, 0, 0, cSession.DealerCode)
             mConnectionDuration = CInt(ds1.Tables(0).Rows(0)("ConnectionDuration"))
             ' AddMonths clamps to the end of the month. For example, 31/Jan/2024 plus 1 month
@@ -92,6 +93,9 @@ Public Class frmConnectionDateChange
                 txtRenewalDate.Text = Format(DateAdd(DateInterval.Day, Days, dtstartDate), "dd/MMM/yyyy")
             End If
         End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
     Private Sub frmConnectionDateChange_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
