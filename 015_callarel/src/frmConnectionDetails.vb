@@ -71,10 +71,10 @@ Public Class frmConnectionDetails
             If dgResult.CurrentRow.Index = -1 Then Exit Sub
 
             For iCount = 0 To mdvSearchData.Count - 1
-                mdvSearchData(iCount).Item("bSelect") = 1
+                mdvSearchData(iCount).Item("IsSelected") = True
             Next
             DisplayCount()
-            mdsConnectionSearch.Tables("tblConnection").AcceptChanges()
+            mdsConnectionSearch.Tables("tblConnectionSearch").AcceptChanges()
             dgResult.Focus()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
@@ -87,11 +87,11 @@ Public Class frmConnectionDetails
             If dgResult.RowCount = 0 Then Exit Sub
             If dgResult.CurrentRow.Index = -1 Then Exit Sub
 
-            For Each dr In mdsConnectionSearch.Tables("tblConnection").Rows
-                dr.Item("bSelect") = 0
+            For Each dr In mdsConnectionSearch.Tables("tblConnectionSearch").Select("IsSelected")
+                dr.Item("IsSelected") = False
             Next
             DisplayCount()
-            mdsConnectionSearch.Tables("tblConnection").AcceptChanges()
+            mdsConnectionSearch.Tables("tblConnectionSearch").AcceptChanges()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
@@ -531,8 +531,8 @@ Public Class frmConnectionDetails
             Dim strMess As String = ""
 
             mdsConnectionSearch.Tables(0).AcceptChanges()
-            If mdsConnectionSearch.Tables(0).Select("bSelect=True").Length > 0 Then
-                miCountSelect = mdsConnectionSearch.Tables(0).Select("bSelect=True").Length
+            If mdsConnectionSearch.Tables(0).Select("IsSelected=True").Length > 0 Then
+                miCountSelect = mdsConnectionSearch.Tables(0).Select("IsSelected=True").Length
             Else
                 miCountSelect = 0
             End If
@@ -1039,6 +1039,8 @@ Public Class frmConnectionDetails
                         If iSaleOrderChanneID <> SaleOrderChannel.B2B Then
 
                             Dim drSV As DataRow()
+                            sphone = Nothing
+                            siccid = Nothing
                             drSV = dtSaleConnectionComponent.Select("ProductTypeID =1 and bActive =1 and ConnectionID = " & iSaleOrderConnectionID)
                             If Not drSV Is Nothing AndAlso drSV.Length > 0 Then
                                 iTrackableItemID = drSV(0)("TrackableItemID")
@@ -1325,6 +1327,8 @@ Public Class frmConnectionDetails
                         If iSaleOrderChanneID <> SaleOrderChannel.B2B Then
 
                             Dim drSV As DataRow()
+                            sphone = Nothing
+                            siccid = Nothing
                             drSV = mdsSaleConnections.Tables("tblConnectionComponent").Select("ProductTypeID =1 and bActive =1 and ConnectionID = " & iSaleOrderConnectionID)
                             If Not drSV Is Nothing AndAlso drSV.Length > 0 Then
                                 iTrackableItemID = drSV(0)("TrackableItemID")
