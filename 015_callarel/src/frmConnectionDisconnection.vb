@@ -73,6 +73,11 @@ Public Class frmConnectionDisconnection
                 Exit Sub
             End If
             blnResult = Common.oWS.ConnectionDisconnect(True, Me.iConnectionID, dtDisconnectDate, iReason, strComment, cSession.LogedInEmployeeID, Now, cSession.DealerCode)
+            If Not blnResult Then
+                Me.DialogResult = Windows.Forms.DialogResult.None
+                mCommon.MsgBox("Claw back could not be recorded", MsgBoxStyle.Critical, "calritro connect")
+                Exit Sub
+            End If
             ' The owner is matched by form Name, so renaming either customer form stops its
             ' refresh; other owners are not told.
             If CalritroOwner.Name = "frmCustomer" Then
