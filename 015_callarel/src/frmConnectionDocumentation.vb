@@ -8,6 +8,7 @@ Partial Public Class frmConnectionDocumentation
     Private mstrTariffName As String
     Private mstrHandsetName As String
     Private dsConnectionProof As DataSet
+    Private mblnSaveFailed As Boolean
     Public Sub New(ByVal ConnectionID As Integer, ByVal CustomerID As Integer, ByVal TariffName As String, ByVal HandsetName As String)
         MyBase.New()
         Me.InitializeComponent()
@@ -39,7 +40,7 @@ Partial Public Class frmConnectionDocumentation
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Try
             Call SaveConnectionProof()
-            Me.Close()
+            If Not mblnSaveFailed Then Me.Close()
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
@@ -150,11 +151,12 @@ Partial Public Class frmConnectionDocumentation
         End Try
     End Sub
     ''' <summary>
-    ''' This shows its own errors and never throws, so the Save button closes the form whether or
-    ''' not the save went through.
+    ''' This shows its own errors and never throws; a failed save sets mblnSaveFailed so the Save
+    ''' button keeps the form open.
     ''' </summary>
     Private Sub SaveConnectionProof()
         Try
+            mblnSaveFailed = False
             ' The grid is only bound when both IDs are non-zero; otherwise dsConnectionProof is
             ' also Nothing, and this exit keeps it from being read.
             If dgvProof.DataSource Is Nothing Then Exit Sub
@@ -198,10 +200,12 @@ Partial Public Class frmConnectionDocumentation
                 Call LoadConnectionProof()
                 mCommon.MsgBox("Successfully saved.", MsgBoxStyle.Information, "calritro connect")
             Else
+                mblnSaveFailed = True
                 mCommon.MsgBox("Update failed.", MsgBoxStyle.Information, "calritro connect")
             End If
 
         Catch ex As Exception
+            mblnSaveFailed = True
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
 
