@@ -841,7 +841,7 @@ Public Class frmConnectionExport
                 oWS.ConnectionUpdateExportedFlag(dsUpdateExportedFlag, cSession.DealerCode)
             End If
         Catch ex As Exception
-            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+            Throw
         End Try
     End Sub
 #End Region
