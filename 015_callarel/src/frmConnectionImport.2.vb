@@ -148,6 +148,7 @@ Partial Public Class frmConnectionImport
             LblConnections.Text = r.Length
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
