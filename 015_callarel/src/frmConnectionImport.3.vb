@@ -119,6 +119,8 @@ Partial Public Class frmConnectionImport : Inherits frmBase
 
 
         Catch ex As Exception
+            drImport("Error") = ex.Message
+            drImport("bError") = True
         End Try
 
 
@@ -256,8 +258,11 @@ Partial Public Class frmConnectionImport : Inherits frmBase
             ' NewTrackableID.
             mdsHandsetTrackableDetail = Common.oWS.SaveTrackableItemsForDiscrepancy(dsMasterNew, dsChildNew, Nothing, cSession.DealerCode)
             Me.NewTrackableID = CInt(mdsHandsetTrackableDetail.Tables("tblTrackableItem").Rows(0)("TrackableItemID"))
+            Return True
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+            Return False
         End Try
 
     End Function
