@@ -77,7 +77,8 @@ Partial Public Class frmConnectionImport
                 drImport("bError") = True
                 Exit Function
             End If
-            drTariff = dtProductSupplierList.Select("SupplierProductCode ='" & drImport.Item("TariffCode").ToString + "' or SupplierProductID = '" & drImport.Item("TariffCode").ToString + "' and SupplierId = " & NetworkServiceProvider)
+            TariffProductID = 0
+            drTariff = dtProductSupplierList.Select("(SupplierProductCode ='" & drImport.Item("TariffCode").ToString + "' or SupplierProductID = '" & drImport.Item("TariffCode").ToString + "') and SupplierId = " & NetworkServiceProvider)
 
             If drTariff.Length > 0 Then
 
@@ -166,6 +167,7 @@ Partial Public Class frmConnectionImport
             End If
         Catch ex As Exception
 
+            drImport("bError") = True
         End Try
     End Function
     Private Function AddProduct(ByVal sType As String, ByVal iProductID As Integer)
@@ -176,7 +178,7 @@ Partial Public Class frmConnectionImport
             drProduct = dtProduct.Select("ProductID=" & iProductID)
             Dim dsPriceCommission As DataSet
             dsPriceCommission = oWS.ProductCommissionBySupplierList(iServiceProviderID, iProductID, cSession.DealerCode)
-            If Not dtConnectionComponent Is Nothing Then drPriceCommission = dsPriceCommission.Tables("tblProductCommission").Select("ProductID=" & iProductID) Else drPriceCommission = Nothing
+            If Not dsPriceCommission Is Nothing Then drPriceCommission = dsPriceCommission.Tables("tblProductCommission").Select("ProductID=" & iProductID) Else drPriceCommission = New DataRow() {}
             If drProduct.Length > 0 Then
                 If sType = "HandSet" Then
                     HandsetProductID = iProductID
@@ -322,6 +324,7 @@ Partial Public Class frmConnectionImport
             Next
         Catch ex As Exception
 
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
 
