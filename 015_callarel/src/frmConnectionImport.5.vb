@@ -43,10 +43,11 @@ Partial Public Class frmConnectionImport
                 Next
             End If
 
-            ' An ID with no matching row in dtConnectionDefinition makes the (0) index throw. The
-            ' Catch then shows the message, and the component checks do not run for this row.
+            ' An ID with no matching row in dtConnectionDefinition leaves the definition unset, and
+            ' the row is then reported as an error below.
             If ConnectionDefinitionID > 0 Then
-                drConnectionDefinition = dtConnectionDefinition.Select("ConnectionDefinitionID=" & ConnectionDefinitionID)(0)
+                Dim drDefinitions() As DataRow = dtConnectionDefinition.Select("ConnectionDefinitionID=" & ConnectionDefinitionID)
+                If drDefinitions.Length > 0 Then drConnectionDefinition = drDefinitions(0)
             End If
 
             If drConnectionDefinition Is Nothing Then
@@ -67,8 +68,8 @@ Partial Public Class frmConnectionImport
             Dim drCDCs() As DataRow
             Dim drCDC As DataRow
 
-            ' When no definition was found, the ID is 0 or negative here. The component checks
-            ' then run against whatever components are stored under that ID.
+            ' When no definition was found, the component checks run against whatever
+            ' components are stored under that ID.
             drCDCs = dtConnectionDefinitionComponent.Select("ConnectionDefinitionID=" & ConnectionDefinitionID)
 
             For Each drCDC In drCDCs
@@ -86,9 +87,9 @@ Partial Public Class frmConnectionImport
                             Dim drCDCPC As DataRow           'Component ConnectionDefinitionComponentProductClassRow
                             Dim drSIMS() As DataRow          'All products those are in same Product Class
 
-                            ' For a SIM component, a SIM is picked automatically before an error
-                            ' is raised.
-                            If drCDC("ProductTypeID") = 5 Then
+                            ' A SIM is only picked automatically when none is present. A present
+                            ' SIM is reported as an error.
+                            If drCDC("ProductTypeID") = 5 AndAlso IsProductInConnection(5, drImport, ConnectionDefinitionID) = 0 Then
 
                                 ' Product classes are tried in the order Select returns them. The
                                 ' first class with any product in dtProduct supplies the SIM, and
@@ -127,6 +128,7 @@ Partial Public Class frmConnectionImport
                                     dr("ActivatedDate") = drImport("ConnectedDate")
                                     dr("DisconnectedDate") = drImport("DisconnectedDate")
                                     dr("bError") = 0
+                                    dsImportData.Tables(1).Rows.Add(dr)
                                 End If
                             Else
                                 If drImport("Error").ToString = "" Then
@@ -139,7 +141,7 @@ Partial Public Class frmConnectionImport
                         End If
 
                     Case 2
-                        If IsProductInConnection(CInt(drCDC("ProductTypeID")), drImport, ConnectionDefinitionID) > 1 Then
+                        If dsImportData.Tables(1).Select("ImportConnectionId = " & drImport("ImportConnectionId") & " and ProductTypeId = " & drCDC("ProductTypeID")).Length > 1 Then
 
                             Dim drCDCPC As DataRow           'Component ConnectionDefinitionComponentProductClassRow
                             Dim drSIMS() As DataRow          'All products those are in same Product Class
@@ -147,7 +149,7 @@ Partial Public Class frmConnectionImport
                             Dim SimProductID As Integer
                             Dim SimName As String
                             'If sim is there Allocate Sim automatically
-                            If drCDC("ProductTypeID") = 5 Then
+                            If drCDC("ProductTypeID") = 5 AndAlso IsProductInConnection(5, drImport, ConnectionDefinitionID) = 0 Then
 
                                 For Each drCDCPC In dtConnectionDefinitionComponentProductClass.Select("ConnectionDefinitionComponentID =" & drCDC("ConnectionDefinitionComponentID"))
                                     drSIMS = dtProduct.Select("ProductClassID = " & drCDCPC("ProductClassID"))
@@ -231,6 +233,7 @@ Partial Public Class frmConnectionImport
                                     dr("ActivatedDate") = drImport("ConnectedDate")
                                     dr("DisconnectedDate") = drImport("DisconnectedDate")
                                     dr("bError") = 0
+                                    dsImportData.Tables(1).Rows.Add(dr)
                                 End If
                             Else
                                 If drImport("Error").ToString = "" Then
@@ -282,6 +285,7 @@ Partial Public Class frmConnectionImport
                                     dr("ActivatedDate") = drImport("ConnectedDate")
                                     dr("DisconnectedDate") = drImport("DisconnectedDate")
                                     dr("bError") = 0
+                                    dsImportData.Tables(1).Rows.Add(dr)
                                 End If
                             Else
                                 If drImport("Error").ToString = "" Then
@@ -298,7 +302,7 @@ Partial Public Class frmConnectionImport
             ' A phone number is only required when the connection definition is not marked as
             ' non-mobile.
             If bNonMobileConnection = False Then
-                If drImport("Phonenumber") = "" Then
+                If drImport("Phonenumber").ToString = "" Then
                     If drImport("Error").ToString = "" Then
                         drImport("Error") = GetResourceString("frmSaleConnectionWizard_PhoneNoValidate")
                     Else
@@ -310,8 +314,8 @@ Partial Public Class frmConnectionImport
 
 
         Catch ex As Exception
-            ' This message box is the only report of an unexpected failure. The caller receives no
-            ' signal.
+            ' This message box shows an unexpected failure, and the row is marked as an error.
+            drImport("bError") = True
             MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
 
         End Try
@@ -342,7 +346,7 @@ Partial Public Class frmConnectionImport
     ''' <summary>
     ''' Returns 1 when the connection has a product row of the given type. It returns 0 when there
     ''' is none and also when an exception is caught, because no value is returned on those paths.
-    ''' Only types 1, 2, 3, 5 and 11 can give 1.
+    ''' Only types 1 to 6 and 11 can give 1.
     ''' </summary>
     Private Function IsProductInConnection(ByVal iProductTypeID As Integer, ByVal DrImport As DataRow, _
                  ByVal ConnectionDefinition As Integer) As Integer
@@ -397,6 +401,11 @@ Partial Public Class frmConnectionImport
             End If
 
             If SimProductTypeID = iProductTypeID Then
+                Return 1
+            End If
+
+            dr = dsImportData.Tables(1).Select("ImportConnectionId = " & DrImport("ImportConnectionId") & " and ProductTypeId = " & iProductTypeID)
+            If (iProductTypeID = 4 Or iProductTypeID = 6) AndAlso dr.Length > 0 Then
                 Return 1
             End If
 
