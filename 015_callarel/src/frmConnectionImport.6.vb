@@ -7,9 +7,9 @@ Partial Public Class frmConnectionImport
     Inherits frmBase
 
     Private Sub SetConnectionData(ByVal isConnected As Boolean, ByVal drImport As DataRow)
+        Dim drConnection As DataRow = Nothing
         Try
             Dim drConnectionDefinition As DataRow
-            Dim drConnection As DataRow
             Dim drImportComponet As DataRow
             Dim colComponentRows() As DataRow
             Dim iConnectionDefinitionID As Integer
@@ -18,7 +18,7 @@ Partial Public Class frmConnectionImport
             drConnection("ConnectionID") = drImport("ConnectionID")
             If Not drImport("ConnectionID") > 0 Then drConnection("TmpDisConnectionDate") = drImport("DisconnectedDate")
             ' The row is added before its fields are filled. Later assignments still land on it,
-            ' and it stays in dtConnection even if a later step throws.
+            ' and it is taken out of dtConnection again if a later step throws.
             dtConnection.Rows.Add(drConnection)
             drConnection("SaleOrderID") = DBNull.Value
             ' Reset for each import row so a provider from the previous row is never carried over.
@@ -110,6 +110,7 @@ Partial Public Class frmConnectionImport
             drConnection("MainTariffID") = DBNull.Value
             drConnection("Note") = ""
         Catch ex As Exception
+            If drConnection IsNot Nothing AndAlso drConnection.RowState <> DataRowState.Detached Then dtConnection.Rows.Remove(drConnection)
             MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
@@ -285,6 +286,10 @@ Partial Public Class frmConnectionImport
                                 drConnectionComponent("isClawBack") = 0
                                 drConnectionComponent("DisconnectedDate") = DBNull.Value
                             Else
+                                drConnectionComponent("bActive") = 1
+                                drConnectionComponent("bReturned") = 0
+                                drConnectionComponent("isClawBack") = 0
+                                drConnectionComponent("DisconnectedDate") = DBNull.Value
                                 ' The component being exchanged is closed only once. It is skipped
                                 ' if it is already in dtConnectionComponent, so it is never
                                 ' imported twice, and the new row points to it through
@@ -299,6 +304,8 @@ Partial Public Class frmConnectionImport
                                         drConnectionComponent("ReturnComponentID") = drImportDisConnection("ReturnedComponentID")
                                         dtConnectionComponent.ImportRow(colComponentRows(0))
                                     End If
+                                Else
+                                    drConnectionComponent("ReturnComponentID") = drImportDisConnection("ReturnedComponentID")
                                 End If
                             End If
                         Else
@@ -326,7 +333,7 @@ Partial Public Class frmConnectionImport
 
             Next
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Function
 
