@@ -9,6 +9,7 @@ Partial Public Class frmConnectionImport
 
     Private Sub btnConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConnect.Click
         Me.Cursor = Cursors.WaitCursor
+        Try
 
         Dim oAuth As New ws.cCalritroAuthentication
         oAuth.UserName = cSession.UserName
@@ -43,7 +44,6 @@ Partial Public Class frmConnectionImport
         Dim Result As New DataSet
         Dim dr, dr1, drConnectionComponet As DataRow
         Dim dtcol, dtcom As DataTable
-        Try
 
             ' Each connection is saved in its own service call; if one fails, the catch stops the
             ' loop and the connections already saved stay saved.
@@ -146,7 +146,7 @@ Partial Public Class frmConnectionImport
                     Next
                 Else
                     Dim dr() As DataRow = dsImportData.Tables(0).Select("ConnectionID = '" & dgvMapData.CurrentRow.Cells("ConnectionID").Value & "'")
-                    If dr.Length > 0 Then
+                    If dr.Length > 0 AndAlso drCustomer.Length > 0 Then
                         dr(0)("DealerCode") = drCustomer(0)("NetworkDealerCode")
                         dr(0)("DealerName") = drCustomer(0)("OrganisationName")
                         dr(0)("MapedDealerID") = drCustomer(0)("DealerID")
@@ -312,11 +312,13 @@ Partial Public Class frmConnectionImport
     End Sub
 
     Private Sub RefreshDataRow()
+        Dim dtCon As DataTable = Nothing
+        Dim dtConC As DataTable = Nothing
         Try
             dsImportData.Tables(0).AcceptChanges()
 
-            Dim dtCon As DataTable = dsImportData.Tables(0).Clone
-            Dim dtConC As DataTable = dsImportData.Tables(1).Clone
+            dtCon = dsImportData.Tables(0).Clone
+            dtConC = dsImportData.Tables(1).Clone
 
             ' Select returns an array, so removing rows inside this loop does not upset the
             ' iteration.
@@ -360,11 +362,16 @@ Partial Public Class frmConnectionImport
 
 
             dsImportData.Merge(dsTmp)
+            dtCon = Nothing
+            dtConC = Nothing
 
             Bind_data()
 
         Catch ex As Exception
-
+            If dtCon IsNot Nothing Then dsImportData.Tables(0).Merge(dtCon)
+            If dtConC IsNot Nothing Then dsImportData.Tables(1).Merge(dtConC)
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "calritro connect")
+            Bind_data()
         End Try
     End Sub
 
@@ -434,7 +441,7 @@ Partial Public Class frmConnectionImport
             RefreshDataRow()
 
         Catch ex As Exception
-
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 End Class
