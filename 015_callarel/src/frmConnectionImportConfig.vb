@@ -111,9 +111,10 @@ Public Class frmConnectionImportConfig
                 ' sent, including this deletion. GetChanges returns Nothing when nothing is
                 ' pending.
                 ds = Common.oWS.ConnectionImportSettingsSave(DirectCast(dgvDetails.DataSource, DataTable).DataSet.GetChanges, cSession.DealerCode)
-                ' The grid is rebound to the table the service returns. The NetworkName sort in
-                ' DisplayConnectionImportSettings is not applied to it.
+                ' The grid is rebound to the table the service returns. The NetworkName sort is
+                ' applied again after rebinding.
                 dgvDetails.DataSource = ds.Tables(0)
+                dgvDetails.Sort(dgvDetails.Columns("NetworkName"), System.ComponentModel.ListSortDirection.Ascending)
             End If
         End If
     End Sub
