@@ -137,8 +137,8 @@ Partial Public Class frmConnectionImportMap
                                 RowImportdata("ConnectionDate") = DateTime.Now
                             Else
                                 ' The result is stored in a DateTime column, so it must convert to
-                                ' DateTime. Otherwise the Catch below ends the whole import with
-                                ' the rows built so far.
+                                ' DateTime. Otherwise the Catch below passes the error on to the
+                                ' caller.
                                 RowImportdata("ConnectionDate") = SetValidDateFormat(CStr(dgvMapData.Rows(x).Cells(i).Value))
                             End If
                         Case 9 'Disconnection Date
@@ -207,6 +207,7 @@ Partial Public Class frmConnectionImportMap
             Next
 
         Catch ex As Exception 'UAT-443
+            Throw
         End Try
     End Sub
 
@@ -395,6 +396,7 @@ Partial Public Class frmConnectionImportMap
                 End If
             Next
         Catch ex As Exception 'UAT-443
+            Throw
         End Try
 
     End Sub
