@@ -9,7 +9,7 @@ Partial Public Class frmConnectionImportMap
 
     ''' <summary>
     ''' Rebuilds DtImportdata from the grid and its column mappings. Any exception ends the build
-    ''' with no message and leaves whatever rows were already added.
+    ''' and is passed on to the caller, which shows it and stops the import.
     ''' </summary>
     Private Sub CreateDatasetForDealer()
 
@@ -83,10 +83,10 @@ Partial Public Class frmConnectionImportMap
             DtImportdata.Columns.Add(colCountryID)
             DtImportdata.Columns.Add("PACNo")
 
-            ' Data rows stop before the last two grid rows. The second-last row holds each
-            ' column's chosen map field ID and the last is the empty row AddMapToCells appends
+            ' Data rows stop before the last three grid rows: the blank separator row, the row
+            ' holding each column's chosen map field ID, and the empty row AddMapToCells appends
             ' after it. Adding or removing a trailing row shifts every index that relies on this.
-            For i = 0 To dgvMapData.RowCount - 3
+            For i = 0 To dgvMapData.RowCount - 4
 
                 Dim dealerid As String = Nothing
                 Dim NetworkName As String = ""
@@ -424,7 +424,7 @@ Partial Public Class frmConnectionImportMap
             Next
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
