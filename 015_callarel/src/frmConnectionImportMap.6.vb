@@ -125,7 +125,7 @@ Partial Public Class frmConnectionImportMap
 
                     For Each drr As DataRow In drRows
                         ' One map row per distinct network name.
-                        If tmpNetwork.Select("NetworkName ='" & drr("networkname") & "'").Length <= 0 Then
+                        If tmpNetwork.Select("NetworkName ='" & drr("networkname").ToString.Replace("'", "''") & "'").Length <= 0 Then
                             Dim draNew As DataRow
                             draNew = tmpNetwork.NewRow
                             draNew("NetworkName") = drr("networkname")
@@ -144,7 +144,7 @@ Partial Public Class frmConnectionImportMap
                     Else
                         ' The chosen id is copied to every dealer row with that network name.
                         For Each dr As DataRow In tmpNetwork.Rows
-                            Dim datrow1() As DataRow = dsDealerStaff.Tables(0).Select("networkName = '" & dr("networkName") & "'")
+                            Dim datrow1() As DataRow = dsDealerStaff.Tables(0).Select("networkName = '" & dr("networkName").ToString.Replace("'", "''") & "'")
                             For Each dr2 As DataRow In datrow1
                                 dr2("NetworkId") = dr("NetworkId")
                             Next
