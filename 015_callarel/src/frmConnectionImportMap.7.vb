@@ -39,26 +39,26 @@ Partial Public Class frmConnectionImportMap
 
             ' A mapping of 7 puts an "Edit..." button cell under the column. Any other value puts
             ' an empty text cell there instead.
-            If dgvMapData.CurrentCell.Value = 7 Then
+            If dgvMapData.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = 7 Then
                 Dim row As DataGridViewRow = New DataGridViewRow
                 Dim btn As DataGridViewButtonCell = New DataGridViewButtonCell
                 btn.Value = "Edit..."
                 ' Adds a row when the edited row is last, so the action cell sits in a separate
                 ' row below the mapping row.
-                If dgvMapData.CurrentRow.Index = dgvMapData.Rows.Count - 1 Then
+                If e.RowIndex = dgvMapData.Rows.Count - 1 Then
                     dgvMapData.Rows.Add()
                 End If
 
-                dgvMapData.Rows(dgvMapData.Rows.Count - 1).Cells(dgvMapData.CurrentCell.ColumnIndex) = btn
+                dgvMapData.Rows(dgvMapData.Rows.Count - 1).Cells(e.ColumnIndex) = btn
 
             Else
-                If dgvMapData.CurrentRow.Index = dgvMapData.Rows.Count - 1 Then
+                If e.RowIndex = dgvMapData.Rows.Count - 1 Then
                     dgvMapData.Rows.Add()
                 End If
 
                 Dim datcell As DataGridViewTextBoxCell = New DataGridViewTextBoxCell
                 datcell.Value = ""
-                dgvMapData.Rows(dgvMapData.Rows.Count - 1).Cells(dgvMapData.CurrentCell.ColumnIndex) = datcell
+                dgvMapData.Rows(dgvMapData.Rows.Count - 1).Cells(e.ColumnIndex) = datcell
             End If
 
         Catch ex As Exception
@@ -181,6 +181,8 @@ Partial Public Class frmConnectionImportMap
             cmbConfiguration.DataSource = dv
             Me.cmbWorkSheet.Enabled = False
         Catch ex As Exception
+            If bLoad Then Throw
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
@@ -228,14 +230,15 @@ Partial Public Class frmConnectionImportMap
             Next
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
     ''' <summary>
     ''' Saves in two calls because detail rows need the new configuration's id. The header goes
     ''' first, the list is reloaded, and the name is reselected to read the id back. Exiting on an
-    ''' empty name returns the Boolean default, False. Both other paths return True.
+    ''' empty name returns the Boolean default, False. A completed save returns True and a failed
+    ''' one returns False.
     ''' </summary>
     Private Function btnSaveComponent_Click() As Boolean
         Try
@@ -298,7 +301,9 @@ Partial Public Class frmConnectionImportMap
             Return True
 
         Catch ex As Exception
-            Return True
+            bLoad = False
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+            Return False
         End Try
 
     End Function
