@@ -140,6 +140,10 @@ Partial Public Class frmConnectionImportNew
                             Case 3
                                 Type = "characters/numbers"
                         End Select
+                        If Not ValidateInputText(drow("TrackableFormatNumber").ToString, CInt(DrCatches(0)("DataTypeID"))) Then
+                            ErrDescription = "Invalid trackable number. Only " & Type & " allowed."
+                            Return False
+                        End If
                     End If
 
                 End If
