@@ -53,7 +53,7 @@ Partial Public Class frmConnectionImportNew
                         If drTrackableItem("TrackableFormatID") = 3 Then ' Phone number
                             If drImport("PhoneNumber").ToString.Trim.Length = 10 Then
                                 drTrackableFormat("TrackableFormatNumber") = "0" & drImport("PhoneNumber").ToString.Trim
-                            ElseIf drImport("PhoneNumber").ToString.Length = 12 Then
+                            ElseIf drImport("PhoneNumber").ToString.Trim.Length = 12 Then
                                 drTrackableFormat("TrackableFormatNumber") = "0" & Mid(drImport("PhoneNumber").ToString.Trim, 3, 12)
                             Else
                                 drTrackableFormat("TrackableFormatNumber") = drImport("PhoneNumber").ToString.Trim
