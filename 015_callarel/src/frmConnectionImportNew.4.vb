@@ -46,7 +46,7 @@ Partial Public Class frmConnectionImportNew
                     dr = dsImportData.Tables(0).Select("ConnectionID = '" & dgvMapData.CurrentRow.Cells("ConnectionID").Value & "'")
 
 
-                    If dr.Length > 0 Then
+                    If dr.Length > 0 AndAlso drModified.Length > 0 Then
                         dr(0)("DealerCode") = drModified(0)!NetworkDealerCode
                         dr(0)("DealerName") = drModified(0)!OrganisationName
                         dr(0)("MapedDealerID") = drModified(0)!DealerID
@@ -127,6 +127,7 @@ Partial Public Class frmConnectionImportNew
             frm.dtMapProduct = dtMapProduct
             frm.iNetworkID = iNetworkID
             frm.ShowDialog(Me)
+            frm.Dispose()
 
             Cursor = Cursors.WaitCursor
 
@@ -141,7 +142,7 @@ Partial Public Class frmConnectionImportNew
 
                 ' CurrentRows leaves out lines deleted earlier in this loop. Only unmapped lines
                 ' whose key matches the mapping row are picked.
-                drs2 = dsImportData.Tables(1).Select("isnull(ProductID,0) = 0 and ProductCode = '" & dr2("ProductCode") & "' and " & "bSharer = " & dr2("Shearer") & " and isnull(duration,0) = " & dr2("duration") & " and isnull(Minutes,0) = " & dr2("Minutes") & " and  bupgrade = " & dr2("upgrade") & " and  networkId = " & dr2("networkId"), Nothing, DataViewRowState.CurrentRows)
+                drs2 = dsImportData.Tables(1).Select("isnull(ProductID,0) = 0 and ProductCode = '" & dr2("ProductCode") & "' and " & "bSharer = " & dr2("Shearer") & " and isnull(duration,0) = " & IIf(IsDBNull(dr2("duration")), 0, dr2("duration")) & " and isnull(Minutes,0) = " & dr2("Minutes") & " and  bupgrade = " & dr2("upgrade") & " and  networkId = " & dr2("networkId"), Nothing, DataViewRowState.CurrentRows)
 
                 For Each dr5 In drs2
                     ' Read the ID now, because dr5 may be deleted below and a deleted row's fields
