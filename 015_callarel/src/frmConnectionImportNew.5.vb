@@ -64,9 +64,9 @@ Partial Public Class frmConnectionImportNew
                     dsConnection = Nothing
 
                     If drowImport("Note") = "" Then
-                        drowImport("Note") = drowImport("Note") + " " + drowImport("Error")
-                    Else
                         drowImport("Note") = drowImport("Note") + drowImport("Error")
+                    Else
+                        drowImport("Note") = drowImport("Note") + " " + drowImport("Error")
                     End If
 
                     ' A DBNull PortedConnectionID counts as 0. Ported rows update the existing
@@ -101,8 +101,8 @@ Partial Public Class frmConnectionImportNew
                                     drNew("bManuallyAdded") = 1
                                     dsConnection.Tables(1).Rows.Add(drNew)
                                 Next
+                                dsConnection = Common.oWS.SaveConnectionOnly(dsConnection, cSession.DealerCode)
                             End If
-                            dsConnection = Common.oWS.SaveConnectionOnly(dsConnection, cSession.DealerCode)
                         End If
                         ' The disconnect runs for every already-imported row with bConnect false,
                         ' whether or not manually added products were found.
@@ -192,6 +192,7 @@ Partial Public Class frmConnectionImportNew
             dsTemp2.Merge(dsHandsetTrackableDetail.Tables("tblTrackableNumber"))
             dsHandsetTrackableDetail = Common.oWS.SaveTrackableItemsForDiscrepancy(dsTemp, dsTemp2, Nothing, cSession.DealerCode)
             NewTrackableID = dsHandsetTrackableDetail.Tables("tblTrackableItem").Rows(0)("TrackableItemID")
+            Return True
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
@@ -275,8 +276,8 @@ Partial Public Class frmConnectionImportNew
                 Dim iConnectionDefinitionID As Integer = Val(drImport("ConnectionDefinitionID").ToString)
                 If iConnectionDefinitionID > 0 Then
                     ' If the ID is not in dtConnectionDefinition, Select returns nothing and
-                    ' indexing (0) throws. The catch then returns False without setting bError on
-                    ' the import row.
+                    ' indexing (0) throws. The catch then returns False and sets bError on the
+                    ' import row.
                     drConnectionDefinition = dtConnectionDefinition.Select("ConnectionDefinitionID=" & iConnectionDefinitionID)(0)
                     iServiceProviderID = drConnectionDefinition("ServiceProviderID")
                 Else
@@ -379,6 +380,8 @@ Partial Public Class frmConnectionImportNew
 
             Return True
         Catch ex As Exception
+            drImport("bError") = 1
+            drImport("Error") = ex.Message
             Return False
         End Try
     End Function
