@@ -129,7 +129,7 @@ Partial Public Class frmConnectionImportNew
                     Return False
                 End If
                 ' With several tariff components, the last one processed becomes the main tariff.
-                If drImportComponent("ProductTypeid") = 2 Or drImportComponent("ProductTypeid") = 3 Then
+                If (drImportComponent("ProductTypeid") = 2 Or drImportComponent("ProductTypeid") = 3) And (IsDBNull(drImportComponent("DisconnectedDate")) Or IIf(IsDBNull(drImport("bConnect")), True, drImport("bConnect")) = False) Then
                     Dim drConnectionData As DataRow() = dtConnection.Select("ConnectionId = " & drImport("ConnectionId"))
                     If drConnectionData.Length > 0 Then drConnectionData(0)("MainTariffID") = drImportComponent("ProductId")
                 End If
