@@ -57,8 +57,8 @@ Partial Public Class frmConnectionImportNew
             Dim ProductCatetoryID As Integer = dtProduct.Select("ProductID =" & iAdditionalCommisionProductID)(0)("ProductCategoryID")
 
             Dim iRefConid As Integer
-            If dtComponent.Select("ProductID =" & iAdditionalCommisionProductID).Length > 0 Then
-                iRefConid = dtComponent.Select("ProductID =" & iAdditionalCommisionProductID)(0)("ConnectionComponentID")
+            If dtComponent.Select("ProductID =" & iAdditionalCommisionProductID & " and ConnectionID = " & ConnectionID).Length > 0 Then
+                iRefConid = dtComponent.Select("ProductID =" & iAdditionalCommisionProductID & " and ConnectionID = " & ConnectionID)(0)("ConnectionComponentID")
             Else
                 ' -1 stands for "no component for this product" in the service lookup.
                 iRefConid = -1
