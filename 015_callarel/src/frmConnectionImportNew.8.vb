@@ -32,6 +32,8 @@ Partial Public Class frmConnectionImportNew
                 ' Notes are rebuilt from scratch on each call, so repeated binding never stacks
                 ' duplicate messages.
                 drGrid("Note") = ""
+                Dim sCannotDownload As String = ""
+                Dim sUnidentified As String = ""
                 For Each drError As DataRow In dsImportData.Tables(1).Select("importConnectionID = " & drGrid("importConnectionID") & " and bError = 1")
                     If IIf(IsDBNull(drError("ProductID")), 0, drError("ProductID")) = 0 Then
                         ' Types 2 and 3 on a connection without an error read as "Cannot
@@ -40,19 +42,19 @@ Partial Public Class frmConnectionImportNew
                             If drError("ProductCode").ToString <> "" Then
                                 ' The first code carries the heading and later codes are appended,
                                 ' e.g. "Unidentified Product Code(s) - A1 / B2".
-                                If drGrid("Note").ToString = "" Then
-                                    drGrid("Note") = "Cannot download Product Code(s) - " & drError("ProductCode").ToString
+                                If sCannotDownload = "" Then
+                                    sCannotDownload = "Cannot download Product Code(s) - " & drError("ProductCode").ToString
                                 Else
-                                    drGrid("Note") = drGrid("Note") & " / " & drError("ProductCode").ToString
+                                    sCannotDownload = sCannotDownload & " / " & drError("ProductCode").ToString
                                 End If
 
                             End If
                         Else
                             If drError("ProductCode").ToString <> "" Then
-                                If drGrid("Note").ToString = "" Then
-                                    drGrid("Note") = "Unidentified Product Code(s) - " & drError("ProductCode").ToString
+                                If sUnidentified = "" Then
+                                    sUnidentified = "Unidentified Product Code(s) - " & drError("ProductCode").ToString
                                 Else
-                                    drGrid("Note") = drGrid("Note") & " / " & drError("ProductCode").ToString
+                                    sUnidentified = sUnidentified & " / " & drError("ProductCode").ToString
                                 End If
 
                             End If
@@ -60,6 +62,14 @@ Partial Public Class frmConnectionImportNew
 
                     End If
                 Next
+                drGrid("Note") = sCannotDownload
+                If sUnidentified <> "" Then
+                    If drGrid("Note").ToString = "" Then
+                        drGrid("Note") = sUnidentified
+                    Else
+                        drGrid("Note") = drGrid("Note") & " / " & sUnidentified
+                    End If
+                End If
 
                 For Each drError As DataRow In dsImportData.Tables(1).Select("isnull(SimSerial,'') <> '' and importConnectionID = " & drGrid("importConnectionID") & " and bError = 1")
                     ' A failed serial is reported only if no successful item row of the same
@@ -180,7 +190,7 @@ Partial Public Class frmConnectionImportNew
                 radDiscrepancies.BackgroundImage = WinResourceFile.ss_inner_button_click
                 radDirectConnection.BackgroundImage = WinResourceFile.ss_inner_button_active
             ElseIf radReadyToImport.Checked = True Then
-                dv.RowFilter = "bError = 0 and bDistributorConnection = 0"
+                dv.RowFilter = "bError = 0 and isnull(bDistributorConnection,0) = 0"
                 radAll.BackgroundImage = WinResourceFile.ss_inner_button_active
                 radReadyToImport.BackgroundImage = WinResourceFile.ss_inner_button_click
                 radDiscrepancies.BackgroundImage = WinResourceFile.ss_inner_button_active
