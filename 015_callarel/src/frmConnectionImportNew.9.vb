@@ -128,7 +128,7 @@ Partial Public Class frmConnectionImportNew
                 End If
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
 
@@ -173,7 +173,7 @@ Partial Public Class frmConnectionImportNew
                 End If
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
 
     End Sub
