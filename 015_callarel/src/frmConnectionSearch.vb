@@ -446,7 +446,11 @@ Public Class frmConnectionSearch
             ' Caps the "displayed" count at the rows found. With 250 found, this gives 100, or 250
             ' when bShowAll is set. With 40 found, it gives 40 either way.
             NumberOfRecordstobeDisplayed_ = IIf(RecordsFound < NumberOfRecordsToBeDisplayed, RecordsFound, NumberOfRecordsToBeDisplayed)
-            lblSearchResults.Text = lblSearchResults.Text & NumberOfRecordstobeDisplayed_ & " " & TranslateText("record(s) displayed. (Click ‘Show All’ to display the rest of the records)")
+            If NumberOfRecordstobeDisplayed_ < RecordsFound Then
+                lblSearchResults.Text = lblSearchResults.Text & NumberOfRecordstobeDisplayed_ & " " & TranslateText("record(s) displayed. (Click ‘Show All’ to display the rest of the records)")
+            Else
+                lblSearchResults.Text = lblSearchResults.Text & NumberOfRecordstobeDisplayed_ & " " & TranslateText("record(s) displayed.")
+            End If
         Catch ex As Exception
             Me.Cursor = cSession.NormalMousePointer
             MessageBox.Show(ex.Message.ToString, cSession.ApplicationDisplayName, MessageBoxButtons.OK, MessageBoxIcon.Error)
