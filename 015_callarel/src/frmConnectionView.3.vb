@@ -35,7 +35,7 @@ Partial Public Class frmConnectionView
 
             ' Counts components that are both clawed back and linked to a return order detail. Any
             ' such component hides Reconnect and blocks Modify for statuses 4 to 6.
-            Dim iClawBackCount As Integer = dtConnectionComponent.Select("isnull(returnorderdetailid,0) <> 0 and isnull(bClawBacked,0) = 1").Length
+            Dim iClawBackCount As Integer = dtConnectionComponent.Select("isnull(returnorderdetailid,0) <> 0 and isnull(bClawBacked,0) = 1 and ConnectionID=" & miCurrentConnectionID).Length
 
             If dtConnection.Columns.Contains("OfferID") Then
                 txtOfferID.Text = IIf(IsDBNull(drMainConnection("OfferID")), "", drMainConnection("OfferID"))
@@ -111,6 +111,7 @@ Partial Public Class frmConnectionView
                         If TypeOf CalritroOwner Is frmDealerConnectionDetails AndAlso bDealerConnection Then
                             Dim wsDeaql = New ws.wsMain
                             wsDeaql.Url = msDealerConnectionURL
+                            wsDeaql.cCalritroAuthenticationValue = oCalritroAuthentication
                             dtCustAddressData = wsDeaql.CustomerAddressList(miCustomerID, msDealerCode)
 
                         Else
@@ -322,7 +323,7 @@ Partial Public Class frmConnectionView
             txtDuration.Text = IIf(IsDBNull(drMainConnection("Duration")), "", drMainConnection("Duration"))
 
             'Channel
-            txtChannel.Text = drMainConnection("ChannelName")
+            txtChannel.Text = IIf(IsDBNull(drMainConnection("ChannelName")), "", drMainConnection("ChannelName"))
 
             'Commission total
             lblCommissionTotal.Text = Format(Decimal.Round(CDec(IIf(IsDBNull(drMainConnection("ExpectedCommission")), 0, drMainConnection("ExpectedCommission"))), 2, MidpointRounding.AwayFromZero), cSession.CurrencySymbol & "#0.00")
@@ -399,6 +400,10 @@ Partial Public Class frmConnectionView
             Next
             'clear fields
             txtHandset.Text = ""
+            txtTariff.Text = ""
+            llblPIN.Text = ""
+            msActiveIMEI = ""
+            msActivePIN = ""
             txtSIM.Text = ""
             llblIMEI.Text = ""
             llblSIMSerial.Text = ""
@@ -531,7 +536,17 @@ Partial Public Class frmConnectionView
                 Dim dsInsurance As New DataSet()
                 ' Insurance is merged into a new DataSet. dtInsurance is Nothing if the reply has
                 ' no tblInsurance table.
-                dsInsurance.Merge(Common.oWS.InsuranceListForConnection(miCurrentConnectionID, cSession.DealerCode))
+                If TypeOf CalritroOwner Is frmDealerConnectionDetails AndAlso bDealerConnection Then
+                    Dim wsDeaql = New ws.wsMain
+                    wsDeaql.Url = msDealerConnectionURL
+                    Dim oCalritroAuthentication As New ws.cCalritroAuthentication
+                    oCalritroAuthentication.UserName = msUser
+                    oCalritroAuthentication.Password = msPassword
+                    wsDeaql.cCalritroAuthenticationValue = oCalritroAuthentication
+                    dsInsurance.Merge(wsDeaql.InsuranceListForConnection(miCurrentConnectionID, msDealerCode))
+                Else
+                    dsInsurance.Merge(Common.oWS.InsuranceListForConnection(miCurrentConnectionID, cSession.DealerCode))
+                End If
 
                 dtInsurance = dsInsurance.Tables("tblInsurance")
 
