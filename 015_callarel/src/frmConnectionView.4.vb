@@ -282,7 +282,7 @@ Partial Public Class frmConnectionView
         'since item details cannot be viewed for dealer user and item view form cannnot be used (which allows discrepancy), 
         ' we are linking to the simcard item details here
         Try
-            If llblIMEI.Text.Length > 0 Then
+            If llblPIN.Text.Length > 0 Then
                 Dim dsItem As New DataSet
                 dsItem = oWS.TrackableNumberListForNo(0, 0, 0, 0, msActivePIN, lblTrackableFormatID.Tag, DealerCode)
                 If Not dsItem Is Nothing Then
