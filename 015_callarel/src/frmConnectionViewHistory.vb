@@ -190,6 +190,7 @@ Public Class frmConnectionViewHistory
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
