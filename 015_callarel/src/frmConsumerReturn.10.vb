@@ -185,7 +185,8 @@ Partial Public Class frmConsumerReturn
                             For Each drSOI In drOriginalSaleOrderItem
                                 ' The return item for the same tracked item supplies the
                                 ' ExchangeProductID that is matched further down.
-                                drROI = frmConsumerReturnOptions.FindSaleOrderItemTI(CInt(drSOI("TrackableItemID")), dtReturnOrderItem)(0)
+                                Dim drROIMatch() As DataRow = frmConsumerReturnOptions.FindSaleOrderItemTI(CInt(drSOI("TrackableItemID")), dtReturnOrderItem)
+                                drROI = If(drROIMatch.Length > 0, drROIMatch(0), Nothing)
                                 drNewRow = dtSODExpanded.NewRow()
 
                                 For iCount = 0 To drSOD.ItemArray.Length - 1
@@ -230,7 +231,7 @@ Partial Public Class frmConsumerReturn
                                         ' When one existing line has several exchange lines, the
                                         ' exchange is chosen by its product matching the return
                                         ' item's ExchangeProductID.
-                                        If Not IsDBNull(drROI("ExchangeProductID")) AndAlso drROD("ProductID") = drROI("ExchangeProductID") Then
+                                        If drROI IsNot Nothing AndAlso Not IsDBNull(drROI("ExchangeProductID")) AndAlso drROD("ProductID") = drROI("ExchangeProductID") Then
                                             drNewRow("ExchangeOrderDetailID") = drROD("SaleOrderDetailID")
                                             drNewRow("ExchangeProductID") = drROD("ProductID")
                                             drNewRow("ExchangeProductName") = drROD("ProductName")
