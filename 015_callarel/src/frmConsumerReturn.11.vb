@@ -448,9 +448,9 @@ Partial Public Class frmConsumerReturn
                 Dim strInvoiceList As String = ""
                 Dim strCurrentInvoice As String
                 For Each drInvoice As DataRow In dtOriginalInvoice.Rows
-                    ' The trailing comma lets Contains skip a reference that is already listed.
+                    ' The commas on both sides let Contains skip a reference that is already listed.
                     strCurrentInvoice = drInvoice("InvoiceReference").ToString + ","
-                    If Not strInvoiceList.Contains(strCurrentInvoice) Then
+                    If Not ("," + strInvoiceList.Trim).Contains("," + strCurrentInvoice) Then
                         strInvoiceList = " " + strInvoiceList + strCurrentInvoice
                     End If
                 Next
