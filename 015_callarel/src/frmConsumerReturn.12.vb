@@ -287,7 +287,7 @@ Partial Public Class frmConsumerReturn
             Dim dr As DataRow
             Dim iUnCompressedBytes As Integer
             Dim bytCompressDataSet() As Byte
-            dr = cSession.dsCache.Tables("tblProduct").Rows.Find(iProductID)
+            If cSession.dsCache IsNot Nothing Then dr = cSession.dsCache.Tables("tblProduct").Rows.Find(iProductID)
             If dr Is Nothing Then
                 ' A product missing from the session cache is fetched compressed and merged in, so
                 ' later lookups in the cache find it.
