@@ -18,6 +18,7 @@ Partial Public Class frmConsumerReturn
             Dim strValidationMessage As Object
             Dim bUndoReturn As Boolean
             Dim bDisconnectConnection As Boolean
+            Dim lstPolicyUndo As New List(Of DataRow)
             sWebMessage = ""
 
             'Check if it is a return all
@@ -195,30 +196,36 @@ Partial Public Class frmConsumerReturn
                         UndoReturn(drReturnOptions)
                     End If
 
+                ElseIf bUndoReturn Then
+                    lstPolicyUndo.Add(drReturnOptions)
                 End If
 
             Next
 
             If bReturnedAll Then
-                'Check for diconnections for combination and Consumers
-                sWebMessage = "The following components are mandatory for their connections and cannot be returned while the connections are remain active." & vbNewLine & sWebMessage & vbNewLine & vbNewLine &
-                                       "Do you wish to disconnect (clawback) these connections?" & vbNewLine & vbNewLine &
-                                       "Click ‘Yes’ to disconnect the connections and all it’s components" & vbNewLine &
-                                       "Click 'No’ to undo return of these items’"
-                Dim dlg As New frmWebSaleMessage
-                dlg.sText = sWebMessage
-                dlg.bIsWarning = False
-                dlg.ShowYesNo = True
-                dlg.sLable = ""
-                dlg.SalestarOwner = Me
-                dlg.ShowDialog()
-                If dlg.IsYes Then
-                    bDisconnectConnection = True
-                ElseIf dlg.IsNo Then
-                    bUndoReturn = True
-                    Return False
+                bUndoReturn = False
+                If sWebMessage <> "" Then
+                    'Check for diconnections for combination and Consumers
+                    sWebMessage = "The following components are mandatory for their connections and cannot be returned while the connections are remain active." & vbNewLine & sWebMessage & vbNewLine & vbNewLine &
+                                           "Do you wish to disconnect (clawback) these connections?" & vbNewLine & vbNewLine &
+                                           "Click ‘Yes’ to disconnect the connections and all it’s components" & vbNewLine &
+                                           "Click 'No’ to undo return of these items’"
+                    Dim dlg As New frmWebSaleMessage
+                    dlg.sText = sWebMessage
+                    dlg.bIsWarning = False
+                    dlg.ShowYesNo = True
+                    dlg.sLable = ""
+                    dlg.SalestarOwner = Me
+                    dlg.ShowDialog()
+                    If dlg.IsYes Then
+                        bDisconnectConnection = True
+                    ElseIf dlg.IsNo Then
+                        bUndoReturn = True
+                        dlg.Dispose()
+                        Return False
+                    End If
+                    dlg.Dispose()
                 End If
-                dlg.Dispose()
 
                 ' Second pass over the same rows, run once the dialog has been answered.
                 For Each dr As DataRow In drProductReturnPolicy
@@ -251,7 +258,7 @@ Partial Public Class frmConsumerReturn
                         End If
                     End If
 
-                    If bUndoReturn AndAlso IIf(IsDBNull(dr("bUndoReturnItem")), False, dr("bUndoReturnItem")) = True Then
+                    If (bUndoReturn AndAlso IIf(IsDBNull(dr("bUndoReturnItem")), False, dr("bUndoReturnItem")) = True) OrElse lstPolicyUndo.Contains(dr) Then
                         UndoReturn(dr)
                     End If
                 Next
@@ -331,7 +338,7 @@ Partial Public Class frmConsumerReturn
             Dim drReturnPolicy As DataRow = dsLookups.Tables("CustomerReturnPolicy").Select("CustomerReturnPolicyID=" & drReturnedOrInvoice("ReturnTypeID").ToString)(0)
             If drReturnPolicy("bExchange") = 0 Then
                 'Exchange not allowed
-                If frmUserRightsValidate.VerifyUserRight(1018, EnumAccessRights.CanCreate, cSession.LogedInEmployeeID, True) Then
+                If frmUserRightsValidate.VerifyUserRight(1018, EnumAccessRights.CanCreate, cSession.LogedInEmployeeID, Not bNoInteraction) Then
                     'Ok
                 Else
                     If Not bNoInteraction Then
@@ -353,7 +360,7 @@ Partial Public Class frmConsumerReturn
 
                 If DateDiff(DateInterval.Day, Today, DateAdd(DateInterval.Day, iExchangeDays, dteSaleDate)) < 0 Then
                     'refund period passed
-                    If frmUserRightsValidate.VerifyUserRight(1019, EnumAccessRights.CanCreate, cSession.LogedInEmployeeID, True) Then
+                    If frmUserRightsValidate.VerifyUserRight(1019, EnumAccessRights.CanCreate, cSession.LogedInEmployeeID, Not bNoInteraction) Then
                         'Ok
                     Else
                         If Not bNoInteraction Then
