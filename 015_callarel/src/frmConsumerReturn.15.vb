@@ -32,7 +32,7 @@ Partial Public Class frmConsumerReturn
             Dim iTrackableItemID As Integer = IIf(IsDBNull(drUndo("TrackableItemID")), 0, drUndo("TrackableItemID"))
             Dim iExchangeProductID As Integer = IIf(IsDBNull(drUndo("ExchangeProductID")), 0, drUndo("ExchangeProductID"))
 
-            If drUndo("bIsConnectable") Then
+            If Not IsDBNull(drUndo("bIsConnectable")) AndAlso drUndo("bIsConnectable") Then
                 Dim dr As DataRow = frmConsumerReturnOptions.FindConnectionComponent(iExchangeConnectionComponentID, dtReturnConnectionComponent)(0)
                 dr.Delete()
             End If
@@ -82,7 +82,7 @@ Partial Public Class frmConsumerReturn
             ' The original component is reconnected only if a return disconnected it and it
             ' belongs to the existing sale line. Its own tracked item then replaces the one from
             ' drUndo.
-            If drUndo("bIsConnectable") Then
+            If Not IsDBNull(drUndo("bIsConnectable")) AndAlso drUndo("bIsConnectable") Then
                 Dim dr As DataRow = frmConsumerReturnOptions.FindConnectionComponent(iConnectionComponentID, dtOriginalConnectionComponent)(0)
                 If IsNumeric(dr("ReturnOrderDetailID")) AndAlso dr("SaleOrderDetailID") = iExistingSaleOrderDetailID Then
                     dr("ReturnOrderDetailID") = DBNull.Value
