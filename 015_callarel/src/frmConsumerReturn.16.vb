@@ -318,7 +318,7 @@ Partial Public Class frmConsumerReturn
             drReturnConnectionComponent("TotalNonSaleStaffCommissionForGP") = drTariffCCToBeReturned("TotalNonSaleStaffCommissionForGP")
             ' Rows.Find needs a primary key on dtProduct.
             dr = dtProduct.Rows.Find(drSaleOrderDetails(0)("ProductID"))
-            If dr.ItemArray.Length > 0 Then
+            If Not IsNothing(dr) AndAlso dr.ItemArray.Length > 0 Then
                 drReturnConnectionComponent("Cost") = dr("CostPrice")
             End If
             ' KitFundAmount is copied only when the table has that column.
