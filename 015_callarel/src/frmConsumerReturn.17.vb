@@ -22,8 +22,8 @@ Partial Public Class frmConsumerReturn
             Dim drProductPrice As DataRow = Nothing
 
 
-            ' -9999 marks the exchange price as not yet looked up. A ConnectabilityTypeID other
-            ' than 1, 2 or 3 leaves this value in place, and it is then written as the
+            ' -9999 marks the exchange price as not yet looked up. Every ConnectabilityTypeID
+            ' replaces it with the rounded retail price before it is written as the
             ' SellingPrice below.
             dSellingPriceOfExchangeProduct = -9999
             Dim drExistingReturnItemtProanyhone() As DataRow
@@ -233,12 +233,14 @@ Partial Public Class frmConsumerReturn
                         For Each drExistingProduct As DataRow In drExistingExchangeItemProducts
                             totalActualCosting += IIf(IsDBNull(drExistingProduct.Item("ActualCost")), 0, drExistingProduct.Item("ActualCost"))
                         Next
+                    Else
+                        totalActualCosting += CDec(IIf(IsDBNull(drReturnItemProducts(0).Item("ActualCost")), 0, drReturnItemProducts(0).Item("ActualCost")))
                     End If
 
                     ' The divisor is the quantity after the increment. Example: one matched line
                     ' at ActualCost 300, an earlier return line for this sale detail, and new
-                    ' quantity 2 give (300 + 300) / 2 = 300. With no earlier return line the sum
-                    ' is 0, so 300 / 2 = 150.
+                    ' quantity 2 give (300 + 300) / 2 = 300. With no earlier return line the
+                    ' returned unit's ActualCost of 300 is added instead, so (300 + 300) / 2 = 300.
                     drExistingExchangeItemProduct.Item("ActualCost") = (totalActualCosting + IIf(IsDBNull(drExistingExchangeItemProduct.Item("ActualCost")), 0, drExistingExchangeItemProduct.Item("ActualCost"))) / drQuantity
 
 
@@ -273,7 +275,7 @@ Partial Public Class frmConsumerReturn
                         Case 3
                             dSellingPriceOfExchangeProduct = Decimal.Round((CType(drProductPrice.Item("RetailPrice"), Decimal)), 2)
                         Case Else
-
+                            dSellingPriceOfExchangeProduct = Decimal.Round((CType(drProductPrice.Item("RetailPrice"), Decimal)), 2)
                     End Select
                 End If
                 drExchangeItem.Item("SellingPrice") = dSellingPriceOfExchangeProduct
