@@ -473,9 +473,9 @@ Partial Public Class frmConsumerReturn
                     drSaveData("TrackableItemID") = iTrackableItem
                     drSaveData("bRejectReturnITEM") = IIf(IsUndo, False, True)
 
-                    ' For a reject, inventory is reserved with the full RejectedQty, not the
-                    ' amount sent above. For an undo, the saved quantity is passed.
-                    InventoryReserve(ProductID, IIf(IsUndo, sRejectSavedQty, sRejectReturnItemQty), sSaleOrderID, iTrackableItem, IsUndo)
+                    ' For a reject, inventory is reserved with the not-yet-confirmed amount sent
+                    ' above. For an undo, the saved quantity is passed.
+                    InventoryReserve(ProductID, IIf(IsUndo, sRejectSavedQty, sRejectReturnItemQty - iRejectCnfm), sSaleOrderID, iTrackableItem, IsUndo)
                 End If
             Next
             dsinventoryAudit = New DataSet
