@@ -454,7 +454,7 @@ Partial Public Class frmConsumerReturn
             ' throws, it stays marked as returned, no new row is added, and the function returns
             ' False.
             drp = dtProduct.Rows.Find(drTariffCCToBeReturned.Item("ProductID"))
-            If drp.ItemArray.Length > 0 Then
+            If drp IsNot Nothing AndAlso drp.ItemArray.Length > 0 Then
                 drCC.Item("Cost") = drp.Item("CostPrice")
 
             End If
