@@ -131,7 +131,7 @@ Partial Public Class frmConsumerReturn
                     ' just its changes.
                     dsReturnTemp.Merge(dtInventory)
 
-                    If Not IsNothing(dsReturnTemp.Tables(dtInventoryAudit.TableName)) AndAlso dsReturnTemp.Tables(dtInventoryAuditDetail.TableName).Rows.Count > 0 Then
+                    If Not IsNothing(dsReturnTemp.Tables(dtInventoryAudit.TableName)) AndAlso dsReturnTemp.Tables(dtInventoryAudit.TableName).Rows.Count > 0 Then
                         dsReturnTemp.Tables.Remove(dsReturnTemp.Tables(dtInventoryAudit.TableName))
                     End If
                     ' The full audit tables are dropped here so that only their pending changes,
@@ -285,7 +285,7 @@ Partial Public Class frmConsumerReturn
                                 bRowExists = dtMergedSaleOrderDetail.Select("Quantity < 0 and ProductID =" & row("ProductID")).Count > 0
 
                                 If bRowExists Then
-                                    Dim rowSale As DataRow = dtMergedSaleOrderDetail.Select("ProductID =" & row("ProductID"))(0)
+                                    Dim rowSale As DataRow = dtMergedSaleOrderDetail.Select("Quantity < 0 and ProductID =" & row("ProductID"))(0)
                                     rowSale("Quantity") = rowSale("Quantity") - 1
                                 Else
                                     Dim rowSale As DataRow = dtMergedSaleOrderDetail.NewRow()
@@ -348,16 +348,20 @@ Partial Public Class frmConsumerReturn
                         Next
 
                         ' Every unlinked component here is deactivated, stamped with the current
-                        ' time as its disconnection date, and tied to its return row. Each one
-                        ' must have a return row whose ExistingSaleOrderDetailID matches,
-                        ' otherwise indexing (0) throws.
+                        ' time as its disconnection date, and tied to its return row. That is the
+                        ' return row whose ExistingSaleOrderDetailID matches, or else the return
+                        ' row for the same product.
                         Dim b2bArr() As DataRow = dtMergedConnectionComponent.Select("ReturnOrderDetailID is null")
                         For Each r As DataRow In b2bArr
 
                             r("bActive") = False
                             r("DisconnectedDate") = System.DateTime.Now
                             r("AccountCode") = 0
-                            r("ReturnOrderDetailID") = dtMergedSaleOrderDetail.Select("ExistingSaleOrderDetailID=" & r("SaleOrderDetailID"))(0).Item("SaleOrderDetailID")
+                            Dim rowsReturn() As DataRow = dtMergedSaleOrderDetail.Select("ExistingSaleOrderDetailID=" & r("SaleOrderDetailID"))
+                            If rowsReturn.Length = 0 Then
+                                rowsReturn = dtMergedSaleOrderDetail.Select("Quantity < 0 and ProductID =" & r("ProductID"))
+                            End If
+                            r("ReturnOrderDetailID") = rowsReturn(0).Item("SaleOrderDetailID")
 
                         Next
 
