@@ -162,8 +162,6 @@ Partial Public Class frmConsumerReturn
             drReturn = dsReturnOrder.Tables("tblSaleOrderDetail").Select("SaleOrderDetailID = " & drOrigionalHandSet(0).Item("SaleOrderDetailID"))
             If drReturn.Length = 0 Then
                 dsReturnOrder.Tables("tblSaleOrderDetail").ImportRow(drOrigionalHandSet(0))
-            Else
-                drReturn(0).Item("Quantity") += 1
             End If
            
             dsReturnOrder.Tables("tblSaleOrderItem").ImportRow(drReturnItem)
@@ -185,7 +183,7 @@ Partial Public Class frmConsumerReturn
             Dim drTracking As DataRow
             ' Nothing to search for when neither a number nor an item ID is given.
             If sTrackableNumber.Trim = "" And TrackableItemID = 0 Then Exit Sub
-            If sTrackableNumber & "".Trim = "" Then
+            If (sTrackableNumber & "").Trim = "" Then
                 dsTracking = Common.oWS.TrackableNumberListForTrackableItemID(TrackableItemID, cSession.DealerCode)
                 If Not dsTracking Is Nothing AndAlso dsTracking.Tables.Count > 0 Then
                     If dsTracking.Tables(0).Rows.Count > 0 Then
@@ -197,7 +195,7 @@ Partial Public Class frmConsumerReturn
                 End If
             End If
 
-            If sTrackableNumber & "".Trim <> "" Then
+            If (sTrackableNumber & "").Trim <> "" Then
                 dsTracking = Common.oWS.TrackableNumberListForNo(0, 0, 0, 0, sTrackableNumber.Trim, 0, cSession.DealerCode)
             Else
                 Exit Sub
