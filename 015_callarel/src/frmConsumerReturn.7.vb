@@ -140,8 +140,8 @@ Partial Public Class frmConsumerReturn
                                     Me.dgvSecondary("RejectedQty", e.RowIndex).ReadOnly = True
                                     'we need to update the trackable item here
                                     If IIf(IsDBNull(cSession.CompanyData.Tables("tblCompany").Rows(0)("bWithLargeStock")) = True, False, cSession.CompanyData.Tables("tblCompany").Rows(0)("bWithLargeStock")) = True Then
-                                        'Checks if trackableitem detail is in dtrackableitemt
-                                        If dtTrackableItem.Select("TrackableItemID = " & iTrackableItemID).Length = 0 Then
+                                        'Checks if trackableitem detail is in the session cache
+                                        If cSession.dsCache.Tables("tblTrackableItem").Select("TrackableItemID = " & iTrackableItemID).Length = 0 Then
                                             Dim dsReturn As DataSet = oWS.ListWithNumber(iTrackableItemID, 0, 0, 0, cSession.DealerCode)
                                             ' This merges into the session cache rather than
                                             ' dtTrackableItem, so the update below can find the
@@ -342,7 +342,7 @@ Partial Public Class frmConsumerReturn
                     ' A saved order with no lines returns the form to Start.
                     eMode = enumMode.Start
                 End If
-                MsgBox("Successfuly Saved", MsgBoxStyle.Critical, "calritro connect")
+                MsgBox("Successfuly Saved", MsgBoxStyle.Information, "calritro connect")
             End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
@@ -405,9 +405,9 @@ Partial Public Class frmConsumerReturn
                             eMode = enumMode.Start
                         End If
 
+                        ' Closes only when Save succeeded.
+                        Me.Close()
                     End If
-                    ' Closes whether or not Save succeeded.
-                    Me.Close()
                 ElseIf reply = MsgBoxResult.No Then
                     Me.Close()
                 ElseIf reply = MsgBoxResult.Cancel Then
