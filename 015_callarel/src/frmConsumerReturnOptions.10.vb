@@ -321,6 +321,7 @@ Partial Public Class frmConsumerReturnOptions
                 lCost = CDec(IIf(IsDBNull(drHandsetTariffPriceCommissionCashBack("TariffCostPrice")), 0, drHandsetTariffPriceCommissionCashBack("TariffCostPrice")))
                 drConnectionComponentTariff("Price") = lPrice
                 drConnectionComponentTariff("Commission") = lCommission
+                drConnectionComponentTariff("CashBack") = lCashBack
                 drConnectionComponentTariff("Cost") = lCost
                 If Not IsDBNull(drConnectionComponentTariff("SaleOrderDetailID")) Then
                     'next catch the orderdetail row and replace the selling price and tax and total 
