@@ -44,6 +44,7 @@ Partial Public Class frmConsumerReturnOptions
                 ' throw, and the Catch returns False.
                 dCashBack = IIf(IsDBNull(drProductPriceCommission("CashBack")), 0, drProductPriceCommission("CashBack"))
                 dCost = drProductPriceCommission("CostPrice")
+                Return True
             End If
         Catch ex As Exception
             ' Any outputs assigned before the exception keep their new values.
