@@ -316,7 +316,7 @@ Partial Public Class frmConsumerReturnOptions
                 drOriginalSaleOrderDetail = FindSaleOrderDetail(iOrigSaleOrderDetailID, dtOriginalSaleOrderDetail)
 
                 If IsMultipleReturn = True And ReturnLocationID <> 0 Then
-                    cmbReturnDestination.SelectedValue = ReturnLocationID
+                    cmbLocation.SelectedValue = ReturnLocationID
                 Else
                     cmbReturnDestination.SelectedIndex = 0
                 End If
@@ -337,9 +337,9 @@ Partial Public Class frmConsumerReturnOptions
                 lblRefOptionUpgrade.Text = GetDisplayOption(IIf(IsDBNull(drOriginalInvoice(0)("bUpgradeOption")) = True, False, drOriginalInvoice(0)("bUpgradeOption")))
                 lblRefOptionExchange.Text = GetDisplayOption(IIf(IsDBNull(drOriginalInvoice(0)("bExchange")) = True, False, drOriginalInvoice(0)("bExchange")))
 
-                lblRefLimitedRefund.Text = GetDisplayOption(IIf(IsDBNull(drOriginalInvoice(0)("bRefundReturnPeriod")) = True, False, drOriginalInvoice(0)("bRefund")))
-                lblRefLimitedUpgrade.Text = GetDisplayOption(IIf(IsDBNull(drOriginalInvoice(0)("bUpgradeOptionReturnPeriod")) = True, False, drOriginalInvoice(0)("bUpgradeOption")))
-                lblRefLimitedExchange.Text = GetDisplayOption(IIf(IsDBNull(drOriginalInvoice(0)("bExchangeReturnPeriod")) = True, False, drOriginalInvoice(0)("bExchange")))
+                lblRefLimitedRefund.Text = GetDisplayOption(IIf(IsDBNull(drOriginalInvoice(0)("bRefundReturnPeriod")) = True, False, drOriginalInvoice(0)("bRefundReturnPeriod")))
+                lblRefLimitedUpgrade.Text = GetDisplayOption(IIf(IsDBNull(drOriginalInvoice(0)("bUpgradeOptionReturnPeriod")) = True, False, drOriginalInvoice(0)("bUpgradeOptionReturnPeriod")))
+                lblRefLimitedExchange.Text = GetDisplayOption(IIf(IsDBNull(drOriginalInvoice(0)("bExchangeReturnPeriod")) = True, False, drOriginalInvoice(0)("bExchangeReturnPeriod")))
 
                 lblRefPeriodRefund.Text = drOriginalInvoice(0)("RefundReturnPeriod").ToString
                 ' iMaxPeriod ends as the largest of the three policy periods, so refund 14,
@@ -398,7 +398,7 @@ Partial Public Class frmConsumerReturnOptions
                 If IsNumeric(drReturnSaleOrderDetail(0)("ReturnReasonID")) Then
                     cmbReturnReason.SelectedValue = drReturnSaleOrderDetail(0)("ReturnReasonID")
                 End If
-                txtComment.Text = drReturnSaleOrderDetail(0)("ReturnComment")
+                txtComment.Text = drReturnSaleOrderDetail(0)("ReturnComment").ToString
                 ' The stored fee replaces the calculated Tag even when it is not numeric. The
                 ' displayed amount changes only for a numeric fee, otherwise it keeps the
                 ' calculated value.
