@@ -18,7 +18,8 @@ Partial Public Class frmConsumerReturnOptions
     ''' </summary>
     Private Function CheckExchangeProductClass(ByVal iOriginalProductID As Integer, ByVal iExchangedProductID As Integer) As Boolean
         Try
-            Dim dr As DataRow = cSession.dsCache.Tables("tblProduct").Rows.Find(iOriginalProductID)
+            Dim dr As DataRow = Nothing
+            If cSession.dsCache IsNot Nothing Then dr = cSession.dsCache.Tables("tblProduct").Rows.Find(iOriginalProductID)
             Dim ProductByte As Byte()
             Dim SizeOFDataSet As Integer
             Dim iOriginalproductClassID As Integer
