@@ -71,7 +71,7 @@ Partial Public Class frmConsumerReturnOptions
 
             ' The RA number check applies only to connectable items that are not intangible. Its
             ' rule comes from the connection definition that the sold component belongs to.
-            If CBool(drOriginalInvoice(0)("bIsConnectable")) = True AndAlso Not drSaleOrderDetail(0)("bIntangible") Then
+            If CBool(drOriginalInvoice(0)("bIsConnectable")) = True AndAlso (IsDBNull(drSaleOrderDetail(0)("bIntangible")) OrElse Not CBool(drSaleOrderDetail(0)("bIntangible"))) Then
                 drConnectionComponent = FindConnectionComponentSD(iSaleOrderDetailID, dtOriginalConnectionComponent)
                 drConnection = FindConnection(drConnectionComponent(0)("ConnectionID"), dtOriginalConnection)
                 drConnectionDefinition = dtConnectionDefinition.Rows.Find(drConnection(0)("ConnectionDefinitionID"))
@@ -149,11 +149,13 @@ Partial Public Class frmConsumerReturnOptions
 
                 drReturnOrderDetail("UpdatedEmployeeID") = cSession.LogedInEmployeeID
                 AssignRODCommon(drReturnOrderDetail)
-                ' Links the sold component to this return row, marks it inactive and dates the
-                ' disconnection with the return order's sale date.
+                ' Links the sold component to this return row, marks it inactive unless it is
+                ' product type 2, and dates the disconnection with the return order's sale date.
                 If CBool(drOriginalInvoice(0)("bIsConnectable")) = True Then
                     drConnectionComponent(0)("ReturnOrderDetailID") = drReturnOrderDetail("SaleOrderDetailID")
-                    drConnectionComponent(0)("bActive") = False
+                    If IIf(IsDBNull(drOriginalInvoice(0)("ProductTypeID")), 0, drOriginalInvoice(0)("ProductTypeID")) <> 2 Then
+                        drConnectionComponent(0)("bActive") = False
+                    End If
                     drConnectionComponent(0)("DisconnectedDate") = dtReturnOrder.Rows(0)("SaleDate")
                 End If
                 ' The cost of each tracked item found is rounded to 2 places and added to the
@@ -168,7 +170,7 @@ Partial Public Class frmConsumerReturnOptions
                         Next
                     End If
                     drReturnOrderDetail("TotalActualCost") = dActualCostTI + IIf(IsDBNull(drReturnOrderDetail("TotalActualCost")) = True, 0, drReturnOrderDetail("TotalActualCost"))
-                    drReturnOrderDetail("ActualCost") = IIf(IsDBNull(drReturnOrderDetail("TotalActualCost")) = True, 0, drReturnOrderDetail("TotalActualCost")) / dQty
+                    drReturnOrderDetail("ActualCost") = IIf(IsDBNull(drReturnOrderDetail("TotalActualCost")) = True, 0, drReturnOrderDetail("TotalActualCost")) / Math.Abs(dQty)
                 End If
             Else
                 drReturnOrderDetail = Me.dtReturnOrderDetail.NewRow
