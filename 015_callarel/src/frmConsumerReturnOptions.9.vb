@@ -86,6 +86,7 @@ Partial Public Class frmConsumerReturnOptions : Inherits frmBase
                 If drlist.Length > 0 Then
                     drlist(0)("QtyInStock") += QtyInStock
                     drlist(0)("QtyReturnPool") += QtyReturnPool
+                    Exit Function
                 End If
             End If
 
