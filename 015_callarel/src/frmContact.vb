@@ -111,6 +111,8 @@ Public Class frmContact
                     ' Merge adds the save table as a second table, so Tables(0) of ds stays the
                     ' single contact row.
                     ds.Merge(mdsReadyToSave.Tables(0))
+                ElseIf mdsReadyToSave.Tables(0).Rows.Count > 0 Then
+                    ds.Merge(mdsReadyToSave.Tables(0))
                 End If
                 If TypeOf SalestarOwner Is frmDealer Then
                     CType(SalestarOwner, frmDealer).ContactDataset = ds
@@ -150,7 +152,7 @@ Public Class frmContact
                 ' The grid is bound to Tables(0), so it shows that table's DefaultView, and the
                 ' grid row index picks the same row here, even after a column sort.
                 drView = mdsDisplayCommunication.Tables(0).DefaultView.Item(dgvCommunication.CurrentRow.Index)
-                If Not IsNothing(drView.Row("ContactID")) Then
+                If Not IsDBNull(drView.Row("ContactID")) Then
                     drNew = mdsReadyToSave.Tables(0).NewRow
                     drNew("ContactID") = drView("ContactID")
                     drNew("CommunicationTypeID") = drView("CommunicationTypeID")
