@@ -247,7 +247,7 @@ Public Class frmContactNew
             End If
 
         Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+            Throw
         End Try
     End Sub
 
@@ -287,7 +287,7 @@ Public Class frmContactNew
             Next
 
         Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+            Throw
         End Try
     End Sub
 
