@@ -92,6 +92,14 @@ Public Class frmContra
         Try
 
             grCurrency.Visible = False
+            btnMatchPurchLedger.Enabled = True
+            btnMatchSalesLedger.Enabled = True
+            btnFineshSend.Enabled = True
+            txtSLCRValue.Symbol = cSession.CurrencySymbol
+            txtPLCRValue.Symbol = cSession.CurrencySymbol
+            txtSLDRValue.Symbol = cSession.CurrencySymbol
+            txtPLDRValue.Symbol = cSession.CurrencySymbol
+            txtContravalue.Symbol = cSession.CurrencySymbol
             If miCustomerID <> drCustomer.Item("CustomerID") Then
                 Clear()
             End If
@@ -113,9 +121,9 @@ Public Class frmContra
                     grCurrency.Visible = False
                 Else
                     Dim d As New CurrencyDetails
-                    Dim mdataSet As DataSet = Common.oWS.CurrencyRatelist(drCustomer.Item("CurrencyID"), Date.Now, cSession.DealerCode)
+                    Dim mdataSet As DataSet = Common.oWS.CurrencyRatelist(CustomerCurrencyID, Date.Now, cSession.DealerCode)
                     If Not (mdataSet Is Nothing OrElse mdataSet.Tables.Count <= 0) AndAlso mdataSet.Tables("tblCurrencyExchangeRates").Rows.Count > 0 Then
-                        d.ID = drCustomer.Item("CurrencyID")
+                        d.ID = CustomerCurrencyID
                         d.ExchangeRate = mdataSet.Tables("tblCurrencyExchangeRates").Rows(0).Item("Rate")
                         d.EffectiveDate = mdataSet.Tables("tblCurrencyExchangeRates").Rows(0).Item("EffectiveDate")
                         d.Symbol = mdataSet.Tables("tblCurrency").Rows(0).Item("Symbol")
@@ -133,7 +141,7 @@ Public Class frmContra
                         rdoCurrecyBase.Text = "(" & cSession.CurrencySymbol & ") " & cSession.CurrencyName
                         rdoCurrecyCustomer.Text = "(" & CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol & ") " & CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Name
                     Else
-                        d.ID = drCustomer.Item("CurrencyID")
+                        d.ID = CustomerCurrencyID
                         ' Without a rate row, the customer currency tag gets an exchange rate of
                         ' 0, and the base button's tag is not set here.
                         d.ExchangeRate = 0
@@ -904,7 +912,7 @@ Public Class frmContra
             If Not Validate(LedgerType.All) Then Exit Sub
             mdsContraMatching.Merge(mdata.Tables("tblCustomerAccountDetail").Select("Selecting=" & 1))
             If (mdsContraMatching IsNot Nothing) AndAlso mdsContraMatching.Tables(0).Rows.Count > 0 Then
-                If MsgBox("You have selected to contra a total of " & cSession.CurrencySymbol & " " & txtContravalue.Text & ". on " & Format(dtpContraDate.Value.Date, "dd/MMM/yyyy") & vbCrLf & "Do you want to continue?", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "calritro connect") = DialogResult.Yes Then
+                If MsgBox("You have selected to contra a total of " & IIf(grCurrency.Visible AndAlso rdoCurrecyCustomer.Checked, CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol, cSession.CurrencySymbol) & " " & txtContravalue.Text & ". on " & Format(dtpContraDate.Value.Date, "dd/MMM/yyyy") & vbCrLf & "Do you want to continue?", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "calritro connect") = DialogResult.Yes Then
                     Cursor.Current = Cursors.WaitCursor
                     ' These rows were merged into a separate DataSet, so negating them restores
                     ' the service's sign without touching the rows still shown in mdata.
@@ -1220,8 +1228,9 @@ Public Class frmContra
             Me.chkSLselectAll.Checked = False
             Me.chkPlselectAll.Checked = False
             If IsNothing(mdata) Then Exit Sub
-            If mdata.Tables("tblCustomerAccountDetail").Select("Ledger = 1 And Reference = '" & txtTransReference.Text & "'").Length > 0 Then
-                dvSL_Filtered = New DataView(mdata.Tables("tblCustomerAccountDetail"), "Ledger = 1 And Reference = '" & txtTransReference.Text & "'", "", DataViewRowState.CurrentRows)
+            Dim strReference As String = txtTransReference.Text.Replace("'", "''")
+            If mdata.Tables("tblCustomerAccountDetail").Select("Ledger = 1 And Reference = '" & strReference & "'").Length > 0 Then
+                dvSL_Filtered = New DataView(mdata.Tables("tblCustomerAccountDetail"), "Ledger = 1 And Reference = '" & strReference & "'", "", DataViewRowState.CurrentRows)
                 With dvSL_Filtered
                     .AllowDelete = False
                     .AllowEdit = True
@@ -1231,13 +1240,13 @@ Public Class frmContra
                 dgvSL.DataSource = dvSL_Filtered
                 dgvSL.Columns("OutstandingAmount").Selected = True
                 bFilterbyReference = True
-                strTransReferenceS = txtTransReference.Text
+                strTransReferenceS = strReference
                 iLedger = 1
                 btnClearFilter.Enabled = True
             End If
 
-            If mdata.Tables("tblCustomerAccountDetail").Select("Ledger = 2 And Reference = '" & txtTransReference.Text & "'").Length > 0 Then
-                dvPL_Filtered = New DataView(mdata.Tables("tblCustomerAccountDetail"), "Ledger = 2 And Reference = '" & txtTransReference.Text & "'", "", DataViewRowState.CurrentRows)
+            If mdata.Tables("tblCustomerAccountDetail").Select("Ledger = 2 And Reference = '" & strReference & "'").Length > 0 Then
+                dvPL_Filtered = New DataView(mdata.Tables("tblCustomerAccountDetail"), "Ledger = 2 And Reference = '" & strReference & "'", "", DataViewRowState.CurrentRows)
                 With dvPL_Filtered
                     .AllowDelete = False
                     .AllowEdit = True
@@ -1247,7 +1256,7 @@ Public Class frmContra
                 dgvPL.DataSource = dvPL_Filtered
                 dgvPL.Columns("OutstandingAmount").Selected = True
                 bFilterbyReference = True
-                strTransReferenceP = txtTransReference.Text
+                strTransReferenceP = strReference
                 iLedger = 2
                 btnClearFilter.Enabled = True
             End If
