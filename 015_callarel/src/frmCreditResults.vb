@@ -508,7 +508,7 @@ Public Class frmCreditResults
                     If Not dr Is Nothing AndAlso dr.Length > 0 Then
                         For Each drNetworkCredit As DataRow In dr
                             strLinkCheck = IIf(IsDBNull(drNetworkCredit.Item("ApplicationNumber")) = True, "", drNetworkCredit.Item("ApplicationNumber"))
-                            Dim intCustomerID As Integer = IIf(IsDBNull(drNetworkCredit.Item("CustomerID")) = True, "", drNetworkCredit.Item("CustomerID"))
+                            Dim intCustomerID As Integer = IIf(IsDBNull(drNetworkCredit.Item("CustomerID")) = True, 0, drNetworkCredit.Item("CustomerID"))
                             objOutOfContractResults = objEENetworkService.QueryStatus(mEEetworkID, strTransID & "|" & strLinkCheck, objDealerNetworkAuth, objEENetworkAuth)
                             ' Replies that are missing, flagged as errors or carry no list are
                             ' skipped without a message, and the loop moves on to the next row.
@@ -843,10 +843,10 @@ Public Class frmCreditResults
     Private Sub dgvDetails_Sorted(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvDetails.Sorted
         Dim dr As DataGridViewRow
         For Each dr In dgvDetails.Rows
-            If IIf(IsDBNull(dr.Cells("CreditCheckStatusID").Value), "", CInt(dr.Cells("CreditCheckStatusID").Value)) = CInt(wsNetworkIntegration.NetworkConnectionStatus.Referred) Then
+            If IIf(IsDBNull(dr.Cells("CreditCheckStatusID").Value), 0, dr.Cells("CreditCheckStatusID").Value) = CInt(wsNetworkIntegration.NetworkConnectionStatus.Referred) Then
                 dr.DefaultCellStyle.BackColor = Color.FromArgb(255, 255, 195)
             End If
-            If IIf(IsDBNull(dr.Cells("CreditCheckStatusID").Value), "", CInt(dr.Cells("CreditCheckStatusID").Value)) <> CInt(wsNetworkIntegration.NetworkConnectionStatus.Declined) Then
+            If IIf(IsDBNull(dr.Cells("CreditCheckStatusID").Value), 0, dr.Cells("CreditCheckStatusID").Value) <> CInt(wsNetworkIntegration.NetworkConnectionStatus.Declined) Then
                 dr.Cells("btnEE").Value = Me.ilEmail.Images(1)
                 dr.Cells("btnEE").ToolTipText = "Go to Sale Order"
             Else
