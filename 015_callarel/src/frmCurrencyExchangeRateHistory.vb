@@ -99,8 +99,8 @@ Public Class frmCurrencyExchangeRateHistory
         Catch exp As Exception
             MessageBox.Show(exp.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        ' Callers get Nothing after the error has already been shown. BindData then fails on
-        ' Tables and shows its own message.
+        ' Callers get Nothing after the error has already been shown. BindData then clears the
+        ' grid.
         Return Nothing
     End Function
 
@@ -110,7 +110,12 @@ Public Class frmCurrencyExchangeRateHistory
             ' When checked, the range goes to the service. When unchecked, the whole history is
             ' fetched and the range is applied locally.
             If chkLastChanges.Checked = True Then
-                mdsExchangeRatesHistory = CurrencyRateList(Me.CurrencyID, Me.EffectiveDate, Me.DateFrom, Me.DateTo)
+                Dim dsRates As DataSet = CurrencyRateList(Me.CurrencyID, Me.EffectiveDate, Me.DateFrom, Me.DateTo)
+                If dsRates Is Nothing Then
+                    Me.dgvCurrency.DataSource = Nothing
+                    Exit Sub
+                End If
+                mdsExchangeRatesHistory = dsRates
                 dvw = mdsExchangeRatesHistory.Tables("tblCurrencyExchangeRatesHistory").DefaultView
             Else
                 Dim mdsHistory As DataSet
