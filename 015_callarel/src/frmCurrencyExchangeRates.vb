@@ -286,8 +286,8 @@ Public Class frmCurrencyExchangeRates
                             drRowValue("CreatedDate") = DateTime.Now.ToShortDateString
                             If Not drRowValue("EffectiveDate") Is DBNull.Value Then
                                 dtRateHistory.ImportRow(dtRateModified.Rows(dtRowsCount))
-                                dtRowsCount = dtRowsCount + 1
                             End If
+                            dtRowsCount = dtRowsCount + 1
                         End If
                     Next
                 End If
@@ -336,16 +336,16 @@ Public Class frmCurrencyExchangeRates
             '' Check the columns blank while saving
             For Each dtGridRow In dgvCurrency.Rows
                 ' Rows with an UpdatedEmployeeName are already saved and may not have a blank rate
-                ' or date. The last grid row is exempt: with 5 rows, index 4 is not checked.
+                ' or date. Only the grid's new-row placeholder, if shown, is exempt.
                 If IsDBNull(dtGridRow.Cells("UpdatedEmployeeName").Value) = False Then
                     If (IIf(IsDBNull(dtGridRow.Cells("Rate").Value), "", dtGridRow.Cells("Rate").Value.ToString) = "") Then
-                        If dgvCurrency.Rows.Count <> dtGridRow.Index + 1 Then
+                        If Not dtGridRow.IsNewRow Then
                             MsgBox("Rate cannot be blank.", MsgBoxStyle.Information, "calritro connect")
                             Return False
                         End If
                     End If
                     If (IIf(IsDBNull(dtGridRow.Cells("EffectiveDate").Value), "", dtGridRow.Cells("EffectiveDate").Value.ToString) = "") Then
-                        If dgvCurrency.Rows.Count <> dtGridRow.Index + 1 Then
+                        If Not dtGridRow.IsNewRow Then
                             MsgBox("Effective date cannot be blank.", MsgBoxStyle.Information, "calritro connect")
                             Return False
                         End If
