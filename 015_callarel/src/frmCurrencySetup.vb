@@ -62,7 +62,11 @@ Public Class frmCurrencySetup
 
     Private Sub BindData()
         Try
-            mdsCurrency = LoadCurrency()
+            Dim dsLoaded As DataSet = LoadCurrency()
+            If dsLoaded Is Nothing Then
+                Exit Sub
+            End If
+            mdsCurrency = dsLoaded
             For Each row As DataRow In mdsCurrency.Tables("tblCurrency").Rows
                 ' The combo columns bound below need a value present in their lookup list; nulls
                 ' become 0 to match the "<<Not Defined>>" entry. Assigning a value here marks an
