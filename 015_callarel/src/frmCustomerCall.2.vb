@@ -261,6 +261,7 @@ Partial Public Class frmCustomerCall
                 If bResult = False Then
                     mCommon.MsgBox("No proper rights to continue with make call.", MsgBoxStyle.Information, "calritro connect")
                     Close()
+                    Exit Sub
                 End If
             Else
 
@@ -270,6 +271,7 @@ Partial Public Class frmCustomerCall
                 If bResult = False Then
                     mCommon.MsgBox("No proper rights to continue with receive call.", MsgBoxStyle.Information, "calritro connect")
                     Close()
+                    Exit Sub
                 End If
             End If
 
