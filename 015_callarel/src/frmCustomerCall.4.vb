@@ -179,7 +179,7 @@ Partial Public Class frmCustomerCall
                 Dim dTime As Decimal = 0
                 ' The value packs hours and minutes as hours.minutes. At 14:07 this gives 15.07,
                 ' one hour ahead. From 23:00 the hour becomes 24, so 24.07 is clamped to 23.59.
-                dTime = CDec(Date.Now.Hour + 1 & "." & Date.Now.Minute.ToString("00"))
+                dTime = CDec(Date.Now.Hour + 1) + CDec(Date.Now.Minute) / 100D
                 If dTime > 23.59 Then
                     dTime = 23.59
                 End If
