@@ -146,7 +146,7 @@ Partial Public Class frmCustomerCall
             End With
 
             'Assign Current Number to Selected Contact
-            If tCustomerType = CustomerType.Personal Then
+            If tCustomerType = CustomerType.Personal AndAlso dtProspectDetails IsNot Nothing AndAlso dtProspectDetails.Rows.Count > 0 Then
                 Dim sCurrentNumber As String = IIf(IsDBNull(dtProspectDetails.Rows(0).Item("CurrentConnectionsPhoneNumber")), "", dtProspectDetails.Rows(0).Item("CurrentConnectionsPhoneNumber"))
                 Dim drowFind() As DataRow = dtContact.Select("CommunicationData ='" & sCurrentNumber & "'")
                 If Me.cmbContact.SelectedValue IsNot Nothing AndAlso drowFind.Length < 1 Then
@@ -168,8 +168,8 @@ Partial Public Class frmCustomerCall
                 .ValueMember = "ContactCommunicationID"
                 .DataSource = dvMobile
             End With
-            If dtPhoneNumbers.Rows.Count > 1 Then cmbPhoneNumber.SelectedIndex = 0
             If dtPhoneNumbers Is Nothing Then CreatePhoneNumberDataTable()
+            If dtPhoneNumbers IsNot Nothing AndAlso dtPhoneNumbers.Rows.Count > 1 Then cmbPhoneNumber.SelectedIndex = 0
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
