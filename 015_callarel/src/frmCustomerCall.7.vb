@@ -82,9 +82,9 @@ Partial Public Class frmCustomerCall
                     ' Without a time, the after bound starts at midnight of the chosen day.
                     CallBackAfter = New DateTime(dtpCallBackAfterDate.Value.Year, dtpCallBackAfterDate.Value.Month, dtpCallBackAfterDate.Value.Day, 0, 0, 0)
                 End If
-                If dtpCallBackBeforeDate.Checked = True AndAlso dtpCallBackBeforeDate.Checked = True Then
+                If dtpCallBackBeforeDate.Checked = True AndAlso chkCallBackBeforeTime.Checked = True Then
                     CallBackBefore = New DateTime(dtpCallBackBeforeDate.Value.Year, dtpCallBackBeforeDate.Value.Month, dtpCallBackBeforeDate.Value.Day, Convert.ToInt32(Decimal.Truncate(NumCallBackBefore.Value)), CInt((NumCallBackBefore.Value - Decimal.Truncate(NumCallBackBefore.Value)) * 100), 0)
-                ElseIf dtpCallBackBeforeDate.Checked = True AndAlso dtpCallBackBeforeDate.Checked = False Then
+                ElseIf dtpCallBackBeforeDate.Checked = True AndAlso chkCallBackBeforeTime.Checked = False Then
                     CallBackBefore = New DateTime(dtpCallBackBeforeDate.Value.Year, dtpCallBackBeforeDate.Value.Month, dtpCallBackBeforeDate.Value.Day, 0, 0, 0)
                 End If
                 ' An unset DateTime equals Nothing, which is DateTime.MinValue. If either end was
@@ -265,10 +265,10 @@ Partial Public Class frmCustomerCall
                                 CallBackAfter = New DateTime(dtpCallBackAfterDate.Value.Year, dtpCallBackAfterDate.Value.Month, dtpCallBackAfterDate.Value.Day, 0, 0, 0)
                                 drCall("CallBackAfter") = CallBackAfter
                             End If
-                            If dtpCallBackBeforeDate.Checked = True AndAlso dtpCallBackBeforeDate.Checked = True Then
+                            If dtpCallBackBeforeDate.Checked = True AndAlso chkCallBackBeforeTime.Checked = True Then
                                 CallBackBefore = New DateTime(dtpCallBackBeforeDate.Value.Year, dtpCallBackBeforeDate.Value.Month, dtpCallBackBeforeDate.Value.Day, Convert.ToInt32(Decimal.Truncate(NumCallBackBefore.Value)), CInt((NumCallBackBefore.Value - Decimal.Truncate(NumCallBackBefore.Value)) * 100), 0)
                                 drCall("CallBackBefore") = CallBackBefore
-                            ElseIf dtpCallBackBeforeDate.Checked = True AndAlso dtpCallBackBeforeDate.Checked = False Then
+                            ElseIf dtpCallBackBeforeDate.Checked = True AndAlso chkCallBackBeforeTime.Checked = False Then
                                 CallBackBefore = New DateTime(dtpCallBackBeforeDate.Value.Year, dtpCallBackBeforeDate.Value.Month, dtpCallBackBeforeDate.Value.Day, 0, 0, 0)
                                 drCall("CallBackBefore") = CallBackBefore
                             End If
