@@ -337,7 +337,7 @@ Partial Public Class frmCustomerCall
                 Dim dgvImg As DataGridViewImageCell
                 dgvImg = dgvrData.Cells("img")
 
-                If CInt(dgvrData.Cells("CommunicationMediaTypeID").Value) = 4 Or CInt(dgvrData.Cells("CommunicationMediaTypeID").Value) = 5 Or CStr(dgvrData.Cells("CommunicationMediaTypeID").Value) = ".wav" Then
+                If CStr(dgvrData.Cells("CommunicationMediaTypeID").Value) = ".wav" OrElse CInt(dgvrData.Cells("CommunicationMediaTypeID").Value) = 4 OrElse CInt(dgvrData.Cells("CommunicationMediaTypeID").Value) = 5 Then
                     dgvImg.Value = wav
                     dgvImg.Tag = "wav"
                 ElseIf CInt(dgvrData.Cells("CommunicationMediaTypeID").Value) = 3 Then
