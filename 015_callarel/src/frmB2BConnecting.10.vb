@@ -69,7 +69,9 @@ Partial Public Class frmB2BConnecting
                     ' date equal the activation date. For example, an activation on 15 Jan
                     ' with 24 months gives 15 Jan two years later. Adding months to 31 Jan
                     ' lands on the last day of February.
-                    iConnectionDuration = IIf(IsDBNull(dtProductClass.Select("ProductClassID=" & iProductClassID)(0)("ConnectionDuration")), 0, dtProductClass.Select("ProductClassID=" & iProductClassID)(0)("ConnectionDuration"))
+                    Dim drProductClass As DataRow() = dtProductClass.Select("ProductClassID=" & iProductClassID)
+                    iConnectionDuration = 0
+                    If drProductClass.Length > 0 AndAlso Not IsDBNull(drProductClass(0)("ConnectionDuration")) Then iConnectionDuration = drProductClass(0)("ConnectionDuration")
                     dtpRenewalDate.Value = DateAdd(DateInterval.Month, iConnectionDuration, dtpConnectionDate.Value.Date).Date
                     drConnection("RenewalDate") = DateAdd(DateInterval.Month, iConnectionDuration, dtpConnectionDate.Value.Date).Date
                     ' Unchecking keeps the computed date visible but marks it as not entered
