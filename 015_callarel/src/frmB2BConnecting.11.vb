@@ -53,7 +53,7 @@ Partial Public Class frmB2BConnecting
             Return DuplicateInfo
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
-            Return False
+            Return ex.Message
         End Try
     End Function
 #End Region
