@@ -304,6 +304,54 @@ Public Class DealersTests
     End Sub
 
     ''' <summary>
+    ''' The same line with VAT unticked: an ex-VAT price that equals the line's with-VAT price (10
+    ''' at 20% is 12) is still taken, and the line is retotalled on it.
+    ''' </summary>
+    <Fact>
+    Public Sub B2BFinancialDetailEdit_AnExVatPriceEqualToTheWithVatPriceIsTaken()
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim miValidated As MethodInfo = GetType(Control).GetMethod("OnValidated", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Try
+            cSession.LogedInEmployeeID = 1
+            cSession.CurrencySymbol = "£"
+            cSession.EmployeeFunction = New DataSet
+            Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID")
+            cSession.ChannelList = New DataSet
+            Table(cSession.ChannelList, "tblChannel", "ChannelID,TaxRuleID", , "Name").Rows.Add(callarel.mCommon.SaleOrderChannel.B2B, 1, "B2B")
+            Dim dsSale As New DataSet
+            Dim dtDetail As DataTable = Table(dsSale, "tblSaleOrderDetail", "SaleOrderDetailID,SaleOrderID,ProductID,Quantity", "SellingPrice,DiscountAmount,CostPrice,TaxRate,TotalTax,Total,RestockingFee,UnitCashBackRedemptionDiscount")
+            dtDetail.Rows.Add(5, 1, 9, 2, 10D, 1D, 6D, 20D, 1.8D, 19.6D, 0D, DBNull.Value)
+            Dim dtProduct As DataTable = Table(dsSale, "tblProduct", "ProductID,ProductTypeID,ProductCategoryID", "TotalTax", "Name")
+            dtProduct.Rows.Add(9, 1, 1, 20D, "Headset")
+            Dim dtComponent As DataTable = Table(dsSale, "tblConnectionComponent", "ConnectionComponentID,ConnectionID,MainConnectionID,ConnectionDefinitionID,SaleOrderDetailID,ProductID", "Cost,CashBack,Price")
+            Using oOwner As New Form With {.Name = "frmSaleB2B"}
+                Using frm As New callarel.frmB2BFinancialDetailEdit(Nothing, 1, 1, dtDetail, Nothing, dtComponent, Nothing, 0, 0, 5, dtProduct, True, False, False)
+                    frm.CalritroOwner = oOwner
+                    frm.StartPosition = FormStartPosition.CenterScreen
+                    frm.Show()
+                    Application.DoEvents()
+                    Dim txtPrice As TextBox = Control(Of TextBox)(frm, "txtPrice")
+                    txtPrice.Text = "12"
+                    miValidated.Invoke(txtPrice, {EventArgs.Empty})
+                    Control(Of Button)(frm, "btnOK").PerformClick()
+                    Application.DoEvents()
+
+                    Assert.Empty(lstMessages)
+                    Dim drLine As DataRow = dtDetail.Rows(0)
+                    Assert.Equal(12D, CDec(drLine("SellingPrice")))
+                    ' Tax 12 x 20% less 1 x 20% = 2.2; total (12 - 1 + 2.2) x 2.
+                    Assert.Equal(26.4D, CDec(drLine("Total")))
+                End Using
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.EmployeeFunction = Nothing
+            cSession.ChannelList = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the customer history's Sales link opens it (New(customer, All)): a search of the
     ''' customer's orders sends the customer, its note and the all-channels choice, and lists the
     ''' found orders with how many were found and shown.
