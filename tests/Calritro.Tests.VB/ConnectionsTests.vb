@@ -653,6 +653,97 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The same screen on one EE 24-month line per number given (each with its agreement reference,
+    ''' which the definition asks for when bRefMandatory): the first line is chosen to connect, then
+    ''' Connect All runs with every question answered No. Gives the note the screen shows (Nothing
+    ''' when none) and the server's connections afterwards.
+    ''' </summary>
+    Private Shared Function ConnectAllOnB2BConnecting(ByVal asPhones() As String, ByVal asReferences() As String, ByVal bRefMandatory As Boolean, ByRef sNote As String) As DataTable
+        Const SALE_TABLES As String = "SaleOrderDataListForB2BConnecting,SaleOrderDataList"
+        Dim dsServer As New DataSet("Server")
+        Dim tblConnection As DataTable = Table(dsServer, "tblConnection", "ConnectionID,SaleOrderID,NetworkID,ConnectionStatusID,ConnectionDefinitionID,CustomerID,ConnectionTypeID,UpdatedEmployeeID", "bActive",
+                                               "ConnectionStatus,TariffName,PhoneNumber,UserName,PACNumber,Reference,AlternativeReference,HandsetName,SimCardName,ExistingPhoneNumberForPort", "ActivatedDate,DisconnectedDate,RegisteredDate,RenewalDate,PACExpiryDate")
+        Dim tblComponent As DataTable = Table(dsServer, "tblConnectionComponent", "ConnectionComponentID,ConnectionID,ProductID,ProductTypeID,SaleOrderDetailID,TrackableItemID,UpdatedEmployeeID", , "TrackableInfo", "ActivatedDate")
+        Dim tblDetail As DataTable = Table(dsServer, "tblSaleOrderDetail", "SaleOrderDetailID,SaleOrderID,ProductID")
+        For i As Integer = 0 To asPhones.Length - 1
+            tblConnection.Rows.Add(501 + i, 900, 21, 2, 40, 77, 1, 1, False, "", "EE 24m", asPhones(i), "Ann", "", asReferences(i), "", "Phone X", "", "")
+            tblComponent.Rows.Add(1 + i, 501 + i, 700, 2, 11 + i, 0, 1, "")
+            tblDetail.Rows.Add(11 + i, 900, 700)
+        Next
+        Table(dsServer, "tblConnectionComponentCommission", "ConnectionComponentCommissionID,ConnectionComponentID,ProductCategoryCommissionElementID", , , "CommissionDueDate")
+        Table(dsServer, "tblSaleOrder", "SaleOrderID,SiteID,PacNumberReceivedID,ConnectionCompletedID,UpdatedEmployeeID").Rows.Add(900, 1, 0, 0, 1)
+        Table(dsServer, "tblSaleOrderItem", "SaleOrderItemID,SaleOrderDetailID")
+        Table(dsServer, "tblDespatch", "DespatchID")
+        Table(dsServer, "tblDespatchDetail", "DespatchDetailID")
+        For Each tbl As DataTable In dsServer.Tables
+            tbl.ExtendedProperties("Methods") = SALE_TABLES
+        Next
+        Dim tblNetwork As DataTable = Table(dsServer, "tblNetwork", "NetworkID", , "Name")
+        tblNetwork.PrimaryKey = Nothing
+        tblNetwork.Columns("NetworkID").AllowDBNull = True
+        tblNetwork.Rows.Add(21, "EE")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim oAnswer As Timer = AnswerMessages(New List(Of String), DialogResult.No)
+        Dim sNoteShown As String = Nothing
+        Dim oNote As Timer = WhenOpen("frmNoteViewer", Sub(f)
+                                                           sNoteShown = CType(f, frmNoteViewer).Note
+                                                           f.Close()
+                                                       End Sub)
+        Dim dsCacheBefore As DataSet = cSession.dsCache
+        cSession.dsCache = New DataSet
+        Table(cSession.dsCache, "tblProduct", "ProductID,ProductClassID").Rows.Add(700, 20)
+        Table(cSession.dsCache, "tblProductClass", "ProductClassID,ConnectionDuration").Rows.Add(20, 24)
+        Table(cSession.dsCache, "tblConnectionDefinition", "ConnectionDefinitionID,NetworkID", "bPrePay,bNonMobileConnection,bConnectionRefFormatMandatory,bAlternateRefFormatMandatory").Rows.Add(40, 21, False, False, bRefMandatory, False)
+        Table(cSession.dsCache, "tblConnectionDefinitionComponent", "ConnectionDefinitionComponentID,ConnectionDefinitionID,ProductTypeID,MultiplicityID")
+        Table(cSession.dsCache, "tblConnectionDefinitionComponentProductClass", "ConnectionDefinitionComponentProductClassID,ConnectionDefinitionID,ProductClassID")
+        Dim oDrive As New Timer With {.Interval = 150}
+        AddHandler oDrive.Tick, Sub()
+                                    Dim frmOpen As callarel.frmB2BConnecting = Application.OpenForms.OfType(Of callarel.frmB2BConnecting).FirstOrDefault(Function(f) f.Visible)
+                                    If frmOpen Is Nothing Then Exit Sub
+                                    oDrive.Stop()
+                                    Dim tv As TreeView = Control(Of TreeView)(frmOpen, "tvMap")
+                                    Dim tsConnect As ToolStripSplitButton = CType(Control(Of ToolStrip)(frmOpen, "ToolStrip1").Items("tsConnect"), ToolStripSplitButton)
+                                    GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tv, {New TreeNodeMouseClickEventArgs(tv.Nodes.Cast(Of TreeNode).First(Function(n) n.Text.Contains(asPhones(0).Trim())), MouseButtons.Right, 1, 0, 0)})
+                                    tv.ContextMenuStrip.Items("tsmiHeaderToConnect").PerformClick()
+                                    tsConnect.DropDownItems("tsConnectAll").PerformClick()
+                                    If frmOpen.Visible Then frmOpen.Close()
+                                End Sub
+        Try
+            SignedIn(iPort)
+            Using oManager As New callarel.frmManager(), frm As New callarel.frmB2BConnecting(900, "SO900", "Acme Ltd")
+                frm.CalritroOwner = oManager
+                frm.StartPosition = FormStartPosition.CenterScreen
+                oDrive.Start()
+                frm.ShowDialog()
+            End Using
+            sNote = sNoteShown
+            Return Common.oWS.SaleOrderDataList(900, "D1").Tables("tblConnection")
+        Finally
+            oDrive.Stop()
+            oNote.Dispose()
+            oAnswer.Dispose()
+            cSession.dsCache = dsCacheBefore
+            StopServer(oServer, sDataFile)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Connect All on a line whose mandatory agreement reference is missing: answering No to the
+    ''' override keeps it back (listed as failing), while the chosen line is connected.
+    ''' </summary>
+    <Fact>
+    Public Sub B2BConnecting_ConnectAllKeepsBackALineWithoutItsMandatoryReferenceWhenTheOverrideIsRefused()
+        Dim sNote As String = Nothing
+        Dim tblHeld As DataTable = ConnectAllOnB2BConnecting({"07700900001", "07700900002"}, {"AG-1", ""}, True, sNote)
+        Assert.Equal(3, CInt(tblHeld.Select("ConnectionID=501")(0)("ConnectionStatusID")))
+        Assert.Equal(2, CInt(tblHeld.Select("ConnectionID=502")(0)("ConnectionStatusID")))
+        Assert.Contains("07700900002 - Agreement reference is mandatory for this connection", sNote)
+    End Sub
+
     ''' <summary>Fulfilment sales (the main window's Ful Fil Sales) opens on a new import for the signed-in user, its file picker behind Show Advanced.</summary>
     <Fact>
     Public Sub FulfilmentSales_OpensOnANewImportForTheSignedInUser()
