@@ -744,6 +744,18 @@ Public Class ConnectionsTests
         Assert.Contains("07700900002 - Agreement reference is mandatory for this connection", sNote)
     End Sub
 
+    ''' <summary>
+    ''' Connect All on two lines whose numbers differ only by a trailing space: the number is
+    ''' reported as a duplicate and neither line is connected.
+    ''' </summary>
+    <Fact>
+    Public Sub B2BConnecting_ConnectAllRefusesANumberRepeatedWithATrailingSpace()
+        Dim sNote As String = Nothing
+        Dim tblHeld As DataTable = ConnectAllOnB2BConnecting({"07700900001", "07700900001 "}, {"", ""}, False, sNote)
+        Assert.Contains("Duplicate phone number found. 07700900001 failed to connect.", sNote)
+        Assert.Equal({2, 2}, tblHeld.Select("", "ConnectionID").Select(Function(r) CInt(r("ConnectionStatusID"))).ToArray())
+    End Sub
+
     ''' <summary>Fulfilment sales (the main window's Ful Fil Sales) opens on a new import for the signed-in user, its file picker behind Show Advanced.</summary>
     <Fact>
     Public Sub FulfilmentSales_OpensOnANewImportForTheSignedInUser()
