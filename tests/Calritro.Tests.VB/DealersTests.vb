@@ -352,6 +352,45 @@ Public Class DealersTests
     End Sub
 
     ''' <summary>
+    ''' A connectable line (on connection 7, whose table is not loaded), opened by a user without
+    ''' right 1140 (cash back): the screen opens on its figures without an error.
+    ''' </summary>
+    <Fact>
+    Public Sub B2BFinancialDetailEdit_AConnectableLineWithoutItsConnectionOpensWithoutAnError()
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            cSession.LogedInEmployeeID = 1
+            cSession.CurrencySymbol = "£"
+            cSession.EmployeeFunction = New DataSet
+            Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID")
+            cSession.ChannelList = New DataSet
+            Table(cSession.ChannelList, "tblChannel", "ChannelID,TaxRuleID", , "Name").Rows.Add(callarel.mCommon.SaleOrderChannel.B2B, 1, "B2B")
+            Dim dsSale As New DataSet
+            Dim dtDetail As DataTable = Table(dsSale, "tblSaleOrderDetail", "SaleOrderDetailID,SaleOrderID,ProductID,Quantity", "SellingPrice,DiscountAmount,CostPrice,TaxRate,TotalTax,Total,RestockingFee,UnitCashBackRedemptionDiscount")
+            dtDetail.Rows.Add(5, 1, 9, 2, 10D, 1D, 6D, 20D, 1.8D, 19.6D, 0D, DBNull.Value)
+            Dim dtProduct As DataTable = Table(dsSale, "tblProduct", "ProductID,ProductTypeID,ProductCategoryID", "TotalTax", "Name")
+            dtProduct.Rows.Add(9, 1, 1, 20D, "Headset")
+            Dim dtComponent As DataTable = Table(dsSale, "tblConnectionComponent", "ConnectionComponentID,ConnectionID,MainConnectionID,ConnectionDefinitionID,SaleOrderDetailID,ProductID,CommissionProviderID", "Cost,CashBack,Price")
+            dtComponent.Rows.Add(1, 7, 0, 0, 5, 9, 3, 6D, 0D, 10D)
+            Using oOwner As New Form With {.Name = "frmSaleB2B"}
+                Using frm As New callarel.frmB2BFinancialDetailEdit(Nothing, 1, 1, dtDetail, Nothing, dtComponent, Nothing, 0, 0, 5, dtProduct, True, False, True)
+                    frm.CalritroOwner = oOwner
+                    frm.StartPosition = FormStartPosition.CenterScreen
+                    frm.Show()
+                    Application.DoEvents()
+                    Assert.Equal(10D, CDec(Control(Of TextBox)(frm, "txtPrice").Text))
+                    Assert.Empty(lstMessages)
+                End Using
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.EmployeeFunction = Nothing
+            cSession.ChannelList = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the customer history's Sales link opens it (New(customer, All)): a search of the
     ''' customer's orders sends the customer, its note and the all-channels choice, and lists the
     ''' found orders with how many were found and shown.
