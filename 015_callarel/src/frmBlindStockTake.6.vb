@@ -278,9 +278,9 @@ Partial Public Class frmBlindStockTake
 
     Private Function ProductHeaderExists(ByVal iProductID As Integer, ByVal iItemStatusID As Integer) As Boolean
         ProductHeaderExists = False
-        ' cmbLocation2 must have a selected value. An empty value leaves the filter expression
-        ' incomplete, and Select throws.
-        Dim dr() As DataRow = dtStockTakeDetail.Select("ProductID=" & iProductID & " And ItemStatusID =" & iItemStatusID & " AND LocationID=" & cmbLocation2.SelectedValue, Nothing, DataViewRowState.CurrentRows)
+        ' An empty location list counts as location 0, which matches rows stored with no
+        ' location.
+        Dim dr() As DataRow = dtStockTakeDetail.Select("ProductID=" & iProductID & " And ItemStatusID =" & iItemStatusID & " AND ISNULL(LocationID,0)=" & IIf(cmbLocation2.Items.Count > 0, cmbLocation2.SelectedValue, 0), Nothing, DataViewRowState.CurrentRows)
         If dr.Length > 0 Then ProductHeaderExists = True
     End Function
 
