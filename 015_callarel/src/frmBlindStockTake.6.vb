@@ -265,11 +265,11 @@ Partial Public Class frmBlindStockTake
             If bExpandBinBulk AndAlso cmbBinBulk.SelectedIndex = 1 Then
                 ' The "None" entry counts rows with a null container and rows with ContainerID 0
                 ' as the same container.
-                dr = dtStockTakeDetail.Select("ProductID=" & iProductID & " AND ISNULL(ContainerID,0)=0 AND ItemStatusID=" & cmbItemStatus.SelectedValue.ToString, Nothing, DataViewRowState.CurrentRows)
+                dr = dtStockTakeDetail.Select("ProductID=" & iProductID & " AND ISNULL(ContainerID,0)=0 AND ItemStatusID=" & IIf(cmbItemStatus.Items.Count > 0, cmbItemStatus.SelectedValue, 1), Nothing, DataViewRowState.CurrentRows)
             ElseIf bExpandBinBulk AndAlso cmbBinBulk.SelectedIndex > 1 Then
-                dr = dtStockTakeDetail.Select("ProductID=" & iProductID & " AND ContainerID=" & cmbBinBulk.SelectedValue & " AND ItemStatusID=" & cmbItemStatus.SelectedValue.ToString, Nothing, DataViewRowState.CurrentRows)
+                dr = dtStockTakeDetail.Select("ProductID=" & iProductID & " AND ContainerID=" & cmbBinBulk.SelectedValue & " AND ItemStatusID=" & IIf(cmbItemStatus.Items.Count > 0, cmbItemStatus.SelectedValue, 1), Nothing, DataViewRowState.CurrentRows)
             Else
-                dr = dtStockTakeDetail.Select("ProductID=" & iProductID & " AND ItemStatusID=" & cmbItemStatus.SelectedValue.ToString, Nothing, DataViewRowState.CurrentRows)
+                dr = dtStockTakeDetail.Select("ProductID=" & iProductID & " AND ItemStatusID=" & IIf(cmbItemStatus.Items.Count > 0, cmbItemStatus.SelectedValue, 1), Nothing, DataViewRowState.CurrentRows)
             End If
         End If
 
