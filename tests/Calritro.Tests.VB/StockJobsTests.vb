@@ -318,6 +318,38 @@ Public Class StockJobsTests
     End Sub
 
     <Fact>
+    Public Sub BlindStockTake_ACountWhoseSaveFailsOnClosingStaysOpen()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frm As New callarel.frmBlindStockTake()
+                              frm.Show()
+                              Application.DoEvents()
+                              Member(Of Button)(frm, "btnNew").PerformClick()
+                              Member(Of CheckedListBox)(frm, "chkListProductDepartments").SetItemChecked(0, True)
+                              Member(Of TextBox)(frm, "txtDecription").Text = "Friday blind count"
+                              Member(Of Button)(frm, "btnStart").PerformClick()
+                              Application.DoEvents()
+                              Dim txtScan As TextBox = Member(Of TextBox)(frm, "txtScanItem")
+                              txtScan.Text = "CHG1"
+                              GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(txtScan, {New KeyEventArgs(Keys.Enter)})
+                              Application.DoEvents()
+                              ' Closed with Yes to saving while the server cannot be reached: the count is not lost.
+                              Dim sUrl As String = Common.oWS.Url
+                              Common.oWS.Url = "http://127.0.0.1:1/wsMain.asmx"
+                              Try
+                                  frm.Close()
+                                  Application.DoEvents()
+                              Finally
+                                  Common.oWS.Url = sUrl
+                              End Try
+                              Assert.True(frm.Visible)
+                              Assert.Equal({"Do you want to save the changes?"}, lstMessages.Take(1))
+                              Assert.DoesNotContain("Successfully saved.", lstMessages)
+                              Assert.Equal({"CHG1 1"}, Member(Of DataGridView)(frm, "dgvDetails").Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("ProductCode").Value.ToString & " " & r.Cells("ScannedQty").Value.ToString))
+                          End Using
+                      End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ProductPrice_TwoChangedSellingPricesAreSavedAndShownAgain()
         OnShippedData(Sub(oLog, lstMessages)
                           ' As the main window's Product Price button opens it.
