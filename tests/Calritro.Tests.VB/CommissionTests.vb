@@ -1101,6 +1101,56 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
+    ''' A category whose saved payment term has since been withdrawn opens showing that term; one
+    ''' with no term yet offers none and asks for one before it is saved.
+    ''' </summary>
+    <Fact>
+    Public Sub CategoryCashBackPeriod_ShowsAWithdrawnTermAndAsksForATermWhereNoneIsSaved()
+        Dim dsServer As New DataSet("Server")
+        Dim tblTerms As DataTable = Table(dsServer, "tblPaymentTerms", "PaymentTermID", "Active", "Name")
+        tblTerms.Rows.Add(1, True, "30 and 60 days")
+        tblTerms.Rows.Add(2, False, "Withdrawn")
+        tblTerms.ExtendedProperties("Methods") = "PaymentTermList"
+        Table(dsServer, "tblProductCategoryCashBackPaymentTerm", "ProductCategoryCashBackPaymentTermID,ProductCategoryID,CountryID,PaymentTermID,CreatedEmployeeID,UpdatedEmployeeID").Rows.Add(1, 11, 1, 2, 1, DBNull.Value)
+        Table(dsServer, "tblPaymentTermSchedule", "PaymentTermID,Period", , "PaymentPortion")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim lstShown As New List(Of String)
+        Try
+            SignedIn(iPort)
+            cSession.LogedInCountryID = 1
+            For Each iCategory As Integer In {11, 10}
+                Dim bSave As Boolean = (iCategory = 10)
+                Dim oPeriod As Timer = WhenOpen("frmCategoryCashBackPeriod", Sub(f)
+                                                                                  lstShown.Add(Control(Of ComboBox)(f, "cmbPayment").Text)
+                                                                                  If bSave Then Control(Of Button)(f, "btnSave").PerformClick()
+                                                                                  If f.Visible Then f.Close()
+                                                                              End Sub)
+                Using frm As New callarel.frmCategoryCashBackPeriod()
+                    frm.ProductCategoryID = iCategory
+                    frm.ProductCategoryName = "24 month"
+                    frm.ShowDialog()
+                End Using
+                oPeriod.Dispose()
+            Next
+            Assert.Equal({"Withdrawn", "<None>"}, lstShown.ToArray())
+            Assert.Equal({"Payment schedule required."}, lstMessages.Select(Function(s) s.Trim()).ToArray())
+            Assert.DoesNotContain("ProductCategoryCashBackPaymentTermSave", oLog.ToString())
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.LogedInCountryID = 0
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window opens the cash back export: a site's retail channel is taken from the
     ''' site's channels, and the search for its outstanding cash back reaches the server and shows
     ''' the total due and the number of payments.
