@@ -258,4 +258,40 @@ Public Class ConnectionPickersTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Checked for several products of which one has no code at the supplier: only the product
+    ''' with a code is asked for and listed, with no blank line for the other.
+    ''' </summary>
+    <Fact>
+    Public Sub CheckAvailability_ListsNoBlankLineForAProductWithoutASupplierCode()
+        Dim dsServer As New DataSet("Server")
+        Dim tblSupplier As DataTable = Table(dsServer, "tblSupplier", "SupplierID,ProductID", "Name,SupplierProductCode,LoginID,password,AddressToSend")
+        tblSupplier.Rows.Add(9, 55, "T-Point", "X55", "tpuser", "tppass", "http://127.0.0.1:1/tpoint")
+        Dim tblAvailability As DataTable = Table(dsServer, "tblProductAvailability", "QtyInStock", "ProductCode")
+        tblAvailability.Columns.Add("CostPrice", GetType(Decimal))
+        tblAvailability.Rows.Add(12, "X55", 99.5D)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        cSession.dsCache = New DataSet
+        Table(cSession.dsCache, "tblProduct", "ProductID", "Name").Rows.Add(55, "Phone X")
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Try
+            Using oSearch As New Form, frm As New callarel.frmCheckAvalibilty(9, {55, 56})
+                frm.SalestarOwner = oSearch
+                frm.Channel = "RETAIL"
+                frm.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvResults")
+                Assert.Equal({"X55"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ProductCode").Value)))
+            End Using
+        Finally
+            oAnswer.Dispose()
+            cSession.dsCache = Nothing
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class
