@@ -68,7 +68,7 @@ Public Class frmCommisionDescrepencyReport
 
             If oReportUn IsNot Nothing Then oReportUn.Close() : oReportUn.Dispose()
             oReportUn = New Salestar.Reports.rptCommissionDisputeUnrecognized
-            Dim oView As New frmReportViewer
+            Using oView As New frmReportViewer
             If LoadReportDataUnrecognized() Then
                 oReportUn.SetDataSource(mdsReportData.Tables("tblDisputeUnrecognized"))
                 SetParameterValuesUnrecognized()
@@ -78,7 +78,7 @@ Public Class frmCommisionDescrepencyReport
             Else
                 MessageBox.Show("No records found for the selected criteria.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
-            oView.Dispose()
+            End Using
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
