@@ -273,6 +273,8 @@ Public Class frmCommissionDisputeReport
                 End If
 
                 oReportViewer.Dispose()
+                oReportUn.Close()
+                oReportUn.Dispose()
 
             End If
 
@@ -715,6 +717,8 @@ Public Class frmCommissionDisputeReport
 
             oReportViewer.ShowDialog()
             oReportViewer.Dispose()
+            oReportCommissionSummary.Close()
+            oReportCommissionSummary.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
