@@ -242,7 +242,7 @@ Partial Public Class frmCommissionReconciliation
                         End If
                     Else
                         If dtCurrentViewStateDate.Date >= dtSearchResultStartDate Then
-                            dtCurrentViewStateDate = DateAdd(DateInterval.Day, 1 * iDirection, dtCurrentViewEndDate)
+                            dtCurrentViewStateDate = DateAdd(DateInterval.Day, 1 * iDirection, If(dtCurrentViewStateDate < dtCurrentViewEndDate, dtCurrentViewStateDate, dtCurrentViewEndDate))
                             If dtCurrentViewStateDate <= dtSearchResultStartDate Then
                                 dtCurrentViewEndDate = dtSearchResultStartDate
                                 dtCurrentViewStateDate = dtSearchResultStartDate
