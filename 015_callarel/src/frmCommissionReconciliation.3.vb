@@ -255,10 +255,9 @@ Partial Public Class frmCommissionReconciliation
                                 ' arguments are swapped to keep the earlier date as the filter's
                                 ' lower bound.
                                 CreateFrilteredView(dtCurrentViewEndDate, dtCurrentViewStateDate)
-                                ' Backward labels read from the later date to the earlier. For
-                                ' example, a step back from an end of 10 Mar gives "09 Mar to 02
-                                ' Mar".
-                                lblFilterPeriod.Text = ((Format(dtCurrentViewStateDate.Date, "dd MMM yyyy") & " ") + mCommon.TranslateText("to") & " ") + Format(dtCurrentViewEndDate.Date, "dd MMM yyyy")
+                                ' Backward labels also read from the earlier date to the later, as
+                                ' the filter does.
+                                lblFilterPeriod.Text = ((Format(dtCurrentViewEndDate.Date, "dd MMM yyyy") & " ") + mCommon.TranslateText("to") & " ") + Format(dtCurrentViewStateDate.Date, "dd MMM yyyy")
                             End If
                         End If
                     End If
