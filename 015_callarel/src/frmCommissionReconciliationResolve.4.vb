@@ -313,7 +313,7 @@ Partial Public Class frmCommissionReconciliationResolve
                 Case ViewState.ByWeek
                     If bIsForward Then
                         If dtCurrentViewStateDate.Date <= dtSearchResultEndDate Then
-                            dtCurrentViewStateDate = DateAdd(DateInterval.Day, 1 * iDateOffset, dtCurrentViewEndDate)
+                            dtCurrentViewStateDate = DateAdd(DateInterval.Day, 1 * iDateOffset, If(dtCurrentViewEndDate > dtCurrentViewStateDate, dtCurrentViewEndDate, dtCurrentViewStateDate))
                             ' When the next start reaches the end of the search range, both dates
                             ' are clamped to that end and the function returns before rebinding or
                             ' relabelling, so the grid keeps its last period.
