@@ -315,11 +315,12 @@ Partial Public Class frmCommissionReconciliationResolve
                         If dtCurrentViewStateDate.Date <= dtSearchResultEndDate Then
                             dtCurrentViewStateDate = DateAdd(DateInterval.Day, 1 * iDateOffset, If(dtCurrentViewEndDate > dtCurrentViewStateDate, dtCurrentViewEndDate, dtCurrentViewStateDate))
                             ' When the next start reaches the end of the search range, both dates
-                            ' are clamped to that end and the function returns before rebinding or
-                            ' relabelling, so the grid keeps its last period.
+                            ' are clamped to that end and that last day is shown.
                             If dtCurrentViewStateDate >= dtSearchResultEndDate Then
                                 dtCurrentViewEndDate = dtSearchResultEndDate
                                 dtCurrentViewStateDate = dtSearchResultEndDate
+                                CreateFrilteredView(dtCurrentViewStateDate, dtCurrentViewEndDate)
+                                lblFilterPeriod.Text = Format(dtCurrentViewStateDate.Date, "dd MMM yyyy") & " " & mCommon.TranslateText("to", "") & " " & Format(dtCurrentViewEndDate.Date, "dd MMM yyyy")
                                 Exit Function
                             End If
                             ' The period runs start plus 7 days, inclusive, so a week spans 8
