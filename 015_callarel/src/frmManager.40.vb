@@ -88,7 +88,7 @@ Partial Public Class frmManager
     Private Sub btnExportBackorderProducts_Click(sender As System.Object, e As System.EventArgs) Handles btnExportBackorderProducts.Click
         Try
             With SaveFileDialog
-                .InitialDirectory = Reflection.Assembly.GetExecutingAssembly.Location
+                .InitialDirectory = System.IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly.Location)
                 .Filter = "csv (*.csv)|*.csv"
                 .FilterIndex = 0
                 .RestoreDirectory = True
