@@ -415,7 +415,7 @@ Public Class frmPriceProtectionReport
     Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport.Click
         Try
             With SaveFileDialog1
-                .InitialDirectory = Assembly.GetExecutingAssembly.Location
+                .InitialDirectory = Path.GetDirectoryName(Assembly.GetExecutingAssembly.Location)
                 .Filter = "csv (*.csv)|*.csv"
                 .FilterIndex = 0
                 .RestoreDirectory = True
