@@ -487,7 +487,7 @@ Public Class frmStockForcast
     Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport.Click
         Try
             With SaveFileDialog1
-                .InitialDirectory = System.Reflection.Assembly.GetExecutingAssembly.Location
+                .InitialDirectory = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
                 .Filter = "csv (*.csv)|*.csv"
                 .FilterIndex = 0
                 .RestoreDirectory = True
