@@ -392,9 +392,10 @@ Public Class frmStockForcast
     Public Shared Function SaveTextToFile(ByVal strData As String, ByVal FullPath As String) As Boolean
         Dim bAns As Boolean = False
         Try
-            Dim objReader As New System.IO.StreamWriter(FullPath)
-            objReader.Write(strData)
-            objReader.Close()
+            Using objReader As New System.IO.StreamWriter(FullPath)
+                objReader.Write(strData)
+                objReader.Close()
+            End Using
             bAns = True
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
