@@ -290,9 +290,10 @@ Partial Public Class frmManager
         Try
             ' An existing file at the path is overwritten. On failure the message is shown and
             ' False is returned.
-            Dim objReader As New StreamWriter(FullPath)
-            objReader.Write(strData)
-            objReader.Close()
+            Using objReader As New StreamWriter(FullPath)
+                objReader.Write(strData)
+                objReader.Close()
+            End Using
             bAns = True
         Catch Ex As Exception
             mCommon.MsgBox(Ex.Message, MsgBoxStyle.Critical, "salestar connect")
