@@ -809,9 +809,10 @@ Public Class frmSelfbillSearch
         Dim bAns As Boolean = False
         Try
             ' False overwrites any existing file instead of appending to it.
-            Dim objReader As New StreamWriter(FullPath, False)
-            objReader.Write(strData)
-            objReader.Close()
+            Using objReader As New StreamWriter(FullPath, False)
+                objReader.Write(strData)
+                objReader.Close()
+            End Using
             bAns = True
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
