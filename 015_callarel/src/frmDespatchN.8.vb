@@ -442,11 +442,11 @@ Partial Public Class frmDespatchN
     Public Function SaveTextToFile(ByVal strData As String, ByVal FullPath As String) As Boolean
         Dim bAns As Boolean = False
         Try
-            Dim oReader As System.IO.StreamWriter
             ' This StreamWriter constructor overwrites an existing file and writes UTF-8.
-            oReader = New System.IO.StreamWriter(FullPath)
-            oReader.Write(strData)
-            oReader.Close()
+            Using oReader As New System.IO.StreamWriter(FullPath)
+                oReader.Write(strData)
+                oReader.Close()
+            End Using
             bAns = True
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
