@@ -117,11 +117,11 @@ Partial Public Class frmSelfBill
     Public Shared Function SaveTextToFile(ByVal strData As String, ByVal FullPath As String) As Boolean
         Dim bAns As Boolean = False
         Try
-            Dim sw As StreamWriter
-            sw = New StreamWriter(FullPath, False)
+            Using sw As New StreamWriter(FullPath, False)
 
-            sw.Write(strData)
-            sw.Close()
+                sw.Write(strData)
+                sw.Close()
+            End Using
             bAns = True
         Catch Ex As Exception
             MsgBox(Ex.Message, MsgBoxStyle.Critical, "calritro connect")
