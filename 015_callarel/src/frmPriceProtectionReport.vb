@@ -394,11 +394,11 @@ Public Class frmPriceProtectionReport
     ''' </summary>
     Public Shared Function SaveTextToFile(ByVal strData As String, ByVal FullPath As String) As Boolean
         Dim bAns As Boolean = False
-        Dim objReader As StreamWriter
         Try
-            objReader = New StreamWriter(FullPath)
-            objReader.Write(strData)
-            objReader.Close()
+            Using objReader As New StreamWriter(FullPath)
+                objReader.Write(strData)
+                objReader.Close()
+            End Using
             bAns = True
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
