@@ -547,13 +547,13 @@ Partial Public Class frmDealer
     ''' </summary>
     Public Shared Function SaveTextToFile(ByVal strData As String, ByVal FullPath As String) As Boolean
         Dim bAns As Boolean = False
-        Dim objReader As StreamWriter
         Try
             ' Passing False overwrites an existing file instead of appending to it. StreamWriter
             ' writes UTF-8 by default.
-            objReader = New StreamWriter(FullPath, False)
-            objReader.Write(strData)
-            objReader.Close()
+            Using objReader As New StreamWriter(FullPath, False)
+                objReader.Write(strData)
+                objReader.Close()
+            End Using
             bAns = True
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, vbCritical + vbApplicationModal, "calritro connect")
