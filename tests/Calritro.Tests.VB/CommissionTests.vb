@@ -1297,6 +1297,62 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
+    ''' The reconciliation's week view over a search spread across three weeks: By Week shows the
+    ''' first week's connection, and Next the second week's.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionReconciliation_WeekViewShowsTheFirstWeekThenStepsOneWeekOn()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSupplier", "SupplierID", , "Name").Rows.Add(8, "Carrier One")
+        dsServer.Tables("tblSupplier").ExtendedProperties("Methods") = "ActiveServiceProviderList"
+        Table(dsServer, "tblNetwork", "NetworkID", , "Name").Rows.Add(1, "Network A")
+        Table(dsServer, "tblReconciliationStatus", "ReconciliationStatusID", , "Name").Rows.Add(1, "Not paid")
+        Dim tblSearch As DataTable = Table(dsServer, "tblReconciliationSearch", "ConnectionID,ReconciliationStatusID,ConnectionStatusID", "bActive", "PhoneNumber")
+        For Each sColumn As String In {"TotalCommissionDue", "ExpectedCommission", "PaidCommission", "Outstanding"}
+            tblSearch.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        tblSearch.Columns.Add("ActivatedDate", GetType(Date))
+        tblSearch.Columns.Add("ActivatedDateFiltered", GetType(Date))
+        tblSearch.Rows.Add(31, 1, 1, True, "07700900001", 100D, 100D, 0D, 100D, New Date(2024, 5, 1), New Date(2024, 5, 1))
+        tblSearch.Rows.Add(32, 1, 1, True, "07700900002", 50D, 50D, 0D, 50D, New Date(2024, 5, 10), New Date(2024, 5, 10))
+        tblSearch.Rows.Add(33, 1, 1, True, "07700900003", 20D, 20D, 0D, 20D, New Date(2024, 5, 20), New Date(2024, 5, 20))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCommissionReconciliation()
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbServiceProvider").SelectedValue = 8
+                Control(Of Button)(frm, "btnApply").PerformClick()
+                Control(Of CheckBox)(frm, "chkView").Checked = True
+                Control(Of ComboBox)(frm, "cmbview").SelectedIndex = 2
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgConnection")
+                Assert.Equal({"07700900001"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("PhoneNumber").Value)).ToArray())
+                Control(Of Button)(frm, "btnNext").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"07700900002"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("PhoneNumber").Value)).ToArray())
+                Assert.Equal("09 May 2024 to 16 May 2024", Control(Of Label)(frm, "lblFilterPeriod").Text)
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window opens the dispute resolution: a service provider's disputes are
     ''' searched and their disputed amount totalled; the ticked connection is enquired about with
     ''' the network, the enquiry saved to a file, and the connection marked as enquired.
