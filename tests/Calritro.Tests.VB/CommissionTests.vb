@@ -1424,6 +1424,70 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
+    ''' The network enquiry whose file cannot be written (its folder is gone): the error is shown
+    ''' and the ticked connection is not marked as enquired with the network.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionReconciliationResolve_LeavesTheDisputeUnmarkedWhenTheEnquiryFileCannotBeSaved()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSupplier", "SupplierID,QueryMethodID", , "Name,QueryEMail").Rows.Add(8, DBNull.Value, "Carrier One", DBNull.Value)
+        dsServer.Tables("tblSupplier").ExtendedProperties("Methods") = "ActiveServiceProviderList"
+        Table(dsServer, "tblNetwork", "NetworkID", , "Name").Rows.Add(1, "Network A")
+        Table(dsServer, "tblReconciliationStatus", "ReconciliationStatusID", , "Name").Rows.Add(3, "Disputed")
+        Dim tblSearch As DataTable = Table(dsServer, "tblReconciliationSearch", "ConnectionID,ConnectionStatusID", , "PhoneNumber,Description")
+        tblSearch.Columns.Add("DisputeAmt", GetType(Decimal))
+        tblSearch.Columns.Add("ActivatedDate", GetType(Date))
+        tblSearch.Columns.Add("ActivatedDateFiltered", GetType(Date))
+        tblSearch.Rows.Add(32, 1, "07700900002", "Upfront short paid", 20D, New Date(2024, 5, 3), New Date(2024, 5, 3))
+        tblSearch.ExtendedProperties("Methods") = "ReconciliationDisputesSearchByteList"
+        Dim tblEnquiry As DataTable = Table(dsServer, "tblConnectionEnquiry", "ConnectionID", , "PhoneNumber")
+        tblEnquiry.Columns.Add("Amount", GetType(Decimal))
+        tblEnquiry.Rows.Add(32, "07700900002", 20D)
+        tblEnquiry.ExtendedProperties("Methods") = "ReconciliationEnquiryWithNetwork"
+        Dim sEnquiryFile As String = Path.Combine(Path.GetTempPath(), "gone" & Guid.NewGuid().ToString("N"), "enquiry.csv")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oEnquiry As Timer = WhenOpen("frmCommissionDisputeEnquiry", Sub(f)
+                                                                              Control(Of CheckBox)(f, "chkSaveToFile").Checked = True
+                                                                              Control(Of TextBox)(f, "txtFilePath").Text = sEnquiryFile
+                                                                              Control(Of Button)(f, "btnSaveSend").PerformClick()
+                                                                              If f.DialogResult = DialogResult.None Then f.Close()
+                                                                          End Sub)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCommissionReconciliationResolve()
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbServiceProvider").SelectedValue = 8
+                Control(Of Button)(frm, "btnApply").PerformClick()
+                Application.DoEvents()
+                Dim drvTicked As DataRowView = CType(Control(Of DataGridView)(frm, "dgConnection").Rows(0).DataBoundItem, DataRowView)
+                drvTicked("Select") = True
+                drvTicked.EndEdit()
+                Control(Of Button)(frm, "btnEnquireWithNetwok").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("ReconciliationEnquiryWithNetwork iServiceProviderID=8 sSelectedConnectionIDs=32 ", oLog.ToString())
+                Assert.Single(lstMessages)
+                Assert.DoesNotContain("ReconciliationMarkEnqWithNetwork", oLog.ToString())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oEnquiry.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Resolve disputes: a dispute ticked in the grid's current row is closed (Ignore/Close) on the
     ''' server, the tick reaching the list the button reads.
     ''' </summary>
