@@ -1488,6 +1488,54 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
+    ''' The dispute resolution's search where one row carries no disputed amount (an unrecognised
+    ''' payment): the list binds and the total counts the amounts there are.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionReconciliationResolve_TotalsTheDisputesWhenARowHasNoDisputedAmount()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSupplier", "SupplierID,QueryMethodID", , "Name,QueryEMail").Rows.Add(8, DBNull.Value, "Carrier One", DBNull.Value)
+        dsServer.Tables("tblSupplier").ExtendedProperties("Methods") = "ActiveServiceProviderList"
+        Table(dsServer, "tblNetwork", "NetworkID", , "Name").Rows.Add(1, "Network A")
+        Table(dsServer, "tblReconciliationStatus", "ReconciliationStatusID", , "Name").Rows.Add(3, "Disputed")
+        Dim tblSearch As DataTable = Table(dsServer, "tblReconciliationSearch", "ConnectionID,ConnectionStatusID", , "PhoneNumber,Description")
+        tblSearch.Columns.Add("DisputeAmt", GetType(Decimal))
+        tblSearch.Columns.Add("ActivatedDate", GetType(Date))
+        tblSearch.Columns.Add("ActivatedDateFiltered", GetType(Date))
+        tblSearch.Rows.Add(32, 1, "07700900002", "Upfront short paid", 20D, New Date(2024, 5, 3), New Date(2024, 5, 3))
+        tblSearch.Rows.Add(33, 1, "07700900003", "Bonus short paid", DBNull.Value, New Date(2024, 5, 4), New Date(2024, 5, 4))
+        tblSearch.ExtendedProperties("Methods") = "ReconciliationDisputesSearchByteList"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCommissionReconciliationResolve()
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbServiceProvider").SelectedValue = 8
+                Control(Of Button)(frm, "btnApply").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal(2, Control(Of DataGridView)(frm, "dgConnection").Rows.Count)
+                Assert.Equal("£20.00", Control(Of Label)(frm, "lblDisputedAmount").Text)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Resolve disputes: a dispute ticked in the grid's current row is closed (Ignore/Close) on the
     ''' server, the tick reaching the list the button reads.
     ''' </summary>
