@@ -478,16 +478,18 @@ ByVal e As System.EventArgs) Handles MyBase.Load
                 bMandatorySelected = False
                 drSaleProcessesBeforeMandatory = mdtPreviousProcesses.Select("SaleProcessID = " & iSaleProcessID & " And bMandatory = True")
 
-                ' One mandatory predecessor anywhere in the channel is enough, because the flag is
-                ' never reset. For example, with mandatory predecessors 4 and 7, a channel holding
-                ' only 7 passes.
+                ' The flag is reset for each mandatory predecessor, and the loop stops at the first
+                ' one missing from the channel. For example, with mandatory predecessors 4 and 7, a
+                ' channel holding only 7 fails.
                 For Each drsp In drSaleProcessesBeforeMandatory
+                    bMandatorySelected = False
                     For Each oMandatory In oChannel.Controls
                         If oMandatory.Tag = drsp.Item("SaleProcessBeforeID") Then
                             bMandatorySelected = True
                             Exit For
                         End If
                     Next
+                    If Not bMandatorySelected Then Exit For
                 Next
                 If Not bMandatorySelected Then
                     Return False
