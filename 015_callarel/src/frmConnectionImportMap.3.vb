@@ -79,10 +79,10 @@ Partial Public Class frmConnectionImportMap
             ColPrepayConnectionFileDetailsID.DefaultValue = 0
             DtImportdataCommission.Columns.Add(ColPrepayConnectionFileDetailsID)
 
-            ' Row RowCount - 2 holds each column's mapping code, so the data rows are indices 0 to
-            ' RowCount - 3. With RowCount = 5, rows 0 to 2 are read, row 3 is the mapping row and
-            ' row 4 is never read.
-            For x As Integer = 0 To 0 + (dgvMapData.RowCount - 3)
+            ' Row RowCount - 2 holds each column's mapping code, and row RowCount - 3 is the blank
+            ' separator row, so the data rows are indices 0 to RowCount - 4. With RowCount = 5,
+            ' rows 0 and 1 are read, row 2 is blank, row 3 is the mapping row and row 4 is never read.
+            For x As Integer = 0 To 0 + (dgvMapData.RowCount - 4)
                 ' This flag is reset for each source row so one skipped row doesn't hide the next.
                 bDirectDebitCancellation = False
                 Dim RowImportdata As DataRow = DtImportdata.NewRow
