@@ -99,6 +99,8 @@ Public Class ConnectionsTests
         Dim dsServer As New DataSet("Server")
         Table(dsServer, "tblClawbackReason", "ClawbackReasonID", , "ClawbackReason").Rows.Add(3, "Customer cancelled")
         dsServer.Tables("tblClawbackReason").Rows.Add(4, "Fraud")
+        ' The server records the claw-back.
+        Table(dsServer, "tblAnswer", "AnswerID", "ConnectionDisconnect").Rows.Add(1, True)
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
         Dim iPort As Integer
