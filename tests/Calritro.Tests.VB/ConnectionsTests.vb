@@ -143,6 +143,43 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The server answers that it did not record the claw-back: the dialog says so and stays open,
+    ''' and does not tell the connection view that it was done.
+    ''' </summary>
+    <Fact>
+    Public Sub ConnectionDisconnection_AClawBackTheServerDoesNotRecordIsNotReportedDone()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblClawbackReason", "ClawbackReasonID", , "ClawbackReason").Rows.Add(3, "Customer cancelled")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oView As New Form With {.Name = "frmConnectionView"}, frm As New callarel.frmConnectionDisconnection()
+                frm.SalestarOwner = oView
+                frm.ConnectionID = 55
+                frm.ActivatedDate = New Date(2026, 3, 1)
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbClawbackReason").SelectedValue = 3
+                Control(Of DateTimePicker)(frm, "dtpDisconnectdate").Value = New Date(2026, 4, 2)
+                Control(Of Button)(frm, "btnDisconnect").PerformClick()
+                Application.DoEvents()
+                Assert.Contains(" ConnectionDisconnect ", oLog.ToString())
+                Assert.Equal({"Claw back could not be recorded"}, lstMessages.ToArray())
+                Assert.NotEqual(DialogResult.Yes, frm.DialogResult)
+                Assert.True(frm.Visible)
+            End Using
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ConnectionImportSettings_ListsTheNetworksAndSendsTheRemovalOnceConfirmed()
         Dim dsServer As New DataSet("Server")
