@@ -693,6 +693,210 @@ Public Class AdminTests
     End Sub
 
     ''' <summary>
+    ''' The company workflow tables the server holds (as the two tests above): no channel, step,
+    ''' predecessor or allowed step yet.
+    ''' </summary>
+    Private Shared Function WorkflowTables() As DataSet
+        Dim dsServer As New DataSet("Server")
+        Dim tblPlaced As DataTable = Table(dsServer, "tblChannelSaleProcess", "ChannelSaleProcessID,SaleProcessID,ChannelID,Position", "bWithExtraDetail", "ProcessName")
+        tblPlaced.Columns("ChannelSaleProcessID").AutoIncrement = True
+        tblPlaced.Columns("ChannelSaleProcessID").AutoIncrementSeed = -1
+        tblPlaced.Columns("ChannelSaleProcessID").AutoIncrementStep = -1
+        tblPlaced.Columns("bWithExtraDetail").DefaultValue = False
+        Table(dsServer, "tblChannel", "ChannelID", "bActive", "Name")
+        For Each tbl As DataTable In {Table(dsServer, "tblSaleProcess", "SaleProcessID", "bWithExtraDetail", "Name"), Table(dsServer, "tblPreviousProcesses", "SaleProcessID,SaleProcessBeforeID", "bMandatory"), Table(dsServer, "tblSaleProcessChannel", "SaleProcessID,ChannelID", "bMandatory", "FlagToSetasUsedorNot,ProcessName,ChannelName")}
+            tbl.ExtendedProperties("Methods") = "ListCompanyWorkflowLookup"
+        Next
+        dsServer.Tables("tblPreviousProcesses").PrimaryKey = Nothing
+        dsServer.Tables("tblSaleProcessChannel").PrimaryKey = Nothing
+        Return dsServer
+    End Function
+
+    ''' <summary>
+    ''' Opens the company workflow screen as the main window's button does on the server tables
+    ''' given, and runs the user's steps on it; the messages shown and the server's call log are
+    ''' handed to them.
+    ''' </summary>
+    Private Shared Sub OnWorkflowSetup(ByVal dsServer As DataSet, ByVal oSteps As Action(Of callarel.frmCompanyWorkflowSetup, List(Of String), StringWriter))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCompanyWorkflowSetup()
+                frm.SalestarOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                oSteps(frm, lstMessages, oLog)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A step of the list dropped on a channel row, as the user drags it there.
+    ''' </summary>
+    Private Shared Sub DropStep(ByVal frm As Form, ByVal sStep As String, ByVal sChannel As String)
+        Dim oItem As ListViewItem = Control(Of ListView)(frm, "lvwProcess").Items.Cast(Of ListViewItem).First(Function(i) i.Text = sStep)
+        GetType(Control).GetMethod("OnDragDrop", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Control(Of FlowLayoutPanel)(frm, sChannel), {New DragEventArgs(New DataObject(oItem), 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move)})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' The Internet channel takes a dropped step like the other channels, and saving sends it.
+    ''' </summary>
+    <Fact>
+    Public Sub CompanyWorkflowSetup_AStepDroppedOnTheInternetChannelIsSaved()
+        Dim dsServer As DataSet = WorkflowTables()
+        dsServer.Tables("tblChannel").Rows.Add(5, True, "Internet")
+        dsServer.Tables("tblSaleProcess").Rows.Add(1, False, "Customer")
+        dsServer.Tables("tblSaleProcessChannel").Rows.Add(1, 5, False, "", "Customer", "Internet")
+        OnWorkflowSetup(dsServer, Sub(frm, lstMessages, oLog)
+                                      DropStep(frm, "Customer", "flpInternet")
+                                      Assert.Equal({1}, Control(Of FlowLayoutPanel)(frm, "flpInternet").Controls.OfType(Of callarel.CustomProcesses).Select(Function(c) CInt(c.Tag)).ToArray())
+                                      Control(Of Button)(frm, "btnSave").PerformClick()
+                                      Application.DoEvents()
+                                      Assert.Equal({"Successfully saved."}, lstMessages.ToArray())
+                                      Dim arrSaved As DataRow() = Common.oWS.ListChannelSaleProcess("D1").Tables("tblChannelSaleProcess").Select()
+                                      Assert.Equal({5, 1}, {CInt(arrSaved.Single()("ChannelID")), CInt(arrSaved.Single()("Position"))})
+                                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A step whose channel flag marks it used, placed once in its channel: saving sets the flag.
+    ''' </summary>
+    <Fact>
+    Public Sub CompanyWorkflowSetup_AFlaggedStepPlacedOnceIsSavedAsUsed()
+        Dim dsServer As DataSet = WorkflowTables()
+        dsServer.Tables("tblChannel").Columns.Add("bUseCustomer", GetType(Boolean))
+        dsServer.Tables("tblChannel").Rows.Add(1, True, "Retail", False)
+        dsServer.Tables("tblSaleProcess").Rows.Add(1, False, "Customer")
+        dsServer.Tables("tblSaleProcessChannel").Rows.Add(1, 1, False, "bUseCustomer", "Customer", "Retail")
+        OnWorkflowSetup(dsServer, Sub(frm, lstMessages, oLog)
+                                      DropStep(frm, "Customer", "flpRetailProcesses")
+                                      Control(Of Button)(frm, "btnSave").PerformClick()
+                                      Application.DoEvents()
+                                      Assert.Equal({"Successfully saved."}, lstMessages.ToArray())
+                                      Assert.True(CBool(Common.oWS.ListChannelSaleProcess("D1").Tables("tblChannel").Rows(0)("bUseCustomer")))
+                                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A step mandatory in an inactive channel, which the screen does not show: saving the active
+    ''' channel's steps goes through.
+    ''' </summary>
+    <Fact>
+    Public Sub CompanyWorkflowSetup_AMandatoryStepOfAnInactiveChannelDoesNotStopTheSave()
+        Dim dsServer As DataSet = WorkflowTables()
+        dsServer.Tables("tblChannel").Rows.Add(1, True, "Retail")
+        dsServer.Tables("tblChannel").Rows.Add(2, False, "Call Centre")
+        dsServer.Tables("tblSaleProcess").Rows.Add(1, False, "Customer")
+        dsServer.Tables("tblSaleProcessChannel").Rows.Add(1, 1, False, "", "Customer", "Retail")
+        dsServer.Tables("tblSaleProcessChannel").Rows.Add(1, 2, True, "", "Customer", "Call Centre")
+        OnWorkflowSetup(dsServer, Sub(frm, lstMessages, oLog)
+                                      DropStep(frm, "Customer", "flpRetailProcesses")
+                                      Control(Of Button)(frm, "btnSave").PerformClick()
+                                      Application.DoEvents()
+                                      Assert.Equal({"Successfully saved."}, lstMessages.ToArray())
+                                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The steps a channel row's menu offers, as a right-click on the row opens it; the menu is
+    ''' then closed.
+    ''' </summary>
+    Private Shared Function OfferedSteps(ByVal frm As Form, ByVal sChannel As String) As List(Of String)
+        Dim lstOffered As New List(Of String)
+        Dim oMenu As New Timer With {.Interval = 100}
+        AddHandler oMenu.Tick, Sub()
+                                   For Each oForm As callarel.frmCompanyWorkflowSettings In Application.OpenForms.OfType(Of callarel.frmCompanyWorkflowSettings).Where(Function(f) f.Visible).ToList()
+                                       lstOffered.AddRange(Control(Of ListView)(oForm, "lvwProcess").Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                                       oForm.Close()
+                                   Next
+                               End Sub
+        oMenu.Start()
+        Try
+            GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Control(Of FlowLayoutPanel)(frm, sChannel), {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+            Application.DoEvents()
+        Finally
+            oMenu.Dispose()
+        End Try
+        Return lstOffered
+    End Function
+
+    ''' <summary>
+    ''' Payment needs both Customer and Products before it, and the retail row holds only Products.
+    ''' </summary>
+    Private Shared Function PaymentAfterProductsOnly() As DataSet
+        Dim dsServer As DataSet = WorkflowTables()
+        dsServer.Tables("tblChannelSaleProcess").Rows.Add(1, 2, 1, 1, False, "Products")
+        dsServer.Tables("tblChannel").Rows.Add(1, True, "Retail")
+        For Each oStep In {New With {.ID = 1, .Name = "Customer"}, New With {.ID = 2, .Name = "Products"}, New With {.ID = 3, .Name = "Payment"}}
+            dsServer.Tables("tblSaleProcess").Rows.Add(oStep.ID, False, oStep.Name)
+            dsServer.Tables("tblSaleProcessChannel").Rows.Add(oStep.ID, 1, False, "", oStep.Name, "Retail")
+        Next
+        dsServer.Tables("tblPreviousProcesses").Rows.Add(3, 1, True)
+        dsServer.Tables("tblPreviousProcesses").Rows.Add(3, 2, True)
+        Return dsServer
+    End Function
+
+    ''' <summary>
+    ''' Payment dropped on a retail row that lacks one of its mandatory predecessors is refused.
+    ''' </summary>
+    <Fact>
+    Public Sub CompanyWorkflowSetup_AStepMissingOneOfItsMandatoryPredecessorsIsRefused()
+        OnWorkflowSetup(PaymentAfterProductsOnly(), Sub(frm, lstMessages, oLog)
+                                                        DropStep(frm, "Payment", "flpRetailProcesses")
+                                                        Assert.Equal({"Payment not allow to add this position of the sequence."}, lstMessages.ToArray())
+                                                        Assert.Equal({2}, Control(Of FlowLayoutPanel)(frm, "flpRetailProcesses").Controls.OfType(Of callarel.CustomProcesses).Select(Function(c) CInt(c.Tag)).ToArray())
+                                                    End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The menu of a retail row that lacks one of Payment's mandatory predecessors does not offer
+    ''' Payment.
+    ''' </summary>
+    <Fact>
+    Public Sub CompanyWorkflowSettings_AStepMissingOneOfItsMandatoryPredecessorsIsNotOffered()
+        OnWorkflowSetup(PaymentAfterProductsOnly(), Sub(frm, lstMessages, oLog)
+                                                        Dim lstOffered As List(Of String) = OfferedSteps(frm, "flpRetailProcesses")
+                                                        Assert.Empty(lstMessages)
+                                                        Assert.Equal({"Customer", "Products"}, lstOffered.ToArray())
+                                                    End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Payment may follow Products, which the retail channel does not carry: the retail row's menu
+    ''' offers Payment after Customer.
+    ''' </summary>
+    <Fact>
+    Public Sub CompanyWorkflowSettings_AStepWhoseOptionalPredecessorTheChannelLacksIsOffered()
+        Dim dsServer As DataSet = WorkflowTables()
+        dsServer.Tables("tblChannelSaleProcess").Rows.Add(1, 1, 1, 1, False, "Customer")
+        dsServer.Tables("tblChannel").Rows.Add(1, True, "Retail")
+        dsServer.Tables("tblSaleProcess").Rows.Add(1, False, "Customer")
+        dsServer.Tables("tblSaleProcess").Rows.Add(2, False, "Products")
+        dsServer.Tables("tblSaleProcess").Rows.Add(3, False, "Payment")
+        dsServer.Tables("tblSaleProcessChannel").Rows.Add(1, 1, False, "", "Customer", "Retail")
+        dsServer.Tables("tblSaleProcessChannel").Rows.Add(3, 1, False, "", "Payment", "Retail")
+        dsServer.Tables("tblPreviousProcesses").Rows.Add(3, 2, False)
+        OnWorkflowSetup(dsServer, Sub(frm, lstMessages, oLog)
+                                      Dim lstOffered As List(Of String) = OfferedSteps(frm, "flpRetailProcesses")
+                                      Assert.Empty(lstMessages)
+                                      Assert.Equal({"Customer", "Payment"}, lstOffered.ToArray())
+                                  End Sub)
+    End Sub
+
+    ''' <summary>
     ''' As the marketing campaign's e-mail account button opens it with no account set: the
     ''' company's sending account is shown; a user name that is no e-mail address is refused, and
     ''' OK hands the entered account back.
