@@ -180,6 +180,47 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' As the despatch opens it to connect after despatch: Select All ticks both listed connections
+    ''' and the count shows them; Select None clears them again.
+    ''' </summary>
+    <Fact>
+    Public Sub ConnectionDetails_SelectAllAndSelectNoneTickAndClearTheListedConnections()
+        Dim dsServer As New DataSet("Server")
+        Dim tblSearch As DataTable = Table(dsServer, "tblConnectionSearch", "ConnectionID,SaleOrderID", "IsSelected", "PhoneNumber,Reference,ConnectionDetails,UserName,PACNumber,AlternativeReference", "ConnectionDate,PACExpiryDate")
+        tblSearch.ExtendedProperties("Methods") = "ConnectionSearchForConnectAfterDispatchComplete"
+        tblSearch.Rows.Add(61, 9, False, "07700900300", "R61", "Tariff 24m", "Ann", "", "", New Date(2026, 12, 1), DBNull.Value)
+        tblSearch.Rows.Add(62, 9, False, "07700900301", "R62", "Tariff 24m", "Bob", "", "", New Date(2026, 12, 1), DBNull.Value)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmConnectionDetails(7)
+                frm.Show()
+                Application.DoEvents()
+                Dim tblShown As DataTable = CType(Control(Of DataGridView)(frm, "dgResult").DataSource, DataView).Table
+                Assert.Equal(2, tblShown.Rows.Count)
+                GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Control(Of LinkLabel)(frm, "lnkSelectAll"), {EventArgs.Empty})
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal(2, tblShown.Select("IsSelected").Length)
+                Assert.StartsWith("2 ", Control(Of Label)(frm, "lblCount").Text)
+                GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Control(Of LinkLabel)(frm, "lnkSelectNone"), {EventArgs.Empty})
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Empty(tblShown.Select("IsSelected"))
+                Assert.StartsWith("0 ", Control(Of Label)(frm, "lblCount").Text)
+            End Using
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ConnectionImportSettings_ListsTheNetworksAndSendsTheRemovalOnceConfirmed()
         Dim dsServer As New DataSet("Server")
