@@ -333,8 +333,8 @@ Partial Public Class frmConnectionImportNew
                 ' Any other length is stored as it is.
                 If drImport("PhoneNumber").ToString.Length = 10 Then
                     drowConnection("PhoneNumber") = "0" + drImport("PhoneNumber").ToString
-                ElseIf drImport("PhoneNumber").ToString.Length = 12 Then
-                    drowConnection("PhoneNumber") = "0" + Mid(drImport("PhoneNumber").ToString, 3, 12)
+                ElseIf drImport("PhoneNumber").ToString.Trim.Length = 12 Then
+                    drowConnection("PhoneNumber") = "0" + Mid(drImport("PhoneNumber").ToString.Trim, 3, 12)
                 Else
                     drowConnection("PhoneNumber") = drImport("PhoneNumber")
                 End If
