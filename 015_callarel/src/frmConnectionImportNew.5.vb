@@ -57,7 +57,7 @@ Partial Public Class frmConnectionImportNew
                 ' Only rows without errors and not from distributors are processed here. A row
                 ' qualifies when its error text is empty or starts with 'Commission', or when it
                 ' has a ported connection.
-                Dim drImport() As DataRow = dsImportData.Tables(0).Select("bError = 0  and bDistributorConnection = 0 and ((isnull(error,'') = '' or isnull(error,'') Like 'Commission%' ) or isnull(PortedConnectionID,0) > 0)")
+                Dim drImport() As DataRow = dsImportData.Tables(0).Select("bError = 0  and isnull(bDistributorConnection,0) = 0 and ((isnull(error,'') = '' or isnull(error,'') Like 'Commission%' ) or isnull(PortedConnectionID,0) > 0)")
 
                 For Each drowImport As DataRow In drImport
                     ' Cleared per row so SetConnectionData never sees the previous row's dataset.
