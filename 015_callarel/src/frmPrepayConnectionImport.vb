@@ -149,8 +149,8 @@ Public Class frmPrepayConnectionImport
             dv.RowFilter = ""
             If radDiscrepancies.Checked Then
                 ' bDistributorConnection is not added by Set_Data, so it must come from the
-                ' service, or the filter throws. Here a null value counts as not direct. In the
-                ' other two filters a comparison with null is false, so those rows match neither.
+                ' service, or the filter throws. Here and in the ready filter a null value counts
+                ' as not direct.
                 dv.RowFilter = "bError = 1 and isnull(bDistributorConnection,0) = 0"
                 ' The click background marks the selected filter button; the others show the
                 ' active background.
@@ -159,7 +159,7 @@ Public Class frmPrepayConnectionImport
                 radDiscrepancies.BackgroundImage = WinResourceFile.ss_inner_button_click
                 radDirectConnection.BackgroundImage = WinResourceFile.ss_inner_button_active
             ElseIf radReadyToImport.Checked Then
-                dv.RowFilter = "bError = 0 and bDistributorConnection = 0"
+                dv.RowFilter = "bError = 0 and isnull(bDistributorConnection,0) = 0"
                 radAll.BackgroundImage = WinResourceFile.ss_inner_button_active
                 radReadyToImport.BackgroundImage = WinResourceFile.ss_inner_button_click
                 radDiscrepancies.BackgroundImage = WinResourceFile.ss_inner_button_active
