@@ -645,7 +645,11 @@ Public Class frmConnectionViewSearch
             ' The displayed count is the smaller of the found count and the limit. 40 found shows
             ' 40. With bShowAll the limit equals the found count.
             iSearchResults = IIf(iFoundRecords < NumberOfRecordsToBeDisplayed, iFoundRecords, NumberOfRecordsToBeDisplayed)
-            lblSearchResults.Text += iSearchResults & " " & Calritro.View.Common.mCommon.TranslateText("record(s) displayed. (Click ‘Show All’ to display the rest of the records)")
+            If iSearchResults < iFoundRecords Then
+                lblSearchResults.Text += iSearchResults & " " & Calritro.View.Common.mCommon.TranslateText("record(s) displayed. (Click ‘Show All’ to display the rest of the records)")
+            Else
+                lblSearchResults.Text += iSearchResults & " " & Calritro.View.Common.mCommon.TranslateText("record(s) displayed.")
+            End If
 
         Catch ex As Exception
             Me.Cursor = cSession.NormalMousePointer
