@@ -804,7 +804,11 @@ Public Class frmDealerSearch
             ' reads 40 and 40. After Show All both read 250.
             iDisplayCount = CInt(IIf(iRecordCount < NumberOfRecordsToBeDisplayed, iRecordCount, NumberOfRecordsToBeDisplayed))
 
-            lblSearchResults.Text += iDisplayCount & " " & Calritro.View.Common.mCommon.TranslateText("record(s) displayed. (Click ‘Show All’ to display the rest of the records)")
+            If iDisplayCount < iRecordCount Then
+                lblSearchResults.Text += iDisplayCount & " " & Calritro.View.Common.mCommon.TranslateText("record(s) displayed. (Click ‘Show All’ to display the rest of the records)")
+            Else
+                lblSearchResults.Text += iDisplayCount & " " & Calritro.View.Common.mCommon.TranslateText("record(s) displayed.")
+            End If
 
         Catch ex As Exception
             Me.Cursor = cSession.NormalMousePointer
