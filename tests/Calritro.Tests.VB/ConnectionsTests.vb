@@ -967,6 +967,34 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>The connection view of a connection without a channel: its details and components are shown.</summary>
+    <Fact>
+    Public Sub ConnectionView_ShowsTheComponentsOfAConnectionWithoutAChannel()
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        For Each dr As DataRow In dsServer.Tables("tblConnection").Select("ConnectionID = 45")
+            dr("ChannelID") = DBNull.Value
+            dr("ChannelName") = DBNull.Value
+        Next
+        dsServer.AcceptChanges()
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oView As New callarel.frmConnectionView With {.ConnectionIDs = {45}}
+                oView.Show()
+                Application.DoEvents()
+                Assert.Equal({"", "Standard 24m tariff"}, {Member(Of TextBox)(oView, "txtChannel").Text, Member(Of TextBox)(oView, "txtTariff").Text})
+                oView.Close()
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
     ''' <summary>Add/remove components from the connection view on the shipped data: Modify opens the screen on the view's connection, and a service of its definition ticked is saved with it.</summary>
     <Fact>
     Public Sub ConnectionView_ModifyOpensTheConnectionsComponentsAndSavesAnAddedService()
