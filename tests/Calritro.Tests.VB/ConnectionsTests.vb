@@ -1166,6 +1166,31 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>The import list of a file row without errors and without a distributor flag, with an unknown handset code and a tariff code that cannot be downloaded: the row is listed ready to import, each code under its own reason.</summary>
+    <Fact>
+    Public Sub ConnectionImport_ListsARowWithoutDistributorFlagAsReadyAndEachCodeUnderItsReason()
+        Dim dsImport As New DataSet
+        Dim tblRows As DataTable = Table(dsImport, "tblImportData", "importConnectionID,DealerId,HandSetDealerid,SimDealerID,PortedConnectionID", "bError,bConnect,bDistributorConnection", "Note,DealerCode")
+        tblRows.Columns.Add("ItemImage", GetType(Object))
+        tblRows.Rows.Add(1, 0, 0, 0, 0, False, True, DBNull.Value, "", "")
+        Dim tblLines As DataTable = Table(dsImport, "tblImportComponent", "ImportComponentID,importConnectionID,ProductID,ProductTypeID", "bError", "ProductCode,SimSerial,IMEI")
+        tblLines.Rows.Add(1, 1, DBNull.Value, 1, True, "HS-X", "", "")
+        tblLines.Rows.Add(2, 1, DBNull.Value, 2, True, "TAR-X", "", "")
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            Using frm As New callarel.frmConnectionImportNew()
+                Control(Of RadioButton)(frm, "radReadyToImport").Checked = True
+                GetType(callarel.frmConnectionImportNew).GetField("dsImportData", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, dsImport)
+                GetType(callarel.frmConnectionImportNew).GetMethod("Bind_data", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, Nothing)
+                Assert.Equal({"1", "Cannot download Product Code(s) - TAR-X / Unidentified Product Code(s) - HS-X"}, {tblRows.DefaultView.Count.ToString(), CStr(tblRows.Rows(0)("Note"))})
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+        End Try
+    End Sub
+
     Private Shared Function Descendants(ByVal oParent As Control) As IEnumerable(Of Control)
         Return oParent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Descendants(c)))
     End Function
