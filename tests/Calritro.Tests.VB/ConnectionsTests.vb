@@ -1191,6 +1191,36 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>The import's tracking number of a file row whose phone number of 11 digits ends in a space: the number is kept whole.</summary>
+    <Fact>
+    Public Sub ConnectionImport_TakesAnElevenDigitPhoneNumberWithATrailingSpaceWhole()
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(New DataSet("Server"), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' The sale cache: a SIM's class tracked by its phone number (format 3).
+            cSession.dsCache = New DataSet
+            Table(cSession.dsCache, "tblTrackableItem", "TrackableItemID")
+            Table(cSession.dsCache, "tblProductClassTracking", "ProductClassTrackingID,ProductClassID,TrackableFormatTypeID,TrackableFormatID", , "TrackableFormatName").Rows.Add(1, 7, 1, 3, "Phone Number")
+            Dim dsImport As New DataSet
+            Dim drImport As DataRow = Table(dsImport, "tblImportComponent", "ImportComponentID", , "PhoneNumber,SimSerial,IMEI").Rows.Add(1, "07700900123 ", "", "")
+            Using frm As New callarel.frmConnectionImportNew()
+                frm.dtProduct = Table(New DataSet, "tblProduct", "ProductID,ProductClassID")
+                frm.dtProduct.Rows.Add(50, 7)
+                GetType(callarel.frmConnectionImportNew).GetMethod("SetTrackingDetails", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {50, drImport})
+                Dim dtFormats As DataTable = CType(GetType(callarel.frmConnectionImportNew).GetField("dtTrackableFormat", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), DataTable)
+                Assert.Equal("07700900123", CStr(dtFormats.Rows(0)("TrackableFormatNumber")))
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+            cSession.dsCache = Nothing
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
     Private Shared Function Descendants(ByVal oParent As Control) As IEnumerable(Of Control)
         Return oParent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Descendants(c)))
     End Function
