@@ -1221,6 +1221,31 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>The import of a return of a connection's former tariff, with no new tariff: the connection keeps its main tariff.</summary>
+    <Fact>
+    Public Sub ConnectionImport_AReturnedFormerTariffLeavesTheMainTariff()
+        Dim dsImport As New DataSet
+        Dim drImport As DataRow = Table(dsImport, "tblImportData", "ImportConnectionID,ConnectionID", "bConnect").Rows.Add(1, 45, DBNull.Value)
+        Table(dsImport, "tblImportComponent", "ImportComponentID,ImportConnectionID,ProductID,ProductTypeID,CurrentConnectionID,TrackableItemID", "bError,bExchange,bReturn", , "ActivatedDate,DisconnectedDate").Rows.Add(1, 1, 60, 2, DBNull.Value, DBNull.Value, False, False, True, New Date(2026, 1, 1), New Date(2026, 12, 1))
+        Dim dtComponent As DataTable = Table(New DataSet, "tblConnectionComponent", "ConnectionComponentID,ConnectionID,ProductID,ProductTypeID,TrackableItemID", "bActive,bReturned,isClawBack", , "DisconnectedDate")
+        dtComponent.Rows.Add(451, 45, 60, 2, DBNull.Value, True, False, False, DBNull.Value)
+        dtComponent.Rows.Add(452, 45, 61, 2, DBNull.Value, True, False, False, DBNull.Value)
+        Dim dtConnection As DataTable = Table(New DataSet, "tblConnection", "ConnectionID,MainTariffID")
+        dtConnection.Rows.Add(45, 61)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            Using frm As New callarel.frmConnectionImportNew()
+                GetType(callarel.frmConnectionImportNew).GetField("dsImportData", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, dsImport)
+                Dim bDone As Boolean = CBool(GetType(callarel.frmConnectionImportNew).GetMethod("SetConnectionComponentData", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {dtComponent, drImport, dtConnection}))
+                Assert.Equal({"True", "61"}, {bDone.ToString(), dtConnection.Rows(0)("MainTariffID").ToString()})
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+        End Try
+    End Sub
+
     Private Shared Function Descendants(ByVal oParent As Control) As IEnumerable(Of Control)
         Return oParent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Descendants(c)))
     End Function
