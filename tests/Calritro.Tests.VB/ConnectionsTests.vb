@@ -1246,6 +1246,29 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>The import of a row whose connection definition is not among the definitions: the row is marked failed, with the error.</summary>
+    <Fact>
+    Public Sub ConnectionImport_ARowWhoseDefinitionIsMissingIsMarkedFailed()
+        Dim dsImport As New DataSet
+        Dim drImport As DataRow = Table(dsImport, "tblImportData", "ImportConnectionID,ConnectionDefinitionID", "bError,bUpgrade", "UserName,Note,ReferenceNo,Error").Rows.Add(1, 99, False, False, "", "", "", "")
+        Dim dtConnection As DataTable = Table(New DataSet, "tblConnection", "ConnectionID", , "Note,Reference,AlternativeReference")
+        dtConnection.Rows.Add(45, "", "C45", "")
+        Dim dtDefinitions As DataTable = Table(New DataSet, "tblConnectionDefinition", "ConnectionDefinitionID,ServiceProviderID")
+        dtDefinitions.Rows.Add(1, 1)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            Using frm As New callarel.frmConnectionImportNew()
+                GetType(callarel.frmConnectionImportNew).GetField("dtConnectionDefinition", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, dtDefinitions)
+                Dim bDone As Boolean = CBool(GetType(callarel.frmConnectionImportNew).GetMethod("SetConnectionData", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {dtConnection, drImport}))
+                Assert.Equal({"False", "True"}, {bDone.ToString(), CBool(drImport("bError")).ToString()})
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+        End Try
+    End Sub
+
     Private Shared Function Descendants(ByVal oParent As Control) As IEnumerable(Of Control)
         Return oParent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Descendants(c)))
     End Function
