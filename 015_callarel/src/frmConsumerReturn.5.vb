@@ -105,9 +105,9 @@ Partial Public Class frmConsumerReturn
                             If Not drsReturnedComponent.Length = 0 Then
                                 If Not (dsReturnOrder.Tables("tblConnectionComponent").Columns.Item("DisconnectMsgResult") Is Nothing) Then
                                     If Not drsReturnedComponent(0).Item("DisconnectMsgResult") Is DBNull.Value Then
-                                        ' Exit For ends the whole scan, not just this handset, so
-                                        ' later components are not checked.
-                                        If drsReturnedComponent(0).Item("DisconnectMsgResult") = 1 Then Exit For
+                                        ' Continue For skips only this handset, so later
+                                        ' components are still checked.
+                                        If drsReturnedComponent(0).Item("DisconnectMsgResult") = 1 Then Continue For
                                     End If
                                 End If
                             End If
@@ -175,6 +175,7 @@ Partial Public Class frmConsumerReturn
             ' again.
             Dim drsSaleOrderDetail() As DataRow = dsOriginalSaleOrder.Tables("tblSaleOrderDetail").Select("SaleOrderID = " & iSaleOrderID & " AND ProductID = " & iTariffID & " AND Quantity > 0")
             Dim drsConnectionComponent() As DataRow = dsOriginalSaleOrder.Tables("tblConnectionComponent").Select("ConnectionID = " & iConnectionID & " AND ProductID = " & iTariffID & " AND bActive = 1")
+            If drsConnectionComponent.Length = 0 Then Exit Function
             If drsSaleOrderDetail.Length = 0 Then 'Not in original detail
                 Dim dsNew As New DataSet
                 dsNew.Merge(Common.oWS.SaleOrderList(iSaleOrderID, cSession.DealerCode))
@@ -263,8 +264,6 @@ Partial Public Class frmConsumerReturn
             Dim drReturnSaleOrderDetail2() As DataRow = dsReturnOrder.Tables("tblSaleOrderDetail").Select("SaleOrderDetailID = " & drsSaleOrderDetail(0).Item("SaleOrderDetailID"))
             If drReturnSaleOrderDetail2.Length = 0 Then
                 dsReturnOrder.Tables("tblSaleOrderDetail").ImportRow(drsSaleOrderDetail(0))
-            Else
-                drReturnSaleOrderDetail2(0).Item("Quantity") += 1
             End If
         Catch ex As Exception
             Throw ex
