@@ -167,6 +167,7 @@ Partial Public Class frmConsumerReturn
             For Each drComponentConnection As DataRow In drComponents
 
                 decComponentTotalCommissionDue = 0
+                dtComponentCommission2 = Nothing
 
                 Dim bComponentCommissionElementFixed As Boolean
 
@@ -367,6 +368,7 @@ Partial Public Class frmConsumerReturn
                         ' it is copied.
                         If drTemp.Length = 0 Then
 
+                            Dim vOriginalSaleOrderDetailID As Object = drSaleOrderDetail("SaleOrderDetailID")
                             drReturnedItes(iCounter)("SaleOrderDetailID") = -1
 
                             dsReturnOrder.Tables("tblSaleOrderDetail").ImportRow(drReturnedItes(iCounter))
@@ -374,7 +376,7 @@ Partial Public Class frmConsumerReturn
 
                             bIsTrackable = dtProduct.Select("ProductID = " & vProductID)(0)("bTrackable")
 
-                            Dim iSaleOrderDetailID As Integer = dsOriginalSaleOrder.Tables("tblSaleOrderDetail").Select("ProductID =" & vProductID & " AND SaleOrderDetailID = " & drSaleOrderDetail("SaleOrderDetailID"))(0)("SaleOrderDetailID")
+                            Dim iSaleOrderDetailID As Integer = dsOriginalSaleOrder.Tables("tblSaleOrderDetail").Select("ProductID =" & vProductID & " AND SaleOrderDetailID = " & vOriginalSaleOrderDetailID)(0)("SaleOrderDetailID")
                             Dim drOldOrderItems() As DataRow = dsOriginalSaleOrder.Tables("tblSaleOrderItem").Select("SaleOrderDetailID = " & iSaleOrderDetailID & " AND TrackableItemID = " & iReturningTrackableItemID)
 
                             If drOldOrderItems.Length <> 0 Then
