@@ -44,7 +44,7 @@ Partial Public Class frmConsumerReturn
             If bReturnOnly Then
                 ' For a connectable item, undo is blocked if any component of its connection sits
                 ' on a return line that points back to this same original sale line.
-                If drUndo("bIsConnectable") Then
+                If Not IsDBNull(drUndo("bIsConnectable")) AndAlso drUndo("bIsConnectable") Then
                     Dim nMainConnectionCompID = CInt(drUndo("ConnectionID"))
                     Dim drReturnConnectionComponentX() As DataRow = frmConsumerReturnOptions.FindConnectionComponentC(nMainConnectionCompID, dtReturnConnectionComponent)
                     'make sure none of the connected items belongs to this line
@@ -141,7 +141,7 @@ Partial Public Class frmConsumerReturn
 
 
             'Reactivate ConnectionComponent
-            If drUndo("bIsConnectable") Then
+            If Not IsDBNull(drUndo("bIsConnectable")) AndAlso drUndo("bIsConnectable") Then
                 Dim drConnectionComponentRows() As DataRow = frmConsumerReturnOptions.FindConnectionComponent(nConnectionComponentID, dtOriginalConnectionComponent)
                 drConnectionComponentRows(0)("ReturnOrderDetailID") = DBNull.Value
                 drConnectionComponentRows(0)("bActive") = True
