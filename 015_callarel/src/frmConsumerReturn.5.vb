@@ -255,7 +255,7 @@ Partial Public Class frmConsumerReturn
                 .Item("TotalNonSaleStaffCommissionForGP") = drsConnectionComponent(0).Item("TotalNonSaleStaffCommissionForGP")
 
                 Dim drProduct As DataRow = dtProduct.Rows.Find(drsConnectionComponent(0).Item("ProductID"))
-                If drProduct.ItemArray.Length > 0 Then
+                If drProduct IsNot Nothing AndAlso drProduct.ItemArray.Length > 0 Then
                     .Item("Cost") = drProduct.Item("CostPrice")
                 End If
             End With
