@@ -416,7 +416,7 @@ Partial Public Class frmConsumerReturn
             ' Find uses dtProduct's primary key. The component cost is the product's CostPrice,
             ' not the sale line's.
             Dim drExchangeProduct As DataRow = dtProduct.Rows.Find(drReturnItemProducts(0).Item("ProductID"))
-            If drExchangeProduct.ItemArray.Length > 0 Then
+            If drExchangeProduct IsNot Nothing AndAlso drExchangeProduct.ItemArray.Length > 0 Then
                 drExchangeConnectionComponent.Item("Cost") = drExchangeProduct.Item("CostPrice")
             End If
             dtReturnConnectionComponent.Rows.Add(drExchangeConnectionComponent)
