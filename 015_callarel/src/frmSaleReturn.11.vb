@@ -171,7 +171,7 @@ Partial Public Class frmSaleReturn
                 ' Rows.Find needs dtProduct to have ProductID as its primary key.
                 Dim drProduct As DataRow = dtProduct.Rows.Find(drExistComponent(0)("ProductID"))
 
-                If drProduct.ItemArray.Length > 0 Then
+                If drProduct IsNot Nothing AndAlso drProduct.ItemArray.Length > 0 Then
                     .Item("Cost") = drProduct("CostPrice")
                 End If
 
@@ -320,7 +320,7 @@ Partial Public Class frmSaleReturn
                 .Item("TotalNonSaleStaffCommissionForGP") = drExistComponent(0)("TotalNonSaleStaffCommissionForGP")
                 Dim drProduct As DataRow = dtProduct.Rows.Find(drExistComponent(0)("ProductID"))
 
-                If drProduct.ItemArray.Length > 0 Then
+                If drProduct IsNot Nothing AndAlso drProduct.ItemArray.Length > 0 Then
                     .Item("Cost") = drProduct("CostPrice")
                 End If
 
