@@ -347,7 +347,7 @@ Partial Public Class frmSaleReturn
                 .Item("TotalCommissionDueForGP") = drExistingConnectionComponent(0)("TotalCommissionDueForGP")
                 .Item("TotalNonSaleStaffCommissionForGP") = drExistingConnectionComponent(0)("TotalNonSaleStaffCommissionForGP")
                 drProduct = dtProduct.Rows.Find(drExistingConnectionComponent(0)("ProductID"))
-                If drProduct.ItemArray.Length > 0 Then .Item("Cost") = drProduct("CostPrice")
+                If drProduct IsNot Nothing AndAlso drProduct.ItemArray.Length > 0 Then .Item("Cost") = drProduct("CostPrice")
                 ' A DBNull ActualCost becomes 0. Cost is taken from the product's current
                 ' CostPrice, not from the sold row.
                 .Item("ActualCost") = IIf(IsDBNull(drExistingConnectionComponent(0)("ActualCost")), 0, drExistingConnectionComponent(0)("ActualCost"))
