@@ -379,10 +379,10 @@ Partial Public Class frmAddRemoveConnectionComponent
                             Dim drReturnCoponent() As DataRow = mdsSaleReturn.Tables("tblConnectionComponent").Select("ConnectionComponentID = " & iConnectionComponentID)
                             If Not drReturnCoponent.Length = 0 AndAlso mdsSaleReturn.Tables("tblConnectionComponent").Columns("DisconnectMsgResult") IsNot Nothing Then
                                 If Not drReturnCoponent(0)("DisconnectMsgResult") Is DBNull.Value Then
-                                    ' A DisconnectMsgResult of 1 ends the whole function, so later
-                                    ' components are not checked.
+                                    ' A DisconnectMsgResult of 1 skips only this component; later
+                                    ' components are still checked.
                                     If drReturnCoponent(0)("DisconnectMsgResult") = 1 Then
-                                        Exit Function
+                                        Continue For
                                     End If
                                 End If
 
