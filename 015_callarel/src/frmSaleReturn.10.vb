@@ -522,11 +522,10 @@ Partial Public Class frmSaleReturn
                                 If Not mdsSaleReturn.Tables("tblConnectionComponent").Columns("DisconnectMsgResult") Is Nothing Then
                                     If drExistingComponents(0)("DisconnectMsgResult") IsNot DBNull.Value Then
                                         If drExistingComponents(0)("DisconnectMsgResult") = 1 Then
-                                            ' Exit Function, not Exit For, so a disconnect answer
-                                            ' of 1 on this component stops the check for every
-                                            ' remaining returned component as well, not just this
-                                            ' one.
-                                            Exit Function
+                                            ' A disconnect answer of 1 skips only this
+                                            ' component; later returned components are still
+                                            ' checked.
+                                            Continue For
                                         End If
                                     End If
                                 End If
