@@ -517,4 +517,52 @@ Public Class SaleReturnTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The consumer return's header lists every invoice of the sale found: SO40's case invoiced
+    ''' on invoice 110 and its second case on invoice 10.
+    ''' </summary>
+    <Fact>
+    Public Sub ConsumerReturn_ListsEveryInvoiceOfTheSale()
+        Dim dsData As DataSet = ConsumerReturnServer()
+        With dsData.Tables("tblInvoiceSearch")
+            .Rows(0).Item("InvoiceReference") = "110"
+            With .Rows.Add(.Rows(0).ItemArray)
+                .Item("InvoiceID") = 56
+                .Item("SaleOrderDetailID") = 402
+                .Item("InvoiceReference") = "10"
+            End With
+        End With
+        dsData.Tables("tblReturnedItems").Rows.Add(402, 1, 0)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsData, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oBoxes As Timer = Drive(Of callarel.frmConsumerReturnOptions)(lstMessages, Sub(frm) frm.Close())
+        Try
+            SignedIn(iPort)
+            TillSession()
+            cSession.ChannelList.Tables("tblChannel").Columns.Add("bRaiseInvoiceOnConnectedDate", GetType(Boolean))
+            cSession.ChannelList.Tables("tblChannel").Columns.Add("TaxRuleID", GetType(Integer))
+            cSession.CompanyData = New DataSet
+            Table(cSession.CompanyData, "tblCompany", "CompanyID", , "TradingName", "bWithLargeStock").Rows.Add(1, "Calritro Phones", False)
+            Using frm As New callarel.frmConsumerReturn
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnNew").PerformClick()
+                Member(Of TextBox)(frm, "txtSearchInvoiceRef").Text = "110"
+                Member(Of Button)(frm, "btnSearch1").PerformClick()
+                Application.DoEvents()
+
+                Assert.Empty(lstMessages)
+                Assert.Equal("110,10", Member(Of Label)(frm, "lblInvoiceRef").Text)
+                frm.Close()
+            End Using
+        Finally
+            oBoxes.Dispose()
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class
