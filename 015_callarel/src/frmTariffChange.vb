@@ -243,7 +243,7 @@ Public Class frmTariffChange
         Try
             ' Products missing from the session cache are fetched from the web service and merged
             ' in, so both IDs can be looked up below.
-            drProduct = cSession.dsCache.Tables("tblProduct").Rows.Find(iOriginalProductID)
+            If cSession.dsCache IsNot Nothing Then drProduct = cSession.dsCache.Tables("tblProduct").Rows.Find(iOriginalProductID)
             If drProduct Is Nothing Then
                 mbytProduct = Common.oWS.SaleProductDataByteList(iOriginalProductID, cSession.LogedInCountryID, cSession.LogedInSiteID, cSession.DealerCode)
                 If cSession.dsCache Is Nothing Then
