@@ -405,7 +405,7 @@ Partial Public Class frmRepairOrder
             ' Both products must be in the cached product table before their class and type are
             ' read. A missing one is fetched as a compressed dataset and merged into the cache, or
             ' becomes the cache if there is none yet.
-            dr = cSession.dsCache.Tables("tblProduct").Rows.Find(iOriginalProductID)
+            If cSession.dsCache IsNot Nothing Then dr = cSession.dsCache.Tables("tblProduct").Rows.Find(iOriginalProductID)
             If dr Is Nothing Then
                 Dim [byte]() As Byte = oWS.SaleProductDataByteList(iOriginalProductID, cSession.LogedInCountryID, cSession.LogedInSiteID, cSession.DealerCode)
                 Dim iUncompressedLenght As Integer
