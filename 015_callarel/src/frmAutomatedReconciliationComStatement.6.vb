@@ -471,13 +471,12 @@ Partial Public Class frmAutomatedReconciliationComStatement
             Dim dBestMatchToPayInAdvance As Decimal = 999999999
             Dim dBestMatchToAlreadyPaid As Decimal = -999999999
             Dim iPayInAdvanceValuesCount As Integer = 0
-            Dim iProductCategoryCommissionElementID As Integer = 0
+            Dim iProductCategoryCommissionElementID As Integer = -1
             Dim bIsFirstPaymentInPaymentInAdvance As Boolean = True
             Dim dCommissionDueDateOfTransaction As Date = Date.MaxValue
 
             iCounter = mdsConnectionElementPaymentDetail.Tables.Count
-            ' Returns -1 only when there are no tables. When tables exist but no row qualifies it
-            ' returns 0. A caught exception also gives 0, because that handler has no Return.
+            ' Returns -1 when no row qualifies or an exception is caught.
             If iCounter > 0 Then
                 For iCounter = 0 To mdsConnectionElementPaymentDetail.Tables.Count - 1
                     dsElementTypeElementNameCommissioniDTable = New DataSet
@@ -575,6 +574,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return -1
         End Try
     End Function
 
