@@ -162,7 +162,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
     Private Function FindBestCommissionElementMatchForExpectedDate(ByVal dFileValue As Decimal, _
     ByRef sTableName As String) As Integer
 
-        Dim iPossibleConnectionComponentCommissionID As Integer
+        Dim iPossibleConnectionComponentCommissionID As Integer = -1
         Try
             Dim dBestMatch As Decimal = 999999999
             Dim dBestOverMatch As Decimal = -999999999
@@ -270,6 +270,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return -1
         End Try
     End Function
 
@@ -406,6 +407,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return -1
         End Try
     End Function
 
