@@ -436,12 +436,12 @@ Partial Public Class frmConnectionImport : Inherits frmBase
                     If dr("TrackableFormatID") = 3 Then
                         If drImport("PhoneNumber").ToString.Length = 10 Then
                             drNew("TrackableFormatNumber") = "0" & drImport("PhoneNumber").ToString
-                        ElseIf drImport("PhoneNumber").ToString.Length = 12 Then
+                        ElseIf drImport("PhoneNumber").ToString.Trim.Length = 12 Then
                             ' For a 12-character number the first two characters are dropped and
                             ' "0" is prepended: "441234567890" becomes "01234567890". A
                             ' 10-character number just gets a leading "0", and any other length is
                             ' kept as imported.
-                            drNew("TrackableFormatNumber") = "0" & Mid(drImport("PhoneNumber").ToString, 3, 12)
+                            drNew("TrackableFormatNumber") = "0" & Mid(drImport("PhoneNumber").ToString.Trim, 3, 12)
                         Else
                             drNew("TrackableFormatNumber") = drImport("PhoneNumber")
                         End If
