@@ -81,8 +81,8 @@ Partial Public Class frmConnectionImport
             If drImport("PhoneNumber").ToString.Length = 10 Then
                 drConnection("PhoneNumber") = "0" + drImport("PhoneNumber").ToString
 
-            ElseIf drImport("PhoneNumber").ToString.Length = 12 Then
-                drConnection("PhoneNumber") = "0" & Mid(drImport("PhoneNumber").ToString, 3, 12)
+            ElseIf drImport("PhoneNumber").ToString.Trim.Length = 12 Then
+                drConnection("PhoneNumber") = "0" & Mid(drImport("PhoneNumber").ToString.Trim, 3, 12)
             Else
                 drConnection("PhoneNumber") = drImport("PhoneNumber")
             End If
