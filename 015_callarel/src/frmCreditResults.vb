@@ -70,7 +70,7 @@ Public Class frmCreditResults
             ' AndAlso keeps the row lookup from running for header clicks in other columns, since
             ' the row -1 check above applies only to btnEE. Declined checks can neither open nor
             ' start a sale.
-            If dgvDetails.Columns(e.ColumnIndex).Name = "btnEE" AndAlso IIf(IsDBNull(dgvDetails.Rows(e.RowIndex).Cells("CreditCheckStatusID").Value), 0, CInt(dgvDetails.Rows(e.RowIndex).Cells("CreditCheckStatusID").Value)) <> wsNetworkIntegration.NetworkConnectionStatus.Declined Then
+            If dgvDetails.Columns(e.ColumnIndex).Name = "btnEE" AndAlso IIf(IsDBNull(dgvDetails.Rows(e.RowIndex).Cells("CreditCheckStatusID").Value), 0, dgvDetails.Rows(e.RowIndex).Cells("CreditCheckStatusID").Value) <> wsNetworkIntegration.NetworkConnectionStatus.Declined Then
                 'Open sale or Credit check result
 
                 If CInt(dgvDetails.Rows(e.RowIndex).Cells("SaleOrderID").Value) = 0 Then
@@ -395,10 +395,10 @@ Public Class frmCreditResults
                 ' with a tooltip, declined rows the blank image at index 0; this must match the
                 ' Declined test in dgvDetails_CellClick, which decides whether a click does
                 ' anything.
-                If IIf(IsDBNull(dr.Cells("CreditCheckStatusID").Value), "", CInt(dr.Cells("CreditCheckStatusID").Value)) = CInt(wsNetworkIntegration.NetworkConnectionStatus.Referred) Then
+                If IIf(IsDBNull(dr.Cells("CreditCheckStatusID").Value), 0, dr.Cells("CreditCheckStatusID").Value) = CInt(wsNetworkIntegration.NetworkConnectionStatus.Referred) Then
                     dr.DefaultCellStyle.BackColor = Color.FromArgb(255, 255, 195)
                 End If
-                If IIf(IsDBNull(dr.Cells("CreditCheckStatusID").Value), "", CInt(dr.Cells("CreditCheckStatusID").Value)) <> CInt(wsNetworkIntegration.NetworkConnectionStatus.Declined) Then
+                If IIf(IsDBNull(dr.Cells("CreditCheckStatusID").Value), 0, dr.Cells("CreditCheckStatusID").Value) <> CInt(wsNetworkIntegration.NetworkConnectionStatus.Declined) Then
                     dr.Cells("btnEE").Value = Me.ilEmail.Images(1)
                     dr.Cells("btnEE").ToolTipText = "Go to Sale Order"
                 Else
@@ -553,10 +553,10 @@ Public Class frmCreditResults
                         Me.dgvDetails.DataSource = dv
                         Dim dr1 As DataGridViewRow
                         For Each dr1 In dgvDetails.Rows
-                            If IIf(IsDBNull(dr1.Cells("CreditCheckStatusID").Value), "", CInt(dr1.Cells("CreditCheckStatusID").Value)) = CInt(wsNetworkIntegration.NetworkConnectionStatus.Referred) Then
+                            If IIf(IsDBNull(dr1.Cells("CreditCheckStatusID").Value), 0, dr1.Cells("CreditCheckStatusID").Value) = CInt(wsNetworkIntegration.NetworkConnectionStatus.Referred) Then
                                 dr1.DefaultCellStyle.BackColor = Color.FromArgb(255, 255, 195)
                             End If
-                            If IIf(IsDBNull(dr1.Cells("CreditCheckStatusID").Value), "", CInt(dr1.Cells("CreditCheckStatusID").Value)) <> CInt(wsNetworkIntegration.NetworkConnectionStatus.Declined) Then
+                            If IIf(IsDBNull(dr1.Cells("CreditCheckStatusID").Value), 0, dr1.Cells("CreditCheckStatusID").Value) <> CInt(wsNetworkIntegration.NetworkConnectionStatus.Declined) Then
                                 dr1.Cells("btnEE").Value = Me.ilEmail.Images(1)
                                 dr1.Cells("btnEE").ToolTipText = "Go to Sale Order"
                             Else
