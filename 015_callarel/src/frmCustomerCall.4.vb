@@ -204,7 +204,7 @@ Partial Public Class frmCustomerCall
                 Dim dTime As Decimal = 0
                 ' Same hours.minutes encoding, two hours ahead. At 14:07 this gives 16.07, and
                 ' from 22:00 onward the result is clamped to 23.59.
-                dTime = CDec(Date.Now.Hour + 2 & "." & Date.Now.Minute.ToString("00"))
+                dTime = CDec(Date.Now.Hour + 2) + CDec(Date.Now.Minute) / 100D
                 If dTime > 23.59 Then
                     dTime = 23.59
                 End If
