@@ -219,7 +219,7 @@ Partial Public Class frmProcessCampaign
                 ' The time is packed as a decimal of the form hours.minutes, one hour ahead. For
                 ' example, at 14:07 this builds "15.07", which becomes 15.07. From 23:00 the hour
                 ' becomes 24, so the value is capped at 23.59.
-                dtime = CDec((Date.Now.Hour() + 1).ToString & "." & Date.Now.Minute().ToString("00"))
+                dtime = CDec(Date.Now.Hour() + 1) + CDec(Date.Now.Minute()) / 100D
                 If Convert.ToDouble(dtime) > 23.59 Then
                     dtime = 23.59D
                 End If
@@ -245,7 +245,7 @@ Partial Public Class frmProcessCampaign
                 ' This uses the same hours.minutes packing but two hours ahead. For example, at
                 ' 09:45 it gives 11.45. From 22:00 onward the result passes 23.59 and is capped,
                 ' so at 22:30 the value 24.30 becomes 23.59.
-                dtime = CDec((Date.Now.Hour() + 2).ToString & "." & Date.Now.Minute().ToString("00"))
+                dtime = CDec(Date.Now.Hour() + 2) + CDec(Date.Now.Minute()) / 100D
                 If Convert.ToDouble(dtime) > 23.59 Then
                     dtime = 23.59D
                 End If
