@@ -82,7 +82,7 @@ Partial Public Class frmCustomerHistory
         For Each dr In dgvSummaryDetail.Rows
             Dim img As DataGridViewImageCell
             img = dr.Cells("img")
-            If CInt(dr.Cells("CommunicationMediaTypeID").Value) = 4 Or CInt(dr.Cells("CommunicationMediaTypeID").Value) = 5 Or CStr(dr.Cells("CommunicationMediaTypeID").Value) = ".wav" Then
+            If CStr(dr.Cells("CommunicationMediaTypeID").Value) = ".wav" OrElse CInt(dr.Cells("CommunicationMediaTypeID").Value) = 4 OrElse CInt(dr.Cells("CommunicationMediaTypeID").Value) = 5 Then
                 img.Value = wav
                 img.Tag = "wav"
             ElseIf CInt(dr.Cells("CommunicationMediaTypeID").Value) = 3 Then
