@@ -165,7 +165,7 @@ Partial Public Class frmLeads
 
                 ' A null or non-numeric value in these cells throws, which ends the loop and shows
                 ' the error. Codes 4 and 5 are the audio types that btnComSave_Click writes.
-                If CInt([each].Cells("CommunicationMediaTypeID").Value) = 4 Or CInt([each].Cells("CommunicationMediaTypeID").Value) = 5 Or CType([each].Cells("CommunicationMediaTypeID").Value, String) = ".wav" Then
+                If CType([each].Cells("CommunicationMediaTypeID").Value, String) = ".wav" OrElse CInt([each].Cells("CommunicationMediaTypeID").Value) = 4 OrElse CInt([each].Cells("CommunicationMediaTypeID").Value) = 5 Then
                     dgvImage.Value = wav
                     dgvImage.Tag = "wav"
                 ElseIf CInt([each].Cells("CommunicationMediaTypeID").Value) = 3 Then
