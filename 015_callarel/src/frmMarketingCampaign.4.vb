@@ -23,6 +23,7 @@ Partial Public Class frmMarketingCampaign
             If IsPermited = False Then
                 mCommon.MsgBox("No proper rights to continue with marketing campaign.", MsgBoxStyle.Information, "calritro connect")
                 Me.Close()
+                Exit Sub
             End If
 
             Me.Cursor = cSession.BusyMousePointer
