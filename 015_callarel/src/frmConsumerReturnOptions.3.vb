@@ -324,7 +324,7 @@ Partial Public Class frmConsumerReturnOptions
 
                 ' Intangible items have no stock to place, so the destination, RA number and
                 ' components check are all locked.
-                If CBool(drOriginalSaleOrderDetail(0)("bIntangible")) Then
+                If Not IsDBNull(drOriginalSaleOrderDetail(0)("bIntangible")) AndAlso CBool(drOriginalSaleOrderDetail(0)("bIntangible")) Then
                     cmbReturnDestination.Enabled = False
                     txtRANumber.Enabled = False
                     chkAllComponentsIncluded.Enabled = False
