@@ -22,6 +22,7 @@ Partial Public Class frmRetailNew
                 dCommission = IIf(IsDBNull(row.Item("CountryCommission")), IIf(IsDBNull(row.Item("CategoryCommission")), 0, row.Item("CategoryCommission")), row.Item("CountryCommission"))
                 dCashBack = IIf(IsDBNull(row.Item("CashBack")), 0, row.Item("CashBack"))
                 dCost = CDec(row.Item("CostPrice"))
+                Return True
             End If
         Catch ex As Exception
             Return False
