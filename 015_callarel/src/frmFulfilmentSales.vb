@@ -383,6 +383,7 @@ Partial Public Class frmFulfilmentSales
                 ' Country commission is used first, then category commission, then 0.
                 dCommission = IIf(IsDBNull(drR("CountryCommission")), IIf(IsDBNull(drR("CategoryCommission")), 0, drR("CategoryCommission")), drR("CountryCommission"))
                 dCashBack = IIf(IsDBNull(drR("CashBack")), 0, drR("CashBack"))
+                Return True
             End If
 
         Catch Ex As Exception
