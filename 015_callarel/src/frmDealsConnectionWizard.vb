@@ -869,6 +869,7 @@ Public Class frmDealsConnectionWizard
                 ' RetailPrice is read without a null check.
                 dCommission = IIf(IsDBNull(rsP("CountryCommission")), IIf(IsDBNull(rsP("CategoryCommission")), 0, rsP("CategoryCommission")), rsP("CountryCommission"))
                 dCashBack = IIf(IsDBNull(rsP("CashBack")), 0, rsP("CashBack"))
+                Return True
             End If
         Catch ex As Exception
             Return False
