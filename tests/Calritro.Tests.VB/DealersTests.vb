@@ -1057,6 +1057,57 @@ Public Class DealersTests
     End Sub
 
     ''' <summary>
+    ''' The Contra screen's reference search, for a reference that holds an apostrophe: only the
+    ''' entry of that reference stays listed in its ledger.
+    ''' </summary>
+    <Fact>
+    Public Sub Contra_AReferenceWithAnApostropheFiltersItsLedger()
+        Dim dsServer As New DataSet("Server")
+        Dim tblDealer As DataTable = Table(dsServer, "tblCustomerSearch", "CustomerID,CustomerTypeID,CurrencyID", , "OrganisationName")
+        tblDealer.Columns.Add("LastAccountStatementPrintDate", GetType(Date))
+        tblDealer.ExtendedProperties("Methods") = "DealerListForSale"
+        tblDealer.Rows.Add(4, 6, 1, "Phones Direct")
+        Dim tblLedger As DataTable = Table(dsServer, "tblCustomerAccountDetail", "RowID,Ledger,PaymentTypeID,Selecting", "CreditAmount,DebitAmount,OutstandingAmount,WROutstandingAmount,FCROutstandingAmount", "Reference,PaymentType,AdjustmentReason")
+        tblLedger.Columns.Add("Date", GetType(Date))
+        tblLedger.ExtendedProperties("Methods") = "GetContraDetails"
+        tblLedger.Rows.Add(1, 1, 1, 0, 100D, 0D, 100D, 100D, 100D, "INV-31", "Invoice", "", Today.AddDays(-20))
+        tblLedger.Rows.Add(2, 1, 1, 0, 40D, 0D, 40D, 40D, 40D, "O'NEIL-2", "Invoice", "", Today.AddDays(-10))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.CurrencyID = 1
+            cSession.EmployeeFunction = New DataSet
+            Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID")
+            Using oMain As New Form, frm As New callarel.frmContra
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                frm.Customer = Common.oWS.DealerListForSale(4, True, "D1").Tables("tblCustomerSearch").Rows(0)
+                Application.DoEvents()
+                Dim dgvSL As DataGridView = Control(Of DataGridView)(frm, "dgvSL")
+                Assert.Equal(2, dgvSL.Rows.Count)
+                Control(Of TextBox)(frm, "txtTransReference").Text = "O'NEIL-2"
+                Control(Of Button)(frm, "btnSearchReference").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal({"O'NEIL-2"}, dgvSL.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Reference").Value)).ToArray())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.EmployeeFunction = Nothing
+            cSession.CurrencyID = 0
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The customer account's statement (as the dealer screen's account link opens the account):
     ''' the statement layouts of the server are offered with the default one chosen, and the
     ''' statement shows in that layout with the customer, cut-off date and its entries.
