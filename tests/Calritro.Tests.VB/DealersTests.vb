@@ -1457,6 +1457,56 @@ Public Class DealersTests
     End Sub
 
     ''' <summary>
+    ''' A rate typed for a currency that has none yet and blanked again is left out, and the next
+    ''' currency's new effective date goes to the history as that currency's entry.
+    ''' </summary>
+    <Fact>
+    Public Sub CurrencyExchangeRates_ARateBlankedAgainLeavesTheNextNewDateToItsOwnCurrency()
+        Dim dsServer As New DataSet("Server")
+        Dim tblRates As DataTable = Table(dsServer, "tblCurrencyExchangeRatesToDispalyInGrid", "CurrencyID,CreatedEmployeeID,UpdatedEmployeeID", "Rate", "Name,UpdatedEmployeeName,History")
+        For Each sDate As String In {"EffectiveDate", "UpdatedDate", "CreatedDate"}
+            tblRates.Columns.Add(sDate, GetType(Date))
+        Next
+        tblRates.ExtendedProperties("Methods") = "CurrencyRatelist"
+        tblRates.Rows.Add(4, DBNull.Value, DBNull.Value, DBNull.Value, "Yen", DBNull.Value, "History", DBNull.Value, DBNull.Value, DBNull.Value)
+        tblRates.Rows.Add(3, 1, 1, 1.25D, "Dollar", "Admin User", "History", Today.AddDays(-5), Today.AddDays(-5), Today.AddDays(-5))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCurrencyExchangeRates
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.WindowState = FormWindowState.Normal
+                frm.Show()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvCurrency")
+                dgv.Rows(0).Cells("Rate").Value = 150D
+                dgv.Rows(0).Cells("Rate").Value = DBNull.Value
+                dgv.Rows(1).Cells("EffectiveDate").Value = Today.AddDays(1)
+                dgv.Rows(1).Cells("Rate").Value = 1.3D
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+
+                Assert.Equal({"Successfully saved."}, lstMessages.ToArray())
+                Dim dsHeld As DataSet = CType(GetType(CalritroServices.Server).GetField("heldData", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(oServer), DataSet)
+                Dim drInsert As DataRow = dsHeld.Tables("ToBeInserted").Rows(0)
+                Assert.Equal(3, CInt(drInsert("CurrencyID")))
+                Assert.Equal(1.3D, CDec(drInsert("Rate")))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As a customer call starts a new external call-centre sale for its customer: the CV2/AVS
     ''' check of the customer's invoice address is saved with the order, and its result is handed
     ''' back to the sale screen, which shows the check done.
