@@ -1507,6 +1507,49 @@ Public Class DealersTests
     End Sub
 
     ''' <summary>
+    ''' The rate of the last currency listed, blanked in the grid, is refused on Save as any other.
+    ''' </summary>
+    <Fact>
+    Public Sub CurrencyExchangeRates_TheLastCurrencysBlankedRateIsRefused()
+        Dim dsServer As New DataSet("Server")
+        Dim tblRates As DataTable = Table(dsServer, "tblCurrencyExchangeRatesToDispalyInGrid", "CurrencyID,CreatedEmployeeID,UpdatedEmployeeID", "Rate", "Name,UpdatedEmployeeName,History")
+        For Each sDate As String In {"EffectiveDate", "UpdatedDate", "CreatedDate"}
+            tblRates.Columns.Add(sDate, GetType(Date))
+        Next
+        tblRates.ExtendedProperties("Methods") = "CurrencyRatelist"
+        tblRates.Rows.Add(2, 1, 1, 1.15D, "Euro", "Admin User", "History", Today, Today.AddDays(-3), Today.AddDays(-3))
+        tblRates.Rows.Add(3, 1, 1, 1.25D, "Dollar", "Admin User", "History", Today.AddDays(-5), Today.AddDays(-5), Today.AddDays(-5))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCurrencyExchangeRates
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.WindowState = FormWindowState.Normal
+                frm.Show()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvCurrency")
+                dgv.Rows(1).Cells("Rate").Value = DBNull.Value
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+
+                Assert.Equal({"Rate cannot be blank."}, lstMessages.ToArray())
+                Assert.DoesNotContain("CurrencyRateSave", oLog.ToString())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As a customer call starts a new external call-centre sale for its customer: the CV2/AVS
     ''' check of the customer's invoice address is saved with the order, and its result is handed
     ''' back to the sale screen, which shows the check done.
