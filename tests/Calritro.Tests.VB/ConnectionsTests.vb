@@ -579,6 +579,45 @@ Public Class ConnectionsTests
     End Sub
 
     ''' <summary>
+    ''' A check without a status yet is listed with the others, and sorting the list keeps the
+    ''' referred check tinted and the sale offered for every check not declined.
+    ''' </summary>
+    <Fact>
+    Public Sub CreditResults_ACheckWithoutAStatusIsListedAndTheListSorts()
+        Dim dsServer As New DataSet("Server")
+        Dim tblResults As DataTable = Table(dsServer, "tblCreditResults", "NetworkIntegCreditCheckID,CreditCheckStatusID,CustomerID,SaleOrderID,NoOfDaysFromCredit", "bConnectedAndRefered", "Site,CustomerName,CustomerMobile,ConnectionType,ApplicationNumber,CreditCheckStatus,ConnectionStatus,SaleOrderRef", "Date")
+        tblResults.Rows.Add(1, CInt(wsNetworkIntegration.NetworkConnectionStatus.Referred), 40, 0, 2, False, "Head Office", "Ann Smith", "07700900001", "New", "APP-1", "Referred", "No", "", Date.Today)
+        tblResults.Rows.Add(2, DBNull.Value, 41, 0, 1, False, "Head Office", "Bob Jones", "07700900002", "New", "APP-2", "", "No", "", Date.Today)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.SiteList = New DataSet
+            Table(cSession.SiteList, "tblSite", "SiteID", , "Name").Rows.Add(1, "Head Office")
+            Using frm As New callarel.frmCreditResults()
+                frm.Show()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvDetails")
+                Assert.Equal(2, dgv.Rows.Count)
+                dgv.Sort(dgv.Columns("NetworkIntegCreditCheckID"), System.ComponentModel.ListSortDirection.Descending)
+                Application.DoEvents()
+                Assert.Equal({2, 1}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells("NetworkIntegCreditCheckID").Value)).ToArray())
+                Assert.Equal(System.Drawing.Color.FromArgb(255, 255, 195).ToArgb(), dgv.Rows(1).DefaultCellStyle.BackColor.ToArgb())
+                Assert.Equal({"Go to Sale Order", "Go to Sale Order"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("btnEE").ToolTipText).ToArray())
+                Assert.Empty(lstMessages)
+            End Using
+        Finally
+            cSession.SiteList = Nothing
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Tariff change, as the connection's component screen opens it for the connection's tariff
     ''' (frmAddRemoveConnectionComponent.SendForExchange): the current tariff is shown; the tariff
     ''' the product search hands back is refused when it is the same one or of another product
