@@ -565,4 +565,47 @@ Public Class SaleReturnTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The return options of a sale exchangeable at any time but not within its return period show
+    ''' the sale's exchange terms as they are: exchange yes, within the period no.
+    ''' </summary>
+    <Fact>
+    Public Sub ConsumerReturn_TheOptionsShowTheSalesTermsWithinTheReturnPeriod()
+        Dim dsServer As DataSet = ConsumerReturnServer()
+        dsServer.Tables("tblInvoiceSearch").Rows(0)("bExchange") = True
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oOptions As Timer = Drive(Of callarel.frmConsumerReturnOptions)(lstMessages, Sub(frm)
+                                                                                            lstMessages.Add("exchange " & Member(Of Label)(frm, "lblRefOptionExchange").Text & ", within the period " & Member(Of Label)(frm, "lblRefLimitedExchange").Text)
+                                                                                            If frm.Visible Then frm.Close()
+                                                                                        End Sub)
+        Try
+            SignedIn(iPort)
+            TillSession()
+            cSession.ChannelList.Tables("tblChannel").Columns.Add("bRaiseInvoiceOnConnectedDate", GetType(Boolean))
+            cSession.ChannelList.Tables("tblChannel").Columns.Add("TaxRuleID", GetType(Integer))
+            cSession.CompanyData = New DataSet
+            Table(cSession.CompanyData, "tblCompany", "CompanyID", , "TradingName", "bWithLargeStock").Rows.Add(1, "Calritro Phones", False)
+            Using frm As New callarel.frmConsumerReturn
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnNew").PerformClick()
+                Member(Of TextBox)(frm, "txtSearchInvoiceRef").Text = "SO40"
+                Member(Of Button)(frm, "btnSearch1").PerformClick()
+                Member(Of Button)(frm, "btnReturn").PerformClick()
+                Application.DoEvents()
+
+                Assert.Equal({"exchange Yes, within the period No"}, lstMessages.ToArray())
+                frm.Close()
+            End Using
+        Finally
+            oOptions.Dispose()
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class
