@@ -557,6 +557,36 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
+    ''' A user without the right to make outbound calls opening a customer's call: told so, and the
+    ''' screen loads no call types and no customer.
+    ''' </summary>
+    <Fact>
+    Public Sub CustomerCall_WithoutTheRightToCallNothingOfTheCustomerIsLoaded()
+        Dim dsServer As DataSet = ShippedData()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmCustomerCall(True, callarel.frmCustomerCall.ProspectType.Customer, 9, 4)
+                frm.Show()
+                Application.DoEvents()
+                Assert.Equal({"No proper rights to continue with make call."}, lstMessages.ToArray())
+                Assert.DoesNotContain("CallTypeList", oLog.ToString())
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window's Make Call opens it, on the shipped data: the customer found by name
     ''' shows with its number, and the call is saved with its result and note; the till's customer
     ''' Jane Smith (C2), found so, shows under her name too.
