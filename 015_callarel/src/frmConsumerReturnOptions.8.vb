@@ -74,7 +74,7 @@ Partial Public Class frmConsumerReturnOptions
             'Line has an assort of information on selected item at the time of original sale in dtOriginalInvoice
             dOriginalTaxRate = drOriginalSaleOrderDetail(0)("TaxRate")
 
-            If drOriginalInvoiceItem(0)("bIsConnectable") AndAlso Not drOriginalSaleOrderDetail(0)("bIntangible") Then
+            If drOriginalInvoiceItem(0)("bIsConnectable") AndAlso (IsDBNull(drOriginalSaleOrderDetail(0)("bIntangible")) OrElse Not CBool(drOriginalSaleOrderDetail(0)("bIntangible"))) Then
                 drOriginalConnectionComponent = FindConnectionComponentSD(ExistingSaleOrderDetailID,
                                                                           dtOriginalConnectionComponent)
                 drOriginalConnection = FindConnection(drOriginalConnectionComponent(0)("ConnectionID"),
