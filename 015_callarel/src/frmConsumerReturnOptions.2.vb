@@ -564,7 +564,7 @@ Partial Public Class frmConsumerReturnOptions
                 If drOriginalSaleOrderDetail.Length > 0 Then
                     ' This is true when the original detail is connectable or intangible. Only
                     ' then may the search return connectable and intangible products.
-                    If If(Not drOriginalSaleOrderDetail(0).Item("bIsConnectable") AndAlso Not drOriginalSaleOrderDetail(0).Item("bIntangible"), False, True) Then
+                    If If(Not drOriginalSaleOrderDetail(0).Item("bIsConnectable") AndAlso (IsDBNull(drOriginalSaleOrderDetail(0).Item("bIntangible")) OrElse Not CBool(drOriginalSaleOrderDetail(0).Item("bIntangible"))), False, True) Then
                         bIsConnectableAllwed = True
                     End If
                 Else
