@@ -70,7 +70,7 @@ Public Class frmCreditResults
             ' AndAlso keeps the row lookup from running for header clicks in other columns, since
             ' the row -1 check above applies only to btnEE. Declined checks can neither open nor
             ' start a sale.
-            If dgvDetails.Columns(e.ColumnIndex).Name = "btnEE" AndAlso IIf(IsDBNull(dgvDetails.Rows(e.RowIndex).Cells("CreditCheckStatusID").Value), 0, CInt(dgvDetails.Rows(e.RowIndex).Cells("CreditCheckStatusID").Value)) <> wsNetworkIntegration.NetworkConnectionStatus.Declined Then
+            If dgvDetails.Columns(e.ColumnIndex).Name = "btnEE" AndAlso IIf(IsDBNull(dgvDetails.Rows(e.RowIndex).Cells("CreditCheckStatusID").Value), 0, dgvDetails.Rows(e.RowIndex).Cells("CreditCheckStatusID").Value) <> wsNetworkIntegration.NetworkConnectionStatus.Declined Then
                 'Open sale or Credit check result
 
                 If CInt(dgvDetails.Rows(e.RowIndex).Cells("SaleOrderID").Value) = 0 Then
@@ -395,10 +395,10 @@ Public Class frmCreditResults
                 ' with a tooltip, declined rows the blank image at index 0; this must match the
                 ' Declined test in dgvDetails_CellClick, which decides whether a click does
                 ' anything.
-                If IIf(IsDBNull(dr.Cells("CreditCheckStatusID").Value), "", CInt(dr.Cells("CreditCheckStatusID").Value)) = CInt(wsNetworkIntegration.NetworkConnectionStatus.Referred) Then
+                If IIf(IsDBNull(dr.Cells("CreditCheckStatusID").Value), 0, dr.Cells("CreditCheckStatusID").Value) = CInt(wsNetworkIntegration.NetworkConnectionStatus.Referred) Then
                     dr.DefaultCellStyle.BackColor = Color.FromArgb(255, 255, 195)
                 End If
-                If IIf(IsDBNull(dr.Cells("CreditCheckStatusID").Value), "", CInt(dr.Cells("CreditCheckStatusID").Value)) <> CInt(wsNetworkIntegration.NetworkConnectionStatus.Declined) Then
+                If IIf(IsDBNull(dr.Cells("CreditCheckStatusID").Value), 0, dr.Cells("CreditCheckStatusID").Value) <> CInt(wsNetworkIntegration.NetworkConnectionStatus.Declined) Then
                     dr.Cells("btnEE").Value = Me.ilEmail.Images(1)
                     dr.Cells("btnEE").ToolTipText = "Go to Sale Order"
                 Else
@@ -508,7 +508,7 @@ Public Class frmCreditResults
                     If Not dr Is Nothing AndAlso dr.Length > 0 Then
                         For Each drNetworkCredit As DataRow In dr
                             strLinkCheck = IIf(IsDBNull(drNetworkCredit.Item("ApplicationNumber")) = True, "", drNetworkCredit.Item("ApplicationNumber"))
-                            Dim intCustomerID As Integer = IIf(IsDBNull(drNetworkCredit.Item("CustomerID")) = True, "", drNetworkCredit.Item("CustomerID"))
+                            Dim intCustomerID As Integer = IIf(IsDBNull(drNetworkCredit.Item("CustomerID")) = True, 0, drNetworkCredit.Item("CustomerID"))
                             objOutOfContractResults = objEENetworkService.QueryStatus(mEEetworkID, strTransID & "|" & strLinkCheck, objDealerNetworkAuth, objEENetworkAuth)
                             ' Replies that are missing, flagged as errors or carry no list are
                             ' skipped without a message, and the loop moves on to the next row.
@@ -553,10 +553,10 @@ Public Class frmCreditResults
                         Me.dgvDetails.DataSource = dv
                         Dim dr1 As DataGridViewRow
                         For Each dr1 In dgvDetails.Rows
-                            If IIf(IsDBNull(dr1.Cells("CreditCheckStatusID").Value), "", CInt(dr1.Cells("CreditCheckStatusID").Value)) = CInt(wsNetworkIntegration.NetworkConnectionStatus.Referred) Then
+                            If IIf(IsDBNull(dr1.Cells("CreditCheckStatusID").Value), 0, dr1.Cells("CreditCheckStatusID").Value) = CInt(wsNetworkIntegration.NetworkConnectionStatus.Referred) Then
                                 dr1.DefaultCellStyle.BackColor = Color.FromArgb(255, 255, 195)
                             End If
-                            If IIf(IsDBNull(dr1.Cells("CreditCheckStatusID").Value), "", CInt(dr1.Cells("CreditCheckStatusID").Value)) <> CInt(wsNetworkIntegration.NetworkConnectionStatus.Declined) Then
+                            If IIf(IsDBNull(dr1.Cells("CreditCheckStatusID").Value), 0, dr1.Cells("CreditCheckStatusID").Value) <> CInt(wsNetworkIntegration.NetworkConnectionStatus.Declined) Then
                                 dr1.Cells("btnEE").Value = Me.ilEmail.Images(1)
                                 dr1.Cells("btnEE").ToolTipText = "Go to Sale Order"
                             Else
@@ -843,10 +843,10 @@ Public Class frmCreditResults
     Private Sub dgvDetails_Sorted(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvDetails.Sorted
         Dim dr As DataGridViewRow
         For Each dr In dgvDetails.Rows
-            If IIf(IsDBNull(dr.Cells("CreditCheckStatusID").Value), "", CInt(dr.Cells("CreditCheckStatusID").Value)) = CInt(wsNetworkIntegration.NetworkConnectionStatus.Referred) Then
+            If IIf(IsDBNull(dr.Cells("CreditCheckStatusID").Value), 0, dr.Cells("CreditCheckStatusID").Value) = CInt(wsNetworkIntegration.NetworkConnectionStatus.Referred) Then
                 dr.DefaultCellStyle.BackColor = Color.FromArgb(255, 255, 195)
             End If
-            If IIf(IsDBNull(dr.Cells("CreditCheckStatusID").Value), "", CInt(dr.Cells("CreditCheckStatusID").Value)) <> CInt(wsNetworkIntegration.NetworkConnectionStatus.Declined) Then
+            If IIf(IsDBNull(dr.Cells("CreditCheckStatusID").Value), 0, dr.Cells("CreditCheckStatusID").Value) <> CInt(wsNetworkIntegration.NetworkConnectionStatus.Declined) Then
                 dr.Cells("btnEE").Value = Me.ilEmail.Images(1)
                 dr.Cells("btnEE").ToolTipText = "Go to Sale Order"
             Else

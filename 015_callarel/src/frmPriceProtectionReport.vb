@@ -394,11 +394,11 @@ Public Class frmPriceProtectionReport
     ''' </summary>
     Public Shared Function SaveTextToFile(ByVal strData As String, ByVal FullPath As String) As Boolean
         Dim bAns As Boolean = False
-        Dim objReader As StreamWriter
         Try
-            objReader = New StreamWriter(FullPath)
-            objReader.Write(strData)
-            objReader.Close()
+            Using objReader As New StreamWriter(FullPath)
+                objReader.Write(strData)
+                objReader.Close()
+            End Using
             bAns = True
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
@@ -415,7 +415,7 @@ Public Class frmPriceProtectionReport
     Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport.Click
         Try
             With SaveFileDialog1
-                .InitialDirectory = Assembly.GetExecutingAssembly.Location
+                .InitialDirectory = Path.GetDirectoryName(Assembly.GetExecutingAssembly.Location)
                 .Filter = "csv (*.csv)|*.csv"
                 .FilterIndex = 0
                 .RestoreDirectory = True

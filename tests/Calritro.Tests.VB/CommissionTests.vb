@@ -1101,6 +1101,56 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
+    ''' A category whose saved payment term has since been withdrawn opens showing that term; one
+    ''' with no term yet offers none and asks for one before it is saved.
+    ''' </summary>
+    <Fact>
+    Public Sub CategoryCashBackPeriod_ShowsAWithdrawnTermAndAsksForATermWhereNoneIsSaved()
+        Dim dsServer As New DataSet("Server")
+        Dim tblTerms As DataTable = Table(dsServer, "tblPaymentTerms", "PaymentTermID", "Active", "Name")
+        tblTerms.Rows.Add(1, True, "30 and 60 days")
+        tblTerms.Rows.Add(2, False, "Withdrawn")
+        tblTerms.ExtendedProperties("Methods") = "PaymentTermList"
+        Table(dsServer, "tblProductCategoryCashBackPaymentTerm", "ProductCategoryCashBackPaymentTermID,ProductCategoryID,CountryID,PaymentTermID,CreatedEmployeeID,UpdatedEmployeeID").Rows.Add(1, 11, 1, 2, 1, DBNull.Value)
+        Table(dsServer, "tblPaymentTermSchedule", "PaymentTermID,Period", , "PaymentPortion")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim lstShown As New List(Of String)
+        Try
+            SignedIn(iPort)
+            cSession.LogedInCountryID = 1
+            For Each iCategory As Integer In {11, 10}
+                Dim bSave As Boolean = (iCategory = 10)
+                Dim oPeriod As Timer = WhenOpen("frmCategoryCashBackPeriod", Sub(f)
+                                                                                  lstShown.Add(Control(Of ComboBox)(f, "cmbPayment").Text)
+                                                                                  If bSave Then Control(Of Button)(f, "btnSave").PerformClick()
+                                                                                  If f.Visible Then f.Close()
+                                                                              End Sub)
+                Using frm As New callarel.frmCategoryCashBackPeriod()
+                    frm.ProductCategoryID = iCategory
+                    frm.ProductCategoryName = "24 month"
+                    frm.ShowDialog()
+                End Using
+                oPeriod.Dispose()
+            Next
+            Assert.Equal({"Withdrawn", "<None>"}, lstShown.ToArray())
+            Assert.Equal({"Payment schedule required."}, lstMessages.Select(Function(s) s.Trim()).ToArray())
+            Assert.DoesNotContain("ProductCategoryCashBackPaymentTermSave", oLog.ToString())
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.LogedInCountryID = 0
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window opens the cash back export: a site's retail channel is taken from the
     ''' site's channels, and the search for its outstanding cash back reaches the server and shows
     ''' the total due and the number of payments.
@@ -1247,6 +1297,62 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
+    ''' The reconciliation's week view over a search spread across three weeks: By Week shows the
+    ''' first week's connection, and Next the second week's.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionReconciliation_WeekViewShowsTheFirstWeekThenStepsOneWeekOn()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSupplier", "SupplierID", , "Name").Rows.Add(8, "Carrier One")
+        dsServer.Tables("tblSupplier").ExtendedProperties("Methods") = "ActiveServiceProviderList"
+        Table(dsServer, "tblNetwork", "NetworkID", , "Name").Rows.Add(1, "Network A")
+        Table(dsServer, "tblReconciliationStatus", "ReconciliationStatusID", , "Name").Rows.Add(1, "Not paid")
+        Dim tblSearch As DataTable = Table(dsServer, "tblReconciliationSearch", "ConnectionID,ReconciliationStatusID,ConnectionStatusID", "bActive", "PhoneNumber")
+        For Each sColumn As String In {"TotalCommissionDue", "ExpectedCommission", "PaidCommission", "Outstanding"}
+            tblSearch.Columns.Add(sColumn, GetType(Decimal))
+        Next
+        tblSearch.Columns.Add("ActivatedDate", GetType(Date))
+        tblSearch.Columns.Add("ActivatedDateFiltered", GetType(Date))
+        tblSearch.Rows.Add(31, 1, 1, True, "07700900001", 100D, 100D, 0D, 100D, New Date(2024, 5, 1), New Date(2024, 5, 1))
+        tblSearch.Rows.Add(32, 1, 1, True, "07700900002", 50D, 50D, 0D, 50D, New Date(2024, 5, 10), New Date(2024, 5, 10))
+        tblSearch.Rows.Add(33, 1, 1, True, "07700900003", 20D, 20D, 0D, 20D, New Date(2024, 5, 20), New Date(2024, 5, 20))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCommissionReconciliation()
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbServiceProvider").SelectedValue = 8
+                Control(Of Button)(frm, "btnApply").PerformClick()
+                Control(Of CheckBox)(frm, "chkView").Checked = True
+                Control(Of ComboBox)(frm, "cmbview").SelectedIndex = 2
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgConnection")
+                Assert.Equal({"07700900001"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("PhoneNumber").Value)).ToArray())
+                Control(Of Button)(frm, "btnNext").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"07700900002"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("PhoneNumber").Value)).ToArray())
+                Assert.Equal("09 May 2024 to 16 May 2024", Control(Of Label)(frm, "lblFilterPeriod").Text)
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window opens the dispute resolution: a service provider's disputes are
     ''' searched and their disputed amount totalled; the ticked connection is enquired about with
     ''' the network, the enquiry saved to a file, and the connection marked as enquired.
@@ -1313,6 +1419,118 @@ Public Class CommissionTests
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
             File.Delete(sDataFile)
             File.Delete(sEnquiryFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The network enquiry whose file cannot be written (its folder is gone): the error is shown
+    ''' and the ticked connection is not marked as enquired with the network.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionReconciliationResolve_LeavesTheDisputeUnmarkedWhenTheEnquiryFileCannotBeSaved()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSupplier", "SupplierID,QueryMethodID", , "Name,QueryEMail").Rows.Add(8, DBNull.Value, "Carrier One", DBNull.Value)
+        dsServer.Tables("tblSupplier").ExtendedProperties("Methods") = "ActiveServiceProviderList"
+        Table(dsServer, "tblNetwork", "NetworkID", , "Name").Rows.Add(1, "Network A")
+        Table(dsServer, "tblReconciliationStatus", "ReconciliationStatusID", , "Name").Rows.Add(3, "Disputed")
+        Dim tblSearch As DataTable = Table(dsServer, "tblReconciliationSearch", "ConnectionID,ConnectionStatusID", , "PhoneNumber,Description")
+        tblSearch.Columns.Add("DisputeAmt", GetType(Decimal))
+        tblSearch.Columns.Add("ActivatedDate", GetType(Date))
+        tblSearch.Columns.Add("ActivatedDateFiltered", GetType(Date))
+        tblSearch.Rows.Add(32, 1, "07700900002", "Upfront short paid", 20D, New Date(2024, 5, 3), New Date(2024, 5, 3))
+        tblSearch.ExtendedProperties("Methods") = "ReconciliationDisputesSearchByteList"
+        Dim tblEnquiry As DataTable = Table(dsServer, "tblConnectionEnquiry", "ConnectionID", , "PhoneNumber")
+        tblEnquiry.Columns.Add("Amount", GetType(Decimal))
+        tblEnquiry.Rows.Add(32, "07700900002", 20D)
+        tblEnquiry.ExtendedProperties("Methods") = "ReconciliationEnquiryWithNetwork"
+        Dim sEnquiryFile As String = Path.Combine(Path.GetTempPath(), "gone" & Guid.NewGuid().ToString("N"), "enquiry.csv")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oEnquiry As Timer = WhenOpen("frmCommissionDisputeEnquiry", Sub(f)
+                                                                              Control(Of CheckBox)(f, "chkSaveToFile").Checked = True
+                                                                              Control(Of TextBox)(f, "txtFilePath").Text = sEnquiryFile
+                                                                              Control(Of Button)(f, "btnSaveSend").PerformClick()
+                                                                              If f.DialogResult = DialogResult.None Then f.Close()
+                                                                          End Sub)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCommissionReconciliationResolve()
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbServiceProvider").SelectedValue = 8
+                Control(Of Button)(frm, "btnApply").PerformClick()
+                Application.DoEvents()
+                Dim drvTicked As DataRowView = CType(Control(Of DataGridView)(frm, "dgConnection").Rows(0).DataBoundItem, DataRowView)
+                drvTicked("Select") = True
+                drvTicked.EndEdit()
+                Control(Of Button)(frm, "btnEnquireWithNetwok").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("ReconciliationEnquiryWithNetwork iServiceProviderID=8 sSelectedConnectionIDs=32 ", oLog.ToString())
+                Assert.Single(lstMessages)
+                Assert.DoesNotContain("ReconciliationMarkEnqWithNetwork", oLog.ToString())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oEnquiry.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The dispute resolution's search where one row carries no disputed amount (an unrecognised
+    ''' payment): the list binds and the total counts the amounts there are.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionReconciliationResolve_TotalsTheDisputesWhenARowHasNoDisputedAmount()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSupplier", "SupplierID,QueryMethodID", , "Name,QueryEMail").Rows.Add(8, DBNull.Value, "Carrier One", DBNull.Value)
+        dsServer.Tables("tblSupplier").ExtendedProperties("Methods") = "ActiveServiceProviderList"
+        Table(dsServer, "tblNetwork", "NetworkID", , "Name").Rows.Add(1, "Network A")
+        Table(dsServer, "tblReconciliationStatus", "ReconciliationStatusID", , "Name").Rows.Add(3, "Disputed")
+        Dim tblSearch As DataTable = Table(dsServer, "tblReconciliationSearch", "ConnectionID,ConnectionStatusID", , "PhoneNumber,Description")
+        tblSearch.Columns.Add("DisputeAmt", GetType(Decimal))
+        tblSearch.Columns.Add("ActivatedDate", GetType(Date))
+        tblSearch.Columns.Add("ActivatedDateFiltered", GetType(Date))
+        tblSearch.Rows.Add(32, 1, "07700900002", "Upfront short paid", 20D, New Date(2024, 5, 3), New Date(2024, 5, 3))
+        tblSearch.Rows.Add(33, 1, "07700900003", "Bonus short paid", DBNull.Value, New Date(2024, 5, 4), New Date(2024, 5, 4))
+        tblSearch.ExtendedProperties("Methods") = "ReconciliationDisputesSearchByteList"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCommissionReconciliationResolve()
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbServiceProvider").SelectedValue = 8
+                Control(Of Button)(frm, "btnApply").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal(2, Control(Of DataGridView)(frm, "dgConnection").Rows.Count)
+                Assert.Equal("£20.00", Control(Of Label)(frm, "lblDisputedAmount").Text)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
             SignedOut()
         End Try
     End Sub

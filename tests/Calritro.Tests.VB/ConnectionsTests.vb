@@ -99,6 +99,8 @@ Public Class ConnectionsTests
         Dim dsServer As New DataSet("Server")
         Table(dsServer, "tblClawbackReason", "ClawbackReasonID", , "ClawbackReason").Rows.Add(3, "Customer cancelled")
         dsServer.Tables("tblClawbackReason").Rows.Add(4, "Fraud")
+        ' The server records the claw-back.
+        Table(dsServer, "tblAnswer", "AnswerID", "ConnectionDisconnect").Rows.Add(1, True)
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
         Dim iPort As Integer
@@ -134,6 +136,84 @@ Public Class ConnectionsTests
                 Assert.Contains("ConnectionID=55", sCall)
                 Assert.Contains("ClawbackReasonID=4", sCall)
                 Assert.Contains("Stolen identity", sCall)
+            End Using
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The server answers that it did not record the claw-back: the dialog says so and stays open,
+    ''' and does not tell the connection view that it was done.
+    ''' </summary>
+    <Fact>
+    Public Sub ConnectionDisconnection_AClawBackTheServerDoesNotRecordIsNotReportedDone()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblClawbackReason", "ClawbackReasonID", , "ClawbackReason").Rows.Add(3, "Customer cancelled")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oView As New Form With {.Name = "frmConnectionView"}, frm As New callarel.frmConnectionDisconnection()
+                frm.SalestarOwner = oView
+                frm.ConnectionID = 55
+                frm.ActivatedDate = New Date(2026, 3, 1)
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbClawbackReason").SelectedValue = 3
+                Control(Of DateTimePicker)(frm, "dtpDisconnectdate").Value = New Date(2026, 4, 2)
+                Control(Of Button)(frm, "btnDisconnect").PerformClick()
+                Application.DoEvents()
+                Assert.Contains(" ConnectionDisconnect ", oLog.ToString())
+                Assert.Equal({"Claw back could not be recorded"}, lstMessages.ToArray())
+                Assert.NotEqual(DialogResult.Yes, frm.DialogResult)
+                Assert.True(frm.Visible)
+            End Using
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As the despatch opens it to connect after despatch: Select All ticks both listed connections
+    ''' and the count shows them; Select None clears them again.
+    ''' </summary>
+    <Fact>
+    Public Sub ConnectionDetails_SelectAllAndSelectNoneTickAndClearTheListedConnections()
+        Dim dsServer As New DataSet("Server")
+        Dim tblSearch As DataTable = Table(dsServer, "tblConnectionSearch", "ConnectionID,SaleOrderID", "IsSelected", "PhoneNumber,Reference,ConnectionDetails,UserName,PACNumber,AlternativeReference", "ConnectionDate,PACExpiryDate")
+        tblSearch.ExtendedProperties("Methods") = "ConnectionSearchForConnectAfterDispatchComplete"
+        tblSearch.Rows.Add(61, 9, False, "07700900300", "R61", "Tariff 24m", "Ann", "", "", New Date(2026, 12, 1), DBNull.Value)
+        tblSearch.Rows.Add(62, 9, False, "07700900301", "R62", "Tariff 24m", "Bob", "", "", New Date(2026, 12, 1), DBNull.Value)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmConnectionDetails(7)
+                frm.Show()
+                Application.DoEvents()
+                Dim tblShown As DataTable = CType(Control(Of DataGridView)(frm, "dgResult").DataSource, DataView).Table
+                Assert.Equal(2, tblShown.Rows.Count)
+                GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Control(Of LinkLabel)(frm, "lnkSelectAll"), {EventArgs.Empty})
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal(2, tblShown.Select("IsSelected").Length)
+                Assert.StartsWith("2 ", Control(Of Label)(frm, "lblCount").Text)
+                GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Control(Of LinkLabel)(frm, "lnkSelectNone"), {EventArgs.Empty})
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Empty(tblShown.Select("IsSelected"))
+                Assert.StartsWith("0 ", Control(Of Label)(frm, "lblCount").Text)
             End Using
         Finally
             oTimer.Dispose()
@@ -499,6 +579,45 @@ Public Class ConnectionsTests
     End Sub
 
     ''' <summary>
+    ''' A check without a status yet is listed with the others, and sorting the list keeps the
+    ''' referred check tinted and the sale offered for every check not declined.
+    ''' </summary>
+    <Fact>
+    Public Sub CreditResults_ACheckWithoutAStatusIsListedAndTheListSorts()
+        Dim dsServer As New DataSet("Server")
+        Dim tblResults As DataTable = Table(dsServer, "tblCreditResults", "NetworkIntegCreditCheckID,CreditCheckStatusID,CustomerID,SaleOrderID,NoOfDaysFromCredit", "bConnectedAndRefered", "Site,CustomerName,CustomerMobile,ConnectionType,ApplicationNumber,CreditCheckStatus,ConnectionStatus,SaleOrderRef", "Date")
+        tblResults.Rows.Add(1, CInt(wsNetworkIntegration.NetworkConnectionStatus.Referred), 40, 0, 2, False, "Head Office", "Ann Smith", "07700900001", "New", "APP-1", "Referred", "No", "", Date.Today)
+        tblResults.Rows.Add(2, DBNull.Value, 41, 0, 1, False, "Head Office", "Bob Jones", "07700900002", "New", "APP-2", "", "No", "", Date.Today)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.SiteList = New DataSet
+            Table(cSession.SiteList, "tblSite", "SiteID", , "Name").Rows.Add(1, "Head Office")
+            Using frm As New callarel.frmCreditResults()
+                frm.Show()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvDetails")
+                Assert.Equal(2, dgv.Rows.Count)
+                dgv.Sort(dgv.Columns("NetworkIntegCreditCheckID"), System.ComponentModel.ListSortDirection.Descending)
+                Application.DoEvents()
+                Assert.Equal({2, 1}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells("NetworkIntegCreditCheckID").Value)).ToArray())
+                Assert.Equal(System.Drawing.Color.FromArgb(255, 255, 195).ToArgb(), dgv.Rows(1).DefaultCellStyle.BackColor.ToArgb())
+                Assert.Equal({"Go to Sale Order", "Go to Sale Order"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("btnEE").ToolTipText).ToArray())
+                Assert.Empty(lstMessages)
+            End Using
+        Finally
+            cSession.SiteList = Nothing
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Tariff change, as the connection's component screen opens it for the connection's tariff
     ''' (frmAddRemoveConnectionComponent.SendForExchange): the current tariff is shown; the tariff
     ''' the product search hands back is refused when it is the same one or of another product
@@ -653,6 +772,109 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The same screen on one EE 24-month line per number given (each with its agreement reference,
+    ''' which the definition asks for when bRefMandatory): the first line is chosen to connect, then
+    ''' Connect All runs with every question answered No. Gives the note the screen shows (Nothing
+    ''' when none) and the server's connections afterwards.
+    ''' </summary>
+    Private Shared Function ConnectAllOnB2BConnecting(ByVal asPhones() As String, ByVal asReferences() As String, ByVal bRefMandatory As Boolean, ByRef sNote As String) As DataTable
+        Const SALE_TABLES As String = "SaleOrderDataListForB2BConnecting,SaleOrderDataList"
+        Dim dsServer As New DataSet("Server")
+        Dim tblConnection As DataTable = Table(dsServer, "tblConnection", "ConnectionID,SaleOrderID,NetworkID,ConnectionStatusID,ConnectionDefinitionID,CustomerID,ConnectionTypeID,UpdatedEmployeeID", "bActive",
+                                               "ConnectionStatus,TariffName,PhoneNumber,UserName,PACNumber,Reference,AlternativeReference,HandsetName,SimCardName,ExistingPhoneNumberForPort", "ActivatedDate,DisconnectedDate,RegisteredDate,RenewalDate,PACExpiryDate")
+        Dim tblComponent As DataTable = Table(dsServer, "tblConnectionComponent", "ConnectionComponentID,ConnectionID,ProductID,ProductTypeID,SaleOrderDetailID,TrackableItemID,UpdatedEmployeeID", , "TrackableInfo", "ActivatedDate")
+        Dim tblDetail As DataTable = Table(dsServer, "tblSaleOrderDetail", "SaleOrderDetailID,SaleOrderID,ProductID")
+        For i As Integer = 0 To asPhones.Length - 1
+            tblConnection.Rows.Add(501 + i, 900, 21, 2, 40, 77, 1, 1, False, "", "EE 24m", asPhones(i), "Ann", "", asReferences(i), "", "Phone X", "", "")
+            tblComponent.Rows.Add(1 + i, 501 + i, 700, 2, 11 + i, 0, 1, "")
+            tblDetail.Rows.Add(11 + i, 900, 700)
+        Next
+        Table(dsServer, "tblConnectionComponentCommission", "ConnectionComponentCommissionID,ConnectionComponentID,ProductCategoryCommissionElementID", , , "CommissionDueDate")
+        Table(dsServer, "tblSaleOrder", "SaleOrderID,SiteID,PacNumberReceivedID,ConnectionCompletedID,UpdatedEmployeeID").Rows.Add(900, 1, 0, 0, 1)
+        Table(dsServer, "tblSaleOrderItem", "SaleOrderItemID,SaleOrderDetailID")
+        Table(dsServer, "tblDespatch", "DespatchID")
+        Table(dsServer, "tblDespatchDetail", "DespatchDetailID")
+        For Each tbl As DataTable In dsServer.Tables
+            tbl.ExtendedProperties("Methods") = SALE_TABLES
+        Next
+        Dim tblNetwork As DataTable = Table(dsServer, "tblNetwork", "NetworkID", , "Name")
+        tblNetwork.PrimaryKey = Nothing
+        tblNetwork.Columns("NetworkID").AllowDBNull = True
+        tblNetwork.Rows.Add(21, "EE")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim oAnswer As Timer = AnswerMessages(New List(Of String), DialogResult.No)
+        Dim sNoteShown As String = Nothing
+        Dim oNote As Timer = WhenOpen("frmNoteViewer", Sub(f)
+                                                           sNoteShown = CType(f, frmNoteViewer).Note
+                                                           f.Close()
+                                                       End Sub)
+        Dim dsCacheBefore As DataSet = cSession.dsCache
+        cSession.dsCache = New DataSet
+        Table(cSession.dsCache, "tblProduct", "ProductID,ProductClassID").Rows.Add(700, 20)
+        Table(cSession.dsCache, "tblProductClass", "ProductClassID,ConnectionDuration").Rows.Add(20, 24)
+        Table(cSession.dsCache, "tblConnectionDefinition", "ConnectionDefinitionID,NetworkID", "bPrePay,bNonMobileConnection,bConnectionRefFormatMandatory,bAlternateRefFormatMandatory").Rows.Add(40, 21, False, False, bRefMandatory, False)
+        Table(cSession.dsCache, "tblConnectionDefinitionComponent", "ConnectionDefinitionComponentID,ConnectionDefinitionID,ProductTypeID,MultiplicityID")
+        Table(cSession.dsCache, "tblConnectionDefinitionComponentProductClass", "ConnectionDefinitionComponentProductClassID,ConnectionDefinitionID,ProductClassID")
+        Dim oDrive As New Timer With {.Interval = 150}
+        AddHandler oDrive.Tick, Sub()
+                                    Dim frmOpen As callarel.frmB2BConnecting = Application.OpenForms.OfType(Of callarel.frmB2BConnecting).FirstOrDefault(Function(f) f.Visible)
+                                    If frmOpen Is Nothing Then Exit Sub
+                                    oDrive.Stop()
+                                    Dim tv As TreeView = Control(Of TreeView)(frmOpen, "tvMap")
+                                    Dim tsConnect As ToolStripSplitButton = CType(Control(Of ToolStrip)(frmOpen, "ToolStrip1").Items("tsConnect"), ToolStripSplitButton)
+                                    GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tv, {New TreeNodeMouseClickEventArgs(tv.Nodes.Cast(Of TreeNode).First(Function(n) n.Text.Contains(asPhones(0).Trim())), MouseButtons.Right, 1, 0, 0)})
+                                    tv.ContextMenuStrip.Items("tsmiHeaderToConnect").PerformClick()
+                                    tsConnect.DropDownItems("tsConnectAll").PerformClick()
+                                    If frmOpen.Visible Then frmOpen.Close()
+                                End Sub
+        Try
+            SignedIn(iPort)
+            Using oManager As New callarel.frmManager(), frm As New callarel.frmB2BConnecting(900, "SO900", "Acme Ltd")
+                frm.CalritroOwner = oManager
+                frm.StartPosition = FormStartPosition.CenterScreen
+                oDrive.Start()
+                frm.ShowDialog()
+            End Using
+            sNote = sNoteShown
+            Return Common.oWS.SaleOrderDataList(900, "D1").Tables("tblConnection")
+        Finally
+            oDrive.Stop()
+            oNote.Dispose()
+            oAnswer.Dispose()
+            cSession.dsCache = dsCacheBefore
+            StopServer(oServer, sDataFile)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Connect All on a line whose mandatory agreement reference is missing: answering No to the
+    ''' override keeps it back (listed as failing), while the chosen line is connected.
+    ''' </summary>
+    <Fact>
+    Public Sub B2BConnecting_ConnectAllKeepsBackALineWithoutItsMandatoryReferenceWhenTheOverrideIsRefused()
+        Dim sNote As String = Nothing
+        Dim tblHeld As DataTable = ConnectAllOnB2BConnecting({"07700900001", "07700900002"}, {"AG-1", ""}, True, sNote)
+        Assert.Equal(3, CInt(tblHeld.Select("ConnectionID=501")(0)("ConnectionStatusID")))
+        Assert.Equal(2, CInt(tblHeld.Select("ConnectionID=502")(0)("ConnectionStatusID")))
+        Assert.Contains("07700900002 - Agreement reference is mandatory for this connection", sNote)
+    End Sub
+
+    ''' <summary>
+    ''' Connect All on two lines whose numbers differ only by a trailing space: the number is
+    ''' reported as a duplicate and neither line is connected.
+    ''' </summary>
+    <Fact>
+    Public Sub B2BConnecting_ConnectAllRefusesANumberRepeatedWithATrailingSpace()
+        Dim sNote As String = Nothing
+        Dim tblHeld As DataTable = ConnectAllOnB2BConnecting({"07700900001", "07700900001 "}, {"", ""}, False, sNote)
+        Assert.Contains("Duplicate phone number found. 07700900001 failed to connect.", sNote)
+        Assert.Equal({2, 2}, tblHeld.Select("", "ConnectionID").Select(Function(r) CInt(r("ConnectionStatusID"))).ToArray())
+    End Sub
+
     ''' <summary>Fulfilment sales (the main window's Ful Fil Sales) opens on a new import for the signed-in user, its file picker behind Show Advanced.</summary>
     <Fact>
     Public Sub FulfilmentSales_OpensOnANewImportForTheSignedInUser()
@@ -776,6 +998,34 @@ Public Class ConnectionsTests
                 Assert.Contains(Descendants(oView).OfType(Of LinkLabel), Function(l) l.Text = "SO45")
                 oView.Close()
                 frm.Close()
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>The connection view of a connection without a channel: its details and components are shown.</summary>
+    <Fact>
+    Public Sub ConnectionView_ShowsTheComponentsOfAConnectionWithoutAChannel()
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        For Each dr As DataRow In dsServer.Tables("tblConnection").Select("ConnectionID = 45")
+            dr("ChannelID") = DBNull.Value
+            dr("ChannelName") = DBNull.Value
+        Next
+        dsServer.AcceptChanges()
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oView As New callarel.frmConnectionView With {.ConnectionIDs = {45}}
+                oView.Show()
+                Application.DoEvents()
+                Assert.Equal({"", "Standard 24m tariff"}, {Member(Of TextBox)(oView, "txtChannel").Text, Member(Of TextBox)(oView, "txtTariff").Text})
+                oView.Close()
             End Using
             Assert.Empty(lstMessages)
         Finally
@@ -952,6 +1202,109 @@ Public Class ConnectionsTests
             cSession.dsCache = Nothing
             File.Delete(sFile)
             StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>The import list of a file row without errors and without a distributor flag, with an unknown handset code and a tariff code that cannot be downloaded: the row is listed ready to import, each code under its own reason.</summary>
+    <Fact>
+    Public Sub ConnectionImport_ListsARowWithoutDistributorFlagAsReadyAndEachCodeUnderItsReason()
+        Dim dsImport As New DataSet
+        Dim tblRows As DataTable = Table(dsImport, "tblImportData", "importConnectionID,DealerId,HandSetDealerid,SimDealerID,PortedConnectionID", "bError,bConnect,bDistributorConnection", "Note,DealerCode")
+        tblRows.Columns.Add("ItemImage", GetType(Object))
+        tblRows.Rows.Add(1, 0, 0, 0, 0, False, True, DBNull.Value, "", "")
+        Dim tblLines As DataTable = Table(dsImport, "tblImportComponent", "ImportComponentID,importConnectionID,ProductID,ProductTypeID", "bError", "ProductCode,SimSerial,IMEI")
+        tblLines.Rows.Add(1, 1, DBNull.Value, 1, True, "HS-X", "", "")
+        tblLines.Rows.Add(2, 1, DBNull.Value, 2, True, "TAR-X", "", "")
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            Using frm As New callarel.frmConnectionImportNew()
+                Control(Of RadioButton)(frm, "radReadyToImport").Checked = True
+                GetType(callarel.frmConnectionImportNew).GetField("dsImportData", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, dsImport)
+                GetType(callarel.frmConnectionImportNew).GetMethod("Bind_data", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, Nothing)
+                Assert.Equal({"1", "Cannot download Product Code(s) - TAR-X / Unidentified Product Code(s) - HS-X"}, {tblRows.DefaultView.Count.ToString(), CStr(tblRows.Rows(0)("Note"))})
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>The import's tracking number of a file row whose phone number of 11 digits ends in a space: the number is kept whole.</summary>
+    <Fact>
+    Public Sub ConnectionImport_TakesAnElevenDigitPhoneNumberWithATrailingSpaceWhole()
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(New DataSet("Server"), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            ' The sale cache: a SIM's class tracked by its phone number (format 3).
+            cSession.dsCache = New DataSet
+            Table(cSession.dsCache, "tblTrackableItem", "TrackableItemID")
+            Table(cSession.dsCache, "tblProductClassTracking", "ProductClassTrackingID,ProductClassID,TrackableFormatTypeID,TrackableFormatID", , "TrackableFormatName").Rows.Add(1, 7, 1, 3, "Phone Number")
+            Dim dsImport As New DataSet
+            Dim drImport As DataRow = Table(dsImport, "tblImportComponent", "ImportComponentID", , "PhoneNumber,SimSerial,IMEI").Rows.Add(1, "07700900123 ", "", "")
+            Using frm As New callarel.frmConnectionImportNew()
+                frm.dtProduct = Table(New DataSet, "tblProduct", "ProductID,ProductClassID")
+                frm.dtProduct.Rows.Add(50, 7)
+                GetType(callarel.frmConnectionImportNew).GetMethod("SetTrackingDetails", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {50, drImport})
+                Dim dtFormats As DataTable = CType(GetType(callarel.frmConnectionImportNew).GetField("dtTrackableFormat", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), DataTable)
+                Assert.Equal("07700900123", CStr(dtFormats.Rows(0)("TrackableFormatNumber")))
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+            cSession.dsCache = Nothing
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>The import of a return of a connection's former tariff, with no new tariff: the connection keeps its main tariff.</summary>
+    <Fact>
+    Public Sub ConnectionImport_AReturnedFormerTariffLeavesTheMainTariff()
+        Dim dsImport As New DataSet
+        Dim drImport As DataRow = Table(dsImport, "tblImportData", "ImportConnectionID,ConnectionID", "bConnect").Rows.Add(1, 45, DBNull.Value)
+        Table(dsImport, "tblImportComponent", "ImportComponentID,ImportConnectionID,ProductID,ProductTypeID,CurrentConnectionID,TrackableItemID", "bError,bExchange,bReturn", , "ActivatedDate,DisconnectedDate").Rows.Add(1, 1, 60, 2, DBNull.Value, DBNull.Value, False, False, True, New Date(2026, 1, 1), New Date(2026, 12, 1))
+        Dim dtComponent As DataTable = Table(New DataSet, "tblConnectionComponent", "ConnectionComponentID,ConnectionID,ProductID,ProductTypeID,TrackableItemID", "bActive,bReturned,isClawBack", , "DisconnectedDate")
+        dtComponent.Rows.Add(451, 45, 60, 2, DBNull.Value, True, False, False, DBNull.Value)
+        dtComponent.Rows.Add(452, 45, 61, 2, DBNull.Value, True, False, False, DBNull.Value)
+        Dim dtConnection As DataTable = Table(New DataSet, "tblConnection", "ConnectionID,MainTariffID")
+        dtConnection.Rows.Add(45, 61)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            Using frm As New callarel.frmConnectionImportNew()
+                GetType(callarel.frmConnectionImportNew).GetField("dsImportData", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, dsImport)
+                Dim bDone As Boolean = CBool(GetType(callarel.frmConnectionImportNew).GetMethod("SetConnectionComponentData", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {dtComponent, drImport, dtConnection}))
+                Assert.Equal({"True", "61"}, {bDone.ToString(), dtConnection.Rows(0)("MainTariffID").ToString()})
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>The import of a row whose connection definition is not among the definitions: the row is marked failed, with the error.</summary>
+    <Fact>
+    Public Sub ConnectionImport_ARowWhoseDefinitionIsMissingIsMarkedFailed()
+        Dim dsImport As New DataSet
+        Dim drImport As DataRow = Table(dsImport, "tblImportData", "ImportConnectionID,ConnectionDefinitionID", "bError,bUpgrade", "UserName,Note,ReferenceNo,Error").Rows.Add(1, 99, False, False, "", "", "", "")
+        Dim dtConnection As DataTable = Table(New DataSet, "tblConnection", "ConnectionID", , "Note,Reference,AlternativeReference")
+        dtConnection.Rows.Add(45, "", "C45", "")
+        Dim dtDefinitions As DataTable = Table(New DataSet, "tblConnectionDefinition", "ConnectionDefinitionID,ServiceProviderID")
+        dtDefinitions.Rows.Add(1, 1)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            Using frm As New callarel.frmConnectionImportNew()
+                GetType(callarel.frmConnectionImportNew).GetField("dtConnectionDefinition", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, dtDefinitions)
+                Dim bDone As Boolean = CBool(GetType(callarel.frmConnectionImportNew).GetMethod("SetConnectionData", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {dtConnection, drImport}))
+                Assert.Equal({"False", "True"}, {bDone.ToString(), CBool(drImport("bError")).ToString()})
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
         End Try
     End Sub
 

@@ -304,6 +304,93 @@ Public Class DealersTests
     End Sub
 
     ''' <summary>
+    ''' The same line with VAT unticked: an ex-VAT price that equals the line's with-VAT price (10
+    ''' at 20% is 12) is still taken, and the line is retotalled on it.
+    ''' </summary>
+    <Fact>
+    Public Sub B2BFinancialDetailEdit_AnExVatPriceEqualToTheWithVatPriceIsTaken()
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim miValidated As MethodInfo = GetType(Control).GetMethod("OnValidated", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Try
+            cSession.LogedInEmployeeID = 1
+            cSession.CurrencySymbol = "£"
+            cSession.EmployeeFunction = New DataSet
+            Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID")
+            cSession.ChannelList = New DataSet
+            Table(cSession.ChannelList, "tblChannel", "ChannelID,TaxRuleID", , "Name").Rows.Add(callarel.mCommon.SaleOrderChannel.B2B, 1, "B2B")
+            Dim dsSale As New DataSet
+            Dim dtDetail As DataTable = Table(dsSale, "tblSaleOrderDetail", "SaleOrderDetailID,SaleOrderID,ProductID,Quantity", "SellingPrice,DiscountAmount,CostPrice,TaxRate,TotalTax,Total,RestockingFee,UnitCashBackRedemptionDiscount")
+            dtDetail.Rows.Add(5, 1, 9, 2, 10D, 1D, 6D, 20D, 1.8D, 19.6D, 0D, DBNull.Value)
+            Dim dtProduct As DataTable = Table(dsSale, "tblProduct", "ProductID,ProductTypeID,ProductCategoryID", "TotalTax", "Name")
+            dtProduct.Rows.Add(9, 1, 1, 20D, "Headset")
+            Dim dtComponent As DataTable = Table(dsSale, "tblConnectionComponent", "ConnectionComponentID,ConnectionID,MainConnectionID,ConnectionDefinitionID,SaleOrderDetailID,ProductID", "Cost,CashBack,Price")
+            Using oOwner As New Form With {.Name = "frmSaleB2B"}
+                Using frm As New callarel.frmB2BFinancialDetailEdit(Nothing, 1, 1, dtDetail, Nothing, dtComponent, Nothing, 0, 0, 5, dtProduct, True, False, False)
+                    frm.CalritroOwner = oOwner
+                    frm.StartPosition = FormStartPosition.CenterScreen
+                    frm.Show()
+                    Application.DoEvents()
+                    Dim txtPrice As TextBox = Control(Of TextBox)(frm, "txtPrice")
+                    txtPrice.Text = "12"
+                    miValidated.Invoke(txtPrice, {EventArgs.Empty})
+                    Control(Of Button)(frm, "btnOK").PerformClick()
+                    Application.DoEvents()
+
+                    Assert.Empty(lstMessages)
+                    Dim drLine As DataRow = dtDetail.Rows(0)
+                    Assert.Equal(12D, CDec(drLine("SellingPrice")))
+                    ' Tax 12 x 20% less 1 x 20% = 2.2; total (12 - 1 + 2.2) x 2.
+                    Assert.Equal(26.4D, CDec(drLine("Total")))
+                End Using
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.EmployeeFunction = Nothing
+            cSession.ChannelList = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A connectable line (on connection 7, whose table is not loaded), opened by a user without
+    ''' right 1140 (cash back): the screen opens on its figures without an error.
+    ''' </summary>
+    <Fact>
+    Public Sub B2BFinancialDetailEdit_AConnectableLineWithoutItsConnectionOpensWithoutAnError()
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            cSession.LogedInEmployeeID = 1
+            cSession.CurrencySymbol = "£"
+            cSession.EmployeeFunction = New DataSet
+            Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID")
+            cSession.ChannelList = New DataSet
+            Table(cSession.ChannelList, "tblChannel", "ChannelID,TaxRuleID", , "Name").Rows.Add(callarel.mCommon.SaleOrderChannel.B2B, 1, "B2B")
+            Dim dsSale As New DataSet
+            Dim dtDetail As DataTable = Table(dsSale, "tblSaleOrderDetail", "SaleOrderDetailID,SaleOrderID,ProductID,Quantity", "SellingPrice,DiscountAmount,CostPrice,TaxRate,TotalTax,Total,RestockingFee,UnitCashBackRedemptionDiscount")
+            dtDetail.Rows.Add(5, 1, 9, 2, 10D, 1D, 6D, 20D, 1.8D, 19.6D, 0D, DBNull.Value)
+            Dim dtProduct As DataTable = Table(dsSale, "tblProduct", "ProductID,ProductTypeID,ProductCategoryID", "TotalTax", "Name")
+            dtProduct.Rows.Add(9, 1, 1, 20D, "Headset")
+            Dim dtComponent As DataTable = Table(dsSale, "tblConnectionComponent", "ConnectionComponentID,ConnectionID,MainConnectionID,ConnectionDefinitionID,SaleOrderDetailID,ProductID,CommissionProviderID", "Cost,CashBack,Price")
+            dtComponent.Rows.Add(1, 7, 0, 0, 5, 9, 3, 6D, 0D, 10D)
+            Using oOwner As New Form With {.Name = "frmSaleB2B"}
+                Using frm As New callarel.frmB2BFinancialDetailEdit(Nothing, 1, 1, dtDetail, Nothing, dtComponent, Nothing, 0, 0, 5, dtProduct, True, False, True)
+                    frm.CalritroOwner = oOwner
+                    frm.StartPosition = FormStartPosition.CenterScreen
+                    frm.Show()
+                    Application.DoEvents()
+                    Assert.Equal(10D, CDec(Control(Of TextBox)(frm, "txtPrice").Text))
+                    Assert.Empty(lstMessages)
+                End Using
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.EmployeeFunction = Nothing
+            cSession.ChannelList = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the customer history's Sales link opens it (New(customer, All)): a search of the
     ''' customer's orders sends the customer, its note and the all-channels choice, and lists the
     ''' found orders with how many were found and shown.
@@ -970,6 +1057,57 @@ Public Class DealersTests
     End Sub
 
     ''' <summary>
+    ''' The Contra screen's reference search, for a reference that holds an apostrophe: only the
+    ''' entry of that reference stays listed in its ledger.
+    ''' </summary>
+    <Fact>
+    Public Sub Contra_AReferenceWithAnApostropheFiltersItsLedger()
+        Dim dsServer As New DataSet("Server")
+        Dim tblDealer As DataTable = Table(dsServer, "tblCustomerSearch", "CustomerID,CustomerTypeID,CurrencyID", , "OrganisationName")
+        tblDealer.Columns.Add("LastAccountStatementPrintDate", GetType(Date))
+        tblDealer.ExtendedProperties("Methods") = "DealerListForSale"
+        tblDealer.Rows.Add(4, 6, 1, "Phones Direct")
+        Dim tblLedger As DataTable = Table(dsServer, "tblCustomerAccountDetail", "RowID,Ledger,PaymentTypeID,Selecting", "CreditAmount,DebitAmount,OutstandingAmount,WROutstandingAmount,FCROutstandingAmount", "Reference,PaymentType,AdjustmentReason")
+        tblLedger.Columns.Add("Date", GetType(Date))
+        tblLedger.ExtendedProperties("Methods") = "GetContraDetails"
+        tblLedger.Rows.Add(1, 1, 1, 0, 100D, 0D, 100D, 100D, 100D, "INV-31", "Invoice", "", Today.AddDays(-20))
+        tblLedger.Rows.Add(2, 1, 1, 0, 40D, 0D, 40D, 40D, 40D, "O'NEIL-2", "Invoice", "", Today.AddDays(-10))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.CurrencyID = 1
+            cSession.EmployeeFunction = New DataSet
+            Table(cSession.EmployeeFunction, "tblEmployeeFunction", "FunctionID")
+            Using oMain As New Form, frm As New callarel.frmContra
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                frm.Customer = Common.oWS.DealerListForSale(4, True, "D1").Tables("tblCustomerSearch").Rows(0)
+                Application.DoEvents()
+                Dim dgvSL As DataGridView = Control(Of DataGridView)(frm, "dgvSL")
+                Assert.Equal(2, dgvSL.Rows.Count)
+                Control(Of TextBox)(frm, "txtTransReference").Text = "O'NEIL-2"
+                Control(Of Button)(frm, "btnSearchReference").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal({"O'NEIL-2"}, dgvSL.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Reference").Value)).ToArray())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.EmployeeFunction = Nothing
+            cSession.CurrencyID = 0
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The customer account's statement (as the dealer screen's account link opens the account):
     ''' the statement layouts of the server are offered with the default one chosen, and the
     ''' statement shows in that layout with the customer, cut-off date and its entries.
@@ -1313,6 +1451,99 @@ Public Class DealersTests
             End Using
         Finally
             cSession.LogedInEmployeeID = 1
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A rate typed for a currency that has none yet and blanked again is left out, and the next
+    ''' currency's new effective date goes to the history as that currency's entry.
+    ''' </summary>
+    <Fact>
+    Public Sub CurrencyExchangeRates_ARateBlankedAgainLeavesTheNextNewDateToItsOwnCurrency()
+        Dim dsServer As New DataSet("Server")
+        Dim tblRates As DataTable = Table(dsServer, "tblCurrencyExchangeRatesToDispalyInGrid", "CurrencyID,CreatedEmployeeID,UpdatedEmployeeID", "Rate", "Name,UpdatedEmployeeName,History")
+        For Each sDate As String In {"EffectiveDate", "UpdatedDate", "CreatedDate"}
+            tblRates.Columns.Add(sDate, GetType(Date))
+        Next
+        tblRates.ExtendedProperties("Methods") = "CurrencyRatelist"
+        tblRates.Rows.Add(4, DBNull.Value, DBNull.Value, DBNull.Value, "Yen", DBNull.Value, "History", DBNull.Value, DBNull.Value, DBNull.Value)
+        tblRates.Rows.Add(3, 1, 1, 1.25D, "Dollar", "Admin User", "History", Today.AddDays(-5), Today.AddDays(-5), Today.AddDays(-5))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCurrencyExchangeRates
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.WindowState = FormWindowState.Normal
+                frm.Show()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvCurrency")
+                dgv.Rows(0).Cells("Rate").Value = 150D
+                dgv.Rows(0).Cells("Rate").Value = DBNull.Value
+                dgv.Rows(1).Cells("EffectiveDate").Value = Today.AddDays(1)
+                dgv.Rows(1).Cells("Rate").Value = 1.3D
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+
+                Assert.Equal({"Successfully saved."}, lstMessages.ToArray())
+                Dim dsHeld As DataSet = CType(GetType(CalritroServices.Server).GetField("heldData", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(oServer), DataSet)
+                Dim drInsert As DataRow = dsHeld.Tables("ToBeInserted").Rows(0)
+                Assert.Equal(3, CInt(drInsert("CurrencyID")))
+                Assert.Equal(1.3D, CDec(drInsert("Rate")))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The rate of the last currency listed, blanked in the grid, is refused on Save as any other.
+    ''' </summary>
+    <Fact>
+    Public Sub CurrencyExchangeRates_TheLastCurrencysBlankedRateIsRefused()
+        Dim dsServer As New DataSet("Server")
+        Dim tblRates As DataTable = Table(dsServer, "tblCurrencyExchangeRatesToDispalyInGrid", "CurrencyID,CreatedEmployeeID,UpdatedEmployeeID", "Rate", "Name,UpdatedEmployeeName,History")
+        For Each sDate As String In {"EffectiveDate", "UpdatedDate", "CreatedDate"}
+            tblRates.Columns.Add(sDate, GetType(Date))
+        Next
+        tblRates.ExtendedProperties("Methods") = "CurrencyRatelist"
+        tblRates.Rows.Add(2, 1, 1, 1.15D, "Euro", "Admin User", "History", Today, Today.AddDays(-3), Today.AddDays(-3))
+        tblRates.Rows.Add(3, 1, 1, 1.25D, "Dollar", "Admin User", "History", Today.AddDays(-5), Today.AddDays(-5), Today.AddDays(-5))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmCurrencyExchangeRates
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.WindowState = FormWindowState.Normal
+                frm.Show()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvCurrency")
+                dgv.Rows(1).Cells("Rate").Value = DBNull.Value
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+
+                Assert.Equal({"Rate cannot be blank."}, lstMessages.ToArray())
+                Assert.DoesNotContain("CurrencyRateSave", oLog.ToString())
+                frm.Close()
+            End Using
+        Finally
             oTimer.Dispose()
             StopServer(oServer, sDataFile)
         End Try
