@@ -429,7 +429,7 @@ Public Class frmCustomerCashBack
                     ' The same bRecordExists flag that SetMoreInfo uses to disable the button is
                     ' checked again here, so a click on such a row opens nothing. A null flag
                     ' counts as not present.
-                    bIsPermitted = CBool(IIf(IsDBNull(dgvKitFund.Rows(e.RowIndex).Cells("bRecordExists").Value) = True, "", dgvKitFund.Rows(e.RowIndex).Cells("bRecordExists").Value))
+                    bIsPermitted = CBool(IIf(IsDBNull(dgvKitFund.Rows(e.RowIndex).Cells("bRecordExists").Value) = True, False, dgvKitFund.Rows(e.RowIndex).Cells("bRecordExists").Value))
 
                     If Not bIsPermitted Then
                         Exit Sub
@@ -489,8 +489,8 @@ Public Class frmCustomerCashBack
                 If dgvVouchers.Columns(e.ColumnIndex).Name = "btnMoreInfo" Then
                     Dim iConnectionComponentID As Integer
                     Dim bDirectPayment As Boolean = False
-                    iConnectionComponentID = CInt(IIf(IsDBNull(dgvVouchers.Rows(e.RowIndex).Cells("ConnectionComponentID").Value) = True, "", dgvVouchers.Rows(e.RowIndex).Cells("ConnectionComponentID").Value))
-                    bDirectPayment = CBool(IIf(IsDBNull(dgvVouchers.Rows(e.RowIndex).Cells("bDirectPayment").Value) = True, "", dgvVouchers.Rows(e.RowIndex).Cells("bDirectPayment").Value))
+                    iConnectionComponentID = CInt(IIf(IsDBNull(dgvVouchers.Rows(e.RowIndex).Cells("ConnectionComponentID").Value) = True, 0, dgvVouchers.Rows(e.RowIndex).Cells("ConnectionComponentID").Value))
+                    bDirectPayment = CBool(IIf(IsDBNull(dgvVouchers.Rows(e.RowIndex).Cells("bDirectPayment").Value) = True, False, dgvVouchers.Rows(e.RowIndex).Cells("bDirectPayment").Value))
 
                     ' Mirrors the button state set in SetMoreInfo: rows without bDirectPayment
                     ' open no voucher details.
@@ -758,6 +758,8 @@ Public Class frmCustomerCashBack
                 rpt.ParameterFields("CustomerAddress").CurrentValues.Add(crParams(8))
                 FrmReport.ShowDialog()
                 FrmReport.Dispose()
+                rpt.Close()
+                rpt.Dispose()
             Else
                 Dim rpt As Object = New rptCashBackStatmentSummary
                 Dim FrmReport As frmReportViewer = New frmReportViewer()
@@ -853,11 +855,13 @@ Public Class frmCustomerCashBack
                 rpt.ParameterFields("CompanyName").CurrentValues.Add(crParams(0))
                 rpt.ParameterFields("CompanyAddress").CurrentValues.Add(crParams(1))
                 rpt.ParameterFields("CustomerAddress").CurrentValues.Add(crParams(8))
-                rpt.ParameterFields("CashBackBalance").CurrentValues.Add(crParams(9))
-                rpt.ParameterFields("KitFundBalance").CurrentValues.Add(crParams(10))
+                rpt.ParameterFields("CashBackBalance").CurrentValues.Add(crParams(10))
+                rpt.ParameterFields("KitFundBalance").CurrentValues.Add(crParams(9))
                 rpt.ParameterFields("PrintedBy").CurrentValues.Add(crParams(11))
                 FrmReport.ShowDialog()
                 FrmReport.Dispose()
+                rpt.Close()
+                rpt.Dispose()
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -1010,6 +1014,7 @@ Public Class frmCustomerCashBack
                 ReportData.Merge(dtParameters)
                 Call PrintKitFundStatement(ReportData, 0, 0, 3, 0, False, "", "", False, "")
             End If
+            FrmReport.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
