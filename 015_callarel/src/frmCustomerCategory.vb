@@ -118,7 +118,7 @@ Public Class frmCustomerCategory
             End If
 
         Catch ex As Exception
-            Throw ex
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub FillDefualts()
