@@ -69,7 +69,10 @@ Public Class frmCustomerDeliveryStatus
                 Dim _ds As New DataSet
                 ' Only the changed rows are copied into a new DataSet for the service.
                 _ds.Tables.Add(mdsData.Tables(0).GetChanges.GetChanges)
-                oWS.CustomerDeliveryStatusUpdate(_ds, cSession.DealerCode)
+                If Not oWS.CustomerDeliveryStatusUpdate(_ds, cSession.DealerCode) Then
+                    MsgBox("Cannot save changes.", MsgBoxStyle.Information, "salestar connect")
+                    Exit Sub
+                End If
                 ' Reloading after saving refreshes every row from the service, including new IDs.
                 LoadCustomerDeliveryStatus()
                 MsgBox("Successfully saved.", MsgBoxStyle.Information, "salestar connect")
