@@ -101,18 +101,18 @@ Partial Public Class frmCustomerHistory
 
                         If String.IsNullOrEmpty(lblAddressLine.Text.Trim) = False Then lblAddressLine.Text = lblAddressLine.Text & vbCrLf
 
-                        If String.IsNullOrEmpty(oCustHistSumamry.Address.AddressLine2.Trim) = False Then lblAddressLine.Text = lblAddressLine.Text & oCustHistSumamry.Address.AddressLine2 & ", "
-                        If String.IsNullOrEmpty(oCustHistSumamry.Address.AddressLine3.Trim) = False Then lblAddressLine.Text = lblAddressLine.Text & oCustHistSumamry.Address.AddressLine3 & ", "
-                        If String.IsNullOrEmpty(oCustHistSumamry.Address.AddressLine4.Trim) = False Then lblAddressLine.Text = lblAddressLine.Text & oCustHistSumamry.Address.AddressLine4 & ", "
+                        If String.IsNullOrEmpty(Trim(oCustHistSumamry.Address.AddressLine2)) = False Then lblAddressLine.Text = lblAddressLine.Text & oCustHistSumamry.Address.AddressLine2 & ", "
+                        If String.IsNullOrEmpty(Trim(oCustHistSumamry.Address.AddressLine3)) = False Then lblAddressLine.Text = lblAddressLine.Text & oCustHistSumamry.Address.AddressLine3 & ", "
+                        If String.IsNullOrEmpty(Trim(oCustHistSumamry.Address.AddressLine4)) = False Then lblAddressLine.Text = lblAddressLine.Text & oCustHistSumamry.Address.AddressLine4 & ", "
                         ' The EndsWith check stops an empty group from adding a second blank line.
                         If String.IsNullOrEmpty(lblAddressLine.Text.Trim) = False AndAlso lblAddressLine.Text.EndsWith(vbCrLf) = False Then lblAddressLine.Text = lblAddressLine.Text & vbCrLf
 
-                        If String.IsNullOrEmpty(oCustHistSumamry.Address.AddressLine5.Trim) = False Then lblAddressLine.Text = lblAddressLine.Text & oCustHistSumamry.Address.AddressLine5 & ", "
-                        If String.IsNullOrEmpty(oCustHistSumamry.Address.City.Trim) = False Then lblAddressLine.Text = lblAddressLine.Text & oCustHistSumamry.Address.City & ", "
-                        If String.IsNullOrEmpty(oCustHistSumamry.Address.State.Trim) = False Then lblAddressLine.Text = lblAddressLine.Text & oCustHistSumamry.Address.State & ", "
+                        If String.IsNullOrEmpty(Trim(oCustHistSumamry.Address.AddressLine5)) = False Then lblAddressLine.Text = lblAddressLine.Text & oCustHistSumamry.Address.AddressLine5 & ", "
+                        If String.IsNullOrEmpty(Trim(oCustHistSumamry.Address.City)) = False Then lblAddressLine.Text = lblAddressLine.Text & oCustHistSumamry.Address.City & ", "
+                        If String.IsNullOrEmpty(Trim(oCustHistSumamry.Address.State)) = False Then lblAddressLine.Text = lblAddressLine.Text & oCustHistSumamry.Address.State & ", "
                         If String.IsNullOrEmpty(lblAddressLine.Text.Trim) = False AndAlso lblAddressLine.Text.EndsWith(vbCrLf) = False Then lblAddressLine.Text = lblAddressLine.Text & vbCrLf
 
-                        If String.IsNullOrEmpty(oCustHistSumamry.Address.PostCode.Trim) = False Then lblAddressLine.Text = lblAddressLine.Text & oCustHistSumamry.Address.PostCode & ", "
+                        If String.IsNullOrEmpty(Trim(oCustHistSumamry.Address.PostCode)) = False Then lblAddressLine.Text = lblAddressLine.Text & oCustHistSumamry.Address.PostCode & ", "
                         If String.IsNullOrEmpty(IIf(oCustHistSumamry.Address.Country Is Nothing, "", oCustHistSumamry.Address.Country.Name)) = False Then lblAddressLine.Text = lblAddressLine.Text & IIf(oCustHistSumamry.Address.Country Is Nothing, "", oCustHistSumamry.Address.Country.Name)
 
                         ' Only the final separator is stripped, so "AB1 2CD, " becomes "AB1 2CD";
