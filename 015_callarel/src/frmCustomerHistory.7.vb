@@ -136,9 +136,11 @@ Partial Public Class frmCustomerHistory
     End Sub
 
     Private Sub PrintDetailInvoice()
+        Dim objReport As Salestar.Reports.rptCustomerTransactionHistoryDetailByAccount = Nothing
+        Dim objCrysViewer As frmReportViewer = Nothing
         Try
-            Dim objReport = New Salestar.Reports.rptCustomerTransactionHistoryDetailByAccount
-            Dim objCrysViewer = New frmReportViewer
+            objReport = New Salestar.Reports.rptCustomerTransactionHistoryDetailByAccount
+            objCrysViewer = New frmReportViewer
 
             Call LoadInvoiceDetails()
 
@@ -158,9 +160,11 @@ Partial Public Class frmCustomerHistory
                 objCrysViewer.ShowDialog()
 
             End If
-            objCrysViewer.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If objCrysViewer IsNot Nothing Then objCrysViewer.Dispose()
+            If objReport IsNot Nothing Then objReport.Dispose()
         End Try
     End Sub
 
