@@ -197,9 +197,9 @@ Public Class frmCustomerOpportunities
             dr.Item("Notes") = txtNotes.Text
             ' The display names are copied into the row so the owner's grid can show them without
             ' reloading. They are null when the choice is "<<Not Set>>".
-            dr.Item("NetworkName") = IIf(Me.cmbNetwrok.SelectedValue = 0, DBNull.Value, DirectCast(Me.cmbNetwrok.SelectedItem, DataRowView).Row("Name"))
-            dr.Item("BandName") = IIf(Me.cmbBand.SelectedValue = 0, DBNull.Value, DirectCast(Me.cmbBand.SelectedItem, DataRowView).Row("Name"))
-            dr.Item("StatusName") = IIf(Me.cmbStatus.SelectedValue = 0, DBNull.Value, DirectCast(Me.cmbStatus.SelectedItem, DataRowView).Row("Name"))
+            dr.Item("NetworkName") = If(Me.cmbNetwrok.SelectedValue = 0, DBNull.Value, DirectCast(Me.cmbNetwrok.SelectedItem, DataRowView).Row("Name"))
+            dr.Item("BandName") = If(Me.cmbBand.SelectedValue = 0, DBNull.Value, DirectCast(Me.cmbBand.SelectedItem, DataRowView).Row("Name"))
+            dr.Item("StatusName") = If(Me.cmbStatus.SelectedValue = 0, DBNull.Value, DirectCast(Me.cmbStatus.SelectedItem, DataRowView).Row("Name"))
             Me.Close()
         End If
     End Sub
