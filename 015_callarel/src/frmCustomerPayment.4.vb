@@ -27,7 +27,7 @@ Partial Public Class frmCustomerPayment
                     txtAmountPending.Symbol = Calritro.View.Common.cSession.CurrencySymbol
                     txtAmountPaid.Symbol = Calritro.View.Common.cSession.CurrencySymbol
                     Dim decpayment As Decimal
-                    For Each drow As DataRow In mdspayments.Tables("tblPayment").Rows
+                    For Each drow As DataRow In mdspayments.Tables("tblPayment").Select("", "", DataViewRowState.CurrentRows)
                         decpayment += CDec(drow("Amount"))
                     Next
                     ' Base currency totals use the stored amounts unchanged, so a total of 500
@@ -45,7 +45,7 @@ Partial Public Class frmCustomerPayment
                     txtAmountPaid.Symbol = CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol & " "
 
                     Dim decpayment As Decimal
-                    For Each drow As DataRow In mdspayments.Tables("tblPayment").Rows
+                    For Each drow As DataRow In mdspayments.Tables("tblPayment").Select("", "", DataViewRowState.CurrentRows)
                         ' Each payment is converted with the customer rate, and the result is set
                         ' against mdecTotalAmount, not mdecTotalAmountBase.
                         decpayment += CDec(drow("Amount")) * CType(rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate
