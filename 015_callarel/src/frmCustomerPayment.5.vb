@@ -76,7 +76,7 @@ Partial Public Class frmCustomerPayment
                 End If
 
                 If mSaleOrderID > 0 Then
-                    mdrPayment("SaleOrderID") = mstrPaymentReference
+                    mdrPayment("SaleOrderID") = mSaleOrderID
                 End If
 
                 If optSLedger.Checked Then
@@ -213,7 +213,7 @@ Partial Public Class frmCustomerPayment
                             drPaymentCard("SecurityKey") = txtSecurityKey.Text
                             drPaymentCard("CalritroUniqueKey") = txtCalritroUniqueKey.Text
                         End If
-                        drPaymentCard("SecurityCode") = txtSecurityCode.Text
+                        drPaymentCard("SecurityCode") = String.Empty
                         drPaymentCard("CreatedEmployeeID") = cSession.LogedInEmployeeID
 
                 End Select
