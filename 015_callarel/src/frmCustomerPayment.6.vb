@@ -75,7 +75,7 @@ Partial Public Class frmCustomerPayment
                     dsPayments.Tables("tblPayment").Rows.Add(drPayment)
                 End If
                 Dim drCardPayment As DataRow
-                If miPaymentMethodID = PaymentMethods.CreditCard Or miPaymentMethodID = PaymentMethods.DebitCard Then
+                If miPaymentMethodID = PaymentMethods.CreditCard Or miPaymentMethodID = PaymentMethods.DebitCard Or miPaymentMethodID = PaymentMethods.CreditDebitCard Then
                     If Not mboolEditpayment Then
                         drCardPayment = mdspayments.Tables("tblPaymentCard").NewRow()
                         mdspayments.Tables("tblPaymentCard").Rows.Add(drCardPayment)
@@ -235,7 +235,7 @@ Partial Public Class frmCustomerPayment
                             If InvalidTransaction = True Then
                                 Dim lngRowcount As Int32 = mdspayments.Tables("tblPayment").Rows.Count - 1
                                 mdspayments.Tables("tblPayment").Rows(lngRowcount).Delete()
-                                mdspayments.Tables("tblPaymentCard").Rows(lngRowcount).Delete()
+                                drCardPayment.Delete()
                             End If
 
                         End If
@@ -329,7 +329,7 @@ Partial Public Class frmCustomerPayment
                             drVoucherRefund("CurrencyID") = cSession.CurrencyID
                             drVoucherRefund("CurrencySymbol") = cSession.CurrencySymbol
                             drVoucherRefund("CreatedEmployeeID") = cSession.LogedInEmployeeID
-                            drVoucherRefund("ExternalReference") = txtVoucherReference.Text
+                            drVoucherRefund("ExternalReference") = mdrPayment("ExternalReference")
                             If miCustomerID > 0 Then
                                 drVoucherRefund("CustomerID") = miCustomerID
                             End If
