@@ -320,7 +320,7 @@ Partial Public Class frmCustomerPayment
 
     Private Sub LoadPaymentMethods()
         Try
-            If cSession.PaymentMethod Is Nothing Then
+            If Not cSession.PaymentMethod Is Nothing Then
                 Exit Sub
             End If
 
@@ -386,7 +386,7 @@ Partial Public Class frmCustomerPayment
 
         For Each dr As DataRow In mdspayments.Tables("tblPayment").Rows
 
-            decAmountPaid += CDec(dr("Amount")) ''Accounting Code
+            decAmountPaid += IIf(dr("IsRefund") = True, CDec(dr("Amount")) * -1, CDec(dr("Amount"))) ''Accounting Code
 
 
         Next
