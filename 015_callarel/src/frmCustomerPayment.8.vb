@@ -122,7 +122,7 @@ Partial Public Class frmCustomerPayment
         ' the pending amount to allow change; other methods may not. For example, with 20.00
         ' pending, 25.00 cash passes but a 25.00 card payment is rejected.
         If miDocumentType <> DocumentType.CustomerPayments And miDocumentType <> DocumentType.Refunds And miDocumentType <> DocumentType.Invoice And miDocumentType <> DocumentType.CreditNote Then
-            If CDec(txtAmountPending.Text) = 0 Or txtAmountPending.Text.Trim() = "" Then
+            If txtAmountPending.Text.Trim() = "" OrElse CDec(txtAmountPending.Text) = 0 Then
                 MsgBox("You cannot pay this amount.", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "salestar connect")
                 Return False
             ElseIf CDec(txtAmountPending.Text) < CDec(txtCashAmount.Text) And miPaymentMethodID <> PaymentMethods.Cash Then
