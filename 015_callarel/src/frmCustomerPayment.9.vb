@@ -24,9 +24,16 @@ Partial Public Class frmCustomerPayment
     Private Function ValdateAVSCV2(ByVal reference As String, ByVal Cv2AvsResultTypeID As Integer)
         Try
             miCustomerID = drSaleCustomer.Item("CustomerID")
-            drCustomerAddress = Me.ListCustomerAddress(miCustomerID).Select("AddressId =" & iInvoiceAddressID)
-            miCv2AvsCheckResultID = IIf(IsDBNull(drCustomerAddress(0).Item("Cv2AvsCheckResultID")), 0, drCustomerAddress(0).Item("Cv2AvsCheckResultID"))
-            msPostCode = CStr(drCustomerAddress(0).Item("PostCode"))
+            Dim dtCustomerAddress As DataTable = Me.ListCustomerAddress(miCustomerID)
+            If dtCustomerAddress Is Nothing Then Exit Function
+            drCustomerAddress = dtCustomerAddress.Select("AddressId =" & iInvoiceAddressID)
+            If drCustomerAddress.Length > 0 Then
+                miCv2AvsCheckResultID = IIf(IsDBNull(drCustomerAddress(0).Item("Cv2AvsCheckResultID")), 0, drCustomerAddress(0).Item("Cv2AvsCheckResultID"))
+                msPostCode = CStr(drCustomerAddress(0).Item("PostCode"))
+            Else
+                miCv2AvsCheckResultID = 0
+                msPostCode = String.Empty
+            End If
 
             If TypeOf CalritroOwner Is frmSaleBase Then
                 'check to see if the sale order is being updated by someone else
@@ -59,7 +66,7 @@ Partial Public Class frmCustomerPayment
 
                 ldrCv2AvsCheck.Item("Reference") = reference
                 ldrCv2AvsCheck.Item("CustomerID") = miCustomerID
-                ldrCv2AvsCheck.Item("CardNumber") = txtChequeNumber.Text.Trim.Substring(txtChequeNumber.Text.Trim.Length - 5)
+                ldrCv2AvsCheck.Item("CardNumber") = txtChequeNumber.Text.Trim.Substring(Math.Max(0, txtChequeNumber.Text.Trim.Length - 5))
                 If Not cSession.SystemSettings.Tables("tblSystemSetting") Is Nothing Then
                     If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=106").Length > 0 Then
                         If CBool(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=106")(0).Item("Value")) Then
@@ -114,7 +121,7 @@ Partial Public Class frmCustomerPayment
                     dtCv2AvsCheck = dsTemp1.Tables("tblCv2AvsCheckResult")
 
 
-                    If bNewCv2AvsCheck Then
+                    If bNewCv2AvsCheck AndAlso drCustomerAddress.Length > 0 Then
                         Dim dsTemp3 As DataSet = New DataSet
                         drCustomerAddress(0).Item("Cv2AvsCheckResultID") = dtSaleOrder.Rows(0).Item("Cv2AvsCheckResultID")
                         drCustomerAddress(0).Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
@@ -214,6 +221,7 @@ Partial Public Class frmCustomerPayment
 
             Dim ds(1) As DataSet
             ds = GetCv2AvsCheckData(Cv2AvsReference, Cv2AvsResultTypeID)
+            If ds Is Nothing Then Return False
 
 
             Dim bSaved As Boolean = Common.oWS.PaymentSaveWithCv2AvsCheck(mdsPayments, mdsInvoice, SiteID, EmployeeID, CustomerID, ShiftID, WorkStationID, FromDate, ToDate, boolUnallocated, boolPLedger, boolSLedger, Now, ds, cSession.DealerCode)
@@ -227,9 +235,16 @@ Partial Public Class frmCustomerPayment
         Try
             Dim ds(1) As DataSet
             miCustomerID = drSaleCustomer.Item("CustomerID")
-            drCustomerAddress = Me.ListCustomerAddress(miCustomerID).Select("AddressId =" & iInvoiceAddressID)
-            miCv2AvsCheckResultID = IIf(IsDBNull(drCustomerAddress(0).Item("Cv2AvsCheckResultID")), 0, drCustomerAddress(0).Item("Cv2AvsCheckResultID"))
-            msPostCode = CStr(drCustomerAddress(0).Item("PostCode"))
+            Dim dtCustomerAddress As DataTable = Me.ListCustomerAddress(miCustomerID)
+            If dtCustomerAddress Is Nothing Then Exit Function
+            drCustomerAddress = dtCustomerAddress.Select("AddressId =" & iInvoiceAddressID)
+            If drCustomerAddress.Length > 0 Then
+                miCv2AvsCheckResultID = IIf(IsDBNull(drCustomerAddress(0).Item("Cv2AvsCheckResultID")), 0, drCustomerAddress(0).Item("Cv2AvsCheckResultID"))
+                msPostCode = CStr(drCustomerAddress(0).Item("PostCode"))
+            Else
+                miCv2AvsCheckResultID = 0
+                msPostCode = String.Empty
+            End If
 
             If TypeOf CalritroOwner Is frmSaleBase Then
                 'check to see if the sale order is being updated by someone else
@@ -317,7 +332,7 @@ Partial Public Class frmCustomerPayment
                 dtSaleOrder = ds(0).Tables(0)
                 dtCv2AvsCheck = ds(0).Tables(1)
 
-                If bNewCv2AvsCheck Then
+                If bNewCv2AvsCheck AndAlso drCustomerAddress.Length > 0 Then
                     Dim dsTemp3 As DataSet = New DataSet
                     drCustomerAddress(0).Item("Cv2AvsCheckResultID") = dtSaleOrder.Rows(0).Item("Cv2AvsCheckResultID")
                     drCustomerAddress(0).Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
