@@ -125,10 +125,10 @@ Public Class frmCv2AvsCheck
                 drCv2AvsCheck("ValidFrom") = dtpValidFrom.Value
                 drCv2AvsCheck("ValidTo") = dtpValidTo.Value
                 drCv2AvsCheck("IssueNumber") = txtIssueNo.Text.Trim
-                drCv2AvsCheck("SecurityCode") = txtSecurityCode.Text.Trim
+                drCv2AvsCheck("SecurityCode") = String.Empty
                 drCv2AvsCheck("PostCode") = msPostCode
                 drCv2AvsCheck("Cv2AvsCheckResultTypeID") = IIf(cboResult.SelectedValue = 0, DBNull.Value, cboResult.SelectedValue)
-                drCv2AvsCheck("CreatedEmployeeID") = cSession.LogedInEmployeeID
+                If bNew Then drCv2AvsCheck("CreatedEmployeeID") = cSession.LogedInEmployeeID
                 drCv2AvsCheck("UpdatedEmployeeID") = cSession.LogedInEmployeeID
                 drCv2AvsCheck("CardTypeID") = IIf(cmbCardType.SelectedValue = 0, DBNull.Value, cmbCardType.SelectedValue)
 
@@ -167,6 +167,7 @@ Public Class frmCv2AvsCheck
 
                     If bNew Then
 
+                        If Not drCustomerAddress Is Nothing AndAlso drCustomerAddress.Length > 0 Then
                         Dim dsAddress As New DataSet
                         drCustomerAddress(0)("Cv2AvsCheckResultID") = dtSaleOrder.Rows(0)("Cv2AvsCheckResultID")
                         drCustomerAddress(0)("UpdatedEmployeeID") = cSession.LogedInEmployeeID
@@ -174,6 +175,7 @@ Public Class frmCv2AvsCheck
                         If Not dsAddress.GetChanges() Is Nothing Then
                             dsAddress.Tables("tblAddressByObjectType").TableName = "tblAddress"
                             Common.oWS.AddressSaveWithOut(dsAddress.GetChanges(), cSession.DealerCode)
+                        End If
                         End If
 
                         miCv2AvsCheckResultID = CInt(dtSaleOrder.Rows(0)("Cv2AvsCheckResultID"))
@@ -268,6 +270,10 @@ Public Class frmCv2AvsCheck
                 If Not dsLoookUp.Tables("tblAddressbyObjectType") Is Nothing Then
                     dtCustomerAddress = dsLoookUp.Tables("tblAddressbyObjectType").Copy()
                     drCustomerAddress = dtCustomerAddress.Select("AddressId =" & iInvoiceAddressID)
+                    If drCustomerAddress.Length = 0 Then
+                        btnSave.Enabled = False
+                        Exit Sub
+                    End If
                     miCv2AvsCheckResultID = CInt(IIf(IsDBNull(drCustomerAddress(0)("Cv2AvsCheckResultID")), 0, drCustomerAddress(0)("Cv2AvsCheckResultID")))
                     lblAddress.Text = CStr(drCustomerAddress(0)("DisplayAddress"))
                     msPostCode = CStr(drCustomerAddress(0)("PostCode"))

@@ -1635,7 +1635,7 @@ Public Class DealersTests
                 Assert.Matches("GetCv2AvsCheckLookUp CountryID=\d+ ChannelID=1 iCusID=4 ", oLog.ToString())
                 Assert.Contains("SaleOrderSave dsChanges=DataSet[tblSaleOrder(1),tblCv2AvsCheckResult(1)] ", oLog.ToString())
                 Dim drSaved As DataRow = Common.oWS.SaleOrderDataList(1, "D1").Tables("tblCv2AvsCheckResult").Rows(0)
-                Assert.Equal({"AUTH-77", "11111", "123", "LS1 1AA"}, {CStr(drSaved("Reference")), CStr(drSaved("CardNumber")), CStr(drSaved("SecurityCode")), CStr(drSaved("PostCode"))})
+                Assert.Equal({"AUTH-77", "11111", "", "LS1 1AA"}, {CStr(drSaved("Reference")), CStr(drSaved("CardNumber")), CStr(drSaved("SecurityCode")), CStr(drSaved("PostCode"))})
                 Assert.Equal({4, 1}, {CInt(drSaved("CustomerID")), CInt(drSaved("Cv2AvsCheckResultTypeID"))})
                 ' Handed back: the order shows its check.
                 Assert.True(chkCv2Avs.Checked)
