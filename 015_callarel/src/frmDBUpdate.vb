@@ -196,47 +196,55 @@ Public Class frmDBUpdate
 
     Private Sub RunUpdate()
         Try
-            ' The update runs only when the lock is obtained. If it is refused, nothing changes
-            ' and the progress panel stays on screen.
+            ' The update runs only when the lock is obtained. If it is refused, the prompt is
+            ' shown again from the current lock state.
             If Common.oWS.DBUpdateLock(True, cSession.DealerCode) Then
-                If Common.oWS.DBUpdate(cSession.DealerCode, cSession.LogedInEmployeeID) Then
-                    pnlPromptUpdateSub1.Visible = False
-                    pnlPromptUpdateSub2.Visible = False
-                    pnlPromptUpdateSub3.Visible = False
-                    btnUpdateNow.Visible = False
-                    btnUpdateLater.Visible = False
-                    btnStop.Visible = False
-                    pnlUpdateProgress.Visible = False
-                    pnlPromptCompletionSub1.Visible = True
-                    pnlPromptCompletionSub2.Visible = False
-                    btnContinueLogin.Visible = True
-                    pnlPromptMandatory.Visible = False
-                    Dim ds As DataSet = Common.oWS.DBVersionList(cSession.DealerCode)
-                    If ds IsNot Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables(0) IsNot Nothing Then
-                        ' A blank VersionNo leaves the session's DBVersion unchanged.
-                        Dim sVersionNo As Object = IIf(ds.Tables(0).Rows(0).Item("VersionNo") Is Nothing, String.Empty, ds.Tables(0).Rows(0).Item("VersionNo").ToString.Trim)
-                        If Not sVersionNo = String.Empty Then
-                            cSession.DBVersion = sVersionNo
+                Try
+                    If Common.oWS.DBUpdate(cSession.DealerCode, cSession.LogedInEmployeeID) Then
+                        Me.Invoke(New MethodInvoker(Sub()
+                                                        pnlPromptUpdateSub1.Visible = False
+                                                        pnlPromptUpdateSub2.Visible = False
+                                                        pnlPromptUpdateSub3.Visible = False
+                                                        btnUpdateNow.Visible = False
+                                                        btnUpdateLater.Visible = False
+                                                        btnStop.Visible = False
+                                                        pnlUpdateProgress.Visible = False
+                                                        pnlPromptCompletionSub1.Visible = True
+                                                        pnlPromptCompletionSub2.Visible = False
+                                                        btnContinueLogin.Visible = True
+                                                        pnlPromptMandatory.Visible = False
+                                                    End Sub))
+                        Dim ds As DataSet = Common.oWS.DBVersionList(cSession.DealerCode)
+                        If ds IsNot Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables(0) IsNot Nothing AndAlso ds.Tables(0).Rows.Count > 0 Then
+                            ' A blank VersionNo leaves the session's DBVersion unchanged.
+                            Dim sVersionNo As Object = IIf(ds.Tables(0).Rows(0).Item("VersionNo") Is Nothing, String.Empty, ds.Tables(0).Rows(0).Item("VersionNo").ToString.Trim)
+                            If Not sVersionNo = String.Empty Then
+                                cSession.DBVersion = sVersionNo
+                            End If
                         End If
+                    Else
+                        Me.Invoke(New MethodInvoker(Sub()
+                                                        pnlPromptUpdateSub1.Visible = False
+                                                        pnlPromptUpdateSub2.Visible = False
+                                                        pnlPromptUpdateSub3.Visible = False
+                                                        btnUpdateNow.Visible = False
+                                                        btnUpdateLater.Visible = False
+                                                        btnStop.Visible = False
+                                                        pnlUpdateProgress.Visible = False
+                                                        pnlPromptCompletionSub1.Visible = False
+                                                        pnlPromptCompletionSub2.Visible = True
+                                                        btnContinueLogin.Visible = True
+                                                        pnlPromptMandatory.Visible = False
+                                                    End Sub))
                     End If
-                Else
-                    pnlPromptUpdateSub1.Visible = False
-                    pnlPromptUpdateSub2.Visible = False
-                    pnlPromptUpdateSub3.Visible = False
-                    btnUpdateNow.Visible = False
-                    btnUpdateLater.Visible = False
-                    btnStop.Visible = False
-                    pnlUpdateProgress.Visible = False
-                    pnlPromptCompletionSub1.Visible = False
-                    pnlPromptCompletionSub2.Visible = True
-                    btnContinueLogin.Visible = True
-                    pnlPromptMandatory.Visible = False
-                End If
+                Finally
+                    ' The lock is released after success, failure and errors.
+                    If Common.oWS.DBUpdateLock(False, cSession.DealerCode) Then
 
-                ' The lock is released after both success and failure.
-                If Common.oWS.DBUpdateLock(False, cSession.DealerCode) Then
-
-                End If
+                    End If
+                End Try
+            Else
+                Me.Invoke(New MethodInvoker(AddressOf CheckLock))
             End If
 
         Catch ex As Exception
