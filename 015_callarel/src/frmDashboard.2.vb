@@ -217,7 +217,7 @@ Partial Public Class frmDashboard
                 loRect.Height = dgvTopFive.Rows(0).Cells("tTotalGP").Size.Height
                 loRect.Width = dgvTopFive.Rows(0).Cells("tTotalGP").Size.Width + dgvTopFive.Rows(0).Cells("tTotalCon").Size.Width - (ldDecBorder * 2)
                 e.Graphics.FillRectangle(loSolidBrushBorder, loRect)
-                e.Graphics.DrawString("Month Total", FontTopHeader, loSolidBrushText, loRect, loStringFormat)
+                e.Graphics.DrawString(Calritro.View.Common.mCommon.TranslateText("Month Total", ""), FontTopHeader, loSolidBrushText, loRect, loStringFormat)
 
             Else
                 loRect.X = dgvTopFive.GetColumnDisplayRectangle(dgvTopFive.Columns("tMondayCon").Index, True).X
@@ -280,6 +280,9 @@ Partial Public Class frmDashboard
             End If
 
             loRect = Nothing
+            loSolidBrushBorder.Dispose()
+            loSolidBrushText.Dispose()
+            loStringFormat.Dispose()
 
         Catch ex As Exception
             ' This runs on every repaint, so a layout that keeps failing shows this message again
