@@ -16,7 +16,7 @@ Partial Public Class frmDashboard
             ' every step above returns without throwing.
             Me.tmOtherOnly.Enabled = False
             'Get the current day and use for populating the GPs of Employees 
-            miCurrentDay = System.DateTime.Now.DayOfWeek
+            miCurrentDay = (System.DateTime.Now.DayOfWeek + 6) Mod 7 + 1
             'Reset all data in all tables
             LoadEmployeePerformance()
             PopulateEmployeePerformance()
@@ -52,10 +52,10 @@ Partial Public Class frmDashboard
     End Sub
     Private Sub LoadEmployeePerformance()
         Try
-            mdsEmployeePerformance = New System.Data.DataSet
-            ' If this call throws, the field keeps the empty DataSet from the line above, not the
-            ' previous data.
-            mdsEmployeePerformance = oWS.EmployeePerformance(System.DateTime.Now, cSession.LogedInEmployeeID, miSiteID, cSession.DealerCode)
+            Dim dsPerformance As New System.Data.DataSet
+            ' If this call throws, the field keeps the previous data.
+            dsPerformance = oWS.EmployeePerformance(System.DateTime.Now, cSession.LogedInEmployeeID, miSiteID, cSession.DealerCode)
+            mdsEmployeePerformance = dsPerformance
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
@@ -84,7 +84,7 @@ Partial Public Class frmDashboard
             If (miEmployeeCount - miTopEmployeeCount) Mod miOtherEmployeeCount > 0 Then
                 miTotalPages = Int((miEmployeeCount - miTopEmployeeCount) / miOtherEmployeeCount) + 1
             Else
-                miTotalPages = Int((miEmployeeCount - miTopEmployeeCount) / miOtherEmployeeCount)
+                miTotalPages = Fix((miEmployeeCount - miTopEmployeeCount) / miOtherEmployeeCount)
             End If
             Dim iEmployeeRowIndex As Integer = 1
             Dim iEmployeeOtherIndex As Integer = 1
@@ -129,7 +129,7 @@ Partial Public Class frmDashboard
                     End If
                     ' Only the order inside the top grid follows MonthsGP. Which employees make up
                     ' the top group is still set by the detail table's row order.
-                    If iEmployeeRowIndex = miTopEmployeeCount AndAlso oRemainingTable.Rows.Count > 0 Then
+                    If iEmployeeRowIndex = Math.Min(miTopEmployeeCount, miEmployeeCount) AndAlso oRemainingTable.Rows.Count > 0 Then
                         'Populate the top rows based on Months GP
                         'Sort by Months GP
                         oRemainingTable.DefaultView.Sort = "MonthsGP Desc"
@@ -156,6 +156,7 @@ Partial Public Class frmDashboard
                 dgvTopFive.Rows(iNewRowIndex).Cells("tNo").Value = iCount
                 'Add Picture
                 Dim oImage As Image
+                Dim bOwnImage As Boolean = False
                 ' An employee with no image row, or a null picture, gets the built-in placeholder.
                 If mdsEmployeeImage.Tables(0).Select("EmployeeID=" & iEmployeeID).Length = 0 OrElse IsDBNull(mdsEmployeeImage.Tables(0).Select("EmployeeID=" & iEmployeeID)(0).Item("Picture")) Then
                     oImage = WinResourceFile.NoPictureAvailable
@@ -163,11 +164,13 @@ Partial Public Class frmDashboard
                     ' The MemoryStream is left open because an Image made by FromStream needs its
                     ' stream for its whole life.
                     oImage = Image.FromStream(New IO.MemoryStream(CType(mdsEmployeeImage.Tables(0).Select("EmployeeID=" & iEmployeeID)(0).Item("Picture"), Byte())))
+                    bOwnImage = True
                 End If
 
                 'Resize the picture
                 Dim oCell As New DataGridViewImageCell
                 oCell.Value = ResizeImage(oImage, True)
+                If bOwnImage Then oImage.Dispose()
                 dgvTopFive.Rows(iNewRowIndex).Cells("tImage") = oCell
 
 
@@ -256,15 +259,18 @@ Partial Public Class frmDashboard
                 dgvOther.Rows(iNewRowIndex).Cells("oNo").Value = iCount
                 'Add Picture
                 Dim oImage As Image
+                Dim bOwnImage As Boolean = False
                 If mdsEmployeeImage.Tables(0).Select("EmployeeID=" & iEmployeeID).Length = 0 OrElse IsDBNull(mdsEmployeeImage.Tables(0).Select("EmployeeID=" & iEmployeeID)(0).Item("Picture")) Then
                     oImage = WinResourceFile.NoPictureAvailable
                 Else
                     oImage = Image.FromStream(New IO.MemoryStream(CType(mdsEmployeeImage.Tables(0).Select("EmployeeID=" & iEmployeeID)(0).Item("Picture"), Byte())))
+                    bOwnImage = True
                 End If
 
                 'Resize the picture
                 Dim oCell As New DataGridViewImageCell
                 oCell.Value = ResizeImage(oImage, False)
+                If bOwnImage Then oImage.Dispose()
                 dgvOther.Rows(iNewRowIndex).Cells("oImage") = oCell
 
                 Dim sEmployeeFirstName As String
@@ -356,6 +362,8 @@ Partial Public Class frmDashboard
             ' Drawing one pixel past the width and height makes the scaled picture reach the right
             ' and bottom edges.
             og.DrawImage(oBmp, 0, 0, oImage.Width + 1, oImage.Height + 1)
+            og.Dispose()
+            oBmp.Dispose()
             Return oImage
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
