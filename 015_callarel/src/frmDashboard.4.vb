@@ -227,13 +227,13 @@ Partial Public Class frmDashboard
             iFixedColumnWidth = dgvTopFive.Columns("tNo").Width + dgvTopFive.Columns("tImage").Width + dgvTopFive.Columns("tEmployee").Width
 
             ' The width left after the fixed columns is shared by the buckets and rounded by CInt.
-            ' A grid of 1000 with 200 fixed and 8 buckets gives 100; with GP shown that makes GP
-            ' 160 and Con 140.
+            ' A grid of 1000 with 200 fixed and 8 buckets gives 100; with GP shown that is split
+            ' 1.6 to 1.4, making GP about 53 and Con about 47.
             iCommonColWidth = CInt((iGridWidth - iFixedColumnWidth) / iNumBuckets)
 
             If mbShowGP = True Then
-                iColWidthGP = iCommonColWidth * dSingleCellWidthGP
-                iColWidthCon = iCommonColWidth * dSingleCellWidthCon
+                iColWidthGP = iCommonColWidth * dSingleCellWidthGP / (dSingleCellWidthGP + dSingleCellWidthCon)
+                iColWidthCon = iCommonColWidth * dSingleCellWidthCon / (dSingleCellWidthGP + dSingleCellWidthCon)
             Else
                 ' With GP hidden, each Con column takes a whole bucket and iColWidthGP stays 0 for
                 ' the hidden GP columns.
@@ -379,9 +379,9 @@ Partial Public Class frmDashboard
         Try
             Dim iRowIndex As Integer
             Dim dgvColumn As DataGridViewColumn
-            ' Rows iLoadedRowCount + 1 to miTopEmployeeCount + 1 are cleared. With 3 loaded and a
-            ' top count of 5, that is rows 4 to 6.
-            For iRowIndex = iLoadedRowCount + 1 To miTopEmployeeCount + 1
+            ' Rows iLoadedRowCount + 2 to miTopEmployeeCount + 1 are cleared. With 3 loaded and a
+            ' top count of 5, that is rows 5 to 6.
+            For iRowIndex = iLoadedRowCount + 2 To miTopEmployeeCount + 1
                 For Each dgvColumn In dgvTopFive.Columns
                     ' Any image cell found is replaced in the tImage column. The text cell takes
                     ' its place, so the row shows no picture.
