@@ -13,9 +13,9 @@ Partial Public Class frmDashboard
 
 #Region " Public Methodes "
     Private Sub GetConfigurationFromRegistry()
+        Dim oReg As RegistryKey = Nothing
         Try
             Dim oRegCU As RegistryKey
-            Dim oReg As RegistryKey
             oRegCU = Registry.CurrentUser
             ' The key is opened writable and created if absent, so the reads below never run
             ' against Nothing.
@@ -57,6 +57,8 @@ Partial Public Class frmDashboard
             mSortBy = oReg.GetValue("SortBy", mSortBy)
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+        Finally
+            If oReg IsNot Nothing Then oReg.Close()
         End Try
     End Sub
     Public Sub SetDefaultConfiguration()
