@@ -55,6 +55,7 @@ Public Class frmDashboardConfig
 
             If Not ValidateInputs() Then Exit Sub
             SetConfigurationFromRegistry()
+            If Not ofrmOwner.mbConfigChanged Then Exit Sub
             Me.Close()
 
         Catch ex As Exception
@@ -221,6 +222,7 @@ Public Class frmDashboardConfig
 
             cmbSite.SelectedValue = RegistryKey.GetValue("SiteID", ofrmOwner.miSiteID)
             cmbSortBy.SelectedValue = RegistryKey.GetValue("SortBy", ofrmOwner.mSortBy)
+            RegistryKey.Close()
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
@@ -260,6 +262,7 @@ Public Class frmDashboardConfig
 
             RegistryKey.SetValue("SiteID", cmbSite.SelectedValue)
             RegistryKey.SetValue("SortBy", cmbSortBy.SelectedValue)
+            RegistryKey.Close()
 
             ' This flag is set only after every SetValue succeeds. If a write throws, the owner is
             ' not told the settings changed.
