@@ -26,9 +26,9 @@ Partial Public Class frmDealer
             Dim ds As DataSet
             ' mdsData must be set before this runs. A Nothing value throws, and the catch reports
             ' it.
-            If mdsData.Tables("tblSendMethod") IsNot Nothing Then
+            If mdsData.Tables("tblProof") IsNot Nothing Then
                 ds = New DataSet
-                ds.Merge(mdsData.Tables("tblSendMethod"))
+                ds.Merge(mdsData.Tables("tblProof"))
             Else
                 ds = Common.oWS.ProofList(0, miDealerID, 0, 1, cSession.DealerCode)
             End If
