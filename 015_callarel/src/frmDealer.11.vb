@@ -213,8 +213,8 @@ Partial Public Class frmDealer
                     cmbSelfBillPolicy.SelectedValue = lrowDealer("SelfBillingPeriodID")
                 End If
                 If lrowDealer("SendAddress").ToString() <> "" Then
-                    txtSendAddress.SelectedText = lrowDealer("SendAddress").ToString()
-                    If txtSendAddress.Text = "" Then
+                    txtSendAddress.Text = lrowDealer("SendAddress").ToString()
+                    If txtSendAddress.FindStringExact(lrowDealer("SendAddress").ToString()) = -1 Then
                         Dim lsendAddress As DataRow
 
                         lsendAddress = mdsSendAddress.Tables(0).NewRow
