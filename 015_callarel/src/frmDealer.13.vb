@@ -242,7 +242,7 @@ Partial Public Class frmDealer
                             If xDealerNetwork.RowState <> DataRowState.Deleted Then
                                 xDealerNetwork.BeginEdit()
                                 xDealerNetwork("DealerID") = miDealerID
-                                If xDealerNetwork("AcceleratorID") = 0 Then
+                                If Not IsDBNull(xDealerNetwork("AcceleratorID")) AndAlso xDealerNetwork("AcceleratorID") = 0 Then
                                     xDealerNetwork("AcceleratorID") = DBNull.Value
                                 End If
                                 If xDealerNetwork("ConnectionTypeID") = 3 Then
