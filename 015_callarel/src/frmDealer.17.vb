@@ -397,7 +397,9 @@ Partial Public Class frmDealer
                                         Return True
                                     End If
                                 ElseIf dcRow(dcColumn.ColumnName).GetType Is System.Type.GetType("System.DateTime") Then
-                                    If Not IsDBNull(dcRow(dcColumn.ColumnName)) AndAlso Not IsDBNull(DS2.Tables(i).Rows(j).Item(dcColumn.ColumnName)) Then
+                                    If IsDBNull(DS2.Tables(i).Rows(j).Item(dcColumn.ColumnName)) Then
+                                        Return True
+                                    ElseIf Not IsDBNull(dcRow(dcColumn.ColumnName)) AndAlso Not IsDBNull(DS2.Tables(i).Rows(j).Item(dcColumn.ColumnName)) Then
                                         dttCol1 = DateTime.Parse(dcRow(dcColumn.ColumnName))
                                         dttCol2 = DateTime.Parse(DS2.Tables(i).Rows(j).Item(dcColumn.ColumnName))
                                         If dttCol1.Date <> dttCol2.Date Then
