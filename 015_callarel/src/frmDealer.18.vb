@@ -32,9 +32,9 @@ Partial Public Class frmDealer
             Return
         End If
         Dim CurrencyDetails As New CurrencyDetails
-        Dim ds = Common.oWS.CurrencyRatelist(mdsDealer.Tables("tblcustomer").Rows(0).Item("CurrencyID"), DateTime.Now, cSession.DealerCode)
+        Dim ds = Common.oWS.CurrencyRatelist(CustomerCurrencyID, DateTime.Now, cSession.DealerCode)
         If (ds IsNot Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables("tblCurrencyExchangeRates").Rows.Count > 0) Then
-            CurrencyDetails.ID = mdsDealer.Tables("tblcustomer").Rows(0).Item("CurrencyID")
+            CurrencyDetails.ID = CustomerCurrencyID
             CurrencyDetails.ExchangeRate = ds.Tables("tblCurrencyExchangeRates").Rows(0).Item("Rate")
             CurrencyDetails.EffectiveDate = ds.Tables("tblCurrencyExchangeRates").Rows(0).Item("EffectiveDate")
             CurrencyDetails.Symbol = ds.Tables("tblCurrency").Rows(0).Item("Symbol")
@@ -49,7 +49,7 @@ Partial Public Class frmDealer
             rdoCurrecyBase.Text = "(" & cSession.CurrencySymbol & ") " & cSession.CurrencyName
             rdoCurrecyCustomer.Text = "(" & CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol & ") " & CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Name
         ElseIf (ds IsNot Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables("tblCurrency").Rows.Count > 0) Then
-            CurrencyDetails.ID = mdsDealer.Tables("tblcustomer").Rows(0).Item("CurrencyID")
+            CurrencyDetails.ID = CustomerCurrencyID
             CurrencyDetails.ExchangeRate = Nothing
             CurrencyDetails.EffectiveDate = New Date(1800, 1, 1)
             CurrencyDetails.Symbol = ds.Tables("tblCurrency").Rows(0).Item("Symbol")
@@ -224,7 +224,7 @@ Partial Public Class frmDealer
         ' History follows the grid's current row, not the rows flagged through Selecting.
         Dim bm As CurrencyManager = DirectCast(Me.BindingContext(dvSearchData), CurrencyManager)
         ' Types 1 and 3 are looked up by InvoiceID; 2, 4, 5, 6 and 7 by PaymentID. Any other type
-        ' leaves row unset, so reading its date below throws, LoadAccData swallows it, and no
+        ' leaves row unset, so reading its date below throws, LoadAccData reports it, and no
         ' window opens.
         Dim ref = CInt(Val(CType(bm.Current, DataRowView)("PaymentTypeID")))
         If ref = 1 Then
@@ -266,19 +266,21 @@ Partial Public Class frmDealer
     Private Function SelectRows() As DataRow()
         Dim drSelected As DataRow()
         Try
-            ' On any exception the function falls through and returns Nothing.
+            ' On any exception the function returns an empty array.
             drSelected = mdsAccounts.Tables("tblCustomerAccountDetail").Select("Selecting=" & 1)
             Return drSelected
         Catch ex As Exception
+            Return New DataRow() {}
         End Try
     End Function
 
     Private Sub LoadAccData()
-        ' Any exception while showing history is swallowed silently.
+        ' Any exception while showing history is reported in a message box.
         Try
             'show history if invoice or credit note or customer payment or refund
             ShowHistory()
         Catch ex As Exception
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
 
