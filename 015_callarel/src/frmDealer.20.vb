@@ -15,9 +15,12 @@ Partial Public Class frmDealer
     ''' </summary>
     Private Sub PrintSelfBill(ByVal SelfBillId As Integer, ByVal RptOption As ReportOption)
 
+        Dim rptSelfBill As rptCommissionStatmentDetails = Nothing
+        Dim RptDocReport As Object = Nothing
+
         Try
 
-            Dim rptSelfBill As New rptCommissionStatmentDetails
+            rptSelfBill = New rptCommissionStatmentDetails
             Dim frmRptView As New frmReportViewer
             Dim frmRptViewWithPrintOut As New frmReportViewer
             Dim objCRParam(15) As ParameterDiscreteValue
@@ -141,7 +144,6 @@ Partial Public Class frmDealer
 
             Dim dsSource As DataSet
             dsSource = oStaffCommission
-            Dim RptDocReport As Object
 
 
             ' This choice must follow the same PageSize test used for the data call, so the
@@ -303,6 +305,15 @@ Partial Public Class frmDealer
             ' failure.
             mCommon.MsgBox("Self bill printing failed.", MsgBoxStyle.Information, "salestar connect")
             Throw ex
+        Finally
+            If rptSelfBill IsNot Nothing Then
+                rptSelfBill.Close()
+                rptSelfBill.Dispose()
+            End If
+            If RptDocReport IsNot Nothing Then
+                RptDocReport.Close()
+                RptDocReport.Dispose()
+            End If
         End Try
     End Sub
 
