@@ -423,6 +423,7 @@ Partial Public Class frmDealer
                         frmSale = New frmSaleDistribution
 
                 End Select
+                If frmSale Is Nothing Then Exit Sub
 
                 frmSale.SaleOrderID = SaleOrderID
                 frmSale.CalritroOwner = Me.CalritroOwner
