@@ -208,7 +208,7 @@ Partial Public Class frmDealer
             End If
             oPage(0).Value = sCompany 'crystal report property    ;
             oPage(1).Value = sLine1
-            oPage(2).Value = sLine1
+            oPage(2).Value = sLine2
             oPage(3).Value = Common.cSession.LogedInSiteName
             oPage(4).Value = "salestar connect"
             oPage(5).Value = Common.cSession.CurrencySymbol
@@ -381,6 +381,9 @@ Partial Public Class frmDealer
                             dsCus.Merge(dsReport.Copy)
                             Dim iCus As New Common.cMail
                             bEmailed = iCus.Send(Common.cMail.enumMailType.NewInvoiceBySMTP, dsCus, False, sFile, sEmail, Nothing, strInv, sEmailCC, sMsg, , , , IsCustomizable)
+                            frmC.Dispose()
+                            L_rptInvoice.Close()
+                            L_rptInvoice.Dispose()
                             Exit Sub
                         End If
                     Else
@@ -392,6 +395,9 @@ Partial Public Class frmDealer
 
                             Dim iCus As New Common.cMail
                             bEmailed = iCus.Send(Common.cMail.enumMailType.NewCreditNoteBySMTP, dsCus, False, sFile, sEmail, Nothing, strInv, sEmailCC, sMsg, , , , IsCustomizable)
+                            frmC.Dispose()
+                            L_rptInvoice.Close()
+                            L_rptInvoice.Dispose()
                             Exit Sub
                         End If
                     End If
@@ -415,6 +421,8 @@ Partial Public Class frmDealer
             ' The viewer form is created for every non-custom path and disposed here even when
             ' only printing.
             frmC.Dispose()
+            L_rptInvoice.Close()
+            L_rptInvoice.Dispose()
         Catch ex As Exception
             MsgBox("Invoice printing failed.", MsgBoxStyle.Critical, "salestar connect")
             ' The user is told first, then the exception is passed on so the caller also sees the
