@@ -431,7 +431,7 @@ Partial Public Class frmDealer
                 txtSalesLedgerBalance.Symbol = cSession.CurrencySymbol
                 txtAccountBalance.Symbol = cSession.CurrencySymbol
                 txtCreditLimt.Symbol = cSession.CurrencySymbol
-                txtCreditLimt.Amount = CDec(mdsDealer.Tables("tblcustomer").Rows(0).Item("CreditLimit") & "0")
+                txtCreditLimt.Amount = If(IsDBNull(mdsDealer.Tables("tblcustomer").Rows(0).Item("CreditLimit")), 0D, CDec(mdsDealer.Tables("tblcustomer").Rows(0).Item("CreditLimit")))
                 txtSalesLedgerBalance.Amount = Math.Round(SalesLedgerBalance, 2)
                 txtPurchesLedgerBalance.Amount = Math.Round(PurchLedgerBalance, 2)
 
