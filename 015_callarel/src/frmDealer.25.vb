@@ -106,16 +106,9 @@ Partial Public Class frmDealer
                                 ' A null bNumberDead counts as False, so the number shows in the
                                 ' regular font.
                                 Dim lsetvaluetxt As Boolean = CBool(IIf((IsDBNull(drCommunication("bNumberDead"))), False, drCommunication("bNumberDead")))
-                                ' Both fonts keep the box's current family and size and differ
+                                ' The font keeps the box's current family and size and differs
                                 ' only in style. A dead number is shown struck out.
-                                Dim styleFont1 As Font = New Font(txtComunicationType10.Font.FontFamily, txtComunicationType10.Font.Size, FontStyle.Strikeout)
-                                Dim styleFont2 As Font = New Font(txtComunicationType10.Font.FontFamily, txtComunicationType10.Font.Size, FontStyle.Regular)
-
-                                If lsetvaluetxt Then
-                                    txtComunicationType10.Font = styleFont1
-                                Else
-                                    txtComunicationType10.Font = styleFont2
-                                End If
+                                SetNumberFont(txtComunicationType10, lsetvaluetxt)
 
                                 ' A null bPreferenceService counts as False. A true value shows
                                 ' the text in red.
@@ -143,14 +136,7 @@ Partial Public Class frmDealer
                             If drCommunication("CommunicationTypeID") = 2 Then
                                 Me.txtComunicationType2.Text = drCommunication("CommunicationData") & ""
                                 Dim lsetvaluetxt As Boolean = CBool(IIf((IsDBNull(drCommunication("bNumberDead"))), False, drCommunication("bNumberDead")))
-                                Dim styleFont1 As Font = New Font(txtComunicationType2.Font.FontFamily, txtComunicationType2.Font.Size, FontStyle.Strikeout)
-                                Dim styleFont2 As Font = New Font(txtComunicationType2.Font.FontFamily, txtComunicationType2.Font.Size, FontStyle.Regular)
-
-                                If lsetvaluetxt Then
-                                    txtComunicationType2.Font = styleFont1
-                                Else
-                                    txtComunicationType2.Font = styleFont2
-                                End If
+                                SetNumberFont(txtComunicationType2, lsetvaluetxt)
 
                                 Dim lPreferenceService As Boolean = CBool(IIf((IsDBNull(drCommunication("bPreferenceService"))), False, drCommunication("bPreferenceService")))
                                 If lPreferenceService = True Then
@@ -172,14 +158,7 @@ Partial Public Class frmDealer
                             If drCommunication("CommunicationTypeID") = 3 Then
                                 Me.txtComunicationType3.Text = drCommunication("CommunicationData") & ""
                                 Dim lsetvaluetxt As Boolean = CBool(IIf((IsDBNull(drCommunication("bNumberDead"))), False, drCommunication("bNumberDead")))
-                                Dim styleFont1 As Font = New Font(txtComunicationType3.Font.FontFamily, txtComunicationType3.Font.Size, FontStyle.Strikeout)
-                                Dim styleFont2 As Font = New Font(txtComunicationType3.Font.FontFamily, txtComunicationType3.Font.Size, FontStyle.Regular)
-
-                                If lsetvaluetxt Then
-                                    txtComunicationType3.Font = styleFont1
-                                Else
-                                    txtComunicationType3.Font = styleFont2
-                                End If
+                                SetNumberFont(txtComunicationType3, lsetvaluetxt)
 
                                 Dim lPreferenceService As Boolean = CBool(IIf((IsDBNull(drCommunication("bPreferenceService"))), False, drCommunication("bPreferenceService")))
                                 If lPreferenceService = True Then
@@ -227,6 +206,18 @@ Partial Public Class frmDealer
         End If
 
     End Function
+
+    ''' <summary>
+    ''' Gives the box a struck-out font for a dead number and a regular one otherwise, and
+    ''' releases the font it replaces unless that font is the parent's.
+    ''' </summary>
+    Private Sub SetNumberFont(ByVal txtBox As Control, ByVal bNumberDead As Boolean)
+        Dim newStyle As FontStyle = If(bNumberDead, FontStyle.Strikeout, FontStyle.Regular)
+        If txtBox.Font.Style = newStyle Then Exit Sub
+        Dim oldFont As Font = txtBox.Font
+        txtBox.Font = New Font(oldFont.FontFamily, oldFont.Size, newStyle)
+        If Not oldFont Is txtBox.Font AndAlso Not txtBox.Parent Is Nothing AndAlso Not oldFont Is txtBox.Parent.Font Then oldFont.Dispose()
+    End Sub
 
 
     ''' <summary>
@@ -393,9 +384,9 @@ Partial Public Class frmDealer
                 Dim infoRowArray() As DataRow
                 infoRowArray = mdsContact.Tables(0).Select("bPrimaryContact=True")
 
-                ' The next counter ID is assigned only when no row in the table is flagged as
-                ' primary.
-                If infoRowArray.Length = 0 Then
+                ' The next counter ID is assigned only to a new row, and only when no row in the
+                ' table is flagged as primary.
+                If infoRowArray.Length = 0 AndAlso rowPrimaryContact.RowState = DataRowState.Detached Then
                     rowPrimaryContact("ContactID") = intContactCount
                     intContactCount = intContactCount - 1
                 End If
