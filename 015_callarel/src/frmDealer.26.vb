@@ -23,6 +23,8 @@ Partial Public Class frmDealer
     ''' </summary>
     Private Sub btnSelectContact_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectContact.Click
 
+        Dim objEditContact As Calritro.View.Customer.frmLeadNewContactCorporate = Nothing
+
         Try
             ' With no grid row selected, SelectedRows(0) throws. The Catch below then shows the
             ' error as a message box.
@@ -144,7 +146,7 @@ Partial Public Class frmDealer
             ds.Merge(dtLeadContactCommunication)
             ds.Merge(tblLeadContactAll)
 
-            Dim objEditContact = New Calritro.View.Customer.frmLeadNewContactCorporate
+            objEditContact = New Calritro.View.Customer.frmLeadNewContactCorporate
 
 
             objEditContact.InDataSet = ds
@@ -339,7 +341,7 @@ Partial Public Class frmDealer
                         If drArr.Length > 0 Then
                             drArr(0).Item("CommunicationTypeID") = drContAdd.Item("CommunicationTypeID")
                             drArr(0).Item("CommunicationData") = drContAdd.Item("CommunicationData")
-                            drArr(0).Item("InsertedEmployeeID") = cSession.LogedInEmployeeID
+                            If IsDBNull(drArr(0).Item("InsertedEmployeeID")) Then drArr(0).Item("InsertedEmployeeID") = cSession.LogedInEmployeeID
                             drArr(0).Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
                             drArr(0).Item("bPreferredMedium") = drContAdd.Item("bPreferredMedium")
                             drArr(0).Item("bPreferenceService") = drContAdd.Item("bPreferenceService")
@@ -354,12 +356,12 @@ Partial Public Class frmDealer
             ' The communication grid is rebound whether or not the dialog returned any data.
             BindContactCommunication()
 
-            ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here
-            ' once its results have been read.
-            objEditContact.Dispose()
-
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+        Finally
+            ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here
+            ' once its results have been read or an error has ended the work.
+            If Not objEditContact Is Nothing Then objEditContact.Dispose()
         End Try
 
     End Sub
