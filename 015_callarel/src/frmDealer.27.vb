@@ -18,8 +18,9 @@ Partial Public Class frmDealer
     '''<param name="e">Arguments For the event</param>
     '''<remarks></remarks>
     Private Sub btnNewContact_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewContact.Click
+        Dim objfrmLeadContact As frmLeadNewContactCorporate = Nothing
         Try
-            Dim objfrmLeadContact As New frmLeadNewContactCorporate
+            objfrmLeadContact = New frmLeadNewContactCorporate
             Dim dtContactInfo As New DataTable("tblLeadContactAll")
             Dim dsContactDetails As DataSet
             Dim dslf As DataSet
@@ -204,13 +205,14 @@ Partial Public Class frmDealer
 
             End If
             BindContactCommunication()
-            ' Dispose comes after OutDataSet, EmployeeData and EmployeePermissionData have all
-            ' been read from the dialog.
-            objfrmLeadContact.Dispose()
         Catch ex As Exception
             ' The error is only shown. Rows already added to the datasets before the failure stay
             ' in them.
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ' Dispose comes after OutDataSet, EmployeeData and EmployeePermissionData have all
+            ' been read from the dialog.
+            If Not objfrmLeadContact Is Nothing Then objfrmLeadContact.Dispose()
         End Try
     End Sub
 #End Region
