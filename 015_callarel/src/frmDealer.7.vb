@@ -149,7 +149,7 @@ Partial Public Class frmDealer
                         drProof("ProofDocumentThumb") = BelraTix.Images.ResizeImage(CType(noFile.Clone(), Image), CType(sizeThumbnail.Width, Integer), CType(sizeThumbnail.Height, Integer), True, 75)
                     End If
                 End If
-                drProof("ProofDocumentThumb") = BelraTix.Images.ResizeImage(CType(imgProof.Clone(), Image), CType(sizeThumbnail.Width, Integer), CType(sizeThumbnail.Height, Integer), True, 75)
+                If bPDF = True Then drProof("ProofDocumentThumb") = BelraTix.Images.ResizeImage(CType(If(imgProof, noFile).Clone(), Image), CType(sizeThumbnail.Width, Integer), CType(sizeThumbnail.Height, Integer), True, 75)
                 ' The date is stored as text in dd/MMM/yyyy form, not as a Date value.
                 drProof("CreatedDate") = Format(Date.Now, "dd/MMM/yyyy")
                 drProof("CreatedEmployeeID") = cSession.LogedInEmployeeID
@@ -211,9 +211,10 @@ Partial Public Class frmDealer
                             ' An empty copy of the link table is added, so the edit sends the same
                             ' table set as an insert but no new link rows. Existing links stay as
                             ' they are.
-                            dsProofEditEntry.Tables.Add(dtProofCustomer.Clone)
-                            iProofID = Common.oWS.ProofEntrySave(dsProofEditEntry.GetChanges, cSession.DealerCode)
-                            If iProofID > 0 Then
+                            If IsNothing(dsProofEditEntry.Tables(dtProofCustomer.TableName)) Then dsProofEditEntry.Tables.Add(dtProofCustomer.Clone)
+                            Dim iSavedID As Integer = Common.oWS.ProofEntrySave(dsProofEditEntry.GetChanges, cSession.DealerCode)
+                            If iSavedID > 0 Then
+                                iProofID = iSavedID
                                 btnProofSaveAdd.Enabled = False
                                 dsProofEditEntry = Nothing
                                 mCommon.MsgBox("Successfully saved.", MsgBoxStyle.Information, "calritro connect")
