@@ -135,6 +135,7 @@ Partial Public Class frmDealer
             End If
             mdrAddress = Nothing
         Catch ex As Exception
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
 
@@ -158,6 +159,7 @@ Partial Public Class frmDealer
 
                 frmA.SalestarOwner = Me
                 frmA.StartPosition = FormStartPosition.CenterParent
+                mdrAddress = Nothing
                 frmA.ShowDialog()
 
                 ' After a delete, the addresses are reloaded and rebound rather than edited in
@@ -455,7 +457,7 @@ Partial Public Class frmDealer
     End Sub
 
     Private Sub ListHistory()
-        Dim mdsCustomerHistory As DataSet = Common.oWS.CustomerHistoryList(0, miDealerID, cSession.DealerCode)
+        mdsCustomerHistory = Common.oWS.CustomerHistoryList(0, miDealerID, cSession.DealerCode)
     End Sub
 
     Private Sub SaveCustomerHistory(ByVal iDealerID As Integer)
