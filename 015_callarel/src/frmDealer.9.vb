@@ -76,13 +76,17 @@ Partial Public Class frmDealer
             Catch ex As System.Web.Services.Protocols.SoapException
                 If ex.Message.Contains("Authentication failed") Then MessageBox.Show("Authentication failed", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 If ex.Message.Contains("Please supply credentials") Then MessageBox.Show("Please supply credentials", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                If Not ex.Message.Contains("Authentication failed") AndAlso Not ex.Message.Contains("Please supply credentials") Then mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
             Catch ex As Exception
                 Throw ex
             End Try
             ' Appending "" turns a DBNull into "", and Val("") gives 0, so a missing value counts
             ' as 0. Rows(0) requires at least one employee row.
-            Dim lintCustomerDataAccessMethodID As Integer = Val(ldstEmployeeList.Tables("tblEmployee").Rows(0)("CustomerDataAccessMethodID") & "")
-            lintDealerCategoryID = Val(ldstEmployeeList.Tables("tblEmployee").Rows(0)("DealerCategoryID") & "")
+            Dim lintCustomerDataAccessMethodID As Integer
+            If ldstEmployeeList IsNot Nothing Then
+                lintCustomerDataAccessMethodID = Val(ldstEmployeeList.Tables("tblEmployee").Rows(0)("CustomerDataAccessMethodID") & "")
+                lintDealerCategoryID = Val(ldstEmployeeList.Tables("tblEmployee").Rows(0)("DealerCategoryID") & "")
+            End If
             ' The category list is filtered only when the access method is 2 and the employee has
             ' a dealer category. In every other case the full list is kept.
             If lintCustomerDataAccessMethodID = 2 AndAlso lintDealerCategoryID > 0 Then
@@ -428,12 +432,12 @@ Partial Public Class frmDealer
                 .DataSource = ldsData.Tables(0)
                 .SelectedIndex = 0
             End With
-            ' Both combos bind the same table on the same form, so they share one position through
-            ' the BindingContext. Changing one selection moves the other.
+            ' The bank combo binds its own view of the table, so it keeps its own position in the
+            ' BindingContext. Changing one selection leaves the other.
             With cmbBankCountry
                 .DisplayMember = "Name"
                 .ValueMember = "CountryID"
-                .DataSource = ldsData.Tables(0)
+                .DataSource = New DataView(ldsData.Tables(0))
                 .SelectedIndex = 0
             End With
         Catch ex As Exception
@@ -454,9 +458,9 @@ Partial Public Class frmDealer
 
             'load the countries
             Dim ldsData As DataSet
-            ' Without a copy, the row added or renamed here stays in cSession.CountryList for
+            ' The copy keeps the row added or renamed here out of cSession.CountryList for
             ' every later user of that list.
-            ldsData = cSession.CountryList
+            ldsData = cSession.CountryList.Copy
             mdtCountry = ldsData.Tables(0)
 
             If ldsData.Tables(0).Select("CountryID=0").Length = 0 Then
