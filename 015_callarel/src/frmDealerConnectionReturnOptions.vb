@@ -164,6 +164,11 @@ Public Class frmDealerConnectionReturnOptions
                         Exit Property
                     End If
                     pProduct = AddProduct(iProductID, miServiceProviderID, CInt(drTrackableItem.Item("TrackableItemID")))
+                    If pProduct.pProductID = 0 Then
+                        txtExchangeProductName.Tag = Nothing
+                        SeachCompleted = False
+                        Exit Property
+                    End If
                     AddTrackableDetail(drTrackableItem, miProductTypeID, False)
                     txtExchangeProductName.Tag = pProduct
                 ElseIf miProductTypeID = 2 Or miProductTypeID = 3 Then 'Tariff
@@ -191,6 +196,11 @@ Public Class frmDealerConnectionReturnOptions
                     End If
 
                     pProduct = AddProduct(iProductID, miServiceProviderID, 0)
+                    If pProduct.pProductID = 0 Then
+                        txtExchangeProductName.Tag = Nothing
+                        SeachCompleted = False
+                        Exit Property
+                    End If
                     txtExchangeProductName.Tag = pProduct
 
                 ElseIf miProductTypeID = 5 Then 'Sim
@@ -199,6 +209,11 @@ Public Class frmDealerConnectionReturnOptions
                         AddTrackableDetail(drTrackableItem, miProductTypeID, False)
                     Else
                         pProduct = AddProduct(iProductID, miServiceProviderID, 0)
+                    End If
+                    If pProduct.pProductID = 0 Then
+                        txtExchangeProductName.Tag = Nothing
+                        SeachCompleted = False
+                        Exit Property
                     End If
                     txtExchangeProductName.Tag = pProduct
 
