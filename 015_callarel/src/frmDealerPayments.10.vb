@@ -166,6 +166,8 @@ Partial Public Class frmDealerPayments
                 MessageBox.Show("Please select one or more payments to view BACS payment list", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
             frmRpt.Dispose()
+            rpt.Close()
+            rpt.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -207,6 +209,8 @@ Partial Public Class frmDealerPayments
             frmRpt.crvReport.ReportSource = rpt
             frmRpt.ShowDialog()
             frmRpt.Dispose()
+            rpt.Close()
+            rpt.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
