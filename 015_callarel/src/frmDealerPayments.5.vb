@@ -16,6 +16,9 @@ Partial Public Class frmDealerPayments
     ''' </summary>
     Private Sub PrintReport(ByVal ReportDataX As DataSet, ByVal iCustID As Integer, ByVal bVeiw As Boolean, ByRef PrintSuccess As Boolean)
 
+        Dim printreport = Nothing
+        Dim ViewForm As frmReportViewer = Nothing
+
         Try
 
             PrintSuccess = True
@@ -26,7 +29,6 @@ Partial Public Class frmDealerPayments
                 miAccountStatementAlternateFormat = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=108")(0)("Value")
             End If
 
-            Dim printreport
             ' Only the value 1 selects rptAccountStatment; every other value selects
             ' rptAccountStatmentAternateFormat1.
             If miAccountStatementAlternateFormat = 1 Then
@@ -34,7 +36,7 @@ Partial Public Class frmDealerPayments
             Else
                 printreport = New rptAccountStatmentAternateFormat1
             End If
-            Dim ViewForm As New frmReportViewer
+            ViewForm = New frmReportViewer
 
             ' An upper bound of 22 gives 23 slots, indexes 0 to 22, matched to report parameters
             ' by the name used when each is added below.
@@ -226,7 +228,6 @@ Partial Public Class frmDealerPayments
                 printreport.PrintToPrinter(1, True, 0, 0)
             End If
 
-            ViewForm.Dispose()
         Catch ex As Exception
             PrintSuccess = False
             ' Messages containing "RPC " in any case get a printer connection hint; all other
@@ -237,6 +238,12 @@ Partial Public Class frmDealerPayments
                 MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
 
+        Finally
+            If ViewForm IsNot Nothing Then ViewForm.Dispose()
+            If printreport IsNot Nothing Then
+                printreport.Close()
+                printreport.Dispose()
+            End If
         End Try
 
 
