@@ -17,6 +17,8 @@ Partial Public Class frmDealerPayments
 	Inherits frmBase
 
 	Private Sub ViewAccountStatement(ByVal ReportData As DataSet, Optional ByVal DonotEmail As Boolean = False)
+		Dim objReportDocument As Object = Nothing
+		Dim frmReportView As frmReportViewer = Nothing
 		Try
 			'If the accountstatements need to be shown based on an alternate format (depending on the selection made in system settings by the enduser)
 			Dim blnAlternateFormat As Boolean = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=108").Length > 0
@@ -25,7 +27,6 @@ Partial Public Class frmDealerPayments
 				' whatever value it already held.
 				miAccountStatementAlternateFormat = CInt(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=108")(0).Item("Value"))
 			End If
-			Dim objReportDocument As Object
 			' A value of 1 selects rptAccountStatment, and any other value selects
 			' rptAccountStatmentAternateFormat1.
 			If miAccountStatementAlternateFormat = 1 Then
@@ -33,7 +34,7 @@ Partial Public Class frmDealerPayments
 			Else
 				objReportDocument = New rptAccountStatmentAternateFormat1()
 			End If
-			Dim frmReportView As New frmReportViewer
+			frmReportView = New frmReportViewer
 			' The upper bound is 23, so this holds 24 values, indexes 0 to 23.
 			Dim pdvParams() As CrystalDecisions.Shared.ParameterDiscreteValue = New CrystalDecisions.Shared.ParameterDiscreteValue(23) {}
 			Dim strSelection As String = ""
@@ -188,6 +189,14 @@ Partial Public Class frmDealerPayments
 			' Any failure is only shown to the user and not rethrown, so callers cannot tell
 			' whether the report was shown.
 			MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+		Finally
+			If frmReportView IsNot Nothing Then
+				frmReportView.Dispose()
+			End If
+			If objReportDocument IsNot Nothing Then
+				objReportDocument.Close()
+				objReportDocument.Dispose()
+			End If
 		End Try
 
 	End Sub
