@@ -19,6 +19,8 @@ Partial Public Class frmDealerPayments
     ''' rethrown.
     ''' </summary>
     Private Sub SendOrPrintAccountStatement(ByVal ReportData As DataSet, ByVal iCustomerID As Integer, Optional ByVal DonotEmail As Boolean = False, Optional ByRef SendSuccess As Boolean = False, Optional ByRef PrintSuccess As Boolean = False)
+        Dim rptdoc As Object = Nothing
+        Dim oReportView As frmReportViewer = Nothing
         Try
             'SEND OR PRINT
             '1. AFTER SENDING EMAIL SUCCESSFULLY ELSE GOTO THE BELOW
@@ -31,7 +33,6 @@ Partial Public Class frmDealerPayments
             If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=" & 108).Length > 0 Then
                 miAccountStatementAlternateFormat = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=" & 108)(0).Item("Value")
             End If
-            Dim rptdoc As Object
             If miAccountStatementAlternateFormat = 1 Then
                 rptdoc = New Calritro.Reports.rptAccountStatment
             Else
@@ -39,7 +40,7 @@ Partial Public Class frmDealerPayments
             End If
 
 
-            Dim oReportView As New frmReportViewer
+            oReportView = New frmReportViewer
             Dim oParaField(22) As CrystalDecisions.Shared.ParameterDiscreteValue
 
             Dim sOpenPays As String = ""
@@ -251,6 +252,12 @@ Partial Public Class frmDealerPayments
             Else
                 MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
+        Finally
+            If rptdoc IsNot Nothing Then
+                rptdoc.Close()
+                rptdoc.Dispose()
+            End If
+            If oReportView IsNot Nothing Then oReportView.Dispose()
         End Try
     End Sub
 
