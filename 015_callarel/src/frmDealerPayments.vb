@@ -74,12 +74,14 @@ Partial Public Class frmDealerPayments
     ''' </summary>
     Private Sub PrevDealerPayments()
         Me.Cursor = Cursors.WaitCursor
-        formatgrids()
+        Try
+            formatgrids()
 
-        dsSearchDate = oWS.DealersToBePaidPayments((dtpCutOffDate.Value), cSession.DealerCode)
-        BindResultsGrid()
-
-        Me.Cursor = Cursors.Default
+            dsSearchDate = oWS.DealersToBePaidPayments((dtpCutOffDate.Value), cSession.DealerCode)
+            BindResultsGrid()
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
     End Sub
     Private Sub btnPrevDealerPayments_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrevDealerPayments.Click
 
