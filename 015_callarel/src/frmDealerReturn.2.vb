@@ -9,12 +9,11 @@ Partial Public Class frmDealerReturn
     Protected Friend WithEvents tssbAction As System.Windows.Forms.ToolStripSplitButton
 
     ''' <summary>
-    ''' These fields are Shared, so every open instance of this form reads and writes the same
-    ''' values.
+    ''' Each open instance of this form keeps its own values for these fields.
     ''' </summary>
-    Protected Shared iSaleOrderDetailID As Integer = 0
-    Protected Shared DealerReturnID As Integer = 0
-    Protected Shared strOrginFrom As String = ""
+    Protected iSaleOrderDetailID As Integer = 0
+    Protected DealerReturnID As Integer = 0
+    Protected strOrginFrom As String = ""
 
     Protected Shared sNotes As String = ""
 
@@ -167,7 +166,7 @@ Partial Public Class frmDealerReturn
 	End Property
 
 	''' <summary>
-	''' This writes the same shared field as DealerReturnRef. The ID must be stored before
+	''' This writes the same field as DealerReturnRef. The ID must be stored before
 	''' OpenReturn is called.
 	''' </summary>
 	Public WriteOnly Property SetDealerReturn() As Integer
