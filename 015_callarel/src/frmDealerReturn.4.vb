@@ -121,8 +121,8 @@ Partial Public Class frmDealerReturn
 
 
                 btnSave.Enabled = False
-                ' The result message appears only when the grid has rows and Save New is disabled.
-                ' A failure outside that state produces no message.
+                ' The success message appears only when the grid has rows and Save New is disabled.
+                ' A failure always produces a message and restores the header rows.
                 If dgvAuthorize.RowCount > 0 And btnSaveNew.Enabled = False Then
                     mCommon.MsgBox("Saved successfully.", MsgBoxStyle.Information, "salestar connect")
                 End If
@@ -131,9 +131,8 @@ Partial Public Class frmDealerReturn
                 btnSaveNew.Enabled = False
                 btnNote.Enabled = True
             Catch ex As Exception
-                If dgvAuthorize.RowCount > 0 And btnSaveNew.Enabled = False Then
-                    mCommon.MsgBox("Save unsucessful", MsgBoxStyle.Critical, "salestar connect")
-                End If
+                mdsDealertReturn.Tables("tblDealerReturn").RejectChanges()
+                mCommon.MsgBox("Save unsucessful", MsgBoxStyle.Critical, "salestar connect")
 
             End Try
 
@@ -490,9 +489,10 @@ Partial Public Class frmDealerReturn
                 MessageBox.Show("Authentication failed", "salestar connect", MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
             ElseIf wsEx.Message.Contains("Please supply credentials") Then
                 MessageBox.Show("Please supply credentials", "salestar connect", MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
-
+            Else
+                MessageBox.Show(wsEx.Message, "salestar connect", MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
             End If
-            ' A SOAP failure with any other message exits without showing anything.
+            ' A SOAP failure with any other message shows that message before exiting.
             Exit Sub
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
@@ -749,6 +749,7 @@ Partial Public Class frmDealerReturn
 
 
         End If
+        mdsDealertReturn.AcceptChanges()
 
         Me.btnSave.Enabled = False
         mCommon.MsgBox("Save Sucessful.", MsgBoxStyle.Information, "salestar connect")
