@@ -8,8 +8,8 @@ Partial Public Class frmDealerReturn
 #Region "Proceedures"
     ''' <summary>
     ''' Checks every detail row that is not marked deleted and stops at the first failing row, after
-    ''' showing its message. Any exception returns False with no message. With ValidateForComple
-    ''' set, a row whose status is still "0" (not yet authorised or rejected) blocks completion.
+    ''' showing its message. Any exception shows its message and returns False. With ValidateForComple
+    ''' set, a row whose status is still "0" or empty (not yet authorised or rejected) blocks completion.
     ''' </summary>
     Private Function ValidateDealerReturnDetailInput(ByVal dt As DataTable, Optional ByVal ValidateForComple As Boolean = False) As Boolean
         Try
@@ -23,7 +23,7 @@ Partial Public Class frmDealerReturn
                 If dr.RowState <> DataRowState.Deleted Then
 
                     If ValidateForComple Then
-                        If dr("DealerReturnDetailStatusID").ToString = "0" Then
+                        If IsDBNull(dr("DealerReturnDetailStatusID")) OrElse dr("DealerReturnDetailStatusID").ToString = "0" Then
                             MsgBox("Please authorise or reject item(s) before completing the GRA.", MsgBoxStyle.Information, "calritro connect")
                             Return False
                         End If
@@ -35,7 +35,7 @@ Partial Public Class frmDealerReturn
                     ' becomes "non trackable item", so the caller's table changes even when
                     ' validation fails later.
                     If dr("RANumber").ToString = "" Then
-                        If dr("DealerReturnDetailStatusID") <> mCommon.DealerReturnDetailStatus.Rejected Then
+                        If IsDBNull(dr("DealerReturnDetailStatusID")) OrElse dr("DealerReturnDetailStatusID") <> mCommon.DealerReturnDetailStatus.Rejected Then
                             If dr("TrackableDetail").ToString = "" Then
                                 dr("TrackableDetail") = "non trackable item"
                             End If
@@ -61,6 +61,7 @@ Partial Public Class frmDealerReturn
             Next dr
             Return True
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
             Return False
         End Try
     End Function
@@ -481,7 +482,7 @@ Partial Public Class frmDealerReturn
 
             ' Credentials must be set on the service before EmployeeList is called. On an
             ' authentication fault the form stays initialised but has no submitter name. Other
-            ' SOAP faults also exit, without any message.
+            ' SOAP faults also exit, after showing their message.
             Dim oARs As New ws.cCalritroAuthentication
 
             Dim dsIEMPLOYEE As DataSet
@@ -501,6 +502,8 @@ Partial Public Class frmDealerReturn
                     MessageBox.Show("Authentication failed", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ElseIf sES.Message.Contains("Please supply credentials") Then
                     MessageBox.Show("Please supply credentials", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Else
+                    MessageBox.Show(sES.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
                 Exit Sub
 
