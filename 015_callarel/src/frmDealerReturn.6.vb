@@ -335,7 +335,7 @@ Partial Public Class frmDealerReturn
                 End If
 
             End If
-            If drv("Quantity") <= 0 Then
+            If CInt(IIf(IsDBNull(drv("Quantity")), 0, drv("Quantity"))) <= 0 Then
                 drv("Quantity") = 1
             End If
 
