@@ -37,7 +37,7 @@ Partial Public Class frmDealerReturn
                                 ' its quantity to an existing row instead of creating a new one.
                                 drExistingRow = mDealerReturn.Tables("tblDealerReturnDetail").Select("DealerProductCode='" & IIf(IsDBNull(drsearchedRow("OurProductCode")) = True, 0, drsearchedRow("OurProductCode")) & "' and InvoiceReference ='" & drsearchedRow("InvoiceReference") & "' and SaleOrderDetailID='" & drsearchedRow("SaleOrderDetailID") & "'")
                                 If drExistingRow.Length > 0 Then
-                                    drNewRow = mDealerReturn.Tables("tblDealerReturnDetail").Select("DealerProductCode='" & drsearchedRow("OurProductCode") & "'")(0)
+                                    drNewRow = drExistingRow(0)
                                     drNewRow("DealerReturnDetailID") = drNewRow("DealerReturnDetailID")
                                     drNewRow("Quantity") = CInt(drNewRow("Quantity")) + CInt(drsearchedRow("Quantity"))
                                     IsAdded = True
@@ -181,9 +181,10 @@ Partial Public Class frmDealerReturn
                 iCustomerID = dsDealertReturn.Tables(0).Rows(0)("DealerID").ToString
                 lblGRAnumber.Text = dsDealertReturn.Tables(0).Rows(0)("Reference").ToString
                 lnklblDealer.Text = mDealerReturn.Tables(0).Rows(0)("Dealer").ToString
-                ' A null date becomes an empty string, which fails to convert and ends the load in
-                ' the catch below.
-                dtpAuthorizationIssued.Value = dsDealertReturn.Tables(0).Rows(0)("AuthorizationIssuedDate").ToString
+                ' A null date leaves the picker as it was.
+                If Not IsDBNull(dsDealertReturn.Tables(0).Rows(0)("AuthorizationIssuedDate")) Then
+                    dtpAuthorizationIssued.Value = dsDealertReturn.Tables(0).Rows(0)("AuthorizationIssuedDate").ToString
+                End If
                 ' When a courier name is stored, free text is shown in place of the courier list.
                 If dsDealertReturn.Tables(0).Rows(0)("CourierName").ToString.Trim <> "" Then
                     txtCourier.Text = dsDealertReturn.Tables(0).Rows(0)("CourierName").ToString
@@ -287,10 +288,11 @@ Partial Public Class frmDealerReturn
                         Dim isItemName As String = dr("Name") & ""
                         If isItemName = "" Then
                             Dim dsItemProduct As DataSet
-                            ' Rows(0) expects the product search to return at least one row. An
-                            ' empty result throws, and the rest of the load is abandoned.
+                            ' An empty product search result leaves the name blank.
                             dsItemProduct = oWS.ProductSearch("", dr("dealerproductCode"), "", 0, "", 1, 0, 0, "", cSession.DealerCode)
-                            isItemName = dsItemProduct.Tables(0).Rows(0)("name").ToString()
+                            If dsItemProduct.Tables(0).Rows.Count > 0 Then
+                                isItemName = dsItemProduct.Tables(0).Rows(0)("name").ToString()
+                            End If
                         End If
                         ' When InvoiceQuantityNew is present, the value is copied and no remote
                         ' search is made. Otherwise the first matching row of the item search is
@@ -384,6 +386,7 @@ Partial Public Class frmDealerReturn
                 ' exception, whatever the response holds.
                 lblDealerReturnStatus.Text = "Cancelled"
                 MsgBox("Saved successfully.", MsgBoxStyle.Information, "calritro connect")
+                CancelReturn = True
             Else
                 MsgBox("Cannot cancel after receiving.", MsgBoxStyle.Information, "calritro connect")
 
