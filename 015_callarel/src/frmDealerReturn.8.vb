@@ -100,6 +100,11 @@ Partial Public Class frmDealerReturn
             oParams.Add(param(3))
             oParams.Add(param(4))
             oDS = GetRptDS()
+            If oDS Is Nothing Then
+                oRpt.Dispose()
+                oFrm.Dispose()
+                Exit Sub
+            End If
             ' Only the first header row is read. Every header text object below is filled from
             ' that single return.
             oDr = oDS.Tables("tblDealerReturn").Rows(0)
@@ -118,16 +123,16 @@ Partial Public Class frmDealerReturn
             oTextObj.Text = IIf(IsDBNull(oDr("RequestSubmittedDate")), "", Format(Convert.ToDateTime(oDr("RequestSubmittedDate")), "dd/MMM/yyyy"))
 
             oTextObj = oRpt.Section2.ReportObjects("txtoRequestSubmittedBy")
-            oTextObj.Text = CStr(oDr("RequestSubmittedBy"))
+            oTextObj.Text = oDr("RequestSubmittedBy") & ""
 
             oTextObj = oRpt.Section2.ReportObjects("txtoAuthorisationIssuedOn")
             oTextObj.Text = IIf(IsDBNull(oDr("AuthorizationIssuedDate")), "", Format(Convert.ToDateTime(oDr("AuthorizationIssuedDate")), "dd/MMM/yyyy"))
 
             oTextObj = oRpt.Section2.ReportObjects("txtoDeliveryMethod")
-            oTextObj.Text = CStr(oDr("DespatchMethod"))
+            oTextObj.Text = oDr("DespatchMethod") & ""
 
             oTextObj = oRpt.Section2.ReportObjects("txtNote")
-            oTextObj.Text = CStr(oDr("notes"))
+            oTextObj.Text = oDr("notes") & ""
 
 
             oTextObj = oRpt.Section2.ReportObjects("txtoCourier")
@@ -149,6 +154,8 @@ Partial Public Class frmDealerReturn
 
             ' Opens modally with this form as owner, so the screen waits until the viewer closes.
             oFrm.ShowDialog(Me)
+            oFrm.Dispose()
+            oRpt.Dispose()
 
         Catch ex As Exception
             ' Any failure while building the report shows the message and opens no viewer.
