@@ -120,6 +120,11 @@ Public Class frmDealerReturnItemSeachNew
         End Try
     End Sub
     Private Sub LoadDealerReturnSearchresults()
+        If mds Is Nothing Then
+            mdvResults = Nothing
+            dgvItemSelect.DataSource = Nothing
+            Exit Sub
+        End If
         Try
             mdvResults = mds.Tables("tblDealerReturnDetail").DefaultView
             mdvResults.AllowNew = False
