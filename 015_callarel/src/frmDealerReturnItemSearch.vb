@@ -269,6 +269,10 @@ Public Class frmDealerReturnItemSearch
             End If
         Next
 
+        If sDelimittedInvoiceID = String.Empty Then
+            Me.Close()
+            Exit Sub
+        End If
         Dim ResultsArray() As DataRow = ds.Tables(0).Select("Selected=1 AND bIntangible =False AND invoiceQuantity > 0 AND InvoiceID IN(" & sDelimittedInvoiceID & ")")
         If ResultsArray.Length = 0 Then
             Me.Close()
@@ -385,17 +389,20 @@ Public Class frmDealerReturnItemSearch
                 pThread = New Threading.Thread(AddressOf ShowProgressWindow)
                 pThread.Start()
 
-                ds = Common.oWS.ListDealerReturnItemSearch(cmbDealer.SelectedValue, _
-                                                          cmbProductDepartment.SelectedValue, _
-                                                          txtTrackableNo.Text, _
-                                                          cmbProductCategory.SelectedValue, _
-                                                          txtProduct.Text, _
-                                                          txtInvoiceNo.Text, _
-                                                          dtSalesFrom, _
-                                                          dtSalesTo, _
-                                                          txtDespatchRef.Text, _
-                                                          cSession.DealerCode)
-                gbAbortPregressThread = True
+                Try
+                    ds = Common.oWS.ListDealerReturnItemSearch(cmbDealer.SelectedValue, _
+                                                              cmbProductDepartment.SelectedValue, _
+                                                              txtTrackableNo.Text, _
+                                                              cmbProductCategory.SelectedValue, _
+                                                              txtProduct.Text, _
+                                                              txtInvoiceNo.Text, _
+                                                              dtSalesFrom, _
+                                                              dtSalesTo, _
+                                                              txtDespatchRef.Text, _
+                                                              cSession.DealerCode)
+                Finally
+                    gbAbortPregressThread = True
+                End Try
             End If
             LoadDealerReturnSearchresults()
             mCommon.GridStylingSetEditableColorDealerReturn(dgvItemSelect)
