@@ -87,7 +87,7 @@ Public Class frmDealerReturnNew
 
     Public Property DealerReturnID() As Integer
         Get
-            DealerReturnID = DealerReturnID
+            Return mDealerReturnID
         End Get
         Set(ByVal Value As Integer)
             ' Setting the ID loads the return immediately. ID 0 leaves the form unchanged.
@@ -775,7 +775,7 @@ Public Class frmDealerReturnNew
                     If drEach("RANumber").ToString = "" Then
                         ' An RA number is required only on trackable rows, and rows with status 2
                         ' are exempt.
-                        If drEach("DealerReturnDetailStatusID") <> 2 Then
+                        If IIf(IsDBNull(drEach("DealerReturnDetailStatusID")), 0, drEach("DealerReturnDetailStatusID")) <> 2 Then
 
                             If drEach("TrackableDetail").ToString.Trim <> "" Then
                                 mCommon.MsgBox("Please Insert RA Number.", MsgBoxStyle.Information, "calritro connect")
@@ -1263,9 +1263,9 @@ Public Class frmDealerReturnNew
                     drv("Quantity") = 1
                 End If
             Else
-                ' A non-trackable row gains one unless its quantity is already above
+                ' A non-trackable row gains one unless its quantity has already reached
                 ' InvoiceQuantity.
-                If CInt(IIf(IsDBNull(drv("InvoiceQuantity")), 0, drv("InvoiceQuantity"))) < CInt(IIf(IsDBNull(drv("Quantity")), 0, drv("Quantity"))) Then
+                If CInt(IIf(IsDBNull(drv("InvoiceQuantity")), 0, drv("InvoiceQuantity"))) <= CInt(IIf(IsDBNull(drv("Quantity")), 0, drv("Quantity"))) Then
 
                     mCommon.MsgBox("Quantity cant exceed invoiced quantity, quantity will be set to invoiced quantity.   ", MsgBoxStyle.Information, "calritro connect")
                 Else
@@ -1315,7 +1315,7 @@ Public Class frmDealerReturnNew
                     result = mCommon.MsgBox("This  trackable item will be removed from the list.", MsgBoxStyle.YesNo, "calritro connect")
                     If result = MsgBoxResult.Yes Then
                         ' Every row with the same TrackableDetail is deleted.
-                        draySelect = Me.mDealerReturnDtl.Tables(0).Select("TrackableDetail = '" & dr("TrackableDetail") & "'")
+                        draySelect = Me.mDealerReturnDtl.Tables(0).Select("TrackableDetail = '" & drv("TrackableDetail") & "'")
                         For i = 0 To draySelect.Length - 1
                             drrem = draySelect(i)
                             drrem.Delete()
