@@ -1345,7 +1345,7 @@ Public Class frmDealerReturnNew
     Private Sub btnNote_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNote.Click
         Try
             If mDealerID > 0 Then
-                Dim frmNote As New frmDealerReturnNote
+                Dim frmNote As New frmDealerReturnNote(True)
                 frmNote.StartPosition = FormStartPosition.CenterScreen
                 frmNote.CalritroOwner = Me
                 frmNote.ShowDialog()

@@ -16,13 +16,6 @@ Public Class frmDealerReturnNote
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        If TypeOf CalritroOwner Is frmDealerReturnNew Then
-            CType(CalritroOwner, frmDealerReturnNew).Note = txtNote.Text
-        ElseIf TypeOf CalritroOwner Is frmManager Then
-            CType(CalritroOwner, frmManager).RejectedNote = txtNote.Text
-        Else
-            frmDealerReturn.Note = txtNote.Text
-        End If
         Me.Close()
     End Sub
 
