@@ -69,7 +69,7 @@ Partial Public Class frmDealerReturnReceive
 
 
             xRowInvoiceDetail = dsInvoice.Tables("tblInvoiceDetail").NewRow()
-            xRowInvoiceDetail("InvoiceID") = iInvoiceID
+            xRowInvoiceDetail("InvoiceID") = xRowInvoice("InvoiceID")
 
             ' A null or negative detail ID is stored as DBNull, so the invoice line links to no
             ' sale order detail.
