@@ -27,8 +27,9 @@ Partial Public Class frmDealerReturnReceive
             ' A completed receipt is never saved again.
             If bCompleted Then Exit Sub
             Dim bExchangeStatus As Boolean = False
-            ' Save always runs with base currency selected. The user's choice is put back only at
-            ' the end of a successful save, so after an error the base option stays checked.
+            ' Save always runs with base currency selected. The user's choice is put back at the
+            ' end of a successful save or when validation fails, so after an error the base option
+            ' stays checked.
             If grCurrency.Visible = True Then
                 bExchangeStatus = rdoCurrecyBase.Checked
                 rdoCurrecyBase.Checked = True
@@ -49,7 +50,12 @@ Partial Public Class frmDealerReturnReceive
 
             Dim tblProduct As DataTable = cSession.dsCache.Tables!tblProduct
             Dim bSuccess As Boolean = Validate()
-            If bSuccess = False Then Exit Sub
+            If bSuccess = False Then
+                If grCurrency.Visible = True AndAlso Not bExchangeStatus Then
+                    rdoCurrecyCustomer.Checked = True
+                End If
+                Exit Sub
+            End If
 
             If NewMode = True Then
                 Dim DRdealerReturn As DataRow = dsDealerReturnReceive.Tables!tbldealerReturn.Rows(0)
@@ -88,15 +94,14 @@ Partial Public Class frmDealerReturnReceive
                     ' and location are merged into one return line instead of adding a second. The
                     ' filter is built by joining the field values into the string, so each value
                     ' must be valid in a DataTable filter.
-                    Dim drcSaleOrderDetailTo() As DataRow = dsSaleOrder.Tables!tblSaleOrderDetail.Select("ProductID = " & dr!ProductID & " And SellingPrice = " & dr!SellingPrice & " And RestockingFee = " & dr!RestockingFee & " And ExistingSaleOrderDetailID = " & dr!SaleOrderDetailID & " And LocationID = " & dr!LocationID & "")
+                    Dim drcSaleOrderDetailTo() As DataRow = dsSaleOrder.Tables!tblSaleOrderDetail.Select("ProductID = " & dr!ProductID & " And " & FilterEquals("SellingPrice", dr!SellingPrice) & " And " & FilterEquals("RestockingFee", dr!RestockingFee) & " And ExistingSaleOrderDetailID = " & dr!SaleOrderDetailID & " And LocationID = " & dr!LocationID & "")
                     If (Not IsNothing(drcSaleOrderDetailTo)) AndAlso drcSaleOrderDetailTo.Length > 0 Then
                         ' Quantities are kept negative and added up. For example, an existing line
                         ' of -2 plus a returned quantity of 3 gives -5.
                         drcSaleOrderDetailTo(0)!Quantity = drcSaleOrderDetailTo(0)!Quantity + (-Math.Abs(Val(dr!Quantity)))
-                        ' iDealerDetailID still holds the value set when the most recent new line
-                        ' was added in the Else branch, not necessarily the one for the matched
-                        ' row.
-                        dr!CurrentSaleOrderDetailID = 0 - Math.Abs(iDealerDetailID)
+                        drcSaleOrderDetailTo(0)!Total = drcSaleOrderDetailTo(0)!Total + Math.Round(CDec(IIf(IsDBNull(dr!Quantity), 0, (-Math.Abs(Val(dr!Quantity & "")))) * (((dr!SellingPrice + Val(dr!TotalTax & "")) - Val(dr!DiscountAmount & "")))), 8)
+                        ' The merged row takes the negated detail ID of the matched line.
+                        dr!CurrentSaleOrderDetailID = IIf(dr!isDelivaryProduct, -1, 0 - Math.Abs(drcSaleOrderDetailTo(0)!DealerReturnDetailID))
                     Else
                         ' Delivery products get -1. Other lines store the negated
                         ' DealerReturnDetailID as their CurrentSaleOrderDetailID, so detail 57
@@ -305,6 +310,11 @@ Partial Public Class frmDealerReturnReceive
         baseDiliveryCost = 0
         btnCancel.Enabled = True
     End Sub
+
+    Private Function FilterEquals(ByVal sColumn As String, ByVal oValue As Object) As String
+        If oValue Is Nothing OrElse IsDBNull(oValue) Then Return sColumn & " IS NULL"
+        Return sColumn & " = " & Convert.ToString(oValue, System.Globalization.CultureInfo.InvariantCulture)
+    End Function
 
 #End Region
 
