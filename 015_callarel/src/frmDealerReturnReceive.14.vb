@@ -119,6 +119,7 @@ Partial Public Class frmDealerReturnReceive
             Catch ex As Exception
                 dgvDealerReturnReceive.ReadOnly = True
                 bIsLoading = False
+                mCommon.MsgBox(ex.Message, MsgBoxStyle.Exclamation, "salestar connect")
 
             End Try
 
@@ -130,6 +131,8 @@ Partial Public Class frmDealerReturnReceive
             btnPrintItemList.Enabled = True
             bIsLoading = False
         Catch ex As Exception
+            bIsLoading = False
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Exclamation, "salestar connect")
         End Try
     End Sub
 
@@ -211,7 +214,7 @@ Partial Public Class frmDealerReturnReceive
                         frm.StartPosition = FormStartPosition.CenterParent
                         frm.ShowDialog()
                         frm.Dispose()
-                        If cSession.bIsDirectPrinting = False And cSession.ReportPrinter.Trim() = "" Then
+                        If cSession.bIsDirectPrinting = False AndAlso cSession.ReportPrinter.Trim() = "" Then
                             Exit Try
                         ElseIf cSession.ComPort.Trim() = "" Then
                             Exit Try
@@ -336,12 +339,12 @@ Partial Public Class frmDealerReturnReceive
                         drNew("name") = dr("name")
                         drNew("isDeliveryCost") = 1
                         drNew("Quantity") = -1
-                        ' Each new line takes the cumulative total so far, not just its own price.
-                        ' For prices 5 and 3, the first line gets 5 and the second gets 8.
+                        ' Each new line takes its own price, while the label keeps the running total.
+                        ' For prices 5 and 3, the lines get 5 and 3 and the label shows 8.
                         baseDiliveryCost = Val(lblDelivaryCost.Text) + Val(dr("SellingPrice"))
                         lblDelivaryCost.Text = Val(lblDelivaryCost.Text) + Val(dr("SellingPrice"))
-                        drNew("CostPrice") = lblDelivaryCost.Text
-                        drNew("SellingPrice") = lblDelivaryCost.Text
+                        drNew("CostPrice") = Val(dr("SellingPrice"))
+                        drNew("SellingPrice") = Val(dr("SellingPrice"))
                         If grCurrency.Visible = True Then
                             drNew("BaseSellingPrice") = drNew("SellingPrice")
                         Else
@@ -373,7 +376,7 @@ Partial Public Class frmDealerReturnReceive
                         If NewMode = False Then
                             ' Only for opened receipts is the line also copied into
                             ' tblSaleOrderDetailMerge.
-                            dsDealerReturnReceive.Tables("tblSaleOrderDetailMerge").ImportRow(dtDeliveryCost.Copy().Rows(0))
+                            dsDealerReturnReceive.Tables("tblSaleOrderDetailMerge").ImportRow(drNew)
                         End If
                         If grCurrency.Visible = True AndAlso rdoCurrecyCustomer.Checked = True Then
                             ' The received value drops by the absolute cost plus the restocking
