@@ -16,10 +16,12 @@ Partial Public Class frmDealerReturnReceive
         Dim CompName As String
         Dim CompAddress As String
         Dim CompReg As String
+        Dim frmRptView As frmReportViewer = Nothing
+        Dim objRpt As rptDealerReturnReceive = Nothing
 
         Try
-            Dim frmRptView As New frmReportViewer
-            Dim objRpt As New rptDealerReturnReceive
+            frmRptView = New frmReportViewer
+            objRpt = New rptDealerReturnReceive
 
             GetComapnyDetails(CompName, CompAddress, CompReg)
 
@@ -88,7 +90,7 @@ Partial Public Class frmDealerReturnReceive
 
             Dim txtIssuedDate As CrystalDecisions.CrystalReports.Engine.TextObject
             txtIssuedDate = DirectCast(objRpt.Section2.ReportObjects.Item("txtoIssuedDate"), CrystalDecisions.CrystalReports.Engine.TextObject)
-            txtIssuedDate.Text = IIf(IsDBNull(drHdr("AuthorizationIssuedDate")), "", Format(Convert.ToDateTime(drHdr("AuthorizationIssuedDate")), "dd/MMM/yyyy"))
+            txtIssuedDate.Text = If(IsDBNull(drHdr("AuthorizationIssuedDate")), "", Format(Convert.ToDateTime(drHdr("AuthorizationIssuedDate")), "dd/MMM/yyyy"))
 
             Dim txtReceivedAt As CrystalDecisions.CrystalReports.Engine.TextObject
             txtReceivedAt = DirectCast(objRpt.Section2.ReportObjects.Item("txtoReceivedAt"), CrystalDecisions.CrystalReports.Engine.TextObject)
@@ -96,7 +98,7 @@ Partial Public Class frmDealerReturnReceive
 
             Dim txtReceivedOn As CrystalDecisions.CrystalReports.Engine.TextObject
             txtReceivedOn = DirectCast(objRpt.Section2.ReportObjects.Item("txtoReceivedOn"), CrystalDecisions.CrystalReports.Engine.TextObject)
-            txtReceivedOn.Text = IIf(IsDBNull(drHdr("SaleDate")), "", Format(Convert.ToDateTime(drHdr("SaleDate")), "dd/MMM/yyyy"))
+            txtReceivedOn.Text = If(IsDBNull(drHdr("SaleDate")), "", Format(Convert.ToDateTime(drHdr("SaleDate")), "dd/MMM/yyyy"))
 
             Dim txtDeliveryMethod As CrystalDecisions.CrystalReports.Engine.TextObject
             txtDeliveryMethod = DirectCast(objRpt.Section2.ReportObjects.Item("txtoDeliveryMethod"), CrystalDecisions.CrystalReports.Engine.TextObject)
@@ -134,6 +136,12 @@ Partial Public Class frmDealerReturnReceive
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
+        Finally
+            If objRpt IsNot Nothing Then
+                objRpt.Close()
+                objRpt.Dispose()
+            End If
+            If frmRptView IsNot Nothing Then frmRptView.Dispose()
         End Try
 
     End Sub
