@@ -15,6 +15,7 @@ Partial Public Class frmDealerReturnReceive
     ''' settings and printed.
     ''' </summary>
     Private Sub PrintInvoiceDirect()
+        Dim oReport As Object = Nothing
         Try
 
             Dim InvoiceTypePrintID As Integer = 1
@@ -174,7 +175,7 @@ Partial Public Class frmDealerReturnReceive
             ' CurrenyConvertion holds the channel's bDisplayInvoiceDiscount flag. It only selects
             ' the WithDiscount layouts of formats 1, 2 and 5. A missing channel row or DBNull
             ' gives False.
-            If cSession.dsSiteChannels.Tables(0) IsNot Nothing AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & ChannelID).Length > 0 Then
+            If cSession.dsSiteChannels IsNot Nothing AndAlso cSession.dsSiteChannels.Tables(0) IsNot Nothing AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & ChannelID).Length > 0 Then
                 CurrenyConvertion = CBool(IIf(IsDBNull(cSession.dsSiteChannels.Tables(0).Select("channelID=" & ChannelID)(0)("bDisplayInvoiceDiscount")), False, cSession.dsSiteChannels.Tables(0).Select("channelID=" & ChannelID)(0)("bDisplayInvoiceDiscount")))
             Else
                 CurrenyConvertion = False
@@ -247,8 +248,6 @@ Partial Public Class frmDealerReturnReceive
                 ' Setting 116 feeds bLogoNotRequired, which only the format 5 layouts declare.
                 CRPTPArameter(10).Value = IncludeGiftVoucherAmountInInvoicePayment
             End If
-
-            Dim oReport As Object
 
             Select Case InvoicePrintOutFormat
                 Case 1
@@ -369,6 +368,11 @@ Partial Public Class frmDealerReturnReceive
             mCommon.MsgBox("Invoice printing failed.", MsgBoxStyle.Critical, "calritro connect")
             Throw ex
 
+        Finally
+            If oReport IsNot Nothing Then
+                oReport.Close()
+                oReport.Dispose()
+            End If
         End Try
     End Sub
 #End Region
