@@ -117,15 +117,15 @@ Partial Public Class frmDealerReturnReceive
             If bShowBinBulk Then
                 ' Only a change in the LocationID column reloads the bin and bulk list for the
                 ' row.
-                If dgvDealerReturnReceive.Columns(dgvDealerReturnReceive.CurrentCell.ColumnIndex).Name = "LocationID" Then
-                    If IsNumeric(dgvDealerReturnReceive.CurrentCell.Value) Then
+                If dgvDealerReturnReceive.Columns(e.ColumnIndex).Name = "LocationID" Then
+                    If IsNumeric(dgvDealerReturnReceive(e.ColumnIndex, e.RowIndex).Value) Then
                         If Not dgvDealerReturnReceive.DataSource Is Nothing Then
                             ' Clear the container first so a bin or bulk ID from the previous
                             ' location is not left pointing into the new location's list.
-                            dgvDealerReturnReceive.CurrentRow.Cells("ContainerID").Value = 0
+                            dgvDealerReturnReceive.Rows(e.RowIndex).Cells("ContainerID").Value = 0
                         End If
 
-                        Dim cb As DataGridViewComboBoxCell = CType(dgvDealerReturnReceive.SelectedRows(0).Cells("ContainerID"), DataGridViewComboBoxCell)
+                        Dim cb As DataGridViewComboBoxCell = CType(dgvDealerReturnReceive.Rows(e.RowIndex).Cells("ContainerID"), DataGridViewComboBoxCell)
                         ' Setting DataSource to Nothing before assigning the new list forces the
                         ' cell to rebind. ValueMember and DisplayMember are then set again.
                         cb.DataSource = Nothing
@@ -157,7 +157,7 @@ Partial Public Class frmDealerReturnReceive
             ' switch between base and customer currency runs the conversion once.
             ConvertTOForienCurrency()
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
@@ -306,6 +306,7 @@ Partial Public Class frmDealerReturnReceive
 
             If drDealerReturnDetail.Length = 0 Then
                 MsgBox("There are no items to Undo Reject.", MsgBoxStyle.Information, "calritro connect")
+                Exit Sub
             End If
 
             ' Every row in the table is reset to status 1 and deselected, and every detail ID is
