@@ -27,14 +27,14 @@ Partial Public Class frmDealerReturnReceive
                 Dim dsBin As New DataSet
                 Dim dsBulk As New DataSet
 
-                ' Both tables must hold rows. If a site has bins but no bulk areas, dtBulk stays
-                ' Nothing and neither box is bound.
-                If (dtBin IsNot Nothing AndAlso dtBin.Rows.Count > 0) And (dtBulk IsNot Nothing AndAlso dtBulk.Rows.Count > 0) Then
+                ' At least one table must hold rows. A table that stays Nothing leaves its box
+                ' unbound.
+                If (dtBin IsNot Nothing AndAlso dtBin.Rows.Count > 0) Or (dtBulk IsNot Nothing AndAlso dtBulk.Rows.Count > 0) Then
                     ' Bin and bulk rows come from this location, plus the N/A rows. The N/A rows
                     ' added in LoadAndSplitBinBulk carry no LocationID, so without "or
                     ' ContainerID=0" they would drop out and the boxes would have no empty choice.
-                    dsBin.Merge(dtBin.Select("LocationID=" & LocationID & " or ContainerID=0"))
-                    dsBulk.Merge(dtBulk.Select("LocationID=" & LocationID & " or ContainerID=0"))
+                    If dtBin IsNot Nothing Then dsBin.Merge(dtBin.Select("LocationID=" & LocationID & " or ContainerID=0"))
+                    If dtBulk IsNot Nothing Then dsBulk.Merge(dtBulk.Select("LocationID=" & LocationID & " or ContainerID=0"))
 
                     If Not dsBin Is Nothing AndAlso dsBin.Tables.Count > 0 Then
                         With cmbBinLocation
@@ -201,9 +201,11 @@ Partial Public Class frmDealerReturnReceive
     End Sub
 
     Private Sub PrintPickListReport(ByVal ReportDataX As System.Data.DataSet)
+        Dim oReport As Calritro.Reports.rptPickListReport = Nothing
+        Dim ReportViewer As frmReportViewer = Nothing
         Try
-            Dim oReport As New Calritro.Reports.rptPickListReport
-            Dim ReportViewer As New frmReportViewer
+            oReport = New Calritro.Reports.rptPickListReport
+            ReportViewer = New frmReportViewer
             Dim crPDParams(19) As CrystalDecisions.Shared.ParameterDiscreteValue
             Dim iDesiredNumberOfPrints As Integer
             Dim bShowSellingPrice As Boolean
@@ -306,7 +308,7 @@ Partial Public Class frmDealerReturnReceive
             crPDParams(11).Value = DateTime.Today
             crPDParams(12).Value = sTheDocumentName
             crPDParams(13).Value = DateTime.Today
-            crPDParams(14).Value = bShowSellingPrice
+            crPDParams(14).Value = bShowBinBulk
 
             Dim ds As DataSet = ReportDataX
             oReport.SetDataSource(ds.Tables(0))
@@ -334,11 +336,17 @@ Partial Public Class frmDealerReturnReceive
             mCommon.SetImageSize(oReport)
             oReport.PrintOptions.PrinterName = cSession.PickListPrinter
             oReport.PrintOptions.PaperSize = CrystalDecisions.Shared.PaperSize.PaperA4
-            ' One collated copy. Start and end page 0 print every page. The report goes straight
-            ' to the pick-list printer on A4.
-            oReport.PrintToPrinter(1, True, 0, 0)
+            ' The desired number of collated copies. Start and end page 0 print every page. The
+            ' report goes straight to the pick-list printer on A4.
+            oReport.PrintToPrinter(iDesiredNumberOfPrints, True, 0, 0)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If oReport IsNot Nothing Then
+                oReport.Close()
+                oReport.Dispose()
+            End If
+            If ReportViewer IsNot Nothing Then ReportViewer.Dispose()
         End Try
 
     End Sub
@@ -373,7 +381,7 @@ Partial Public Class frmDealerReturnReceive
 
         For Each dr As DataRow In dsDealerReturnReceive.Tables(DataTableName).Rows
 
-            If DataTableName = "tblDealerReturnDetail" AndAlso dr("DealerReturnDetailStatusID") = 3 Then
+            If dr.RowState <> DataRowState.Deleted AndAlso DataTableName = "tblDealerReturnDetail" AndAlso dr("DealerReturnDetailStatusID") = 3 Then
                 'Its deleted
             Else
                 ' In tblSaleOrderDetail the status at the line above is never read, so this is the
@@ -502,7 +510,7 @@ Partial Public Class frmDealerReturnReceive
             mCommon.MsgBox("Save sucessful.", MsgBoxStyle.Information, "calritro connect")
 
         Catch ex As Exception
-
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
