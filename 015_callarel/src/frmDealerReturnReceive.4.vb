@@ -116,7 +116,7 @@ Partial Public Class frmDealerReturnReceive
             End If
 
         Catch ex As Exception
-
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
 
