@@ -300,7 +300,7 @@ Partial Public Class frmDealerReturnReceive
                 If drRows.Length > 0 Then
                     ' A scan counts as one unit. Once the received count reaches GRAQuantity the
                     ' row is left unchanged and the scan is dropped. A null count is taken as 0.
-                    If CInt(IIf(IsDBNull(drRows(0)("Quantity")), 0, drRows(0)("Quantity"))) >= CInt(IIf(IsDBNull(drRows(0)("GRAQuantity")), 0, drRows(0)("GRAQuantity"))) Then
+                    If Math.Abs(CInt(IIf(IsDBNull(drRows(0)("Quantity")), 0, drRows(0)("Quantity")))) >= CInt(IIf(IsDBNull(drRows(0)("GRAQuantity")), 0, drRows(0)("GRAQuantity"))) Then
                         MsgBox("Quantity received cant exceed quantity expected, quantity received will be set to quantity expected.  ", MsgBoxStyle.Information, "salestar connect")
                         txtScanItem.Text = ""
                         Exit Sub
@@ -308,7 +308,7 @@ Partial Public Class frmDealerReturnReceive
                             ' Each accepted scan adds exactly one. It also stamps the row with the
                             ' current location, container, time and employee, so the last scan
                             ' decides where the item is booked.
-                            drRows(0)("Quantity") = CInt(IIf(IsDBNull(drRows(0)("Quantity")), 0, drRows(0)("Quantity"))) + 1
+                            drRows(0)("Quantity") = Math.Abs(CInt(IIf(IsDBNull(drRows(0)("Quantity")), 0, drRows(0)("Quantity")))) + 1
                             drRows(0)("LocationID") = cmbLocation.SelectedValue.ToString
                             ' When bin/bulk is on, the container comes from the bin list if the
                             ' bin option is checked, otherwise from the bulk area list.
@@ -326,6 +326,7 @@ Partial Public Class frmDealerReturnReceive
                 Exit Sub
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
@@ -403,6 +404,7 @@ Partial Public Class frmDealerReturnReceive
             SetReceivedProductQty()
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
