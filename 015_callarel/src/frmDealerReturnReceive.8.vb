@@ -72,7 +72,7 @@ Partial Public Class frmDealerReturnReceive
         ' Refresh the grid first, then recompute the received totals from the updated rows.
         SetReceivedProductQty()
       Catch ex As Exception
-
+        mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
       End Try
 
     End If
@@ -139,7 +139,7 @@ Partial Public Class frmDealerReturnReceive
         dgvDealerReturnReceive.Refresh()
         SetReceivedProductQty()
       Catch ex As Exception
-
+        mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
       End Try
 
     End If
@@ -157,10 +157,10 @@ Partial Public Class frmDealerReturnReceive
           ' Reset drops both rows and columns; Merge then brings the schema back from the service
           ' result.
           cSession.dsCache.Tables("tblTrackableItem").Reset()
+          cSession.dsCache.Tables("tblTrackableItem").Clear()
         End If
 
 
-        cSession.dsCache.Tables("tblTrackableItem").Clear()
         cSession.dsCache.Merge(oWS.TrackableItemList(cSession.LogedInSiteID, 0, 0, 1, cSession.DealerCode).Tables("tblTrackableItem"))
 
 
