@@ -123,6 +123,7 @@ Partial Public Class frmDealerReturnReceive
                                     ' sign was entered, so adding -|qty| grows the merged row in
                                     ' the return direction.
                                     v1(0)("Quantity") = v1(0)("Quantity") + -Math.Abs(drX("Quantity"))
+                                    v1(0)("Total") = v1(0)("Total") + Decimal.Round(IIf(IsDBNull(drX("Quantity")), 0, -Math.Abs(drX("Quantity"))) * ((drX("SellingPrice")) + TOTALTAXPERSALEORDER - Val(drX("DiscountAmount") & "")), 8)
                                     ' When a line is folded into an existing detail row, cc still
                                     ' holds the DealerReturnDetailID of the most recently added
                                     ' detail row. The first line always reaches the Else branch,
