@@ -272,7 +272,7 @@ Partial Public Class frmDealerReturnReceiveNew
                         oSys.Dispose()
                         ' The settings dialog may have switched direct printing off, so a report
                         ' printer is then required as well as the port.
-                        If cSession.bIsDirectPrinting = False And cSession.ReportPrinter.Trim = "" Then
+                        If cSession.bIsDirectPrinting = False AndAlso cSession.ReportPrinter.Trim = "" Then
                             Exit Function
                         End If
                         If cSession.ComPort.Trim = "" Then
