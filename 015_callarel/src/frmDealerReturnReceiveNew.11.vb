@@ -124,6 +124,7 @@ Partial Public Class frmDealerReturnReceiveNew
                         ' The value is computed from the row only when the table has no
                         ' TotalReceivedValue column. Otherwise the stored per-row value is used as
                         ' is.
+                        Dim dRowStartValue As Decimal = TotalReceivedValue
                         If TaxRuleID = 1 Then
 
                             If Convert.ToInt32(IIf(IsDBNull(drDR("TrackableItemID")), 0, drDR("TrackableItemID")) & "") > 0 Then
@@ -141,12 +142,12 @@ Partial Public Class frmDealerReturnReceiveNew
                             TotalReceivedValue += IIf(IsDBNull(drDR("ReceivedQty")), 0, -Math.Abs(drDR("ReceivedQty"))) * (Math.Round(IIf(IsDBNull(drDR("OrginalPrice")), 0, drDR("OrginalPrice")), 2, MidpointRounding.AwayFromZero) - Math.Round(IIf(IsDBNull(drDR("DiscountAmount")), 0, drDR("DiscountAmount")), 2, MidpointRounding.AwayFromZero)) - IIf(IsDBNull(drDR("ReceivedQty")), 0, -Math.Abs(drDR("ReceivedQty"))) * IIf(IsDBNull(drDR("RestockingFee")), 0, drDR("RestockingFee")) + IIf(IsDBNull(drDR("ReceivedQty")), 0, -Math.Abs(drDR("ReceivedQty"))) * GetUnitVAT(IIf(IsDBNull(drDR("sellingprice")), 0, drDR("sellingprice")), iTaxRate, IIf(IsDBNull(drDR("DiscountAmount")), 0, drDR("DiscountAmount")), IIf(IsDBNull(drDR("restockingfee")), 0, drDR("restockingfee")))
                         End If
 
-                        lblReceivedValue.Text = TotalReceivedValue
+                        lblReceivedValue.Text += TotalReceivedValue - dRowStartValue
                     Else
 
-                        ' The label holds this row's stored value only. The running sum is kept in
+                        ' The label accumulates this row's stored value. The running sum is also kept in
                         ' TotalReceivedValue.
-                        lblReceivedValue.Text = Math.Round(IIf(IsDBNull(drDR("TotalReceivedValue")), 0, drDR("TotalReceivedValue")), 2, MidpointRounding.AwayFromZero)
+                        lblReceivedValue.Text += Math.Round(IIf(IsDBNull(drDR("TotalReceivedValue")), 0, drDR("TotalReceivedValue")), 2, MidpointRounding.AwayFromZero)
                         TotalReceivedValue += Math.Round(IIf(IsDBNull(drDR("TotalReceivedValue")), 0, drDR("TotalReceivedValue")), 2, MidpointRounding.AwayFromZero)
 
                     End If
@@ -256,7 +257,7 @@ Partial Public Class frmDealerReturnReceiveNew
                     End If
 
                     ' For Delivery Cost
-                    DeliveryCost = CDec(CDec(IIf(IsDBNull(drDR("SellingPrice")), 0, -Math.Abs(drDR("SellingPrice")))).ToString)
+                    DeliveryCost += CDec(CDec(IIf(IsDBNull(drDR("SellingPrice")), 0, -Math.Abs(drDR("SellingPrice")))).ToString)
 
                     ' Calculation for foreign currency
                     If grCurrency.Visible = True Then
@@ -284,8 +285,8 @@ Partial Public Class frmDealerReturnReceiveNew
             ' Add the delivery cost to the received value
             lblReceivedValue.Text = cSession.CurrencySymbol & CStr(Format(Math.Round(CDec(lblReceivedValue.Text) + DeliveryCost, 3), "#.00"))
 
-            ' DeliveryCost is assigned, not summed, so it holds the negated selling price of the
-            ' last service row processed, or 0 when there are none. The "#.00" format shows zero
+            ' DeliveryCost is summed, so it holds the negated selling prices of all service rows
+            ' processed, or 0 when there are none. The "#.00" format shows zero
             ' as ".00" with no leading digit.
             lblDelivaryCost.Text = cSession.CurrencySymbol & Format(DeliveryCost, "#.00")
             lblTax.Text = cSession.CurrencySymbol & Format(TotalReceivedTax, "#.00")
