@@ -27,7 +27,7 @@ Partial Public Class frmDealerReturnReceiveNew
             Dim sRONo As String
             Dim iDealerID As Integer
             Dim dsDealerDetails As DataSet
-            Dim bShowBinBulk As Boolean
+            Dim bShowBinBulk As Boolean = Me.bShowBinBulk
 
             Dim dsTemp As New DataSet
 
@@ -151,9 +151,12 @@ Partial Public Class frmDealerReturnReceiveNew
 
             rptPickListX.PrintOptions.PrinterName = cSession.PickListPrinter
             rptPickListX.PrintOptions.PaperSize = CrystalDecisions.Shared.PaperSize.PaperA4
-            ' This prints one copy, collated, with start and end page 0, which means all pages. It
-            ' goes straight to the session pick list printer with no preview.
-            rptPickListX.PrintToPrinter(1, True, 0, 0)
+            ' This prints the configured number of copies, collated, with start and end page 0,
+            ' which means all pages. It goes straight to the session pick list printer with no preview.
+            rptPickListX.PrintToPrinter(iNumberofCopies, True, 0, 0)
+            rptPickListX.Close()
+            rptPickListX.Dispose()
+            frmReport.Dispose()
 
         Catch exp As Exception
             MessageBox.Show(exp.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -229,7 +232,7 @@ Partial Public Class frmDealerReturnReceiveNew
                 With cmbBulkArea
                     .DisplayMember = "Name"
                     .ValueMember = "ContainerID"
-                    .DataSource = dtBinBulk
+                    .DataSource = dtBinBulk.Copy
                     .SelectedValue = 0
                 End With
 
