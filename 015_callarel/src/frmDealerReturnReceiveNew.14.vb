@@ -48,7 +48,7 @@ Partial Public Class frmDealerReturnReceiveNew
                             ' holds both tblMain and tblInvoice.
                             ds.Tables("tblInvoice").TableName = "tblMain"
                             ds.Merge(tblMain1)
-                            Calritro.View.Common.Common.PrintCustomizableReport(ds, iTemplateID, iTypeID, dsInvoice.Tables("tblInvoice").Rows(0)("ChannelID2"), 0, False, "", "", False, "")
+                            Calritro.View.Common.Common.PrintCustomizableReport(ds, iTemplateID, iTypeID, iChannelID, 0, False, "", "", False, "")
 
                             Return
                         End If
