@@ -165,7 +165,7 @@ Partial Public Class frmDealerReturnReceiveNew
                 End If
                 ' Fees are reconciled only while the currency choice is shown, and only when one
                 ' of the two fees is above zero.
-                If grCurrency.Visible = True Then
+                If grCurrency.Visible = True AndAlso dr.RowState <> DataRowState.Deleted Then
                     If IIf(IsDBNull(dr("FCRestockingFee")), 0, dr("FCRestockingFee")) > 0 Or IIf(IsDBNull(dr("RestockingFee")), 0, dr("RestockingFee")) > 0 Then
                         If rdoCurrecyCustomer.Checked And IIf(IsDBNull(dr("FCRestockingFee")), 0, dr("FCRestockingFee")) >= 0 Then
                             ' Fees are entered in the customer currency here: the base fee is the
