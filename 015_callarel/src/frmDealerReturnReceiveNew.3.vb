@@ -233,6 +233,7 @@ Partial Public Class frmDealerReturnReceiveNew
             If dr.Length = 0 Then
                 'no row selected
                 mCommon.MsgBox("There are no items to Undo Reject.", vbInformation, "salestar connect")
+                Exit Sub
             End If
             ' Every line, selected or not, is unselected and set back to status 1.
             For Each rwData As DataRow In dsDealerReturnReceive.Tables("tblDealerReturnDetail").Rows
