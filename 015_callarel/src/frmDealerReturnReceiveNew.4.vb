@@ -118,10 +118,12 @@ Partial Public Class frmDealerReturnReceiveNew
                             ' The foreign-currency price is the base price times the exchange
                             ' rate, with DBNull taken as 0. For example, 10.00 at 1.25 gives
                             ' 12.50.
-                            drDRDTemp("FCOrginalPrice") = IIf(IsDBNull(drDRDTemp("OrginalPrice")), 0, drDRDTemp("OrginalPrice")) * CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate
-                            drDRDTemp("FCSellingPrice") = drDRDTemp("FCOrginalPrice")
-                            drDRDTemp("FCRestockingFee") = 0
-                            drDRDTemp("SOExrate") = CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate
+                            If Not rdoCurrecyCustomer.Tag Is Nothing Then
+                                drDRDTemp("FCOrginalPrice") = IIf(IsDBNull(drDRDTemp("OrginalPrice")), 0, drDRDTemp("OrginalPrice")) * CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate
+                                drDRDTemp("FCSellingPrice") = drDRDTemp("FCOrginalPrice")
+                                drDRDTemp("FCRestockingFee") = 0
+                                drDRDTemp("SOExrate") = CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate
+                            End If
 
                             If grCurrency.Visible AndAlso rdoCurrecyCustomer.Checked AndAlso boolCurrency Then
                                 ' The charge is subtracted as a magnitude, so it always lowers the
@@ -133,7 +135,9 @@ Partial Public Class frmDealerReturnReceiveNew
                             Else
                                 ' Both currency symbols are stripped so that the text parses
                                 ' whichever currency the label is showing.
-                                lblReceivedValue.Text = Format(Math.Round(CType(lblReceivedValue.Text.Replace(Calritro.View.Common.cSession.CurrencySymbol, "").Replace(CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol, ""), Double) + -Math.Abs(CDec(drDRDTemp("CostPrice"))) + -Math.Abs(Val(drDRDTemp("RestockingFee") & "")), 2), "#.00")
+                                Dim sReceivedValue As String = lblReceivedValue.Text.Replace(Calritro.View.Common.cSession.CurrencySymbol, "")
+                                If Not rdoCurrecyCustomer.Tag Is Nothing Then sReceivedValue = sReceivedValue.Replace(CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol, "")
+                                lblReceivedValue.Text = Format(Math.Round(CType(sReceivedValue, Double) + -Math.Abs(CDec(drDRDTemp("CostPrice"))) + -Math.Abs(Val(drDRDTemp("RestockingFee") & "")), 2), "#.00")
                             End If
 
                         Next
