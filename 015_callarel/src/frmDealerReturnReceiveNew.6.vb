@@ -307,8 +307,8 @@ Partial Public Class frmDealerReturnReceiveNew
 
     End Sub
     Private Sub LoadReport()
-        Dim rptSalesOrder As Calritro.Reports.rptDealerReturnReceive
-        Dim frmReportViewer As frmReportViewer
+        Dim rptSalesOrder As Calritro.Reports.rptDealerReturnReceive = Nothing
+        Dim frmReportViewer As frmReportViewer = Nothing
         Dim ds As DataSet
         Dim rowSO As DataRow
         Dim uFields(5) As CrystalDecisions.Shared.ParameterField
@@ -365,6 +365,9 @@ Partial Public Class frmDealerReturnReceiveNew
             uGrantFields.Add(uFields(4))
 
             ds = GetRptDS()
+            If ds Is Nothing Then
+                Return
+            End If
             ' Only the first sale order row is used for the header. An empty table throws, and the
             ' outer handler reports it.
             rowSO = ds.Tables("tblSaleOrder").Rows(0)
@@ -415,11 +418,18 @@ Partial Public Class frmDealerReturnReceiveNew
             frmReportViewer.crvReport.ReportSource = rptSalesOrder
             ' The viewer is modal, so it is disposed only after the user closes it.
             frmReportViewer.ShowDialog()
-            frmReportViewer.Dispose()
         Catch ex As Exception
 
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, _
              MessageBoxIcon.Error)
+        Finally
+            If frmReportViewer IsNot Nothing Then
+                frmReportViewer.Dispose()
+            End If
+            If rptSalesOrder IsNot Nothing Then
+                rptSalesOrder.Close()
+                rptSalesOrder.Dispose()
+            End If
         End Try
     End Sub
     Private Function GetRptDS() As DataSet
@@ -427,8 +437,8 @@ Partial Public Class frmDealerReturnReceiveNew
 
             Dim ds As New DataSet
             ' If the service call fails, the message is shown and the function ends without a
-            ' return, so the caller gets Nothing. LoadReport then fails on the row lookup and
-            ' shows a second message.
+            ' return, so the caller gets Nothing. LoadReport then stops without showing a second
+            ' message.
             ds.Merge(oWS.DealerReturnReceiveOpenSelected(iSaleOrderID, cSession.DealerCode))
             Return ds
 
@@ -459,11 +469,11 @@ Partial Public Class frmDealerReturnReceiveNew
                     dgvDealerReturnReceive.Columns("SOEXRate").Visible = False
 
                     ' In base currency the received value label includes delivery cost, e.g.
-                    ' 100.00 of goods plus 10.00 delivery shows 110.00. The "#.00" format drops a
-                    ' leading zero, so 0 shows as ".00" and 0.5 as ".50".
-                    lblReceivedValue.Text = cSession.CurrencySymbol & Format((TotalReceivedValue + DeliveryCost), "#.00")
-                    lblTax.Text = cSession.CurrencySymbol & Format(TotalReceivedTax, "#.00")
-                    lblDelivaryCost.Text = cSession.CurrencySymbol & Format(DeliveryCost, "#.00")
+                    ' 100.00 of goods plus 10.00 delivery shows 110.00. The "#0.00" format keeps a
+                    ' leading zero, so 0 shows as "0.00" and 0.5 as "0.50".
+                    lblReceivedValue.Text = cSession.CurrencySymbol & Format((TotalReceivedValue + DeliveryCost), "#0.00")
+                    lblTax.Text = cSession.CurrencySymbol & Format(TotalReceivedTax, "#0.00")
+                    lblDelivaryCost.Text = cSession.CurrencySymbol & Format(DeliveryCost, "#0.00")
 
 
                 Else
