@@ -249,7 +249,7 @@ Partial Public Class frmDealerReturnReceiveNew
         ' Returns False with a message at the first failing row. Returns True when every row
         ' passes or there are no rows. Rows with status 3 and deleted rows are not checked.
         For Each dr As DataRow In dsDealerReturnReceive.Tables(tableName).Rows
-            If tableName = "tblDealerReturnDetail" AndAlso dr("DealerReturnDetailStatusID") = 3 Then
+            If tableName = "tblDealerReturnDetail" AndAlso dr.RowState <> DataRowState.Deleted AndAlso dr("DealerReturnDetailStatusID") = 3 Then
             Else
                 If dr.RowState <> DataRowState.Deleted Then
                     ' A null isDeliveryCost counts as 0, so the row is checked.
