@@ -106,15 +106,23 @@ Partial Public Class frmDealerReturnReceiveNew
 
                     ' Quantities are stored as negatives whatever the sign of ReceivedQty. For
                     ' example, two matching rows receiving 3 and 2 take a zeroed line to -5.
+                    Dim PrevQty As Decimal = Math.Abs(CDec(Val(soFoundrow(0)("Quantity") & "")))
+                    Dim AddQty As Decimal = Math.Abs(CDec(Val(drDealerReturn("ReceivedQty"))))
                     soFoundrow(0)("Quantity") = soFoundrow(0)("Quantity") + -Math.Abs(Val(drDealerReturn("ReceivedQty")))
 
                     drDealerReturn("CurrentSaleOrderDetailID") = soFoundrow(0)("SaleOrderDetailID")
                     soFoundrow(0)("LocationID") = drDealerReturn("LocationID")
                     soFoundrow(0)("ContainerID") = drDealerReturn("ContainerID")
-                    ' The new cost, rounded to 2 places, is added to the line's cost and divided
-                    ' by the absolute quantity. For example, (10 + 4.567 rounded to 4.57) / |-2|
-                    ' gives 7.285.
-                    soFoundrow(0)("ActualCost") = ((IIf(IsDBNull(soFoundrow(0)("ActualCost")), 0, soFoundrow(0)("ActualCost"))) + (Math.Round((IIf(IsDBNull(drDealerReturn("ActualCost")), 0, (drDealerReturn("ActualCost")))), 2, MidpointRounding.AwayFromZero))) / Math.Abs(soFoundrow(0)("Quantity"))
+                    ' The new cost, rounded to 2 places, is averaged with the line's cost,
+                    ' weighted by quantity. For example, 2 at 10 and 2 at 4.567 (rounded to
+                    ' 4.57) gives 7.285.
+                    Dim OldCost As Decimal = CDec(IIf(IsDBNull(soFoundrow(0)("ActualCost")), 0, soFoundrow(0)("ActualCost")))
+                    Dim NewCost As Decimal = Math.Round(CDec(IIf(IsDBNull(drDealerReturn("ActualCost")), 0, drDealerReturn("ActualCost"))), 2, MidpointRounding.AwayFromZero)
+                    If PrevQty + AddQty > 0 Then
+                        soFoundrow(0)("ActualCost") = (OldCost * PrevQty + NewCost * AddQty) / (PrevQty + AddQty)
+                    Else
+                        soFoundrow(0)("ActualCost") = NewCost
+                    End If
 
 
                 Else
