@@ -20,9 +20,9 @@ Partial Public Class frmDealerReturnReceiveNew
             Dim rowNew As DataRow
             rowNew = dsInvoice.Tables("tblInvoice").NewRow() : rowNew.Item("InvoiceID") = -1 : rowNew.Item("InvoiceDate") = addTimeFormat(DateTime.Now)
             rowNew.Item("SiteID") = cSession.LogedInSiteID : rowNew.Item("InvoiceTypeID") = Invoicetype.Credit : rowNew.Item("SaleOrderID") = SaleData.Tables("tblSaleOrder").Rows(0)("SaleorderID") : rowNew.Item("CustomerID") = SaleData.Tables("tblSaleOrder").Rows(0).Item("CustomerID")
-            ' InvoiceTax and InvoiceTotal start from the sale order totals, and the loop adds the
+            ' InvoiceTax and InvoiceTotal start at zero, and the loop adds the
             ' negative line amounts onto them.
-            rowNew.Item("ChannelID") = Channel.Retail : rowNew.Item("InvoiceAmount") = 0 : rowNew.Item("InvoiceTax") = SaleData.Tables("tblSaleOrder").Rows(0).Item("TotalTax") : rowNew.Item("InvoiceTotal") = SaleData.Tables("tblSaleOrder").Rows(0).Item("TotalAmount")
+            rowNew.Item("ChannelID") = Channel.Retail : rowNew.Item("InvoiceAmount") = 0 : rowNew.Item("InvoiceTax") = 0 : rowNew.Item("InvoiceTotal") = 0
 
             ' These start at zero because the loop adds to them with +=, which would fail on a
             ' null value.
@@ -48,7 +48,7 @@ Partial Public Class frmDealerReturnReceiveNew
             Dim returnQty As Integer = 0
             Dim dblCExchangeRate As Decimal
             ' Currency Customer exchange rate
-            dblCExchangeRate = IIf(rdoCurrecyCustomer.Tag Is Nothing, 1, CType(rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate)
+            dblCExchangeRate = If(rdoCurrecyCustomer.Tag Is Nothing, 1, CType(rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate)
 
             For Each row As DataRow In SaleData.Tables("tblSaleOrderDetail").Rows
                 ' Deleted or detached rows are skipped, because reading their items would throw.
