@@ -121,7 +121,7 @@ Public Class frmDealerReturnReceiveSearchForOpen
         ' finds rows by that flag, and rowArray(0) is the first flagged row in table order.
         CType(cm.Current, DataRowView).Item("Selected") = 1
         dsResult.AcceptChanges()
-        rowArray = dsResult.Tables(tblName).Select("Selected=1")
+        rowArray = dsResult.Tables(tblName).Select("Selected=True")
         ' The owner is recognised by its Name string. Any owner with another name gets no value
         ' back.
         If CalritroOwner.Name = "frmDealerReturnReceive" Then
