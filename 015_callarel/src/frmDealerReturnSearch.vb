@@ -51,6 +51,7 @@ Public Class frmDealerReturnSearch
 
     Private Sub LoadStatus()
         Dim ds As DataSet = ListDealerReturnStatus()
+        If ds Is Nothing Then Exit Sub
         Dim drAll As DataRow = ds.Tables("tblDealerReturnStatus").NewRow()
         ' The ID 0 row is inserted first so that SelectedIndex 0 starts on it. The search then
         ' sends 0 for status when none is picked.
@@ -95,7 +96,7 @@ Public Class frmDealerReturnSearch
                 dtFrom = #1/1/1800#
                 dtTo = #1/1/1800#
             End If
-            dsResults = oWS.DealerReturnSearchForOpen(txtReference.Text.Trim, txtDealer.Text.Trim, txtRANumber.Text.Trim, txtTrackableNumber.Text.Trim, dtFrom, dtTo, intMode, txtProduct.Text.Trim, cmbStatus.SelectedValue, cSession.DealerCode)
+            dsResults = oWS.DealerReturnSearchForOpen(txtReference.Text.Trim, txtDealer.Text.Trim, txtRANumber.Text.Trim, txtTrackableNumber.Text.Trim, dtFrom, dtTo, intMode, txtProduct.Text.Trim, If(intState <> 0, intState, cmbStatus.SelectedValue), cSession.DealerCode)
         End If
         Try
             ' btnSelect depends on a Boolean Selected column. It is added only when the service
@@ -196,11 +197,11 @@ Public Class frmDealerReturnSearch
             Exit Sub
         End If
         ' The grid's current row is flagged in the Selected column and read back through
-        ' Select("Selected=1"). AcceptChanges commits the edit so the filter sees it.
+        ' Select("Selected=True"). AcceptChanges commits the edit so the filter sees it.
         Dim cm As CurrencyManager = Me.BindingContext.Item(dvResult)
         CType(cm.Current, DataRowView)("Selected") = 1
         dsResults.AcceptChanges()
-        Dim dr() As DataRow = dsResults.Tables("tblDealerReturnSearchForOpen").Select("Selected=1")
+        Dim dr() As DataRow = dsResults.Tables("tblDealerReturnSearchForOpen").Select("Selected=True")
         ' The first three owners are matched by Name. frmDealerReturnNew is matched by type and
         ' sets only DealerReturnID.
         If CalritroOwner.Name = "frmDealerReturn" Then
@@ -231,7 +232,7 @@ Public Class frmDealerReturnSearch
             DefaultSearchOn = False
             LoadDealerReturnSearchresults()
         Catch ex As Exception
-
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         Finally
             Me.Cursor = Cursors.Default
         End Try
