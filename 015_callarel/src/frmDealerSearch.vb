@@ -81,12 +81,13 @@ Public Class frmDealerSearch
                 End If
             End If
 
-            ' Results exist here only if the load search ran.
+            CreateGridColumnStyle()
+
+            ' Results exist here only if the load search ran. The columns are made first, so
+            ' the on-stop and deleted colours given as they are bound stay.
             If Not mdsSearchData Is Nothing Then
                 BindSearchResult()
             End If
-
-            CreateGridColumnStyle()
 
             ' These owners cannot create dealers from here, and they start filtered to approved
             ' dealers.
@@ -587,7 +588,7 @@ Public Class frmDealerSearch
                 Dim colorGrey As Color
                 ' Grey 216,216,216 marks deleted rows.
                 colorGrey = Color.FromArgb(&HD8, &HD8, &HD8)
-                If dgvDetailsRow.Cells("bDeleted").Value = True Then
+                If CType(IIf(dgvDetailsRow.Cells("bDeleted").Value Is DBNull.Value, False, dgvDetailsRow.Cells("bDeleted").Value), Boolean) Then
                     For Each dgvCol As DataGridViewColumn In dgvDetails.Columns
                         dgvDetailsRow.Cells(dgvCol.Name).Style.BackColor = colorGrey
                     Next
