@@ -235,6 +235,11 @@ Public Class frmDealerSource
                             ErrorMessage = "Name cannot be blank."
                             errothrown = True
 
+                        Else
+
+                            errothrown = False
+                            dgvResults.Rows(e.RowIndex).ErrorText = ""
+
                         End If
 
                     End If
@@ -268,6 +273,10 @@ Public Class frmDealerSource
             If dialogBx = Windows.Forms.DialogResult.No Then
 
                 e.Cancel = True
+
+            Else
+
+                errothrown = False
 
             End If
 
