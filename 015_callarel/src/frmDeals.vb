@@ -70,8 +70,8 @@ Public Class frmDeals
 
                 If bt Then
                     str.Write(oLi.ItemData, 0, oLi.ItemData.length)
+                    str.Position = 0
                     picLogo.Image = Image.FromStream(str)
-                    str.Close()
                 Else : picLogo.Image = Nothing
                 End If
             Else : picLogo.Image = Nothing
@@ -152,6 +152,12 @@ Public Class frmDeals
 
             ' Every call rebuilds all tiles, so filter changes and closing the detail dialog show
             ' fresh data.
+            Do While fcpDeal.Controls.Count > 0
+                Dim oOldPanel As CustomDealPanel = CType(fcpDeal.Controls(0), CustomDealPanel)
+                Dim imgOldHandset As Image = oOldPanel.HandsetImage
+                oOldPanel.Dispose()
+                If imgOldHandset IsNot Nothing Then imgOldHandset.Dispose()
+            Loop
             fcpDeal.Controls.Clear()
             Dim IntCount As Integer
             For Each dr As DataRow In ds.Tables(sListTable).Rows
@@ -198,9 +204,14 @@ Public Class frmDeals
                         imgPicture = System.Drawing.Image.FromStream(New MemoryStream(CType(drIMG1("BasicPicture"), Byte())))
                         ' The picture is shrunk to the 75 x 75 thumbnail size before it is placed
                         ' on the tile.
-                        bArPix = BelraTix.Images.ResizeImage(imgPicture.Clone, sizeThumbnail.Width, sizeThumbnail.Height, True, 75)
+                        Dim imgClone As Image = imgPicture.Clone
+                        bArPix = BelraTix.Images.ResizeImage(imgClone, sizeThumbnail.Width, sizeThumbnail.Height, True, 75)
+                        imgClone.Dispose()
+                        imgPicture.Dispose()
                         imgThumnail = New Bitmap(New IO.MemoryStream(bArPix))
+                        Dim imgPrevious As Image = clpld.HandsetImage
                         clpld.HandsetImage = imgThumnail
+                        If imgPrevious IsNot Nothing Then imgPrevious.Dispose()
                     Next
                 Else
                     clpld.HandsetImage = Nothing
