@@ -192,7 +192,7 @@ Public Class frmDealsConnectionWizard
                             Exit Property
                         End If
                         If txtTariffName.Tag IsNot Nothing AndAlso Not IsHandsetTariffInMatrix(iProductID, CType(txtTariffName.Tag, Product).pProductID, iNetworkID, iServiceProviderID) Then
-                            MsgBox("frmSaleConnectionWizard_CombinationNotInMatrix", MsgBoxStyle.Information, "calritro connect")
+                            MsgBox(GetResourceString("frmSaleConnectionWizard_CombinationNotInMatrix"), MsgBoxStyle.Information, "calritro connect")
                             SeachCompleted = False
                             Exit Property
                         End If
@@ -229,7 +229,7 @@ Public Class frmDealsConnectionWizard
                                     ' 12.50.
                                     dCommission = IIf(IsDBNull(drTariff("HandsetTariffCommission")), IIf(IsDBNull(drTariff("TariffCountryCommission")), IIf(IsDBNull(drTariff("TariffCategoryCommission")), 0, drTariff("TariffCategoryCommission")), drTariff("TariffCountryCommission")), drTariff("HandsetTariffCommission"))
                                     dCashBack = IIf(IsDBNull(drTariff("HandsetTariffCashBack")), -1, drTariff("HandsetTariffCashBack"))
-                                    udtProduct = AddProduct(CType(txtTariffName.Tag, Product).pProductID, iServiceProviderID, dCommission, 0, dCashBack, dCost, TrackableItemID, DealerPrice)
+                                    udtProduct = AddProduct(CType(txtTariffName.Tag, Product).pProductID, iServiceProviderID, dCommission, 0, dCashBack, dCost, CType(txtTariffName.Tag, Product).pTrackableItemID, DealerPrice)
                                     txtTariffName.Tag = udtProduct
                                 End If
                             End If
@@ -283,7 +283,7 @@ Public Class frmDealsConnectionWizard
                             End If
 
                             If Not IsHandsetTariffInMatrix(udtHandset.pProductID, iProductID, iNetworkID, iServiceProviderID) Then
-                                MsgBox("frmSaleConnectionWizard_CombinationNotInMatrix", MsgBoxStyle.Information, "calritro connect")
+                                MsgBox(GetResourceString("frmSaleConnectionWizard_CombinationNotInMatrix"), MsgBoxStyle.Information, "calritro connect")
                                 If Not bIsDefinitionSelected Then
                                     iConnectionDefinitionID = 0
                                 End If
@@ -313,7 +313,7 @@ Public Class frmDealsConnectionWizard
                                         ' tariff gets the matrix commission and cash back at price
                                         ' 0. The handset gets the matrix price and cash back, with
                                         ' its commission looked up again (-1).
-                                        udtProduct = AddProduct(CType(txtHandsetName.Tag, Product).pProductID, iServiceProviderID, -1, dPrice, dCashBack, dCost, TrackableItemID, DealerPrice)
+                                        udtProduct = AddProduct(CType(txtHandsetName.Tag, Product).pProductID, iServiceProviderID, -1, dPrice, dCashBack, dCost, CType(txtHandsetName.Tag, Product).pTrackableItemID, DealerPrice)
                                         txtHandsetName.Tag = udtProduct
                                     End If
                                 End If
@@ -812,6 +812,7 @@ Public Class frmDealsConnectionWizard
                 udtProduct.pProductTypeID = rsProduct(0)("ProductTypeID")
                 udtProduct.pProductClassID = rsProduct(0)("ProductClassID")
                 udtProduct.pEBusinessProcessID = rsProduct(0)("EBusinessProcessID")
+                udtProduct.pCommissionProviderID = iCommissionProviderID
                 udtProduct.PaymentTermID = rsProduct(0)("PaymentTermID")
                 ' -1 for price, cost, cash back or commission means take the value from the
                 ' catalogue or the price lookup. A connection plan (type 2) defaults to price 0.
@@ -1111,6 +1112,7 @@ Public Class frmDealsConnectionWizard
                 udtProduct = CType(CType(chkInsurance.Items(i), cListItems).ItemData, Product)
                 dtConnComponent.Rows.Add(AddConnectionCommponentRow(udtProduct))
             Next
+            Return True
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
@@ -1136,6 +1138,7 @@ Public Class frmDealsConnectionWizard
             drConnComponent("ProductTypeID") = dtProduct.Select("ProductID =" & udtProduct.pProductID)(0)("ProductTypeID")
             Return drConnComponent
         Catch ex As Exception
+            Throw
 
         End Try
     End Function
@@ -1157,6 +1160,7 @@ Public Class frmDealsConnectionWizard
             drConnection("bActive") = 1
             drConnection("MainTariffID") = CType(txtTariffName.Tag, Product).pProductID
             dtConnection.Rows.Add(drConnection)
+            Return True
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
@@ -1223,8 +1227,8 @@ Public Class frmDealsConnectionWizard
         ' SetConnectionData must run before SetConnectionComponentData. It stores the new
         ' connection row's ConnectionID in iConnectionID, and every component row copies that
         ' value.
-        SetConnectionData()
-        SetConnectionComponentData()
+        If Not SetConnectionData() Then Exit Sub
+        If Not SetConnectionComponentData() Then Exit Sub
 
         ' The owner must be a frmDealsDetails. The ID arrays passed are the ones rebuilt by
         ' SetConnectionComponentData.
@@ -1314,6 +1318,10 @@ Public Class frmDealsConnectionWizard
     Private Sub cboSimCard_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboSimCard.SelectedIndexChanged
         ' Rebuilds the SIM Product from the selected value on every change, including changes
         ' raised by binding.
+        If cboSimCard.SelectedValue = 0 Then
+            cboSimCard.Tag = Nothing
+            Exit Sub
+        End If
         Dim pProduct As Product = AddProduct(cboSimCard.SelectedValue, iServiceProviderID)
         cboSimCard.Tag = pProduct
     End Sub
