@@ -124,7 +124,7 @@ Partial Public Class frmDealsDetails
 
                     Next
                 End If
-                For _iProduct As Integer = 0 To mSelectedProductIDs.Length - 1
+                For _iProduct As Integer = 0 To If(mSelectedProductIDs Is Nothing, -1, mSelectedProductIDs.Length - 1)
                     ' Selected IDs that are not found in mdtProduct are skipped without any
                     ' message.
                     Dim drProductToAdd() As DataRow = mdtProduct.Select("ProductID = " & mSelectedProductIDs(_iProduct))
