@@ -64,6 +64,7 @@ Partial Public Class frmDealsDetails
                     dCommissionForGP = IIf(IsDBNull(drRow("CommissionForGP")) = True, 0, drRow("CommissionForGP"))
                 End If
             End If
+            Return True
         Catch ex As Exception
             Return False
         End Try
