@@ -162,16 +162,24 @@ Partial Public Class frmDealsDetails
         If result = DialogResult.OK Then
             Dim by() As Byte = Nothing
             Dim stream As IO.MemoryStream = New IO.MemoryStream()
-            Dim img As Image = Image.FromFile(fd.FileName)
+            Dim img As Image = Nothing
+            Try
+                img = Image.FromFile(fd.FileName)
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End Try
             ' Icons up to exactly 35x35 are accepted. A larger one is rejected before bIcon is
             ' touched, so any earlier icon stays.
             If img.Size.Height > 35 Or img.Size.Width > 35 Then
                 MsgBox("Image size should be 35*35 pixel", MsgBoxStyle.Critical, "calritro connect")
+                img.Dispose()
                 Exit Sub
             End If
             ' The image is re-encoded as PNG whatever the source file held.
             img.Save(stream, System.Drawing.Imaging.ImageFormat.Png)
-            by = stream.GetBuffer()
+            img.Dispose()
+            by = stream.ToArray()
             bIcon = by
             btnSampleDeal.Text = txtDealName.Text & " " & txtTotal.Text
             btnSampleDeal.ForeColor = Color.White
