@@ -136,6 +136,8 @@ Partial Public Class frmDealsandMatrix
             ' Errors from the rebuild are shown to the user here rather than raised, so the form
             ' stays open.
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+        Finally
+            bIsSearched = False
         End Try
     End Sub
 
