@@ -35,7 +35,9 @@ Partial Public Class frmDealsandMatrix
                 End If
             Else
                 HandsetTariffMatrixList()
-                dgv.Tag = DirectCast(lstNetwork.SelectedItem, cListItems).ID
+                If Not IsNothing(lstNetwork.SelectedItem) Then
+                    dgv.Tag = DirectCast(lstNetwork.SelectedItem, cListItems).ID
+                End If
             End If
             DisplayLogo()
             ' Any change to the network, filters, VAT or tab discards the current pick. OK stays
@@ -109,7 +111,7 @@ Partial Public Class frmDealsandMatrix
                 pnlChannel.Visible = True
                 pnlTypes.Visible = False
                 ' Rebuild only when the network differs from the one this view was last built for.
-                If fcpDeal.Tag <> DirectCast(lstNetwork.SelectedItem, cListItems).ID Then
+                If Not IsNothing(lstNetwork.SelectedItem) AndAlso fcpDeal.Tag <> DirectCast(lstNetwork.SelectedItem, cListItems).ID Then
                     CreateDeals()
                     fcpDeal.Tag = DirectCast(lstNetwork.SelectedItem, cListItems).ID
                 End If
@@ -117,7 +119,7 @@ Partial Public Class frmDealsandMatrix
                 pnlChannel.Visible = False
                 pnlTypes.Visible = True
                 btnOK.Visible = True
-                If dgv.Tag <> DirectCast(lstNetwork.SelectedItem, cListItems).ID Then
+                If Not IsNothing(lstNetwork.SelectedItem) AndAlso dgv.Tag <> DirectCast(lstNetwork.SelectedItem, cListItems).ID Then
 
 
                     HandsetTariffMatrixList()
