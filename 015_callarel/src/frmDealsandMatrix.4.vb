@@ -67,7 +67,7 @@ Partial Public Class frmDealsandMatrix
                                     dCashBack = drItem.Item("CashBack")
                                 End If
                                 CType(Me.SalestarOwner, frmCallCentreConnectionWizard).ProductIDs(-1, drItem.Item("Price"), dCashBack, iServiceProviderID, ProductTypeID, -1, drItem.Item("DealItemID"), -1, -1, -1, -1, -1) = New Integer() {iProductID}
-                                CType(Me.SalestarOwner, frmCallCentreConnectionWizard).DisplayConnectionComponentData(iProductID, drItem.Item("Price"), drItem.Item("DealItemID"), -1)
+                                CType(Me.SalestarOwner, frmCallCentreConnectionWizard).DisplayConnectionComponentData(iProductID, drItem.Item("Price"), drItem.Item("DealItemID"), dCashBack)
                             Next
                         End If
                         ' isnull(...,0) sends rows with a null bConnectionItem here. The three
