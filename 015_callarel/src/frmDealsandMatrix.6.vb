@@ -81,7 +81,7 @@ Partial Public Class frmDealsandMatrix
                             End If
                             CType(SalestarOwner, frmCallCentreConnectionWizard).ProductIDs(-1, item("Price"), mdcashback, miServiceProviderID, miProductTypetID, -1, item("DealItemID"), -1, -1, -1, -1, -1) = New Integer() {miProductID}
 
-                            CType(SalestarOwner, frmCallCentreConnectionWizard).DisplayConnectionComponentData(miProductID, item("Price"), item("DealItemID"), -1)
+                            CType(SalestarOwner, frmCallCentreConnectionWizard).DisplayConnectionComponentData(miProductID, item("Price"), item("DealItemID"), mdcashback)
                         Next
                     End If
                     ' isnull treats a null flag as False, so rows that have no flag also become
