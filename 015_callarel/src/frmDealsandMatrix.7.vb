@@ -13,10 +13,11 @@ Partial Public Class frmDealsandMatrix
             If Not dtMatrix Is Nothing Then
 
                 Dim dv As DataView = dtMatrix.DefaultView
+                dv.RowFilter = ""
 
                 If bAllowRunningTotalMatrix Then
                     If chkHideUnavailableHandset.Checked Then
-                        ' When the current view is empty, the previous filter is left in place.
+                        ' When the unfiltered view is empty, no filter is set.
                         If dv.Count > 0 Then
                             dv.RowFilter = "HandsetID <> -1 and QtyInStock >0"
                         End If
@@ -39,7 +40,7 @@ Partial Public Class frmDealsandMatrix
                 If Not txtSearchHandset.Text.Trim = "" AndAlso dtMatrix.Rows.Count > 0 Then
                     ' Single quotes are doubled so the search text stays inside the filter
                     ' literal.
-                    dv.RowFilter = "[Handset/Tariff] like '%" & txtSearchHandset.Text.Trim.Replace("'", "''") & "%' "
+                    dv.RowFilter = If(dv.RowFilter = "", "", "(" & dv.RowFilter & ") and ") & "[Handset/Tariff] like '%" & txtSearchHandset.Text.Trim.Replace("'", "''") & "%' "
                 End If
 
                 ' Every column is shown again first, so the mode-specific hiding and the product
@@ -189,9 +190,9 @@ Partial Public Class frmDealsandMatrix
             ' GP visibility is decided once per rebuild, not once per deal.
             Dim IsEmployeeHasPermission As Boolean = frmUserRightsValidate.VerifyUserRight(79, cEnumPermissionScope.GrantedAllScope, cSession.LogedInEmployeeID, False)
 
-            ' Channels come from highlighted items, not ticked ones. IDs 3 and 7 give "3,7", and
-            ' no selection gives "-99".
-            For Each idx As Integer In clbChannels.SelectedIndices
+            ' Channels come from ticked items. IDs 3 and 7 give "3,7", and
+            ' nothing ticked gives "-99".
+            For Each idx As Integer In clbChannels.CheckedIndices
                 sSelectedchannel = sSelectedchannel + CType(clbChannels.Items.Item(idx), cListItems).ID.ToString & ","
             Next
 
@@ -226,6 +227,9 @@ Partial Public Class frmDealsandMatrix
             ' Same as above: a Nothing result keeps the current panels.
             If dsDeals Is Nothing Then Exit Sub
 
+            For i As Integer = fcpDeal.Controls.Count - 1 To 0 Step -1
+                fcpDeal.Controls(i).Dispose()
+            Next
             fcpDeal.Controls.Clear()
 
             Dim rowDeal As DataRow
@@ -270,13 +274,19 @@ Partial Public Class frmDealsandMatrix
                 Dim handSetInfo() As DataRow = dsDeals.Tables("tblDealImage").Select(" BasicPicture is not null and DealID =" & rowDeal("DealID").ToString)
                 If handSetInfo.Length <> 0 Then
                     ' Each picture overwrites the last, so the panel shows the final matching row.
+                    Dim bPreviousImage As Bitmap = Nothing
                     For Each drHandset As DataRow In handSetInfo
-                        Dim ImageBuffer As Image = Image.FromStream(New IO.MemoryStream(CType(drHandset("BasicPicture"), Byte())))
-                        ' sizeThumbnail is declared without a type, so Width and Height are late
-                        ' bound.
-                        Dim ThumbnailImage1 As Byte() = BelraTix.Images.ResizeImage(CType(ImageBuffer.Clone, Image), CInt(sizeThumbnail.Width), CInt(sizeThumbnail.Height), True, 75)
-                        Dim bImage1 As Bitmap = New Bitmap(New IO.MemoryStream(ThumbnailImage1))
-                        cPanel.HandsetImage = bImage1
+                        Using ImageBuffer As Image = Image.FromStream(New IO.MemoryStream(CType(drHandset("BasicPicture"), Byte())))
+                            Using ImageCopy As Image = CType(ImageBuffer.Clone, Image)
+                                ' sizeThumbnail is declared without a type, so Width and Height are late
+                                ' bound.
+                                Dim ThumbnailImage1 As Byte() = BelraTix.Images.ResizeImage(ImageCopy, CInt(sizeThumbnail.Width), CInt(sizeThumbnail.Height), True, 75)
+                                Dim bImage1 As Bitmap = New Bitmap(New IO.MemoryStream(ThumbnailImage1))
+                                cPanel.HandsetImage = bImage1
+                                If bPreviousImage IsNot Nothing Then bPreviousImage.Dispose()
+                                bPreviousImage = bImage1
+                            End Using
+                        End Using
                     Next
                 Else
                     cPanel.HandsetImage = Nothing
