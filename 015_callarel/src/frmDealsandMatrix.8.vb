@@ -49,11 +49,10 @@ Partial Public Class frmDealsandMatrix
             Dim bytesList() As Byte
             Dim iOriginalSize As Integer
 
-            If cSession.NetworksList.Tables("tblNetwork").Select("NetworkID = '" & Me.iNetworkID.ToString & "'").Length > 0 Then
                 ' Networks flagged for a running-total matrix use the pivot service, which also
                 ' returns the running table, and they enable regeneration. All other networks use
                 ' the byte list service, with regeneration disabled.
-                If cSession.NetworksList.Tables("tblNetwork").Select("NetworkID = '" & Me.iNetworkID.ToString & "' ")(0).Item("bAllowRunningTotalMatrix") = 0 Then
+                If cSession.NetworksList.Tables("tblNetwork").Select("NetworkID = '" & Me.iNetworkID.ToString & "'").Length = 0 OrElse cSession.NetworksList.Tables("tblNetwork").Select("NetworkID = '" & Me.iNetworkID.ToString & "' ")(0).Item("bAllowRunningTotalMatrix") = 0 Then
 
 
                     bytesList = Common.oWS.SaleHandsetTariffMatrixByteList(cSession.LogedInCountryID, cSession.LogedInSiteID, _
@@ -72,8 +71,6 @@ Partial Public Class frmDealsandMatrix
                                                                                  Integer.Parse(Me.cboBusinessType.SelectedValue.ToString()), Integer.Parse(Me.cboManufacture.SelectedValue.ToString()), bDisplayGP, cSession.CurrencySymbol, cSession.DealerCode, bPermited, mbOverrideHansetTariffRestriction, False, False, cSession.LogedInEmployeeID)
 
                 End If
-
-            End If
 
             ds = DecompressDataSet(bytesList, iOriginalSize)
 
@@ -199,14 +196,14 @@ Partial Public Class frmDealsandMatrix
 
                     ' Columns 7 and 8, and 9 and 10, are hidden only when the returned table has
                     ' that many columns.
-                    If Me.dgv.Columns.Count > 7 Then
+                    If Me.dgv.Columns.Count > 8 Then
                         Me.dgv.Columns(7).Visible = False
                         Me.dgv.Columns(7).Frozen = True
                         Me.dgv.Columns(8).Visible = False
                         Me.dgv.Columns(8).Frozen = True
                     End If
 
-                    If Me.dgv.Columns.Count > 9 Then
+                    If Me.dgv.Columns.Count > 10 Then
                         Me.dgv.Columns(9).Visible = False
                         Me.dgv.Columns(9).Frozen = True
                         Me.dgv.Columns(10).Visible = False
@@ -318,14 +315,14 @@ Partial Public Class frmDealsandMatrix
                 Me.dgv.Columns(6).Frozen = True
 
 
-                If Me.dgv.Columns.Count > 7 Then
+                If Me.dgv.Columns.Count > 8 Then
                     Me.dgv.Columns(7).Visible = False
                     Me.dgv.Columns(7).Frozen = True
                     Me.dgv.Columns(8).Visible = False
                     Me.dgv.Columns(8).Frozen = True
                 End If
 
-                If Me.dgv.Columns.Count > 9 Then
+                If Me.dgv.Columns.Count > 10 Then
                     Me.dgv.Columns(9).Visible = False
                     Me.dgv.Columns(9).Frozen = True
                     Me.dgv.Columns(10).Visible = False
@@ -375,8 +372,8 @@ Partial Public Class frmDealsandMatrix
                 picLogo.Image = Nothing
             Else
                 ms.Write(oItem.ItemData, 0, oItem.ItemData.length)
+                ms.Position = 0
                 picLogo.Image = System.Drawing.Image.FromStream(ms)
-                ms.Close()
             End If
 
 
@@ -639,7 +636,7 @@ Partial Public Class frmDealsandMatrix
 
             Me.cboConnectionType.SelectedIndex = Me.cboConnectionType.FindString("Standard")
 
-            If ds.Tables("tblNetwork").Rows.Count = 1 Then Me.clbChannels.SelectedIndex = 0
+            If ds.Tables("tblSiteChannel").Rows.Count = 1 Then Me.clbChannels.SelectedIndex = 0 : Me.clbChannels.SetItemChecked(0, True)
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
@@ -663,7 +660,7 @@ Partial Public Class frmDealsandMatrix
                 ds2 = Common.oWS.ManufacturerList(0, cSession.DealerCode)
 
                 If Not ds2 Is Nothing Then
-                    cSession.ManufacturerList = ds2
+                    cSession.ManufacturerList = ds2.Copy()
                 End If
             Else
                 ' A copy is taken so that the "<< All >>" row inserted below does not go into the
