@@ -141,8 +141,8 @@ Partial Public Class frmDealsandMatrix
                         dtExecution.Columns.Add(New DataColumn("ProductID", Type.GetType("System.Int32")))
                         dtExecution.Columns.Add(New DataColumn("ProductClassID", Type.GetType("System.Int32")))
                         dtExecution.Columns.Add(New DataColumn("QtyInStock", Type.GetType("System.Int32")))
-                        dtExecution.Columns.Add(New DataColumn("CategoryCommission", Type.GetType("System.Int32")))
-                        dtExecution.Columns.Add(New DataColumn("CountryCommission", Type.GetType("System.Int32")))
+                        dtExecution.Columns.Add(New DataColumn("CategoryCommission", Type.GetType("System.Decimal")))
+                        dtExecution.Columns.Add(New DataColumn("CountryCommission", Type.GetType("System.Decimal")))
                         dtExecution.Columns.Add(New DataColumn("HandsetVAT", Type.GetType("System.Decimal")))
 
                         dtExecution.Columns.Add(New DataColumn("Handset/Tariff", Type.GetType("System.String")))
@@ -201,7 +201,7 @@ Partial Public Class frmDealsandMatrix
                         ' (3 Available)" on the next line.
                         drMatrix("Handset/Tariff") = drHandset("Name").ToString & vbCr & vbLf & " (" & drHandset("QtyInStock") & " Available)"
                         For Each col As DataColumn In dtExecution.Columns
-                            If col.ColumnName <> "Handset/Tariff" And col.ColumnName <> "ProductID" And col.ColumnName <> "QtyInStock" And col.ColumnName <> "CategoryCommission" And col.ColumnName <> "CountryCommission" And col.ColumnName <> "ProductClassID" And col.ColumnName <> "CategorynonStaffCommission" And col.ColumnName <> "CountryNonStaffCommission" And col.ColumnName <> "CommissionForGP" And col.ColumnName <> "NonSaleStaffCommissionForGP" And col.ColumnName <> "HandsetVAT" Then
+                            If col.ColumnName <> "Handset/Tariff" And col.ColumnName <> "ProductID" And col.ColumnName <> "QtyInStock" And col.ColumnName <> "CategoryCommission" And col.ColumnName <> "CountryCommission" And col.ColumnName <> "ProductClassID" And col.ColumnName <> "CategorynonStaffCommission" And col.ColumnName <> "CountryNonStaffCommission" And col.ColumnName <> "CommissionForGP" And col.ColumnName <> "NonSaleStaffCommissionForGP" And col.ColumnName <> "HandsetVAT" And col.ColumnName = drHandset("TName").ToString Then
                                 ' Per-handset values are stored on the column under "Commission:",
                                 ' "NonStaffCommission:", "CashBack:" and "Price:" plus the handset
                                 ' ProductID, so a cell's details can be found from its column and
@@ -248,6 +248,10 @@ Partial Public Class frmDealsandMatrix
                             If col.ColumnName <> "Handset/Tariff" And col.ColumnName <> "ProductID" And col.ColumnName <> "QtyInStock" And col.ColumnName <> "CategoryCommission" And col.ColumnName <> "CountryCommission" And col.ColumnName <> "ProductClassID" And col.ColumnName <> "CategorynonStaffCommission" And col.ColumnName <> "CountryNonStaffCommission" And col.ColumnName <> "CommissionForGP" And col.ColumnName <> "NonSaleStaffCommissionForGP" And col.ColumnName <> "HandsetVAT" Then
                                 ' Option Compare Text makes this name match case-insensitive.
                                 If col.ColumnName = drHandset("TName") Then
+                                    col.ExtendedProperties("Commission:" & drHandset("ProductID").ToString) = drHandset("HandsetTariffCommission").ToString
+                                    col.ExtendedProperties("NonStaffCommission:" & drHandset("ProductID").ToString) = drHandset("dMatrixCommission").ToString
+                                    col.ExtendedProperties("CashBack:" & drHandset("ProductID").ToString) = drHandset("dMatrixCashBack").ToString
+                                    col.ExtendedProperties("Price:" & drHandset("ProductID").ToString) = drHandset("dMatrixPrice").ToString
                                     If Decimal.Parse(drHandset("dMatrixPrice")) = 0 Then
 
                                         If bDisplayGP = True Then
