@@ -68,8 +68,8 @@ Public Class frmDelivaryProduct
             If mISFC = True Then
                 For Each dr As DataRow In dsResults.Tables("tblDeliveryProduct").Select
                     ' The foreign charge is the local price times the rate, e.g. 10.00 × 1.5 =
-                    ' 15.00. A null price reads as 0 through the empty-string concatenation.
-                    dr("FCSeillingPrice") = Val(dr("SellingPrice") & "") * mExchangeRate
+                    ' 15.00. A null price reads as 0 through the empty string it converts to.
+                    dr("FCSeillingPrice") = Val(Convert.ToString(dr("SellingPrice"), System.Globalization.CultureInfo.InvariantCulture)) * mExchangeRate
                 Next
             End If
 
@@ -119,6 +119,7 @@ Public Class frmDelivaryProduct
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ' The current row follows the grid selection only while table 0 is the same table whose
         ' DefaultView the grid is bound to.
+        If dsResults Is Nothing Then Exit Sub
         Dim dvResults As DataView = dsResults.Tables(0).DefaultView
         If dvResults Is Nothing Then Exit Sub
         Dim cm As CurrencyManager = BindingContext(dvResults)
@@ -132,7 +133,7 @@ Public Class frmDelivaryProduct
                 For Each drr As DataRow In dsResults.Tables("tblDeliveryProduct").Select
                     ' Converts every row back to local currency by dividing by the same rate, e.g.
                     ' 15.00 / 1.5 = 10.00, so SellingPrice follows the shown foreign values.
-                    drr("SellingPrice") = Val((drr("FCSeillingPrice") & "")) / mExchangeRate
+                    drr("SellingPrice") = Val(Convert.ToString(drr("FCSeillingPrice"), System.Globalization.CultureInfo.InvariantCulture)) / mExchangeRate
                 Next
 
 
@@ -157,7 +158,7 @@ Public Class frmDelivaryProduct
             If mISFC = True Then
                 _decDeliveryCharge = IIf(IsDBNull(dr("FCSeillingPrice")), 0, dr("FCSeillingPrice"))
                 For Each drr As DataRow In dsResults.Tables("tblDeliveryProduct").Select
-                    drr("SellingPrice") = Val((drr("FCSeillingPrice") & "")) / mExchangeRate
+                    drr("SellingPrice") = Val(Convert.ToString(drr("FCSeillingPrice"), System.Globalization.CultureInfo.InvariantCulture)) / mExchangeRate
                 Next
 
 
