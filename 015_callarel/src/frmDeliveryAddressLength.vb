@@ -160,11 +160,15 @@ Public Class frmDeliveryAddressLength
                 End If
             Next
             'calling method to save the changed delivery address length data to database
-            If Not dsChanges Is Nothing Then
+            If dsChanges.HasChanges() Then
                 oWS.DeliveryAddressLengthSave(dsChanges, cSession.DealerCode)
                 ' The data is reloaded and the grid rebound, so the category rows are rebuilt from
                 ' the saved state.
                 LoadDeliverAddressLength(iSuplierID)
+                If mdsDeliveryAddressLength Is Nothing Then
+                    dgvDeliveryAddressLength.DataSource = Nothing
+                    Exit Sub
+                End If
                 BindDeliveryAddressLength() 'binding delivery address length data to grid
                 MessageBox.Show("Successfully saved.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
@@ -181,10 +185,10 @@ Public Class frmDeliveryAddressLength
     Private Sub LoadDeliverAddressLength(ByVal SupplierID As Integer)
         'loading data
         Try
-            ' On failure the error is shown here and mdsDeliveryAddressLength keeps its previous
-            ' value, which is Nothing on the first load.
+            ' On failure the error is shown here and mdsDeliveryAddressLength is set to Nothing.
             mdsDeliveryAddressLength = oWS.ViewDeliverAddressLength(SupplierID, cSession.DealerCode)
         Catch ex As Exception
+            mdsDeliveryAddressLength = Nothing
             MessageBox.Show(ex.Message.ToString(), "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
