@@ -314,6 +314,7 @@ Partial Public Class frmDespatchDetail
                         ' product, and rejects the scan.
                         mintProductID = drTI("ProductID")
                         Dim dr As DataRow
+                        intCurIndx = 0
 
                         For Each dr In mdvDespathebaleProducts.Table.Rows
                             If mintProductID = dr("ProductID") Then
