@@ -66,7 +66,11 @@ Partial Public Class frmDespatchDetail
                 End If
                 drDespatchDetailRow(0).Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
 
-                intDespatchDetailID = drDespatchDetailRow(0)("DespatchDetailID")
+                If drDespatchDetailRow(0).RowState = DataRowState.Added Then
+                    intDespatchDetailID = drDespatchDetailRow(0)("TempDespatchDetailID")
+                Else
+                    intDespatchDetailID = drDespatchDetailRow(0)("DespatchDetailID")
+                End If
             End If
             ' QuantityDesregarded and QuantityOutstanding move by the same amount in opposite
             ' directions, so their sum stays fixed. For example, with outstanding 5 and
@@ -191,7 +195,7 @@ Partial Public Class frmDespatchDetail
             If mintDespatchType = cEnumProduct.enumTransaction.StockTransfer Then
                 ' The transfer detail ID is only captured for stock transfers;
                 ' mintSaleOrderDetailID is not changed here.
-                mintStockTransferDetailID = mdsDespathcableProducts.Tables(0).Rows(dgProduct.CurrentRowIndex).Item("StockTransferDetailID")
+                mintStockTransferDetailID = drTrm.Item("StockTransferDetailID")
             End If
 
             mintProductID = intProductID
@@ -220,7 +224,7 @@ Partial Public Class frmDespatchDetail
                 pnlTrackable.Visible = False
 
                 Me.txtProduct.Tag = intProductID
-                Me.txtProduct.Text = mdsDespathcableProducts.Tables(0).Rows(dgProduct.CurrentRowIndex).Item("ProductName")
+                Me.txtProduct.Text = drTrm.Item("ProductName")
                 ' The quantity is only reset when something was typed, so an empty box stays
                 ' empty.
                 If Trim(Me.txtQuantity.Text) <> "" Then
@@ -357,7 +361,12 @@ Partial Public Class frmDespatchDetail
             mCommon.MsgBox("You do not have any items despatched from this location to undo despatch.", MsgBoxStyle.Information, "salestar connect")
             Exit Sub
         End If
-        If intDespatchedQuantity - intUndoDespatchQuantity < CInt(Me.txtUndoDespatchQuantity.Text) Then
+        Dim intRequestedUndoQuantity As Integer
+        If Not Integer.TryParse(Trim(Me.txtUndoDespatchQuantity.Text), intRequestedUndoQuantity) Then
+            mCommon.MsgBox("Please select the quantity to undo despatch.", MsgBoxStyle.Information, "salestar connect")
+            Exit Sub
+        End If
+        If intDespatchedQuantity - intUndoDespatchQuantity < intRequestedUndoQuantity Then
             mCommon.MsgBox("Undo despatch quantity is greater than despatched quantity from this location.", MsgBoxStyle.Information, "salestar connect")
             Exit Sub
         End If
