@@ -183,7 +183,7 @@ Partial Public Class frmDespatchDetail
     Private Function BindScannedItems()
         Dim cstTrackable As New DataGridTableStyle
         Dim colTracking As System.Windows.Forms.DataGridTextBoxColumn
-        Dim colTrackings() As System.Windows.Forms.DataGridTextBoxColumn
+        Dim colTrackings() As System.Windows.Forms.DataGridTextBoxColumn = New System.Windows.Forms.DataGridTextBoxColumn() {}
         ' Selected is a client-side column added only once, so binding again does not fail on a
         ' duplicate name. The undo click filters on it.
         If mdsDespatch.Tables("tblStockTransferItem").Columns("Selected") Is Nothing Then
@@ -533,7 +533,7 @@ Partial Public Class frmDespatchDetail
             If bIsUndo Then
                 If Not IsUndo Then
                     intQty = intQty + intQuantity
-                    bIsUndo = False
+                    bIsUndo = True
                 Else
                     Dim intQtyTemp As Integer
                     ' An undo against a disregard row nets, and going below zero flips it. For
@@ -563,7 +563,7 @@ Partial Public Class frmDespatchDetail
                     End If
                 Else
                     intQty = intQty + intQuantity
-                    bIsUndo = True
+                    bIsUndo = False
                 End If
             End If
         End If
