@@ -143,11 +143,13 @@ Partial Public Class frmDespatchDetail
             dgTableStyle.GridColumnStyles.Add(boolCol)
 
             ' col is only allocated when at least one format applies to the product class. With
-            ' none, this loop throws and the Catch below shows the message.
-            For Each readOnlyColumn In col
-                dgTableStyle.GridColumnStyles.Add(readOnlyColumn)
+            ' none, only the checkbox column is shown.
+            If Not col Is Nothing Then
+                For Each readOnlyColumn In col
+                    dgTableStyle.GridColumnStyles.Add(readOnlyColumn)
 
-            Next
+                Next
+            End If
 
             dgUndoDespatchTrackable.TableStyles.Clear()
             dgUndoDespatchTrackable.TableStyles.Add(dgTableStyle)
@@ -228,10 +230,12 @@ Partial Public Class frmDespatchDetail
             dgTableStyle.GridColumnStyles.Clear()
             dgTableStyle.GridColumnStyles.Add(boolCol)
 
-            For Each readOnlyColumn In col
-                dgTableStyle.GridColumnStyles.Add(readOnlyColumn)
+            If Not col Is Nothing Then
+                For Each readOnlyColumn In col
+                    dgTableStyle.GridColumnStyles.Add(readOnlyColumn)
 
-            Next
+                Next
+            End If
 
             dgTrackableItemSelect.TableStyles.Clear()
             dgTrackableItemSelect.TableStyles.Add(dgTableStyle)
@@ -305,9 +309,8 @@ Partial Public Class frmDespatchDetail
 
             'search product codes first
             iFocused = 0
-            ' iFocused counts rows of the underlying table, not the view. It matches the grid row
-            ' index only while the view shows every table row in table order.
-            For Each dr As DataRow In mdvDespathebaleProducts.Table.Rows
+            ' iFocused counts rows of the view, so it matches the grid row index.
+            For Each dr As DataRowView In mdvDespathebaleProducts
                 sValue = UCase(dr("ProductCode").ToString)
 
                 If sValue.StartsWith(UCase(Trim(txtSearchCode.Text))) Then
@@ -351,7 +354,7 @@ Partial Public Class frmDespatchDetail
                 Next
 
                 iFocused = 0
-                For Each dr As DataRow In mdvDespathebaleProducts.Table.Rows
+                For Each dr As DataRowView In mdvDespathebaleProducts
                     If iProductID = dr("ProductID") Then
                         dgProduct.Select(iFocused)
                         dgProduct.CurrentRowIndex = iFocused
@@ -393,6 +396,7 @@ Partial Public Class frmDespatchDetail
             End If
 
         Catch ex As Exception
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Exclamation, "salestar connect")
 
         End Try
     End Sub
@@ -520,7 +524,7 @@ Partial Public Class frmDespatchDetail
     Private Sub dgUndoDespatchTrackable_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dgUndoDespatchTrackable.MouseDown
         Dim myHitTestInfo As DataGrid.HitTestInfo = dgUndoDespatchTrackable.HitTest(e.X, e.Y)
 
-        If myHitTestInfo.Row > 0 Then
+        If myHitTestInfo.Row >= 0 Then
             bUndoChecked = dgUndoDespatchTrackable(myHitTestInfo.Row, 0)
 
         End If
@@ -559,7 +563,7 @@ Partial Public Class frmDespatchDetail
     Private Sub dgTrackableItemSelect_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dgTrackableItemSelect.MouseDown
         Dim myHitTestInfo As DataGrid.HitTestInfo = dgTrackableItemSelect.HitTest(e.X, e.Y)
 
-        If myHitTestInfo.Row > 0 Then
+        If myHitTestInfo.Row >= 0 Then
             bChecked = dgTrackableItemSelect(myHitTestInfo.Row, 0)
 
         End If
