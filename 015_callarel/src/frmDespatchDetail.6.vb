@@ -47,6 +47,7 @@ Partial Public Class frmDespatchDetail
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
