@@ -30,14 +30,15 @@ Public Class frmDespatchDetailsExport
                 pnlHeader.Enabled = False
             End If
 
-            If Not dsDespatchExportDetails.Tables(0) Is Nothing Then
+            If dsDespatchExportDetails Is Nothing OrElse Not dsDespatchExportDetails.Tables(0) Is Nothing Then
                 ' One less than the row count, so the header row is not counted as a despatch.
-                iRecordCount = dsDespatchExportDetails.Tables(0).Rows.Count - 1
+                iRecordCount = If(dsDespatchExportDetails Is Nothing, 0, dsDespatchExportDetails.Tables(0).Rows.Count - 1)
                 strRecordDisplay = "[" & iRecordCount.ToString & "] " & mCommon.TranslateText("despatches were found.", "")
                 lblRecordDisplay.Text = strRecordDisplay
             End If
             Me.Cursor = Cursors.Default
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
