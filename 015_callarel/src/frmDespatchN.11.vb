@@ -148,7 +148,7 @@ Partial Public Class frmDespatchN
                     selectedRow = rowEnumerator.Current
                     ' The loop stops at the first under-despatched row, so at most one message is
                     ' shown. Despatched plus disregarded must reach the picked quantity.
-                    If selectedRow("QtyPicked") > selectedRow("QtyDespatched") + selectedRow("QtyDesregarded") Then
+                    If selectedRow.RowState <> DataRowState.Deleted AndAlso selectedRow("QtyPicked") > selectedRow("QtyDespatched") + selectedRow("QtyDesregarded") Then
                         If IsMandatory Then
                             mCommon.MsgBox("All picked items are not despatched." & Chr(13) & Chr(13) & _
                                            "Can't continue since partial deliveries are not acceptable.", MsgBoxStyle.Information, "salestar connect")
