@@ -71,13 +71,13 @@ Partial Public Class frmDespatchN
                 drSaleOrderDetailIntangibleNotConnected = dsSaleLocal.Tables("tblSaleOrderDetail").Select(strProductID)
                 If drSaleOrderDetailIntangibleNotConnected.Length > 0 Then
                     For Each drSaleOrderDetail In drSaleOrderDetailIntangibleNotConnected
-                        ' Matches on ProductID only, so once any despatch line exists for a
-                        ' product, further order lines for that product get no new row.
-                        drDespatchIntangible = dsDespatch.Tables("tblDespatchDetail").Select("ProductID = " & drSaleOrderDetail("ProductID").ToString)
+                        ' Matches on ProductID and SaleOrderDetailID, so each order line gets at
+                        ' most one despatch row.
+                        drDespatchIntangible = dsDespatch.Tables("tblDespatchDetail").Select("ProductID = " & drSaleOrderDetail("ProductID").ToString & " AND SaleOrderDetailID = " & drSaleOrderDetail("SaleOrderDetailID").ToString)
                         If drDespatchIntangible.Length > 0 Then
                             Continue For
                         Else
-                            bNotPartofStock = IIf(drSaleOrderDetail("bNotPartofStock") Is Nothing, False, drSaleOrderDetail("bNotPartofStock"))
+                            bNotPartofStock = IIf(IsDBNull(drSaleOrderDetail("bNotPartofStock")), False, drSaleOrderDetail("bNotPartofStock"))
                             drNewRow = dsDespatch.Tables("tblDespatchDetail").NewRow
                             If iDespatchID > 0 Then drNewRow("DespatchID") = iDespatchID
                             ' The shared counter is decremented after each use so every added row
