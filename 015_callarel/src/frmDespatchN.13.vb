@@ -82,6 +82,7 @@ Partial Public Class frmDespatchN
                     End If
                 Next
             End If
+            Return True
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, vbCritical, "salestar connect")
         End Try
@@ -383,6 +384,7 @@ Partial Public Class frmDespatchN
                 ' Check trackable item age
 
                 ' Check whether or not this item is already scanned
+                nProductID = itemDrs(0)("ProductID")
                 detailDrs = frmDespatchNSimple.FindDespatchDetail(nProductID, nQty, dtDespatchDetail, 0)
                 If detailDrs.Length > 0 Then
 
