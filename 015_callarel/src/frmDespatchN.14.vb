@@ -340,6 +340,7 @@ Partial Public Class frmDespatchN
                                 newrw("ProductCode") = dr2("ProductCode")
                                 newrw("ProductDescription") = dr2("ProductName")
                                 newrw("Quantity") = dr2("Quantity")
+                                newrw("ExchangeRate") = dr2("ExchangeRate")
                                 Dim dCostPric As Decimal
                                 Dim decDiscount As Decimal
                                 Dim decTax As Decimal
