@@ -78,7 +78,7 @@ Partial Public Class frmDespatchN
 
             ' An empty or null SystemIdentifier means no label is wanted, and the caller receives
             ' an empty string.
-            If mdrDeliveryMethod("SystemIdentifier") & "" = "" Then Return ""
+            If mdrDeliveryMethod Is Nothing OrElse mdrDeliveryMethod("SystemIdentifier") & "" = "" Then Return ""
             mPostage = "0.00"
             If CustomerID > 0 Then
                 If Not dsAddressbyObjectType Is Nothing Then dsa = dsAddressbyObjectType Else dsa = oWS.CustomerAddressList(CustomerID, cSession.DealerCode)
@@ -161,9 +161,9 @@ Partial Public Class frmDespatchN
             Dim mAddLine3 As String = ""
 
             ' The customer address book is used only for a non-fulfilment order that has a
-            ' DeliveryAddressID. Otherwise the delivery fields come from the sale order row
-            ' itself.
-            If Not ((mbFulfilmentOrder = True) OrElse (dsSales.Tables("tblSaleOrder").Rows(0).Item("DeliveryAddressID") Is DBNull.Value)) Then
+            ' DeliveryAddressID, or when no sale order row is available. Otherwise the delivery
+            ' fields come from the sale order row itself.
+            If Not ((mbFulfilmentOrder = True) OrElse (dsSales IsNot Nothing AndAlso dsSales.Tables("tblSaleOrder").Rows.Count > 0 AndAlso dsSales.Tables("tblSaleOrder").Rows(0).Item("DeliveryAddressID") Is DBNull.Value)) Then
                 If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=100").Length > 0 Then
                     mbPendingDocumentPrintingSystemSetting = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=100")(0).Item("Value") 'Set mbPendingDocumentPrinting if the system setting is to print all pending documents.
                 End If
@@ -265,7 +265,7 @@ Partial Public Class frmDespatchN
                 If IsNumeric(mWeightIndesc) Then
                     ' WeightSize is divided by 1000. For example, "2500" gives "2.5". For process
                     ' 7 this is replaced by the despatch weight whenever that weight is present.
-                    mWeightInkg = CType((Integer.Parse(mWeightIndesc)) / 1000, String)
+                    mWeightInkg = CType((CDec(mWeightIndesc)) / 1000, String)
                 End If
             End If
 
