@@ -288,7 +288,7 @@ Partial Public Class frmDespatchN
                             dmCurrency.Position += 1
 
                             'increment counter if next row is an intangible
-                            If CType(dmCurrency.Current, DataRowView).Row.Item("bIntangible") = True Then
+                            If CType(dmCurrency.Current, DataRowView).Row.Item("bIntangible") = True AndAlso dvDetail.ToTable().Select("ISNULL(bIntangible, False) = False").Length > 0 Then
                                 If (dmCurrency.Position = dmCurrency.Count - 1) Then
                                     SelectSubsequentRowOfGrid(CType(dmCurrency.Current, DataRowView).Row.Item("DespatchDetailID"), False)
                                 Else
@@ -303,7 +303,7 @@ Partial Public Class frmDespatchN
                             dmCurrency.Position -= 1
 
                             'decrement counter if prev row is an intangible
-                            If CType(dmCurrency.Current, DataRowView).Row.Item("bIntangible") = True Then
+                            If CType(dmCurrency.Current, DataRowView).Row.Item("bIntangible") = True AndAlso dvDetail.ToTable().Select("ISNULL(bIntangible, False) = False").Length > 0 Then
                                 If (dmCurrency.Position = 0) Then
                                     SelectSubsequentRowOfGrid(CType(dmCurrency.Current, DataRowView).Row.Item("DespatchDetailID"), True)
                                 Else
