@@ -171,7 +171,7 @@ Partial Public Class frmDespatchN
                 ' check the despatch to ensure they have not already despatched all of it
                 ' notice only uses the sale order but not the despatch to load to the sale order
 
-                Dim iProductID As Integer
+                Dim iProductID As Integer = drTrackableItems(0)("ProductID")
                 Dim iLocationID As Integer
 
                 Dim drItem() As DataRow = frmDespatchNSimple.FindDespatchDetail(iProductID, iSaleOrderDetailID, dtDespatchDetail, 0)
@@ -380,6 +380,7 @@ Partial Public Class frmDespatchN
                     If drange.DespatchTotal <> DespatchTotal Then
                         DespatchTotal = drange.DespatchTotal
                     End If
+                    drange.Dispose()
                     ' Rows added by the range form only appear in dgvDetails after this reload.
                     PopulateDespatchDetails()
                     SetSelectedProduct(iDespatchDetailID, Me.BindingContext, dgvDetails)
