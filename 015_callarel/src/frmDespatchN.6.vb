@@ -105,6 +105,7 @@ Partial Public Class frmDespatchN
                 Else
                     dsLoad = Common.oWS.DespatchLoadDataNew(iDespatchID, iSaleID, cSession.DealerCode)
                     dsLocalLoad.Merge(dsLoad)
+                    dsSaleLocal.Merge(dsLoad)
                 End If
             End If
 
@@ -284,7 +285,7 @@ Partial Public Class frmDespatchN
             ' A DBNull bWithLargeStock counts as False, so both batch buttons stay hidden.
             If cSession.CompanyData.Tables("tblCompany") IsNot Nothing AndAlso cSession.CompanyData.Tables("tblCompany").Rows.Count > 0 AndAlso IIf(IsDBNull(cSession.CompanyData.Tables("tblCompany").Rows(0)("bWithLargeStock")) = True, False, cSession.CompanyData.Tables("tblCompany").Rows(0)("bWithLargeStock")) = True Then
                 ' This reads the first sale order row, so it needs one to exist.
-                If dtSaleOrder IsNot Nothing AndAlso dtSaleOrder.Rows(0)("SaleOrderTypeID") <> enumSaleType.Register_Sale AndAlso iSaleChannelID = enumSaleChannel.Shelve_Sale Then
+                If dtSaleOrder IsNot Nothing AndAlso dtSaleOrder.Rows.Count > 0 AndAlso dtSaleOrder.Rows(0)("SaleOrderTypeID") <> enumSaleType.Register_Sale AndAlso iSaleChannelID = enumSaleChannel.Shelve_Sale Then
                     'traditional sale 
                     btnBatch.Visible = True
                     btnScanBatch.Visible = False
