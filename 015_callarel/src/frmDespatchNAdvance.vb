@@ -208,6 +208,18 @@ Public Class frmDespatchNAdvance
         End Try
     End Sub
     ''' <summary>
+    ''' Despatch (Select) for the product and line a scan's question was answered Yes for.
+    ''' </summary>
+    Private Sub DespatchSelectScanned(ByVal iProductID As Integer, ByVal iCurrentDespatchDetailID As Integer)
+        Dim f As frmDespatchNSimple = New frmDespatchNSimple(mdsDespatch, mdsSaleLocal, mdsInventory, mdsNewInventory, mdsTrackableItemDespatch, iDespatchID, iSaleID, iStockSiteID, iProductID, 2, iCurrentDespatchDetailID, mdtSaleOrderItemCopy, bConnectAfterDispatch)
+        f.SalestarOwner = Me
+        f.StartPosition = FormStartPosition.CenterScreen
+        f.ShowDialog()
+        f.Dispose()
+        Me.PopulateDespatchDetails()
+        frmDespatchN.SetSelectedProduct(iCurrentDespatchDetailID, Me.BindingContext, dgvDetails)
+    End Sub
+    ''' <summary>
     ''' Disregard the selected product i.e. customer is aware of incomplete despatch of the ordered quantity so they need not be reminded of the remaining items.
     ''' If the selected product is trackable item then the form frmDispatchNSimple will be called.
     ''' </summary>
@@ -366,6 +378,7 @@ Public Class frmDespatchNAdvance
 
                         Else
                             blResult = False
+                            mCommon.MsgBox(mCommon.GetResourceString("InventoryUpdateFailed_Msg"), MsgBoxStyle.Critical, "salestar connect")
                         End If
                     Else
                         blResult = False
@@ -651,6 +664,7 @@ Public Class frmDespatchNAdvance
                                     iProductID = drT("ProductID")
                                     iDespatchMode = 2
                                     iCurrentDespatchDetailID = drDSD(0).Item("DespatchDetailID")
+                                    DespatchSelectScanned(iProductID, iCurrentDespatchDetailID)
                                 End If
                                 Return True
                             End If
@@ -669,6 +683,7 @@ Public Class frmDespatchNAdvance
                                     iProductID = drP("ProductID")
                                     iDespatchMode = 2
                                     iCurrentDespatchDetailID = dr(0).Item("DespatchDetailID")
+                                    DespatchSelectScanned(iProductID, iCurrentDespatchDetailID)
                                 End If
                                 Return True
                             End If
@@ -702,6 +717,7 @@ Public Class frmDespatchNAdvance
                                     iProductID = drsProduct(0).Item("ProductID")
                                     iDespatchMode = 2
                                     iCurrentDespatchDetailID = dr(0).Item("DespatchDetailID")
+                                    DespatchSelectScanned(iProductID, iCurrentDespatchDetailID)
                                 End If
                                 Return True
                             Else
@@ -788,6 +804,8 @@ Public Class frmDespatchNAdvance
                         End If
                     Else
                         ' If inventory cannot be updated despatch must fail
+                        UndoDespatchItemTrackable(iProductID, iCurrentDespatchDetailID, iTrackableItemID, dtDespatchDetail, dtSaleOrderDetail, dtSaleOrderItem, dtConnectionComponent, dtTrackableItemDespatch, dtConnection, dtProduct, dtProductClass)
+                        mCommon.MsgBox(mCommon.GetResourceString("InventoryUpdateFailed_Msg"), MsgBoxStyle.Critical, "salestar connect")
                     End If
 
                 Else
@@ -1591,7 +1609,7 @@ Public Class frmDespatchNAdvance
                             ' reached. At the end of the list the direction reverses. For example,
                             ' with A, B (intangible) and C, moving next from A lands on B and the
                             ' recursion moves to C.
-                            If CType(_cm.Current, DataRowView).Row.Item("bIntangible") = True Then
+                            If CType(_cm.Current, DataRowView).Row.Item("bIntangible") = True AndAlso DataSource.ToTable().Select("ISNULL(bIntangible, False) = False").Length > 0 Then
                                 If _cm.Position = _cm.Count - 1 Then
                                     SelectSubsequentRowOfGrid(CType(_cm.Current, DataRowView).Row.Item("DespatchDetailID"), False)
                                 Else
@@ -1607,7 +1625,7 @@ Public Class frmDespatchNAdvance
                         If _cm.Position = 0 Then
                         Else
                             _cm.Position = _cm.Position - 1
-                            If CType(_cm.Current, DataRowView).Row.Item("bIntangible") = True Then
+                            If CType(_cm.Current, DataRowView).Row.Item("bIntangible") = True AndAlso DataSource.ToTable().Select("ISNULL(bIntangible, False) = False").Length > 0 Then
                                 If _cm.Position = 0 Then
                                     SelectSubsequentRowOfGrid(CType(_cm.Current, DataRowView).Row.Item("DespatchDetailID"), True)
                                 Else
