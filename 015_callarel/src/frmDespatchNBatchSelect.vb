@@ -258,6 +258,14 @@ Public Class frmDespatchNBatchSelect
             ' This reads the table by name, while LoadData takes Tables(0). Both must point at the
             ' same batch list.
             dtTrackableItemBatchList = ds.Tables("tblTrackableItemBatchList")
+            ' Batches already picked on this form are left out of the reloaded list.
+            For Each rSel As DataRow In mdtSelectBatch.Rows
+                Dim rFound As DataRow() = dtTrackableItemBatchList.Select("BatchNumber = '" & (rSel("BatchName") & "").Replace("'", "''") & "'")
+                If rFound.Length > 0 Then
+                    rFound(0).Delete()
+                End If
+            Next
+            dtTrackableItemBatchList.AcceptChanges()
             Dim BatchNumberSearchQuery As String
             ' A blank search leaves the freshly loaded list unfiltered.
             If Not txtBatchSearch.Text.Trim().Length = 0 Then
