@@ -124,7 +124,7 @@ ItemVaild:
         Dim iLocationID As Integer
         Try
             If (e.RowIndex >= 0 And e.ColumnIndex >= 0) Then
-                If dgvSelectItemsBatch.Columns(e.ColumnIndex).Name = "bActionSelect" Then
+                If dgvSelectItemsBatch.Columns(e.ColumnIndex).Name = "bActionSelect" AndAlso dgvSelectItemsBatch.Rows(e.RowIndex).Cells("bActionSelect").Value = True Then
                     sBatchNumber = ""
                     sWhere = ""
                     dsSerialData = New DataSet
@@ -252,6 +252,17 @@ ItemVaild:
                 Exit Sub
             End If
 
+            If bCloseForm Then
+                IsAllDispatch = True
+                For Each selectRow In dtDespatchDetail.Rows
+                    If selectRow("QtyOutstandingLine") > 0 Then
+                        IsAllDispatch = False
+                        Exit For
+                    End If
+                Next
+                If IsAllDispatch Then Me.Close()
+            End If
+
             ' NewRow is Nothing when there is no row in that direction, and the form then stays on
             ' the current line.
             If IsNothing(NewRow) Then Exit Sub
@@ -259,17 +270,6 @@ ItemVaild:
 
             ' Rows with a ProductID of 0 or less are not navigated to.
             If NewRow("ProductID") > 0 Then
-                If bCloseForm Then
-                    IsAllDispatch = True
-                    For Each selectRow In dtDespatchDetail.Rows
-                        If selectRow("QtyOutstandingLine") > 0 Then
-                            IsAllDispatch = False
-                            Exit For
-                        End If
-                    Next
-                    If IsAllDispatch Then Me.Close()
-                End If
-
                 iProductID = NewRow("ProductID")
                 iDespatchDetailID = NewRow("DespatchDetailID")
                 PopulateItemHeader()
