@@ -62,7 +62,7 @@ Partial Public Class frmDespatchNSimple
             If drProduct.Length > 0 Then
                 Dim drProductClass() As DataRow = dtProductClass.Select("ProductClassID=" & drProduct(0)("ProductClassID").ToString)
                 If drProductClass.Length > 0 Then
-                    If Not IsNothing(drProductClass(0)("bTrackable")) Then
+                    If Not IsNothing(drProductClass(0)("bTrackable")) AndAlso Not IsDBNull(drProductClass(0)("bTrackable")) Then
                         bIsTrackable = CBool(drProductClass(0)("bTrackable"))
                     Else
                         ' Without a product class flag, a product class row or a product row, the
