@@ -190,12 +190,15 @@ Partial Public Class frmDespatchNSimple
                             gsProgressMessage = "Loading..."
                             Dim t As New Thread(AddressOf ShowProgressWindow)
                             t.Start()
-                            dtTrackableItemDespatch.Merge(oWS.TrackableItemList(iStockSiteID, 0, iProductID, 1, IIf(iSaleID = 0, 0, iSaleID), 0, "", cSession.DealerCode).Tables(0))
-                            gbAbortPregressThread = True
+                            Try
+                                dtTrackableItemDespatch.Merge(oWS.TrackableItemList(iStockSiteID, 0, iProductID, 1, IIf(iSaleID = 0, 0, iSaleID), 0, "", cSession.DealerCode).Tables(0))
+                            Finally
+                                gbAbortPregressThread = True
+                            End Try
 
-                            ' Flags the first unloaded order detail row of this product, so the
+                            ' Flags the unloaded order detail row of this despatch line, so the
                             ' load is not offered again for it.
-                            dr = dtSaleOrderDetail.Select("isnull(IsTrackableLoaded,0) = 0 and ProductID = " & iProductID)(0)
+                            dr = dtSaleOrderDetail.Select("isnull(IsTrackableLoaded,0) = 0 and ProductID = " & iProductID & " and SaleOrderDetailID = " & drDespatchDetail("SaleOrderDetailID"))(0)
                             dr("IsTrackableLoaded") = 1
 
                             ' Reapplies the local status 3 to the merged rows by TrackableItemID.
@@ -316,7 +319,6 @@ Partial Public Class frmDespatchNSimple
                 dtInventoryNew.Rows.Add(drInventoryNewDefault)
             Else
                 Found(0)("QtyReserved") += Quantity
-                Found(0)("CreatedEmployeeID") = cSession.LogedInEmployeeID
                 Found(0)("UpdatedEmployeeID") = cSession.LogedInEmployeeID
             End If
 
