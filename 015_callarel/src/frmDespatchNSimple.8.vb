@@ -106,7 +106,7 @@ Partial Public Class frmDespatchNSimple
                                     If Not bVerifiedSharedUserRights Then
                                         drTrackableItemDespatch(0)("ItemStatusID") = 3
                                         Dim StockAge As Integer = 0
-                                        If Not drTrackableItemDespatch(0)("StockAgeValue") Is Nothing Then
+                                        If Not IsDBNull(drTrackableItemDespatch(0)("StockAgeValue")) Then
                                             StockAge = drTrackableItemDespatch(0)("StockAgeValue")
                                         End If
                                         Dim StockAgeCheckValue As Integer
@@ -126,6 +126,7 @@ Partial Public Class frmDespatchNSimple
                                                     If StockAgeCheckValue > 0 Then
                                                         If StockAge > StockAgeCheckValue Then
                                                             If Not frmUserRightsValidate.VerifyUserRight(1101, 2, cSession.LogedInEmployeeID, True) Then
+                                                                drTrackableItemDespatch(0)("ItemStatusID") = 1
                                                                 Exit Function
                                                             End If
                                                         End If
