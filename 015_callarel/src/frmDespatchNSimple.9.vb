@@ -245,7 +245,7 @@ Partial Public Class frmDespatchNSimple
                         ' retrieval has returned.
                         gbAbortPregressThread = True
                         GetToBeDespatchedTrackableItems(Me.dgvSelectItems, Me.dtDespatchDetail, Me.dtTrackableItemDespatch, iProductID, IIf(IsNumeric(Me.cmbLocation1.SelectedValue), CInt(Me.cmbLocation1.SelectedValue), 0), True)
-                        drSaleDetail = dtSaleOrderDetail.Select("isnull(IsTrackableLoaded,0) = 0 and ProductID = " & iProductID)(0)
+                        drSaleDetail = dtSaleOrderDetail.Select("isnull(IsTrackableLoaded,0) = 0 and ProductID = " & iProductID & " and SaleOrderDetailID = " & drDespDetail("SaleOrderDetailID"))(0)
                         ' Mark the line as loaded so the slow retrieval is not offered again for
                         ' it.
                         drSaleDetail("IsTrackableLoaded") = 1
@@ -263,6 +263,7 @@ Partial Public Class frmDespatchNSimple
                 End If
             End If
         Catch ex As Exception
+            gbAbortPregressThread = True
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
