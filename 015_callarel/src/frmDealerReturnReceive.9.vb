@@ -117,7 +117,7 @@ Partial Public Class frmDealerReturnReceive
                                 ' fee, original sale order detail and location become one sale
                                 ' order detail row. For example, lines of 2 and 3 units of the
                                 ' same product give one row with quantity -5.
-                                Dim v1() As DataRow = dsTmp.Tables("tblSaleOrderDetail").Select("ProductID = " & drX("ProductID") & " And SellingPrice = " & drX("SellingPrice") & " And RestockingFee = " & drX("RestockingFee") & " And ExistingSaleOrderDetailID = " & drX("SaleOrderDetailID") & " And LocationID = " & drX("LocationID") & "")
+                                Dim v1() As DataRow = dsTmp.Tables("tblSaleOrderDetail").Select("ProductID = " & drX("ProductID") & " And " & FilterEquals("SellingPrice", drX("SellingPrice")) & " And " & FilterEquals("RestockingFee", drX("RestockingFee")) & " And ExistingSaleOrderDetailID = " & drX("SaleOrderDetailID") & " And LocationID = " & drX("LocationID") & "")
                                 If (Not v1 Is Nothing) AndAlso (v1.Length > 0) Then
                                     ' Return quantities are always stored as negative, whatever
                                     ' sign was entered, so adding -|qty| grows the merged row in
