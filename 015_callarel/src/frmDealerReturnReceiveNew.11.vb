@@ -283,13 +283,13 @@ Partial Public Class frmDealerReturnReceiveNew
             Next
 
             ' Add the delivery cost to the received value
-            lblReceivedValue.Text = cSession.CurrencySymbol & CStr(Format(Math.Round(CDec(lblReceivedValue.Text) + DeliveryCost, 3), "#.00"))
+            lblReceivedValue.Text = cSession.CurrencySymbol & CStr(Format(Math.Round(CDec(lblReceivedValue.Text) + DeliveryCost, 3), "#0.00"))
 
             ' DeliveryCost is summed, so it holds the negated selling prices of all service rows
-            ' processed, or 0 when there are none. The "#.00" format shows zero
-            ' as ".00" with no leading digit.
-            lblDelivaryCost.Text = cSession.CurrencySymbol & Format(DeliveryCost, "#.00")
-            lblTax.Text = cSession.CurrencySymbol & Format(TotalReceivedTax, "#.00")
+            ' processed, or 0 when there are none. The "#0.00" format shows zero
+            ' as "0.00" with its leading digit.
+            lblDelivaryCost.Text = cSession.CurrencySymbol & Format(DeliveryCost, "#0.00")
+            lblTax.Text = cSession.CurrencySymbol & Format(TotalReceivedTax, "#0.00")
 
             ' Foreign conversion runs only after the local totals above are complete.
             If grCurrency.Visible = True Then
