@@ -186,9 +186,8 @@ Partial Public Class frmDealerReturnReceiveNew
                     ' Modified. Later passes then find these values already set.
                     If IsDBNull(drDR("OrginalPrice")) Then drDR("OrginalPrice") = drDR("SellingPrice")
 
-                    ' The customer currency radio button's Tag must hold a CurrencyDetails, or the
-                    ' cast throws and the catch below reports it.
-                    If IsDBNull(drDR("SOExrate")) Then drDR("SOExrate") = CType(rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate
+                    ' Without customer currency details on the radio button's Tag the rate is 1.
+                    If IsDBNull(drDR("SOExrate")) Then drDR("SOExrate") = If(rdoCurrecyCustomer.Tag Is Nothing, 1, CType(rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate)
 
 
                     ' The product's current cache rate is used only when the row has no
