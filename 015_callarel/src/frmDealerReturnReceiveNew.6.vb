@@ -499,11 +499,11 @@ Partial Public Class frmDealerReturnReceiveNew
                     ' next redraw.
                     dgvDealerReturnReceive.Refresh()
 
-                    lblReceivedValue.Text = CType(If(rdoCurrecyCustomer.Tag Is Nothing, oCurrencyDetails, rdoCurrecyCustomer.Tag), CurrencyDetails).Symbol & " " & Format((FCTotalReceivedValue), "#.00")
-                    lblTax.Text = CType(If(rdoCurrecyCustomer.Tag Is Nothing, oCurrencyDetails, rdoCurrecyCustomer.Tag), CurrencyDetails).Symbol & " " & Format((FCTotalReceivedTax), "#.00")
+                    lblReceivedValue.Text = CType(If(rdoCurrecyCustomer.Tag Is Nothing, oCurrencyDetails, rdoCurrecyCustomer.Tag), CurrencyDetails).Symbol & " " & Format((FCTotalReceivedValue), "#0.00")
+                    lblTax.Text = CType(If(rdoCurrecyCustomer.Tag Is Nothing, oCurrencyDetails, rdoCurrecyCustomer.Tag), CurrencyDetails).Symbol & " " & Format((FCTotalReceivedTax), "#0.00")
                     ' Delivery cost is held in base currency and converted here by multiplying by
                     ' the customer exchange rate, e.g. 10.00 at a rate of 1.25 shows 12.50.
-                    lblDelivaryCost.Text = CType(If(rdoCurrecyCustomer.Tag Is Nothing, oCurrencyDetails, rdoCurrecyCustomer.Tag), CurrencyDetails).Symbol & " " & Format((DeliveryCost * CType(If(rdoCurrecyCustomer.Tag Is Nothing, oCurrencyDetails, rdoCurrecyCustomer.Tag), CurrencyDetails).ExchangeRate), "#.00")
+                    lblDelivaryCost.Text = CType(If(rdoCurrecyCustomer.Tag Is Nothing, oCurrencyDetails, rdoCurrecyCustomer.Tag), CurrencyDetails).Symbol & " " & Format((DeliveryCost * CType(If(rdoCurrecyCustomer.Tag Is Nothing, oCurrencyDetails, rdoCurrecyCustomer.Tag), CurrencyDetails).ExchangeRate), "#0.00")
 
                 End If
             End If
