@@ -280,11 +280,11 @@ Partial Public Class frmDealerReturnReceiveNew
 
             'update SaleOrderDetails again repositioning ItemStatusIDs
             If CompleteOrder Then
-                ' Stock and audit records are written only on completion. This skips delivery cost
-                ' rows and rows without a location. Status 3 rows reach here with ReceivedQty
-                ' already set to 0.
+                ' Stock and audit records are written only on completion. This skips deleted rows,
+                ' delivery cost rows and rows without a location. Status 3 rows reach here with
+                ' ReceivedQty already set to 0.
                 For Each drDealerReturnDetail As DataRow In DealerReturn.Tables("tblDealerReturnDetail").Rows
-                    If Not (IIf(IsDBNull(drDealerReturnDetail("isDeliveryCost")), False, Convert.ToBoolean(drDealerReturnDetail("isDeliveryCost")))) Then
+                    If drDealerReturnDetail.RowState <> DataRowState.Deleted AndAlso Not (IIf(IsDBNull(drDealerReturnDetail("isDeliveryCost")), False, Convert.ToBoolean(drDealerReturnDetail("isDeliveryCost")))) Then
                         If Not (drDealerReturnDetail("LocationID") Is DBNull.Value) Then
                             SetInventoryData(drDealerReturnDetail("ProductID"), drDealerReturnDetail("ReceivedQty"), drDealerReturnDetail("LocationID"), TargetBinID, CInt(IIf(IsDBNull(drDealerReturnDetail("ContainerID")), 0, drDealerReturnDetail("ContainerID"))))
                             If bShowBinBulk Then
