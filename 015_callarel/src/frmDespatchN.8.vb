@@ -426,11 +426,11 @@ Partial Public Class frmDespatchN
 
                 sExportFilePath = IIf(sExportFilePath.EndsWith("\"), sExportFilePath, sExportFilePath & "\")
                 Dim sExportFileName As String = sExportFilePath & "Despatched file_" & sDespatchReference.Replace("/", "") & ".csv"
-                SaveTextToFile(strToBeWriten, sExportFileName)
+                If Not SaveTextToFile(strToBeWriten, sExportFileName) Then Return False
             Else
                 ' The email export always writes the same file name, so each call overwrites the
                 ' last file.
-                SaveTextToFile(strToBeWriten, App_Path() & "DespatchedTrackables.csv")
+                If Not SaveTextToFile(strToBeWriten, App_Path() & "DespatchedTrackables.csv") Then Return False
             End If
 
             Return True
