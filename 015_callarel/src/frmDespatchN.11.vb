@@ -344,10 +344,9 @@ Partial Public Class frmDespatchN
                 selectedRows = dsSaleLocal.Tables("tblSaleOrderDetail").Select(selectStringNOTStock)
                 If selectedRows.Length > 0 Then
                     For Each selectedrow In selectedRows
-                        ' The match is on ProductID, not SaleOrderDetailID. A product already on
-                        ' the despatch, even from another order line, is not added again, so each
-                        ' product gets at most one despatch line here.
-                        rows = dsDespatch.Tables("tblDespatchDetail").Select("ProductID = " & selectedrow("ProductID").ToString)
+                        ' The match is on ProductID and SaleOrderDetailID, so each order line
+                        ' gets at most one despatch line here.
+                        rows = dsDespatch.Tables("tblDespatchDetail").Select("ProductID = " & selectedrow("ProductID").ToString & " AND SaleOrderDetailID = " & selectedrow("SaleOrderDetailID").ToString)
                         If rows.Length > 0 Then
                             ' Already Exists
 
