@@ -120,6 +120,7 @@ Partial Public Class frmDespatchN
             Else
                 mdsDespatchNew = oWS.DespatchLoadDataNew(iDespatchID, iSaleID, cSession.DealerCode)
                 dsTemp1.Merge(mdsDespatchNew)
+                dsSaleLocal.Merge(mdsDespatchNew)
             End If
 
             dtSaleOrder = dsSaleLocal.Tables("tblSaleOrder")
