@@ -519,6 +519,32 @@ Public Class StockJobsTests
     End Sub
 
     <Fact>
+    Public Sub Despatch_StepsToTheNextLineOfADespatchWhoseLinesAreAllIntangible()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Dim drNext As DataRow = Nothing
+                          ' As the manager's despatch button opens it (frmManager.17).
+                          Using frm As New callarel.frmDespatchN(51, 41)
+                              frm.Show()
+                              Application.DoEvents()
+                              ' The despatch holds a second line, and both lines are intangible.
+                              Dim tblDetail As DataTable = CType(Member(Of DataGridView)(frm, "dgvDetails").DataSource, DataView).Table
+                              Dim drSecond As DataRow = tblDetail.NewRow()
+                              drSecond.ItemArray = tblDetail.Rows(0).ItemArray
+                              drSecond("DespatchDetailID") = 512
+                              tblDetail.Rows.Add(drSecond)
+                              For Each dr As DataRow In tblDetail.Rows
+                                  dr("bIntangible") = True
+                              Next
+                              Application.DoEvents()
+                              ' As frmDespatchNSimple's Next button steps.
+                              drNext = frm.SelectSubsequentRowOfGrid(511, True)
+                          End Using
+                          Assert.Equal(512, CInt(drNext("DespatchDetailID")))
+                          Assert.Empty(lstMessages)
+                      End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ProductPrice_SearchListsTheProductsPrices()
         OnShippedData(Sub(oLog, lstMessages)
                           ' As the main window's Product Price button opens it (frmMain.19).
