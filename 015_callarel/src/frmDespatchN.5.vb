@@ -337,7 +337,7 @@ Partial Public Class frmDespatchN
             ' The batch button shows only for companies with bWithLargeStock (DBNull read as
             ' False), on channel 4, for sales that are not large-stock sales. The scan button is
             ' hidden in both branches.
-            If cSession.CompanyData.Tables("tblCompany") IsNot Nothing AndAlso cSession.CompanyData.Tables("tblCompany").Rows.Count > 0 AndAlso IIf(IsDBNull(cSession.CompanyData.Tables("tblCompany").Rows(0)("bWithLargeStock")), False, cSession.CompanyData.Tables("tblCompany").Rows(0)("bWithLargeStock")) = True AndAlso dtSaleOrder IsNot Nothing AndAlso dtSaleOrder.Rows(0)("SaleOrderTypeID") <> SaleOrderType.LargeStockSale AndAlso iSaleChannelID = 4 Then
+            If cSession.CompanyData.Tables("tblCompany") IsNot Nothing AndAlso cSession.CompanyData.Tables("tblCompany").Rows.Count > 0 AndAlso IIf(IsDBNull(cSession.CompanyData.Tables("tblCompany").Rows(0)("bWithLargeStock")), False, cSession.CompanyData.Tables("tblCompany").Rows(0)("bWithLargeStock")) = True AndAlso dtSaleOrder IsNot Nothing AndAlso dtSaleOrder.Rows.Count > 0 AndAlso dtSaleOrder.Rows(0)("SaleOrderTypeID") <> SaleOrderType.LargeStockSale AndAlso iSaleChannelID = 4 Then
 
                 btnBatch.Visible = True
                 btnScanBatch.Visible = False
