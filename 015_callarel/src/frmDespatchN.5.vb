@@ -128,10 +128,9 @@ Partial Public Class frmDespatchN
 
             'Getting the bConnectAfterDispatching flag Value From Tblchannel
             If (Not dsTemp1 Is Nothing AndAlso dsTemp1.Tables.Count > 0) Then
-                If (Not dsTemp1.Tables("tblChannel") Is Nothing) Then
+                If (Not dsTemp1.Tables("tblChannel") Is Nothing) AndAlso dtSaleOrder.Rows.Count > 0 Then
                     ' Only a matching row with bConnectAfterDispatching=0 changes the flag. A
-                    ' missing table or row leaves it as it is. An empty tblSaleOrder throws here
-                    ' and ends in the Catch.
+                    ' missing table or row, or an empty tblSaleOrder, leaves it as it is.
                     If dsTemp1.Tables("tblChannel").Select("bConnectAfterDispatching=0 and ChannelID=" & CInt(dtSaleOrder.Rows(0)("ChannelID"))).Length > 0 Then
                         bConnectAfterDispatch = False
                     End If
