@@ -304,9 +304,9 @@ Partial Public Class frmRetailNew
 
             If Not (WeightSize) Is Nothing AndAlso WeightSize <> "" Then
                 If (IsNumeric(WeightSize)) Then
-                    ' Divides the whole-number WeightSize by 1000, so "2500" gives "2.5". The
+                    ' Divides WeightSize by 1000, so "2500" gives "2.5". The
                     ' result is only sent by the process 7 layout.
-                    strWeight = Integer.Parse(WeightSize) / 1000
+                    strWeight = CDec(WeightSize) / 1000
                 End If
             End If
             ' The layout is chosen from EBusinessProcessID: 5, 7 or any other value. When it
