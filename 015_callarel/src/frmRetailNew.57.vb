@@ -84,7 +84,7 @@ Partial Public Class frmRetailNew
             ' An empty or null SystemIdentifier returns an empty string at this point. Path,
             ' EBusinessProcessID and TimeOut are only set further down, so the caller's values
             ' are left as passed.
-            If drDLDeliveryMethod("SystemIdentifier") & "" = "" Then
+            If drDLDeliveryMethod Is Nothing OrElse drDLDeliveryMethod("SystemIdentifier") & "" = "" Then
                 CreateStringtoLableGProgramme = ""
                 Exit Function
             End If
