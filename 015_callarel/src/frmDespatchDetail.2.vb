@@ -313,10 +313,10 @@ Partial Public Class frmDespatchDetail
                         ' DespatchScannedTrackable then does its own lookup, including the
                         ' product, and rejects the scan.
                         mintProductID = drTI("ProductID")
-                        Dim dr As DataRow
+                        Dim dr As DataRowView
                         intCurIndx = 0
 
-                        For Each dr In mdvDespathebaleProducts.Table.Rows
+                        For Each dr In mdvDespathebaleProducts
                             If mintProductID = dr("ProductID") Then
                                 'Make the row selected
                                 dgProduct.Select(intCurIndx)
