@@ -249,16 +249,15 @@ Partial Public Class frmDespatchDetail
         Dim intIndex As Integer
         Dim intNextIndex As Integer
         Dim intRowIndex As Integer
-        Dim odrNext As DataRow
-        Dim drCurrent As DataRow
+        Dim odrNext As DataRowView
+        Dim drCurrent As DataRowView
         intRowIndex = dgProduct.CurrentRowIndex
-        ' Positions are counted over the table's rows, so they match grid indexes only while the
-        ' view keeps table order.
-        For Each drCurrent In mdvDespathebaleProducts.Table.Rows
+        ' Positions are counted over the view's rows, so they match grid indexes.
+        For Each drCurrent In mdvDespathebaleProducts
             If intRowIndex = intIndex Then
                 If drCurrent("QuantityOutstanding") = 0 Then
                     ' the item is fully despatched, find the next unhappy customer!
-                    For Each odrNext In mdvDespathebaleProducts.Table.Rows
+                    For Each odrNext In mdvDespathebaleProducts
                         If odrNext("QuantityOutstanding") > 0 Then
                             dgProduct.Select(intNextIndex)
                             dgProduct.CurrentRowIndex = intNextIndex
