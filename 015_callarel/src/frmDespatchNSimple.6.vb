@@ -66,7 +66,6 @@ Partial Public Class frmDespatchNSimple
                     ' Reservations for the same product add up in the single row found with
                     ' location -1.
                     drInvNewDetail(0)("QtyReserved") += Quantity
-                    drInvNewDetail(0)("CreatedEmployeeID") = cSession.LogedInEmployeeID
                     drInvNewDetail(0)("UpdatedEmployeeID") = cSession.LogedInEmployeeID
 
                 End If
@@ -129,7 +128,6 @@ Partial Public Class frmDespatchNSimple
                             dtInventoryNew.Rows.Add(drNew)
                         Else
                             drInvNewDetail2(0)("QtyInStock") += LocationQty
-                            drInvNewDetail2(0)("CreatedEmployeeID") = cSession.LogedInEmployeeID
                             drInvNewDetail2(0)("UpdatedEmployeeID") = cSession.LogedInEmployeeID
 
                         End If
