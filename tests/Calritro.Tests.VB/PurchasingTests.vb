@@ -335,6 +335,29 @@ Public Class PurchasingTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub DespatchAdvance_NextOnADespatchOfIntangibleLinesOnlyStepsToTheNextLine()
+        ' A despatch of airtime only: both lines intangible.
+        Dim dsDespatch As New DataSet
+        Dim tblDetail As DataTable = Table(dsDespatch, "tblDespatchDetail", "DespatchDetailID,ProductID", "bIntangible")
+        tblDetail.Rows.Add(9, 7, True)
+        tblDetail.Rows.Add(10, 8, True)
+        Dim dsOldSettings As DataSet = cSession.SystemSettings
+        Try
+            cSession.dsCache = New DataSet
+            cSession.SystemSettings = New DataSet
+            Table(cSession.SystemSettings, "tblSystemSetting", "SystemSettingID", , "Value")
+            Using frm As New callarel.frmDespatchNAdvance(dsDespatch, New DataSet, New DataSet, New DataSet, New DataSet, 4, 22, 1, 9, New DataTable, New DataTable)
+                Member(Of DataGridView)(frm, "dgvDetails").DataSource = New DataView(tblDetail)
+                ' Next, as frmDespatchNSimple's Next asks its owner: the last line is reached and kept.
+                Assert.Equal(10, CInt(frm.SelectSubsequentRowOfGrid(9, True)("DespatchDetailID")))
+            End Using
+        Finally
+            cSession.SystemSettings = dsOldSettings
+            cSession.dsCache = Nothing
+        End Try
+    End Sub
+
     ''' <summary>Answers the next file dialog (Mono's own form: a file name box and a Save button) with sFile.</summary>
     Private Shared Function SaveAs(ByVal sFile As String) As Timer
         Dim oTimer As New Timer With {.Interval = 150}
