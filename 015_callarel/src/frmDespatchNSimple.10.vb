@@ -30,7 +30,7 @@ Partial Public Class frmDespatchNSimple
                     iTrackableItemID = dgvSelectItems.Rows(e.RowIndex).Cells("TrackableItemID").Value
                     iLocationID = dgvSelectItems.Rows(e.RowIndex).Cells("LocationID").Value
                     iStockAgeValue = 0
-                    If Not dgvSelectItems.Rows(e.RowIndex).Cells("StockAgeValue") Is Nothing Then
+                    If Not IsDBNull(dgvSelectItems.Rows(e.RowIndex).Cells("StockAgeValue").Value) Then
                         iStockAgeValue = dgvSelectItems.Rows(e.RowIndex).Cells("StockAgeValue").Value
                     End If
 
