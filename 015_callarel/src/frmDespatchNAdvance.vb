@@ -745,7 +745,7 @@ Public Class frmDespatchNAdvance
                     ' A limit of 0 or less turns the stock-age check off.
                     If iExceedStockAge > 0 Then
                         If dtTrackableItemDespatch.Select("TrackableItemID=" & CInt(drsTrackableItem(0).Item("TrackableItemID")).ToString).Length > 0 Then
-                            iStockAge = dtTrackableItemDespatch.Select("TrackableItemID=" & CInt(drsTrackableItem(0).Item("TrackableItemID")).ToString)(0).Item("StockAgeValue")
+                            iStockAge = Val(dtTrackableItemDespatch.Select("TrackableItemID=" & CInt(drsTrackableItem(0).Item("TrackableItemID")).ToString)(0).Item("StockAgeValue") & "")
                             If iStockAge > iExceedStockAge Then
                                 If Not frmUserRightsValidate.VerifyUserRight(CInt(modCommon.SecurityOptionEnum.pm_orde_exceedstockageperm), CInt(modCommon.DatabaseLevelEnum.TransactionActivated), cSession.LogedInEmployeeID, True) Then
                                     Me.PopulateDespatchDetails()
