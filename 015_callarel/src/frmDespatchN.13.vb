@@ -407,7 +407,7 @@ Partial Public Class frmDespatchN
                         nTrackableItemMaxAge = Calritro.View.Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=98")(0)("Value")
                         If nTrackableItemMaxAge > 0 Then
                             If dtTrackableItemDespatch.Select("TrackableItemID=" & itemDrs(0)("TrackableItemID")).Length > 0 Then
-                                Dim nTrackableItemAge As Integer = dtTrackableItemDespatch.Select("TrackableItemID=" & itemDrs(0)("TrackableItemID"))(0)("StockAgeValue")
+                                Dim nTrackableItemAge As Integer = Val(dtTrackableItemDespatch.Select("TrackableItemID=" & itemDrs(0)("TrackableItemID"))(0)("StockAgeValue") & "")
                                 ' The comparison is strict. With a limit of 90, an item aged 90
                                 ' despatches freely and an item aged 91 needs the user right.
                                 If nTrackableItemAge > nTrackableItemMaxAge Then
