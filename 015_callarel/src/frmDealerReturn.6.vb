@@ -273,7 +273,7 @@ Partial Public Class frmDealerReturn
                         ' Rows in the first table of dsGridData with the same TrackableDetail are
                         ' deleted too, so that table stays in step with the return detail. Select
                         ' returns an array, so deleting rows inside the loop does not skip any.
-                        Dim drows As DataRow() = Me.dsGridData.Tables(0).Select("TrackableDetail = " & "'" & dr("TrackableDetail") & "'")
+                        Dim drows As DataRow() = Me.dsGridData.Tables(0).Select("TrackableDetail = " & "'" & drv("TrackableDetail") & "'")
                         For i As Integer = 0 To drows.Length - 1
                             Dim row As DataRow = drows(i)
                             row.Delete()
