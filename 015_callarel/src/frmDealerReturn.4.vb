@@ -662,7 +662,7 @@ Partial Public Class frmDealerReturn
                 ' A blank RA number is allowed only when the detail status is 2, and is then
                 ' stored as DBNull.
                 If drDealerReturn("RANumber").ToString = "" Then
-                    If drDealerReturn("DealerReturnDetailStatusID") <> 2 Then
+                    If IIf(IsDBNull(drDealerReturn("DealerReturnDetailStatusID")), 0, drDealerReturn("DealerReturnDetailStatusID")) <> 2 Then
                         mCommon.MsgBox("Please Insert RA Number.", MsgBoxStyle.Information, "salestar connect")
                         Exit Sub
                     End If
