@@ -1111,6 +1111,11 @@ Public Class frmDealerReturnNew
             paraField.Add(fields(4))
 
             ds = GetRptDS()
+            If ds Is Nothing Then
+                rptDealerReturn.Dispose()
+                frm.Dispose()
+                Exit Sub
+            End If
 
             drEach = ds.Tables("tblDealerReturn").Rows(0)
 
@@ -1124,16 +1129,16 @@ Public Class frmDealerReturnNew
             txt.Text = IIf(IsDBNull(drEach("RequestSubmittedDate")), "", Format(Convert.ToDateTime(drEach("RequestSubmittedDate")), "dd/MMM/yyyy"))
 
             txt = DirectCast(rptDealerReturn.Section2.ReportObjects("txtoRequestSubmittedBy"), CrystalDecisions.CrystalReports.Engine.TextObject)
-            txt.Text = drEach("RequestSubmittedBy")
+            txt.Text = drEach("RequestSubmittedBy") & ""
 
             txt = DirectCast(rptDealerReturn.Section2.ReportObjects("txtoAuthorisationIssuedOn"), CrystalDecisions.CrystalReports.Engine.TextObject)
             txt.Text = IIf(IsDBNull(drEach("AuthorizationIssuedDate")), "", Format(Convert.ToDateTime(drEach("AuthorizationIssuedDate")), "dd/MMM/yyyy"))
 
             txt = DirectCast(rptDealerReturn.Section2.ReportObjects("txtoDeliveryMethod"), CrystalDecisions.CrystalReports.Engine.TextObject)
-            txt.Text = drEach("DespatchMethod")
+            txt.Text = drEach("DespatchMethod") & ""
 
             txt = DirectCast(rptDealerReturn.Section2.ReportObjects("txtNote"), CrystalDecisions.CrystalReports.Engine.TextObject)
-            txt.Text = drEach("notes")
+            txt.Text = drEach("notes") & ""
             txt = DirectCast(rptDealerReturn.Section2.ReportObjects("txtoCourier"), CrystalDecisions.CrystalReports.Engine.TextObject)
 
             ' When no courier name was saved, the courier shown on the form is printed instead.
@@ -1147,6 +1152,8 @@ Public Class frmDealerReturnNew
             rptDealerReturn.SetDataSource(ds.Tables("tblDealerReturnDetail"))
             frm.crvReport.ReportSource = rptDealerReturn
             frm.ShowDialog(Me)
+            frm.Dispose()
+            rptDealerReturn.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
