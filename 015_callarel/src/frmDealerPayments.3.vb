@@ -174,6 +174,8 @@ Partial Public Class frmDealerPayments
             End If
             ' The viewer is disposed on every path, including when it was never shown.
             frmView.Dispose()
+            rptRemitList.Close()
+            rptRemitList.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
