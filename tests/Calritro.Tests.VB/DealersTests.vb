@@ -1271,6 +1271,77 @@ Public Class DealersTests
     End Sub
 
     ''' <summary>
+    ''' A return opened in the dealer return screen whose header holds no note and no despatch
+    ''' method prints: the report opens with the return's details, with no error box.
+    ''' </summary>
+    <Fact>
+    Public Sub DealerReturnNew_AnOpenedReturnWithoutANoteIsPrinted()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblDespatchMethod", "DispatchMethodID", , "Name").Rows.Add(1, "Courier")
+        Table(dsServer, "tblCourier", "SupplierID", , "Name").Rows.Add(5, "Parcel Co")
+        Table(dsServer, "tblDealerReturnDetailStatus", "DealerReturnDetailStatusID", , "Name").Rows.Add(1, "Authorised")
+        Table(dsServer, "tblReturnReason", "ReturnReasonID", , "ReturnReason").Rows.Add(1, "Faulty")
+        Table(dsServer, "tblDealerReturnStatus", "DealerReturnStatusID", , "Name").Rows.Add(2, "GRA issued")
+        Dim tblReturn As DataTable = Table(dsServer, "tblDealerReturn", "DealerReturnID,DealerID,DispatchMethodID,CourierID,DealerReturnStatusID,CreatedEmployeeID,UpdatedEmployeeID,Received", , "Reference,CourierName,RequestSubmittedBy,Notes,Dealer,DespatchMethod")
+        For Each sDate As String In {"AuthorizationIssuedDate", "RequestSubmittedDate", "CreatedDate", "UpdatedDate"}
+            tblReturn.Columns.Add(sDate, GetType(Date))
+        Next
+        tblReturn.Columns.Add("bCreditNoteRaised", GetType(Boolean))
+        Dim drReturn As DataRow = tblReturn.Rows.Add(12, 4, 1, 5, 2, 1, 1, DBNull.Value, "GRA-12", "", "Ann Smith", DBNull.Value, "Phones Direct", DBNull.Value)
+        For Each sDate As String In {"AuthorizationIssuedDate", "RequestSubmittedDate", "CreatedDate", "UpdatedDate"}
+            drReturn(sDate) = Today.AddDays(-2)
+        Next
+        Dim tblItems As DataTable = Table(dsServer, "tblDealerReturnDetail", "DealerReturnDetailID,DealerReturnID,SaleOrderDetailID,ProductID,Quantity,DealerReturnDetailStatusID,ReturnReasonID,RefundReturnPeriod", , "Name,InvoiceReference,RANumber,TrackableDetail")
+        tblItems.Columns.Add("SoldDate", GetType(Date))
+        tblItems.ExtendedProperties("Methods") = "DealerReturnSelect,ListDealerReturnItems"
+        tblItems.Rows.Add(31, 12, 77, 9, 1, 1, 1, 30, "Handset", "INV-5", "RA-1", "IMEI 3544", Today.AddDays(-10))
+        Table(dsServer, "tblCompany", "CompanyID", , "TradingName,FullAddress,RegisteredName").Rows.Add(1, "Calritro Ltd", "1 High St", "Calritro Ltd")
+        Dim tblCustomer As DataTable = Table(dsServer, "tblCustomer", "CustomerID")
+        For i As Integer = 1 To 17
+            tblCustomer.Columns.Add("Column" & i, GetType(String))
+        Next
+        tblCustomer.Columns.Add("OrganisationName", GetType(String))
+        tblCustomer.Rows.Add(4)("OrganisationName") = "Phones Direct"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmDealerReturnNew
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                ' As the open dialog hands the picked return over.
+                frm.DealerReturnID = 12
+                Application.DoEvents()
+                Assert.True(lstMessages.Count = 0, String.Join(" | ", lstMessages))
+                Assert.Equal("GRA-12", Control(Of TextBox)(frm, "txtGRANo").Text)
+
+                Dim sReport As String = Nothing
+                Using oViewer As Timer = WhenOpen("frmReportViewer", Sub(frmViewer)
+                                                                        sReport = Control(Of Control)(frmViewer, "crvReport").Controls(0).Text
+                                                                        frmViewer.Close()
+                                                                    End Sub)
+                    Control(Of Button)(frm, "btnPrint").PerformClick()
+                    Application.DoEvents()
+                End Using
+                Assert.True(lstMessages.Count = 0, String.Join(" | ", lstMessages))
+                Assert.NotNull(sReport)
+                Assert.Contains("GRA-12", sReport)
+                Assert.Contains("Ann Smith", sReport)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window's Dealer Return button opens it: New picks the dealer in the dealer
     ''' search; a scanned serial number is looked up among the dealer's items and listed once with
     ''' quantity 1; with its RA number and reason the return is saved with its item, and shown again
