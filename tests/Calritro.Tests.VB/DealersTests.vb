@@ -1342,6 +1342,72 @@ Public Class DealersTests
     End Sub
 
     ''' <summary>
+    ''' A draft return opened again whose line, not trackable, has no RA number and no status
+    ''' yet (as a draft save leaves an undecided line) is saved again, with no error box.
+    ''' </summary>
+    <Fact>
+    Public Sub DealerReturnNew_ADraftWithAnUndecidedLineIsSavedAgain()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblDespatchMethod", "DispatchMethodID", , "Name").Rows.Add(1, "Courier")
+        Table(dsServer, "tblCourier", "SupplierID", , "Name").Rows.Add(5, "Parcel Co")
+        Table(dsServer, "tblDealerReturnDetailStatus", "DealerReturnDetailStatusID", , "Name").Rows.Add(1, "Authorised")
+        Table(dsServer, "tblReturnReason", "ReturnReasonID", , "ReturnReason").Rows.Add(1, "Faulty")
+        Table(dsServer, "tblDealerReturnStatus", "DealerReturnStatusID", , "Name").Rows.Add(1, "Incomplete")
+        Dim tblReturn As DataTable = Table(dsServer, "tblDealerReturn", "DealerReturnID,DealerID,DispatchMethodID,CourierID,DealerReturnStatusID,CreatedEmployeeID,UpdatedEmployeeID,Received", , "Reference,CourierName,RequestSubmittedBy,Notes")
+        For Each sDate As String In {"AuthorizationIssuedDate", "RequestSubmittedDate", "CreatedDate", "UpdatedDate"}
+            tblReturn.Columns.Add(sDate, GetType(Date))
+        Next
+        tblReturn.Columns.Add("bCreditNoteRaised", GetType(Boolean))
+        Dim drReturn As DataRow = tblReturn.Rows.Add(12, 4, 1, 5, 1, 1, 1, DBNull.Value, "GRA-12", "", "Ann Smith", "")
+        For Each sDate As String In {"AuthorizationIssuedDate", "RequestSubmittedDate", "CreatedDate", "UpdatedDate"}
+            drReturn(sDate) = Today.AddDays(-2)
+        Next
+        Dim tblItems As DataTable = Table(dsServer, "tblDealerReturnDetail", "DealerReturnDetailID,DealerReturnID,SaleOrderDetailID,ProductID,Quantity,DealerReturnDetailStatusID,ReturnReasonID,RefundReturnPeriod", , "Name,InvoiceReference,RANumber,TrackableDetail")
+        tblItems.Columns.Add("SoldDate", GetType(Date))
+        tblItems.ExtendedProperties("Methods") = "DealerReturnSelect,ListDealerReturnItems"
+        tblItems.Rows.Add(31, 12, 77, 9, 2, DBNull.Value, 1, 30, "Charger", "INV-5", "", "", Today.AddDays(-10))
+        Dim tblCustomer As DataTable = Table(dsServer, "tblCustomer", "CustomerID")
+        For i As Integer = 1 To 17
+            tblCustomer.Columns.Add("Column" & i, GetType(String))
+        Next
+        tblCustomer.Columns.Add("OrganisationName", GetType(String))
+        tblCustomer.Rows.Add(4)("OrganisationName") = "Phones Direct"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmDealerReturnNew
+                frm.SalestarOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                ' As the open dialog hands the picked return over.
+                frm.DealerReturnID = 12
+                Application.DoEvents()
+                Assert.True(lstMessages.Count = 0, String.Join(" | ", lstMessages))
+                Assert.Equal(callarel.mCommon.mstrIncompleteText, Control(Of Label)(frm, "lblDealerReturnStatus").Text)
+
+                ' The despatch method picked again, then saved.
+                Control(Of ComboBox)(frm, "cmbDespatchMethod").SelectedValue = 1
+                Control(Of Button)(frm, "btnSaveNew").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Saved successfully."}, lstMessages.ToArray())
+                Assert.Matches("SaveDealerReturn DealerReturn=DataSet\[tblDealerReturn\(1\),tblDealerReturnDetail\(1\)\] strDealerCode=D1", oLog.ToString())
+                Dim drSavedLine As DataRow = Common.oWS.DealerReturnSelect("D1", 12, 0).Tables("tblDealerReturnDetail").Rows(0)
+                Assert.Equal({"Charger", "2"}, {CStr(drSavedLine("Name")), CStr(drSavedLine("Quantity"))})
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window's Dealer Return button opens it: New picks the dealer in the dealer
     ''' search; a scanned serial number is looked up among the dealer's items and listed once with
     ''' quantity 1; with its RA number and reason the return is saved with its item, and shown again
