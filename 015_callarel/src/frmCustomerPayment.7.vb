@@ -33,7 +33,7 @@ Partial Public Class frmCustomerPayment
             End If
 
             Dim decAmountPaid As Decimal = 0
-            For Each dr In mdspayments.Tables("tblPayment").Rows
+            For Each dr In mdspayments.Tables("tblPayment").Select("", "", DataViewRowState.CurrentRows)
                 decAmountPaid += IIf(dr("IsRefund") = True, dr("Amount") * -1, dr("Amount"))
             Next
 
@@ -384,7 +384,7 @@ Partial Public Class frmCustomerPayment
     Private Sub CalculateDueAmount()
         Dim decAmountPaid As Decimal
 
-        For Each dr As DataRow In mdspayments.Tables("tblPayment").Rows
+        For Each dr As DataRow In mdspayments.Tables("tblPayment").Select("", "", DataViewRowState.CurrentRows)
 
             decAmountPaid += IIf(dr("IsRefund") = True, CDec(dr("Amount")) * -1, CDec(dr("Amount"))) ''Accounting Code
 
