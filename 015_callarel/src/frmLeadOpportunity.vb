@@ -138,11 +138,9 @@ Public Class frmLeadOpportunity
             rowResult("Fee") = txtFee.Amount
             rowResult("Notes") = txtNotes.Text
 
-            ' IIf evaluates both branches, so the Name lookup runs even for the Not Set row. That
-            ' row has a Name, so the lookup does not fail.
-            rowResult("NetworkName") = IIf(cmbNetwrok.SelectedValue = 0, DBNull.Value, DirectCast(cmbNetwrok.SelectedItem, DataRowView).Row("Name"))
-            rowResult("BandName") = IIf(cmbBand.SelectedValue = 0, DBNull.Value, DirectCast(cmbBand.SelectedItem, DataRowView).Row("Name"))
-            rowResult("StatusName") = IIf(cmbStatus.SelectedValue = 0, DBNull.Value, DirectCast(cmbStatus.SelectedItem, DataRowView).Row("Name"))
+            rowResult("NetworkName") = If(cmbNetwrok.SelectedValue = 0, DBNull.Value, DirectCast(cmbNetwrok.SelectedItem, DataRowView).Row("Name"))
+            rowResult("BandName") = If(cmbBand.SelectedValue = 0, DBNull.Value, DirectCast(cmbBand.SelectedItem, DataRowView).Row("Name"))
+            rowResult("StatusName") = If(cmbStatus.SelectedValue = 0, DBNull.Value, DirectCast(cmbStatus.SelectedItem, DataRowView).Row("Name"))
             ' The flag is stored as 1 or 0, and Load reads it back into the check box.
             rowResult("bPreferenceService") = IIf(chkTPS.Checked = True, 1, 0)
             ' The form closes only after every field is written. On an error the message shows and
