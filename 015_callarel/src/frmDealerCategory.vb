@@ -110,7 +110,7 @@ Public Class frmDealerCategory
                 MessageBox.Show(ErrorMessage, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
-            Throw ex
+            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub FillDefualts()
