@@ -62,7 +62,7 @@ Partial Public Class frmPaymentView : Inherits frmBase
 
   Private Sub LoadPaymentMethods()
     Try
-      If cSession.PaymentMethod Is Nothing Then Exit Sub
+      If Not cSession.PaymentMethod Is Nothing Then Exit Sub
 
       cSession.PaymentMethod = oWS.PaymentMethodList(0, cSession.DealerCode)
     Catch ex As Exception
