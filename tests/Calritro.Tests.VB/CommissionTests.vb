@@ -2309,6 +2309,65 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
+    ''' On the shipped data and a statement line of the picked customer: the summarized statement
+    ''' prints their voucher balance as the cash back balance and their kit fund balance as the kit fund's.
+    ''' </summary>
+    <Fact>
+    Public Sub CustomerCashBack_SummarizedStatementPrintsEachBalanceUnderItsName()
+        Dim dsServer As DataSet = ShippedData()
+        Dim tblStatement As DataTable = Table(dsServer, "tblCustomerCashBackStatement", "CustomerID", , "CustomerAddress")
+        tblStatement.ExtendedProperties("Methods") = "CustomerCashBackStatement"
+        tblStatement.Rows.Add(1, "1 High Street")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim dsCompany As DataSet = cSession.CompanyData
+        Dim sBalances As String = Nothing
+        Dim oViewer As Timer = WhenOpen("frmReportViewer", Sub(f)
+                                                                 Dim oReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = CType(Member(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)(f, "crvReport").ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
+                                                                 sBalances = String.Join("/", {"CashBackBalance", "KitFundBalance"}.Select(Function(sName) CType(oReport.ParameterFields(sName).CurrentValues(0), CrystalDecisions.Shared.ParameterDiscreteValue).Value.ToString()))
+                                                                 f.Close()
+                                                             End Sub)
+        Try
+            SignedIn(iPort)
+            ' The company as sign-in keeps it.
+            cSession.CompanyData = New DataSet
+            Table(cSession.CompanyData, "tblCompany", "CompanyID", , "CompanyRegNumber,VatRegNumber").Rows.Add(1, "", "")
+            Using frm As New callarel.frmCustomerCashBack()
+                frm.Show()
+                Application.DoEvents()
+                Using frmSearch As New callarel.frmCustomerSearchSimple(False, 0)
+                    frmSearch.CalritroOwner = frm
+                    frmSearch.Show()
+                    Control(Of TextBox)(frmSearch, "txtName").Text = "Smith"
+                    Control(Of Button)(frmSearch, "btnSearch").PerformClick()
+                    Application.DoEvents()
+                    Control(Of Button)(frmSearch, "btnSelect").PerformClick()
+                End Using
+                Application.DoEvents()
+                Control(Of DateTimePicker)(frm, "dtpFrom").Checked = True
+                Control(Of DateTimePicker)(frm, "dtpTo").Checked = True
+                Member(Of ToolStripMenuItem)(frm, "tsmiSumStatement").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal({"50.00", "0.00"}, {Control(Of Control)(frm, "txtVoucherBalance").Text, Control(Of Control)(frm, "txtKitFundBalance").Text})
+                Assert.Equal("50.00/0.00", sBalances)
+            End Using
+        Finally
+            oTimer.Dispose()
+            oViewer.Dispose()
+            cSession.CompanyData = dsCompany
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' On the shipped data: GP by tariff category, with the sites, channels and networks the sign-in
     ''' keeps, reports this month's GP of each tariff category as the report service gives it.
     ''' </summary>
