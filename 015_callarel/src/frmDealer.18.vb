@@ -10,7 +10,7 @@ Partial Public Class frmDealer
     ''' </summary>
     Private Sub SetCustomerData()
         txtAccountCode.Text = mdsDealer.Tables("tblcustomer").Rows(0).Item("AccountCode")
-        txtCreditLimt.Amount = mdsDealer.Tables("tblcustomer").Rows(0).Item("CreditLimit") & "0"
+        txtCreditLimt.Amount = If(IsDBNull(mdsDealer.Tables("tblcustomer").Rows(0).Item("CreditLimit")), 0D, CDec(mdsDealer.Tables("tblcustomer").Rows(0).Item("CreditLimit")))
         FillInformation()
         CustomerCurrencyID = IIf(IsDBNull(mdsDealer.Tables("tblcustomer").Rows(0).Item("CurrencyID")), 1, mdsDealer.Tables("tblcustomer").Rows(0).Item("CurrencyID"))
         ' When the customer uses the session currency, everything is shown in the base symbol and
