@@ -202,10 +202,10 @@ Public Class frmSelfbillSearch
         Dim strVatPercent As String
         Dim FileName As String
         Dim strexportfilename As String
-
+        Dim rptSelfBill As Calritro.Reports.rptCommissionStatmentDetails = Nothing
 
         Try
-            Dim rptSelfBill As New Calritro.Reports.rptCommissionStatmentDetails
+            rptSelfBill = New Calritro.Reports.rptCommissionStatmentDetails
             Dim RptViewer As New frmReportViewer
             Dim RptViewerForSummary As New frmReportViewer
             Dim paramFields(15) As CrystalDecisions.Shared.ParameterDiscreteValue
@@ -542,6 +542,15 @@ Public Class frmSelfbillSearch
             ' later ticked bills are not printed and the caller's message follows this one.
             mCommon.MsgBox("Self bill printing failed.", MsgBoxStyle.Information, "salestar connect")
             Throw ex
+        Finally
+            If rptSelfBill IsNot Nothing Then
+                rptSelfBill.Close()
+                rptSelfBill.Dispose()
+            End If
+            If myComReports IsNot Nothing Then
+                myComReports.Close()
+                myComReports.Dispose()
+            End If
         End Try
 
 
