@@ -246,6 +246,20 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
+    ''' <summary>Acme saved with a credit limit of 1000 opens again with 1000 as its account's credit limit, not ten times it.</summary>
+    <Fact>
+    Public Sub Dealer_ASavedCreditLimitReopensOnTheAccountAsSaved()
+        OnShippedData(Sub(oLog, lstMessages)
+                          AcmeSavedAndReopened(lstMessages, "txtCreditLimit", "1000")
+                          Using frmSearch As New callarel.frmDealerSearch(), frm As New callarel.frmDealer(1, True)
+                              frm.SalestarOwner = frmSearch
+                              frm.Show()
+                              Application.DoEvents()
+                              Assert.Equal(1000D, DealersTests.Control(Of Calritro.View.Common.CurrencyTextBox)(frm, "txtCreditLimt").Amount)
+                          End Using
+                      End Sub)
+    End Sub
+
     ''' <summary>Acme opened from the dealer search, each text box named typed (name, text, ...) and saved, then opened again: those boxes' texts, joined by ", ".</summary>
     Private Shared Function AcmeSavedAndReopened(ByVal lstMessages As List(Of String), ByVal ParamArray arrTyped() As String) As String
         Using frmSearch As New callarel.frmDealerSearch(), frm As New callarel.frmDealer(1, True)
