@@ -113,9 +113,9 @@ Partial Public Class frmDealer
                 ' A null type is replaced with an empty string, and the employee stamps are left
                 ' untouched for that change.
                 If IsDBNull(e.ProposedValue) Then e.ProposedValue = "" : Exit Select
-                ' Any real type change stamps the row with the logged-in employee as both inserter
-                ' and updater.
-                ComDetailsrow("InsertedEmployeeID") = cSession.LogedInEmployeeID
+                ' Any real type change stamps the row with the logged-in employee as updater, and as
+                ' inserter only where the row has none yet.
+                If IsDBNull(ComDetailsrow("InsertedEmployeeID")) Then ComDetailsrow("InsertedEmployeeID") = cSession.LogedInEmployeeID
                 ComDetailsrow("UpdatedEmployeeID") = cSession.LogedInEmployeeID
         End Select
     End Sub
