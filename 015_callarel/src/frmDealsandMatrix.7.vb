@@ -87,7 +87,7 @@ Partial Public Class frmDealsandMatrix
                         dgv.Columns(6).Visible = True
                         dgv.Columns(6).Frozen = True
 
-                        If dgv.Columns.Count > 7 Then
+                        If dgv.Columns.Count > 8 Then
                             dgv.Columns(7).Visible = False
                             dgv.Columns(7).Frozen = True
 
@@ -95,7 +95,7 @@ Partial Public Class frmDealsandMatrix
                             dgv.Columns(8).Frozen = True
                         End If
 
-                        If dgv.Columns.Count > 9 Then
+                        If dgv.Columns.Count > 10 Then
                             dgv.Columns(9).Visible = False
                             dgv.Columns(9).Frozen = True
 
