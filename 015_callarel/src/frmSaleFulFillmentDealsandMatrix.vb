@@ -428,7 +428,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
                                 Dim dCashBack As Decimal = -1
                                 If Not IsDBNull(dr("CashBack")) Then dCashBack = CType(dr("CashBack"), Decimal)
                                 CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).ProductIDs(-1, CDec(dr("Price")), dCashBack, iConnectionDefinitionID, nProductTypeID, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
-                                CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).DisplayConnectionComponentData(ProductID, CDec(dr("Price")), CInt(dr("DealItemID")), -1)
+                                CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).DisplayConnectionComponentData(ProductID, CDec(dr("Price")), CInt(dr("DealItemID")), dCashBack)
 
                             Next
 
@@ -715,7 +715,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
                             Dim dCashBack As Decimal = -1
                             If Not IsDBNull(dr("CashBack")) Then dCashBack = CType(dr("CashBack"), Decimal)
                             CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).ProductIDs(-1, CDec(dr("Price")), dCashBack, iConnectionDefinitionID, nProductTypeID, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
-                            CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).DisplayConnectionComponentData(ProductID, CDec(dr("Price")), CInt(dr("DealItemID")), -1)
+                            CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).DisplayConnectionComponentData(ProductID, CDec(dr("Price")), CInt(dr("DealItemID")), dCashBack)
 
                         Next
 
@@ -870,8 +870,8 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
             Dim sChannels As String = ""
             Dim bShowGP As Boolean = frmUserRightsValidate.VerifyUserRight(79, 2, cSession.LogedInEmployeeID, False)
 
-            ' The channel list is built from the selected indices.
-            For Each iIndex As Integer In clbChannels.SelectedIndices
+            ' The channel list is built from the ticked items.
+            For Each iIndex As Integer In clbChannels.CheckedIndices
                 sChannels = sChannels & CType(clbChannels.Items(iIndex), cListItems).ID.ToString & ","
             Next
             If sChannels.Trim.Length <> 0 Then
@@ -884,6 +884,9 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
 
             Dim oNetwork As cListItems = CType(lstNetwork.SelectedItem, cListItems)
             Dim dsDeals As DataSet = oWS.LatestDealListForSupplier(cSession.DealerCode, 0, oNetwork.ID, 0, 0, sChannels, True, False, mTPointSupplierID)
+            For i As Integer = fcpDeal.Controls.Count - 1 To 0 Step -1
+                fcpDeal.Controls(i).Dispose()
+            Next
             fcpDeal.Controls.Clear()
 
             For Each drDeal As DataRow In dsDeals.Tables(sListTable).Rows
@@ -921,9 +924,14 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
                 If drImages.Length <> 0 Then
                     For Each drImage As DataRow In drImages
                         Dim imgHandset As System.Drawing.Image = System.Drawing.Image.FromStream(New System.IO.MemoryStream(CType(drImage("BasicPicture"), Byte())))
-                        Dim byteThumbnail() As Byte = BelraTix.Images.ResizeImage(CType(imgHandset.Clone, System.Drawing.Image), CInt(sizeThumbnail.Width), CInt(sizeThumbnail.Height), True, 75)
+                        Dim imgClone As System.Drawing.Image = CType(imgHandset.Clone, System.Drawing.Image)
+                        Dim byteThumbnail() As Byte = BelraTix.Images.ResizeImage(imgClone, CInt(sizeThumbnail.Width), CInt(sizeThumbnail.Height), True, 75)
+                        imgClone.Dispose()
+                        imgHandset.Dispose()
                         Dim bmpThumbnail As New System.Drawing.Bitmap(New System.IO.MemoryStream(byteThumbnail))
+                        Dim imgPrevious As System.Drawing.Image = oPanel.HandsetImage
                         oPanel.HandsetImage = bmpThumbnail
+                        If imgPrevious IsNot Nothing Then imgPrevious.Dispose()
                     Next
                 Else
                     oPanel.HandsetImage = Nothing
@@ -1204,8 +1212,8 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
                 Exit Sub
             Else
                 ms.Write(CType(oListItems.ItemData, Byte()), 0, oListItems.ItemData.length)
+                ms.Position = 0
                 picLogo.Image = System.Drawing.Image.FromStream(ms)
-                ms.Close()
 
             End If
 
@@ -1402,7 +1410,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
             Next
 
             cboConnectionType.SelectedIndex = cboConnectionType.FindString("Standard")
-            If ds.Tables("tblNetwork").Rows.Count = 1 Then clbChannels.SelectedIndex = 0
+            If ds.Tables("tblSiteChannel").Rows.Count = 1 Then clbChannels.SelectedIndex = 0 : clbChannels.SetItemChecked(0, True)
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
