@@ -469,6 +469,39 @@ Public Class MainTests
         Assert.EndsWith("2451", sTotalGP)
     End Sub
 
+    ''' <summary>
+    ''' The dashboard sorted by the month's GP (its settings' Sort By), with fewer employees than its
+    ''' five top places (the server's one employee): the employee is ranked first, and the page timer
+    ''' blanks only the unused top rows, so the employee stays shown.
+    ''' </summary>
+    <Fact>
+    Public Sub MainWindow_EmployeePerformanceSortedByGPKeepsTheRankedEmployeeOnAPageTurn()
+        Dim lstErrors As New List(Of Exception)
+        Dim sEmployee As String = Nothing
+        Dim sSortBy As String = GetSetting("salestar", "DashboardConfiguration", "SortBy", "")
+        SaveSetting("salestar", "DashboardConfiguration", "SortBy", "1")
+        Dim lstMessages As List(Of String)
+        Try
+            lstMessages = RunMain(MainWindowData({2075, 2005}, False), lstErrors,
+                Sub(oMain)
+                    Dim oBar As Object = oMain.Controls.Find("NaviBarButtonLeft", True)(0)
+                    oBar.ActiveBand = oMain.Controls.Find("NaviBandAccounts", True)(0)
+                    oMain.BeginInvoke(New MethodInvoker(AddressOf CType(oMain.Controls.Find("btnEmployeePerformance", True)(0), Button).PerformClick))
+                End Sub,
+                Sub(oMain)
+                    Dim oDashboard As callarel.frmDashboard = Application.OpenForms.OfType(Of callarel.frmDashboard)().FirstOrDefault()
+                    If oDashboard Is Nothing Then Exit Sub
+                    GetType(callarel.frmDashboard).GetMethod("tmOtherOnly_Tick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oDashboard, {Nothing, EventArgs.Empty})
+                    sEmployee = CStr(CType(oDashboard.Controls.Find("dgvTopFive", True)(0), DataGridView).Rows(2).Cells("tEmployee").Value)
+                End Sub)
+        Finally
+            If sSortBy <> "" Then SaveSetting("salestar", "DashboardConfiguration", "SortBy", sSortBy) Else DeleteSetting("salestar", "DashboardConfiguration", "SortBy")
+        End Try
+        Assert.Empty(lstErrors)
+        Assert.Equal({"main window"}, lstMessages.Skip(1))
+        Assert.Equal("System", sEmployee)
+    End Sub
+
     ''' <summary>The session as frmLogin leaves it, against a stand-in holding dsExtra's tables too.</summary>
     Private Shared Function SignedIn(ByVal dsExtra As DataSet) As CalritroServices.Server
         Dim iPort As Integer

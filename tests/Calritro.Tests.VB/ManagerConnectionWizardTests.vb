@@ -241,6 +241,43 @@ Partial Public Class MainTests
         Assert.Equal("network two /Network Two 24m tariff", sWizard)
     End Sub
 
+    ''' <summary>
+    ''' The main window's Deals button opens the deal picker for all channels: the deals of Network One
+    ''' searched with two channels ticked are asked for those two channels.
+    ''' </summary>
+    <Fact>
+    Public Sub Deals_SearchAsksForTheTickedChannels()
+        Dim lstErrors As New List(Of Exception), oLog As New StringWriter, oOut As TextWriter = Console.Out
+        Dim Find = Function(sForm As String, sControl As String) Application.OpenForms.Cast(Of Form).First(Function(f) f.GetType().Name = sForm).Controls.Find(sControl, True)(0)
+        Dim Press = Sub(sForm As String, sControl As String) GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Find(sForm, sControl), {EventArgs.Empty})
+        Dim sTab As String = GetSetting("SelraroSearchDetails", "frmDealsandMatrix", "Defualt Tab ID", "")
+        Console.SetOut(TextWriter.Synchronized(oLog))
+        Try
+            RunMain(MainWindowData({1030, 1031}, False), lstErrors,
+                Sub(oMain) oMain.BeginInvoke(New MethodInvoker(Sub() Press("frmMain", "btnDeals"))),
+                Sub(oMain) oMain.BeginInvoke(New MethodInvoker(
+                    Sub()
+                        CType(Find("frmDealsandMatrix", "tcDealsandMatrix"), TabControl).SelectedIndex = 0
+                        Dim lstNetwork As ListBox = CType(Find("frmDealsandMatrix", "lstNetwork"), ListBox)
+                        lstNetwork.SelectedIndex = Enumerable.Range(0, lstNetwork.Items.Count).First(Function(i) lstNetwork.GetItemText(lstNetwork.Items(i)) = "Network One")
+                    End Sub)),
+                Sub(oMain) oMain.BeginInvoke(New MethodInvoker(
+                    Sub()
+                        Dim clbChannels As CheckedListBox = CType(Find("frmDealsandMatrix", "clbChannels"), CheckedListBox)
+                        clbChannels.SetItemChecked(0, True)
+                        clbChannels.SetItemChecked(1, True)
+                        Press("frmDealsandMatrix", "btnSearchDeals")
+                    End Sub)),
+                Sub(oMain)
+                End Sub)
+        Finally
+            Console.SetOut(oOut)
+            PutBackDealsTab(sTab)
+        End Try
+        Assert.Empty(lstErrors)
+        Assert.Contains(" NetworkID=1 ChannelID=0 DealChannelID=0 ChannelIDList=1,2 ", oLog.ToString())
+    End Sub
+
     ''' <summary>The deal picker keeps the tab last shown (a setting), for the pickers after it: put back as the test found it ("" none).</summary>
     Private Shared Sub PutBackDealsTab(ByVal sTab As String)
         If sTab <> "" Then
