@@ -80,7 +80,7 @@ Partial Public Class frmCustomerPayment
                 ldrCv2AvsCheck.Item("SecurityCode") = String.Empty
                 ldrCv2AvsCheck.Item("PostCode") = msPostCode
                 ldrCv2AvsCheck.Item("Cv2AvsCheckResultTypeID") = IIf(Cv2AvsResultTypeID = 0, System.DBNull.Value, Cv2AvsResultTypeID)
-                ldrCv2AvsCheck.Item("CreatedEmployeeID") = cSession.LogedInEmployeeID
+                If bNewCv2AvsCheck Then ldrCv2AvsCheck.Item("CreatedEmployeeID") = cSession.LogedInEmployeeID
                 ldrCv2AvsCheck.Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
                 ldrCv2AvsCheck.Item("CardTypeID") = IIf(cmbCardType.SelectedValue = 0, DBNull.Value, cmbCardType.SelectedValue)
 
@@ -293,7 +293,7 @@ Partial Public Class frmCustomerPayment
             ldrCv2AvsCheck.Item("SecurityCode") = String.Empty
             ldrCv2AvsCheck.Item("PostCode") = msPostCode
             ldrCv2AvsCheck.Item("Cv2AvsCheckResultTypeID") = IIf(Cv2AvsResultTypeID = 0, System.DBNull.Value, Cv2AvsResultTypeID)
-            ldrCv2AvsCheck.Item("CreatedEmployeeID") = cSession.LogedInEmployeeID
+            If bNewCv2AvsCheck Then ldrCv2AvsCheck.Item("CreatedEmployeeID") = cSession.LogedInEmployeeID
             ldrCv2AvsCheck.Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
             ldrCv2AvsCheck.Item("CardTypeID") = IIf(cmbCardType.SelectedValue = 0, DBNull.Value, cmbCardType.SelectedValue)
 
