@@ -279,7 +279,7 @@ Partial Public Class frmCustomerPayment
                             drCardPayment("SecurityKey") = txtSecurityKey.Text
                             drCardPayment("SalestarUniqueKey") = txtSalestarUniqueKey.Text
                         End If
-                        drCardPayment("SecurityCode") = txtSecurityCode.Text
+                        drCardPayment("SecurityCode") = String.Empty
                         drCardPayment("CreatedEmployeeID") = cSession.LogedInEmployeeID
                     Case PaymentMethods.Voucher
                         mdrPayment("Amount") = dblAmount
