@@ -71,15 +71,15 @@ Partial Public Class frmDealerReturnReceiveNew
                             ' Increase leaves it as it is.
                             drDRDTemp("ReceivedQty") = -1
 
-                            ' The label holds a plain number while the loop runs, so each row's
-                            ' prices take the running total rather than that charge alone. For
-                            ' example, charges of 5.00 and 2.50 give rows priced 5 and then 7.5.
+                            ' The label holds a plain number while the loop runs: it keeps the
+                            ' running total, while each row's prices take that charge alone. For
+                            ' example, charges of 5.00 and 2.50 give rows priced 5 and 2.5.
                             DeliveryCost = Val(lblDelivaryCost.Text) + Val(dr("SellingPrice"))
                             lblDelivaryCost.Text = Val(lblDelivaryCost.Text) + Val(dr("SellingPrice"))
 
-                            drDRDTemp("CostPrice") = lblDelivaryCost.Text
-                            drDRDTemp("SellingPrice") = lblDelivaryCost.Text
-                            drDRDTemp("OrginalPrice") = lblDelivaryCost.Text
+                            drDRDTemp("CostPrice") = Val(dr("SellingPrice"))
+                            drDRDTemp("SellingPrice") = Val(dr("SellingPrice"))
+                            drDRDTemp("OrginalPrice") = Val(dr("SellingPrice"))
 
                             If grCurrency.Visible Then
 
