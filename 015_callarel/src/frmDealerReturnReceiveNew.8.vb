@@ -96,8 +96,8 @@ Partial Public Class frmDealerReturnReceiveNew
             For Each drDealerReturn As DataRow In DealerReturn.Tables("tblDealerReturnDetail").Select("DealerReturnDetailStatusID<>3")
                 ' A return row merges into a detail line only when product, selling price,
                 ' restocking fee and original detail ID all match. A null fee on either side is
-                ' compared as -1.
-                Dim soFoundrow() As DataRow = SaleData.Tables("tblSaleOrderDetail").Select("ProductID = " & drDealerReturn("ProductID") & " And SellingPrice = " & drDealerReturn("SellingPrice") & " And IsNull(RestockingFee,-1) = " & IIf(IsDBNull(drDealerReturn("RestockingFee")), -1, drDealerReturn("RestockingFee")) & " And ExistingSaleOrderDetailID = " & drDealerReturn("SaleOrderDetailID") & "")
+                ' compared as -1. Price and fee are written culture-free, as the filter expects.
+                Dim soFoundrow() As DataRow = SaleData.Tables("tblSaleOrderDetail").Select("ProductID = " & drDealerReturn("ProductID") & " And SellingPrice = " & Convert.ToString(drDealerReturn("SellingPrice"), System.Globalization.CultureInfo.InvariantCulture) & " And IsNull(RestockingFee,-1) = " & Convert.ToString(IIf(IsDBNull(drDealerReturn("RestockingFee")), -1, drDealerReturn("RestockingFee")), System.Globalization.CultureInfo.InvariantCulture) & " And ExistingSaleOrderDetailID = " & drDealerReturn("SaleOrderDetailID") & "")
 
                 Dim SaleOrderDetailRow As DataRow
 
