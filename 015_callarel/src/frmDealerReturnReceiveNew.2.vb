@@ -85,12 +85,12 @@ Partial Public Class frmDealerReturnReceiveNew
             ' Changes in column 0 are ignored.
             If e.ColumnIndex = 0 Then Exit Sub
             If bShowBinBulk Then
-                If dgvDealerReturnReceive.Columns(dgvDealerReturnReceive.CurrentCell.ColumnIndex).Name = "LocationID" Then
-                    If IsNumeric(dgvDealerReturnReceive.CurrentCell.Value) Then
+                If dgvDealerReturnReceive.Columns(e.ColumnIndex).Name = "LocationID" Then
+                    If IsNumeric(dgvDealerReturnReceive.Item(e.ColumnIndex, e.RowIndex).Value) Then
                         ' A new location invalidates the chosen container, so it is reset to 0
                         ' before the container list is rebuilt for that location.
-                        If Not dgvDealerReturnReceive.DataSource Is Nothing Then dgvDealerReturnReceive.CurrentRow.Cells("ContainerID").Value = 0
-                        With CType(dgvDealerReturnReceive.SelectedRows(0).Cells("ContainerID"), DataGridViewComboBoxCell)
+                        If Not dgvDealerReturnReceive.DataSource Is Nothing Then dgvDealerReturnReceive.Rows(e.RowIndex).Cells("ContainerID").Value = 0
+                        With CType(dgvDealerReturnReceive.Rows(e.RowIndex).Cells("ContainerID"), DataGridViewComboBoxCell)
                             ' The cell's list is cleared before the new location's bins are bound.
                             .DataSource = Nothing
                             .DataSource = LoadBinBulkLocations(CInt(dgvDealerReturnReceive.Item(e.ColumnIndex, e.RowIndex).Value))
