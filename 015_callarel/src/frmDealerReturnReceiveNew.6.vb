@@ -386,13 +386,13 @@ Partial Public Class frmDealerReturnReceiveNew
             objTxtReportObject = CType(rptSalesOrder.Section2.ReportObjects("txtoIssuedDate"), CrystalDecisions.CrystalReports.Engine.TextObject)
             ' A missing authorisation date prints as blank rather than failing. Present dates are
             ' formatted as day/abbreviated month/year.
-            objTxtReportObject.Text = IIf(IsDBNull(rowSO.Item("AuthorizationIssuedDate")), "", Format(Convert.ToDateTime(rowSO.Item("AuthorizationIssuedDate")), "dd/MMM/yyyy"))
+            objTxtReportObject.Text = If(IsDBNull(rowSO.Item("AuthorizationIssuedDate")), "", Format(Convert.ToDateTime(rowSO.Item("AuthorizationIssuedDate")), "dd/MMM/yyyy"))
 
             objTxtReportObject = CType(rptSalesOrder.Section2.ReportObjects("txtoReceivedAt"), CrystalDecisions.CrystalReports.Engine.TextObject)
             objTxtReportObject.Text = cSession.LogedInSiteName
 
             objTxtReportObject = CType(rptSalesOrder.Section2.ReportObjects("txtoReceivedOn"), CrystalDecisions.CrystalReports.Engine.TextObject)
-            objTxtReportObject.Text = IIf(IsDBNull(rowSO.Item("SaleDate")), "", Format(Convert.ToDateTime(rowSO.Item("SaleDate")), "dd/MMM/yyyy"))
+            objTxtReportObject.Text = If(IsDBNull(rowSO.Item("SaleDate")), "", Format(Convert.ToDateTime(rowSO.Item("SaleDate")), "dd/MMM/yyyy"))
 
             objTxtReportObject = CType(rptSalesOrder.Section2.ReportObjects("txtoDeliveryMethod"), CrystalDecisions.CrystalReports.Engine.TextObject)
             objTxtReportObject.Text = rowSO.Item("DespatchMethod")
