@@ -73,9 +73,9 @@ Partial Public Class frmDealerReturnReceive
                             ' quantity 2, price 10.004 and fee 0.5 give -20.01 + -1.00.
                             lblReceivedValue.Text = CDec(lblReceivedValue.Text) + Math.Round(CDec(IIf(IsDBNull(rw("Quantity")), 0, -Math.Abs(rw("Quantity")))) * IIf(IsDBNull(rw("OrginalPrice")), 0, rw("OrginalPrice")), 2, MidpointRounding.AwayFromZero) + Math.Round(CDec(IIf(IsDBNull(rw("Quantity")), 0, -Math.Abs(rw("Quantity")))) * IIf(IsDBNull(rw("RestockingFee")), 0, rw("RestockingFee")), 2, MidpointRounding.AwayFromZero) + Math.Round(CDec(IIf(IsDBNull(rw("Quantity")), 0, -Math.Abs(rw("Quantity")))) * IIf(IsDBNull(rw("TotalTax")), 0, rw("TotalTax")), 2, MidpointRounding.AwayFromZero)
                         Else
-                            ' When the table has this column, the label is set to this row's
-                            ' stored total instead of being added to.
-                            lblReceivedValue.Text = Math.Round(IIf(IsDBNull(rw("TotalReceivedValue")), 0, rw("TotalReceivedValue")), 2, MidpointRounding.AwayFromZero)
+                            ' When the table has this column, this row's stored total is added
+                            ' to the label.
+                            lblReceivedValue.Text = CDec(lblReceivedValue.Text) + Math.Round(IIf(IsDBNull(rw("TotalReceivedValue")), 0, rw("TotalReceivedValue")), 2, MidpointRounding.AwayFromZero)
                         End If
                         If grCurrency.Visible Then
                             If IIf(IsDBNull(rw("isDeliveryCost")), 0, rw("isDeliveryCost")) = 1 Then
