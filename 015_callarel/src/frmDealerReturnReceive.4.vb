@@ -84,10 +84,10 @@ Partial Public Class frmDealerReturnReceive
                     dgvDealerReturnReceive.Columns("FCSellingPrice").Visible = False
                     dgvDealerReturnReceive.Columns("FCRestockingFee").Visible = False
                     dgvDealerReturnReceive.Columns("SOEXRate").Visible = False
-                    ' With "#.00", a zero total shows as ".00" with no leading digit.
-                    lblReceivedValue.Text = cSession.CurrencySymbol & Format(baseTotal, "#.00")
-                    lblTax.Text = cSession.CurrencySymbol & Format(baseTax, "#.00")
-                    lblDelivaryCost.Text = cSession.CurrencySymbol & Format(baseDiliveryCost, "#.00")
+                    ' With "#0.00", a zero total shows as "0.00" with its leading digit.
+                    lblReceivedValue.Text = cSession.CurrencySymbol & Format(baseTotal, "#0.00")
+                    lblTax.Text = cSession.CurrencySymbol & Format(baseTax, "#0.00")
+                    lblDelivaryCost.Text = cSession.CurrencySymbol & Format(baseDiliveryCost, "#0.00")
 
                 Else
                     dgvDealerReturnReceive.Columns("FCOrginalPrice").Visible = True
@@ -105,13 +105,13 @@ Partial Public Class frmDealerReturnReceive
                     dgvDealerReturnReceive.Columns("SellingPrice").Visible = False
                     dgvDealerReturnReceive.Columns("RestockingFee").Visible = False
                     dgvDealerReturnReceive.Refresh()
-                    lblReceivedValue.Text = CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol & " " & Format(FCbaseTotal, "#.00")
-                    lblTax.Text = CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol & " " & Format(FCbaseTax, "#.00")
+                    lblReceivedValue.Text = CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol & " " & Format(FCbaseTotal, "#0.00")
+                    lblTax.Text = CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol & " " & Format(FCbaseTax, "#0.00")
                     ' Delivery cost has no stored customer-currency total, so the base amount is
                     ' converted here with the customer ExchangeRate; for example, 10.00 at a rate
                     ' of 1.5 shows 15.00. Tax and received value use their own precomputed FC
                     ' totals instead.
-                    lblDelivaryCost.Text = CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol & " " & Format(baseDiliveryCost * CType(rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate, "#.00")
+                    lblDelivaryCost.Text = CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol & " " & Format(baseDiliveryCost * CType(rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate, "#0.00")
                 End If
             End If
 
