@@ -115,10 +115,10 @@ Partial Public Class frmDealerReturnReceive
             ' Read before the currency symbol is prefixed, since CDec cannot parse the label after
             ' that.
             baseTotal = CDec(lblReceivedValue.Text)
-            lblReceivedValue.Text = Format(Math.Round(CDec(lblReceivedValue.Text), 3), "#.00")
+            lblReceivedValue.Text = Format(Math.Round(CDec(lblReceivedValue.Text), 3), "#0.00")
 
             lblReceivedValue.Text = Calritro.View.Common.cSession.CurrencySymbol & lblReceivedValue.Text
-            lblTax.Text = Calritro.View.Common.cSession.CurrencySymbol & Format(TOTALTAXPERSALEORDER, "#.00")
+            lblTax.Text = Calritro.View.Common.cSession.CurrencySymbol & Format(TOTALTAXPERSALEORDER, "#0.00")
             baseTax = TOTALTAXPERSALEORDER
             If grCurrency.Visible Then
                 ConvertTOForienCurrency()
