@@ -63,7 +63,7 @@ Partial Public Class frmDealerReturnReceive
 
         ' With no customer currency selected the rate is 1, so the foreign currency totals equal
         ' the base totals.
-        Dim Exchangerate As Decimal = IIf(rdoCurrecyCustomer.Tag Is Nothing, 1, CType(rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate)
+        Dim Exchangerate As Decimal = If(rdoCurrecyCustomer.Tag Is Nothing, 1, CType(rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate)
         For Each xRow As DataRow In dsDealerReturnReceive.Tables("tblSaleOrderDetailMerge").Rows
             iInvoiceID = iInvoiceID - 1
 
