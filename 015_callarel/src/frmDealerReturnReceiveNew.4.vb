@@ -128,16 +128,16 @@ Partial Public Class frmDealerReturnReceiveNew
                             If grCurrency.Visible AndAlso rdoCurrecyCustomer.Checked AndAlso boolCurrency Then
                                 ' The charge is subtracted as a magnitude, so it always lowers the
                                 ' received value whatever its sign. For example, 100.00 with a
-                                ' 7.50 charge gives 92.50. The "#.00" format shows values below 1
-                                ' with no leading zero, so 0.5 becomes ".50".
-                                lblReceivedValue.Text = Format(Math.Round(CType(lblReceivedValue.Text.Replace(CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol, ""), Double) + -Math.Abs(CDec(drDRDTemp("CostPrice"))) + -Math.Abs(Val(drDRDTemp("RestockingFee") & "")), 2), "#.00")
+                                ' 7.50 charge gives 92.50. The "#0.00" format keeps the
+                                ' leading zero, so 0.5 becomes "0.50".
+                                lblReceivedValue.Text = Format(Math.Round(CType(lblReceivedValue.Text.Replace(CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol, ""), Double) + -Math.Abs(CDec(drDRDTemp("CostPrice"))) + -Math.Abs(Val(drDRDTemp("RestockingFee") & "")), 2), "#0.00")
 
                             Else
                                 ' Both currency symbols are stripped so that the text parses
                                 ' whichever currency the label is showing.
                                 Dim sReceivedValue As String = lblReceivedValue.Text.Replace(Calritro.View.Common.cSession.CurrencySymbol, "")
                                 If Not rdoCurrecyCustomer.Tag Is Nothing Then sReceivedValue = sReceivedValue.Replace(CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol, "")
-                                lblReceivedValue.Text = Format(Math.Round(CType(sReceivedValue, Double) + -Math.Abs(CDec(drDRDTemp("CostPrice"))) + -Math.Abs(Val(drDRDTemp("RestockingFee") & "")), 2), "#.00")
+                                lblReceivedValue.Text = Format(Math.Round(CType(sReceivedValue, Double) + -Math.Abs(CDec(drDRDTemp("CostPrice"))) + -Math.Abs(Val(drDRDTemp("RestockingFee") & "")), 2), "#0.00")
                             End If
 
                         Next
