@@ -381,10 +381,10 @@ Partial Public Class frmDealerReturnReceive
                         If grCurrency.Visible = True AndAlso rdoCurrecyCustomer.Checked = True Then
                             ' The received value drops by the absolute cost plus the restocking
                             ' fee, which is 0 here. The currency symbol is stripped before
-                            ' parsing. "#.00" prints 0.5 as ".50", with no leading zero.
-                            lblReceivedValue.Text = Strings.Format(Math.Round(CDec(CType(lblReceivedValue.Text.Replace(CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol, ""), Double) + CDec(-Math.Abs(drNew("CostPrice"))) + CDec(-Math.Abs(Val(drNew("RestockingFee") & "")))), 2), "#.00")
+                            ' parsing. "#0.00" prints 0.5 as "0.50".
+                            lblReceivedValue.Text = Strings.Format(Math.Round(CDec(CType(lblReceivedValue.Text.Replace(CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol, ""), Double) + CDec(-Math.Abs(drNew("CostPrice"))) + CDec(-Math.Abs(Val(drNew("RestockingFee") & "")))), 2), "#0.00")
                         Else
-                            lblReceivedValue.Text = Strings.Format(Math.Round(CDec(CType(lblReceivedValue.Text.Replace(cSession.CurrencySymbol, ""), Double) + CDec(-Math.Abs(drNew("CostPrice"))) + CDec(-Math.Abs(Val(drNew("RestockingFee") & "")))), 2), "#.00")
+                            lblReceivedValue.Text = Strings.Format(Math.Round(CDec(CType(lblReceivedValue.Text.Replace(cSession.CurrencySymbol, ""), Double) + CDec(-Math.Abs(drNew("CostPrice"))) + CDec(-Math.Abs(Val(drNew("RestockingFee") & "")))), 2), "#0.00")
                         End If
                     Next
                 End If
