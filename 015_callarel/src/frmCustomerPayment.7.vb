@@ -33,7 +33,7 @@ Partial Public Class frmCustomerPayment
             End If
 
             Dim decAmountPaid As Decimal = 0
-            For Each dr In mdspayments.Tables("tblPayment").Rows
+            For Each dr In mdspayments.Tables("tblPayment").Select("", "", DataViewRowState.CurrentRows)
                 decAmountPaid += IIf(dr("IsRefund") = True, dr("Amount") * -1, dr("Amount"))
             Next
 
@@ -320,7 +320,7 @@ Partial Public Class frmCustomerPayment
 
     Private Sub LoadPaymentMethods()
         Try
-            If cSession.PaymentMethod Is Nothing Then
+            If Not cSession.PaymentMethod Is Nothing Then
                 Exit Sub
             End If
 
@@ -384,9 +384,9 @@ Partial Public Class frmCustomerPayment
     Private Sub CalculateDueAmount()
         Dim decAmountPaid As Decimal
 
-        For Each dr As DataRow In mdspayments.Tables("tblPayment").Rows
+        For Each dr As DataRow In mdspayments.Tables("tblPayment").Select("", "", DataViewRowState.CurrentRows)
 
-            decAmountPaid += CDec(dr("Amount")) ''Accounting Code
+            decAmountPaid += IIf(dr("IsRefund") = True, CDec(dr("Amount")) * -1, CDec(dr("Amount"))) ''Accounting Code
 
 
         Next

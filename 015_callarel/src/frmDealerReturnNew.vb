@@ -87,7 +87,7 @@ Public Class frmDealerReturnNew
 
     Public Property DealerReturnID() As Integer
         Get
-            DealerReturnID = DealerReturnID
+            Return mDealerReturnID
         End Get
         Set(ByVal Value As Integer)
             ' Setting the ID loads the return immediately. ID 0 leaves the form unchanged.
@@ -775,7 +775,7 @@ Public Class frmDealerReturnNew
                     If drEach("RANumber").ToString = "" Then
                         ' An RA number is required only on trackable rows, and rows with status 2
                         ' are exempt.
-                        If drEach("DealerReturnDetailStatusID") <> 2 Then
+                        If IIf(IsDBNull(drEach("DealerReturnDetailStatusID")), 0, drEach("DealerReturnDetailStatusID")) <> 2 Then
 
                             If drEach("TrackableDetail").ToString.Trim <> "" Then
                                 mCommon.MsgBox("Please Insert RA Number.", MsgBoxStyle.Information, "calritro connect")
@@ -1111,6 +1111,11 @@ Public Class frmDealerReturnNew
             paraField.Add(fields(4))
 
             ds = GetRptDS()
+            If ds Is Nothing Then
+                rptDealerReturn.Dispose()
+                frm.Dispose()
+                Exit Sub
+            End If
 
             drEach = ds.Tables("tblDealerReturn").Rows(0)
 
@@ -1124,16 +1129,16 @@ Public Class frmDealerReturnNew
             txt.Text = IIf(IsDBNull(drEach("RequestSubmittedDate")), "", Format(Convert.ToDateTime(drEach("RequestSubmittedDate")), "dd/MMM/yyyy"))
 
             txt = DirectCast(rptDealerReturn.Section2.ReportObjects("txtoRequestSubmittedBy"), CrystalDecisions.CrystalReports.Engine.TextObject)
-            txt.Text = drEach("RequestSubmittedBy")
+            txt.Text = drEach("RequestSubmittedBy") & ""
 
             txt = DirectCast(rptDealerReturn.Section2.ReportObjects("txtoAuthorisationIssuedOn"), CrystalDecisions.CrystalReports.Engine.TextObject)
             txt.Text = IIf(IsDBNull(drEach("AuthorizationIssuedDate")), "", Format(Convert.ToDateTime(drEach("AuthorizationIssuedDate")), "dd/MMM/yyyy"))
 
             txt = DirectCast(rptDealerReturn.Section2.ReportObjects("txtoDeliveryMethod"), CrystalDecisions.CrystalReports.Engine.TextObject)
-            txt.Text = drEach("DespatchMethod")
+            txt.Text = drEach("DespatchMethod") & ""
 
             txt = DirectCast(rptDealerReturn.Section2.ReportObjects("txtNote"), CrystalDecisions.CrystalReports.Engine.TextObject)
-            txt.Text = drEach("notes")
+            txt.Text = drEach("notes") & ""
             txt = DirectCast(rptDealerReturn.Section2.ReportObjects("txtoCourier"), CrystalDecisions.CrystalReports.Engine.TextObject)
 
             ' When no courier name was saved, the courier shown on the form is printed instead.
@@ -1147,6 +1152,8 @@ Public Class frmDealerReturnNew
             rptDealerReturn.SetDataSource(ds.Tables("tblDealerReturnDetail"))
             frm.crvReport.ReportSource = rptDealerReturn
             frm.ShowDialog(Me)
+            frm.Dispose()
+            rptDealerReturn.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -1263,9 +1270,9 @@ Public Class frmDealerReturnNew
                     drv("Quantity") = 1
                 End If
             Else
-                ' A non-trackable row gains one unless its quantity is already above
+                ' A non-trackable row gains one unless its quantity has already reached
                 ' InvoiceQuantity.
-                If CInt(IIf(IsDBNull(drv("InvoiceQuantity")), 0, drv("InvoiceQuantity"))) < CInt(IIf(IsDBNull(drv("Quantity")), 0, drv("Quantity"))) Then
+                If CInt(IIf(IsDBNull(drv("InvoiceQuantity")), 0, drv("InvoiceQuantity"))) <= CInt(IIf(IsDBNull(drv("Quantity")), 0, drv("Quantity"))) Then
 
                     mCommon.MsgBox("Quantity cant exceed invoiced quantity, quantity will be set to invoiced quantity.   ", MsgBoxStyle.Information, "calritro connect")
                 Else
@@ -1315,7 +1322,7 @@ Public Class frmDealerReturnNew
                     result = mCommon.MsgBox("This  trackable item will be removed from the list.", MsgBoxStyle.YesNo, "calritro connect")
                     If result = MsgBoxResult.Yes Then
                         ' Every row with the same TrackableDetail is deleted.
-                        draySelect = Me.mDealerReturnDtl.Tables(0).Select("TrackableDetail = '" & dr("TrackableDetail") & "'")
+                        draySelect = Me.mDealerReturnDtl.Tables(0).Select("TrackableDetail = '" & drv("TrackableDetail") & "'")
                         For i = 0 To draySelect.Length - 1
                             drrem = draySelect(i)
                             drrem.Delete()
@@ -1345,7 +1352,7 @@ Public Class frmDealerReturnNew
     Private Sub btnNote_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNote.Click
         Try
             If mDealerID > 0 Then
-                Dim frmNote As New frmDealerReturnNote
+                Dim frmNote As New frmDealerReturnNote(True)
                 frmNote.StartPosition = FormStartPosition.CenterScreen
                 frmNote.CalritroOwner = Me
                 frmNote.ShowDialog()

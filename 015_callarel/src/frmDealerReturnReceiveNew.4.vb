@@ -71,15 +71,15 @@ Partial Public Class frmDealerReturnReceiveNew
                             ' Increase leaves it as it is.
                             drDRDTemp("ReceivedQty") = -1
 
-                            ' The label holds a plain number while the loop runs, so each row's
-                            ' prices take the running total rather than that charge alone. For
-                            ' example, charges of 5.00 and 2.50 give rows priced 5 and then 7.5.
+                            ' The label holds a plain number while the loop runs: it keeps the
+                            ' running total, while each row's prices take that charge alone. For
+                            ' example, charges of 5.00 and 2.50 give rows priced 5 and 2.5.
                             DeliveryCost = Val(lblDelivaryCost.Text) + Val(dr("SellingPrice"))
                             lblDelivaryCost.Text = Val(lblDelivaryCost.Text) + Val(dr("SellingPrice"))
 
-                            drDRDTemp("CostPrice") = lblDelivaryCost.Text
-                            drDRDTemp("SellingPrice") = lblDelivaryCost.Text
-                            drDRDTemp("OrginalPrice") = lblDelivaryCost.Text
+                            drDRDTemp("CostPrice") = Val(dr("SellingPrice"))
+                            drDRDTemp("SellingPrice") = Val(dr("SellingPrice"))
+                            drDRDTemp("OrginalPrice") = Val(dr("SellingPrice"))
 
                             If grCurrency.Visible Then
 
@@ -118,22 +118,26 @@ Partial Public Class frmDealerReturnReceiveNew
                             ' The foreign-currency price is the base price times the exchange
                             ' rate, with DBNull taken as 0. For example, 10.00 at 1.25 gives
                             ' 12.50.
-                            drDRDTemp("FCOrginalPrice") = IIf(IsDBNull(drDRDTemp("OrginalPrice")), 0, drDRDTemp("OrginalPrice")) * CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate
-                            drDRDTemp("FCSellingPrice") = drDRDTemp("FCOrginalPrice")
-                            drDRDTemp("FCRestockingFee") = 0
-                            drDRDTemp("SOExrate") = CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate
+                            If Not rdoCurrecyCustomer.Tag Is Nothing Then
+                                drDRDTemp("FCOrginalPrice") = IIf(IsDBNull(drDRDTemp("OrginalPrice")), 0, drDRDTemp("OrginalPrice")) * CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate
+                                drDRDTemp("FCSellingPrice") = drDRDTemp("FCOrginalPrice")
+                                drDRDTemp("FCRestockingFee") = 0
+                                drDRDTemp("SOExrate") = CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate
+                            End If
 
                             If grCurrency.Visible AndAlso rdoCurrecyCustomer.Checked AndAlso boolCurrency Then
                                 ' The charge is subtracted as a magnitude, so it always lowers the
                                 ' received value whatever its sign. For example, 100.00 with a
-                                ' 7.50 charge gives 92.50. The "#.00" format shows values below 1
-                                ' with no leading zero, so 0.5 becomes ".50".
-                                lblReceivedValue.Text = Format(Math.Round(CType(lblReceivedValue.Text.Replace(CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol, ""), Double) + -Math.Abs(CDec(drDRDTemp("CostPrice"))) + -Math.Abs(Val(drDRDTemp("RestockingFee") & "")), 2), "#.00")
+                                ' 7.50 charge gives 92.50. The "#0.00" format keeps the
+                                ' leading zero, so 0.5 becomes "0.50".
+                                lblReceivedValue.Text = Format(Math.Round(CType(lblReceivedValue.Text.Replace(CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol, ""), Double) + -Math.Abs(CDec(drDRDTemp("CostPrice"))) + -Math.Abs(Val(drDRDTemp("RestockingFee") & "")), 2), "#0.00")
 
                             Else
                                 ' Both currency symbols are stripped so that the text parses
                                 ' whichever currency the label is showing.
-                                lblReceivedValue.Text = Format(Math.Round(CType(lblReceivedValue.Text.Replace(Calritro.View.Common.cSession.CurrencySymbol, "").Replace(CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol, ""), Double) + -Math.Abs(CDec(drDRDTemp("CostPrice"))) + -Math.Abs(Val(drDRDTemp("RestockingFee") & "")), 2), "#.00")
+                                Dim sReceivedValue As String = lblReceivedValue.Text.Replace(Calritro.View.Common.cSession.CurrencySymbol, "")
+                                If Not rdoCurrecyCustomer.Tag Is Nothing Then sReceivedValue = sReceivedValue.Replace(CType(Me.rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol, "")
+                                lblReceivedValue.Text = Format(Math.Round(CType(sReceivedValue, Double) + -Math.Abs(CDec(drDRDTemp("CostPrice"))) + -Math.Abs(Val(drDRDTemp("RestockingFee") & "")), 2), "#0.00")
                             End If
 
                         Next

@@ -307,8 +307,8 @@ Partial Public Class frmDealerReturnReceiveNew
 
     End Sub
     Private Sub LoadReport()
-        Dim rptSalesOrder As Calritro.Reports.rptDealerReturnReceive
-        Dim frmReportViewer As frmReportViewer
+        Dim rptSalesOrder As Calritro.Reports.rptDealerReturnReceive = Nothing
+        Dim frmReportViewer As frmReportViewer = Nothing
         Dim ds As DataSet
         Dim rowSO As DataRow
         Dim uFields(5) As CrystalDecisions.Shared.ParameterField
@@ -365,6 +365,9 @@ Partial Public Class frmDealerReturnReceiveNew
             uGrantFields.Add(uFields(4))
 
             ds = GetRptDS()
+            If ds Is Nothing Then
+                Return
+            End If
             ' Only the first sale order row is used for the header. An empty table throws, and the
             ' outer handler reports it.
             rowSO = ds.Tables("tblSaleOrder").Rows(0)
@@ -383,13 +386,13 @@ Partial Public Class frmDealerReturnReceiveNew
             objTxtReportObject = CType(rptSalesOrder.Section2.ReportObjects("txtoIssuedDate"), CrystalDecisions.CrystalReports.Engine.TextObject)
             ' A missing authorisation date prints as blank rather than failing. Present dates are
             ' formatted as day/abbreviated month/year.
-            objTxtReportObject.Text = IIf(IsDBNull(rowSO.Item("AuthorizationIssuedDate")), "", Format(Convert.ToDateTime(rowSO.Item("AuthorizationIssuedDate")), "dd/MMM/yyyy"))
+            objTxtReportObject.Text = If(IsDBNull(rowSO.Item("AuthorizationIssuedDate")), "", Format(Convert.ToDateTime(rowSO.Item("AuthorizationIssuedDate")), "dd/MMM/yyyy"))
 
             objTxtReportObject = CType(rptSalesOrder.Section2.ReportObjects("txtoReceivedAt"), CrystalDecisions.CrystalReports.Engine.TextObject)
             objTxtReportObject.Text = cSession.LogedInSiteName
 
             objTxtReportObject = CType(rptSalesOrder.Section2.ReportObjects("txtoReceivedOn"), CrystalDecisions.CrystalReports.Engine.TextObject)
-            objTxtReportObject.Text = IIf(IsDBNull(rowSO.Item("SaleDate")), "", Format(Convert.ToDateTime(rowSO.Item("SaleDate")), "dd/MMM/yyyy"))
+            objTxtReportObject.Text = If(IsDBNull(rowSO.Item("SaleDate")), "", Format(Convert.ToDateTime(rowSO.Item("SaleDate")), "dd/MMM/yyyy"))
 
             objTxtReportObject = CType(rptSalesOrder.Section2.ReportObjects("txtoDeliveryMethod"), CrystalDecisions.CrystalReports.Engine.TextObject)
             objTxtReportObject.Text = rowSO.Item("DespatchMethod")
@@ -415,11 +418,18 @@ Partial Public Class frmDealerReturnReceiveNew
             frmReportViewer.crvReport.ReportSource = rptSalesOrder
             ' The viewer is modal, so it is disposed only after the user closes it.
             frmReportViewer.ShowDialog()
-            frmReportViewer.Dispose()
         Catch ex As Exception
 
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, _
              MessageBoxIcon.Error)
+        Finally
+            If frmReportViewer IsNot Nothing Then
+                frmReportViewer.Dispose()
+            End If
+            If rptSalesOrder IsNot Nothing Then
+                rptSalesOrder.Close()
+                rptSalesOrder.Dispose()
+            End If
         End Try
     End Sub
     Private Function GetRptDS() As DataSet
@@ -427,8 +437,8 @@ Partial Public Class frmDealerReturnReceiveNew
 
             Dim ds As New DataSet
             ' If the service call fails, the message is shown and the function ends without a
-            ' return, so the caller gets Nothing. LoadReport then fails on the row lookup and
-            ' shows a second message.
+            ' return, so the caller gets Nothing. LoadReport then stops without showing a second
+            ' message.
             ds.Merge(oWS.DealerReturnReceiveOpenSelected(iSaleOrderID, cSession.DealerCode))
             Return ds
 
@@ -459,11 +469,11 @@ Partial Public Class frmDealerReturnReceiveNew
                     dgvDealerReturnReceive.Columns("SOEXRate").Visible = False
 
                     ' In base currency the received value label includes delivery cost, e.g.
-                    ' 100.00 of goods plus 10.00 delivery shows 110.00. The "#.00" format drops a
-                    ' leading zero, so 0 shows as ".00" and 0.5 as ".50".
-                    lblReceivedValue.Text = cSession.CurrencySymbol & Format((TotalReceivedValue + DeliveryCost), "#.00")
-                    lblTax.Text = cSession.CurrencySymbol & Format(TotalReceivedTax, "#.00")
-                    lblDelivaryCost.Text = cSession.CurrencySymbol & Format(DeliveryCost, "#.00")
+                    ' 100.00 of goods plus 10.00 delivery shows 110.00. The "#0.00" format keeps a
+                    ' leading zero, so 0 shows as "0.00" and 0.5 as "0.50".
+                    lblReceivedValue.Text = cSession.CurrencySymbol & Format((TotalReceivedValue + DeliveryCost), "#0.00")
+                    lblTax.Text = cSession.CurrencySymbol & Format(TotalReceivedTax, "#0.00")
+                    lblDelivaryCost.Text = cSession.CurrencySymbol & Format(DeliveryCost, "#0.00")
 
 
                 Else
@@ -489,11 +499,11 @@ Partial Public Class frmDealerReturnReceiveNew
                     ' next redraw.
                     dgvDealerReturnReceive.Refresh()
 
-                    lblReceivedValue.Text = CType(If(rdoCurrecyCustomer.Tag Is Nothing, oCurrencyDetails, rdoCurrecyCustomer.Tag), CurrencyDetails).Symbol & " " & Format((FCTotalReceivedValue), "#.00")
-                    lblTax.Text = CType(If(rdoCurrecyCustomer.Tag Is Nothing, oCurrencyDetails, rdoCurrecyCustomer.Tag), CurrencyDetails).Symbol & " " & Format((FCTotalReceivedTax), "#.00")
+                    lblReceivedValue.Text = CType(If(rdoCurrecyCustomer.Tag Is Nothing, oCurrencyDetails, rdoCurrecyCustomer.Tag), CurrencyDetails).Symbol & " " & Format((FCTotalReceivedValue), "#0.00")
+                    lblTax.Text = CType(If(rdoCurrecyCustomer.Tag Is Nothing, oCurrencyDetails, rdoCurrecyCustomer.Tag), CurrencyDetails).Symbol & " " & Format((FCTotalReceivedTax), "#0.00")
                     ' Delivery cost is held in base currency and converted here by multiplying by
                     ' the customer exchange rate, e.g. 10.00 at a rate of 1.25 shows 12.50.
-                    lblDelivaryCost.Text = CType(If(rdoCurrecyCustomer.Tag Is Nothing, oCurrencyDetails, rdoCurrecyCustomer.Tag), CurrencyDetails).Symbol & " " & Format((DeliveryCost * CType(If(rdoCurrecyCustomer.Tag Is Nothing, oCurrencyDetails, rdoCurrecyCustomer.Tag), CurrencyDetails).ExchangeRate), "#.00")
+                    lblDelivaryCost.Text = CType(If(rdoCurrecyCustomer.Tag Is Nothing, oCurrencyDetails, rdoCurrecyCustomer.Tag), CurrencyDetails).Symbol & " " & Format((DeliveryCost * CType(If(rdoCurrecyCustomer.Tag Is Nothing, oCurrencyDetails, rdoCurrecyCustomer.Tag), CurrencyDetails).ExchangeRate), "#0.00")
 
                 End If
             End If

@@ -96,8 +96,8 @@ Partial Public Class frmDealerReturnReceiveNew
             For Each drDealerReturn As DataRow In DealerReturn.Tables("tblDealerReturnDetail").Select("DealerReturnDetailStatusID<>3")
                 ' A return row merges into a detail line only when product, selling price,
                 ' restocking fee and original detail ID all match. A null fee on either side is
-                ' compared as -1.
-                Dim soFoundrow() As DataRow = SaleData.Tables("tblSaleOrderDetail").Select("ProductID = " & drDealerReturn("ProductID") & " And SellingPrice = " & drDealerReturn("SellingPrice") & " And IsNull(RestockingFee,-1) = " & IIf(IsDBNull(drDealerReturn("RestockingFee")), -1, drDealerReturn("RestockingFee")) & " And ExistingSaleOrderDetailID = " & drDealerReturn("SaleOrderDetailID") & "")
+                ' compared as -1. Price and fee are written culture-free, as the filter expects.
+                Dim soFoundrow() As DataRow = SaleData.Tables("tblSaleOrderDetail").Select("ProductID = " & drDealerReturn("ProductID") & " And SellingPrice = " & Convert.ToString(drDealerReturn("SellingPrice"), System.Globalization.CultureInfo.InvariantCulture) & " And IsNull(RestockingFee,-1) = " & Convert.ToString(IIf(IsDBNull(drDealerReturn("RestockingFee")), -1, drDealerReturn("RestockingFee")), System.Globalization.CultureInfo.InvariantCulture) & " And ExistingSaleOrderDetailID = " & drDealerReturn("SaleOrderDetailID") & "")
 
                 Dim SaleOrderDetailRow As DataRow
 
@@ -106,15 +106,23 @@ Partial Public Class frmDealerReturnReceiveNew
 
                     ' Quantities are stored as negatives whatever the sign of ReceivedQty. For
                     ' example, two matching rows receiving 3 and 2 take a zeroed line to -5.
+                    Dim PrevQty As Decimal = Math.Abs(CDec(Val(soFoundrow(0)("Quantity") & "")))
+                    Dim AddQty As Decimal = Math.Abs(CDec(Val(drDealerReturn("ReceivedQty"))))
                     soFoundrow(0)("Quantity") = soFoundrow(0)("Quantity") + -Math.Abs(Val(drDealerReturn("ReceivedQty")))
 
                     drDealerReturn("CurrentSaleOrderDetailID") = soFoundrow(0)("SaleOrderDetailID")
                     soFoundrow(0)("LocationID") = drDealerReturn("LocationID")
                     soFoundrow(0)("ContainerID") = drDealerReturn("ContainerID")
-                    ' The new cost, rounded to 2 places, is added to the line's cost and divided
-                    ' by the absolute quantity. For example, (10 + 4.567 rounded to 4.57) / |-2|
-                    ' gives 7.285.
-                    soFoundrow(0)("ActualCost") = ((IIf(IsDBNull(soFoundrow(0)("ActualCost")), 0, soFoundrow(0)("ActualCost"))) + (Math.Round((IIf(IsDBNull(drDealerReturn("ActualCost")), 0, (drDealerReturn("ActualCost")))), 2, MidpointRounding.AwayFromZero))) / Math.Abs(soFoundrow(0)("Quantity"))
+                    ' The new cost, rounded to 2 places, is averaged with the line's cost,
+                    ' weighted by quantity. For example, 2 at 10 and 2 at 4.567 (rounded to
+                    ' 4.57) gives 7.285.
+                    Dim OldCost As Decimal = CDec(IIf(IsDBNull(soFoundrow(0)("ActualCost")), 0, soFoundrow(0)("ActualCost")))
+                    Dim NewCost As Decimal = Math.Round(CDec(IIf(IsDBNull(drDealerReturn("ActualCost")), 0, drDealerReturn("ActualCost"))), 2, MidpointRounding.AwayFromZero)
+                    If PrevQty + AddQty > 0 Then
+                        soFoundrow(0)("ActualCost") = (OldCost * PrevQty + NewCost * AddQty) / (PrevQty + AddQty)
+                    Else
+                        soFoundrow(0)("ActualCost") = NewCost
+                    End If
 
 
                 Else
@@ -272,11 +280,11 @@ Partial Public Class frmDealerReturnReceiveNew
 
             'update SaleOrderDetails again repositioning ItemStatusIDs
             If CompleteOrder Then
-                ' Stock and audit records are written only on completion. This skips delivery cost
-                ' rows and rows without a location. Status 3 rows reach here with ReceivedQty
-                ' already set to 0.
+                ' Stock and audit records are written only on completion. This skips deleted rows,
+                ' delivery cost rows and rows without a location. Status 3 rows reach here with
+                ' ReceivedQty already set to 0.
                 For Each drDealerReturnDetail As DataRow In DealerReturn.Tables("tblDealerReturnDetail").Rows
-                    If Not (IIf(IsDBNull(drDealerReturnDetail("isDeliveryCost")), False, Convert.ToBoolean(drDealerReturnDetail("isDeliveryCost")))) Then
+                    If drDealerReturnDetail.RowState <> DataRowState.Deleted AndAlso Not (IIf(IsDBNull(drDealerReturnDetail("isDeliveryCost")), False, Convert.ToBoolean(drDealerReturnDetail("isDeliveryCost")))) Then
                         If Not (drDealerReturnDetail("LocationID") Is DBNull.Value) Then
                             SetInventoryData(drDealerReturnDetail("ProductID"), drDealerReturnDetail("ReceivedQty"), drDealerReturnDetail("LocationID"), TargetBinID, CInt(IIf(IsDBNull(drDealerReturnDetail("ContainerID")), 0, drDealerReturnDetail("ContainerID"))))
                             If bShowBinBulk Then

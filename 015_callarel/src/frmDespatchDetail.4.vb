@@ -183,7 +183,7 @@ Partial Public Class frmDespatchDetail
     Private Function BindScannedItems()
         Dim cstTrackable As New DataGridTableStyle
         Dim colTracking As System.Windows.Forms.DataGridTextBoxColumn
-        Dim colTrackings() As System.Windows.Forms.DataGridTextBoxColumn
+        Dim colTrackings() As System.Windows.Forms.DataGridTextBoxColumn = New System.Windows.Forms.DataGridTextBoxColumn() {}
         ' Selected is a client-side column added only once, so binding again does not fail on a
         ' duplicate name. The undo click filters on it.
         If mdsDespatch.Tables("tblStockTransferItem").Columns("Selected") Is Nothing Then
@@ -249,16 +249,15 @@ Partial Public Class frmDespatchDetail
         Dim intIndex As Integer
         Dim intNextIndex As Integer
         Dim intRowIndex As Integer
-        Dim odrNext As DataRow
-        Dim drCurrent As DataRow
+        Dim odrNext As DataRowView
+        Dim drCurrent As DataRowView
         intRowIndex = dgProduct.CurrentRowIndex
-        ' Positions are counted over the table's rows, so they match grid indexes only while the
-        ' view keeps table order.
-        For Each drCurrent In mdvDespathebaleProducts.Table.Rows
+        ' Positions are counted over the view's rows, so they match grid indexes.
+        For Each drCurrent In mdvDespathebaleProducts
             If intRowIndex = intIndex Then
                 If drCurrent("QuantityOutstanding") = 0 Then
                     ' the item is fully despatched, find the next unhappy customer!
-                    For Each odrNext In mdvDespathebaleProducts.Table.Rows
+                    For Each odrNext In mdvDespathebaleProducts
                         If odrNext("QuantityOutstanding") > 0 Then
                             dgProduct.Select(intNextIndex)
                             dgProduct.CurrentRowIndex = intNextIndex
@@ -533,7 +532,7 @@ Partial Public Class frmDespatchDetail
             If bIsUndo Then
                 If Not IsUndo Then
                     intQty = intQty + intQuantity
-                    bIsUndo = False
+                    bIsUndo = True
                 Else
                     Dim intQtyTemp As Integer
                     ' An undo against a disregard row nets, and going below zero flips it. For
@@ -563,7 +562,7 @@ Partial Public Class frmDespatchDetail
                     End If
                 Else
                     intQty = intQty + intQuantity
-                    bIsUndo = True
+                    bIsUndo = False
                 End If
             End If
         End If

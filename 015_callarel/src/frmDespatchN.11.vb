@@ -148,7 +148,7 @@ Partial Public Class frmDespatchN
                     selectedRow = rowEnumerator.Current
                     ' The loop stops at the first under-despatched row, so at most one message is
                     ' shown. Despatched plus disregarded must reach the picked quantity.
-                    If selectedRow("QtyPicked") > selectedRow("QtyDespatched") + selectedRow("QtyDesregarded") Then
+                    If selectedRow.RowState <> DataRowState.Deleted AndAlso selectedRow("QtyPicked") > selectedRow("QtyDespatched") + selectedRow("QtyDesregarded") Then
                         If IsMandatory Then
                             mCommon.MsgBox("All picked items are not despatched." & Chr(13) & Chr(13) & _
                                            "Can't continue since partial deliveries are not acceptable.", MsgBoxStyle.Information, "salestar connect")
@@ -344,10 +344,9 @@ Partial Public Class frmDespatchN
                 selectedRows = dsSaleLocal.Tables("tblSaleOrderDetail").Select(selectStringNOTStock)
                 If selectedRows.Length > 0 Then
                     For Each selectedrow In selectedRows
-                        ' The match is on ProductID, not SaleOrderDetailID. A product already on
-                        ' the despatch, even from another order line, is not added again, so each
-                        ' product gets at most one despatch line here.
-                        rows = dsDespatch.Tables("tblDespatchDetail").Select("ProductID = " & selectedrow("ProductID").ToString)
+                        ' The match is on ProductID and SaleOrderDetailID, so each order line
+                        ' gets at most one despatch line here.
+                        rows = dsDespatch.Tables("tblDespatchDetail").Select("ProductID = " & selectedrow("ProductID").ToString & " AND SaleOrderDetailID = " & selectedrow("SaleOrderDetailID").ToString)
                         If rows.Length > 0 Then
                             ' Already Exists
 

@@ -120,6 +120,7 @@ Partial Public Class frmDespatchN
             Else
                 mdsDespatchNew = oWS.DespatchLoadDataNew(iDespatchID, iSaleID, cSession.DealerCode)
                 dsTemp1.Merge(mdsDespatchNew)
+                dsSaleLocal.Merge(mdsDespatchNew)
             End If
 
             dtSaleOrder = dsSaleLocal.Tables("tblSaleOrder")
@@ -127,10 +128,9 @@ Partial Public Class frmDespatchN
 
             'Getting the bConnectAfterDispatching flag Value From Tblchannel
             If (Not dsTemp1 Is Nothing AndAlso dsTemp1.Tables.Count > 0) Then
-                If (Not dsTemp1.Tables("tblChannel") Is Nothing) Then
+                If (Not dsTemp1.Tables("tblChannel") Is Nothing) AndAlso dtSaleOrder.Rows.Count > 0 Then
                     ' Only a matching row with bConnectAfterDispatching=0 changes the flag. A
-                    ' missing table or row leaves it as it is. An empty tblSaleOrder throws here
-                    ' and ends in the Catch.
+                    ' missing table or row, or an empty tblSaleOrder, leaves it as it is.
                     If dsTemp1.Tables("tblChannel").Select("bConnectAfterDispatching=0 and ChannelID=" & CInt(dtSaleOrder.Rows(0)("ChannelID"))).Length > 0 Then
                         bConnectAfterDispatch = False
                     End If
@@ -336,7 +336,7 @@ Partial Public Class frmDespatchN
             ' The batch button shows only for companies with bWithLargeStock (DBNull read as
             ' False), on channel 4, for sales that are not large-stock sales. The scan button is
             ' hidden in both branches.
-            If cSession.CompanyData.Tables("tblCompany") IsNot Nothing AndAlso cSession.CompanyData.Tables("tblCompany").Rows.Count > 0 AndAlso IIf(IsDBNull(cSession.CompanyData.Tables("tblCompany").Rows(0)("bWithLargeStock")), False, cSession.CompanyData.Tables("tblCompany").Rows(0)("bWithLargeStock")) = True AndAlso dtSaleOrder IsNot Nothing AndAlso dtSaleOrder.Rows(0)("SaleOrderTypeID") <> SaleOrderType.LargeStockSale AndAlso iSaleChannelID = 4 Then
+            If cSession.CompanyData.Tables("tblCompany") IsNot Nothing AndAlso cSession.CompanyData.Tables("tblCompany").Rows.Count > 0 AndAlso IIf(IsDBNull(cSession.CompanyData.Tables("tblCompany").Rows(0)("bWithLargeStock")), False, cSession.CompanyData.Tables("tblCompany").Rows(0)("bWithLargeStock")) = True AndAlso dtSaleOrder IsNot Nothing AndAlso dtSaleOrder.Rows.Count > 0 AndAlso dtSaleOrder.Rows(0)("SaleOrderTypeID") <> SaleOrderType.LargeStockSale AndAlso iSaleChannelID = 4 Then
 
                 btnBatch.Visible = True
                 btnScanBatch.Visible = False

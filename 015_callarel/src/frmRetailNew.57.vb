@@ -84,7 +84,7 @@ Partial Public Class frmRetailNew
             ' An empty or null SystemIdentifier returns an empty string at this point. Path,
             ' EBusinessProcessID and TimeOut are only set further down, so the caller's values
             ' are left as passed.
-            If drDLDeliveryMethod("SystemIdentifier") & "" = "" Then
+            If drDLDeliveryMethod Is Nothing OrElse drDLDeliveryMethod("SystemIdentifier") & "" = "" Then
                 CreateStringtoLableGProgramme = ""
                 Exit Function
             End If
@@ -304,9 +304,9 @@ Partial Public Class frmRetailNew
 
             If Not (WeightSize) Is Nothing AndAlso WeightSize <> "" Then
                 If (IsNumeric(WeightSize)) Then
-                    ' Divides the whole-number WeightSize by 1000, so "2500" gives "2.5". The
+                    ' Divides WeightSize by 1000, so "2500" gives "2.5". The
                     ' result is only sent by the process 7 layout.
-                    strWeight = Integer.Parse(WeightSize) / 1000
+                    strWeight = CDec(WeightSize) / 1000
                 End If
             End If
             ' The layout is chosen from EBusinessProcessID: 5, 7 or any other value. When it
