@@ -195,20 +195,13 @@ Public Class frmDespatchNAdvance
                 End If
             End If
 
-            Dim f As frmDespatchNSimple = New frmDespatchNSimple(mdsDespatch, mdsSaleLocal, mdsInventory, mdsNewInventory, mdsTrackableItemDespatch, iDespatchID, iSaleID, iStockSiteID, drSelectedProduct.Item("ProductID"), 2, drSelectedProduct.Item("DespatchDetailID"), mdtSaleOrderItemCopy, bConnectAfterDispatch)
-            f.SalestarOwner = Me
-            f.StartPosition = FormStartPosition.CenterScreen
-            f.ShowDialog()
-            f.Dispose()
-            Me.PopulateDespatchDetails()
-
-            frmDespatchN.SetSelectedProduct(iCurrentDespatchDetailID, Me.BindingContext, dgvDetails)
+            DespatchSelectScanned(drSelectedProduct.Item("ProductID"), iCurrentDespatchDetailID)
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
     ''' <summary>
-    ''' Despatch (Select) for the product and line a scan's question was answered Yes for.
+    ''' Despatch (Select) for the product and line picked, or a scan's question was answered Yes for.
     ''' </summary>
     Private Sub DespatchSelectScanned(ByVal iProductID As Integer, ByVal iCurrentDespatchDetailID As Integer)
         Dim f As frmDespatchNSimple = New frmDespatchNSimple(mdsDespatch, mdsSaleLocal, mdsInventory, mdsNewInventory, mdsTrackableItemDespatch, iDespatchID, iSaleID, iStockSiteID, iProductID, 2, iCurrentDespatchDetailID, mdtSaleOrderItemCopy, bConnectAfterDispatch)
