@@ -124,7 +124,9 @@ Public Class frmDespatchSearch
                     Else
                         ' The selected grid row comes from the DefaultView of this same table, so
                         ' a row with this DespatchID is looked up here.
-                        SelectedOrderID = mdsResult.Tables(0).Select("DespatchID=" & mintDespatchID)(0)("SaleOrderID")
+                        If Not IsDBNull(mdsResult.Tables(0).Select("DespatchID=" & mintDespatchID)(0)("SaleOrderID")) Then
+                            SelectedOrderID = mdsResult.Tables(0).Select("DespatchID=" & mintDespatchID)(0)("SaleOrderID")
+                        End If
                         ' The despatch opens modally with this dialog as its owner. It is disposed
                         ' afterwards, and this dialog then closes.
                         Dim frmDespatch As New frmDespatchN(mintDespatchID, SelectedOrderID)
@@ -706,9 +708,9 @@ Public Class frmDespatchSearch
             ' For a dealer owner, any restored or leftover filters are cleared first. Then the
             ' search runs on OrderNo alone, placed in the stock transfer/sale ref box.
             If TypeOf SalestarOwner Is frmDealer Then
-                btnClear.PerformClick()
+                btnClear_Click(Nothing, Nothing)
                 txtStockTransferReference.Text = OrderNo
-                btnSearch.PerformClick()
+                btnSearch_Click(Nothing, Nothing)
             End If
 
         Catch ex As Exception
