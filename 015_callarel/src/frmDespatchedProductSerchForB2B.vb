@@ -65,8 +65,8 @@ Public Class frmDespatchedProductSerchForB2B
                 drSaleOrderItem = dtSaleOrderItem.Select("SaleOrderDetailID =" + CStr(intSaleOrderDetailID))
                 If drSaleOrderItem IsNot Nothing AndAlso drSaleOrderItem.Length > 0 Then
                     For Each drSOItem As DataRow In drSaleOrderItem
-                        intProductID = IIf(IsDBNull(drSaleOrderItem(0)("ProductID")), 0, drSaleOrderItem(0)("ProductID"))
-                        intSupplierID = IIf(IsDBNull(drSaleOrderItem(0)("SupplierID")), 0, drSaleOrderItem(0)("SupplierID"))
+                        intProductID = IIf(IsDBNull(drSOItem("ProductID")), 0, drSOItem("ProductID"))
+                        intSupplierID = IIf(IsDBNull(drSOItem("SupplierID")), 0, drSOItem("SupplierID"))
                         Dim drProduct() As DataRow
                         drProduct = dtProduct.Select("ProductID =" + CStr(intProductID))
                         If drProduct IsNot Nothing AndAlso drProduct.Length > 0 Then
@@ -75,7 +75,7 @@ Public Class frmDespatchedProductSerchForB2B
                         ' A component supplier of 0 accepts items from every supplier. Otherwise
                         ' the item's supplier must equal it; for example, component supplier 12
                         ' skips an item from supplier 7.
-                        If intComponentSupplierID = 0 Or intComponentSupplierID = intSupplierID Then
+                        If drProduct.Length > 0 AndAlso (intComponentSupplierID = 0 Or intComponentSupplierID = intSupplierID) Then
                             Dim drConnectionDefinitionComponentProductClass() As DataRow
                             ' One link between the product class and the component is enough.
                             ' Duplicate links still add the item only once.
