@@ -97,7 +97,7 @@ Public Class frmDocBrowse
                 Exit Sub
             End If
 
-            Dim oFileStream As System.IO.FileStream = fi.OpenRead()
+            Using oFileStream As System.IO.FileStream = fi.OpenRead()
             Dim lBytes As Long = oFileStream.Length
             ' The upper bound is lBytes - 1, giving an array of lBytes bytes. An empty file gives
             ' a zero-length array, which save validation later rejects as empty.
@@ -112,6 +112,7 @@ Public Class frmDocBrowse
             ' The local array shadows the field, so it has to be copied to the field here for save
             ' to see it.
             Me.fileData = fileData
+            End Using
 
             ' Keeps only the text before the first dot, e.g. "report.v2.pdf" gives "report".
             txtAudioName.Text = sFileName.Split(".")(0)
