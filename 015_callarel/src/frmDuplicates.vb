@@ -102,7 +102,7 @@ Public Class frmDuplicates
     End Sub
     Private Sub dgvResults_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvResults.CellContentClick
         ' Only clicks on the CustomerReference column open a record.
-        If dgvResults.Columns(e.ColumnIndex).Name = "CustomerReference" Then
+        If e.RowIndex >= 0 AndAlso dgvResults.Columns(e.ColumnIndex).Name = "CustomerReference" Then
             Try
                 Dim bNewCopy As Boolean
                 Dim bm As BindingManagerBase
@@ -112,10 +112,10 @@ Public Class frmDuplicates
                 ' grid's current row.
                 bm = Me.BindingContext(dvSearchData)
                 ' A value that does not parse leaves the ID at its default of 0.
-                If Integer.TryParse(CStr(CType(bm.Current, DataRowView).Item("CustomerTypeID")), Nothing) = True Then
+                If Integer.TryParse(CType(bm.Current, DataRowView).Item("CustomerTypeID").ToString(), Nothing) = True Then
                     iCustomerTypeID = Integer.Parse(CType(bm.Current, DataRowView).Item("CustomerTypeID").ToString())
                 End If
-                If Integer.TryParse(CStr(CType(bm.Current, DataRowView).Item("CustomerID")), Nothing) = True Then
+                If Integer.TryParse(CType(bm.Current, DataRowView).Item("CustomerID").ToString(), Nothing) = True Then
                     iCustomerID = Integer.Parse(CType(bm.Current, DataRowView).Item("CustomerID").ToString())
                 End If
                 Select Case iCustomerTypeID
