@@ -152,14 +152,14 @@ Public Class frmETopupProgress
                             System.Threading.Thread.Sleep(100)
                         Next
 
-                    End If
+                        bkwETopup.ReportProgress((iCurrentCount / iTotalEtopups) * 100)
 
-                    bkwETopup.ReportProgress((iCurrentCount / iTotalEtopups) * 100)
+                        ' iCurrentCount grows only when GetEtopupsSingle succeeds, so a failure in
+                        ' this row keeps it below the total and no message appears.
+                        If iCurrentCount = iTotalEtopups Then
+                            MessageBox.Show("eTopup " & iCurrentCount & " of " & iTotalEtopups & System.Environment.NewLine & "Successfully completed!", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        End If
 
-                    ' iCurrentCount grows only when GetEtopupsSingle succeeds, so a failure in
-                    ' this row keeps it below the total and no message appears.
-                    If iCurrentCount = iTotalEtopups Then
-                        MessageBox.Show("eTopup " & iCurrentCount & " of " & iTotalEtopups & System.Environment.NewLine & "Successfully completed!", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End If
 
                 End If
@@ -194,7 +194,7 @@ Public Class frmETopupProgress
 
                 If iETopupSystem = eBusinessProcess.Payzone Then
 
-                    Dim iAmount As Integer = dr("Quantity")
+                    Dim iAmount As Integer = IIf(IsDBNull(dr("Quantity")), 0, dr("Quantity"))
                     For iCountLoop As Integer = 1 To iAmount
                         iCount = iCount + 1
                     Next
@@ -233,7 +233,9 @@ Public Class frmETopupProgress
 
             ' The placeholder is saved before the active supplier count is checked, so a request
             ' rejected at that check still leaves a saved row.
-            iProductSupplierID = IIf(IsDBNull(dsSupplier.Tables("tblProductSupplier").Select("bActive=1")(0).Item("ProductSupplierID")), 0, dsSupplier.Tables("tblProductSupplier").Select("bActive=1")(0).Item("ProductSupplierID"))
+            If dsSupplier.Tables("tblProductSupplier").Select("bActive=1").Length > 0 Then
+                iProductSupplierID = IIf(IsDBNull(dsSupplier.Tables("tblProductSupplier").Select("bActive=1")(0).Item("ProductSupplierID")), 0, dsSupplier.Tables("tblProductSupplier").Select("bActive=1")(0).Item("ProductSupplierID"))
+            End If
 
             ' Values follow the column order in Load. The amount is SellingPrice plus TotalTax
             ' (null tax counts as 0), rounded to the nearest even integer: 9.50 + 0 gives 10, and
@@ -396,7 +398,7 @@ TryAgain1:
                         dsSaved.Tables("Table1").Rows(0).Item("ProductID") = drChange.Item("ProductID")
                         dsSaved.Tables("Table1").Rows(0).Item("ItemStatusID") = ItemStatus.Available
                         dsSaved.Tables("Table1").Rows(0).Item("SupplierID") = iProductSupplierID
-                        dsSaved.Tables("Table1").Rows(0).Item("Amount") = drChange.Item("SellingPrice")
+                        dsSaved.Tables("Table1").Rows(0).Item("Amount") = Convert.ToInt32(drChange.Item("SellingPrice") + IIf(IsDBNull(drChange.Item("TotalTax")), 0, drChange.Item("TotalTax")))
                         dsSaved.Tables("Table1").Rows(0).Item("CurrencyID") = cSession.CurrencyID
                         dsSaved.Tables("Table1").Rows(0).Item("PinCode") = ResponseTemp.BusinessObjectList(0).PrePayCardDetails.PinCode
                         dsSaved.Tables("Table1").Rows(0).Item("PinSerial") = ResponseTemp.BusinessObjectList(0).PrePayCardDetails.PinSerial
