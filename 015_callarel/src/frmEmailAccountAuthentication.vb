@@ -132,9 +132,15 @@ Public Class frmEmailAccountAuthentication
       Return False
     End If
 
-    ' The user name must be an email address; the port and BCC address are not checked here.
+    ' The user name must be an email address; the port must be a whole number; the BCC address is not checked here.
     If Not frmMarketingCampaign.IsValidEmail(txtUserName.Text.Trim) Then
       MessageBox.Show(mCommon.TranslateText("Please enter valid user name", ""), "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+      Return False
+    End If
+
+    Dim iParsedPort As Integer
+    If txtPort.Text.Trim <> "" AndAlso Not Integer.TryParse(txtPort.Text.Trim, iParsedPort) Then
+      MessageBox.Show(mCommon.TranslateText("Please enter valid port", ""), "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
       Return False
     End If
 
@@ -193,7 +199,7 @@ Public Class frmEmailAccountAuthentication
     ' caller.
     Me.DialogResult = Windows.Forms.DialogResult.OK
     strUserName = txtUserName.Text.Trim
-    strPassWord = txtPassword.Text.Trim
+    strPassWord = txtPassword.Text
     strOutgoingServer = txtOutgoingServer.Text.Trim
     ' A blank port leaves Port at its previous value, which is 0 unless the caller set one.
     If txtPort.Text.Trim <> "" Then
@@ -208,15 +214,15 @@ Public Class frmEmailAccountAuthentication
   Private Sub btnAdvanced_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdvanced.Click
     ' The toggle state is read from the button caption, so this text, the two assignments below
     ' and the constructor's caption must stay in step.
-    If btnAdvanced.Text = "Advance Settings >>" Then
+    If btnAdvanced.Text = mCommon.TranslateText("Advance Settings >>", "") Then
       ' Height 350 reveals the advanced panel; 220 cuts it off below the password fields.
       Me.Width = 420
       Me.Height = 350
-      btnAdvanced.Text = "<< Simple"
+      btnAdvanced.Text = mCommon.TranslateText("<< Simple", "")
     Else
       Me.Width = 420
       Me.Height = 220
-      btnAdvanced.Text = "Advance Settings >>"
+      btnAdvanced.Text = mCommon.TranslateText("Advance Settings >>", "")
     End If
   End Sub
 
