@@ -82,7 +82,7 @@ Public Class frmEmployeeCategory
             For Each row As DataGridViewRow In dgvResults.Rows
                 ' The grid's last row is the empty placeholder for new entries, so a blank name
                 ' fails only on rows before it.
-                If IIf(IsDBNull(row.Cells(0).Value), "", row.Cells(0).Value) = "" Then
+                If Trim(IIf(IsDBNull(row.Cells(0).Value), "", row.Cells(0).Value)) = "" Then
                     If dgvResults.Rows.Count <> row.Index + 1 Then
                         mCommon.MsgBox("Name cannot be blank.", MsgBoxStyle.Information, Nothing)
                         Return False
@@ -123,7 +123,7 @@ Public Class frmEmployeeCategory
 
 
         Catch ex As Exception
-            Throw ex
+            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
