@@ -23,13 +23,13 @@ Partial Public Class frmFulfilmentInvoice
     End Sub
     ''' <summary>
     ''' Reloads the invoice by the ID in the first row of dsInv's first table, so dsInv must have at
-    ''' least one row. If the invoice's channel has a customizable report row, the PDF path runs and
-    ''' the method returns. Otherwise a Crystal layout is chosen from system settings by invoice
-    ''' type. Errors are passed to the caller.
+    ''' least one row. If the invoice's channel has a customizable report row with a template ID
+    ''' other than 0, the PDF path runs and the method returns. Otherwise a Crystal layout is chosen
+    ''' from system settings by invoice type. Errors are passed to the caller.
     ''' </summary>
     Private Sub PrintInvoice(ByVal dsInv As DataSet)
+        Dim frm As New frmReportViewer
         Try
-            Dim frm As New frmReportViewer
             Dim blnYes As Boolean
             Dim iInvoiceTypeID As Integer = 1
             Dim intCurrencyID As Integer
@@ -131,12 +131,11 @@ Partial Public Class frmFulfilmentInvoice
                                     ' The file is removed only after the viewer dialog has closed
                                     ' and been disposed.
                                     File.Delete(sFilePath)
+                                    Exit Sub
                                 End If
 
-                                ' This is reached whenever a matching channel row exists, even
-                                ' when its template ID is 0. In that case nothing is printed and
-                                ' the Crystal layouts below are not used.
-                                Exit Sub
+                                ' When the template ID is 0, the Crystal layouts below are
+                                ' used instead.
                             End If
                         End If
                     End If
@@ -149,7 +148,7 @@ Partial Public Class frmFulfilmentInvoice
                 ' This assumes dsInvoice has at least one table. With no rows, the channel stays 0
                 ' and the type stays 1, which means invoice.
                 If dsInvoice.Tables(0).Rows.Count > 0 Then
-                    intChannelID = dsInvoice.Tables(0).Rows(0)("ChannelID2")
+                    intChannelID = IIf(IsDBNull(dsInvoice.Tables(0).Rows(0)("ChannelID2")), 0, dsInvoice.Tables(0).Rows(0)("ChannelID2"))
                     iInvoiceTypeID = dsInvoice.Tables(0).Rows(0)("InvoiceTypeID")
                 End If
             End If
@@ -268,6 +267,7 @@ Partial Public Class frmFulfilmentInvoice
             End If
 
             CParamFlds.Add(prm(0))
+            CParamFlds.Add(prm(1))
             CParamFlds.Add(prm(2))
             CParamFlds.Add(prm(3))
             CParamFlds.Add(prm(4))
@@ -284,7 +284,7 @@ Partial Public Class frmFulfilmentInvoice
             Dim Report As Object
             ' blnYes selects the discount variant of a layout. A missing channel row or a null
             ' bDisplayInvoiceDiscount means no discount columns.
-            If Not cSession.dsSiteChannels.Tables(0) Is Nothing AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & intChannelID).Length > 0 Then
+            If Not cSession.dsSiteChannels Is Nothing AndAlso Not cSession.dsSiteChannels.Tables(0) Is Nothing AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & intChannelID).Length > 0 Then
                 blnYes = IIf(IsDBNull(cSession.dsSiteChannels.Tables(0).Select("channelID=" & intChannelID)(0)("bDisplayInvoiceDiscount")), False, cSession.dsSiteChannels.Tables(0).Select("channelID=" & intChannelID)(0)("bDisplayInvoiceDiscount"))
             Else
                 blnYes = False
@@ -382,10 +382,15 @@ Partial Public Class frmFulfilmentInvoice
             ' The main data source is the converted invoice table, so the printed amounts match
             ' what the currency step produced.
             Report.SetDataSource(dsInvoice.Tables(0))
+            frm.crvReport.ReportSource = Report
             frm.ShowDialog()
             frm.Dispose()
+            Report.Close()
+            Report.Dispose()
         Catch ex As Exception
             Throw ex
+        Finally
+            frm.Dispose()
         End Try
     End Sub
 
