@@ -12,6 +12,8 @@ Partial Public Class frmFulfilmentInvoice
 
     Private Sub PrintInvoiceDirect(ByVal dsInv As DataSet)
 
+        Dim FinalReport As Object = Nothing
+
         Try
 
             ' Stays 1 (invoice) when the print query returns no rows.
@@ -118,13 +120,11 @@ Partial Public Class frmFulfilmentInvoice
 
             ' A missing channel row or a null flag means no discount column. When the flag is
             ' true, templates 1, 2 and 5 switch to their WithDiscount variants.
-            If Not cSession.dsSiteChannels.Tables(0) Is Nothing AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & ivori).Length > 0 Then
+            If Not cSession.dsSiteChannels Is Nothing AndAlso Not cSession.dsSiteChannels.Tables(0) Is Nothing AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & ivori).Length > 0 Then
                 bDisplayInvoiceDiscount = CBool(IIf(IsDBNull(cSession.dsSiteChannels.Tables(0).Select("channelID=" & ivori)(0)("bDisplayInvoiceDiscount")), False, cSession.dsSiteChannels.Tables(0).Select("channelID=" & ivori)(0)("bDisplayInvoiceDiscount")))
             Else
                 bDisplayInvoiceDiscount = False
             End If
-
-            Dim FinalReport As Object
 
             ' Index 10 exists only for template 5, whose layout alone has the bLogoNotRequired
             ' parameter. Adding it to other layouts' parameters would fail.
@@ -338,6 +338,11 @@ Partial Public Class frmFulfilmentInvoice
             ' The message is shown here, and the exception still goes to the caller.
             MsgBox("Invoice printing failed.", MsgBoxStyle.Critical, "salestar connect")
             Throw ex
+        Finally
+            If Not FinalReport Is Nothing Then
+                FinalReport.Close()
+                FinalReport.Dispose()
+            End If
         End Try
     End Sub
 End Class
