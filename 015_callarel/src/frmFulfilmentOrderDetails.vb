@@ -28,6 +28,7 @@ Public Class frmFulfilmentOrderDetails
         'This call is required by the Windows Form Designer.
         InitializeComponent()
         IniSettings()
+        miSaleOrderID = SaleOrderID
     End Sub
 
     Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
@@ -88,6 +89,7 @@ Public Class frmFulfilmentOrderDetails
             Try
                 If IsValidUser(SaleOrderChannel.FulFillment, cSession.LogedInEmployeeID) = False Then
                     Me.Close()
+                    Exit Sub
                 End If
                 ' GetStockSite also fills the sale limit, minimum margin and mandatory-check
                 ' flags. A non-positive site stops loading.
