@@ -40,7 +40,7 @@ Public Class frmFulfilmentOrderSearch
             dgvDetails.DataSource = dvHeader
 
         Catch ex As Exception
-
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         Finally
             Me.Cursor = Cursors.Default
         End Try
