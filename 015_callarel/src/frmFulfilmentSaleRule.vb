@@ -52,9 +52,8 @@ Public Class frmFulfilmentSaleRule
                                     If Not dsSupplier Is Nothing AndAlso dsSupplier.Tables("tblSupplier").Rows.Count > 0 Then
                                         Dim strSupplierName As String = dsSupplier.Tables("tblSupplier").Rows(0).Item("Name").ToString
                                         Dim iSupplierID As Integer = CInt(dsSupplier.Tables("tblSupplier").Rows(0).Item("SupplierID").ToString)
-                                        ' A supplier ID below 1 shows "Supplier List" so the link
-                                        ' still has text to click.
-                                        If iSupplierID < 1 Then strSupplierName = "Supplier List"
+                                        ' A supplier ID below 1 leaves the label to the "Supplier
+                                        ' List" placeholder added after the loop.
                                         Select Case drRule.Item("FulfilmentSaleRuleID")
                                             Case 1
                                                 ' The LinkArea is set before the text grows, because
@@ -64,16 +63,22 @@ Public Class frmFulfilmentSaleRule
                                                 ' is 39 characters, so the link starts at 39. The
                                                 ' extra 100 on the length runs past the end of the
                                                 ' text.
-                                                Me.lnkSupplier1.LinkArea = New LinkArea(lnkSupplier1.Text.Length, strSupplierName.Length + 100)
-                                                Me.lnkSupplier1.Text = lnkSupplier1.Text & " " & strSupplierName
+                                                If iSupplierID > 0 Then
+                                                    Me.lnkSupplier1.LinkArea = New LinkArea(lnkSupplier1.Text.Length, strSupplierName.Length + 100)
+                                                    Me.lnkSupplier1.Text = lnkSupplier1.Text & " " & strSupplierName
+                                                End If
                                                 intSupplierID1 = iSupplierID
                                             Case 2
-                                                Me.lnkSupplier2.LinkArea = New LinkArea(lnkSupplier2.Text.Length, strSupplierName.Length + 100)
-                                                Me.lnkSupplier2.Text = lnkSupplier2.Text & " " & strSupplierName
+                                                If iSupplierID > 0 Then
+                                                    Me.lnkSupplier2.LinkArea = New LinkArea(lnkSupplier2.Text.Length, strSupplierName.Length + 100)
+                                                    Me.lnkSupplier2.Text = lnkSupplier2.Text & " " & strSupplierName
+                                                End If
                                                 intSupplierID2 = iSupplierID
                                             Case 3
-                                                Me.lnkSupplier3.LinkArea = New LinkArea(lnkSupplier3.Text.Length, strSupplierName.Length + 100)
-                                                Me.lnkSupplier3.Text = lnkSupplier3.Text & " " & strSupplierName
+                                                If iSupplierID > 0 Then
+                                                    Me.lnkSupplier3.LinkArea = New LinkArea(lnkSupplier3.Text.Length, strSupplierName.Length + 100)
+                                                    Me.lnkSupplier3.Text = lnkSupplier3.Text & " " & strSupplierName
+                                                End If
                                                 intSupplierID3 = iSupplierID
                                         End Select
                                     End If
@@ -437,10 +442,10 @@ Public Class frmFulfilmentSaleRule
 
             fSearch.StartPosition = FormStartPosition.CenterParent
             fSearch.ShowDialog()
-            ' The ID is replaced even when nothing is picked. A value below 1 leaves the old name
-            ' on the label, but SaveChanges will then ask for a supplier if rule 1 is active.
-            intSupplierID1 = fSearch.miSupplierId
-            If intSupplierID1 > 0 Then
+            ' The ID is replaced only when a supplier is picked, so the label and the stored ID
+            ' stay in step.
+            If fSearch.miSupplierId > 0 Then
+                intSupplierID1 = fSearch.miSupplierId
                 Me.lnkSupplier1.Text = "All Internet orders need to be sent to "
                 Me.lnkSupplier1.LinkArea = New LinkArea(lnkSupplier1.Text.Length, fSearch.strSupplierName.Length + 100)
                 Me.lnkSupplier1.Text = lnkSupplier1.Text & " " & fSearch.strSupplierName
@@ -464,8 +469,8 @@ Public Class frmFulfilmentSaleRule
             fSearch.cmbSupplierType.Enabled = False
             fSearch.StartPosition = FormStartPosition.CenterParent
             fSearch.ShowDialog()
-            intSupplierID2 = fSearch.miSupplierId
-            If intSupplierID2 > 0 Then
+            If fSearch.miSupplierId > 0 Then
+                intSupplierID2 = fSearch.miSupplierId
                 Me.lnkSupplier2.Text = "All Internet orders which do not adhere with rules bellow need to be sent to "
                 Me.lnkSupplier2.LinkArea = New LinkArea(lnkSupplier2.Text.Length, fSearch.strSupplierName.Length + 100)
                 Me.lnkSupplier2.Text = lnkSupplier2.Text & fSearch.strSupplierName
@@ -489,8 +494,8 @@ Public Class frmFulfilmentSaleRule
             fSearch.cmbSupplierType.Enabled = False
             fSearch.StartPosition = FormStartPosition.CenterParent
             fSearch.ShowDialog()
-            intSupplierID3 = fSearch.miSupplierId
-            If intSupplierID3 > 0 Then
+            If fSearch.miSupplierId > 0 Then
+                intSupplierID3 = fSearch.miSupplierId
                 Me.lnkSupplier3.Text = "All Call Centre orders need to be sent to "
                 Me.lnkSupplier3.LinkArea = New LinkArea(lnkSupplier3.Text.Length, fSearch.strSupplierName.Length + 100)
                 Me.lnkSupplier3.Text = lnkSupplier3.Text & fSearch.strSupplierName
