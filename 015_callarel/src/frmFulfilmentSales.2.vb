@@ -158,6 +158,12 @@ Partial Public Class frmFulfilmentSales
 
             Dim dtAddressList As DataTable
             dtAddressList = Me.ListCustomerAddress(mdrSaleDealer.Item("CustomerID"))
+            If dtAddressList Is Nothing Then
+                mdrSaleDealer = Nothing
+                lnklblDealer.Text = "Please Select"
+                btnFile.Enabled = False
+                Exit Sub
+            End If
             Dim dtAddress As DataTable
 
             ' The copy lets the default row be relabelled without changing the table returned by
@@ -224,8 +230,7 @@ Partial Public Class frmFulfilmentSales
             Exit Try
         End Try
 
-        ' After a service error this returns Nothing, so the caller's Copy throws into its own
-        ' Catch.
+        ' After a service error this returns Nothing, so the caller must check for it.
         Return dtAddress
     End Function
     Private Sub ReadExcelFile()
@@ -313,6 +318,15 @@ Partial Public Class frmFulfilmentSales
             End If
 
 
+            ' Every product code is checked before any header or line is added.
+            For Each drCheck As DataRow In dtXls.Rows
+                If mdsProductDetails Is Nothing = True Then Exit Sub
+                If mdsProductDetails.Tables("tblProductSearch").Select("ProductCode = '" & drCheck("Product Code") & "'").Length = 0 Then
+                    MsgBox("Product code not found: " & drCheck("Product Code"), MsgBoxStyle.Critical, "salestar connect")
+                    Exit Sub
+                End If
+            Next
+
             For Each drRow As DataRow In dtXls.Rows
 
                 ' Update Header 
@@ -398,8 +412,7 @@ Partial Public Class frmFulfilmentSales
 
                 mdrOrderdtl = mdtInvoiceDtl.NewRow
                 If mdsProductDetails Is Nothing = True Then Exit Sub
-                ' If no product has this code, indexing (0) on the empty result throws, and the
-                ' Catch shows the message. Headers and lines added so far stay in the tables.
+                ' Every product code was checked before the loop, so the result is not empty.
                 mdrProductDtl = mdsProductDetails.Tables("tblProductSearch").Select("ProductCode = '" & drRow("Product Code") & "'")(0)
 
                 If mdrProductDtl Is Nothing = True Then Exit Sub
