@@ -131,7 +131,7 @@ Partial Public Class frmGRN
             Dim dTaxableItemValue As Decimal = 0
             Dim dValueWithoutTax As Decimal = 0
             For Each row As DataRow In mdsReceivableProduct.Tables("tblProductList").Rows
-                dTaxableItemValue = (row("QTYRejected") * row("ProductPrice"))
+                dTaxableItemValue = (Val(row("QTYRejected") & "") * row("ProductPrice"))
                 dValueWithoutTax = dValueWithoutTax + dTaxableItemValue
             Next
 
@@ -161,7 +161,7 @@ Partial Public Class frmGRN
             Dim dTaxableItemValue As Decimal = 0
             Dim dValueWithTax As Decimal = 0
             For Each row As DataRow In mdsReceivableProduct.Tables("tblProductList").Rows
-                dTaxableItemValue = (row("QTYRejected") * row("ProductPrice"))
+                dTaxableItemValue = (Val(row("QTYRejected") & "") * row("ProductPrice"))
                 ' Adds tax at TaxRate percent, with a null rate counted as 0. For example, 7.00 at
                 ' rate 20 gives 7.00 + 1.40 = 8.40.
                 dValueWithTax = dValueWithTax + (dTaxableItemValue + ((dTaxableItemValue * CDec(IIf(IsDBNull(row("TaxRate")), 0, row("TaxRate")))) / 100))
