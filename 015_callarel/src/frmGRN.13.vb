@@ -117,7 +117,7 @@ Partial Public Class frmGRN
                     .Item("bNotInPO") = lProductListRow("bNotInPO")
                 End With
                 ' A null StoreLocationID becomes location 0.
-                iLocationID = IIf(IsDBNull(lGRNNonTrackRows(0)("StoreLocationID")), 0, Convert.ToInt32(lGRNNonTrackRows(0)("StoreLocationID")))
+                iLocationID = If(IsDBNull(lGRNNonTrackRows(0)("StoreLocationID")), 0, Convert.ToInt32(lGRNNonTrackRows(0)("StoreLocationID")))
             End If
 
             ' iRemainingQty and iModifiedTotalReceived read TotalReceived before it is lowered
