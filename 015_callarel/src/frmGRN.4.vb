@@ -148,7 +148,10 @@ Partial Public Class frmGRN
                     Case Windows.Forms.DialogResult.Yes
                         If bVirtual Then
                             ' A virtual warehouse needs right 1065 before it can save.
-                            If Not frmUserRightsValidate.VerifyUserRight(1065, PermissionTypes.ReadWriteExecute, Calritro.View.Common.cSession.LogedInEmployeeID, True) Then Exit Sub
+                            If Not frmUserRightsValidate.VerifyUserRight(1065, PermissionTypes.ReadWriteExecute, Calritro.View.Common.cSession.LogedInEmployeeID, True) Then
+                                e.Cancel = True
+                                Exit Sub
+                            End If
 
                         End If
                         If mbIsInvoice Then
@@ -192,6 +195,7 @@ Partial Public Class frmGRN
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            e.Cancel = True
         End Try
     End Sub
 #End Region
