@@ -241,6 +241,7 @@ Partial Public Class frmGRN
       llblExistingGRN.Text = ""
     Catch ex As Exception
       MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+      Return False
     End Try
   End Function
   ''' <summary>
