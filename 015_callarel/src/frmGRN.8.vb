@@ -248,7 +248,7 @@ Partial Public Class frmGRN
             Dim dTotalTax As Decimal = CDec(0)
             Dim iProductsWClaimableStock As Integer = 0
             Dim iTotalProdInBasket As Integer = 0
-            Dim dTotalAmountForVATRule As Single = CSng(0)
+            Dim dTotalAmountForVATRule As Decimal = CDec(0)
             Dim bApplyVATRule As Boolean
             Dim sngProdVatRate As Single
             ' The threshold test below compares against the sum over all qualifying lines, so this
@@ -261,7 +261,7 @@ Partial Public Class frmGRN
                     ' ProductTypeID is written into the filter text, so every row needs one when
                     ' mbVATRule is set.
                     If cSession.VATRuleProductType.Tables(0).Select("ProductTypeID =" & dr("ProductTypeID") & "").Length > 0 Then
-                        dTotalAmountForVATRule += dr("Total")
+                        dTotalAmountForVATRule += CDec(dr("Total"))
                     End If
 
                 Next
@@ -272,7 +272,7 @@ Partial Public Class frmGRN
                     ' The equal case counts, so a qualifying sum exactly at the threshold takes
                     ' the session rate. Lines whose type is not listed keep their own TaxRate, and
                     ' a null rate is taken as 0.
-                    If dTotalAmountForVATRule >= CSng(cSession.AmountThreshold) AndAlso cSession.VATRuleProductType.Tables(0).Select("ProductTypeID =" & drProduct("ProductTypeID") & "").Length > 0 Then
+                    If dTotalAmountForVATRule >= CDec(cSession.AmountThreshold) AndAlso cSession.VATRuleProductType.Tables(0).Select("ProductTypeID =" & drProduct("ProductTypeID") & "").Length > 0 Then
 
                         sngProdVatRate = cSession.TaxRate
                     Else
