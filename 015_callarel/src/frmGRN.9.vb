@@ -31,11 +31,13 @@ Partial Public Class frmGRN
                     ' VAT rule, so the threshold is tested against the whole delivery rather than
                     ' a single line.
                     For Each grndetailtablerow In Me.mdsReceivableProduct.Tables("tblGRNDetail").Rows
+                        If (Not grndetailtablerow("ProductID") Is DBNull.Value) Then
                         prductid = grndetailtablerow("ProductID")
                         dlProduct = Me.mdsReceivableProduct.Tables("tblProductList").Select("ProductID = " & prductid)
 
-                        If cSession.VATRuleProductType.Tables(0).Select("ProductTypeID =" & dlProduct(0)("ProductTypeID") & "").Length > 0 Then
+                        If Not dlProduct.Length = 0 AndAlso cSession.VATRuleProductType.Tables(0).Select("ProductTypeID =" & dlProduct(0)("ProductTypeID") & "").Length > 0 Then
                             sngTotal += dlProduct(0)("Total")
+                        End If
                         End If
                     Next
                 End If
@@ -430,11 +432,11 @@ Partial Public Class frmGRN
 
             mbytCompressedData = CompressDataset(Req_mdsGRN)
             mdsReturned = DecompressDataSet(oWS.GRNSaveByte(mbytCompressedData, Me.mdsPurchaseOrder, strError, cSession.DealerCode), mintOrgSize)
-            ' The timestamp is re-read straight after the save call, before the error check, so
-            ' the next save compares against the server's current state.
-            Me.tsOriginalTimeStamp = oWS.ConcurrencyCheckGetLastUpdate(8, Me.iGRNID, cSession.DealerCode)
+            ' The timestamp is re-read after the save call, once the GRN ID is known, so the
+            ' next save compares against the server's current state.
 
             If strError.Length > 0 Then
+                Me.tsOriginalTimeStamp = oWS.ConcurrencyCheckGetLastUpdate(8, Me.iGRNID, cSession.DealerCode)
                 ' The service returns the duplicate trackable numbers separated by semicolons.
                 ' Each one is shown on its own line.
                 strError = strError.Replace(";", vbNewLine)
@@ -450,6 +452,7 @@ Partial Public Class frmGRN
             ' The ID is taken from the returned data, so a new GRN gets its server-assigned ID
             ' here.
             Me.iGRNID = mdsGRN.Tables("tblGRN").Rows(0)("GRNID")
+            Me.tsOriginalTimeStamp = oWS.ConcurrencyCheckGetLastUpdate(8, Me.iGRNID, cSession.DealerCode)
 
             Me.bIsSaved = True
             Return True
