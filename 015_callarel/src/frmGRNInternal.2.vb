@@ -405,7 +405,7 @@ Partial Public Class frmGRNInternal
             If Not bIsInternalReceive Then
                 If mdsReceivableProduct.Tables("tblGRNDetail").Columns("OrderedQTY") Is Nothing Then 'Column does not exist
                     ' Int16 holds at most 32767. A larger OrderQuantity throws on assignment, the
-                    ' empty Catch ends the loop there, and later detail rows are left unset.
+                    ' Catch reports it and ends the loop there, and later detail rows are left unset.
                     Dim dcOrderedQTY As New DataColumn("OrderedQTY", Type.GetType("System.Int16"))
                     mdsReceivableProduct.Tables("tblGRNDetail").Columns.Add(dcOrderedQTY)
                 End If
@@ -424,7 +424,7 @@ Partial Public Class frmGRNInternal
                 Next
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
 
