@@ -168,6 +168,7 @@ Partial Public Class frmGRNInternal
             mdsGRN = oWS.InternalGRNSave(mdsGRN, dsTransaction, cSession.DealerCode)
 
             ' Refreshed after the save so the next save compares against this version.
+            iGRNID = mdsGRN.Tables("tblGRN").Rows(0)("GRNID")
             tsOriginalTimeStamp = oWS.ConcurrencyCheckGetLastUpdate(enumObjectType.GRN, iGRNID, cSession.DealerCode)
             iCurrentMode = enumObjectMode.EditMode
             ChangeMode()
