@@ -418,10 +418,10 @@ Partial Public Class frmGRNInternal
             If drDetail.Length = 0 Then
             Else
                 With drDetail(0)
-                    ' The detail row takes the price and location exactly as given, including a
-                    ' negative price. The product row and tracked item costs change only when the
+                    ' The detail row takes the location exactly as given. The detail row price, the
+                    ' product row and tracked item costs change only when the
                     ' price is 0 or more.
-                    .Item("ProductPrice") = dProductPrice
+                    If dProductPrice >= 0 Then .Item("ProductPrice") = dProductPrice
                     .Item("StoreLocationID") = iLocationID
                     .Item("UpdatedEmployeeID") = LogedInEmployeeID
                 End With
