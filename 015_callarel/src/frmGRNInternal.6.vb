@@ -147,9 +147,10 @@ Partial Public Class frmGRNInternal
 
             Dim DefaultLocation As Integer
             Dim aryprc() As DataRow = mdsReceivableProduct.Tables("tblGRNDetail").Select("ProductID = " & iProductID)
-            ' The return-pool row has already been added by this point, so leaving here keeps that
-            ' row with no matching stock deduction.
+            ' The return-pool row has already been added by this point, so it is taken out again
+            ' before leaving, as no matching stock deduction can be written.
             If aryprc.Length = 0 Then
+                mdsReceivableProduct.Tables("tblInventory").Rows.Remove(dr)
                 Return Nothing
             Else
                 ' Stock is taken from the first tblGRNDetail row's StoreLocationID, not from the
