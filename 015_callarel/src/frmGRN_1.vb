@@ -269,6 +269,8 @@ Public Class frmGRN_1
                     If (MessageBox.Show("Do you want to exit without saving?", "calritro connect", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes) Then
                         Me.Close()
                     End If
+                Else
+                    Me.Close()
                 End If
             Else
                 Me.Close()
