@@ -281,8 +281,8 @@ Partial Public Class frmGlobalPurchaseOrder
                 dtUniqSupplierIDs.Rows.Add(drSupp)
             End If
             'dtsopolink
-            Dim drExists4() As DataRow = dtUniqSOIDs.Select("SaleOrderID =" & drCurr("SaleOrderID") & " and SupplierID =" & drCurr("SupplierID"))
-            If drExists4 Is Nothing OrElse drExists4.Length > 0 OrElse Not drCurr("SaleOrderID") > 0 OrElse Not drCurr("SupplierID") > 0 Then
+            Dim drExists4() As DataRow = dtUniqSOIDs.Select("SaleOrderID =" & drCurr("SaleOrderID") & " and SupplierID =" & sSupplierID)
+            If drExists4 Is Nothing OrElse drExists4.Length > 0 OrElse Not drCurr("SaleOrderID") > 0 OrElse CInt(sSupplierID) <= 0 Then
             Else
                 Dim drSupp As DataRow = dtUniqSOIDs.NewRow
                 drSupp("SaleOrderID") = drCurr("SaleOrderID")
@@ -305,8 +305,8 @@ Partial Public Class frmGlobalPurchaseOrder
             If drCurr("bHeader") = False Then
                 ' De-duplicated on sale order, supplier and product. When repeats occur, the first
                 ' row's SupplierCost is the one kept.
-                Dim drSoSupCounts() As DataRow = dtSupplierProductsSO.Select("SaleOrderID =" & drCurr("SaleOrderID") & " and SupplierID =" & drCurr("SupplierID") & " and ProductID =" & drCurr("ProductID"))
-                If drSoSupCounts Is Nothing OrElse drSoSupCounts.Length > 0 OrElse Not drCurr("SaleOrderID") > 0 OrElse Not drCurr("SupplierID") > 0 OrElse Not drCurr("ProductID") > 0 Then
+                Dim drSoSupCounts() As DataRow = dtSupplierProductsSO.Select("SaleOrderID =" & drCurr("SaleOrderID") & " and SupplierID =" & sSupplierID & " and ProductID =" & drCurr("ProductID"))
+                If drSoSupCounts Is Nothing OrElse drSoSupCounts.Length > 0 OrElse Not drCurr("SaleOrderID") > 0 OrElse CInt(sSupplierID) <= 0 OrElse Not drCurr("ProductID") > 0 Then
                 Else
                     Dim drSupp As DataRow = dtSupplierProductsSO.NewRow
                     drSupp("SaleOrderID") = drCurr("SaleOrderID")
