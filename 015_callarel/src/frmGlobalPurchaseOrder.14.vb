@@ -269,7 +269,7 @@ Partial Public Class frmGlobalPurchaseOrder
         If bProductExist = 1 Then
 
             sSaleOrderIDs = ""
-            For Each drSaleOrder In dtSelectedSaleOrders.Rows
+            For Each drSaleOrder In dtSelectedSaleOrders.Select("bSelect=1")
 
                 drSaleOrders = dtDispalyProductDetails.Select("SaleOrderID =" & drSaleOrder("SaleOrderID"))
                 If drSaleOrders.Length = 0 Then
@@ -318,7 +318,7 @@ Partial Public Class frmGlobalPurchaseOrder
                         ' Here ProductCode is the product's own code, and Name holds the sale
                         ' order reference.
                         drnew("ProductCode") = dr("ProductCode")
-                        drnew("Name") = dr("SaleOrderRef    ")
+                        drnew("Name") = dr("SaleOrderRef")
                         drnew("SuggestedOrderQty") = dr("SuggestedOrderQty")
                         drnew("SupplierCost") = DBNull.Value
                         drnew("PurchaseQty") = dr("SuggestedOrderQty")
