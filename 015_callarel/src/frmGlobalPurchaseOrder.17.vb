@@ -352,6 +352,7 @@ Partial Public Class frmGlobalPurchaseOrder
                 End If
                 PrepareDetailsForDisplay()
                 If dtDispalyProductDetails Is Nothing Then
+                    Me.Cursor = Cursors.Default
                     Exit Sub
                 End If
 
@@ -477,6 +478,7 @@ Partial Public Class frmGlobalPurchaseOrder
                 Exit Sub
             End If
         End If
+        Me.Cursor = Cursors.Default
     End Sub
 
     ''' <summary>
