@@ -17,6 +17,7 @@ Partial Public Class frmGlobalPurchaseOrder
         ' ------------------------------CSV EXPORT
         Cursor = Cursors.WaitCursor
         Dim sd As SaveFileDialog = New SaveFileDialog()
+        Dim writer As StreamWriter = Nothing
         Try
             With sd
                 .DefaultExt = "csv"
@@ -32,7 +33,7 @@ Partial Public Class frmGlobalPurchaseOrder
             sExportTo = Trim(sd.FileName)
 
             ' Opening the writer this way replaces any file already at this path.
-            Dim writer As StreamWriter = New StreamWriter(sExportTo)
+            writer = New StreamWriter(sExportTo)
             If IsCreateForSite Then
                 writer.Write("Product Code,")
                 writer.Write("Name,")
@@ -74,12 +75,12 @@ Partial Public Class frmGlobalPurchaseOrder
                     strLine.Append(",")
                     ' "###0.00" has no thousands separator, so no comma gets into the line. For
                     ' example, 1234.5 is written as 1234.50 and 0.5 as 0.50.
-                    strLine.Append(Format(dgvDetails.Rows(rowCounter).Cells("SupplierCost").Value, "###0.00").ToString())
+                    strLine.Append(Format(dgvDetails.Rows(rowCounter).Cells("SupplierCost").Value, "###0.00").ToString().Replace(",", "."))
                     strLine.Append(",")
                     strLine.Append(dgvDetails.Rows(rowCounter).Cells("SupplierName").Value.ToString().Replace(",", " "))
                     strLine.Append(",")
                     ' A header with no child under it writes only the four product columns.
-                    If dgvDetails.Rows(rowCounter + 1).Cells("bHeader").Value.ToString = "False" Then
+                    If rowCounter + 1 < dgvDetails.RowCount AndAlso dgvDetails.Rows(rowCounter + 1).Cells("bHeader").Value.ToString = "False" Then
                         strLine.Append(dgvDetails.Rows(rowCounter + 1).Cells("QtyInStock").Value.ToString())
                         strLine.Append(",")
                         strLine.Append(dgvDetails.Rows(rowCounter + 1).Cells("Name").Value.ToString().Replace(",", " "))
@@ -103,7 +104,7 @@ Partial Public Class frmGlobalPurchaseOrder
                     strLine.Append(",")
                     strLine.Append(dgvDetails.Rows(parentIndex).Cells("Name").Value.ToString().Replace(",", " "))
                     strLine.Append(",")
-                    strLine.Append(Format(dgvDetails.Rows(parentIndex).Cells("SupplierCost").Value, "###0.00").ToString())
+                    strLine.Append(Format(dgvDetails.Rows(parentIndex).Cells("SupplierCost").Value, "###0.00").ToString().Replace(",", "."))
                     strLine.Append(",")
                     strLine.Append(dgvDetails.Rows(parentIndex).Cells("SupplierName").Value.ToString().Replace(",", " "))
                     strLine.Append(",")
@@ -127,6 +128,7 @@ Partial Public Class frmGlobalPurchaseOrder
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Information, "calritro connect")
         Finally
+            If writer IsNot Nothing Then writer.Close()
             Cursor = Cursors.Default
         End Try
     End Sub
@@ -223,7 +225,7 @@ Partial Public Class frmGlobalPurchaseOrder
                     MySQL.Append("','")
                     MySQL.Append(dgvDetails.Rows(rowCounter).Cells("SupplierName").Value.ToString().Replace("'", "''"))
                     MySQL.Append("','")
-                    If dgvDetails.Rows(rowCounter + 1).Cells("bHeader").Value.ToString = "False" Then
+                    If rowCounter + 1 < dgvDetails.RowCount AndAlso dgvDetails.Rows(rowCounter + 1).Cells("bHeader").Value.ToString = "False" Then
                         MySQL.Append(dgvDetails.Rows(rowCounter + 1).Cells("QtyInStock").Value.ToString().Replace("'", "''"))
                         MySQL.Append("','")
                         MySQL.Append(dgvDetails.Rows(rowCounter + 1).Cells("Name").Value.ToString().Replace("'", "''"))
@@ -235,6 +237,9 @@ Partial Public Class frmGlobalPurchaseOrder
                         ' first child make one sheet row.
                         rowCounter = rowCounter + 1
 
+                    Else
+                        MySQL.Remove(MySQL.Length - 1, 1)
+                        MySQL.Append("NULL,NULL,NULL)")
                     End If
 
                 Else
