@@ -69,6 +69,7 @@ Partial Public Class frmGlobalPurchaseOrder
             Me.Dispose()
             Me.Close()
         Catch ex As Exception
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
 
