@@ -138,8 +138,8 @@ Partial Public Class frmGlobalPurchaseOrder
     Public Sub ExportTo_CSV_SO(ByVal dsPO As DataSet)
         Cursor = Cursors.WaitCursor
 
+        Dim oFile As StreamWriter = Nothing
         Try
-            Dim oFile As StreamWriter
             ' The StreamWriter path constructor overwrites any existing PO.csv instead of
             ' appending.
             oFile = New StreamWriter(frmSelfBill.App_Path & "PO.csv")
@@ -193,6 +193,7 @@ Partial Public Class frmGlobalPurchaseOrder
             ' Export errors are shown as an information message and are not passed to the caller.
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Information, "salestar connect")
         Finally
+            If oFile IsNot Nothing Then oFile.Close()
             Cursor = Cursors.Default
         End Try
     End Sub
