@@ -36,7 +36,7 @@ Partial Public Class frmGlobalPurchaseOrder
                             Dim drGridData() As DataRow = dtGridData.Select("bHeader = 0 And ProductID =" & CInt(dgvDetails.Rows(e.RowIndex).Cells("ProductID").Value))
                             If Not drGridData Is Nothing AndAlso drGridData.Length > 0 Then
                                 Dim iPurchaseQty As Integer = 0
-                                Dim iTotal As Integer = 0
+                                Dim iTotal As Decimal = 0
                                 For Each dr As DataRow In drGridData
                                     'Distribute the purchase qty equally across all site(s)
                                     dr("PurchaseQty") = CInt(dgvDetails.Rows(e.RowIndex).Cells("PurchaseQty").Value) / drGridData.Length
