@@ -409,7 +409,7 @@ Partial Public Class frmGlobalPurchaseOrder
                 ' still computed from the site's own SupplierCost.
                 drNewRow("SupplierCost") = DBNull.Value
                 drNewRow("PurchaseQty") = IIf(bASNFileImport = True, 0, Row("SuggestedOrderQty"))
-                drNewRow("Total") = IIf(bASNFileImport = True, 0, Row("SuggestedOrderQty") * CDec(IIf(IsDBNull(Row("SupplierCost")), 0, Row("SupplierCost"))))
+                drNewRow("Total") = IIf(bASNFileImport = True, 0, CDec(IIf(IsDBNull(Row("SuggestedOrderQty")), 0, Row("SuggestedOrderQty"))) * CDec(IIf(IsDBNull(Row("SupplierCost")), 0, Row("SupplierCost"))))
                 drNewRow("QtyInStock") = Row("QtyInStock")
                 drNewRow("QtyOnOrder") = Row("QtyOnOrder")
                 drNewRow("QtyInTransit") = Row("QtyInTransit")
