@@ -9,6 +9,8 @@ Partial Public Class frmGlobalPurchaseOrder
 
 #Region "Variables"
 
+    Private ReadOnly fntHeaderRowBold As New System.Drawing.Font("Tahoma", 8, FontStyle.Bold)
+
 #End Region
 
 #Region "Functions"
@@ -117,7 +119,7 @@ Partial Public Class frmGlobalPurchaseOrder
                 ' Cost is left null on detail rows, so it appears only on the header.
                 drDetail("SupplierCost") = System.DBNull.Value
                 drDetail("PurchaseQty") = drVar("SuggestedOrderQty")
-                drDetail("Total") = drVar("SuggestedOrderQty") * CDec(IIf(IsDBNull(drVar("SupplierCost")), 0, drVar("SupplierCost")))
+                drDetail("Total") = CDec(IIf(IsDBNull(drVar("SuggestedOrderQty")), 0, drVar("SuggestedOrderQty"))) * CDec(IIf(IsDBNull(drVar("SupplierCost")), 0, drVar("SupplierCost")))
                 drDetail("SupplierName") = drVar("SupplierName")
                 drDetail("CheapestSupplier") = drVar("CheapestSupplier")
                 drDetail("QtyInStock") = drVar("QtyInStock")
@@ -276,8 +278,8 @@ Partial Public Class frmGlobalPurchaseOrder
             Dim row As System.Windows.Forms.DataGridViewRow
             For Each row In dgvDetails.Rows
                 If CBool(row.Cells("bHeader").Value) Then
-                    ' A new bold Tahoma 8 font is created for every header row.
-                    row.DefaultCellStyle.Font = New System.Drawing.Font("Tahoma", 8, FontStyle.Bold)
+                    ' One shared bold Tahoma 8 font is used for every header row.
+                    row.DefaultCellStyle.Font = fntHeaderRowBold
                 End If
             Next
         End If
