@@ -552,6 +552,8 @@ Public Class frmHeadOfficeReturn
                     MessageBox.Show("Authentication failed", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ElseIf ex.Message.Contains("Please supply credentials") Then
                     MessageBox.Show("Please supply credentials", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Else
+                    MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
                 MergeLookUpData = False
                 Exit Function
@@ -698,9 +700,11 @@ Public Class frmHeadOfficeReturn
 
     Private Sub AssignCalculatedTotals(ByRef ds As DataSet)
         ' If detail rows exist but none has a stored Quantity above 0, nothing is recomputed and
-        ' the header keeps its previous TotalValue.
+        ' the header TotalValue is set to 0.
         If ds.Tables("tblHeadOfficeReturnDetail").Rows.Count > 0 Then
             If ds.Tables("tblHeadOfficeReturnDetail").Select("Quantity>0").Length = 0 Then
+                ds.Tables("tblHeadOfficeReturn").Rows(0)("TotalValue") = 0D
+                txtTotalValue.Amount = 0
                 Exit Sub
             End If
         End If
@@ -746,7 +750,7 @@ Public Class frmHeadOfficeReturn
                             dr2("HeadOfficeReturnID") = HeadOfficeReturnID
                             dr2("CreatedEmployeeID") = EmployeeID
                         Else
-                            dR("UpdatedEmployeeID") = EmployeeID
+                            dr2("UpdatedEmployeeID") = EmployeeID
                         End If
 
                         ' Trackable products are valued item by item. The unit price is ActualCost
@@ -979,9 +983,11 @@ Public Class frmHeadOfficeReturn
     End Sub
 
     Private Sub LoadReport()
+        Dim frmC As frmReportViewer = Nothing
+        Dim rptDoc As Salestar.Reports.rptHeadOfficeReturn = Nothing
         Try
-            Dim frmC As New frmReportViewer
-            Dim rptDoc As New Salestar.Reports.rptHeadOfficeReturn
+            frmC = New frmReportViewer
+            rptDoc = New Salestar.Reports.rptHeadOfficeReturn
             Dim CompanyName, CompanyAddress, CompanyRegistration As String
 
             GetComapnyDetails(CompanyName, CompanyAddress, CompanyRegistration)
@@ -1046,6 +1052,14 @@ Public Class frmHeadOfficeReturn
 
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+        Finally
+            If Not rptDoc Is Nothing Then
+                rptDoc.Close()
+                rptDoc.Dispose()
+            End If
+            If Not frmC Is Nothing Then
+                frmC.Dispose()
+            End If
         End Try
     End Sub
 
@@ -1129,9 +1143,11 @@ Public Class frmHeadOfficeReturn
         Try
             Save(dsMain, True)
         Catch ex As Exception
-            ' Other exceptions are dropped without a message.
+            ' Other exceptions are shown as a saving error.
             If InStr(ex.Message, "COLUMN FORIGN") Then ' 2008.09.02 B5023
                 mCommon.MsgBox(GetResourceString("ConcurrencyErr_Msg"), MsgBoxStyle.Information, "salestar connect")
+            Else
+                ShowError("Error Saving: ", ex.Message)
             End If
         End Try
     End Sub
