@@ -491,10 +491,16 @@ Public Class frmHeadOfficeReturnDetail
     End Sub
 
     Private Sub dgSRItem_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgSRItem.CellValueChanged
-        ' Column 1 is Quantity. Changing it clears the product's "Return All" tick. When that
-        ' reaches the row, SRDetail_ColumnChanged unticks every item of the product.
+        ' Column 1 is Quantity. Changing it clears the product's "Return All" tick. The tick is
+        ' cleared with SRDetail_ColumnChanged detached, so the item ticks stay as they are.
         If dgSRItem.CurrentCell.ColumnIndex = 1 Then
-            dgSRDetail.CurrentRow.Cells("bReturned").Value = 0
+            Dim dt As DataTable = dsMain.Tables("tblHeadOfficeReturnDetail")
+            RemoveHandler dt.ColumnChanged, AddressOf SRDetail_ColumnChanged
+            Try
+                dgSRDetail.CurrentRow.Cells("bReturned").Value = 0
+            Finally
+                AddHandler dt.ColumnChanged, AddressOf SRDetail_ColumnChanged
+            End Try
         End If
     End Sub
 
