@@ -110,7 +110,7 @@ Public Class frmHistory
                                 dgvDetails.ScrollBars = ScrollBars.Both
 
                             Else
-                                dgvDetails.ScrollBars = ScrollBars.None
+                                dgvDetails.ScrollBars = ScrollBars.Vertical
                             End If
 
 
@@ -143,8 +143,9 @@ Public Class frmHistory
 
             ' Only the first row's sentence length sizes the grid; a first sentence of 120
             ' characters widens the column to 700 even if later rows are short. An empty table
-            ' throws here, after the grid is already bound, and the Catch below reports it.
-            Dim iSentenceLength As Integer = ds.Tables("tblEventAudit").Rows(0)("Sentence").Length
+            ' is treated as having a short sentence.
+            Dim iSentenceLength As Integer = 0
+            If ds.Tables("tblEventAudit").Rows.Count > 0 Then iSentenceLength = ds.Tables("tblEventAudit").Rows(0)("Sentence").Length
             If iSentenceLength <= 100 Then
                 bAutoSize = False
             End If
