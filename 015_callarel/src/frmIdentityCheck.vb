@@ -40,8 +40,8 @@ Public Class frmIdentityCheck
     Private reference As String
 
     ''' <summary>
-    ''' Save is blocked until this is set, either by a service check or when no identity supplier is
-    ''' configured.
+    ''' Save is blocked until this is set, either by a service check or when no identity supplier or
+    ''' service address is configured.
     ''' </summary>
     Private bIdentityChecked As Boolean = False
 
@@ -230,7 +230,7 @@ Public Class frmIdentityCheck
         Dim arrRow As String() = ThisResponse.Split(separators, StringSplitOptions.RemoveEmptyEntries)
         For i As Integer = 0 To arrRow.Length - 1
             If arrRow(i).Split("=")(0) = FieldName Then
-                strResult = arrRow(i).ToString.Split(sep1, StringSplitOptions.RemoveEmptyEntries)(0).ToString
+                strResult = arrRow(i).Substring(arrRow(i).IndexOf("="c) + 1)
                 Exit For
             End If
         Next
@@ -364,6 +364,7 @@ Public Class frmIdentityCheck
             If uruCheckURL.Trim = "" Then 'Using own defined check
                 cmbProfile.SelectedValue = 0
                 cmbProfile.Enabled = False
+                bIdentityChecked = True
             End If
 
             ' Uses the profile details loaded by the selection change above.
@@ -380,6 +381,7 @@ Public Class frmIdentityCheck
 
             'Reset Data
             txtRefernece.Text = ""
+            bIdentityChecked = False
 
             If Not cmbProfile.SelectedValue = 0 Then
                 cmbResultType.Enabled = False
@@ -446,10 +448,6 @@ Public Class frmIdentityCheck
                 ' rest of the path stays upper-cased.
                 oWi.Url = cSession.ServerPath.ToUpper.Replace("WSMAIN", "wsIntegration")
                 URUResult = oWi.URUCheck(dsURUProfileDetails, uruCheckURL, userName, password, GetIPAddress, customerReference)
-                ' Set as soon as the service returns and before its status is read, so an
-                ' Exception or ValidationError reply still lets Save go ahead.
-                bIdentityChecked = True 'use to ensure that they have done the URU check, otherwise, don't let them to complete the process.
-
                 'validate the response status
                 status = FindField("Status", URUResult)
                 If status = "Exception" OrElse status = "ValidationError" Then
@@ -467,6 +465,8 @@ Public Class frmIdentityCheck
                     ' The pass mark is PassMarkFrom on the selected profile row, and the test is
                     ' inclusive: a score of 70 against a mark of 70 passes, 69 fails.
                     passMarkForm = dsURUProfile.Tables(0).Select("URUProfileID=" & cmbProfile.SelectedValue.ToString())(0).Item("PassMarkFrom")
+                    ' Set only once a successful reply has given the score and pass mark.
+                    bIdentityChecked = True 'use to ensure that they have done the URU check, otherwise, don't let them to complete the process.
 
                     txtRefernece.Text = reference
                     txtComment.Text = BandText
