@@ -96,7 +96,7 @@ Public Class frmImportDespatchDetails
     Private Sub btnBrwors_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrwors.Click
         Try
 
-            Dim openFileDialog1 As New OpenFileDialog()
+            Using openFileDialog1 As New OpenFileDialog()
             openFileDialog1.DefaultExt = "txt"
             openFileDialog1.Filter = "Text File|*.txt"
             If openFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
@@ -108,6 +108,7 @@ Public Class frmImportDespatchDetails
             Me.txtPath.Text = openFileDialog1.FileName.ToString()
 
             openFile(openFileDialog1.FileName.ToString())
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
@@ -227,6 +228,7 @@ Public Class frmImportDespatchDetails
 
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
