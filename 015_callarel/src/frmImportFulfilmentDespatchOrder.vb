@@ -53,11 +53,13 @@ Public Class frmImportFulfilmentDespatchOrder
     ''' </summary>
     Function RemoveEmptyRows(ByVal dtTable As DataTable)
         Try
+            If dtTable Is Nothing Then Exit Function
             Dim bBlankRow As Boolean = False
             Dim iRow As Integer = 0
             Dim iColumns As Integer = dtTable.Columns.Count 'set the column count here variable so you don't call in loop will be a big to the loop get all items over and over each time going threw the loop
             Dim iRows As Integer = dtTable.Rows.Count 'set the row count here variable so you don't call in loop will be a big to the loop get all items over and over each time going threw the loop
             For iRow = 0 To iRows
+                If iRow >= dtTable.Rows.Count Then Exit For
                 Dim dr As DataRow = dtTable.Rows(iRow)
                 Dim iCol As Integer = 0
                 bBlankRow = True
@@ -548,6 +550,7 @@ Public Class frmImportFulfilmentDespatchOrder
             da = New OleDbDataAdapter(cmdCustomers, xCon)
             da.Fill(DtSet, "XlsData")
             If DtSet.Tables("XlsData").Rows.Count = 0 Then
+                xCon.Close()
                 Exit Sub
 
             End If
@@ -573,6 +576,7 @@ Public Class frmImportFulfilmentDespatchOrder
                 da = New OleDbDataAdapter(cmdCustomers, xCon)
                 da.Fill(DtSet, "XlsData")
                 If DtSet.Tables("XlsData").Rows.Count = 0 Then
+                    xCon.Close()
                     Exit Sub
                 End If
                 xCon.Close()
@@ -1011,7 +1015,7 @@ Public Class frmImportFulfilmentDespatchOrder
         Try
             ' Single quotes in the order number are doubled so that it stays inside the Select
             ' string literal.
-            Dim drItems() As DataRow = dtExcel.Select("Cust.Ord.No='" & sCustomerOrdeRef.Replace("'", "''") & "'", Nothing, DataViewRowState.CurrentRows)
+            Dim drItems() As DataRow = dtExcel.Select("[Cust.Ord.No]='" & sCustomerOrdeRef.Replace("'", "''") & "'", Nothing, DataViewRowState.CurrentRows)
             If Not drItems Is Nothing AndAlso drItems.Length > 0 Then
                 For Each dr As DataRow In drItems
                     If dr.Table.Columns.Contains("PNO") Then
@@ -1031,12 +1035,12 @@ Public Class frmImportFulfilmentDespatchOrder
                             Try
                                 Dim decPrice As Decimal
                                 If Not IsDBNull(dr("Price")) Then
-                                    ' When the first character is not a digit, it is dropped
+                                    ' When the value is not numeric, its first character is dropped
                                     ' before conversion, so "£12.50" is stored as 12.50. An empty
                                     ' cell (DBNull) gives a price of 0. A value that still fails
                                     ' to convert leaves Price unassigned because the catch is
                                     ' empty.
-                                    If dr("Price").ToString.Length > 0 AndAlso IsNumeric(dr("Price").ToString.ToCharArray()(0)) Then
+                                    If dr("Price").ToString.Length > 0 AndAlso IsNumeric(dr("Price").ToString) Then
                                         decPrice = CDec(dr("Price"))
                                     Else
                                         decPrice = CDec(dr("Price").ToString.Substring(1))
@@ -1153,6 +1157,7 @@ Public Class frmImportFulfilmentDespatchOrder
                         Me.Cursor = Cursors.Default
                         MsgBox("‘CourierID’ column missing" & Environment.NewLine & Environment.NewLine & "To import ‘Delivery Method’ as a column, import file should contain a column named as ‘CourierID’.", MsgBoxStyle.Information, "calritro connect")
                         txtFilePath.Text = ""
+                        DtSet = Nothing
                         Exit Sub
                     End If
                     If eImportMode = ImportMode.Excel Then
@@ -1164,7 +1169,7 @@ Public Class frmImportFulfilmentDespatchOrder
                             Exit Sub
                         End If
                         For Each dr As DataRow In XlsDs.Tables("XlsData").Rows
-                            If dr("CourierID") <> "" Then
+                            If dr("CourierID").ToString <> "" Then
                                 ' The Select also finds rows added earlier in this loop, so an
                                 ' order spread over several rows gets its delivery item only once.
                                 If DtSet.Tables("XlsData").Select("[Cust#Ord#No#] = '" & dr("Cust#Ord#No#").ToString.Replace("'", "''") & "' and PNO1 = '" & dr("CourierID").ToString.Replace("'", "''") & "'").Length = 0 Then
@@ -1187,7 +1192,11 @@ Public Class frmImportFulfilmentDespatchOrder
                                     Exit Sub
                                 End If
                                 If DtSet.Tables("XlsData").Select("[Cust.Ord.No] = '" & dr("Cust.Ord.No").ToString.Replace("'", "''") & "' and PNO = '" & dr("CourierID").ToString.Replace("'", "''") & "'").Length = 0 Then
-                                    DtSet.Tables("XlsData").Rows.Add(dr("Cust.Ord.No"), dr("Dealer A/C No"), dr("Despatch Date"), "", "", dr("CourierID"), 1, 0.0, "")
+                                    If DtSet.Tables("XlsData").Columns.Contains("Weight") Then
+                                        DtSet.Tables("XlsData").Rows.Add(dr("Cust.Ord.No"), dr("Dealer A/C No"), dr("Despatch Date"), "", "", dr("CourierID"), 1, 0.0, "")
+                                    Else
+                                        DtSet.Tables("XlsData").Rows.Add(dr("Cust.Ord.No"), dr("Dealer A/C No"), dr("Despatch Date"), "", dr("CourierID"), 1, 0.0, "")
+                                    End If
                                 End If
                             End If
 
@@ -1331,6 +1340,7 @@ Public Class frmImportFulfilmentDespatchOrder
                             Dim bMailFailedRecordExists As Boolean = False
                             Dim iMailSuccessCount As Integer = 0
                             For Each dr In dsReturn.Tables("tblFulfilmentDespatchFileImportHeader").Rows
+                                dsMailData.Clear()
                                 Dim drHeader As DataRow = dsMailData.Tables("tblFulfilmentDespatchFileImportHeader").NewRow
                                 drHeader.ItemArray = dr.ItemArray
                                 dsMailData.Tables("tblFulfilmentDespatchFileImportHeader").Rows.Add(drHeader)
@@ -1341,7 +1351,7 @@ Public Class frmImportFulfilmentDespatchOrder
                                     dsMailData.Tables("tblFulfilmentDespatchFileImportDetail").Rows.Add(drDetailRow)
                                 Next
 
-                                If calritroMail.Send(cMail.enumMailType.SaleInvoice, dsReturn, False) Then
+                                If calritroMail.Send(cMail.enumMailType.SaleInvoice, dsMailData, False) Then
                                     pbMail.Value += 1
                                     iMailSuccessCount += 1
                                 Else
