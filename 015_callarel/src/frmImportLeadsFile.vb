@@ -277,6 +277,7 @@ Public Class frmImportLeadsFile
                 Case tpMapFields.Name
                     bFromNextbtt = True
                     Call ValidateMapFieldTab()
+                    bFromNextbtt = False
                 Case tpLeadInformation.Name
                     Call ValidateLeadInformationTab()
             End Select
