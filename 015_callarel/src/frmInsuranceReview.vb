@@ -102,7 +102,7 @@ Public Class frmInsuranceReview
                                 If Not IsDBNull(Row("ProcessDate")) Then .ProcessDate = CDate(Row("ProcessDate"))
                                 .Note = Row("Note") & ""
 
-                                .InsuranceStatusID = Row("InsuranceID")
+                                .InsuranceStatusID = Row("InsuranceStatusID")
 
                             End With
                             Dim Ins As New frmInsurance(oI)
@@ -276,7 +276,7 @@ Public Class frmInsuranceReview
                     End If
 
                     If FileFromat = 2 Then
-                        strBody = strBody & dr("Note") & "|"
+                        strBody = strBody & (dr("Note") & "").Replace(vbCrLf, " ") & "|"
                         If IsDBNull(dr("CustomerEmailAddress")) OrElse dr("CustomerEmailAddress") = "" Then
                             strBody = strBody & "N/A".Replace(vbCrLf, " ") & "|"
                         Else
@@ -326,7 +326,7 @@ Public Class frmInsuranceReview
                 End If
 
                 mailClient.Credentials = myCredentials
-                mailClient.Timeout = 0
+                mailClient.Timeout = 100000
                 Try
                     mailClient.Send(MailMessage)
                     mCommon.MsgBox("Your e-mail has been successfully sent!", MsgBoxStyle.Information, "salestar connect")
@@ -418,6 +418,7 @@ Public Class frmInsuranceReview
                 If ToDate <> CDate("1800/01/01") And FromDate <> CDate("1800/01/01") Then
                     If ToDate < FromDate Then
                         mCommon.MsgBox("To Date should be greater than From Date", MsgBoxStyle.Information, "salestar connect")
+                        Exit Sub
                     End If
                 End If
                 ds = oWS.InsuranceSearch(0, FromDate, ToDate, cboInsuranceStatus.SelectedValue, cboSupplier.SelectedValue, cSession.DealerCode)
