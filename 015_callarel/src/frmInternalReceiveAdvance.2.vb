@@ -264,8 +264,8 @@ Partial Public Class frmInternalReceiveAdvance
                 cm = Me.BindingContext(dgvProductDetails.DataSource)
                 dRowView = cm.Current
 
-                ' miProductID is set only here and on load. The non-trackable buttons act on this
-                ' value.
+                ' miProductID is set here, on load and by the non-trackable buttons from the current
+                ' row. The non-trackable buttons act on this value.
                 miProductID = CInt(dRowView.Item("ProductID"))
                 FillProductMoreInfo()
             End If
@@ -555,6 +555,8 @@ Partial Public Class frmInternalReceiveAdvance
             If txtNTReject.Text.Length = 0 Then Exit Sub
             If IsNumeric(txtNTReject.Text) = False Then Exit Sub
 
+            miProductID = CInt(CType(dgvProductDetails.CurrentRow.DataBoundItem, DataRowView).Item("ProductID"))
+
 
             ' IsNumeric accepts decimals and CInt rounds them, so "2.5" becomes 2 and "3.5"
             ' becomes 4. A value past the Integer range throws and is reported by the catch.
@@ -586,6 +588,8 @@ Partial Public Class frmInternalReceiveAdvance
             If txtNTUndoReceive.Text.Length = 0 Then Exit Sub
             If IsNumeric(txtNTUndoReceive.Text) = False Then Exit Sub
 
+            miProductID = CInt(CType(dgvProductDetails.CurrentRow.DataBoundItem, DataRowView).Item("ProductID"))
+
             ' The over-receive-to-return-pool flag is reset to 0 before every non-trackable
             ' undo-receive.
             Call SetOverReceivesToReturnPoolFlag(0)
@@ -614,6 +618,8 @@ Partial Public Class frmInternalReceiveAdvance
 
             If txtNTUndoReject.Text.Length = 0 Then Exit Sub
             If IsNumeric(txtNTUndoReject.Text) = False Then Exit Sub
+
+            miProductID = CInt(CType(dgvProductDetails.CurrentRow.DataBoundItem, DataRowView).Item("ProductID"))
 
             ' CheckDefaultReturnLocation must pass before any quantity is undone.
             If CheckDefaultReturnLocation() = False Then Exit Sub
