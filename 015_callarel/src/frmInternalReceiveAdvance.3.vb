@@ -488,12 +488,14 @@ Partial Public Class frmInternalReceiveAdvance
                     If mdsReceivedProducts.Tables("Table1").Columns(iX).ColumnName <> "Selected" Then
                         Dim oCol As New DataGridViewTextBoxColumn
                         oCol.Name = mdsReceivedProducts.Tables("Table1").Columns(iX).ColumnName
+                        oCol.DataPropertyName = mdsReceivedProducts.Tables("Table1").Columns(iX).ColumnName
                         oCol.HeaderText = mdsReceivedProducts.Tables("Table1").Columns(iX).Caption
                         oCol.ReadOnly = True
                         .Columns.Add(oCol)
                     Else
                         Dim oCol As New DataGridViewCheckBoxColumn
                         oCol.Name = "Selected"
+                        oCol.DataPropertyName = "Selected"
                         oCol.ReadOnly = False
                         .Columns.Add(oCol)
                     End If
