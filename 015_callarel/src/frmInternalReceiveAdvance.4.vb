@@ -207,6 +207,8 @@ Partial Public Class frmInternalReceiveAdvance
 
                     Next
 
+                Else
+                    Exit Function
                 End If
             Else
                 ' The over-receive path always rejects one unit, the last row of Table1. If Table1
