@@ -111,7 +111,7 @@ Partial Public Class frmInternalReceiveAdvance
                         If drDeletingTrackedItem.Length > 0 Then
                             ' Rounded to two places away from zero, so 12.345 becomes 12.35. A
                             ' missing ActualCost counts as 0.
-                            dPrice = Math.Round(IIf(IsDBNull(drDeletingTrackedItem(0).Item("ActualCost")), 0, drDeletingTrackedItem(0).Item("ActualCost")), 2, MidpointRounding.AwayFromZero)
+                            dPrice = dPrice + Math.Round(IIf(IsDBNull(drDeletingTrackedItem(0).Item("ActualCost")), 0, drDeletingTrackedItem(0).Item("ActualCost")), 2, MidpointRounding.AwayFromZero)
                         End If
 
                         drPartReceivedProduct(iCounter).Delete()
@@ -203,7 +203,7 @@ Partial Public Class frmInternalReceiveAdvance
                 If drTempProduct.Item("OrderQuantity") - drTempProduct.Item("QTYDisregarded") - iPartialUndoQTY <= 0 Then
                     iAdjestedQTYOnOrder = 0
 
-                ElseIf drTempProduct.Item("OrderQuantity") - (-drTempProduct.Item("QTYDisregarded")) < drTempProduct.Item("QTYReceived") Then
+                ElseIf drTempProduct.Item("OrderQuantity") - drTempProduct.Item("QTYDisregarded") < drTempProduct.Item("QTYReceived") Then
                     iAdjestedQTYOnOrder = drTempProduct.Item("OrderQuantity") - drTempProduct.Item("QTYDisregarded") - iPartialUndoQTY
                 Else
                     iAdjestedQTYOnOrder = drPartReceivedProduct.Length
@@ -372,7 +372,7 @@ Partial Public Class frmInternalReceiveAdvance
                 ' undo, this path has no branch for a missing row.
                 drTempReceive = drDespactchList(0)
                 If drTempReceive.Item("QtyRejected") Is DBNull.Value Then
-                    drTempReceive.Item("QtyRejected") = iRejectedCount
+                    drTempReceive.Item("QtyRejected") = 0 - iRejectedCount
                 Else
                     drTempReceive.Item("QtyRejected") = drTempReceive.Item("QtyRejected") - iRejectedCount
                 End If
