@@ -229,10 +229,11 @@ Partial Public Class frmInternalReceiveAdvance
                     .Item("ProductID") = drProduct("ProductID")
                     .Item("SupplierID") = drProduct("SupplierID")
                     .Item("RejectionReasonID") = 0
-                    .Item("QtyDisregarded") = iUndoDisregardQTY
+                    .Item("QtyDisregarded") = -iUndoDisregardQTY
                     .Item("Note") = ""
                     .Item("UpdatedEmployeeID") = mCommon.LogedInEmployeeID
                 End With
+                mdsReceivedProducts.Tables("tblGRNDetail").Rows.Add(drNewRow)
             Else
 
                 With drGRN(0)
@@ -241,7 +242,7 @@ Partial Public Class frmInternalReceiveAdvance
                     .Item("ProductID") = drProduct("ProductID")
                     .Item("SupplierID") = drProduct("SupplierID")
                     .Item("RejectionReasonID") = 0
-                    If .Item("QtyDisregarded") Is System.DBNull.Value Then .Item("QtyDisregarded") -= iUndoDisregardQTY Else .Item("QtyDisregarded") -= iUndoDisregardQTY
+                    If .Item("QtyDisregarded") Is System.DBNull.Value Then .Item("QtyDisregarded") = -iUndoDisregardQTY Else .Item("QtyDisregarded") -= iUndoDisregardQTY
                     .Item("Note") = ""
                     .Item("UpdatedEmployeeID") = mCommon.LogedInEmployeeID
                     iLocationID = IIf(IsDBNull(drGRN(0)("StoreLocationID")), 0, Convert.ToInt32(drGRN(0)("StoreLocationID")))
@@ -304,7 +305,7 @@ Partial Public Class frmInternalReceiveAdvance
                     .Item("ProductID") = drProduct("ProductID")
                     .Item("SupplierID") = drProduct("SupplierID")
                     .Item("StoreLocationID") = iDefaultReturnLocationID
-                    .Item("QtyDisregarded") = iUndoDisregardedQTY
+                    .Item("QtyDisregarded") = -iUndoDisregardedQTY
                     .Item("UpdatedEmployeeID") = mCommon.LogedInEmployeeID
                 End With
                 mdsReceivedProducts.Tables("tblGRNDetail").Rows.Add(drNewRow)
@@ -315,7 +316,7 @@ Partial Public Class frmInternalReceiveAdvance
                     .Item("ProductID") = drProduct("ProductID")
                     .Item("SupplierID") = drProduct("SupplierID")
                     .Item("RejectionReasonID") = 0
-                    If .Item("QtyDisregarded") Is System.DBNull.Value Then .Item("QtyDisregarded") = iUndoDisregardedQTY Else .Item("QtyDisregarded") -= iUndoDisregardedQTY
+                    If .Item("QtyDisregarded") Is System.DBNull.Value Then .Item("QtyDisregarded") = -iUndoDisregardedQTY Else .Item("QtyDisregarded") -= iUndoDisregardedQTY
                     .Item("Note") = ""
                     .Item("UpdatedEmployeeID") = mCommon.LogedInEmployeeID
                     iLocationID = IIf(IsDBNull(drGRN(0)("StoreLocationID")), 0, Convert.ToInt32(drGRN(0)("StoreLocationID")))
