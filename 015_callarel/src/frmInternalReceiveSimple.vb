@@ -862,6 +862,7 @@ Public Class frmInternalReceiveSimple
             Return True
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
 
@@ -980,11 +981,10 @@ Public Class frmInternalReceiveSimple
                         newDR("DespatchDetailID") = drGRDetail("DespatchDetailID")
                         newDR("ItemStatusID") = 1
                         newDR("ItemStatusName") = "In Stock"
-                        ' Here the counter is decremented at once, so the tblTrackableItem row
-                        ' added by ReceiveTrackableItem gets the next lower TempID. Example: a
-                        ' counter of -3 gives this row -4 and the trackable item row -5.
-                        newDR("TempID") = Me.NewTempID - 1
-                        Me.NewTempID = Me.NewTempID - 1      'Assign newTemp id to New row and decrement the current newTempID by 1
+                        ' The counter is not decremented here. ReceiveTrackableItem gives its
+                        ' tblTrackableItem row the same NewTempID - 1 and then decrements, so
+                        ' both rows carry one TempID. Example: a counter of -3 gives both rows -4.
+                        newDR("TempID") = Me.NewTempID - 1      'Assign newTemp id to New row
 
                         For iIndex As Integer = 0 To drArrTemp.Length - 1
                             newDR(CStr(drArrTemp(iIndex).Item("TrackableFormatID"))) = drArrTemp(iIndex).Item("TrackableNo")
