@@ -129,7 +129,7 @@ Partial Public Class frmInternalTransfer
                         If dg.Cells("bTrackable").Value = True Then
                             dg.Cells("TranferQuantity").ReadOnly = True
                         End If
-                        If dg.Cells("NewItemStatusID").Value.ToString().Trim() = "Reserved" Then
+                        If dg.Cells("NewItemStatusID").Value = 2 Then
                             dg.Cells("NewItemStatusID").ReadOnly = True
                         End If
                     Next
