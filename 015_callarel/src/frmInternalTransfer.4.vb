@@ -165,10 +165,11 @@ Partial Public Class frmInternalTransfer
                 frmTrackable.ShowDialog()
                 frmTrackable.Dispose()
                 ' Only ticked rows are updated. Each one is matched to the dialog's copy by
-                ' product, status and container. Location is not part of that key.
+                ' product, location, status and container.
                 For Each oDr As DataRow In mdsProducts.Tables("tblInternalTransferProductList").Rows
                     If oDr("bIsSelect") <> True Then Continue For
                     Dim dr2() As DataRow = mdsSelectedProduct.Tables(0).Select("ProductID=" & oDr("ProductID") & _
+                                                                         " And LocationID=" & oDr("LocationID") & _
                                                                          " And ItemStatusID=" & oDr("ItemStatusID") & _
                                                                          " And ContainerID" & _
                                                                          IIf(IsDBNull(oDr("ContainerID")), " is null", "=" & oDr("ContainerID")) & "")
