@@ -314,7 +314,7 @@ Partial Public Class frmInternalTransfer
                         ' check whether the seleted items in Return Pool can be moved to other location whose default return location is Return Pool
                         If dr("ItemStatusID") = 6 Then
                             If dr("ItemStatusID") = dr("NewItemStatusID") Then
-                                If dr("LocationID") <> dr("NewLocation") Then
+                                If Not dr("NewLocation") = 0 AndAlso dr("LocationID") <> dr("NewLocation") Then
                                     If CheckIsReturnLocation(dr("NewLocation"), sLocationNameToCheck) = False Then
                                         MessageBox.Show(mCommon.TranslateText("Cannot move return pool items to", "") & " '" & sLocationNameToCheck & "'." + vbCrLf + mCommon.TranslateText("Destination location is not as a return location.", ""), "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                                         Return False
