@@ -101,7 +101,7 @@ Partial Public Class frmInvoice
                     Me.dgvDetail.Rows.Item(0).Cells.Item("discount").Value = 0
                     Me.dgvDetail.Rows.Item(0).Cells.Item("AverageCost").Value = 0
                     Me.dgvDetail.Rows.Item(0).Cells.Item("vat").Value = 0
-                    Me.dgvDetail.Rows.Item(0).Cells.Item("vatAmt").Value = 0
+                    If Me.dgvDetail.Columns.Contains("vatAmt") Then Me.dgvDetail.Rows.Item(0).Cells.Item("vatAmt").Value = 0
                     Me.dgvDetail.Rows.Item(0).Cells.Item("total").Value = 0
                     Me.dgvDetail.Rows.Item(0).Cells.Item("ActualPrice").Value = 0
                 Catch ex As Exception
@@ -148,7 +148,7 @@ Partial Public Class frmInvoice
             ' becomes an empty string.
             If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1066").Length > 0 Then
                 Dim dr As DataRow = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1066")(0)
-                mInvoiceExportURLPath = IIf(IsDBNull(dr("Value")), "", CStr(dr("Value")))
+                mInvoiceExportURLPath = If(IsDBNull(dr("Value")), "", CStr(dr("Value")))
             End If
             If mCommon.CheckUserRight(10031, bFlag) Then
                 Me.tsSaleOrder.Visible = True
@@ -215,6 +215,7 @@ Partial Public Class frmInvoice
                 rdoCurrecyBase.Checked = bCurrencyBase
             End If
         Catch ex As Exception
+            Cursor = Windows.Forms.Cursors.Default
             mCommon.MsgBox(ex.Message & ex.StackTrace)
         End Try
 
