@@ -68,10 +68,8 @@ Partial Public Class frmInvoice
                 dgvDetail.Rows(iExchRow).Cells("ExchangePrice").Value = Format((CDbl(dgvDetail.Rows(iExchRow).Cells("Price").Value.ToString.Replace(cSession.CurrencySymbol, ""))) * Convert.ToDouble(CustExchangeRate), " " & CustSymbol & "###0.#0")
                 dgvDetail.Rows(iExchRow).Cells("ExchangeDiscount").Value = Format((CDbl(dgvDetail.Rows(iExchRow).Cells("discount").Value.ToString.Replace(cSession.CurrencySymbol, ""))) * Convert.ToDouble(CustExchangeRate), " " & CustSymbol & "###0.#0")
                 dgvDetail.Rows(iExchRow).Cells("ExchangeTax").Value = Format((CDbl(dgvDetail.Rows(iExchRow).Cells("Vat").Value.ToString.Replace(cSession.CurrencySymbol, ""))) * Convert.ToDouble(CustExchangeRate), " " & CustSymbol & "###0.#0")
-                ' The total is not multiplied by the rate, so TotalinForiegnCurrency must already
-                ' hold the converted amount.
-                dgvDetail.Rows(iExchRow).Cells("ExchangeTotal").Value = Format(dgvDetail.Rows(iExchRow).Cells("TotalinForiegnCurrency").Value.ToString.Replace(cSession.CurrencySymbol, ""), " " & CustSymbol & "###0.#0")
-                dgvDetail.Rows(iExchRow).Cells("ExchangeRestockingFee").Value = Format((Val(CDbl(dgvDetail.Rows(iExchRow).Cells("RestockingFee").Value.ToString.Replace(cSession.CurrencySymbol, "")) * CDbl("")) * Convert.ToDouble(CustExchangeRate)), " " & CustSymbol & "###0.#0")
+                dgvDetail.Rows(iExchRow).Cells("ExchangeTotal").Value = Format((CDbl(dgvDetail.Rows(iExchRow).Cells("Total").Value.ToString.Replace(cSession.CurrencySymbol, ""))) * Convert.ToDouble(CustExchangeRate), " " & CustSymbol & "###0.#0")
+                dgvDetail.Rows(iExchRow).Cells("ExchangeRestockingFee").Value = Format((Val(CDbl(dgvDetail.Rows(iExchRow).Cells("RestockingFee").Value.ToString.Replace(cSession.CurrencySymbol, ""))) * Convert.ToDouble(CustExchangeRate)), " " & CustSymbol & "###0.#0")
             Next
             ' Called only after the tag and the exchange columns have been updated.
             ConvertTOForienCurrency()
