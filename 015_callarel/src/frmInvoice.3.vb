@@ -29,7 +29,7 @@ Partial Public Class frmInvoice
 
                 If iCustOrDealerID <> drSeletedCustOrDealer.Item("CustomerID") Then
                     drSeletedSaleOrder = Nothing
-                    lblSaleOrderRef.Visible = True
+                    lblSaleOrderRef.Visible = False
                     lnkSaleOrderRef.Text = ""
                 End If
 
