@@ -59,7 +59,7 @@ Partial Public Class frmInvoice
                 ' On edit, the address fields are rewritten only when IsTextInvoice is 1, and each
                 ' comma becomes a line break.
                 If dsSaveData.Tables("tblInvoice").Rows(0)("IsTextInvoice") = 1 Then
-                    dsSaveData.Tables("tblInvoice").Rows(0)("InvoiceAddress") = IIf(cmbInvoiceAddressList.SelectedItem Is Nothing, "", DirectCast(cmbInvoiceAddressList.SelectedItem, System.Data.DataRowView).Row.Item("FullAddress").ToString.Replace(",", vbLf))
+                    dsSaveData.Tables("tblInvoice").Rows(0)("InvoiceAddress") = If(cmbInvoiceAddressList.SelectedItem Is Nothing, "", DirectCast(cmbInvoiceAddressList.SelectedItem, System.Data.DataRowView).Row.Item("FullAddress").ToString.Replace(",", vbLf))
                     If cmbInvoiceAddressList.Items.Count > 0 AndAlso cmbInvoiceAddressList.SelectedValue IsNot Nothing Then dsSaveData.Tables("tblInvoice").Rows(0)("InvoiceAddressID") = cmbInvoiceAddressList.SelectedValue
                 Else
                 End If
@@ -142,7 +142,7 @@ Partial Public Class frmInvoice
                 drNewInvoice("CardProcessingFee") = 0
                 drNewInvoice("ShippingFee") = 0
 
-                drNewInvoice("InvoiceAddress") = IIf(cmbInvoiceAddressList.SelectedItem Is Nothing, "", DirectCast(cmbInvoiceAddressList.SelectedItem, System.Data.DataRowView).Row.Item("FullAddress").ToString.Replace(", ", vbLf))
+                drNewInvoice("InvoiceAddress") = If(cmbInvoiceAddressList.SelectedItem Is Nothing, "", DirectCast(cmbInvoiceAddressList.SelectedItem, System.Data.DataRowView).Row.Item("FullAddress").ToString.Replace(", ", vbLf))
 
                 dsSaveData.Tables("tblInvoice").Rows.Add(drNewInvoice)
             End If
@@ -263,6 +263,7 @@ Partial Public Class frmInvoice
             strInvoiceNumber = DsSelectedInvoice.Tables("tblInvoice").Rows(0)("InvoiceReference")
             lblInvRef.Text = strInvoiceNumber
             btnPreview.Enabled = True
+            Return True
 
         Catch ex As Exception
             MsgBox(ex.Message & ex.StackTrace)
