@@ -254,10 +254,10 @@ Partial Public Class frmInvoice
             dgvDetail.Columns.Add(mCommon.AddDataGridViewColumn("TaxRate", "TaxRate", 80, DataGridViewContentAlignment.MiddleRight, , , , , , , , DataGridViewColumnSortMode.NotSortable, 0, Nothing, False, -1, False))
             dgvDetail.Columns("TaxRate").Visible = False
 
-            ' This runs before the status block below sets lblCompleteStatus, so it sees the label
-            ' as the previous display left it. The ActualPrice column may therefore be missing,
+            ' This runs before the status block below sets lblCompleteStatus, so it reads the
+            ' invoice status directly. Complete and cancelled invoices have no ActualPrice column,
             ' and any code that reads it must check that it exists.
-            If lblCompleteStatus.Text.ToUpper.Contains(mCommon.mstrIncompleteText.ToUpper) Or lblCompleteStatus.Visible = False Then
+            If IsDBNull(drvInvoice("invoiceStatusID")) OrElse (drvInvoice("invoiceStatusID") <> 2 AndAlso drvInvoice("invoiceStatusID") <> 3) Then
                 dgvDetail.Columns.Add(mCommon.AddDataGridViewColumn("ActualPrice", "ActualPrice", 80, DataGridViewContentAlignment.MiddleRight, , , "##0.#0000000", , , , , DataGridViewColumnSortMode.NotSortable))
 
                 dgvDetail.Columns("ActualPrice").Visible = False
@@ -459,10 +459,10 @@ Partial Public Class frmInvoice
             dgvDetail.Columns("Description").HeaderText = "Description"
             dgvDetail.Columns("Quantity").Name = "Qty"
             dgvDetail.Columns("Tax").Name = "Vat"
-            ' This also reads lblCompleteStatus before the status block updates it. When the label
-            ' shows the complete text, the count is every grid row; otherwise it is Counter, the
+            ' This reads the invoice status directly, as the status block has not updated the label
+            ' yet. For a complete invoice the count is every grid row; otherwise it is Counter, the
             ' number of lines with BFreeTextProduct = 0.
-            DisplayRowCount = IIf(lblCompleteStatus.Text = mCommon.mstrCompleteText, dgvDetail.Rows.Count, Counter)
+            DisplayRowCount = IIf(Not IsDBNull(drvInvoice("invoiceStatusID")) AndAlso drvInvoice("invoiceStatusID") = 2, dgvDetail.Rows.Count, Counter)
             iNonFreeTextItems = Counter
 
             ' For other channels, lblReversCharge keeps whatever visibility it had before.
@@ -485,11 +485,14 @@ Partial Public Class frmInvoice
             btnDealerSearch.Enabled = False
 
             Dim bEditPermission As Boolean = False
-            ' The date buttons are only ever shown here, never hidden, so they stay visible from a
-            ' previous call. invoiceStatusID is compared here without a DBNull check.
+            ' The date buttons are shown or hidden here on every call. invoiceStatusID is compared
+            ' here without a DBNull check.
             If mCommon.CheckUserRight(1146, bEditPermission, False) AndAlso dsInvoice.Tables("tblInvoice").Rows(0)("invoiceStatusID") = 2 Then
                 btnEditDate.Visible = True
                 btnSaveDate.Visible = True
+            Else
+                btnEditDate.Visible = False
+                btnSaveDate.Visible = False
             End If
 
             ' Status 2 shows the complete text and status 3 the cancel text, and both lock
@@ -562,11 +565,11 @@ Partial Public Class frmInvoice
             btnPreview.Enabled = True
 
             ' Only the first detail line's SaleorderdetailID is checked. An invoice with no detail
-            ' rows fails here and ends in the Catch.
-            If dsInvoice.Tables("tblInvoice").Rows(0)("InvoiceStatusID") = 1 = True AndAlso IsDBNull(dsInvoice.Tables("tblInvoiceDetail").Rows(0)("SaleorderdetailID")) Then
+            ' rows is treated as not linked to a sale order.
+            If dsInvoice.Tables("tblInvoice").Rows(0)("InvoiceStatusID") = 1 = True AndAlso (dsInvoice.Tables("tblInvoiceDetail").Rows.Count = 0 OrElse IsDBNull(dsInvoice.Tables("tblInvoiceDetail").Rows(0)("SaleorderdetailID"))) Then
                 btnCancelInvoice.Enabled = True
 
-            ElseIf dsInvoice.Tables("tblInvoice").Rows(0)("InvoiceStatusID") = 2 = True AndAlso IsDBNull(dsInvoice.Tables("tblInvoiceDetail").Rows(0)("SaleorderdetailID")) Then
+            ElseIf dsInvoice.Tables("tblInvoice").Rows(0)("InvoiceStatusID") = 2 = True AndAlso (dsInvoice.Tables("tblInvoiceDetail").Rows.Count = 0 OrElse IsDBNull(dsInvoice.Tables("tblInvoiceDetail").Rows(0)("SaleorderdetailID"))) Then
 
                 ' A status-2 invoice can be cancelled only with right 1189 and a PaidAmount of
                 ' zero, where a null PaidAmount counts as zero.
