@@ -111,8 +111,10 @@ Partial Public Class frmInvoice
                 ' With no rate row, this date is what the message shows as the effective date. 1/1
                 ' reads the same in day-first and month-first cultures.
                 lCustomerCurrencyDetails.EffectiveDate = CDate("1/1/1800")
-                lCustomerCurrencyDetails.Symbol = CStr(ds.Tables("tblCurrency").Rows(0).Item("Symbol"))
-                lCustomerCurrencyDetails.Name = CStr(ds.Tables("tblCurrency").Rows(0).Item("Name"))
+                If Not ds Is Nothing AndAlso ds.Tables.Contains("tblCurrency") AndAlso ds.Tables("tblCurrency").Rows.Count > 0 Then
+                    lCustomerCurrencyDetails.Symbol = CStr(ds.Tables("tblCurrency").Rows(0).Item("Symbol"))
+                    lCustomerCurrencyDetails.Name = CStr(ds.Tables("tblCurrency").Rows(0).Item("Name"))
+                End If
                 rdoCurrecyCustomer.Tag = lCustomerCurrencyDetails
             End If
 
