@@ -86,8 +86,8 @@ Partial Public Class frmInvoice : Inherits frmBase
                         Dim customizableReportTemplateID, CustomizableReportTypeID As Integer
                         customizableReportTemplateID = Integer.Parse(IIf(IsDBNull(arrdrCustomizableReportSiteChannel(0)("CustomizableReportTemplateID")), 0, arrdrCustomizableReportSiteChannel(0)("CustomizableReportTemplateID")))
                         CustomizableReportTypeID = Integer.Parse(IIf(IsDBNull(arrdrCustomizableReportSiteChannel(0)("CustomizableReportTypeID")), 0, arrdrCustomizableReportSiteChannel(0)("CustomizableReportTypeID")))
-                        ' Exit Sub below runs whenever a mapping row exists. A row whose template
-                        ' ID is 0 therefore ends the method with nothing shown.
+                        ' Exit Sub below runs only when a template is set. A row whose template
+                        ' ID is 0 falls through to the standard report.
                         If Not customizableReportTemplateID = 0 Then
                             Dim dsInvCustomized As New DataSet
                             ' Both variables refer to the same first table.
@@ -111,8 +111,8 @@ Partial Public Class frmInvoice : Inherits frmBase
                             frmPDFViewer.ShowDialog()
                             frmPDFViewer.Dispose()
                             System.IO.File.Delete(strFilePath)
+                            Exit Sub
                         End If
-                        Exit Sub
                     End If
                 End If
             End If
@@ -141,7 +141,7 @@ Partial Public Class frmInvoice : Inherits frmBase
 
             ' bDisplayDis selects the "WithDiscount" report variants of Template1, Template2 and
             ' Template5. It is False when the channel is unknown or its flag is null.
-            If Not (cSession.dsSiteChannels.Tables(0) Is Nothing) AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & iChannel).Length > 0 Then
+            If Not (cSession.dsSiteChannels Is Nothing) AndAlso Not (cSession.dsSiteChannels.Tables(0) Is Nothing) AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & iChannel).Length > 0 Then
                 bDisplayDis = IIf(IsDBNull(cSession.dsSiteChannels.Tables(0).Select("channelID=" & iChannel)(0)("bDisplayInvoiceDiscount")), False, cSession.dsSiteChannels.Tables(0).Select("channelID=" & iChannel)(0)("bDisplayInvoiceDiscount"))
             Else
                 bDisplayDis = False
