@@ -23,6 +23,7 @@ Partial Public Class frmInvoice
         Dim InvoicePrintVerions As Integer
         Dim printerName As String
         Dim PrintCopies As Integer
+        Dim obj As Object = Nothing
 
         Try
 
@@ -280,8 +281,6 @@ StandardOldPrint:
             End If
 
 
-            Dim obj As Object
-
             ' Layouts by version: 1 standard, 2 alternate 1, 3 pre-printed, 4 pre-printed (sale
             ' invoice or credit note), 5 alternate 2, 6 alternate 4. Versions 1, 2 and 5 switch to
             ' a discount variant when the channel displays invoice discounts.
@@ -460,6 +459,11 @@ PrintDone:
             workInit.StopProg()
             mCommon.MsgBox("Printing process generated an error." & vbNewLine & "Please check your printer(s) setup and if you are using a network printer, please check whether it is connected.", MsgBoxStyle.Information, "salestar connect")
 
+        Finally
+            If obj IsNot Nothing Then
+                obj.Close()
+                obj.Dispose()
+            End If
         End Try
 
     End Sub
