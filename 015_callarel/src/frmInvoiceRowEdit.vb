@@ -107,6 +107,7 @@ Public Class frmInvoiceRowEdit
             ' frmInvoice with a current cell.
             With CType(CType(Me.SalestarOwner, frmInvoice).dgvDetail, DataGridView)
                 .Rows(.CurrentCell.RowIndex).Cells("Qty").Value = Me.NumericUpDown1.Value
+                .Rows(.CurrentCell.RowIndex).Cells("TotalTax").Value = CDec(txtVat.Text.Trim)
                 .Rows(.CurrentCell.RowIndex).Cells("Price").Value = (Format(Double.Parse(txtPrice.Text.Replace(cSession.CurrencySymbol, "").Replace(" ", "")), cSession.CurrencySymbol & "##0.#0"))
                 ' ActualPrice keeps 8 decimals and no symbol, while Price shows 2 decimals with
                 ' the symbol. The vat is worked from ActualPrice.
@@ -182,7 +183,7 @@ Public Class frmInvoiceRowEdit
             CType(Me.SalestarOwner, frmInvoice).setTotals(False)
             Me.Close()
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
 
