@@ -140,7 +140,7 @@ Public Class frmLabelPrinting
                 '//Getting the locations of the site from Location cache
                 mdsLookUp.Merge(cSession.LocationList.Tables("tblLocation").Select("SiteID = " & cSession.LogedInSiteID))
 
-                If mdsLookUp IsNot Nothing AndAlso mdsLookUp.Tables.Count > 0 AndAlso mdsLookUp.Tables("tblLocation").Rows.Count > 0 Then
+                If mdsLookUp IsNot Nothing AndAlso mdsLookUp.Tables("tblLocation") IsNot Nothing AndAlso mdsLookUp.Tables("tblLocation").Rows.Count > 0 Then
 
                     'insert the not set tow 
                     drNew = mdsLookUp.Tables("tblLocation").NewRow()
@@ -671,8 +671,8 @@ Public Class frmLabelPrinting
     Private Sub txtQtyInBox_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtQtyInBox.Leave
         ' Only a warning; printing is not blocked. Four labels of 6 per box give 24, so the
         ' message appears unless QTYReceived is 24.
-        If txtNoOfLabels.Text.Trim <> "" AndAlso txtQtyInBox.Text.Trim <> "" AndAlso cmbProduct.SelectedIndex <> 0 Then
-            If CInt(txtNoOfLabels.Text.Trim) * CInt(txtQtyInBox.Text.Trim) <> mdsLookUp.Tables("tblProductList").Select("productID =" & cmbProduct.SelectedValue)(0).Item("QTYReceived") Then
+        If txtNoOfLabels.Text.Trim <> "" AndAlso txtQtyInBox.Text.Trim <> "" AndAlso cmbProduct.SelectedIndex > 0 Then
+            If CDbl(txtNoOfLabels.Text.Trim) * CDbl(txtQtyInBox.Text.Trim) <> mdsLookUp.Tables("tblProductList").Select("productID =" & cmbProduct.SelectedValue)(0).Item("QTYReceived") Then
                 MsgBox("No of labels required and the quantity in the box don't match with total number of items received", MsgBoxStyle.Information, "calritro connect")
                 Exit Sub
             End If
@@ -682,8 +682,8 @@ Public Class frmLabelPrinting
     Private Sub txtNoOfLabels_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNoOfLabels.Leave
         ' The same check runs when either field is left, so it fires whichever one is filled in
         ' last.
-        If txtNoOfLabels.Text.Trim <> "" AndAlso txtQtyInBox.Text.Trim <> "" AndAlso cmbProduct.SelectedIndex <> 0 Then
-            If CInt(txtNoOfLabels.Text.Trim) * CInt(txtQtyInBox.Text.Trim) <> mdsLookUp.Tables("tblProductList").Select("productID =" & cmbProduct.SelectedValue)(0).Item("QTYReceived") Then
+        If txtNoOfLabels.Text.Trim <> "" AndAlso txtQtyInBox.Text.Trim <> "" AndAlso cmbProduct.SelectedIndex > 0 Then
+            If CDbl(txtNoOfLabels.Text.Trim) * CDbl(txtQtyInBox.Text.Trim) <> mdsLookUp.Tables("tblProductList").Select("productID =" & cmbProduct.SelectedValue)(0).Item("QTYReceived") Then
                 MsgBox("No of labels required and the quantity in the box don't match with total number of items received", MsgBoxStyle.Information, "calritro connect")
                 Exit Sub
             End If
