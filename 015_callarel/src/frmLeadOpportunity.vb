@@ -73,15 +73,14 @@ Public Class frmLeadOpportunity
         End Try
     End Sub
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        Dim rowResult As DataRow = Nothing
         Try
-            Dim rowResult As DataRow
             If CurrenMode = Mode.Add Then
                 rowResult = mdsLeadOpportunity.Tables(0).NewRow
-                ' The row joins the table before its fields are set, and the caller's DataSet sees
+                ' The row joins the table only after its fields are set, and the caller's DataSet sees
                 ' it because the constructor keeps that reference.
-                mdsLeadOpportunity.Tables(0).Rows.Add(rowResult)
                 '' update leadOpportunityID
-                If mdsLeadOpportunity.Tables(0).Rows.Count > 1 Then
+                If mdsLeadOpportunity.Tables(0).Rows.Count > 0 Then
                     rowResult("LeadID") = mdsLeadOpportunity.Tables(0).Rows(0)("LeadID")
                     rowResult("LeadOpportunityID") = mdsLeadOpportunity.Tables(0).Rows(0)("LeadOpportunityID")
                 Else
@@ -94,6 +93,7 @@ Public Class frmLeadOpportunity
                 ' instead.
                 Dim rowview As DataRowView = CType(DirectCast(SalestarOwner, frmLeads).dgvOpportunities.CurrentRow.DataBoundItem, DataRowView)
                 rowResult = rowview.Row
+                rowResult.BeginEdit()
                 If IsDBNull(rowResult("LeadID")) Then
                     rowResult("LeadID") = 0
                 Else
@@ -143,10 +143,16 @@ Public Class frmLeadOpportunity
             rowResult("StatusName") = If(cmbStatus.SelectedValue = 0, DBNull.Value, DirectCast(cmbStatus.SelectedItem, DataRowView).Row("Name"))
             ' The flag is stored as 1 or 0, and Load reads it back into the check box.
             rowResult("bPreferenceService") = IIf(chkTPS.Checked = True, 1, 0)
+            If CurrenMode = Mode.Add Then
+                mdsLeadOpportunity.Tables(0).Rows.Add(rowResult)
+            Else
+                rowResult.EndEdit()
+            End If
             ' The form closes only after every field is written. On an error the message shows and
             ' the dialog stays open.
             Me.Close()
         Catch ex As Exception
+            If CurrenMode <> Mode.Add AndAlso rowResult IsNot Nothing Then rowResult.CancelEdit()
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
@@ -196,7 +202,11 @@ Public Class frmLeadOpportunity
                 txtHandset.Text = IIf(IsDBNull(rowResult("Handset")), "", rowResult("Handset"))
                 ' Decimal.Round rounds half to even, so 12.345 shows as 12.34 and 12.355 as 12.36.
                 ' A null value shows as 0.
-                txtMonEx.Text = IIf(IsDBNull(rowResult("Monthlyexpenditure")), 0, Decimal.Round(rowResult("Monthlyexpenditure"), 2))
+                If IsDBNull(rowResult("Monthlyexpenditure")) Then
+                    txtMonEx.Text = "0"
+                Else
+                    txtMonEx.Text = Decimal.Round(rowResult("Monthlyexpenditure"), 2)
+                End If
                 cmbBand.SelectedValue = IIf(IsDBNull(rowResult("BandID")), 0, rowResult("BandID"))
                 cmbStatus.SelectedValue = IIf(IsDBNull(rowResult("StatusID")), 0, rowResult("StatusID"))
                 If IsDBNull(rowResult("Fee")) Then
