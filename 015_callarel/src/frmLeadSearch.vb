@@ -143,7 +143,7 @@ Public Class frmLeadSearch
     Private Function GetSelectedInvoiceReference() As String()
         Try
 
-            Dim drTempSearch As DataRow() = Me.mdsSearchData.Tables("tblLeadSearchList").Select("bSelect = 1 ")
+            Dim drTempSearch As DataRow() = Me.mdsSearchData.Tables(0).DefaultView.ToTable.Select("bSelect = 1 ")
             Dim k As Integer
             If drTempSearch.Length = 0 Then
                 Dim I(0) As String
