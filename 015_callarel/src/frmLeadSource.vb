@@ -72,6 +72,7 @@ Public Class frmLeadSource
     Private Sub BindData()
         Try
             mdsLeadSource = LoadLeadSource()
+            If mdsLeadSource Is Nothing Then Exit Sub
             Dim dvTable As DataView = mdsLeadSource.Tables("tblLeadSource").DefaultView
             With dvTable
                 .AllowNew = True
