@@ -89,13 +89,15 @@ Partial Public Class frmLeads
                     If Not drContactAddress Is Nothing Then
                         drAddress = mdsLeadContactAddress.Tables(0).Rows(0)
                     Else
-                        ' An address row is only created for an existing lead when a postcode is
-                        ' current.
+                        ' An address row is only added for an existing lead when a postcode is
+                        ' current. Otherwise a detached row takes the values and is not saved.
                         If mCurrentPostCode <> "" Then
                             drAddress = mdsLeadContactAddress.Tables(0).NewRow
                             miAddressIncrement = miAddressIncrement - 1
                             drAddress("AddressID") = miAddressIncrement
                             mdsLeadContactAddress.Tables(0).Rows.Add(drAddress)
+                        Else
+                            drAddress = mdsLeadContactAddress.Tables(0).NewRow
                         End If
                     End If
                 End If
@@ -300,7 +302,9 @@ Partial Public Class frmLeads
             End If
             ' The first address row is tied to the current contact ID, which is 0 for a contact
             ' not yet saved.
-            mdsLeadContactAddress.Tables(0).Rows(0).Item("LeadContactID") = miContactID
+            If mdsLeadContactAddress.Tables(0).Rows.Count > 0 Then
+                mdsLeadContactAddress.Tables(0).Rows(0).Item("LeadContactID") = miContactID
+            End If
 
             ' GetChanges sends only added, modified or deleted rows. A set with no changes is
             ' passed as Nothing.
