@@ -119,9 +119,9 @@ Partial Public Class frmLeads
             End With
 
             With Me.cmbCampaignManagerCorp
-                ' Both combos bind the same DataTable through the form's BindingContext, so they
-                ' share one position and picking a manager in one also changes the other.
-                .DataSource = cmdt
+                ' This combo binds its own copy of the DataTable, so its position is kept apart
+                ' from the other manager combo.
+                .DataSource = cmdt.Copy()
                 .DisplayMember = "Name"
                 .ValueMember = "ID"
             End With
