@@ -87,7 +87,7 @@ Partial Public Class frmLeads
                     Me.Cursor = Cursors.WaitCursor
 
                     ' At the last lead nothing moves, but any save above has already happened.
-                    If miCurrentElement = miLeadIDs.Length - 1 Then
+                    If miLeadIDs Is Nothing OrElse miCurrentElement = miLeadIDs.Length - 1 Then
                     Else
                         miCurrentElement = miCurrentElement + 1
                         miLeadID = miLeadIDs(miCurrentElement)
@@ -186,7 +186,7 @@ Partial Public Class frmLeads
                     Me.Cursor = Cursors.WaitCursor
 
                     ' At the first lead nothing moves, but any save above has already happened.
-                    If miCurrentElement = 0 Then
+                    If miLeadIDs Is Nothing OrElse miCurrentElement = 0 Then
                     Else
                         miCurrentElement = miCurrentElement - 1
                         miLeadID = miLeadIDs(miCurrentElement)
@@ -311,7 +311,7 @@ Partial Public Class frmLeads
 
                     End If
                 Else
-                    drwLeadOpportunity = mdsLeadOpportunity.Tables(0).NewRow
+                    drwLeadOpportunity = Nothing
                 End If
                 bTabedit = True
 
