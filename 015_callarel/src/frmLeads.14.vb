@@ -50,7 +50,7 @@ Partial Public Class frmLeads
             sFName = oFile.Name
             sPath = oFile.Name
             sExtention = oFile.Extension
-            Dim oStream As System.IO.FileStream = oFile.OpenRead()
+            Using oStream As System.IO.FileStream = oFile.OpenRead()
 
             Dim iBytes As Long = oStream.Length()
             ' The upper bound is the length minus one, so a 1,000-byte file gives indices 0 to
@@ -68,6 +68,7 @@ Partial Public Class frmLeads
             End If
 
             fileData = byteBuffer
+            End Using
             ' The name is the text before the first dot, so "sales.call.mp3" gives "sales".
             txtComName.Text = sFName.Split(".")(0)
             ' The description defaults to the full file name with extension.
@@ -130,10 +131,9 @@ Partial Public Class frmLeads
 
                     Dim dgvImage As DataGridViewImageCell = CType([each].Cells("Collaps"), DataGridViewImageCell)
 
-                    ' A null FileType leaves the whole method, so later rows of this grid and
-                    ' every row of dgvComHistory get no icon.
+                    ' A null FileType skips only that row, and it gets no icon.
                     If IsDBNull([each].Cells("FileType").Value) Then
-                        Exit Sub
+                        Continue For
                     End If
 
                     ' Option Compare Text makes these comparisons case-insensitive, so ".WAV" and
@@ -236,9 +236,9 @@ Partial Public Class frmLeads
                         ' the edit then stays pending in the dataset and goes out again with the
                         ' next save. On success, the reload in ClearCommunicationHistoryData
                         ' replaces the dataset.
-                        miCustomerHistoryID = Common.oWS.SaveCommunicationHistory(mdsCommHistory.GetChanges, cSession.DealerCode)
+                        Dim iSavedID As Integer = Common.oWS.SaveCommunicationHistory(mdsCommHistory.GetChanges, cSession.DealerCode)
 
-                        If miCustomerHistoryID <> 0 Then
+                        If iSavedID <> 0 Then
                             ClearCommunicationHistoryData()
                             mCommon.MsgBox("Successfully saved.", MsgBoxStyle.Information, "calritro connect")
                         Else
