@@ -31,14 +31,17 @@ Partial Public Class frmLeads
                     mnewComunication = mdsLeadContactComunication.Tables(0).NewRow()
                     oOpportunity = mdsLeadOpportunity.Tables(0).NewRow()
                 Else
-                    ' If no contact row matches miContactID, mnewAddress stays Nothing. The first
-                    ' write to it then throws, and the handler below reports it.
+                    ' If no contact row matches miContactID, a new detached contact row is made,
+                    ' and it is added below.
                     For Each row As DataRow In mdsLeadContact.Tables(0).Rows
                         If row("LeadContactID") = miContactID Then
                             mnewAddress = row
                             Exit For
                         End If
                     Next
+                    If mnewAddress Is Nothing Then
+                        mnewAddress = mdsLeadContact.Tables(0).NewRow()
+                    End If
                     ' An existing lead is expected at row 0 of the lead table.
                     mnewRow = mdsLead.Tables(0).Rows(0)
 
@@ -205,28 +208,30 @@ Partial Public Class frmLeads
             mnewAddress("UpdatedEmployeeID") = cSession.LogedInEmployeeID
             mnewAddress("ContactCategoryID") = IIf(IsNothing(cboContactCategory.SelectedValue), 0, cboContactCategory.SelectedValue)
 
-            ' Whether a contact row is new is decided by miContactID, not by the lead IDs.
-            If miContactID = 0 Then
+            ' Whether a contact row is new is decided by its row state, not by the lead IDs.
+            If mnewAddress.RowState = DataRowState.Detached Then
                 mdsLeadContact.Tables(0).Rows.Add(mnewAddress)
             End If
 
-            oAddress("ObjectTypeID") = 30
-            ' This uses the same index-to-ID mapping as MailingAddressID above.
-            oAddress("AddressTypeID") = IIf(cboAddressType.SelectedIndex = 0, System.DBNull.Value, cboAddressType.SelectedIndex)
-            oAddress("HouseName") = txtHouseName.Text
-            oAddress("AddressLine1") = txtAddressLine1.Text
-            oAddress("AddressLine2") = txtAddressLine2.Text
-            oAddress("AddressLine3") = txtAddressLine3.Text
-            oAddress("AddressLine4") = txtAddressLine4.Text
-            oAddress("AddressLine5") = txtAddressLine5.Text
-            oAddress("City") = txtCity.Text
-            oAddress("State") = txtState.Text
-            oAddress("PostCode") = txtPostCode.Text
-            oAddress("CountryID") = cboCountry.SelectedValue
+            If Not oAddress Is Nothing Then
+                oAddress("ObjectTypeID") = 30
+                ' This uses the same index-to-ID mapping as MailingAddressID above.
+                oAddress("AddressTypeID") = IIf(cboAddressType.SelectedIndex = 0, System.DBNull.Value, cboAddressType.SelectedIndex)
+                oAddress("HouseName") = txtHouseName.Text
+                oAddress("AddressLine1") = txtAddressLine1.Text
+                oAddress("AddressLine2") = txtAddressLine2.Text
+                oAddress("AddressLine3") = txtAddressLine3.Text
+                oAddress("AddressLine4") = txtAddressLine4.Text
+                oAddress("AddressLine5") = txtAddressLine5.Text
+                oAddress("City") = txtCity.Text
+                oAddress("State") = txtState.Text
+                oAddress("PostCode") = txtPostCode.Text
+                oAddress("CountryID") = cboCountry.SelectedValue
 
-            oAddress("bDefault") = 1
-            oAddress("InsertedEmployeeID") = cSession.LogedInEmployeeID
-            oAddress("UpdatedEmployeeID") = cSession.LogedInEmployeeID
+                oAddress("bDefault") = 1
+                oAddress("InsertedEmployeeID") = cSession.LogedInEmployeeID
+                oAddress("UpdatedEmployeeID") = cSession.LogedInEmployeeID
+            End If
             oOpportunity("NetworkID") = IIf(IsNothing(cbNetwork.SelectedValue), 0, cbNetwork.SelectedValue)
             If dtpRenewalDate.Checked = True Then
                 oOpportunity("RenewalDate") = Format(dtpRenewalDate.Value, "dd/MMM/yyyy")
@@ -260,7 +265,7 @@ Partial Public Class frmLeads
 
             ' The address row is added under the contact condition, not under the address branch
             ' above.
-            If miContactID = 0 Then
+            If miContactID = 0 AndAlso Not oAddress Is Nothing AndAlso oAddress.RowState = DataRowState.Detached Then
                 mdsLeadContactAddress.Tables(0).Rows.Add(oAddress)
             End If
 
@@ -410,12 +415,11 @@ Partial Public Class frmLeads
     End Sub
 
     ''' <summary>
-    ''' This handler is also wired to txtFirstNameCor, but only the length of txtFirstName is
-    ''' checked.
+    ''' This handler is also wired to txtFirstNameCor, and checks the box whose text changed.
     ''' </summary>
     Private Sub txtFirstName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFirstName.TextChanged, txtFirstNameCor.TextChanged
         Try
-            If txtFirstName.Text.Length <= 0 Then
+            If CType(sender, TextBox).Text.Length <= 0 Then
                 bFirstNameFeildIsEmpty = True
             End If
         Catch ex As Exception
@@ -435,7 +439,7 @@ Partial Public Class frmLeads
 
     Private Sub txtLastName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtLastName.TextChanged, txtLastNameCor.TextChanged, txtJobTitleCor.TextChanged
         Try
-            If txtLastName.Text.Length <= 0 Then
+            If CType(sender, TextBox).Text.Length <= 0 Then
                 bLastNameFeildIsEmpty = True
             End If
         Catch ex As Exception
@@ -454,9 +458,10 @@ Partial Public Class frmLeads
             If mbCustomerFormatting = True Then
                 If bFirstNameValidation = True Then
                     If bFirstNameFeildIsEmpty = True Then
-                        txtFirstName.Text = System.Globalization.CultureInfo.CurrentCulture.TextInfo.ToTitleCase(txtFirstName.Text)
+                        Dim box As TextBox = CType(sender, TextBox)
+                        box.Text = System.Globalization.CultureInfo.CurrentCulture.TextInfo.ToTitleCase(box.Text)
                         bFirstNameFeildIsEmpty = True
-                        If txtFirstName.Text.Length > 0 Then
+                        If box.Text.Length > 0 Then
                             bFirstNameFeildIsEmpty = False
                         End If
                     End If
@@ -495,9 +500,10 @@ Partial Public Class frmLeads
             If mbCustomerFormatting = True Then
                 If blastNameValidation = True Then
                     If bLastNameFeildIsEmpty = True Then
-                        txtLastName.Text = System.Globalization.CultureInfo.CurrentCulture.TextInfo.ToTitleCase(txtLastName.Text)
+                        Dim box As TextBox = CType(sender, TextBox)
+                        box.Text = System.Globalization.CultureInfo.CurrentCulture.TextInfo.ToTitleCase(box.Text)
                         bLastNameFeildIsEmpty = True
-                        If txtLastName.Text.Length > 0 Then
+                        If box.Text.Length > 0 Then
                             bLastNameFeildIsEmpty = False
                         End If
                     End If
