@@ -396,25 +396,25 @@ Partial Public Class frmLeads
                                     drFilterRow(findex)("bPrimaryContact") = False
                                 Next
                                 ' The lead's single main-contact row is overwritten with the
-                                ' dialog's first contact (Rows(0)), not the loop's current row.
+                                ' loop's current contact.
                                 ' The in-memory IDs follow the new contact's temporary ID.
                                 If mdsLead.Tables(1).Rows.Count > 0 Then
                                     drNewRow = mdsLead.Tables(1).Rows(0)
                                     drNewRow("LeadContactID") = drAddcommRow("LeadContactID")
                                     miLeadContactID = drNewRow("LeadContactID")
                                     miContactID = drNewRow("LeadContactID")
-                                    drNewRow("TitleID") = odsCreatedLeadContact.Tables("tblLeadContact").Rows(0)("TitleID")
-                                    drNewRow("FirstName") = odsCreatedLeadContact.Tables("tblLeadContact").Rows(0)("FirstName")
-                                    drNewRow("LastName") = odsCreatedLeadContact.Tables("tblLeadContact").Rows(0)("LastName")
-                                    drNewRow("DisplayName") = odsCreatedLeadContact.Tables("tblLeadContact").Rows(0)("FirstName") & " " & odsCreatedLeadContact.Tables("tblLeadContact").Rows(0)("LastName")
-                                    drNewRow("JobTitle") = odsCreatedLeadContact.Tables("tblLeadContact").Rows(0)("Designation")
-                                    drNewRow("bPrimaryContact") = odsCreatedLeadContact.Tables("tblLeadContact").Rows(0)("bMainContact")
-                                    drNewRow("bDicisionMaker") = odsCreatedLeadContact.Tables("tblLeadContact").Rows(0)("bDicisionMaker")
-                                    drNewRow("Birthday") = odsCreatedLeadContact.Tables("tblLeadContact").Rows(0)("Birthday")
-                                    drNewRow("ContactCategoryID") = odsCreatedLeadContact.Tables("tblLeadContact").Rows(0)("ContactCategoryID")
+                                    drNewRow("TitleID") = odr("TitleID")
+                                    drNewRow("FirstName") = odr("FirstName")
+                                    drNewRow("LastName") = odr("LastName")
+                                    drNewRow("DisplayName") = odr("FirstName") & " " & odr("LastName")
+                                    drNewRow("JobTitle") = odr("Designation")
+                                    drNewRow("bPrimaryContact") = odr("bMainContact")
+                                    drNewRow("bDicisionMaker") = odr("bDicisionMaker")
+                                    drNewRow("Birthday") = odr("Birthday")
+                                    drNewRow("ContactCategoryID") = odr("ContactCategoryID")
                                     ' A null bDelete counts as False. Only an explicit True
                                     ' deactivates the main contact row.
-                                    If IIf(IsDBNull(odsCreatedLeadContact.Tables("tblLeadContact").Rows(0)("bDelete")), False, odsCreatedLeadContact.Tables("tblLeadContact").Rows(0)("bDelete")) Then
+                                    If IIf(IsDBNull(odr("bDelete")), False, odr("bDelete")) Then
                                         drNewRow("bActive") = False
                                     End If
 
