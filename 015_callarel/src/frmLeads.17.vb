@@ -198,12 +198,12 @@ Partial Public Class frmLeads
 
                             If (Not mdsLead.Tables(3) Is Nothing) AndAlso
                            (mdsLead.Tables(3).Rows.Count > 0) Then
-                                ' When the first row of table 3 has a LeadContactCommunicationID
+                                ' When the first row of table 3 has a LeadContactID
                                 ' that differs from miContactID, every row in that table is
                                 ' dropped before the dialog's entries are merged in.
-                                If (Not mdsLead.Tables(3).Rows(0)("LeadContactCommunicationID") Is Nothing) AndAlso _
-                                    (Not IsDBNull(mdsLead.Tables(3).Rows(0)("LeadContactCommunicationID"))) AndAlso _
-                                    (mdsLead.Tables(3).Rows(0)("LeadContactCommunicationID") <> miContactID) Then
+                                If (Not mdsLead.Tables(3).Rows(0)("LeadContactID") Is Nothing) AndAlso _
+                                    (Not IsDBNull(mdsLead.Tables(3).Rows(0)("LeadContactID"))) AndAlso _
+                                    (mdsLead.Tables(3).Rows(0)("LeadContactID") <> miContactID) Then
 
                                     mdsLead.Tables(3).Rows.Clear()
                                 End If
