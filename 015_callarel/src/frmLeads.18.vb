@@ -47,6 +47,12 @@ Partial Public Class frmLeads
                     dgvComHistory.AllowUserToResizeColumns = True
                     dgvComHistory.RowHeadersVisible = False
                     dgvComHistory.DefaultCellStyle.WrapMode = DataGridViewTriState.[True]
+                    Dim dtbActivityTypes As DataTable = ActivityTypes()
+                    Dim dtbCallResults As DataTable = CallResults()
+                    If dtbActivityTypes Is Nothing OrElse dtbCallResults Is Nothing Then
+                        mbCommunicationLoadedForCustomer = False
+                        Exit Sub
+                    End If
                     With dgvComHistory.Columns
                         .Clear()
                         ' Column order matters because DefaultValuesNeeded writes by position. For
@@ -60,11 +66,11 @@ Partial Public Class frmLeads
                         .Add(mCommon.AddDataGridViewColumn("Contact", "Contact", 120))
                         ' New rows default ActivityTypeID to 0, so the list from ActivityTypes
                         ' must keep its 0 row or the combo cell has no matching item.
-                        .Add(mCommon.AddDataGridViewColumn("Activity", "ActivityTypeID", 90, DataGridViewContentAlignment.MiddleLeft, False, GridColumnType.ComboColumn, , , ActivityTypes().DefaultView, "Name", "ActivityTypeID"))
+                        .Add(mCommon.AddDataGridViewColumn("Activity", "ActivityTypeID", 90, DataGridViewContentAlignment.MiddleLeft, False, GridColumnType.ComboColumn, , , dtbActivityTypes.DefaultView, "Name", "ActivityTypeID"))
                         .Add(mCommon.AddDataGridViewColumn("MediaType", "MediaType"))
                         .Add(mCommon.AddDataGridViewColumn("Phone No.", "PhoneNo", 100, , False))
                         .Add(mCommon.AddDataGridViewColumn("Notes", "Note", 120, , False))
-                        .Add(mCommon.AddDataGridViewColumn("Result", "CallResultID", 110, , False, GridColumnType.ComboColumn, , , CallResults().DefaultView, "Name", "CallResultID"))
+                        .Add(mCommon.AddDataGridViewColumn("Result", "CallResultID", 110, , False, GridColumnType.ComboColumn, , , dtbCallResults.DefaultView, "Name", "CallResultID"))
                         .Add(mCommon.AddDataGridViewColumn("Staff", "CreatedEmployee", 100))
                         .Add(mCommon.AddDataGridViewColumn("Description", "Description"))
                         .Add(mCommon.AddDataGridViewColumn("FileType", "FileType"))
@@ -237,7 +243,7 @@ Partial Public Class frmLeads
             r = Nothing
             With cbMediaType
                 .DisplayMember = "Name"
-                .ValueMember = "ID"
+                .ValueMember = "Name"
                 .DataSource = vdata.Tables(0)
                 .SelectedIndex = 0
             End With
