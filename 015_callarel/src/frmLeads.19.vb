@@ -91,7 +91,7 @@ Partial Public Class frmLeads 'class to manage leads
             Dim dsCounties As DataSet
             Dim iCounty As Integer
 
-            If Not mdsLeadMandetoryFieldsFromCstomer Is Nothing AndAlso mdsLeadMandetoryFieldsFromCstomer.Tables.Count > 0 Then
+            If Not mdsLeadMandetoryFieldsFromCstomer Is Nothing AndAlso mdsLeadMandetoryFieldsFromCstomer.Tables.Count > 0 AndAlso mdsLeadMandetoryFieldsFromCstomer.Tables("tblLeadContacts") IsNot Nothing AndAlso mdsLeadMandetoryFieldsFromCstomer.Tables("tblLeadContacts").Rows.Count > 0 Then
 
                 ' Only the first lead contact row is ever validated.
                 drLMF = mdsLeadMandetoryFieldsFromCstomer.Tables("tblLeadContacts").Rows(0)
