@@ -105,8 +105,8 @@ Partial Public Class frmLeads
                         ' Option Compare Text makes this comparison ignore case, so an entry that
                         ' differs from another of the same type only in letter case is refused.
                         ' Equal data under a different type is allowed.
-                        If e.FormattedValue = Me.dgvCommunicationList.Rows(Cnt).Cells("CommunicationData").Value _
-                             And Me.dgvCommunicationList.Rows(e.RowIndex).Cells("CommunicationTypeID").Value = Me.dgvCommunicationList.Rows(Cnt).Cells("CommunicationTypeID").Value Then
+                        If Convert.ToString(e.FormattedValue) = Convert.ToString(Me.dgvCommunicationList.Rows(Cnt).Cells("CommunicationData").Value) _
+                             And Convert.ToString(Me.dgvCommunicationList.Rows(e.RowIndex).Cells("CommunicationTypeID").Value) = Convert.ToString(Me.dgvCommunicationList.Rows(Cnt).Cells("CommunicationTypeID").Value) Then
                             MessageBox.Show("Communication data already exist.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             e.Cancel = True
                         End If
@@ -159,6 +159,7 @@ Partial Public Class frmLeads
                             ' The counter goes down by one after each use, so every row added here
                             ' gets a key different from the rows added before it.
                             drNew("LeadContactCommunicationID") = Me.intLeadContactComCount
+                            drFormData("LeadContactCommunicationID") = Me.intLeadContactComCount
                             Me.intLeadContactComCount -= 1
                             drNew("LeadContactID") = Me.miContactID
                             drNew("CommunicationTypeID") = drFormData("CommunicationTypeID")
@@ -174,7 +175,7 @@ Partial Public Class frmLeads
                             drLeadContactCommunicationData(0)("CommunicationData") = drFormData("CommunicationData")
                             ' Existing rows are updated in place rather than replaced, keeping
                             ' their key and any columns not copied here.
-                            drLeadContactCommunicationData(0)("InsertedEmployeeID") = cSession.LogedInEmployeeID
+                            If IsDBNull(drLeadContactCommunicationData(0)("InsertedEmployeeID")) Then drLeadContactCommunicationData(0)("InsertedEmployeeID") = cSession.LogedInEmployeeID
                             drLeadContactCommunicationData(0)("UpdatedEmployeeID") = cSession.LogedInEmployeeID
                             drLeadContactCommunicationData(0)("bPreferredMedium") = drFormData("bPreferredMedium")
                             drLeadContactCommunicationData(0)("bDelete") = drFormData("bDelete")
