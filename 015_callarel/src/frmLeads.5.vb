@@ -137,12 +137,12 @@ Partial Public Class frmLeads
                 .SelectedIndex = 0
             End With
 
-            ' Both title lists use the same table, and on the same form they share its binding
-            ' position, so a selection in one follows in the other.
+            ' The corporate title list binds to its own copy of the table, so each list keeps
+            ' its own binding position.
             With cboTitleCor
                 .DisplayMember = "TitleName"
                 .ValueMember = "TitleID"
-                .DataSource = oData.Tables(0)
+                .DataSource = oData.Tables(0).Copy()
                 .SelectedIndex = 0
             End With
 
@@ -200,6 +200,7 @@ Partial Public Class frmLeads
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return True
         End Try
     End Function
 
