@@ -109,9 +109,9 @@ Partial Public Class frmLeads
                         preCompanySize = drCompany("CompanySize")
                         ' Decimal.Round rounds halves to even, so a budget of 1234.565 shows as
                         ' "1234.56". A null budget shows "0".
-                        txtBudgest.Text = IIf(IsDBNull(drCompany("Budget")), 0, Decimal.Round(drCompany("Budget"), 2)).ToString
+                        txtBudgest.Text = If(IsDBNull(drCompany("Budget")), "0", Decimal.Round(CDec(drCompany("Budget")), 2).ToString)
 
-                        preBuget = IIf(IsDBNull(drCompany("Budget")), 0, Decimal.Round(drCompany("Budget"), 2)).ToString
+                        preBuget = If(IsDBNull(drCompany("Budget")), "0", Decimal.Round(CDec(drCompany("Budget")), 2).ToString)
                         ' Only customer types 1 and 2 are kept; any other stored value selects 1.
                         ' intCustomerType is read back from the combo, not from the row.
                         cboCustomerType.SelectedValue = IIf((drCompany("CustomerTypeID") = 1 Or drCompany("CustomerTypeID") = 2), drCompany("CustomerTypeID"), 1)
@@ -500,7 +500,7 @@ Partial Public Class frmLeads
                         End If
                         ' A null expenditure shows "0". Otherwise it is rounded half-to-even to
                         ' two places, so 10.125 shows as "10.12".
-                        txtMonthlyExpenditure.Text = IIf(IsDBNull(drNetwork("Monthlyexpenditure")), 0R, Decimal.Round(drNetwork("Monthlyexpenditure"), 2)).ToString
+                        txtMonthlyExpenditure.Text = If(IsDBNull(drNetwork("Monthlyexpenditure")), "0", Decimal.Round(CDec(drNetwork("Monthlyexpenditure")), 2).ToString)
                         txtTarif.Text = IIf(IsDBNull(drNetwork("Tariff")), "", drNetwork("Tariff"))
                         txtHandset.Text = IIf(IsDBNull(drNetwork("Handset")), "", drNetwork("Handset"))
                         Exit For
