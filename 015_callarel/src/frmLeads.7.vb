@@ -485,8 +485,7 @@ Partial Public Class frmLeads
     End Sub
 
     ''' <summary>
-    ''' Label32, lblCompanyNameCor, lblCompanyRegNo and lblCusCategory are not set here, so a reset
-    ''' leaves those markers as they were.
+    ''' lblCompanyRegNo is not set here, so a reset leaves that marker as it was.
     ''' </summary>
     Private Sub ResetMandetoryLabels(ByVal bEnable As Boolean)
 
@@ -506,6 +505,8 @@ Partial Public Class frmLeads
 
             lblMaritalStatus.Visible = bEnable
             lblResidentialStatus.Visible = bEnable
+            lblCusCategory.Visible = bEnable
+            Label32.Visible = bEnable
             lblEMPType.Visible = bEnable
             lblEMPStatus.Visible = bEnable
 
@@ -525,6 +526,7 @@ Partial Public Class frmLeads
 
             'company
             lblTitleCor.Visible = bEnable
+            lblCompanyNameCor.Visible = bEnable
             lblFirstNameCor.Visible = bEnable
             lblLasNameCor.Visible = bEnable
             lblDesignationCor.Visible = bEnable
@@ -546,8 +548,9 @@ Partial Public Class frmLeads
             Dim tbl As DataTable
             tbl = ds.Tables.Add
             tbl.Columns.Add("Name")
+            tbl.Columns.Add("ID", GetType(Integer)).AutoIncrement = True
 
-            ' Rows are added in this order, so index 0 is <<Not Set>>, 1 is Female and 2 is Male.
+            ' Rows are added in this order, so index and ID 0 are <<Not Set>>, 1 Female, 2 Male.
             ' ClearControl relies on index 0 to clear the choice.
             row = tbl.NewRow
             row("Name") = mCommon.TranslateText("<<Not Set>>")
