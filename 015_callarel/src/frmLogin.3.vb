@@ -54,7 +54,7 @@ Partial Public Class frmLogin
             Dim phRegKey As Microsoft.Win32.RegistryKey
             ' If the machine key is missing, memory error logging stays off. Otherwise the stored
             ' flag defaults to False when the value is absent.
-            phRegKey = Registry.LocalMachine.OpenSubKey("Software\Salestar", True)
+            phRegKey = Registry.LocalMachine.OpenSubKey("Software\Salestar", False)
             If phRegKey Is Nothing Then
                 cSession.bCreateMemoryErrorLogs = False
             Else
@@ -73,10 +73,11 @@ Partial Public Class frmLogin
             ' The profile picker appears only when more than one profile is saved under
             ' SalestarLogin. With one or none, the saved profile name goes straight into the text
             ' box.
-            If (Registry.CurrentUser.OpenSubKey("Software\VB and VBA Program Settings\salestar\SalestarLogin", True) IsNot Nothing AndAlso _
-                Registry.CurrentUser.OpenSubKey("Software\VB and VBA Program Settings\salestar\SalestarLogin", True).SubKeyCount > 1) Then
+            Dim loginKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\VB and VBA Program Settings\salestar\SalestarLogin", False)
+            If (loginKey IsNot Nothing AndAlso _
+                loginKey.SubKeyCount > 1) Then
 
-                Dim subkeyname As String() = Registry.CurrentUser.OpenSubKey("Software\VB and VBA Program Settings\salestar\SalestarLogin", True).GetSubKeyNames()
+                Dim subkeyname As String() = loginKey.GetSubKeyNames()
                 cboProfile.Items.Clear()
 
                 For Each value As String In subkeyname
@@ -92,6 +93,7 @@ Partial Public Class frmLogin
                 pnlProfile.Visible = False
 
             End If
+            If loginKey IsNot Nothing Then loginKey.Close()
 
             Dim phLastLoginSiteName As String = GetSetting("salestar", "Retail", "LastLoginSiteName", String.Empty)
             Dim phLastLoginSiteID As String = GetSetting("salestar", "Retail", "LastLoginSiteID", "-1")
