@@ -293,7 +293,7 @@ Partial Public Class frmLogin
 
                 dsSettings = oWS.SystemSettingList(0, cSession.DealerCode)
             End If
-            Call FillSites()
+            Me.Invoke(New MethodInvoker(AddressOf FillSites))
             Dim IsLanguageVisible As Boolean = False
             If Not dsSettings Is Nothing AndAlso dsSettings.Tables("tblSystemSetting").Select("SystemSettingID=1003").Length > 0 Then
                 Dim drConstantParameters() As DataRow
@@ -306,12 +306,12 @@ Partial Public Class frmLogin
             Else
                 IsLanguageVisible = GetSetting("salestar", "Retail", "bUseLanguageTranslation", "False")
             End If
-            pnlLanguage.Visible = IsLanguageVisible
+            Me.Invoke(New Action(Of Boolean)(AddressOf SetLanguagePanelVisible), IsLanguageVisible)
             If IsLanguageVisible Then
-                Call FillLanguages()
+                Me.Invoke(New MethodInvoker(AddressOf FillLanguages))
             End If
         Catch ex As Exception
-            Call btnMore_Click(Nothing, Nothing)
+            Me.Invoke(New MethodInvoker(AddressOf ShowMoreOptions))
             mCommon.MsgBox("Dealer code or Service (Server URL) is invalid", MsgBoxStyle.Information, "salestar connect")
         End Try
     End Sub
@@ -394,12 +394,24 @@ Partial Public Class frmLogin
             macAddress = GetMACAddress()
             dsWorkstation = oWS.WorkstationList(macAddress, cSession.DealerCode)
 
-            Call FillWorkstation()
+            Me.Invoke(New MethodInvoker(AddressOf ShowWorkstation))
 
             Return True
         Catch ex As Exception
-            Call btnMore_Click(Nothing, Nothing)
+            Me.Invoke(New MethodInvoker(AddressOf ShowMoreOptions))
         End Try
     End Function
+
+    Private Sub ShowMoreOptions()
+        Call btnMore_Click(Nothing, Nothing)
+    End Sub
+
+    Private Sub ShowWorkstation()
+        Call FillWorkstation()
+    End Sub
+
+    Private Sub SetLanguagePanelVisible(ByVal IsVisible As Boolean)
+        pnlLanguage.Visible = IsVisible
+    End Sub
 
 End Class
