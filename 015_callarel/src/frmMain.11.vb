@@ -28,6 +28,7 @@ Partial Public Class frmMain
             ' These flags start False, so an employee table with no rows leaves those alerts off.
             blSupplierReturnsNotify = False
             blCreditNotesNotify = False
+            blStockAgeNotify = False
             blNoProofNotify = False
             blNoofPendingCallsNotify = False
             blNoofStockTakeNotify = False
@@ -305,7 +306,7 @@ Partial Public Class frmMain
                 If blNoofStockTakeNotify Then
                     If mdsKeyIndicatorDataAlters.Tables("tblStockTakeNotification").Rows.Count > 0 Then
                         SetVisible(pnlStockTake, IIf(Not IsDBNull(mdsKeyIndicatorDataAlters.Tables("tblStockTakeNotification").Rows(0).Item("PendingCounts")), True, False))
-                        SetVisible(pnlStockTake, IIf(Not IsDBNull(mdsKeyIndicatorDataAlters.Tables("tblStockTakeNotification").Rows(0).Item("ReviewCounts")), True, False))
+                        SetVisible(pnlStockTake, IIf(Not IsDBNull(mdsKeyIndicatorDataAlters.Tables("tblStockTakeNotification").Rows(0).Item("PendingCounts")) OrElse Not IsDBNull(mdsKeyIndicatorDataAlters.Tables("tblStockTakeNotification").Rows(0).Item("ReviewCounts")), True, False))
                     End If
                     ' Column 0 is summed as the pending count and column 1 as the review count, by
                     ' position, so the service must keep that column order.
