@@ -88,12 +88,13 @@ Partial Public Class frmMain
             ' A WinForms timer keeps ticking while a modal dialog pumps messages, so this guard
             ' stops each tick from opening another memory warning.
             If FormLoaded("frmMemoryMsgBox") Then Exit Sub
-            Dim pMemoryUsage As System.Diagnostics.Process = New System.Diagnostics.Process
+            Dim pMemoryUsage As System.Diagnostics.Process
             pMemoryUsage = System.Diagnostics.Process.GetCurrentProcess
             ' WorkingSet is in bytes and is converted to megabytes, rounded on assignment to
             ' Integer. For example, 734,003,200 bytes / 1024 / 1024 gives 700.
             Dim iCurrentUsage As Integer = pMemoryUsage.WorkingSet / 1024 / 1024
-            Dim pcToCheckMemory As New System.Diagnostics.PerformanceCounter()
+            pMemoryUsage.Dispose()
+            Dim pcToCheckMemory As System.Diagnostics.PerformanceCounter = Nothing
             Try
                 ' If the "Memory" counter cannot be created on this machine, the check is skipped
                 ' silently for this tick.
@@ -102,6 +103,7 @@ Partial Public Class frmMain
                 Exit Sub
             End Try
             Dim fFreeMemory As Single = pcToCheckMemory.NextValue
+            pcToCheckMemory.Dispose()
             ' The label is hidden on every tick and shown again only in the free-memory-only
             ' branch below, so it clears once memory recovers.
             lblMemoryMsg.Visible = False
@@ -451,10 +453,10 @@ Partial Public Class frmMain
 
     Private Sub lnkMessage_More_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkMessage_More.LinkClicked
         ' Only one message search window is shown. Errors while showing it are ignored.
-        Dim frm As New frmMessageSearch(True, True)
         If FormLoaded("frmMessageSearch") Then
         Else
             Try
+                Dim frm As New frmMessageSearch(True, True)
 
                 frm.CalritroOwner = Me
                 frm.Show()
