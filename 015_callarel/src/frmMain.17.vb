@@ -9,7 +9,7 @@ Partial Public Class frmMain
         Try
             ' Only the form name is checked. If a form of that name is already loaded, no second
             ' copy is opened.
-            If FormLoaded("frmDealerReturn") Then Exit Sub
+            If FormLoaded("frmDealerReturnNew") Then Exit Sub
 
             Dim f As New frmDealerReturnNew
             f.SalestarOwner = Me
@@ -145,15 +145,15 @@ Partial Public Class frmMain
     Private Sub btnCustomerAccount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCustomerAccount.Click
         Try
             Cursor = Cursors.WaitCursor
-            ' Any exception here is discarded with no message. Only the cursor reset in Finally
-            ' runs.
+            ' Any exception here is shown in a message. The cursor is reset in Finally.
             If FormLoaded("frmSettleStandedInvoice") Then Exit Sub
             Dim f As New frmSettleStandedInvoice
             f.SalestarOwner = Me
             f.StartPosition = FormStartPosition.CenterScreen
             f.Show()
 
-        Catch
+        Catch wex As Exception
+            MessageBox.Show(wex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
 
             Cursor = Cursors.Default
@@ -172,7 +172,8 @@ Partial Public Class frmMain
             f.StartPosition = FormStartPosition.CenterScreen
             f.Show()
 
-        Catch
+        Catch wex As Exception
+            MessageBox.Show(wex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
 
             Cursor = Cursors.Default
@@ -286,6 +287,9 @@ Partial Public Class frmMain
                     ' child of this window.
                     MessageBox.Show("Error: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
                 Finally
+                    If Not mdsShift.Tables.Contains("tblLastShift") AndAlso mdsShift.Tables.Contains("tblShift") Then
+                        mdsShift.Tables("tblShift").TableName = "tblLastShift"
+                    End If
                     Cursor = Cursors.Default
                 End Try
             End If
