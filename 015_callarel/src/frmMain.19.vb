@@ -52,7 +52,7 @@ Partial Public Class frmMain
     Private Sub btnChangePassword_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChangePassword.Click
         Try
             Me.Cursor = Windows.Forms.Cursors.WaitCursor
-            ' A failure in this handler is not reported to the user. The Finally block still
+            ' A failure in this handler is reported to the user. The Finally block still
             ' restores the cursor.
             If FormLoaded("frmChangeUserPassword") Then Exit Sub
             Dim objfrmChangeUserPassword As New frmChangeUserPassword()
@@ -60,6 +60,7 @@ Partial Public Class frmMain
             objfrmChangeUserPassword.StartPosition = FormStartPosition.CenterScreen
             objfrmChangeUserPassword.Show()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Me.Cursor = Windows.Forms.Cursors.Default
         End Try
@@ -156,6 +157,7 @@ Partial Public Class frmMain
 
             objfrmTariffAdd.Show()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Me.Cursor = Windows.Forms.Cursors.Default
         End Try
@@ -288,6 +290,7 @@ Partial Public Class frmMain
 
             objfrmSystem.Show()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Me.Cursor = Windows.Forms.Cursors.Default
         End Try
@@ -304,6 +307,7 @@ Partial Public Class frmMain
 
             objfrmWorkstationList.Show()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Me.Cursor = Windows.Forms.Cursors.Default
         End Try
@@ -572,6 +576,7 @@ Partial Public Class frmMain
 
             objfrmTarget.Show()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Me.Cursor = Windows.Forms.Cursors.Default
         End Try
