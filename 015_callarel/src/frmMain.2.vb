@@ -373,11 +373,11 @@ Partial Public Class frmMain
     Private Sub LoadNaviBarSettings(ByVal fileName As String, ByVal NavBar As Guifreaks.NavigationBar.NaviBar,
                                     ByVal width As Integer, ByVal activeBand As Guifreaks.NavigationBar.NaviBand)
         Dim xmlSerializer As New Microsoft.Xml.Serialization.GeneratedAssembly.NaviBarSettingsSerializer
-        Dim reader As New System.IO.StreamReader(fileName)
         Dim settings As Guifreaks.NavigationBar.NaviBarSettings
 
-        settings = DirectCast(xmlSerializer.Deserialize(reader), Guifreaks.NavigationBar.NaviBarSettings)
-        reader.Close()
+        Using reader As New System.IO.StreamReader(fileName)
+            settings = DirectCast(xmlSerializer.Deserialize(reader), Guifreaks.NavigationBar.NaviBarSettings)
+        End Using
 
         ' When deserialization yields Nothing, the bar keeps its current settings, but width and
         ' active band below are still applied.
