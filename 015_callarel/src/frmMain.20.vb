@@ -68,6 +68,7 @@ Partial Public Class frmMain
             frm.StartPosition = FormStartPosition.CenterScreen
             frm.Show()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -516,6 +517,7 @@ Partial Public Class frmMain
             frm.StartPosition = FormStartPosition.CenterScreen
             frm.Show()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Cursor = Cursors.Default
         End Try
@@ -533,6 +535,7 @@ Partial Public Class frmMain
             frm.StartPosition = FormStartPosition.CenterScreen
             frm.Show()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Cursor = Cursors.Default
         End Try
