@@ -114,9 +114,10 @@ Partial Public Class frmMain
             f.CalritroOwner = Me
             f.StartPosition = FormStartPosition.CenterScreen
             f.Show()
-            Cursor = Cursors.Default
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Exclamation, gcAPPLICATON_NAME)
+        Finally
+            Cursor = Cursors.Default
         End Try
     End Sub
 
@@ -354,7 +355,10 @@ Partial Public Class frmMain
                 If _
                     IsOpened("frmSale") Or IsOpened("frmRetailNew") Or _
                     IsOpened("frmSaleDistribution") Or IsOpened("frmSaleExternalCallCentre") Or IsOpened("frmSaleCallCentre") Or IsOpened("frmSaleB2B") Or IsOpened("frmDealsandMatrix") Or IsOpened("frmSaleBase") Or IsOpened("frmFulfilmentSales") Or IsOpened("frmSaleFulfillment") Or IsOpened("frmSaleInternet") _
-                    Then Exit Sub
+                    Then
+                    frmInheritedUpgradeEligibilityInstance.Dispose()
+                    Exit Sub
+                End If
                 '-- Select which screen should be loaded
                 Dim sRet As mCommon.SaleScreenRight = mCommon.SaleScreenRight.Retail
                 ' A sale screen cannot open without a default location.
@@ -376,9 +380,13 @@ Partial Public Class frmMain
                 frmTariffUpgradeEligibilityInstance.StartPosition = FormStartPosition.CenterScreen
                 frmTariffUpgradeEligibilityInstance.Show()
                 Cursor = Cursors.Default
+            Else
+                frmInheritedUpgradeEligibilityInstance.Dispose()
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, gcAPPLICATON_NAME, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Cursor = Cursors.Default
         End Try
     End Sub
 
@@ -474,7 +482,7 @@ Partial Public Class frmMain
 
             ' Draw the text in the designated area.
             Using sf As New StringFormat, foreBrush As _
-                New SolidBrush(dgvSite.ColumnHeadersDefaultCellStyle.ForeColor)
+                New SolidBrush(dgvEmployee.ColumnHeadersDefaultCellStyle.ForeColor)
                 sf.Alignment = StringAlignment.Center
                 sf.LineAlignment = StringAlignment.Center
                 ' (i - 6) / 4 is always a whole number here: i = 6 gives index 0 and i = 10 gives
