@@ -198,17 +198,17 @@ Partial Public Class frmMain
                     Dim returnConnection As Integer = 0
                     If ds.Tables("tblDashBoardEmployeeDetail5").Select("EmployeeID=" & EmployeeID).Length > 0 Then
                         Dim row As DataRow = ds.Tables("tblDashBoardEmployeeDetail5").Select("EmployeeID=" & EmployeeID)(0)
-                        If row("MonthNetConnection") > 0 Then
+                        If IIf(IsDBNull(row("MonthNetConnection")), 0, row("MonthNetConnection")) > 0 Then
                             netConnection = row("MonthNetConnection")
                         Else
-                            returnConnection = row("MonthNetConnection")
+                            returnConnection = IIf(IsDBNull(row("MonthNetConnection")), 0, row("MonthNetConnection"))
                         End If
                         If ds.Tables("tblDashBoardEmployeeDetail5").Select("EmployeeID=" & EmployeeID).Length = 2 Then
                             row = ds.Tables("tblDashBoardEmployeeDetail5").Select("EmployeeID=" & EmployeeID)(1)
-                            If row("MonthNetConnection") > 0 Then
+                            If IIf(IsDBNull(row("MonthNetConnection")), 0, row("MonthNetConnection")) > 0 Then
                                 netConnection = row("MonthNetConnection")
                             Else
-                                returnConnection = row("MonthNetConnection")
+                                returnConnection = IIf(IsDBNull(row("MonthNetConnection")), 0, row("MonthNetConnection"))
                             End If
 
                         End If
