@@ -145,17 +145,17 @@ Partial Public Class frmMain
                 ' one counts as returns.
                 If ds.Tables("tblDashBoardSiteDetail7").Select("SiteID=" & SiteID).Length > 0 Then
                     drTemp = ds.Tables("tblDashBoardSiteDetail7").Select("SiteID=" & SiteID)(0)
-                    If drTemp("MonthNetConnection") > 0 Then
+                    If Not IsDBNull(drTemp("MonthNetConnection")) AndAlso drTemp("MonthNetConnection") > 0 Then
                         GrossConnection = drTemp("MonthNetConnection")
-                    Else
+                    ElseIf Not IsDBNull(drTemp("MonthNetConnection")) Then
                         ReturnConnection = drTemp("MonthNetConnection")
                     End If
 
                     If ds.Tables("tblDashBoardSiteDetail7").Select("SiteID=" & SiteID).Length = 2 Then
                         drTemp = ds.Tables("tblDashBoardSiteDetail7").Select("SiteID=" & SiteID)(1)
-                        If drTemp("MonthNetConnection") > 0 Then
+                        If Not IsDBNull(drTemp("MonthNetConnection")) AndAlso drTemp("MonthNetConnection") > 0 Then
                             GrossConnection = drTemp("MonthNetConnection")
-                        Else
+                        ElseIf Not IsDBNull(drTemp("MonthNetConnection")) Then
                             ReturnConnection = drTemp("MonthNetConnection")
                         End If
                     End If
