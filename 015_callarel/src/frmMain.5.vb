@@ -129,13 +129,13 @@ Partial Public Class frmMain
                         SetText(lblLevel1HeadingDay, TranslateText("Today - " & System.DateTime.Now.ToString("dddd, MMMM d, yyyy")))
                         SetText(lblLevel1HeadingMonth, TranslateText("This month - " & System.DateTime.Now.ToString("MMMM yyyy")))
 
-                        SetText(lblLevel1DayTargetGPachieved, String.Format(mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("CurrConnectionofDay"), "N0"))
-                        SetText(lblLevel1DayTarget, String.Format("connection(s) achieved out of {0} today's target", String.Format(mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("TargetConnectionofDay"), "N0")))
-                        SetText(lblLevel1MonthTargetGPachieved, String.Format(mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("CurrConnectionofMonth"), "N0"))
+                        SetText(lblLevel1DayTargetGPachieved, String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("CurrConnectionofDay")))
+                        SetText(lblLevel1DayTarget, String.Format("connection(s) achieved out of {0} today's target", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("TargetConnectionofDay"))))
+                        SetText(lblLevel1MonthTargetGPachieved, String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("CurrConnectionofMonth")))
                         ' The month name comes from the current culture and the day is always two
                         ' digits, so on the 5th the text ends "(up to <month> 05)".
-                        SetText(lblLevel1MonthTarget, String.Format("connection(s) achieved out of {0} current target (up to {1} {2})", String.Format(mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("TargetConnectionofMonthAsOfDay"), "N0"), System.DateTime.Now.ToString("MMMM"), System.DateTime.Now.ToString("dd")))
-                        SetText(lblLevel1MonthTargetFixed, String.Format("{0} is the month connection target", String.Format(mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("TargetConnectionofMonth"), "N0")) & ".")
+                        SetText(lblLevel1MonthTarget, String.Format("connection(s) achieved out of {0} current target (up to {1} {2})", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("TargetConnectionofMonthAsOfDay")), System.DateTime.Now.ToString("MMMM"), System.DateTime.Now.ToString("dd")))
+                        SetText(lblLevel1MonthTargetFixed, String.Format("{0} is the month connection target", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("TargetConnectionofMonth"))) & ".")
                         If mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("TargetConnectionofMonth") = 0 Then
                             SetEnable(lnkLevel1SetupTarget, True)
                             If bTargetSetupAllowed Then
@@ -190,11 +190,11 @@ Partial Public Class frmMain
 
                         SetText(lblLevel2HeadingDay, TranslateText("Today - " & System.DateTime.Now.ToString("dddd, MMMM d, yyyy")))
                         SetText(lblLevel2HeadingMonth, TranslateText("This month - " & System.DateTime.Now.ToString("MMMM yyyy")))
-                        SetText(lblLevel2DayTargetGPachieved, String.Format(mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("CurrConnectionofDay"), "N0"))
-                        SetText(lblLevel2DayTarget, String.Format("connection(s) achieved out of {0} today's target", String.Format(mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("TargetConnectionofDay"), "N0")))
-                        SetText(lblLevel2MonthTargetGPachieved, String.Format(mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("CurrConnectionofMonth"), "N0"))
-                        SetText(lblLevel2MonthTarget, String.Format("connection(s) achieved out of {0} current target (up to {1} {2})", String.Format(mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("TargetConnectionofMonthAsOfDay"), "N0"), System.DateTime.Now.ToString("MMMM"), System.DateTime.Now.ToString("dd")))
-                        SetText(lblLevel2MonthTargetFixed, String.Format("{0} is the month connection target", String.Format(mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("TargetConnectionofMonth"), "N0")) & ".")
+                        SetText(lblLevel2DayTargetGPachieved, String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("CurrConnectionofDay")))
+                        SetText(lblLevel2DayTarget, String.Format("connection(s) achieved out of {0} today's target", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("TargetConnectionofDay"))))
+                        SetText(lblLevel2MonthTargetGPachieved, String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("CurrConnectionofMonth")))
+                        SetText(lblLevel2MonthTarget, String.Format("connection(s) achieved out of {0} current target (up to {1} {2})", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("TargetConnectionofMonthAsOfDay")), System.DateTime.Now.ToString("MMMM"), System.DateTime.Now.ToString("dd")))
+                        SetText(lblLevel2MonthTargetFixed, String.Format("{0} is the month connection target", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("TargetConnectionofMonth"))) & ".")
                         If mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("TargetConnectionofMonth") = 0 Then
                             SetEnable(lnkLevel2SetupTarget, True)
 
@@ -244,11 +244,11 @@ Partial Public Class frmMain
 
                         SetText(lblLevel4HeadingDay, TranslateText("Today - " & System.DateTime.Now.ToString("dddd, MMMM d, yyyy")))
                         SetText(lblLevel4HeadingMonth, TranslateText("This month - " & System.DateTime.Now.ToString("MMMM yyyy")))
-                        SetText(lblLevel4DayTargetGPachieved, String.Format(mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("CurrConnectionofDay"), "N0"))
-                        SetText(lblLevel4DayTarget, String.Format("connection(s) achieved out of {0} today's target", String.Format(mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("TargetConnectionofDay"), "N0")))
-                        SetText(lblLevel4MonthTargetGPachieved, String.Format(mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("CurrConnectionofMonth"), "N0"))
-                        SetText(lblLevel4MonthTarget, String.Format("connection(s) achieved out of {0} current target (up to {1} {2})", String.Format(mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("TargetConnectionofMonthAsOfDay"), "N0"), System.DateTime.Now.ToString("MMMM"), System.DateTime.Now.ToString("dd")))
-                        SetText(lblLevel4MonthTargetFixed, String.Format("{0} is the month connection target", String.Format(mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("TargetConnectionofMonth"), "N0")) & ".")
+                        SetText(lblLevel4DayTargetGPachieved, String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("CurrConnectionofDay")))
+                        SetText(lblLevel4DayTarget, String.Format("connection(s) achieved out of {0} today's target", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("TargetConnectionofDay"))))
+                        SetText(lblLevel4MonthTargetGPachieved, String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("CurrConnectionofMonth")))
+                        SetText(lblLevel4MonthTarget, String.Format("connection(s) achieved out of {0} current target (up to {1} {2})", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("TargetConnectionofMonthAsOfDay")), System.DateTime.Now.ToString("MMMM"), System.DateTime.Now.ToString("dd")))
+                        SetText(lblLevel4MonthTargetFixed, String.Format("{0} is the month connection target", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("TargetConnectionofMonth"))) & ".")
                         If mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("TargetConnectionofMonth") = 0 Then
                             SetEnable(lnkLevel4SetupTarget, True)
 
@@ -333,13 +333,13 @@ Partial Public Class frmMain
                         SetText(lblLevel3HeadingDay, TranslateText("Today - " & System.DateTime.Now.ToString("dddd, MMMM d, yyyy")))
                         SetText(lblLevel3HeadingMonth, TranslateText("This month - " & System.DateTime.Now.ToString("MMMM yyyy")))
 
-                        SetText(lblLevel3DayTargetGPachieved, String.Format(mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("CurrConnectionofDay"), "N0"))
-                        SetText(lblLevel3DayTarget, String.Format("connection(s) achieved out of {0} today's target", String.Format(mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("TargetConnectionofDay"), "N0")))
+                        SetText(lblLevel3DayTargetGPachieved, String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("CurrConnectionofDay")))
+                        SetText(lblLevel3DayTarget, String.Format("connection(s) achieved out of {0} today's target", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("TargetConnectionofDay"))))
 
 
-                        SetText(lblLevel3MonthTargetGPachieved, String.Format(mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("CurrConnectionofMonth"), "N0"))
-                        SetText(lblLevel3MonthTarget, String.Format("connection(s) achieved out of {0} current target (up to {1} {2})", String.Format(mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("TargetConnectionofMonthAsOfDay"), "N0"), System.DateTime.Now.ToString("MMMM"), System.DateTime.Now.ToString("dd")))
-                        SetText(lblLevel3MonthTargetFixed, String.Format("{0} is the month connection target", String.Format(mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("TargetConnectionofMonth"), "N0")) & ".")
+                        SetText(lblLevel3MonthTargetGPachieved, String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("CurrConnectionofMonth")))
+                        SetText(lblLevel3MonthTarget, String.Format("connection(s) achieved out of {0} current target (up to {1} {2})", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("TargetConnectionofMonthAsOfDay")), System.DateTime.Now.ToString("MMMM"), System.DateTime.Now.ToString("dd")))
+                        SetText(lblLevel3MonthTargetFixed, String.Format("{0} is the month connection target", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("TargetConnectionofMonth"))) & ".")
                         If mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("TargetConnectionofMonth") = 0 Then
                             SetEnable(lnkLevel3SetupTarget, True)
 
@@ -389,7 +389,7 @@ Partial Public Class frmMain
                     ' picture box keeps its previous image.
                     If Not IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofDayID")) Then
                         SetText(lblLevel3Day_TopSalePersonName, mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofDayName"))
-                        SetText(lblLevel3Day_TopSalePersonGP, String.Format("connection(s):{0}", String.Format(mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofDayConnection"), "N0")))
+                        SetText(lblLevel3Day_TopSalePersonGP, String.Format("connection(s):{0}", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofDayConnection"))))
                         Dim pic As System.Drawing.Image
 
                         ' A null picture falls back to the built-in placeholder, which is then
@@ -415,7 +415,7 @@ Partial Public Class frmMain
                     ' non-null.
                     If Not IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofMonthID")) Then
                         SetText(lblLevel3Month_TopSalePersonName, mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofMonthName"))
-                        SetText(lblLevel3Month_TopSalePersonGP, String.Format("connection(s):{0}", String.Format(mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofMonthConnection"), "N0")))
+                        SetText(lblLevel3Month_TopSalePersonGP, String.Format("connection(s):{0}", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofMonthConnection"))))
                         Dim pic As System.Drawing.Image
                         If IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
@@ -442,7 +442,7 @@ Partial Public Class frmMain
                     ' differ.
                     If Not IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofDayID")) Then
                         SetText(lblLevel2Day_TopSalePersonName, mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofDayName"))
-                        SetText(lblLevel2Day_TopSalePersonGP, String.Format("connection(s):{0}", String.Format(mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofDayConnection"), "N0")))
+                        SetText(lblLevel2Day_TopSalePersonGP, String.Format("connection(s):{0}", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofDayConnection"))))
                         Dim pic As System.Drawing.Image
 
                         If IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")) Then
@@ -459,7 +459,7 @@ Partial Public Class frmMain
                     End If
                     If Not IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofMonthID")) Then
                         SetText(lblLevel2Month_TopSalePersonName, mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofMonthName"))
-                        SetText(lblLevel2Month_TopSalePersonGP, String.Format("connection(s):{0}", String.Format(mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofMonthConnection"), "N0")))
+                        SetText(lblLevel2Month_TopSalePersonGP, String.Format("connection(s):{0}", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofMonthConnection"))))
                         Dim pic As System.Drawing.Image
                         If IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
@@ -481,7 +481,7 @@ Partial Public Class frmMain
                 If blShowAccountManagementLevel Then
                     If Not IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofDayID")) Then
                         SetText(lblLevel4Day_TopSalePersonName, mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofDayName"))
-                        SetText(lblLevel4Day_TopSalePersonGP, String.Format("connection(s):{0}", String.Format(mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofDayConnection"), "N0")))
+                        SetText(lblLevel4Day_TopSalePersonGP, String.Format("connection(s):{0}", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofDayConnection"))))
                         Dim pic As System.Drawing.Image
 
                         If IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")) Then
@@ -498,7 +498,7 @@ Partial Public Class frmMain
                     End If
                     If Not IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofMonthID")) Then
                         SetText(lblLevel4Month_TopSalePersonName, mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofMonthName"))
-                        SetText(lblLevel4Month_TopSalePersonGP, String.Format("connection(s):{0}", String.Format(mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofMonthConnection"), "N0")))
+                        SetText(lblLevel4Month_TopSalePersonGP, String.Format("connection(s):{0}", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofMonthConnection"))))
                         Dim pic As System.Drawing.Image
                         If IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
@@ -522,7 +522,7 @@ Partial Public Class frmMain
                 If blShowCompanyLevel Then
                     If Not IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofDayID")) Then
                         SetText(lblLevel1Day_TopSalePersonName, mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofDayName"))
-                        SetText(lblLevel1Day_TopSalePersonGP, String.Format("connection(s):{0}", String.Format(mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofDayConnection"), "N0")))
+                        SetText(lblLevel1Day_TopSalePersonGP, String.Format("connection(s):{0}", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofDayConnection"))))
                         Dim pic As System.Drawing.Image
 
                         If IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture")) Then
@@ -539,7 +539,7 @@ Partial Public Class frmMain
                     End If
                     If Not IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofMonthID")) Then
                         SetText(lblLevel1Month_TopSalePersonName, mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofMonthName"))
-                        SetText(lblLevel1Month_TopSalePersonGP, String.Format("connection(s):{0}", String.Format(mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofMonthConnection"), "N0")))
+                        SetText(lblLevel1Month_TopSalePersonGP, String.Format("connection(s):{0}", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionBestEmployees").Rows(0).Item("BestEmployeeofMonthConnection"))))
                         Dim pic As System.Drawing.Image
                         If IsDBNull(mdsKeyIndicatorData.Tables("ConnectionBestEmployees2").Rows(0).Item("BestEmployeeofMonthPicture")) Then
                             pic = callarel.WinResourceFile.NoPictureAvailable
@@ -589,12 +589,12 @@ Partial Public Class frmMain
                         ' returns Nothing when the service sent none, and the five strings then
                         ' stay empty.
                         If Not mdsKeyIndicatorData.Tables("ConnectionCompanyLevel") Is Nothing AndAlso mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows.Count > 0 Then
-                            strTargetConnectionofDay = String.Format("connection(s) achieved out of {0} today's target", String.Format(mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("TargetConnectionofDay"), "N0"))
-                            strTargetConnectionofMonthAsOfDay = String.Format("connection(s) achieved out of {0} current target (up to {1} {2})", String.Format(mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("TargetConnectionofMonthAsOfDay"), "N0"), System.DateTime.Now.ToString("MMMM"), System.DateTime.Now.ToString("dd"))
-                            strTargetConnectionofMonth = String.Format("{0} is the month connection target", String.Format(mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("TargetConnectionofMonth"), "N0"))
+                            strTargetConnectionofDay = String.Format("connection(s) achieved out of {0} today's target", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("TargetConnectionofDay")))
+                            strTargetConnectionofMonthAsOfDay = String.Format("connection(s) achieved out of {0} current target (up to {1} {2})", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("TargetConnectionofMonthAsOfDay")), System.DateTime.Now.ToString("MMMM"), System.DateTime.Now.ToString("dd"))
+                            strTargetConnectionofMonth = String.Format("{0} is the month connection target", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("TargetConnectionofMonth")))
 
-                            strCurrConnectionofDay = String.Format(mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("CurrConnectionofDay"), "N0")
-                            strCurrConnectionofMonth = String.Format(mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("CurrConnectionofMonth"), "N0")
+                            strCurrConnectionofDay = String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("CurrConnectionofDay"))
+                            strCurrConnectionofMonth = String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionCompanyLevel").Rows(0).Item("CurrConnectionofMonth"))
                         End If
 
                         ' Format with "N0" rounds to whole units and groups thousands by the
@@ -663,11 +663,11 @@ Partial Public Class frmMain
                         Dim strCurrConnectionofDay As String = ""
                         Dim strCurrConnectionofMonth As String = ""
                         If Not mdsKeyIndicatorData.Tables("ConnectionSiteLevel") Is Nothing AndAlso mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows.Count > 0 Then
-                            strTargetConnectionofDay = String.Format("connection(s) achieved out of {0} today's target", String.Format(mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("TargetConnectionofDay"), "N0"))
-                            strTargetConnectionofMonthAsOfDay = String.Format("connection(s) achieved out of {0} current target (up to {1} {2})", String.Format(mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("TargetConnectionofMonthAsOfDay"), "N0"), System.DateTime.Now.ToString("MMMM"), System.DateTime.Now.ToString("dd"))
-                            strTargetConnectionofMonth = String.Format("{0} is the month connection target", String.Format(mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("TargetConnectionofMonth"), "N0"))
-                            strCurrConnectionofDay = String.Format(mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("CurrConnectionofDay"), "N0")
-                            strCurrConnectionofMonth = String.Format(mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("CurrConnectionofMonth"), "N0")
+                            strTargetConnectionofDay = String.Format("connection(s) achieved out of {0} today's target", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("TargetConnectionofDay")))
+                            strTargetConnectionofMonthAsOfDay = String.Format("connection(s) achieved out of {0} current target (up to {1} {2})", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("TargetConnectionofMonthAsOfDay")), System.DateTime.Now.ToString("MMMM"), System.DateTime.Now.ToString("dd"))
+                            strTargetConnectionofMonth = String.Format("{0} is the month connection target", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("TargetConnectionofMonth")))
+                            strCurrConnectionofDay = String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("CurrConnectionofDay"))
+                            strCurrConnectionofMonth = String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionSiteLevel").Rows(0).Item("CurrConnectionofMonth"))
                         End If
                         SetText(lblLevel2DayTargetGPachieved, String.Format("{0}", cSession.CurrencySymbol & Format(mdsKeyIndicatorData.Tables("GPSiteLevel").Rows(0).Item("CurrGPofDay"), "N0")) & vbCrLf & strCurrConnectionofDay)
                         SetText(lblLevel2DayTarget, String.Format("GP achieved out of {0} today's target", (cSession.CurrencySymbol & Format(mdsKeyIndicatorData.Tables("GPSiteLevel").Rows(0).Item("TargetGPofDay"), "N0"))) & vbCrLf & strTargetConnectionofDay)
@@ -732,11 +732,11 @@ Partial Public Class frmMain
                         Dim strCurrConnectionofDay As String = ""
                         Dim strCurrConnectionofMonth As String = ""
                         If Not mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel") Is Nothing AndAlso mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows.Count > 0 Then
-                            strTargetConnectionofDay = String.Format("connection(s) achieved out of {0} today's target", String.Format(mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("TargetConnectionofDay"), "N0"))
-                            strTargetConnectionofMonthAsOfDay = String.Format("connection(s) achieved out of {0} current target (up to {1} {2})", String.Format(mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("TargetConnectionofMonthAsOfDay"), "N0"), System.DateTime.Now.ToString("MMMM"), System.DateTime.Now.ToString("dd"))
-                            strTargetConnectionofMonth = String.Format("{0} is the month connection target", String.Format(mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("TargetConnectionofMonth"), "N0"))
-                            strCurrConnectionofDay = String.Format(mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("CurrConnectionofDay"), "N0")
-                            strCurrConnectionofMonth = String.Format(mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("CurrConnectionofMonth"), "N0")
+                            strTargetConnectionofDay = String.Format("connection(s) achieved out of {0} today's target", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("TargetConnectionofDay")))
+                            strTargetConnectionofMonthAsOfDay = String.Format("connection(s) achieved out of {0} current target (up to {1} {2})", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("TargetConnectionofMonthAsOfDay")), System.DateTime.Now.ToString("MMMM"), System.DateTime.Now.ToString("dd"))
+                            strTargetConnectionofMonth = String.Format("{0} is the month connection target", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("TargetConnectionofMonth")))
+                            strCurrConnectionofDay = String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("CurrConnectionofDay"))
+                            strCurrConnectionofMonth = String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionAccountManagementLevel").Rows(0).Item("CurrConnectionofMonth"))
                         End If
 
 
@@ -819,11 +819,11 @@ Partial Public Class frmMain
                         Dim strCurrConnectionofDay As String = ""
                         Dim strCurrConnectionofMonth As String = ""
                         If Not mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel") Is Nothing AndAlso mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows.Count > 0 Then
-                            strTargetConnectionofDay = String.Format("connection(s) achieved out of {0} today's target", String.Format(mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("TargetConnectionofDay"), "N0"))
-                            strTargetConnectionofMonthAsOfDay = String.Format("connection(s) achieved out of {0} current target (up to {1} {2})", String.Format(mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("TargetConnectionofMonthAsOfDay"), "N0"), System.DateTime.Now.ToString("MMMM"), System.DateTime.Now.ToString("dd"))
-                            strTargetConnectionofMonth = String.Format("{0} is the month connection target", String.Format(mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("TargetConnectionofMonth"), "N0"))
-                            strCurrConnectionofDay = String.Format(mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("CurrConnectionofDay"), "N0")
-                            strCurrConnectionofMonth = String.Format(mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("CurrConnectionofMonth"), "N0")
+                            strTargetConnectionofDay = String.Format("connection(s) achieved out of {0} today's target", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("TargetConnectionofDay")))
+                            strTargetConnectionofMonthAsOfDay = String.Format("connection(s) achieved out of {0} current target (up to {1} {2})", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("TargetConnectionofMonthAsOfDay")), System.DateTime.Now.ToString("MMMM"), System.DateTime.Now.ToString("dd"))
+                            strTargetConnectionofMonth = String.Format("{0} is the month connection target", String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("TargetConnectionofMonth")))
+                            strCurrConnectionofDay = String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("CurrConnectionofDay"))
+                            strCurrConnectionofMonth = String.Format("{0:N0}", mdsKeyIndicatorData.Tables("ConnectionEmployeeLevel").Rows(0).Item("CurrConnectionofMonth"))
                         End If
 
                         SetText(lblLevel3DayTargetGPachieved, String.Format("{0}", cSession.CurrencySymbol & Format(mdsKeyIndicatorData.Tables("GPEmployeeLevel").Rows(0).Item("CurrGPofDay"), "N0")) & vbCrLf & strCurrConnectionofDay)
@@ -966,7 +966,7 @@ Partial Public Class frmMain
                             pic = System.Drawing.Image.FromStream(New MemoryStream(CType(mdsKeyIndicatorData.Tables("GPBestEmployees1").Rows(0).Item("BestEmployeeofDayPicture"), Byte())))
                         End If
                         Dim dpic As System.Drawing.Image
-                        dpic = System.Drawing.Image.FromStream(New MemoryStream(BelraTix.Images.ResizeImage(pic, picLevel2Day_TopSalePerson.Size.Width, picLevel2Day_TopSalePerson.Size.Height, True)))
+                        dpic = System.Drawing.Image.FromStream(New MemoryStream(BelraTix.Images.ResizeImage(pic, picLevel4Day_TopSalePerson.Size.Width, picLevel4Day_TopSalePerson.Size.Height, True)))
                         SetImage(picLevel4Day_TopSalePerson, dpic)
                     Else
                         SetText(lblLevel4Day_TopSalePersonName, "")
@@ -983,7 +983,7 @@ Partial Public Class frmMain
 
                         End If
                         Dim mpic As System.Drawing.Image
-                        mpic = System.Drawing.Image.FromStream(New MemoryStream(BelraTix.Images.ResizeImage(pic, picLevel2Month_TopSalePerson.Size.Width, picLevel2Month_TopSalePerson.Size.Height, True)))
+                        mpic = System.Drawing.Image.FromStream(New MemoryStream(BelraTix.Images.ResizeImage(pic, picLevel4Month_TopSalePerson.Size.Width, picLevel4Month_TopSalePerson.Size.Height, True)))
                         SetImage(picLevel4Month_TopSalePerson, mpic)
                     Else
                         SetText(lblLevel4Month_TopSalePersonName, "")
