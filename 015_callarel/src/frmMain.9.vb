@@ -336,9 +336,23 @@ Partial Public Class frmMain
             If [set] IsNot Nothing Then
                 source.Controls.Add([set])
             Else
+                Dim removed(source.Controls.Count - 1) As Control
+                source.Controls.CopyTo(removed, 0)
                 source.Controls.Clear()
+                For Each item As Control In removed
+                    DisposeItem(item)
+                Next
             End If
         End If
+    End Sub
+
+    Private Sub DisposeItem(ByVal item As Control)
+        For Each child As Control In item.Controls
+            If TypeOf child Is Label Then
+                child.Font.Dispose()
+            End If
+        Next
+        item.Dispose()
     End Sub
 
 
@@ -405,7 +419,7 @@ Partial Public Class frmMain
                         sDesc = TranslateText("Task:", "") & " " & ldrow.Item("Description") & ""
 
                         ' Descriptions over 35 characters are cut to 35 and get "..." appended.
-                        If ("Task: " & ldrow.Item("Description") & "").Length > 35 Then
+                        If sDesc.Length > 35 Then
                             sDesc = Strings.Left(TranslateText("Task:", "") & " " & ldrow.Item("Description") & "", 35) + "..."
                         Else
                             sDesc = TranslateText("Task:", "") & " " & ldrow.Item("Description") & ""
@@ -425,7 +439,7 @@ Partial Public Class frmMain
                     If iTaskCount >= 1 Then
                         SetVisible(pnlTaskNew_more, True)
                         SetVisible(lnkTask_More, True)
-                        SetText(lnkTask_More, TranslateText("Showing " & iTaskCount & " of", "") & " " & dsNew.Tables(0).Rows.Count & " " & TranslateText("Tasks...", ""))
+                        SetText(lnkTask_More, TranslateText("Showing ", "") & " " & iTaskCount & " " & TranslateText(" of", "") & " " & dsNew.Tables(0).Rows.Count & " " & TranslateText("Tasks...", ""))
                     End If
 
                 End If
@@ -479,6 +493,7 @@ Partial Public Class frmMain
             Else
                 ' When no shift row is returned, the shift items are disabled, the same as for a
                 ' closed shift.
+                cSession.ShiftID(False) = 0
                 ShiftEnable(False)
             End If
 
