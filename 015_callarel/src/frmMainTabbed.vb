@@ -138,7 +138,7 @@ Public Class frmMainTabbed
             End If
         Else
             If cSession.isMaximised Then frm.WindowState = Windows.Forms.FormWindowState.Maximized
-            Me.Show()
+            frm.Show()
         End If
 
     End Sub
