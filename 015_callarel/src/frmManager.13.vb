@@ -170,9 +170,9 @@ Partial Public Class frmManager
             Return CInt(PivotaResult)
 
         Catch ex As Exception
-            ' Any exception, including a bad or unreachable URL, is reported as 4. The row then
-            ' shows the "Supplier not defined" message rather than a connection error.
-            Return 4
+            ' Any exception, including a bad or unreachable URL, is reported as 5. The row then
+            ' shows the invalid dealer code or server URL message.
+            Return 5
         End Try
 
     End Function
@@ -615,7 +615,7 @@ Partial Public Class frmManager
         Dim bBatchUpdate As Boolean
         Dim Ex As Exception
 
-        ' The Catch has no body, so any exception here ends the action without a message.
+        ' Any exception here ends the action and is shown in a message box.
         Try
 
             Cursor = Cursors.WaitCursor
@@ -641,7 +641,7 @@ Partial Public Class frmManager
             End If
 
         Catch Ex
-
+            MsgBox(Ex.Message, MsgBoxStyle.Critical, "salestar connect")
         Finally
             ' This runs after success and after a caught exception, so the wait cursor is always
             ' restored.
