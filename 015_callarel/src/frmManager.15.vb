@@ -150,6 +150,9 @@ Partial Public Class frmManager
                 mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "calritro connect")
             End If
             bPrint = False
+        Finally
+            CType(oBinbObin, ReportDocument).Close()
+            CType(oBinbObin, ReportDocument).Dispose()
         End Try
         Return bPrint
     End Function
