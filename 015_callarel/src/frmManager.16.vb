@@ -417,6 +417,12 @@ Partial Public Class frmManager
 
         Catch ex As Exception
             Cursor.Current = Cursors.Default
+            If strErrRefs.Length = 0 Then
+                strErrRefs = drParent.Item("SaleOrderRef").ToString
+            Else
+                strErrRefs = _
+                    strErrRefs & ", " & drParent.Item("SaleOrderRef").ToString
+            End If
         Finally
             Cursor.Current = Cursors.Default
         End Try
