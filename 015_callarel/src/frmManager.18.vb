@@ -138,6 +138,7 @@ Partial Public Class frmManager
                             frmNo.Dispose()
                             Exit Sub
                         Else
+                            frmNo.Dispose()
 
                             ' Rejection fields are written into the grid's own rows before the
                             ' service call, so they stay set locally even if that call throws.
