@@ -181,10 +181,11 @@ Partial Public Class frmManager
                     oSaleOrderRow("Tax") = oRow("Tax")
                     oSaleOrderRow("Total") = Math.Round(oRow("Total"), 2, MidpointRounding.AwayFromZero)
                     oSaleOrderRow("RestockingFee") = 0
+                    dblAverageCost = 0
                     dsAverageCost = oWS.ProductCountryAverageCostList(oRow("ProductID"), cSession.CountryID, cSession.DealerCode)
                     If Not IsNothing(dsAverageCost) Then
                         If dsAverageCost.Tables(0).Rows.Count > 0 AndAlso Not IsDBNull(dsAverageCost.Tables(0).Rows(0)("AverageCost")) Then
-                            ' dblAverageCost is declared outside the loop, so it is only replaced
+                            ' dblAverageCost is reset to 0 for each line and only replaced
                             ' when the lookup returns a non-null cost.
                             dblAverageCost = dsAverageCost.Tables(0).Rows(0)("AverageCost")
                         End If
@@ -226,7 +227,7 @@ Partial Public Class frmManager
 
                 For Each odRow As DataRow In dsInvoice.Tables("tblSaleOrderSearch").Rows
                     ' Each note is kept with a trailing ";", so "A" and "B" become "A;B;".
-                    If odRow("Note") <> "" Then
+                    If Not IsDBNull(odRow("Note")) AndAlso odRow("Note") <> "" Then
                         strNotes += odRow("Note") & ";"
                     End If
                 Next
