@@ -61,12 +61,14 @@ Partial Public Class frmManager
                             ' group.
                             Dim rows() As DataRow = dv.Table.Select("SaleOrderID=" & oRow("SaleOrderID") & "AND isnull(NetworkTrasactionID,'') <> ''")
                             If rows.Length > 1 Then
+                                bAllConnectionIDsSelected = False
+                                bFlafSaleConnection = False
                                 For Each nRow As DataRow In rows
                                     If nRow("IsSelected") = False AndAlso Not ConnectionIDsList.Contains(nRow("ConnectionID")) Then
                                         ' bAllConnectionIDsSelected and bFlafSaleConnection are
-                                        ' declared outside the row loop, so the channel decision
-                                        ' is taken once per click, from the first unticked sibling
-                                        ' found, and then holds for every later group. With the
+                                        ' reset for each group, so the channel decision is taken
+                                        ' once per group, from the first unticked sibling found
+                                        ' in that group. With the
                                         ' flag set, every row of the group is added whether ticked
                                         ' or not; with it clear, only ticked rows are.
                                         If bAllConnectionIDsSelected = False Then
@@ -313,7 +315,7 @@ Partial Public Class frmManager
 
                                 'If OtherChannel 
                                 If oChannelID = mCommon.SaleOrderChannel.CallCentre Or oChannelID = mCommon.SaleOrderChannel.Internet Then
-                                    If currentConnectionDR("DespatchID") IsNot Nothing AndAlso currentConnectionDR("DespatchID") > 0 Then
+                                    If Not IsDBNull(currentConnectionDR("DespatchID")) AndAlso currentConnectionDR("DespatchID") > 0 Then
                                         If currentConnectionDR("ConnectionTypeID") = 2 Then
                                             For Each despatchConnectionComponent As DataRow In tblConnectionComponent.Select("ConnectionID=" & iConnectionID)
                                                 Dim pRows() As DataRow = oProductTable.Select("ProductID=" & despatchConnectionComponent("ProductID") & " And ProductTypeID = 1")
