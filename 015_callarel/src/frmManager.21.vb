@@ -174,7 +174,7 @@ Partial Public Class frmManager
                 If taxApplied Then
                     thresholdTAXinSale = 0
                     For Each drSelected As DataRow In objDespatchList.Tables("tblDespatchDetail").Select("QtyDespatched > 0")
-                        arrOrderDetail = frmDespatchNSimple.FindSaleDetail(drSelected.Item("ProductID"), drSelected.Item("SaleOrderDetailID"), dsOrderAll.Tables("SaleOrderDetail"))
+                        arrOrderDetail = frmDespatchNSimple.FindSaleDetail(drSelected.Item("ProductID"), drSelected.Item("SaleOrderDetailID"), dsOrderAll.Tables("tblSaleOrderDetail"))
                         If cSession.VATRuleProductType.Tables(0).Select("ProductTypeID =" & arrOrderDetail(0)("ProductTypeID") & "").Length > 0 Then
                             ' Only lines whose product type is in the VAT rule list add to the
                             ' threshold. Each adds SellingPrice times QtyDespatched, with a null
