@@ -325,6 +325,9 @@ Partial Public Class frmManager
                                         SaleRedirect = New frmConnectionView
                                         SaleRedirect.CalritroOwner = Me
                                         CType(SaleRedirect, frmConnectionView).ConnectionIDs = iConnectionIDs
+                                    Else
+                                        MsgBox("Please select all connections of the sale order.", MsgBoxStyle.Information, "calritro connect")
+                                        Exit Sub
                                     End If
 
                                 Case SaleOrderChannel.B2B
