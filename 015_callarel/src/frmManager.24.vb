@@ -295,22 +295,22 @@ Partial Public Class frmManager
                                     Exit Sub
                                 End If
                             Case CompanyDepartmentFunction.Suspended_Connections
-                                ' The count comes from the IsSelected column, but the values are
-                                ' read from the grid's current row.
+                                ' The count and the values both come from the row ticked in the
+                                ' IsSelected column.
                                 If dv.Table.Select("IsSelected").Length = 1 Then
                                     Dim curManager As CurrencyManager
                                     curManager = CType(BindingContext.Item(dv), CurrencyManager)
-                                    intSaleOrderId = CType(CType(curManager.Current, DataRowView)("SaleOrderID"), System.Int32)
-                                    eChannelID = CType(CType(curManager.Current, DataRowView)("ChannelID"), System.Int32)
+                                    intSaleOrderId = CType(dv.Table.Select("IsSelected")(0)("SaleOrderID"), System.Int32)
+                                    eChannelID = CType(dv.Table.Select("IsSelected")(0)("ChannelID"), System.Int32)
                                     ' FulfilmentOrderID is read only for the fulfilment channel.
                                     ' It is used later to load the fulfilment order.
                                     If eChannelID = SaleOrderChannel.FulFillment Then
-                                        intFullfilmentID = CType(CType(curManager.Current, DataRowView)("FulfilmentOrderID"), Integer)
+                                        intFullfilmentID = CType(dv.Table.Select("IsSelected")(0)("FulfilmentOrderID"), Integer)
                                     End If
                                     If dv.Table.Columns("SaleOrderTypeID") Is Nothing Then
                                         intSaleOrderTypeID = 1
                                     Else
-                                        intSaleOrderTypeID = CType(CType(curManager.Current, DataRowView)("SaleOrderTypeID"), System.Int32)
+                                        intSaleOrderTypeID = CType(dv.Table.Select("IsSelected")(0)("SaleOrderTypeID"), System.Int32)
                                     End If
                                 Else
                                     MsgBox("No sale orders selected.", MsgBoxStyle.Information, "salestar connect")
@@ -408,9 +408,9 @@ Partial Public Class frmManager
                                 If EmployeeAccessPermited(eScreen, True) = False Then Exit Sub
                                 Dim frmNew As New frmConsumerReturn(intSaleOrderId, False)
                                 frmNew.SalestarOwner = Me
-                                ' The return order row comes from the first selected grid row,
-                                ' which is not always the checked or current row used above.
-                                frmNew.OpenedReturnOrder = CType(dgvDetails.SelectedRows(0).DataBoundItem, DataRowView).Row
+                                ' The return order row is the first table row whose SaleOrderID
+                                ' matches the order chosen above.
+                                frmNew.OpenedReturnOrder = dv.Table.Select("SaleOrderID = " & intSaleOrderId)(0)
                                 frmNew.ShowDialog()
                                 If Not frmNew Is Nothing Then
                                     frmNew.Dispose()
@@ -529,6 +529,7 @@ Partial Public Class frmManager
                                   Or FormLoaded("frmSaleExternalCallCentre") = True Or FormLoaded("frmSaleCallCentre") = True Or FormLoaded("frmSaleB2B") = True _
                                   Or FormLoaded("frmDealsandMatrix") = True Or FormLoaded("frmSaleBase") = True Or FormLoaded("frmFulfilmentSales") = True _
                                   Or FormLoaded("frmConsumerReturn") = True Or FormLoaded("frmSaleInternet") = True Then
+                                    sfrmSaleType.Dispose()
                                     Exit Sub
                                 End If
                                 ' SalestarOwner is cleared and the form disposed after the modal
