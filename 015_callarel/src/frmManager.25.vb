@@ -400,9 +400,11 @@ Partial Public Class frmManager
                                 ListSaleOrders(SaleOrderStatus.StockAllocationPending, 1)
                             Case "tsmiAccounts_InvoicePending"
                             Case "tsmiWarehouse_PickListPending_SaleOrder"
+                                ListPendingPickLists()
                             Case "tsmiWarehouse_DespatchPending_OpenSale"
                                 ListSaleOrders(SaleOrderStatus.CompletedOrder, 1)
                             Case "tsmiAccounts_DistributionInvoiceSale"
+                                ListDistributionInvoicePending()
                             Case "tsmi_SC_SaleOrder"
                                 ListSuspendedConnections()
                         End Select
