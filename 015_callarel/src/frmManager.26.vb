@@ -170,6 +170,7 @@ Partial Public Class frmManager
 
         Catch ex As Exception
             gbAbortPregressThread = True
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
             Return False
         End Try
     End Function
@@ -295,10 +296,10 @@ Partial Public Class frmManager
 
             Dim bGoodAtCoDeviceType As Boolean = False
             If Not dtConnection Is Nothing AndAlso dtConnection.Rows.Count > 0 Then
-                ' This takes the first ConnectionTypeID=2 row in the whole table, whichever
-                ' connection it belongs to. If its main tariff product is a Bolton, the
+                ' This takes the ConnectionTypeID=2 row of the connection being validated.
+                ' If its main tariff product is a Bolton, the
                 ' handset/SIM check below is skipped.
-                Dim drTariff() As DataRow = dtConnection.Select("ConnectionTypeID=2")
+                Dim drTariff() As DataRow = dtConnection.Select("ConnectionTypeID=2 and ConnectionID = " & connectionID)
                 If drTariff.Length > 0 Then
                     ' A null MainTariffID becomes -1, which matches no product, so the handset/SIM
                     ' check still runs.
