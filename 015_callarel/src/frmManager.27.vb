@@ -127,11 +127,11 @@ Partial Public Class frmManager
             If cboChannel.SelectedValue = 0 Then
                 ' Each text box is a prefix match, so an empty box matches every non-null value.
                 ' Retail rows are kept only when they carry a network transaction ID. A quote
-                ' typed into any box makes the expression invalid. The exception then ends in the
-                ' message box below.
-                dvConnectionSearch.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text & "%' And (Channel Not Like 'Retail' or NetworkTrasactionID <> '') and Reference Like '" & txtContactref.Text & "%'"
+                ' typed into any box is doubled, so the expression stays valid and matches the
+                ' quote literally.
+                dvConnectionSearch.RowFilter = "PhoneNumber Like '" & txtPhone.Text.Replace("'", "''") & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text.Replace("'", "''") & "%' And CustomerName Like '" & txtCustomer.Text.Replace("'", "''") & "%' And (Channel Not Like 'Retail' or NetworkTrasactionID <> '') and Reference Like '" & txtContactref.Text.Replace("'", "''") & "%'"
             Else
-                dvConnectionSearch.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%'and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text & "%' and channel = '" & cboChannel.Text & "'And (Channel Not Like 'Retail' or NetworkTrasactionID <> '') and Reference Like '" & txtContactref.Text & "%'"
+                dvConnectionSearch.RowFilter = "PhoneNumber Like '" & txtPhone.Text.Replace("'", "''") & "%'and SaleOrderRef Like '" & txtSalesOrderRef.Text.Replace("'", "''") & "%' And CustomerName Like '" & txtCustomer.Text.Replace("'", "''") & "%' and channel = '" & cboChannel.Text & "'And (Channel Not Like 'Retail' or NetworkTrasactionID <> '') and Reference Like '" & txtContactref.Text.Replace("'", "''") & "%'"
             End If
             ' For these two statuses, the filter set above is replaced entirely. The replacement
             ' repeats the same clauses and adds the network status.
@@ -140,22 +140,22 @@ Partial Public Class frmManager
                     ' Status 6 also matches rows with status 7. Other positive values match
                     ' exactly. Zero or less adds no status clause.
                     If cboNetwirkStatus.SelectedValue = 6 Then
-                        dvConnectionSearch.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text & "%' And (Channel Not Like 'Retail' or NetworkTrasactionID <> '') and Reference Like '" & txtContactref.Text & "%' And (NetworkStatus = 6 Or NetworkStatus = 7) "
+                        dvConnectionSearch.RowFilter = "PhoneNumber Like '" & txtPhone.Text.Replace("'", "''") & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text.Replace("'", "''") & "%' And CustomerName Like '" & txtCustomer.Text.Replace("'", "''") & "%' And (Channel Not Like 'Retail' or NetworkTrasactionID <> '') and Reference Like '" & txtContactref.Text.Replace("'", "''") & "%' And (NetworkStatus = 6 Or NetworkStatus = 7) "
                     ElseIf cboNetwirkStatus.SelectedValue > 0 Then
-                        Dim _filter As String = "PhoneNumber Like '" & txtPhone.Text & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text & "%' And (Channel Not Like 'Retail' or NetworkTrasactionID <> '') and Reference Like '" & txtContactref.Text & "%' And NetworkStatus = '" & cboNetwirkStatus.SelectedValue & "' "
+                        Dim _filter As String = "PhoneNumber Like '" & txtPhone.Text.Replace("'", "''") & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text.Replace("'", "''") & "%' And CustomerName Like '" & txtCustomer.Text.Replace("'", "''") & "%' And (Channel Not Like 'Retail' or NetworkTrasactionID <> '') and Reference Like '" & txtContactref.Text.Replace("'", "''") & "%' And NetworkStatus = '" & cboNetwirkStatus.SelectedValue & "' "
                         dvConnectionSearch.RowFilter = _filter
                     Else
-                        dvConnectionSearch.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text & "%' And (Channel Not Like 'Retail' or NetworkTrasactionID <> '') and Reference Like '" & txtContactref.Text & "%' "
+                        dvConnectionSearch.RowFilter = "PhoneNumber Like '" & txtPhone.Text.Replace("'", "''") & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text.Replace("'", "''") & "%' And CustomerName Like '" & txtCustomer.Text.Replace("'", "''") & "%' And (Channel Not Like 'Retail' or NetworkTrasactionID <> '') and Reference Like '" & txtContactref.Text.Replace("'", "''") & "%' "
                     End If
 
                 Else
                     If cboNetwirkStatus.SelectedValue = 6 Then
-                        dvConnectionSearch.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%'and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text & "%' and channel = '" & cboChannel.Text & "'And (Channel Not Like 'Retail' or NetworkTrasactionID <> '') and Reference Like '" & txtContactref.Text & "%' And (NetworkStatus = 6 Or NetworkStatus = 7) "
+                        dvConnectionSearch.RowFilter = "PhoneNumber Like '" & txtPhone.Text.Replace("'", "''") & "%'and SaleOrderRef Like '" & txtSalesOrderRef.Text.Replace("'", "''") & "%' And CustomerName Like '" & txtCustomer.Text.Replace("'", "''") & "%' and channel = '" & cboChannel.Text & "'And (Channel Not Like 'Retail' or NetworkTrasactionID <> '') and Reference Like '" & txtContactref.Text.Replace("'", "''") & "%' And (NetworkStatus = 6 Or NetworkStatus = 7) "
                     ElseIf cboNetwirkStatus.SelectedValue > 0 Then
-                        Dim _filter As String = "PhoneNumber Like '" & txtPhone.Text & "%'and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text & "%' and channel = '" & cboChannel.Text & "'And (Channel Not Like 'Retail' or NetworkTrasactionID <> '') and Reference Like '" & txtContactref.Text & "%' And NetworkStatus = '" & cboNetwirkStatus.SelectedValue & "' "
+                        Dim _filter As String = "PhoneNumber Like '" & txtPhone.Text.Replace("'", "''") & "%'and SaleOrderRef Like '" & txtSalesOrderRef.Text.Replace("'", "''") & "%' And CustomerName Like '" & txtCustomer.Text.Replace("'", "''") & "%' and channel = '" & cboChannel.Text & "'And (Channel Not Like 'Retail' or NetworkTrasactionID <> '') and Reference Like '" & txtContactref.Text.Replace("'", "''") & "%' And NetworkStatus = '" & cboNetwirkStatus.SelectedValue & "' "
                         dvConnectionSearch.RowFilter = _filter
                     Else
-                        dvConnectionSearch.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%'and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text & "%' and channel = '" & cboChannel.Text & "'And (Channel Not Like 'Retail' or NetworkTrasactionID <> '') and Reference Like '" & txtContactref.Text & "%' "
+                        dvConnectionSearch.RowFilter = "PhoneNumber Like '" & txtPhone.Text.Replace("'", "''") & "%'and SaleOrderRef Like '" & txtSalesOrderRef.Text.Replace("'", "''") & "%' And CustomerName Like '" & txtCustomer.Text.Replace("'", "''") & "%' and channel = '" & cboChannel.Text & "'And (Channel Not Like 'Retail' or NetworkTrasactionID <> '') and Reference Like '" & txtContactref.Text.Replace("'", "''") & "%' "
                     End If
                 End If
             End If
