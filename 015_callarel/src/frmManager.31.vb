@@ -81,7 +81,7 @@ Partial Public Class frmManager
                     ' The supplier and status clauses are added only when their combo value is not
                     ' 0.
                     strSupplier = IIf(cmb18Supplier.SelectedValue = 0, "", " and Supplier='" + Replace(cmb18Supplier.Text, "'", "''") + "'")
-                    strStatus = IIf(cmb18Status.SelectedValue = 0, "", " and TotalAmount='" + Replace(cmb18Status.Text, "'", "''") + "'")
+                    strStatus = IIf(cmb18Status.SelectedValue = 0, "", " and Status='" + Replace(cmb18Status.Text, "'", "''") + "'")
                     ' The From date is formatted without a time, so it means midnight. The To date
                     ' is cut to midnight, then 86399 seconds (one day less one second) are added.
                     ' A To value on day D therefore becomes D 11:59:59 PM, and the whole last day
@@ -100,7 +100,7 @@ Partial Public Class frmManager
                     Dim strSupplier As String
                     Dim strStatus As String
                     strSupplier = IIf(cmb18Supplier.SelectedValue = 0, "", " and Supplier='" + Replace(cmb18Supplier.Text, "'", "''") + "'")
-                    strStatus = IIf(cmb18Status.SelectedValue = 0, "", " and TotalAmount='" + Replace(cmb18Status.Text, "'", "''") + "'")
+                    strStatus = IIf(cmb18Status.SelectedValue = 0, "", " and Status='" + Replace(cmb18Status.Text, "'", "''") + "'")
                     ' strSupplier is read on the right before it is overwritten, so its supplier
                     ' clause ends up at the end of the full filter.
                     strSupplier = "reference Like '" & Replace(txt18PORef.Text, "'", "''") & "%' and OrderDate >= #" & _
