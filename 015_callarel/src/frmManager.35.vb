@@ -376,7 +376,7 @@ Partial Public Class frmManager
                 Dim lngDealerReturnID As Int32 = CInt(CType(cmSales.Current, DataRowView)("DealerReturnID"))
 
                 Dim lngDealerReturnIDs() As Int32
-                ReDim Preserve lngDealerReturnIDs(1)
+                ReDim Preserve lngDealerReturnIDs(0)
 
                 lngDealerReturnIDs(lngDealerReturnIDs.Length - 1) = lngDealerReturnID
 
