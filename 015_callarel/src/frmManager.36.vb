@@ -397,7 +397,11 @@ Partial Public Class frmManager
     End Sub
 
     Private Sub btnCompleteInvoices_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCompleteInvoices.Click, tsmiInvoiceComplete.Click
-        CompleteInvoice()
+        Try
+            CompleteInvoice()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, gsFORM_CAPTION)
+        End Try
     End Sub
 
     Private Sub CompleteInvoice()
