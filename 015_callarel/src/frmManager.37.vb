@@ -106,7 +106,7 @@ Partial Public Class frmManager
 
             ' The discount column depends on the invoice's channel. A missing channel row or a
             ' null flag means no discount.
-            If Not cSession.dsSiteChannels.Tables(0) Is Nothing AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & channelid).Length > 0 Then
+            If Not cSession.dsSiteChannels Is Nothing AndAlso Not cSession.dsSiteChannels.Tables(0) Is Nothing AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & channelid).Length > 0 Then
                 bDisplayDiscount = IIf(IsDBNull(cSession.dsSiteChannels.Tables(0).Select("channelID=" & channelid)(0)("bDisplayInvoiceDiscount")), False, cSession.dsSiteChannels.Tables(0).Select("channelID=" & channelid)(0)("bDisplayInvoiceDiscount"))
             Else
                 bDisplayDiscount = False
@@ -185,7 +185,7 @@ Partial Public Class frmManager
             ' The logo is only used for layouts 1, 2 and 5, and only when a SiteLogo exists and
             ' bUseSiteLogo is set. Otherwise every row of cSession.CompanyData loses its logo and
             ' flag, which changes the session table itself for later reads.
-            If (intPapersize = 1 Or intPapersize = 2 Or intPapersize = 5) AndAlso Not IsDBNull(cSession.CompanyData.Tables(0).Rows(0)("SiteLogo")) AndAlso cSession.CompanyData.Tables(0).Rows(0)("bUseSiteLogo") Then
+            If (intPapersize = 1 Or intPapersize = 2 Or intPapersize = 5) AndAlso cSession.CompanyData.Tables(0).Rows.Count > 0 AndAlso Not IsDBNull(cSession.CompanyData.Tables(0).Rows(0)("SiteLogo")) AndAlso cSession.CompanyData.Tables(0).Rows(0)("bUseSiteLogo") Then
                 bUseSiteLogo = True
             Else
                 For Each dr As DataRow In cSession.CompanyData.Tables(0).Rows
@@ -398,6 +398,8 @@ Partial Public Class frmManager
                         workInit.StopProg()
                         ' Returns before printing, so the result reflects only whether the mail
                         ' was sent.
+                        oReport.Close()
+                        oReport.Dispose()
                         Return blnOk
                     End If
                 End If
@@ -411,6 +413,8 @@ Partial Public Class frmManager
             oReport.PrintOptions.PaperSize = PaperSize.PaperA4
             ' Pages 0 to 0 print the whole report, collated, once per configured copy.
             oReport.PrintToPrinter(intNumberOfInvoiceCopies, True, 0, 0)
+            oReport.Close()
+            oReport.Dispose()
 
 End_Print:
 
