@@ -108,7 +108,10 @@ Partial Public Class frmManager
             frmIdentity.ShowDialog()
             ' Closing the dialog abandons the check: no identity status is sent and the list is
             ' not refreshed.
-            If frmIdentity.UserClosed Then Exit Sub
+            If frmIdentity.UserClosed Then
+                frmIdentity.Dispose()
+                Exit Sub
+            End If
             frmIdentity.Dispose()
 
             SaleOrderID(0) = iSaleOrderID
@@ -286,6 +289,12 @@ Partial Public Class frmManager
                 ' ends with a comma. For example, orders 12 and 15 give "12,15,".
                 For Each drowSaleOrder As DataRow In dv.Table.Select("bActionSelect=1", "SaleOrderID")
                     strOrderNumbers &= drowSaleOrder("SaleOrderID") & ","
+                    If iSaleOrderIDToAssignSite Is Nothing Then
+                        ReDim Preserve iSaleOrderIDToAssignSite(0)
+                    Else
+                        ReDim Preserve iSaleOrderIDToAssignSite(iSaleOrderIDToAssignSite.GetUpperBound(0) + 1)
+                    End If
+                    iSaleOrderIDToAssignSite(iSaleOrderIDToAssignSite.Length - 1) = drowSaleOrder("SaleOrderID")
                 Next
                 ' strOrderNumbers and drowDespatchOrder are captured before this reload, so they
                 ' hold the selection from the moment the user confirmed the prompt.
@@ -296,10 +305,8 @@ Partial Public Class frmManager
                 End If
                 If iSaleOrderIDToAssignSite Is Nothing Then
                     ReDim Preserve iSaleOrderIDToAssignSite(0)
-                Else
-                    ReDim Preserve iSaleOrderIDToAssignSite(iSaleOrderIDToAssignSite.GetUpperBound(0) + 1)
+                    iSaleOrderIDToAssignSite(iSaleOrderIDToAssignSite.Length - 1) = drowDespatchOrder(0)("SaleOrderID")
                 End If
-                iSaleOrderIDToAssignSite(iSaleOrderIDToAssignSite.Length - 1) = drowDespatchOrder(0)("SaleOrderID")
                 Dim frmAssignSite As New frmAssignSite(cSession.LogedInSiteID, iSaleOrderIDToAssignSite)
                 frmAssignSite.SalestarOwner = Me
                 frmAssignSite.StartPosition = FormStartPosition.CenterScreen
