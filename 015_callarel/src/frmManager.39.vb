@@ -188,9 +188,8 @@ Partial Public Class frmManager
             End If
 
         Catch ex As Exception
-            ' Unlike the other handlers, errors are rethrown here rather than shown in a message
-            ' box.
-            Throw ex
+            ' As in the other handlers, errors are shown in a message box.
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Exclamation, "salestar connect")
         End Try
     End Sub
 
@@ -307,9 +306,9 @@ Partial Public Class frmManager
                     x = x & Item("SaleOrderID") & ","
                 Next
 
-                ' o is sorted by POReference, not SaleOrderID, so the nth entry of o need not
-                ' belong to the nth order in x.
-                ustrSuplierOderNumber = dv.Table.Select("bActionSelect=1", "POReference")
+                ' o is sorted by SaleOrderID, as x is, so the nth entry of o belongs to the nth
+                ' order in x.
+                ustrSuplierOderNumber = dv.Table.Select("bActionSelect=1", "SaleOrderID")
 
                 For i = 0 To ustrSuplierOderNumber.Length - 1
 
@@ -348,6 +347,7 @@ Partial Public Class frmManager
                                     End If
                                 End While
                             Else
+                                mBSupplierRespond = False
                                 oWS.FulfillmentDespatchpendingUpdate(strSaleOrderId & ",", strFulfillmentSupplierOrderNo & ",", "6", 3, cSession.DealerCode)
                                 oWS.SaleOrderDetailUpdateManualAllocation(strSaleOrderId, cSession.LogedInSiteID, cSession.DealerCode)
                             End If
