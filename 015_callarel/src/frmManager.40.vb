@@ -349,6 +349,7 @@ Partial Public Class frmManager
                     Else
                         SaveNetworkIntegTransaction(iNetworkID, iCustomerID, iConnectionID, strVendorTransactionID, sbResponse.ErrorCode, iSaleOrderID, cNetworkIntegrationContractStatus.Register)
                     End If
+                    Return True
                 Else
                     ' An error reply is shown only when it carries a Status, and the result is
                     ' False either way.
