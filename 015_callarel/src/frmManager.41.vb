@@ -367,6 +367,7 @@ Partial Public Class frmManager
             End If
 
         Catch ex As Exception
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Exclamation, "salestar connect")
         End Try
 
     End Sub
@@ -598,6 +599,9 @@ Partial Public Class frmManager
                     ' recorded as received.
                     repairitemstatuschg.OwnerID = defreceiveloc
                     abfu = Common.oWsRepairOrderAPI.RepairOrderStatusUpdate(repairitemstatuschg, aus)
+                    If abfu IsNot Nothing AndAlso abfu.IsError Then
+                        Throw New Exception("Update failed.")
+                    End If
                 Next
                 mCommon.MsgBox("Updated Successfully.", MsgBoxStyle.Information, "salestar connect")
                 DisplayState(True, True)
