@@ -296,9 +296,11 @@ Partial Public Class frmManager
     Private Function BindLookups()
         mdsLookUps = New DataSet
         Try
-            ' Errors from the fetch are swallowed, leaving mdsLookUps without the employee table.
+            ' Errors from the fetch are shown and binding stops, as mdsLookUps would lack the employee table.
             mdsLookUps.Merge(Common.oWS.DealerMangerList(True, cSession.DealerCode))
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Function
         End Try
 
         Dim dvEmployee As DataView = mdsLookUps.Tables("tblemployee").DefaultView
