@@ -119,8 +119,8 @@ Partial Public Class frmManager
     End Sub
 
     ''' <summary>
-    ''' If anything in here throws, the Catch falls through without a Return, so the caller gets
-    ''' False and the dealer is treated as having incomplete details, not as an error.
+    ''' If anything in here throws, the exception is passed on to the caller, which reports it
+    ''' as an error rather than as incomplete details.
     ''' </summary>
     Private Function ValidateCustomer(ByVal CustomerID As Integer) As Boolean
         Try
@@ -200,7 +200,7 @@ Partial Public Class frmManager
             End If
             Return bValid
         Catch ex As Exception
-
+            Throw
         End Try
     End Function
 
