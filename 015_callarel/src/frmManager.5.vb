@@ -37,7 +37,7 @@ Partial Public Class frmManager
     Private m_dsFulfillmentDespatchPending As New DataSet
 
     Private dsFulfillmentDespatchPending As New DataSet 'fulfillment dispatch pending 
-    Public LastRefreshTime As DateTime = Format(Date.Now, "hh:mm")
+    Public LastRefreshTime As DateTime = Format(Date.Now, "HH:mm")
     Public RefreshInterval As String = "00:00"
     Private bSuspendedConnection As Boolean = False
     Private bCompleteWithoutRefValidated As Boolean = False
