@@ -27,6 +27,10 @@ Partial Public Class frmManager : Inherits ReportPageBase
 
         mbPendingDespatchLoaded = False
 
+        If cSession.SystemSettings.Tables("tblSystemSetting") Is Nothing Then
+            cSession.SystemSettings = Common.oWS.SystemSettingList(0, cSession.DealerCode)
+        End If
+
         If (cSession.SystemSettings.Tables("tblSystemSetting") IsNot Nothing AndAlso cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=76").Length > 0) Then
 
             ' Value is converted to Boolean implicitly, so the setting must hold something
@@ -35,10 +39,6 @@ Partial Public Class frmManager : Inherits ReportPageBase
 
         End If
 
-
-        If cSession.SystemSettings.Tables("tblSystemSetting") Is Nothing Then
-            cSession.SystemSettings = Common.oWS.SystemSettingList(0, cSession.DealerCode)
-        End If
 
         If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=43").Length > 0 Then
             mbDisallowBackOrderSales = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=43")(0)("Value")
@@ -309,7 +309,7 @@ Partial Public Class frmManager : Inherits ReportPageBase
 
         ' lviCurrentItem must be set, and a row with matching text must be shown. This lookup sits
         ' outside the Try, so a miss raises to the caller.
-        Dim lvi As ListViewItem = Me.lvwState.FindItemWithText(lviCurrentItem.Text)
+        Dim lvi As ListViewItem = Me.lvwState.FindItemWithText(lviCurrentItem.Text, False, 0, False)
         Dim iFunctionID As Integer = lvi.Tag
         Try
 
