@@ -451,8 +451,8 @@ Partial Public Class frmManager : Inherits ReportPageBase
                             oItem.SubItems(1).Text = dr("Detail").ToString
                         End If
                     End If
-                ' Sale_VehicleTransaction updates IDs 7 and 32. The ID 32 block here has no
-                ' Nothing check.
+                ' Sale_VehicleTransaction updates IDs 7 and 32. The ID 32 block here checks for
+                ' Nothing.
                 Case CompanyDepartmentFunction.Sale_VehicleTransaction
                     Dim i As Integer = 7
                     If dt.Select("CompanyDepartmentFunctionID= " & i).Length > 0 Then
@@ -466,7 +466,7 @@ Partial Public Class frmManager : Inherits ReportPageBase
                     If dt.Select("CompanyDepartmentFunctionID= " & i).Length > 0 Then
                         dr = dt.Select("CompanyDepartmentFunctionID= " & i)(0)
                         Dim oItem As ListViewItem = lvwState.FindItemWithText(dr("Name"))
-                        If oItem.SubItems.Count > 1 Then
+                        If Not oItem Is Nothing AndAlso oItem.SubItems.Count > 1 Then
                             oItem.SubItems(1).Text = dr("Detail").ToString
                         End If
                     End If
