@@ -51,7 +51,7 @@ Partial Public Class frmManager
                 ' before.
                 If CInt(e.Item.Tag) <> 11 Then _
                     Me.bRefreshStatus = False
-                ' The cursor is reset below only on the normal path. The catch does not reset it.
+                ' The cursor is reset below on the normal path and in the catch.
                 Me.Cursor = Cursors.WaitCursor
                 ' Tag holds an Object, so it is converted to Integer for matching. The cases are
                 ' not in numeric order. A tag with no case here still gets its columns and
@@ -290,6 +290,7 @@ Partial Public Class frmManager
         Catch ex As Exception
             ' Any failure during selection, including the list calls, is reported here without
             ' rethrowing.
+            Me.Cursor = Cursors.Default
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
@@ -526,7 +527,7 @@ Partial Public Class frmManager
             ' including "Non-Contract Only" and an empty selection, because CStr of Nothing gives
             ' "". Option Compare Text makes these comparisons case-insensitive.
             strContract = CStr(Me.cmbContract.SelectedItem)
-            If strContract = "<< All >>" Then
+            If strContract = Calritro.View.Common.mCommon.TranslateText("<< All >>", "") Then
                 strContract = 2
             ElseIf strContract = "Contract Only" Then
                 strContract = 1
