@@ -81,6 +81,7 @@ Public Class frmManufacturer
     End Function
 
     Private Sub SaveChanges()
+        Dim saved As Boolean = False
         Try
             If CheckBlank() = False Then Exit Sub
             ' errothrown holds only the outcome of the most recently validated cell, not the whole
@@ -95,6 +96,7 @@ Public Class frmManufacturer
                     mdsManufacturer = Common.oWS.ManufacturerSave(mdsTemp, cSession.DealerCode)
                     MessageBox.Show("Saved Successfully", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     AddToGrid()
+                    saved = True
                 Else
                     MessageBox.Show("No Changes Found to Save", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
@@ -125,10 +127,10 @@ Public Class frmManufacturer
                 End If
             End Try
         Finally
-            ' Runs on every exit, including the blank-name exit and failed saves, so any edits not
-            ' yet saved are rolled back. After a successful save this acts on the reloaded set,
+            ' Runs on every exit, but only acts after a successful save, so unsaved edits stay
+            ' for the user to correct. After a successful save this acts on the reloaded set,
             ' which already has no pending changes.
-            If mdsManufacturer IsNot Nothing Then mdsManufacturer.RejectChanges()
+            If saved AndAlso mdsManufacturer IsNot Nothing Then mdsManufacturer.RejectChanges()
         End Try
     End Sub
 
