@@ -23,7 +23,7 @@ Partial Public Class frmMarketingCampaign
                 ' Reassignment is only possible once at least one allocation detail row exists.
                 If (dtCallListAllocationDetails IsNot Nothing AndAlso dtCallListAllocationDetails.Select("", Nothing, DataViewRowState.CurrentRows).Length > 0) Then
                     '--- If  reassign values are provided then check for them
-                    If Integer.TryParse(txtReassignCount.Text.Trim(), iQuantity) Then
+                    If Integer.TryParse(txtReassignCount.Text.Trim(), iQuantity) AndAlso iQuantity >= 0 Then
                         ' The upper bound is the remaining reassignable quantity, which each
                         ' successful reassignment reduces. Text that does not parse as an integer
                         ' does nothing.
@@ -327,9 +327,13 @@ Partial Public Class frmMarketingCampaign
                         dtCallListAllocationDetails.Rows.Add(drNew)
                         If (dsCampaignProspectList IsNot Nothing AndAlso dsCampaignProspectList.Tables("tblCampaignProspectList") IsNot Nothing) Then
                             ' Prospects whose AccountManagerID equals the new owner are pointed at
-                            ' the new row's ID. This runs for originating site allocation as well,
-                            ' matching on the same column.
-                            dr2 = dsCampaignProspectList.Tables("tblCampaignProspectList").Select("AccountManagerID=" & dr("OwnerID"))
+                            ' the new row's ID. For originating site allocation, OriginatingSiteID
+                            ' is matched instead.
+                            If (tAllocationType = AllocationType.AllocateToOriginatingSite) Then
+                                dr2 = dsCampaignProspectList.Tables("tblCampaignProspectList").Select("OriginatingSiteID=" & dr("OwnerID"))
+                            Else
+                                dr2 = dsCampaignProspectList.Tables("tblCampaignProspectList").Select("AccountManagerID=" & dr("OwnerID"))
+                            End If
                             If dr2 IsNot Nothing AndAlso dr2.Length > 0 Then
                                 For iRowIndex = 0 To dr2.Length - 1
                                     drProspect = dr2(iRowIndex)
