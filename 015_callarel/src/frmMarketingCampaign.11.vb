@@ -269,9 +269,9 @@ Partial Public Class frmMarketingCampaign
             dgvAllocationOptions.DataSource = New DataView(dtCallListAllocationDetails, Nothing, Nothing, DataViewRowState.CurrentRows)
             RestrictAllocationCombo()
             If rbAllocateToAccountMamager.Checked Then
-                ' Rows.Count includes rows marked Deleted until changes are accepted, so after
-                ' ClearPreviousAllocation the table does not count as empty and is not reseeded.
-                If dtCallListAllocationDetails Is Nothing OrElse dtCallListAllocationDetails.Rows.Count() < 1 Then
+                ' Only current rows are counted, so rows marked Deleted by ClearPreviousAllocation
+                ' do not stop the table from being reseeded.
+                If dtCallListAllocationDetails Is Nothing OrElse dtCallListAllocationDetails.Select("", Nothing, DataViewRowState.CurrentRows).Length < 1 Then
                     Dim dsAccountMangers As DataSet = oWS.CampaignProspectAccountManagerList(iCampaignID, cSession.DealerCode)
                     ' The guard tests tblCallListAllocationDetail, but the manager table is read
                     ' from tblCampaignProspectAccountManagers, which this check does not cover.
