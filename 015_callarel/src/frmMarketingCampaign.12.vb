@@ -44,7 +44,7 @@ Partial Public Class frmMarketingCampaign
 
             If tCommunicationMediaType = CommunicationMediaType.Email Then
 
-                txtEmailHtmlSourceFilePath.Text = dsCampaign.Tables("tblCampaign").Rows(0).Item("HTMLSourceFilePath")
+                txtEmailHtmlSourceFilePath.Text = IIf(IsDBNull(dsCampaign.Tables("tblCampaign").Rows(0).Item("HTMLSourceFilePath")), "", dsCampaign.Tables("tblCampaign").Rows(0).Item("HTMLSourceFilePath"))
 
             End If
 
@@ -142,16 +142,20 @@ Partial Public Class frmMarketingCampaign
             ' branch reports it.
             Dim Attachment(numBytes - 1) As Byte
 
-            If numBytes > 0 Then
-                fs.Read(Attachment, 0, numBytes)
+            Try
+                If numBytes > 0 Then
+                    fs.Read(Attachment, 0, numBytes)
+                    fs.Close()
+                    ' The file is decoded as ASCII, so non-ASCII characters in the HTML come through
+                    ' as '?'.
+                    txtEmailBody.Text = System.Text.Encoding.ASCII.GetString(Attachment)
+                    txtEmailHtmlSourceFilePath.Text = HtmlFile.FullName
+                Else
+                    callarel.mCommon.MsgBox("No content to display", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "calritro connect")
+                End If
+            Finally
                 fs.Close()
-                ' The file is decoded as ASCII, so non-ASCII characters in the HTML come through
-                ' as '?'.
-                txtEmailBody.Text = System.Text.Encoding.ASCII.GetString(Attachment)
-                txtEmailHtmlSourceFilePath.Text = HtmlFile.FullName
-            Else
-                callarel.mCommon.MsgBox("No content to display", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "calritro connect")
-            End If
+            End Try
 
         Catch ex As Exception
             callarel.mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "calritro connect")
@@ -206,12 +210,16 @@ Partial Public Class frmMarketingCampaign
 
             ' An empty file still shows the message and then falls through, adding a row whose
             ' FileData is a zero-length array.
-            If numBytes > 0 Then
-                fs.Read(Attachment, 0, numBytes)
+            Try
+                If numBytes > 0 Then
+                    fs.Read(Attachment, 0, numBytes)
+                    fs.Close()
+                Else
+                    callarel.mCommon.MsgBox("Invalid content in file", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "calritro connect")
+                End If
+            Finally
                 fs.Close()
-            Else
-                callarel.mCommon.MsgBox("Invalid content in file", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "calritro connect")
-            End If
+            End Try
 
             ' Without a loaded attachment table the file is read but nothing is added; the list
             ' view is still refreshed.
