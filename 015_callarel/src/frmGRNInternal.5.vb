@@ -364,7 +364,7 @@ Partial Public Class frmGRNInternal
                 End With
                 ' Inventory is reversed at the location stored on the detail row, with a null
                 ' location treated as 0.
-                iLocationID = CInt(IIf(IsDBNull(drDetail(0)("StoreLocationID")), 0, Convert.ToInt32(drDetail(0)("StoreLocationID"))))
+                iLocationID = If(IsDBNull(drDetail(0)("StoreLocationID")), 0, Convert.ToInt32(drDetail(0)("StoreLocationID")))
             End If
 
             ' Undo receive always passes True here.
