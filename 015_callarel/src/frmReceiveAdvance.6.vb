@@ -189,7 +189,7 @@ Partial Public Class frmReceiveAdvance
                     drGrnDetail("Note") = ""
                     drGrnDetail("UpdatedEmployeeID") = mCommon.LogedInEmployeeID
                     drGrnDetail("bNotInPO") = drProduct("bNotInPO")
-                    lLocationID = IIf(IsDBNull(drGRN(0)("StoreLocationID")), 0, Convert.ToInt32(drGRN(0)("StoreLocationID")))
+                    lLocationID = If(IsDBNull(drGRN(0)("StoreLocationID")), 0, Convert.ToInt32(drGRN(0)("StoreLocationID")))
                 End If
                 Dim bIsSupply As Boolean = True ' as discussed always so supply items 
                 ' Taken from TotalReceived before it is reduced below. Reducing it first would
@@ -374,7 +374,7 @@ Partial Public Class frmReceiveAdvance
                     drGrnDetail("Note") = ""
                     drGrnDetail("UpdatedEmployeeID") = mCommon.LogedInEmployeeID
                     drGrnDetail("bNotInPO") = drProduct("bNotInPO")
-                    lLocationID = IIf(IsDBNull(drGRN(0)("StoreLocationID")), 0, Convert.ToInt32(drGRN(0)("StoreLocationID")))
+                    lLocationID = If(IsDBNull(drGRN(0)("StoreLocationID")), 0, Convert.ToInt32(drGRN(0)("StoreLocationID")))
                 End If
                 Dim bIsSupply As Boolean = True ' as discussed always so supply items 
                 ' As above, this must be read before TotalReceived is reduced.
