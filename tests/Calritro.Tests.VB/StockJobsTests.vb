@@ -798,4 +798,34 @@ Public Class StockJobsTests
                       End Sub)
     End Sub
 
+    <Fact>
+    Public Sub History_ADespatchWithNoHistoryYetOpensWithoutAnErrorAndItsGridScrolls()
+        ' A server that holds no audit rows yet.
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblEventAudit", "EventAuditID,ObjectTypeID,ObjectID", , "Sentence,HistoryType").ExtendedProperties("Methods") = "HistoryListForDisplay"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StockAreaTests.StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            StockAreaTests.SignedIn(iPort)
+            ' As the despatch screen's History button opens it (frmDespatchN.Purchasing).
+            Using frm As New callarel.frmHistory(9, 52, "DN52")
+                frm.Show()
+                Application.DoEvents()
+                Assert.Equal(ScrollBars.Vertical, Member(Of DataGridView)(frm, "dgvDetails").ScrollBars)
+            End Using
+            Assert.Contains("HistoryListForDisplay", oLog.ToString())
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            StockAreaTests.SignedOut()
+        End Try
+    End Sub
+
 End Class
