@@ -124,6 +124,40 @@ Public Class PurchasingJobsTests
     End Sub
 
     <Fact>
+    Public Sub HeadOfficeReturn_AnItemTickedKeepsItsTickWhenItsQuantityIsTyped()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         ' The items dialog: the charger's item ticked, then 2 typed as its quantity.
+                                         Dim bTicked As Boolean = False
+                                         Dim iQuantity As Integer = -1
+                                         Dim oItems As Timer = WhenOpen("frmHeadOfficeReturnDetail", Sub(f)
+                                                                                                         Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                                         With Member(Of DataGridView)(f, "dgSRItem")
+                                                                                                             .CurrentCell = .Rows(0).Cells("bReturned")
+                                                                                                             .CurrentCell.Value = True
+                                                                                                             .CurrentCell = .Rows(0).Cells("Quantity")
+                                                                                                             .CurrentCell.Value = 2
+                                                                                                             bTicked = CBool(CType(.Rows(0).DataBoundItem, DataRowView)("bReturned"))
+                                                                                                         End With
+                                                                                                         iQuantity = CInt(CType(Member(Of DataGridView)(f, "dgSRDetail").Rows(0).DataBoundItem, DataRowView)("Quantity"))
+                                                                                                         f.Close()
+                                                                                                     End Sub)
+                                         Try
+                                             ' As the main window's HO Return button opens it (frmMain.16): New, the other site, its items.
+                                             Using frm As New callarel.frmHeadOfficeReturn()
+                                                 frm.Show()
+                                                 Member(Of Button)(frm, "btnNew").PerformClick()
+                                                 Member(Of ComboBox)(frm, "cmbReceivingSite").SelectedValue = 2
+                                                 Member(Of Button)(frm, "btnSelectItems").PerformClick()
+                                             End Using
+                                         Finally
+                                             oItems.Dispose()
+                                         End Try
+                                         Assert.True(bTicked)
+                                         Assert.Equal(2, iQuantity)
+                                     End Sub)
+    End Sub
+
+    <Fact>
     Public Sub HeadOfficeReturnReceive_TheChargersTickedInTheGridAreReceived()
         StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
                                          ' The return awaiting receipt, HOR21: its row clicked (which enables Select New), then picked.
