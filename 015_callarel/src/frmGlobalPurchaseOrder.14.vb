@@ -150,7 +150,7 @@ Partial Public Class frmGlobalPurchaseOrder
                         drnew("PurchaseQty") = dr("SuggestedOrderQty")
                         ' A null cost counts as 0. For example, 12 suggested at a cost of 2.50
                         ' gives a Total of 30.00.
-                        drnew("Total") = dr("SuggestedOrderQty") * CDec(IIf(IsDBNull(dr("SupplierCost")), 0, dr("SupplierCost")))
+                        drnew("Total") = CDec(IIf(IsDBNull(dr("SuggestedOrderQty")), 0, dr("SuggestedOrderQty"))) * CDec(IIf(IsDBNull(dr("SupplierCost")), 0, dr("SupplierCost")))
                         drnew("QtyInStock") = dr("QtyInStock")
                         drnew("QtyOnOrder") = dr("QtyOnOrder")
                         drnew("QtyInTransit") = dr("QtyInTransit")
@@ -183,7 +183,7 @@ Partial Public Class frmGlobalPurchaseOrder
                         ' Total is recomputed with the header's cost in place of the fetched one.
                         If drSupplierCost.Length > 0 AndAlso Not IsDBNull(drSupplierCost(0)("SupplierID")) Then
                             drnew("SupplierID") = CInt(drSupplierCost(0)("SupplierID"))
-                            drnew("Total") = dr("SuggestedOrderQty") * CDec(IIf(IsDBNull(drSupplierCost(0)("SupplierCost")), 0, drSupplierCost(0)("SupplierCost")))
+                            drnew("Total") = CDec(IIf(IsDBNull(dr("SuggestedOrderQty")), 0, dr("SuggestedOrderQty"))) * CDec(IIf(IsDBNull(drSupplierCost(0)("SupplierCost")), 0, drSupplierCost(0)("SupplierCost")))
                         End If
 
                         dtDispalyProductDetails.Rows.Add(drnew)
@@ -322,7 +322,7 @@ Partial Public Class frmGlobalPurchaseOrder
                         drnew("SuggestedOrderQty") = dr("SuggestedOrderQty")
                         drnew("SupplierCost") = DBNull.Value
                         drnew("PurchaseQty") = dr("SuggestedOrderQty")
-                        drnew("Total") = dr("SuggestedOrderQty") * CDec(IIf(IsDBNull(dr("SupplierCost")), 0, dr("SupplierCost")))
+                        drnew("Total") = CDec(IIf(IsDBNull(dr("SuggestedOrderQty")), 0, dr("SuggestedOrderQty"))) * CDec(IIf(IsDBNull(dr("SupplierCost")), 0, dr("SupplierCost")))
                         drnew("QtyInStock") = dr("QtyInStock")
                         drnew("QtyOnOrder") = dr("QtyOnOrder")
                         drnew("QtyInTransit") = dr("QtyInTransit")
@@ -346,7 +346,7 @@ Partial Public Class frmGlobalPurchaseOrder
 
                         If drSupplierCost.Length > 0 AndAlso Not IsDBNull(drSupplierCost(0)("SupplierID")) Then
                             drnew("SupplierID") = CInt(drSupplierCost(0)("SupplierID"))
-                            drnew("Total") = dr("SuggestedOrderQty") * CDec(IIf(IsDBNull(drSupplierCost(0)("SupplierCost")), 0, drSupplierCost(0)("SupplierCost")))
+                            drnew("Total") = CDec(IIf(IsDBNull(dr("SuggestedOrderQty")), 0, dr("SuggestedOrderQty"))) * CDec(IIf(IsDBNull(drSupplierCost(0)("SupplierCost")), 0, drSupplierCost(0)("SupplierCost")))
 
                         End If
 
