@@ -31,9 +31,8 @@ Partial Public Class frmGlobalPurchaseOrder
         ' not an error occurs.
         Me.Cursor = Cursors.WaitCursor
 
-
+        Dim strWrite As StreamWriter = Nothing
         Try
-            Dim strWrite As StreamWriter
             Dim student As StringBuilder
             Dim i, iCurrentExportFileColumnID As Integer
             Dim bAddDeliveryMEthodColumn As Boolean
@@ -889,7 +888,7 @@ Partial Public Class frmGlobalPurchaseOrder
                     End If
                 Next
                 ' This closes and flushes the single-PO file. If an exception is thrown earlier,
-                ' control goes straight to the Catch and this line is not reached.
+                ' the Finally block closes it.
                 strWrite.Close()
             End If
 
@@ -900,6 +899,7 @@ Partial Public Class frmGlobalPurchaseOrder
             MsgBox(ex.Message, MsgBoxStyle.Information, "salestar connect")
         Finally
             ' This runs on both success and failure, so the cursor never stays on the wait cursor.
+            If strWrite IsNot Nothing Then strWrite.Close()
             Me.Cursor = Cursors.Default
         End Try
     End Sub
