@@ -710,12 +710,13 @@ Public Class ShiftTests
         tblStatus.Rows.Add(2, "Refused")
         Table(dsServer, "tblEBusinessSupplier", "SupplierID", , "Name").Rows.Add(4, "Phone Cover Ltd")
         Dim sTexts As String = "pTitle,pInitials,pFirstName,pSurname,pAddressLine1,pAddressLine2,pAddressLine3,pAddressLine4,pPostCode,uTitle,uInitials,uFirstName,uSurname,uAddressLine1,uAddressLine2,uAddressLine3,uAddressLine4,uPostCode,AccountName,AccountNumber,SortCode,BankName,Branch,PostCode,AddressLine1,AddressLine2,AddressLine3,AddressLine4,City,County,ProductIDCode,Make,Model,MobileNumber,IMEI,StoreName,StoreCode,Salesman,Note,PurchasedCustomer,UsedCustomer,Status"
-        Dim tblInsurance As DataTable = Table(dsServer, "tblInsurance", "InsuranceID,EBusinessProcessID", , sTexts)
+        Dim tblInsurance As DataTable = Table(dsServer, "tblInsurance", "InsuranceID,InsuranceStatusID,EBusinessProcessID", , sTexts)
         For Each sColumn As String In {"PolicyPurchaseDate", "InsuranceStartDate", "ProcessDate"}
             tblInsurance.Columns.Add(sColumn, GetType(Date))
         Next
         Dim drInsurance As DataRow = tblInsurance.NewRow()
         drInsurance("InsuranceID") = 21
+        drInsurance("InsuranceStatusID") = 2
         drInsurance("pFirstName") = "Ann"
         drInsurance("pSurname") = "Smith"
         drInsurance("IMEI") = "351111111111111"
@@ -753,6 +754,8 @@ Public Class ShiftTests
                 Assert.Contains("read only True", lstMessages)
                 Assert.Equal("Ann", CallByName(oShown, "FirstName", CallType.Get))
                 Assert.Equal("351111111111111", CallByName(oShown, "IMEI", CallType.Get))
+                ' The application shows the insurance's own status (Refused), not its ID.
+                Assert.Equal(2, CallByName(oShown, "InsuranceStatusID", CallType.Get))
                 Assert.Equal(1, lstMessages.Count)
                 frm.Close()
             End Using
