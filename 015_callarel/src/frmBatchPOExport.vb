@@ -480,10 +480,10 @@ Public Class frmBatchPOExport
         'ACCEPT DsPO as Parameter DataSet containing PurchaseOrder Information
         'strFileName as Parameter string containing CSV file Name
         Me.Cursor = Cursors.WaitCursor
+        Dim filestream As System.IO.StreamWriter = Nothing
         Try
             Dim i, j, x, y, m As Integer
             Dim objstringbulider As System.Text.StringBuilder
-            Dim filestream As System.IO.StreamWriter
             ' bHasMultipleSOs on the order header picks one of two layouts; a null flag counts as
             ' 0 and takes the single-sale-order layout. The data set must hold PurchaseOrder with
             ' at least row 0, plus PurchaseOrderDetail and tblExportFileColumn. PrintPOForSO
@@ -1021,6 +1021,7 @@ Public Class frmBatchPOExport
         Catch exp As Exception
             MsgBox(exp.Message, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "salestar connect")
         Finally
+            If filestream IsNot Nothing Then filestream.Close()
             Me.Cursor = Cursors.Default
         End Try
     End Sub
