@@ -813,6 +813,47 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
+    ''' The shipped lead L0001 with no budget, no monthly expenditure and no address: it opens with
+    ''' its name and a budget of 0, and an edited name is saved.
+    ''' </summary>
+    <Fact>
+    Public Sub Leads_ALeadWithNoBudgetNorAddressOpensAndItsEditIsSaved()
+        Dim dsServer As DataSet = ShippedData()
+        dsServer.Tables("tblLead").Select("LeadID=1")(0)("Budget") = DBNull.Value
+        dsServer.Tables("tblLeadOpportunity").Select("LeadID=1")(0)("Monthlyexpenditure") = DBNull.Value
+        dsServer.Tables("tblLeadContactAddress").Select("LeadID=1")(0).Delete()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            cSession.CompanyData = New DataSet
+            Using frm As New callarel.frmLeads
+                frm.LeadID = {1}
+                frm.LeadReferences = {"L0001"}
+                frm.Show()
+                Application.DoEvents()
+                Assert.Equal({"Green", "0", "0"}, {Control(Of TextBox)(frm, "txtLastName").Text, Control(Of TextBox)(frm, "txtBudgest").Text, Control(Of TextBox)(frm, "txtMonthlyExpenditure").Text})
+                Control(Of TextBox)(frm, "txtFirstName").Text = "Annie"
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("Lead successfully saved", lstMessages)
+                Assert.Equal("Annie", CStr(Common.oWS.LeadDataList(1, "D1").Tables("tblLeadContact").Rows(0)("FirstName")))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The lead the server holds (the shipped L0001), found by the lead search: Select opens it with its name,
     ''' phone and address, and an edited name and mobile number are saved under its own ID.
     ''' </summary>
