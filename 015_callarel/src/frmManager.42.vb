@@ -38,6 +38,9 @@ Partial Public Class frmManager
                 oRepairOrderStatusChange.RepairOrderStatus = 2 'Not Expected
                 oRepairOrderStatusChange.LastUpdatedUserID = cSession.LogedInEmployeeID
                 obo = Common.oWsRepairOrderAPI.RepairOrderStatusUpdate(oRepairOrderStatusChange, objAuthenticationDetails)
+                If obo IsNot Nothing AndAlso obo.IsError Then
+                    Throw New Exception("Update failed.")
+                End If
             Next
             mCommon.MsgBox("Updated Successfully.", MsgBoxStyle.Information, "calritro connect")
             ' Refresh screen state first, then reload this list so the grid shows the new
@@ -157,6 +160,9 @@ Partial Public Class frmManager
                         oRepairOrderStatusChange.RepairOrderStatus = 3 'Not Expected
                         oRepairOrderStatusChange.LastUpdatedUserID = cSession.LogedInEmployeeID
                         obo = Common.oWsRepairOrderAPI.RepairOrderStatusUpdate(oRepairOrderStatusChange, objAuthenticationDetails)
+                        If obo IsNot Nothing AndAlso obo.IsError Then
+                            Throw New Exception("Update failed.")
+                        End If
                     Next
                     mCommon.MsgBox("Updated Successfully.", MsgBoxStyle.Information, "calritro connect")
                     DisplayState(True, True)
