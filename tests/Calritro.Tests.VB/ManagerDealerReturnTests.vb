@@ -43,6 +43,15 @@ Partial Public Class MainTests
         Assert.Contains("DealerReturnComplete DealerReturnIDs={=1} DealerReturnStatusID=6 ", sLog)
     End Sub
 
+    ''' <summary>Rejected dealer returns: Cancel cancels the current return, and it alone (no return 0 beside it).</summary>
+    <Fact>
+    Public Sub Manager_RejectedDealerReturn_CancelCancelsTheCurrentReturnAlone()
+        Dim sLog As String = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(43, "btnRejectedDRCancel", sLog)
+        Assert.Equal({"Are you sure you want to cancel selected orders?", "Successfully updated."}, lstMessages)
+        Assert.Contains("DealerReturnUpdateStatus DealerReturnIDs={=1} ", sLog)
+    End Sub
+
     ''' <summary>
     ''' Layaways: the ticked layaway is retrieved (answered Yes) into the retail sale screen, which
     ''' shows its order and total. The signed-in user lacks some of the screen's rights, which it
