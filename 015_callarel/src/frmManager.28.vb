@@ -61,12 +61,12 @@ Partial Public Class frmManager
             If (Status <> SaleOrderStatus.StockAllocationPending And Status <> SaleOrderStatus.IncompleteOrder And Status <> SaleOrderStatus.POPending And Status <> SaleOrderStatus.UnapprovedOrder And Status <> SaleOrderStatus.IdentityPending And Status <> SaleOrderStatus.OrderValidatePending And Status <> SaleOrderStatus.OrderValidatingFailed) Then
 
                 If (txt2SaleOrderRef.Text.Trim <> "" Or txt2Customer.Text.Trim <> "") Then
-                    dv.RowFilter = "SaleOrderRef Like '" & txt2SaleOrderRef.Text & "%' And CustomerName Like '" & txt2Customer.Text & "%'"
+                    dv.RowFilter = "SaleOrderRef Like '" & txt2SaleOrderRef.Text & "%' And CustomerName Like '" & txt2Customer.Text.Replace("'", "''") & "%'"
                     If Status = SaleOrderStatus.IncompleteOrder Then
-                        dv.RowFilter = "SaleOrderRef Like '" & txt2SaleOrderRef.Text & "%' And CustomerName Like '" & txt2Customer.Text & "%' And Channel Not Like 'Retail'"
+                        dv.RowFilter = "SaleOrderRef Like '" & txt2SaleOrderRef.Text & "%' And CustomerName Like '" & txt2Customer.Text.Replace("'", "''") & "%' And Channel Not Like 'Retail'"
                     End If
                     If Status = SaleOrderStatus.StockAllocationPending Then
-                        dv.RowFilter = "SaleOrderRef Like '" & txt2SaleOrderRef.Text & "%' And CustomerName Like '" & txt2Customer.Text & "%'"
+                        dv.RowFilter = "SaleOrderRef Like '" & txt2SaleOrderRef.Text & "%' And CustomerName Like '" & txt2Customer.Text.Replace("'", "''") & "%'"
                     End If
                 End If
             End If
@@ -98,7 +98,7 @@ Partial Public Class frmManager
                 Else
                     SaleToDate = #1/1/1800#
                 End If
-                Dim strDvFilter As String = "SaleOrderRef Like '" & txt2SaleOrderRef.Text & "%' And CustomerName Like '%" & txt2Customer.Text & "%' And ProductCode Like '%" & txtProCode.Text & "%' " & _
+                Dim strDvFilter As String = "SaleOrderRef Like '" & txt2SaleOrderRef.Text & "%' And CustomerName Like '%" & txt2Customer.Text.Replace("'", "''") & "%' And ProductCode Like '%" & txtProCode.Text & "%' " & _
                 " And FulfillmentSupplierOrderStatusID =  " & FulfillmentSupplierOrderStatusID & " and saleDate >= " & SaleFromDate & "and saleDate <= " & SaleToDate & ""
                 dv.RowFilter = strDvFilter
             End If
@@ -219,14 +219,14 @@ Partial Public Class frmManager
                 ' therefore becomes 10 March 11:59:59 PM, which includes that whole day.
                 dv.RowFilter = "InvoiceReference Like '" & txtinvoicereference.Text.Trim & "%' and InvoiceStatusID=2" & _
                                " and isnull(bPrinted,0)=0 and isnull(SaleOrderRef,'') Like '" & txt20SORef.Text & "%' and InvoiceDate >= #" & Format(dtp20From.Value, "dd/MMM/yyyy") & "#  " & _
-                               "and InvoiceDate <= #" & Format(DateAdd(DateInterval.Second, 86399, dtp20To.Value), "dd/MMM/yyyy h:m:s tt") & "# and isnull(DisplayName2,'') Like '" & txt20Customer.Text & "%'"
+                               "and InvoiceDate <= #" & Format(DateAdd(DateInterval.Second, 86399, dtp20To.Value), "dd/MMM/yyyy h:m:s tt") & "# and isnull(DisplayName2,'') Like '" & txt20Customer.Text.Replace("'", "''") & "%'"
 
             Else
 
 
                 dv.RowFilter = "InvoiceTypeID = " & cmbinvoiceType.SelectedValue & " and InvoiceReference Like '" & txtinvoicereference.Text.Trim & "%' and InvoiceStatusID=2" & _
                                " and isnull(bPrinted,0)=0" & " and isnull(SaleOrderRef,'') Like '" & txt20SORef.Text & "%' and InvoiceDate >= #" & Format(dtp20From.Value, "dd/MMM/yyyy") & "#  " & _
-                               "and InvoiceDate <= #" & Format(DateAdd(DateInterval.Second, 86399, dtp20To.Value), "dd/MMM/yyyy h:m:s tt") & "# " & "and isnull(DisplayName2,'') Like '" & txt20Customer.Text & "%'"
+                               "and InvoiceDate <= #" & Format(DateAdd(DateInterval.Second, 86399, dtp20To.Value), "dd/MMM/yyyy h:m:s tt") & "# " & "and isnull(DisplayName2,'') Like '" & txt20Customer.Text.Replace("'", "''") & "%'"
 
             End If
 
@@ -346,19 +346,19 @@ Partial Public Class frmManager
             If cboSite.SelectedIndex = 0 Then
                 ' Choosing network status 6 also shows rows with status 7.
                 If cboNetwirkStatus.SelectedValue = 6 Then
-                    dv.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text & "%'  And Tariff Like '" & txtTariffSearch.Text & "%' And (NetworkStatus = 6 Or NetworkStatus = 7) "
+                    dv.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text.Replace("'", "''") & "%'  And Tariff Like '" & txtTariffSearch.Text & "%' And (NetworkStatus = 6 Or NetworkStatus = 7) "
                 ElseIf cboNetwirkStatus.SelectedValue > 0 Then
-                    dv.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text & "%'  And Tariff Like '" & txtTariffSearch.Text & "%' And NetworkStatus = '" & cboNetwirkStatus.SelectedValue & "' "
+                    dv.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text.Replace("'", "''") & "%'  And Tariff Like '" & txtTariffSearch.Text & "%' And NetworkStatus = '" & cboNetwirkStatus.SelectedValue & "' "
                 Else
-                    dv.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text & "%'  And Tariff Like '" & txtTariffSearch.Text & "%' "
+                    dv.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text.Replace("'", "''") & "%'  And Tariff Like '" & txtTariffSearch.Text & "%' "
                 End If
             Else
                 If cboNetwirkStatus.SelectedValue = 6 Then
-                    dv.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text & "%' And SiteName Like '" & cboSite.Text & "%' And Tariff Like '" & txtTariffSearch.Text & "%' And (NetworkStatus = 6 Or NetworkStatus = 7) "
+                    dv.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text.Replace("'", "''") & "%' And SiteName Like '" & cboSite.Text & "%' And Tariff Like '" & txtTariffSearch.Text & "%' And (NetworkStatus = 6 Or NetworkStatus = 7) "
                 ElseIf cboNetwirkStatus.SelectedValue > 0 Then
-                    dv.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text & "%' And SiteName Like '" & cboSite.Text & "%' And Tariff Like '" & txtTariffSearch.Text & "%' And NetworkStatus = '" & cboNetwirkStatus.SelectedValue & "' "
+                    dv.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text.Replace("'", "''") & "%' And SiteName Like '" & cboSite.Text & "%' And Tariff Like '" & txtTariffSearch.Text & "%' And NetworkStatus = '" & cboNetwirkStatus.SelectedValue & "' "
                 Else
-                    dv.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text & "%' And SiteName Like '" & cboSite.Text & "%' And Tariff Like '" & txtTariffSearch.Text & "%' "
+                    dv.RowFilter = "PhoneNumber Like '" & txtPhone.Text & "%' and SaleOrderRef Like '" & txtSalesOrderRef.Text & "%' And CustomerName Like '" & txtCustomer.Text.Replace("'", "''") & "%' And SiteName Like '" & cboSite.Text & "%' And Tariff Like '" & txtTariffSearch.Text & "%' "
                 End If
             End If
 
