@@ -94,6 +94,8 @@ Partial Public Class frmManager
 
         Catch ex As Exception
 
+        Finally
+            mBeingRefreshed = False
         End Try
     End Sub
 
