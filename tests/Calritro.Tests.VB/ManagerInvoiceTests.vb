@@ -29,6 +29,15 @@ Partial Public Class MainTests
         Assert.DoesNotContain("|INV71|", sShown)
     End Sub
 
+    ''' <summary>Fulfilment invoices pending: Raise saves the invoice also when the order's line has no note.</summary>
+    <Fact>
+    Public Sub FulfilmentInvoicePending_RaiseSavesTheInvoiceOfALineWithoutNote()
+        Dim sLog As String = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(12, "btnAccounts_FulfilmentInvPending_Raise", sLog, oOnData:=Sub(ds) ds.Tables("tblSaleOrderSearch5").Rows(0)("Note") = DBNull.Value)
+        Assert.Empty(lstMessages)
+        Assert.Contains("InvoiceSave dsChanges=DataSet[tblSaleOrderSearch(1),tblFulfilmentOrder(1),tblInvoice(1),tblInvoiceDetail(1)", sLog)
+    End Sub
+
     ''' <summary>
     ''' Credit control pending: Raise print invoices has the server invoice the ticked sale order and
     ''' prints the invoice it created.

@@ -56,9 +56,10 @@ Partial Public Class MainTests
     ''' dealers' connections and the eBusiness processes name the stand-in as their own server. Returns the boxes; sLog gets the
     ''' stand-in's calls.
     ''' </summary>
-    Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal iSettingOn As Integer = 0, Optional ByRef tblListed As DataTable = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing, Optional ByVal iMoreRights As Integer() = Nothing, Optional ByVal bTickByClick As Boolean = False, Optional ByVal bAllStates As Boolean = False, Optional ByRef iStatesListed As Integer = 0, Optional ByVal iRow As Integer = 0) As List(Of String)
+    Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal iSettingOn As Integer = 0, Optional ByRef tblListed As DataTable = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing, Optional ByVal iMoreRights As Integer() = Nothing, Optional ByVal bTickByClick As Boolean = False, Optional ByVal bAllStates As Boolean = False, Optional ByRef iStatesListed As Integer = 0, Optional ByVal iRow As Integer = 0, Optional ByVal oOnData As Action(Of DataSet) = Nothing) As List(Of String)
         Dim dsServer As DataSet = MainWindowData({38, 62, 120, 127, 151, 1029, 1030, 1114, 1115, 2005, 10031}.Concat(If(iMoreRights, {})).ToArray(), False)
         If iSettingOn > 0 Then dsServer.Tables("tblSystemSetting").Rows.Add(iSettingOn, "Setting " & iSettingOn, "True")
+        If oOnData IsNot Nothing Then oOnData(dsServer)
         If sDoneMethod <> "" Then dsServer.Tables.Add("Done").Columns.Add(sDoneMethod, GetType(Boolean)).Table.Rows.Add(True)
         Dim tblStates As DataTable = dsServer.Tables("tblManagerSummary")
         If Not bAllStates Then
