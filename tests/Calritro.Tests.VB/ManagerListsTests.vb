@@ -89,6 +89,16 @@ Partial Public Class MainTests
         Assert.Contains("SaleOrderIdentityCheck SOIDs={=900} EmployeeID=1 ", sLog)
     End Sub
 
+    ''' <summary>Connection pending (13) and CV2/AVS check pending (3): a search by a customer name with an apostrophe lists with no error box.</summary>
+    <Theory>
+    <InlineData(13, "btnSearch", "txtCustomer")>
+    <InlineData(3, "btn2Search", "txt2Customer")>
+    Public Sub Search_ACustomerNameWithAnApostropheShowsNoError(ByVal iState As Integer, ByVal sButton As String, ByVal sBox As String)
+        Dim sLog As String = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(iState, sButton, sLog, oBeforeClick:=Sub(frm) frm.Controls.Find(sBox, True)(0).Text = "O'Neil")
+        Assert.Empty(lstMessages)
+    End Sub
+
     ''' <summary>Suspended connections: Connect saves the ticked connection's order with the connection connected.</summary>
     <Fact>
     Public Sub SuspendedConnections_ConnectSavesTheTickedConnection()

@@ -56,7 +56,7 @@ Partial Public Class MainTests
     ''' dealers' connections and the eBusiness processes name the stand-in as their own server. Returns the boxes; sLog gets the
     ''' stand-in's calls.
     ''' </summary>
-    Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal iSettingOn As Integer = 0, Optional ByRef tblListed As DataTable = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing, Optional ByVal iMoreRights As Integer() = Nothing, Optional ByVal bTickByClick As Boolean = False, Optional ByVal bAllStates As Boolean = False, Optional ByRef iStatesListed As Integer = 0, Optional ByVal iRow As Integer = 0, Optional ByVal oOnData As Action(Of DataSet) = Nothing) As List(Of String)
+    Private Shared Function ClickOnManagerState(ByVal iState As Integer, ByVal sButton As String, ByRef sLog As String, Optional ByVal lstForms As List(Of String) = Nothing, Optional ByVal sDoneMethod As String = "", Optional ByRef sShown As String = Nothing, Optional ByVal iSettingOn As Integer = 0, Optional ByRef tblListed As DataTable = Nothing, Optional ByVal oOnScreen As Action(Of Form) = Nothing, Optional ByVal iMoreRights As Integer() = Nothing, Optional ByVal bTickByClick As Boolean = False, Optional ByVal bAllStates As Boolean = False, Optional ByRef iStatesListed As Integer = 0, Optional ByVal iRow As Integer = 0, Optional ByVal oOnData As Action(Of DataSet) = Nothing, Optional ByVal oBeforeClick As Action(Of Form) = Nothing) As List(Of String)
         Dim dsServer As DataSet = MainWindowData({38, 62, 120, 127, 151, 1029, 1030, 1114, 1115, 2005, 10031}.Concat(If(iMoreRights, {})).ToArray(), False)
         If iSettingOn > 0 Then dsServer.Tables("tblSystemSetting").Rows.Add(iSettingOn, "Setting " & iSettingOn, "True")
         If oOnData IsNot Nothing Then oOnData(dsServer)
@@ -171,6 +171,7 @@ Partial Public Class MainTests
                 dgv.Rows(iRow).Selected = True
                 Dim oButton As Control = CType(GetType(callarel.frmManager).GetField("_" & sButton, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), Control)
                 Assert.True(oButton.Visible, sButton & " is not shown in state " & iState)
+                If oBeforeClick IsNot Nothing Then oBeforeClick(frm)
                 GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
                 Wait(2)
                 ' A slower machine takes longer to show a screen: wait (up to 30 seconds) until each one shown is let go or its steps are done.
