@@ -61,13 +61,13 @@ Partial Public Class frmFulfilmentSales
                 iCurrentColumn = dgvHeader.CurrentCell.ColumnIndex
                 If iCurrentRow + Index < 0 Then
                     Dim iPreviousRowIndex As Integer
-                    ' Both out-of-range branches move the current cell to row 0, because the
-                    ' unassigned index is 0, and return the ID of the row selected before the
-                    ' move.
+                    ' The previous branch moves the current cell to row 0, because the
+                    ' unassigned index is 0; the next branch keeps the current row. Both return
+                    ' the ID of the row selected before the move.
                     dgvHeader.CurrentCell = dgvHeader.Rows(iPreviousRowIndex).Cells(iCurrentColumn)
                     Return CurrentSaleOrderID
                 ElseIf iCurrentRow + Index > dgvHeader.RowCount - 1 Then
-                    Dim iNextRowIndex As Integer
+                    Dim iNextRowIndex As Integer = iCurrentRow
                     dgvHeader.CurrentCell = dgvHeader.Rows(iNextRowIndex).Cells(iCurrentColumn)
                     Return CurrentSaleOrderID
                 Else
@@ -365,6 +365,7 @@ Partial Public Class frmFulfilmentSales
             Me.btnFile.Enabled = False
         Catch ex1 As Exception
             MessageBox.Show(ex1.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            FillOldOrder = False
         End Try
     End Function
     Private Function GetProductPriceCommissionCashBack(ByVal ProductID As Integer, ByVal CommissionProviderID As Integer, Optional ByRef dPrice As Decimal = Nothing, Optional ByRef dCommission As Decimal = Nothing, Optional ByRef dCashBack As Decimal = Nothing) As Boolean
