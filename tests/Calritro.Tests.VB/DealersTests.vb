@@ -986,6 +986,57 @@ Public Class DealersTests
     End Sub
 
     ''' <summary>
+    ''' As the main window's Fulfilment Sale Rule button opens it: rule 1's supplier search, closed
+    ''' without a pick, leaves the rule's supplier, and Save keeps it.
+    ''' </summary>
+    <Fact>
+    Public Sub FulfilmentSaleRule_AClosedSupplierSearchKeepsTheSupplier()
+        Dim dsServer As New DataSet("Server")
+        Dim tblRule As DataTable = Table(dsServer, "tblFulfilmentSaleRule", "FulfilmentSaleRuleID", , "Name")
+        tblRule.Columns.Add("bActive", GetType(Boolean))
+        tblRule.Rows.Add(1, "Internet orders to one supplier", True)
+        tblRule.Rows.Add(2, "Internet orders by manufacturer", False)
+        tblRule.Rows.Add(3, "Call centre orders to one supplier", True)
+        tblRule.Rows.Add(4, "Call centre orders by site", False)
+        Dim tblDetail As DataTable = Table(dsServer, "tblFulfilmentSaleRuleDetail", "FulfilmentSaleRuleDetailID,FulfilmentSaleRuleID,SupplierID,ManufacturerID,SiteID,ChannelID,CreatedEmployeeID,UpdatedEmployeeID")
+        tblDetail.ExtendedProperties("Methods") = "FulfilmentSaleRuleList"
+        tblDetail.Rows.Add(1, 1, 9)
+        tblDetail.Rows.Add(2, 3, 9)
+        Table(dsServer, "tblSupplier", "SupplierID", , "Name").Rows.Add(9, "Fulfil Ltd")
+        Table(dsServer, "tblSupplierSearch", "SupplierID", , "Name").Rows.Add(9, "Fulfil Ltd")
+        Table(dsServer, "tblSupplierType", "SupplierTypeID", , "Name").Rows.Add(2, "fulfillment supplier")
+        Table(dsServer, "tblSite", "SiteID", , "Name").Rows.Add(1, "Head Office")
+        Table(dsServer, "tblManufacturer", "ManufacturerID", , "Name").Rows.Add(1, "Nokia")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oSearch As Timer = WhenOpen("frmSupplierSearchNew", Sub(f) f.Close())
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmFulfilmentSaleRule
+                frm.SalestarOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                Dim lnk As LinkLabel = Control(Of LinkLabel)(frm, "lnkSupplier1")
+                GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lnk, {New LinkLabelLinkClickedEventArgs(lnk.Links(0))})
+                Assert.EndsWith("Fulfil Ltd", lnk.Text)
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Successfully saved.", "Please re-login to the application to affect the changes."}, lstMessages.ToArray())
+                Assert.Equal(9, CInt(Common.oWS.FulfilmentSaleRuleList(0, "D1").Tables("tblFulfilmentSaleRuleDetail").Rows(0)("SupplierID")))
+                frm.Close()
+            End Using
+        Finally
+            oSearch.Dispose()
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window's Contra button opens it, with the dealer the dealer search hands back:
     ''' its sales and purchase ledger entries are listed apart; ticking an invoice and a self-bill
     ''' gives the contra value, and the contra goes to the server at the chosen date with the
