@@ -208,7 +208,7 @@ Partial Public Class frmSaleReprint
         Dim bTillEnabled As Boolean
         ' The discount-column variants of layouts 1, 2 and 5 are used only when the channel row
         ' exists and bDisplayInvoiceDiscount is set. Null or a missing row counts as off.
-        If Not cSession.dsSiteChannels.Tables(0) Is Nothing AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & iChannel).Length > 0 Then
+        If Not cSession.dsSiteChannels Is Nothing AndAlso Not cSession.dsSiteChannels.Tables(0) Is Nothing AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & iChannel).Length > 0 Then
             bTillEnabled = IIf(IsDBNull(cSession.dsSiteChannels.Tables(0).Select("channelID=" & iChannel)(0).Item("bDisplayInvoiceDiscount")) = True, False, cSession.dsSiteChannels.Tables(0).Select("channelID=" & iChannel)(0).Item("bDisplayInvoiceDiscount"))
         Else
             bTillEnabled = False
