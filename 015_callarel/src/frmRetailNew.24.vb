@@ -226,7 +226,7 @@ Partial Public Class frmRetailNew
             Dim bDis As Boolean
             ' Discount layouts are used only when the invoice's channel is found with
             ' bDisplayInvoiceDiscount set. A null value counts as False.
-            If Not cSession.dsSiteChannels.Tables(0) Is Nothing AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & iChannelID).Length > 0 Then
+            If Not cSession.dsSiteChannels Is Nothing AndAlso Not cSession.dsSiteChannels.Tables(0) Is Nothing AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & iChannelID).Length > 0 Then
                 bDis = IIf(IsDBNull(cSession.dsSiteChannels.Tables(0).Select("channelID=" & iChannelID)(0)("bDisplayInvoiceDiscount")), False, cSession.dsSiteChannels.Tables(0).Select("channelID=" & iChannelID)(0)("bDisplayInvoiceDiscount"))
             Else
                 bDis = False
