@@ -307,7 +307,7 @@ Partial Public Class frmSaleReprint
 
             ' The discount variant is chosen from the channel's bDisplayInvoiceDiscount flag. A
             ' null flag or an unknown channel gives the plain layout.
-            If Not cSession.dsSiteChannels.Tables(0) Is Nothing AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & siteChannelID).Length > 0 Then
+            If Not cSession.dsSiteChannels Is Nothing AndAlso Not cSession.dsSiteChannels.Tables(0) Is Nothing AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & siteChannelID).Length > 0 Then
                 dispayChannel = CBool(IIf(IsDBNull(cSession.dsSiteChannels.Tables(0).Select("channelID=" & siteChannelID)(0).Item("bDisplayInvoiceDiscount")), False, cSession.dsSiteChannels.Tables(0).Select("channelID=" & siteChannelID)(0).Item("bDisplayInvoiceDiscount")))
             Else
                 dispayChannel = False
