@@ -1924,6 +1924,52 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
+    ''' The staff categories: a name of spaces only is refused, and a save the server does not
+    ''' answer is reported in a message.
+    ''' </summary>
+    <Fact>
+    Public Sub EmployeeCategory_ABlankNameIsRefusedAndAFailedSaveIsShown()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblEmployeeCategory", "EmployeeCategoryID", "bHasRelatedRecords", "Name,Description").Rows.Add(1, True, "Sales", "Shop floor")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmEmployeeCategory()
+                frm.CalritroOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvResults")
+                Dim tblCategory As DataTable = CType(dgv.DataSource, DataView).Table
+                Dim drNew As DataRow = tblCategory.NewRow()
+                drNew("Name") = "   "
+                tblCategory.Rows.Add(drNew)
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Name cannot be blank."}, lstMessages.ToArray())
+                Assert.DoesNotContain("EmployeeCategorySave", oLog.ToString())
+
+                drNew("Name") = "Managers"
+                oServer.Stop()
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal(2, lstMessages.Count)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window opens the upfront subsidy claim report: a service provider is required;
     ''' a department narrows the categories; the not-yet-claimed subsidies are written to the file
     ''' chosen, with the total, and marked claimed at the server.
