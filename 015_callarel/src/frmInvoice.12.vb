@@ -79,7 +79,7 @@ Partial Public Class frmInvoice
                     dgvDetail.Rows(0).Cells("discount").Value = 0
                     dgvDetail.Rows(0).Cells("AverageCost").Value = 0
                     dgvDetail.Rows(0).Cells("vat").Value = 0
-                    dgvDetail.Rows(0).Cells("vatAmt").Value = 0
+                    If dgvDetail.Columns.Contains("vatAmt") Then dgvDetail.Rows(0).Cells("vatAmt").Value = 0
                     dgvDetail.Rows(0).Cells("total").Value = 0
                     dgvDetail.Rows(0).Cells("ActualPrice").Value = 0
                 Catch ex As Exception
