@@ -103,7 +103,7 @@ Partial Public Class frmInvoice
                                     dgvDetail.Rows(mStatus).Cells("ExchangePrice").Value = Format(CDbl(dgvDetail.Rows(mStatus).Cells("Price").Value.ToString.Replace(cSession.CurrencySymbol, "")) * ExchangeRate, " " & mSymbol & "###0.#0")
                                     dgvDetail.Rows(mStatus).Cells("ExchangeDiscount").Value = Format(CDbl(dgvDetail.Rows(mStatus).Cells("discount").Value.ToString.Replace(cSession.CurrencySymbol, "")) * ExchangeRate, " " & mSymbol & "###0.#0")
                                     dgvDetail.Rows(mStatus).Cells("ExchangeTax").Value = Format(CDbl(dgvDetail.Rows(mStatus).Cells("Vat").Value.ToString.Replace(cSession.CurrencySymbol, "")) * ExchangeRate, " " & mSymbol & "###0.#0")
-                                    dgvDetail.Rows(mStatus).Cells("ExchangeTotal").Value = Format(dgvDetail.Rows(mStatus).Cells("TotalinForiegnCurrency").Value.ToString.Replace(cSession.CurrencySymbol, ""), " " & mSymbol & "###0.#0")
+                                    dgvDetail.Rows(mStatus).Cells("ExchangeTotal").Value = Format(CDbl(dgvDetail.Rows(mStatus).Cells("Total").Value.ToString.Replace(cSession.CurrencySymbol, "")) * ExchangeRate, " " & mSymbol & "###0.#0")
                                     ' Val turns an empty or non-numeric fee into 0, where the CDbl
                                     ' calls above would throw and end the whole setter.
                                     dgvDetail.Rows(mStatus).Cells("ExchangeRestockingFee").Value = Format(Val(dgvDetail.Rows(mStatus).Cells("RestockingFee").Value.ToString.Replace(cSession.CurrencySymbol, "")) * ExchangeRate, " " & mSymbol & "###0.#0")
