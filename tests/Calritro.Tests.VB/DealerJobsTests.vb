@@ -151,6 +151,34 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
+    ''' <summary>A new exchange rate, as the rate dialog's OK sets it on a free-text invoice with a line, converts the line's total at that rate.</summary>
+    <Fact>
+    Public Sub FreeTextInvoice_NewExchangeRateConvertsTheLineTotal()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Dim tblProduct As DataTable = Table(New DataSet, "tblProduct", "ProductID", , "ProductCode,Name")
+                          tblProduct.Columns.Add("SellingPrice", GetType(Decimal))
+                          tblProduct.Columns.Add("TotalTax", GetType(Decimal))
+                          tblProduct.Rows.Add(7, "CHG1", "Charger", 10D, 20D)
+                          cSession.dsCache = tblProduct.DataSet
+                          Using frm As New callarel.frmInvoice()
+                              frm.Show()
+                              Application.DoEvents()
+                              Using oDialog As Timer = WhenOpen("frmDealerSearch", Sub(frmSearch)
+                                                                                       DealersTests.Control(Of Button)(frmSearch, "btnSearch").PerformClick()
+                                                                                       DealersTests.Control(Of Button)(frmSearch, "btnSelect").PerformClick()
+                                                                                   End Sub)
+                                  DealersTests.Control(Of Button)(frm, "btnDealerSearch").PerformClick()
+                              End Using
+                              frm.SelectedProduct = tblProduct.Rows(0)
+                              Member(Of RadioButton)(frm, "rdoCurrecyCustomer").Tag = New callarel.frmInvoice.CurrencyDetails With {.ID = 2, .Symbol = "€", .Name = "Euro", .ExchangeRate = 1.15D, .EffectiveDate = #11/1/2026#}
+                              frm.SetExchangeRate(New Date(1800, 1, 1)) = 2D
+
+                              Assert.Equal(" €24.00", DealersTests.Control(Of DataGridView)(frm, "dgvDetail").Rows(0).Cells("ExchangeTotal").Value)
+                          End Using
+                          cSession.dsCache = Nothing
+                      End Sub)
+    End Sub
+
     ''' <summary>A free-text invoice of products of the shipped sale cache, each found by its name in the product search, fills each line's VAT and total and is saved.</summary>
     <Fact>
     Public Sub FreeTextInvoice_ShippedProductsFoundByNameFillTheirVatAndAreSaved()
