@@ -390,6 +390,23 @@ Public Class PurchasingJobsTests
                                      End Sub)
     End Sub
 
+    ''' <summary>Box Label Print before a GRN is picked: the label count and box quantity typed and left give no error.</summary>
+    <Fact>
+    Public Sub BoxLabelPrint_CountsLeftBeforeAGRNIsPickedGiveNoError()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         Using frm As New callarel.frmLabelPrinting()
+                                             frm.Show()
+                                             Application.DoEvents()
+                                             Member(Of TextBox)(frm, "txtNoOfLabels").Text = "2"
+                                             Member(Of TextBox)(frm, "txtQtyInBox").Text = "12"
+                                             For Each sHandler As String In {"txtQtyInBox_Leave", "txtNoOfLabels_Leave"}
+                                                 frm.GetType().GetMethod(sHandler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {frm, EventArgs.Empty})
+                                             Next
+                                         End Using
+                                         Assert.Empty(lstMessages)
+                                     End Sub)
+    End Sub
+
     <Fact>
     Public Sub BoxLabelPrint_TheGRNPickedListsItsProductsAndPreviewsTheLabel()
         StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
