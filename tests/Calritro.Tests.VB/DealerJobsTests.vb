@@ -151,6 +151,20 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
+    ''' <summary>The invoice screen opens with no error where the invoice export folder (setting 1066) is held without a value.</summary>
+    <Fact>
+    Public Sub FreeTextInvoice_OpensWhereTheExportFolderSettingHasNoValue()
+        OnShippedData(Sub(oLog, lstMessages)
+                          cSession.EmployeeFunction.Tables(0).Rows.Add(10031, False)
+                          cSession.SystemSettings.Tables(0).Rows.Add(1066, DBNull.Value)
+                          Using frm As New callarel.frmInvoice()
+                              frm.Show()
+                              Application.DoEvents()
+                          End Using
+                          Assert.Empty(lstMessages)
+                      End Sub)
+    End Sub
+
     ''' <summary>A new exchange rate, as the rate dialog's OK sets it on a free-text invoice with a line, converts the line's total at that rate.</summary>
     <Fact>
     Public Sub FreeTextInvoice_NewExchangeRateConvertsTheLineTotal()
