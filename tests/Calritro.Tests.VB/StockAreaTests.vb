@@ -102,6 +102,46 @@ Public Class StockAreaTests
         End Try
     End Sub
 
+    ''' <summary>A save refused for a blank name keeps the user's other unsaved edits to correct.</summary>
+    <Fact>
+    Public Sub Manufacturer_ARefusedSaveKeepsTheUnsavedEdits()
+        Dim dsServer As New DataSet("Server")
+        Dim tbl As DataTable = Table(dsServer, "tblManufacturer", "ManufacturerID", , "Name,Description")
+        tbl.Columns("ManufacturerID").AutoIncrement = True
+        tbl.Columns("ManufacturerID").AutoIncrementSeed = -1
+        tbl.Columns("ManufacturerID").AutoIncrementStep = -1
+        tbl.Rows.Add(1, "Nokia", "Handsets")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmManufacturer()
+                frm.Show()
+                Application.DoEvents()
+                Dim dv As DataView = CType(Member(Of DataGridView)(frm, "dgvResults").DataSource, DataView)
+                dv.Table.Rows(0)("Name") = "Nokia Mobile"
+                dv.Table.Rows.Add(Nothing, Nothing, "no name")
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("Name cannot be blank.", lstMessages)
+                Assert.Equal("Nokia Mobile", CStr(dv.Table.Rows(0)("Name")))
+                Assert.Equal(2, dv.Table.Rows.Count)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ProductCategory_NewCategoryIsSavedAndListedWithItsDetailsAndABlankNameRefused()
         StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
