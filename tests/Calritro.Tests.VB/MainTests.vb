@@ -413,6 +413,21 @@ Public Class MainTests
         Assert.NotNull(oTill)
     End Sub
 
+    ''' <summary>A second click on the Warehouse band's Dealer Return New button brings the open window forward.</summary>
+    <Fact>
+    Public Sub MainWindow_DealerReturnNewOpensOneWindowOnASecondClick()
+        Dim lstErrors As New List(Of Exception)
+        Dim iOpen As Integer = -1
+        Dim Click = Sub(oMain As callarel.frmMain)
+                        Dim oBar As Object = oMain.Controls.Find("NaviBarButtonLeft", True)(0)
+                        oBar.ActiveBand = oMain.Controls.Find("NaviBandWarehouse", True)(0)
+                        oMain.BeginInvoke(New MethodInvoker(AddressOf CType(oMain.Controls.Find("btnDealerReturnNew", True)(0), Button).PerformClick))
+                    End Sub
+        RunMain(MainWindowData({2157, 2065, 2005, 2030}, False), lstErrors, Click, Click,
+            Sub(oMain) iOpen = Application.OpenForms.OfType(Of callarel.frmDealerReturnNew)().Count(Function(f) Not f.IsDisposed))
+        Assert.Equal(1, iOpen)
+    End Sub
+
     ''' <summary>
     ''' The Management band opens the manager window, as the main window does (its band is not
     ''' shown): the combined load call (ManagerListManagerLookUpListLoadLookupListSite) hands it the
