@@ -98,7 +98,7 @@ Partial Public Class frmMarketingCampaign
                                     ProspectArray(0)("LastName") = dRow("LastName")
                                     ProspectArray(0)("Email") = dRow("Email")
                                     Dim sEmailBodyEditing As String = GetOriginalString(ProspectArray(0), txtEmailBody.Text)
-                                    Dim MailAddressTo As String = dRow("Email")
+                                    Dim MailAddressTo As String = dRow("Email").ToString
                                     Dim strErrorMessage As String = ""
                                     Dim sFailedMessage As String = ""
                                     Dim sOwnerReplyTo As String = ""
@@ -198,6 +198,10 @@ Partial Public Class frmMarketingCampaign
 
                         lblProgrssStatus.Text = Calritro.View.Common.mCommon.TranslateText("Saving prospects and comunication history", "")
                         Dim bSaved As Boolean = Common.oWS.SaveCommunicationHistoryForMarketingCampaign(dsCustomerCommunicationHistory, cSession.DealerCode)
+                        If Not bSaved AndAlso iProspectMailCount > 0 Then
+                            MsgBox("Communication history could not be saved.", MsgBoxStyle.Critical, "calritro connect")
+                            Exit Sub
+                        End If
 
                         ' The campaign becomes Active and is saved only if it passes validation.
                         If CampaignValidate() Then
