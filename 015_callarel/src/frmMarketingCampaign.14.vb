@@ -108,6 +108,7 @@ Partial Public Class frmMarketingCampaign
 
             msg.Dispose()
             msg = Nothing
+            SmtpMail.Dispose()
             SmtpMail = Nothing
 
             sSendResult = "Successfully Sent"
@@ -117,6 +118,7 @@ Partial Public Class frmMarketingCampaign
         Catch exError As Exception
             If Not IsNothing(msg) Then msg.Dispose()
             msg = Nothing
+            SmtpMail.Dispose()
             SmtpMail = Nothing
             sSendResult = exError.Message.ToString
             SendMail = False
@@ -420,16 +422,16 @@ Partial Public Class frmMarketingCampaign
             Dim sw As New System.IO.StreamWriter(strFileName, True)
             Dim iCnt As Int32 = 0
             For Each oItem As cListItems In collCheckItems
-                ' Checked fields with no matching column in the query result are left out of the
-                ' row.
+                ' Checked fields with no matching column in the query result are written as an
+                ' empty value.
                 If drDetails.Table.Columns.Contains(oItem.Field1.Trim) Then
                     sw.Write(drDetails(oItem.Field1.Trim).ToString.Trim)
-                    ' The separator goes after every field but the last checked item. For example,
-                    ' with 3 checked fields the commas follow the 1st and 2nd values only. Values
-                    ' are written as-is, without quoting.
-                    If iCnt < collCheckItems.Count - 1 Then sw.Write(",")
-                    iCnt += 1
                 End If
+                ' The separator goes after every field but the last checked item. For example,
+                ' with 3 checked fields the commas follow the 1st and 2nd values only. Values
+                ' are written as-is, without quoting.
+                If iCnt < collCheckItems.Count - 1 Then sw.Write(",")
+                iCnt += 1
 
             Next
             sw.Write(sw.NewLine)
