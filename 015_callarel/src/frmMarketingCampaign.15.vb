@@ -343,6 +343,18 @@ Partial Public Class frmMarketingCampaign
 
                                     Dim bCommHistorySaved As Boolean = Common.oWS.SaveCommunicationHistoryForMarketingCampaign(dsCustomerCommunicationHistory, cSession.DealerCode)
 
+                                    If Not bCommHistorySaved AndAlso dsCustomerCommunicationHistory.Tables("tblCustomerCommunicationHistory").GetChanges IsNot Nothing Then
+                                        ' Only the marks made above are taken back; other unsaved edits stay.
+                                        For Each row As DataRow In BuiltQuery
+                                            If row("bProcessed").Equals(True) Then
+                                                row("bProcessed") = 0
+                                                row("bProcessedUserID") = DBNull.Value
+                                            End If
+                                        Next
+                                        MsgBox("The communication history could not be saved. Please try again.", MsgBoxStyle.Information, "calritro connect")
+                                        Exit Try
+                                    End If
+
                                     ' The status is set to Active and saved only when the campaign
                                     ' passes validation. Otherwise the form stays on this tab.
                                     If CampaignValidate() Then
