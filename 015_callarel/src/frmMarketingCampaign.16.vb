@@ -111,9 +111,12 @@ Partial Public Class frmMarketingCampaign
                             appProcess.StartInfo.Verb = "Print"
                             appProcess.StartInfo.CreateNoWindow = True
                             appProcess.StartInfo.WindowStyle = System.Diagnostics.ProcessWindowStyle.Hidden
-                            ' The print processes are not waited on. The default printer can be
-                            ' switched back before every shell print has been handed off.
-                            appProcess.Start()
+                            ' Each print process is waited on (up to a minute, as some viewers stay
+                            ' open), so the default printer is switched back only after every shell
+                            ' print has been handed off.
+                            If appProcess.Start() Then
+                                appProcess.WaitForExit(60000)
+                            End If
                             appProcess.Close()
                             appProcess.Dispose()
                         End If
@@ -443,7 +446,7 @@ Partial Public Class frmMarketingCampaign
                         Else
                             dgvAdvancedAllocationDetails.Rows(e.RowIndex).Selected = True
                         End If
-                        If dgvAdvancedAllocationDetails.Rows(e.RowIndex).Cells.Item("bSelect").Value = True Then
+                        If dgvAdvancedAllocationDetails.Rows(e.RowIndex).Cells.Item("bSelect").EditedFormattedValue = True Then
                             ' The tick from the grid is copied to the first table row with the
                             ' same CallResultID.
                             Call_dataRows = dtAdvancedAllocationDetails.Select("CallResultID =" & dgvAdvancedAllocationDetails.Rows(e.RowIndex).Cells.Item("CallResultID").Value, Nothing, DataViewRowState.CurrentRows)
