@@ -320,13 +320,13 @@ Partial Public Class frmMarketingCampaign
         End Try
     End Sub
     ''' <summary>
-    ''' Every character outside the ten digits is suppressed, including Backspace and other control
+    ''' Every character outside the ten digits and Backspace is suppressed, including other control
     ''' characters. Setting KeyChar to ChrW(0) discards the key.
     ''' </summary>
     Private Sub txtAdvancedAllocate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAdvancedAllocate.KeyPress
         Try
             ' Allows only numeric input
-            If InStr("1234567890", e.KeyChar) <= 0 Then
+            If InStr("1234567890", e.KeyChar) <= 0 AndAlso e.KeyChar <> ControlChars.Back Then
                 e.KeyChar = ChrW(0)
             End If
         Catch ex As Exception
@@ -336,7 +336,7 @@ Partial Public Class frmMarketingCampaign
 
     Private Sub txtAdvancedUnallocate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAdvancedUnallocate.KeyPress
         Try
-            If InStr("1234567890", e.KeyChar) <= 0 Then
+            If InStr("1234567890", e.KeyChar) <= 0 AndAlso e.KeyChar <> ControlChars.Back Then
                 e.KeyChar = ChrW(0)
             End If
         Catch ex As Exception
