@@ -102,7 +102,7 @@ Partial Public Class frmMarketingCampaign
     Private Sub cmbAllocationOptionEmail_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbAllocationOptionEmail.SelectedIndexChanged
         Try
 
-            SetAlloctionOption = CType(cmbAllocationOptionEmail.SelectedValue, AllocationOption)
+            SetAlloctionOptionEmail = CType(cmbAllocationOptionEmail.SelectedValue, AllocationOption)
 
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
@@ -387,7 +387,7 @@ Partial Public Class frmMarketingCampaign
             End If
 
             If tAllocationType = AllocationType.AllocateToSpecific Then
-                CalculateUnallocatedProspects()
+                CalculateUnallocatedProspectsEmail()
             End If
             RestrictAllocationComboEmail()
 
