@@ -202,11 +202,19 @@ Partial Public Class frmMarketingCampaign
                             'Seperating the Remaining Prospects as equally as possible on all selected allocation Details
                             dtNotAllocatedProspectList = dsCampaignProspectList.Tables("tblCampaignProspectList").Select("IsNull(CallListAllocationDetailID, 0) = 0 And IsNull(bProcessed, 0) =0", "SortColumn ASC", DataViewRowState.CurrentRows)
 
-                            For iCount = 0 To iNumberTobeDistributed - 1
-                                dtNotAllocatedProspectList(iCount)("CallListAllocationDetailID") = dtSelectedCallListAllocationDetails(0)("CallListAllocationDetailID")
-                                dtNotAllocatedProspectList(iCount)("bProcessed") = 0
-                                dtNotAllocatedProspectList(iCount)("bProcessedUserID") = DBNull.Value
-                            Next
+                            iCount = 0 : iProcessed = 0
+                            While iCount < iNumberTobeDistributed
+                                If rbtAllocateProspectEmailAll.Checked = True OrElse regExp.IsMatch(dtNotAllocatedProspectList(iProcessed)("FilterColumn").ToString.ToLower) OrElse regExp.IsMatch(dtNotAllocatedProspectList(iProcessed)("FilterColumn").ToString.ToUpper) Then
+                                    dtNotAllocatedProspectList(iProcessed)("CallListAllocationDetailID") = dtSelectedCallListAllocationDetails(0)("CallListAllocationDetailID")
+                                    dtNotAllocatedProspectList(iProcessed)("bProcessed") = 0
+                                    dtNotAllocatedProspectList(iProcessed)("bProcessedUserID") = DBNull.Value
+                                    iCount = iCount + 1
+                                End If
+                                iProcessed = iProcessed + 1
+                                If iProcessed >= dtNotAllocatedProspectList.Length AndAlso rbtAllocateProspectEmailAll.Checked = False Then
+                                    Exit While
+                                End If
+                            End While
 
                             'Assigning allocated counts  to remaining Prospects
                             dtSelectedCallListAllocationDetails(0)("AllocatedCount") = IIf(IsDBNull(dtSelectedCallListAllocationDetails(0)("AllocatedCount")) = True, 0, dtSelectedCallListAllocationDetails(0)("AllocatedCount")) + iNumberTobeDistributed
@@ -272,7 +280,7 @@ Partial Public Class frmMarketingCampaign
                         Exit Sub
                     ElseIf iTotalAllocationQty > iSelectedCallListAllocateProspectsCount Then
                         MsgBox("Quantity to be unallocate cannot be greater than the total allocated quantity.", MsgBoxStyle.Information, "salestar connect")
-                        txtAllocateCountEmail.Text = iUnAllocatedProspectCount.ToString
+                        txtUnallocateCountEmail.Text = iSelectedCallListAllocateProspectsCount.ToString
                         Exit Sub
                     Else
                         If Not (dsCampaignProspectList Is Nothing OrElse dsCampaignProspectList.Tables("tblCampaignProspectList") Is Nothing) Then
