@@ -276,8 +276,8 @@ Partial Public Class frmMarketingCampaign
                     lnkViewUnAllocatedProspects.Visible = False
                     lblUnAllocatedProspectsReason.Text = ""
                     lblUnAllocatedProspectsReason.Visible = False
-                    pnlAllocationTypeButtons.Enabled = True
-                    pnlSpecificAllocation.Enabled = True
+                    pnlAllocationTypeButtons.Enabled = (tCampaignStatus <> CampaignStatus.Finished)
+                    pnlSpecificAllocation.Enabled = (tCampaignStatus <> CampaignStatus.Finished)
                     SetAllocationOptionsDetailsForSiteAndManager()
                     CalculateUnallocatedProspects()
                     SetAllocationCategory = AllocationCategory.BasicAllocation
