@@ -11,7 +11,6 @@ Partial Public Class frmMarketingCampaign
 #Region " Events "
     Private Sub frmMarketingCampaign_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            SetMarketingChannel()
             Dim dsEmployeeFunctions As New DataSet
             Dim dr() As DataRow
             dsEmployeeFunctions = cSession.EmployeeFunction 'functions that user has
@@ -27,9 +26,10 @@ Partial Public Class frmMarketingCampaign
             End If
 
             Me.Cursor = cSession.BusyMousePointer
-            ' Initialize sets SetChannel back to Allocate, so the channel chosen by
-            ' SetMarketingChannel does not survive past this point.
+            ' Initialize sets SetChannel back to Allocate, so SetMarketingChannel runs after it
+            ' to choose a channel the user is allowed to use.
             Initialize()
+            SetMarketingChannel()
             ' Lookups are loaded before any campaign is shown, so the combo boxes have their data
             ' sources when the display or copy sets their values.
             LoadLookUPs()
@@ -205,7 +205,7 @@ Partial Public Class frmMarketingCampaign
                     .DataSource = dsTemporary.Tables.Item("tblCampaignProcessingOrderType")
                 End With
                 If dsTemporary.Tables.Item("tblCampaignProcessingOrderType").Rows.Count > 0 Then
-                    cbCampaignGroup.SelectedIndex = 0
+                    cmbProcessingSequence.SelectedIndex = 0
                 End If
             End If
             drTemporary = Nothing
@@ -282,7 +282,7 @@ Partial Public Class frmMarketingCampaign
                 ' does.
                 chkSMSListFields.Items.Clear()
             End If
-            rbCall.Checked = True
+            If rbCall.Enabled Then rbCall.Checked = True
             txtManager.Text = ""
             txtDescription.Text = ""
             txtObjective.Text = ""
