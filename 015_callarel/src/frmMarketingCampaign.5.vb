@@ -185,12 +185,15 @@ Partial Public Class frmMarketingCampaign
 
     ''' <summary>
     ''' This copies the controls into tblCampaign. An existing campaign edits Rows(0), and a new one
-    ''' adds a row. Errors are shown and not rethrown, so Save carries on with whatever was set
-    ''' before the failure.
+    ''' adds a row. Errors are shown and not rethrown. A failure sets bSetCampaignFailed, so Save
+    ''' stops before sending anything.
     ''' </summary>
+    Private bSetCampaignFailed As Boolean = False
+
     Private Sub SetCampaign()
+        bSetCampaignFailed = False
+        Dim row As DataRow = Nothing
         Try
-            Dim row As DataRow
             If iCampaignID > 0 Then
                 row = dsCampaign.Tables("tblCampaign").Rows(0)
             Else
@@ -281,6 +284,10 @@ Partial Public Class frmMarketingCampaign
             End If
 
         Catch ex As Exception
+            bSetCampaignFailed = True
+            If iCampaignID <= 0 AndAlso row IsNot Nothing AndAlso row.RowState = DataRowState.Added Then
+                row.Table.Rows.Remove(row)
+            End If
             MessageBox.Show(ex.Message.ToString, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -294,6 +301,7 @@ Partial Public Class frmMarketingCampaign
 
             'set data
             SetCampaign()
+            If bSetCampaignFailed Then Exit Sub
             SetCallListAllocation()
 
             dsCampaignChanges = New DataSet
