@@ -208,7 +208,7 @@ Partial Public Class frmMarketingCampaign
                         Dim strQueryToRun As String
                         strQueryToRun = strCombinedQuery
                         dsResult = oWS.GetProspectQueryResult(strQueryToRun, "tblCampaignProspectListResultDelete", cSession.DealerCode)
-                        For Each dr As DataRow In dsCampaignProspectList.Tables("tblCampaignProspectList").Rows
+                        For Each dr As DataRow In dsCampaignProspectList.Tables("tblCampaignProspectList").Select("", Nothing, DataViewRowState.CurrentRows)
                             If dr.RowState <> DataRowState.Deleted AndAlso dr.RowState <> DataRowState.Detached Then
                                 ' When the combined query returns no rows, every listed prospect
                                 ' falls under the deletion rule below.
@@ -357,9 +357,8 @@ Partial Public Class frmMarketingCampaign
         Dim iCount As Integer = 0
         Dim iNewCount As Integer = 0
         If Not dsCampaignProspectList Is Nothing AndAlso Not dsCampaignProspectList.Tables("tblCampaignProspectList") Is Nothing Then
-            ' Rows.Count includes rows marked deleted, while the Select below counts current rows
-            ' only.
-            iCount = dsCampaignProspectList.Tables("tblCampaignProspectList").Rows.Count
+            ' Both counts take current rows only, so rows marked deleted are left out.
+            iCount = dsCampaignProspectList.Tables("tblCampaignProspectList").Select("", Nothing, DataViewRowState.CurrentRows).Length
             Dim drUnAllocatedProspects() As DataRow = dsCampaignProspectList.Tables("tblCampaignProspectList").Select("IsNull(CallListAllocationDetailID, 0) = 0", Nothing, DataViewRowState.CurrentRows)
             If drUnAllocatedProspects.Length > 0 Then
                 iNewCount = drUnAllocatedProspects.Length
