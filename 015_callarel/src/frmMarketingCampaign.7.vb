@@ -322,6 +322,9 @@ Partial Public Class frmMarketingCampaign
                 frm.CalritroOwner = Me
                 frm.StartPosition = FormStartPosition.CenterScreen
                 frm.ShowDialog()
+                If frm.dsCampaignProspectList IsNot Nothing Then
+                    Me.SetCampaignProspectList = frm.dsCampaignProspectList
+                End If
                 frm.Dispose()
                 ' The wait cursor is set only after the modal dialog closes, so it covers the
                 ' reload and not the time spent in the filter dialog.
@@ -338,6 +341,7 @@ Partial Public Class frmMarketingCampaign
                     End If
                 End If
                 DisplayBuiltQuery()
+                DisplayNumberOfProspects()
             End If
 
         Catch ex As Exception
