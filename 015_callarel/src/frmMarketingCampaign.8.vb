@@ -36,7 +36,7 @@ Partial Public Class frmMarketingCampaign
                                             Case 2 'lead
                                                 sSubQueryWhere = sSubQueryWhere & "AND LC.OwnerID NOT IN(SELECT OwnerID FROM tblCampaignProspectList CPL JOIN tblLead L ON L.LeadID=CPL.OwnerID WHERE CPL.CampaignID=" & iCampaignID.ToString & ")"
                                             Case 0 'both
-                                                sSubQueryWhere = sSubQueryWhere & "AND CO.OwnerID NOT IN(SELECT OwnerID FROM tblCampaignProspectList CPL JOIN tblCustomer C ON C.CustomerID=CPL.OwnerID WHERE CPL.CampaignID=" & iCampaignID.ToString & ") AND OwnerID NOT IN(SELECT OwnerID FROM tblCampaignProspectList CPL JOIN tblLead L ON L.LeadID=CPL.OwnerID WHERE CPL.CampaignID=" & iCampaignID.ToString & ")"
+                                                sSubQueryWhere = sSubQueryWhere & "AND CO.OwnerID NOT IN(SELECT OwnerID FROM tblCampaignProspectList CPL JOIN tblCustomer C ON C.CustomerID=CPL.OwnerID WHERE CPL.CampaignID=" & iCampaignID.ToString & ") AND LC.OwnerID NOT IN(SELECT OwnerID FROM tblCampaignProspectList CPL JOIN tblLead L ON L.LeadID=CPL.OwnerID WHERE CPL.CampaignID=" & iCampaignID.ToString & ")"
                                         End Select
                                     End If
                                 End If
