@@ -298,15 +298,20 @@ Partial Public Class frmMarketingCampaign
                                                                                                              & " And IsNull(bProcessed, 0) =0", "SortColumn ASC")
 
                             ' In this section all different propest has been distributed to all selected call list type according to the list.
-                            For iCount As Integer = 0 To iProspectDifferenceCount - 1
+                            Dim iRemainderCount As Integer = 0
+                            For iCount As Integer = 0 To drProspectList.Length - 1
+                                If iRemainderCount >= iProspectDifferenceCount Then Exit For
+                                If tAllocationType = AllocationType.AllocateToSpecific AndAlso rbtAllocateToSpecificAll.Checked = False _
+                                AndAlso Not Regex.IsMatch(drProspectList(iCount)("FilterColumn").ToString, "^[" & txtAllocateToSpecificByName.Text.ToLower & "]", RegexOptions.IgnoreCase) Then Continue For
                                 drProspectList(iCount).Item("CallListAllocationDetailID") = drAllocationDetails(0).Item("CallListAllocationDetailID")
 
                                 drProspectList(iCount).Item("bProcessed") = 0
                                 drProspectList(iCount).Item("bProcessedUserID") = DBNull.Value
+                                iRemainderCount = iRemainderCount + 1
                             Next
 
                             ' A DBNull AllocatedCount counts as 0 before the remainder is added.
-                            drAllocationDetails(0).Item("AllocatedCount") = IIf(IsDBNull(drAllocationDetails(0).Item("AllocatedCount")), 0, drAllocationDetails(0).Item("AllocatedCount")) + iProspectDifferenceCount
+                            drAllocationDetails(0).Item("AllocatedCount") = IIf(IsDBNull(drAllocationDetails(0).Item("AllocatedCount")), 0, drAllocationDetails(0).Item("AllocatedCount")) + iRemainderCount
                         End If
                     End If
                 End If
@@ -345,8 +350,8 @@ Partial Public Class frmMarketingCampaign
                         ' Total Allocated Prospects cannot be lesser than Quantity to be Allocated.
                     ElseIf iUnAllocatedProspectCount > iSelectedCallListAllocateProspectsCount Then
                         mCommon.MsgBox("Quantity to be unallocate cannot be greater than the total allocated quantity.", MsgBoxStyle.Information, "calritro connect")
-                        ' Me. reads the form-level unallocated total, not the local quantity.
-                        txtAllocateCount.Text = Me.iUnAllocatedProspectCount.ToString()
+                        ' The box is reset to the total allocated to the highlighted option.
+                        txtUnallocateCount.Text = iSelectedCallListAllocateProspectsCount.ToString()
                         Exit Sub
                     End If
 
@@ -424,9 +429,9 @@ Partial Public Class frmMarketingCampaign
     ''' </summary>
     Private Sub txtUnallocateCount_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtUnallocateCount.KeyPress
         Try
-            ' Any character outside the ten digits is replaced by Chr(0), which drops the
-            ' keystroke. A minus sign can therefore not be typed.
-            If InStr("1234567890", e.KeyChar) <= 0 Then
+            ' Any character outside the ten digits, other than Backspace, is replaced by Chr(0),
+            ' which drops the keystroke. A minus sign can therefore not be typed.
+            If e.KeyChar <> ControlChars.Back AndAlso InStr("1234567890", e.KeyChar) <= 0 Then
                 e.KeyChar = Chr(0) : Exit Sub
             End If
         Catch ex As Exception
@@ -439,9 +444,9 @@ Partial Public Class frmMarketingCampaign
     ''' </summary>
     Private Sub txtAllocateCount_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAllocateCount.KeyPress
         Try
-            ' Only digits pass, so the value parsed in btnAllocate_Click cannot be negative from
-            ' typing.
-            If InStr("1234567890", e.KeyChar) <= 0 Then
+            ' Only digits and Backspace pass, so the value parsed in btnAllocate_Click cannot be
+            ' negative from typing.
+            If e.KeyChar <> ControlChars.Back AndAlso InStr("1234567890", e.KeyChar) <= 0 Then
                 e.KeyChar = Chr(0) : Exit Sub
             End If
         Catch ex As Exception
