@@ -162,7 +162,7 @@ Partial Public Class frmMarketingCampaign
     ''' The lparam is declared as String, so receivers get a pointer to a marshaled ANSI copy of the
     ''' text. That pointer is valid only while the call is in progress.
     ''' </summary>
-    Private Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As Long, ByVal wMsg As Long, ByVal wParam As Long, ByVal lparam As String) As Long
+    Private Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As IntPtr, ByVal lparam As String) As IntPtr
 
 
 End Class
