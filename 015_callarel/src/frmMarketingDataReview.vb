@@ -254,6 +254,7 @@ Public Class frmMarketingDataReview
                 If Not (dtTo = CDate("1800/01/01") Or dtfrom = CDate("1800/01/01")) Then
                     If dtTo < dtfrom Then
                         mCommon.MsgBox("To Date should be greater than From Date", MsgBoxStyle.Information, "salestar connect")
+                        Exit Sub
                     End If
                 End If
 
@@ -293,10 +294,11 @@ Public Class frmMarketingDataReview
             End If
 
             ' Allow search only if from date >= marketing set up date. 
-            If dtFromDate.Value < dtMarketingExportStartdate Then
+            If (Not dtFromDate.Checked) OrElse dtFromDate.Value < dtMarketingExportStartdate Then
                 mCommon.MsgBox("From date cannot be less than marketing data export starting date.", MsgBoxStyle.Information, "salestar connect")
                 ' Resetting the picker lets the next Search pass this check.
                 dtFromDate.Value = dtMarketingExportStartdate
+                dtFromDate.Checked = True
                 Exit Sub
             End If
 
@@ -495,10 +497,11 @@ Public Class frmMarketingDataReview
                         For Each dw In rFields
                             Dim I As Integer
                             ' Data starts at ordinal 4, which assumes the four skipped columns are
-                            ' the first four; only then do header and values line up. Values are
-                            ' written unquoted, and each line ends with a comma like the header.
+                            ' the first four; only then do header and values line up. Values holding
+                            ' commas, quotes or line breaks are quoted, and each line ends with a
+                            ' comma like the header.
                             For I = 4 To dsSaleData.Tables("tblSaleData").Columns.Count - 1
-                                Header = Header + IIf(IsDBNull(dw(I)), "", dw(I).ToString) + ","
+                                Header = Header + CsvField(CStr(IIf(IsDBNull(dw(I)), "", dw(I).ToString))) + ","
                             Next
                             Header = Header & vbCrLf
                         Next
@@ -627,6 +630,13 @@ Public Class frmMarketingDataReview
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
             Exit Function
         End Try
+    End Function
+
+    Private Function CsvField(ByVal sValue As String) As String
+        If sValue.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+            Return """" & sValue.Replace("""", """""") & """"
+        End If
+        Return sValue
     End Function
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
