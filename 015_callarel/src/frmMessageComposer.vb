@@ -129,12 +129,15 @@ Public Class frmMessageComposer
                 oWS.cCalritroAuthenticationValue = SAuth
                 LoadData = oWS.MessageComposeSelect_Secure(MessageID, cSession.DealerCode)
             Catch soapEx As System.Web.Services.Protocols.SoapException
-                ' Only these two SOAP messages are shown to the user. Any other SoapException also
-                ' returns Nothing, which makes the constructor stop before binding.
+                ' These two SOAP messages are shown as fixed texts; any other SoapException shows
+                ' its own message. All of them return Nothing, which makes the constructor stop
+                ' before binding.
                 If soapEx.Message.Contains("Authentication failed") Then
                     MessageBox.Show("Authentication failed", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ElseIf soapEx.Message.Contains("Please supply credentials") Then
                     MessageBox.Show("Please supply credentials", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Else
+                    MessageBox.Show(soapEx.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
                 LoadData = Nothing
                 Exit Function
@@ -198,9 +201,14 @@ Public Class frmMessageComposer
                 txtMessage.Text = ""
                 txtRecipient.Focus()
             End If
-            ' Expiry resets to today on every bind, including edits. Any stored ExpiryDate is not
-            ' shown.
-            dtpExpiryDate.Value = Now().Date
+            ' Expiry resets to today on every bind, except a plain edit of a loaded message with a
+            ' stored ExpiryDate, which shows that date.
+            If ds.Tables("tblMessage").Rows.Count > 0 AndAlso Not (Me.bReply Or Me.bForward Or Me.bInBackGround) _
+                    AndAlso Not IsDBNull(ds.Tables("tblMessage").Rows(0)("ExpiryDate")) Then
+                dtpExpiryDate.Value = CDate(ds.Tables("tblMessage").Rows(0)("ExpiryDate"))
+            Else
+                dtpExpiryDate.Value = Now().Date
+            End If
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
@@ -246,9 +254,9 @@ Public Class frmMessageComposer
                     ds.Tables("tblMessageRecipient").Clear()
                     Dim drMR As DataRow = ds.Tables("tblMessageRecipient").NewRow
                     If Me.bReply Then
-                        ' Only a reply carries the loaded message's ID on its recipient row. A
+                        ' Only a reply carries the new message row's ID on its recipient row. A
                         ' background send leaves MessageID unset.
-                        drMR("MessageID") = MessageID
+                        drMR("MessageID") = dr("MessageID")
                     End If
                     drMR("UserID") = MessageRecipientID
                     drMR("CreatedEmployeeID") = LoggedInEmployeeID
@@ -294,7 +302,8 @@ Public Class frmMessageComposer
                 ' True is returned only after both the service call and the merge succeed.
                 UpdateData = True
             Catch ex As Exception
-
+                ds.Tables("tblMessage").RejectChanges()
+                Throw
             End Try
         End If
     End Function
