@@ -81,7 +81,12 @@ Public Class frmMessageReader
                     drMessageRecipient = ds.Tables("tblMessageRecipient").Rows(0)
                     cbxRead.Checked = IIf(IsDBNull(drMessageRecipient("bHasRead")), False, drMessageRecipient("bHasRead"))
                     cbxIgnored.Enabled = True
-                    cbxIgnored.Checked = IIf(IsDBNull(drMessageRecipient("bIgnored")), False, drMessageRecipient("bIgnored"))
+                    RemoveHandler cbxIgnored.CheckedChanged, AddressOf cbxRead_CheckedChanged
+                    Try
+                        cbxIgnored.Checked = IIf(IsDBNull(drMessageRecipient("bIgnored")), False, drMessageRecipient("bIgnored"))
+                    Finally
+                        AddHandler cbxIgnored.CheckedChanged, AddressOf cbxRead_CheckedChanged
+                    End Try
                 Else
                     cbxIgnored.Enabled = False
                 End If
@@ -128,7 +133,8 @@ Public Class frmMessageReader
                 Return True
 
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+                Return False
             End Try
         End If
     End Function
