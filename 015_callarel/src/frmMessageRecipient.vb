@@ -159,14 +159,16 @@ Public Class frmMessageRecipient
                     If Not IsDBNull(dgvrow.Cells("bSelected").Value) AndAlso CBool(dgvrow.Cells("bSelected").Value) Then
                         RecipientString &= dgvrow.Cells("Name").Value & "; "
                         ' Expands the group into one recipient row per member. An employee in two
-                        ' ticked groups is added once for each group.
+                        ' ticked groups is added only once.
                         GroupMemberRows = tblEmployeeGroup.Select("GroupID=" & dgvrow.DataBoundItem("GroupID") & "")
                         For Each erow As DataRow In GroupMemberRows
-                            msgRecipientRow = tblMessageRecipient.NewRow
-                            msgRecipientRow("UserID") = erow("EmployeeID")
-                            msgRecipientRow("bHasRead") = False
-                            msgRecipientRow("CreatedEmployeeID") = LoggedInEmployeeID
-                            tblMessageRecipient.Rows.Add(msgRecipientRow)
+                            If tblMessageRecipient.Select("UserID=" & erow("EmployeeID") & "").Length = 0 Then
+                                msgRecipientRow = tblMessageRecipient.NewRow
+                                msgRecipientRow("UserID") = erow("EmployeeID")
+                                msgRecipientRow("bHasRead") = False
+                                msgRecipientRow("CreatedEmployeeID") = LoggedInEmployeeID
+                                tblMessageRecipient.Rows.Add(msgRecipientRow)
+                            End If
                         Next
                     End If
                 Next
