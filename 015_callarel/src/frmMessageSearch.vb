@@ -170,6 +170,7 @@ Public Class frmMessageSearch
                 ds.Merge(dsReturn, False, MissingSchemaAction.Ignore)
                 Return True
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
             End Try
         End If
     End Function
@@ -251,7 +252,12 @@ Public Class frmMessageSearch
                         nRecipientEmployeeID = LoggedInEmployeeID
                     End If
 
-                    UpdateData(dsNew, nSenderEmployeeID, nRecipientEmployeeID, LoggedInSiteID, txtSubject.Text.Trim, txtContains.Text.Trim, dFromDate, dToDate, rbtnSent.Checked)
+                    If UpdateData(dsNew, nSenderEmployeeID, nRecipientEmployeeID, LoggedInSiteID, txtSubject.Text.Trim, txtContains.Text.Trim, dFromDate, dToDate, rbtnSent.Checked) Then
+                        dsMain.Tables("tblMessage").Clear()
+                        dsMain.Merge(dsNew.Tables("tblMessage"), False, MissingSchemaAction.Ignore)
+                    Else
+                        dsMain.RejectChanges()
+                    End If
                     dgvSearchResults.DataSource = dsMain.Tables("tblMessage").DefaultView
                 End If
             Catch iex As InvalidCastException
