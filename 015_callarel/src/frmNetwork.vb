@@ -243,6 +243,7 @@ Public Class frmNetwork
                     If e.FormattedValue <> "" Then
                         If Not IsNumeric(e.FormattedValue) Then
                             mCommon.MsgBox("Please enter numeric value.", MsgBoxStyle.Information, "calritro connect")
+                            e.Cancel = True
                         End If
                     End If
                 End If
@@ -252,6 +253,7 @@ Public Class frmNetwork
                     If e.FormattedValue <> "" Then
                         If Not IsNumeric(e.FormattedValue) Then
                             mCommon.MsgBox("Please enter numeric value.", MsgBoxStyle.Information, "calritro connect")
+                            e.Cancel = True
                         End If
                     End If
                 End If
@@ -289,7 +291,8 @@ Public Class frmNetwork
                     Dim img As Image = Image.FromFile(openFileDialog1.FileName)
                     ' The image is always stored as PNG, whatever file format was picked.
                     img.Save(ms, System.Drawing.Imaging.ImageFormat.Png)
-                    imageByte = ms.GetBuffer
+                    img.Dispose()
+                    imageByte = ms.ToArray
 
                     ' A row with no name, description, provider or active value is the grid's new
                     ' row. It is added to the table first so the logo has a row to land on.
