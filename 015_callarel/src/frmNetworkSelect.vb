@@ -66,6 +66,7 @@ Public Class frmNetworkSelect
 
             Dim newds As DataSet = Calritro.View.Common.Common.oWS.NetworkSelect(0, Calritro.View.Common.cSession.DealerCode)
             ' Keeps every network except the current one; an unset ID of 0 keeps them all.
+            ds.Merge(newds.Tables(0).Clone())
             ds.Merge(newds.Tables(0).Select("NetworkID<>" & miNetworkID).Clone())
             Dim drNew As DataRow = ds.Tables(0).NewRow
             ' Placeholder row at index 0; the handlers treat 0 as no choice and keep the dialog
