@@ -169,6 +169,7 @@ Public Class frmNetworkVolumeBornusCalculate
                 frm.ShowDialog()
                 frm.Dispose()
             ElseIf dgvResults.Columns(e.ColumnIndex).Name = "SelectNetWork" Then
+                dgvResults.CommitEdit(DataGridViewDataErrorContexts.Commit)
                 Dim selectedRows As Integer
                 For Each r As DataRow In mNetworks.Tables(0).Rows
                     ' Appending "" turns DBNull into an empty string, which Val reads as 0, so an
@@ -276,9 +277,12 @@ Public Class frmNetworkVolumeBornusCalculate
                     Me.Cursor = Calritro.View.Common.cSession.BusyMousePointer
                     workInit.ShowProgress(Calritro.View.Common.mCommon.TranslateText("calculating volume bonus", ""))
 
-                    Calritro.View.Common.Common.oWS.VolumeBonusCaculateNetwork(dsTmp, Val(cmbYear.Text), cmbMonth.SelectedIndex + 1, Calritro.View.Common.cSession.DealerCode)
-                    workInit.StopProg()
-                    Me.Cursor = Calritro.View.Common.cSession.NormalMousePointer
+                    Try
+                        Calritro.View.Common.Common.oWS.VolumeBonusCaculateNetwork(dsTmp, Val(cmbYear.Text), cmbMonth.SelectedIndex + 1, Calritro.View.Common.cSession.DealerCode)
+                    Finally
+                        workInit.StopProg()
+                        Me.Cursor = Calritro.View.Common.cSession.NormalMousePointer
+                    End Try
                     MessageBox.Show(Calritro.View.Common.mCommon.TranslateText("Successfully calculated volume bonus for month :", "") & cmbMonth.Text & "  " & cmbYear.Text, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
 
