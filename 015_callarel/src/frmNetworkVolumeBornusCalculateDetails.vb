@@ -64,7 +64,8 @@ Public Class frmNetworkVolumeBornusCalculateDetails
       ' table is missing, this throws and the error message is shown instead of the grid.
       rowFilter = mdsDetails.Tables("tblVolumeBonusNetworkDetailsList").Select("NetWorkID = " & mNetworkID & " and SupplierID = " & mServiceProviderID)
       ' The matching rows are copied into a separate DataSet, so grid edits never reach the
-      ' caller's Details set. When no row matches, no table is created and Tables(0) fails.
+      ' caller's Details set. The empty table is added first, so Tables(0) exists when no row matches.
+      dsFiltered.Tables.Add(mdsDetails.Tables("tblVolumeBonusNetworkDetailsList").Clone())
       dsFiltered.Merge(rowFilter)
       'set the dataview allow new and delete to be false
       dvSearchData = dsFiltered.Tables(0).DefaultView
