@@ -26,6 +26,7 @@ Public Class frmNumberPortingNew
         ' Add any initialization after the InitializeComponent() call.
         mdtConnection = ConnectionTable
         mdsConnectionView = ConnectionViewTable
+        miNetworkID = NetworkID
     End Sub
 
 
@@ -390,8 +391,9 @@ Public Class frmNumberPortingNew
                 Dim sTrimmedData As String = Clipboard_Data.GetData(DataFormats.Text)
                 ' Splitting on CR alone leaves the LF of a CRLF pair at the start of every later
                 ' line, which the Substring(1) below removes. Example: "a" CR LF "b" CR LF splits
-                ' into "a", LF "b" and LF. The last piece becomes an empty line that is pasted
-                ' into the next row if one exists.
+                ' into "a", LF "b" and LF. A trailing CR LF is removed first, so no empty last
+                ' piece is pasted into the next row.
+                If sTrimmedData.EndsWith(vbCrLf) Then sTrimmedData = sTrimmedData.Substring(0, sTrimmedData.Length - vbCrLf.Length)
                 Dim lines() As String = sTrimmedData.Split(vbCr)
 
                 Dim lineIdx As Integer = 0
@@ -434,7 +436,7 @@ Public Class frmNumberPortingNew
                 Next
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
