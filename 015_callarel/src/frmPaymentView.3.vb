@@ -440,8 +440,8 @@ Partial Public Class frmPaymentView
             rdoCurrecyBase.Tag = objCurrencyDetailsPayment
             objcurrencyrate = New CurrencyDetails
 
-            ' When no rate row comes back, the symbol and name are still read from tblCurrency, so
-            ' that table must hold a row.
+            ' When no rate row comes back, the symbol and name are still read from tblCurrency when
+            ' that table holds a row.
             If Not mdsDropDowns Is Nothing AndAlso mdsDropDowns.Tables.Count > 0 AndAlso mdsDropDowns.Tables("tblCurrencyExchangeRates").Rows.Count > 0 Then
 
                 objcurrencyrate.ID = CurrencyID
@@ -460,8 +460,10 @@ Partial Public Class frmPaymentView
                 objcurrencyrate.ExchangeRate = 0
                 ' "1/1/1800" reads as the same date whether the culture puts day or month first.
                 objcurrencyrate.EffectiveDate = CType("1/1/1800", Date)
-                objcurrencyrate.Symbol = CType(mdsDropDowns.Tables("tblCurrency").Rows(0)("Symbol"), String)
-                objcurrencyrate.Name = CType(mdsDropDowns.Tables("tblCurrency").Rows(0)("Name"), String)
+                If Not mdsDropDowns Is Nothing AndAlso mdsDropDowns.Tables.Contains("tblCurrency") AndAlso mdsDropDowns.Tables("tblCurrency").Rows.Count > 0 Then
+                    objcurrencyrate.Symbol = CType(mdsDropDowns.Tables("tblCurrency").Rows(0)("Symbol"), String)
+                    objcurrencyrate.Name = CType(mdsDropDowns.Tables("tblCurrency").Rows(0)("Name"), String)
+                End If
                 rdoCurrecyCustomer.Tag = objcurrencyrate
 
                 rdoCurrecyBase.Text = "(" & cSession.CurrencySymbol & ") " & cSession.CurrencyName
