@@ -94,7 +94,8 @@ Partial Public Class frmPaymentView
                 Case PaymentMethods.ChequePayment
 
                     Me.txtCashAmount.Visible = True
-                    Me.txtChequeNumber.Visible = False
+                    Me.txtChequeNumber.Visible = True
+                    Me.lblChequeNo.Text = "Cheque No:"
                     Me.dtpStartDate.Visible = False
                     Me.txtIssueNumber.Visible = False
                     Me.txtHoldersName.Visible = False
@@ -103,7 +104,7 @@ Partial Public Class frmPaymentView
                     Me.dtpExpiryDate.Visible = False
 
                     Me.lblAmount.Visible = True
-                    Me.lblChequeNo.Visible = False
+                    Me.lblChequeNo.Visible = True
                     Me.lblIssuedDate.Visible = False
                     Me.lblIssueNo.Visible = False
                     Me.lblName.Visible = False
