@@ -277,7 +277,7 @@ Partial Public Class frmPaymentView
                                 Call DisplayControlsForPaymentMethod(PaymentMethods.CreditCard)
 
                                 txtComment.Text = IIf(IsDBNull(mdrPayment.Item("Comment")), "", mdrPayment.Item("Comment"))
-                                txtSecurityCode.Text = IIf(IsDBNull(drCardInfo.Item("SecurityCode")), "", drCardInfo.Item("SecurityCode"))
+                                txtSecurityCode.Text = ""
                                 txtSecurityKey.Text = IIf(IsDBNull(drCardInfo.Item("SecurityKey")), "", drCardInfo.Item("SecurityKey"))
                                 dtpPaymentDate.Value = IIf(IsDBNull(mdrPayment.Item("PaymentDate")), "01/01/1800", mdrPayment.Item("PaymentDate"))
 
