@@ -47,10 +47,10 @@ Public Class frmPettyCash
                 _TotAMT = Amt
             Else
             End If
-            f.Dispose()
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         Finally
+            f.Dispose()
         End Try
     End Sub
 
@@ -195,7 +195,7 @@ Public Class frmPettyCash
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         ' Unticked rows and rows with a null "Selected" are both excluded; Merge copies the ticked
         ' rows into a separate dataset for printing.
-        Dim drows() As DataRow = mdsPettyCash.Tables("tblShiftPettyCash").Select("Selected=1")
+        Dim drows() As DataRow = mdsPettyCash.Tables("tblShiftPettyCash").Select("Selected=True")
         If drows.Length > 0 Then
             Dim dsReturn As New DataSet
             dsReturn.Merge(drows)
@@ -221,8 +221,8 @@ Public Class frmPettyCash
                     f.CalritroOwner = Me
                     f.ShowDialog()
                     f.Dispose()
-                    If cSession.bIsDirectPrinting = False And cSession.ReceiptPrinter.Trim = "" Then
-                    ElseIf cSession.ComPort.Trim = "" Then
+                    If cSession.bIsDirectPrinting = False AndAlso cSession.ReceiptPrinter.Trim = "" Then
+                    ElseIf cSession.ComPort Is Nothing OrElse cSession.ComPort.Trim = "" Then
                     End If
                 End If
             End If
