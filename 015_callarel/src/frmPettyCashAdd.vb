@@ -9,7 +9,7 @@ Public Class frmPettyCashAdd
 
     ''' <summary>
     ''' Opens the dialog and returns its result. _TotAMT is replaced by the new total only when the
-    ''' user confirms and that total is within the limit. Otherwise it keeps the caller's value. If
+    ''' user confirms, that total is within the limit and the rows are saved. Otherwise it keeps the caller's value. If
     ''' an exception is caught, the function ends without a Return and gives back the default
     ''' DialogResult (None).
     ''' </summary>
@@ -29,6 +29,9 @@ Public Class frmPettyCashAdd
                 .LoadData()
 
             End With
+            If oPettyCash.mdsPettyCash Is Nothing Then
+                Return Windows.Forms.DialogResult.None
+            End If
             ldlgResult = oPettyCash.ShowDialog()
             If ldlgResult = Windows.Forms.DialogResult.OK Then
                 ldecOldAmount = _TotAMT
@@ -39,7 +42,10 @@ Public Class frmPettyCashAdd
                     Call oPettyCash.ShowWarning("Total amount cannot exceed " & cSession.CurrencySymbol & "999,999,999.99")
                     _TotAMT = ldecOldAmount
                 Else
-                    oPettyCash.SaveShiftPettyCash()
+                    If Not oPettyCash.SaveShiftPettyCash() Then
+                        _TotAMT = ldecOldAmount
+                        ldlgResult = Windows.Forms.DialogResult.None
+                    End If
                 End If
             ElseIf ldlgResult = Windows.Forms.DialogResult.Cancel Then
                 ' Drops the rows added or edited during this session so none of them stay pending
@@ -281,7 +287,7 @@ Public Class frmPettyCashAdd
                             .StartPosition = FormStartPosition.CenterParent
                             .ShowDialog()
                             .Dispose()
-                            If cSession.ReceiptPrinter.Trim = "" Then
+                            If cSession.ReceiptPrinter Is Nothing OrElse cSession.ReceiptPrinter.Trim = "" Then
                                 chkPettyCashVoucherPrint.Checked = False
                             End If
                         End With
@@ -297,9 +303,9 @@ Public Class frmPettyCashAdd
                             .SalestarOwner = Me
                             .ShowDialog()
                             .Dispose()
-                            If cSession.bIsDirectPrinting = False And cSession.ReceiptPrinter.Trim = "" Then
+                            If cSession.bIsDirectPrinting = False AndAlso (cSession.ReceiptPrinter Is Nothing OrElse cSession.ReceiptPrinter.Trim = "") Then
                                 chkPettyCashVoucherPrint.Checked = False
-                            ElseIf cSession.ComPort.Trim = "" Then
+                            ElseIf cSession.ComPort Is Nothing OrElse cSession.ComPort.Trim = "" Then
                                 chkPettyCashVoucherPrint.Checked = False
                             End If
                         End With
