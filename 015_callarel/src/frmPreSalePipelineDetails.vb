@@ -146,8 +146,8 @@ Public Class frmPreSalePipelineDetails
                 For Each gRow As DataGridViewRow In dgvResults.Rows
                     Dim C1 As DataGridViewImageCell = CType(gRow.Cells("ImgConn"), DataGridViewImageCell)
                     Dim C2 As DataGridViewImageCell = CType(gRow.Cells("ImgSale"), DataGridViewImageCell)
-                    C1.Value = CONNECTION_VIEW
-                    C2.Value = SALE_VIEW
+                    C1.Value = newBMPC
+                    C2.Value = newBMPS
                 Next
             End If
         Catch ex As Exception
