@@ -155,7 +155,8 @@ Public Class frmPreSalesPipelineSaleOrdeDetail
                 Dim ChannelID As mCommon.SaleOrderChannel = dgvResults.Rows(e.RowIndex).Cells("ChannelID").Value
                 Dim intSaleOrderID As Integer = dgvResults.Rows(e.RowIndex).Cells("SaleOrderID").Value
                 Dim intSaleOrderTypeID As Integer = dgvResults.Rows(e.RowIndex).Cells("SaleOrderTypeID").Value
-                Dim intSaleOrderStatusID As Integer = dgvResults.Rows(e.RowIndex).Cells("SaleOrderStatusID").Value
+                Dim intSaleOrderStatusID As Integer
+                If Not IsDBNull(dgvResults.Rows(e.RowIndex).Cells("SaleOrderStatusID").Value) Then intSaleOrderStatusID = dgvResults.Rows(e.RowIndex).Cells("SaleOrderStatusID").Value
 
                 ' The channel must be active for the logged-in site and dealer before any screen
                 ' opens.
