@@ -220,6 +220,7 @@ Public Class frmPrepayConnectionImport
             Set_Data()
             Bind_data()
         Catch ex As Exception
+            gbAbortPregressThread = True
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
@@ -232,6 +233,7 @@ Public Class frmPrepayConnectionImport
             MsgBox("File is added to import in normal schedule time.", MsgBoxStyle.Information, "calritro connect")
             Me.Close()
         Catch ex As Exception
+            Cursor = Cursors.Default
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
