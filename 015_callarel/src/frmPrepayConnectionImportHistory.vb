@@ -227,6 +227,7 @@ Public Class frmPrepayConnectionImportHistory
             BindSearchResult(dsSearchData)
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -385,6 +386,7 @@ Public Class frmPrepayConnectionImportHistory
             ' Show data
             BindSearchResult(dsSearchData)
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
