@@ -62,8 +62,20 @@ Public Class frmPriceProtectSetup
         mCommon.ShowOnlyThisColumns(Me.dgvDetails, "EffectiveDateFrom", "EffectiveDateTo", "DatePurchaseFrom", "DatePurchaseTo", "Protection", "Comment")
     End Sub
 
+    Private Sub AskToSaveChanges()
+        If dgvDetails.DataSource Is Nothing Then Exit Sub
+        Dim data As DataSet = (CType(dgvDetails.DataSource, DataTable)).DataSet
+        If data.GetChanges() Is Nothing Then Exit Sub
+        If mCommon.MsgBox("Do you want to save changes?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, "calritro connect") = Windows.Forms.DialogResult.Yes Then
+            Call btnSave_Click(Nothing, Nothing)
+        Else
+            data.RejectChanges()
+        End If
+    End Sub
+
     Private Sub cmbSupplier_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbSupplier.SelectedValueChanged
         Try
+            Call AskToSaveChanges()
             Call PopulateHandset(CType(cmbSupplier.SelectedValue, Integer))
             ' If no handset is selected, -1 is sent as the product ID.
             Dim ds As DataSet = Common.oWS.ListProductPriceProtection(CType(cmbSupplier.SelectedValue, Integer), CType(IIf(cmbProduct.SelectedValue Is Nothing, -1, cmbProduct.SelectedValue), Integer), cSession.CountryID, cSession.DealerCode)
@@ -120,16 +132,17 @@ Public Class frmPriceProtectSetup
                 cmbProduct.DataSource = dsLookup.Tables("tblSupplierAll")
                 cmbProduct.DisplayMember = "Name"
                 cmbProduct.ValueMember = "ProductID"
-                cmbProduct.SelectedIndex = 0
+                If cmbProduct.Items.Count > 0 Then cmbProduct.SelectedIndex = 0
             Else
                 ' The supplier ID is an Integer, so it is concatenated into the filter without
                 ' quotes.
                 dsTemp.Merge(dsLookup.Tables("tblSupplierHandset").Select("SupplierID=" & iSupplierID))
+                If dsTemp.Tables("tblSupplierHandset") Is Nothing Then dsTemp.Tables.Add(dsLookup.Tables("tblSupplierHandset").Clone())
                 cmbProduct.DataSource = Nothing
                 cmbProduct.DataSource = dsTemp.Tables("tblSupplierHandset")
                 cmbProduct.DisplayMember = "Name"
                 cmbProduct.ValueMember = "ProductID"
-                cmbProduct.SelectedIndex = 0
+                If cmbProduct.Items.Count > 0 Then cmbProduct.SelectedIndex = 0
             End If
         Catch ex As Exception
             Throw ex
@@ -186,7 +199,7 @@ Public Class frmPriceProtectSetup
             ' CDbl throws on a DBNull Protection value. The exception is caught below and its
             ' message shown. A value of 19.999 shows as 20.
             frm.txtPriceDrop.Text = Math.Round(CDbl(dgvDetails.CurrentRow.Cells("Protection").Value), 2)
-            frm.txtComments.Text = dgvDetails.CurrentRow.Cells("Comment").Value
+            frm.txtComments.Text = Convert.ToString(dgvDetails.CurrentRow.Cells("Comment").Value)
             frm.StartPosition = FormStartPosition.CenterParent
 
             ' A row without an ID has not been saved yet. It gets -5 and stays fully editable. For
@@ -256,6 +269,7 @@ Public Class frmPriceProtectSetup
         Try
             ' This runs whenever the handset list is rebound, as well as when the user picks a
             ' handset.
+            Call AskToSaveChanges()
             Dim ds As DataSet = Common.oWS.ListProductPriceProtection(CType(cmbSupplier.SelectedValue, Integer), CType(IIf(cmbProduct.SelectedValue Is Nothing, -1, cmbProduct.SelectedValue), Integer), cSession.CountryID, cSession.DealerCode)
             dgvDetails.DataSource = ds.Tables("tblPriceProtectionSetup")
             dgvDetails.Sort(dgvDetails.Columns("EffectiveDateFrom"), System.ComponentModel.ListSortDirection.Descending)
