@@ -216,7 +216,7 @@ Partial Public Class frmPriceSetup
                                 rownew("ProductCategoryCommissionElementID") = rowCommissionElement("ProductCategoryCommissionElementID")
                                 rownew("bUsed") = rowCommissionElement("bUsed")
                                 rownew("ElementName") = rowCommissionElement("Name")
-                                rownew("CountryID") = 1
+                                rownew("CountryID") = cSession.LogedInCountryID
                                 rownew("ProductID") = iProductID
                                 rownew("EffectiveDate") = Now.Date
                                 If rowCommissionElement("Commission") Is System.DBNull.Value = False Then
