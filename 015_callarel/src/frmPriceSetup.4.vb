@@ -183,7 +183,10 @@ Partial Public Class frmPriceSetup
         ' A blank price passes. Only non-blank, non-numeric text raises the message.
         If txtSellingPriceExVat.Text.Trim() <> "" And IsNumeric(txtSellingPriceExVat.Text) = False Then
             MessageBox.Show("Please enter numaric value to selling price.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            WithDateError = True
+            Return False
         End If
+        Return True
     End Function
 
     Private Function CheckNewEffectiveDateForCommission(ByVal iSelectedProductID As Integer, ByRef NoCategoryCommission As Boolean) As Boolean
@@ -245,7 +248,7 @@ Partial Public Class frmPriceSetup
                             drFileldsToNew.Item("Amount") = IIf(IsDBNull(drCatCommissionElement.Item("Commission")) = True, 0, drCatCommissionElement.Item("Commission"))
                             drFileldsToNew.Item("ProductCategoryCommissionElementID") = drCatCommissionElement.Item("ProductCategoryCommissionElementID")
                             drFileldsToNew.Item("bUsed") = drCatCommissionElement.Item("bUsed")
-                            drFileldsToNew.Item("CountryID") = 1
+                            drFileldsToNew.Item("CountryID") = cSession.LogedInCountryID
                             drFileldsToNew.Item("ProductID") = iSelectedProductID
                             drFileldsToNew.Item("EffectiveDate") = dtpHandsetDate.Value
                             drFileldsToNew.Item("ElementName") = drCatCommissionElement.Item("Name")
@@ -293,12 +296,13 @@ Partial Public Class frmPriceSetup
 
         Catch ex As Exception
             ' After an exception the function returns False.
+            NoCategoryCommission = True
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Function
 
-    Private Function ProductCommisssionValidation(ByVal isNotValid As Boolean) As Boolean
+    Private Function ProductCommisssionValidation(ByRef isNotValid As Boolean) As Boolean
         Dim NoCategoryCommission As Boolean
         Dim iCount As Integer
         Dim txtCommissionEle As TextBox
@@ -326,6 +330,7 @@ Partial Public Class frmPriceSetup
         End If
 
 
+        Return isNotValid
     End Function
 
     Private Function CheckDefaultSupplier(ByRef dtProductSupplier As DataTable, ByVal iSelectedProductID As Integer, ByVal iSelectedSupplierID As Integer)
