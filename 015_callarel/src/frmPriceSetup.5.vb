@@ -206,7 +206,7 @@ Partial Public Class frmPriceSetup : Inherits frmBase
 
 
                 If Not (iSupplierID = 0) Then
-                    If chkHandset.Checked Then
+                    If chkHandset.Checked And chkHandset.Visible Then
                         SaveProductCommission(iProductID)
                         dCommissionEffectiveDate = Format(dtpHandsetDate.Value, "dd/MMM/yyyy")
                     End If
@@ -217,7 +217,7 @@ Partial Public Class frmPriceSetup : Inherits frmBase
                 End If
 
                 If chkCashBack.Checked Then
-                    SaveProductCashBackChanges()
+                    If SaveProductCashBackChanges() = False Then Exit Sub
                     dCashBackEffectiveDate = dtpCashBack.Value
                 End If
                 If chkCost.Checked Then
@@ -243,7 +243,7 @@ Partial Public Class frmPriceSetup : Inherits frmBase
         Try
             Dim dtCashBack As DataTable
             Dim mdsProduct As New DataSet
-            Dim iTaxID As Integer
+            Dim iTaxID As Decimal
             Dim drProdPrice As DataRow
             Dim drCash As DataRow
 
@@ -525,11 +525,13 @@ Partial Public Class frmPriceSetup : Inherits frmBase
 
             dsChanges = mdsProductCashBack.GetChanges()
             Common.oWS.ProductCashBackSave(dsChanges, cSession.DealerCode)
+            SaveProductCashBackChanges = True
 
         Catch ex As Exception
-            ' Errors are shown here and not passed on, so btnSave_Click carries on with the other
-            ' sections and still reports success.
+            ' Errors are shown here and reported through the return value, so btnSave_Click stops
+            ' before the remaining sections and the success message.
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            SaveProductCashBackChanges = False
         End Try
     End Function
 
