@@ -126,7 +126,7 @@ Partial Public Class frmPriceSetup
             Else
                 Dim sPrice As Decimal, dtEffectiveDate As Date
                 sPrice = sCashBack
-                dtEffectiveDate = dtpCashBack.Value
+                dtEffectiveDate = Format(dtpCashBack.Value, "dd/MMM/yyyy")
 
 
                 ' A fresh DataSet keeps the merge from mixing the fetched rows with the rows
