@@ -417,6 +417,7 @@ Partial Public Class frmProcessCampaign
                 ' thread, so it is raised here first to let this call's window close before
                 ' another one opens.
                 gbAbortPregressThread = True        'make sure thread is stopped
+                If Not thProgress Is Nothing Then thProgress.Join()
 
                 If iErrCnt <= 3 Then
                     iErrCnt = iErrCnt + 1
