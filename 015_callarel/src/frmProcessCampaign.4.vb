@@ -145,6 +145,8 @@ Partial Public Class frmProcessCampaign
 
                     ' Both fonts take lblMobile's family and size and are used for the phone label
                     ' too, so the two numbers look alike.
+                    Dim fOldMobile As Font = lblMobile.Font
+                    Dim fOldPhone As Font = lblPhone.Font
                     Dim fStrike As New Font(lblMobile.Font.FontFamily, lblMobile.Font.Size, FontStyle.Strikeout)
                     Dim fRegular As New Font(lblMobile.Font.FontFamily, lblMobile.Font.Size, FontStyle.Regular)
                     If isMobileStrike Then
@@ -159,6 +161,10 @@ Partial Public Class frmProcessCampaign
                     Else
                         Me.lblPhone.Font = fRegular
                     End If
+                    DisposeReplacedFont(fOldMobile, lblMobile)
+                    DisposeReplacedFont(fOldPhone, lblPhone)
+                    If lblMobile.Font IsNot fStrike AndAlso lblPhone.Font IsNot fStrike Then fStrike.Dispose()
+                    If lblMobile.Font IsNot fRegular AndAlso lblPhone.Font IsNot fRegular Then fRegular.Dispose()
 
 
                     lblNetwork.Text = IIf(IsDBNull(dtProspectDetails.Rows(0)("Network")), "", dtProspectDetails.Rows(0)("Network"))
@@ -241,7 +247,7 @@ Partial Public Class frmProcessCampaign
                     .DataSource = dvPhone
                 End With
 
-                If dtPhoneNumbers.Rows.Count > 1 Then
+                If dtPhoneNumbers IsNot Nothing AndAlso dtPhoneNumbers.Rows.Count > 1 Then
                     Me.cmbPhoneNumber.SelectedIndex = 0
                 End If
 
@@ -277,6 +283,12 @@ Partial Public Class frmProcessCampaign
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
             Exit Sub
         End Try
+    End Sub
+
+    Private Sub DisposeReplacedFont(ByVal fOld As Font, ByVal ctl As Control)
+        If fOld Is Nothing OrElse fOld Is lblMobile.Font OrElse fOld Is lblPhone.Font OrElse fOld Is Me.Font Then Exit Sub
+        If ctl.Parent IsNot Nothing AndAlso fOld Is ctl.Parent.Font Then Exit Sub
+        fOld.Dispose()
     End Sub
 
 
