@@ -392,7 +392,7 @@ Partial Public Class frmProcessCampaign
 
                 ' This is the same single-sale-screen rule as for opening history orders. The new
                 ' sale is dropped silently if a sale form is already open.
-                If FormLoaded("frmSale") Or FormLoaded("frmRetailNew") Or FormLoaded("frmSaleDistribution") Or FormLoaded("frmSaleExternalCallCentre") Or FormLoaded("frmSaleCallCentre") Or FormLoaded("frmSaleB2B") Or FormLoaded("frmDealsandMatrix") Or FormLoaded("frmSaleBase") Or FormLoaded("frmFulfilmentSales") Or FormLoaded("frmInternet") Then
+                If FormLoaded("frmSale") Or FormLoaded("frmRetailNew") Or FormLoaded("frmSaleDistribution") Or FormLoaded("frmSaleExternalCallCentre") Or FormLoaded("frmSaleCallCentre") Or FormLoaded("frmSaleB2B") Or FormLoaded("frmDealsandMatrix") Or FormLoaded("frmSaleBase") Or FormLoaded("frmFulfilmentSales") Or FormLoaded("frmSaleInternet") Then
                     Exit Sub
                 End If
 
@@ -528,7 +528,7 @@ Partial Public Class frmProcessCampaign
                             End If
 
 
-                            If sSenderName = "tsmiRetail" OrElse (sSenderName = "tssbNewSale" AndAlso tssbNewSale.DropDownItems("tsmiRetail").Selected) Then
+                            If sSenderName = "tsmiRetail" OrElse (sSenderName = "tssbNewSale" AndAlso iPreferredSalesChannelID = SaleOrderChannel.Retail) Then
                                 If bUseOldRetailSaleScreen Then
                                     frmRetailSale.CalritroOwner = Me
                                     frmRetailSale.StartPosition = FormStartPosition.CenterScreen
