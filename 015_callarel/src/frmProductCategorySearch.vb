@@ -180,7 +180,7 @@ Public Class frmProductCategorySearch
             frmProductCategory.NewProductCategory = False
 
             ds.AcceptChanges()
-            Dim dr() As DataRow = ds.Tables("tblProductCategory").Select("Selected=1")
+            Dim dr() As DataRow = ds.Tables("tblProductCategory").Select("Selected=True")
             ' Only the first flagged row is passed to the editor.
             frmProductCategory.ProductCategoryData = dr(0)
             frmProductCategory.SearchID = dr(0).Item("ProductCategoryID").ToString
@@ -190,7 +190,7 @@ Public Class frmProductCategorySearch
             Me.LoadProductCategory()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
 
