@@ -82,6 +82,7 @@ Public Class frmProductDepartment
                         dr("Delete") = "Delete logo"
                     End If
                 Next
+                .AcceptChanges()
             End With
             ' Clearing the source first makes the grid rebind to the new view rather than keep the
             ' old one.
@@ -98,6 +99,7 @@ Public Class frmProductDepartment
             ' Current on this manager is the DataRowView of the selected grid row, so writes
             ' through it change the bound table row.
             mCurrencyManager = DirectCast(BindingContext.Item(CType(dgvResults.DataSource, DataView)), CurrencyManager)
+            If e.RowIndex < 0 Then Exit Sub
             Dim rowNum As Object
             rowNum = dgvResults.CurrentRow.Index
             If e.ColumnIndex = 6 Then
@@ -116,12 +118,14 @@ Public Class frmProductDepartment
                     ' The image is rejected if either side is over 35 pixels. For example, 36 by
                     ' 20 fails and 35 by 35 passes.
                     If img.Size.Height > 35 Or img.Size.Width > 35 Then
+                        img.Dispose()
                         mCommon.MsgBox("Image size should be 35*35 pixel", MsgBoxStyle.Critical, "calritro connect")
                         Exit Sub
                     Else
                         ' The image is stored as PNG bytes, whatever the source file contained.
                         img.Save(ms, System.Drawing.Imaging.ImageFormat.Png)
-                        arrMemoryImg = ms.GetBuffer
+                        img.Dispose()
+                        arrMemoryImg = ms.ToArray
                         DirectCast(mCurrencyManager.Current, DataRowView)("Icon") = arrMemoryImg
                         DirectCast(mCurrencyManager.Current, DataRowView)("Delete") = "Delete Icon"
                         ' The edit stays pending until EndEdit. Until then the row is not counted
