@@ -299,6 +299,7 @@ Public Class frmProductDownloadScheduleHistory
     End Sub
     Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         Try
+            If dgvResults.RowCount = 0 Then Exit Sub
 
 
             Dim intScheduleID As Integer
