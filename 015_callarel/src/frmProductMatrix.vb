@@ -667,13 +667,13 @@ Public Class frmProductMatrix
                     dvSearchData = mdsSearch.Tables("PriceViewVat").DefaultView
 
                 Case GridFillOption.Profit
-                    If mdsSearch.Tables("PriceView") Is Nothing Then
+                    If mdsSearch.Tables("ProfitView") Is Nothing Then
                         dgvProductMatrix.DataSource = Nothing
                         Exit Sub
                     End If
                     dvSearchData = mdsSearch.Tables("ProfitView").DefaultView
                 Case GridFillOption.CashBack
-                    If mdsSearch.Tables("PriceView") Is Nothing Then
+                    If mdsSearch.Tables("CashBackView") Is Nothing Then
                         dgvProductMatrix.DataSource = Nothing
                         Exit Sub
                     End If
@@ -993,11 +993,11 @@ Public Class frmProductMatrix
             Dim iSupplierID As Integer = CInt(cols(1))
             Dim iCountryID As Integer = CInt(cmbCountry.SelectedValue)
             Dim iProductCategoryID As Integer = CInt(cmbProductCategory.SelectedValue)
-            If cmbViewPriceAsOf.SelectedValue = 0 Then
+            If cmbViewPriceAsOf.SelectedIndex = 0 Then
                 Dim dtOrderDate As Date = Date.Now
                 dPriceAsOf = dtOrderDate.ToString("dd/MMM/yyyy")
                 IsLAtest = False
-            ElseIf cmbViewPriceAsOf.SelectedValue = 1 Then
+            ElseIf cmbViewPriceAsOf.SelectedIndex = 2 Then
                 dPriceAsOf = dtpDate.Value
                 IsLAtest = False
             Else
