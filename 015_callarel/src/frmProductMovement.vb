@@ -80,6 +80,7 @@ Public Class frmProductMovement
             End If
 
         Catch ex As Exception
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
     ''' <summary>
@@ -124,15 +125,18 @@ Public Class frmProductMovement
             fProduct.CalritroOwner = Me
             fProduct.StartPosition = FormStartPosition.CenterScreen
             fProduct.WindowState = FormWindowState.Normal
-            If fProduct.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                ' Reads the product fields on this form as they stand after the dialog returns OK.
-                lblProductName.Text = ProductName
-                lblProductCode.Text = ProductCode
-                LoadData(ProductID, Me.dtpFromDate.Value, Me.dtpToDate.Value, CInt(cboTransactionType.SelectedValue))
-                BindData()
-            End If
-            ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
-            fProduct.Dispose()
+            Try
+                If fProduct.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                    ' Reads the product fields on this form as they stand after the dialog returns OK.
+                    lblProductName.Text = ProductName
+                    lblProductCode.Text = ProductCode
+                    LoadData(ProductID, Me.dtpFromDate.Value, Me.dtpToDate.Value, CInt(cboTransactionType.SelectedValue))
+                    BindData()
+                End If
+            Finally
+                ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
+                fProduct.Dispose()
+            End Try
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
