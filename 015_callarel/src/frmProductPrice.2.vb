@@ -104,8 +104,8 @@ Partial Public Class frmProductPrice
                 ' fields "bUsedN" and "CommNCommissionElementID".
                 If iCommissionIndex > 0 Then
                     'this is commission columns
-                    Dim bVatP As Boolean = Boolean.Parse(IIf(CType(thisCurrencyManager.Current, DataRowView).Item("bUsed" & iCommissionIndex.ToString).ToString = "", False, CType(thisCurrencyManager.Current, DataRowView).Item("bUsed" & iCommissionIndex.ToString).ToString))
-                    Dim iCommEleID As Decimal = Integer.Parse(IIf(CType(thisCurrencyManager.Current, DataRowView).Item("Comm" & iCommissionIndex.ToString & "CommissionElementID").ToString = "", 0, CType(thisCurrencyManager.Current, DataRowView).Item("Comm" & iCommissionIndex.ToString & "CommissionElementID").ToString))
+                    Dim bVatP As Boolean = Boolean.Parse(IIf(CType(thisCurrencyManager.List(e.RowIndex), DataRowView).Item("bUsed" & iCommissionIndex.ToString).ToString = "", False, CType(thisCurrencyManager.List(e.RowIndex), DataRowView).Item("bUsed" & iCommissionIndex.ToString).ToString))
+                    Dim iCommEleID As Decimal = Integer.Parse(IIf(CType(thisCurrencyManager.List(e.RowIndex), DataRowView).Item("Comm" & iCommissionIndex.ToString & "CommissionElementID").ToString = "", 0, CType(thisCurrencyManager.List(e.RowIndex), DataRowView).Item("Comm" & iCommissionIndex.ToString & "CommissionElementID").ToString))
                     Dim iCommissionTypeID As Integer = iCommissionIndex
                     ' If the commission is not used and the value is 0, nothing is saved.
                     If bVatP = False AndAlso Me.dgvResults.Item(e.ColumnIndex, e.RowIndex).Value = 0 Then Exit Sub
