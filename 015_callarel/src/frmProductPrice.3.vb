@@ -41,8 +41,9 @@ Partial Public Class frmProductPrice
             cm = Me.BindingContext(dvPriceProduct)
 
             ' This overwrites mCatId, which is also the key for the allow cache in CellBeginEdit.
-            ' When mCatId is reassigned here, mIsCommAllow is not reset.
+            ' When mCatId is reassigned here, mIsCommAllow is reset.
             mCatId = Integer.Parse(cm.Current("ProductCategoryID").ToString())
+            mIsCommAllow = 0
             Dim iCategoryTypeID As Integer = Integer.Parse(cm.Current("ProductTypeID").ToString())
 
             Dim ds As DataSet
@@ -455,9 +456,10 @@ Partial Public Class frmProductPrice
                         '' *** to update the product information in product setup - added on 14-1-2015
                         If TypeOf SalestarOwner Is frmProductSetup Then
                             CType(SalestarOwner, frmProductSetup).DisplayProduct(Me.iProductID)
-                            ' Close does not leave this handler, so the lines below still run
+                            ' Close does not leave this handler, so it exits here
                             ' after the form is closed.
                             Me.Close()
+                            Exit Sub
                         End If
 
 
@@ -503,6 +505,7 @@ Partial Public Class frmProductPrice
                     If TypeOf SalestarOwner Is frmProductSetup Then
                         CType(SalestarOwner, frmProductSetup).DisplayProduct(Me.iProductID)
                         Me.Close()
+                        Exit Sub
                     End If
 
                     If Me.IsPriceRuleUpdate Then
