@@ -8,6 +8,9 @@ Partial Public Class frmProductPrice
     Private Sub WarnOnClose()
         Try
             If Me.dgvResults.Rows.Count = 0 Then
+                If IsNewProductCategoryCommissionCreated = True Then
+                    DeleteCategoryCommission(iProductCategoryCommissionID)
+                End If
 
                 Me.Close()
                 Exit Sub
@@ -104,7 +107,7 @@ Partial Public Class frmProductPrice
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -131,7 +134,9 @@ Partial Public Class frmProductPrice
             Me.dgvResults.ClearSelection()
             Me.dgvResults.MultiSelect = False
         Catch ex As Exception
-
+            Me.dgvResults.ClearSelection()
+            Me.dgvResults.MultiSelect = False
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
