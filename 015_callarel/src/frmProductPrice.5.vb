@@ -220,6 +220,7 @@ Partial Public Class frmProductPrice
             Dim dsChanges As DataSet = mdsProductSupplierUpdate.GetChanges
             If dsChanges Is Nothing = False Then
                 Calritro.View.Common.Common.oWS.SaveProductSupplier(dsChanges, Calritro.View.Common.cSession.DealerCode)
+                mdsProductSupplierUpdate.AcceptChanges()
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
