@@ -14,7 +14,7 @@ Partial Public Class frmProductPrice
     ''' Pastes clipboard lines down the current column, one line per row, starting at the current
     ''' cell. CSV data is used when present, with plain text as the fallback. Each written cell is
     ''' saved at once through dgvResultsPasteEdit, so rows already saved stay saved if a later row
-    ''' fails. Any exception here ends the paste with no message.
+    ''' fails. Any exception here ends the paste and its message is shown.
     ''' </summary>
     Private Sub PasteRows()
         Try
@@ -271,6 +271,8 @@ Partial Public Class frmProductPrice
                                                 dgvResultsPasteEdit(iRowIndex, iColIndex)
                                         End Select
                                     End If
+                                ElseIf GetCommissionIndex(dgvResults.Columns(iColIndex).Name) > 0 Then
+                                    CType(Me.BindingContext(dvPriceProduct), CurrencyManager).Position += 1
                                 End If
 
 
@@ -284,6 +286,7 @@ Partial Public Class frmProductPrice
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
