@@ -56,7 +56,12 @@ Partial Public Class frmProductPrice
                 End If
                 ' With no head-office address configured, the category decision above stands on
                 ' its own. When one is configured, the head-office service decides.
-                If Not (GetIPAddress() = "") Then
+                Dim strIPAddress As String = GetIPAddress()
+                If strIPAddress Is Nothing Then
+                    mSaved = False
+                    Exit Try
+                End If
+                If Not (strIPAddress = "") Then
 
                     Dim oInfo As New Calritro.View.Common.ws.wsMain
                     ' The service URL is taken from the company record before each call.
@@ -99,13 +104,14 @@ Partial Public Class frmProductPrice
 
     Private Function GetIPAddress() As String
         Try
-            ' Returns "" when there is no company row, the address is blank, or the lookup fails.
+            ' Returns "" when there is no company row or the address is blank or null, and
+            ' Nothing when the lookup fails.
             GetIPAddress = ""
 
             Dim dsCo As DataSet = oWS.CompanyList(cSession.DealerCode)
             If dsCo.Tables(0).Rows.Count > 0 Then
                 Dim strIP As String
-                strIP = Trim(dsCo.Tables(0).Rows(0)("SalestarIPAddress"))
+                strIP = Trim(dsCo.Tables(0).Rows(0)("SalestarIPAddress") & "")
                 If Not (strIP = "") Then
                     GetIPAddress = strIP
                     Exit Try
@@ -113,6 +119,7 @@ Partial Public Class frmProductPrice
             End If
 
         Catch ex As Exception
+            GetIPAddress = Nothing
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
