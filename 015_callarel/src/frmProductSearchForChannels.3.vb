@@ -422,6 +422,8 @@ Partial Public Class frmProductSearchForChannels
 
         Catch ex As Exception
 
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+
         Finally
 
             ' The cursor is restored even when the search fails.
