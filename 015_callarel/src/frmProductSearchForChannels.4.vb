@@ -44,7 +44,11 @@ Partial Public Class frmProductSearchForChannels
                     If (Not CBool(dr(0).Item("bIntangible"))) Then
                         If (dr(0).Item("QtyInStock") <= 0) Then
                             MessageBox.Show("Do not allow back order sales.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            cm.Current("Selected") = 0
+                            If mbWithMultipleSelect = False Then
+                                cm.Current("Selected") = 0
+                            Else
+                                dr(0).Item("Selected") = 0
+                            End If
                             Exit Sub
                         End If
                     End If
