@@ -50,9 +50,7 @@ Partial Public Class frmProductSearchForChannels
                         'If product is from TPoint only and mTPointSupplierID > 0 then add SupplierProductCode 
                         If Me.miSaleChannel = mCommon.SaleOrderChannel.Distribution And mTPointSupplierID > 0 Then
                             .Add(mCommon.AddDataGridViewColumn("Supplier Product Code", "SupplierProductCode", 100, , True))
-                        End If
-
-                        If TypeOf (Me.CalritroOwner) Is callarel.frmProductMap Or Me.mbFulfillments Then
+                        ElseIf TypeOf (Me.CalritroOwner) Is callarel.frmProductMap Or Me.mbFulfillments Then
                             .Add(mCommon.AddDataGridViewColumn("Supplier Product Code", "SupplierProductCode", 100, , True))
                         End If
                         .Add(mCommon.AddDataGridViewColumn("Product Name", "Name", 230, , True))
