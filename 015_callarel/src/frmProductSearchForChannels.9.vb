@@ -42,6 +42,9 @@ Partial Public Class frmProductSearchForChannels
 
                         ' The DataSet of the returned table replaces the field, and
                         ' AcceptChanges commits pending edits before binding.
+                        If TypeOf (CalritroOwner) Is frmSaleDistribution AndAlso Not dtHandSets.DataSet() Is mdsProductDetails Then
+                            AddHandler dtHandSets.ColumnChanging, AddressOf Product_ColChange
+                        End If
                         mdsProductDetails = dtHandSets.DataSet()
                         mdsProductDetails.AcceptChanges()
                         mdvResult = mdsProductDetails.Tables("tblProductSearch").DefaultView
@@ -69,6 +72,9 @@ Partial Public Class frmProductSearchForChannels
                     Dim dtTariffs = RemoveTariffRestriction(mdsProductDetails.Tables("tblProductSearch"))
                     If Not dtTariffs Is Nothing Then
 
+                        If TypeOf (CalritroOwner) Is frmSaleDistribution AndAlso Not dtTariffs.DataSet() Is mdsProductDetails Then
+                            AddHandler dtTariffs.ColumnChanging, AddressOf Product_ColChange
+                        End If
                         mdsProductDetails = dtTariffs.DataSet()
                         mdsProductDetails.AcceptChanges()
                         mdvResult = mdsProductDetails.Tables("tblProductSearch").DefaultView
