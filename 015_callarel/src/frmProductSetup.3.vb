@@ -220,21 +220,29 @@ Partial Public Class frmProductSetup
                         ' The limit is 100000 bytes. A larger file clears the current picture as
                         ' well as being rejected.
                         If ImgFile.Length > 100000 Then
+                            Dim oldBasicImage As Image = imgProductImageBasic.Image
                             imgProductImageBasic.Image = Nothing
+                            If oldBasicImage IsNot Nothing Then oldBasicImage.Dispose()
                             MessageBox.Show("Sorry your image exceed 0.1 MB.Try again with a smaller image.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Else
                             ' Image.FromFile keeps the file open for as long as the image is in
                             ' use.
+                            Dim oldBasicImage As Image = imgProductImageBasic.Image
                             imgProductImageBasic.Image = Image.FromFile(.FileName)
+                            If oldBasicImage IsNot Nothing Then oldBasicImage.Dispose()
                         End If
 
                     ElseIf rbtnWebPicture.Checked = True Then
                         Dim ImgFile As IO.FileInfo = My.Computer.FileSystem.GetFileInfo(.FileName)
                         If ImgFile.Length > 100000 Then
+                            Dim oldWebImage As Image = imgProductImageWeb.Image
                             imgProductImageWeb.Image = Nothing
+                            If oldWebImage IsNot Nothing Then oldWebImage.Dispose()
                             MessageBox.Show("Sorry your image exceed 0.1 MB.Try again with a smaller image.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Else
+                            Dim oldWebImage As Image = imgProductImageWeb.Image
                             imgProductImageWeb.Image = Image.FromFile(.FileName)
+                            If oldWebImage IsNot Nothing Then oldWebImage.Dispose()
                         End If
                     End If
                 End If
@@ -247,9 +255,13 @@ Partial Public Class frmProductSetup
     Private Sub btnRemove_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRemove.Click
         Try
             If rbtnBasicPicture.Checked = True Then
+                Dim oldBasicImage As Image = imgProductImageBasic.Image
                 imgProductImageBasic.Image = Nothing
+                If oldBasicImage IsNot Nothing Then oldBasicImage.Dispose()
             ElseIf rbtnWebPicture.Checked = True Then
+                Dim oldWebImage As Image = imgProductImageWeb.Image
                 imgProductImageWeb.Image = Nothing
+                If oldWebImage IsNot Nothing Then oldWebImage.Dispose()
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -370,13 +382,12 @@ Partial Public Class frmProductSetup
                     Dim drProducts As System.Data.DataRow
                     drProducts = dsProduct.Tables("tblProduct").Rows(0)
 
-                    ' AndAlso binds tighter than OrElse, so the bIntangible test (true when the
-                    ' column holds any value, not only True) guards only the minimum-quantity
-                    ' comparison. Maximum and reorder quantities are compared on their own. Values
+                    ' The quantity comparisons apply only when bIntangible is null or False. Values
                     ' are compared as text, so a stored 5 against a typed "05" counts as a change.
-                    If IIf(IsDBNull(drProducts("bIntangible")), False, True) AndAlso Not IsDBNull(drProducts("MinimumQuantity")) AndAlso drProducts("MinimumQuantity").ToString <> txtMinimumQuantity.Text.Trim OrElse _
+                    If (IsDBNull(drProducts("bIntangible")) OrElse Not CBool(drProducts("bIntangible"))) AndAlso _
+                       (Not IsDBNull(drProducts("MinimumQuantity")) AndAlso drProducts("MinimumQuantity").ToString <> txtMinimumQuantity.Text.Trim OrElse _
                        Not IsDBNull(drProducts("MaximumQuantity")) AndAlso drProducts("MaximumQuantity").ToString <> txtMaximumQuantity.Text.Trim OrElse _
-                       Not IsDBNull(drProducts("ReorderQuantity")) AndAlso drProducts("ReorderQuantity").ToString <> txtReorderQuantity.Text.Trim Then
+                       Not IsDBNull(drProducts("ReorderQuantity")) AndAlso drProducts("ReorderQuantity").ToString <> txtReorderQuantity.Text.Trim) Then
                         Dim Mesg As Boolean = MessageBox.Show("Do you want to update the stock level for all the site?", "calritro connect", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes
                         If Mesg = True Then
                             bUpdateStockLevel = True
@@ -468,7 +479,7 @@ Partial Public Class frmProductSetup
 
             ' Clears the rows of the shared supplier table so the previous product's suppliers are
             ' not shown or carried over.
-            dvProductSupplier.Table.Rows.Clear()
+            If dvProductSupplier IsNot Nothing Then dvProductSupplier.Table.Rows.Clear()
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -516,7 +527,7 @@ Partial Public Class frmProductSetup
                     dsProductSupplier.Merge(CType(dgvProductSupplier.DataSource, DataView).Table)
 
                     If dsProductSupplier.Tables("tblProductSupplier").Select("bDefaultSupplier=1 and bActive=1").Length > 0 Then
-                        productHistory.ProductSupplierID = CInt(dsProductSupplier.Tables("tblProductSupplier").Select("bDefaultSupplier=1")(0)("SupplierID"))
+                        productHistory.ProductSupplierID = CInt(dsProductSupplier.Tables("tblProductSupplier").Select("bDefaultSupplier=1 and bActive=1")(0)("SupplierID"))
                     Else
                         productHistory.ProductSupplierID = 0
                     End If
