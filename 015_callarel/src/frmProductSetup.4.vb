@@ -39,6 +39,8 @@ Partial Public Class frmProductSetup
 
                 If Not IsDBNull(drProduct("WebPicture")) Then
                     imgProductImageWeb.Image = Image.FromStream(New System.IO.MemoryStream(CType(drProduct("WebPicture"), Byte())))
+                Else
+                    imgProductImageWeb.Image = Nothing
                 End If
 
                 ' Intangible products hide the bin/bulk grid and its group box.
@@ -55,6 +57,8 @@ Partial Public Class frmProductSetup
 
                 If Not IsDBNull(drProduct("BasicPicture")) Then
                     imgProductImageBasic.Image = Image.FromStream(New System.IO.MemoryStream(CType(drProduct("BasicPicture"), Byte())))
+                Else
+                    imgProductImageBasic.Image = Nothing
                 End If
                 Dim CodeAccount As String
                 ' An empty account code is rewritten to "0" in the row itself, so it matches the
@@ -94,6 +98,8 @@ Partial Public Class frmProductSetup
                 ' shown.
                 If dsProduct.Tables("tblProductBarcode") IsNot Nothing AndAlso dsProduct.Tables("tblProductBarcode").Rows.Count > 0 Then
                     txtProductBarcode.Text = IIf(IsDBNull(dsProduct.Tables("tblProductBarcode").Rows(0)("Barcode")), "", dsProduct.Tables("tblProductBarcode").Rows(0)("Barcode"))
+                Else
+                    txtProductBarcode.Text = ""
                 End If
 
                 ' PriceTypeID 1, 2 and 3 feed the consumer, dealer and dealer special labels. A
