@@ -151,8 +151,8 @@ Partial Public Class frmProductSetup
             ' sent.
             dsProductChanges = New DataSet
             ' The Set steps must run before the GetChanges calls below, or the rows they add or
-            ' edit would not be sent. Each step shows its own error and returns, so the send still
-            ' goes ahead.
+            ' edit would not be sent. SetProduct passes its errors on, which stops the save. The
+            ' other steps each show their own error and return, so the send still goes ahead.
             SetProduct(bUpdateAllSiteStockLevel)
             SetProductBarcode()
             SetProductPrice()
@@ -218,6 +218,9 @@ Partial Public Class frmProductSetup
             ' ProductID property.
             If iProductID > 0 Then
                 dr = dsProduct.Tables("tblProduct").Rows(0)
+            ElseIf dsProduct.Tables("tblProduct").Select("", "", DataViewRowState.Added).Length > 0 Then
+                ' A save retried after SetProduct failed fills the new row it added then.
+                dr = dsProduct.Tables("tblProduct").Select("", "", DataViewRowState.Added)(0)
             Else
                 dr = dsProduct.Tables("tblProduct").NewRow
                 dr.Item("ProductID") = ProductID
@@ -289,11 +292,11 @@ Partial Public Class frmProductSetup
             End If
 
             Dim dCharge As Decimal = 0
-            ' A symbol found anywhere makes Mid drop just the first character, so "£12.50" gives
-            ' 12.50 only when the symbol is first and one character long. Otherwise Val reads the
+            ' A symbol found anywhere is removed wherever it stands, so "£12.50" gives 12.50
+            ' whatever the symbol's position or length. Otherwise Val reads the
             ' leading number: "12.5x" gives 12.5 and "" gives 0.
             If InStr(txtmonthlyCharge.Text, cSession.CurrencySymbol, vbTextCompare) > 0 Then
-                dCharge = Mid(txtmonthlyCharge.Text, 2)
+                dCharge = Replace(txtmonthlyCharge.Text, cSession.CurrencySymbol, "", 1, -1, vbTextCompare).Trim
             Else
                 dCharge = CDec(Val(txtmonthlyCharge.Text & ""))
             End If
@@ -353,7 +356,8 @@ Partial Public Class frmProductSetup
 
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' Rethrowing stops the save and leaves error display to the caller.
+            Throw
         End Try
     End Sub
 
