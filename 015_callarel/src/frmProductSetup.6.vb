@@ -211,7 +211,7 @@ Partial Public Class frmProductSetup
                     dblMonthlyCharge = CDec(Mid(txtmonthlyCharge.Text, 2))
                 End If
 
-                If Not txtmonthlyCharge.Text = "" AndAlso (Not IsNumeric(dblMonthlyCharge)) Then
+                If Not txtmonthlyCharge.Text = "" AndAlso InStr(txtmonthlyCharge.Text, cSession.CurrencySymbol, vbTextCompare) = 0 AndAlso (Not IsNumeric(txtmonthlyCharge.Text)) Then
                     MessageBox.Show("Please select number or leave empty for monthly charge.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     txtmonthlyCharge.Focus()
                     Return False
