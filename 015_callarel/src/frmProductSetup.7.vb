@@ -76,7 +76,7 @@ Partial Public Class frmProductSetup
         End If
 
         If (e.ColumnIndex = 3) Then
-            If (Not dgvBinBulk.Item(3, e.RowIndex).Value = 0) Then
+            If (Not IsDBNull(dgvBinBulk.Item(3, e.RowIndex).Value) AndAlso Not dgvBinBulk.Item(3, e.RowIndex).Value = 0) Then
                 dgvBinBulk.Item(2, e.RowIndex).Value = 1
                 dgvBinBulk.Item(4, e.RowIndex).Value = 0
                 dgvBinBulk.Item(5, e.RowIndex).Value = 0
@@ -86,7 +86,7 @@ Partial Public Class frmProductSetup
         End If
 
         If (e.ColumnIndex = 5) Then
-            If (Not dgvBinBulk.Item(5, e.RowIndex).Value = 0) Then
+            If (Not IsDBNull(dgvBinBulk.Item(5, e.RowIndex).Value) AndAlso Not dgvBinBulk.Item(5, e.RowIndex).Value = 0) Then
                 dgvBinBulk.Item(4, e.RowIndex).Value = 1
                 dgvBinBulk.Item(2, e.RowIndex).Value = 0
                 dgvBinBulk.Item(3, e.RowIndex).Value = 0
