@@ -223,10 +223,15 @@ Public Class frmProductStockLevels
                                 ' to the matching service row. Changing the order of columns added
                                 ' in SearchResult breaks this.
                                 If dsResult.Tables(TBL_PRODUCT_SITE_LEVEL_STOCK_LEVEL).Select("ProductID=" & iProductID & "AND SiteID=" & iSiteID).Length > 0 Then
-                                    dsResult.Tables(TBL_PRODUCT_SITE_LEVEL_STOCK_LEVEL).Select("ProductID=" & iProductID & "AND SiteID=" & iSiteID)(0).Item("MaxQty") = iMaxQty
-                                    dsResult.Tables(TBL_PRODUCT_SITE_LEVEL_STOCK_LEVEL).Select("ProductID=" & iProductID & "AND SiteID=" & iSiteID)(0).Item("MinQty") = iMinQty
-                                    dsResult.Tables(TBL_PRODUCT_SITE_LEVEL_STOCK_LEVEL).Select("ProductID=" & iProductID & "AND SiteID=" & iSiteID)(0).Item("MinReorderQty") = iMinReorderQty
-                                    dsResult.Tables(TBL_PRODUCT_SITE_LEVEL_STOCK_LEVEL).Select("ProductID=" & iProductID & "AND SiteID=" & iSiteID)(0).Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
+                                    Dim drStock As DataRow = dsResult.Tables(TBL_PRODUCT_SITE_LEVEL_STOCK_LEVEL).Select("ProductID=" & iProductID & "AND SiteID=" & iSiteID)(0)
+                                    If IIf(IsDBNull(drStock.Item("MaxQty")), 0, drStock.Item("MaxQty")) <> iMaxQty _
+                                            OrElse IIf(IsDBNull(drStock.Item("MinQty")), 0, drStock.Item("MinQty")) <> iMinQty _
+                                            OrElse IIf(IsDBNull(drStock.Item("MinReorderQty")), 0, drStock.Item("MinReorderQty")) <> iMinReorderQty Then
+                                        dsResult.Tables(TBL_PRODUCT_SITE_LEVEL_STOCK_LEVEL).Select("ProductID=" & iProductID & "AND SiteID=" & iSiteID)(0).Item("MaxQty") = iMaxQty
+                                        dsResult.Tables(TBL_PRODUCT_SITE_LEVEL_STOCK_LEVEL).Select("ProductID=" & iProductID & "AND SiteID=" & iSiteID)(0).Item("MinQty") = iMinQty
+                                        dsResult.Tables(TBL_PRODUCT_SITE_LEVEL_STOCK_LEVEL).Select("ProductID=" & iProductID & "AND SiteID=" & iSiteID)(0).Item("MinReorderQty") = iMinReorderQty
+                                        dsResult.Tables(TBL_PRODUCT_SITE_LEVEL_STOCK_LEVEL).Select("ProductID=" & iProductID & "AND SiteID=" & iSiteID)(0).Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
+                                    End If
                                 End If
                             Case "MinQty"
                                 iMinQty = IIf(IsDBNull(dr.Item(dtResult.Columns(i).ColumnName)), 0, dr.Item(dtResult.Columns(i).ColumnName))
@@ -248,7 +253,7 @@ Public Class frmProductStockLevels
                 oWS.ProductSiteLevelStockUpdate(dsResult.GetChanges, cSession.DealerCode)
             End If
         Catch ex As Exception
-            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
     End Sub
 
@@ -334,7 +339,7 @@ Public Class frmProductStockLevels
             Me.Cursor = cSession.BusyMousePointer
             If DataObj.GetDataPresent(DataFormats.CommaSeparatedValue) Then
 
-                Dim CSVReader As New StreamReader(CType(DataObj.GetData(DataFormats.CommaSeparatedValue, True), Stream))
+                Using CSVReader As New StreamReader(CType(DataObj.GetData(DataFormats.CommaSeparatedValue, True), Stream))
                 While CSVReader.Peek > 0
 
                     Dim CSVLine As String = CSVReader.ReadLine
@@ -390,6 +395,7 @@ Public Class frmProductStockLevels
                     End If
                     intCurrentRowIndex += 1
                 End While
+                End Using
             Else
                 ' It must be text that was copied
                 Dim strDummy As IDataObject
@@ -420,7 +426,8 @@ Public Class frmProductStockLevels
                             Else
                                 ' In row mode each text line fills the next column to the right of
                                 ' the current cell.
-                                If intCurrentColumnIndex + 2 > dgvResults.Columns.Count Then Exit For
+                                If intCurrentColumnIndex + 1 > dgvResults.Columns.Count Then Exit For
+                                If dgvResults.Rows(intCurrentRowIndex).Cells(intCurrentColumnIndex).ReadOnly = True Then intCurrentColumnIndex += 2
                                 If RowsCopied > 0 Then Str = Str.Substring(1)
                                 If dgvResults.Rows(intCurrentRowIndex).Cells(intCurrentColumnIndex).ReadOnly = False Then
                                     Dim strDummy1 As String = ""
@@ -562,14 +569,17 @@ Public Class frmProductStockLevels
                     colHeaderBounds.Width = colHeaderBounds.Width + (wid * 2) - 2
                     ' Upper half of the 80-pixel header, less the border: 40 - 2 = 38.
                     colHeaderBounds.Height = (colHeaderBounds.Height / 2) - 2
-                    e.Graphics.FillRectangle(New SolidBrush(dgvResults.ColumnHeadersDefaultCellStyle.BackColor), colHeaderBounds)
+                    Using bgBrush As New SolidBrush(dgvResults.ColumnHeadersDefaultCellStyle.BackColor)
+                        e.Graphics.FillRectangle(bgBrush, colHeaderBounds)
+                    End Using
                     ControlPaint.DrawBorder(e.Graphics, colHeaderBounds, Color.RoyalBlue, ButtonBorderStyle.Solid)
-                    Dim format As New StringFormat
-                    format.Alignment = StringAlignment.Center
-                    format.LineAlignment = StringAlignment.Center
-                    e.Graphics.DrawString(CType(arrlstSiteName.Item(iIndex), String), _
-                                    dgvResults.ColumnHeadersDefaultCellStyle.Font, New SolidBrush(dgvResults.ColumnHeadersDefaultCellStyle.ForeColor), _
-                                    colHeaderBounds, format)
+                    Using format As New StringFormat, fgBrush As New SolidBrush(dgvResults.ColumnHeadersDefaultCellStyle.ForeColor)
+                        format.Alignment = StringAlignment.Center
+                        format.LineAlignment = StringAlignment.Center
+                        e.Graphics.DrawString(CType(arrlstSiteName.Item(iIndex), String), _
+                                        dgvResults.ColumnHeadersDefaultCellStyle.Font, fgBrush, _
+                                        colHeaderBounds, format)
+                    End Using
                     iCol = iCol + 4
                     iIndex += 1
                 Next
