@@ -94,7 +94,9 @@ Public Class frmProductSynchcnizeWaiting
 
         Catch ex As Exception
             iSynchronizingID = -1
-            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+            sMsg = ex.Message.ToString
+            ' The timer shows the message, also when the call failed before it was started.
+            Timer1.Enabled = True
         End Try
 
     End Sub
