@@ -74,7 +74,9 @@ Public Class frmProofCategory
     Private Sub BindData()
         Dim dv As DataView
         Try
-            mdsProofCategory = LoadProofCategory()
+            Dim dsLoaded As DataSet = LoadProofCategory()
+            If dsLoaded Is Nothing Then Exit Sub
+            mdsProofCategory = dsLoaded
             dv = mdsProofCategory.Tables("tblProofCategory").DefaultView
             With dv
                 .AllowNew = True
