@@ -98,7 +98,7 @@ Public Class frmProspectDataExport
             If Not TypeOf Me.SalestarOwner Is frmMarketingCampaign AndAlso Not ds Is Nothing AndAlso ds.Rows.Count = 0 Then
                 MessageBox.Show("No Records to be exported.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
-            Else
+            ElseIf Not ds Is Nothing Then
                 Dim objChached As cListItems
                 For Each row As DataRow In ds.Rows
                     objChached = New cListItems(row("DisplayName").ToString.Trim, CInt(row("QueryDisplayFieldID")), row("FieldName").ToString.Trim)
@@ -111,6 +111,13 @@ Public Class frmProspectDataExport
             MessageBox.Show(ex.Message.ToString, "salestar connect", MessageBoxButtons.OK)
         End Try
     End Sub
+
+    Private Function CsvField(ByVal strValue As String) As String
+        If strValue.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+            Return """" & strValue.Replace("""", """""") & """"
+        End If
+        Return strValue
+    End Function
 
     ''' <summary>
     ''' The parameter hides the strFileName field, so the path written is always the one passed in.
@@ -126,7 +133,7 @@ Public Class frmProspectDataExport
             If Not dt Is Nothing AndAlso dt.Rows.Count > 0 Then
 
                 ' This constructor creates the file or overwrites an existing one.
-                Dim objStreamWriter As StreamWriter = New StreamWriter(strFileName)
+                Using objStreamWriter As StreamWriter = New StreamWriter(strFileName)
                 Dim intColumns As Integer = dt.Columns.Count
                 Dim intCount As Integer = 0
 
@@ -136,7 +143,7 @@ Public Class frmProspectDataExport
                 ' ToTable throws if a Field1 is not a column of the query result, and the Catch
                 ' below reports it.
                 For Each item As cListItems In items
-                    objStreamWriter.Write(item.Value.Trim)
+                    objStreamWriter.Write(CsvField(item.Value.Trim))
                     arrFields.Add(item.Field1.Trim)
                     ' A comma goes only between fields, so three checked items give "A,B,C" with
                     ' none after the last.
@@ -163,7 +170,7 @@ Public Class frmProspectDataExport
                     For Each item As cListItems In items
                         ' Values are trimmed and written in checked-item order, which keeps each
                         ' column under its header.
-                        objStreamWriter.Write(row(item.Field1.Trim).ToString.Trim)
+                        objStreamWriter.Write(CsvField(row(item.Field1.Trim).ToString.Trim))
                         If intCount < items.Count - 1 Then
                             objStreamWriter.Write(",")
                         End If
@@ -172,6 +179,7 @@ Public Class frmProspectDataExport
                     objStreamWriter.Write(objStreamWriter.NewLine)
                 Next
                 objStreamWriter.Close()
+                End Using
                 MessageBox.Show("Records successfully exported.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
                 MessageBox.Show("No records to be exported.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
