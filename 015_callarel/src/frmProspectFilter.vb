@@ -37,6 +37,8 @@ Public Class frmProspectFilter
                     enumQueryType = BaseQueryType.Customer
                 ElseIf chkIncludeLeads.Checked Then
                     enumQueryType = BaseQueryType.Lead
+                Else
+                    enumQueryType = BaseQueryType.None
                 End If
             End If
             Return enumQueryType
@@ -114,6 +116,7 @@ Public Class frmProspectFilter
             If Not IsValidUser() Then
                 MessageBox.Show("You don't have rights to access this screen.", cSession.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             End If
 
             If frmUserRightsValidate.VerifyUserRight(1095, 2, cSession.LogedInEmployeeID, True) Then
@@ -210,6 +213,7 @@ Public Class frmProspectFilter
             lblRecordCount.Text = ""
             txtQueryName.Text = ""
             txtQuery.Text = ""
+            strFullQuery = ""
             chkIncludeLeads.Checked = False
             chkIncludeCustomers.Checked = False
             chkIsInActiveCampaign.Checked = False
@@ -355,7 +359,7 @@ Public Class frmProspectFilter
 
     Private Sub chkIncludeLeads_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIncludeLeads.CheckedChanged
 
-        chkInactiveCustomers.Visible = Not chkIncludeLeads.Checked
+        chkInactiveCustomers.Visible = chkIncludeCustomers.Checked
         CheckBaseQueryChange()
     End Sub
 
