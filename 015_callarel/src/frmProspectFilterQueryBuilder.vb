@@ -271,6 +271,7 @@ Public Class frmProspectFilterQueryBuilder
         Try
             'var   
             Dim builder As New StringBuilder()
+            Dim strPriorCondition As String = strBuiltCondition
 
             ' The index is shared by all three sections, so the first matching row in a later
             ' section still gets " AND " when an earlier section already added one. For example,
@@ -290,7 +291,7 @@ Public Class frmProspectFilterQueryBuilder
                         index += 1
                     End If
                 Next
-                strBuiltCondition += builder.ToString
+                strBuiltCondition = strPriorCondition & builder.ToString
             End If
             If pnlCustomerPastMailing.Controls.Count > 0 Then
                 For Each ctrTable As ctrlQueryBuilder In pnlCustomerPastMailing.Controls
@@ -304,7 +305,7 @@ Public Class frmProspectFilterQueryBuilder
                         index += 1
                     End If
                 Next
-                strBuiltCondition += builder.ToString
+                strBuiltCondition = strPriorCondition & builder.ToString
             End If
 
             If pnlCustomerPastSalesFilter.Controls.Count > 0 Then
@@ -319,7 +320,7 @@ Public Class frmProspectFilterQueryBuilder
                         index += 1
                     End If
                 Next
-                strBuiltCondition += builder.ToString
+                strBuiltCondition = strPriorCondition & builder.ToString
             End If
             ' Returns an empty string when no row matches. After an exception the message is shown
             ' and the function returns Nothing.
