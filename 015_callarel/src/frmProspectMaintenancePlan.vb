@@ -8,6 +8,7 @@ Public Class frmProspectMaintenancePlan
     Private Const strJobTable As String = "tblJob"
     Private dsJob As DataSet
     Private ownerIsFrmStockTakeRequest As Boolean = False
+    Private blnSaveSucceeded As Boolean = False
 
     Private ReadOnly Property SelectedCampaignId() As Integer
         Get
@@ -332,6 +333,7 @@ Public Class frmProspectMaintenancePlan
     ''' </summary>
     Private Sub SaveCampaignJobSchedule(Optional ByVal blnEnable As Boolean = True, Optional ByVal blnRunNow As Boolean = False)
         Try
+            blnSaveSucceeded = False
             ' The date check applies only while the End Date option is chosen, since only then is
             ' dtpEndDate enabled. Times are dropped, so the same day on both pickers passes.
             If Me.dtpStartDate.Value.Date > Me.dtpEndDate.Value.Date AndAlso dtpEndDate.Enabled Then
@@ -356,7 +358,7 @@ Public Class frmProspectMaintenancePlan
 
             Dim sbCampaigns As New Text.StringBuilder
             ' Only campaigns with bActive = 1 go into the list sent with the job. Ids 5, 9 and 12
-            ' become the text '5,9,12', quotes included. With none active the text is ''.
+            ' become the text '5,9,12', quotes included. With none active the text is -1.
             Dim countTableSize As Object = dsJob.Tables(strCampaignJobScheduleTable).Select("bActive=1").Length
             Dim tableSize As Integer = 0
 
@@ -372,13 +374,15 @@ Public Class frmProspectMaintenancePlan
             Next
             sbCampaigns.Append("'")
 
-            If String.IsNullOrEmpty(sbCampaigns.ToString()) Then
+            If countTableSize = 0 Then
+                sbCampaigns.Length = 0
                 sbCampaigns.Append("-1")
                 blnEnable = False
             End If
             ' GetChanges carries only the rows added, modified or deleted since the last load,
             ' across both tables. It returns Nothing when nothing changed.
             Common.oWS.SaveJob(dsJob.GetChanges, sbCampaigns.ToString(), blnEnable, blnRunNow, cSession.DealerCode)
+            blnSaveSucceeded = True
             If Not blnRunNow Then
                 MessageBox.Show("Successfully saved.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
@@ -854,16 +858,20 @@ Public Class frmProspectMaintenancePlan
             If btnDisableJob.Text = "Disable" Then
                 If MessageBox.Show("Are you sure you want to disable the maintenance plan?", "calritro connect", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                     SaveCampaignJobSchedule(False, False)
-                    btnDisableJob.Text = Calritro.View.Common.mCommon.TranslateText("Enable", "")
-                    btnDisableJob.Tag = "Enable"
-                    lblJobStatus.Text = Calritro.View.Common.mCommon.TranslateText("Disabled", "")
+                    If blnSaveSucceeded Then
+                        btnDisableJob.Text = Calritro.View.Common.mCommon.TranslateText("Enable", "")
+                        btnDisableJob.Tag = "Enable"
+                        lblJobStatus.Text = Calritro.View.Common.mCommon.TranslateText("Disabled", "")
+                    End If
                 End If
             Else
                 If MessageBox.Show("Are you sure you want to enable the maintenance plan?", "calritro connect", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                     SaveCampaignJobSchedule(True, False)
-                    btnDisableJob.Text = Calritro.View.Common.mCommon.TranslateText("Disable", "")
-                    btnDisableJob.Tag = "Disable"
-                    lblJobStatus.Text = Calritro.View.Common.mCommon.TranslateText("Active", "")
+                    If blnSaveSucceeded Then
+                        btnDisableJob.Text = Calritro.View.Common.mCommon.TranslateText("Disable", "")
+                        btnDisableJob.Tag = "Disable"
+                        lblJobStatus.Text = Calritro.View.Common.mCommon.TranslateText("Active", "")
+                    End If
                 End If
             End If
 
