@@ -46,6 +46,7 @@ Public Class frmProxySetting
             proxy.Credentials = networkAuthentication
             oWS.Proxy = proxy
         Catch ex As Exception
+            Throw ex
         End Try
     End Function
     Private Function SetControlStatus(ByVal bEnabled As Boolean) As Boolean
