@@ -99,7 +99,7 @@ Partial Public Class frmPurchaseOrder
             dr("SiteID") = CInt(cmbIssuingSite.SelectedValue)
             dr("SupplierID") = CInt(cmbSupplier.SelectedValue)
 
-            iSiteID = CInt(IIf(IsNumeric(cmbAddressInvoice.SelectedValue), CInt(cmbAddressInvoice.SelectedValue), DBNull.Value))
+            iSiteID = CInt(IIf(IsNumeric(cmbAddressInvoice.SelectedValue), CInt(cmbAddressInvoice.SelectedValue), 0))
 
             If iSiteID > 0 Then
                 ' The invoice address combo holds an AddressID, which is mapped to its site here.
@@ -127,7 +127,7 @@ Partial Public Class frmPurchaseOrder
             dr("SupplierAddress") = txtAddressSupplier.Text
             dr("InvoiceAddress") = txtAddressInvoice.Text
             dr("DeliveryAddress") = txtAddressDelivery.Text
-            dr("InsertedEmployeeID") = cSession.LogedInEmployeeID
+            If dr.RowState = DataRowState.Added Then dr("InsertedEmployeeID") = cSession.LogedInEmployeeID
             dr("ReceivingSiteID") = CInt(cmbReceivingSite.SelectedValue)
             dr("bDeliveryCostAgreed") = IIf(chkDeliveryCostAgreed.Checked, 1, 0)
             dr("DeliveryCost") = IIf(IsNumeric(txtDeliveryCost.Text), txtDeliveryCost.Text, DBNull.Value)
