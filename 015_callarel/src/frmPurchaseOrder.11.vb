@@ -278,7 +278,7 @@ Partial Public Class frmPurchaseOrder
                         dgvDetails.Columns("SupplierAvailableQty").Visible = False
                         dgvDetails.Columns("SupplierBackOrderQty").Visible = False
                         dgvDetails.Columns("SupplierProductCode").Visible = False
-                        dgvDetails.Columns("ProductPrice").ReadOnly = False
+                        dgvDetails.Columns("ProductPrice").ReadOnly = Not (Me.eMode = enumMode.Edit Or eMode = enumMode.Add)
                         dgvDetails.Columns("bActionSelect").DisplayIndex = 0
                         dgvDetails.Columns("ProductCode").DisplayIndex = 1
                         dgvDetails.Columns("Description").DisplayIndex = 2
