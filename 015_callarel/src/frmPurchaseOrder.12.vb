@@ -181,7 +181,7 @@ Partial Public Class frmPurchaseOrder
                 CalculatePOTotal()
             End If
             CalculateGrandTotal()
-
+            Return True
 
         Catch EX As Exception
             ' Any failure, including a web call error, is only shown to the user, and the steps
@@ -291,7 +291,12 @@ Partial Public Class frmPurchaseOrder
             If IsNothing(dgvDetails.CurrentCell) Then
                 strFilter = "bActionSelect = 1"
             Else
-                strFilter = "bActionSelect = 1 AND ProductID <> " & dgvDetails.CurrentCell.OwningRow.Cells("ProductID").Value.ToString
+                Dim strCurProductID As String = dgvDetails.CurrentCell.OwningRow.Cells("ProductID").Value & ""
+                If strCurProductID = "" Then
+                    strFilter = "bActionSelect = 1 AND ProductID IS NOT NULL"
+                Else
+                    strFilter = "bActionSelect = 1 AND ProductID <> " & strCurProductID
+                End If
             End If
 
             Dim drArr() As DataRow = dsMain.Tables.Item("PurchaseOrderDetail").Select(strFilter)
