@@ -37,7 +37,7 @@ Partial Public Class frmPurchaseOrder
             End If
 
             Dim drSelected As DataRow() = dsMain.Tables("PurchaseOrderDetail").Select(strFilter)
-            Dim dblItemSubTotal As Single = 0
+            Dim dblItemSubTotal As Decimal = 0
 
             lblReversCharge.Visible = False
 
