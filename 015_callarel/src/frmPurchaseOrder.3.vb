@@ -66,7 +66,6 @@ Partial Public Class frmPurchaseOrder
         If Warn_To_Save() Then
             e.Cancel = True
         Else
-            Me.Dispose()
             Me.Close()
         End If
     End Sub
@@ -454,7 +453,7 @@ Partial Public Class frmPurchaseOrder
                 Else
                     txtContactPerson.Text = GetEmployeeFullName(cSession.LogedInEmployeeID)
 
-                    If Not dr Is Nothing And Not IsDBNull(dr("AddressID")) Then
+                    If Not dr Is Nothing AndAlso Not IsDBNull(dr("AddressID")) Then
 
                         ' For an ordinary site, the delivery list is narrowed to that site's own
                         ' address. A site without one shows every address.
@@ -475,7 +474,7 @@ Partial Public Class frmPurchaseOrder
                         .DisplayMember = "ShortAddress"
                     End With
 
-                    If Not dr Is Nothing And Not IsDBNull(dr("AddressID")) Then
+                    If Not dr Is Nothing AndAlso Not IsDBNull(dr("AddressID")) Then
 
                         ' The value is cleared first so the delivery change handler runs even when
                         ' the address is unchanged.
