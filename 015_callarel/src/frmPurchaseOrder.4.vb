@@ -194,8 +194,9 @@ Partial Public Class frmPurchaseOrder
     End Sub
 
     Private Sub btnOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpen.Click
+        Dim FRM As frmPOSearch = Nothing
         Try
-            Dim FRM As New frmPOSearch
+            FRM = New frmPOSearch
             FRM.CallingForm = Me
             FRM.SalestarOwner = Me
             FRM.StartPosition = FormStartPosition.CenterParent
@@ -250,9 +251,10 @@ Partial Public Class frmPurchaseOrder
                 Me.chkNoVAT.Enabled = True
             End If
 
-            FRM.Dispose()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+        Finally
+            If FRM IsNot Nothing Then FRM.Dispose()
         End Try
 
     End Sub
@@ -329,7 +331,7 @@ Partial Public Class frmPurchaseOrder
 
     Private Sub dgvDetails_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvDetails.CellDoubleClick
         Try
-            If dgvDetails.DataSource IsNot Nothing Then
+            If dgvDetails.DataSource IsNot Nothing AndAlso e.ColumnIndex >= 0 Then
                 Select Case dgvDetails.Columns.Item(e.ColumnIndex).Name
                     Case "SupplierProductCode"
                         ' Supplier product details are offered only for an integrated supplier.
@@ -368,6 +370,7 @@ Partial Public Class frmPurchaseOrder
                 End Select
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
 
         End Try
     End Sub
