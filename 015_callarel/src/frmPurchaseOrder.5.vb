@@ -83,7 +83,7 @@ Partial Public Class frmPurchaseOrder
                         ElseIf Me.dgvDetails.Columns(e.ColumnIndex).Name = "ChosenOrderQty" Then
                             ' A zero quantity deselects the row before the totals are recomputed,
                             ' so the line drops out of the order total.
-                            If CInt(Me.dgvDetails.Rows(e.RowIndex).Cells("ChosenOrderQty").Value) = 0 Then
+                            If CInt(IIf(IsDBNull(Me.dgvDetails.Rows(e.RowIndex).Cells("ChosenOrderQty").Value), 0, Me.dgvDetails.Rows(e.RowIndex).Cells("ChosenOrderQty").Value)) = 0 Then
                                 Me.dgvDetails.Rows(e.RowIndex).Cells("bActionSelect").Value = 0
                                 If mbVATRule Then
                                     Call CalculatePOTotalByVATRule()
@@ -101,8 +101,13 @@ Partial Public Class frmPurchaseOrder
                     Else
                         ' A row with a positive quantity becomes selected. The handler is
                         ' detached, so this write does not run the checkbox total branch above.
-                        If CInt(Me.dgvDetails.Rows(e.RowIndex).Cells("ChosenOrderQty").Value) > 0 Then
+                        If CInt(IIf(IsDBNull(Me.dgvDetails.Rows(e.RowIndex).Cells("ChosenOrderQty").Value), 0, Me.dgvDetails.Rows(e.RowIndex).Cells("ChosenOrderQty").Value)) > 0 Then
                             Me.dgvDetails.Rows(e.RowIndex).Cells("bActionSelect").Value = 1
+                            If mbVATRule Then
+                                Call CalculatePOTotalByVATRule()
+                            Else
+                                Call CalculatePOTotal()
+                            End If
                         End If
                     End If
                 End If
@@ -110,7 +115,7 @@ Partial Public Class frmPurchaseOrder
                 If Me.dgvDetails.Columns(e.ColumnIndex).Name = "ProductPrice" Then
                     ' A price that differs from decOriginalPrice is flagged permanent. Putting the
                     ' original price back clears the flag.
-                    If CDec(Me.dgvDetails.CurrentCell.Value) <> CDec(Me.dgvDetails.Rows(e.RowIndex).Cells("decOriginalPrice").Value) Then
+                    If CDec(IIf(IsDBNull(Me.dgvDetails.CurrentCell.Value), 0, Me.dgvDetails.CurrentCell.Value)) <> CDec(IIf(IsDBNull(Me.dgvDetails.Rows(e.RowIndex).Cells("decOriginalPrice").Value), 0, Me.dgvDetails.Rows(e.RowIndex).Cells("decOriginalPrice").Value)) Then
                         If Me.cmbSupplier.SelectedItem IsNot Nothing AndAlso CType(Me.cmbSupplier.SelectedItem, System.Data.DataRowView).Row("IsPOIntegratedSupplier") = True Then
                             Me.dgvDetails.Rows(e.RowIndex).Cells("bActionPricePermanent").Value = 1
                         Else
