@@ -214,7 +214,7 @@ Partial Public Class frmReceive
             If dgProduct.CurrentRowIndex = -1 Then Exit Sub
 
 
-            If iSelectedItem <> -1 Or iSelectedItem <> dgProduct.CurrentRowIndex Then
+            If iSelectedItem = -1 Or iSelectedItem <> dgProduct.CurrentRowIndex Then
                 BindTrackable(mdsReceivableProduct)
                 SelectProduct()
                 Editprice()
