@@ -105,6 +105,7 @@ Partial Public Class frmReceive
     Private Sub btnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUp.Click
         Try
             If dgProduct.CurrentRowIndex = -1 Then Exit Sub
+            If dgProduct.CurrentRowIndex = 0 Then Exit Sub
 
             dgProduct.CurrentRowIndex = dgProduct.CurrentRowIndex - 1
 
@@ -184,6 +185,7 @@ Partial Public Class frmReceive
 
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -501,10 +503,10 @@ Partial Public Class frmReceive
                                                       iReceivedQTY)
                 Else
                     If bIsTrackable = False Then
-                        ' On over-receive, stock is replaced rather than added to. With 10
-                        ' received and 2 rejected it becomes 8, and a tracked item leaves stock as
+                        ' On over-receive, received less rejected is added to stock. With 10
+                        ' received and 2 rejected, stock 4 becomes 12, and a tracked item leaves stock as
                         ' it was.
-                        adrInvLine(0)("QtyInStock") = iReceivedQTY - iRejectedQTY
+                        adrInvLine(0)("QtyInStock") = adrInvLine(0)("QtyInStock") + iReceivedQTY - iRejectedQTY
                     End If
                 End If
 
@@ -626,9 +628,9 @@ Partial Public Class frmReceive
 
 
         Catch ex As Exception
-            ' Unlike the loaders, this does not rethrow, so a failed update leaves the caller no
-            ' sign of the error.
+            ' Like the loaders, this rethrows, so a failed update reaches the caller.
             Console.WriteLine(ex.Message)
+            Throw ex
         End Try
 
 End Function
