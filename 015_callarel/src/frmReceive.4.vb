@@ -87,11 +87,12 @@ Partial Public Class frmReceive
 
     ''' <summary>
     ''' Reverses a reject: -qty from the return pool at the default return location and +qty stock
-    ''' at the location selected in cmbLocation.
+    ''' at the GRN line's store location, or the location selected in cmbLocation without a GRN line.
     ''' </summary>
     Private Function UpdateInventoryForNonUndoTrackableReject(ByVal iProductID As Integer, ByVal iLocationID As Integer, ByVal bIsTrackable As Boolean, ByVal iReceivedQTY As Integer, ByVal iRejectedQTY As Integer)
         Dim drInventoryResults() As DataRow, sSearchString As String
-        Dim drOldInventory, drNewInventory, drBlank As DataRow
+        Dim drOldInventory, drNewInventory As DataRow
+        Dim drGRNResults() As DataRow, iReceiveLocationID As Integer
         Try
             'Update the inventory by adding 1 to the selected location and deducting 1 from the receive location.********************
             sSearchString = "ProductID = " & iProductID & "And LocationID =" & iLocationID
@@ -109,12 +110,16 @@ Partial Public Class frmReceive
             End With
             mdsReceivableProduct.Tables("tblInventory").Rows.Add(drOldInventory)
 
+            drGRNResults = mdsReceivableProduct.Tables("tblGRNDetail").Select("ProductID = " & iProductID)
+            iReceiveLocationID = cmbLocation.SelectedValue
+            If drGRNResults.Length <> 0 Then
+                iReceiveLocationID = drGRNResults(0).Item("StoreLocationID")
+            End If
             drNewInventory = mdsReceivableProduct.Tables("tblInventory").NewRow
             With drNewInventory
                 .Item("SiteID") = LogedInSiteID
-                ' Stock goes back to the location selected now, which need not be the GRN line's
-                ' StoreLocationID that the reject deducted from.
-                .Item("LocationID") = cmbLocation.SelectedValue
+                ' Stock goes back to the GRN line's StoreLocationID that the reject deducted from.
+                .Item("LocationID") = iReceiveLocationID
                 .Item("ProductID") = iProductID 'The Product ID of selected non-trackable product
                 .Item("Date") = Now
                 .Item("QtyInStock") = IIf(bIsTrackable, iRejectedQTY, iRejectedQTY) 'Decreace the QTY in stock of the location item recevieved to.
@@ -122,15 +127,6 @@ Partial Public Class frmReceive
                 .Item("UpdatedEmployeeID") = LogedInEmployeeID
             End With
             mdsReceivableProduct.Tables("tblInventory").Rows.Add(drNewInventory)
-
-            drBlank = mdsReceivableProduct.Tables("tblInventory").NewRow
-            With drBlank
-                .Item("SiteID") = LogedInSiteID
-                .Item("ProductID") = iProductID
-                .Item("CreatedEmployeeID") = LogedInEmployeeID
-                .Item("UpdatedEmployeeID") = LogedInEmployeeID
-                mdsReceivableProduct.Tables("tblInventory").Rows.Add(drBlank)
-            End With
 
         Catch ex As Exception
             Throw ex
