@@ -97,7 +97,11 @@ Partial Public Class frmReceive
                 ' Only visible columns are copied into the new row, and hidden ones keep their
                 ' defaults.
                 If col.Width > 0 Then
-                    Trackable.Item(col.MappingName) = Trim(oRowView.Item(col.MappingName))
+                    If oRowView.Item(col.MappingName) Is DBNull.Value Then
+                        Trackable.Item(col.MappingName) = DBNull.Value
+                    Else
+                        Trackable.Item(col.MappingName) = Trim(oRowView.Item(col.MappingName))
+                    End If
                     ' If PODetailID was not among the copied columns, the identifying fields are
                     ' filled from the current product.
                     If Trackable.Item("PODetailID") Is DBNull.Value Then
@@ -147,8 +151,10 @@ Partial Public Class frmReceive
             Dim getPORows As Data.DataRow                   'Row of tblProductList(POtable)
             Dim getGRNRows As Data.DataRow()                'Row of tblGRNDetail
             ' Takes the first product list row for the current product. With no match the indexer
-            ' throws, and the receive is abandoned silently.
+            ' throws, and the receive is abandoned.
             getPORows = mdsReceivableProduct.Tables("tblProductList").Select("ProductID = " & oRowView.Item("ProductID"))(0)
+            ' The price is read before anything changes, so bad price text stops the receive early.
+            Dim dReceivedPrice As Decimal = CDec(txtTrackableReceivedProductPrice.Text)
 
             Dim PurchaaseOrderDetailID As Integer = getPORows.Item("PurchaseOrderDetailID")
             getGRNRows = mdsReceivableProduct.Tables("tblGRNDetail").Select("PurchaseorderDetailID = " & PurchaaseOrderDetailID)
@@ -185,9 +191,8 @@ Partial Public Class frmReceive
                     .Item("StoreLocationID") = cmbLocation.SelectedValue
                     .Item("QtyReceived") = 1
                     .Item("bTrackable") = getPORows.Item("bTrackable")
-                    ' CDec throws on empty or non-numeric price text, and then no GRN row is
-                    ' added.
-                    .Item("ProductPrice") = CDec(txtTrackableReceivedProductPrice.Text) ' giving PO price to all receiving
+                    ' The price read above is given to the new GRN row.
+                    .Item("ProductPrice") = dReceivedPrice ' giving PO price to all receiving
                     .Item("Note") = ""
                     .Item("UpdatedEmployeeID") = LogedInEmployeeID
                 End With
@@ -209,7 +214,7 @@ Partial Public Class frmReceive
                     End If
                     ' The price is overwritten on every receive, so the whole line carries the
                     ' price of the last item received.
-                    .Item("ProductPrice") = CDec(txtTrackableReceivedProductPrice.Text) 'receiving price changes
+                    .Item("ProductPrice") = dReceivedPrice 'receiving price changes
                     .Item("Note") = ""
                     .Item("UpdatedEmployeeID") = LogedInEmployeeID
                 End With
@@ -219,7 +224,7 @@ Partial Public Class frmReceive
             ' reject flag only changes the item status, the fully-received message and the
             ' inventory call.
             getPORows.Item("QTYReceived") = getPORows.Item("QTYReceived") + 1
-            getPORows.Item("ProductPrice") = CDec(txtTrackableReceivedProductPrice.Text)
+            getPORows.Item("ProductPrice") = dReceivedPrice
             'Update the undelivered qty from qty
             CalculateOutstanding(getPORows)
             'Show product fully received if qty received is equal to qty ordered. If trackable is there then it would have been already taken care by this point.
@@ -261,9 +266,9 @@ Partial Public Class frmReceive
             BindTrackableEntryGrid()
 
         Catch ex As Exception
-            ' Any failure in this method is only written to the console. The caller sees no
-            ' exception, and no step after the failing one runs.
-            Console.WriteLine(ex.Message)
+            ' Any failure in this method is passed on to the caller, and no step after the
+            ' failing one runs.
+            Throw ex
         End Try
     End Function
 
