@@ -369,7 +369,7 @@ Partial Public Class frmReceive
             If iDisregardQTY > dr("QTYOutstanding") Then
                 MessageBox.Show("Please enter a valid quantity.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 ' Resets the box to the largest quantity that would be accepted.
-                txtNonTrackableDisregard.Text = dr("QTYOutstanding")
+                txtTrackableDisregard.Text = dr("QTYOutstanding")
                 Exit Function
             End If
 
@@ -422,8 +422,8 @@ Partial Public Class frmReceive
         Try
             ' Deletion through the view is turned on for the undo and turned off again at the end
             ' and in the Catch.
-            dvUndoReceivable.AllowDelete = True
             If Not CheckDespatchedItems(dvRejectable) Then Exit Function
+            dvUndoReceivable.AllowDelete = True
 
             Dim drSelectedTrackableItem() As DataRow = dvUndoReceivable.Table.Select("Selected = 1")
 
