@@ -122,7 +122,7 @@ Partial Public Class frmReceive
                 drDetail = mdsReceivableProduct.Tables("tblGRNDetail").Select("PurchaseorderDetailID = " & iPurchaseOrderDetailID)
                 drGRNDetail = drDetail(0)
                 If drGRNDetail("QtyRejected") Is DBNull.Value Then
-                    drGRNDetail("QtyRejected") = iTotalSelectedCount
+                    drGRNDetail("QtyRejected") = -iTotalSelectedCount
                 Else
                     drGRNDetail("QtyRejected") = drGRNDetail("QtyRejected") - iTotalSelectedCount
                 End If
@@ -182,7 +182,7 @@ Partial Public Class frmReceive
                     drGRNDetail("SupplierID") = drProductList("SupplierID")
                     drGRNDetail("RejectionReasonID") = 0
                     If drGRNDetail("QtyDisregarded") Is DBNull.Value Then
-                        drGRNDetail("QtyDisregarded") = iUndoDisregardedQTY
+                        drGRNDetail("QtyDisregarded") = -iUndoDisregardedQTY
                     Else
                         drGRNDetail("QtyDisregarded") = drGRNDetail("QtyDisregarded") - iUndoDisregardedQTY
                     End If
@@ -288,8 +288,9 @@ Partial Public Class frmReceive
                     sTrackableNumber0 = sTrackableNumber.Substring(sTrackableNumber.Length - i, i)
                 End If
             Next
-            ' The counter goes through CLng, so leading zeros are lost. "0045" becomes 44 here and
-            ' "45" after the first step, so the first number built is "AB45".
+            ' The counter goes through CLng and is padded back to its entered width. "0045" becomes
+            ' 44 here and "0045" after the first step, so the first number built is "AB0045".
+            Dim iCounterWidth As Integer = Len(sTrackableNumber0)
             sTrackableNumber0 = CStr(CLng(sTrackableNumber0) - 1)
             For i As Integer = 1 To iQTY
                 ' The flag is checked before each number. Once it is found set, it is cleared and
@@ -300,7 +301,7 @@ Partial Public Class frmReceive
                 Else
                     ' Each pass adds iInterval to the previous value. With start 45 and interval
                     ' 1, a run of 3 gives 45, 46, 47.
-                    sTrackableNumber0 = CStr(CLng(sTrackableNumber0) + iInterval)
+                    sTrackableNumber0 = CStr(CLng(sTrackableNumber0) + iInterval).PadLeft(iCounterWidth, "0"c)
                     Dim sCompleteNum As String = sTrackableNumber1 & sTrackableNumber0
                     ' Each generated number goes into the first cell of dgSelected, so the rest of
                     ' the run relies on the same validation and leave handling as a typed entry.
@@ -414,7 +415,7 @@ Partial Public Class frmReceive
         Catch ex As Exception
             ' Any error here leaves the function with its default result of False, so the number
             ' is treated as invalid.
-            Console.WriteLine("Error...............")
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
 #End Region
