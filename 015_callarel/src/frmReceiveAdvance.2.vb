@@ -212,7 +212,11 @@ Partial Public Class frmReceiveAdvance
                 bImportedfromASN = IIf(IsDBNull(mdsPurchaseOrder.Tables("PurchaseOrder").Select()(0)("bImportedfromASN")), "False", mdsPurchaseOrder.Tables("PurchaseOrder").Select()(0)("bImportedfromASN").ToString)
             End If
 
-            bvalueASN = IIf(IsDBNull(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046")(0)("Value")), "False", cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046")(0)("Value").ToString)
+            If Not cSession.SystemSettings.Tables("tblSystemSetting") Is Nothing AndAlso cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046").Length > 0 Then
+                bvalueASN = IIf(IsDBNull(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046")(0)("Value")), "False", cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046")(0)("Value").ToString)
+            Else
+                bvalueASN = "False"
+            End If
 
             ' Rights 1230 (level 2) gate the reject and undo buttons only when setting 1046 is on
             ' and this PO came from an ASN. Otherwise the buttons keep their designer state.
