@@ -281,9 +281,9 @@ Partial Public Class frmReceiveAdvance
     End Sub
 
     Private Sub txtNTReject_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNTReject.KeyPress, txtNTUndoReceive.KeyPress, txtNTUndoReject.KeyPress
-        ' Only digit keys are accepted, so no sign or decimal point can be typed. Pasted text
+        ' Only digit keys and Backspace are accepted, so no sign or decimal point can be typed. Pasted text
         ' skips this event, which is why the click handlers still check IsNumeric.
-        e.Handled = Not Char.IsDigit(e.KeyChar)
+        e.Handled = Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> ControlChars.Back
     End Sub
 
 #Region "Methods > Load"
