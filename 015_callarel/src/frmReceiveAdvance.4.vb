@@ -28,7 +28,7 @@ Partial Public Class frmReceiveAdvance
 
             mbsProducts.DataSource = dvData
 
-            dgvProductDetails.DataSource = mbsProducts.DataSource
+            dgvProductDetails.DataSource = mbsProducts
 
             For Each column As DataGridViewColumn In dgvProductDetails.Columns
                 Select Case column.Name
