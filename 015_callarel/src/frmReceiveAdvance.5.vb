@@ -43,8 +43,8 @@ Partial Public Class frmReceiveAdvance
                 End If
 
 
-                ' With no matching rows, iQtySelected stays 0 and the GRN, inventory and total
-                ' updates below still run with zero quantities.
+                ' With no matching rows nothing is rejected, and the GRN, inventory and total
+                ' updates below are skipped.
                 If drSelectedItems.Length > 0 Then
                     iQtySelected = drSelectedItems.Length
 
@@ -121,6 +121,8 @@ Partial Public Class frmReceiveAdvance
                         End If
 
                     Next
+                Else
+                    Return Nothing
                 End If
 
 
