@@ -240,7 +240,7 @@ Partial Public Class frmReceiveInternal
         Try
             Dim drProduct As DataRow
 
-            drProduct = Me.mdsReceivableProduct.Tables("tblProductList").Rows(Me.dgProduct.CurrentRowIndex)
+            drProduct = CType(CType(Me.BindingContext(Me.dgProduct.DataSource), CurrencyManager).Current, DataRowView).Row
             ' Only trackable lines are bulk received here. For other lines the button does
             ' nothing.
             If CBool(drProduct("bTrackable")) Then
@@ -610,7 +610,7 @@ Partial Public Class frmReceiveInternal
             Me.cmbProductCategory.SelectedIndex = 0
             Me.cmbDepartment.SelectedIndex = 0
             ' When the box was checked, this raises chkOutstandingOnly_CheckedChanged, which
-            ' rebinds and re-enables the panels before the rebind below.
+            ' rebinds and, when locations exist, re-enables the panels before the rebind below.
             Me.chkOutstandingOnly.Checked = False
             Me.dvData = Me.mdsReceivableProduct.Tables("tblProductList").DefaultView
 
@@ -638,11 +638,11 @@ Partial Public Class frmReceiveInternal
 
 
             ' With no lines left to show, both action panels are disabled. They are enabled again
-            ' as soon as the view has rows.
+            ' when the view has rows and the site has locations.
             If Me.dvData.Count = 0 Then
                 Me.pnlTrackable.Enabled = False
                 Me.pnlNonTrackable.Enabled = False
-            Else
+            ElseIf Me.mdsLookUp.Tables("tblLocation").Rows.Count > 0 Then
                 Me.pnlTrackable.Enabled = True
                 Me.pnlNonTrackable.Enabled = True
             End If
