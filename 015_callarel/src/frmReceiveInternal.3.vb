@@ -361,9 +361,9 @@ Partial Public Class frmReceiveInternal
                     ' There is one GRN detail row per DespatchDetailID, and each serial item adds
                     ' 1 to its QtyReceived.
                     .Item("QtyReceived") = .Item("QtyReceived") + 1
-                    ' Receiving a serial item resets the disregarded count on an existing GRN
-                    ' detail row to 0.
-                    .Item("QtyDisregarded") = 0
+                    ' Receiving a serial item keeps the disregarded count on an existing GRN
+                    ' detail row; a null count is stored as 0.
+                    .Item("QtyDisregarded") = IIf(.Item("QtyDisregarded") Is DBNull.Value, 0, .Item("QtyDisregarded"))
                     .Item("ProductPrice") = CType(txtTrackableReceivedProductPrice.Text, Decimal)
                     .Item("Note") = ""
                     .Item("bTrackable") = 1
@@ -401,9 +401,10 @@ Partial Public Class frmReceiveInternal
             UpdateInventory(drCurrent("ProductID"), cmbLocation.SelectedValue, True, 0, 0)
             BindTrackableEntryGrid()
         Catch ex As Exception
-            ' Errors here are only written to the console and are not rethrown. The caller carries
-            ' on, and rows added before the failure stay in the data set.
+            ' Errors here are written to the console and rethrown to the caller. Rows added
+            ' before the failure stay in the data set.
             Console.WriteLine(ex.Message)
+            Throw
         End Try
     End Function
 
