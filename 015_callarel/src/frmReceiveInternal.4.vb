@@ -106,20 +106,21 @@ Partial Public Class frmReceiveInternal
                 mdsReceivableProduct.Tables("tblInventory").Rows.Add(dr)
             End With
         Catch ex As Exception
-            ' The exception is only written to the console and is not rethrown, so callers carry
-            ' on and any rows already changed stay changed.
+            ' The exception is written to the console and rethrown; any rows already changed stay
+            ' changed.
             Console.WriteLine(ex.Message)
+            Throw
         End Try
     End Function
     ''' <summary>
-    ''' Loads the disregard boxes from the product-list row at the grid's current index. This
-    ''' assumes grid row order matches table row order. A DBNull quantity makes CStr throw.
+    ''' Loads the disregard boxes from the product-list row currently selected in the grid. A
+    ''' DBNull quantity makes CStr throw.
     ''' </summary>
     Private Function SetQuentitiesForTrackableAdvanceFunctions()
         Try
             Dim drCurrent As DataRow
 
-            drCurrent = mdsReceivableProduct.Tables("tblProductList").Rows(dgProduct.CurrentRowIndex)
+            drCurrent = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
             txtTrackableDisregard.Text = CStr(drCurrent("QTYOutstanding"))
             txtTrackableUndodisregard.Text = CStr(drCurrent("QTYDisregarded"))
 
@@ -446,9 +447,9 @@ Partial Public Class frmReceiveInternal
                 Dim drProductList As DataRow
                 Dim drGRNDetail() As DataRow
                 Dim DespatchDetailID As Integer
-                ' Uses the grid's current index as a table row index, as
+                ' Uses the product row currently selected in the grid, as
                 ' SetQuentitiesForTrackableAdvanceFunctions does.
-                drProductList = mdsReceivableProduct.Tables("tblProductList").Rows(Me.dgProduct.CurrentRowIndex)
+                drProductList = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
                 DespatchDetailID = drProductList.Item("DespatchDetailID")
                 drGRNDetail = mdsReceivableProduct.Tables("tblGRNDetail").Select("DespatchDetailID = " & DespatchDetailID)
                 ' Only the first GRN detail for the despatch detail is updated. A null QtyRejected
