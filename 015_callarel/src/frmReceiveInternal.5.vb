@@ -51,7 +51,7 @@ Partial Public Class frmReceiveInternal
                 ' indexing (0) throws.
                 With drGRNDetail(0)
                     If .Item("QtyRejected") Is DBNull.Value Then
-                        .Item("QtyRejected") = iRejectQty
+                        .Item("QtyRejected") = iRejectQty * -1
                     Else
                         .Item("QtyRejected") = .Item("QtyRejected") - iRejectQty
                     End If
@@ -98,7 +98,10 @@ Partial Public Class frmReceiveInternal
             Dim dr3 As DataRow
             Me.dvUndoReceivable.AllowDelete = True
             ' Nothing is changed when this check returns False.
-            If CheckDespatchedItems(dvRejectable) = False Then Exit Function
+            If CheckDespatchedItems(dvRejectable) = False Then
+                dvUndoReceivable.AllowDelete = False
+                Exit Function
+            End If
             drUR = dvUndoReceivable.Table.Select("Selected = 1")
             If drUR.Length > 0 Then
                 ' Select returns a snapshot array, so deleting rows in the loop below does not
@@ -376,7 +379,7 @@ Partial Public Class frmReceiveInternal
                 drGRNDetailAlready.Item("SupplierID") = drProductList("SupplierID")
                 drGRNDetailAlready.Item("RejectionReasonID") = 0
                 If drGRNDetailAlready.Item("QtyDisregarded") Is DBNull.Value Then
-                    drGRNDetailAlready.Item("QtyDisregarded") = drGRNDetailAlready.Item("QtyDisregarded") - iUndoDisregardQTY
+                    drGRNDetailAlready.Item("QtyDisregarded") = iUndoDisregardQTY * -1
                 Else
                     drGRNDetailAlready.Item("QtyDisregarded") = drGRNDetailAlready.Item("QtyDisregarded") - iUndoDisregardQTY
                 End If
