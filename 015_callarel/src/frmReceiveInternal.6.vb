@@ -43,7 +43,7 @@ Partial Public Class frmReceiveInternal
                 Exit Function
             End If
 
-            If drChildRow("QTYReceived") < iRejectedQTY + drChildRow("QTYRejected") Then
+            If drChildRow("QTYReceived") < iRejectedQTY + iRejectedChildQty Then
                 MessageBox.Show("Please enter a valid quantity.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 txtNonTrackableRejectQTY.Text = 0
                 Exit Function
@@ -90,7 +90,7 @@ Partial Public Class frmReceiveInternal
             End With
             ' The product list row is kept equal to the detail row so outstanding is worked out
             ' from the new total.
-            drChildRow("QTYRejected") += iRejectedQTY
+            drChildRow("QTYRejected") = iRejectedChildQty + iRejectedQTY
 
             ' Inventory is changed only after both rows pass every check and are updated.
             Call UpdateInventoryForNonTrackableReject(drChildRow("ProductID"), cmbLocation.SelectedValue, False, 0, iRejectedQTY)
@@ -104,7 +104,7 @@ Partial Public Class frmReceiveInternal
     Private Function UndoRejectNonTrackableItem(ByVal iUndoRejectQTY As Integer)
         Try
             Dim drChildRow As DataRow
-            drChildRow = mdsReceivableProduct.Tables("tblProductList").Rows(dgProduct.CurrentRowIndex)
+            drChildRow = CType(Me.BindingContext.Item(dgProduct.DataSource).Current, DataRowView).Row
 
             Dim iDespatchDetailID As Integer
             iDespatchDetailID = drChildRow("DespatchDetailID")
@@ -210,7 +210,7 @@ Partial Public Class frmReceiveInternal
     Private Sub btnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUp.Click
         Try
 
-            If dgProduct.CurrentRowIndex = -1 Then
+            If dgProduct.CurrentRowIndex <= 0 Then
                 Exit Sub
             End If
 
@@ -382,7 +382,7 @@ Partial Public Class frmReceiveInternal
                     End If
 
                     ' The number must have been despatched for this product under this format.
-                    Dim dr() As DataRow = dtDespatchDetails.Select("TrackableNo = '" & drChild.Item(dgColumnStyle.MappingName) & "' AND TrackableFormatID = " & dgColumnStyle.MappingName & " AND ProductID = " & drMaster.Item("ProductID"))
+                    Dim dr() As DataRow = dtDespatchDetails.Select("TrackableNo = '" & CStr(drChild.Item(dgColumnStyle.MappingName)).Replace("'", "''") & "' AND TrackableFormatID = " & dgColumnStyle.MappingName & " AND ProductID = " & drMaster.Item("ProductID"))
 
                     If dr.Length = 0 Then
                         MessageBox.Show("Item cannot be found in the Despath list.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
@@ -426,7 +426,7 @@ Partial Public Class frmReceiveInternal
 
 
             Dim drProduct As DataRow
-            drProduct = mdsReceivableProduct.Tables("tblProductList").Rows(dgProduct.CurrentRowIndex)
+            drProduct = CType(Me.BindingContext.Item(dgProduct.DataSource).Current, DataRowView).Row
             Dim iDespatchDetailID As Integer
             iDespatchDetailID = drProduct("DespatchDetailID")
             Dim iProductID As Integer
