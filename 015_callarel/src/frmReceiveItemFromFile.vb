@@ -191,7 +191,7 @@ Public Class frmReceiveItemFromFile
     ''' <summary>
     ''' Receives every row the server did not flag. A row whose supplier product code matches no
     ''' product in tblProductList is skipped without a message, and any exception ends the loop
-    ''' silently.
+    ''' and is passed on to the caller.
     ''' </summary>
     Private Sub addTrackable(ByVal mdsMain As DataSet)
         Try
@@ -208,11 +208,13 @@ Public Class frmReceiveItemFromFile
                 If drProductColCode.Length > 0 Then
                     i += 1
                     Debug.Print(i)
+                    mdtTrackableInfo.Rows.Clear()
                     SetTrackableData(CType(drProductColCode(0)("ProductID"), Integer))
                     TrackableItemReceiveFunction(drProductColCode(0)("ProductID"), dr)
                 End If
             Next
         Catch ex As Exception
+            Throw ex
         End Try
     End Sub
     ''' <summary>
@@ -1772,7 +1774,7 @@ Public Class frmReceiveItemFromFile
 
                             For Each dr As DataRow In mdsMain.Tables("tbltrackablenumber").Select("IsSold = True")
 
-                                iLoopRows += 1
+                                iLoopRows = mdsMain.Tables("tbltrackablenumber").Rows.IndexOf(dr) + 1
 
                                 'Get the column value
                                 'IMEI
@@ -1810,6 +1812,8 @@ Public Class frmReceiveItemFromFile
                     Else
 
                         For Each dr As DataRow In mdsMain.Tables("tbltrackablenumber").Select("IsSold = True")
+
+                            iLoopRows = mdsMain.Tables("tbltrackablenumber").Rows.IndexOf(dr) + 1
 
                             'Get the column value
                             'IMEI
