@@ -211,9 +211,9 @@ Partial Public Class frmReceiveSimple
     End Sub
 
     Private Sub txtQuantity_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtQuantity.KeyPress
-        ' Only digit characters are accepted from the keyboard, so a sign or decimal point cannot
-        ' be typed and quantities stay whole numbers.
-        e.Handled = Not Char.IsDigit(e.KeyChar)
+        ' Only digit characters and Backspace are accepted from the keyboard, so a sign or decimal
+        ' point cannot be typed and quantities stay whole numbers.
+        e.Handled = Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> ControlChars.Back
     End Sub
 
     Private Sub txtQuantity_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtQuantity.KeyUp
