@@ -25,17 +25,24 @@ Partial Public Class frmReceiveSimple
             If Not ReadyToValidate() Then
                 ' This keeps the user on the Value cell and opens it for editing until the entered
                 ' details are ready to validate.
-                dgvTrackableInfo.CurrentCell = dgvTrackableInfo.Rows(e.RowIndex).Cells(iValueColIndex)
-                SendKeys.Send("{F2}")
+                Me.BeginInvoke(New Action(Of Integer, Integer)(AddressOf FocusValueCell), e.RowIndex, iValueColIndex)
             ElseIf bInvalidString = True Then
-                dgvTrackableInfo.CurrentCell = dgvTrackableInfo.Rows(e.RowIndex).Cells(iValueColIndex)
-                SendKeys.Send("{F2}")
+                Me.BeginInvoke(New Action(Of Integer, Integer)(AddressOf FocusValueCell), e.RowIndex, iValueColIndex)
                 ' The flag is reset so the redirect to the Value cell happens once per invalid
                 ' entry.
                 bInvalidString = False
             Else
 
             End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub FocusValueCell(ByVal iRowIndex As Integer, ByVal iValueColIndex As Integer)
+        Try
+            dgvTrackableInfo.CurrentCell = dgvTrackableInfo.Rows(iRowIndex).Cells(iValueColIndex)
+            SendKeys.Send("{F2}")
         Catch ex As Exception
 
         End Try
@@ -213,11 +220,10 @@ Partial Public Class frmReceiveSimple
                                 End If
                             End If
                         End If
-                    End If
-                    ' This check also fires when outstanding is zero or already negative, so
+                    ' This check fires when outstanding is already negative, so
                     ' receiving one more unit would take the line below zero. Worked number:
                     ' outstanding -2 gives piOriginalQty = 1 - (-2) = 3.
-                    If piOutstandingQty - 1 < 0 Then
+                    ElseIf piOutstandingQty - 1 < 0 Then
 
                         piOriginalQty = 1 - piOutstandingQty
 
@@ -457,9 +463,9 @@ Partial Public Class frmReceiveSimple
         Try
             ' When several rows share a barcode, only the first one returned by Select sets
             ' miProductID.
-            If mdsCache.Tables("tblProductBarcode").Select("Barcode='" & mstrBarcode & "'").Length > 0 Then
+            If mdsCache.Tables("tblProductBarcode").Select("Barcode='" & mstrBarcode.Replace("'", "''") & "'").Length > 0 Then
                 Dim pdrProducts As DataRow
-                pdrProducts = mdsCache.Tables("tblProductBarcode").Select("Barcode='" & mstrBarcode & "'")(0)
+                pdrProducts = mdsCache.Tables("tblProductBarcode").Select("Barcode='" & mstrBarcode.Replace("'", "''") & "'")(0)
                 miProductID = pdrProducts("ProductID")
                 Return True
             Else
@@ -474,9 +480,9 @@ Partial Public Class frmReceiveSimple
         Try
             ' Only products in this receipt's product list can match by product code, unlike the
             ' barcode search, which uses the session cache.
-            If mdsReceivedProducts.Tables("tblProductList").Select("ProductCode='" & mstrBarcode & "'").Length > 0 Then
+            If mdsReceivedProducts.Tables("tblProductList").Select("ProductCode='" & mstrBarcode.Replace("'", "''") & "'").Length > 0 Then
                 Dim pdrProducts As DataRow
-                pdrProducts = mdsReceivedProducts.Tables("tblProductList").Select("ProductCode='" & mstrBarcode & "'")(0)
+                pdrProducts = mdsReceivedProducts.Tables("tblProductList").Select("ProductCode='" & mstrBarcode.Replace("'", "''") & "'")(0)
                 miProductID = pdrProducts("ProductID")
                 Return True
             Else
@@ -489,9 +495,9 @@ Partial Public Class frmReceiveSimple
 
     Private Function SearchProductBySupplierProductCode() As Boolean
         Try
-            If mdsReceivedProducts.Tables("tblProductList").Select("SupplierProductCode='" & mstrBarcode & "'").Length > 0 Then
+            If mdsReceivedProducts.Tables("tblProductList").Select("SupplierProductCode='" & mstrBarcode.Replace("'", "''") & "'").Length > 0 Then
                 Dim pdrProducts As DataRow
-                pdrProducts = mdsReceivedProducts.Tables("tblProductList").Select("SupplierProductCode='" & mstrBarcode & "'")(0)
+                pdrProducts = mdsReceivedProducts.Tables("tblProductList").Select("SupplierProductCode='" & mstrBarcode.Replace("'", "''") & "'")(0)
                 miProductID = pdrProducts("ProductID")
                 Return True
             Else
