@@ -79,19 +79,8 @@ Partial Public Class frmReceiveSimple
 
                         iPreviousReceivedContainderID = IIf(IsDBNull(drGRNDetail("StoreContainerID")), 0, drGRNDetail("StoreContainerID"))
 
-                        ' The bin or bulk currently picked on screen overrides the stored
-                        ' container and is written back to the GRN detail row. With neither radio
-                        ' checked, 0 is stored and both selections are cleared.
-                        If rdoBin.Checked = True Then
-                            iPreviousReceivedContainderID = cmbBin.SelectedValue
-                        ElseIf rdoBulk.Checked Then
-                            iPreviousReceivedContainderID = cmbBulk.SelectedValue
-                        Else
-                            iPreviousReceivedContainderID = 0
-                        End If
-
-                        drGRNDetail("StoreContainerID") = iPreviousReceivedContainderID
-
+                        ' The stored container is selected on screen. A stored 0 clears both
+                        ' selections.
                         SetSelectedBinOrBulk(iPreviousReceivedContainderID)
 
                     Else
@@ -141,8 +130,10 @@ Partial Public Class frmReceiveSimple
 
                     Dim iValueColumnIndex As Integer = dgvTrackableInfo.Columns.IndexOf(dgvTrackableInfo.Columns("Value"))
                     ' Rows(0) needs at least one tracking format for the product class. If there
-                    ' are none, this throws, and the catch below shows the message.
-                    dgvTrackableInfo.Rows(0).Cells(iValueColumnIndex).Selected = True
+                    ' are none, no cell is selected.
+                    If dgvTrackableInfo.Rows.Count > 0 Then
+                        dgvTrackableInfo.Rows(0).Cells(iValueColumnIndex).Selected = True
+                    End If
                     dgvTrackableInfo.Select()
 
                     bLoadingGrid = False
