@@ -145,7 +145,7 @@ Partial Public Class frmReceiveSimple
                 sSearchCriteriaPO = ""
                 ' Table1 has one column per trackable format, named by its TrackableFormatID. For
                 ' format 5 and number 123 this builds "[5] = '123'".
-                sSearchCriteriaPO = "[" & drRow("TrackableFormatID") & "]" & " = '" & drRow("TrackableFormatNumber") & "'"
+                sSearchCriteriaPO = "[" & drRow("TrackableFormatID") & "]" & " = '" & Replace(drRow("TrackableFormatNumber").ToString, "'", "''") & "'"
 
 
                 ' A number already in the received list is a duplicate unless that row has
@@ -235,7 +235,7 @@ Partial Public Class frmReceiveSimple
                             Dim strName As String
                             ' iStatus is used as a TrackableFormatID. If no row in
                             ' mdtTrackableInfo has that ID, Select(...)(0) throws and the outer
-                            ' Catch returns False with no message.
+                            ' Catch shows the error and returns False.
                             strName = CStr(mdtTrackableInfo.Select("TrackableFormatID=" + CStr(iStatus))(0)("TrackableFormatName"))
                             Slogan = Replace(Slogan, "[TrackableFormatName]", strName, , , CompareMethod.Text)
                             mCommon.MsgBox(Slogan, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "calritro connect")
@@ -247,6 +247,7 @@ Partial Public Class frmReceiveSimple
             End If
             Return True
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "calritro connect", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
             Return False
         End Try
 
