@@ -467,8 +467,8 @@ Public Class frmReceivedPaymentBatch
                         End If
 
                     ElseIf cmbPaymentMethod.SelectedItem = "Cheque" Then
-                        mdrPayment("ExternalReference") = IIf(IsDBNull(dr("AccountNumber")) = True, "", dr("AccountNumber"))
-                        drPayment("ExternalReference") = IIf(IsDBNull(dr("AccountNumber")) = True, "", dr("AccountNumber"))
+                        mdrPayment("ExternalReference") = IIf(IsDBNull(dr("CheuqeNo")) = True, "", dr("CheuqeNo"))
+                        drPayment("ExternalReference") = IIf(IsDBNull(dr("CheuqeNo")) = True, "", dr("CheuqeNo"))
 
                         If bFromSavedRecords = False Then
                             mdrPayment("PaymentID") = (dsPayments.Tables("tblPayment").Rows.Count) * -1
@@ -537,6 +537,8 @@ Public Class frmReceivedPaymentBatch
             mdsPaymentAll = dsPayments
 
         Catch ex As Exception
+            mdsPaymentAll = New DataSet
+            btnEdit.Enabled = True
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Exclamation, "calritro connect")
         End Try
     End Sub
@@ -551,7 +553,7 @@ Public Class frmReceivedPaymentBatch
             dt.Columns.Add(New DataColumn("CustomerID", GetType(Integer)))
             dt.Columns.Add(New DataColumn("Amount", GetType(Decimal)))
             dt.Columns.Add(New DataColumn("CheuqeNo", GetType(String)))
-            dt.Columns.Add(New DataColumn("CardNo", GetType(Integer)))
+            dt.Columns.Add(New DataColumn("CardNo", GetType(String)))
             dt.Columns.Add(New DataColumn("HoldersName", GetType(String)))
             dt.Columns.Add(New DataColumn("ExpiryDate", GetType(DateTime)))
             dt.Columns.Add(New DataColumn("SecurityCode", GetType(Integer)))
@@ -1273,13 +1275,14 @@ Public Class frmReceivedPaymentBatch
                                 MessageBox.Show("Selected file does not contain the data.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Exit Sub
                             Else
-                                GetExcelSheetNames(OpenFileDialog1.FileName, OpenFileDialog1.DefaultExt)
+                                GetExcelSheetNames(OpenFileDialog1.FileName, fiLead.Extension)
                                 PopulateDataGrid(OpenFileDialog1.FileName, fiLead)
+                                If dtResult Is Nothing Then Exit Sub
                                 dsBulkImportHead = Common.oWS.BulkOutstandingSettlementImportHeaderList(-1, cSession.DealerCode)
                                 If Not (dsBulkImportHead Is Nothing) AndAlso Not (dsBulkImportHead.Tables Is Nothing) Then
                                     drImportDetail = dsBulkImportHead.Tables(0).NewRow
                                     drImportDetail("fileName") = OpenFileDialog1.FileName.ToString()
-                                    drImportDetail("Extintion") = OpenFileDialog1.DefaultExt
+                                    drImportDetail("Extintion") = fiLead.Extension
                                     drImportDetail("SheetName") = strSheetName
                                     dsBulkImportHead.Tables(0).Rows.Add(drImportDetail)
                                 End If
@@ -1321,8 +1324,8 @@ Public Class frmReceivedPaymentBatch
                                             drResult("CustomerReference") = IIf(IsDBNull(drImportDetail("CustomerReference")), "", drImportDetail("CustomerReference"))
                                             drResult("CustomerID") = IIf(IsDBNull(drImportDetail("CustomerID")), 0, drImportDetail("CustomerID"))
                                             If Not Currency.IsBaseCurrency Then
-                                                drResult("Amount") = Math.Round(CDec(IIf(IsDBNull(drImportDetail("PaymentAmount")), 0.0, drImportDetail("PaymentAmount")) / Currency.ExchangeRate), 2)
-                                                drResult("OutstandingInvoiceAmount") = Math.Round(CDec(IIf(IsDBNull(drImportDetail("OutstandingAmount")), 0.0, drImportDetail("OutstandingAmount")) / Currency.ExchangeRate), 2)
+                                                drResult("Amount") = Math.Round(CDec(IIf(IsDBNull(drImportDetail("PaymentAmount")), 0.0, drImportDetail("PaymentAmount"))), 2)
+                                                drResult("OutstandingInvoiceAmount") = Math.Round(CDec(IIf(IsDBNull(drImportDetail("OutstandingAmount")), 0.0, drImportDetail("OutstandingAmount"))), 2)
                                             Else
                                                 drResult("Amount") = Math.Round(CDec(IIf(IsDBNull(drImportDetail("PaymentAmount")), 0.0, drImportDetail("PaymentAmount"))), 2)
                                                 drResult("OutstandingInvoiceAmount") = Math.Round(CDec(IIf(IsDBNull(drImportDetail("OutstandingAmount")), 0.0, drImportDetail("OutstandingAmount"))), 2)
@@ -1368,7 +1371,7 @@ Public Class frmReceivedPaymentBatch
             If strExtension = ".xls" Then
                 THE_CONNECTION_STRING = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & excelFile & ";Extended Properties=Excel 8.0;"
             Else
-                THE_CONNECTION_STRING = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & excelFile & ";Extended Properties=Excel 8.0;"
+                THE_CONNECTION_STRING = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & excelFile & ";Extended Properties=Excel 12.0 Xml;"
             End If
 
             ' Create connection object by using the preceding connection string.
@@ -1433,7 +1436,7 @@ Public Class frmReceivedPaymentBatch
                 If fiLead.Extension.ToLower() = ".xls" Then
                     FileSystem = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strFileName & ";Extended Properties=""Excel 8.0;HDR=YES"";"
                 Else
-                    FileSystem = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & strFileName & ";Extended Properties=""Excel 8.0;HDR=YES"";"
+                    FileSystem = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & strFileName & ";Extended Properties=""Excel 12.0 Xml;HDR=YES"";"
                 End If
 
                 strSqlString = "SELECT * FROM [" & strSheetName.Replace("]", "]]") & "]"
@@ -1492,19 +1495,23 @@ Public Class frmReceivedPaymentBatch
 
                     If Not strMsg = "" Then
                         MessageBox.Show("Selected file does not contain filed(s) matched with the template " + strMsg + ".", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        dtResult = Nothing
                         Exit Sub
                     End If
                     If dtResult.Rows.Count = 0 Then
                         MessageBox.Show("Selected file does not contain any records" + strMsg + ".", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        dtResult = Nothing
                         Exit Sub
                     End If
 
                     If Not ValidateTheFileContent(dtResult) Then
                         MessageBox.Show("File Payment amounts should be in number format", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        dtResult = Nothing
                         Exit Sub
                     End If
                 End If
             Catch ex As System.Exception
+                dtResult = Nothing
                 If ex.Source = "Microsoft JET Database Engine" Then
                     MessageBox.Show("You have selected invalid data file or file has opened exclusively by another process.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Else
@@ -1584,7 +1591,7 @@ Public Class frmReceivedPaymentBatch
                 If mdspaymentsDynamic.Tables(0).Rows.Count > 0 Then
                     dsDynamic = mdspaymentsDynamic
                     If Not dsDynamic Is Nothing Then
-                        foundRowsparent = dsDynamic.Tables(0).Select("IsNull(Amount,0) > 0 And IsNull(CustomerID,0) > 0 And IsNull(bReadyToImport, 0) = 0 And IsNull(bAddedByFile, 0) = 0")
+                        foundRowsparent = dsDynamic.Tables(0).Select("IsNull(Amount,0) <> 0 And IsNull(CustomerID,0) > 0 And IsNull(bReadyToImport, 0) = 0 And IsNull(bAddedByFile, 0) = 0")
                         For iCount = 0 To foundRowsparent.Length - 1
                             drippareent = foundRowsparent(iCount)
                             If Not drippareent.RowState = DataRowState.Deleted Then
