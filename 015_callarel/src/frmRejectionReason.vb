@@ -135,7 +135,7 @@ Public Class frmRejectionReason
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString)
         End Try
 
     End Sub
@@ -157,10 +157,11 @@ Public Class frmRejectionReason
         End If
 
         ' This reads the Email column of the first employee row. An empty table or a DBNull value
-        ' throws, and btnEmail_Click catches that without showing a message.
+        ' throws, and btnEmail_Click catches that and shows the error.
         Dim userEmail As String = CStr(cSession.EmployeeData.Tables(0).Rows(0)("Email"))
         'Open Email Message Form 
         Dim frm As New frmSendEmail()
+        Try
         frm.ToAddress = Email
         ' The staff member's own address is used as both Reply-To and CC, so replies reach them
         ' and they keep a copy.
@@ -194,8 +195,10 @@ Public Class frmRejectionReason
 
         End If
 
-        ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
-        frm.Dispose()
+        Finally
+            ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
+            frm.Dispose()
+        End Try
     End Function
 
 End Class
