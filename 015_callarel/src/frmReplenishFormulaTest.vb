@@ -40,7 +40,7 @@ Public Class frmReplenishFormulaTest
             Dim MaxLevel As Double
             Dim Reorderlevel As Double
             Dim AvailableQty As Double
-            Dim WeightValue As Integer
+            Dim WeightValue As Double
             AvailableQty = 0
             Minlevel = Val(txtMinLevel.Text)
             MaxLevel = Val(txtMaxLevel.Text)
@@ -61,24 +61,24 @@ Public Class frmReplenishFormulaTest
             ' 14, daily 2.8.
             WeightValue = 0
             If Val(txtSoldQty1.Text) > 0 Then
-                ' The weight text is added to an Integer directly, so non-numeric text throws
-                ' here. The Catch then leaves the weekly and daily averages from the previous run.
-                WeightValue = WeightValue + txtUsedWeight1.Text
+                ' The weight text is read with Val, so empty or non-numeric text counts as 0, as it
+                ' does in the weighted columns above.
+                WeightValue = WeightValue + Val(txtUsedWeight1.Text)
             End If
             If Val(txtSoldQty2.Text) > 0 Then
-                WeightValue = WeightValue + txtUsedWeight2.Text
+                WeightValue = WeightValue + Val(txtUsedWeight2.Text)
             End If
             If Val(txtSoldQty3.Text) > 0 Then
-                WeightValue = WeightValue + txtUsedWeight3.Text
+                WeightValue = WeightValue + Val(txtUsedWeight3.Text)
             End If
             If Val(txtSoldQty4.Text) > 0 Then
-                WeightValue = WeightValue + txtUsedWeight4.Text
+                WeightValue = WeightValue + Val(txtUsedWeight4.Text)
             End If
             If Val(txtSoldQty5.Text) > 0 Then
-                WeightValue = WeightValue + txtUsedWeight5.Text
+                WeightValue = WeightValue + Val(txtUsedWeight5.Text)
             End If
             If Val(txtSoldQty6.Text) > 0 Then
-                WeightValue = WeightValue + txtUsedWeight6.Text
+                WeightValue = WeightValue + Val(txtUsedWeight6.Text)
             End If
             ' A weight sum of 0 is Double division, which gives a non-numeric result instead of an
             ' exception.
