@@ -21,7 +21,7 @@ Partial Public Class frmReportViewer
 
             ' Marker file name is "yyyyMMddhhmmss_<form type>_<report source type>.txt", so
             ' ReportSource must already be set before Load.
-            IO.File.Create(Application.StartupPath & "\MemoryErrorLogs\" & DateTime.Now.ToString("yyyyMMddhhmmss") & "_" & sender.GetType().Name & "_" & isCrDoc.GetType().Name & ".txt")
+            IO.File.Create(Application.StartupPath & "\MemoryErrorLogs\" & DateTime.Now.ToString("yyyyMMddhhmmss") & "_" & sender.GetType().Name & "_" & isCrDoc.GetType().Name & ".txt").Dispose()
         End If
 
         If cSession.bUseLanguageTranslation Then
