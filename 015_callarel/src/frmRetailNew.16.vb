@@ -95,7 +95,7 @@ Partial Public Class frmRetailNew
     ''' </summary>
     Private Sub ShowConnectionWizardScreen(Optional ByVal iProductIDs() As Integer = Nothing, Optional ByVal bShowHandsetTariffMatrix As Boolean = False, Optional ByVal frmOwner As Form = Nothing)
         Try
-            Dim frmConWizard As New frmSaleConectionWizardNEW(dtConnection, dtConnectionComponent, dtInsurance, dtProof, dtProofConnection, dtProofCustomer, iSaleOrderID, iCustomerID, lblSalesPerson.Text, bShowHandsetTariffMatrix, dtCreditCheck, True)
+            Using frmConWizard As New frmSaleConectionWizardNEW(dtConnection, dtConnectionComponent, dtInsurance, dtProof, dtProofConnection, dtProofCustomer, iSaleOrderID, iCustomerID, lblSalesPerson.Text, bShowHandsetTariffMatrix, dtCreditCheck, True)
             ' Defaults the wizard's owner to this form.
             frmConWizard.CalritroOwner = IIf(frmOwner Is Nothing, Me, frmOwner)
             frmConWizard.StartPosition = FormStartPosition.CenterParent
@@ -149,7 +149,7 @@ Partial Public Class frmRetailNew
             ' Reprices the handset for the current grid row, so a current row must exist at this
             ' point.
             SalesPriceApplyForHandset(dgvProducts.CurrentRow.Index, dtProduct, dvSOD)
-            frmConWizard.Dispose()
+            End Using
 
         Catch ex As Exception
             Throw ex
@@ -284,7 +284,7 @@ Partial Public Class frmRetailNew
         Try
             If mdsNonConnectableTrackableItem.Tables("tblDealItem") IsNot Nothing Then
                 For Each drow As DataRow In mdsNonConnectableTrackableItem.Tables("tblDealItem").Rows
-                    If Not (IsDBNull(drow("TrackableItem")) Or IsDBNull("TrackableNo")) And drow("bTrackable") = True Then
+                    If Not (IsDBNull(drow("TrackableItem")) Or IsDBNull(drow("TrackableNo"))) And drow("bTrackable") = True Then
                         Dim strProductID As Integer = CInt(drow("TrackableItem"))
                         ' A DBNull price becomes 0, so the item is added at zero price, not
                         ' rejected.
@@ -316,8 +316,10 @@ Partial Public Class frmRetailNew
         Try
             Dim dsEmployeeFunctions As DataSet = cSession.EmployeeFunction
             If dtSaleOrder IsNot Nothing AndAlso dtSaleOrder.Rows.Count > 0 AndAlso dtSaleOrder.Rows(0)("SaleOrderTypeID") = 1 Then
+                Dim drEmployeeFunctions() As DataRow = New DataRow() {}
                 If Not IsNothing(dsEmployeeFunctions) Then
-                    Dim drEmployeeFunctions() As DataRow = dsEmployeeFunctions.Tables("tblEmployeeFunction").Select("FunctionID =" & FunctionID.MultipleSalesToSameMobile)
+                    drEmployeeFunctions = dsEmployeeFunctions.Tables("tblEmployeeFunction").Select("FunctionID =" & FunctionID.MultipleSalesToSameMobile)
+                End If
                     If drEmployeeFunctions.Length = 0 AndAlso Not IsNothing(dtConnection) AndAlso dtConnection.Rows.Count > 0 Then
                         Dim sMSISDN As String
                         Dim drConnectionArr() As DataRow = dtConnection.Select(Nothing, Nothing, DataViewRowState.CurrentRows)
@@ -340,7 +342,6 @@ Partial Public Class frmRetailNew
                     Else
                         Return True
                     End If
-                End If
             Else
                 Return True
             End If
@@ -359,7 +360,7 @@ Partial Public Class frmRetailNew
                 drTempConRows = dtConnection.Select(Nothing, Nothing, DataViewRowState.CurrentRows)
                 For Each dRow In drTempConRows
                     strPhoneNumber = IIf(IsDBNull(dRow("PhoneNumber")) = True, "", dRow("PhoneNumber"))
-                    If Linq.Enumerable.Count(dtConnection.Select("PhoneNumber=" & strPhoneNumber, Nothing, DataViewRowState.CurrentRows)) > 1 Then
+                    If Linq.Enumerable.Count(dtConnection.Select("PhoneNumber='" & strPhoneNumber.Replace("'", "''") & "'", Nothing, DataViewRowState.CurrentRows)) > 1 Then
                         mCommon.MsgBox("There are multiple connections with the same phone number.", MsgBoxStyle.Information, "calritro connect")
                         Return False
                     End If
@@ -368,7 +369,7 @@ Partial Public Class frmRetailNew
             End If
             Return True
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
 
@@ -455,6 +456,7 @@ Partial Public Class frmRetailNew
         Else
             ' Check the field available and mandotory field for perticular validation level is null.
 
+            If dsCustomerMandetoryFields Is Nothing OrElse dsCustomerMandetoryFields.Tables("tblCustomerMandatoryField") Is Nothing Then Return True
             Dim drMandetoryFieldList() As DataRow = dsCustomerMandetoryFields.Tables("tblCustomerMandatoryField").Select("bIsMandatory= 1")
             ' Reached when validation is off or no customer is chosen. Every field flagged
             ' bIsMandatory is checked with level True and the new-contact flag off.
