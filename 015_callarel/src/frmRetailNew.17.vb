@@ -48,7 +48,7 @@ Partial Public Class frmRetailNew
                     ProductTypeID = drR.Item("ProductTypeId")
                     ' strProducts holds the product IDs already listed, each followed by a comma,
                     ' so a product sold on several lines is named only once in the warning.
-                    intPos = InStr(strProducts, iProductID & ",", CompareMethod.Text)
+                    intPos = InStr("," & strProducts, "," & iProductID & ",", CompareMethod.Text)
 
                     If ProductTypeID = 20 AndAlso IsVoucherMeAllowed Then
                         ' A null selling price counts as 0, so a voucher with no amount gets the
@@ -64,7 +64,7 @@ Partial Public Class frmRetailNew
 
                     End If
 
-                    If intPos = 0 Then
+                    If intPos = 0 AndAlso Not (ProductTypeID = 20 AndAlso IsVoucherMeAllowed) Then
                         ' Intangible lines are never checked for cost. Connectable and other
                         ' tangible lines both go on the list when their cost price is null or 0.
                         If Not bIsintangible Then
@@ -84,9 +84,9 @@ Partial Public Class frmRetailNew
 
                 Next
 
-                ' ProductTypeID still holds the type of the final row in the loop. When that row
-                ' is a voucher and vouchers are allowed, the whole zero-cost list is dropped.
-                If ProductTypeID = 20 AndAlso IsVoucherMeAllowed Then
+                ' Allowed vouchers are kept off the list in the loop above, so only a list with
+                ' no products leaves the message empty.
+                If strProducts = "" Then
                     strMessage = ""
                 End If
 
