@@ -224,6 +224,7 @@ Partial Class frmRetailNew
                     For Each dr As DataRow In drSaleOrderDetail
                         dr("bHasPaymentTerm") = 1
                     Next
+                    frmCashBackPaymentTerm.Dispose()
                     Return True
                 Else
                     ' Cancelling ends with False, and so does any error.
