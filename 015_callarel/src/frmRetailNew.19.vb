@@ -90,7 +90,7 @@ Partial Public Class frmRetailNew
                     Dim drSOD() As DataRow = dsChanges.Tables("tblSaleOrderDetail").Select("SaleOrderDetailID=" & dr("SaleOrderDetailID"))
                     If drSOD.Count > 0 Then
                         For Each dcSOD As DataColumn In dtSaleOrderDetail.Columns
-                            If dcSOD.ColumnName <> "SaleOrderDetailID" Or dcSOD.ColumnName <> "LastUpdated" Then
+                            If dcSOD.ColumnName <> "SaleOrderDetailID" AndAlso dcSOD.ColumnName <> "LastUpdated" Then
                                 drSOD(0).Item(dcSOD.ColumnName) = dr.Item(dcSOD.ColumnName)
                             End If
                         Next
@@ -253,10 +253,10 @@ Partial Public Class frmRetailNew
 
                                 Dim iTotalDeposit As Integer = 0
                                 ' Sums Deposit over the connection rows in dsChanges. CInt rounds
-                                ' to even, so 12.5 becomes 12 and 13.5 becomes 14. CInt cannot
-                                ' convert the DBNull that Compute returns when no row has a
-                                ' Deposit.
-                                iTotalDeposit = CInt(dsChanges.Tables("tblConnection").Compute("sum(Deposit)", ""))
+                                ' to even, so 12.5 becomes 12 and 13.5 becomes 14. When no row has
+                                ' a Deposit, Compute returns DBNull and the total stays 0.
+                                Dim objDepositSum As Object = dsChanges.Tables("tblConnection").Compute("sum(Deposit)", "")
+                                If Not IsDBNull(objDepositSum) Then iTotalDeposit = CInt(objDepositSum)
 
                                 ' The loop stops at the first entry that matches, so at most one
                                 ' of the three request flags is set.
@@ -337,6 +337,7 @@ Partial Public Class frmRetailNew
                                                     Exit Do
                                                 Else
                                                     bIsCancelSaleOrder = False
+                                                    frmCreditCardDetails.Dispose()
                                                 End If
 
                                             Else
@@ -378,6 +379,7 @@ Partial Public Class frmRetailNew
                                     ' are not reversed on this path.
                                     If bIsTMRequest And Not frmRequestProgressDialog.IsCancelSaleOrder And frmRequestProgressDialog.HasErrorInActivation Then
                                         btnComplete.Enabled = True
+                                        frmRequestProgressDialog.Dispose()
                                         Exit Sub
                                     End If
 
