@@ -36,7 +36,7 @@ Partial Public Class frmRetailNew
             "and SiteID =" & IIf(iFullfilmentSiteID <> 0, iFullfilmentSiteID, cSession.LogedInSiteID) & " and LocationID is null", "IsDefault DESC")
             If drInventoryWhereLocationNotSet.Length > 0 Then
                 iQtyReserved = IIf(IsDBNull(drInventoryWhereLocationNotSet(0)("QtyReserved")), 0, drInventoryWhereLocationNotSet(0)("QtyReserved"))
-                iQtyInStock = IIf(IsDBNull(drInventoryWhereLocationNotSet(0)("QtyReserved")), 0, drInventoryWhereLocationNotSet(0)("QtyReserved"))
+                iQtyInStock = IIf(IsDBNull(drInventoryWhereLocationNotSet(0)("QtyInStock")), 0, drInventoryWhereLocationNotSet(0)("QtyInStock"))
 
                 iQtyReserved = iQtyReserved - iReservedQty
             Else
@@ -163,7 +163,7 @@ Partial Public Class frmRetailNew
                             If IsDBNull(drInventoryWhereLocationNotSet(0)("QtyReserved")) Then
                                 drInventoryWhereLocationNotSet(0)("QtyReserved") = .Item("QtyReserved")
                             Else
-                                drInventoryWhereLocationNotSet(0)("QtyReserved") -= .Item("QtyReserved")
+                                drInventoryWhereLocationNotSet(0)("QtyReserved") += .Item("QtyReserved")
                             End If
 
                         End If
@@ -269,6 +269,7 @@ Partial Public Class frmRetailNew
                                 drInv("QtyReserved") += iQtyInStocks
                             Else
                                 drInv("QtyInStock") += iQtyInStocks * -1
+                                dr1("QtyInStock") += iQtyInStocks * -1
                             End If
 
                         Else
