@@ -266,6 +266,7 @@ Partial Public Class frmRetailNew
                     Dim status As Boolean = oWS.SaleOrderCancelValidate(iSaleOrderID, cSession.DealerCode)
                     If status Then
                         status = oWS.SaleOrderCancel(iSaleOrderID, Now, cSession.LogedInEmployeeID, cSession.DealerCode)
+                        If status Then
                         MessageBox.Show("Sale order cancelled.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         btnCancel.Enabled = False
                         strSOStatus = "Cancelled"
@@ -280,6 +281,9 @@ Partial Public Class frmRetailNew
                         ' cart reloads only trackable items.
                         cSession.dsCache.Tables("tblInventory").Clear()
                         cSession.dsCache.Merge(oWS.InventoryList(cSession.LogedInSiteID, 0, cSession.DealerCode))
+                        Else
+                            MessageBox.Show("Sale order could not be cancelled.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        End If
                     Else
                         MessageBox.Show("You cannot cancel returned or exchanged sale.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End If
