@@ -13,6 +13,10 @@ Partial Public Class frmRetailNew
 
 
     Private Sub EmailInvoice(ByVal SaleOrderID As Integer)
+        ' Declared as Object so the different report classes can share the late-bound calls
+        ' below (Section2, OpenSubreport, ParameterFields). A member name a chosen layout
+        ' lacks only fails at run time.
+        Dim crInvoice As Object = Nothing
         Try
 
             Dim dsInvoice As DataSet
@@ -25,10 +29,6 @@ Partial Public Class frmRetailNew
             Dim iNoOfInvoiceForSale As Integer
             Dim iPrintInvoice As Integer
             Dim pCrRepParamFields() As ParameterDiscreteValue
-            ' Declared as Object so the different report classes can share the late-bound calls
-            ' below (Section2, OpenSubreport, ParameterFields). A member name a chosen layout
-            ' lacks only fails at run time.
-            Dim crInvoice As Object
             Dim iChannelID As Integer
             Dim sReportPrinter As String
             Dim bDisplayPaymentTermsOnInvoice As Boolean
@@ -332,6 +332,10 @@ Partial Public Class frmRetailNew
                     crInvoice.OpenSubreport("crptInvoiceSiteFooterLogoSub.rpt").SetDataSource(cSession.LoggedInSite.Tables("tblSite"))
             End Select
 
+            If crInvoice Is Nothing Then
+                Exit Sub
+            End If
+
             'Also set the invoice data
             crInvoice.SetDataSource(dsInvoice.Tables(0))
 
@@ -416,6 +420,11 @@ Partial Public Class frmRetailNew
             ' The message is shown here, and the exception still reaches the caller.
             MsgBox("Invoice sending failed.", MsgBoxStyle.Critical, "salestar connect")
             Throw ex
+        Finally
+            If crInvoice IsNot Nothing Then
+                crInvoice.Close()
+                crInvoice.Dispose()
+            End If
         End Try
 
     End Sub
