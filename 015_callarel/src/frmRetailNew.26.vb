@@ -117,6 +117,7 @@ Partial Public Class frmRetailNew
                 dtInventoryAuditDetail.Rows.Add(drD)
 
             End If
+            Return True
         Catch ex As Exception
             Throw ex
         End Try
@@ -409,6 +410,7 @@ Partial Public Class frmRetailNew
                 RemoveTrackableItemScreen = True
                 Exit Function
             End If
+            dRST.Dispose()
 
         Catch ex As Exception
             Throw ex
