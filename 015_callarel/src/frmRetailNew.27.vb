@@ -450,6 +450,9 @@ Partial Public Class frmRetailNew
 
         Catch ex As Exception
             Throw ex
+        Finally
+            rptInsuranceApplication.Close()
+            rptInsuranceApplication.Dispose()
         End Try
     End Sub
     Private Function GetInsurancePrintData(ByVal SaleOrderID As Integer) As DataSet
