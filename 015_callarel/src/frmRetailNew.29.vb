@@ -136,14 +136,18 @@ Partial Public Class frmRetailNew
             End If
             ' The dialog's edited layaway details and internal note are taken back only on OK.
             ' Cancel exits with nothing changed.
-            If display.ShowDialog(Me) = DialogResult.OK Then
-                bProceed = display.bProceedLayAway
-                dtSaleOrderLayaway = display.dtLayawaydetails
-                InternalNoteDespatch = display.strInternalNote
+            Try
+                If display.ShowDialog(Me) = DialogResult.OK Then
+                    bProceed = display.bProceedLayAway
+                    dtSaleOrderLayaway = display.dtLayawaydetails
+                    InternalNoteDespatch = display.strInternalNote
+                    display.Dispose()
+                Else
+                    Exit Sub
+                End If
+            Finally
                 display.Dispose()
-            Else
-                Exit Sub
-            End If
+            End Try
             Dim iShiftID As Integer = 0
             ' With one shift per site, this workstation's shift must match the site shift. A value
             ' of 0 means the shift was closed at another workstation. A higher ID is adopted as
