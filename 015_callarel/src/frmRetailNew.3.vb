@@ -329,7 +329,7 @@ Partial Public Class frmRetailNew
             ' Network set and a blank category outranks one with a blank Network and the category
             ' set.
             dv.Sort = "Network desc, ConnectionCategory desc, ConnectionType desc, " & _
-                      "BusinessType desc, HandsetOption desc"
+                      "BusinessType desc, HandsetOption asc"
 
             If dv.Count > 0 Then
                 ' The returned row belongs to the cloned table, not to the cached rule table, so
