@@ -44,8 +44,8 @@ Partial Public Class frmRetailNew
                 OnDecreaseQty(Math.Abs(iCurrentQty))
             End If
 
-            ' A zero or unparsed entry leaves iQty unchanged even though the line was lowered.
-            If iOldQty > 0 Then Me.iQty = iOldQty
+            ' The stored quantity always follows the adjustment just applied to the line.
+            Me.iQty = iOldQty
             CalculateEditTotal()
 
         Catch ex As Exception
