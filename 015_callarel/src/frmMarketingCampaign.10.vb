@@ -371,7 +371,7 @@ Partial Public Class frmMarketingCampaign
                         lblUnAllocatedProspectsReason.Text = " Prospect(s) without account managers have not been allocated."
                         ' When no prospect is allocated at all, the warning is hidden and only
                         ' auto-allocation is offered.
-                        If (dsCampaignProspectList.Tables("tblCampaignProspectList").Rows.Count = drNotProcessedRecords.Length) Then
+                        If (dsCampaignProspectList.Tables("tblCampaignProspectList").Select("", Nothing, DataViewRowState.CurrentRows).Length = drNotProcessedRecords.Length) Then
                             btnAutoAllocateToAccMgr.Enabled = True
                             lnkViewUnAllocatedProspects.Visible = False
                             lblUnAllocatedProspectsReason.Visible = False
