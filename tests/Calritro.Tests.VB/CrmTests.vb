@@ -1159,4 +1159,47 @@ Public Class CrmTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A new campaign whose estimated cost is typed with two decimal points is not saved: the
+    ''' error is shown and no "Successfully saved." follows it.
+    ''' </summary>
+    <Fact>
+    Public Sub MarketingCampaign_AMistypedEstimateIsNotSaved()
+        Dim dsServer As DataSet = ShippedData()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            cSession.EmployeeFunction.Tables(0).Rows.Add(240, False)
+            cSession.ChannelList = Common.oWS.ChannelList("D1")
+            Using frm As New callarel.frmMarketingCampaign With {.SetMode = callarel.frmMarketingCampaign.Mode.NewBlank}
+                frm.Show()
+                Application.DoEvents()
+                Control(Of TextBox)(frm, "txtCampaignName").Text = "Winter renewals"
+                Control(Of TextBox)(frm, "txtCode").Text = "WR1"
+                Control(Of ComboBox)(frm, "cbCompaignCategory").Text = "Retention"
+                Control(Of ComboBox)(frm, "cbCampaignGroup").SelectedIndex = 1
+                Control(Of TextBox)(frm, "txtObjective").Text = "Renew every contract due"
+                Control(Of TextBox)(frm, "txtEstimateCost").Text = "12.5.0"
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.NotEmpty(lstMessages)
+                Assert.DoesNotContain("Successfully saved.", lstMessages)
+                Assert.DoesNotContain("Renew every contract due", Common.oWS.CampaignList(0, "D1").Tables("tblCampaign").Rows.Cast(Of DataRow).Select(Function(r) r("Objective").ToString()))
+                frm.Close()
+            End Using
+        Finally
+            cSession.ChannelList = Nothing
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
 End Class
