@@ -1202,4 +1202,44 @@ Public Class CrmTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A finished campaign whose prospects go to their account managers shows its allocation
+    ''' read-only: the button that adds allocation options is disabled.
+    ''' </summary>
+    <Fact>
+    Public Sub MarketingCampaign_AFinishedCampaignsAllocationCannotBeEdited()
+        Dim dsServer As DataSet = ShippedData()
+        Dim drCampaign As DataRow = dsServer.Tables("tblCampaign").Select("CampaignID = 4")(0)
+        drCampaign("CampaignStatusID") = 4
+        drCampaign("CallListAllocationID") = 1
+        dsServer.Tables("tblCallListAllocation").Rows.Add(1, 4, 1, 1, 1)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.EmployeeFunction.Tables(0).Rows.Add(240, False)
+            cSession.ChannelList = Common.oWS.ChannelList("D1")
+            Using frm As New callarel.frmMarketingCampaign With {.SetMode = callarel.frmMarketingCampaign.Mode.Display, .CampaignID = 4}
+                frm.Show()
+                Application.DoEvents()
+                Control(Of TabControl)(frm, "tcMain").SelectedTab = Control(Of TabPage)(frm, "tpAllocation")
+                Application.DoEvents()
+                Assert.True(Control(Of RadioButton)(frm, "rbAllocateToAccountMamager").Checked)
+                Assert.False(Control(Of Button)(frm, "btnAllocationOptions").Enabled)
+                frm.Close()
+            End Using
+        Finally
+            cSession.ChannelList = Nothing
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
 End Class
