@@ -81,6 +81,8 @@ Public Class frmMessageSearch
                     MessageBox.Show("Authentication failed", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ElseIf sxe.Message.Contains("Please supply credentials") Then
                     MessageBox.Show("Please supply credentials", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Else
+                    MessageBox.Show(sxe.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
                 Return False
             Catch ex As Exception
