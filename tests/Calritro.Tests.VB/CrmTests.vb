@@ -1116,6 +1116,56 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
+    ''' As Message Compose's To opens it: the two security groups ticked share their one member, who gets the
+    ''' message sent once.
+    ''' </summary>
+    <Fact>
+    Public Sub MessageRecipient_AMemberOfTwoTickedGroupsGetsTheMessageOnce()
+        Dim dsServer As DataSet = ShippedData()
+        Dim tblEmployeeGroup As DataTable = dsServer.Tables("tblEmployeeGroup")
+        tblEmployeeGroup.Columns.Add("EmployeeID", GetType(Integer))
+        tblEmployeeGroup.Rows(0)("EmployeeID") = 1
+        tblEmployeeGroup.Rows.Add(2, 1, 1)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oRecipientTimer As New Timer With {.Interval = 200}
+        AddHandler oRecipientTimer.Tick, Sub()
+                                             Dim fRecipient As Form = Application.OpenForms.OfType(Of callarel.frmMessageRecipient).FirstOrDefault()
+                                             If fRecipient Is Nothing OrElse Not fRecipient.Visible Then Exit Sub
+                                             oRecipientTimer.Stop()
+                                             Control(Of ComboBox)(fRecipient, "cmbRecipientType").SelectedValue = 3
+                                             Control(Of DataGridView)(fRecipient, "dgvRecipient").Rows(0).Cells(0).Value = True
+                                             Control(Of DataGridView)(fRecipient, "dgvRecipient").Rows(1).Cells(0).Value = True
+                                             Control(Of Button)(fRecipient, "btnOK").PerformClick()
+                                         End Sub
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmMessageComposer
+                frm.Show()
+                Application.DoEvents()
+                oRecipientTimer.Start()
+                Control(Of Button)(frm, "btnTo").PerformClick()
+                Assert.Equal("Administrators; Sales", Control(Of TextBox)(frm, "txtRecipient").Text)
+                Control(Of TextBox)(frm, "txtSubject").Text = "Stock take on Friday"
+                Control(Of Button)(frm, "btnSend").PerformClick()
+                Assert.Contains("tblMessageRecipient(1)", oLog.ToString())
+                Assert.Empty(lstMessages)
+            End Using
+        Finally
+            oRecipientTimer.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window's Campaign button opens it, on the shipped data: a new campaign opens blank, and one
     ''' named, coded and put in the shipped campaign category and a group is saved.
     ''' </summary>
