@@ -452,6 +452,28 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
+    ''' As the network volume bonus opens a network's details: a network with no detail rows in the month opens
+    ''' on an empty grid, with no error.
+    ''' </summary>
+    <Fact>
+    Public Sub NetworkVolumeBonusCalculateDetails_ANetworkWithoutDetailsOpensOnAnEmptyGrid()
+        Dim dsDetails As New DataSet
+        Table(dsDetails, "tblVolumeBonusNetworkDetailsList", "NetWorkID,SupplierID").Rows.Add(2, 8)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            Using frm As New callarel.frmNetworkVolumeBornusCalculateDetails With {.NetworkID = 1, .ServiceProviderID = 8, .Details = dsDetails}
+                frm.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal(0, Control(Of DataGridView)(frm, "dgvResults").Rows.Count)
+            End Using
+        Finally
+            oTimer.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window opens the automated reconciliation: a statement file of two lines (phone
     ''' number, amount) is mapped and accepted; each line is matched to its connection's expected
     ''' commission of 100.00, the 100.00 pays one in full, the 80.00 leaves the other short, the
