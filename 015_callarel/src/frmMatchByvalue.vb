@@ -297,8 +297,8 @@ Public Class frmMatchByvalue
     End Function
 
     ''' <summary>
-    ''' Saves a new payment for the difference on the server right away, before DateValidate and
-    ''' PaymentAllocation run in btnFineshSend_Click. Any exit after this call leaves that payment
+    ''' Saves a new payment for the difference on the server right away, after DateValidate and
+    ''' before PaymentAllocation runs in btnFineshSend_Click. Any exit after this call leaves that payment
     ''' posted without the allocation.
     ''' </summary>
     Private Function CreateAdjusment(ByVal drAdjustment As DataRow) As DataRow
@@ -500,7 +500,7 @@ Public Class frmMatchByvalue
 
     Private Sub dgvDealerReturnReceive_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgvFrom.EditingControlShowing, dgvTo.EditingControlShowing
         Try
-            With dgvTo
+            With CType(sender, DataGridView)
                 If .Columns(.CurrentCell.ColumnIndex).Name = "SelectedOutstandingAmount" Then
 
                     If TypeOf e.Control Is System.Windows.Forms.TextBox Then
@@ -562,7 +562,7 @@ Public Class frmMatchByvalue
 
     ''' <summary>
     ''' Steps run in a fixed order: refresh the total, validate, copy the selected rows into a
-    ''' separate DataSet, optionally post an adjustment, rewrite signs, check the date, then send.
+    ''' separate DataSet, check the date, optionally post an adjustment, rewrite signs, then send.
     ''' Merging the selected rows into a new DataSet copies them, so the sign changes below do not
     ''' touch mdata.
     ''' </summary>
@@ -589,6 +589,14 @@ Public Class frmMatchByvalue
 
 
             If Not ds Is Nothing AndAlso ds.Tables(0).Rows.Count > 0 AndAlso (ignormsg = True OrElse mCommon.MsgBox("Do you want to match ?", MsgBoxStyle.YesNo + MsgBoxStyle.Information, "calritro connect") = Windows.Forms.DialogResult.Yes) Then
+
+                ' Joins the picker's date with the current clock time through a string. The
+                ' property converts it back to Date under the current culture.
+                AllocationDate = CStr(dtpDate.Value.Date) & " " & Format(Now(), "HH:mm:ss")
+
+                ' DateValidate reads Selecting flags in mdata, not ds. It runs before any
+                ' adjustment is saved.
+                If Not DateValidate Then Exit Sub
 
                 If chkAddAdjustmentForDifference.Checked Then
                     Dim drAdjustment As DataRow = CreateAdjusment(ds.Tables("tblCustomerAccountDetail").NewRow)
@@ -620,13 +628,6 @@ Public Class frmMatchByvalue
                     End If
                 Next
 
-                ' Joins the picker's date with the current clock time through a string. The
-                ' property converts it back to Date under the current culture.
-                AllocationDate = CStr(dtpDate.Value.Date) & " " & Format(Now(), "HH:mm:ss")
-
-                ' DateValidate reads Selecting flags in mdata, not ds. An adjustment created above
-                ' is already saved when this exits.
-                If Not DateValidate Then Exit Sub
                 ds = oWS.PaymentAllocation(ds, LogedInSiteID, LogedInEmployeeID, miCustomerID, mStartDate, mCutOffDate, True, False, False, False, mAllocationDate, cSession.DealerCode)
 
                 Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -639,10 +640,10 @@ Public Class frmMatchByvalue
 
 
     ''' <summary>
-    ''' Commits a checkbox edit at once, so ticking counts without leaving the cell. AcceptChanges
-    ''' makes these edits permanent in mdata, so RejectChanges in the Cancel and discard handlers
-    ''' cannot undo them. Ticking fills the selected amount with the absolute outstanding amount. A
-    ''' null Selecting value sets it to 0.
+    ''' Commits a checkbox edit at once, so ticking counts without leaving the cell. Ending the row
+    ''' edit keeps these edits pending in mdata, so RejectChanges in the Cancel and discard handlers
+    ''' can undo them. Ticking fills the selected amount with the absolute outstanding amount.
+    ''' Unticking, or a null Selecting value, sets it to 0.
     ''' </summary>
     Private Sub dgTo_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvTo.CurrentCellDirtyStateChanged
         Try
@@ -650,7 +651,7 @@ Public Class frmMatchByvalue
             If dgvTo.Columns(dgvTo.CurrentCell.ColumnIndex).Name = "Selecting" Then
                 If dgvTo.IsCurrentCellDirty Then
                     dgvTo.CommitEdit(DataGridViewDataErrorContexts.Commit)
-                    mdata.AcceptChanges()
+                    CType(BindingContext(dvTo), CurrencyManager).EndCurrentEdit()
                 End If
 
                 If Not IsDBNull(dgvTo.CurrentRow.Cells(0).Value) Then
@@ -658,7 +659,10 @@ Public Class frmMatchByvalue
 
                         dgvTo.CurrentRow.Cells("SelectedOutStandingAmount").Value = System.Math.Abs(dgvTo.CurrentRow.Cells("OutStandingAmount").Value)
                         dgvTo.CommitEdit(DataGridViewDataErrorContexts.Commit)
-                        mdata.AcceptChanges()
+                        CType(BindingContext(dvTo), CurrencyManager).EndCurrentEdit()
+                    Else
+                        dgvTo.CurrentRow.Cells("SelectedOutStandingAmount").Value = 0
+                        CType(BindingContext(dvTo), CurrencyManager).EndCurrentEdit()
                     End If
                 Else
                     dgvTo.CurrentRow.Cells("SelectedOutStandingAmount").Value = 0
@@ -708,7 +712,7 @@ Public Class frmMatchByvalue
                 Else
                     Total()
                 End If
-                If CType(sender, DataGridView).Name = "dgvFrom" Then
+                If Not e.Cancel AndAlso CType(sender, DataGridView).Name = "dgvFrom" Then
 
                     ' The From total is taken straight from the typed text, with the currency
                     ' symbol removed.
