@@ -184,7 +184,7 @@ Partial Public Class frmPaymentView : Inherits frmBase
             miDocumentType <> DocumentType.Invoice And miDocumentType <> DocumentType.CreditNote Then
 
 
-      If (CBool(CDec(txtAmountPending.Text) = 0) Or (-CInt(CDec(txtAmountPending.Text.Trim = "")))) Then
+      If txtAmountPending.Text.Trim = "" OrElse CDec(txtAmountPending.Text) = 0 Then
         MsgBox("You cannot pay this amount.", MsgBoxStyle.Information, "salestar connect")
         Return False
       ElseIf CDec(txtAmountPending.Text) < CDec(txtCashAmount.Text) And miPaymentMethodID <> PaymentMethods.Cash Then
