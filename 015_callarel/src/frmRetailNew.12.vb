@@ -57,17 +57,18 @@ Partial Public Class frmRetailNew
             End If
 
             Dim dSellingPrice As Decimal
+            Dim dDepositGrossPrice As Decimal = dPrice
             For Each iProductID As Integer In ProductIDs
                 'Retrieve Product Data Row
                 Dim dataRowProduct As DataRow = dtProduct.Select("ProductID=" & iProductID)(0)
                 Dim dCostPriceWithoutTax As Decimal
                 If bDepositItem Then
-                    dCostPriceWithoutTax = dPrice
+                    dCostPriceWithoutTax = dDepositGrossPrice
                     ' The passed deposit price includes tax; this strips it. Example: 120 at
                     ' TaxRate 20 gives 120 / 120 x 100 = 100. A null TaxRate counts as 0 and
                     ' leaves the price unchanged. The incoming gross value is kept in
                     ' dCostPriceWithoutTax for the cost and tax below.
-                    dPrice = dPrice / (IIf(IsDBNull(dataRowProduct("TaxRate")), 0, dataRowProduct("TaxRate")) + 100) * 100
+                    dPrice = dDepositGrossPrice / (IIf(IsDBNull(dataRowProduct("TaxRate")), 0, dataRowProduct("TaxRate")) + 100) * 100
                 End If
                 'Check if the new item to be added has already exists in the Sale item List
                 'If so, Qty will only be increased by 1
@@ -213,7 +214,7 @@ Partial Public Class frmRetailNew
                         If bReturn Then
                             'Qty = -1 for Return Item
                             'Get Trackbable Item Qty for sell item             
-                            .Item("Quantity") = -IIf(GetTrackableQty(dataRowProduct("ProductID"), dSellingPrice, bReturn) = 0, iReturnQty, GetTrackableQty(dataRowProduct("ProductID"), dSellingPrice, False) + iReturnQty)
+                            .Item("Quantity") = -IIf(GetTrackableQty(dataRowProduct("ProductID"), dSellingPrice, bReturn) = 0, iReturnQty, GetTrackableQty(dataRowProduct("ProductID"), dSellingPrice, bReturn))
 
                         Else
                             'Qty = 1 for New Product
@@ -426,7 +427,9 @@ Partial Public Class frmRetailNew
                     If bIsStandAloneSale = False Then
                         AttachWelcomeLetterTemplateToSaleOrder(dataRowSaleOrderDetail("ProductID"), dataRowSaleOrderDetail("SaleOrderDetailID"))
                     End If
-                    dataRowSaleOrderDetail.Item("CostPrice") = dataRowProduct("CostPrice")
+                    If Not (bDepositItem OrElse IsBuyBackProduct OrElse bReturn OrElse bIsConnectionEdit) Then
+                        dataRowSaleOrderDetail.Item("CostPrice") = dataRowProduct("CostPrice")
+                    End If
                     ' The row joins the table only after its fields, promotions and welcome letter
                     ' are set.
                     dtSaleOrderDetail.Rows.Add(dataRowSaleOrderDetail)
@@ -492,13 +495,13 @@ Partial Public Class frmRetailNew
                                         ' and a new unit at 120, quantity now 2, gives 110. The
                                         ' new unit is linked further down, so it is not yet in the
                                         ' sum.
-                                        dataRowSaleOrderDetail.Item("ActualCost") = (decActualCost + IIf(IsDBNull(datarowTrackableItem("ActualCost")), 0, datarowTrackableItem("ActualCost"))) / CDec(dataRowSaleOrderDetail("Quantity"))
+                                        dataRowSaleOrderDetail.Item("ActualCost") = (decActualCost + IIf(IsDBNull(datarowTrackableItem("ActualCost")), 0, datarowTrackableItem("ActualCost"))) / Math.Abs(CDec(dataRowSaleOrderDetail("Quantity")))
                                     End If
                                     If IsBuyBackProduct Then
                                         ' A buy-back's selling price follows the same averaged
                                         ' actual cost, matching how a new buy-back line takes its
                                         ' price from ActualCost.
-                                        dataRowSaleOrderDetail.Item("SellingPrice") = (decActualCost + IIf(IsDBNull(datarowTrackableItem("ActualCost")), 0, datarowTrackableItem("ActualCost"))) / CDec(dataRowSaleOrderDetail("Quantity"))
+                                        dataRowSaleOrderDetail.Item("SellingPrice") = (decActualCost + IIf(IsDBNull(datarowTrackableItem("ActualCost")), 0, datarowTrackableItem("ActualCost"))) / Math.Abs(CDec(dataRowSaleOrderDetail("Quantity")))
                                     End If
                                 End If
                             End If
