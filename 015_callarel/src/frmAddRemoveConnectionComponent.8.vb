@@ -22,6 +22,7 @@ Partial Public Class frmAddRemoveConnectionComponent
             Dim connectionCostPrice As Decimal
             Dim bUse As Boolean = True
             Dim oldPrice As Decimal
+            Dim dDepositGrossPrice As Decimal = dPrice
             ' If the product cache cannot be refreshed, nothing is added. Each product is then
             ' read with Select(...)(0), which throws if a product is absent from dtProduct.
             If UpdateProductCache(ProductIDs) = False Then Exit Sub
@@ -29,12 +30,12 @@ Partial Public Class frmAddRemoveConnectionComponent
             For Each ProductID As Integer In ProductIDs
                 Dim drProduct As DataRow = dtProduct.Select("ProductID=" & ProductID)(0)
                 If bDepositItem Then
-                    oldPrice = dPrice
+                    oldPrice = dDepositGrossPrice
                     ' A deposit price arrives gross and is turned into a net price, for example
                     ' 120 at TaxRate 20 gives 120 / 120 * 100 = 100. A null TaxRate counts as 0,
                     ' so the price stays unchanged. oldPrice keeps the gross value for cost and
                     ' tax below.
-                    dPrice = dPrice / ((IIf(IsDBNull(drProduct("TaxRate")), 0, drProduct("TaxRate"))) + 100) * 100
+                    dPrice = dDepositGrossPrice / ((IIf(IsDBNull(drProduct("TaxRate")), 0, drProduct("TaxRate"))) + 100) * 100
                 End If
 
                 Dim j() As DataRow
@@ -85,7 +86,7 @@ Partial Public Class frmAddRemoveConnectionComponent
 
                         If bReturn Then
                             'If get trackable qty for product sure qty one doestn't member another deal
-                            .Item("Quantity") = -IIf(GetTrackableQty(CInt(drProduct("ProductID")), sellingPrice, bReturn) = 0, iReturnQty, GetTrackableQty(CInt(drProduct("ProductID")), sellingPrice, False) + iReturnQty)
+                            .Item("Quantity") = -IIf(GetTrackableQty(CInt(drProduct("ProductID")), sellingPrice, bReturn) = 0, iReturnQty, GetTrackableQty(CInt(drProduct("ProductID")), sellingPrice, bReturn))
                         Else
                             ' The quantity comes from the trackable quantity for this product and
                             ' price when that is non-zero, and is 1 otherwise. Returns store a
