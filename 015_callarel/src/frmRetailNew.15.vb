@@ -230,7 +230,7 @@ Partial Public Class frmRetailNew
             ' These filters stay on the views after the dialog closes.
             dtTrackableItem.DefaultView.RowFilter = "ProductID=" & iProductID
             dtProductClassTracking.DefaultView.RowFilter = "ProductClassID=" & iProductClassID
-            Dim dialog As New frmProductTrackableSearch(iProductID, iProductClassID, sProductName, 1, 0, "", Nothing)
+            Using dialog As New frmProductTrackableSearch(iProductID, iProductClassID, sProductName, 1, 0, "", Nothing)
             dialog.IsDirectRetailConnectionSale = bDirectRetailConnectionSale
 
             dialog.FulfillmentSiteID = iFullfilmentSiteID
@@ -245,6 +245,7 @@ Partial Public Class frmRetailNew
                 Return True
 
             End If
+            End Using
         Catch ex As Exception
             Throw ex
         End Try
