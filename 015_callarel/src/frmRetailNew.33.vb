@@ -244,6 +244,7 @@ Partial Public Class frmRetailNew
                         Dim bCancelValid As Boolean = oWS.SaleOrderCancelValidate(iSaleOrderID, cSession.DealerCode)
                         If bCancelValid Then
                             Dim bCancel As Boolean = oWS.SaleOrderCancel(iSaleOrderID, Now, cSession.LogedInEmployeeID, cSession.DealerCode)
+                            If bCancel Then
                             MessageBox.Show("Sale order cancelled.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             btnCancel.Enabled = False
                             SetFormTitle("Cancelled")
@@ -275,6 +276,9 @@ Partial Public Class frmRetailNew
                             ' reusing the earlier references.
                             dtTrackableItem = cSession.dsCache.Tables("tblTrackableItem")
                             dtInventory = cSession.dsCache.Tables("tblInventory")
+                            Else
+                                MessageBox.Show("Sale order could not be cancelled.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            End If
                         Else
                             MessageBox.Show("You cannot cancel returned / redeemed or exchanged sale.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End If
