@@ -120,7 +120,10 @@ Partial Public Class frmSaleBase
                     mCommon.MsgBox("This sale order cannot be cancelled.", MsgBoxStyle.Information, "calritro connect")
                     Exit Sub
                 End If
-                Common.oWS.SaleOrderCancel(miSaleOrderID, Now, cSession.LogedInEmployeeID, cSession.DealerCode)
+                If Not Common.oWS.SaleOrderCancel(miSaleOrderID, Now, cSession.LogedInEmployeeID, cSession.DealerCode) Then
+                    mCommon.MsgBox("Sale order could not be cancelled.", MsgBoxStyle.Information, "calritro connect")
+                    Exit Sub
+                End If
                 mCommon.MsgBox("Sale order cancelled.", MsgBoxStyle.Information, "calritro connect")
                 mbLoadingOnly = False
                 OpenSaleOrder()
