@@ -97,10 +97,11 @@ Partial Public Class frmCustomerPayment
                 currency.ID = CurrencyID
                 currency.ExchangeRate = Nothing
                 currency.EffectiveDate = "1/1/1800"
-                ' This branch still reads tblCurrency, so a Nothing dataset or one with no
-                ' currency row throws here and ends in the message box below.
-                currency.Symbol = CStr(dsCurrency.Tables("tblCurrency").Rows(0)("Symbol"))
-                currency.Name = CStr(dsCurrency.Tables("tblCurrency").Rows(0)("Name"))
+                ' This branch still reads tblCurrency when that table holds a row.
+                If Not dsCurrency Is Nothing AndAlso dsCurrency.Tables.Contains("tblCurrency") AndAlso dsCurrency.Tables("tblCurrency").Rows.Count > 0 Then
+                    currency.Symbol = CStr(dsCurrency.Tables("tblCurrency").Rows(0)("Symbol"))
+                    currency.Name = CStr(dsCurrency.Tables("tblCurrency").Rows(0)("Name"))
+                End If
                 rdoCurrecyCustomer.Tag = currency
                 rdoCurrecyBase.Text = "(" & Calritro.View.Common.cSession.CurrencySymbol & ") " & Calritro.View.Common.cSession.CurrencyName
                 rdoCurrecyCustomer.Text = "(" & CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol & ") " & CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Name
