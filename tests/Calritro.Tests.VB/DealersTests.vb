@@ -1159,6 +1159,71 @@ Public Class DealersTests
     End Sub
 
     ''' <summary>
+    ''' Match by value (as the Contra screen opens it for one ticked entry), with an adjustment for
+    ''' the difference and an allocation date before the oldest entry: the date is refused and no
+    ''' adjustment payment is saved on the server.
+    ''' </summary>
+    <Fact>
+    Public Sub MatchByValue_ADateBeforeTheOldestEntrySavesNoAdjustment()
+        Dim dsServer As New DataSet("Server")
+        Dim tblPayment As DataTable = Table(dsServer, "tblPayment", "PaymentID,PaymentMethodID,PaymentTypeID,SiteID,WorkstationID,ShiftID,EmployeeID,CurrencyID,CreatedEmployeeID,AdjustmentLedgerTypeID,AdjustmentCategoryID,CustomerID", "Amount,TotalAmountAllocated,ExchangeRate", "PaymentMethod,Reference,Comment,CurrencySymbol,AdjustmentReason")
+        tblPayment.Columns.Add("PaymentDate", GetType(Date))
+        tblPayment.PrimaryKey = Nothing
+        tblPayment.Columns("PaymentID").AllowDBNull = True
+        tblPayment.ExtendedProperties("Methods") = "PaymentList,PaymentUpdateWithOutAllocation"
+        Table(dsServer, "tblCurrencyExchangeRates", "CurrencyID", "Rate").ExtendedProperties("Methods") = "CurrencyRatelist"
+        Table(dsServer, "tblAdjustmentCategory", "AdjustmentCategoryID", , "Name").Rows.Add(1, "Rounding")
+        dsServer.Tables("tblAdjustmentCategory").ExtendedProperties("Methods") = "ListAdjustmentCategoryForMatch"
+        Dim dsLedger As New DataSet
+        Dim tblLedger As DataTable = Table(dsLedger, "tblCustomerAccountDetail", "RowID,DocID,Ledger,PaymentTypeID,Selecting,CurrencyID,PaymentID,adjustmentLedgerTypeID", "CreditAmount,DebitAmount,OutstandingAmount,SelectedOutstandingAmount,ExchangeRate", "Reference,PaymentType,AdjustmentReason")
+        tblLedger.Columns.Add("Date", GetType(Date))
+        tblLedger.Rows.Add(1, 31, 1, 1, 0, 1, DBNull.Value, DBNull.Value, 100D, 0D, 100D, DBNull.Value, DBNull.Value, "INV-31", "Invoice", "", Today.AddDays(-20))
+        tblLedger.Rows.Add(2, 7, 1, 2, 0, 1, DBNull.Value, DBNull.Value, 0D, 60D, -60D, DBNull.Value, DBNull.Value, "PAY-7", "Payment", "", Today.AddDays(-10))
+        tblLedger.PrimaryKey = Nothing
+        tblLedger.Columns("RowID").AllowDBNull = True
+        dsLedger.AcceptChanges()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            cSession.CurrencyID = 1
+            cSession.PaymentMethod = New DataSet
+            Table(cSession.PaymentMethod, "tblPaymentMethod", "PaymentMethodID", , "Name").Rows.Add(1, "Cash")
+            Using oMain As New Form, frm As New callarel.frmMatchByvalue
+                frm.SelectedDS(1, 31, True, 1) = dsLedger
+                frm.CustomerID = 4
+                frm.CutOffDate = #1/1/1800#
+                frm.StartDate = Today
+                frm.CurrencySymbol = "£"
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                ' The payment's 60 selected against the invoice's 100, the rest as an adjustment.
+                tblLedger.Rows(1)("SelectedOutstandingAmount") = 60D
+                Control(Of CheckBox)(frm, "chkAddAdjustmentForDifference").Checked = True
+                Control(Of DateTimePicker)(frm, "dtpDate").Value = Today.AddDays(-30)
+                Control(Of Button)(frm, "btnFineshSend").PerformClick()
+                Application.DoEvents()
+
+                Assert.Contains(lstMessages, Function(s) s.StartsWith("Oldest transaction date is "))
+                Assert.DoesNotContain("PaymentUpdateWithOutAllocation", oLog.ToString())
+                Assert.DoesNotContain("PaymentAllocation ", oLog.ToString())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.PaymentMethod = Nothing
+            cSession.CurrencyID = 0
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The customer account's statement (as the dealer screen's account link opens the account):
     ''' the statement layouts of the server are offered with the default one chosen, and the
     ''' statement shows in that layout with the customer, cut-off date and its entries.
