@@ -466,6 +466,53 @@ Public Class ChannelSaleTests
     End Sub
 
     ''' <summary>
+    ''' The order opened on the call centre screen, cancelled (btnCancel, confirmed) while the
+    ''' server's cancel fails: the user is told it could not be cancelled, and it can still be
+    ''' completed.
+    ''' </summary>
+    <Fact>
+    Public Sub CallCentreSale_ACancelTheServerFailsLeavesTheOrderOpen()
+        Dim dsServer As DataSet = OrderOnServer(2, 100D, 80D)
+        ' The server's answers: the user may cancel and the order may be cancelled, but the cancel fails.
+        Table(dsServer, "tblAnswer", "AnswerID", "AccessPermited,SaleOrderCancelValidate,SaleOrderCancel").Rows.Add(1, True, True, False)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As New Timer With {.Interval = 100}
+        AddHandler oTimer.Tick, Sub()
+                                    For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                        Dim fText As FieldInfo = oBox.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                        lstMessages.Add(If(fText Is Nothing, oBox.Text, CStr(fText.GetValue(oBox))))
+                                        oBox.DialogResult = DialogResult.Yes
+                                        oBox.Close()
+                                    Next
+                                End Sub
+        oTimer.Start()
+        Try
+            SignedIn(StartServer(dsServer, oLog, sDataFile), 2, 0D)
+            Using oMain As New Form, frm As New callarel.frmSaleCallCentre
+                frm.SaleOrderID = 42
+                frm.CalritroOwner = oMain
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Dim btnComplete As Button = CType(frm.Controls.Find("btnCompleteOrder", True)(0), Button)
+
+                CType(frm.Controls.Find("btnCancel", True)(0), Button).PerformClick()
+                Application.DoEvents()
+                Assert.Contains("SaleOrderCancel iSaleOrderID=42 ", oLog.ToString())
+                Assert.DoesNotContain("Sale order cancelled.", lstMessages)
+                Assert.Contains("Sale order could not be cancelled.", lstMessages)
+                Assert.True(btnComplete.Enabled)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            SignedOut(sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' A product added to a new B2B order through Browse (btnBrowse): the product search finds it
     ''' on the server, and the product ticked there comes back to the screen as a line.
     ''' </summary>
