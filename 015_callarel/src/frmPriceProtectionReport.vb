@@ -124,11 +124,13 @@ Public Class frmPriceProtectionReport
                 Common.oWS.cCalritroAuthenticationValue = myWSHeader
                 dsEmployee = Common.oWS.GetEmployee(cSession.LogedInEmployeeID, cSession.DealerCode)
             Catch SoapEx As System.Web.Services.Protocols.SoapException
-                ' Any other SOAP fault also returns False, with no message shown.
+                ' Any other SOAP fault also returns False, after its message is shown.
                 If SoapEx.Message.Contains("Authentication failed") Then
                     MessageBox.Show("Authentication failed", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ElseIf SoapEx.Message.Contains("Please supply credentials") Then
                     MessageBox.Show("Please supply credentials", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Else
+                    MessageBox.Show(SoapEx.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
                 Return False
             Catch ex As Exception
@@ -160,6 +162,7 @@ Public Class frmPriceProtectionReport
 
             ' A new report instance is created on each run, so text set by the previous run does
             ' not carry over.
+            crdReportDocument.Dispose()
             crdReportDocument = New Calritro.Reports.crptPriceProtection()
             Dim strSectionKind As String
 
@@ -255,6 +258,8 @@ Public Class frmPriceProtectionReport
 
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+        Finally
+            crDoc.Dispose()
         End Try
 
     End Function
@@ -431,6 +436,7 @@ Public Class frmPriceProtectionReport
             ' Reached whether the dialog was confirmed or cancelled.
             Me.Cursor = cSession.NormalMousePointer
         Catch ex As Exception
+            Me.Cursor = cSession.NormalMousePointer
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
