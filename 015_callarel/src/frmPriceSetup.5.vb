@@ -497,7 +497,7 @@ Partial Public Class frmPriceSetup : Inherits frmBase
                 ' old date is left as it was, because the dataset is replaced.
                 If dr("EffectiveDate") <> dtpCashBack.Value Then
                     mdsProductCashBack = New DataSet
-                    mdsProductCashBack.Merge(Common.oWS.ProductCashBackSetUpList(dr.Item("ProductID"), dtpCashBack.Value, 0, 1, cSession.DealerCode))
+                    mdsProductCashBack.Merge(Common.oWS.ProductCashBackSetUpList(dr.Item("ProductID"), Format(dtpCashBack.Value, "dd/MMM/yyyy"), 0, 1, cSession.DealerCode))
                     dtCashBack = mdsProductCashBack.Tables("tblProductCashBack")
 
                     If Not (dtCashBack.Rows.Count = 0) Then
