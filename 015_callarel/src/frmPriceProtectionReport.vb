@@ -311,16 +311,16 @@ Public Class frmPriceProtectionReport
                 cmbProduct.DisplayMember = "Name"
                 cmbProduct.ValueMember = "ProductID"
 
-                cmbProduct.SelectedIndex = 0
+                If cmbProduct.Items.Count > 0 Then cmbProduct.SelectedIndex = 0
             Else
                 dsHandsets.Merge(dsLookup.Tables("tblSupplierHandset").Select("SupplierID=" & iSupplierID))
+                If dsHandsets.Tables("tblSupplierHandset") Is Nothing Then dsHandsets.Tables.Add(dsLookup.Tables("tblSupplierHandset").Clone())
 
                 cmbProduct.DataSource = dsHandsets.Tables("tblSupplierHandset").DefaultView
                 cmbProduct.DisplayMember = "Name"
                 cmbProduct.ValueMember = "ProductID"
 
-                ' An empty handset list makes this throw.
-                cmbProduct.SelectedIndex = 0
+                If cmbProduct.Items.Count > 0 Then cmbProduct.SelectedIndex = 0
             End If
 
         Catch ex As Exception
