@@ -392,6 +392,49 @@ Public Class ProductTests
     End Sub
 
     <Fact>
+    Public Sub PriceProtectSetup_PickingAnotherHandsetAsksToSaveTheProtectionAdded()
+        Dim dsServer As DataSet = PriceProtectionServer()
+        dsServer.Tables("tblSupplierHandset").Rows.Add(3, 8, True, "Galaxy A55")
+        Dim tblSetup As DataTable = Unkeyed(Table(dsServer, "tblPriceProtectionSetup", "ProductPriceProtectionID,CountryID,SupplierID,ProductID", , "Comment"))
+        tblSetup.Columns.Add("Protection", GetType(Decimal))
+        For Each sColumn As String In {"EffectiveDateFrom", "EffectiveDateTo", "DatePurchaseFrom", "DatePurchaseTo"}
+            tblSetup.Columns.Add(sColumn, GetType(Date))
+        Next
+        tblSetup.ExtendedProperties("Methods") = "ListProductPriceProtection,ProductPriceProtectionSetupSave"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oEdit As Timer = WhenOpen("frmPriceProtectSetupEdit", Sub(f)
+                                                                        Member(Of CurrencyTextBox)(f, "txtPriceDrop").Text = "15"
+                                                                        Member(Of Button)(f, "btnOK").PerformClick()
+                                                                    End Sub)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmPriceProtectSetup()
+                frm.SalestarOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnAdd").PerformClick()
+                ' The Galaxy A55 is picked before the drop added for the Galaxy S24 is saved.
+                Member(Of ComboBox)(frm, "cmbProduct").SelectedIndex = 1
+                Application.DoEvents()
+                Assert.Equal({"Do you want to save changes?"}, lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oEdit.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PriceHistory_ShowsTheDealersPriceAndMarginAndTheProductsSalesToThem()
         Dim dsServer As New DataSet("Server")
         Table(dsServer, "tblCustomer", "CustomerID,PriceTypeID", , "Name").Rows.Add(12, 2, "Phones4Less")
