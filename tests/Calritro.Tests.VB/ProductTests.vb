@@ -1008,6 +1008,42 @@ Public Class ProductTests
     End Sub
 
     <Fact>
+    Public Sub PriceSetup_APriceInWordsIsRefusedAndNothingSaved()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(New DataSet("Server"), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmPriceSetup
+                frm.iHandsetID = 11
+                frm.iTariffID = 21
+                frm.dDate = Date.Today
+                frm.iSupplierID = 9
+                frm.bFromHandsetTarrif = True
+                frm.Show()
+                Application.DoEvents()
+                lstMessages.Clear()
+                Member(Of CheckBox)(frm, "chkPrice").Checked = True
+                Member(Of TextBox)(frm, "txtSellingPriceExVat").Text = "thirty"
+                Member(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Please enter numaric value to selling price."}, lstMessages)
+                Assert.DoesNotContain("HandSetTariffPriceSave", oLog.ToString())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ProductMatrix_ShowsTheHandsetsTariffPricesAndOpensAPricesSetup()
         Dim dsServer As New DataSet("Server")
         ' The categories first: the screen reads the first table of the supplier's category list.
