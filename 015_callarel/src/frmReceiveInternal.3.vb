@@ -96,10 +96,9 @@ Partial Public Class frmReceiveInternal
 
     Private Function SelectProduct()
         Try
-            ' CurrentRowIndex is used directly as an index into the table's Rows, so the product
-            ' grid must keep table order with no sort or filter. On an empty grid the index is -1
-            ' and this lookup throws.
-            Dim drCurrent As DataRow = mdsReceivableProduct.Tables("tblProductList").Rows(dgProduct.CurrentRowIndex)
+            ' The product row currently selected in the grid is used. On an empty grid this lookup
+            ' throws.
+            Dim drCurrent As DataRow = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
             If drCurrent("bTrackable") Then
                 ShowRelevantFields(drCurrent("ProductClassID"))
 
@@ -333,9 +332,8 @@ Partial Public Class frmReceiveInternal
     Private Function ReceiveTrackableItem()
         Try
             Dim drvLatest As DataRowView
-            ' The grid row index is taken as the table row index here too, so the same ordering
-            ' rule as SelectProduct applies.
-            Dim drCurrent As DataRow = mdsReceivableProduct.Tables("tblProductList").Rows(dgProduct.CurrentRowIndex)
+            ' The product row currently selected in the grid is used, as in SelectProduct.
+            Dim drCurrent As DataRow = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
             Dim iDespatchDetailID As Integer = drCurrent("DespatchDetailID")
             Dim drFoundGRN() As DataRow = mdsReceivableProduct.Tables("tblGRNDetail").Select("DespatchDetailID = " & iDespatchDetailID)
             If drFoundGRN.Length = 0 Then
@@ -410,9 +408,8 @@ Partial Public Class frmReceiveInternal
 
     Private Function ReceiveNonTrackableItem(ByVal iReceivedQTY As Integer)
         Try
-            ' The grid row index is taken as the table row index here too, so the same ordering
-            ' rule as SelectProduct applies.
-            Dim drCurrent As DataRow = mdsReceivableProduct.Tables("tblProductList").Rows(dgProduct.CurrentRowIndex)
+            ' The product row currently selected in the grid is used, as in SelectProduct.
+            Dim drCurrent As DataRow = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
             Dim iDespatchDetailID As Integer = drCurrent("DespatchDetailID")
             Dim drFoundGRN() As DataRow = mdsReceivableProduct.Tables("tblGRNDetail").Select("DespatchDetailID = " & iDespatchDetailID)
             If drFoundGRN.Length = 0 Then
