@@ -42,9 +42,8 @@ Partial Public Class frmReceiveInternal
                         dr(iLoop).Item("ItemStatusname") = "In Stock"
                     End If
                 Next
-                ' The product row is taken by the grid's CurrentRowIndex, so the grid's row order
-                ' must match the order of rows in tblProductList.
-                drProductList = mdsReceivableProduct.Tables("tblProductList").Rows(Me.dgProduct.CurrentRowIndex)
+                ' The product row is the one currently selected in the grid.
+                drProductList = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
                 iDespatchDetailID = CType(drProductList.Item("DespatchDetailID"), Integer)
                 drGRNDetail = mdsReceivableProduct.Tables("tblGRNDetail").Select("DespatchDetailID = " & iDespatchDetailID)
                 ' This needs an existing GRN detail row for the despatch line. Without one,
@@ -135,7 +134,7 @@ Partial Public Class frmReceiveInternal
                     End If
                 Next
 
-                drPLIND = mdsReceivableProduct.Tables("tblProductList").Rows(Me.dgProduct.CurrentRowIndex)
+                drPLIND = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
                 iDespatchDetailID = CType(drPLIND.Item("DespatchDetailID"), Integer)
                 dr = mdsReceivableProduct.Tables("tblGRNDetail").Select("DespatchDetailID = " & iDespatchDetailID)
 
@@ -338,7 +337,7 @@ Partial Public Class frmReceiveInternal
             Dim drGRNDetail() As DataRow, drGRNDetailRow As DataRow
             Dim iDespatchDetailID As Integer
 
-            drProductList = mdsReceivableProduct.Tables("tblProductList").Rows(dgProduct.CurrentRowIndex)
+            drProductList = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
             iDespatchDetailID = CType(drProductList.Item("DespatchDetailID"), Integer)
             drGRNDetail = mdsReceivableProduct.Tables("tblGRNDetail").Select("DespatchDetailID = " & iDespatchDetailID)
             ' An undo of a disregard requires a GRN detail row for this despatch line.
@@ -424,7 +423,7 @@ Partial Public Class frmReceiveInternal
             Dim drGRNDetail() As DataRow, drGRNDetailRow As DataRow
             Dim iDespatchDetailID As Integer
 
-            drProductList = mdsReceivableProduct.Tables("tblProductList").Rows(dgProduct.CurrentRowIndex)
+            drProductList = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
             iDespatchDetailID = CType(drProductList.Item("DespatchDetailID"), Integer)
             drGRNDetail = mdsReceivableProduct.Tables("tblGRNDetail").Select("DespatchDetailID = " & iDespatchDetailID)
             ' An undo of a receipt requires a GRN detail row for this despatch line.
@@ -485,7 +484,7 @@ Partial Public Class frmReceiveInternal
             Dim drGRNDetail() As DataRow, drGRNDetailRow As DataRow
             Dim iDespatchDetailID As Integer
 
-            drProductList = mdsReceivableProduct.Tables("tblProductList").Rows(dgProduct.CurrentRowIndex)
+            drProductList = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
             iDespatchDetailID = CType(drProductList.Item("DespatchDetailID"), Integer)
             drGRNDetail = mdsReceivableProduct.Tables("tblGRNDetail").Select("DespatchDetailID = " & iDespatchDetailID)
 
