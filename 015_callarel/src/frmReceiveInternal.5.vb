@@ -58,7 +58,7 @@ Partial Public Class frmReceiveInternal
                 End With
 
                 ' Records the undone reject as -n in the return pool at the default return
-                ' location and +n in stock at the location chosen in cmbLocation. For example, 2
+                ' location and +n in stock at the GRN detail's store location. For example, 2
                 ' items give -2 and +2.
                 Me.UpdateInventoryForNonUndoTrackableReject(CInt(drProductList.Item("ProductID")), Me.iDefaultReturnLocationID, True, 0, dr.Length)
                 ' Keep the grid's reject count in step with the GRN detail before recalculating
@@ -217,7 +217,7 @@ Partial Public Class frmReceiveInternal
     Private Function UpdateInventoryForNonUndoTrackableReject(ByVal iProductID As Integer, ByVal iLocationID As Integer, ByVal bIsTrackable As Boolean, ByVal iReceivedQTY As Integer, ByVal iRejectedQTY As Integer)
         Try
             Dim drInventory As DataRow, drnewinventory As DataRow
-            Dim dr() As DataRow, drNewInventoryRow As DataRow
+            Dim dr() As DataRow, drGRNDetail() As DataRow
             Dim strWhere As String
             strWhere = "ProductID = " & iProductID & "And LocationID =" & iLocationID
             dr = mdsReceivableProduct.Tables("tblInventory").Select(strWhere)
@@ -235,12 +235,13 @@ Partial Public Class frmReceiveInternal
             End With
             mdsReceivableProduct.Tables("tblInventory").Rows.Add(drInventory)
 
+            drGRNDetail = mdsReceivableProduct.Tables("tblGRNDetail").Select("ProductID = " & iProductID)
             drnewinventory = mdsReceivableProduct.Tables("tblInventory").NewRow()
             With drnewinventory
                 .Item("SiteID") = LogedInSiteID
-                ' SelectedValue is assigned as it stands, so the combo's value member must be the
-                ' location ID.
-                .Item("LocationID") = Me.cmbLocation.SelectedValue
+                ' Stock goes back to the GRN detail's StoreLocationID that the reject deducted
+                ' from, or to the location selected in cmbLocation without a GRN detail.
+                .Item("LocationID") = If(drGRNDetail.Length <> 0, drGRNDetail(0).Item("StoreLocationID"), Me.cmbLocation.SelectedValue)
                 .Item("ProductID") = iProductID
                 .Item("Date") = Now()
                 .Item("QtyInStock") = IIf(bIsTrackable = True, iRejectedQTY, iRejectedQTY)
@@ -248,15 +249,6 @@ Partial Public Class frmReceiveInternal
                 .Item("UpdatedEmployeeID") = LogedInEmployeeID
             End With
             mdsReceivableProduct.Tables("tblInventory").Rows.Add(drnewinventory)
-
-            drNewInventoryRow = mdsReceivableProduct.Tables("tblInventory").NewRow
-            With drNewInventoryRow
-                .Item("SiteID") = LogedInSiteID
-                .Item("ProductID") = iProductID
-                .Item("CreatedEmployeeID") = LogedInEmployeeID
-                .Item("UpdatedEmployeeID") = LogedInEmployeeID
-                mdsReceivableProduct.Tables("tblInventory").Rows.Add(drNewInventoryRow)
-            End With
         Catch ex As Exception
             Throw ex
         End Try
