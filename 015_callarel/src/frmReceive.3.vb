@@ -226,13 +226,13 @@ Partial Public Class frmReceive
             End If
 
             ' With no rows showing, both receiving panels are disabled so nothing can be received
-            ' against an empty list.
+            ' against an empty list. They are enabled again only when the site has locations.
             If dvData.Count = 0 Then
 
                 pnlTrackable.Enabled = False
 
                 pnlNonTrackable.Enabled = False
-            Else
+            ElseIf mdsLookUp.Tables("tblLocation").Rows.Count > 0 Then
 
                 pnlTrackable.Enabled = True
 
