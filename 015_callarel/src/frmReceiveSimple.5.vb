@@ -102,9 +102,12 @@ Partial Public Class frmReceiveSimple
                     sImportedFromPO = CStr(IIf(IsDBNull(mdsPurchaseOrder.Tables("PurchaseOrder").Select()(0)("bImportedfromASN")), "False", mdsPurchaseOrder.Tables("PurchaseOrder").Select()(0)("bImportedfromASN").ToString))
                 End If
 
-                ' A DBNull setting value counts as "False". If setting 1046 is missing,
-                ' Select(...)(0) throws and validation fails.
-                sBlockAddingTrackableNumber = CStr(IIf(IsDBNull(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046")(0)("Value")), "False", cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046")(0)("Value").ToString))
+                ' A DBNull setting value, or a missing setting 1046, counts as "False".
+                If cSession.SystemSettings.Tables("tblSystemSetting") IsNot Nothing AndAlso cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046").Length > 0 Then
+                    sBlockAddingTrackableNumber = CStr(IIf(IsDBNull(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046")(0)("Value")), "False", cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046")(0)("Value").ToString))
+                Else
+                    sBlockAddingTrackableNumber = "False"
+                End If
 
 
                 ' The purchase-order check runs only when system setting 1046 and the order's
