@@ -1855,9 +1855,9 @@ Public Class frmReceiveItemFromFile
             If strErrorMsg.Length > 0 Then
 
                 ' The collected "not in purchase order" messages are acted on only when setting
-                ' 1046 is true and the purchase order came from an ASN; otherwise they are
-                ' ignored.
-                Dim bCheckTrackableInPO As Boolean = Convert.ToBoolean(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046")(0)("Value"))
+                ' 1046 is there and true and the purchase order came from an ASN; otherwise they
+                ' are ignored.
+                Dim bCheckTrackableInPO As Boolean = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046").Length > 0 AndAlso Convert.ToBoolean(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046")(0)("Value"))
 
                 If CBool(bCheckTrackableInPO.ToString) Then
 
