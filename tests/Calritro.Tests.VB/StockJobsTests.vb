@@ -176,6 +176,43 @@ Public Class StockJobsTests
     End Sub
 
     <Fact>
+    Public Sub GRN_AQuantityTypedInTheReceiveDialogCanBeCorrectedWithBackspace()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Dim oPick As Timer = WhenOpen("frmOutstandingDeliveries", Sub(f)
+                                                                                        Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                        Dim dgv As DataGridView = Member(Of DataGridView)(f, "dgvDetails")
+                                                                                        dgv.CurrentCell = dgv.Rows(0).Cells(0)
+                                                                                        Member(Of Button)(f, "btnReceive").PerformClick()
+                                                                                    End Sub)
+                          ' The receive dialog of the order's line: a digit and Backspace reach the quantity box, a letter does not.
+                          Dim lstTaken As New List(Of Boolean)
+                          Dim oReceive As Timer = WhenOpen("frmReceiveSimple", Sub(f)
+                                                                                   Dim txtQuantity As TextBox = Member(Of TextBox)(f, "txtQuantity")
+                                                                                   For Each cKey As Char In {"7"c, ControlChars.Back, "x"c}
+                                                                                       Dim e As New KeyPressEventArgs(cKey)
+                                                                                       GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(txtQuantity, {e})
+                                                                                       lstTaken.Add(Not e.Handled)
+                                                                                   Next
+                                                                                   f.Close()
+                                                                               End Sub)
+                          Try
+                              Using frm As New callarel.frmGRN(False)
+                                  frm.Show()
+                                  Application.DoEvents()
+                                  CType(Member(Of ToolStripSplitButton)(frm, "tssbNew"), ToolStripSplitButton).PerformButtonClick()
+                                  Application.DoEvents()
+                                  Member(Of Button)(frm, "btnReceiveProducts").PerformClick()
+                                  Application.DoEvents()
+                              End Using
+                          Finally
+                              oPick.Dispose()
+                              oReceive.Dispose()
+                          End Try
+                          Assert.Equal({True, True, False}, lstTaken.ToArray())
+                      End Sub)
+    End Sub
+
+    <Fact>
     Public Sub StockTransfer_TwoProductsAreSentToTheOtherSiteAndOpenedAgain()
         OnShippedData(Sub(oLog, lstMessages)
                           ' The items dialog: 2 chargers and a phone.
