@@ -135,7 +135,7 @@ Partial Public Class frmReceiveAdvance
                 ' undo, this path has no branch for a missing row.
                 drTempReceive = drGRNDetailList(0)
                 If drTempReceive.Item("QtyRejected") Is DBNull.Value Then
-                    drTempReceive.Item("QtyRejected") = iRejectedCount
+                    drTempReceive.Item("QtyRejected") = -iRejectedCount
                 Else
                     drTempReceive.Item("QtyRejected") = drTempReceive.Item("QtyRejected") - iRejectedCount
                 End If
@@ -448,7 +448,7 @@ Partial Public Class frmReceiveAdvance
                     .Item("ProductID") = drProduct("ProductID")
                     .Item("SupplierID") = drProduct("SupplierID")
                     .Item("RejectionReasonID") = 0
-                    If .Item("QtyDisregarded") Is System.DBNull.Value Then .Item("QtyDisregarded") -= iUndoDisregardQTY Else .Item("QtyDisregarded") -= iUndoDisregardQTY
+                    If .Item("QtyDisregarded") Is System.DBNull.Value Then .Item("QtyDisregarded") = -iUndoDisregardQTY Else .Item("QtyDisregarded") -= iUndoDisregardQTY
                     .Item("Note") = ""
                     .Item("UpdatedEmployeeID") = mCommon.LogedInEmployeeID
                     iLocationID = IIf(IsDBNull(drGRN(0)("StoreLocationID")), 0, Convert.ToInt32(drGRN(0)("StoreLocationID")))
@@ -522,7 +522,7 @@ Partial Public Class frmReceiveAdvance
                     .Item("ProductID") = drProduct("ProductID")
                     .Item("SupplierID") = drProduct("SupplierID")
                     .Item("RejectionReasonID") = 0
-                    If .Item("QtyDisregarded") Is System.DBNull.Value Then .Item("QtyDisregarded") = iUndoDisregardedQTY Else .Item("QtyDisregarded") -= iUndoDisregardedQTY
+                    If .Item("QtyDisregarded") Is System.DBNull.Value Then .Item("QtyDisregarded") = -iUndoDisregardedQTY Else .Item("QtyDisregarded") -= iUndoDisregardedQTY
                     .Item("Note") = ""
                     .Item("UpdatedEmployeeID") = mCommon.LogedInEmployeeID
                     iLocationID = IIf(IsDBNull(drGRN(0)("StoreLocationID")), 0, Convert.ToInt32(drGRN(0)("StoreLocationID")))
