@@ -204,7 +204,7 @@ Public Class frmReceiveItemFromFile
             For Each dr As DataRow In drTrackableItemColums
                 ' The code is read by position, so miSupProCodeColIndex must already hold the
                 ' position in the returned table.
-                drProductColCode = mdsReceivedProducts.Tables("tblProductList").Select("SupplierProductCode = '" & dr(miSupProCodeColIndex) & "'")
+                drProductColCode = mdsReceivedProducts.Tables("tblProductList").Select("SupplierProductCode = '" & dr(miSupProCodeColIndex).ToString.Replace("'", "''") & "'")
                 If drProductColCode.Length > 0 Then
                     i += 1
                     Debug.Print(i)
