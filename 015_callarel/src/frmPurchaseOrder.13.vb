@@ -32,6 +32,8 @@ Partial Public Class frmPurchaseOrder
             ' Without a current cell, every selected row is taken from the table.
             If IsNothing(dgvDetails.CurrentCell) Then
                 strFilter = "bActionSelect = 1"
+            ElseIf (dgvDetails.CurrentCell.OwningRow.Cells("ProductID").Value & "") = "" Then
+                strFilter = "bActionSelect = 1 AND ProductID IS NOT NULL"
             Else
                 strFilter = "bActionSelect = 1 AND ProductID <> " + dgvDetails.CurrentCell.OwningRow.Cells("ProductID").Value.ToString()
             End If
