@@ -270,6 +270,7 @@ Public Class frmNumberPortingNew
             mdsNetwork = Calritro.View.Common.Common.oWS.NetworkSelect(0, Calritro.View.Common.cSession.DealerCode)
 
             ' The network list leaves out the network whose ID is miNetworkID.
+            dscomboNetwork.Merge(mdsNetwork.Tables(0).Clone())
             dscomboNetwork.Merge(mdsNetwork.Tables(0).Select("NetworkID<>" & miNetworkID).Clone())
             'add not set row 
             Dim dv As DataView = dscomboNetwork.Tables(0).DefaultView
