@@ -80,6 +80,7 @@ Public Class frmNumberPorting
             Dim drNewRow As DataRow
             ' Leaves out the connection's own network, so the previous network cannot be the one
             ' being ported to.
+            dsNetwork.Merge(dsAllNetworks.Tables(0).Clone())
             dsNetwork.Merge(dsAllNetworks.Tables(0).Select("NetworkID<>" & miNetworkID).Clone())
             drNewRow = dsNetwork.Tables(0).NewRow
             ' NetworkID 0 is the "Not Set" entry. It is stored as DBNull and read back as 0.
