@@ -69,6 +69,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
             dsNetworks = cSession.NetworksList
             ' Lists every network except the one this wizard is for.
+            dsDealerNetworkDefintion.Merge(dsNetworks.Tables(0).Clone)
             dsDealerNetworkDefintion.Merge(dsNetworks.Tables(0).Select("NetworkID<>" & iNetworkID).Clone)
 
             oNewRow = dsDealerNetworkDefintion.Tables(0).NewRow()
