@@ -131,6 +131,31 @@ Public Class ConnectionPickersTests
     End Sub
 
     <Fact>
+    Public Sub NetworkSelect_WithOnlyTheConnectionsOwnNetworkListedOffersNotSetAndNoError()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblNetwork", "NetworkID", "Name").Rows.Add(21, "EE")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Try
+            ' Opened for a connection on network 21, which the list leaves out.
+            Using frm As New callarel.frmNetworkSelect("07700 900123")
+                frm.NetworkID = 21
+                frm.Show()
+                Application.DoEvents()
+                Dim dvNetworks As DataView = CType(Control(Of ComboBox)(frm, "cmbNetwork").DataSource, DataView)
+                Assert.Equal({0}, dvNetworks.Cast(Of DataRowView).Select(Function(r) CInt(r("NetworkID"))).ToArray())
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            oAnswer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SimList_ListsTheDefinitionsSimsOfTheProductAndGivesTheSerialToTheDealScreen()
         Dim dsServer As New DataSet("Server")
         Dim tblSim As DataTable = Table(dsServer, "tblTrackableItem", "TrackableItemID,ProductID,ProductClassID", "Name,Format7")
