@@ -1458,6 +1458,8 @@ Public Class frmPurchaseOrderDetails
             ' instead, because its latest edit may not yet be in the DataRow.
             If IsNothing(Me.dgvDetails.CurrentCell) Then
                 strSelect = "bActionSelect = 1"
+            ElseIf (Me.dgvDetails.CurrentCell.OwningRow.Cells("ProductID").Value & "") = "" Then
+                strSelect = "bActionSelect = 1 AND ProductID IS NOT NULL"
             Else
                 strSelect = "bActionSelect = 1 AND ProductID <> " & Me.dgvDetails.CurrentCell.OwningRow.Cells("ProductID").Value.ToString
             End If
