@@ -819,6 +819,38 @@ Public Class PurchasingTests
     End Sub
 
     <Fact>
+    Public Sub PurchaseOrder_ANewOrderWithNoInvoiceAddressChosenIsSaved()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         ' The products dialog: 3 of the search's first product ticked.
+                                         Dim oProducts As Timer = WhenOpen("frmPurchaseOrderDetails", Sub(f)
+                                                                                                          Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                                          Dim dr As DataRow = CType(Member(Of DataGridView)(f, "dgvDetails").Rows(0).DataBoundItem, DataRowView).Row
+                                                                                                          dr("bActionSelect") = True
+                                                                                                          dr("ChosenOrderQty") = 3
+                                                                                                          Member(Of Button)(f, "btnOK").PerformClick()
+                                                                                                      End Sub)
+                                         ' As the main window's Purchase button opens it (frmMain.18).
+                                         Using frm As New callarel.frmPurchaseOrder()
+                                             frm.Show()
+                                             Application.DoEvents()
+                                             Member(Of Button)(frm, "btnNew").PerformClick()
+                                             Member(Of ComboBox)(frm, "cmbSupplier").SelectedValue = 1
+                                             Member(Of ComboBox)(frm, "cmbDeliveryMethod").SelectedValue = 1
+                                             Member(Of Button)(frm, "btnProducts").PerformClick()
+                                             Application.DoEvents()
+                                             Member(Of CheckedListBox)(frm, "chklbChannels").SetItemChecked(0, True)
+                                             ' No invoice address in the list chosen, as for a site without one.
+                                             Member(Of ComboBox)(frm, "cmbAddressInvoice").SelectedIndex = -1
+                                             Member(Of Button)(frm, "btnSaveIncomplete").PerformClick()
+                                             Application.DoEvents()
+                                         End Using
+                                         oProducts.Dispose()
+                                         Assert.Contains("PurchaseOrderUpdate dsChanges=DataSet[PurchaseOrder(1)", oLog.ToString())
+                                         Assert.Equal({"Do you wish to save ?", "Successfully Updated."}, lstMessages.ToArray())
+                                     End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SupplierCreditNotePendingExport_ListsActiveSuppliersAndSearchSendsTheCriteriaAndOffersTheExport()
         Dim dsServer As New DataSet("Server")
         ' The supplier lookup the server answers (LoadLookupList of tblSupplier): one active, one not.
