@@ -205,10 +205,10 @@ Partial Public Class frmProductSetup
                 Dim dblMonthlyCharge As Decimal
 
                 If (InStr(txtmonthlyCharge.Text, cSession.CurrencySymbol, vbTextCompare) > 0) = True Then
-                    ' The currency symbol is taken to be the first character, e.g. "£12.50"
+                    ' The currency symbol is removed wherever it stands, e.g. "£12.50"
                     ' becomes 12.50; text that still does not parse is caught below and the
                     ' function returns False.
-                    dblMonthlyCharge = CDec(Mid(txtmonthlyCharge.Text, 2))
+                    dblMonthlyCharge = CDec(Replace(txtmonthlyCharge.Text, cSession.CurrencySymbol, "", 1, -1, vbTextCompare).Trim)
                 End If
 
                 If Not txtmonthlyCharge.Text = "" AndAlso InStr(txtmonthlyCharge.Text, cSession.CurrencySymbol, vbTextCompare) = 0 AndAlso (Not IsNumeric(txtmonthlyCharge.Text)) Then
