@@ -200,6 +200,58 @@ Public Class ProductTests
     End Sub
 
     <Fact>
+    Public Sub ProductSetup_AMinimumQuantityThatIsNoNumberStopsTheSave()
+        Dim dsServer As DataSet = ProductServer()
+        ' A stocked product with its minimum quantity 2.
+        Dim drProduct As DataRow = dsServer.Tables("tblProduct").NewRow()
+        drProduct("ProductID") = 7
+        drProduct("Name") = "Nokia 3310"
+        drProduct("ProductCode") = "N3310"
+        drProduct("ProductClassID") = 1
+        drProduct("ProductCategoryID") = 5
+        drProduct("ManufactureID") = 1
+        drProduct("ReplenishingFormulaID") = 3
+        drProduct("bTrackable") = False
+        drProduct("MinimumQuantity") = 2
+        dsServer.Tables("tblProduct").Rows.Add(drProduct)
+        ' Its code and name checks find no other product.
+        Table(dsServer, "tblProduct1", "ProductID").ExtendedProperties("Methods") = "ProductCodeValidation,ProductNameValidation"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            CacheProductClasses()
+            cSession.LogedInCountryID = 1
+            Using oSearch As New callarel.frmProductSearchNew(), frm As New callarel.frmProductSetup
+                ' As frmProductSearchNew opens the product chosen.
+                frm.CalritroOwner = oSearch
+                frm.ProductID = 7
+                frm.SetMode = callarel.frmProductSetup.Mode.Display
+                frm.Show()
+                Application.DoEvents()
+                Member(Of TextBox)(frm, "txtMinimumQuantity").Text = "ten"
+                Member(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.DoesNotContain("Successfully saved.", lstMessages)
+                Assert.DoesNotContain("ProductSaveFromAddOn", oLog.ToString())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.dsCache = Nothing
+            cSession.SystemSettings = Nothing
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ProductPrice_ANewSellingPriceFromADateIsSaved()
         Dim dsServer As New DataSet("Server")
         Table(dsServer, "tblDepartment", "DepartmentID", , "Name").Rows.Add(2, "Mobile")
