@@ -2018,4 +2018,63 @@ Public Class DealersTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A cheque batch: the payment is posted with the cheque number typed in its line.
+    ''' </summary>
+    <Fact>
+    Public Sub ReceivedPaymentBatch_AChequeIsPostedWithItsNumber()
+        Dim dsServer As New DataSet("Server")
+        Dim tblCurrency As DataTable = Table(dsServer, "tblCurrency", "CurrencyID", , "Name,Symbol")
+        tblCurrency.Columns.Add("bBaseCurrency", GetType(Boolean))
+        tblCurrency.Rows.Add(1, "Pound", "£", True)
+        Table(dsServer, "tblCurrencyExchangeRatesToDispalyInGrid", "CurrencyID", "Rate").ExtendedProperties("Methods") = "CurrencyRatelist"
+        Dim tblPayment As DataTable = Table(dsServer, "tblPayment", "PaymentID,PaymentMethodID,PaymentLedgerTypeID,PaymentTypeID,SiteID,WorkstationID,ShiftID,EmployeeID,CurrencyID,CreatedEmployeeID,CustomerID,IsRefund", "Amount,ExchangeRate,TotalAmountAllocated", "PaymentMethod,Reference,BatchReference,CurrencySymbol,ExternalReference,Comment")
+        tblPayment.Columns.Add("PaymentDate", GetType(Date))
+        tblPayment.PrimaryKey = Nothing
+        tblPayment.Columns("PaymentID").AllowDBNull = True
+        Table(dsServer, "tblNextReference", "NextReference").Rows.Add(9001)
+        Table(dsServer, "tblShift", "ShiftLastestIDSelect").Rows.Add(12)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.PaymentMethod = New DataSet
+            Table(cSession.PaymentMethod, "tblPaymentMethod", "PaymentMethodID", , "Name").Rows.Add(2, "Cheque")
+            Using oMain As New Form, frm As New callarel.frmReceivedPaymentBatch
+                frm.SalestarOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cmbPaymentMethod").Text = "Cheque"
+                Control(Of TextBox)(frm, "txtRefence").Text = "BATCH-2"
+                Control(Of callarel.CurrencyTextBox)(frm, "txtAmount").Text = "100.00"
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvPayment")
+                Dim tblLines As DataTable = CType(dgv.DataSource, DataView).Table
+                tblLines.Rows.Clear()
+                Dim drLine As DataRow = tblLines.NewRow()
+                drLine("CustomerReference") = "C-4"
+                drLine("CustomerID") = 4
+                drLine("CustomerName") = "Main St Mobiles"
+                drLine("Amount") = 100D
+                drLine("CheuqeNo") = "100234"
+                tblLines.Rows.Add(drLine)
+                frm.GetType().GetMethod("dgvPayment_RowsAdded", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {dgv, New DataGridViewRowsAddedEventArgs(0, 1)})
+                Control(Of Button)(frm, "btnValidate").PerformClick()
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnPost").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Payment details successfully saved."}, lstMessages.ToArray())
+                Assert.Equal("100234", CStr(Common.oWS.PaymentList(-1, "D1").Tables("tblPayment").Rows(0)("ExternalReference")))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.PaymentMethod = Nothing
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class
