@@ -635,6 +635,49 @@ Public Class ProductTests
     End Sub
 
     <Fact>
+    Public Sub ProductStockLevels_ASaveTheServerDoesNotTakeIsNotReportedSaved()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSite", "SiteID", , "Name").Rows.Add(1, "Leeds")
+        Table(dsServer, "tblDepartment", "DepartmentID", , "Name").Rows.Add(2, "Mobile")
+        Table(dsServer, "tblProductCategory", "ProductCategoryID,DepartmentID", , "Name").Rows.Add(5, 2, "Smartphones")
+        Dim tblLevel As DataTable = Table(dsServer, "tblProductSiteStockLevel", "ProductID,SiteID,MinReorderQty,MinQty,MaxQty,UpdatedEmployeeID", , "ProductName,SiteName")
+        tblLevel.PrimaryKey = {tblLevel.Columns("ProductID"), tblLevel.Columns("SiteID")}
+        tblLevel.ExtendedProperties("Methods") = "ProductSiteLevelStockSearch"
+        tblLevel.Rows.Add(7, 1, 2, 1, 10, 0, "Nokia 3310", "Leeds")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmProductStockLevels()
+                frm.SalestarOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+                Member(Of DataGridView)(frm, "dgvResults").Rows(0).Cells("MaxQty_1").Value = 20
+
+                ' The server no longer answers when the change is saved.
+                Common.oWS.Url = "http://127.0.0.1:" & FreePort() & "/calritroservices/wsMain.asmx"
+                Member(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Single(lstMessages)
+                Assert.NotEqual("Successfully saved.", lstMessages(0))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ProductBarcode_MoreBarcodesAddedInTheListAreSavedWithTheProduct()
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
