@@ -250,6 +250,21 @@ Public Class StockAreaTests
     End Sub
 
     <Fact>
+    Public Sub ReplenishFormulaTest_AveragesTheSalesOverFractionalWeights()
+        ' Two weeks' sales, 10 and 20, each at weight 1.5: 45 over weight 3 is 15 a week, 3 a day.
+        Using frm As New callarel.frmReplenishFormulaTest()
+            frm.Show()
+            Application.DoEvents()
+            Member(Of MaskedTextBox)(frm, "txtSoldQty1").Text = "10"
+            Member(Of MaskedTextBox)(frm, "txtUsedWeight1").Text = "1.5"
+            Member(Of MaskedTextBox)(frm, "txtSoldQty2").Text = "20"
+            Member(Of MaskedTextBox)(frm, "txtUsedWeight2").Text = "1.5"
+            Assert.Equal("15", Member(Of MaskedTextBox)(frm, "txtweeklyAvg").Text)
+            Assert.Equal("3", Member(Of MaskedTextBox)(frm, "txtDailyAvg").Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub StockInventory_SearchSendsTheSiteAndProductEntered()
         Dim dsServer As New DataSet("Server")
         Table(dsServer, "tblSite", "SiteID", , "Name").Rows.Add(1, "Leeds")
