@@ -32,12 +32,14 @@ Partial Public Class frmPurchaseOrder
             ' Without a current cell, every selected row is taken from the table.
             If IsNothing(dgvDetails.CurrentCell) Then
                 strFilter = "bActionSelect = 1"
+            ElseIf (dgvDetails.CurrentCell.OwningRow.Cells("ProductID").Value & "") = "" Then
+                strFilter = "bActionSelect = 1 AND ProductID IS NOT NULL"
             Else
                 strFilter = "bActionSelect = 1 AND ProductID <> " + dgvDetails.CurrentCell.OwningRow.Cells("ProductID").Value.ToString()
             End If
 
             Dim drSelected As DataRow() = dsMain.Tables("PurchaseOrderDetail").Select(strFilter)
-            Dim dblItemSubTotal As Single = 0
+            Dim dblItemSubTotal As Decimal = 0
 
             lblReversCharge.Visible = False
 

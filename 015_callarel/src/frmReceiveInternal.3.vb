@@ -96,10 +96,9 @@ Partial Public Class frmReceiveInternal
 
     Private Function SelectProduct()
         Try
-            ' CurrentRowIndex is used directly as an index into the table's Rows, so the product
-            ' grid must keep table order with no sort or filter. On an empty grid the index is -1
-            ' and this lookup throws.
-            Dim drCurrent As DataRow = mdsReceivableProduct.Tables("tblProductList").Rows(dgProduct.CurrentRowIndex)
+            ' The product row currently selected in the grid is used. On an empty grid this lookup
+            ' throws.
+            Dim drCurrent As DataRow = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
             If drCurrent("bTrackable") Then
                 ShowRelevantFields(drCurrent("ProductClassID"))
 
@@ -333,9 +332,8 @@ Partial Public Class frmReceiveInternal
     Private Function ReceiveTrackableItem()
         Try
             Dim drvLatest As DataRowView
-            ' The grid row index is taken as the table row index here too, so the same ordering
-            ' rule as SelectProduct applies.
-            Dim drCurrent As DataRow = mdsReceivableProduct.Tables("tblProductList").Rows(dgProduct.CurrentRowIndex)
+            ' The product row currently selected in the grid is used, as in SelectProduct.
+            Dim drCurrent As DataRow = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
             Dim iDespatchDetailID As Integer = drCurrent("DespatchDetailID")
             Dim drFoundGRN() As DataRow = mdsReceivableProduct.Tables("tblGRNDetail").Select("DespatchDetailID = " & iDespatchDetailID)
             If drFoundGRN.Length = 0 Then
@@ -361,9 +359,9 @@ Partial Public Class frmReceiveInternal
                     ' There is one GRN detail row per DespatchDetailID, and each serial item adds
                     ' 1 to its QtyReceived.
                     .Item("QtyReceived") = .Item("QtyReceived") + 1
-                    ' Receiving a serial item resets the disregarded count on an existing GRN
-                    ' detail row to 0.
-                    .Item("QtyDisregarded") = 0
+                    ' Receiving a serial item keeps the disregarded count on an existing GRN
+                    ' detail row; a null count is stored as 0.
+                    .Item("QtyDisregarded") = IIf(.Item("QtyDisregarded") Is DBNull.Value, 0, .Item("QtyDisregarded"))
                     .Item("ProductPrice") = CType(txtTrackableReceivedProductPrice.Text, Decimal)
                     .Item("Note") = ""
                     .Item("bTrackable") = 1
@@ -401,17 +399,17 @@ Partial Public Class frmReceiveInternal
             UpdateInventory(drCurrent("ProductID"), cmbLocation.SelectedValue, True, 0, 0)
             BindTrackableEntryGrid()
         Catch ex As Exception
-            ' Errors here are only written to the console and are not rethrown. The caller carries
-            ' on, and rows added before the failure stay in the data set.
+            ' Errors here are written to the console and rethrown to the caller. Rows added
+            ' before the failure stay in the data set.
             Console.WriteLine(ex.Message)
+            Throw
         End Try
     End Function
 
     Private Function ReceiveNonTrackableItem(ByVal iReceivedQTY As Integer)
         Try
-            ' The grid row index is taken as the table row index here too, so the same ordering
-            ' rule as SelectProduct applies.
-            Dim drCurrent As DataRow = mdsReceivableProduct.Tables("tblProductList").Rows(dgProduct.CurrentRowIndex)
+            ' The product row currently selected in the grid is used, as in SelectProduct.
+            Dim drCurrent As DataRow = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
             Dim iDespatchDetailID As Integer = drCurrent("DespatchDetailID")
             Dim drFoundGRN() As DataRow = mdsReceivableProduct.Tables("tblGRNDetail").Select("DespatchDetailID = " & iDespatchDetailID)
             If drFoundGRN.Length = 0 Then

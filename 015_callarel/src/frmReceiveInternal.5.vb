@@ -42,16 +42,15 @@ Partial Public Class frmReceiveInternal
                         dr(iLoop).Item("ItemStatusname") = "In Stock"
                     End If
                 Next
-                ' The product row is taken by the grid's CurrentRowIndex, so the grid's row order
-                ' must match the order of rows in tblProductList.
-                drProductList = mdsReceivableProduct.Tables("tblProductList").Rows(Me.dgProduct.CurrentRowIndex)
+                ' The product row is the one currently selected in the grid.
+                drProductList = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
                 iDespatchDetailID = CType(drProductList.Item("DespatchDetailID"), Integer)
                 drGRNDetail = mdsReceivableProduct.Tables("tblGRNDetail").Select("DespatchDetailID = " & iDespatchDetailID)
                 ' This needs an existing GRN detail row for the despatch line. Without one,
                 ' indexing (0) throws.
                 With drGRNDetail(0)
                     If .Item("QtyRejected") Is DBNull.Value Then
-                        .Item("QtyRejected") = iRejectQty
+                        .Item("QtyRejected") = iRejectQty * -1
                     Else
                         .Item("QtyRejected") = .Item("QtyRejected") - iRejectQty
                     End If
@@ -59,7 +58,7 @@ Partial Public Class frmReceiveInternal
                 End With
 
                 ' Records the undone reject as -n in the return pool at the default return
-                ' location and +n in stock at the location chosen in cmbLocation. For example, 2
+                ' location and +n in stock at the GRN detail's store location. For example, 2
                 ' items give -2 and +2.
                 Me.UpdateInventoryForNonUndoTrackableReject(CInt(drProductList.Item("ProductID")), Me.iDefaultReturnLocationID, True, 0, dr.Length)
                 ' Keep the grid's reject count in step with the GRN detail before recalculating
@@ -98,7 +97,10 @@ Partial Public Class frmReceiveInternal
             Dim dr3 As DataRow
             Me.dvUndoReceivable.AllowDelete = True
             ' Nothing is changed when this check returns False.
-            If CheckDespatchedItems(dvRejectable) = False Then Exit Function
+            If CheckDespatchedItems(dvRejectable) = False Then
+                dvUndoReceivable.AllowDelete = False
+                Exit Function
+            End If
             drUR = dvUndoReceivable.Table.Select("Selected = 1")
             If drUR.Length > 0 Then
                 ' Select returns a snapshot array, so deleting rows in the loop below does not
@@ -132,7 +134,7 @@ Partial Public Class frmReceiveInternal
                     End If
                 Next
 
-                drPLIND = mdsReceivableProduct.Tables("tblProductList").Rows(Me.dgProduct.CurrentRowIndex)
+                drPLIND = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
                 iDespatchDetailID = CType(drPLIND.Item("DespatchDetailID"), Integer)
                 dr = mdsReceivableProduct.Tables("tblGRNDetail").Select("DespatchDetailID = " & iDespatchDetailID)
 
@@ -215,7 +217,7 @@ Partial Public Class frmReceiveInternal
     Private Function UpdateInventoryForNonUndoTrackableReject(ByVal iProductID As Integer, ByVal iLocationID As Integer, ByVal bIsTrackable As Boolean, ByVal iReceivedQTY As Integer, ByVal iRejectedQTY As Integer)
         Try
             Dim drInventory As DataRow, drnewinventory As DataRow
-            Dim dr() As DataRow, drNewInventoryRow As DataRow
+            Dim dr() As DataRow, drGRNDetail() As DataRow
             Dim strWhere As String
             strWhere = "ProductID = " & iProductID & "And LocationID =" & iLocationID
             dr = mdsReceivableProduct.Tables("tblInventory").Select(strWhere)
@@ -233,12 +235,13 @@ Partial Public Class frmReceiveInternal
             End With
             mdsReceivableProduct.Tables("tblInventory").Rows.Add(drInventory)
 
+            drGRNDetail = mdsReceivableProduct.Tables("tblGRNDetail").Select("ProductID = " & iProductID)
             drnewinventory = mdsReceivableProduct.Tables("tblInventory").NewRow()
             With drnewinventory
                 .Item("SiteID") = LogedInSiteID
-                ' SelectedValue is assigned as it stands, so the combo's value member must be the
-                ' location ID.
-                .Item("LocationID") = Me.cmbLocation.SelectedValue
+                ' Stock goes back to the GRN detail's StoreLocationID that the reject deducted
+                ' from, or to the location selected in cmbLocation without a GRN detail.
+                .Item("LocationID") = If(drGRNDetail.Length <> 0, drGRNDetail(0).Item("StoreLocationID"), Me.cmbLocation.SelectedValue)
                 .Item("ProductID") = iProductID
                 .Item("Date") = Now()
                 .Item("QtyInStock") = IIf(bIsTrackable = True, iRejectedQTY, iRejectedQTY)
@@ -246,15 +249,6 @@ Partial Public Class frmReceiveInternal
                 .Item("UpdatedEmployeeID") = LogedInEmployeeID
             End With
             mdsReceivableProduct.Tables("tblInventory").Rows.Add(drnewinventory)
-
-            drNewInventoryRow = mdsReceivableProduct.Tables("tblInventory").NewRow
-            With drNewInventoryRow
-                .Item("SiteID") = LogedInSiteID
-                .Item("ProductID") = iProductID
-                .Item("CreatedEmployeeID") = LogedInEmployeeID
-                .Item("UpdatedEmployeeID") = LogedInEmployeeID
-                mdsReceivableProduct.Tables("tblInventory").Rows.Add(drNewInventoryRow)
-            End With
         Catch ex As Exception
             Throw ex
         End Try
@@ -335,7 +329,7 @@ Partial Public Class frmReceiveInternal
             Dim drGRNDetail() As DataRow, drGRNDetailRow As DataRow
             Dim iDespatchDetailID As Integer
 
-            drProductList = mdsReceivableProduct.Tables("tblProductList").Rows(dgProduct.CurrentRowIndex)
+            drProductList = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
             iDespatchDetailID = CType(drProductList.Item("DespatchDetailID"), Integer)
             drGRNDetail = mdsReceivableProduct.Tables("tblGRNDetail").Select("DespatchDetailID = " & iDespatchDetailID)
             ' An undo of a disregard requires a GRN detail row for this despatch line.
@@ -376,7 +370,7 @@ Partial Public Class frmReceiveInternal
                 drGRNDetailAlready.Item("SupplierID") = drProductList("SupplierID")
                 drGRNDetailAlready.Item("RejectionReasonID") = 0
                 If drGRNDetailAlready.Item("QtyDisregarded") Is DBNull.Value Then
-                    drGRNDetailAlready.Item("QtyDisregarded") = drGRNDetailAlready.Item("QtyDisregarded") - iUndoDisregardQTY
+                    drGRNDetailAlready.Item("QtyDisregarded") = iUndoDisregardQTY * -1
                 Else
                     drGRNDetailAlready.Item("QtyDisregarded") = drGRNDetailAlready.Item("QtyDisregarded") - iUndoDisregardQTY
                 End If
@@ -421,7 +415,7 @@ Partial Public Class frmReceiveInternal
             Dim drGRNDetail() As DataRow, drGRNDetailRow As DataRow
             Dim iDespatchDetailID As Integer
 
-            drProductList = mdsReceivableProduct.Tables("tblProductList").Rows(dgProduct.CurrentRowIndex)
+            drProductList = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
             iDespatchDetailID = CType(drProductList.Item("DespatchDetailID"), Integer)
             drGRNDetail = mdsReceivableProduct.Tables("tblGRNDetail").Select("DespatchDetailID = " & iDespatchDetailID)
             ' An undo of a receipt requires a GRN detail row for this despatch line.
@@ -482,7 +476,7 @@ Partial Public Class frmReceiveInternal
             Dim drGRNDetail() As DataRow, drGRNDetailRow As DataRow
             Dim iDespatchDetailID As Integer
 
-            drProductList = mdsReceivableProduct.Tables("tblProductList").Rows(dgProduct.CurrentRowIndex)
+            drProductList = CType(Me.BindingContext(dgProduct.DataSource).Current, DataRowView).Row
             iDespatchDetailID = CType(drProductList.Item("DespatchDetailID"), Integer)
             drGRNDetail = mdsReceivableProduct.Tables("tblGRNDetail").Select("DespatchDetailID = " & iDespatchDetailID)
 

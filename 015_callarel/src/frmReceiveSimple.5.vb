@@ -102,9 +102,12 @@ Partial Public Class frmReceiveSimple
                     sImportedFromPO = CStr(IIf(IsDBNull(mdsPurchaseOrder.Tables("PurchaseOrder").Select()(0)("bImportedfromASN")), "False", mdsPurchaseOrder.Tables("PurchaseOrder").Select()(0)("bImportedfromASN").ToString))
                 End If
 
-                ' A DBNull setting value counts as "False". If setting 1046 is missing,
-                ' Select(...)(0) throws and validation fails.
-                sBlockAddingTrackableNumber = CStr(IIf(IsDBNull(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046")(0)("Value")), "False", cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046")(0)("Value").ToString))
+                ' A DBNull setting value, or a missing setting 1046, counts as "False".
+                If cSession.SystemSettings.Tables("tblSystemSetting") IsNot Nothing AndAlso cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046").Length > 0 Then
+                    sBlockAddingTrackableNumber = CStr(IIf(IsDBNull(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046")(0)("Value")), "False", cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1046")(0)("Value").ToString))
+                Else
+                    sBlockAddingTrackableNumber = "False"
+                End If
 
 
                 ' The purchase-order check runs only when system setting 1046 and the order's
@@ -145,7 +148,7 @@ Partial Public Class frmReceiveSimple
                 sSearchCriteriaPO = ""
                 ' Table1 has one column per trackable format, named by its TrackableFormatID. For
                 ' format 5 and number 123 this builds "[5] = '123'".
-                sSearchCriteriaPO = "[" & drRow("TrackableFormatID") & "]" & " = '" & drRow("TrackableFormatNumber") & "'"
+                sSearchCriteriaPO = "[" & drRow("TrackableFormatID") & "]" & " = '" & Replace(drRow("TrackableFormatNumber").ToString, "'", "''") & "'"
 
 
                 ' A number already in the received list is a duplicate unless that row has
@@ -235,7 +238,7 @@ Partial Public Class frmReceiveSimple
                             Dim strName As String
                             ' iStatus is used as a TrackableFormatID. If no row in
                             ' mdtTrackableInfo has that ID, Select(...)(0) throws and the outer
-                            ' Catch returns False with no message.
+                            ' Catch shows the error and returns False.
                             strName = CStr(mdtTrackableInfo.Select("TrackableFormatID=" + CStr(iStatus))(0)("TrackableFormatName"))
                             Slogan = Replace(Slogan, "[TrackableFormatName]", strName, , , CompareMethod.Text)
                             mCommon.MsgBox(Slogan, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "calritro connect")
@@ -247,6 +250,7 @@ Partial Public Class frmReceiveSimple
             End If
             Return True
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "calritro connect", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
             Return False
         End Try
 

@@ -1116,6 +1116,56 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
+    ''' As Message Compose's To opens it: the two security groups ticked share their one member, who gets the
+    ''' message sent once.
+    ''' </summary>
+    <Fact>
+    Public Sub MessageRecipient_AMemberOfTwoTickedGroupsGetsTheMessageOnce()
+        Dim dsServer As DataSet = ShippedData()
+        Dim tblEmployeeGroup As DataTable = dsServer.Tables("tblEmployeeGroup")
+        tblEmployeeGroup.Columns.Add("EmployeeID", GetType(Integer))
+        tblEmployeeGroup.Rows(0)("EmployeeID") = 1
+        tblEmployeeGroup.Rows.Add(2, 1, 1)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oRecipientTimer As New Timer With {.Interval = 200}
+        AddHandler oRecipientTimer.Tick, Sub()
+                                             Dim fRecipient As Form = Application.OpenForms.OfType(Of callarel.frmMessageRecipient).FirstOrDefault()
+                                             If fRecipient Is Nothing OrElse Not fRecipient.Visible Then Exit Sub
+                                             oRecipientTimer.Stop()
+                                             Control(Of ComboBox)(fRecipient, "cmbRecipientType").SelectedValue = 3
+                                             Control(Of DataGridView)(fRecipient, "dgvRecipient").Rows(0).Cells(0).Value = True
+                                             Control(Of DataGridView)(fRecipient, "dgvRecipient").Rows(1).Cells(0).Value = True
+                                             Control(Of Button)(fRecipient, "btnOK").PerformClick()
+                                         End Sub
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmMessageComposer
+                frm.Show()
+                Application.DoEvents()
+                oRecipientTimer.Start()
+                Control(Of Button)(frm, "btnTo").PerformClick()
+                Assert.Equal("Administrators; Sales", Control(Of TextBox)(frm, "txtRecipient").Text)
+                Control(Of TextBox)(frm, "txtSubject").Text = "Stock take on Friday"
+                Control(Of Button)(frm, "btnSend").PerformClick()
+                Assert.Contains("tblMessageRecipient(1)", oLog.ToString())
+                Assert.Empty(lstMessages)
+            End Using
+        Finally
+            oRecipientTimer.Dispose()
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window's Campaign button opens it, on the shipped data: a new campaign opens blank, and one
     ''' named, coded and put in the shipped campaign category and a group is saved.
     ''' </summary>
@@ -1147,6 +1197,89 @@ Public Class CrmTests
                 Application.DoEvents()
                 Assert.Contains("Successfully saved.", lstMessages)
                 Assert.Contains("Renew every contract due", Common.oWS.CampaignList(0, "D1").Tables("tblCampaign").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Objective"))))
+                frm.Close()
+            End Using
+        Finally
+            cSession.ChannelList = Nothing
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A new campaign whose estimated cost is typed with two decimal points is not saved: the
+    ''' error is shown and no "Successfully saved." follows it.
+    ''' </summary>
+    <Fact>
+    Public Sub MarketingCampaign_AMistypedEstimateIsNotSaved()
+        Dim dsServer As DataSet = ShippedData()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            cSession.EmployeeFunction.Tables(0).Rows.Add(240, False)
+            cSession.ChannelList = Common.oWS.ChannelList("D1")
+            Using frm As New callarel.frmMarketingCampaign With {.SetMode = callarel.frmMarketingCampaign.Mode.NewBlank}
+                frm.Show()
+                Application.DoEvents()
+                Control(Of TextBox)(frm, "txtCampaignName").Text = "Winter renewals"
+                Control(Of TextBox)(frm, "txtCode").Text = "WR1"
+                Control(Of ComboBox)(frm, "cbCompaignCategory").Text = "Retention"
+                Control(Of ComboBox)(frm, "cbCampaignGroup").SelectedIndex = 1
+                Control(Of TextBox)(frm, "txtObjective").Text = "Renew every contract due"
+                Control(Of TextBox)(frm, "txtEstimateCost").Text = "12.5.0"
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.NotEmpty(lstMessages)
+                Assert.DoesNotContain("Successfully saved.", lstMessages)
+                Assert.DoesNotContain("Renew every contract due", Common.oWS.CampaignList(0, "D1").Tables("tblCampaign").Rows.Cast(Of DataRow).Select(Function(r) r("Objective").ToString()))
+                frm.Close()
+            End Using
+        Finally
+            cSession.ChannelList = Nothing
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A finished campaign whose prospects go to their account managers shows its allocation
+    ''' read-only: the button that adds allocation options is disabled.
+    ''' </summary>
+    <Fact>
+    Public Sub MarketingCampaign_AFinishedCampaignsAllocationCannotBeEdited()
+        Dim dsServer As DataSet = ShippedData()
+        Dim drCampaign As DataRow = dsServer.Tables("tblCampaign").Select("CampaignID = 4")(0)
+        drCampaign("CampaignStatusID") = 4
+        drCampaign("CallListAllocationID") = 1
+        dsServer.Tables("tblCallListAllocation").Rows.Add(1, 4, 1, 1, 1)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.EmployeeFunction.Tables(0).Rows.Add(240, False)
+            cSession.ChannelList = Common.oWS.ChannelList("D1")
+            Using frm As New callarel.frmMarketingCampaign With {.SetMode = callarel.frmMarketingCampaign.Mode.Display, .CampaignID = 4}
+                frm.Show()
+                Application.DoEvents()
+                Control(Of TabControl)(frm, "tcMain").SelectedTab = Control(Of TabPage)(frm, "tpAllocation")
+                Application.DoEvents()
+                Assert.True(Control(Of RadioButton)(frm, "rbAllocateToAccountMamager").Checked)
+                Assert.False(Control(Of Button)(frm, "btnAllocationOptions").Enabled)
                 frm.Close()
             End Using
         Finally

@@ -200,6 +200,58 @@ Public Class ProductTests
     End Sub
 
     <Fact>
+    Public Sub ProductSetup_AMinimumQuantityThatIsNoNumberStopsTheSave()
+        Dim dsServer As DataSet = ProductServer()
+        ' A stocked product with its minimum quantity 2.
+        Dim drProduct As DataRow = dsServer.Tables("tblProduct").NewRow()
+        drProduct("ProductID") = 7
+        drProduct("Name") = "Nokia 3310"
+        drProduct("ProductCode") = "N3310"
+        drProduct("ProductClassID") = 1
+        drProduct("ProductCategoryID") = 5
+        drProduct("ManufactureID") = 1
+        drProduct("ReplenishingFormulaID") = 3
+        drProduct("bTrackable") = False
+        drProduct("MinimumQuantity") = 2
+        dsServer.Tables("tblProduct").Rows.Add(drProduct)
+        ' Its code and name checks find no other product.
+        Table(dsServer, "tblProduct1", "ProductID").ExtendedProperties("Methods") = "ProductCodeValidation,ProductNameValidation"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            CacheProductClasses()
+            cSession.LogedInCountryID = 1
+            Using oSearch As New callarel.frmProductSearchNew(), frm As New callarel.frmProductSetup
+                ' As frmProductSearchNew opens the product chosen.
+                frm.CalritroOwner = oSearch
+                frm.ProductID = 7
+                frm.SetMode = callarel.frmProductSetup.Mode.Display
+                frm.Show()
+                Application.DoEvents()
+                Member(Of TextBox)(frm, "txtMinimumQuantity").Text = "ten"
+                Member(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.DoesNotContain("Successfully saved.", lstMessages)
+                Assert.DoesNotContain("ProductSaveFromAddOn", oLog.ToString())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.dsCache = Nothing
+            cSession.SystemSettings = Nothing
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ProductPrice_ANewSellingPriceFromADateIsSaved()
         Dim dsServer As New DataSet("Server")
         Table(dsServer, "tblDepartment", "DepartmentID", , "Name").Rows.Add(2, "Mobile")
@@ -392,6 +444,49 @@ Public Class ProductTests
     End Sub
 
     <Fact>
+    Public Sub PriceProtectSetup_PickingAnotherHandsetAsksToSaveTheProtectionAdded()
+        Dim dsServer As DataSet = PriceProtectionServer()
+        dsServer.Tables("tblSupplierHandset").Rows.Add(3, 8, True, "Galaxy A55")
+        Dim tblSetup As DataTable = Unkeyed(Table(dsServer, "tblPriceProtectionSetup", "ProductPriceProtectionID,CountryID,SupplierID,ProductID", , "Comment"))
+        tblSetup.Columns.Add("Protection", GetType(Decimal))
+        For Each sColumn As String In {"EffectiveDateFrom", "EffectiveDateTo", "DatePurchaseFrom", "DatePurchaseTo"}
+            tblSetup.Columns.Add(sColumn, GetType(Date))
+        Next
+        tblSetup.ExtendedProperties("Methods") = "ListProductPriceProtection,ProductPriceProtectionSetupSave"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oEdit As Timer = WhenOpen("frmPriceProtectSetupEdit", Sub(f)
+                                                                        Member(Of CurrencyTextBox)(f, "txtPriceDrop").Text = "15"
+                                                                        Member(Of Button)(f, "btnOK").PerformClick()
+                                                                    End Sub)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmPriceProtectSetup()
+                frm.SalestarOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnAdd").PerformClick()
+                ' The Galaxy A55 is picked before the drop added for the Galaxy S24 is saved.
+                Member(Of ComboBox)(frm, "cmbProduct").SelectedIndex = 1
+                Application.DoEvents()
+                Assert.Equal({"Do you want to save changes?"}, lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oEdit.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PriceHistory_ShowsTheDealersPriceAndMarginAndTheProductsSalesToThem()
         Dim dsServer As New DataSet("Server")
         Table(dsServer, "tblCustomer", "CustomerID,PriceTypeID", , "Name").Rows.Add(12, 2, "Phones4Less")
@@ -528,6 +623,49 @@ Public Class ProductTests
                 Assert.Equal(20, CInt(drYork("MaxQty")))
                 Assert.Equal(3, CInt(drYork("MinReorderQty")))
                 Assert.Equal(1, CInt(drYork("UpdatedEmployeeID")))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ProductStockLevels_ASaveTheServerDoesNotTakeIsNotReportedSaved()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSite", "SiteID", , "Name").Rows.Add(1, "Leeds")
+        Table(dsServer, "tblDepartment", "DepartmentID", , "Name").Rows.Add(2, "Mobile")
+        Table(dsServer, "tblProductCategory", "ProductCategoryID,DepartmentID", , "Name").Rows.Add(5, 2, "Smartphones")
+        Dim tblLevel As DataTable = Table(dsServer, "tblProductSiteStockLevel", "ProductID,SiteID,MinReorderQty,MinQty,MaxQty,UpdatedEmployeeID", , "ProductName,SiteName")
+        tblLevel.PrimaryKey = {tblLevel.Columns("ProductID"), tblLevel.Columns("SiteID")}
+        tblLevel.ExtendedProperties("Methods") = "ProductSiteLevelStockSearch"
+        tblLevel.Rows.Add(7, 1, 2, 1, 10, 0, "Nokia 3310", "Leeds")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using oMain As New Form, frm As New callarel.frmProductStockLevels()
+                frm.SalestarOwner = oMain
+                frm.Show()
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+                Member(Of DataGridView)(frm, "dgvResults").Rows(0).Cells("MaxQty_1").Value = 20
+
+                ' The server no longer answers when the change is saved.
+                Common.oWS.Url = "http://127.0.0.1:" & FreePort() & "/calritroservices/wsMain.asmx"
+                Member(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Single(lstMessages)
+                Assert.NotEqual("Successfully saved.", lstMessages(0))
                 frm.Close()
             End Using
         Finally
@@ -953,6 +1091,42 @@ Public Class ProductTests
                 Assert.Equal(Date.Today.AddDays(1), CDate(drSaved("EffectiveDate")))
                 Assert.Equal(1, CInt(drSaved("ChannelID")))
                 Assert.Equal("39.00", Member(Of TextBox)(frm, "txtSellingPriceIncVat").Text)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PriceSetup_APriceInWordsIsRefusedAndNothingSaved()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(New DataSet("Server"), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmPriceSetup
+                frm.iHandsetID = 11
+                frm.iTariffID = 21
+                frm.dDate = Date.Today
+                frm.iSupplierID = 9
+                frm.bFromHandsetTarrif = True
+                frm.Show()
+                Application.DoEvents()
+                lstMessages.Clear()
+                Member(Of CheckBox)(frm, "chkPrice").Checked = True
+                Member(Of TextBox)(frm, "txtSellingPriceExVat").Text = "thirty"
+                Member(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Equal({"Please enter numaric value to selling price."}, lstMessages)
+                Assert.DoesNotContain("HandSetTariffPriceSave", oLog.ToString())
                 frm.Close()
             End Using
         Finally
