@@ -12,9 +12,9 @@ Partial Public Class frmRetailNew
         Dim dtSaleOrderDetailReturns As DataTable = dsReturn.Tables("tblSaleOrderDetail")
         Dim dtSaleorderItemReturns As DataTable = dsReturn.Tables("tblSaleOrderItem")
         Dim dtConnectionComponentReturn As DataTable = dsReturn.Tables("tblConnectionComponent")
-        Dim dtSaleOrderDetailExchangeSale As DataTable = IIf(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblSaleOrderDetail"))
-        Dim dtSaleOrderItemExchangeSale As DataTable = IIf(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblSaleOrderItem"))
-        Dim dtComponentExchangeSale As DataTable = IIf(dsExchange.Tables("tblConnectionComponent") Is Nothing, Nothing, dsExchange.Tables("tblConnectionComponent"))
+        Dim dtSaleOrderDetailExchangeSale As DataTable = If(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblSaleOrderDetail"))
+        Dim dtSaleOrderItemExchangeSale As DataTable = If(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblSaleOrderItem"))
+        Dim dtComponentExchangeSale As DataTable = If(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblConnectionComponent"))
         '[0002254]: To get config value to add product tax price instead of sold tax price.
         If Calritro.View.Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=113").Length > 0 Then
             ' Applied only when the setting row exists. Otherwise the flag keeps whatever value it
@@ -60,7 +60,7 @@ Partial Public Class frmRetailNew
         ' Each swapped-in component is stamped as active with quantity 1 before ImportRow.
         ' ImportRow copies the row's current values and row state, so changes made after the
         ' import would not reach the imported row.
-        For Each rowConnComp As DataRow In dtComponentExchangeSale.Rows
+        For Each rowConnComp As DataRow In If(dtComponentExchangeSale Is Nothing, New DataRow() {}, dtComponentExchangeSale.Rows.Cast(Of DataRow)())
             rowConnComp("ActivatedDate") = Date.Now
             rowConnComp("Quantity") = 1
             rowConnComp("bActive") = 1
@@ -163,7 +163,7 @@ Partial Public Class frmRetailNew
                             ' A returned component named as ExistingComponentID in the exchange is
                             ' skipped here. The deactivation loop below adds it, so skipping it
                             ' avoids adding the same component twice.
-                            Dim dr As DataRow() = dtComponentExchangeSale.Select("ExistingComponentID=" & rowReturnComponent("ConnectionComponentID"))
+                            Dim dr As DataRow() = If(dtComponentExchangeSale Is Nothing, New DataRow() {}, dtComponentExchangeSale.Select("ExistingComponentID=" & rowReturnComponent("ConnectionComponentID")))
                             If dr.Length = 0 Then
                                 Me.AddItem(New Integer() {rowDetailReturn("ProductID")}.ToArray, True, 0, 1, True, rowDetailReturn("DiscountAmount"), rowDetailReturn("RestockingFee"), rowDetailReturn("SellingPrice"), rowDetailReturn("TotalTax"), rowReturnComponent("ConnectionComponentID"), rowDetailReturn("ReturnReasonID"), rowDetailReturn("ReturnComment"), False, rowDetailReturn("CostPrice"), False, False, rowDetailReturn("DealerPrice"), 0, False)
                                 Dim dv As DataRow() = Me.dtSaleOrderDetail.Select("ProductID=" & rowDetailReturn("ProductID") & " and bIsConnectable=True")
@@ -179,7 +179,7 @@ Partial Public Class frmRetailNew
                     Else
                         Dim rowsDetail As DataRow() = dtConnectionComponentReturn.Select("SaleOrderDetailID=" & rowDetailReturn("SaleOrderDetailID"))
                         For Each rowReturnComponentTrack As DataRow In rowsDetail
-                            Dim dr As DataRow() = dtComponentExchangeSale.Select("ExistingComponentID=" & rowReturnComponentTrack("ConnectionComponentID"))
+                            Dim dr As DataRow() = If(dtComponentExchangeSale Is Nothing, New DataRow() {}, dtComponentExchangeSale.Select("ExistingComponentID=" & rowReturnComponentTrack("ConnectionComponentID")))
                             If dr.Length = 0 Then
                                 ' For a trackable component, only item rows with its
                                 ' TrackableItemID are added. The trackable item is registered
@@ -204,7 +204,7 @@ Partial Public Class frmRetailNew
                 End If
             Next
             ' first, deactivate the old component
-            For Each rowTempSaleOrderDetail As DataRow In dtComponentExchangeSale.Rows
+            For Each rowTempSaleOrderDetail As DataRow In If(dtComponentExchangeSale Is Nothing, New DataRow() {}, dtComponentExchangeSale.Rows.Cast(Of DataRow)())
                 ' ExistingComponentID names the original component this exchange replaces. That
                 ' component is retired with the current time rather than removed, and is then
                 ' listed as a returned line.
@@ -220,7 +220,7 @@ Partial Public Class frmRetailNew
                     If IsDBNull(drConnComp("TrackableItemID")) Then 'non trackable
                         Dim drNew As DataRow() = dtSaleOrderDetailReturns.Select("SaleOrderDetailID=" & drConnComp("SaleOrderDetailID"))
                         For Each drReturn As DataRow In drNew
-                            Me.AddItem(New Integer() {drConnComp("ProductID")}.ToArray, True, 0, drConnComp("Quantity"), True, drReturn("DiscountAmount"), drReturn("RestockingFee"), drReturn("SellingPrice"), drReturn("TotalTax"), drConnComp("ConnectionComponentID"), drReturn("ReturnReasonID"), drReturn("ReturnComment"), False, drReturn("CostPrice"), False, False, 0, 0, False)
+                            Me.AddItem(New Integer() {drConnComp("ProductID")}.ToArray, True, 0, drConnComp("Quantity"), True, drReturn("DiscountAmount"), drReturn("RestockingFee"), drReturn("SellingPrice"), drReturn("TotalTax"), drConnComp("ConnectionComponentID"), drReturn("ReturnReasonID"), drReturn("ReturnComment"), False, drReturn("CostPrice"), False, False, drReturn("DealerPrice"), 0, False)
                         Next
                     Else 'trackable
                         Dim drNew As DataRow() = dtSaleOrderDetailReturns.Select("SaleOrderDetailID=" & drConnComp("SaleOrderDetailID"))
@@ -232,7 +232,7 @@ Partial Public Class frmRetailNew
                     ' Only the link to the original line is set here. Commission and product type
                     ' stay as AddItem left them.
                     Dim dv1 As DataRow() = Me.dtSaleOrderDetail.Select("ProductID=" & drConnComp("ProductID") & " and bIsConnectable=True")
-                    If IsDBNull(dv1(0)("ExistingSaleOrderDetailID")) Then
+                    If dv1.Length > 0 AndAlso IsDBNull(dv1(0)("ExistingSaleOrderDetailID")) Then
                         If dv1.Length > 0 Then
                             dv1(0).Item("ExistingSaleOrderDetailID") = drConnComp("SaleOrderDetailID")
                         End If
@@ -244,12 +244,12 @@ Partial Public Class frmRetailNew
             ' Exchange detail rows are matched to returned lines by SaleOrderDetailID, and only
             ' those whose returned line is non-connectable are added. They go in as sale lines
             ' with zero price, discount and tax.
-            For Each rowNonConnect As DataRow In dtSaleOrderDetailExchangeSale.Rows
+            For Each rowNonConnect As DataRow In If(dtSaleOrderDetailExchangeSale Is Nothing, New DataRow() {}, dtSaleOrderDetailExchangeSale.Rows.Cast(Of DataRow)())
                 Dim dv As DataRow() = dtSaleOrderDetailReturns.Select("SaleOrderDetailID=" & rowNonConnect("SaleOrderDetailID"))
                 For Each rowExcSale As DataRow In dv
                     If Not rowExcSale("bIsConnectable") Then
                         If IsDBNull(rowNonConnect("IsTrackable")) OrElse rowNonConnect("IsTrackable") = 0 Then ' the data for trackable item receipt should get from tblSaleOrderDetail
-                            Me.AddItem(New Integer() {rowNonConnect("ProductID")}.ToArray, False, 0, 1, False, 0, 0, 0, 0, 0, Nothing, Nothing, False, 0, False, False, IIf(IsDBNull(rowNonConnect("ExistingSaleOrderDetailID")), 0, rowNonConnect("ExistingSaleOrderDetailID")), 0, False)
+                            Me.AddItem(New Integer() {rowNonConnect("ProductID")}.ToArray, False, 0, 1, False, 0, 0, 0, 0, 0, Nothing, Nothing, False, 0, False, False, 0, IIf(IsDBNull(rowNonConnect("ExistingSaleOrderDetailID")), 0, rowNonConnect("ExistingSaleOrderDetailID")), False)
                         Else
 
 
@@ -266,7 +266,7 @@ Partial Public Class frmRetailNew
             ' Set back to True so the exchange components below are added as connection items.
             bIsConnection = True
 
-            For Each rowNonConnect As DataRow In dtComponentExchangeSale.Rows
+            For Each rowNonConnect As DataRow In If(dtComponentExchangeSale Is Nothing, New DataRow() {}, dtComponentExchangeSale.Rows.Cast(Of DataRow)())
                 If IsDBNull(rowNonConnect("TrackableItemID")) Then 'Non-trackable
                     ' A DBNull ReturnOrderDetailID is passed as 0.
                     Me.AddItem(New Integer() {rowNonConnect("ProductID")}.ToArray, False, 0, 1, True, 0, 0, 0, 0, 0, Nothing, Nothing, False, 0, False, False, 0, IIf(IsDBNull(rowNonConnect("ReturnOrderDetailID")), 0, rowNonConnect("ReturnOrderDetailID")), False)
