@@ -39,7 +39,7 @@ Partial Public Class frmRetailNew
             ' only passes when the current shift is also 0.
             If Not cSession.bSingleShiftForSite OrElse _
              CInt(IIf(IsDBNull(dtSaleOrder.Rows(0)("ShiftID")), 0, dtSaleOrder.Rows(0)("ShiftID"))) >= iMySiteShiftID Then
-                SaleOrderDate = New Date(Date.Now.Year, Date.Now.Month, Date.Now.Day, Date.Now.Hour, Date.Now.Minute, 0).ToShortDateString
+                SaleOrderDate = New Date(Date.Now.Year, Date.Now.Month, Date.Now.Day, Date.Now.Hour, Date.Now.Minute, 0)
             End If
 
             If Not Me.ValidateLoyaltyDetails Then Exit Sub
@@ -366,11 +366,13 @@ Partial Public Class frmRetailNew
                     If (String.IsNullOrEmpty(strPrepaySerialNo)) Then
                         Me.udtPrepaySIM = Nothing
                         iPrepayTrackableItemID = 0
+                        frmSIM.Dispose()
                         Return False
                     End If
                 Else
                     Me.udtPrepaySIM = Nothing
                     iPrepayTrackableItemID = 0
+                    frmSIM.Dispose()
                     Return False
                 End If
                 frmSIM.Dispose()
@@ -417,11 +419,13 @@ Partial Public Class frmRetailNew
                     ' If OK is pressed without choosing an item, this returns False.
                     If (iPrepayTrackableItemID = 0) Then
                         udtPrePayHandSet = Nothing
+                        frmProdTrackableSearch.Dispose()
                         Return False
                     End If
                 Else
                     Me.udtPrePayHandSet = Nothing
                     iPrepayTrackableItemID = 0
+                    frmProdTrackableSearch.Dispose()
                     Return False
                 End If
                 frmProdTrackableSearch.Dispose()
