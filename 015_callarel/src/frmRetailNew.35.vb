@@ -88,7 +88,7 @@ Partial Public Class frmRetailNew
                     ' here is discarded.
                     iPrePayServiceProviderID = GetPrePayRestrictedSupplier(rPrepayTrackableItem(0)("ProductID"), 0, rPrepayTrackableItem(0)("TrackableItemID"))
                     'Check whether the Sim Card product Supplier is part of the product list
-                    If dtConnectionDefinitionComponent IsNot Nothing AndAlso dtConnectionDefinitionComponent.Rows.Count > 1 Then
+                    If dtConnectionDefinitionComponent IsNot Nothing AndAlso dtConnectionDefinitionComponent.Rows.Count > 0 Then
                         Dim rConnectionDefinitionComponent() As DataRow = dtConnectionDefinitionComponent.Select(String.Format("ConnectionDefinitionID={0} AND ProductTypeID={1}", iPrepayConnectionDefinitionID, iProductTypeID))
                         If rConnectionDefinitionComponent IsNot Nothing AndAlso rConnectionDefinitionComponent.Length > 0 AndAlso rConnectionDefinitionComponent(0) IsNot Nothing Then
                             ' An empty SupplierID becomes 0, and 0 lets any supplier through.
