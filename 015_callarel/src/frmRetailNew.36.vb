@@ -166,7 +166,7 @@ Partial Public Class frmRetailNew
                 ' 0.
                 dCommission = IIf(IsDBNull(dr("CountryCommission")), IIf(IsDBNull(dr("CategoryCommission")), 0, dr("CategoryCommission")), dr("CountryCommission"))
                 dCashBack = IIf(IsDBNull(dr("CashBack")), 0, dr("CashBack"))
-                dNonSaleStaffCommission = IIf(IsDBNull(dr("CountryCommission")), IIf(IsDBNull(dr("CategoryTotalNonSaleStaffCommission")), 0, dr("CategoryTotalNonSaleStaffCommission")), dr("CountryTotalNonSaleStaffCommission"))
+                dNonSaleStaffCommission = IIf(IsDBNull(dr("CountryTotalNonSaleStaffCommission")), IIf(IsDBNull(dr("CategoryTotalNonSaleStaffCommission")), 0, dr("CategoryTotalNonSaleStaffCommission")), dr("CountryTotalNonSaleStaffCommission"))
                 dCommissionForGP = IIf(IsDBNull(dr("CommissionForGP")), 0, dr("CommissionForGP"))
                 dNonSaleStaffCommissionForGP = IIf(IsDBNull(dr("NonSaleStaffCommissionForGP")), 0, dr("NonSaleStaffCommissionForGP"))
                 iCustomerHandsetSubsidyRuleID = IIf(IsDBNull(dr("CustomerHandsetSubsidyRuleID")), 0, dr("CustomerHandsetSubsidyRuleID"))
