@@ -345,6 +345,7 @@ Partial Public Class frmRetailNew
                 If bIsDefaultLocationExist = False Then
                     MsgBox(GetResourceString("frmSale_DefaultLocationValidate"), MsgBoxStyle.Exclamation, "calritro connect")
                     Me.Close()
+                    Exit Sub
                 End If
                 bAllowViewProofs = CheckUserRight(1046, Nothing, False)
                 ' The product, barcode, tracking and inventory tables point to the shared session
@@ -432,9 +433,12 @@ Partial Public Class frmRetailNew
             End If
 
             If cSession.SiteIntegrationSuppliers.Tables("tblSiteIntegrationSupplierDetails").Rows.Count > 0 Then
-                ' When the table has rows, a row with IntegrationTypeID 1 must exist. The first
-                ' such row supplies the supplier ID.
-                externalSupplierID = Convert.ToInt32(cSession.SiteIntegrationSuppliers.Tables("tblSiteIntegrationSupplierDetails").Select("IntegrationTypeID = 1")(0).Item("ExternalSupplierID"))
+                ' When the table has rows, the first row with IntegrationTypeID 1, if any,
+                ' supplies the supplier ID.
+                Dim drIntegrationSupplier As DataRow() = cSession.SiteIntegrationSuppliers.Tables("tblSiteIntegrationSupplierDetails").Select("IntegrationTypeID = 1")
+                If drIntegrationSupplier.Length > 0 Then
+                    externalSupplierID = Convert.ToInt32(drIntegrationSupplier(0).Item("ExternalSupplierID"))
+                End If
 
             End If
 
