@@ -71,10 +71,12 @@ Partial Public Class frmRetailNew
 
         dtConnectionDefinition = cSession.dsCache.Tables("tblConnectionDefinition")
         ddrConnectionDefinition = dtConnectionDefinition.Select("ConnectionDefinitionID =" & ConnectionDefinitionID)
-        ' With no matching definition, IsAllowToEditMRC keeps whatever value it held before, since
-        ' it is a field and is not reset here.
+        ' With no matching definition, IsAllowToEditMRC is reset so the previous line's value
+        ' does not carry over.
         If ddrConnectionDefinition.Length > 0 Then
             IsAllowToEditMRC = IIf(IsDBNull(ddrConnectionDefinition(0)("AllowToEditDurationAndMRCFromSale")), 0, ddrConnectionDefinition(0)("AllowToEditDurationAndMRCFromSale"))
+        Else
+            IsAllowToEditMRC = False
         End If
 
         drExistedVoucherMe = dtSaleOrderDetail.Select("SaleOrderDetailID=" & DirectCast(cm.Current, DataRowView)("SaleOrderDetailID"))
