@@ -21,10 +21,12 @@ Partial Public Class frmRetailNew
     Private Sub dgvWelcomeLetter_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles dgvWelcomeLetter.RowsAdded
 
         ' Column 2 is the button column; each new row shows "..." as its caption.
-        For Each dgvc As DataGridViewCell In dgvWelcomeLetter.Rows(e.RowIndex).Cells
-            If dgvc.ColumnIndex = 2 Then
-                CType(dgvc, DataGridViewButtonCell).Value = "..."
-            End If
+        For iRow As Integer = e.RowIndex To e.RowIndex + e.RowCount - 1
+            For Each dgvc As DataGridViewCell In dgvWelcomeLetter.Rows(iRow).Cells
+                If dgvc.ColumnIndex = 2 Then
+                    CType(dgvc, DataGridViewButtonCell).Value = "..."
+                End If
+            Next
         Next
 
     End Sub
@@ -188,13 +190,14 @@ Partial Public Class frmRetailNew
             ' Kit fund is shown only for a known customer with both the system setting and user
             ' right 1078.
             If iCustomerID > 0 AndAlso bAllowRetailKitFundSystemSetting AndAlso bAllowToAddKitFundkDiscount Then
-                drCustomerKitFund = Common.oWS.CustomerKitFundSummary(iCustomerID, iSaleOrderID, cSession.DealerCode).Tables("tblCustomerKitFundSummary").Rows(0)
+                Dim dtKitFund As DataTable = Common.oWS.CustomerKitFundSummary(iCustomerID, iSaleOrderID, cSession.DealerCode).Tables("tblCustomerKitFundSummary")
+                drCustomerKitFund = If(dtKitFund.Rows.Count > 0, dtKitFund.Rows(0), Nothing)
                 If Not drCustomerKitFund Is Nothing Then
                     ' A null balance counts as 0; rounding is to 2 places away from zero, e.g.
                     ' 0.125 becomes 0.13.
                     iIntitialKitFndBalance = Math.Round(IIf(IsDBNull(drCustomerKitFund("Balance")), 0, drCustomerKitFund("Balance")), 2, MidpointRounding.AwayFromZero)
+                    lnkKitfundBalance.Text = Format(Math.Round(IIf(IsDBNull(drCustomerKitFund("Balance")), 0, drCustomerKitFund("Balance")), 2, MidpointRounding.AwayFromZero), "#0.00")
                 End If
-                lnkKitfundBalance.Text = Format(Math.Round(IIf(IsDBNull(drCustomerKitFund("Balance")), 0, drCustomerKitFund("Balance")), 2, MidpointRounding.AwayFromZero), "#0.00")
 
 
                 ' A displayed order cannot have kit fund applied.
@@ -437,7 +440,7 @@ Partial Public Class frmRetailNew
                                             iCount = iCount + 1
                                         Next
                                     End If
-                                    If dr2.Length > 0 Then
+                                    If dr2.Length > 0 AndAlso iCount > 0 Then
                                         ' The detail's ActualCost becomes the mean of its
                                         ' remaining items, e.g. costs 10 and 20 give 15. Null
                                         ' costs add 0 but still count in the divisor.
