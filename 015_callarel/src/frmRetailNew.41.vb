@@ -87,7 +87,7 @@ Partial Public Class frmRetailNew
                 ' is edited.
                 If (Not (dr(0) Is Nothing) AndAlso Not (dr(0).RowState = DataRowState.Deleted OrElse dr(0).RowState = DataRowState.Detached)) Then
 
-                    If CBool(dr(0)("bBuyback")) Then
+                    If CBool(IIf(IsDBNull(dr(0)("bBuyback")), False, dr(0)("bBuyback"))) Then
                         dr(0)("Quantity") += newQty
                     Else
                         dr(0)("Quantity") -= newQty
@@ -196,7 +196,8 @@ Partial Public Class frmRetailNew
             End If
 
             Return True
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
             Return False
         End Try
     End Function
