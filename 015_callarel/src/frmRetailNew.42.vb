@@ -173,7 +173,7 @@ Partial Public Class frmRetailNew
                     bIsIntangibleProduct = If(Calritro.View.Common.Common.IsNullOrEmpty(drProd("bIntangible")), False, drProd("bIntangible"))
 
                 End If
-                If bIsIntangibleProduct Then Exit Function
+                If bIsIntangibleProduct Then Return bIsValid
 
                 ' Voucher-enabled lines and product type 20 skip the stock override right check.
                 If IsVoucherMeAllowed OrElse iProductTypeId = 20 Then
@@ -249,7 +249,7 @@ Partial Public Class frmRetailNew
                 If iPromDisc > 0 Then
                     ' The promotion discount is written to the discount box, so its own validation
                     ' recomputes dDiscount.
-                    txtEditDiscount.Text = Math.Round(dPromDisc, 2, MidpointRounding.AwayFromZero)
+                    txtEditDiscount.Text = Math.Round(If(mbDisplayInFC, dPromDisc * mdExchangeRate, dPromDisc), 2, MidpointRounding.AwayFromZero)
                 End If
             End If
             '------Update price for Voucher Rows-------
