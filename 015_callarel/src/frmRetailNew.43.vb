@@ -99,7 +99,7 @@ Partial Public Class frmRetailNew
             End If
             ' mdIniCost holds the text as first shown. When the value is unchanged, nothing is
             ' saved and no question is asked.
-            If mdIniCost = iApply Then
+            If mdIniCost = CDec(iCost) Then
                 Exit Sub
             End If
 
@@ -236,6 +236,7 @@ Partial Public Class frmRetailNew
             frmLayaway.CalritroOwner = Me
             frmLayaway.StartPosition = FormStartPosition.CenterParent
             frmLayaway.ShowDialog()
+            frmLayaway.Dispose()
             ' The fields are re-pointed at the cache tables after the dialog closes, so the form
             ' reads whatever the cache now holds.
             dtTrackableItem = cSession.dsCache.Tables("tblTrackableItem")
