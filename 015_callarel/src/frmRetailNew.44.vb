@@ -354,7 +354,10 @@ Partial Public Class frmRetailNew
     End Sub
     Private Sub SetPriceWithVAT()
         Try
-            For Each dr As DataRow In dgvProducts.Rows
+            For Each dgvr As DataGridViewRow In dgvProducts.Rows
+                Dim drv As DataRowView = TryCast(dgvr.DataBoundItem, DataRowView)
+                If drv Is Nothing Then Continue For
+                Dim dr As DataRow = drv.Row
                 ' Price with VAT is the selling price plus total tax, with DBNull as 0; 10.00 and
                 ' 2.00 give 12.00.
                 dr("PriceWithVAT") = IIf(IsDBNull(dr("SellingPrice")), 0, dr("SellingPrice")) + IIf(IsDBNull(dr("TotalTax")), 0, dr("TotalTax"))
