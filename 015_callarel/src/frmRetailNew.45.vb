@@ -75,6 +75,7 @@ Partial Public Class frmRetailNew
                         frmConnectionView.Dispose()
                         Exit Sub
                     End If
+                    frmConnectionView.Dispose()
                 End If
             End If
 
