@@ -74,13 +74,13 @@ Partial Public Class frmRetailNew
 
                 ' A deleted row's values cannot be read. Leaving here returns False, so no right
                 ' is granted.
-                If dv.Table.Rows(dgvProducts.CurrentRow.Index).RowState = DataRowState.Deleted Then
+                If dv(dgvProducts.CurrentRow.Index).Row.RowState = DataRowState.Deleted Then
                     Exit Function
                 End If
 
-                iProductID = CInt(dv.Table.Rows(dgvProducts.CurrentRow.Index)("ProductID"))
+                iProductID = CInt(dv(dgvProducts.CurrentRow.Index).Row("ProductID"))
                 ' A DBNull discount counts as 0, so the line keeps the default right.
-                dblPromotionDiscount = CDbl(IIf(IsDBNull(dv.Table.Rows(dgvProducts.CurrentRow.Index)("PromotionDiscount")), 0, dv.Table.Rows(dgvProducts.CurrentRow.Index)("PromotionDiscount")))
+                dblPromotionDiscount = CDbl(IIf(IsDBNull(dv(dgvProducts.CurrentRow.Index).Row("PromotionDiscount")), 0, dv(dgvProducts.CurrentRow.Index).Row("PromotionDiscount")))
 
                 ' The promotion right replaces the default only when the line has a positive
                 ' promotion discount and its product is in the session promotion list.
@@ -368,7 +368,7 @@ Partial Public Class frmRetailNew
                 End If
 
                 Dim drConnectionComponent() As DataRow
-                drConnectionComponent = dtConnectionComponent.Select("ConnectionID=" & strConnectionID & " and ProductID = " & EuItem.ProductID)
+                If String.IsNullOrEmpty(strConnectionID) Then drConnectionComponent = New DataRow() {} Else drConnectionComponent = dtConnectionComponent.Select("ConnectionID=" & strConnectionID & " and ProductID = " & EuItem.ProductID)
                 For Each drItem As DataRow In drConnectionComponent
                     ' Price and cost are both set to the fee price, so the fee carries no margin.
                     drItem("Price") = EuItem.Price
@@ -397,7 +397,7 @@ Partial Public Class frmRetailNew
                 End If
 
                 Dim drConnectionComponent() As DataRow
-                drConnectionComponent = dtConnectionComponent.Select("ConnectionID=" & strConnectionID & " and ProductID = " & EuItem.ProductID)
+                If String.IsNullOrEmpty(strConnectionID) Then drConnectionComponent = New DataRow() {} Else drConnectionComponent = dtConnectionComponent.Select("ConnectionID=" & strConnectionID & " and ProductID = " & EuItem.ProductID)
                 For Each drItem As DataRow In drConnectionComponent
                     drItem("Price") = EuItem.Price
                     drItem("Cost") = EuItem.Price
