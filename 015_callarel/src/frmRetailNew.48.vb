@@ -96,6 +96,7 @@ Partial Public Class frmRetailNew
                         MessageBox.Show("Upgrade method not specified.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         frmSaleConnectionWiz.cmbTariffSearch.Enabled = True
                         frmSaleConnectionWiz.btnTariffBrowse.Enabled = True
+                        frmSaleConnectionWiz.Dispose()
                         Return
                     ElseIf drNetwork(0)("UpgradeMethodID") = 2 Then
                         frmSaleConnectionWiz.cmbTariffSearch.Enabled = False
@@ -117,6 +118,7 @@ Partial Public Class frmRetailNew
                         MessageBox.Show("Upgrade method not specified.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         frmSaleConnectionWiz.cmbTariffSearch.Enabled = True
                         frmSaleConnectionWiz.btnTariffBrowse.Enabled = True
+                        frmSaleConnectionWiz.Dispose()
                         Return
                     ElseIf drNetwork(0)("UpgradeMethodID") = 2 Then
                         frmSaleConnectionWiz.cmbTariffSearch.Enabled = False
@@ -157,16 +159,16 @@ Partial Public Class frmRetailNew
                             ' Removing before adding lets a repeated wizard run for the same
                             ' connection replace the stored result, because Add throws on a
                             ' duplicate key.
-                            If lstDictionaryTarrifServiceCon.ContainsKey(dtConnection.Select("TariffEbusinessProcessID=" & 13)(iCount - 1)("ConnectionID")) Then
-                                lstDictionaryTarrifServiceCon.Remove(dtConnection.Select("TariffEbusinessProcessID=" & 13)(iCount - 1)("ConnectionID"))
+                            If lstDictionaryTarrifServiceCon.ContainsKey(dtConnection.Select("(TariffEbusinessProcessID = " & 13 & ") And (ConnectionTypeID =  " & 2 & ")")(iCount - 1)("ConnectionID")) Then
+                                lstDictionaryTarrifServiceCon.Remove(dtConnection.Select("(TariffEbusinessProcessID = " & 13 & ") And (ConnectionTypeID =  " & 2 & ")")(iCount - 1)("ConnectionID"))
                             End If
-                            lstDictionaryTarrifServiceCon.Add(dtConnection.Select("TariffEbusinessProcessID=" & 13)(iCount - 1)("ConnectionID"), dsCreditCheckDetails)
+                            lstDictionaryTarrifServiceCon.Add(dtConnection.Select("(TariffEbusinessProcessID = " & 13 & ") And (ConnectionTypeID =  " & 2 & ")")(iCount - 1)("ConnectionID"), dsCreditCheckDetails)
                         End If
                         If iNACount > 0 Then
-                            If lstDictionaryTarrifServiceCon.ContainsKey(dtConnection.Select("TariffEbusinessProcessID=" & EE_EBUSINESS_PROCESS_ID)(iNACount - 1)("ConnectionID")) Then
-                                lstDictionaryTarrifServiceCon.Remove(dtConnection.Select("TariffEbusinessProcessID=" & EE_EBUSINESS_PROCESS_ID)(iNACount - 1)("ConnectionID"))
+                            If lstDictionaryTarrifServiceCon.ContainsKey(dtConnection.Select("(TariffEbusinessProcessID = " & EE_EBUSINESS_PROCESS_ID & ") And (ConnectionTypeID =  " & 2 & ")")(iNACount - 1)("ConnectionID")) Then
+                                lstDictionaryTarrifServiceCon.Remove(dtConnection.Select("(TariffEbusinessProcessID = " & EE_EBUSINESS_PROCESS_ID & ") And (ConnectionTypeID =  " & 2 & ")")(iNACount - 1)("ConnectionID"))
                             End If
-                            lstDictionaryTarrifServiceCon.Add(dtConnection.Select("TariffEbusinessProcessID=" & EE_EBUSINESS_PROCESS_ID)(iNACount - 1)("ConnectionID"), dsCreditCheckDetails)
+                            lstDictionaryTarrifServiceCon.Add(dtConnection.Select("(TariffEbusinessProcessID = " & EE_EBUSINESS_PROCESS_ID & ") And (ConnectionTypeID =  " & 2 & ")")(iNACount - 1)("ConnectionID"), dsCreditCheckDetails)
                         End If
                     End If
                 End If
@@ -180,6 +182,8 @@ Partial Public Class frmRetailNew
                 ' Cancelling the wizard abandons the whole screen, and the caller sees Abort.
                 Me.DialogResult = Windows.Forms.DialogResult.Abort
                 Me.Close()
+                frmSaleConnectionWiz.Dispose()
+                Exit For
             End If
             frmSaleConnectionWiz.Dispose()
         Next
