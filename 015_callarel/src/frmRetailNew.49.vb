@@ -157,7 +157,7 @@ Partial Public Class frmRetailNew
                     ' otherwise the SIM flag join. Each flag is compared with iProductTypeID.
                     If ipConnectionDefinitionID > 0 Then
 
-                        lstProductClassConneDefPrep = From drProductClass In dtProductClass _
+                        lstProductClassConneDefPrep = From drProductClass In dtProductClass.AsEnumerable().Where(Function(pc) pc.Field(Of Int32)("ProductClassID") = PrepayConnectionProductClass) _
                                              Join drConnectionDefinitionComponentProductClass In dtConnectionDefinitionComponentProductClass.AsEnumerable().Where(Function(p) p.IsPrepayHandset() = iProductTypeID) _
                                              On drProductClass.Field(Of Int32)("ProductClassID") Equals (drConnectionDefinitionComponentProductClass.Field(Of Int32)("ProductClassID")) _
                                             Join drConnectionDefinitionComponent In dtConnectionDefinitionComponent.AsEnumerable().Where(Function(pb) pb.IsPrepayConnectionDefinitionComponent() = True) On (drConnectionDefinitionComponentProductClass.Field(Of Int32)("ConnectionDefinitionComponentID")) Equals drConnectionDefinitionComponent.Field(Of Int32)("ConnectionDefinitionComponentID") _
@@ -166,7 +166,7 @@ Partial Public Class frmRetailNew
                                              Select drConnectionDefinition
 
                     Else
-                        lstProductClassConneDefPrep = From drProductClass In dtProductClass _
+                        lstProductClassConneDefPrep = From drProductClass In dtProductClass.AsEnumerable().Where(Function(pc) pc.Field(Of Int32)("ProductClassID") = PrepayConnectionProductClass) _
                                              Join drConnectionDefinitionComponentProductClass In dtConnectionDefinitionComponentProductClass.AsEnumerable().Where(Function(p) p.IsPrepaySIM() = iProductTypeID) _
                                              On drProductClass.Field(Of Int32)("ProductClassID") Equals (drConnectionDefinitionComponentProductClass.Field(Of Int32)("ProductClassID")) _
                                             Join drConnectionDefinitionComponent In dtConnectionDefinitionComponent.AsEnumerable().Where(Function(pb) pb.IsPrepayConnectionDefinitionComponent() = True) On (drConnectionDefinitionComponentProductClass.Field(Of Int32)("ConnectionDefinitionComponentID")) Equals drConnectionDefinitionComponent.Field(Of Int32)("ConnectionDefinitionComponentID") _
