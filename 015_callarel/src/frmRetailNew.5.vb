@@ -504,7 +504,7 @@ Partial Public Class frmRetailNew
         Set(ByVal value As DateTime)
 
             dtSODate = value
-            Dim timeValue As String = value.ToString("hh':'mm':'ss tt")
+            Dim timeValue As String = value.ToString("HH':'mm':'ss")
             dtSODate = addTimeFormat(CDate(Format(dtSODate, "dd/MMM/yyyy ") & timeValue))
             dtpSaleOrderDate.Value = dtSODate
         End Set
