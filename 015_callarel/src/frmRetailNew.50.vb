@@ -42,12 +42,12 @@ Partial Public Class frmRetailNew
             dtCurrentProduct = cSession.dsCache.Tables("tblProduct")
             Dim dtTrackable As DataTable
             dtTrackable = cSession.dsCache.Tables("tblTrackableItem")
-            drTrackable = dtTrackable.Select("TrackableItemID=" & iTrackableItemID)(0)
+            drTrackable = dtTrackable.Select("TrackableItemID=" & iTrackableItemID).FirstOrDefault()
 
             ' A null or empty ProductID counts as 0, so no product row is read and the method
             ' returns False.
             If drTrackable IsNot Nothing AndAlso If(Common.IsNullOrEmpty(drTrackable("ProductID")), 0, drTrackable("ProductID")) > 0 Then
-                drCurrentProduct = dtCurrentProduct.Select("ProductID=" & drTrackable("ProductID"))(0)
+                drCurrentProduct = dtCurrentProduct.Select("ProductID=" & drTrackable("ProductID")).FirstOrDefault()
             End If
             If drCurrentProduct IsNot Nothing AndAlso drCurrentProduct("ProductID") IsNot Nothing Then
                 Dim iProductID As Integer = If(Common.IsNullOrEmpty(drCurrentProduct("ProductID")), 0, drCurrentProduct("ProductID"))
@@ -247,10 +247,10 @@ Partial Public Class frmRetailNew
             dtTrackableItem = cSession.dsCache.Tables("tblTrackableItem")
 
             dtProducts = cSession.dsCache.Tables("tblProduct")
-            drTrackable = dtTrackableItem.Select("TrackableItemID=" & iTrackableItemID)(0)
+            drTrackable = dtTrackableItem.Select("TrackableItemID=" & iTrackableItemID).FirstOrDefault()
 
             If drTrackable IsNot Nothing AndAlso If(Common.IsNullOrEmpty(drTrackable("ProductID")), 0, drTrackable("ProductID")) > 0 Then
-                drCurrentProduct = dtProducts.Select("ProductID=" & drTrackable("ProductID"))(0)
+                drCurrentProduct = dtProducts.Select("ProductID=" & drTrackable("ProductID")).FirstOrDefault()
             End If
             If Not (drCurrentProduct Is Nothing) Then
                 If If(Common.IsNullOrEmpty(drCurrentProduct("ProductTypeID")), 0, drCurrentProduct("ProductTypeID")) <> 1 Then
@@ -415,6 +415,7 @@ Partial Public Class frmRetailNew
                 End If
                 AddHandler dtSaleOrderDetail.ColumnChanged, AddressOf SaleOrderDetail_ColChange
             End If
+            RemoveHandler dtSaleOrderDetail.ColumnChanged, AddressOf SaleOrderDetail_ColChange
             AddHandler dtSaleOrderDetail.ColumnChanged, AddressOf SaleOrderDetail_ColChange
 
             Dim objColor As Color = Color.FromArgb(216, 234, 246)
