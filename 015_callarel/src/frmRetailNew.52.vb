@@ -432,11 +432,11 @@ Partial Public Class frmRetailNew
                                                       " to " & SalePersonName & " of selected sale." & Environment.NewLine & "Are sou sure?", _
                                                       "Confirmation", MessageBoxButtons.YesNo)
                     If answer = Windows.Forms.DialogResult.Yes Then
+                        ' iSalePersonID and the label are updated only after this call, so if
+                        ' it throws they still show the old salesperson.
+                        Calritro.View.Common.Common.oWS.ChangeSaleEmployee(iSaleOrderID, SaleEmployeeId, Calritro.View.Common.cSession.LogedInEmployeeID, Calritro.View.Common.cSession.DealerCode)
                         iSalePersonID = SaleEmployeeId
                         lblSalesPerson.Text = SalePersonName
-                        ' iSalePersonID and the label are already updated before this call, so if
-                        ' it throws they still show the new salesperson.
-                        Calritro.View.Common.Common.oWS.ChangeSaleEmployee(iSaleOrderID, iSalePersonID, Calritro.View.Common.cSession.LogedInEmployeeID, Calritro.View.Common.cSession.DealerCode)
                     End If
                 Else
                     iSalePersonID = frmSaleEmployee.SalesmenID
