@@ -54,9 +54,9 @@ Partial Public Class frmRetailNew
     Private Sub dgvDeals_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvDeals.CellClick
         Try
 
-            If e.ColumnIndex = 1 Then
+            If e.ColumnIndex = 1 AndAlso e.RowIndex >= 0 Then
                 Dim selectedDeal As Deal = _
-                    DirectCast(dgvDeals.SelectedRows(0).DataBoundItem, Deal)
+                    DirectCast(dgvDeals.Rows(e.RowIndex).DataBoundItem, Deal)
 
                 If Not selectedDeal Is Nothing Then
                     ' Only deals with a positive ObjectID open a link.
@@ -387,7 +387,7 @@ Partial Public Class frmRetailNew
                 Dim drv As DataRowView
                 drv = CType(cmbInvoiceAddress.SelectedItem, DataRowView)
 
-                txtInvoiceAddress.Text = If(drv Is Nothing OrElse drv("DisplayAddress") Is Nothing = True, String.Empty, CStr(drv("DisplayAddress")))
+                txtInvoiceAddress.Text = If(drv Is Nothing OrElse drv("DisplayAddress") Is Nothing = True OrElse IsDBNull(drv("DisplayAddress")), String.Empty, CStr(drv("DisplayAddress")))
 
             End If
         Catch ex As Exception
@@ -401,7 +401,7 @@ Partial Public Class frmRetailNew
                 Dim drv As DataRowView
                 drv = CType(cmbDeliveryAddress.SelectedItem, DataRowView)
 
-                txtDeliveryAddress.Text = If(drv Is Nothing OrElse drv("DisplayAddress") Is Nothing = True, String.Empty, CStr(drv("DisplayAddress")))
+                txtDeliveryAddress.Text = If(drv Is Nothing OrElse drv("DisplayAddress") Is Nothing = True OrElse IsDBNull(drv("DisplayAddress")), String.Empty, CStr(drv("DisplayAddress")))
             End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
