@@ -88,7 +88,7 @@ Partial Public Class frmRetailNew
                 End If
             ElseIf e.ColumnIndex = dgvProducts.CurrentRow.Cells("DiscountAmount").ColumnIndex Then
 
-                If iIniDiscount <> drSaleProduct("DiscountAmount") Then
+                If iIniDiscount <> IIf(IsDBNull(drSaleProduct("DiscountAmount")), 0, drSaleProduct("DiscountAmount")) Then
                     CalculateGridLineTotal()
                     InitializeEditProduct()
                     If Not dDecKitFundDiscountAmount = 0 Then
@@ -189,6 +189,7 @@ Partial Public Class frmRetailNew
                     If IsVoucherMeAllowed AndAlso tempProductTypeId = 20 Then
                         If HasVoucherProductPriceEditRights() Then
                             e.Cancel = False
+                            iIniGridPrice = Decimal.Parse(dgvProducts.CurrentRow.Cells("SellingPrice").Value)
                             txtEditPrice.Enabled = True
                             btnApplyPrice.Visible = True
                         End If
@@ -227,6 +228,11 @@ Partial Public Class frmRetailNew
             End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+        Finally
+            Dim lsCancelColName As String = dgvProducts.Columns(e.ColumnIndex).Name
+            If e.Cancel AndAlso (lsCancelColName = "SellingPrice" OrElse lsCancelColName = "PriceWithVAT" OrElse lsCancelColName = "DiscountAmount") Then
+                dgvProducts.Columns(e.ColumnIndex).DefaultCellStyle.Format = cSession.CurrencySymbol + "#0.00"
+            End If
         End Try
     End Sub
 
@@ -312,7 +318,7 @@ Partial Public Class frmRetailNew
                         e.CellStyle.BackColor = Color.LemonChiffon
                     End If
                 ElseIf dgvProducts.Columns(e.ColumnIndex).Name = "SellingPrice" OrElse dgvProducts.Columns(e.ColumnIndex).Name = "PriceWithVAT" OrElse dgvProducts.Columns(e.ColumnIndex).Name = "DiscountAmount" Then
-                    Dim iProductTypeID As Integer = IIf(IsDBNull(dvSOD.Table.Rows(e.RowIndex)("ProductTypeID")), 0, Integer.Parse(dvSOD.Table.Rows(e.RowIndex)("ProductTypeID").ToString.Trim))
+                    Dim iProductTypeID As Integer = If(IsDBNull(dvSOD.Table.Rows(e.RowIndex)("ProductTypeID")), 0, Integer.Parse(dvSOD.Table.Rows(e.RowIndex)("ProductTypeID").ToString.Trim))
                     ' Price and discount cells of insurance and repair-fault lines are not
                     ' highlighted.
                     If Not (iProductTypeID = ProductType.Insurance OrElse iProductTypeID = EnumProductType.RepairFault) Then
