@@ -94,6 +94,7 @@ Partial Public Class frmRetailNew
                 AddHandler dtSaleOrderDetail.ColumnChanged, AddressOf SaleOrderDetail_ColChange
             End If
             If Not dtSaleOrderDetail Is Nothing Then
+                RemoveHandler dtSaleOrderDetail.ColumnChanged, AddressOf SaleOrderDetail_ColChange
                 AddHandler dtSaleOrderDetail.ColumnChanged, AddressOf SaleOrderDetail_ColChange
             End If
             ' Product categories come from the web service only on the first open. The result is
@@ -115,7 +116,7 @@ Partial Public Class frmRetailNew
                     cSession.PaymentMethod.Merge(dtPaymentTerm)
                 End If
             Else
-                dtPaymentTerm = cSession.PaymentMethod.Tables("tblPaymentTerms")
+                dtPaymentTerm = cSession.PaymentMethod.Tables("tblPaymentTerms").Copy()
             End If
             ' The blank row at index 0 gives the payment term list an empty first entry.
             Dim NewRow As DataRow
@@ -191,7 +192,10 @@ Partial Public Class frmRetailNew
         End If
 
         'Vouchre me Panel
-        Dim AllowRedemption As Object = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1082")(0)("Value")
+        Dim AllowRedemption As Object = 0
+        If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1082").Length > 0 Then
+            AllowRedemption = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1082")(0)("Value")
+        End If
 
         ' Zero or less leaves voucher redemption off.
         If AllowRedemption > 0 Then
