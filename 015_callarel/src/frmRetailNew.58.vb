@@ -79,10 +79,10 @@ Partial Public Class frmRetailNew
                 ''If user is applyinng promotion and Promo changes are allowed
                 Dim dv As DataView = CType(dgvProducts.DataSource, DataView)
 
-                Dim iProductID As Integer = dv.Table.Rows(dgvProducts.CurrentRow.Index).Item("ProductID")
+                Dim iProductID As Integer = dv(dgvProducts.CurrentRow.Index).Item("ProductID")
                 ' A DBNull promotion discount counts as 0, so that line skips the promotion
                 ' lookup.
-                Dim iPromotionDiscount As Double = IIf(IsDBNull(dv.Table.Rows(dgvProducts.CurrentRow.Index).Item("PromotionDiscount")), 0, dv.Table.Rows(dgvProducts.CurrentRow.Index).Item("PromotionDiscount"))
+                Dim iPromotionDiscount As Double = IIf(IsDBNull(dv(dgvProducts.CurrentRow.Index).Item("PromotionDiscount")), 0, dv(dgvProducts.CurrentRow.Index).Item("PromotionDiscount"))
                 If iPromotionDiscount > 0 Then
                     ' The cached promotion table is copied into the session once and reused by
                     ' later clicks.
