@@ -34,9 +34,9 @@ Partial Public Class frmRetailNew
         Dim dtReturnDetail As DataTable = dsReturn.Tables("tblSaleOrderDetail")
         Dim dtReturnItem As DataTable = dsReturn.Tables("tblSaleOrderItem")
         Dim dtReturnComponent As DataTable = dsReturn.Tables("tblConnectionComponent")
-        Dim dtExchangeDetail As DataTable = IIf(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblSaleOrderDetail"))
-        Dim dtExchangeEquipment As DataTable = IIf(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblSaleOrderItem"))
-        Dim dtExchangeComponent As DataTable = IIf(dsExchange.Tables("tblConnectionComponent") Is Nothing, Nothing, dsExchange.Tables("tblConnectionComponent"))
+        Dim dtExchangeDetail As DataTable = If(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblSaleOrderDetail"))
+        Dim dtExchangeEquipment As DataTable = If(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblSaleOrderItem"))
+        Dim dtExchangeComponent As DataTable = If(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblConnectionComponent"))
         ' Setting 113, when present, sets bUseOriginalTaxRate. The rate itself always comes from
         ' the first returned detail row.
         If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=113").Length > 0 Then bUseOriginalTaxRate = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=113")(0).Item("Value")
@@ -75,7 +75,7 @@ Partial Public Class frmRetailNew
         ' Exchange components join the connection's component table as active, quantity 1,
         ' activated now. The fields are set on the exchange rows themselves before ImportRow, so
         ' dtExchangeComponent changes too.
-        For Each drConnectionComponent As DataRow In dtExchangeComponent.Rows
+        For Each drConnectionComponent As DataRow In If(dtExchangeComponent Is Nothing, New DataTable().Rows, dtExchangeComponent.Rows)
 
             drConnectionComponent.Item("ActivatedDate") = Date.Now
             drConnectionComponent.Item("Quantity") = 1
@@ -159,7 +159,7 @@ Partial Public Class frmRetailNew
                                 ' bActive counts as inactive. Only active components that were not
                                 ' removed by hand are returned.
                                 If Not IIf(IsDBNull(drComponent.Item("bManuallyRemoved")), False, drComponent.Item("bManuallyRemoved")) AndAlso IIf(IsDBNull(drComponent.Item("bActive")), False, drComponent.Item("bActive")) = True Then
-                                    Dim dr As DataRow() = dtExchangeComponent.Select("ExistingComponentID=" & drComponent.Item("ConnectionComponentID"))
+                                    Dim dr As DataRow() = If(dtExchangeComponent Is Nothing, New DataRow() {}, dtExchangeComponent.Select("ExistingComponentID=" & drComponent.Item("ConnectionComponentID")))
                                     If dr.Length = 0 Then
                                         AddItem(New Integer() {drReturnSaleOrderDetail.Item("ProductID")}, True, 0, 1, True, drReturnSaleOrderDetail.Item("DiscountAmount"), drReturnSaleOrderDetail.Item("RestockingFee"), drReturnSaleOrderDetail.Item("SellingPrice"), drReturnSaleOrderDetail.Item("TotalTax"), drComponent.Item("ConnectionComponentID"), drReturnSaleOrderDetail.Item("ReturnReasonID"), drReturnSaleOrderDetail.Item("ReturnComment"), False, drReturnSaleOrderDetail.Item("CostPrice"), False, False, drReturnSaleOrderDetail.Item("DealerPrice"), 0, False)
                                         ' Links the first connectable line of this product to the
@@ -182,7 +182,7 @@ Partial Public Class frmRetailNew
                         ' before its line is added.
                         Dim drSaleOrderComponent As DataRow() = dtReturnComponent.Select("SaleOrderDetailID=" & drReturnSaleOrderDetail.Item("SaleOrderDetailID"))
                         For Each drComponent As DataRow In drSaleOrderComponent
-                            Dim dr As DataRow() = dtExchangeComponent.Select("ExistingComponentID=" & drComponent.Item("ConnectionComponentID"))
+                            Dim dr As DataRow() = If(dtExchangeComponent Is Nothing, New DataRow() {}, dtExchangeComponent.Select("ExistingComponentID=" & drComponent.Item("ConnectionComponentID")))
                             If dr.Length = 0 Then
                                 Dim ITrackableItem As DataRow() = dtReturnItem.Select("TrackableItemID=" & drComponent.Item("TrackableItemID"))
                                 For Each drTrackableItem As DataRow In ITrackableItem
@@ -209,7 +209,7 @@ Partial Public Class frmRetailNew
             ' Each component replaced by an exchange row is marked inactive and disconnected now.
             ' It is stamped with the sales person, or the logged-in employee when none is set. It
             ' is then added as a returned line using the prices of its returned detail.
-            For Each drConnectionComponent As DataRow In dtExchangeComponent.Rows
+            For Each drConnectionComponent As DataRow In If(dtExchangeComponent Is Nothing, New DataTable().Rows, dtExchangeComponent.Rows)
                 Dim drSaleOrderComponent As DataRow() = dtConnectionComponent.Select("ConnectionComponentID=" & drConnectionComponent.Item("ExistingComponentID"))
                 For Each dr As DataRow In drSaleOrderComponent
                     dr.Item("bActive") = False
@@ -219,7 +219,7 @@ Partial Public Class frmRetailNew
                         If Not IsDBNull(dr.Item("SaleOrderDetailID")) Then
                             Dim drSaleOrderDetailID As DataRow() = dtReturnDetail.Select("SaleOrderDetailID=" & dr.Item("SaleOrderDetailID"))
                             For Each drSaleOrderDetail As DataRow In drSaleOrderDetailID
-                                AddItem(New Integer() {dr.Item("ProductID")}, True, 0, dr.Item("Quantity"), True, drSaleOrderDetail.Item("DiscountAmount"), drSaleOrderDetail.Item("RestockingFee"), drSaleOrderDetail.Item("SellingPrice"), drSaleOrderDetail.Item("TotalTax"), dr.Item("ConnectionComponentID"), drSaleOrderDetail.Item("ReturnReasonID"), drSaleOrderDetail.Item("ReturnComment"), False, drSaleOrderDetail.Item("CostPrice"), False, False, 0, 0, False)
+                                AddItem(New Integer() {dr.Item("ProductID")}, True, 0, dr.Item("Quantity"), True, drSaleOrderDetail.Item("DiscountAmount"), drSaleOrderDetail.Item("RestockingFee"), drSaleOrderDetail.Item("SellingPrice"), drSaleOrderDetail.Item("TotalTax"), dr.Item("ConnectionComponentID"), drSaleOrderDetail.Item("ReturnReasonID"), drSaleOrderDetail.Item("ReturnComment"), False, drSaleOrderDetail.Item("CostPrice"), False, False, drSaleOrderDetail.Item("DealerPrice"), 0, False)
                             Next
                         End If
                     Else
@@ -246,12 +246,12 @@ Partial Public Class frmRetailNew
             ' Exchange equipment is added only when its SaleOrderDetailID matches a returned
             ' detail that is not connectable. Exchange details with no such match add nothing. New
             ' lines go in with the return flag False and zero prices.
-            For Each drSaleOrderEquipmnetDetail As DataRow In dtExchangeDetail.Rows
+            For Each drSaleOrderEquipmnetDetail As DataRow In If(dtExchangeDetail Is Nothing, New DataTable().Rows, dtExchangeDetail.Rows)
                 Dim drSaleOrderDetail As DataRow() = dtReturnDetail.Select("SaleOrderDetailID=" & drSaleOrderEquipmnetDetail.Item("SaleOrderDetailID"))
                 For Each dr As DataRow In drSaleOrderDetail
                     If Not dr.Item("bIsConnectable") Then
                         If IsDBNull(drSaleOrderEquipmnetDetail.Item("IsTrackable")) OrElse drSaleOrderEquipmnetDetail.Item("IsTrackable") = 0 Then
-                            AddItem(New Integer() {drSaleOrderEquipmnetDetail.Item("ProductID")}, False, 0, 1, False, 0, 0, 0, 0, 0, Nothing, Nothing, False, 0, False, False, IIf(IsDBNull(drSaleOrderEquipmnetDetail.Item("ExistingSaleOrderDetailID")), 0, drSaleOrderEquipmnetDetail.Item("ExistingSaleOrderDetailID")), 0, False)
+                            AddItem(New Integer() {drSaleOrderEquipmnetDetail.Item("ProductID")}, False, 0, 1, False, 0, 0, 0, 0, 0, Nothing, Nothing, False, 0, False, False, 0, IIf(IsDBNull(drSaleOrderEquipmnetDetail.Item("ExistingSaleOrderDetailID")), 0, drSaleOrderEquipmnetDetail.Item("ExistingSaleOrderDetailID")), False)
                         Else
                             Dim drSaleOrderItem As DataRow() = dtExchangeEquipment.Select("SaleOrderDetailID=" & drSaleOrderEquipmnetDetail.Item("SaleOrderDetailID"))
                             For Each drEquipmentIMEI As DataRow In drSaleOrderItem
@@ -266,7 +266,7 @@ Partial Public Class frmRetailNew
             ' An exchange component without a device is added only when it has a
             ' SaleOrderDetailID. One with a device is added as a trackable item first. A null
             ' ReturnOrderDetailID is passed as 0.
-            For Each drExchangeComponent As DataRow In dtExchangeComponent.Rows
+            For Each drExchangeComponent As DataRow In If(dtExchangeComponent Is Nothing, New DataTable().Rows, dtExchangeComponent.Rows)
                 If IsDBNull(drExchangeComponent.Item("TrackableItemID")) Then
                     If Not IsDBNull(drExchangeComponent.Item("SaleOrderDetailID")) Then
                         AddItem(New Integer() {drExchangeComponent.Item("ProductID")}, False, 0, 1, True, 0, 0, 0, 0, 0, Nothing, Nothing, False, 0, False, False, 0, IIf(IsDBNull(drExchangeComponent.Item("ReturnOrderDetailID")), 0, drExchangeComponent.Item("ReturnOrderDetailID")), False)
