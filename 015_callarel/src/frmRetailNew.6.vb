@@ -32,7 +32,7 @@ Partial Public Class frmRetailNew
                     ' Status 7 hides the quick links and deals panels, switches to the edit
                     ' product band and leaves early, so VisibleLargeButtons is not reset to 7 on
                     ' this path.
-                    If Not currentSaleOrderDataRow("SaleOrderStatusID") Is Nothing AndAlso currentSaleOrderDataRow("SaleOrderStatusID") = 7 Then
+                    If Not currentSaleOrderDataRow("SaleOrderStatusID") Is Nothing AndAlso Not IsDBNull(currentSaleOrderDataRow("SaleOrderStatusID")) AndAlso currentSaleOrderDataRow("SaleOrderStatusID") = 7 Then
                         ShowHideQuickLinkPanel(False)
                         ShowHideDealsPanel(False)
                         nbarAdvanced.SetActiveBand(nvbndEditProduct)
