@@ -259,8 +259,15 @@ Partial Public Class frmRetailNew
                 ' not the logged-in site. Picking the logged-in site resets the ID without loading
                 ' anything.
                 If IIf(IsNothing(cboFulfillmentSite.SelectedValue), 0, cboFulfillmentSite.SelectedValue) <> iFullfilmentSiteID And cSession.LogedInSiteID <> IIf(IsNothing(cboFulfillmentSite.SelectedValue), 0, cboFulfillmentSite.SelectedValue) Then
+                    Dim iPreviousSiteID As Integer = iFullfilmentSiteID
                     iFullfilmentSiteID = cboFulfillmentSite.SelectedValue
-                    GetSiteDataForFulfillmentSite()
+                    Try
+                        GetSiteDataForFulfillmentSite()
+                    Catch ex As Exception
+                        iFullfilmentSiteID = iPreviousSiteID
+                        cboFulfillmentSite.SelectedValue = iPreviousSiteID
+                        mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+                    End Try
                 ElseIf cSession.LogedInSiteID = IIf(IsNothing(cboFulfillmentSite.SelectedValue), 0, cboFulfillmentSite.SelectedValue) Then
                     iFullfilmentSiteID = cSession.LogedInSiteID
                 End If
