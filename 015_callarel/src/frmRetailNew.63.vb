@@ -19,7 +19,7 @@ Partial Public Class frmRetailNew
             ClearKitFundDiscount()
 
             ' A zero or negative amount leaves every line cleared and the header zeroed, and
-            ' totals are not recalculated.
+            ' totals are recalculated when requested.
             If dDecKitFundDiscountAmount > 0 Then
 
                 Dim dDecKitFundDiscountAvailable As Decimal = dDecKitFundDiscountAmount
@@ -53,15 +53,13 @@ Partial Public Class frmRetailNew
                         ' lines keep no rebate.
                         If dLineTotal > dDecKitFundDiscountAvailable Then
                             drDetail("TotalCashBackRedemptionDiscount") = dDecKitFundDiscountAvailable
-                            ' A zero quantity makes this decimal division throw. The catch below
-                            ' shows the message and skips the header update.
                             drDetail("UnitCashBackRedemptionDiscount") = dDecKitFundDiscountAvailable / iQty
                             dDecKitFundDiscountAmountAllocated = dDecKitFundDiscountAmountAllocated + dDecKitFundDiscountAvailable
                             dDecKitFundDiscountAvailable = 0
                             drDetail("DiscountAmount") = dCurrentDiscount
                         Else
                             drDetail("TotalCashBackRedemptionDiscount") = dLineTotal
-                            drDetail("UnitCashBackRedemptionDiscount") = dLineTotal / iQty
+                            drDetail("UnitCashBackRedemptionDiscount") = If(iQty = 0, 0D, dLineTotal / iQty)
                             dDecKitFundDiscountAvailable = dDecKitFundDiscountAvailable - dLineTotal
                             dDecKitFundDiscountAmountAllocated = dDecKitFundDiscountAmountAllocated + dLineTotal
                             drDetail("DiscountAmount") = dCurrentDiscount
@@ -88,12 +86,12 @@ Partial Public Class frmRetailNew
 
                 Next
 
-                ' The header records the requested amount, not the allocated sum. The two differ
-                ' when the tangible lines can absorb less than requested.
-                dtSaleOrder.Rows(0)("TotalCashBackRedemptionDiscount") = dDecKitFundDiscountAmount
+                ' The header records the allocated sum, which is less than requested when the
+                ' tangible lines can absorb less than requested.
+                dtSaleOrder.Rows(0)("TotalCashBackRedemptionDiscount") = dDecKitFundDiscountAmountAllocated
                 If dDecKitFundDiscountAmount <> 0 Then
-                    dtSaleOrder.Rows(0)("TotalInvoicedCashBackRedemptionDiscount") = dDecKitFundDiscountAmount
-                    dtSaleOrder.Rows(0)("UtilizedKitFundDiscountFromPreviousKitFund") = dDecKitFundDiscountAmount
+                    dtSaleOrder.Rows(0)("TotalInvoicedCashBackRedemptionDiscount") = dDecKitFundDiscountAmountAllocated
+                    dtSaleOrder.Rows(0)("UtilizedKitFundDiscountFromPreviousKitFund") = dDecKitFundDiscountAmountAllocated
                     ' The balance goes back to the initial fund and is not reduced by the amount
                     ' used.
                     dtSaleOrder.Rows(0)("KitFundBalance") = iIntitialKitFndBalance
@@ -107,6 +105,9 @@ Partial Public Class frmRetailNew
 
                 End If
 
+            ElseIf bCalculateTotals Then
+                CalculateTotal()
+                CalculateGP()
             End If
 
         Catch ex As Exception
