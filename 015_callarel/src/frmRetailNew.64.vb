@@ -117,7 +117,7 @@ Partial Public Class frmRetailNew
                     ' CurrentRows leaves out deleted detail rows.
                     For Each drSaleOrderDtlProduct As DataRow In dtSaleOrderDetail.Select(Nothing, Nothing, DataViewRowState.CurrentRows)
                         strWhereClause += CStr(drSaleOrderDtlProduct("ProductID").ToString())
-                        If iCount < dtSaleOrderDetail.Rows.Count - 1 Then strWhereClause += ","
+                        If iCount < dtSaleOrderDetail.Select(Nothing, Nothing, DataViewRowState.CurrentRows).Length - 1 Then strWhereClause += ","
                         iCount = iCount + 1
                     Next
                     strWhereClause += ")"
@@ -184,6 +184,7 @@ Partial Public Class frmRetailNew
                     dsNewRecords.Merge(dtSaleOrdreInvoice.GetChanges())
                     dsNewRecords.Merge(dtSaleOrderInvoiceDetail.GetChanges())
                     dsChanges = oWS.InvoiceSave(dsNewRecords, cSession.LogedInSiteID, cSession.LogedInEmployeeID, cSession.DealerCode)
+                    Return True
 
 
                 End If
@@ -269,6 +270,7 @@ Partial Public Class frmRetailNew
             End If
 
             If Not dtSaleOrderDetail Is Nothing Then
+                RemoveHandler dtSaleOrderDetail.ColumnChanged, AddressOf SaleOrderDetail_ColChange
                 AddHandler dtSaleOrderDetail.ColumnChanged, AddressOf SaleOrderDetail_ColChange
             End If
 
@@ -291,12 +293,12 @@ Partial Public Class frmRetailNew
                     cSession.PaymentMethod.Merge(dtPaymentTerm)
                 End If
             Else
-                dtPaymentTerm = cSession.PaymentMethod.Tables("tblPaymentTerms")
+                dtPaymentTerm = cSession.PaymentMethod.Tables("tblPaymentTerms").Copy()
             End If
             Dim drNew As DataRow
 
             ' A blank row is placed first in the payment term list. When the table came from
-            ' cSession, this row goes into that same cached table.
+            ' cSession, this row goes into a copy, not the cached table.
             drNew = dtPaymentTerm.NewRow
             dtPaymentTerm.Rows.InsertAt(drNew, 0)
 
