@@ -497,7 +497,7 @@ Partial Public Class frmRetailNew
             m_dsTrakItemInfo = DecompressDataSet(m_bCompressedData, iTotal)
             m_dtTrakItemInfo = m_dsTrakItemInfo.Tables("tbltrackitemslist")
 
-            sProductCode = IIf(IsDBNull(m_dtTrakItemInfo(0).Item("ProductCode")), "", m_dtTrakItemInfo(0).Item("ProductCode"))
+            sProductCode = IIf(IsDBNull(m_dtTrakItemInfo.Rows(0).Item("ProductCode")), "", m_dtTrakItemInfo.Rows(0).Item("ProductCode"))
             If sProductCode > "" Then
             Else
                 mCommon.MsgBox("This Voucher Is Not Saled Under Salestar", MsgBoxStyle.Information, "salestar connect")
@@ -528,9 +528,8 @@ Partial Public Class frmRetailNew
             'New row for SaleorderItem
             Dim mLastSaleorderDetailrow() As DataRow
             Dim SellingPriceofSaleorderDetail As Decimal
-            mLastSaleorderDetailrow = dtSaleOrderDetail.Select("productid=" & ProductID)
-            ' The price comes from the first detail row for this product. That matches the given
-            ' detail only when the product appears once.
+            mLastSaleorderDetailrow = dtSaleOrderDetail.Select("SaleOrderDetailID=" & SaleOrderDetailID)
+            ' The price comes from the given detail row.
             SellingPriceofSaleorderDetail = mLastSaleorderDetailrow(0).Item("sellingprice")
 
             With drNewSOI
