@@ -86,8 +86,9 @@ Partial Public Class frmRetailNew
                 Dim rowArray() As DataRow = dtSaleOrderVoucherItem.Select(Nothing, Nothing, DataViewRowState.CurrentRows)
 
                 ' Only the first current row's SaleOrderVoucherItemID is tested. If it is 0,
-                ' nothing is bound and the grid keeps its previous DataSource.
-                Dim sorderid = rowArray(0)("SaleOrderVoucherItemID")
+                ' or no current rows remain, nothing is bound and the grid keeps its previous
+                ' DataSource.
+                Dim sorderid = If(rowArray.Length > 0, rowArray(0)("SaleOrderVoucherItemID"), 0)
                 If sorderid <> 0 Then
                     For Each r As DataRow In rowArray
                         If r("saleorderdetailid") = sodid Then
@@ -236,10 +237,8 @@ Partial Public Class frmRetailNew
                 Dim intVouOrderDetailID As Integer = row("saleorderdetailid")
                 For Each r As DataRow In ds.Tables("tblsaleorderitem").Select("saleorderdetailid<0 and saleorderdetailid=" & intVouOrderDetailID)
                     Dim TrackableitemId As Integer = r("Trackableitemid")
-                    ' Assigning the Decimal SellingPrice to an Integer rounds to the nearest
-                    ' even whole number. For example, 12.50 becomes 12, 13.50 becomes 14, and
-                    ' 12.40 becomes 12.
-                    Dim SoldPrice As Integer = r("SellingPrice")
+                    ' SellingPrice is kept as a Decimal, so the cents are redeemed as well.
+                    Dim SoldPrice As Decimal = r("SellingPrice")
                     Dim rtrackableArray() As DataRow = cSession.dsCache.Tables("tblTrackableItem").Select("trackableitemid=" & TrackableitemId)
                     Dim strTrackNo As String
                     strTrackNo = rtrackableArray(0)("TrackableNumber")
@@ -253,11 +252,12 @@ Partial Public Class frmRetailNew
                     ResultRedeem = oVoucherMeService.VoucherRedeem(strTrackNo, SoldPrice, iCustomerID, LogedInEmployeeID, IntSaleOrderID)
                     Me.Cursor = Cursors.Arrow
 
-                    ' A failed redeem only shows a message. IsVoucherBalanceChecked stays
-                    ' True, so the return value does not report it.
+                    ' A failed redeem shows a message and sets IsVoucherBalanceChecked to
+                    ' False, so the return value reports it.
                     If ResultRedeem.Success = True Then
                         IsVoucherBalanceChecked = True
                     Else
+                        IsVoucherBalanceChecked = False
                         MsgBox(ResultRedeem.Error + " " + strMessage, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "calritro connect")
                     End If
                 Next
@@ -443,6 +443,7 @@ Partial Public Class frmRetailNew
                 If IsVoucherMeAllowed = True AndAlso rowarrayvoucherStatus.Length <= 0 Then
                     IsVoucherPostFail = False
                 End If
+                Return bCreateStatus
 
             Else
                 MsgBox(CreateResult.Error, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "calritro connect")
@@ -524,16 +525,17 @@ Partial Public Class frmRetailNew
             ' Without a receipt printer, this throws instead of returning False.
             If ReceiptPrinter IsNot Nothing Then
                 Dim printVerbs As System.Diagnostics.ProcessStartInfo = New System.Diagnostics.ProcessStartInfo
-                ' The shell "Print" verb hands the file to whatever application is registered
-                ' to print PDFs.
-                printVerbs.Verb = "Print"
-                printVerbs.Arguments = cSession.ReceiptPrinter
+                ' The shell "PrintTo" verb hands the file and the printer name to whatever
+                ' application is registered to print PDFs.
+                printVerbs.Verb = "PrintTo"
+                printVerbs.Arguments = """" & cSession.ReceiptPrinter & """"
                 printVerbs.FileName = fileName
                 printVerbs.UseShellExecute = True
                 printVerbs.CreateNoWindow = True
                 printVerbs.WindowStyle = ProcessWindowStyle.Hidden
                 'After successful creatiion of process, start the printing...
                 Using printProcess As System.Diagnostics.Process = System.Diagnostics.Process.Start(printVerbs)
+                    If printProcess Is Nothing Then Return True
                     ' The wait is at most 10 seconds (10000 ms). The process may still be
                     ' running afterwards.
                     printProcess.WaitForExit(10000)
