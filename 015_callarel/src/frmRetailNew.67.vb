@@ -34,13 +34,14 @@ Partial Public Class frmRetailNew
     Private Function spirePdfPrint(ByVal fileName As String)
         Try
             If Not Calritro.View.Common.cSession.ReceiptPrinter Is Nothing Then
-                Dim PDFDoc As New Spire.Pdf.PdfDocument()
-                PDFDoc.LoadFromFile(fileName)
-                PDFDoc.PrintSettings.Color = True
-                PDFDoc.PrintSettings.Landscape = False
-                PDFDoc.PrinterName = Calritro.View.Common.cSession.ReceiptPrinter
-                PDFDoc.PrintSettings.PrinterName = Calritro.View.Common.cSession.ReceiptPrinter
-                PDFDoc.Print()
+                Using PDFDoc As New Spire.Pdf.PdfDocument()
+                    PDFDoc.LoadFromFile(fileName)
+                    PDFDoc.PrintSettings.Color = True
+                    PDFDoc.PrintSettings.Landscape = False
+                    PDFDoc.PrinterName = Calritro.View.Common.cSession.ReceiptPrinter
+                    PDFDoc.PrintSettings.PrinterName = Calritro.View.Common.cSession.ReceiptPrinter
+                    PDFDoc.Print()
+                End Using
             Else
                 Throw New Exception("Receipt printer not found in the system...")
             End If
@@ -103,9 +104,12 @@ Partial Public Class frmRetailNew
                         Dim objVoucherMe As New callarel.VoucherMeService.VoucherMe
                         objVoucherMe.Url = Me.VoucherMeTpointURL
                         Me.Cursor = Cursors.WaitCursor
-                        VoucherMeResult = objVoucherMe.VoucherRedeem(VcrNo, AmountLCY, Me.iCustomerID, Calritro.View.Common.cSession.LogedInEmployeeID, 0)
+                        Try
+                            VoucherMeResult = objVoucherMe.VoucherRedeem(VcrNo, AmountLCY, Me.iCustomerID, Calritro.View.Common.cSession.LogedInEmployeeID, 0)
 
-                        Me.Cursor = Cursors.Arrow
+                        Finally
+                            Me.Cursor = Cursors.Arrow
+                        End Try
 
                         ' A failed redeem only shows a message. The remaining vouchers are still
                         ' redeemed and the function still returns True.

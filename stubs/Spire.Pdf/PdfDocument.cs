@@ -1,10 +1,11 @@
 // Stands in for Spire.Pdf (PDF printing): a plain stand-in. A document reads its file (a missing
 // file fails); printing goes nowhere.
+using System;
 using System.IO;
 
 namespace Spire.Pdf
 {
-    public class PdfDocument
+    public class PdfDocument : IDisposable
     {
         public PdfPrintSettings PrintSettings { get; } = new PdfPrintSettings();
 
@@ -16,6 +17,10 @@ namespace Spire.Pdf
         }
 
         public void Print()
+        {
+        }
+
+        public void Dispose()
         {
         }
     }
