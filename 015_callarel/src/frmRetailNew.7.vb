@@ -170,7 +170,7 @@ Partial Public Class frmRetailNew
                                 ' The supplier comes from the first process row matching
                                 ' MVNO_EBUSINESS_PROCESS_ID.
                                 dTempSupplierSite = oWS.GetSupplierSiteCode(0, CInt(dRowEbusinessProcess(0)("SupplierID")), iSiteID, cSession.DealerCode)
-                                If (dTempSupplierSite Is Nothing Or Not dTempSupplierSite.Tables.Contains("tblSupplierSite") Or dTempSupplierSite.Tables("tblSupplierSite").Rows.Count > 0) Then
+                                If (dTempSupplierSite Is Nothing OrElse Not dTempSupplierSite.Tables.Contains("tblSupplierSite") OrElse dTempSupplierSite.Tables("tblSupplierSite").Rows.Count = 0) Then
                                     mCommon.MsgBox("Please configure IQ Mobile supplier site code.", MsgBoxStyle.Critical, "calritro connect")
                                     Exit Sub
                                 End If
@@ -208,12 +208,12 @@ Partial Public Class frmRetailNew
                     strCreditClass = sCommand.CreditClass
                     If dtConnection IsNot Nothing And dsCreditCheckDetails IsNot Nothing Then
                         If dtConnection.Columns.Contains("TariffEbusinessProcessID") Then
-                            Dim intTariff As Integer = dtConnection.Select("TariffEbusinessProcessID=" & EE_EBUSINESS_PROCESS_ID).Length
+                            Dim intTariff As Integer = dtConnection.Select("TariffEbusinessProcessID=" & MVNO_EBUSINESS_PROCESS_ID).Length
                             If intTariff > 0 Then
-                                If lstDictionaryTarrifServiceCon.ContainsKey(dtConnection.Select("TariffEbusinessProcessID=" & EE_EBUSINESS_PROCESS_ID)(intTariff - 1)("ConnectionID")) Then
-                                    lstDictionaryTarrifServiceCon.Remove(dtConnection.Select("TariffEbusinessProcessID=" & EE_EBUSINESS_PROCESS_ID)(intTariff - 1)("ConnectionID"))
+                                If lstDictionaryTarrifServiceCon.ContainsKey(dtConnection.Select("TariffEbusinessProcessID=" & MVNO_EBUSINESS_PROCESS_ID)(intTariff - 1)("ConnectionID")) Then
+                                    lstDictionaryTarrifServiceCon.Remove(dtConnection.Select("TariffEbusinessProcessID=" & MVNO_EBUSINESS_PROCESS_ID)(intTariff - 1)("ConnectionID"))
                                 End If
-                                lstDictionaryTarrifServiceCon.Add(dtConnection.Select("TariffEbusinessProcessID=" & EE_EBUSINESS_PROCESS_ID)(intTariff - 1)("ConnectionID"), dsCreditCheckDetails)
+                                lstDictionaryTarrifServiceCon.Add(dtConnection.Select("TariffEbusinessProcessID=" & MVNO_EBUSINESS_PROCESS_ID)(intTariff - 1)("ConnectionID"), dsCreditCheckDetails)
                             End If
                         End If
                     End If
