@@ -28,7 +28,7 @@ Partial Public Class frmRetailNew
 
                 ' Statuses 3 and 7 both count as a completed sale; any other status, including a
                 ' missing one, leaves the sale open.
-                If (Not drSale("SaleOrderStatusID") Is Nothing) AndAlso (drSale("SaleOrderStatusID") = 3 Or drSale("SaleOrderStatusID") = 7) Then
+                If (Not IsDBNull(drSale("SaleOrderStatusID"))) AndAlso (drSale("SaleOrderStatusID") = 3 Or drSale("SaleOrderStatusID") = 7) Then
                     bIsCompletedSale = True
                 Else
                     bIsCompletedSale = False
@@ -196,7 +196,7 @@ Partial Public Class frmRetailNew
                             End If
                         End If
                     End If
-                    If IIf(IsDBNull(drSale("CampaignCodeID")), 0, drSale("CampaignCodeID")) > 0 Then
+                    If Not drSale Is Nothing AndAlso IIf(IsDBNull(drSale("CampaignCodeID")), 0, drSale("CampaignCodeID")) > 0 Then
                         If Not cboCampaignCode.DataSource Is Nothing AndAlso TypeOf cboCampaignCode.DataSource Is DataTable Then
                             Dim drsActiveCampaignList As DataRow() = DirectCast(cboCampaignCode.DataSource, DataTable).Select("CampaignCodeID =" & drSale("CampaignCodeID"), Nothing, DataViewRowState.CurrentRows)
                             ' The row is added to the combo's bound table itself, so it remains
@@ -219,7 +219,7 @@ Partial Public Class frmRetailNew
                         End If
                     End If
                     ' A null campaign selects value 0.
-                    cboCampaignCode.SelectedValue = IIf(IsDBNull(drSale("CampaignCodeID")), 0, drSale("CampaignCodeID"))
+                    If Not drSale Is Nothing Then cboCampaignCode.SelectedValue = IIf(IsDBNull(drSale("CampaignCodeID")), 0, drSale("CampaignCodeID"))
                 End If
             End If
 
