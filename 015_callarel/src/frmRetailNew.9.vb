@@ -79,14 +79,14 @@ Partial Public Class frmRetailNew
 
             lnklblCustomer.Text = drSaleCustomer("CustomerDispayName") & ""
             ' Reference "R1" with group "Gold" shows "R1 - Gold". A blank group shows just "R1".
-            txtCustomerRef.Text = drSaleCustomer("CustomerReference") & "" & IIf(IsDBNull(drSaleCustomer("LoyaltyGroup")) Or drSaleCustomer("LoyaltyGroup") = "", "", " - " & drSaleCustomer("LoyaltyGroup"))
+            txtCustomerRef.Text = drSaleCustomer("CustomerReference") & "" & IIf(IsDBNull(drSaleCustomer("LoyaltyGroup")) OrElse drSaleCustomer("LoyaltyGroup") = "", "", " - " & drSaleCustomer("LoyaltyGroup"))
 
             ' A typed email is kept when the same customer is reapplied. It is replaced only when
             ' the box is blank or the customer has changed.
             If txtEmail.Text.Trim = "" Then
-                txtEmail.Text = drSaleCustomer("Email")
+                txtEmail.Text = drSaleCustomer("Email") & ""
             ElseIf bDisplayCustomerAllInfo Then
-                txtEmail.Text = drSaleCustomer("Email")
+                txtEmail.Text = drSaleCustomer("Email") & ""
             End If
 
             txtCustomerName.Text = drSaleCustomer("CustomerDispayName")
