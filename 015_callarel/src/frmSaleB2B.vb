@@ -112,11 +112,13 @@ Public Class frmSaleB2B
 
             If Not IsValidUser(mCommon.SaleOrderChannel.B2B, Calritro.View.Common.cSession.LogedInEmployeeID) Then
                 Me.Close()
+                Exit Sub
             End If
 
             If Not IsDefaultLocationExist() Then
                 mCommon.MsgBox(mCommon.GetResourceString("frmSale_DefaultLocationValidate"), vbExclamation, "calritro connect")
                 Me.Close()
+                Exit Sub
             End If
 
             miStcockSiteID = GetStockSite(miSaleOrderChannel, mdSaleLimit, mdMinimumMargin, mbIsCv2AvsMandetory, mbConnectionProofMandatory)
@@ -398,7 +400,7 @@ Public Class frmSaleB2B
                 ' Despatched components are checked for the whole set before any row is touched,
                 ' so a refusal leaves the tables unchanged.
                 If bEditSaleOrderRegardless Then
-                    Dim drsConnection As DataRow() = dtConnection.Select("MainConnectionID =" & MainConnectionID & " and ConnectionDefinitionID =" & ConnectionDefinitionID)
+                    Dim drsConnection As DataRow() = dtConnection.Select("isnull(MainConnectionID,0) =" & MainConnectionID & " and ConnectionDefinitionID =" & ConnectionDefinitionID)
                     Dim intConnection As Integer
                     For intConnection = 0 To drsConnection.Length - 1
                         Dim drConnection As DataRow = drsConnection(intConnection)
@@ -414,7 +416,7 @@ Public Class frmSaleB2B
                 End If
 
                 ' Takes the first non-null CreditCheckID in the set. If there is none it stays 0.
-                Dim drsConn() As DataRow = dtConnection.Select("MainConnectionID =" & MainConnectionID & " and ConnectionDefinitionID =" & ConnectionDefinitionID, Nothing, DataViewRowState.CurrentRows)
+                Dim drsConn() As DataRow = dtConnection.Select("isnull(MainConnectionID,0) =" & MainConnectionID & " and ConnectionDefinitionID =" & ConnectionDefinitionID, Nothing, DataViewRowState.CurrentRows)
                 Dim i As Integer
                 Dim dr As DataRow
                 For i = 0 To drsConn.Length - 1
@@ -457,7 +459,7 @@ Public Class frmSaleB2B
 
                 End If
 
-                Dim drsConnection1() As DataRow = dtConnection.Select("MainConnectionID =" & MainConnectionID & " and ConnectionDefinitionID =" & ConnectionDefinitionID)
+                Dim drsConnection1() As DataRow = dtConnection.Select("isnull(MainConnectionID,0) =" & MainConnectionID & " and ConnectionDefinitionID =" & ConnectionDefinitionID)
                 Dim j As Integer
                 Dim drConnection1 As DataRow
                 For j = 0 To drsConnection1.Length - 1
@@ -1246,10 +1248,10 @@ vExit:
                             End If
                         End If
 
-                        ' dTotalDiscount and dCashBackDiscount are line-level figures, yet they
-                        ' enter every component's term. Example: two components with line discount
-                        ' 5 take 10 off the line's GP.
-                        dGrossProfit += Math.Round(dTotalPrice + dTotalCommission + dCashBackDiscount - (dTotalCost + dTotalCashBack + dTotalDiscount + dTotalKitFund), 0)
+                        ' dTotalDiscount and dCashBackDiscount are line-level figures, so they
+                        ' enter only the first component's term. Example: two components with line
+                        ' discount 5 take 5 off the line's GP.
+                        dGrossProfit += Math.Round(dTotalPrice + dTotalCommission + IIf(i = 1, dCashBackDiscount, 0D) - (dTotalCost + dTotalCashBack + IIf(i = 1, dTotalDiscount, 0D) + dTotalKitFund), 0)
 
                         dMINGPValue += Math.Round((dTotalPrice + dTotalCommission) * mdMinimumMargin / 100, 0)
 
