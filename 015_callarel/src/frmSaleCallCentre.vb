@@ -46,6 +46,7 @@ Public Class frmSaleCallCentre
 
         ' Add any initialization after the InitializeComponent() call.
         IniSettings()
+        miSaleOrderID = SaleOrderID
         ' Clearing mbLoadingOnly makes Load call SetStatusCheckBoxes(True) for an existing order.
         mbLoadingOnly = False
     End Sub
@@ -130,11 +131,15 @@ ByVal StcockSiteID As Integer, _
             Dim dsCustomerDataSet As DataSet
             Dim oWSAuth As Calritro.View.Common.ws.cSalestarAuthentication
             Try
-                ' Close does not leave this method, so the checks below still run after it.
-                If Not IsValidUser(mCommon.SaleOrderChannel.CallCentre, cSession.LogedInEmployeeID) Then Me.Close()
+                ' Close does not leave this method, so each check returns after closing the form.
+                If Not IsValidUser(mCommon.SaleOrderChannel.CallCentre, cSession.LogedInEmployeeID) Then
+                    Me.Close()
+                    Return
+                End If
                 If Not IsDefaultLocationExist() Then
                     Call mCommon.MsgBox(mCommon.GetResourceString("frmSale_DefaultLocationValidate"), MsgBoxStyle.Exclamation, "salestar connect")
                     Me.Close()
+                    Return
                 End If
 
                 miStcockSiteID = GetStockSite(miSaleOrderChannel, mdSaleLimit, mdMinimumMargin, mbIsCv2AvsMandetory, mbConnectionProofMandatory)
@@ -338,8 +343,7 @@ ByVal StcockSiteID As Integer, _
                 ' 0.
                 ReDim aConnectionIDExeption(dtConnection.Rows.Count)
                 ' Select with only a filter returns current rows, while Rows.Count also counts
-                ' rows marked Deleted. A removed connection therefore stops i from reaching
-                ' Rows.Count.
+                ' rows marked Deleted, so i is compared with the count of current rows.
                 For Each drConnection In dtConnection.Select("ConnectionStatusID not in (1,2) ")
 
                     aConnectionIDExeption.SetValue(drConnection("ConnectionID"), i)
@@ -348,7 +352,7 @@ ByVal StcockSiteID As Integer, _
 
                 ' When every connection has a status other than 1 or 2, none can be edited, and
                 ' all of them are offered for viewing instead.
-                If i = dtConnection.Rows.Count Then
+                If i = dtConnection.Select(Nothing, Nothing, DataViewRowState.CurrentRows).Length Then
                     If ShowMassageForNonEditable(btnEditConnection.Text) Then
                         frmCv = New frmConnectionView
                         frmCv.SalestarOwner = Me
@@ -453,7 +457,7 @@ ByVal StcockSiteID As Integer, _
                     Dim bConnectAfterDispatching As Boolean = False
                     ' Both of the first two branches give True, so the result is the inverse of
                     ' the channel's bConnectAfterDispatching. A missing channel row gives False.
-                    Dim drChannel() As DataRow = cSession.ChannelList.Tables("tblChannel").Select("ChannelID = " & mCommon.SaleOrderChannel.ShoppingToPersonalCosultant)
+                    Dim drChannel() As DataRow = cSession.ChannelList.Tables("tblChannel").Select("ChannelID = " & mCommon.SaleOrderChannel.CallCentre)
                     If drChannel.Length > 0 Then
                         If drChannel(0)("bConnectAfterDispatching") = False AndAlso drChannel(0)("bSaleStockAutoAllocate") = True Then
                             bConnectAfterDispatching = True
@@ -516,7 +520,7 @@ ByVal StcockSiteID As Integer, _
                             aConnectionID.SetValue(drConnection("ConnectionID"), ConnectionID1)
                             ConnectionID1 = ConnectionID1 + 1
                         Next
-                        If ConnectionID1 = dtConnection.Rows.Count Then
+                        If ConnectionID1 = dtConnection.Select(Nothing, Nothing, DataViewRowState.CurrentRows).Length Then
                             btnEditConnection.Text = "View Connection"
                         End If
 
@@ -664,19 +668,18 @@ ByVal StcockSiteID As Integer, _
             If dtConnection.Select(Nothing, Nothing, DataViewRowState.CurrentRows).Length = 1 Then
                 iConnectionID = dtConnection.Select(Nothing, Nothing, DataViewRowState.CurrentRows)(0)("ConnectionID")
             End If
-            ' Any connection with status 3 on the order blocks every removal. The trackable-item
-            ' check uses iConnectionID as it stands here, which is 0 when several connections
-            ' exist, because the picker has not yet run.
-            If dtConnection.Select("ConnectionStatusID=3").Length > 0 OrElse (Not dtConnectionComponent Is Nothing AndAlso dtConnectionComponent.Select("ISNULL(TrackableItemID,0)<>0 AND ConnectionID=" + iConnectionID.ToString).Length > 0) Then
-                MessageBox.Show("Unable to remove connection(s) after selecting trackable details.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Exit Sub
-            End If
             If iConnectionID = 0 Then
                 Dim frm As New frmSelectConnection(dtConnection, dtConnectionComponent, dtProduct, 0, True)
                 frm.StartPosition = FormStartPosition.CenterScreen
                 frm.ShowDialog()
                 iConnectionID = frm.ConnectionID
                 frm.Dispose()
+            End If
+            ' Any connection with status 3 on the order blocks every removal. The trackable-item
+            ' check uses the connection chosen above.
+            If dtConnection.Select("ConnectionStatusID=3").Length > 0 OrElse (Not dtConnectionComponent Is Nothing AndAlso dtConnectionComponent.Select("ISNULL(TrackableItemID,0)<>0 AND ConnectionID=" + iConnectionID.ToString).Length > 0) Then
+                MessageBox.Show("Unable to remove connection(s) after selecting trackable details.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             End If
 
             If iConnectionID <> 0 Then
@@ -754,19 +757,21 @@ ByVal StcockSiteID As Integer, _
                             If ProductID > 0 Then
                                 Dim dvSODCC() As DataRow
                                 dvSODCC = dtSaleOrderDetail.Select(" ProductID =" & ProductID & " and isnull(SellingPrice,0)=" & Price, Nothing, DataViewRowState.CurrentRows)
+                                If dvSODCC.Length > 0 Then
 
 
-                                ' The deposit line loses one unit per removed connection. At zero
-                                ' it is flagged in the temp table and deleted; otherwise Total
-                                ' uses the same formula as the component lines.
-                                dvSODCC(0)("Quantity") = dvSODCC(0)("Quantity") - 1
-                                If Not dvSODCC(0)("Quantity") > 0 Then
-                                    Dim dmySaleOrderDetailsTempTable() As DataRow
-                                    dmySaleOrderDetailsTempTable = dtSaleOrderDetailsTemp.Select("SaleOrderDetailID =" + dvSODCC(0)("SaleOrderDetailID").ToString)
-                                    If dmySaleOrderDetailsTempTable.Length > 0 Then dmySaleOrderDetailsTempTable(0)("bDeleted") = 1
-                                    dvSODCC(0).Delete()
-                                Else
-                                    dvSODCC(0)("Total") = dvSODCC(0)("Quantity") * ((dvSODCC(0)("SellingPrice") + dvSODCC(0)("TotalTax")) - dvSODCC(0)("DiscountAmount"))
+                                    ' The deposit line loses one unit per removed connection. At zero
+                                    ' it is flagged in the temp table and deleted; otherwise Total
+                                    ' uses the same formula as the component lines.
+                                    dvSODCC(0)("Quantity") = dvSODCC(0)("Quantity") - 1
+                                    If Not dvSODCC(0)("Quantity") > 0 Then
+                                        Dim dmySaleOrderDetailsTempTable() As DataRow
+                                        dmySaleOrderDetailsTempTable = dtSaleOrderDetailsTemp.Select("SaleOrderDetailID =" + dvSODCC(0)("SaleOrderDetailID").ToString)
+                                        If dmySaleOrderDetailsTempTable.Length > 0 Then dmySaleOrderDetailsTempTable(0)("bDeleted") = 1
+                                        dvSODCC(0).Delete()
+                                    Else
+                                        dvSODCC(0)("Total") = dvSODCC(0)("Quantity") * ((dvSODCC(0)("SellingPrice") + dvSODCC(0)("TotalTax")) - dvSODCC(0)("DiscountAmount"))
+                                    End If
                                 End If
 
 
