@@ -306,16 +306,16 @@ Partial Public Class frmSaleConectionWizardNEW
         ' A fulfilment site ID of 0 falls back to the logged-in site.
         dsRes = oWS.PINTrackableItemList(IIf(iFullFillmentSiteID <> 0, iFullFillmentSiteID, cSession.LogedInSiteID), 0, iConnectionDefinitionID, cSession.DealerCode)
 
-        Dim drsProductClass() As DataRow = Nothing
+        Dim drsProductClass() As DataRow = New DataRow() {}
         Dim drs() As DataRow
         'To find which product is semected.
         Dim sTrackableColumnName As String = GetTrackableColmunName(5, CType(If(cmbPhoneSearch.Tag Is Nothing, New Product, CType(cmbPhoneSearch.Tag, Product)), Product).pProductClassID)
         If sTrackableColumnName <> "" Then
             drsProductClass = dsRes.Tables("tblTrackableItem").Select( _
-            String.Format("{0}<>'' AND TrackableItemID={1}", sTrackableColumnName, cmbPhoneSearch.Tag.pTrackableItemID))
+            String.Format("{0}<>'' AND TrackableItemID={1}", sTrackableColumnName, CType(If(cmbPhoneSearch.Tag Is Nothing, New Product, CType(cmbPhoneSearch.Tag, Product)), Product).pTrackableItemID))
         End If
         drs = dsRes.Tables("tblTrackableFormatID").Select("TrackableFormatTypeID=5")
-        IntTrackableItemID = cmbPhoneSearch.Tag.pTrackableItemID
+        IntTrackableItemID = CType(If(cmbPhoneSearch.Tag Is Nothing, New Product, CType(cmbPhoneSearch.Tag, Product)), Product).pTrackableItemID
         ' Exits when there is no type-5 format or no matching item with a non-empty PIN column.
         ' strPINNo then keeps its earlier value.
         If drs.Length = 0 Or drsProductClass.Length = 0 Then
