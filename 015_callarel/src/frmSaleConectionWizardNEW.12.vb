@@ -305,24 +305,29 @@ Partial Public Class frmSaleConectionWizardNEW
             End If
 
             'Check Options.
+            Dim iCount As Integer = 0
             For Each i In chkTariffOptions.CheckedIndices
                 dr = CType(chkTariffOptions.Items(i), cListItems).ItemData
                 If dr.pProductTypeID = iProductTypeID Then
-                    ' For options and services this returns the count of all checked items in that
-                    ' list, not only those of the matching type. With three options checked and
-                    ' one of them of the requested type it returns 3, so a "no more than one" rule
-                    ' fails.
-                    Return chkTariffOptions.CheckedIndices.Count
+                    ' For options and services this returns the count of checked items in that
+                    ' list whose type matches the requested one.
+                    iCount += 1
                 End If
             Next
+            If iCount > 0 Then
+                Return iCount
+            End If
 
             'Check Services
             For Each j In chkServices.CheckedIndices
                 dr = CType(chkServices.Items(j), cListItems).ItemData
                 If dr.pProductTypeID = iProductTypeID Then
-                    Return chkServices.CheckedIndices.Count
+                    iCount += 1
                 End If
             Next
+            If iCount > 0 Then
+                Return iCount
+            End If
 
             'Check Insurance
             If cmbInsurance.SelectedValue <> 0 Then
@@ -424,14 +429,17 @@ Partial Public Class frmSaleConectionWizardNEW
                             gbShowTPointLog = True
                             gsProgressMessage = "Registering with the network..."
                             ' The progress window runs on its own thread while RegisterWith3
-                            ' blocks this one. Setting gbAbortPregressThread to True after success
+                            ' blocks this one. Setting gbAbortPregressThread to True after the call
                             ' closes it.
                             thProgress = New System.Threading.Thread(AddressOf ShowProgressWindow)
                             thProgress.Start()
-                            If Not RegisterWith3(iNetworkID, True) Then
-                                Return False
-                            End If
-                            gbAbortPregressThread = True
+                            Try
+                                If Not RegisterWith3(iNetworkID, True) Then
+                                    Return False
+                                End If
+                            Finally
+                                gbAbortPregressThread = True
+                            End Try
                             Return True
                         End If
                         ' A prepay customer that fails ValidatePrePayCustomer stops the step.
@@ -473,7 +481,8 @@ Partial Public Class frmSaleConectionWizardNEW
             End If
             Return True
         Catch ex As Exception
-            ' Any exception fails the step without a message.
+            ' Any exception is shown to the user and fails the step.
+            MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "calritro connect")
             Return False
         End Try
     End Function
