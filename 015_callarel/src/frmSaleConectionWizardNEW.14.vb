@@ -323,13 +323,12 @@ Partial Public Class frmSaleConectionWizardNEW
             If Not dsTariffAndOptions Is Nothing Then
                 If dsTariffAndOptions.Tables.Contains("tblServiceCodeStatus") Then
                     ' Each entry is ServiceCode~status~^ServiceType^µ, with status "1" or "0",
-                    ' e.g. "S1~1~^T^µ". The ServiceType is read from the first matching row for
-                    ' every entry.
+                    ' e.g. "S1~1~^T^µ". The ServiceType is read from each entry's own row.
                     Dim oServiceCodeDr As DataRow() = dsTariffAndOptions.Tables("tblServiceCodeStatus").Select("ProductExist = '1'")
                     If oServiceCodeDr.Length > 0 Then
 
                         For Each r As DataRow In oServiceCodeDr
-                            strServiceOptions = strServiceOptions + r("ServiceCode") + "~" + IIf(r("Status") = True, "1", "0") + "~" + "^" + oServiceCodeDr(0)("ServiceType") + "^µ"
+                            strServiceOptions = strServiceOptions + r("ServiceCode") + "~" + IIf(r("Status") = True, "1", "0") + "~" + "^" + r("ServiceType") + "^µ"
 
                         Next
                     End If
