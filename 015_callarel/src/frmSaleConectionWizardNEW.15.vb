@@ -248,8 +248,8 @@ Partial Public Class frmSaleConectionWizardNEW
 
                 'delete insurance details
                 Dim drInsurance As DataRow
-                ' Every insurance row for the connection is dropped here. New rows come only from
-                ' SetConnectionInsuranceData when a handset component is added below.
+                ' Every insurance row for the connection is dropped here. New rows come from
+                ' SetConnectionInsuranceData for the handset component below, whether added or kept.
                 Dim drInsuranceRows() As DataRow = _
                     dtInsurance.Select("ConnectionID=" & iConnectionID, Nothing, DataViewRowState.CurrentRows)
 
@@ -271,13 +271,16 @@ Partial Public Class frmSaleConectionWizardNEW
                 If iConnectionID > 0 Then
                     ' A component is added only when no current row for this connection already
                     ' holds the product, so kept rows are not doubled.
-                    If Me.dtConnectionComponent.Select("ConnectionID=" & iConnectionID & "And ProductID=" & oProduct.pProductID, Nothing, DataViewRowState.CurrentRows).Count = 0 Then
+                    Dim drExistingHandset() As DataRow = Me.dtConnectionComponent.Select("ConnectionID=" & iConnectionID & "And ProductID=" & oProduct.pProductID, Nothing, DataViewRowState.CurrentRows)
+                    If drExistingHandset.Length = 0 Then
 
                         Dim drAddNew As DataRow = AddConnectionCommponentRow(oProduct)
                         Me.dtConnectionComponent.Rows.Add(drAddNew)
                         ' The insurance data is keyed by the new component's ID, so it is read
                         ' from the row after the row is in the table.
                         SetConnectionInsuranceData(drAddNew("ConnectionComponentID"))
+                    Else
+                        SetConnectionInsuranceData(drExistingHandset(0)("ConnectionComponentID"))
                     End If
                 Else
                     Dim drAddNew As DataRow = AddConnectionCommponentRow(oProduct)
