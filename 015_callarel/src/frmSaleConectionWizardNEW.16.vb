@@ -103,7 +103,7 @@ Partial Public Class frmSaleConectionWizardNEW
                 End If
                 Dim drArr As DataRow() = cSession.dsCache.Tables("tblProduct").Select("ProductID = " & udtProduct.pProductID)
                 If drArr.Length > 0 Then
-                    strIntegSupplierProductCode = drArr(0)("IntegSupplierProductCode")
+                    strIntegSupplierProductCode = drArr(0)("IntegSupplierProductCode").ToString()
                 End If
                 If Not strIntegSupplierProductCode = "" Then
                     ' True is concatenated as text, giving a filter like ServiceCode = 'X' AND
@@ -251,8 +251,8 @@ Partial Public Class frmSaleConectionWizardNEW
             ' Any failure here, including an empty tblHandsetID table, clears the stored network
             ' sale ID, which later makes SetCreditCheckDetails treat an edited connection as
             ' having no network sale.
-            mstrNetworkSaleID = ""
             WriteToLog("Change Handset Fails,SaleID " & mstrNetworkSaleID & " " & ex.Message)
+            mstrNetworkSaleID = ""
             Return False
         End Try
 
