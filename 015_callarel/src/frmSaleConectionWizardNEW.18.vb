@@ -40,13 +40,13 @@ Partial Public Class frmSaleConectionWizardNEW
     End Function
     Private Sub AddPhone()
         Try
-            ' The warning is shown whenever a credit check or prepay registration has succeeded,
-            ' before checking whether the handset actually differs. Process IDs 11 and 13 never
+            ' The warning is shown when a credit check or prepay registration has succeeded
+            ' and the handset actually differs. Process IDs 11 and 13 never
             ' take this branch.
             If (mboolCreditCheckSucsess = True Or mboolPrePayRegisterSucess = True) AndAlso (intEBusinessProcessID <> 11 AndAlso intEBusinessProcessID <> 13) Then
-                MsgBox("Changing the Handset will automatically cancel the current network registration." & ControlChars.NewLine & _
-                              "You will also need to perform the credit check again.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "salestar connect")
                 If mintRegisterdHandsetID <> CType(cmbPhoneSearch.Tag, Product).pProductID Then
+                    MsgBox("Changing the Handset will automatically cancel the current network registration." & ControlChars.NewLine & _
+                                  "You will also need to perform the credit check again.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "salestar connect")
                     DisplayTrackableNumbers()
                     ' The flag is cleared before the progress thread starts and raised again once
                     ' the cancel and reset have run.
@@ -75,6 +75,7 @@ Partial Public Class frmSaleConectionWizardNEW
             ' Raising the flag here means a failure during cancellation does not leave the
             ' progress flag set to False.
             gbAbortPregressThread = True
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -105,6 +106,7 @@ Partial Public Class frmSaleConectionWizardNEW
             SetAutomateStyle()
         Catch ex As Exception
             gbAbortPregressThread = True
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
