@@ -519,6 +519,7 @@ GoBackToCreditCheck: cii = service.VetConsumer(1, ci, serAuth, netAuth)
                     ElseIf cii.BusinessObjectList.Length > 0 AndAlso Not cii.BusinessObjectList(0) Is Nothing Then
                         'update the Current Address and Previous Address fields in CustomerPanel
                         If cii.BusinessObjectList(0).CurrentAddress IsNot Nothing Then
+                            UcCustomerPanel2.CurrentClicked()
                             UcCustomerPanel2.PostCode = cii.BusinessObjectList(0).CurrentAddress.PostCode
                             UcCustomerPanel2.AddressLine1 = cii.BusinessObjectList(0).CurrentAddress.AddressLine1
                             UcCustomerPanel2.HouseName = cii.BusinessObjectList(0).CurrentAddress.HouseName
@@ -531,6 +532,7 @@ GoBackToCreditCheck: cii = service.VetConsumer(1, ci, serAuth, netAuth)
                         End If
 
                         If cii.BusinessObjectList(0).PreviousAddresses IsNot Nothing Then
+                            UcCustomerPanel2.PreviousClicked()
                             ' Each previous address is written into the same panel fields, so the
                             ' last one in the array is what remains.
                             For Each previous As Calritro.View.Common.wsNetworkIntegration.Address In cii.BusinessObjectList(0).PreviousAddresses
@@ -593,6 +595,7 @@ GoBackToCreditCheck: cii = service.VetConsumer(1, ci, serAuth, netAuth)
                         ' last-polled response under the same ID.
                         SaveNetworkIntegTransaction(cii, strVendorTransactionID)
                         SetCreditCheckresults(cii)
+                        Return True
                     Else
                         ' The status is shown for every code except 1, and the result is then
                         ' saved and applied.
@@ -602,6 +605,7 @@ GoBackToCreditCheck: cii = service.VetConsumer(1, ci, serAuth, netAuth)
                         End If
                         SaveNetworkIntegTransaction(cii, strVendorTransactionID)
                         SetCreditCheckresults(cii)
+                        Return True
                     End If
                 Else
                     ' On a service error the ID is cleared. False is returned only when a status
