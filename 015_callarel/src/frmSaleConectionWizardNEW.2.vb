@@ -182,7 +182,7 @@ Partial Class frmSaleConectionWizardNEW
                     Next
                 End If
             End If
-        Else
+        ElseIf Not dsCustMand Is Nothing Then
             ' When validation is off, the generic bIsMandatory column is used and contact fields
             ' are never marked mandatory.
             For Each drFields In dsCustMand.Tables("tblCustomerMandatoryField").Rows
@@ -375,7 +375,7 @@ Partial Class frmSaleConectionWizardNEW
 
                 ' The dialog is shown only when there are zero or several providers and no
                 ' preselected match.
-                Dim frmServiceProvider As New frmSaleHandsetTariffServiceProviders(dtServiceprovider)
+                Using frmServiceProvider As New frmSaleHandsetTariffServiceProviders(dtServiceprovider)
 
                 frmServiceProvider.CalritroOwner = Me
                 frmServiceProvider.StartPosition = FormStartPosition.CenterParent
@@ -383,6 +383,7 @@ Partial Class frmSaleConectionWizardNEW
                 If frmServiceProvider.ShowDialog = Windows.Forms.DialogResult.OK Then
                     Return frmServiceProvider.ConnectionDefinitionID
                 End If
+                End Using
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
             End Try
