@@ -77,7 +77,7 @@ Partial Public Class frmSaleConectionWizardNEW
             workrow("TransactionType") = 1
             workrow("NetworkID") = iNetworkID
             workrow("CustomerID") = iCustomerID
-            workrow("NetworkStatus") = Integer.Parse(result.ErrorCode.ToString())
+            workrow("NetworkStatus") = CInt(result.ErrorCode)
             ' The row is stamped with the employee logged into the current session.
             workrow("LastUpdatedBy") = cSession.LogedInEmployeeID
             workrow("SaleOrderID") = iSaleOrderID
