@@ -51,6 +51,9 @@ Partial Public Class frmSaleConectionWizardNEW
             Dim strColNames As String()
             ''CEK010- 2014-12-19 Added Add on search 
             strColNames = GetTrackableColmunNames(iTrackableFormatTypeID)
+            If strColNames Is Nothing Then
+                Return rtnValObjProduct
+            End If
 
             dcParentColumn = dtProduct.Columns("ProductID")
             dcChildColumn = dtTrackableItem.Columns("ProductID")
@@ -181,6 +184,7 @@ Partial Public Class frmSaleConectionWizardNEW
             Return rtnValObjProduct
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+            Return New Product
         Finally
             ' Runs on every path, including the early Returns and the Catch. Without it the next
             ' scan would fail adding a relation with the same name.
@@ -413,8 +417,11 @@ Partial Public Class frmSaleConectionWizardNEW
             fSearchSerial.CalritroOwner = Me
             fSearchSerial.StartPosition = FormStartPosition.CenterParent
             If fSearchSerial.ShowDialog = Windows.Forms.DialogResult.OK Then
-                Return fSearchSerial.iSelectedTrackableItemID
+                Dim iSelectedID As Integer = fSearchSerial.iSelectedTrackableItemID
+                fSearchSerial.Dispose()
+                Return iSelectedID
             End If
+            fSearchSerial.Dispose()
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
