@@ -196,7 +196,7 @@ Partial Public Class frmSaleConectionWizardNEW
             Dim oWCS As New cWCS  'Create an object of the class that fills the fields in the web service
             ' Every field is filled from the customer row and the address panel. The saved
             ' insurance row supplies only the account number and sort code.
-            iCustomerID = CType(drSaleCustomer("CustomerID"), Integer)
+            If Not drSaleCustomer Is Nothing Then iCustomerID = CType(drSaleCustomer("CustomerID"), Integer)
 
             Dim dsCustomer As New DataSet
             dsCustomer = Me.mdsCustomer
