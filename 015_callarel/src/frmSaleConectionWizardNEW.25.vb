@@ -95,7 +95,7 @@ Partial Public Class frmSaleConectionWizardNEW
                     If dtConnectionDefinition IsNot Nothing Then
                         Dim drCon As DataRow
                         If iConnectionDefinitionID > 0 And dtConnectionDefinition.Rows.Count > 0 Then
-                            drCon = dtConnectionDefinition.Select("ConnectionDefinitionID=" & iConnectionDefinitionID)(0)
+                            drCon = drConnectionDefinition
                             If (drCon IsNot Nothing) AndAlso (drCon.Table.Rows.Count > 0) Then
                                 If drCon("IsNetworkAssignsPhoneNumber") = True Then
                                     bAssign = True
@@ -121,7 +121,7 @@ Partial Public Class frmSaleConectionWizardNEW
                     If Not bNonMobileConnection Then
                         ' A re-entered number is required only when the chosen tariff's product
                         ' type is Phoneline.
-                        If CType(cmbTariffSearch.Tag, Product).pProductTypeID = cCONST.ProductType.Phoneline _
+                        If cmbTariffSearch.Tag IsNot Nothing AndAlso CType(cmbTariffSearch.Tag, Product).pProductTypeID = cCONST.ProductType.Phoneline _
                             AndAlso txtRePhoneNo.Text.Trim() = "" Then
                             sMandatoryMissingList = sMandatoryMissingList + "Please re-enter phone number." + vbNewLine
                             txtRePhoneNo.Focus()
@@ -234,15 +234,17 @@ Partial Public Class frmSaleConectionWizardNEW
                                 Next
                             End If
                         Else
-                            For Each drCustomerMandetoryField As DataRow In DsCusMandetoryField.Tables("tblCustomerMandatoryField").Select("bIsMandatory= 1")
-                                Dim bMandetory As Boolean = True
-                                Dim iCustomerMandatoryFieldID As Integer
-                                iCustomerMandatoryFieldID = IIf(IsDBNull(drCustomerMandetoryField("CustomerMandatoryFieldID")), False, drCustomerMandetoryField("CustomerMandatoryFieldID"))
-                                bCustomerFieldValidation = UcCustomerPanel2.ValidateMandetoryField(iCustomerMandatoryFieldID, bMandetory, False, sMandatoryMissingList)
-                                If bCustomerFieldValidation = False Then
-                                    bValidationPassed = False
-                                End If
-                            Next
+                            If Not (DsCusMandetoryField Is Nothing) AndAlso Not (DsCusMandetoryField.Tables("tblCustomerMandatoryField") Is Nothing) Then
+                                For Each drCustomerMandetoryField As DataRow In DsCusMandetoryField.Tables("tblCustomerMandatoryField").Select("bIsMandatory= 1")
+                                    Dim bMandetory As Boolean = True
+                                    Dim iCustomerMandatoryFieldID As Integer
+                                    iCustomerMandatoryFieldID = IIf(IsDBNull(drCustomerMandetoryField("CustomerMandatoryFieldID")), False, drCustomerMandetoryField("CustomerMandatoryFieldID"))
+                                    bCustomerFieldValidation = UcCustomerPanel2.ValidateMandetoryField(iCustomerMandatoryFieldID, bMandetory, False, sMandatoryMissingList)
+                                    If bCustomerFieldValidation = False Then
+                                        bValidationPassed = False
+                                    End If
+                                Next
+                            End If
                         End If
                     End If
 
