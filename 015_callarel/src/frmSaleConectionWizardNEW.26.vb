@@ -233,9 +233,11 @@ Partial Public Class frmSaleConectionWizardNEW
                 End If
             End If
         Catch ex As Exception
-            ' Every exception is swallowed here. Clearing the flag makes the next tab change
+            ' Every exception is reported here. Clearing the flag makes the next tab change
             ' validate a new customer again.
             mboolValidatedOnce = False
+            Me.Cursor = Cursors.Arrow
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Exclamation, "salestar connect")
         End Try
     End Sub
 
@@ -368,9 +370,9 @@ Partial Public Class frmSaleConectionWizardNEW
                             End If
                         End If
 
-                        ' The check box is re-enabled in every case here. Only the upgrade and
-                        ' status rules below disable it again.
-                        chkManualCreditCheckWithoutConnect.Enabled = True
+                        ' The check box is re-enabled here unless this is a manual sale. The upgrade
+                        ' and status rules below may disable it again.
+                        chkManualCreditCheckWithoutConnect.Enabled = Not bIsManualSale
 
                         ' The credit controls follow the manual check box: enabled only while it
                         ' is ticked.
@@ -475,6 +477,8 @@ Partial Public Class frmSaleConectionWizardNEW
             End If
         Catch ex As Exception
             mboolValidatedOnce = False
+            Me.Cursor = Cursors.Arrow
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Exclamation, "salestar connect")
         End Try
     End Sub
 
