@@ -188,11 +188,11 @@ Partial Public Class frmSaleConectionWizardNEW
                 ' (cmbPhoneSearch.Tag set), the method exits here. In that case tblFetchOffer is
                 ' not replaced and no tariff is added.
                 If Not result.IsHandSetAllowed Then
-                    EnumHandsetOption = HandsetOption.SimOnly
                     If Not cmbPhoneSearch.Tag Is Nothing Then
                         MessageBox.Show("Selected offer can not have a handset.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     End If
+                    EnumHandsetOption = HandsetOption.SimOnly
                 Else
                     EnumHandsetOption = HandsetOption.OptionalSelection
                 End If
@@ -432,7 +432,7 @@ Partial Public Class frmSaleConectionWizardNEW
                 Return True
             Else
                 'BUG ID:2866
-                tcConectionWizard.TabPages.Item("tpgCustomer").Select()
+                tcConectionWizard.SelectedTab = tcConectionWizard.TabPages.Item("tpgCustomer")
                 Return False
             End If
         Catch ex As Exception
