@@ -84,6 +84,7 @@ Partial Public Class frmSaleConectionWizardNEW
             Else
                 blnVatExempt = CBool(IIf(IsDBNull(drSaleCustomer("bMarkAsVatExempt")), 0, drSaleCustomer("bMarkAsVatExempt"))) 'MarkAsVatExempt
             End If
+            ofrmRetailNew.Dispose()
 
             ' Exempt sales add net prices only. The tax rate is ignored.
             If blnVatExempt Then
@@ -153,6 +154,9 @@ Partial Public Class frmSaleConectionWizardNEW
         Try
             If dgvProof.DataSource IsNot Nothing Then
 
+                Dim strRowFilter As String = CType(dgvProof.DataSource, DataView).RowFilter
+                CType(dgvProof.DataSource, DataView).RowFilter = ""
+
                 ' The count comes from the underlying table, not the filtered view, so it includes
                 ' ticked rows the current filter hides. With none ticked, ReDim to -1 gives an
                 ' empty array.
@@ -163,12 +167,19 @@ Partial Public Class frmSaleConectionWizardNEW
 
                 For Each drProof As DataGridViewRow In dgvProof.Rows
 
-                    If IIf(Common.IsNullOrEmpty(drProof.Cells("Select")), False, Boolean.Parse(drProof.Cells("Select").Value.ToString)) = True Then
+                    If If(Common.IsNullOrEmpty(drProof.Cells("Select").Value), False, Boolean.Parse(drProof.Cells("Select").Value.ToString)) = True Then
 
+                        If i > iSelectedProofIDs.Length - 1 Then
+                            ReDim Preserve iSelectedProofIDs(i)
+                        End If
                         iSelectedProofIDs.SetValue(drProof.Cells("ProofID").Value, i)
                         i = i + 1
                     End If
                 Next
+                CType(dgvProof.DataSource, DataView).RowFilter = strRowFilter
+                If i < iSelectedProofIDs.Length Then
+                    ReDim Preserve iSelectedProofIDs(i - 1)
+                End If
                 If iProofID > 0 AndAlso iSelectedProofIDs.Contains(iProofID) = False Then
                     ' Grows the array by one slot at index i, just past the last ID written, so
                     ' iProofID is kept even when its row was not ticked.
