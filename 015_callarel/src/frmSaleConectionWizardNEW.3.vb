@@ -62,9 +62,9 @@ Partial Public Class frmSaleConectionWizardNEW
                 '/// IMEI Code (Trackable Item 1) 
                 strProductTrackField = GetTrackableColmunName(cProductTrackableItem.IMEI, iProductClassID)
                 If strProductTrackField <> "" Then
-                    ' IMEI has no DBNull check. A null value raises here, and the handler then
-                    ' skips the serial, the SIM and the tariff steps that follow.
-                    strIMEI = CType(dtTrackableItem.Select("TrackableItemID='" & CType(cmbPhoneSearch.Tag, Product).pTrackableItemID & "'")(0)(strProductTrackField), String)
+                    ' A null IMEI gives an empty string, so the serial, the SIM and the tariff
+                    ' steps that follow still run.
+                    strIMEI = dtTrackableItem.Select("TrackableItemID='" & CType(cmbPhoneSearch.Tag, Product).pTrackableItemID & "'")(0)(strProductTrackField).ToString()
                 End If
 
                 '/// Serial No (Trackable Item 2) 
@@ -116,7 +116,10 @@ Partial Public Class frmSaleConectionWizardNEW
                 If strProductTrackField <> "" Then
                     Dim drTrackable As DataRow
                     Dim iTrackableItemID As Integer = CType(txtSelectedSIM.Tag, Product).pTrackableItemID
-                    drTrackable = dtTrackableItem.Select(String.Format("TrackableItemID={0}", iTrackableItemID))(0)
+                    Dim drFoundTrackables() As DataRow = dtTrackableItem.Select(String.Format("TrackableItemID={0}", iTrackableItemID))
+                    If drFoundTrackables.Length > 0 Then
+                        drTrackable = drFoundTrackables(0)
+                    End If
                     'This is to avoid old PAYM connections, cause they are not having TrackableItemIDs 
                     If Not drTrackable Is Nothing AndAlso Not drTrackable(strProductTrackField) Is Nothing Then
                         strSerialNo = drTrackable(strProductTrackField).ToString
@@ -335,7 +338,9 @@ Partial Public Class frmSaleConectionWizardNEW
                             iSupplierID = drTrackableItem(0)("SupplierID")
                         End If
                     End If
-                    ShowProductSupplierScreen(iProductID, IIf(CType(dr(0)("bCommissionPaidByServiceProvider"), Boolean) = True, iServiceProviderID, iSupplierID), dCommission, dNonSaleStaffCommission)
+                    If iTrackableItemID <> 0 OrElse iSupplierID <> 0 Then
+                        ShowProductSupplierScreen(iProductID, IIf(CType(dr(0)("bCommissionPaidByServiceProvider"), Boolean) = True, iServiceProviderID, iSupplierID), dCommission, dNonSaleStaffCommission)
+                    End If
                     Return iSupplierID
                 Else
                     If CType(dr(0)("bCommissionPaidByServiceProvider"), Boolean) = True Then
@@ -371,6 +376,10 @@ Partial Public Class frmSaleConectionWizardNEW
         Try
 
             If IsDBNull(dtConnectionDefinitionComponent.Select("ConnectionDefinitionID=" & iConnectionDefinitionID & " and ProductTypeID=" & iProductTypeID)(0)("SupplierID")) Then
+                Return True
+            End If
+
+            If dtConnectionDefinitionComponent.Select("ConnectionDefinitionID=" & iConnectionDefinitionID & " and ProductTypeID=" & iProductTypeID)(0)("SupplierID") = iSupplierID Then
                 Return True
             End If
 
