@@ -282,10 +282,11 @@ Partial Public Class frmSaleConectionWizardNEW
             End If
 
         Catch ex As Exception
-            ' Errors are not shown; the wait flag is cleared so the next click starts over instead
+            ' The error is shown; the wait flag is cleared so the next click starts over instead
             ' of polling.
             mboolWaitResponse = False
             mCommon.gbAbortPregressThread = True
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
@@ -322,14 +323,21 @@ Partial Public Class frmSaleConectionWizardNEW
                 bProductTypeDetail = False
             End If
 
+            Dim iPhoneProductID As Integer = 0
+            If TypeOf cmbPhoneSearch.Tag Is Product Then
+                iPhoneProductID = CType(cmbPhoneSearch.Tag, Product).pProductID
+            ElseIf TypeOf cmbPhoneSearch.Tag Is DataRow Then
+                iPhoneProductID = CInt(CType(cmbPhoneSearch.Tag, DataRow)("ProductID"))
+            End If
+
             ' Only connection type 3 preselects the network in the search form; both branches then
             ' run the same search.
             If Me.ConnectionType = 3 Then
                 frm.cboNetwork.SelectedValue = Me.NetworkID
 
-                frm.ConnectionProductSearch(IIf(cmbPhoneSearch.Tag Is Nothing, 0, CType(cmbPhoneSearch.Tag, Product).pProductID), True, ServiceProviderID, NetworkID, iTariffProductType, bProductTypeDetail)
+                frm.ConnectionProductSearch(iPhoneProductID, True, ServiceProviderID, NetworkID, iTariffProductType, bProductTypeDetail)
             Else
-                frm.ConnectionProductSearch(IIf(cmbPhoneSearch.Tag Is Nothing, 0, CType(cmbPhoneSearch.Tag, Product).pProductID), True, ServiceProviderID, NetworkID, iTariffProductType, bProductTypeDetail)
+                frm.ConnectionProductSearch(iPhoneProductID, True, ServiceProviderID, NetworkID, iTariffProductType, bProductTypeDetail)
             End If
 
 
@@ -351,6 +359,7 @@ Partial Public Class frmSaleConectionWizardNEW
 
         Catch ex As Exception
             mCommon.gbAbortPregressThread = True
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
@@ -408,9 +417,8 @@ Partial Public Class frmSaleConectionWizardNEW
 
                 oFrm.Dispose()
 
-                ' For a previous address the key comes from the combo's selected index into the
-                ' list, not from the address picked in the dialog.
-                strAddressKey = lstMultipleAdd(Convert.ToInt32(cmbMultipleAddress.SelectedValue)).AddressKey.ToString
+                ' For a previous address the key also comes from the address picked in the dialog.
+                strAddressKey = oNewAdd.AddressKey
                 UcCustomerPanel2.PreviousClicked()
 
                 For Each Add As Address In lstMultipleAdd
@@ -448,12 +456,14 @@ Partial Public Class frmSaleConectionWizardNEW
             frm.StartPosition = FormStartPosition.CenterParent
 
             Dim iDefSuppID As Integer = 0
+            Dim iTariffProductID As Integer = 0
             ' With no tariff chosen, no default supplier is looked up and 0 is passed.
             If Not cmbTariffSearch.Tag Is Nothing Then
                 iDefSuppID = GetDefaultSupplierID()
+                iTariffProductID = CType(cmbTariffSearch.Tag, Product).pProductID
             End If
 
-            frm.ConnectionProductSearch(IIf(cmbTariffSearch.Tag Is Nothing, 0, CType(cmbTariffSearch.Tag, Product).pProductID), False, IIf(cmbTariffSearch.Tag Is Nothing, 0, iDefSuppID), NetworkID)
+            frm.ConnectionProductSearch(iTariffProductID, False, IIf(cmbTariffSearch.Tag Is Nothing, 0, iDefSuppID), NetworkID)
             frm.IsOverrideHandsetTariffRestriction = chkOverrideHTRestrictions.Checked
             frm.ShowDialog()
 
@@ -522,7 +532,7 @@ Partial Public Class frmSaleConectionWizardNEW
 
     Private Sub btnProofAcquire_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
-            If CType(My.Computer.Info.OSVersion, String) > "6.0" Then
+            If New Version(CType(My.Computer.Info.OSVersion, String)) > New Version(6, 0) Then
                 imgProof = Calritro.View.Common.mCommon.GetScannedImage
                 If IsNothing(imgProof) Then Exit Sub
                 ' The preview gets a resized copy, while imgProof keeps the full image for saving
