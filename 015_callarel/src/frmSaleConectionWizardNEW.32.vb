@@ -192,7 +192,16 @@ Partial Public Class frmSaleConectionWizardNEW
 						rowProof.Item("Name") = txtProofName.Text
 						rowProof.Item("Description") = String.Empty
 
-						If Not imgProof Is Nothing Then
+						If bPDF Then
+							rowProof.Item("ProofDocument") = pdfData
+							rowProof.Item("bPDFfile") = True
+							rowProof.Item("FileExtension") = sExtension.ToLower
+							If Not imgProof Is Nothing Then
+								rowProof.Item("ProofDocumentThumb") = BelraTix.Images.ResizeImage(imgProof.Clone, sizeThumbnail.Width, sizeThumbnail.Height, True, 75)
+							Else
+								rowProof.Item("ProofDocumentThumb") = BelraTix.Images.ResizeImage(noFile.Clone, sizeThumbnail.Width, sizeThumbnail.Height, True, 75)
+							End If
+						ElseIf Not imgProof Is Nothing Then
 							rowProof.Item("ProofDocument") = BelraTix.Images.ConvertImage(imgProof)
 							rowProof.Item("ProofDocumentThumb") = BelraTix.Images.ResizeImage(imgProof.Clone, sizeThumbnail.Width, sizeThumbnail.Height, True, 75)
 						Else
@@ -212,7 +221,9 @@ Partial Public Class frmSaleConectionWizardNEW
 
 						' Only the customer table's structure is added. Editing adds no customer
 						' row.
-						dsProofEditEntry.Tables.Add(dtProofCustomer.Clone())
+						If dsProofEditEntry.Tables(dtProofCustomer.TableName) Is Nothing Then
+							dsProofEditEntry.Tables.Add(dtProofCustomer.Clone())
+						End If
 						dtProofFieldValue = dsProofFieldValue.Tables("tblProofFieldValue")
 
 						For Each row_Proof As DataGridViewRow In dgvProofField.Rows
@@ -263,9 +274,10 @@ Partial Public Class frmSaleConectionWizardNEW
 						End If
 
 						dsProofEditEntry.Merge(dtProofFieldValue)
-						iProofID = Common.oWS.ProofEntrySave(dsProofEditEntry.GetChanges, cSession.DealerCode)
+						Dim iSavedProofID As Integer = Common.oWS.ProofEntrySave(dsProofEditEntry.GetChanges, cSession.DealerCode)
 
-						If iProofID > 0 Then
+						If iSavedProofID > 0 Then
+							iProofID = iSavedProofID
 							If Not dtProofFieldNotRequiredValue Is Nothing AndAlso dtProofFieldNotRequiredValue.Rows.Count > 0 Then
 								For Each rowProofFieldValueInsert As DataRow In dtProofFieldNotRequiredValue.Rows
 									rowProofFieldValueInsert("ProofID") = iProofID
