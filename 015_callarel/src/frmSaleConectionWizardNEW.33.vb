@@ -46,8 +46,11 @@ Partial Public Class frmSaleConectionWizardNEW
                     ' gbAbortPregressThread to True after Cancle3Sale closes it.
                     Dim ptshtreadCancel As New System.Threading.Thread(AddressOf mCommon.ShowProgressWindow)
                     ptshtreadCancel.Start()
-                    Cancle3Sale(iNetworkID, "NOTRQ")
-                    mCommon.gbAbortPregressThread = True
+                    Try
+                        Cancle3Sale(iNetworkID, "NOTRQ")
+                    Finally
+                        mCommon.gbAbortPregressThread = True
+                    End Try
 
                     ManuallyReset()
                 End If
@@ -286,11 +289,16 @@ Partial Public Class frmSaleConectionWizardNEW
                                     ' this Start must set it, as the failure branch does.
                                     Dim thread As New System.Threading.Thread(AddressOf mCommon.ShowProgressWindow)
                                     thread.Start()
-                                    If Not ValidatePortinDetails(iNetworkID) Then
+                                    Try
+                                        If Not ValidatePortinDetails(iNetworkID) Then
+                                            mCommon.gbAbortPregressThread = True
+                                            mboolWaitResponse = False
+                                            Return False
+                                        End If
+                                    Catch
                                         mCommon.gbAbortPregressThread = True
-                                        mboolWaitResponse = False
-                                        Return False
-                                    End If
+                                        Throw
+                                    End Try
                                 End If
                                 mCommon.gbAbortPregressThread = True
                             Else
