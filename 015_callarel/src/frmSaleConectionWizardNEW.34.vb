@@ -277,6 +277,9 @@ Inherits callarel.frmBase
             bchkManualCreditCheckWithoutConnect = False
         Catch ex As Exception
             gbAbortPregressThread = True
+            mboolmsgPop = False
+            bchkManualCreditCheckWithoutConnect = False
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
