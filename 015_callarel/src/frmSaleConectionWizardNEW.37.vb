@@ -28,7 +28,7 @@ Partial Public Class frmSaleConectionWizardNEW
             ' Current block.
             UcCustomerPanel2.CurrentClicked()
             str = str & _
-            "	        <Current Months=""" & RemoveXMLSpecialCharacters(UcCustomerPanel2.UcAddressPanel1.txtMonthsAddress.Text) & """ Years=""" & UcCustomerPanel2.UcAddressPanel1.txtyearsAddress.Text & """>	" & vbCrLf & _
+            "	        <Current Months=""" & RemoveXMLSpecialCharacters(UcCustomerPanel2.UcAddressPanel1.txtMonthsAddress.Text) & """ Years=""" & RemoveXMLSpecialCharacters(UcCustomerPanel2.UcAddressPanel1.txtyearsAddress.Text) & """>	" & vbCrLf & _
             "	            <PostCode>" & RemoveXMLSpecialCharacters(UcCustomerPanel2.UcAddressPanel1.txtPostCode.Text) & "</PostCode>	" & vbCrLf & _
             "	            <HouseName>" & RemoveXMLSpecialCharacters(UcCustomerPanel2.UcAddressPanel1.txtHouseName.Text) & "</HouseName>	" & vbCrLf & _
             "	            <HouseNumber>" & RemoveXMLSpecialCharacters(UcCustomerPanel2.UcAddressPanel1.txtAddressLine1.Text) & "</HouseNumber>	" & vbCrLf & _
@@ -44,7 +44,7 @@ Partial Public Class frmSaleConectionWizardNEW
             ' A bank Months or Years value of "0" is sent as an empty attribute, so "0" and blank
             ' are treated alike.
             str = str & _
-            "	        <Previous1 Months=""" & RemoveXMLSpecialCharacters(UcCustomerPanel2.UcAddressPanel1.txtMonthsAddress.Text) & """ Years=""" & UcCustomerPanel2.UcAddressPanel1.txtyearsAddress.Text & """>	" & vbCrLf & _
+            "	        <Previous1 Months=""" & RemoveXMLSpecialCharacters(UcCustomerPanel2.UcAddressPanel1.txtMonthsAddress.Text) & """ Years=""" & RemoveXMLSpecialCharacters(UcCustomerPanel2.UcAddressPanel1.txtyearsAddress.Text) & """>	" & vbCrLf & _
             "	            <PostCode>" & RemoveXMLSpecialCharacters(UcCustomerPanel2.UcAddressPanel1.txtPostCode.Text) & "</PostCode>	" & vbCrLf & _
             "	            <HouseName>" & RemoveXMLSpecialCharacters(UcCustomerPanel2.UcAddressPanel1.txtHouseName.Text) & "</HouseName>	" & vbCrLf & _
             "	            <HouseNumber>" & RemoveXMLSpecialCharacters(UcCustomerPanel2.UcAddressPanel1.txtAddressLine1.Text) & "</HouseNumber>	" & vbCrLf & _
@@ -56,7 +56,7 @@ Partial Public Class frmSaleConectionWizardNEW
             "	            <Country>" & RemoveXMLSpecialCharacters(If(UcCustomerPanel2.UcAddressPanel1.cboCountry.SelectedValue = 0, "", UcCustomerPanel2.UcAddressPanel1.cboCountry.Text)) & "</Country>	" & vbCrLf & _
             "           </Previous1>" & vbCrLf & _
             "	    </Address>	" & vbCrLf & _
-            "	    <Bank Months=""" & RemoveXMLSpecialCharacters(If(UcCustomerPanel2.txtMonthsBank.Text = "0", "", UcCustomerPanel2.txtMonthsBank.Text)) & """ Years=""" & If(UcCustomerPanel2.txtYearsBank.Text = "0", "", UcCustomerPanel2.txtYearsBank.Text) & """>	" & vbCrLf & _
+            "	    <Bank Months=""" & RemoveXMLSpecialCharacters(If(UcCustomerPanel2.txtMonthsBank.Text = "0", "", UcCustomerPanel2.txtMonthsBank.Text)) & """ Years=""" & RemoveXMLSpecialCharacters(If(UcCustomerPanel2.txtYearsBank.Text = "0", "", UcCustomerPanel2.txtYearsBank.Text)) & """>	" & vbCrLf & _
             "	        <SortCode>" & RemoveXMLSpecialCharacters(UcCustomerPanel2.txtbankSortCode.Text) & "</SortCode>	" & vbCrLf & _
             "	        <AccountNumber>" & RemoveXMLSpecialCharacters(UcCustomerPanel2.txtBankAccountNumber.Text) & "</AccountNumber>	" & vbCrLf & _
             "	        <BankName>" & RemoveXMLSpecialCharacters(UcCustomerPanel2.txtBankName.Text) & "</BankName>	" & vbCrLf & _
