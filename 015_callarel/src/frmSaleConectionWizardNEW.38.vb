@@ -292,7 +292,7 @@ Inherits callarel.frmBase
         vbNewLine & "</font>" & _
         vbNewLine & "</div>" & _
         vbNewLine & "</xsl:if>" & _
-        vbNewLine & "<xsl:if test=""Root/Other/DOB != '' or Root/Other/MaritalStatus != '' or Root/Other/ResidentialStatus != '' or Root/Other/EmploymentType != '' or Root/Other/EmploymentStatus != '' "">" & _
+        vbNewLine & "<xsl:if test=""Root/Other/DOB != '' or Root/Other/MaritalStatus != '' or Root/Other/ResidentialStatus != '' or Root/Other/Employment/EmploymentType != '' or Root/Other/Employment/EmploymentStatus != '' "">" & _
         vbNewLine & "<div class=""box"">" & _
         vbNewLine & "<font size=""2"">" & _
         vbNewLine & "<p>" & _
@@ -420,7 +420,7 @@ Inherits callarel.frmBase
 
                 CType(e.Control, CalendarEditingControl).ShowUpDown = True
 
-            Else
+            ElseIf TypeOf e.Control Is CalendarEditingControl Then
                 CType(e.Control, CalendarEditingControl).ShowUpDown = False
 
             End If
@@ -564,9 +564,9 @@ Inherits callarel.frmBase
         ' The wait cursor is set before any check and reset at the end of this method on every
         ' path that returns normally.
         Cursor = Cursors.WaitCursor
-        ' Both indexes must be above zero, so row 0 and column 0 never open the type picker. Only
-        ' the ProofFieldValue column is handled.
-        If ((e.RowIndex > 0 And e.ColumnIndex > 0) AndAlso e.ColumnIndex = Me.dgvProofField.Columns("ProofFieldValue").Index) Then
+        ' The row index must not be negative and the column index must be above zero, so column 0
+        ' never opens the type picker. Only the ProofFieldValue column is handled.
+        If ((e.RowIndex >= 0 And e.ColumnIndex > 0) AndAlso e.ColumnIndex = Me.dgvProofField.Columns("ProofFieldValue").Index) Then
             If Me.dgvProofField.Rows.Count > 0 Then
 
                 ' DataTypeID decides which picker opens. Any other data type keeps normal in-cell
