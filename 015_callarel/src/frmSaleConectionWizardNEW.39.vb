@@ -427,6 +427,8 @@ Partial Public Class frmSaleConectionWizardNEW
             ColourProofGridByCheckingProofValidTillDate()
             Me.Cursor = Cursors.Arrow
         Catch ex As Exception
+            Me.Cursor = Cursors.Arrow
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
 
     End Sub
@@ -496,6 +498,8 @@ Partial Public Class frmSaleConectionWizardNEW
             Me.Cursor = Cursors.Arrow
         Catch ex As Exception
 
+        Finally
+            Me.Cursor = Cursors.Arrow
         End Try
 
     End Sub
