@@ -315,7 +315,7 @@ Partial Public Class frmSaleConectionWizardNEW
         Try
             objProduct.Url = ServerPath.ToUpper().Replace("WSMAIN", "wsIntegration")
             str3IDs = Alladdtions()
-            dstParams = Common.oWS.Get3IDs(CType(cmbTariffSearch.Tag, Product).pProductID, CType(cmbTariffSearch.Tag, Product).pProductID, CType(cmbPhoneSearch.Tag.Tag, Product).pProductID, str3IDs, DealerCode)
+            dstParams = Common.oWS.Get3IDs(CType(cmbTariffSearch.Tag, Product).pProductID, CType(cmbTariffSearch.Tag, Product).pProductID, CType(cmbPhoneSearch.Tag, Product).pProductID, str3IDs, DealerCode)
             mintRegisterdHandsetID = CType(cmbPhoneSearch.Tag, Product).pProductID
             mintRegisterdTariffID = CType(cmbTariffSearch.Tag, Product).pProductID
             mintRegisteredCustomerID = iCustomerID
