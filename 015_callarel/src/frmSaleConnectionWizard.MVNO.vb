@@ -178,6 +178,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
         Catch ex As Exception
             ' Closes the progress window if the cancellation failed part way.
             gbAbortPregressThread = True
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -210,6 +211,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             SetAutomateStyle()
         Catch ex As Exception
             gbAbortPregressThread = True
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
