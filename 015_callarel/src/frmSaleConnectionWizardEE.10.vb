@@ -337,9 +337,9 @@ Partial Public Class frmSaleConnectionWizardEE
             Next servicesItem
 
             Dim insuranceItem As cListItems
-            ' All insurance entries in the list are summed, not just the selected one.
+            ' Only the selected insurance entry in the list is summed.
             For Each insuranceItem In cmbInsurance.Items
-                If Not (insuranceItem Is Nothing) Then
+                If Not (insuranceItem Is Nothing) AndAlso insuranceItem Is cmbInsurance.SelectedItem Then
                     tariffProduct = CType(insuranceItem.ItemData, Product)
                     dGP = dGP + (tariffProduct.pPrice + IIf(bCalculateHandsetTariffPrice, tariffProduct.pCommissionForGP, tariffProduct.pNonSaleStaffCommissionForGP) - (IIf(cSession.UseDealerPriceasCost, tariffProduct.pDealerPrice, IIf(tariffProduct.pUseActualCost, tariffProduct.pActualCost, tariffProduct.pCost)) + tariffProduct.pCashBack))
                 End If
