@@ -69,8 +69,8 @@ Partial Public Class frmSaleConnectionWizardEE
 
             If Not ds Is Nothing AndAlso Not ds.Tables.Count <= 0 AndAlso Not ds.Tables(0).Rows.Count <= 0 Then
                 If Not cmbPhoneSearch.Tag Is Nothing Then
-                    ' Both branches bind the same list and reset to the blank row, so the chosen
-                    ' handset is cleared whether or not it survived the filter.
+                    ' Both branches bind the same list. The chosen handset stays selected when it
+                    ' survived the filter; otherwise the blank row is selected.
                     If ds.Tables(0).Select("ProductID=" & CType(cmbPhoneSearch.Tag, Product).pProductID).Length = 0 Then
                         If ds.Tables(0).Select("ProductID=-1").Length = 0 Then
                             Dim row As DataRow = ds.Tables(0).NewRow()
@@ -95,7 +95,7 @@ Partial Public Class frmSaleConnectionWizardEE
                         cmbPhoneSearch.DataSource = ds.Tables(0).DefaultView
                         cmbPhoneSearch.DisplayMember = "Name"
                         cmbPhoneSearch.ValueMember = "ProductID"
-                        cmbPhoneSearch.SelectedValue = -1
+                        cmbPhoneSearch.SelectedValue = CType(cmbPhoneSearch.Tag, Product).pProductID
                     End If
                 Else
                     If ds.Tables(0).Select("ProductID=-1").Length = 0 Then
@@ -202,8 +202,11 @@ Partial Public Class frmSaleConnectionWizardEE
                 strproductID &= drCDComponent("ProductClassID") & " ,"
             Next
 
-            If strproductID.Length > 0 Then strproductID = strproductID.Remove(strproductID.Length - 1, 1)
-            strproductID &= " )"
+            If strproductID.EndsWith(",") Then
+                strproductID = strproductID.Remove(strproductID.Length - 1, 1) & " )"
+            Else
+                strproductID = "False"
+            End If
 
 
             ' Only products with a supplier are listed. Type 4 fills the tariff options, 6 the
@@ -383,7 +386,7 @@ Partial Public Class frmSaleConnectionWizardEE
                         cmbTariffSearch.DataSource = ds.Tables(0).DefaultView
                         cmbTariffSearch.DisplayMember = "Name"
                         cmbTariffSearch.ValueMember = "ProductID"
-                        cmbTariffSearch.SelectedValue = -1
+                        cmbTariffSearch.SelectedValue = CType(cmbTariffSearch.Tag, Product).pProductID
                     End If
                 Else
                     If ds.Tables(0).Select("ProductID=-1").Length = 0 Then
