@@ -78,7 +78,7 @@ Optional ByRef dCommissionForGP As Decimal = Nothing, Optional ByRef dNonSaleSta
                 dPrice = row("RetailPrice")
                 dCommission = IIf(IsDBNull(row("CountryCommission")), IIf(IsDBNull(row("CategoryCommission")), 0, row("CategoryCommission")), row("CountryCommission"))
                 dCashBack = IIf(IsDBNull(row("CashBack")), 0, row("CashBack"))
-                dNonSaleStaffCommission = IIf(IsDBNull(row("CountryCommission")), IIf(IsDBNull(row("CategoryTotalNonSaleStaffCommission")), 0, row("CategoryTotalNonSaleStaffCommission")), row("CountryTotalNonSaleStaffCommission"))
+                dNonSaleStaffCommission = IIf(IsDBNull(row("CountryCommission")), IIf(IsDBNull(row("CategoryTotalNonSaleStaffCommission")), 0, row("CategoryTotalNonSaleStaffCommission")), IIf(IsDBNull(row("CountryTotalNonSaleStaffCommission")), 0, row("CountryTotalNonSaleStaffCommission")))
                 dCommissionForGP = IIf(IsDBNull(row("CommissionForGP")), 0, row("CommissionForGP"))
                 dNonSaleStaffCommissionForGP = IIf(IsDBNull(row("NonSaleStaffCommissionForGP")), 0, row("NonSaleStaffCommissionForGP"))
                 iCustomerHandsetSubsidyRuleID = IIf(IsDBNull(row("CustomerHandsetSubsidyRuleID")), 0, row("CustomerHandsetSubsidyRuleID"))
@@ -112,14 +112,14 @@ Optional ByRef dCommissionForGP As Decimal = Nothing, Optional ByRef dNonSaleSta
                 Return True
             Else
                 Call mCommon.MsgBox(result, MsgBoxStyle.Information, cSession.ApplicationName)
-                mstrNetworkSaleID = ""
                 WriteToLog("Credit Status Check fails,SaleID :" & mstrNetworkSaleID & " " & result(0).ToString & " " & result(1).ToString)
+                mstrNetworkSaleID = ""
                 Return False
             End If
 
         Catch ex As Exception
-            mstrNetworkSaleID = ""
             WriteToLog("Credit Check fails,SaleID :" & mstrNetworkSaleID & " " & ex.Message.ToString)
+            mstrNetworkSaleID = ""
             Return False
         End Try
     End Function
