@@ -395,7 +395,7 @@ Partial Public Class frmSaleConnectionWizardEE
             dynamicIds = Alladdtions()
 
 
-            dsGet3Ids = Calritro.View.Common.Common.oWS.Get3IDs(CType(cmbTariffSearch.Tag, Product).pProductID, CType(cmbTariffSearch.Tag, Product).pProductID, CType(cmbPhoneSearch.Tag.Tag, Product).pProductID, dynamicIds, cSession.DealerCode)
+            dsGet3Ids = Calritro.View.Common.Common.oWS.Get3IDs(CType(cmbTariffSearch.Tag, Product).pProductID, CType(cmbTariffSearch.Tag, Product).pProductID, CType(cmbPhoneSearch.Tag, Product).pProductID, dynamicIds, cSession.DealerCode)
             ' The handset, tariff and customer used for this registration are kept in the form
             ' fields.
             mintRegisterdHandsetID = CType(cmbPhoneSearch.Tag, Product).pProductID
