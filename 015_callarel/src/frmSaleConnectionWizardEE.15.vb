@@ -433,7 +433,7 @@ Partial Public Class frmSaleConnectionWizardEE : Inherits frmBase
             If chkProofShowPrevious.Checked = False Then
                 ' Unless previous proofs are shown, the grid lists only selected rows.
                 ' strProofFilterString keeps the filter text that was applied.
-                dsProofHolder.Tables(0).DefaultView.RowFilter = "Select = 1"
+                dsProofHolder.Tables(0).DefaultView.RowFilter = "Select = True"
             End If
             strProofFilterString = dsProofHolder.Tables(0).DefaultView.RowFilter.ToString
 
