@@ -170,9 +170,8 @@ Partial Public Class frmSaleConnectionWizardEE
                         End If
 
                     Case 2
-                        ' For tariff options and services the count is every checked item in that
-                        ' list, not only those of this type. Example: three options checked, one
-                        ' of type 4, gives 3 and fails here.
+                        ' For tariff options and services the count is the checked items of this
+                        ' type only.
                         If IsProductInConnection(drConnDefide.Item("ProductTypeID")) > 1 Then
                             MsgBox(GetErrorMessageByProductType(drConnDefide.Item("ProductTypeID")) & GetResourceString("frmSaleConnectionWizard_Multiplicity01Validate"), MsgBoxStyle.Exclamation, "calritro connect")
                             SetErrorTabByProductType(drConnDefide.Item("ProductTypeID"))
@@ -324,14 +323,17 @@ Partial Public Class frmSaleConnectionWizardEE
             If Product.pProductTypeID = iProductTypeID Then Return 1
             Product = CType(txtSelectedSIM.Tag, Product)
             If Product.pProductTypeID = iProductTypeID Then Return 1
+            Dim iMatchCount As Integer = 0
             For Each iIndex As Integer In chkTariffOptions.CheckedIndices()
                 Product = CType(CType(chkTariffOptions.Items(iIndex), cListItems).ItemData, Product)
-                If Product.pProductTypeID = iProductTypeID Then Return chkTariffOptions.CheckedIndices.Count
+                If Product.pProductTypeID = iProductTypeID Then iMatchCount += 1
             Next iIndex
+            If iMatchCount > 0 Then Return iMatchCount
             For Each iIndex As Integer In chkServices.CheckedIndices()
                 Product = CType(CType(chkServices.Items(iIndex), cListItems).ItemData, Product)
-                If Product.pProductTypeID = iProductTypeID Then Return chkServices.CheckedIndices.Count
+                If Product.pProductTypeID = iProductTypeID Then iMatchCount += 1
             Next iIndex
+            If iMatchCount > 0 Then Return iMatchCount
             ' A value of 0 means no insurance is selected.
             If cmbInsurance.SelectedValue <> 0 Then
                 Dim iIndex As Integer = cmbInsurance.SelectedIndex
@@ -399,13 +401,19 @@ Partial Public Class frmSaleConnectionWizardEE
                         Dim IsCustomertab As Boolean = UcCustomerPanel2.ValidatePrePayCustomer()
                         If IsCustomertab Then
                             ' The flags are set before the thread starts so the progress window
-                            ' reads them. Only the success branch sets the abort flag.
+                            ' reads them. The abort flag is set once registration ends.
                             gbAbortPregressThread = False
                             gbShowTPointLog = True
                             gsProgressMessage = "Registering with the network..."
                             Dim tr As Thread = New Thread(AddressOf ShowProgressWindow)
                             tr.Start()
-                            If RegisterWith3(iNetworkID, True) = False Then
+                            Dim bRegistered As Boolean
+                            Try
+                                bRegistered = RegisterWith3(iNetworkID, True)
+                            Finally
+                                gbAbortPregressThread = True
+                            End Try
+                            If bRegistered = False Then
                                 Return False
                             Else
                                 gbAbortPregressThread = True
@@ -452,7 +460,8 @@ Partial Public Class frmSaleConnectionWizardEE
             End If
             Return True
         Catch ex As Exception
-            ' Any exception blocks finishing, and no message is shown.
+            ' Any exception blocks finishing, and its message is shown.
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
             Return False
         End Try
     End Function
