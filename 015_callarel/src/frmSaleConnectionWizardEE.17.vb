@@ -152,7 +152,7 @@ Partial Public Class frmSaleConnectionWizardEE
             Dim drEuFee As DataRow()
             Dim drItem As DataRow
 
-            Dim strEuItems As String
+            Dim strEuItems As String = ""
             Dim dtEuFee As New DataTable
             Dim dsEuFee, dsEuFeeAddSettings As New DataSet
             Dim intSelectedIndex As Integer
@@ -210,8 +210,12 @@ Partial Public Class frmSaleConnectionWizardEE
                                 If rbtNewPhoneNo.Checked Then
                                     strPhoneNumber = txtNewPhoneNumber.Text
                                 ElseIf rbtExistingPhone.Checked Then
-                                    Dim drSelected As DataRow = DirectCast(cmbCalritroExistingPhoneNo.SelectedItem, DataRowView).Row
-                                    strPhoneNumber = drSelected("PhoneNumber")
+                                    If IsNothing(cmbCalritroExistingPhoneNo.DataSource) And Not IsNothing(cmbCalritroExistingPhoneNo.SelectedItem) AndAlso cmbCalritroExistingPhoneNo.SelectedItem.GetType Is System.Type.GetType("System.String") Then
+                                        strPhoneNumber = cmbCalritroExistingPhoneNo.SelectedItem
+                                    Else
+                                        Dim drSelected As DataRow = DirectCast(cmbCalritroExistingPhoneNo.SelectedItem, DataRowView).Row
+                                        strPhoneNumber = drSelected("PhoneNumber")
+                                    End If
                                 End If
 
                             Else
@@ -222,8 +226,8 @@ Partial Public Class frmSaleConnectionWizardEE
 
                             ' An entry already in the list is updated and re-checked instead of
                             ' being added again, so repeated runs keep a single fee line.
-                            intSelectedIndex = chkTariffOptions.Items.IndexOf(EuFeeListItem)
-                            If intSelectedIndex > 0 Then
+                            intSelectedIndex = chkTariffOptions.Items.Cast(Of cListItems)().Select(Function(li) li.ID).ToList().IndexOf(EuFeeListItem.ID)
+                            If intSelectedIndex >= 0 Then
                                 Dim selectedItem As cListItems = CType(chkTariffOptions.Items(intSelectedIndex), cListItems)
                                 selectedItem.Value = GetUnitVAT(EuFee, 20)
                                 chkTariffOptions.SetItemChecked(intSelectedIndex, True)
@@ -278,9 +282,9 @@ Partial Public Class frmSaleConnectionWizardEE
 
                         mEuFee.PhoneNumber = strPhoneNumber
 
-                        intSelectedIndex = chkTariffOptions.Items.IndexOf(EuFeeListItem)
+                        intSelectedIndex = chkTariffOptions.Items.Cast(Of cListItems)().Select(Function(li) li.ID).ToList().IndexOf(EuFeeListItem.ID)
 
-                        If intSelectedIndex > 0 Then
+                        If intSelectedIndex >= 0 Then
                             selectedItem = CType(chkTariffOptions.Items(intSelectedIndex), cListItems)
                             selectedItem.Value = GetUnitVAT(EuFee, 20)
                             chkTariffOptions.SetItemChecked(intSelectedIndex, True)
