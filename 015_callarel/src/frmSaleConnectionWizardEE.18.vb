@@ -394,8 +394,8 @@ Partial Public Class frmSaleConnectionWizardEE
                     For Each drServiceRow In drServiceRows
                         ' Each matched service adds code~flag~^type^µ, with flag 1 when Status is
                         ' True. For example, code AB with Status True and type X gives
-                        ' "AB~1~^X^µ". ServiceType is always read from the first matched row.
-                        strServiceCodeDefinition = strServiceCodeDefinition + drServiceRow("ServiceCode") + "~" + IIf(drServiceRow("Status") = True, "1", "0") + "~" + "^" + drServiceRows(0)("ServiceType") + "^µ"
+                        ' "AB~1~^X^µ". ServiceType is read from each matched row.
+                        strServiceCodeDefinition = strServiceCodeDefinition + drServiceRow("ServiceCode") + "~" + IIf(drServiceRow("Status") = True, "1", "0") + "~" + "^" + drServiceRow("ServiceType") + "^µ"
                     Next
                 End If
             End If
@@ -445,11 +445,13 @@ Partial Public Class frmSaleConnectionWizardEE
                 dr = cSession.dsCache.Tables("tblProduct").Select("ProductID = " & CType(cmbTariffSearch.Tag, Product).pProductID)
                 If dr.Length > 0 Then
                     Dim colPricePlan = (From p In pubResultTariff Where p.PricePlanCode = dr(0)("ProductCode").ToString() Select p).SingleOrDefault
-                    drNewConn("RecurringPaymentType") = colPricePlan.RecurringPaymentType
-                    drNewConn("UsagePaymentType") = colPricePlan.UsagePaymentType
+                    If colPricePlan IsNot Nothing Then
+                        drNewConn("RecurringPaymentType") = colPricePlan.RecurringPaymentType
+                        drNewConn("UsagePaymentType") = colPricePlan.UsagePaymentType
+                    End If
                 End If
             End If
-            drNewConn("Deposit") = CDec(lblDeposit.Text)
+            drNewConn("Deposit") = CDec(IIf(lblDeposit.Text = "", 0, Me.lblDeposit.Text))
             ' The web service is called only for the EE e-business process and only when the
             ' customer differs from the last one checked. intExistCustomerCheck caches that
             ' customer, so saving again for the same customer skips the call. If the service
@@ -506,6 +508,7 @@ Partial Public Class frmSaleConnectionWizardEE
             If bIsEditConnection = False Then
                 dtConnection.Rows.Add(drNewConn)
             End If
+            Return True
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
