@@ -139,6 +139,7 @@ Partial Public Class frmSaleConnectionWizardEE
                 End If
                 dtConnectionComponent.Rows.Add(Me.AddConnectionCommponentRow(udtProduct))
             End If
+            Return True
         Catch ex As Exception
             ' An error stops the rebuild and leaves the rows changed so far as they are.
             MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
@@ -274,7 +275,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
                 drProducts = cSession.dsCache.Tables("tblProduct").Select("ProductID = " & udtProduct.pProductID)
                 If drProducts.Length > 0 Then
-                    strServiceCode = drProducts(0)("IntegSupplierProductCode")
+                    strServiceCode = drProducts(0)("IntegSupplierProductCode").ToString()
                 End If
 
                 ''get bPrintInConnectionAgreement 
@@ -436,8 +437,8 @@ Partial Public Class frmSaleConnectionWizardEE
 
         Catch ex As Exception
             ' Any exception clears the network sale ID and returns False.
-            mstrNetworkSaleID = ""
             WriteToLog("Change Handset Fails,SaleID " & mstrNetworkSaleID & " " & ex.Message)
+            mstrNetworkSaleID = ""
 
             Return False
         End Try
