@@ -397,13 +397,13 @@ Partial Public Class frmSaleConnectionWizardEE
 
 
 
-            ' This walks every connection in the table, not only the current one. Each row whose
+            ' This walks every current connection in the table, not only the current one. Each row whose
             ' credit check has process 13 gets the current form values, but only when a credit
             ' status above 0 is chosen.
             If intTariffEbusinessProcessID = 13 Then
 
 
-                For Each drConne As DataRow In dtConnection.Rows
+                For Each drConne As DataRow In dtConnection.Select("", Nothing, DataViewRowState.CurrentRows)
 
                     If IsDBNull(drConne("CreditCheckID")) = False AndAlso drConne("CreditCheckID") <> 0 Then
 
@@ -470,7 +470,7 @@ Partial Public Class frmSaleConnectionWizardEE
             ' status.
             If intTariffEbusinessProcessID = EE_EBUSINESS_PROCESS_ID Then
 
-                For Each drConne As DataRow In dtConnection.Rows
+                For Each drConne As DataRow In dtConnection.Select("", Nothing, DataViewRowState.CurrentRows)
 
                     If IsDBNull(drConne("CreditCheckID")) = False AndAlso drConne("CreditCheckID") <> 0 Then
 
