@@ -284,10 +284,8 @@ StartVCheck:
                         lstMultipleAdd = New List(Of wsNetworkIntegration.Address)
                         Dim intVAddressCounter As Integer = 0
                         For Each addrvs As wsNetworkIntegration.Address In ChecData.BusinessObjectList(0).Applicant.Contacts(0).Addresses
-                            ' Keys are assigned here as list positions "0", "1" and so on. The
-                            ' chosen key therefore matches both the combo table and
-                            ' lstMultipleAdd.
-                            addrvs.AddressKey = intVAddressCounter.ToString()
+                            ' These addresses keep the AddressKey values they were received with,
+                            ' so the chosen key matches both the combo table and lstMultipleAdd.
                             lstMultipleAdd.Add(addrvs)
                             intVAddressCounter += 1
                         Next
@@ -432,6 +430,7 @@ StartVCheck:
                     ElseIf ChecData.BusinessObjectList.Length > 0 AndAlso Not ChecData.BusinessObjectList(0) Is Nothing Then
                         ' On success the panel is refilled with the address the carrier returned.
                         If Not ChecData.BusinessObjectList(0).CurrentAddress Is Nothing Then
+                            UcCustomerPanel2.CurrentClicked()
                             UcCustomerPanel2.PostCode = ChecData.BusinessObjectList(0).CurrentAddress.PostCode
                             UcCustomerPanel2.AddressLine1 = ChecData.BusinessObjectList(0).CurrentAddress.AddressLine1
                             UcCustomerPanel2.HouseName = ChecData.BusinessObjectList(0).CurrentAddress.HouseName
@@ -446,10 +445,12 @@ StartVCheck:
                             Dim j As Integer = 1
                             For Each prevadd As wsNetworkIntegration.Address In ChecData.BusinessObjectList(0).PreviousAddresses
                                 If j = 1 Then
+                                    UcCustomerPanel2.PreviousClicked()
                                 ElseIf j = 2 Then
+                                    Exit For
                                 End If
-                                ' Every previous address writes the same panel fields, so the last
-                                ' one in the list is what remains.
+                                ' The first previous address is written to the previous-address
+                                ' panel fields.
                                 UcCustomerPanel2.PostCode = prevadd.PostCode
                                 UcCustomerPanel2.AddressLine1 = prevadd.AddressLine1
                                 UcCustomerPanel2.HouseName = prevadd.HouseName
