@@ -281,6 +281,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
 
             Dim iResult As Integer = oWS.SaveNetworkIntegTransaction(dsTransaction, cSession.DealerCode)
+            Return iResult > 0
         Catch ex As Exception
             MsgBox(ex.Message.ToString(), MsgBoxStyle.Information, "calritro connect")
             Return False
