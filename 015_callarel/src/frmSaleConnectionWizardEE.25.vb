@@ -85,7 +85,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
                     If bNonMobileConnection = False Then
                         ' Reading pProductTypeID needs cmbTariffSearch.Tag to hold a Product. With
-                        ' Nothing the access throws and the Catch returns False.
+                        ' Nothing the re-entry check is skipped.
                         Dim tpProduct As New Product
                         Dim tpSelectedTariff = cmbTariffSearch.Tag
                         tpProduct = CType(tpSelectedTariff, Product)
@@ -232,7 +232,7 @@ Partial Public Class frmSaleConnectionWizardEE
                                 Next
 
                             End If
-                        Else
+                        ElseIf Not (dsCustomerMandetoryFields Is Nothing) AndAlso Not (dsCustomerMandetoryFields.Tables("tblCustomerMandatoryField") Is Nothing) Then
 
                             Dim lExceptionField As ArrayList = Nothing
 
@@ -275,11 +275,11 @@ Partial Public Class frmSaleConnectionWizardEE
 
                     '------------------- bank validation -----------------------
                     If UcCustomerPanel2.mbBankValided And UcCustomerPanel2.mbBankValid Then
-                        bOK = True
+                        'OK
                     Else
                         ValidateBankDetails()
                         If UcCustomerPanel2.mbBankValided And UcCustomerPanel2.mbBankValid Then
-                            bOK = True
+                            'OK
                         Else
                             bOK = False
                         End If
