@@ -306,6 +306,16 @@ Partial Public Class frmSaleConnectionWizardEE
                         End If
                     Next
                 Else
+                    If (ValidateTabMandetoryFields(CType(tpPreviousTabPage, TabPages), strMessage) = False) Then
+                        If (strMessage.Length > 1) Then
+                            mCommon.MsgBox(strMessage, MsgBoxStyle.Information, "salestar connect")
+                        End If
+                        bNextButtonTabchange = False
+                        SelectTab()
+                    Else
+                        tpPreviousTabPage = tcConectionWizard.SelectedIndex
+                        tpPreviousTabPageNew = tcConectionWizard.TabPages.Item(CType(tpPreviousTabPage, TabPages)).Name
+                    End If
                 End If
             ElseIf tpPreviousTabPage <> tcConectionWizard.SelectedIndex Then
                 tpPreviousTabPage = tcConectionWizard.SelectedIndex
@@ -433,6 +443,8 @@ Partial Public Class frmSaleConnectionWizardEE
             End If
         Catch ex As Exception
             mboolValidatedOnce = False
+            Me.Cursor = Cursors.Arrow()
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
 
     End Sub
