@@ -90,9 +90,9 @@ Partial Public Class frmSaleConnectionWizardEE
                         End If
 
                         ' Merge would add rows to an existing tblGetPrice, so the old table is
-                        ' dropped first. Because this runs on every pass, only the last offer
+                        ' dropped first. This is done on the first pass only, so every offer
                         ' in the list remains after the loop.
-                        If dsTariffAndOptions.Tables.Contains("tblGetPrice") Then
+                        If dsTariffAndOptions.Tables.Contains("tblGetPrice") AndAlso Offer Is result.BusinessObjectList(0) Then
                             dsTariffAndOptions.Tables.Remove("tblGetPrice")
                         End If
                         dsTariffAndOptions.Merge(_offerDetail)
@@ -203,6 +203,7 @@ Partial Public Class frmSaleConnectionWizardEE
             End If
 
             fetchOFferFrm.OfferInfo = OutOfferInfo
+            Dim _previousOffer As wsNetworkIntegration.Offer = OutOfferInfo
 
             fetchOFferFrm.StartPosition = FormStartPosition.CenterParent
 
@@ -218,11 +219,12 @@ Partial Public Class frmSaleConnectionWizardEE
 
                 ' If a handset is already picked (cmbPhoneSearch.Tag set), this exits before
                 ' the offer is written to tblFetchOffer or txtOffer. OutOfferInfo already
-                ' holds the new offer at this point.
+                ' holds the new offer at this point, so the previous one is put back.
                 If OutOfferInfo.IsHandSetAllowed = False Then
                     EnumHandsetOption = HandsetOption.SimOnly
                     If cmbPhoneSearch.Tag IsNot Nothing Then
                         MessageBox.Show("Selected offer can not have a handset.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        OutOfferInfo = _previousOffer
                         Exit Sub
                     End If
                 Else
