@@ -219,7 +219,7 @@ Partial Public Class frmSaleConnectionWizardEE
                 ' then filled from grid rows; both counts must agree or SetValue goes out of
                 ' range. With none selected, ReDim to -1 leaves an empty array.
                 For Each dr As DataGridViewRow In dgvProof.Rows
-                    If IIf(Common.IsNullOrEmpty(dr.Cells("Select")), False, Boolean.Parse(dr.Cells("Select").Value.ToString())) = True Then
+                    If If(Common.IsNullOrEmpty(dr.Cells("Select").Value), False, Boolean.Parse(dr.Cells("Select").Value.ToString())) = True Then
                         iSelectedProofIDs.SetValue(dr.Cells("ProofID").Value, i)
                         i += 1
                     End If
