@@ -73,7 +73,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
     Public ReadOnly Property SelectedTariff() As String
         Get
-            Return cmbTariffSearch.SelectedText
+            Return cmbTariffSearch.Text
         End Get
     End Property
 
@@ -88,7 +88,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
     Public ReadOnly Property SelectedDevice() As String
         Get
-            Return cmbPhoneSearch.SelectedText
+            Return cmbPhoneSearch.Text
         End Get
     End Property
 
@@ -103,7 +103,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
     Public ReadOnly Property SelectedSIM() As String
         Get
-            Return cmbSIM.SelectedText
+            Return cmbSIM.Text
         End Get
     End Property
 
@@ -221,7 +221,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
     Public ReadOnly Property SelectedCreditStatus() As String
         Get
-            Return cmbCreditStatus.SelectedValue.ToString
+            Return cmbCreditStatus.Text
         End Get
     End Property
 
