@@ -83,7 +83,7 @@ Partial Public Class frmSaleConnectionWizardEE
                         If (r1.Table.Columns.Contains("ConnectionType")) Then
 
                             Dim strConnectionType As String
-                            strConnectionType = IIf(r1.Item("ConnectionType") = Nothing, "", r1.Item("ConnectionType"))
+                            strConnectionType = IIf(IsDBNull(r1.Item("ConnectionType")), "", r1.Item("ConnectionType"))
 
 
                             ' Option Compare Text makes these matches case-insensitive, so
@@ -146,11 +146,11 @@ Partial Public Class frmSaleConnectionWizardEE
 
                         ' Runs for every connection type, including ones the Select Case did not
                         ' handle.
-                        cmbUpgradeType.SelectedValue = IIf(r1.Item("ExistingNetowrkID") = Nothing, 0, r1.Item("ExistingNetowrkID"))
+                        cmbUpgradeType.SelectedValue = IIf(IsDBNull(r1.Item("ExistingNetowrkID")), 0, r1.Item("ExistingNetowrkID"))
                     End If
 
                     If r1.Table.Columns.Contains("isExistingCustomerToNetwrok") Then _
-                    chkExistingCustomerf.Checked = IIf(r1.Item("isExistingCustomerToNetwrok") = Nothing, False, r1.Item("isExistingCustomerToNetwrok"))
+                    chkExistingCustomerf.Checked = IIf(IsDBNull(r1.Item("isExistingCustomerToNetwrok")), False, r1.Item("isExistingCustomerToNetwrok"))
 
                     ' This writes to the same check box as the line above and runs after it, so
                     ' when both columns exist this value is the one shown.
@@ -165,7 +165,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
                     ' The panel's "N/A" box is hidden only when the stored threshold is above
                     ' zero.
-                    If CDec(txtMaxMRC.Text.Replace(cSession.CurrencySymbol, "")) > 0 Then txtMaxMRCNA.Visible = False
+                    If Not IsDBNull(r1.Item("MaxMRCThreshold")) AndAlso CDec(txtMaxMRC.Text.Replace(cSession.CurrencySymbol, "")) > 0 Then txtMaxMRCNA.Visible = False
 
 
                     ' BankDuration is a total in months. For example, 29 becomes 2 years and 5
@@ -288,13 +288,13 @@ Partial Public Class frmSaleConnectionWizardEE
             ' handler below.
             Dim r As DataRow = dtConnection.Select("ConnectionID=" & iConnectionID)(0)
 
-            txtCreditReference.Text = CType(r.Item("CreditCheckReference"), String)
+            txtCreditReference.Text = IIf(IsDBNull(r.Item("CreditCheckReference")), "", r.Item("CreditCheckReference"))
             txtAgreementReferenceNo.Text = IIf(IsDBNull(r.Item("Reference")), "", r.Item("Reference"))
-            txtAlternativeAgreementReferenceNo.Text = CType(r.Item("AlternativeReference"), String)
-            txtPhoneNo.Text = CType(r.Item("PhoneNumber"), String)
-            txtRePhoneNo.Text = CType(r.Item("PhoneNumber"), String)
-            txtExistingPortPhoneNo.Text = CType(r.Item("ExistingPhoneNumberForPort"), String)
-            txtPACNumber.Text = CType(r.Item("PACNumber"), String)
+            txtAlternativeAgreementReferenceNo.Text = IIf(IsDBNull(r.Item("AlternativeReference")), "", r.Item("AlternativeReference"))
+            txtPhoneNo.Text = IIf(IsDBNull(r.Item("PhoneNumber")), "", r.Item("PhoneNumber"))
+            txtRePhoneNo.Text = IIf(IsDBNull(r.Item("PhoneNumber")), "", r.Item("PhoneNumber"))
+            txtExistingPortPhoneNo.Text = IIf(IsDBNull(r.Item("ExistingPhoneNumberForPort")), "", r.Item("ExistingPhoneNumberForPort"))
+            txtPACNumber.Text = IIf(IsDBNull(r.Item("PACNumber")), "", r.Item("PACNumber"))
             ' A null date unticks the picker instead of changing its value, so an empty date stays
             ' distinguishable from a real one.
             If IsDBNull(r.Item("PACExpiryDate")) Then
@@ -311,7 +311,7 @@ Partial Public Class frmSaleConnectionWizardEE
                 dtpEstimatedActivationDate.Value = CType(r.Item("PortEstimatedActivationDate"), Date)
             End If
 
-            txtUserName.Text = CType(r.Item("UserName"), String)
+            txtUserName.Text = IIf(IsDBNull(r.Item("UserName")), "", r.Item("UserName"))
 
             ' Only a non-empty value replaces strPhoneNoSimCard, so any earlier value is kept when
             ' the row has none.
@@ -328,9 +328,9 @@ Partial Public Class frmSaleConnectionWizardEE
 
             ' The match is case-insensitive. "Contract" selects index 1, "Pay as you go" selects
             ' 2, and anything else selects 0.
-            If r.Item("PortExsistingTariffType") = "Contract" Then
+            If r.Item("PortExsistingTariffType").ToString = "Contract" Then
                 cmbTariffType.SelectedIndex = 1
-            ElseIf r.Item("PortExsistingTariffType") = "Pay as you go" Then
+            ElseIf r.Item("PortExsistingTariffType").ToString = "Pay as you go" Then
                 cmbTariffType.SelectedIndex = 2
             Else
                 cmbTariffType.SelectedIndex = 0
