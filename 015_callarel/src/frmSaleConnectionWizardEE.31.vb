@@ -363,13 +363,15 @@ Partial Public Class frmSaleConnectionWizardEE
                 gbAbortPregressThread = True
             End If
         Catch ex As Exception
-            ' Exceptions end the check without a message. The flags are reset so the progress
+            ' Exceptions end the check with a message. The flags are reset so the progress
             ' window is told to close.
             mboolWaitResponse = False
             gbAbortPregressThread = True
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+        Finally
+            tmrCreditCheck.Stop()
+            tmrCreditCheck.Enabled = False
         End Try
-        tmrCreditCheck.Stop()
-        tmrCreditCheck.Enabled = False
     End Sub
 #End Region
 #Region "Tariff Browse"
@@ -510,11 +512,9 @@ Partial Public Class frmSaleConnectionWizardEE
                 PreviusAddressForm.ShowDialog()
                 Dim objAddress As wsNetworkIntegration.Address = PreviusAddressForm.Address
                 PreviusAddressForm.Dispose()
-                ' On this path strAddressKey comes from the entry at the position held in
-                ' cmbMultipleAddress.SelectedValue, while the panel fields below come from the
-                ' address picked in the dialog. SelectedValue must therefore be a valid index into
-                ' lstMultipleAdd.
-                strAddressKey = lstMultipleAdd.Item(Convert.ToInt32(cmbMultipleAddress.SelectedValue)).AddressKey.ToString()
+                ' On this path strAddressKey and the panel fields below both come from the
+                ' address picked in the dialog.
+                strAddressKey = objAddress.AddressKey.ToString()
                 UcCustomerPanel2.PreviousClicked()
                 For Each adrs As wsNetworkIntegration.Address In lstMultipleAdd
                     If adrs.AddressKey = objAddress.AddressKey Then
