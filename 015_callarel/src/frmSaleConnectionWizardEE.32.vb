@@ -33,8 +33,9 @@ Partial Public Class frmSaleConnectionWizardEE
             oCProdSearch.Dispose()
 
         Catch ex As Exception
-            ' Failures are not shown; only the abort flag is set.
+            ' The abort flag is set and the failure is shown.
             gbAbortPregressThread = True
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
 
         End Try
 
@@ -103,10 +104,10 @@ Partial Public Class frmSaleConnectionWizardEE
         Try
 
 
-            ' This compares version strings as text, not as numbers. Above "6.0" the image comes
+            ' This compares versions as numbers, not as text. Above "6.0" the image comes
             ' from GetScannedImage and is always tagged JPG. Otherwise the cImageScanner path
             ' takes JPG or PNG from the acquired format.
-            If My.Computer.Info.OSVersion > "6.0" Then
+            If New Version(My.Computer.Info.OSVersion).CompareTo(New Version(6, 0)) > 0 Then
 
                 imgProof = GetScannedImage()
 
