@@ -198,7 +198,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
                         ' An empty copy of the proof-customer table is added; an edit adds no
                         ' customer link rows.
-                        dsProofEditEntry.Tables.Add(dtProofCustomer.Clone())
+                        If dsProofEditEntry.Tables(dtProofCustomer.TableName) Is Nothing Then dsProofEditEntry.Tables.Add(dtProofCustomer.Clone())
 
 
                         dtProofFieldValue = dsProofFieldValue.Tables("tblProofFieldValue")
@@ -261,9 +261,10 @@ Partial Public Class frmSaleConnectionWizardEE
 
                         dsProofEditEntry.Merge(dtProofFieldValue)
                         ' Only changed rows are sent.
-                        iProofID = Common.oWS.ProofEntrySave(dsProofEditEntry.GetChanges(), cSession.DealerCode)
+                        Dim iSavedProofID As Integer = Common.oWS.ProofEntrySave(dsProofEditEntry.GetChanges(), cSession.DealerCode)
 
-                        If iProofID > 0 Then
+                        If iSavedProofID > 0 Then
+                            iProofID = iSavedProofID
                             If dtReferenceField IsNot Nothing AndAlso dtReferenceField.Rows.Count > 0 Then
                                 For Each drRef As DataRow In dtReferenceField.Rows
                                     drRef.Item("ProofID") = iProofID
