@@ -570,6 +570,7 @@ Partial Public Class frmSaleConnectionWizardEE
             ' Closes the progress window even when the cancel or reset throws, so it is not left
             ' open.
             mCommon.gbAbortPregressThread = True
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
 
 
@@ -618,6 +619,7 @@ Partial Public Class frmSaleConnectionWizardEE
             End If
         Catch ex As Exception
             mCommon.gbAbortPregressThread = True
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
 
 
