@@ -251,7 +251,9 @@ Partial Public Class frmSaleConnectionWizardEE
                     End If
 
                 Next
-                dsProofCategoryCopy.Merge(dsProofCategory.Tables("tblProofCategory").Select("ProofCategoryID " & "in" & "(" & strIDCondition & ")"))
+                If strIDCondition <> "" Then
+                    dsProofCategoryCopy.Merge(dsProofCategory.Tables("tblProofCategory").Select("ProofCategoryID " & "in" & "(" & strIDCondition & ")"))
+                End If
             End If
             ' Merge adds no table when there is nothing to merge. An empty clone keeps the schema
             ' so the placeholder row can still be inserted.
@@ -434,10 +436,11 @@ Partial Public Class frmSaleConnectionWizardEE
                                     iCell.Style.Format = "dd'/'MM'/'yyyy"
                                     If DR1("ProofFieldValue") IsNot Nothing AndAlso Not IsDBNull(DR1("ProofFieldValue")) AndAlso DR1("ProofFieldValue") <> "" Then
                                         ' The stored text must match dd/MM/yyyy exactly, with "/"
-                                        ' read as the current culture's separator. Any other shape
+                                        ' read as the current culture's separator (as the save
+                                        ' writes it) or as a literal slash. Any other shape
                                         ' throws, and the catch reports it with the grid partly
                                         ' built.
-                                        iCell.Value = Date.ParseExact(DR1("ProofFieldValue").ToString(), "dd/MM/yyyy", Nothing)
+                                        iCell.Value = Date.ParseExact(DR1("ProofFieldValue").ToString(), {"dd/MM/yyyy", "dd'/'MM'/'yyyy"}, Nothing, System.Globalization.DateTimeStyles.None)
                                     End If
 
 
