@@ -177,6 +177,7 @@ Partial Public Class frmSaleConnectionWizardEE
                 Me.tcConectionWizard.SelectedTab = tpgCreditCheck
                 AddHandler Me.tcConectionWizard.SelectedIndexChanged, AddressOf Me.tcConectionWizard_SelectedIndexChanged
                 AddHandler Me.tcConectionWizard.Selecting, AddressOf Me.tcConectionWizard_Selecting
+                e.Cancel = True
 
             ElseIf e.TabPageIndex = 4 Then
                 If cmbCreditStatus.SelectedValue = 1 Then
@@ -313,8 +314,8 @@ Partial Public Class frmSaleConnectionWizardEE
         Try
             Dim frmCardType As frmTypeSelect
             Dim frmBillType As frmTypeSelect
-            ' Row 0 and column 0 never open a picker.
-            If e.RowIndex > 0 AndAlso e.ColumnIndex > 0 AndAlso e.ColumnIndex = Me.dgvProofField.Columns("ProofFieldValue").Index Then
+            ' Column 0 never opens a picker.
+            If e.RowIndex >= 0 AndAlso e.ColumnIndex > 0 AndAlso e.ColumnIndex = Me.dgvProofField.Columns("ProofFieldValue").Index Then
                 If dgvProofField.Rows.Count > 0 Then
                     If Not Me.dgvProofField.Rows(e.RowIndex).Cells("DataTypeID").Value Is Nothing AndAlso Me.dgvProofField.Rows(e.RowIndex).Cells("DataTypeID").Value = DataType.cardType Then
                         frmCardType = New frmTypeSelect
