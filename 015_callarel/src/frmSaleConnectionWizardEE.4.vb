@@ -51,6 +51,8 @@ Partial Public Class frmSaleConnectionWizardEE
                             ''Upgrade case
                             GetExistingPhoneNumberList.Remove(iConnectionID)
                         End If
+                    ElseIf ExistingPhoneNoForSession.Trim <> "" Then
+                        GetExistingPhoneNumberList.Add(iConnectionID, ExistingPhoneNoForSession)
                     End If
                 Else
                     ' With no cache yet, a new one-entry dictionary is returned but not stored on
