@@ -25,7 +25,7 @@ Partial Public Class frmSaleConnectionWizardEE
                 Select Case MessageBox.Show(CStr(sErrorText), "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Case Windows.Forms.DialogResult.OK
 
-                        Dim bankDetail As New Calritro.View.Customer.frmBankDetailsEE
+                        Using bankDetail As New Calritro.View.Customer.frmBankDetailsEE
 
                         With bankDetail
                             .CalritroOwner = Me
@@ -62,6 +62,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
                             End If
                         End With
+                        End Using
                 End Select
             Case Else
                 MsgBox(sErrorText, MsgBoxStyle.Information, "calritro connect")
