@@ -46,7 +46,7 @@ Partial Public Class frmSaleConnectionWizardEE
                 ' minutes.
                 service.Timeout = 1000 * 60 * 10   '10 mins
                 service.Url = IIf(IsDBNull(eBusinessProcessRow(0)("AddressToSend")), "", eBusinessProcessRow(0)("AddressToSend").ToString())
-                iResendAttempts = IIf(IsDBNull(eBusinessProcessRow(0)("ReSendAttempts")), "", eBusinessProcessRow(0)("ReSendAttempts").ToString())
+                iResendAttempts = IIf(IsDBNull(eBusinessProcessRow(0)("ReSendAttempts")), 0, eBusinessProcessRow(0)("ReSendAttempts").ToString())
 
                 '32641+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
                 strWsTPointNetwrokServiceURL = IIf(IsDBNull(eBusinessProcessRow(0)("AddressToSend")), "", eBusinessProcessRow(0)("AddressToSend").ToString())
@@ -232,7 +232,7 @@ Partial Public Class frmSaleConnectionWizardEE
             ElseIf UcCustomerPanel2.mstrGender = "Male" Then
                 customer.Gender = wsNetworkIntegration.Gender.Male
             End If
-            If mdsCustomer IsNot Nothing AndAlso mdsCustomer.Tables("Contact").Rows.Count > 0 AndAlso mdsCustomer.Tables.Contains("Contact") Then
+            If mdsCustomer IsNot Nothing AndAlso mdsCustomer.Tables.Contains("Contact") AndAlso mdsCustomer.Tables("Contact").Rows.Count > 0 Then
                 Dim drCon() As DataRow = mdsCustomer.Tables("Contact").Select("bPrimaryContact = 1")
                 If drCon.Length > 0 Then
                     customer.MiddleName = drCon(0)("MiddleName")
@@ -1014,11 +1014,11 @@ ShowDropDown:
                                 Dim dtTariffTemp As Data.DataTable
 
                                 ' The combo's DataSource must be a DataView, because ToTable is
-                                ' called on it late-bound. The two new columns exist only on the
-                                ' copy, not on the bound source.
+                                ' called on it late-bound. The two new columns are added to the
+                                ' copy only when the bound source does not already have them.
                                 dtTariffTemp = cmbTariffSearch.DataSource.ToTable()
-                                dtTariffTemp.Columns.Add("OnOffCost", Type.GetType("System.Decimal"))
-                                dtTariffTemp.Columns.Add("DepositAmount", Type.GetType("System.Decimal"))
+                                If Not dtTariffTemp.Columns.Contains("OnOffCost") Then dtTariffTemp.Columns.Add("OnOffCost", Type.GetType("System.Decimal"))
+                                If Not dtTariffTemp.Columns.Contains("DepositAmount") Then dtTariffTemp.Columns.Add("DepositAmount", Type.GetType("System.Decimal"))
 
                                 dtTariffPub = Nothing
                                 dtTariffPub = dtTariffTemp.Clone
