@@ -25,9 +25,9 @@ Partial Public Class frmSaleConnectionWizardEE
 
             If sel IsNot Nothing AndAlso sel.Length > 0 Then
 
-                parami1 = IIf(IsDBNull(sel(0)("bSimOnly")) = True, "", sel(0)("bSimOnly"))
+                parami1 = IIf(IsDBNull(sel(0)("bSimOnly")) = True, False, sel(0)("bSimOnly"))
 
-                pm = IIf(IsDBNull(sel(0)("MaxMrc")) = True, "", sel(0)("MaxMrc"))
+                pm = IIf(IsDBNull(sel(0)("MaxMrc")) = True, 0D, sel(0)("MaxMrc"))
 
             End If
         End If
