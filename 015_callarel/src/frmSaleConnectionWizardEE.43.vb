@@ -55,7 +55,7 @@ Partial Public Class frmSaleConnectionWizardEE
                     ' services get no grid row at all.
                     If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=137").Length > 0 Then
                         drSysSettingGetMissingServiceMapping = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=137")(0)
-                        bIsProductExist = IIf(IsDBNull(drSysSettingGetMissingServiceMapping("Value")), False, CBool(drSysSettingGetMissingServiceMapping("Value")))
+                        bIsProductExist = If(IsDBNull(drSysSettingGetMissingServiceMapping("Value")), False, CBool(drSysSettingGetMissingServiceMapping("Value")))
                     End If
 
                     Dim sProductClassSelectStr As String = ""
