@@ -96,7 +96,7 @@ Partial Public Class frmSaleConnectionWizardEE
                 If Not (dgvServices.Rows(e.RowIndex).Cells("Type").Value = "F" AndAlso dgvServices.Rows(e.RowIndex).Cells("DepositAmount").Value = 0 AndAlso dgvServices.Rows(e.RowIndex).Cells("Rate").Value = 0 AndAlso dgvServices.Rows(e.RowIndex).Cells("onOffCost").Value = 0 AndAlso dgvServices.Rows(e.RowIndex).Cells("Code").Value <> "INTPRM" AndAlso dgvServices.Rows(e.RowIndex).Cells("Code").Value <> "ROAM") Then
                     For Each dr As DataRow In dtService.Rows
                         If Not (dr("Type") = "F" AndAlso dr("DepositAmount") = 0 AndAlso dr("Rate") = 0 AndAlso dr("onOffCost") = 0 AndAlso dr("Code") <> "INTPRM" AndAlso dr("Code") <> "ROAM") Then
-                            Dim drPProductDBList() As DataRow = dsCache.Tables("tblProduct").Select("IntegSupplierProductCode = '" & dr("Code") & "'")
+                            Dim drPProductDBList() As DataRow = dsCache.Tables("tblProduct").Select("IntegSupplierProductCode = '" & dr("Code") & "'" & " And EbusinessProcessID=" & EE_EBUSINESS_PROCESS_ID)
                             If drPProductDBList.Length > 0 Then
                                 Dim iTariffOptionsID As Integer = CInt(drPProductDBList(0)("ProductID"))
                                 Dim iOption As Integer = -1
