@@ -119,7 +119,7 @@ Partial Public Class frmSaleConnectionWizardEE
                     End If
                     ' PaymentTypeID is used directly as a position in cmbPaymentBy, so stored IDs
                     ' must follow the order of its items.
-                    Dim paymentbyID As Integer = IIf(IsDBNull(dsNetworkIntegCreditClassByID.Tables(0).Rows(0)("PaymentTypeID")), "", dsNetworkIntegCreditClassByID.Tables(0).Rows(0)("PaymentTypeID"))
+                    Dim paymentbyID As Integer = IIf(IsDBNull(dsNetworkIntegCreditClassByID.Tables(0).Rows(0)("PaymentTypeID")), -1, dsNetworkIntegCreditClassByID.Tables(0).Rows(0)("PaymentTypeID"))
                     cmbPaymentBy.SelectedIndex = paymentbyID
 
                     ' All grid selections are cleared first so that only the saved proofs end up
@@ -225,7 +225,7 @@ Partial Public Class frmSaleConnectionWizardEE
                         ' The timeout is 600000 ms, which is ten minutes.
                         service.Timeout = 600000
                         service.Url = IIf(IsDBNull(drProcess(0)("AddressToSend")) = True, "", CStr(drProcess(0)("AddressToSend").ToString))
-                        Dim iReSendAttempts As Integer = IIf(IsDBNull(drProcess(0)("ReSendAttempts")) = True, "", CStr(drProcess(0)("ReSendAttempts").ToString))
+                        Dim iReSendAttempts As Integer = IIf(IsDBNull(drProcess(0)("ReSendAttempts")) = True, 0, CStr(drProcess(0)("ReSendAttempts").ToString))
                         strWsTPointNetwrokServiceURL = IIf(IsDBNull(drProcess(0)("AddressToSend")) = True, "", CStr(drProcess(0)("AddressToSend").ToString))
 
                         strWsTPointNetwrokServiceUserName = IIf(IsDBNull(drProcess(0)("LoginID")) = True, "", drProcess(0)("LoginID"))
@@ -277,7 +277,7 @@ Partial Public Class frmSaleConnectionWizardEE
                                 If Not result Is Nothing Then
                                     oCreditCheckClass.IsError = True
                                 End If
-                                mCommon.MsgBox(result.Status.ToString, MsgBoxStyle.Information, "calritro connect")
+                                mCommon.MsgBox(If(result Is Nothing, "No price plans were returned by the network.", result.Status.ToString), MsgBoxStyle.Information, "calritro connect")
                                 mCommon.gbAbortPregressThread = False
                                 Me.Close()
 
@@ -316,8 +316,8 @@ Partial Public Class frmSaleConnectionWizardEE
                                         Dim dr() As DataRow = itProductInfo.Select("ProductID =" & iProductID)
 
                                         If dr IsNot Nothing AndAlso dr.Length > 0 Then
-                                            Dim bSimOnly As Boolean = IIf(IsDBNull(dr(0)("bSimOnly")) = True, "", dr(0)("bSimOnly"))
-                                            Dim MaxMrc As Decimal = IIf(IsDBNull(dr(0)("MaxMrc")) = True, "", dr(0)("MaxMrc"))
+                                            Dim bSimOnly As Boolean = IIf(IsDBNull(dr(0)("bSimOnly")) = True, False, dr(0)("bSimOnly"))
+                                            Dim MaxMrc As Decimal = IIf(IsDBNull(dr(0)("MaxMrc")) = True, 0, dr(0)("MaxMrc"))
 
                                             ' For a non-SIM-only product, non-handset tariffs are
                                             ' listed with the highest monthly charge first. When
@@ -606,9 +606,9 @@ Partial Public Class frmSaleConnectionWizardEE
                         'show Allcustomers proof,mark checkboxes and proofs types from Db record
                     End If
                     Dim CrdtCheck As New CreditCheck
-                    ' Credit class and deposit are read here without null fallbacks.
-                    CrdtCheck.CreditClass = dsNetworkIntegCreditClassByID.Tables(0).Rows(0)("CreditClass")
-                    CrdtCheck.DepositAmount = dsNetworkIntegCreditClassByID.Tables(0).Rows(0)("DepositAmount")
+                    ' Credit class and deposit are read here with the same null fallbacks as above.
+                    CrdtCheck.CreditClass = dsNetworkIntegCreditClassByID.Tables(0).Rows(0)("CreditClass").ToString
+                    CrdtCheck.DepositAmount = IIf(IsDBNull(dsNetworkIntegCreditClassByID.Tables(0).Rows(0)("DepositAmount")), 0, dsNetworkIntegCreditClassByID.Tables(0).Rows(0)("DepositAmount"))
                     CredintClass.CreditCheck = CrdtCheck
                     CredintClassLst.Add(CredintClass)
                     oCreditCheckClass.BusinessObjectList = CredintClassLst.ToArray()
