@@ -414,8 +414,8 @@ Partial Public Class frmSaleConnectionWizardEE
             ' The state is reset straight after, so a key is attached at most once per choice.
             If EnumMultipleAddressState = MultipleAddressState.Current Then
                 CurrentAddress.AddressKey = strAddressKey
+                EnumMultipleAddressState = MultipleAddressState.NoState
             End If
-            EnumMultipleAddressState = MultipleAddressState.NoState
             ContractInfo.CurrentAddress = CurrentAddress
         End If
 
@@ -482,6 +482,7 @@ Partial Public Class frmSaleConnectionWizardEE
             End If
         End If
         ContractInfo.ConnectionPhoneNo = txtPhoneNo.Text
+        Return True
     End Function
 
 #End Region
