@@ -172,7 +172,7 @@ Partial Public Class frmSaleConnectionWizardEE
                 ' from mdsCustomer.
                 Dim drContact() As DataRow = UcCustomerPanel2.mdsCustomer.Tables("Contact").Select("bPrimaryContact = 1")
                 If drContact.Length > 0 Then
-                    objCustomer.MiddleName = drContact(0).Item("MiddleName")
+                    objCustomer.MiddleName = drContact(0).Item("MiddleName").ToString()
                 End If
             End If
             objCustomer.Phone = IIf(IsDBNull(mdsCustomer.Tables("tblCustomer").Rows(0)("Phone")), "", mdsCustomer.Tables("tblCustomer").Rows(0)("Phone"))
@@ -283,11 +283,11 @@ Partial Public Class frmSaleConnectionWizardEE
                 drNewAddress = mdsAddress.Tables(0).Rows(0)
 
                 strCurrentCity = mdsAddress.Tables(0).Rows(0)("City")
-                strCurrentHouseName = mdsAddress.Tables(0).Rows(0)("HouseName")
+                strCurrentHouseName = mdsAddress.Tables(0).Rows(0)("HouseName").ToString()
                 strCurrentAddress1 = mdsAddress.Tables(0).Rows(0)("AddressLine1")
-                strCurrentAddress2 = (mdsAddress.Tables(0).Rows(0)("AddressLine2"))
-                strCurrentAddress3 = mdsAddress.Tables(0).Rows(0)("AddressLine3")
-                strCurrentAddress4 = mdsAddress.Tables(0).Rows(0)("AddressLine4")
+                strCurrentAddress2 = (mdsAddress.Tables(0).Rows(0)("AddressLine2")).ToString()
+                strCurrentAddress3 = mdsAddress.Tables(0).Rows(0)("AddressLine3").ToString()
+                strCurrentAddress4 = mdsAddress.Tables(0).Rows(0)("AddressLine4").ToString()
                 strCurrentPostCode = mdsAddress.Tables(0).Rows(0)("PostCode")
                 strCurrentCountry = mdsAddress.Tables(0).Rows(0)("Country")
                 intCurrentDurationForm = IIf(IsDBNull(mdsAddress.Tables(0).Rows(0)("DurationForm")), 0, mdsAddress.Tables(0).Rows(0)("DurationForm"))
@@ -295,11 +295,11 @@ Partial Public Class frmSaleConnectionWizardEE
             If mdsAddress.Tables(0).Rows.Count > 1 Then
                 drPreviousAddress = mdsAddress.Tables(0).Rows(1)
                 strPreviousCity = mdsAddress.Tables(0).Rows(1)("City")
-                strPreviousHouseName = mdsAddress.Tables(0).Rows(1)("HouseName")
+                strPreviousHouseName = mdsAddress.Tables(0).Rows(1)("HouseName").ToString()
                 strPreviousAddress1 = mdsAddress.Tables(0).Rows(1)("AddressLine1")
-                strPreviousAddress2 = (mdsAddress.Tables(0).Rows(1)("AddressLine2"))
-                strPreviousAddress3 = mdsAddress.Tables(0).Rows(1)("AddressLine3")
-                strPreviousAddress4 = mdsAddress.Tables(0).Rows(1)("AddressLine4")
+                strPreviousAddress2 = (mdsAddress.Tables(0).Rows(1)("AddressLine2")).ToString()
+                strPreviousAddress3 = mdsAddress.Tables(0).Rows(1)("AddressLine3").ToString()
+                strPreviousAddress4 = mdsAddress.Tables(0).Rows(1)("AddressLine4").ToString()
                 strPreviousPostCode = mdsAddress.Tables(0).Rows(1)("PostCode")
                 strPreviousCountry = mdsAddress.Tables(0).Rows(1)("Country")
                 intPreviousDurationForm = IIf(IsDBNull(mdsAddress.Tables(0).Rows(1)("DurationForm")), 0, mdsAddress.Tables(0).Rows(1)("DurationForm"))
@@ -430,7 +430,7 @@ ReDo:
                         Dim intPaymentBy As Integer
                         ' The stored PaymentTypeID is used directly as the combo index, so it has
                         ' to match the combo's item order.
-                        intPaymentBy = IIf(IsDBNull(dsCreditCheck.Tables(0).Rows(0)("PaymentTypeID")), "", dsCreditCheck.Tables(0).Rows(0)("PaymentTypeID"))
+                        intPaymentBy = IIf(IsDBNull(dsCreditCheck.Tables(0).Rows(0)("PaymentTypeID")), cmbPaymentBy.SelectedIndex, dsCreditCheck.Tables(0).Rows(0)("PaymentTypeID"))
                         cmbPaymentBy.SelectedIndex = intPaymentBy
                         If Not IsDBNull(dsCreditCheck.Tables(0).Rows(0)("ProofID")) AndAlso dsCreditCheck.Tables(0).Rows(0)("ProofID") <> "" Then
                             ' ProofID is stored as comma-separated "id|type" pairs with a leading
@@ -489,6 +489,13 @@ ReDo:
                         End If
                     Catch ex As Exception
                         mCommon.MsgBox("The previous credit result cannot be used for this connection type. Customer will be credit checked again", MsgBoxStyle.Information, "salestar connect")
+                        If objConnectionInfo.Applicant Is Nothing OrElse objConnectionInfo.Applicant.Proofs Is Nothing OrElse objConnectionInfo.Applicant.Proofs.Count = 0 Then
+                            gbAbortPregressThread = True
+                            mCommon.MsgBox("No proof(s) submitted", MsgBoxStyle.Information, "salestar connect")
+                            btnCreditCheck.Enabled = True
+                            tmrCreditCheck.Stop()
+                            Return Nothing
+                        End If
                         pNACInfo = service.VetConsumer(EE_NETWORK_ID, objConnectionInfo, serAuth, netAuth)
                     End Try
                 ElseIf dresponse = Windows.Forms.DialogResult.Cancel Then
@@ -518,7 +525,7 @@ ReDo:
                     ' is the ID that gets saved and returned.
                     pNACInfo.BusinessObjectList(0).TransactionID = pNACInfo.BusinessObjectList(0).ExternalTransactionID
                     strNetworkVendorTransactionID = pNACInfo.BusinessObjectList(0).ExternalTransactionID
-                    SaveNetworkIntegTransaction(dctype, iSaleOrderID, pNACInfo, strNetworkVendorTransactionID, ConnectionID, strPhoneNumber)
+                    SaveNetworkIntegTransaction(iCustomerID, iSaleOrderID, pNACInfo, strNetworkVendorTransactionID, ConnectionID, strPhoneNumber)
                     If pNACInfo.ErrorCode = 6 Then
                         ' Polling runs only when the first reply has ErrorCode 6, and runs at most
                         ' ReSendAttempts times. pRetval is 0 when the column is null or no
