@@ -269,26 +269,26 @@ Partial Public Class frmSaleConnectionWizardEE
             ' right fields when the Address objects are built. Rows after 1 are not sent.
             If mdsAddress.Tables(0).Rows.Count > 0 Then
                 boRowAddress = mdsAddress.Tables(0).Rows(0)
-                txtPostCodePPin = mdsAddress.Tables(0).Rows(0).Item("City")
-                txtHouseNamePPin = mdsAddress.Tables(0).Rows(0).Item("HouseName")
-                txtLineOnePPin = mdsAddress.Tables(0).Rows(0).Item("AddressLine1")
-                txtLinePPin = mdsAddress.Tables(0).Rows(0).Item("AddressLine2")
-                txtLineThreePPin = mdsAddress.Tables(0).Rows(0).Item("AddressLine3")
-                txtLineFourPPin = mdsAddress.Tables(0).Rows(0).Item("AddressLine4")
-                txtCounty = mdsAddress.Tables(0).Rows(0).Item("PostCode")
-                txtCountry = mdsAddress.Tables(0).Rows(0).Item("Country")
+                txtPostCodePPin = mdsAddress.Tables(0).Rows(0).Item("City").ToString()
+                txtHouseNamePPin = mdsAddress.Tables(0).Rows(0).Item("HouseName").ToString()
+                txtLineOnePPin = mdsAddress.Tables(0).Rows(0).Item("AddressLine1").ToString()
+                txtLinePPin = mdsAddress.Tables(0).Rows(0).Item("AddressLine2").ToString()
+                txtLineThreePPin = mdsAddress.Tables(0).Rows(0).Item("AddressLine3").ToString()
+                txtLineFourPPin = mdsAddress.Tables(0).Rows(0).Item("AddressLine4").ToString()
+                txtCounty = mdsAddress.Tables(0).Rows(0).Item("PostCode").ToString()
+                txtCountry = mdsAddress.Tables(0).Rows(0).Item("Country").ToString()
                 intCurrentDuration = IIf(IsDBNull(mdsAddress.Tables(0).Rows(0).Item("DurationForm")), 0, mdsAddress.Tables(0).Rows(0).Item("DurationForm"))
             End If
             If mdsAddress.Tables(0).Rows.Count > 1 Then
                 boRowPerson = mdsAddress.Tables(0).Rows(1)
-                txtPostCodeCurrent = mdsAddress.Tables(0).Rows(1).Item("City")
-                txtHouseNameCurrent = mdsAddress.Tables(0).Rows(1).Item("HouseName")
-                txtLineOneCurrent = mdsAddress.Tables(0).Rows(1).Item("AddressLine1")
-                txtLineCurrent = mdsAddress.Tables(0).Rows(1).Item("AddressLine2")
-                txtLineThreeCurrent = mdsAddress.Tables(0).Rows(1).Item("AddressLine3")
-                txtLineFourCurrent = mdsAddress.Tables(0).Rows(1).Item("AddressLine4")
-                txtCountyCurrent = mdsAddress.Tables(0).Rows(1).Item("PostCode")
-                txtCountryCurrent = mdsAddress.Tables(0).Rows(1).Item("Country")
+                txtPostCodeCurrent = mdsAddress.Tables(0).Rows(1).Item("City").ToString()
+                txtHouseNameCurrent = mdsAddress.Tables(0).Rows(1).Item("HouseName").ToString()
+                txtLineOneCurrent = mdsAddress.Tables(0).Rows(1).Item("AddressLine1").ToString()
+                txtLineCurrent = mdsAddress.Tables(0).Rows(1).Item("AddressLine2").ToString()
+                txtLineThreeCurrent = mdsAddress.Tables(0).Rows(1).Item("AddressLine3").ToString()
+                txtLineFourCurrent = mdsAddress.Tables(0).Rows(1).Item("AddressLine4").ToString()
+                txtCountyCurrent = mdsAddress.Tables(0).Rows(1).Item("PostCode").ToString()
+                txtCountryCurrent = mdsAddress.Tables(0).Rows(1).Item("Country").ToString()
                 intPrevDuration = IIf(IsDBNull(mdsAddress.Tables(0).Rows(1).Item("DurationForm")), 0, mdsAddress.Tables(0).Rows(1).Item("DurationForm"))
             End If
             ' boRowAddress is set whenever row 0 exists, so a current address is sent exactly when
@@ -486,7 +486,8 @@ Partial Public Class frmSaleConnectionWizardEE
                         ' success.
                         dtCreditCheckResponse.BusinessObjectList(0).TransactionID = dtCreditCheckResponse.BusinessObjectList(0).ExternalTransactionID
                         sTransaction = dtCreditCheckResponse.BusinessObjectList(0).ExternalTransactionID
-                        SaveNetworkIntegTransaction(CInt(intCustomerTypeID), iSaleOrderID, dtCreditCheckResponse, sTransaction, ConnectionID, strPhoneNumber)
+                        SaveNetworkIntegTransaction(iCustomerID, iSaleOrderID, dtCreditCheckResponse, sTransaction, ConnectionID, strPhoneNumber)
+                        Dim pendingResponse As wsNetworkIntegration.BusinessObjectOutOfContractInfo = dtCreditCheckResponse
 
                         If dtCreditCheckResponse.ErrorCode = wsNetworkIntegration.NetworkConnectionStatus.Pending Then
                             If intResendAttempts >= 0 Then
@@ -526,6 +527,9 @@ Partial Public Class frmSaleConnectionWizardEE
                             End If
                             ' Saves the final state: the first non-Pending reply, or still Pending
                             ' once the attempts run out.
+                            If dtCreditCheckResponse Is Nothing OrElse dtCreditCheckResponse.IsError Then
+                                dtCreditCheckResponse = pendingResponse
+                            End If
                             SaveNetworkIntegTransaction(iCustomerID, iSaleOrderID, dtCreditCheckResponse, sTransaction, ConnectionID, strPhoneNumber)
                         End If
                     Else
