@@ -13,6 +13,8 @@ Imports System.ComponentModel
 Partial Public Class frmSaleConnectionWizardEE
     Inherits frmBase
 
+    Private ttCalritroExistingPhoneNo As ToolTip
+
 #Region "Methods"
 
     Private Function TblUpdateUpgradeCreditCheckResultTotblConnection() As DataTable
@@ -135,12 +137,12 @@ Partial Public Class frmSaleConnectionWizardEE
                             ' networks are dropped.
                             If ocon.NetworkID = EE_NETWORK_ID Or ocon.NetworkID = 5 Or ocon.NetworkID = 4 Then
                                 Dim strUpgradeDueDate As String
-                                ' Both branches format RenewalDate, so the "Upgrade due" text is
-                                ' always the renewal date, as dd-MMM-yyyy.
+                                ' The renewal date is used when no upgrade-eligible date is set.
+                                ' The "Upgrade due" text is formatted as dd-MMM-yyyy.
                                 If ocon.UpgradeEligibleDate.ToString("dd-MMM-yyyy") = "01-Jan-0001" Then
                                     strUpgradeDueDate = ocon.RenewalDate.ToString("dd-MMM-yyyy")
                                 Else
-                                    strUpgradeDueDate = ocon.RenewalDate.ToString("dd-MMM-yyyy")
+                                    strUpgradeDueDate = ocon.UpgradeEligibleDate.ToString("dd-MMM-yyyy")
                                 End If
 
                                 Dim NewRow As DataRow = dtCreditRemoved.NewRow()
@@ -239,7 +241,8 @@ Partial Public Class frmSaleConnectionWizardEE
 
             cmbUpgradeType.SelectedValue = drCalritroNumbers("NetworkID")
             ' The tooltip shows the full row text, which can be wider than the combo.
-            Dim Tool As New ToolTip
+            If ttCalritroExistingPhoneNo Is Nothing Then ttCalritroExistingPhoneNo = New ToolTip
+            Dim Tool As ToolTip = ttCalritroExistingPhoneNo
             Tool.AutoPopDelay = 0
             Tool.InitialDelay = 0
             Tool.ReshowDelay = 0
