@@ -71,7 +71,7 @@ Partial Public Class frmSaleConnectionWizardEE
             ' 600000 ms is a 10 minute timeout for the blocking web call.
             service.Timeout = 600000
             service.Url = IIf(IsDBNull(EBPDetail(0)("AddressToSend")), "", EBPDetail(0)("AddressToSend").ToString())
-            NumberOfReSendAttempts = IIf(IsDBNull(EBPDetail(0)("ReSendAttempts")), "", EBPDetail(0)("ReSendAttempts").ToString())
+            NumberOfReSendAttempts = IIf(IsDBNull(EBPDetail(0)("ReSendAttempts")), 0, EBPDetail(0)("ReSendAttempts").ToString())
 
             'Broadsoft Integration
             strWsTPointNetwrokServiceURL = IIf(IsDBNull(EBPDetail(0)("AddressToSend")), "", EBPDetail(0)("AddressToSend").ToString())
@@ -185,7 +185,7 @@ Partial Public Class frmSaleConnectionWizardEE
     End Sub
 
     Private Sub txtNotes_TextChanged(sender As Object, e As EventArgs) Handles txtNotes.TextChanged
-        Dim toolTip1 As New ToolTip()
+        Static toolTip1 As New ToolTip()
 
         ' Zero delays make the tooltip appear at once, and ShowAlways keeps it working even when
         ' the form is not active.
@@ -493,6 +493,7 @@ Partial Public Class frmSaleConnectionWizardEE
                         mCommon.gbAbortPregressThread = True
                         isCancelClick = True
                         mCommon.MsgBox(txtExistingPortPhoneNo.Text.Trim & " Successful ", MsgBoxStyle.Information, "calritro connect")
+                        Return True
 
                     Else 'Invalid port-in details
                         mCommon.gbAbortPregressThread = True
