@@ -38,9 +38,9 @@ Partial Public Class frmSaleConnectionWizardEE
                                     lblDeposit.Text = CDec(IIf(IsDBNull(drCreditCheck(0)("DepositAmt")), 0, drCreditCheck(0)("DepositAmt"))).ToString("N")
                                     txtNumberOfConnectionsRequired.Text = IIf(IsDBNull(drCreditCheck(0)("NumberOfConnection")), "", drCreditCheck(0)("NumberOfConnection"))
                                     txtNotes.Text = "N/A"
-                                    txtMaxMRC.Text = cSession.CurrencySymbol & IIf(IsDBNull(drCreditCheck(0)("MaxMRCThreshold")), "", CDec(drCreditCheck(0)("MaxMRCThreshold")).ToString("#0.00"))
+                                    txtMaxMRC.Text = cSession.CurrencySymbol & If(IsDBNull(drCreditCheck(0)("MaxMRCThreshold")), "", CDec(drCreditCheck(0)("MaxMRCThreshold")).ToString("#0.00"))
                                     If dtCreditCheck.Columns.Contains("ApplyMRCThreashold") Then
-                                        ApplyMRCThreshold = drCreditCheck(0)("NumberOfConnection")
+                                        ApplyMRCThreshold = IIf(IsDBNull(drCreditCheck(0)("ApplyMRCThreashold")), ControlChars.NullChar, drCreditCheck(0)("ApplyMRCThreashold"))
                                     End If
                                     If dtCreditCheck.Columns.Contains("CurrentStackID") Then
                                         mCurrentStackID = drCreditCheck(0)("CurrentStackID")
@@ -48,7 +48,7 @@ Partial Public Class frmSaleConnectionWizardEE
                                     End If
                                     SetNumberOfConnections(IIf(IsDBNull(drCreditCheck(0)("NumberOfConnection")), "", drCreditCheck(0)("NumberOfConnection")))
                                     ' Any positive limit hides the N/A marker.
-                                    If CDec(txtMaxMRC.Text.Replace(cSession.CurrencySymbol, "")) > 0 Then
+                                    If txtMaxMRC.Text.Replace(cSession.CurrencySymbol, "") <> "" AndAlso CDec(txtMaxMRC.Text.Replace(cSession.CurrencySymbol, "")) > 0 Then
                                         txtMaxMRCNA.Visible = False
                                     End If
                                 End If
@@ -154,13 +154,13 @@ Partial Public Class frmSaleConnectionWizardEE
                                     lblDeposit.Text = CDec(IIf(IsDBNull(drCreditCheck(0)("DepositAmt")), 0, drCreditCheck(0)("DepositAmt"))).ToString("N")
                                     txtNumberOfConnectionsRequired.Text = IIf(IsDBNull(drCreditCheck(0)("NumberOfConnection")), "", drCreditCheck(0)("NumberOfConnection"))
                                     txtNotes.Text = "N/A"
-                                    txtMaxMRC.Text = cSession.CurrencySymbol & IIf(IsDBNull(drCreditCheck(0)("MaxMRCThreshold")), "", CDec(drCreditCheck(0)("MaxMRCThreshold")).ToString("#0.00"))
+                                    txtMaxMRC.Text = cSession.CurrencySymbol & If(IsDBNull(drCreditCheck(0)("MaxMRCThreshold")), "", CDec(drCreditCheck(0)("MaxMRCThreshold")).ToString("#0.00"))
                                     If dtCreditCheck.Columns.Contains("CurrentStackID") Then
                                         mCurrentStackID = drCreditCheck(0)("CurrentStackID")
                                         SetPreviousNetwork(mCurrentStackID)
                                     End If
                                     SetNumberOfConnections(IIf(IsDBNull(drCreditCheck(0)("NumberOfConnection")), "", drCreditCheck(0)("NumberOfConnection")))
-                                    If CDec(txtMaxMRC.Text.Replace(cSession.CurrencySymbol, "")) > 0 Then
+                                    If txtMaxMRC.Text.Replace(cSession.CurrencySymbol, "") <> "" AndAlso CDec(txtMaxMRC.Text.Replace(cSession.CurrencySymbol, "")) > 0 Then
                                         txtMaxMRCNA.Visible = False
                                     End If
                                 End If
@@ -201,13 +201,13 @@ Partial Public Class frmSaleConnectionWizardEE
 
                                         ' Empty and "000" both mean no product information was
                                         ' chosen, so the panel stays hidden.
-                                        Dim strPI As String = IIf(IsDBNull(dsProofList.Tables(0).Rows(0)("SelectedPI")), "", dsProofList.Tables(0).Rows(0)("SelectedPI"))
+                                        Dim strPI As String = IIf(IsDBNull(drProofList(0)("SelectedPI")), "", drProofList(0)("SelectedPI"))
                                         If strPI <> "" AndAlso strPI <> "000" Then
                                             pnlProductInformation.Visible = True
                                             cboProductInformation.SelectedValue = strPI
                                         End If
                                         ' The payment type ID is used directly as the combo index.
-                                        Dim p1 As Integer = IIf(IsDBNull(dsProofList.Tables(0).Rows(0)("PaymentTypeID")), "", dsProofList.Tables(0).Rows(0)("PaymentTypeID"))
+                                        Dim p1 As Integer = IIf(IsDBNull(drProofList(0)("PaymentTypeID")), cmbPaymentBy.SelectedIndex, drProofList(0)("PaymentTypeID"))
                                         cmbPaymentBy.SelectedIndex = p1
                                     End If
                                 End If
@@ -217,7 +217,7 @@ Partial Public Class frmSaleConnectionWizardEE
                                     If Not dsProofList Is Nothing AndAlso dsProofList.Tables(0).Rows.Count > 0 Then
                                         Dim drProofList() As DataRow = dsProofList.Tables(0).Select("NetworkVendorTransactionID = " & IIf(IsDBNull(iRows("NetworkVendorTransactionID")), "", iRows("NetworkVendorTransactionID")))
                                         If drProofList.Length > 0 Then
-                                            Dim p1 As Integer = IIf(IsDBNull(dsProofList.Tables(0).Rows(0)("PaymentTypeID")), "", dsProofList.Tables(0).Rows(0)("PaymentTypeID"))
+                                            Dim p1 As Integer = IIf(IsDBNull(drProofList(0)("PaymentTypeID")), cmbPaymentBy.SelectedIndex, drProofList(0)("PaymentTypeID"))
                                             cmbPaymentBy.SelectedIndex = p1
                                         End If
                                     End If
