@@ -256,10 +256,14 @@ Partial Public Class frmSaleConnectionWizardEE
                     End If
                 End If
 
-                ' The screen opens again here. It is given the service provider when that provider
+                ' The screen is called again for the commission. It is given the service provider when that provider
                 ' pays commission, otherwise the provider found above. Its result is ignored and
-                ' iProviderID is returned.
-                ShowProductSupplierScreen(iProductID, IIf(CBool(dr(0).Item("bCommissionPaidByServiceProvider")), iServiceProviderID, iProviderID), dCommission, dNonSaleStaffCommission)
+                ' iProviderID is returned. Given no provider, it would open the screen a second time,
+                ' so without a trackable item it is skipped then.
+                Dim iCommissionProviderID As Integer = IIf(CBool(dr(0).Item("bCommissionPaidByServiceProvider")), iServiceProviderID, iProviderID)
+                If iTrackableItemID <> 0 OrElse iCommissionProviderID <> 0 Then
+                    ShowProductSupplierScreen(iProductID, iCommissionProviderID, dCommission, dNonSaleStaffCommission)
+                End If
                 Return iProviderID
             Else
                 If CBool(dr(0).Item("bCommissionPaidByServiceProvider")) Then
