@@ -61,7 +61,7 @@ Partial Public Class frmRetailNew
     Private Function IsDecimalNumber(ByVal strInput As String) As Boolean
         Try
             Dim regex As System.Text.RegularExpressions.Regex
-            Dim strRegEx As String = "[0-9]+(?:\.[0-9]*)?"
+            Dim strRegEx As String = "^[0-9]+(?:\.[0-9]*)?$"
 
             regex = New System.Text.RegularExpressions.Regex(strRegEx)
             If regex.IsMatch(strInput) Then
