@@ -124,9 +124,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 dPrice = orow("RetailPrice")
                 dCommission = IIf(IsDBNull(orow("CountryCommission")), IIf(IsDBNull(orow("CategoryCommission")), 0, orow("CategoryCommission")), orow("CountryCommission"))
                 dCashBack = IIf(IsDBNull(orow("CashBack")), 0, orow("CashBack"))
-                ' As with commission, the choice between country and category totals depends only
-                ' on CountryCommission being null.
-                dNonSaleStaffCommission = IIf(IsDBNull(orow("CountryCommission")), IIf(IsDBNull(orow("CategoryTotalNonSaleStaffCommission")), 0, orow("CategoryTotalNonSaleStaffCommission")), orow("CountryTotalNonSaleStaffCommission"))
+                dNonSaleStaffCommission = IIf(IsDBNull(orow("CountryTotalNonSaleStaffCommission")), IIf(IsDBNull(orow("CategoryTotalNonSaleStaffCommission")), 0, orow("CategoryTotalNonSaleStaffCommission")), orow("CountryTotalNonSaleStaffCommission"))
                 dCommissionForGP = IIf(IsDBNull(orow("CommissionForGP")), 0, orow("CommissionForGP"))
                 dNonSaleStaffCommissionForGP = IIf(IsDBNull(orow("NonSaleStaffCommissionForGP")), 0, orow("NonSaleStaffCommissionForGP"))
                 iCustomerHandsetSubsidyRuleID = IIf(IsDBNull(orow("CustomerHandsetSubsidyRuleID")), 0, orow("CustomerHandsetSubsidyRuleID"))
