@@ -97,9 +97,7 @@ Partial Public Class frmSaleConectionWizardNEW
                 dCommission = IIf(IsDBNull(drv.Item("CountryCommission")), IIf(IsDBNull(drv.Item("CategoryCommission")), 0, drv.Item("CategoryCommission")), drv.Item("CountryCommission"))
                 dCashBack = IIf(IsDBNull(drv.Item("CashBack")), 0, drv.Item("CashBack"))
 
-                ' The total non-sale-staff columns are picked by the same CountryCommission null
-                ' test as the commission.
-                dNonSaleStaffCommission = IIf(IsDBNull(drv.Item("CountryCommission")), IIf(IsDBNull(drv.Item("CategoryTotalNonSaleStaffCommission")), 0, drv.Item("CategoryTotalNonSaleStaffCommission")), drv.Item("CountryTotalNonSaleStaffCommission"))
+                dNonSaleStaffCommission = IIf(IsDBNull(drv.Item("CountryTotalNonSaleStaffCommission")), IIf(IsDBNull(drv.Item("CategoryTotalNonSaleStaffCommission")), 0, drv.Item("CategoryTotalNonSaleStaffCommission")), drv.Item("CountryTotalNonSaleStaffCommission"))
                 dCommissionForGP = IIf(IsDBNull(drv.Item("CommissionForGP")), 0, drv.Item("CommissionForGP"))
                 dNonSaleStaffCommissionForGP = IIf(IsDBNull(drv.Item("NonSaleStaffCommissionForGP")), 0, drv.Item("NonSaleStaffCommissionForGP"))
                 iCustomerHandsetSubsidyRuleID = IIf(IsDBNull(drv.Item("CustomerHandsetSubsidyRuleID")), 0, drv.Item("CustomerHandsetSubsidyRuleID"))
