@@ -191,7 +191,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                 ' Country commission wins over category; both null gives 0.
                 dCommission = IIf(IsDBNull(oProductPriceCashBackRow("CountryCommission")) = True, IIf(IsDBNull(oProductPriceCashBackRow("CategoryCommission")) = True, 0, oProductPriceCashBackRow("CategoryCommission")), oProductPriceCashBackRow("CountryCommission"))
                 dCashBack = IIf(IsDBNull(oProductPriceCashBackRow("CashBack")) = True, 0, oProductPriceCashBackRow("CashBack"))
-                dNonSaleStaffCommission = IIf(IsDBNull(oProductPriceCashBackRow("CountryCommission")) = True, IIf(IsDBNull(oProductPriceCashBackRow("CategoryTotalNonSaleStaffCommission")) = True, 0, oProductPriceCashBackRow("CategoryTotalNonSaleStaffCommission")), oProductPriceCashBackRow("CountryTotalNonSaleStaffCommission"))
+                dNonSaleStaffCommission = IIf(IsDBNull(oProductPriceCashBackRow("CountryTotalNonSaleStaffCommission")) = True, IIf(IsDBNull(oProductPriceCashBackRow("CategoryTotalNonSaleStaffCommission")) = True, 0, oProductPriceCashBackRow("CategoryTotalNonSaleStaffCommission")), oProductPriceCashBackRow("CountryTotalNonSaleStaffCommission"))
 
                 ''GP Stuff
                 dCommissionForGP = IIf(IsDBNull(oProductPriceCashBackRow("CommissionForGP")) = True, 0, oProductPriceCashBackRow("CommissionForGP"))
