@@ -1191,6 +1191,29 @@ Public Class TillTests
     End Sub
 
     ''' <summary>
+    ''' A cash sale completed at the till is saved with the time it was completed, not at midnight.
+    ''' </summary>
+    <Fact>
+    Public Sub RetailSale_IsSavedWithTheTimeItWasCompleted()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(TillServer(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim sTotal As String = Nothing
+        Dim dtStart As Date = Now.AddMinutes(-1)
+        Try
+            SellCaseForCash("12.00", iPort, lstMessages, sTotal)
+
+            Dim iSaleOrderID As Integer = CInt(Common.oWS.SaleOrderDetailList(0, "D1").Tables("tblSaleOrderDetail").Rows.Cast(Of DataRow).Single()("SaleOrderID"))
+            Dim drSale As DataRow = Common.oWS.SaleOrderList(0, "D1").Tables("tblSaleOrder").Select("SaleOrderID=" & iSaleOrderID).Single()
+            Assert.InRange(CDate(drSale("SaleDate")), dtStart, Now)
+        Finally
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Sale reprint (frmSaleReprint, as the main window's Sale Reprint button opens it): the sale the
     ''' sale search hands back is looked up; with Receipt ticked, Print prints its invoice and
     ''' payments again on the receipt printer.
