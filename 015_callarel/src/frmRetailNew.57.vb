@@ -211,7 +211,7 @@ Partial Public Class frmRetailNew
             ' address from the sale order row. Every other order takes them from the
             ' customer's first address. When the sale order has no rows, every address field
             ' stays empty.
-            If bIsEmergencyDeliveryOrder = False AndAlso Not dsDespatch.Tables("tblSaleOrder").Rows(0)("DeliveryAddressID") Is DBNull.Value Then
+            If bIsEmergencyDeliveryOrder = False AndAlso dsDespatch.Tables("tblSaleOrder").Rows.Count > 0 AndAlso Not dsDespatch.Tables("tblSaleOrder").Rows(0)("DeliveryAddressID") Is DBNull.Value Then
 
                 Dim ipmbAdrss As Boolean = False
                 If Not (cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=100").Length = 0) Then
