@@ -311,14 +311,14 @@ Partial Public Class frmRetailNew
                 If (dgvProducts.Columns(e.ColumnIndex).Name = "Quantity") Then
                     ' A null connectable or trackable flag counts as false, so the quantity cell
                     ' is highlighted.
-                    Dim bConnect As Object = IIf(IsDBNull(dvSOD.Table.Rows(e.RowIndex)("bIsConnectable")), False, dvSOD.Table.Rows(e.RowIndex)("bIsConnectable"))
-                    Dim bTrackable As Object = IIf(IsDBNull(dvSOD.Table.Rows(e.RowIndex)("IsTrackable")), False, dvSOD.Table.Rows(e.RowIndex)("IsTrackable"))
+                    Dim bConnect As Object = IIf(IsDBNull(dvSOD(e.RowIndex)("bIsConnectable")), False, dvSOD(e.RowIndex)("bIsConnectable"))
+                    Dim bTrackable As Object = IIf(IsDBNull(dvSOD(e.RowIndex)("IsTrackable")), False, dvSOD(e.RowIndex)("IsTrackable"))
 
                     If Not (bConnect Or bTrackable) Then
                         e.CellStyle.BackColor = Color.LemonChiffon
                     End If
                 ElseIf dgvProducts.Columns(e.ColumnIndex).Name = "SellingPrice" OrElse dgvProducts.Columns(e.ColumnIndex).Name = "PriceWithVAT" OrElse dgvProducts.Columns(e.ColumnIndex).Name = "DiscountAmount" Then
-                    Dim iProductTypeID As Integer = If(IsDBNull(dvSOD.Table.Rows(e.RowIndex)("ProductTypeID")), 0, Integer.Parse(dvSOD.Table.Rows(e.RowIndex)("ProductTypeID").ToString.Trim))
+                    Dim iProductTypeID As Integer = If(IsDBNull(dvSOD(e.RowIndex)("ProductTypeID")), 0, Integer.Parse(dvSOD(e.RowIndex)("ProductTypeID").ToString.Trim))
                     ' Price and discount cells of insurance and repair-fault lines are not
                     ' highlighted.
                     If Not (iProductTypeID = ProductType.Insurance OrElse iProductTypeID = EnumProductType.RepairFault) Then
