@@ -249,8 +249,11 @@ Partial Public Class frmRetailNew
                     Dim oVoucherMeService As New VoucherMeService.VoucherMe
                     oVoucherMeService.Url = VoucherMeTpointURL
                     Me.Cursor = Cursors.WaitCursor
-                    ResultRedeem = oVoucherMeService.VoucherRedeem(strTrackNo, SoldPrice, iCustomerID, LogedInEmployeeID, IntSaleOrderID)
-                    Me.Cursor = Cursors.Arrow
+                    Try
+                        ResultRedeem = oVoucherMeService.VoucherRedeem(strTrackNo, SoldPrice, iCustomerID, LogedInEmployeeID, IntSaleOrderID)
+                    Finally
+                        Me.Cursor = Cursors.Arrow
+                    End Try
 
                     ' A failed redeem shows a message and sets IsVoucherBalanceChecked to
                     ' False, so the return value reports it.
