@@ -121,13 +121,14 @@ Partial Public Class frmSaleReprint
         Try
             ' If this throws, the voucher loop stops, and later vouchers are not printed.
             If Not cSession.ReceiptPrinter Is Nothing Then
-                Dim pdfDoc As New Spire.Pdf.PdfDocument
-                pdfDoc.LoadFromFile(fileName)
-                pdfDoc.PrintSettings.Color = True
-                pdfDoc.PrintSettings.Landscape = False
-                pdfDoc.PrinterName = cSession.ReceiptPrinter
-                pdfDoc.PrintSettings.PrinterName = cSession.ReceiptPrinter
-                pdfDoc.Print()
+                Using pdfDoc As New Spire.Pdf.PdfDocument
+                    pdfDoc.LoadFromFile(fileName)
+                    pdfDoc.PrintSettings.Color = True
+                    pdfDoc.PrintSettings.Landscape = False
+                    pdfDoc.PrinterName = cSession.ReceiptPrinter
+                    pdfDoc.PrintSettings.PrinterName = cSession.ReceiptPrinter
+                    pdfDoc.Print()
+                End Using
             Else
                 Throw New Exception("Receipt printer not found in the system...")
             End If
