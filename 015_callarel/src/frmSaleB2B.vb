@@ -434,22 +434,24 @@ Public Class frmSaleB2B
                     Dim DepositAmt As Decimal = IIf(IsDBNull(drCreditCheck(0).Item("DepositAmt")), 0, drCreditCheck(0).Item("DepositAmt"))
 
                     ' The deposit line matched by product and price loses one unit for the removed
-                    ' set. A matching detail line is expected to exist here.
+                    ' set. Without a matching detail line no deposit line changes.
                     If DepItem > 0 Then
                         Dim drSaleOrderDetail As DataRow() = dtSaleOrderDetail.Select(" ProductID =" & DepItem & " and isnull(SellingPrice,0)=" & DepositAmt, Nothing, DataViewRowState.CurrentRows)
-                        drSaleOrderDetail(0).Item("Quantity") -= 1
-                        ' At zero quantity the line is deleted and its temp row is flagged
-                        ' bDeleted = 1. Otherwise Total = Quantity x (SellingPrice + TotalTax -
-                        ' DiscountAmount). Example: 1 x (50 + 10 - 5) = 55.
-                        If Not drSaleOrderDetail(0).Item("Quantity") > 0 Then
-                            Dim drsTemp As DataRow() = dtSaleOrderDetailsTemp.Select("SaleOrderDetailID =" & drSaleOrderDetail(0).Item("SaleOrderDetailID"))
-                            If drsTemp.Length > 0 Then
-                                drsTemp(0).Item("bDeleted") = 1
-                            End If
+                        If drSaleOrderDetail.Length > 0 Then
+                            drSaleOrderDetail(0).Item("Quantity") -= 1
+                            ' At zero quantity the line is deleted and its temp row is flagged
+                            ' bDeleted = 1. Otherwise Total = Quantity x (SellingPrice + TotalTax -
+                            ' DiscountAmount). Example: 1 x (50 + 10 - 5) = 55.
+                            If Not drSaleOrderDetail(0).Item("Quantity") > 0 Then
+                                Dim drsTemp As DataRow() = dtSaleOrderDetailsTemp.Select("SaleOrderDetailID =" & drSaleOrderDetail(0).Item("SaleOrderDetailID"))
+                                If drsTemp.Length > 0 Then
+                                    drsTemp(0).Item("bDeleted") = 1
+                                End If
 
-                            drSaleOrderDetail(0).Delete()
-                        Else
-                            drSaleOrderDetail(0).Item("Total") = drSaleOrderDetail(0).Item("Quantity") * (drSaleOrderDetail(0).Item("SellingPrice") + drSaleOrderDetail(0).Item("TotalTax") - drSaleOrderDetail(0).Item("DiscountAmount"))
+                                drSaleOrderDetail(0).Delete()
+                            Else
+                                drSaleOrderDetail(0).Item("Total") = drSaleOrderDetail(0).Item("Quantity") * (drSaleOrderDetail(0).Item("SellingPrice") + drSaleOrderDetail(0).Item("TotalTax") - drSaleOrderDetail(0).Item("DiscountAmount"))
+                            End If
                         End If
                     End If
                     ' Only a credit check added in this session is removed. A saved one is kept.
