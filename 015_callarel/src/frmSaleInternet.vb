@@ -471,15 +471,17 @@ Public Class frmSaleInternet
                                 ' The deposit line is found by product and by a selling price
                                 ' equal to the deposit amount. The first match is used.
                                 Dim drDepSORderDetail As DataRow() = dtSaleOrderDetail.Select(" ProductID =" & DepItem & " and isnull(SellingPrice,0)=" & DepositAmt, Nothing, DataViewRowState.CurrentRows)
-                                drDepSORderDetail(0)("Quantity") -= 1
-                                ' At zero or below the deposit line is removed, using the same
-                                ' temp-row flag as above.
-                                If Not drDepSORderDetail(0)("Quantity") > 0 Then
-                                    Dim drSOdT As DataRow() = dtSaleOrderDetailsTemp.Select("SaleOrderDetailID =" & drDepSORderDetail(0)("SaleOrderDetailID").ToString)
-                                    If drSOdT.Length > 0 Then drSOdT(0)("bDeleted") = 1
-                                    drDepSORderDetail(0).Delete()
-                                Else
-                                    drDepSORderDetail(0)("Total") = drDepSORderDetail(0)("Quantity") * ((drDepSORderDetail(0)("SellingPrice") + drDepSORderDetail(0)("TotalTax")) - drDepSORderDetail(0)("DiscountAmount"))
+                                If drDepSORderDetail.Length > 0 Then
+                                    drDepSORderDetail(0)("Quantity") -= 1
+                                    ' At zero or below the deposit line is removed, using the same
+                                    ' temp-row flag as above.
+                                    If Not drDepSORderDetail(0)("Quantity") > 0 Then
+                                        Dim drSOdT As DataRow() = dtSaleOrderDetailsTemp.Select("SaleOrderDetailID =" & drDepSORderDetail(0)("SaleOrderDetailID").ToString)
+                                        If drSOdT.Length > 0 Then drSOdT(0)("bDeleted") = 1
+                                        drDepSORderDetail(0).Delete()
+                                    Else
+                                        drDepSORderDetail(0)("Total") = drDepSORderDetail(0)("Quantity") * ((drDepSORderDetail(0)("SellingPrice") + drDepSORderDetail(0)("TotalTax")) - drDepSORderDetail(0)("DiscountAmount"))
+                                    End If
                                 End If
 
                             End If
