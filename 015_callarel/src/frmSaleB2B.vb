@@ -45,6 +45,7 @@ Public Class frmSaleB2B
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
         IniSettings()
+        miSaleOrderID = SaleOrderID
 
     End Sub
 
