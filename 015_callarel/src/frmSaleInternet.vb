@@ -38,6 +38,7 @@ Public Class frmSaleInternet
 
         ' Add any initialization after the InitializeComponent() call.
         IniSettings()
+        miSaleOrderID = SaleOrderID
         mbLoadingOnly = False
 
     End Sub
