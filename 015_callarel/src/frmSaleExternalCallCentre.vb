@@ -36,6 +36,7 @@ Public Class frmSaleExternalCallCentre
         ' Add any initialization after the InitializeComponent() call.
 
         Call IniSettings()
+        miSaleOrderID = SaleOrderID
 
     End Sub
 
