@@ -279,7 +279,7 @@ Public Class frmSaleInternet
                 ' When every row passed the filter, all connections open in frmConnectionView.
                 ' Cancelling ends the click, and OK carries on to the single connection choice
                 ' below.
-                If iCounter = dtConnection.Rows.Count Then
+                If iCounter = dtConnection.Select(Nothing, Nothing, DataViewRowState.CurrentRows).Length Then
                     Dim otmp As New frmConnectionView
                     otmp.CalritroOwner = Me
                     otmp.ConnectionIDs = ConnectionIDs
@@ -369,7 +369,7 @@ Public Class frmSaleInternet
                     Next
                     ' The caption becomes "View Connection" once every connection is outside
                     ' status 1 and 2.
-                    If iCounter = dtConnection.Rows.Count Then
+                    If iCounter = dtConnection.Select(Nothing, Nothing, DataViewRowState.CurrentRows).Length Then
                         Me.btnEditConnection.Text = "View Connection"
                     End If
                 End If
