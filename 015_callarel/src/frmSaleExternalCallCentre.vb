@@ -263,10 +263,10 @@ Public Class frmSaleExternalCallCentre
                     iCount += 1
                 Next
 
-                ' Rows.Count also counts rows marked Deleted, which Select skips. The view opens
-                ' only when every row in the table is a current connection whose status is not 1
-                ' or 2.
-                If iCount = dtConnection.Rows.Count Then
+                ' Rows.Count also counts rows marked Deleted, which Select skips, so iCount is
+                ' compared with the current rows. The view opens only when every current
+                ' connection has a status other than 1 or 2.
+                If iCount = dtConnection.Select(Nothing, Nothing, DataViewRowState.CurrentRows).Length Then
 
                     Dim frmSelectConnection As New frmConnectionView
 
