@@ -1214,6 +1214,35 @@ Public Class TillTests
     End Sub
 
     ''' <summary>
+    ''' A till whose settings hold no VoucherMe setting (1082) opens and sells as usual, with
+    ''' voucher redemption off.
+    ''' </summary>
+    <Fact>
+    Public Sub RetailSale_SellsWhereTheSettingsHoldNoVoucherMeSetting()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(TillServer(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim sTotal As String = Nothing
+        Try
+            Dim bCompleteStillEnabled As Boolean = SellCase(Sub(frm)
+                                                                Member(Of RadioButton)(frm, "btnCash").PerformClick()
+                                                                Member(Of callarel.CurrencyTextBox)(frm, "txtCashAmount").Text = "12.00"
+                                                                Member(Of Button)(frm, "btnOK").PerformClick()
+                                                                Member(Of Button)(frm, "btnSave").PerformClick()
+                                                            End Sub, iPort, lstMessages, sTotal, Nothing, Sub() cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1082")(0).Delete())
+
+            Assert.Equal("12.00", sTotal)
+            Assert.Empty(lstMessages)
+            Assert.False(bCompleteStillEnabled)
+            Assert.Contains("SaleOrderRetailSaveAndReturnMinimum", oLog.ToString())
+        Finally
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Sale reprint (frmSaleReprint, as the main window's Sale Reprint button opens it): the sale the
     ''' sale search hands back is looked up; with Receipt ticked, Print prints its invoice and
     ''' payments again on the receipt printer.
