@@ -301,7 +301,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                     ' Each entry has the form code~1~^type^µ. Status True writes 1 and anything
                     ' else writes 0.
                     For Each drS As DataRow In drSST
-                        strServiceCodePlusStatus = strServiceCodePlusStatus + drS("ServiceCode") + "~" + IIf(drS("Status") = True, "1", "0") + "~" + "^" + drSST(0)("ServiceType") + "^µ"
+                        strServiceCodePlusStatus = strServiceCodePlusStatus + drS("ServiceCode") + "~" + IIf(drS("Status") = True, "1", "0") + "~" + "^" + drS("ServiceType") + "^µ"
                     Next
 
                 End If
