@@ -586,7 +586,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                     ' Each entry has the form code~1~^type^µ. Status True writes 1 and anything
                     ' else writes 0.
                     For Each drS As DataRow In drSST
-                        strServiceCodePlusStatus = strServiceCodePlusStatus + drS("ServiceCode") + "~" + IIf(drS("Status") = True, "1", "0") + "~" + "^" + drSST(0)("ServiceType") + "^µ"
+                        strServiceCodePlusStatus = strServiceCodePlusStatus + drS("ServiceCode") + "~" + IIf(drS("Status") = True, "1", "0") + "~" + "^" + drS("ServiceType") + "^µ"
                     Next
 
                 End If
