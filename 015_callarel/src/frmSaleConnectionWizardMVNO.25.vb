@@ -156,10 +156,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
     Private Function SetInsuranceData(ByVal iEBusinessProcessID As Integer, ByVal iProductID As Integer, ByVal iSupplierID As Integer) As Object
         Try
             Dim wcs As New cWCS
-            ' This reads drSaleCustomer before the Nothing check further down. If the row is
-            ' missing, this line throws and the function returns Nothing instead of a partly
-            ' filled record.
-            iCustomerID = CInt(drSaleCustomer("CustomerID"))
+            If Not drSaleCustomer Is Nothing Then iCustomerID = CInt(drSaleCustomer("CustomerID"))
             Dim dsCustomer As New DataSet
             dsCustomer = mdsCustomer
             dsCustomer = mdsAddress
