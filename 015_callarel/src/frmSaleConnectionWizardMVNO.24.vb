@@ -28,6 +28,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             Dim drRestictIDNames() As DataRow
 
             strTrackableColumnNames = GetTrackableColmunNames(iTrackableFormatTypeID)
+            If strTrackableColumnNames Is Nothing Then Return New Product
 
             dcParentColumn = dtProduct.Columns("ProductID")
             dcChildColumn = dtTrackableItem.Columns("ProductID")
