@@ -533,6 +533,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
             dsAdditional = New DataSet
             ' Get column names for trackable item from system setting 
             ColumArray = GetTrackableColmunNames(iTrackableFormatTypeID)
+            If ColumArray Is Nothing Then Return New Product
 
             dcTrackableItemIDTrackableItemIDs = dtProduct.Columns("ProductID")
             dcLinkParentForeignKeyIDTrackableItemIDs = dtTrackableItem.Columns("ProductID")
