@@ -890,6 +890,7 @@ Partial Public Class frmSaleConnectionWizardEE
             Dim drRestictIDNames() As DataRow
 
             strTrackableColumnNames = GetTrackableColmunNames(iTrackableFormatTypeID)
+            If strTrackableColumnNames Is Nothing Then Return New Product
 
             dcParentColumn = dtProduct.Columns("ProductID")
             dcChildColumn = dtTrackableItem.Columns("ProductID")
