@@ -540,6 +540,7 @@ Partial Public Class frmAddDealTrackableItem
             Dim drParentTrackableItem As DataRow
             iConnectionDefinitionID = GetConnectionDefinitionID(miNetworkID, miServiceProviderID)
             sTrackableColumns = GetTrackableColmunNames(iTrackableFormatTypeID)
+            If sTrackableColumns Is Nothing Then Return udtProduct
             dcParentColumn = mdtProduct.Columns("ProductID")
             dcChildColumn = mdtTrackableItem.Columns("ProductID")
             drChildRelation = New DataRelation("Product_TrackableItem", dcParentColumn, dcChildColumn)
