@@ -71,6 +71,32 @@ Public Class ConnectionWizardNEWTests
     End Sub
 
     ''' <summary>
+    ''' Two tariff options ticked, one of them of the type that the connection definition allows at
+    ''' most once (a tariff option, type 4): the connection passes that rule.
+    ''' </summary>
+    <Fact>
+    Public Sub Wizard_CountsOnlyTheTickedOptionsOfTheRuledType()
+        OnWizard(New DataSet("Server"), 42, Sub(frm, drCustomer, oLog, lstMessages)
+                                                cSession.dsCache.Tables("tblProduct").Rows.Add(801, 4, 30, 0, 0, 0, 21, 1, 0D, 5D, 0D, 0D, 20D, "O801", "Data 1GB", "", "", "", True, False, False)
+                                                cSession.dsCache.Tables("tblProduct").Rows.Add(802, 6, 30, 0, 0, 0, 21, 1, 0D, 5D, 0D, 0D, 20D, "S802", "Voicemail", "", "", "", True, False, False)
+                                                cSession.dsCache.Tables("tblProductClass").Rows.Add(30, 0, 4)
+                                                cSession.dsCache.Tables("tblConnectionDefinitionComponent").Rows.Add(3, 12, 4, 2, 9, True)
+                                                frm.SaleCustomer = drCustomer
+                                                frm.ServiceProviderID = 9
+                                                frm.ConnectionDefinitionID = 12
+                                                Application.DoEvents()
+                                                Dim chkOptions As CheckedListBox = CType(frm.Controls.Find("chkTariffOptions", True)(0), CheckedListBox)
+                                                chkOptions.Items.Clear()
+                                                chkOptions.Items.Add(New callarel.cListItems("Data 1GB", 801))
+                                                chkOptions.Items.Add(New callarel.cListItems("Voicemail", 802))
+                                                chkOptions.SetItemChecked(0, True)
+                                                chkOptions.SetItemChecked(1, True)
+                                                Dim oArgs As Object() = {4, ""}
+                                                Assert.True(CBool(GetType(callarel.frmSaleConectionWizardNEW).GetMethod("ValidateMultiplicityProductsForProductType", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, oArgs)), CStr(oArgs(1)))
+                                            End Sub)
+    End Sub
+
+    ''' <summary>
     ''' The wizard as the retail screen opens it for a customer, on a stand-in holding dsServer, signed in
     ''' as frmLogin leaves the session: oSteps gets the wizard, the row of customer iCustomerID, the stand-in's log
     ''' and the message boxes shown.
