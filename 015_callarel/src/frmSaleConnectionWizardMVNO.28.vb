@@ -144,14 +144,13 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 ' IntegSupplierProductCode are never matched.
                 Dim rowArrTariff() As DataRow = cSession.dsCache.Tables("tblProduct").Select("IntegSupplierProductCode= '" & IIf(offInfo.PricePlan.Code = "", IIf(offInfo.CurrentPricePlanCode = "", "###", offInfo.CurrentPricePlanCode), offInfo.PricePlan.Code) & "'")
                 If Not offInfo.IsHandSetAllowed Then
-                    EnumHandsetOption = HandsetOption.SimOnly
                     If Not cmbPhoneSearch.Tag Is Nothing Then
                         MessageBox.Show("Selected offer can not have a handset.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        ' Leaves EnumHandsetOption as SimOnly but does not disable cmbPhoneSearch
-                        ' or store the offer, so an already chosen phone keeps the previous offer
-                        ' data.
+                        ' Leaves EnumHandsetOption, cmbPhoneSearch and the stored offer as they
+                        ' were, so an already chosen phone keeps the previous offer data.
                         Return
                     End If
+                    EnumHandsetOption = HandsetOption.SimOnly
                 Else
                     EnumHandsetOption = HandsetOption.OptionalSelection
                 End If
@@ -340,7 +339,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 Return True
             Else
                 ' On failure the customer tab is selected so the user can correct the fields.
-                tcConectionWizard.TabPages("tpgCustomer").Select()
+                tcConectionWizard.SelectedTab = tcConectionWizard.TabPages("tpgCustomer")
                 Return False
             End If
         Catch ex As Exception
