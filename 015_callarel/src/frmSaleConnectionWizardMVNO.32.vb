@@ -353,9 +353,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 Dim bAdd As Calritro.View.Common.wsNetworkIntegration.Address
                 bAdd = frmMultiAddress.Address
                 frmMultiAddress.Dispose()
-                ' The stored key is taken from the list entry at the combo's selected value, while
-                ' the panel fields below are copied from the entry chosen in the dialog.
-                strAddressKey = lstMultipleAdd(Convert.ToInt32(cmbMultipleAddress.SelectedValue)).AddressKey.ToString
+                strAddressKey = bAdd.AddressKey
 
                 ' The panel is switched to its previous address before the chosen fields are
                 ' written into it.
@@ -462,7 +460,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
         Try
             ' Newer systems scan through mCommon.GetScannedImage and always store JPG; the other
             ' path uses oScanner and takes the extension from the image format.
-            If My.Computer.Info.OSVersion > "6.0" Then
+            If New Version(CType(My.Computer.Info.OSVersion, String)) > New Version(6, 0) Then
 
                 imgProof = Calritro.View.Common.mCommon.GetScannedImage
                 If IsNothing(imgProof) Then Exit Sub
