@@ -88,7 +88,7 @@ Partial Public Class frmDealer
 
     Private Sub btnProofAcquire_Click(sender As Object, e As System.EventArgs) Handles btnProofAcquire.Click
         Try
-            If My.Computer.Info.OSVersion > "6.0" Then
+            If New Version(CType(My.Computer.Info.OSVersion, String)) > New Version(6, 0) Then
 
                 imgProof = Calritro.View.Common.mCommon.GetScannedImage()
                 If IsNothing(imgProof) Then Exit Sub
