@@ -34,7 +34,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             Dim straddtions() As String = Alladdtions()
 
 
-            Dim ds As DataSet = Common.oWS.Get3IDs(CType(cmbTariffSearch.Tag, Product).pProductID, CType(cmbTariffSearch.Tag, Product).pProductID, CType(cmbPhoneSearch.Tag.Tag, Product).pProductID, straddtions, cSession.DealerCode)
+            Dim ds As DataSet = Common.oWS.Get3IDs(CType(cmbTariffSearch.Tag, Product).pProductID, CType(cmbTariffSearch.Tag, Product).pProductID, CType(cmbPhoneSearch.Tag, Product).pProductID, straddtions, cSession.DealerCode)
 
             ' These are set before the service call, so they keep the selected values even when
             ' registration fails.
