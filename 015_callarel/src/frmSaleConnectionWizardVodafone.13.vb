@@ -422,7 +422,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
             swsIntegration.Url = cSession.ServerPath.ToUpper.Replace("WSMAIN", "wsIntegration")
             Dim Addtions() As String = Alladdtions()
-            dsAddtionIDs = oWS.Get3IDs(CType(cmbTariffSearch.Tag, Product).pProductID, CType(cmbTariffSearch.Tag, Product).pProductID, CType(txtSelectedDevice.Tag.Tag, Product).pProductID, Addtions, cSession.DealerCode)
+            dsAddtionIDs = oWS.Get3IDs(CType(cmbTariffSearch.Tag, Product).pProductID, CType(cmbTariffSearch.Tag, Product).pProductID, CType(txtSelectedDevice.Tag, Product).pProductID, Addtions, cSession.DealerCode)
             mintRegisterdHandsetID = CType(txtSelectedDevice.Tag, Product).pProductID
             mintRegisterdTariffID = CType(cmbTariffSearch.Tag, Product).pProductID
             mintRegisteredCustomerID = iCustomerID
