@@ -289,6 +289,8 @@ Partial Public Class frmSaleConnectionWizardMVNO
             If Not (dgvProof.DataSource Is Nothing) Then
 
                 Dim iSelectedCount As Integer
+                Dim sRowFilter As String = DirectCast(dgvProof.DataSource, DataView).RowFilter
+                DirectCast(dgvProof.DataSource, DataView).RowFilter = ""
                 ' This count reads the underlying table, so rows hidden by the view's RowFilter
                 ' are included. With none selected, the array below is empty.
                 iSelectedCount = DirectCast(dgvProof.DataSource, DataView).Table.Select("ISNULL(Select,0)=1").Length
@@ -297,16 +299,23 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
                 Dim iInternalCounter As Integer = 0
 
-                ' This loop walks only the rows the grid currently shows.
+                ' The filter is cleared above, so this loop walks every proof row.
                 For Each drProof As DataGridViewRow In dgvProof.Rows
 
                     ' A blank Select cell counts as unselected.
-                    If (IIf(Common.IsNullOrEmpty(drProof.Cells("Select")), False, Boolean.Parse(drProof.Cells("Select").Value.ToString))) = True Then
+                    If (If(Common.IsNullOrEmpty(drProof.Cells("Select").Value), False, Boolean.Parse(drProof.Cells("Select").Value.ToString))) = True Then
+                        If iInternalCounter > iSelectedProofIDs.Length - 1 Then
+                            ReDim Preserve iSelectedProofIDs(iInternalCounter)
+                        End If
                         iSelectedProofIDs.SetValue(drProof.Cells("ProofID").Value, iInternalCounter)
                         iInternalCounter += 1
                     End If
 
                 Next
+                DirectCast(dgvProof.DataSource, DataView).RowFilter = sRowFilter
+                If iInternalCounter < iSelectedProofIDs.Length Then
+                    ReDim Preserve iSelectedProofIDs(iInternalCounter - 1)
+                End If
 
                 ' iProofID is added only when it is positive and not already in the list. The
                 ' array is resized to hold one slot after the last ID filled.
