@@ -26,7 +26,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                     ' An empty column name means this product class does not track that value, so
                     ' the read is skipped. Select(...)(0) throws if the item has no row, which
                     ' ends the method through the Catch with a message box.
-                    strIMEI = CType(dtTrackableItem.Select("TrackableItemID='" & CType(txtSelectedDevice.Tag, Product).pTrackableItemID & "'")(0)(strIMEIColName), String)
+                    strIMEI = dtTrackableItem.Select("TrackableItemID='" & CType(txtSelectedDevice.Tag, Product).pTrackableItemID & "'")(0)(strIMEIColName).ToString()
                 End If
 
                 'Serial
