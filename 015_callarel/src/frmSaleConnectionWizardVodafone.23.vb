@@ -182,7 +182,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
                         ' An empty copy of the ProofCustomer table is added, so the edit adds no
                         ' new customer links.
-                        dsProofEditEntry.Tables.Add(dtProofCustomer.Clone)
+                        If dsProofEditEntry.Tables(dtProofCustomer.TableName) Is Nothing Then dsProofEditEntry.Tables.Add(dtProofCustomer.Clone)
 
                         Dim drProofFieldValue As DataRow
 
@@ -224,9 +224,10 @@ Partial Public Class frmSaleConnectionWizardVodafone
                         Next
 
                         dsProofEditEntry.Merge(dtProofFieldValue)
-                        iProofID = oWS.ProofEntrySave(dsProofEditEntry.GetChanges, cSession.DealerCode)
+                        Dim iSavedProofID As Integer = oWS.ProofEntrySave(dsProofEditEntry.GetChanges, cSession.DealerCode)
 
-                        If iProofID > 0 Then
+                        If iSavedProofID > 0 Then
+                            iProofID = iSavedProofID
 
                             dtProofFieldValue.Clear()
                             dtProofFieldValue.AcceptChanges()
