@@ -219,7 +219,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                         If dtpProofValidTill.Checked Then
                             drProof("ProofValidTill") = dtpProofValidTill.Value
                         End If
-                        dsProofEditEntry.Tables.Add(dtProofCustomer.Clone)
+                        If dsProofEditEntry.Tables(dtProofCustomer.TableName) Is Nothing Then dsProofEditEntry.Tables.Add(dtProofCustomer.Clone)
 
                         dtProofFieldValue = dsProofFieldValue.Tables("tblProofFieldValue")
 
@@ -285,10 +285,11 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
                         dsProofEditEntry.Merge(dtProofFieldValue)
 
-                        iProofID = Common.oWS.ProofEntrySave(dsProofEditEntry.GetChanges, cSession.DealerCode)
+                        Dim iSavedProofID As Integer = Common.oWS.ProofEntrySave(dsProofEditEntry.GetChanges, cSession.DealerCode)
 
 
-                        If iProofID > 0 Then
+                        If iSavedProofID > 0 Then
+                            iProofID = iSavedProofID
 
 
                             If dtSplit IsNot Nothing AndAlso dtSplit.Rows.Count > 0 Then
