@@ -97,6 +97,32 @@ Public Class ConnectionWizardNEWTests
     End Sub
 
     ''' <summary>
+    ''' A proof the user ticks stays ticked when a name filter hides it and is cleared again.
+    ''' </summary>
+    <Fact>
+    Public Sub Wizard_KeepsATickedProofThroughAFilterThatHidesIt()
+        OnWizard(ShippedData(), 1, Sub(frm, drCustomer, oLog, lstMessages)
+                                       frm.SaleCustomer = drCustomer
+                                       CType(frm.Controls.Find("chkProofShowPrevious", True)(0), CheckBox).Checked = True
+                                       Application.DoEvents()
+                                       Dim dgvProof As DataGridView = CType(frm.Controls.Find("dgvProof", True)(0), DataGridView)
+                                       Dim oRow As DataGridViewRow = dgvProof.Rows.Cast(Of DataGridViewRow).Single()
+                                       oRow.Cells("Select").Value = True
+                                       CType(oRow.DataBoundItem, DataRowView).EndEdit()
+                                       Dim txtFilter As TextBox = CType(frm.Controls.Find("txtProofNameFilter", True)(0), TextBox)
+                                       Dim btnFilter As Reflection.MethodInfo = GetType(callarel.frmSaleConectionWizardNEW).GetMethod("btnProofFilter_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                       txtFilter.Text = "Driving"
+                                       btnFilter.Invoke(frm, {Nothing, EventArgs.Empty})
+                                       Application.DoEvents()
+                                       Assert.Empty(dgvProof.Rows)
+                                       txtFilter.Text = ""
+                                       btnFilter.Invoke(frm, {Nothing, EventArgs.Empty})
+                                       Application.DoEvents()
+                                       Assert.True(CBool(dgvProof.Rows.Cast(Of DataGridViewRow).Single().Cells("Select").Value))
+                                   End Sub)
+    End Sub
+
+    ''' <summary>
     ''' The wizard as the retail screen opens it for a customer, on a stand-in holding dsServer, signed in
     ''' as frmLogin leaves the session: oSteps gets the wizard, the row of customer iCustomerID, the stand-in's log
     ''' and the message boxes shown.
