@@ -191,14 +191,13 @@ continuseNoRestriction:
             For Each dr As DataRow In dtConnectionDefinitionComponentProductClass.Select("ConnectionDefinitionID=" & ConnectionDefinitionID)
                 strCriteria = strCriteria & dr("ProductClassID") & ","
             Next
-            ' strCriteria always starts non-empty, so this check is always true and the last
-            ' character is always removed. With product classes 3 and 8 the string becomes
-            ' "ProductClassID in (3,8)". This relies on at least one row; with none, the opening
-            ' bracket is removed instead of a comma.
-            If strCriteria.Length > 0 Then
-                strCriteria = strCriteria.Remove(strCriteria.Length - 1, 1)
+            ' The last comma is removed. With product classes 3 and 8 the string becomes
+            ' "ProductClassID in (3,8)"; with none, no product matches.
+            If strCriteria.EndsWith(",") Then
+                strCriteria = strCriteria.Remove(strCriteria.Length - 1, 1) & ")"
+            Else
+                strCriteria = "False"
             End If
-            strCriteria = strCriteria & ")"
 
             ' The same criteria limit tariff options, services and insurance to product classes
             ' linked to this connection definition, and only to products with a supplier.
