@@ -123,6 +123,20 @@ Public Class ConnectionWizardNEWTests
     End Sub
 
     ''' <summary>
+    ''' A connection definition with no product classes (ListServiceItem, frmSaleConectionWizardNEW.7):
+    ''' the add-on lists are filled empty, the insurance offering only "<<None>>".
+    ''' </summary>
+    <Fact>
+    Public Sub Wizard_OffersNoAddOnsForADefinitionWithoutProductClasses()
+        OnWizard(New DataSet("Server"), 42, Sub(frm, drCustomer, oLog, lstMessages)
+                                                cSession.dsCache.Tables("tblConnectionDefinitionComponentProductClass").Rows.Clear()
+                                                GetType(callarel.frmSaleConectionWizardNEW).GetMethod("ListServiceItem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {12})
+                                                Application.DoEvents()
+                                                Assert.Equal({"<<None>>"}, CType(frm.Controls.Find("cmbInsurance", True)(0), ComboBox).Items.Cast(Of Object).Select(Function(i) i.ToString()).ToArray())
+                                            End Sub)
+    End Sub
+
+    ''' <summary>
     ''' The wizard as the retail screen opens it for a customer, on a stand-in holding dsServer, signed in
     ''' as frmLogin leaves the session: oSteps gets the wizard, the row of customer iCustomerID, the stand-in's log
     ''' and the message boxes shown.
