@@ -121,7 +121,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 Next
 
                 'Populate proofcategory only for the selected prooftype
-                dsProfCategory.Merge(dsProofCategory.Tables("tblProofCategory").Select("ProofCategoryID in(" & strProofCatID & ")"))
+                If strProofCatID <> "" Then dsProfCategory.Merge(dsProofCategory.Tables("tblProofCategory").Select("ProofCategoryID in(" & strProofCatID & ")"))
 
             End If
             ' When no category table was merged, a schema-only clone still gives Tables(0), so the
@@ -307,7 +307,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                                     If Not drProofValue("ProofFieldValue") Is Nothing AndAlso IsDBNull(drProofValue("ProofFieldValue")) = False AndAlso Trim(drProofValue("ProofFieldValue")) <> "" Then
                                         ' Stored dates are expected in "dd/MM/yyyy". Month-year
                                         ' values use "MM/yyyy".
-                                        dgcProofCell.Value = Date.ParseExact(drProofValue("ProofFieldValue").ToString, "dd/MM/yyyy", Nothing)
+                                        dgcProofCell.Value = Date.ParseExact(drProofValue("ProofFieldValue").ToString, {"dd/MM/yyyy", "dd'/'MM'/'yyyy"}, Nothing, System.Globalization.DateTimeStyles.None)
                                     End If
 
                                 ElseIf drProofField("DataTypeID") = DataType.CardType Then
