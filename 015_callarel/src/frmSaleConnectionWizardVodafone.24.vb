@@ -596,7 +596,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                     End If
 
                 Next
-                dsProofCategoryFiltered.Merge(dsProofCategory.Tables("tblProofCategory").Select("ProofCategoryID in(" + strProofCatIds + ")"))
+                If strProofCatIds <> "" Then dsProofCategoryFiltered.Merge(dsProofCategory.Tables("tblProofCategory").Select("ProofCategoryID in(" + strProofCatIds + ")"))
             End If
             ' With proof type 0, or when the merge added no table, an empty clone of the category
             ' schema is used so the <<Not Set>> row can still be inserted.
