@@ -242,9 +242,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
                                         If Not drv("ProofFieldValue") Is Nothing AndAlso Not IsDBNull(drv("ProofFieldValue")) AndAlso Trim(drv("ProofFieldValue")) <> "" Then
                                             ' Stored dates are read day first, then month, then
                                             ' four-digit year. The unquoted '/' here matches the
-                                            ' current culture's date separator, unlike the quoted
-                                            ' format used for display.
-                                            c.Value = Date.ParseExact(drv("ProofFieldValue").ToString(), "dd/MM/yyyy", Nothing)
+                                            ' current culture's date separator, the quoted one a
+                                            ' literal slash as in the format used for display.
+                                            c.Value = Date.ParseExact(drv("ProofFieldValue").ToString(), {"dd/MM/yyyy", "dd'/'MM'/'yyyy"}, Nothing, System.Globalization.DateTimeStyles.None)
                                         End If
                                     Else
                                         c = New DataGridViewTextBoxCell()
