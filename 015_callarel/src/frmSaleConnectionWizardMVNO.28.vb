@@ -68,12 +68,12 @@ Partial Public Class frmSaleConnectionWizardMVNO
                         If dsTariffAndOptions Is Nothing Then
                             dsTariffAndOptions = New DataSet
                         End If
-                        If dsTariffAndOptions.Tables.Contains("tblGetPrice") Then
+                        If dsTariffAndOptions.Tables.Contains("tblGetPrice") AndAlso objprod Is objOutput.BusinessObjectList(0) Then
                             dsTariffAndOptions.Tables.Remove("tblGetPrice")
                         End If
                         ' The old tblGetPrice is removed before Merge because merging into an
-                        ' existing table without a key appends rows. Each pass of the loop
-                        ' replaces the table, so only the last returned offer is kept.
+                        ' existing table without a key appends rows. This is done on the first
+                        ' pass only, so every returned offer is kept.
                         dsTariffAndOptions.Merge(dtGetPrice)
                     Next
                 End If
