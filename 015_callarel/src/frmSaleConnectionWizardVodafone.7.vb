@@ -221,12 +221,12 @@ Partial Public Class frmSaleConnectionWizardVodafone
                         If dsTariffAndOptions Is Nothing Then
                             dsTariffAndOptions = New DataSet()
                         End If
-                        If dsTariffAndOptions.Tables.Contains("tblGetPrice") Then
+                        If dsTariffAndOptions.Tables.Contains("tblGetPrice") AndAlso orderUpgradePrice Is result.BusinessObjectList(0) Then
                             dsTariffAndOptions.Tables.Remove("tblGetPrice")
                         End If
                         ' Each offer builds a fresh tblGetPrice, and the old one is removed before
-                        ' merging. After the loop the data set therefore holds only the last offer
-                        ' in the list. An empty list leaves any earlier tblGetPrice in place.
+                        ' the first merge only. After the loop the data set therefore holds every
+                        ' offer in the list. An empty list leaves any earlier tblGetPrice in place.
                         dsTariffAndOptions.Merge(dt)
 
                     Next
