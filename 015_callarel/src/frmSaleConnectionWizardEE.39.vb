@@ -41,7 +41,7 @@ Partial Public Class frmSaleConnectionWizardEE
                 ' call.
                 service.Timeout = 10 * 60000
                 service.Url = IIf(IsDBNull(dtResEBusinessProcess(0)("AddressToSend")), "", dtResEBusinessProcess(0)("AddressToSend").ToString())
-                Dim iResendAttempts As Integer = IIf(IsDBNull(dtResEBusinessProcess(0)("ReSendAttempts")), "", dtResEBusinessProcess(0)("ReSendAttempts").ToString())
+                Dim iResendAttempts As Integer = IIf(IsDBNull(dtResEBusinessProcess(0)("ReSendAttempts")), 0, dtResEBusinessProcess(0)("ReSendAttempts").ToString())
                 strWsTPointNetwrokServiceURL = IIf(IsDBNull(dtResEBusinessProcess(0)("AddressToSend")), "", dtResEBusinessProcess(0)("AddressToSend").ToString())
                 strWsTPointNetwrokServiceUserName = IIf(IsDBNull(dtResEBusinessProcess(0)("LoginID")), "", dtResEBusinessProcess(0)("LoginID"))
                 strWsTPointNetwrokServicePassword = IIf(IsDBNull(dtResEBusinessProcess(0)("Password")), "", dtResEBusinessProcess(0)("Password"))
@@ -221,7 +221,7 @@ Partial Public Class frmSaleConnectionWizardEE
             ElseIf UcCustomerPanel2.mstrGender = "Male" Then
                 objApplicant.Gender = 1
             End If
-            If Not (UcCustomerPanel2.mdsCustomer Is Nothing OrElse UcCustomerPanel2.mdsCustomer.Tables("Contact").Rows.Count <= 0 OrElse Not UcCustomerPanel2.mdsCustomer.Tables.Contains("Contact")) Then
+            If Not (UcCustomerPanel2.mdsCustomer Is Nothing OrElse Not UcCustomerPanel2.mdsCustomer.Tables.Contains("Contact") OrElse UcCustomerPanel2.mdsCustomer.Tables("Contact").Rows.Count <= 0) Then
                 ' The middle name comes from the contact row flagged bPrimaryContact = 1.
                 Dim drPrimaryContact() As DataRow = UcCustomerPanel2.mdsCustomer.Tables("Contact").Select("bPrimaryContact = 1")
                 If drPrimaryContact.Length > 0 Then
