@@ -27,7 +27,7 @@ Partial Public Class frmSaleConectionWizardNEW
             If drEBusinessProcess.Length > 0 Then
                 service = New NetworkService()
                 service.Url = IIf(IsDBNull(drEBusinessProcess(0)("AddressToSend")), "", drEBusinessProcess(0)("AddressToSend").ToString())
-                Dim ReSendAttempts As Integer = IIf(IsDBNull(drEBusinessProcess(0)("ReSendAttempts")), "", drEBusinessProcess(0)("ReSendAttempts").ToString)
+                Dim ReSendAttempts As Integer = IIf(IsDBNull(drEBusinessProcess(0)("ReSendAttempts")), 0, drEBusinessProcess(0)("ReSendAttempts").ToString)
                 strWsTPointNetwrokServiceURL = IIf(IsDBNull(drEBusinessProcess(0)("AddressToSend")), "", drEBusinessProcess(0)("AddressToSend").ToString)
                 strWsTPointNetwrokServiceUserName = IIf(IsDBNull(drEBusinessProcess(0)("LoginID")), "", drEBusinessProcess(0)("LoginID"))
                 strWsTPointNetwrokServicePassword = IIf(IsDBNull(drEBusinessProcess(0)("Password")), "", drEBusinessProcess(0)("Password"))
