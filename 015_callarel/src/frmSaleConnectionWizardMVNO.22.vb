@@ -47,7 +47,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             If eBusinessProcessRows.Length > 0 Then
                 service = New Calritro.View.Common.wsNetworkIntegration.NetworkService()
                 service.Url = IIf(IsDBNull(eBusinessProcessRows(0).Item("AddressToSend")), "", eBusinessProcessRows(0).Item("AddressToSend").ToString)
-                Dim iResendAttempts As Integer = IIf(IsDBNull(eBusinessProcessRows(0).Item("ReSendAttempts")), "", eBusinessProcessRows(0).Item("ReSendAttempts").ToString)
+                Dim iResendAttempts As Integer = IIf(IsDBNull(eBusinessProcessRows(0).Item("ReSendAttempts")), 0, eBusinessProcessRows(0).Item("ReSendAttempts").ToString)
                 strWsTPointNetwrokServiceURL = IIf(IsDBNull(eBusinessProcessRows(0).Item("AddressToSend")), "", eBusinessProcessRows(0).Item("AddressToSend").ToString)
                 strWsTPointNetwrokServiceUserName = IIf(IsDBNull(eBusinessProcessRows(0).Item("LoginID")), "", eBusinessProcessRows(0).Item("LoginID"))
                 strWsTPointNetwrokServicePassword = IIf(IsDBNull(eBusinessProcessRows(0).Item("Password")), "", eBusinessProcessRows(0).Item("Password"))
