@@ -41,7 +41,7 @@ Partial Class frmSaleConnectionWizardVodafone
             If EBusinessProcess.Length > 0 Then
                 service = New Calritro.View.Common.wsNetworkIntegration.NetworkService()
                 service.Url = IIf(IsDBNull(EBusinessProcess(0)("AddressToSend")), "", EBusinessProcess(0)("AddressToSend").ToString())
-                Dim intsendreattempts As Integer = IIf(IsDBNull(EBusinessProcess(0)("ReSendAttempts")), "", EBusinessProcess(0)("ReSendAttempts").ToString())
+                Dim intsendreattempts As Integer = IIf(IsDBNull(EBusinessProcess(0)("ReSendAttempts")), 0, EBusinessProcess(0)("ReSendAttempts").ToString())
 
                 strWsTPointNetwrokServiceURL = IIf(IsDBNull(EBusinessProcess(0)("AddressToSend")), "", EBusinessProcess(0)("AddressToSend").ToString())
                 strWsTPointNetwrokServiceUserName = IIf(IsDBNull(EBusinessProcess(0)("LoginID")), "", EBusinessProcess(0)("LoginID"))
