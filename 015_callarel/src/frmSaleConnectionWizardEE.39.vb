@@ -1060,8 +1060,8 @@ NuUcCustomerPanalClick:
                                     ' first row of that list and gets every matched plan appended,
                                     ' so the first row always stays at the top.
                                     Dim dtTariff As DataTable = cmbTariffSearch.DataSource.ToTable
-                                    dtTariff.Columns.Add("OnOffCost", Type.GetType("System.Decimal"))
-                                    dtTariff.Columns.Add("DepositAmount", Type.GetType("System.Decimal"))
+                                    If Not dtTariff.Columns.Contains("OnOffCost") Then dtTariff.Columns.Add("OnOffCost", Type.GetType("System.Decimal"))
+                                    If Not dtTariff.Columns.Contains("DepositAmount") Then dtTariff.Columns.Add("DepositAmount", Type.GetType("System.Decimal"))
                                     dtTariffPub = Nothing
                                     dtTariffPub = dtTariff.Clone()
                                     dtTariffPub.ImportRow(dtTariff.Rows(0))
