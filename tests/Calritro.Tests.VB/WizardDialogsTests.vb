@@ -560,4 +560,68 @@ Public Class WizardDialogsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The EE wizard's proof type list (frmSaleConnectionWizardEE.36): picking a proof type that no
+    ''' proof category is mapped to leaves the category list with its "not set" entry only, without an
+    ''' error; a mapped type lists its categories.
+    ''' </summary>
+    <Fact>
+    Public Sub EEWizard_ProofTypeWithNoMappedCategoryListsTheNotSetCategoryOnly()
+        Dim dsServer As New DataSet("Server")
+        With dsServer.Tables.Add("tblNetwork")
+            .Columns.Add("NetworkID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Columns.Add("UpgradeMigrateType", GetType(String))
+            .Rows.Add(21, "EE", "EE")
+        End With
+        With dsServer.Tables.Add("tblProofCategory")
+            .Columns.Add("ProofCategoryID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Rows.Add(1, "Identity")
+        End With
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        Dim oBefore() As DataSet = SessionAfterSignIn()
+        cSession.CompanyData.Tables("tblCompany").Columns.Add("RegisteredName", GetType(String))
+        ' The proof types as the server lists them (reference data 23): Company registration has no category mapped.
+        Dim oReferenceData As Dictionary(Of Integer, List(Of wsReference.ReferenceData)) = cSession.ReferenceData
+        cSession.ReferenceData = New Dictionary(Of Integer, List(Of wsReference.ReferenceData))
+        cSession.ReferenceData(23) = New List(Of wsReference.ReferenceData) From {New wsReference.ReferenceData With {.ID = 1, .Name = "Identity", .DataType = 23},
+                                                                                 New wsReference.ReferenceData With {.ID = 4, .Name = "Company registration", .DataType = 23}}
+        cSession.ReferenceData(29) = New List(Of wsReference.ReferenceData)
+        With cSession.dsCache.Tables.Add("tblProofTypeCategoryMapping")
+            .Columns.Add("ProofTypeID", GetType(Integer))
+            .Columns.Add("ProofCategoryID", GetType(Integer))
+            .Rows.Add(1, 1)
+        End With
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Try
+            Dim dtConnection As New DataTable("tblConnection")
+            dtConnection.Columns.Add("ConnectionID", GetType(Integer))
+            Using frm As New callarel.frmSaleConnectionWizardEE(21, 1, dtConnection, New DataTable("tblConnectionComponent"), New DataTable("tblInsurance"), _
+                                                                New DataTable("tblProof"), New DataTable("tblProofConnection"), New DataTable("tblProofCustomer"), _
+                                                                0, 0, "", 7, False, Nothing, True, Nothing)
+                frm.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Control(Of ComboBox)(frm, "cmbProofType").SelectedValue = 4
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal(1, Control(Of ComboBox)(frm, "cmbProofCategory").Items.Count)
+                Control(Of ComboBox)(frm, "cmbProofType").SelectedValue = 1
+                Application.DoEvents()
+                Assert.Equal(2, Control(Of ComboBox)(frm, "cmbProofCategory").Items.Count)
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oAnswer.Stop()
+            cSession.ReferenceData = oReferenceData
+            RestoreSession(oBefore)
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class
