@@ -1046,7 +1046,7 @@ NuUcCustomerPanalClick:
                             If Not businessobjectAvailableTariff Is Nothing Then
                                 businessobjectOutofContractinfo.IsError = True
                             End If
-                            MsgBox(businessobjectAvailableTariff.Status.ToString(), MsgBoxStyle.Information, "calritro connect")
+                            MsgBox(If(businessobjectAvailableTariff Is Nothing, "No price plans were returned by the network.", businessobjectAvailableTariff.Status.ToString()), MsgBoxStyle.Information, "calritro connect")
                             Return False
                         Else
                             If Not businessobjectAvailableTariff Is Nothing AndAlso Not businessobjectAvailableTariff.IsError Then
