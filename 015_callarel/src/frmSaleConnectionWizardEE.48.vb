@@ -526,6 +526,7 @@ ReDo:
                     pNACInfo.BusinessObjectList(0).TransactionID = pNACInfo.BusinessObjectList(0).ExternalTransactionID
                     strNetworkVendorTransactionID = pNACInfo.BusinessObjectList(0).ExternalTransactionID
                     SaveNetworkIntegTransaction(iCustomerID, iSaleOrderID, pNACInfo, strNetworkVendorTransactionID, ConnectionID, strPhoneNumber)
+                    Dim pendingResponse As wsNetworkIntegration.BusinessObjectOutOfContractInfo = pNACInfo
                     If pNACInfo.ErrorCode = 6 Then
                         ' Polling runs only when the first reply has ErrorCode 6, and runs at most
                         ' ReSendAttempts times. pRetval is 0 when the column is null or no
@@ -558,6 +559,9 @@ ReDo:
                                     End If
                                 End If
                             Next
+                        End If
+                        If pNACInfo Is Nothing OrElse pNACInfo.IsError Then
+                            pNACInfo = pendingResponse
                         End If
                         SaveNetworkIntegTransaction(iCustomerID, iSaleOrderID, pNACInfo, strNetworkVendorTransactionID, ConnectionID, strPhoneNumber)
                     End If
