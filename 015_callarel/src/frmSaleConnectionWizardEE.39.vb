@@ -545,9 +545,8 @@ StartNewCreditCheck:
                                 cboProductInformation.SelectedValue = strSelectedPI
                             End If
                             ' PaymentTypeID is used directly as the payment combo index. A null
-                            ' value yields "", which cannot convert to Integer, so it ends in the
-                            ' Catch below and a new credit check.
-                            Dim iPaymentType As Integer = IIf(IsDBNull(CreditCheckHistory.Tables(0).Rows(0).Item("PaymentTypeID")), "", CreditCheckHistory.Tables(0).Rows(0).Item("PaymentTypeID"))
+                            ' value leaves the current choice in place.
+                            Dim iPaymentType As Integer = IIf(IsDBNull(CreditCheckHistory.Tables(0).Rows(0).Item("PaymentTypeID")), cmbPaymentBy.SelectedIndex, CreditCheckHistory.Tables(0).Rows(0).Item("PaymentTypeID"))
                             cmbPaymentBy.SelectedIndex = iPaymentType
                             ' All proofs are unticked first, so only the proofs stored with the
                             ' earlier result end up selected.
@@ -1075,8 +1074,8 @@ NuUcCustomerPanalClick:
                                         Dim productTable As DataTable = DirectCast(cboProductInformation.DataSource, DataTable)
                                         Dim Result As DataRow() = productTable.Select("ProductID =" & strSupplierProductCode)
                                         If Result IsNot Nothing AndAlso Result.Length > 0 Then
-                                            Dim simOnly As Boolean = IIf(IsDBNull(Result(0)("bSimOnly")), "", Result(0)("bSimOnly"))
-                                            Dim maxMrc As Decimal = IIf(IsDBNull(Result(0)("MaxMrc")), "", Result(0)("MaxMrc"))
+                                            Dim simOnly As Boolean = IIf(IsDBNull(Result(0)("bSimOnly")), False, Result(0)("bSimOnly"))
+                                            Dim maxMrc As Decimal = IIf(IsDBNull(Result(0)("MaxMrc")), 0, Result(0)("MaxMrc"))
                                             ' When the choice is not SIM-only, tariffs whose
                                             ' HandsetOption is not 1 are offered, highest monthly
                                             ' charge first. With MaxMrc above 0, only those at or
