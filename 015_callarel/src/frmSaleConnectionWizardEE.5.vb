@@ -527,7 +527,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
                 ' PaymentTypeID is used directly as the combo index, so the order of cmbPaymentBy
                 ' items must match the payment type IDs. For example, ID 2 selects the third item.
-                Dim iPayType As Integer = CType(IIf(IsDBNull(dsc.Tables(0).Rows(0).Item("PaymentTypeID")), "", dsc.Tables(0).Rows(0).Item("PaymentTypeID")), Integer)
+                Dim iPayType As Integer = CType(IIf(IsDBNull(dsc.Tables(0).Rows(0).Item("PaymentTypeID")), cmbPaymentBy.SelectedIndex, dsc.Tables(0).Rows(0).Item("PaymentTypeID")), Integer)
 
                 cmbPaymentBy.SelectedIndex = iPayType
 
