@@ -40,7 +40,7 @@ Partial Public Class frmRetailNew
             objNW.Timeout = 600000
 
             objNW.Url = IIf(IsDBNull(dtEbusiness(0)("AddressToSend")) = True, "", dtEbusiness(0)("AddressToSend").ToString)
-            mResendAttempts = IIf(IsDBNull(dtEbusiness(0)("ReSendAttempts")) = True, "", dtEbusiness(0)("ReSendAttempts").ToString)
+            mResendAttempts = IIf(IsDBNull(dtEbusiness(0)("ReSendAttempts")) = True, 0, dtEbusiness(0)("ReSendAttempts").ToString)
             mAddressToSend = IIf(IsDBNull(dtEbusiness(0)("AddressToSend")) = True, "", dtEbusiness(0)("AddressToSend").ToString)
             mLoginID = IIf(IsDBNull(dtEbusiness(0)("LoginID")) = True, "", dtEbusiness(0)("LoginID"))
             mPassword = IIf(IsDBNull(dtEbusiness(0)("Password")) = True, "", dtEbusiness(0)("Password"))
