@@ -624,4 +624,71 @@ Public Class WizardDialogsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The EE wizard opened on a connection whose earlier credit check (process 13) set no maximum
+    ''' monthly charge and no threshold flag (frmSaleConnectionWizardEE.7): the check is restored
+    ''' and the wizard opens without an error.
+    ''' </summary>
+    <Fact>
+    Public Sub EEWizard_RestoresAnEarlierCreditCheckWithoutAMonthlyChargeThreshold()
+        Dim dsServer As New DataSet("Server")
+        With dsServer.Tables.Add("tblNetwork")
+            .ExtendedProperties("Methods") = "-NetworkIntegrationCreditCheckList"
+            .Columns.Add("NetworkID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Columns.Add("UpgradeMigrateType", GetType(String))
+            .Rows.Add(21, "EE", "EE")
+        End With
+        With dsServer.Tables.Add("tblProofCategory")
+            .Columns.Add("ProofCategoryID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Rows.Add(1, "Identity")
+        End With
+        ' The customer's earlier checks at the network (none with proofs).
+        With dsServer.Tables.Add("tblNetworkIntegCreditCheck")
+            .ExtendedProperties("Methods") = "NetworkIntegrationCreditCheckList"
+            .Columns.Add("NetworkVendorTransactionID", GetType(String))
+            .Columns.Add("PaymentTypeID", GetType(Integer))
+        End With
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        Dim oBefore() As DataSet = SessionAfterSignIn()
+        cSession.CompanyData.Tables("tblCompany").Columns.Add("RegisteredName", GetType(String))
+        Dim sCurrency As String = cSession.CurrencySymbol
+        cSession.CurrencySymbol = "$"
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Try
+            ' The sale's connection and credit check rows as the wizard saved them (frmSaleConnectionWizardEE.20).
+            Dim dtConnection As New DataTable("tblConnection")
+            For Each sColumn As String In {"ConnectionID:i", "TariffEbusinessProcessID:i", "NetworkVendorTransactionID", "CreditCheckReference", "Reference", "CreditCheckID:i"}
+                dtConnection.Columns.Add(sColumn.Split(":"c)(0), If(sColumn.EndsWith(":i"), GetType(Integer), GetType(String)))
+            Next
+            dtConnection.Rows.Add(1, 13, "7701", "CR-1", "AG-1", 5)
+            Dim dtCreditCheck As New DataTable("tblCreditCheck")
+            For Each sColumn As String In {"CreditCheckID:i", "CreditCheckStatusID:i", "DepositAmt:d", "NumberOfConnection", "MaxMRCThreshold:d", "ApplyMRCThreashold"}
+                dtCreditCheck.Columns.Add(sColumn.Split(":"c)(0), If(sColumn.EndsWith(":i"), GetType(Integer), If(sColumn.EndsWith(":d"), GetType(Decimal), GetType(String))))
+            Next
+            dtCreditCheck.Rows.Add(5, 0, 0D, "1", DBNull.Value, DBNull.Value)
+            Using frm As New callarel.frmSaleConnectionWizardEE(21, 1, dtConnection, New DataTable("tblConnectionComponent"), New DataTable("tblInsurance"), _
+                                                                New DataTable("tblProof"), New DataTable("tblProofConnection"), New DataTable("tblProofCustomer"), _
+                                                                0, 7, "", 7, False, dtCreditCheck, True, Nothing)
+                frm.Show()
+                For i As Integer = 1 To 10
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(50)
+                Next
+                Assert.Equal("CR-1", Control(Of TextBox)(frm, "txtCreditReference").Text)
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oAnswer.Stop()
+            cSession.CurrencySymbol = sCurrency
+            RestoreSession(oBefore)
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class
