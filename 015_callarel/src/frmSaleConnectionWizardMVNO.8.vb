@@ -277,8 +277,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             If (Not dr Is Nothing) AndAlso dr.Length > 0 Then
                 If IsDBNull(dr(0)("SupplierID")) Then
                     If iTrackableItemID = 0 Then ' phone was not chosen
-                        ' With no phone chosen, the user picks the supplier on the screen. The
-                        ' screen then opens again at the next call.
+                        ' With no phone chosen, the user picks the supplier on the screen.
                         iSupplierID = ShowProductSupplierScreen(iProductID, 0, dCommission, dNonSaleStaffCommission)
                     Else
                         Dim drTrackable As DataRow() = dtTrackableItem.Select("TrackableItemID=" & iTrackableItemID)
@@ -287,8 +286,12 @@ Partial Public Class frmSaleConnectionWizardMVNO
                         End If
                     End If
                     ' The return value is discarded. The call is made for the commission it
-                    ' records, with the service provider as payer when the flag is set.
-                    ShowProductSupplierScreen(iProductID, IIf(CBool(dr(0)("bCommissionPaidByServiceProvider")), iServiceProviderID, iSupplierID), dCommission, dNonSaleStaffCommission) ' We have to save commission in any case
+                    ' records, with the service provider as payer when the flag is set. Given no
+                    ' supplier it would open the screen again, so with no phone chosen it is skipped then.
+                    Dim iCommissionSupplierID As Integer = IIf(CBool(dr(0)("bCommissionPaidByServiceProvider")), iServiceProviderID, iSupplierID)
+                    If iTrackableItemID <> 0 OrElse iCommissionSupplierID <> 0 Then
+                        ShowProductSupplierScreen(iProductID, iCommissionSupplierID, dCommission, dNonSaleStaffCommission) ' We have to save commission in any case
+                    End If
                     Return iSupplierID
                 Else
                     If CBool(dr(0)("bCommissionPaidByServiceProvider")) Then
