@@ -133,7 +133,7 @@ Partial Public Class frmSaleConectionWizardNEW
                         End If
                     Next
 
-                    dsTemp.Merge(dsProofCategory.Tables("tblProofCategory").Select("ProofCategoryID in(" & strCategoryID & ")"))
+                    If strCategoryID <> "" Then dsTemp.Merge(dsProofCategory.Tables("tblProofCategory").Select("ProofCategoryID in(" & strCategoryID & ")"))
 
             End Select
 
@@ -307,10 +307,11 @@ Partial Public Class frmSaleConectionWizardNEW
 
                                     CType(gdCell, CalendarCell).Style.Format = "dd'/'MM'/'yyyy"
                                     If Not (drx("ProofFieldValue") Is Nothing OrElse IsDBNull(drx("ProofFieldValue")) OrElse Trim(drx("ProofFieldValue")) = "") Then
-                                        ' Stored date values are read as day/month/year. Blank,
+                                        ' Stored date values are read as day/month/year, with the
+                                        ' culture's separator or a slash. Blank,
                                         ' null or DBNull values leave the cell empty instead of
                                         ' being parsed.
-                                        CType(gdCell, CalendarCell).Value = Date.ParseExact(drx("ProofFieldValue").ToString, "dd/MM/yyyy", Nothing)
+                                        CType(gdCell, CalendarCell).Value = Date.ParseExact(drx("ProofFieldValue").ToString, {"dd/MM/yyyy", "dd'/'MM'/'yyyy"}, Nothing, System.Globalization.DateTimeStyles.None)
                                     End If
                                 ElseIf dr("DataTypeID") = DataType.CardType Then
                                     gdCell = New DataGridViewTextBoxCell
