@@ -76,8 +76,8 @@ Partial Public Class frmSaleConectionWizardNEW
             If Not oObjectOut.IsError Then
                 If oObjectOut.BusinessObjectList.Length > 0 Then
 
-                    ' Each pass removes tblGetPrice and merges a new one-row table, so after the
-                    ' loop tblGetPrice holds only the last offer in BusinessObjectList.
+                    ' The first pass removes tblGetPrice and each pass merges a new one-row table,
+                    ' so after the loop tblGetPrice holds every offer in BusinessObjectList.
                     For Each p As wsNetworkIntegration.UpgradeInfo In oObjectOut.BusinessObjectList
 
                         Dim oFetchPrice As New DataTable("tblGetPrice")
@@ -98,9 +98,9 @@ Partial Public Class frmSaleConectionWizardNEW
 
                         If dsTariffAndOptions Is Nothing Then dsTariffAndOptions = New DataSet
                         ' Merge appends rows to an existing table of the same name (these tables
-                        ' have no primary key), so the old table is removed first to keep one
-                        ' current row.
-                        If dsTariffAndOptions.Tables.Contains("tblGetPrice") Then _
+                        ' have no primary key), so an earlier request's table is removed on the
+                        ' first pass only.
+                        If dsTariffAndOptions.Tables.Contains("tblGetPrice") AndAlso p Is oObjectOut.BusinessObjectList(0) Then _
                             dsTariffAndOptions.Tables.Remove("tblGetPrice")
                         dsTariffAndOptions.Merge(oFetchPrice)
                     Next
