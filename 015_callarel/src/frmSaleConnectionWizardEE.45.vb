@@ -294,8 +294,8 @@ Partial Public Class frmSaleConnectionWizardEE
                                     ' The current tariff view is copied, and two columns are added
                                     ' to carry the service's on/off cost and deposit.
                                     dtTariff = cmbTariffSearch.DataSource.ToTable
-                                    dtTariff.Columns.Add("OnOffCost", System.Type.GetType("System.Decimal"))
-                                    dtTariff.Columns.Add("DepositAmount", System.Type.GetType("System.Decimal"))
+                                    If Not dtTariff.Columns.Contains("OnOffCost") Then dtTariff.Columns.Add("OnOffCost", System.Type.GetType("System.Decimal"))
+                                    If Not dtTariff.Columns.Contains("DepositAmount") Then dtTariff.Columns.Add("DepositAmount", System.Type.GetType("System.Decimal"))
 
                                     dtTariffPub = Nothing
                                     ' dtTariffPub gets the same columns as dtTariff. Row 0 of the
