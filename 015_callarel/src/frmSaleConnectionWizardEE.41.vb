@@ -1000,7 +1000,7 @@ ShowDropDown:
                                 qsBusinessObjectOut.IsError = True
 
                             End If
-                            MsgBox(boPricePlan.Status.ToString(), MsgBoxStyle.Information, "salestar connect")
+                            MsgBox(If(boPricePlan Is Nothing, "No price plans were returned by the network.", boPricePlan.Status.ToString()), MsgBoxStyle.Information, "salestar connect")
                             Return False
                         End If
 
