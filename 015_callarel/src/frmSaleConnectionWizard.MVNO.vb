@@ -134,15 +134,14 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
     Private Sub AddPhone()
         Try
-            ' The warning is shown whenever a credit check or registration has succeeded outside
-            ' SIM swap processes, even if the same handset is picked again.
+            ' The warning is shown when a credit check or registration has succeeded outside
+            ' SIM swap processes and the handset actually differs.
             If (mboolCreditCheckSucsess Or mboolPrePayRegisterSucess) AndAlso intEBusinessProcessID <> eProcess.SIMSWAP AndAlso intEBusinessProcessID <> eProcess.PORT_SIMSWAP Then
-                MsgBox("Changing the Handset will automatically cancel the current network registration." & vbNewLine & _
-                       "You will also need to perform the credit check again.", MsgBoxStyle.Information, "salestar connect")
-
                 ' Tag must hold a Product; otherwise the catch ends the method before
                 ' SetAutomateStyle runs.
                 If mintRegisterdHandsetID <> DirectCast(cmbPhoneSearch.Tag, Product).pProductID Then
+                    MsgBox("Changing the Handset will automatically cancel the current network registration." & vbNewLine & _
+                           "You will also need to perform the credit check again.", MsgBoxStyle.Information, "salestar connect")
                     DisplayTrackableNumbers()
                     ' The progress window runs on its own thread until this flag is set back to
                     ' True, so every exit path must set it.
