@@ -45,6 +45,7 @@ Public Class frmSaleB2B
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
         IniSettings()
+        miSaleOrderID = SaleOrderID
 
     End Sub
 
@@ -112,11 +113,13 @@ Public Class frmSaleB2B
 
             If Not IsValidUser(mCommon.SaleOrderChannel.B2B, Calritro.View.Common.cSession.LogedInEmployeeID) Then
                 Me.Close()
+                Exit Sub
             End If
 
             If Not IsDefaultLocationExist() Then
                 mCommon.MsgBox(mCommon.GetResourceString("frmSale_DefaultLocationValidate"), vbExclamation, "calritro connect")
                 Me.Close()
+                Exit Sub
             End If
 
             miStcockSiteID = GetStockSite(miSaleOrderChannel, mdSaleLimit, mdMinimumMargin, mbIsCv2AvsMandetory, mbConnectionProofMandatory)
@@ -398,7 +401,7 @@ Public Class frmSaleB2B
                 ' Despatched components are checked for the whole set before any row is touched,
                 ' so a refusal leaves the tables unchanged.
                 If bEditSaleOrderRegardless Then
-                    Dim drsConnection As DataRow() = dtConnection.Select("MainConnectionID =" & MainConnectionID & " and ConnectionDefinitionID =" & ConnectionDefinitionID)
+                    Dim drsConnection As DataRow() = dtConnection.Select("isnull(MainConnectionID,0) =" & MainConnectionID & " and ConnectionDefinitionID =" & ConnectionDefinitionID)
                     Dim intConnection As Integer
                     For intConnection = 0 To drsConnection.Length - 1
                         Dim drConnection As DataRow = drsConnection(intConnection)
@@ -414,7 +417,7 @@ Public Class frmSaleB2B
                 End If
 
                 ' Takes the first non-null CreditCheckID in the set. If there is none it stays 0.
-                Dim drsConn() As DataRow = dtConnection.Select("MainConnectionID =" & MainConnectionID & " and ConnectionDefinitionID =" & ConnectionDefinitionID, Nothing, DataViewRowState.CurrentRows)
+                Dim drsConn() As DataRow = dtConnection.Select("isnull(MainConnectionID,0) =" & MainConnectionID & " and ConnectionDefinitionID =" & ConnectionDefinitionID, Nothing, DataViewRowState.CurrentRows)
                 Dim i As Integer
                 Dim dr As DataRow
                 For i = 0 To drsConn.Length - 1
@@ -432,22 +435,24 @@ Public Class frmSaleB2B
                     Dim DepositAmt As Decimal = IIf(IsDBNull(drCreditCheck(0).Item("DepositAmt")), 0, drCreditCheck(0).Item("DepositAmt"))
 
                     ' The deposit line matched by product and price loses one unit for the removed
-                    ' set. A matching detail line is expected to exist here.
+                    ' set. Without a matching detail line no deposit line changes.
                     If DepItem > 0 Then
                         Dim drSaleOrderDetail As DataRow() = dtSaleOrderDetail.Select(" ProductID =" & DepItem & " and isnull(SellingPrice,0)=" & DepositAmt, Nothing, DataViewRowState.CurrentRows)
-                        drSaleOrderDetail(0).Item("Quantity") -= 1
-                        ' At zero quantity the line is deleted and its temp row is flagged
-                        ' bDeleted = 1. Otherwise Total = Quantity x (SellingPrice + TotalTax -
-                        ' DiscountAmount). Example: 1 x (50 + 10 - 5) = 55.
-                        If Not drSaleOrderDetail(0).Item("Quantity") > 0 Then
-                            Dim drsTemp As DataRow() = dtSaleOrderDetailsTemp.Select("SaleOrderDetailID =" & drSaleOrderDetail(0).Item("SaleOrderDetailID"))
-                            If drsTemp.Length > 0 Then
-                                drsTemp(0).Item("bDeleted") = 1
-                            End If
+                        If drSaleOrderDetail.Length > 0 Then
+                            drSaleOrderDetail(0).Item("Quantity") -= 1
+                            ' At zero quantity the line is deleted and its temp row is flagged
+                            ' bDeleted = 1. Otherwise Total = Quantity x (SellingPrice + TotalTax -
+                            ' DiscountAmount). Example: 1 x (50 + 10 - 5) = 55.
+                            If Not drSaleOrderDetail(0).Item("Quantity") > 0 Then
+                                Dim drsTemp As DataRow() = dtSaleOrderDetailsTemp.Select("SaleOrderDetailID =" & drSaleOrderDetail(0).Item("SaleOrderDetailID"))
+                                If drsTemp.Length > 0 Then
+                                    drsTemp(0).Item("bDeleted") = 1
+                                End If
 
-                            drSaleOrderDetail(0).Delete()
-                        Else
-                            drSaleOrderDetail(0).Item("Total") = drSaleOrderDetail(0).Item("Quantity") * (drSaleOrderDetail(0).Item("SellingPrice") + drSaleOrderDetail(0).Item("TotalTax") - drSaleOrderDetail(0).Item("DiscountAmount"))
+                                drSaleOrderDetail(0).Delete()
+                            Else
+                                drSaleOrderDetail(0).Item("Total") = drSaleOrderDetail(0).Item("Quantity") * (drSaleOrderDetail(0).Item("SellingPrice") + drSaleOrderDetail(0).Item("TotalTax") - drSaleOrderDetail(0).Item("DiscountAmount"))
+                            End If
                         End If
                     End If
                     ' Only a credit check added in this session is removed. A saved one is kept.
@@ -457,7 +462,7 @@ Public Class frmSaleB2B
 
                 End If
 
-                Dim drsConnection1() As DataRow = dtConnection.Select("MainConnectionID =" & MainConnectionID & " and ConnectionDefinitionID =" & ConnectionDefinitionID)
+                Dim drsConnection1() As DataRow = dtConnection.Select("isnull(MainConnectionID,0) =" & MainConnectionID & " and ConnectionDefinitionID =" & ConnectionDefinitionID)
                 Dim j As Integer
                 Dim drConnection1 As DataRow
                 For j = 0 To drsConnection1.Length - 1
@@ -1246,10 +1251,10 @@ vExit:
                             End If
                         End If
 
-                        ' dTotalDiscount and dCashBackDiscount are line-level figures, yet they
-                        ' enter every component's term. Example: two components with line discount
-                        ' 5 take 10 off the line's GP.
-                        dGrossProfit += Math.Round(dTotalPrice + dTotalCommission + dCashBackDiscount - (dTotalCost + dTotalCashBack + dTotalDiscount + dTotalKitFund), 0)
+                        ' dTotalDiscount and dCashBackDiscount are line-level figures, so they
+                        ' enter only the first component's term. Example: two components with line
+                        ' discount 5 take 5 off the line's GP.
+                        dGrossProfit += Math.Round(dTotalPrice + dTotalCommission + IIf(i = 1, dCashBackDiscount, 0D) - (dTotalCost + dTotalCashBack + IIf(i = 1, dTotalDiscount, 0D) + dTotalKitFund), 0)
 
                         dMINGPValue += Math.Round((dTotalPrice + dTotalCommission) * mdMinimumMargin / 100, 0)
 

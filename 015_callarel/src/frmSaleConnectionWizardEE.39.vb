@@ -41,7 +41,7 @@ Partial Public Class frmSaleConnectionWizardEE
                 ' call.
                 service.Timeout = 10 * 60000
                 service.Url = IIf(IsDBNull(dtResEBusinessProcess(0)("AddressToSend")), "", dtResEBusinessProcess(0)("AddressToSend").ToString())
-                Dim iResendAttempts As Integer = IIf(IsDBNull(dtResEBusinessProcess(0)("ReSendAttempts")), "", dtResEBusinessProcess(0)("ReSendAttempts").ToString())
+                Dim iResendAttempts As Integer = IIf(IsDBNull(dtResEBusinessProcess(0)("ReSendAttempts")), 0, dtResEBusinessProcess(0)("ReSendAttempts").ToString())
                 strWsTPointNetwrokServiceURL = IIf(IsDBNull(dtResEBusinessProcess(0)("AddressToSend")), "", dtResEBusinessProcess(0)("AddressToSend").ToString())
                 strWsTPointNetwrokServiceUserName = IIf(IsDBNull(dtResEBusinessProcess(0)("LoginID")), "", dtResEBusinessProcess(0)("LoginID"))
                 strWsTPointNetwrokServicePassword = IIf(IsDBNull(dtResEBusinessProcess(0)("Password")), "", dtResEBusinessProcess(0)("Password"))
@@ -221,7 +221,7 @@ Partial Public Class frmSaleConnectionWizardEE
             ElseIf UcCustomerPanel2.mstrGender = "Male" Then
                 objApplicant.Gender = 1
             End If
-            If Not (UcCustomerPanel2.mdsCustomer Is Nothing OrElse UcCustomerPanel2.mdsCustomer.Tables("Contact").Rows.Count <= 0 OrElse Not UcCustomerPanel2.mdsCustomer.Tables.Contains("Contact")) Then
+            If Not (UcCustomerPanel2.mdsCustomer Is Nothing OrElse Not UcCustomerPanel2.mdsCustomer.Tables.Contains("Contact") OrElse UcCustomerPanel2.mdsCustomer.Tables("Contact").Rows.Count <= 0) Then
                 ' The middle name comes from the contact row flagged bPrimaryContact = 1.
                 Dim drPrimaryContact() As DataRow = UcCustomerPanel2.mdsCustomer.Tables("Contact").Select("bPrimaryContact = 1")
                 If drPrimaryContact.Length > 0 Then
@@ -545,9 +545,8 @@ StartNewCreditCheck:
                                 cboProductInformation.SelectedValue = strSelectedPI
                             End If
                             ' PaymentTypeID is used directly as the payment combo index. A null
-                            ' value yields "", which cannot convert to Integer, so it ends in the
-                            ' Catch below and a new credit check.
-                            Dim iPaymentType As Integer = IIf(IsDBNull(CreditCheckHistory.Tables(0).Rows(0).Item("PaymentTypeID")), "", CreditCheckHistory.Tables(0).Rows(0).Item("PaymentTypeID"))
+                            ' value leaves the current choice in place.
+                            Dim iPaymentType As Integer = IIf(IsDBNull(CreditCheckHistory.Tables(0).Rows(0).Item("PaymentTypeID")), cmbPaymentBy.SelectedIndex, CreditCheckHistory.Tables(0).Rows(0).Item("PaymentTypeID"))
                             cmbPaymentBy.SelectedIndex = iPaymentType
                             ' All proofs are unticked first, so only the proofs stored with the
                             ' earlier result end up selected.
@@ -1046,7 +1045,7 @@ NuUcCustomerPanalClick:
                             If Not businessobjectAvailableTariff Is Nothing Then
                                 businessobjectOutofContractinfo.IsError = True
                             End If
-                            MsgBox(businessobjectAvailableTariff.Status.ToString(), MsgBoxStyle.Information, "calritro connect")
+                            MsgBox(If(businessobjectAvailableTariff Is Nothing, "No price plans were returned by the network.", businessobjectAvailableTariff.Status.ToString()), MsgBoxStyle.Information, "calritro connect")
                             Return False
                         Else
                             If Not businessobjectAvailableTariff Is Nothing AndAlso Not businessobjectAvailableTariff.IsError Then
@@ -1060,8 +1059,8 @@ NuUcCustomerPanalClick:
                                     ' first row of that list and gets every matched plan appended,
                                     ' so the first row always stays at the top.
                                     Dim dtTariff As DataTable = cmbTariffSearch.DataSource.ToTable
-                                    dtTariff.Columns.Add("OnOffCost", Type.GetType("System.Decimal"))
-                                    dtTariff.Columns.Add("DepositAmount", Type.GetType("System.Decimal"))
+                                    If Not dtTariff.Columns.Contains("OnOffCost") Then dtTariff.Columns.Add("OnOffCost", Type.GetType("System.Decimal"))
+                                    If Not dtTariff.Columns.Contains("DepositAmount") Then dtTariff.Columns.Add("DepositAmount", Type.GetType("System.Decimal"))
                                     dtTariffPub = Nothing
                                     dtTariffPub = dtTariff.Clone()
                                     dtTariffPub.ImportRow(dtTariff.Rows(0))
@@ -1075,8 +1074,8 @@ NuUcCustomerPanalClick:
                                         Dim productTable As DataTable = DirectCast(cboProductInformation.DataSource, DataTable)
                                         Dim Result As DataRow() = productTable.Select("ProductID =" & strSupplierProductCode)
                                         If Result IsNot Nothing AndAlso Result.Length > 0 Then
-                                            Dim simOnly As Boolean = IIf(IsDBNull(Result(0)("bSimOnly")), "", Result(0)("bSimOnly"))
-                                            Dim maxMrc As Decimal = IIf(IsDBNull(Result(0)("MaxMrc")), "", Result(0)("MaxMrc"))
+                                            Dim simOnly As Boolean = IIf(IsDBNull(Result(0)("bSimOnly")), False, Result(0)("bSimOnly"))
+                                            Dim maxMrc As Decimal = IIf(IsDBNull(Result(0)("MaxMrc")), 0, Result(0)("MaxMrc"))
                                             ' When the choice is not SIM-only, tariffs whose
                                             ' HandsetOption is not 1 are offered, highest monthly
                                             ' charge first. With MaxMrc above 0, only those at or

@@ -26,7 +26,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                     ' An empty column name means this product class does not track that value, so
                     ' the read is skipped. Select(...)(0) throws if the item has no row, which
                     ' ends the method through the Catch with a message box.
-                    strIMEI = CType(dtTrackableItem.Select("TrackableItemID='" & CType(txtSelectedDevice.Tag, Product).pTrackableItemID & "'")(0)(strIMEIColName), String)
+                    strIMEI = dtTrackableItem.Select("TrackableItemID='" & CType(txtSelectedDevice.Tag, Product).pTrackableItemID & "'")(0)(strIMEIColName).ToString()
                 End If
 
                 'Serial
@@ -221,12 +221,12 @@ Partial Public Class frmSaleConnectionWizardVodafone
                         If dsTariffAndOptions Is Nothing Then
                             dsTariffAndOptions = New DataSet()
                         End If
-                        If dsTariffAndOptions.Tables.Contains("tblGetPrice") Then
+                        If dsTariffAndOptions.Tables.Contains("tblGetPrice") AndAlso orderUpgradePrice Is result.BusinessObjectList(0) Then
                             dsTariffAndOptions.Tables.Remove("tblGetPrice")
                         End If
                         ' Each offer builds a fresh tblGetPrice, and the old one is removed before
-                        ' merging. After the loop the data set therefore holds only the last offer
-                        ' in the list. An empty list leaves any earlier tblGetPrice in place.
+                        ' the first merge only. After the loop the data set therefore holds every
+                        ' offer in the list. An empty list leaves any earlier tblGetPrice in place.
                         dsTariffAndOptions.Merge(dt)
 
                     Next

@@ -38,6 +38,7 @@ Public Class frmSaleInternet
 
         ' Add any initialization after the InitializeComponent() call.
         IniSettings()
+        miSaleOrderID = SaleOrderID
         mbLoadingOnly = False
 
     End Sub
@@ -278,7 +279,7 @@ Public Class frmSaleInternet
                 ' When every row passed the filter, all connections open in frmConnectionView.
                 ' Cancelling ends the click, and OK carries on to the single connection choice
                 ' below.
-                If iCounter = dtConnection.Rows.Count Then
+                If iCounter = dtConnection.Select(Nothing, Nothing, DataViewRowState.CurrentRows).Length Then
                     Dim otmp As New frmConnectionView
                     otmp.CalritroOwner = Me
                     otmp.ConnectionIDs = ConnectionIDs
@@ -368,7 +369,7 @@ Public Class frmSaleInternet
                     Next
                     ' The caption becomes "View Connection" once every connection is outside
                     ' status 1 and 2.
-                    If iCounter = dtConnection.Rows.Count Then
+                    If iCounter = dtConnection.Select(Nothing, Nothing, DataViewRowState.CurrentRows).Length Then
                         Me.btnEditConnection.Text = "View Connection"
                     End If
                 End If
@@ -471,15 +472,17 @@ Public Class frmSaleInternet
                                 ' The deposit line is found by product and by a selling price
                                 ' equal to the deposit amount. The first match is used.
                                 Dim drDepSORderDetail As DataRow() = dtSaleOrderDetail.Select(" ProductID =" & DepItem & " and isnull(SellingPrice,0)=" & DepositAmt, Nothing, DataViewRowState.CurrentRows)
-                                drDepSORderDetail(0)("Quantity") -= 1
-                                ' At zero or below the deposit line is removed, using the same
-                                ' temp-row flag as above.
-                                If Not drDepSORderDetail(0)("Quantity") > 0 Then
-                                    Dim drSOdT As DataRow() = dtSaleOrderDetailsTemp.Select("SaleOrderDetailID =" & drDepSORderDetail(0)("SaleOrderDetailID").ToString)
-                                    If drSOdT.Length > 0 Then drSOdT(0)("bDeleted") = 1
-                                    drDepSORderDetail(0).Delete()
-                                Else
-                                    drDepSORderDetail(0)("Total") = drDepSORderDetail(0)("Quantity") * ((drDepSORderDetail(0)("SellingPrice") + drDepSORderDetail(0)("TotalTax")) - drDepSORderDetail(0)("DiscountAmount"))
+                                If drDepSORderDetail.Length > 0 Then
+                                    drDepSORderDetail(0)("Quantity") -= 1
+                                    ' At zero or below the deposit line is removed, using the same
+                                    ' temp-row flag as above.
+                                    If Not drDepSORderDetail(0)("Quantity") > 0 Then
+                                        Dim drSOdT As DataRow() = dtSaleOrderDetailsTemp.Select("SaleOrderDetailID =" & drDepSORderDetail(0)("SaleOrderDetailID").ToString)
+                                        If drSOdT.Length > 0 Then drSOdT(0)("bDeleted") = 1
+                                        drDepSORderDetail(0).Delete()
+                                    Else
+                                        drDepSORderDetail(0)("Total") = drDepSORderDetail(0)("Quantity") * ((drDepSORderDetail(0)("SellingPrice") + drDepSORderDetail(0)("TotalTax")) - drDepSORderDetail(0)("DiscountAmount"))
+                                    End If
                                 End If
 
                             End If

@@ -1191,6 +1191,58 @@ Public Class TillTests
     End Sub
 
     ''' <summary>
+    ''' A cash sale completed at the till is saved with the time it was completed, not at midnight.
+    ''' </summary>
+    <Fact>
+    Public Sub RetailSale_IsSavedWithTheTimeItWasCompleted()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(TillServer(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim sTotal As String = Nothing
+        Dim dtStart As Date = Now.AddMinutes(-1)
+        Try
+            SellCaseForCash("12.00", iPort, lstMessages, sTotal)
+
+            Dim iSaleOrderID As Integer = CInt(Common.oWS.SaleOrderDetailList(0, "D1").Tables("tblSaleOrderDetail").Rows.Cast(Of DataRow).Single()("SaleOrderID"))
+            Dim drSale As DataRow = Common.oWS.SaleOrderList(0, "D1").Tables("tblSaleOrder").Select("SaleOrderID=" & iSaleOrderID).Single()
+            Assert.InRange(CDate(drSale("SaleDate")), dtStart, Now)
+        Finally
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A till whose settings hold no VoucherMe setting (1082) opens and sells as usual, with
+    ''' voucher redemption off.
+    ''' </summary>
+    <Fact>
+    Public Sub RetailSale_SellsWhereTheSettingsHoldNoVoucherMeSetting()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(TillServer(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim sTotal As String = Nothing
+        Try
+            Dim bCompleteStillEnabled As Boolean = SellCase(Sub(frm)
+                                                                Member(Of RadioButton)(frm, "btnCash").PerformClick()
+                                                                Member(Of callarel.CurrencyTextBox)(frm, "txtCashAmount").Text = "12.00"
+                                                                Member(Of Button)(frm, "btnOK").PerformClick()
+                                                                Member(Of Button)(frm, "btnSave").PerformClick()
+                                                            End Sub, iPort, lstMessages, sTotal, Nothing, Sub() cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1082")(0).Delete())
+
+            Assert.Equal("12.00", sTotal)
+            Assert.Empty(lstMessages)
+            Assert.False(bCompleteStillEnabled)
+            Assert.Contains("SaleOrderRetailSaveAndReturnMinimum", oLog.ToString())
+        Finally
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Sale reprint (frmSaleReprint, as the main window's Sale Reprint button opens it): the sale the
     ''' sale search hands back is looked up; with Receipt ticked, Print prints its invoice and
     ''' payments again on the receipt printer.

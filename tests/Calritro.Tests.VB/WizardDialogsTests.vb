@@ -560,4 +560,135 @@ Public Class WizardDialogsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The EE wizard's proof type list (frmSaleConnectionWizardEE.36): picking a proof type that no
+    ''' proof category is mapped to leaves the category list with its "not set" entry only, without an
+    ''' error; a mapped type lists its categories.
+    ''' </summary>
+    <Fact>
+    Public Sub EEWizard_ProofTypeWithNoMappedCategoryListsTheNotSetCategoryOnly()
+        Dim dsServer As New DataSet("Server")
+        With dsServer.Tables.Add("tblNetwork")
+            .Columns.Add("NetworkID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Columns.Add("UpgradeMigrateType", GetType(String))
+            .Rows.Add(21, "EE", "EE")
+        End With
+        With dsServer.Tables.Add("tblProofCategory")
+            .Columns.Add("ProofCategoryID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Rows.Add(1, "Identity")
+        End With
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        Dim oBefore() As DataSet = SessionAfterSignIn()
+        cSession.CompanyData.Tables("tblCompany").Columns.Add("RegisteredName", GetType(String))
+        ' The proof types as the server lists them (reference data 23): Company registration has no category mapped.
+        Dim oReferenceData As Dictionary(Of Integer, List(Of wsReference.ReferenceData)) = cSession.ReferenceData
+        cSession.ReferenceData = New Dictionary(Of Integer, List(Of wsReference.ReferenceData))
+        cSession.ReferenceData(23) = New List(Of wsReference.ReferenceData) From {New wsReference.ReferenceData With {.ID = 1, .Name = "Identity", .DataType = 23},
+                                                                                 New wsReference.ReferenceData With {.ID = 4, .Name = "Company registration", .DataType = 23}}
+        cSession.ReferenceData(29) = New List(Of wsReference.ReferenceData)
+        With cSession.dsCache.Tables.Add("tblProofTypeCategoryMapping")
+            .Columns.Add("ProofTypeID", GetType(Integer))
+            .Columns.Add("ProofCategoryID", GetType(Integer))
+            .Rows.Add(1, 1)
+        End With
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Try
+            Dim dtConnection As New DataTable("tblConnection")
+            dtConnection.Columns.Add("ConnectionID", GetType(Integer))
+            Using frm As New callarel.frmSaleConnectionWizardEE(21, 1, dtConnection, New DataTable("tblConnectionComponent"), New DataTable("tblInsurance"), _
+                                                                New DataTable("tblProof"), New DataTable("tblProofConnection"), New DataTable("tblProofCustomer"), _
+                                                                0, 0, "", 7, False, Nothing, True, Nothing)
+                frm.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Control(Of ComboBox)(frm, "cmbProofType").SelectedValue = 4
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal(1, Control(Of ComboBox)(frm, "cmbProofCategory").Items.Count)
+                Control(Of ComboBox)(frm, "cmbProofType").SelectedValue = 1
+                Application.DoEvents()
+                Assert.Equal(2, Control(Of ComboBox)(frm, "cmbProofCategory").Items.Count)
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oAnswer.Stop()
+            cSession.ReferenceData = oReferenceData
+            RestoreSession(oBefore)
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The EE wizard opened on a connection whose earlier credit check (process 13) set no maximum
+    ''' monthly charge and no threshold flag (frmSaleConnectionWizardEE.7): the check is restored
+    ''' and the wizard opens without an error.
+    ''' </summary>
+    <Fact>
+    Public Sub EEWizard_RestoresAnEarlierCreditCheckWithoutAMonthlyChargeThreshold()
+        Dim dsServer As New DataSet("Server")
+        With dsServer.Tables.Add("tblNetwork")
+            .ExtendedProperties("Methods") = "-NetworkIntegrationCreditCheckList"
+            .Columns.Add("NetworkID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Columns.Add("UpgradeMigrateType", GetType(String))
+            .Rows.Add(21, "EE", "EE")
+        End With
+        With dsServer.Tables.Add("tblProofCategory")
+            .Columns.Add("ProofCategoryID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Rows.Add(1, "Identity")
+        End With
+        ' The customer's earlier checks at the network (none with proofs).
+        With dsServer.Tables.Add("tblNetworkIntegCreditCheck")
+            .ExtendedProperties("Methods") = "NetworkIntegrationCreditCheckList"
+            .Columns.Add("NetworkVendorTransactionID", GetType(String))
+            .Columns.Add("PaymentTypeID", GetType(Integer))
+        End With
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        Dim oBefore() As DataSet = SessionAfterSignIn()
+        cSession.CompanyData.Tables("tblCompany").Columns.Add("RegisteredName", GetType(String))
+        Dim sCurrency As String = cSession.CurrencySymbol
+        cSession.CurrencySymbol = "$"
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Try
+            ' The sale's connection and credit check rows as the wizard saved them (frmSaleConnectionWizardEE.20).
+            Dim dtConnection As New DataTable("tblConnection")
+            For Each sColumn As String In {"ConnectionID:i", "TariffEbusinessProcessID:i", "NetworkVendorTransactionID", "CreditCheckReference", "Reference", "CreditCheckID:i"}
+                dtConnection.Columns.Add(sColumn.Split(":"c)(0), If(sColumn.EndsWith(":i"), GetType(Integer), GetType(String)))
+            Next
+            dtConnection.Rows.Add(1, 13, "7701", "CR-1", "AG-1", 5)
+            Dim dtCreditCheck As New DataTable("tblCreditCheck")
+            For Each sColumn As String In {"CreditCheckID:i", "CreditCheckStatusID:i", "DepositAmt:d", "NumberOfConnection", "MaxMRCThreshold:d", "ApplyMRCThreashold"}
+                dtCreditCheck.Columns.Add(sColumn.Split(":"c)(0), If(sColumn.EndsWith(":i"), GetType(Integer), If(sColumn.EndsWith(":d"), GetType(Decimal), GetType(String))))
+            Next
+            dtCreditCheck.Rows.Add(5, 0, 0D, "1", DBNull.Value, DBNull.Value)
+            Using frm As New callarel.frmSaleConnectionWizardEE(21, 1, dtConnection, New DataTable("tblConnectionComponent"), New DataTable("tblInsurance"), _
+                                                                New DataTable("tblProof"), New DataTable("tblProofConnection"), New DataTable("tblProofCustomer"), _
+                                                                0, 7, "", 7, False, dtCreditCheck, True, Nothing)
+                frm.Show()
+                For i As Integer = 1 To 10
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(50)
+                Next
+                Assert.Equal("CR-1", Control(Of TextBox)(frm, "txtCreditReference").Text)
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oAnswer.Stop()
+            cSession.CurrencySymbol = sCurrency
+            RestoreSession(oBefore)
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class
