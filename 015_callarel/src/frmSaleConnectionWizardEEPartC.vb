@@ -157,12 +157,12 @@ Partial Public Class frmSaleConnectionWizardEE
                                         iAllowedConnections = 0
                                         iConnectionCount = 0
                                         ' A null NumberOfConnection allows one connection. The
-                                        ' count is the number of credit-check rows for this
-                                        ' process. For example, an allowance of 2 with two
-                                        ' matching rows and a status above 0 rejects the tariff. A
+                                        ' count is the number of connections already added for
+                                        ' this process. For example, an allowance of 2 with two
+                                        ' such connections and a status above 0 rejects the tariff. A
                                         ' status of 0 never blocks it.
                                         iAllowedConnections = CInt(IIf(IsDBNull(drCreditCheckRows(0)("NumberOfConnection")), 1, drCreditCheckRows(0)("NumberOfConnection")))
-                                        iConnectionCount = CInt(dtCreditCheck.Compute("COUNT(EbusinessProcessID)", "EbusinessProcessID=" & CStr(intTariffEbusinessProcessID)))
+                                        iConnectionCount = If(dtConnection.Columns.Contains("TariffEbusinessProcessID"), dtConnection.Select("TariffEbusinessProcessID=" & CStr(intTariffEbusinessProcessID)).Length, 0)
                                         If iCreditCheckStatusID > 0 And iConnectionCount >= iAllowedConnections Then
                                             mCommon.MsgBox("Only '" & IIf(IsDBNull(drCreditCheckRows(0)("NumberOfConnection")), 1, drCreditCheckRows(0)("NumberOfConnection")) & "' connections are allowed for this sale. Create a new sale order for additional connections. ", MsgBoxStyle.Information, "salestar connect")
                                             cmbTariffSearch.Tag = Nothing
@@ -200,10 +200,9 @@ Partial Public Class frmSaleConnectionWizardEE
                                     ' example, a null handset-tariff value with country 15 and
                                     ' category 10 gives 15.
                                     dCommission = CDec(IIf(IsDBNull(drPrice("HandsetTariffCommission")), IIf(IsDBNull(drPrice("TariffCountryCommission")), IIf(IsDBNull(drPrice("TariffCategoryCommission")), 0, drPrice("TariffCategoryCommission")), drPrice("TariffCountryCommission")), drPrice("HandsetTariffCommission")))
-                                    ' This uses the same order of levels, but the level is chosen
-                                    ' by whether the staff commission column is null, not the
-                                    ' non-staff one.
-                                    NonSaleStaffCommission = CDec(IIf(IsDBNull(drPrice("HandsetTariffCommission")), IIf(IsDBNull(drPrice("TariffCountryCommission")), IIf(IsDBNull(drPrice("TariffCategoryCommission")), 0, drPrice("TariffCategoryNonStaffCommission")), drPrice("TariffCountryNonStaffCommission")), drPrice("HandsetTariffNonStaffCommission")))
+                                    ' This uses the same order of levels, and the level is chosen
+                                    ' by whether the non-staff commission column is null.
+                                    NonSaleStaffCommission = CDec(IIf(IsDBNull(drPrice("HandsetTariffNonStaffCommission")), IIf(IsDBNull(drPrice("TariffCountryNonStaffCommission")), IIf(IsDBNull(drPrice("TariffCategoryNonStaffCommission")), 0, drPrice("TariffCategoryNonStaffCommission")), drPrice("TariffCountryNonStaffCommission")), drPrice("HandsetTariffNonStaffCommission")))
                                     ' GP commission has only two levels: the handset-tariff value,
                                     ' then the country value, else 0.
                                     dCommissionForGP = CDec(IIf(IsDBNull(drPrice("HandsetTariffCommissionForGP")), IIf(IsDBNull(drPrice("TariffCountryCommissionForGP")), 0, drPrice("TariffCountryCommissionForGP")), drPrice("HandsetTariffCommissionForGP")))
