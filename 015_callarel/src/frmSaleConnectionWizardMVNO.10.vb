@@ -220,7 +220,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 Else
                     ''''THIS ACTION CANCELLE THE UPGRADSE PREMIUM AMOUNT
                     If dUpgradePremiumForSale > 0 Then
-                        If cmbPhoneSearch.Tag.Tag IsNot Nothing Then
+                        If cmbPhoneSearch.Tag IsNot Nothing Then
                             ' The premium is entered as a negative on the tariff, while the
                             ' handset term below adds pUpgradePremiumForSale. When both terms are
                             ' counted, the premium cancels out across tariff and handset.
