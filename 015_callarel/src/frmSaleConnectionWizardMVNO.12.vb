@@ -157,16 +157,16 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
                 Return True
             Else
-                MsgBox(result, MsgBoxStyle.Information, "salestar connect")
-                mstrNetworkSaleID = ""
+                MsgBox(String.Join(" ", result), MsgBoxStyle.Information, "salestar connect")
                 WriteToLog("Credit Status Check fails,SaleID :" & mstrNetworkSaleID & " " & result(0).ToString & " " & result(1).ToString)
+                mstrNetworkSaleID = ""
                 Return False
             End If
 
         Catch ex As Exception
 
-            mstrNetworkSaleID = ""
             WriteToLog("Credit Check fails,SaleID :" & mstrNetworkSaleID & " " & ex.Message.ToString)
+            mstrNetworkSaleID = ""
             Return False
         End Try
 
