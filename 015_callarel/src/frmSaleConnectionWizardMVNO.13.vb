@@ -124,7 +124,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
     ''' <summary>
     ''' Returns False when any selected add-on has no product code in the Get3IDs result. It also
-    ''' returns False, without a message, on any exception, including a product ID absent from
+    ''' returns False, after logging and showing the error, on any exception, including a product ID absent from
     ''' dtProduct.
     ''' </summary>
     Private Function ValidateAddtionsBeforeCreditChecks() As Boolean
@@ -161,6 +161,8 @@ Partial Public Class frmSaleConnectionWizardMVNO
             End If
             Return True
         Catch ex As Exception
+            WriteToLog("Validate additions fails " & ex.Message.ToString)
+            mCommon.MsgBox(ex.Message.ToString, MsgBoxStyle.Information, "calritro connect")
             Return False
         End Try
     End Function
