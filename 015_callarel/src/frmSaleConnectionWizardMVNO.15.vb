@@ -54,7 +54,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                     ' The service's answer is read by row count. One row with a blank postcode
                     ' means the address was not found, one row with a postcode is a single match,
                     ' and more than one row is a list for the clerk to pick from.
-                    If dsResult.Tables("tblUkAddress").Rows.Count = 1 And dsResult.Tables("tblUkAddress").Rows(0).Item("postcode") = "" Then
+                    If dsResult.Tables("tblUkAddress").Rows.Count = 1 AndAlso dsResult.Tables("tblUkAddress").Rows(0).Item("postcode") = "" Then
                         ' The flag is raised before the prompt, on every path that asks the clerk
                         ' anything. The single-match path shows no dialog and leaves the flag as
                         ' it is.
@@ -90,7 +90,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                             ' function returns Nothing.
                             Cancle3Sale(intNetworkID, "NOTRQ")
                         End If
-                    ElseIf dsResult.Tables("tblUkAddress").Rows.Count = 1 And dsResult.Tables("tblUkAddress").Rows(0).Item("postcode") <> "" Then
+                    ElseIf dsResult.Tables("tblUkAddress").Rows.Count = 1 AndAlso dsResult.Tables("tblUkAddress").Rows(0).Item("postcode") <> "" Then
                         drCurrent = tblAddress.NewRow
                         drCurrent.Item("town") = dsResult.Tables("tblUkAddress").Rows(0).Item("town")
                         drCurrent.Item("streetName") = dsResult.Tables("tblUkAddress").Rows(0).Item("streetName")
@@ -166,8 +166,9 @@ Partial Public Class frmSaleConnectionWizardMVNO
                     ' The combined result holds rows for every address, tagged by SucsessLevel.
                     ' Merge copies only the matching rows into a table named tblUkAddress inside
                     ' dsCurrent, so the checks below see just the current address.
+                    dsCurrent.Merge(dsResult.Tables("tblUkAddress").Clone)
                     dsCurrent.Merge(dsResult.Tables("tblUkAddress").Select("SucsessLevel='Current'"))
-                    If dsCurrent.Tables("tblUkAddress").Rows.Count = 1 And dsCurrent.Tables("tblUkAddress").Rows(0).Item("postcode") = "" Then
+                    If dsCurrent.Tables("tblUkAddress").Rows.Count = 1 AndAlso dsCurrent.Tables("tblUkAddress").Rows(0).Item("postcode") = "" Then
                         gbAbortPregressThread = True
                         intAnswer = MsgBox("Address you have entered (Postcode: " & mstrCurrentPostCode & " Address Line1: " & mCurrentAddressLine1 & ") is not found by the network." & ControlChars.CrLf & "Do you want to continue with this address entered?" & ControlChars.CrLf & "Click ‘NO’ to change the address information." & ControlChars.CrLf & "Click ‘YES’ to continue with the address entered.", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "salestar connect")
                         If intAnswer = MsgBoxResult.Yes Then
@@ -198,7 +199,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                             ' previous address is looked up.
                             Return Nothing
                         End If
-                    ElseIf dsCurrent.Tables("tblUkAddress").Rows.Count = 1 And dsCurrent.Tables("tblUkAddress").Rows(0).Item("postcode") <> "" Then
+                    ElseIf dsCurrent.Tables("tblUkAddress").Rows.Count = 1 AndAlso dsCurrent.Tables("tblUkAddress").Rows(0).Item("postcode") <> "" Then
                         drCurrent = tblAddress.NewRow
                         drCurrent.Item("town") = dsCurrent.Tables("tblUkAddress").Rows(0).Item("town")
                         drCurrent.Item("streetName") = dsCurrent.Tables("tblUkAddress").Rows(0).Item("streetName")
@@ -260,8 +261,9 @@ Partial Public Class frmSaleConnectionWizardMVNO
                     End If
                     ' This is the second address. Its row is added after the current row and
                     ' completes the two-row history for this step.
+                    dsPrevious.Merge(dsResult.Tables("tblUkAddress").Clone)
                     dsPrevious.Merge(dsResult.Tables("tblUkAddress").Select("SucsessLevel='previous'"))
-                    If dsPrevious.Tables("tblUkAddress").Rows.Count = 1 And dsPrevious.Tables("tblUkAddress").Rows(0).Item("postcode") = "" Then
+                    If dsPrevious.Tables("tblUkAddress").Rows.Count = 1 AndAlso dsPrevious.Tables("tblUkAddress").Rows(0).Item("postcode") = "" Then
                         gbAbortPregressThread = True
                         ' The prompt shows the previous postcode and address line, so the clerk
                         ' can tell which address was not found.
@@ -289,7 +291,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                         Else
                             Cancle3Sale(intNetworkID, "NOTRQ")
                         End If
-                    ElseIf dsPrevious.Tables("tblUkAddress").Rows.Count = 1 And dsPrevious.Tables("tblUkAddress").Rows(0).Item("postcode") <> "" Then
+                    ElseIf dsPrevious.Tables("tblUkAddress").Rows.Count = 1 AndAlso dsPrevious.Tables("tblUkAddress").Rows(0).Item("postcode") <> "" Then
                         drPrevious = tblAddress.NewRow
                         drPrevious.Item("town") = dsPrevious.Tables("tblUkAddress").Rows(0).Item("town")
                         drPrevious.Item("streetName") = dsPrevious.Tables("tblUkAddress").Rows(0).Item("streetName")
@@ -352,8 +354,9 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 Case "PREVIOUSPREVIOUS"
                     ' This step resolves all three addresses in turn, current, previous and
                     ' previous previous. Each row is added before the next lookup starts.
+                    dsCurrent.Merge(dsResult.Tables("tblUkAddress").Clone)
                     dsCurrent.Merge(dsResult.Tables("tblUkAddress").Select("SucsessLevel='Current'"))
-                    If dsCurrent.Tables("tblUkAddress").Rows.Count = 1 And dsCurrent.Tables("tblUkAddress").Rows(0).Item("postcode") = "" Then
+                    If dsCurrent.Tables("tblUkAddress").Rows.Count = 1 AndAlso dsCurrent.Tables("tblUkAddress").Rows(0).Item("postcode") = "" Then
                         gbAbortPregressThread = True
                         intAnswer = MsgBox("Address you have entered (Postcode: " & mstrCurrentPostCode & " Address Line1: " & mCurrentAddressLine1 & ") is not found by the network." & ControlChars.CrLf & "Do you want to continue with this address entered?" & ControlChars.CrLf & "Click ‘NO’ to change the address information." & ControlChars.CrLf & "Click ‘YES’ to continue with the address entered.", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "salestar connect")
                         If intAnswer = MsgBoxResult.Yes Then
@@ -377,7 +380,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                             ' Nothing, so no partial history leaves the method.
                             Return Nothing
                         End If
-                    ElseIf dsCurrent.Tables("tblUkAddress").Rows.Count = 1 And dsCurrent.Tables("tblUkAddress").Rows(0).Item("postcode") <> "" Then
+                    ElseIf dsCurrent.Tables("tblUkAddress").Rows.Count = 1 AndAlso dsCurrent.Tables("tblUkAddress").Rows(0).Item("postcode") <> "" Then
                         drCurrent = tblAddress.NewRow
                         drCurrent.Item("town") = dsCurrent.Tables("tblUkAddress").Rows(0).Item("town")
                         drCurrent.Item("streetName") = dsCurrent.Tables("tblUkAddress").Rows(0).Item("streetName")
@@ -431,8 +434,9 @@ Partial Public Class frmSaleConnectionWizardMVNO
                     End If
                     ' The previous lookup in this step has no return on success, because the
                     ' previous-previous address still has to be resolved.
+                    dsPrevious.Merge(dsResult.Tables("tblUkAddress").Clone)
                     dsPrevious.Merge(dsResult.Tables("tblUkAddress").Select("SucsessLevel='previous'"))
-                    If dsPrevious.Tables("tblUkAddress").Rows.Count = 1 And dsPrevious.Tables("tblUkAddress").Rows(0).Item("postcode") = "" Then
+                    If dsPrevious.Tables("tblUkAddress").Rows.Count = 1 AndAlso dsPrevious.Tables("tblUkAddress").Rows(0).Item("postcode") = "" Then
                         gbAbortPregressThread = True
                         intAnswer = MsgBox("Address you have entered (Postcode: " & mstrPreviousPostCode & " Address Line1: " & mPreviousAddressLine1 & ") is not found by the network." & ControlChars.CrLf & "Do you want to continue with this address entered?" & ControlChars.CrLf & "Click ‘NO’ to change the address information." & ControlChars.CrLf & "Click ‘YES’ to continue with the address entered.", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "salestar connect")
                         If intAnswer = MsgBoxResult.Yes Then
@@ -454,7 +458,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                             Cancle3Sale(intNetworkID, "NOTRQ")
                             Return Nothing
                         End If
-                    ElseIf dsPrevious.Tables("tblUkAddress").Rows.Count = 1 And dsPrevious.Tables("tblUkAddress").Rows(0).Item("postcode") <> "" Then
+                    ElseIf dsPrevious.Tables("tblUkAddress").Rows.Count = 1 AndAlso dsPrevious.Tables("tblUkAddress").Rows(0).Item("postcode") <> "" Then
                         drPrevious = tblAddress.NewRow
                         drPrevious.Item("town") = dsPrevious.Tables("tblUkAddress").Rows(0).Item("town")
                         drPrevious.Item("streetName") = dsPrevious.Tables("tblUkAddress").Rows(0).Item("streetName")
@@ -507,8 +511,9 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
                     ' This is the third address. Its row follows the current and previous rows
                     ' already in tblAddress.
+                    dsPreviousPrevious.Merge(dsResult.Tables("tblUkAddress").Clone)
                     dsPreviousPrevious.Merge(dsResult.Tables("tblUkAddress").Select("SucsessLevel='previousprevious'"))
-                    If dsPreviousPrevious.Tables("tblUkAddress").Rows.Count = 1 And dsPreviousPrevious.Tables("tblUkAddress").Rows(0).Item("postcode") = "" Then
+                    If dsPreviousPrevious.Tables("tblUkAddress").Rows.Count = 1 AndAlso dsPreviousPrevious.Tables("tblUkAddress").Rows(0).Item("postcode") = "" Then
 
                         gbAbortPregressThread = True
                         ' The prompt names the previous-previous postcode and address line entered
@@ -538,7 +543,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                         Else
                             Cancle3Sale(intNetworkID, "NOTRQ")
                         End If
-                    ElseIf dsPreviousPrevious.Tables("tblUkAddress").Rows.Count = 1 And dsPreviousPrevious.Tables("tblUkAddress").Rows(0).Item("postcode") <> "" Then
+                    ElseIf dsPreviousPrevious.Tables("tblUkAddress").Rows.Count = 1 AndAlso dsPreviousPrevious.Tables("tblUkAddress").Rows(0).Item("postcode") <> "" Then
                         drPreviousPrevious = tblAddress.NewRow
                         drPreviousPrevious.Item("town") = dsPreviousPrevious.Tables("tblUkAddress").Rows(0).Item("town")
                         drPreviousPrevious.Item("streetName") = dsPreviousPrevious.Tables("tblUkAddress").Rows(0).Item("streetName")
