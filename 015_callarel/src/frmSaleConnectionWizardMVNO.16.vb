@@ -420,7 +420,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
                     If strProofDescription.Length <> 0 Then
                         If strProofName.Length <> 0 Then
-                            If strProofName.Length < 7 Then
+                            If strProofName.Length <= 7 Then
                                 strProofName = "Description:" & strProofDescription.Substring(0, strProofDescription.Length) & System.Environment.NewLine & "Notes:" & strProofName.Substring(0, strProofName.Length) & "..."
                             ElseIf strProofName.Length > 7 Then
                                 strProofName = "Description:" & strProofDescription.Substring(0, strProofDescription.Length) & System.Environment.NewLine & "Notes:" & strProofName.Substring(0, 7) & "..."
@@ -429,7 +429,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                         Else
                             ' A description on its own is cut to 7 characters with no "...", so
                             ' "Utility bill" becomes "Utility".
-                            If strProofDescription.Length < 7 Then
+                            If strProofDescription.Length <= 7 Then
                                 strProofName = strProofDescription.Substring(0, strProofDescription.Length)
                             ElseIf strProofDescription.Length > 7 Then
                                 strProofName = strProofDescription.Substring(0, 7)
