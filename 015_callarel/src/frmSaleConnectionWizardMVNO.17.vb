@@ -188,10 +188,10 @@ Partial Public Class frmSaleConnectionWizardMVNO
             mAdvancePaymentItem.IsEuFeeProcessed = False
             mAdvancePaymentItem.NetworkReferenceID = txtCreditReference.Text
             mAdvancePaymentItem.PhoneNumber = txtPhoneNo.Text.Trim
-            ' Only a match at index 1 or above is updated in place and checked. Otherwise the item
+            ' A match at any index is updated in place and checked. Otherwise the item
             ' is appended and checked.
             iIndex = chkTariffOptions.Items.IndexOf(objList)
-            If iIndex > 0 Then
+            If iIndex >= 0 Then
                 objList = chkTariffOptions.Items.Item(iIndex)
                 objList.Value = GetUnitVAT(decMonthSubTotal, dblTaxRate)
                 chkTariffOptions.SetItemChecked(iIndex, True)
@@ -313,8 +313,8 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 Return True
             End If
 
-            ' Select(...)(0) throws when no definition row matches. The Catch turns that into
-            ' False without a message.
+            ' Select(...)(0) throws when no definition row matches. The Catch shows the error
+            ' message and returns False.
             drConDef = dtConnectionDefinition.Select("ConnectionDefinitionID =" & iConnectionDefinitionID)(0)
 
             ' A DBNull mandatory flag counts as not mandatory, and the step passes.
@@ -330,6 +330,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 Return True
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information, "salestar connect")
             Return False
         End Try
     End Function
