@@ -589,6 +589,7 @@ GET_READ_VET_status:
                         SaveNetworkIntegTransaction(oBusinessObjectContractInfo, strVendorTransactionID)
                         SetCreditCheckresults(oBusinessObjectContractInfo)
                     End If
+                    Return True
 
                 Else
 
@@ -612,10 +613,8 @@ GET_READ_VET_status:
             ' clears the transaction and sale IDs, logs the message and returns False.
             gbAbortPregressThread = True
             strVendorTransactionID = ""
-            mstrNetworkSaleID = ""
-
-
             WriteToLog("Credit Check fails,SaleID :" & mstrNetworkSaleID & " " & ex.Message.ToString())
+            mstrNetworkSaleID = ""
             mCommon.MsgBox(ex.Message.ToString(), MsgBoxStyle.Information, "calritro connect")
             Return False
 
