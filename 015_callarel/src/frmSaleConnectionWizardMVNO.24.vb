@@ -344,8 +344,8 @@ Partial Public Class frmSaleConnectionWizardMVNO
     End Function
 
     Private Function ShowTrackableItemScreen(ByVal iProductID As Integer, ByVal iProductClassID As Integer, ByVal sProductName As String) As Integer
+        Dim frm As frmProductTrackableSearch = Nothing
         Try
-            Dim frm As frmProductTrackableSearch
             ' These row filters stay on the shared tables' default views after the dialog closes.
             Me.dtTrackableItem.DefaultView.RowFilter = "ProductID=" & iProductID
             Me.dtProductClassTracking.DefaultView.RowFilter = "ProductClassID=" & iProductClassID
@@ -358,6 +358,10 @@ Partial Public Class frmSaleConnectionWizardMVNO
             End If
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+        Finally
+            If frm IsNot Nothing Then
+                frm.Dispose()
+            End If
         End Try
     End Function
 
