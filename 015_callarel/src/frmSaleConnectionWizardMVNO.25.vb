@@ -36,6 +36,10 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 ' Any exception while selecting the SIM stops the scan here, before the tag, GP or
                 ' phone number change.
                 cmbSIM.SelectedValue = p.pProductID
+                If cmbSIM.SelectedIndex < 0 Then
+                    mCommon.MsgBox("Product not found", MsgBoxStyle.Information, "calritro connect")
+                    Return False
+                End If
             Catch ex As Exception
                 mCommon.MsgBox("Product not found", MsgBoxStyle.Information, "calritro connect")
                 Return False
@@ -126,7 +130,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
     ''' <param name="dCommission">Commission value of the product</param>
     ''' <returns>SupplierID of the product </returns>
     ''' <remarks></remarks>
-    Private Function GetSupplier(ByVal iProductID As Integer, Optional ByRef dCommission As Decimal = 0.0, Optional ByVal NonSaleStaffCommission As Decimal = 0.0) As Integer
+    Private Function GetSupplier(ByVal iProductID As Integer, Optional ByRef dCommission As Decimal = 0.0, Optional ByRef NonSaleStaffCommission As Decimal = 0.0) As Integer
         Try
             ' A row must match both the product and the current connection, and only the first
             ' match is used. The result is -1 when nothing matches and 0 when the lookup fails,
