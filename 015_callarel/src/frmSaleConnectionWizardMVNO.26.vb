@@ -342,7 +342,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                     Dim bIsNetworkAssignsPhoneNumber As Boolean = False
                     If Me.dtConnectionDefinition IsNot Nothing Then
                         Dim drConnectionDefinition As DataRow
-                        If Me.iConnectionDefinitionID > 0 And Me.dtConnectionDefinition.Rows.Count > 0 Then
+                        If Me.iConnectionDefinitionID > 0 And Me.dtConnectionDefinition.Rows.Count > 0 AndAlso Me.dtConnectionDefinition.Select("ConnectionDefinitionID=" & iConnectionDefinitionID).Length > 0 Then
                             drConnectionDefinition = Me.dtConnectionDefinition.Select("ConnectionDefinitionID=" & iConnectionDefinitionID)(0)
                             If drConnectionDefinition IsNot Nothing AndAlso drConnectionDefinition.Table.Rows.Count > 0 Then
                                 If drConnectionDefinition("IsNetworkAssignsPhoneNumber") = True Then
@@ -484,14 +484,16 @@ Partial Public Class frmSaleConnectionWizardMVNO
                         Else
                             ' With level-based validation off, only the general bIsMandatory flag
                             ' is used, and proof is never required.
-                            For Each drMandetoryField In dsCustomerMandatoryField.Tables("tblCustomerMandatoryField").Select("bIsMandatory= 1")
-                                bIsPassed = UcCustomerPanel2.ValidateMandetoryField(IIf(IsDBNull(drMandetoryField("CustomerMandatoryFieldID")), False, drMandetoryField("CustomerMandatoryFieldID")), True, False, sMandatoryMissingList)
-                                If Not bIsPassed Then
-                                    bResult = False
-                                End If
+                            If dsCustomerMandatoryField IsNot Nothing AndAlso dsCustomerMandatoryField.Tables("tblCustomerMandatoryField") IsNot Nothing Then
+                                For Each drMandetoryField In dsCustomerMandatoryField.Tables("tblCustomerMandatoryField").Select("bIsMandatory= 1")
+                                    bIsPassed = UcCustomerPanel2.ValidateMandetoryField(IIf(IsDBNull(drMandetoryField("CustomerMandatoryFieldID")), False, drMandetoryField("CustomerMandatoryFieldID")), True, False, sMandatoryMissingList)
+                                    If Not bIsPassed Then
+                                        bResult = False
+                                    End If
 
 
-                            Next
+                                Next
+                            End If
                         End If
                     End If
 
