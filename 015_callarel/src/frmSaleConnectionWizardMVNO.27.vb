@@ -227,13 +227,13 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
 
             If Me.tcConectionWizard.SelectedTab Is tpgProduct And tConnectionType = mCommon.ConnectionTypes.UPGRADE And (bRemainingDaysAdded = False) And (Not iCustomerID = 0) And (Not txtPhoneNo.Text.Trim = "") Then   'manage status start date after customer actions
-                ' Set before the lookup, so the renewal date is extended at most once for this
-                ' form, even if the lookup throws.
-                bRemainingDaysAdded = True
                 oDaysRemain = Calritro.View.Common.mCommon.GetConnectionRemainingDays(iCustomerID, txtPhoneNo.Text, iNetworkID, dtpConnectionDate.Value, 0)
                 ' The remaining days are added to the renewal date already shown. For example, 10
                 ' remaining days move it 10 days later than it was.
                 dtpConnectionRenewalDate.Text = DateAdd(DateInterval.Day, oDaysRemain, dtpConnectionRenewalDate.Value)  'manage status start date after customer actions
+                ' Set after the date is moved, so the renewal date is extended at most once for
+                ' this form, and a failed lookup is tried again on a later visit.
+                bRemainingDaysAdded = True
             End If
 
             If Me.tcConectionWizard.SelectedTab Is tpgCustomer And (tConnectionType = mCommon.ConnectionTypes.NEW_ Or tConnectionType = mCommon.ConnectionTypes.MIGRATE) Then
@@ -261,9 +261,10 @@ Partial Public Class frmSaleConnectionWizardMVNO
             End If
 
         Catch ex As Exception
-            ' Every error ends here and is swallowed. Clearing the flag makes the next tab change
+            ' Every error ends here and is shown to the user. Clearing the flag makes the next tab change
             ' validate the new customer again instead of skipping it.
             mboolValidatedOnce = False 'try again
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
 
@@ -374,7 +375,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                                 btnCreditCheck.Enabled = False
                             End If
                         End If
-                        chkManualCreditCheckWithoutConnect.Enabled = True
+                        chkManualCreditCheckWithoutConnect.Enabled = Not bIsManualSale
                         ' Credit controls are editable only while the manual check box is ticked.
                         If chkManualCreditCheckWithoutConnect.Checked = False Then
                             EnableDisableCreditControls(False)
@@ -439,11 +440,11 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 End If
             End If
 
-            ' Same one-time renewal extension as on the credit path: flag first, then the lookup.
+            ' Same one-time renewal extension as on the credit path: lookup first, then the flag.
             If Me.tcConectionWizard.SelectedTab Is tpgProduct And tConnectionType = mCommon.ConnectionTypes.UPGRADE And (bRemainingDaysAdded = False) And (Not iCustomerID = 0) And (Not txtPhoneNo.Text.Trim = "") Then   'manage status start date after customer actions
-                bRemainingDaysAdded = True
                 oDaysRemain = Calritro.View.Common.mCommon.GetConnectionRemainingDays(iCustomerID, txtPhoneNo.Text, iNetworkID, dtpConnectionDate.Value, 0)
                 dtpConnectionRenewalDate.Text = DateAdd(DateInterval.Day, oDaysRemain, dtpConnectionRenewalDate.Value)  'manage status start date after customer actions
+                bRemainingDaysAdded = True
             End If
 
             If Me.tcConectionWizard.SelectedTab Is tpgCustomer And (tConnectionType = mCommon.ConnectionTypes.NEW_ Or tConnectionType = mCommon.ConnectionTypes.MIGRATE) Then
@@ -466,6 +467,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
         Catch ex As Exception
             mboolValidatedOnce = False 'try again
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
 
