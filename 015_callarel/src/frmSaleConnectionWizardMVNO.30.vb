@@ -215,8 +215,10 @@ Partial Public Class frmSaleConnectionWizardMVNO
             Me.iSaleOrderID = SaleOrderID
         Catch ex As Exception
             ' Any failure, including a missing trackable row, stops the load part way through.
-            ' bIsLoadingConnection is not reset here.
-            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+            ' bIsLoadingConnection is reset and the error is passed on to the caller, which shows
+            ' it and does not open the wizard.
+            Me.bIsLoadingConnection = False
+            Throw
         End Try
 
     End Sub
