@@ -102,7 +102,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                         optDirectDebit.Checked = True
 
                     Else
-                        optDirectDebit.Checked = True
+                        optInvoice.Checked = True
                     End If
                     mbooIsManualCreditCheck = drCredit("isManual")
                     mboolProvisionSucsess = CType(IIf(IsDBNull(drCredit("ProvisionSucsess")), 0, drCredit("ProvisionSucsess")), Boolean)
