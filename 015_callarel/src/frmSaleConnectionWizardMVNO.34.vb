@@ -356,15 +356,17 @@ Partial Public Class frmSaleConnectionWizardMVNO
             btnOKTagValue = False
             btnOK.Tag = btnOKTagValue
 
-            My.Computer.Registry.CurrentUser.CreateSubKey("HKEY_CURRENT_USER\Software\VB and VBA Program Settings\calritro\SaleConnectionWizard")
+            My.Computer.Registry.CurrentUser.CreateSubKey("Software\VB and VBA Program Settings\calritro\SaleConnectionWizard").Close()
             ' The payment choice is stored per user as "Invoice" or "DirectDebit", so it can be
             ' preselected next time.
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\VB and VBA Program Settings\calritro\SaleConnectionWizard", "CreditCheckPaymentBy", IIf(optInvoice.Checked = True, "Invoice", "DirectDebit"))
             DialogResult = Windows.Forms.DialogResult.OK
             Return True
         Catch ex As Exception
-            ' Any error here makes the checkout fail quietly and the wizard stays open.
-            Return False
+            ' Any error here closes the progress window and is passed to the caller; the checkout
+            ' handler shows the missing-proof prompt for an index error and passes any other on.
+            gbAbortPregressThread = True
+            Throw
         End Try
     End Function
 
