@@ -283,6 +283,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             ' This stops the progress window if an exception is raised after the thread was
             ' started.
             mCommon.gbAbortPregressThread = True
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
 
@@ -342,12 +343,18 @@ Partial Public Class frmSaleConnectionWizardMVNO
                             thrProgress = New Thread(AddressOf mCommon.ShowProgressWindow)
                             thrProgress.Start()
                             ' The registration is cancelled on network 3 and the form is reset.
-                            ' The user then has to run the credit check again.
-                            Cancle3Sale(3, "NOTRQ")
-                            mCommon.gbAbortPregressThread = True
-                            ManuallyReset()
-                            If intEBusinessProcessID = 13 OrElse intEBusinessProcessID = 11 Then
-                                btnCreditCheck.Enabled = True
+                            ' The user then has to run the credit check again. If the cancel
+                            ' fails, the option is ticked again and the form is kept.
+                            If Cancle3Sale(3, "NOTRQ") = True Then
+                                mCommon.gbAbortPregressThread = True
+                                ManuallyReset()
+                                If intEBusinessProcessID = 13 OrElse intEBusinessProcessID = 11 Then
+                                    btnCreditCheck.Enabled = True
+                                End If
+                            Else
+                                mCommon.gbAbortPregressThread = True
+                                MsgBox("Unable to connect to three network." & vbCrLf & "Please try again later.", MsgBoxStyle.Information, "salestar connect")
+                                optInvoice.Checked = True
                             End If
                         Else
                             ' Ticking the option again on No raises this handler with Checked
@@ -359,6 +366,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             End If
         Catch ex As Exception
             mCommon.gbAbortPregressThread = True
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
     Private Sub optDirectDebit_CheckedChanged(sender As Object, e As System.EventArgs) Handles optDirectDebit.CheckedChanged
@@ -376,11 +384,16 @@ Partial Public Class frmSaleConnectionWizardMVNO
                             mCommon.gsProgressMessage = "Cancelling network registration..."
                             thrProgress = New Thread(AddressOf mCommon.ShowProgressWindow)
                             thrProgress.Start()
-                            Cancle3Sale(3, "NOTRQ")
-                            mCommon.gbAbortPregressThread = True
-                            ManuallyReset()
-                            If intEBusinessProcessID = 13 OrElse intEBusinessProcessID = 11 Then
-                                btnCreditCheck.Enabled = True
+                            If Cancle3Sale(3, "NOTRQ") = True Then
+                                mCommon.gbAbortPregressThread = True
+                                ManuallyReset()
+                                If intEBusinessProcessID = 13 OrElse intEBusinessProcessID = 11 Then
+                                    btnCreditCheck.Enabled = True
+                                End If
+                            Else
+                                mCommon.gbAbortPregressThread = True
+                                MsgBox("Unable to connect to three network." & vbCrLf & "Please try again later.", MsgBoxStyle.Information, "salestar connect")
+                                optDirectDebit.Checked = True
                             End If
                         Else
                             optDirectDebit.Checked = True
@@ -390,6 +403,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             End If
         Catch ex As Exception
             mCommon.gbAbortPregressThread = True
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
 
