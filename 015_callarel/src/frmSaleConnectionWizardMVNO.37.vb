@@ -202,6 +202,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                     cmbSIM.SelectedValue = -1
                     txtSelectedSIM.Tag = Nothing
                     txtSelectedSIM.Text = ""
+                    frm.Dispose()
                     Exit Sub
                 Else
                     PopulateSimDetails(False, 0D, False)
