@@ -283,7 +283,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
             'configures DataDetail to show all previous Proofs on check
             dsProofHolder.Tables(0).DefaultView.RowFilter = ""
-            If Not chkProofShowPrevious.Checked Then dsProofHolder.Tables(0).DefaultView.RowFilter = "Select = 1"
+            If Not chkProofShowPrevious.Checked Then dsProofHolder.Tables(0).DefaultView.RowFilter = "Select = True"
 
             'configures DataGridView appearance
             dgvProof.AllowUserToAddRows = False
@@ -394,6 +394,8 @@ Partial Public Class frmSaleConnectionWizardMVNO
             Me.Cursor = Cursors.Arrow
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Arrow
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
 
     End Sub
@@ -405,12 +407,12 @@ Partial Public Class frmSaleConnectionWizardMVNO
         Try
             Me.Cursor = Cursors.WaitCursor
             If bSaveStatus = True Then
-                For i As Integer = 0 To dgvProof.Rows.Count - 1
+                For i As Integer = dgvProof.Rows.Count - 1 To 0 Step -1
                     Dim lRowFromCell = dgvProof.Item(1, i).Value
                     If Not lRowFromCell Then dgvProof.Rows.RemoveAt(i)
                 Next
             Else
-                For i As Integer = 0 To dgvProof.Rows.Count - 2
+                For i As Integer = dgvProof.Rows.Count - 2 To 0 Step -1
                     Dim lRowFromCell = dgvProof.Item(1, i).Value
                     If Not lRowFromCell Then dgvProof.Rows.RemoveAt(i)
                 Next
@@ -419,6 +421,8 @@ Partial Public Class frmSaleConnectionWizardMVNO
             Me.Cursor = Cursors.Arrow
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Arrow
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
 
     End Sub
@@ -539,14 +543,14 @@ Partial Public Class frmSaleConnectionWizardMVNO
         txtAgreementReferenceNo.Text = strVendorTransactionID
     End Sub
     ''' <summary>
-    ''' Returns the rounded value of PriceIncludingVat times (100 - pVATRate) / 100. pVATRate is a
+    ''' Returns the rounded value of PriceIncludingVat times pVATRate / (100 + pVATRate). pVATRate is a
     ''' percentage, so 20 means 20%.
     ''' </summary>
     Public Function GetUnitVAT(ByVal PriceIncludingVat As Decimal, ByVal pVATRate As Decimal) As Decimal
         Try
 
-            'Get Price Excluding Vat/ Net Amount
-            Dim VatAmount As Decimal = Math.Round(PriceIncludingVat * ((100 - pVATRate) / 100), 2, MidpointRounding.AwayFromZero)
+            'Get Vat Amount
+            Dim VatAmount As Decimal = Math.Round(PriceIncludingVat * pVATRate / (100 + pVATRate), 2, MidpointRounding.AwayFromZero)
             ' Not used by the return value.
             Dim PriceExcludingVat As Decimal = PriceIncludingVat - VatAmount
 
