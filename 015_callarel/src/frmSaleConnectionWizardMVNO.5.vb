@@ -246,7 +246,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                                         ' commissions, falling back from country to category to 0.
                                         dCommission = IIf(IsDBNull(.Item("HandsetCountryCommission")), IIf(IsDBNull(.Item("HandsetCategoryCommission")), 0, .Item("HandsetCategoryCommission")), .Item("HandsetCountryCommission"))
                                         NonSaleStaffCommission = IIf(IsDBNull(.Item("HandsetCountryCommission")), IIf(IsDBNull(.Item("HandsetCategoryCommission")), 0, .Item("HandsetCategoryNonStaffCommission")), .Item("HandsetCountryNonStaffCommission"))
-                                        dCommissionForGP = IIf(IsDBNull(.Item("HandsetCountryCommissionForGP")), 0, .Item("HandsetCountryCommission"))
+                                        dCommissionForGP = IIf(IsDBNull(.Item("HandsetCountryCommissionForGP")), 0, .Item("HandsetCountryCommissionForGP"))
                                         dNonsaleStaffCommissionForGP = IIf(IsDBNull(.Item("HandsetCountryCommissionForGP")), IIf(IsDBNull(.Item("HandsetCategoryCommission")), 0, .Item("HandsetCategoryNonStaffCommission")), .Item("HandsetCountryNonStaffCommission"))
                                     End With
 
@@ -267,7 +267,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                                 If pProduct.pTrackableItemID > 0 Then
                                     oProduct = pProduct
                                 Else
-                                    oProduct = AddTrackableItem(DirectCast(txtSelectedSIM.Tag, Product).pTrackableItemID, iServiceProviderID, -1D, -1D, NonSaleStaffCommission, -1D, -1D, -1D, -1, -1D)
+                                    oProduct = AddTrackableItem(DirectCast(txtSelectedSIM.Tag, Product).pTrackableItemID, iServiceProviderID, -1D, -1D, -1D, NonSaleStaffCommission, -1D, -1D, -1, -1D)
                                 End If
                                 txtSelectedSIM.Tag = oProduct
 
