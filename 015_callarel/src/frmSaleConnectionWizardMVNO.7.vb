@@ -162,6 +162,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
             Dim bIsMandatory As Boolean
             Dim iCustomerMandeoryFieldID As Integer
+            If Not dsMandatoryFields Is Nothing AndAlso Not dsMandatoryFields.Tables("tblCustomerMandatoryField") Is Nothing Then
             For Each dr As DataRow In dsMandatoryFields.Tables("tblCustomerMandatoryField").Rows
 
                 bIsMandatory = CInt(IIf(IsDBNull(dr.Item("bIsMandatory")) = True, False, dr.Item("bIsMandatory")))
@@ -173,6 +174,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
 
             Next
+            End If
 
         End If
 
@@ -372,6 +374,10 @@ Partial Public Class frmSaleConnectionWizardMVNO
             End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+        Finally
+            If frmServiceProviders IsNot Nothing Then
+                frmServiceProviders.Dispose()
+            End If
         End Try
     End Function
 
