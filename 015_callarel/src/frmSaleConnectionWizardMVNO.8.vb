@@ -38,7 +38,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 If strColumnName <> "" Then
                     ' Indexing (0) throws if no row matches. The Catch below then shows the
                     ' message and skips every later step, including the tariff step.
-                    Me.strIMEI = dtTrackableItem.Select("TrackableItemID='" & CType(cmbPhoneSearch.Tag, Product).pTrackableItemID & "'")(0).Item(strColumnName)
+                    Me.strIMEI = dtTrackableItem.Select("TrackableItemID='" & CType(cmbPhoneSearch.Tag, Product).pTrackableItemID & "'")(0).Item(strColumnName).ToString
                 End If
 
                 strColumnName = GetTrackableColmunName(2, iProductClassId)
@@ -164,8 +164,9 @@ Partial Public Class frmSaleConnectionWizardMVNO
                     End If
                 End If
             Else
-                ' A user who already holds right 1166 gets only the tariff list re-filtered.
+                ' A user who already holds right 1166 gets both lists re-filtered.
                 If cmbPhoneSearch.SelectedValue Is Nothing OrElse cmbPhoneSearch.SelectedValue = -1 Then
+                    FilterHandsetsByConnectionDefintions(RemoveHandsetRestriction(dtProduct))
                 End If
 
                 If cmbTariffSearch.SelectedValue Is Nothing OrElse cmbTariffSearch.SelectedValue = -1 Then
