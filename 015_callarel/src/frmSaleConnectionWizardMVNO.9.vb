@@ -282,7 +282,11 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 oProduct.pProductClassID = CInt((drProduct(0)("ProductClassID")))
                 oProduct.pTrackableFormatNumber = drTrackableItem(0)
 
-                oProduct.pCashBack = CDec(IIf(IsDBNull(drProduct(0)("CashBack")), 0, drProduct(0)("CashBack")))
+                If dCashBack = -1 Then
+                    oProduct.pCashBack = CDec(IIf(IsDBNull(drProduct(0)("CashBack")), 0, drProduct(0)("CashBack")))
+                Else
+                    oProduct.pCashBack = dCashBack
+                End If
 
                 ' pCost is the catalogue cost, while pActualCost is the cost recorded on this
                 ' stock item. pUseActualCost decides which applies.
