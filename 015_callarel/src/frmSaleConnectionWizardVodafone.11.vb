@@ -418,6 +418,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
             End If
 
             dsTariffs1.Merge(drarrTariffs)
+            If dsTariffs1.Tables.Count = 0 Then
+                dsTariffs1.Tables.Add(dtTariffs.Clone())
+            End If
 
             ' Same blank placeholder as in the filtered path.
             If dsTariffs1.Tables(0).Select("ProductID=-1").Length = 0 Then
