@@ -138,7 +138,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
         Dim oProductDSCommission As DataSet = Common.oWS.ProductCommissionBySupplierList(iSupplierID, iProductID, cSession.DealerCode)
         Dim oProductCommission As DataTable = oProductDSCommission.Tables("tblProductCommission")
         Try
-            If oProductCommission Is Nothing Then
+            If oProductCommission Is Nothing OrElse oProductCommission.Rows.Count = 0 Then
                 Return 0
             ElseIf oProductCommission.Rows.Count = 1 Then
                 oProductCommissionRow = oProductCommission.Rows(0)
@@ -224,16 +224,16 @@ Partial Public Class frmSaleConnectionWizardVodafone
                 WriteToLog("Credit Status Check Sucsess,SaleID :" & mstrNetworkSaleID & " " & strresult(0).ToString)
                 Return True
             Else
-                mCommon.MsgBox(strresult, MsgBoxStyle.Information, "salestar connect")
+                mCommon.MsgBox(strresult(0), MsgBoxStyle.Information, "salestar connect")
+                WriteToLog("Credit Status Check fails,SaleID :" & mstrNetworkSaleID & " " & strresult(0).ToString & " " & strresult(1).ToString)
                 ' Clearing the sale ID means the next check sends no earlier sale to the network.
                 mstrNetworkSaleID = ""
-                WriteToLog("Credit Status Check fails,SaleID :" & mstrNetworkSaleID & " " & strresult(0).ToString & " " & strresult(1).ToString)
                 Return False
             End If
 
         Catch ex As Exception
-            mstrNetworkSaleID = ""
             WriteToLog("Credit Check fails,SaleID :" & mstrNetworkSaleID & " " & ex.Message.ToString)
+            mstrNetworkSaleID = ""
             Return False
         End Try
     End Function
