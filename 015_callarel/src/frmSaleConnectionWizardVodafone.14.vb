@@ -462,8 +462,8 @@ Partial Public Class frmSaleConnectionWizardVodafone
                         frmAddressList.FrmCaption = "Current address matching " & _
                                                       dsCurrentAddress.Tables("tblUkAddress").Rows.Count & _
                                                     "  Addresse(s) found"
-                        ' Unlike the other current-address picks, this branch does not call
-                        ' UcCustomerPanel2.SetCurrentAddress after mapping.
+                        ' As in the other current-address picks, this branch calls
+                        ' UcCustomerPanel2.SetCurrentAddress after mapping when mboolCurrentAddress is set.
                         frmAddressList.SearchAddressType = SearechAddress.Current
                         frmAddressList.SalestarOwner = Me
                         frmAddressList.StartPosition = FormStartPosition.CenterScreen
@@ -489,6 +489,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
                                             drMacthedAddress("streetName").ToString, _
                                             drMacthedAddress("town").ToString)
 
+                            If mboolCurrentAddress Then
+                                UcCustomerPanel2.SetCurrentAddress()
+                            End If
                             frmAddressList.Dispose()
                         Else
                             Cancle3Sale(intNetworkID, "NOTRQ")
