@@ -482,7 +482,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
             dsProofHolder.Tables(0).DefaultView.RowFilter = ""
             ' The filter is cleared first so a rerun with the box ticked shows all proofs; with it
             ' unticked only selected proofs are listed.
-            If chkProofShowPrevious.Checked = False Then dsProofHolder.Tables(0).DefaultView.RowFilter = "Select = 1"
+            If chkProofShowPrevious.Checked = False Then dsProofHolder.Tables(0).DefaultView.RowFilter = "Select = True"
 
             'Grid Styling
 
