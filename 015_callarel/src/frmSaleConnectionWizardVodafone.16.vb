@@ -159,8 +159,8 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
     Private Function AddConnectionCommponentRow(ByVal udtProduct As Product) As DataRow
         Try
-            ' The row is built but not added; the caller adds it. On any exception this returns
-            ' Nothing.
+            ' The row is built but not added; the caller adds it. Any exception is passed to the
+            ' caller.
             Dim drConnectionComponent As DataRow = dtConnectionComponent.NewRow
 
             drConnectionComponent("ConnectionID") = iConnectionID
@@ -242,7 +242,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
             Return drConnectionComponent
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Function
@@ -327,12 +327,12 @@ Partial Public Class frmSaleConnectionWizardVodafone
             If dr1.Length = 0 Then
                 ' Rows.Add is the last step, so an exception while filling the row, such as
                 ' strIMEI being Nothing, leaves no new row in the table; the exception itself is
-                ' discarded.
+                ' passed to the caller.
                 dtInsurance.Rows.Add(dr)
             End If
 
         Catch ex As Exception
-
+            Throw
         End Try
     End Function
 
@@ -372,10 +372,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
             End If
 
         Catch ex As Exception
-            ' The network sale ID is cleared before logging, so this log line carries an empty
-            ' SaleID.
-            mstrNetworkSaleID = ""
+            ' The network sale ID is logged first, then cleared as on the other failed network calls.
             WriteToLog("Change Handset Fails,SaleID " & mstrNetworkSaleID & " " & ex.Message)
+            mstrNetworkSaleID = ""
             Return False
 
         End Try
