@@ -11,8 +11,8 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
     ''' <summary>
     ''' Builds or refreshes the credit check row for the current connection, then puts its ID on
-    ''' every row of that connection. Any exception is swallowed, so a failure part-way leaves the
-    ''' fields written so far and gives no message.
+    ''' every row of that connection. Any exception is shown in a message, and a failure part-way
+    ''' leaves the fields written so far.
     ''' </summary>
     Private Sub setCreditCheckTable()
         Dim isPrePay As Boolean
@@ -223,7 +223,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
 
     End Sub
