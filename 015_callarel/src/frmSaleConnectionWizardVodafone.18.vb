@@ -461,6 +461,7 @@ VetConsumerAgain:
                         SaveNetworkIntegTransaction(objResult, strVendorTransactionID)
                         SetCreditCheckresults(objResult)
                     End If
+                    VodafoneCreditCheck = True
                 Else
                     ' An error result clears the transaction ID. Without a Status text nothing is
                     ' shown and the function simply ends.
