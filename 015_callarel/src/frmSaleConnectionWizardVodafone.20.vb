@@ -77,7 +77,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
             dr("TransactionType") = 1
             dr("NetworkID") = iNetworkID
             dr("CustomerID") = iCustomerID
-            dr("NetworkStatus") = Integer.Parse(result.ErrorCode.ToString)
+            dr("NetworkStatus") = CType(result.ErrorCode, Integer)
             dr("LastUpdatedBy") = cSession.LogedInEmployeeID
             dr("SaleOrderID") = iSaleOrderID
             ds.Tables(0).Rows.Add(dr)
