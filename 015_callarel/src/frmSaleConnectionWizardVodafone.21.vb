@@ -16,12 +16,12 @@ Partial Public Class frmSaleConnectionWizardVodafone
             If Not dtProductBarcode Is Nothing AndAlso dtProductBarcode.Rows.Count > 0 Then
                 ' Barcode lookup runs first, and the product code is tried only when no barcode
                 ' row matches.
-                drProduct = dtProductBarcode.Select(String.Format("Barcode ={0}", sValue))
+                drProduct = dtProductBarcode.Select(String.Format("Barcode ='{0}'", sValue.Replace("'", "''")))
             End If
 
             If drProduct.Length = 0 Then
                 If Not dtProduct Is Nothing AndAlso dtProduct.Rows.Count > 0 Then
-                    drProduct = dtProduct.Select(String.Format("ProductCode={0}", sValue))
+                    drProduct = dtProduct.Select(String.Format("ProductCode='{0}'", sValue.Replace("'", "''")))
                 End If
             End If
 
@@ -85,6 +85,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                     Return dc.ColumnName
                 End If
             Next
+            Return ""
 
         Catch ex As Exception
             Return ""
@@ -124,13 +125,14 @@ Partial Public Class frmSaleConnectionWizardVodafone
             ' These row filters stay on the shared tables' default views after the dialog closes.
             dtTrackableItem.DefaultView.RowFilter = "ProductID=" & iProductID
             dtProductClassTracking.DefaultView.RowFilter = "ProductClassID=" & iProductClassID
-            Dim frm As New frmProductTrackableSearch(iProductID, iProductClassID, sProductName, 1)
+            Using frm As New frmProductTrackableSearch(iProductID, iProductClassID, sProductName, 1)
             frm.CalritroOwner = Me
             frm.StartPosition = FormStartPosition.CenterParent
             ' Returns 0 unless the dialog ends with OK.
             If frm.ShowDialog = DialogResult.OK Then
                 Return frm.iSelectedTrackableItemID
             End If
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
@@ -240,7 +242,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
         Catch ex As Exception
         End Try
     End Function
-    Private Function GetSupplier(ByVal iProductID As Integer, Optional ByRef dCommission As Decimal = 0, Optional ByVal NonSaleStaffCommission As Decimal = 0) As Integer
+    Private Function GetSupplier(ByVal iProductID As Integer, Optional ByRef dCommission As Decimal = 0, Optional ByRef NonSaleStaffCommission As Decimal = 0) As Integer
 
 
         Try
@@ -305,15 +307,15 @@ Partial Public Class frmSaleConnectionWizardVodafone
                         End If
                     End If
 
-                    .BankName = Me.drSaleCustomer.Item("BankName")
-                    .Branch = Me.drSaleCustomer.Item("BranchName")
-                    .BankPostCode = Me.drSaleCustomer.Item("Bankpostcode")
-                    .BankAddress1 = Me.drSaleCustomer.Item("BankAddressline1")
-                    .BankAddress2 = Me.drSaleCustomer.Item("BankAddressline2")
-                    .BankAddress3 = Me.drSaleCustomer.Item("BankAddressline3")
-                    .BankAddress4 = Me.drSaleCustomer.Item("BankAddressline4")
-                    .BankCity = Me.drSaleCustomer.Item("BankCity")
-                    .BankCounty = Me.drSaleCustomer.Item("BankState")
+                    .BankName = IIf(IsDBNull(Me.drSaleCustomer.Item("BankName")), "", Me.drSaleCustomer.Item("BankName"))
+                    .Branch = IIf(IsDBNull(Me.drSaleCustomer.Item("BranchName")), "", Me.drSaleCustomer.Item("BranchName"))
+                    .BankPostCode = IIf(IsDBNull(Me.drSaleCustomer.Item("Bankpostcode")), "", Me.drSaleCustomer.Item("Bankpostcode"))
+                    .BankAddress1 = IIf(IsDBNull(Me.drSaleCustomer.Item("BankAddressline1")), "", Me.drSaleCustomer.Item("BankAddressline1"))
+                    .BankAddress2 = IIf(IsDBNull(Me.drSaleCustomer.Item("BankAddressline2")), "", Me.drSaleCustomer.Item("BankAddressline2"))
+                    .BankAddress3 = IIf(IsDBNull(Me.drSaleCustomer.Item("BankAddressline3")), "", Me.drSaleCustomer.Item("BankAddressline3"))
+                    .BankAddress4 = IIf(IsDBNull(Me.drSaleCustomer.Item("BankAddressline4")), "", Me.drSaleCustomer.Item("BankAddressline4"))
+                    .BankCity = IIf(IsDBNull(Me.drSaleCustomer.Item("BankCity")), "", Me.drSaleCustomer.Item("BankCity"))
+                    .BankCounty = IIf(IsDBNull(Me.drSaleCustomer.Item("BankState")), "", Me.drSaleCustomer.Item("BankState"))
                     ' When editing with an existing insurance row, the bank details count as
                     ' validated. When editing and dtInsurance is Nothing, BankValidity is not set
                     ' here.
