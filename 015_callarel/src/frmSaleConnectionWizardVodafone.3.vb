@@ -361,7 +361,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
     Public ReadOnly Property SelectedTariff() As String
         Get
-            Return cmbTariffSearch.SelectedText
+            Return cmbTariffSearch.Text
         End Get
 
     End Property
@@ -378,7 +378,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
     Public ReadOnly Property SelectedDevice() As String
         Get
-            Return cmbPhoneSearch.SelectedText
+            Return cmbPhoneSearch.Text
         End Get
 
     End Property
@@ -404,7 +404,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
     Public ReadOnly Property SelectedSIM() As String
         Get
-            Return cmbSIM.SelectedText
+            Return cmbSIM.Text
         End Get
 
     End Property
