@@ -157,10 +157,11 @@ Partial Public Class frmSaleConnectionWizardVodafone
                                         ' A null NumberOfConnection allows one connection here,
                                         ' unlike the process-13 check above, where null means 0.
                                         iAllowedConnections = CInt(IIf(IsDBNull(drCreditCheck(0)("NumberOfConnection")), 1, drCreditCheck(0)("NumberOfConnection")))
-                                        iCreditCheckCount = CInt(dtCreditCheck.Compute("COUNT(EbusinessProcessID)", "EbusinessProcessID=" & intTariffEbusinessProcessID))
-                                        ' The check compares the count of process-11 credit-check
-                                        ' rows with the allowed number. For example, with three
-                                        ' rows, three allowed and status 2, the tariff is refused.
+                                        iCreditCheckCount = If(dtConnection.Columns.Contains("TariffEbusinessProcessID"), dtConnection.Select("TariffEbusinessProcessID=" & intTariffEbusinessProcessID).Length, 0)
+                                        ' The check compares the count of existing process-11
+                                        ' connections with the allowed number. For example, with
+                                        ' three such connections, three allowed and status 2, the
+                                        ' tariff is refused.
                                         ' A zero status or the manual-credit-check box lets it
                                         ' through.
                                         If Not chkManualCreditCheckWithoutConnect.Checked And iCreditCheckStatusID > 0 And iCreditCheckCount >= iAllowedConnections Then
@@ -230,7 +231,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                                     End If
                                     dCommission = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommission")), IIf(IsDBNull(drPrice("HandsetCategoryCommission")), 0, drPrice("HandsetCategoryCommission")), drPrice("HandsetCountryCommission")))
                                     NonSaleStaffCommission = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommission")), IIf(IsDBNull(drPrice("HandsetCategoryCommission")), 0, drPrice("HandsetCategoryNonStaffCommission")), drPrice("HandsetCountryNonStaffCommission")))
-                                    dCommissionForGP = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommissionForGP")), 0, drPrice("HandsetCountryCommission")))
+                                    dCommissionForGP = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommissionForGP")), 0, drPrice("HandsetCountryCommissionForGP")))
                                     dNonsaleStaffCommissionForGP = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommissionForGP")), IIf(IsDBNull(drPrice("HandsetCategoryCommission")), 0, drPrice("HandsetCategoryNonStaffCommission")), drPrice("HandsetCountryNonStaffCommission")))
                                     ' The returned entry is the handset, not a tariff, and it
                                     ' replaces the device tag.
