@@ -36,7 +36,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                 Dim drPaste As DataRow = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=57")(0)
                 ' Setting 57 decides whether clipboard shortcuts work in the re-entered phone
                 ' number. DBNull leaves them enabled.
-                txtRePhoneNo.ShortcutsEnabled = IIf(IsDBNull(drPaste("Value")), True, CBool(drPaste("Value")))
+                txtRePhoneNo.ShortcutsEnabled = If(IsDBNull(drPaste("Value")), True, CBool(drPaste("Value")))
             End If
 #Region " Retail Mandetory Field Validation "
             If Not cSession.ChannelList Is Nothing AndAlso cSession.ChannelList.Tables("tblChannel").Rows.Count > 0 Then
