@@ -149,7 +149,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                     UcCustomerPanel2.DispayMandetoryLabels(bOption, irow, bCustomerMandetoryFieldsCustomerType)
                 Next
             End If
-        Else
+        ElseIf Not (CustomerMandetoryFields Is Nothing) Then
             For Each r As DataRow In CustomerMandetoryFields.Tables("tblCustomerMandatoryField").Rows
                 Dim bOption As Boolean = CInt(IIf(IsDBNull(r("bIsMandatory")), False, r("bIsMandatory")))
                 Dim irow As Integer = IIf(IsDBNull(r("CustomerMandatoryFieldID")), False, r("CustomerMandatoryFieldID"))
@@ -343,12 +343,13 @@ Partial Public Class frmSaleConnectionWizardVodafone
                 Return dtcdContainginprodclass.Rows(0)("ConnectionDefinitionID")
             End If
 
-            Dim FMService As New frmSaleHandsetTariffServiceProviders(dtcdContainginprodclass)
-            FMService.CalritroOwner = Me
-            FMService.StartPosition = FormStartPosition.CenterParent
-            If (FMService.ShowDialog = System.Windows.Forms.DialogResult.OK) Then
-                Return FMService.ConnectionDefinitionID
-            End If
+            Using FMService As New frmSaleHandsetTariffServiceProviders(dtcdContainginprodclass)
+                FMService.CalritroOwner = Me
+                FMService.StartPosition = FormStartPosition.CenterParent
+                If (FMService.ShowDialog = System.Windows.Forms.DialogResult.OK) Then
+                    Return FMService.ConnectionDefinitionID
+                End If
+            End Using
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
 
