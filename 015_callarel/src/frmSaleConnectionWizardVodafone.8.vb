@@ -238,7 +238,19 @@ Partial Public Class frmSaleConnectionWizardVodafone
                     Dim dNonSaleStaffCommissionPrice As Decimal = 0
                     Dim dNonSaleStaffPriceForGP As Decimal = 0
                     Dim dCashBackAmount As Decimal = 0
-                    GetProductPriceCommissionCashBack(objProduct.pProductID, objProduct.pCommissionProviderID, dCommissionPrice, IIf(dCommission = -1, objProduct.pCommission, Nothing), dCashBackAmount, IIf(NonSaleStaffCommission = -1, objProduct.pNonSaleStaffCommission, Nothing), IIf(dCommissionForGP = -1, objProduct.pCommissionForGP, Nothing), IIf(NonSaleStaffCommission = -1, objProduct.pNonSaleStaffCommissionForGP, Nothing), 0, 0)
+                    GetProductPriceCommissionCashBack(objProduct.pProductID, objProduct.pCommissionProviderID, 0, dCommissionPrice, dCashBackAmount, dNonSaleStaffCommissionPrice, dPriceForGP, dNonSaleStaffPriceForGP, 0, 0)
+                    If dCommission = -1 Then
+                        objProduct.pCommission = dCommissionPrice
+                    End If
+                    If NonSaleStaffCommission = -1 Then
+                        objProduct.pNonSaleStaffCommission = dNonSaleStaffCommissionPrice
+                    End If
+                    If dCommissionForGP = -1 Then
+                        objProduct.pCommissionForGP = dPriceForGP
+                    End If
+                    If dNonsaleStaffCommissionForGP = -1 Then
+                        objProduct.pNonSaleStaffCommissionForGP = dNonSaleStaffPriceForGP
+                    End If
                 End If
                 If dCommission <> -1 Then
                     objProduct.pCommission = dCommission
