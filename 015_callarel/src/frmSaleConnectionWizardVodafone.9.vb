@@ -326,9 +326,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
                                 (IIf(cSession.UseDealerPriceasCost, objCommonDetails.pDealerPrice, IIf(objCommonDetails.pUseActualCost, objCommonDetails.pActualCost, objCommonDetails.pCost)) + objCommonDetails.pCashBack)))
             End If
 
-            ' This sums over Items, so every entry in the list counts whether ticked or not.
+            ' This sums over CheckedItems, so only ticked entries in the list count.
             ' Nothing entries are skipped.
-            For Each lstItm As cListItems In chkTariffOptions.Items
+            For Each lstItm As cListItems In chkTariffOptions.CheckedItems
                 If Not lstItm Is Nothing Then
                     objCommonDetails = CType(lstItm.ItemData, Product)
                     dGP = (dGP + (objCommonDetails.pPrice + IIf(bUseCommissionForAllGP, objCommonDetails.pCommissionForGP, objCommonDetails.pNonSaleStaffCommissionForGP) -
@@ -336,7 +336,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                 End If
             Next
 
-            For Each lstItm As cListItems In chkServices.Items
+            For Each lstItm As cListItems In chkServices.CheckedItems
                 If Not lstItm Is Nothing Then
                     objCommonDetails = CType(lstItm.ItemData, Product)
                     dGP = (dGP + (objCommonDetails.pPrice + IIf(bUseCommissionForAllGP, objCommonDetails.pCommissionForGP, objCommonDetails.pNonSaleStaffCommissionForGP) -
@@ -344,9 +344,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
                 End If
             Next
 
-            ' Every insurance entry in the combo is summed, not just the selected one.
+            ' Only the selected insurance entry in the combo is summed.
             For Each lstItm As cListItems In cmbInsurance.Items
-                If Not lstItm Is Nothing Then
+                If Not lstItm Is Nothing AndAlso lstItm Is cmbInsurance.SelectedItem Then
                     objCommonDetails = CType(lstItm.ItemData, Product)
                     dGP = (dGP + (objCommonDetails.pPrice + IIf(bUseCommissionForAllGP, objCommonDetails.pCommissionForGP, objCommonDetails.pNonSaleStaffCommissionForGP) -
                                   (IIf(cSession.UseDealerPriceasCost, objCommonDetails.pDealerPrice, IIf(objCommonDetails.pUseActualCost, objCommonDetails.pActualCost, objCommonDetails.pCost)) + objCommonDetails.pCashBack)))
