@@ -271,8 +271,8 @@ Public Class frmSaleConnections
 
 
             ' For an Integer, Nothing is 0, so this only tests for a non-zero preset. This test
-            ' runs separately from the single-row test above, so both can start OK.
-            If Not (ConnectionDefinitionID = Nothing Or ConnectionDefinitionID = 0) Then
+            ' is skipped when the single-row test above has already started OK.
+            If NumberOfConnections <> 1 AndAlso Not (ConnectionDefinitionID = Nothing Or ConnectionDefinitionID = 0) Then
                 Me.btnOK_Click(btnOK, New EventArgs())
             End If
         Catch ex As Exception
@@ -288,11 +288,11 @@ Public Class frmSaleConnections
             ' context.
             If Not ConnectionDefinitionID = Nothing AndAlso Not ConnectionDefinitionID = 0 Then
                 iConID = ConnectionDefinitionID
-            Else
+            ElseIf dtAllConnections.Rows.Count > 0 Then
                 iConID = CType(CType(myCurrencyManager.Current, DataRowView)("ConnectionID"), Integer)
             End If
 
-            ' This check runs after the current row is read above.
+            ' The current row is read above only when the list has rows.
             If dtAllConnections.Rows.Count < 1 Then
                 If bIsDeleteConnection Then
                     MsgBox("Please select connection to delete.", MsgBoxStyle.Exclamation, "calritro connect")
