@@ -37,6 +37,8 @@ Partial Public Class frmSaleDistribution
         MyBase.New()
         InitializeComponent()
         IniSettings()
+        mbForNewSale = Not ForEdit
+        miSaleOrderID = SaleOrderID
     End Sub
 
     Public WriteOnly Property NewSupplierProductCode() As String
@@ -68,13 +70,16 @@ Partial Public Class frmSaleDistribution
                 If IsValidAccountManager(cSession.LogedInEmployeeID) = False Then
                     mCommon.MsgBox(cSession.UserFullName & mCommon.GetResourceString("frmSale_AccountManagerValidate"), MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "salestar connect")
                     Me.Close()
+                    Exit Sub
                 End If
                 If IsValidUser(mCommon.SaleOrderChannel.Distribution, cSession.LogedInEmployeeID) = False Then
                     Me.Close()
+                    Exit Sub
                 End If
                 If IsDefaultLocationExist() = False Then
                     mCommon.MsgBox(mCommon.GetResourceString("frmSale_DefaultLocationValidate"), MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "salestar connect")
                     Me.Close()
+                    Exit Sub
                 End If
                 ' A result of zero or less means there is no stock site for this channel, and the
                 ' form closes.
