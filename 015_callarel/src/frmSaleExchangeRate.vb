@@ -76,7 +76,7 @@ Public Class frmSaleExchangeRate
             End If
 
             ' An unchanged rate closes the dialog without telling the owner anything.
-            If Convert.ToDouble(Me.mdExchangeRate) <> Me.txtRate.Text Then
+            If Convert.ToDouble(Math.Round(Me.mdExchangeRate, 4)) <> Me.txtRate.Text Then
                 Dim iChoice As Integer
                 iChoice = MessageBox.Show("Do you want to update exchange rate effected from " & Format(Date.Now, "dd/MMM/yyyy") & " Permanently ?", "salestar connect", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
                 If iChoice = DialogResult.Yes Then
