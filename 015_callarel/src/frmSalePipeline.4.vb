@@ -38,7 +38,7 @@ Partial Public Class frmSalePipeline
                         ' dtView and the row indexes are set before any Insert, because each
                         ' Insert raises RowsAdded, which is handled by dgvDetails_RowsAdded.
                         dtView = TableToView(dtcell.Tag)
-                        RowCount = dtView.Rows.Count
+                        If Not dtView Is Nothing Then RowCount = dtView.Rows.Count
                     End If
 
                     ' A channel with no employee rows toggles nothing, and its image and tag stay
@@ -92,6 +92,9 @@ Partial Public Class frmSalePipeline
     End Sub
     Private Sub dgvSummary_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvSummary.CellClick, dgvSummary.CellDoubleClick
         Try
+
+            ' A click on the column header gives RowIndex -1.
+            If e.RowIndex = -1 Then Exit Sub
 
             ' Same column exclusions as the detail grid, since both grids share one column layout.
             If Not e.ColumnIndex = 1 And Not e.ColumnIndex = 9 And Not e.ColumnIndex = 12 Then
