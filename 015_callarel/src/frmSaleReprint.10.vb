@@ -188,7 +188,7 @@ Partial Public Class frmSaleReprint
                         ' The row is edited before ImportRow so the imported copy carries the
                         ' changes. The row in DS is edited as well. Only the first direct debit
                         ' row matching this ConnectionID is used.
-                        Dim drddarray As DataRow() = dtDirectDebitDetails.Select("ConnectionID =" & drpadding("ConnectionID"))
+                        Dim drddarray As DataRow() = If(dtDirectDebitDetails Is Nothing, New DataRow() {}, dtDirectDebitDetails.Select("ConnectionID =" & drpadding("ConnectionID")))
                         ' bShowDD starts at 1. It is cleared when the connection type is 2 with
                         ' stack "N", or when bShowDDSection is false or blank. If no direct debit
                         ' row matches, it stays 1.
@@ -270,6 +270,8 @@ Partial Public Class frmSaleReprint
                 ' next report appears only after the previous window is closed.
                 frmReport1.ShowDialog()
                 frmReport1.Dispose()
+                rptConnectionAgent.Close()
+                rptConnectionAgent.Dispose()
             End If
 
 
@@ -311,6 +313,8 @@ Partial Public Class frmSaleReprint
                 frmReport2.crvReport.ReportSource = rptConnectionAgent
                 frmReport2.ShowDialog()
                 frmReport2.Dispose()
+                rptConnectionAgent.Close()
+                rptConnectionAgent.Dispose()
             End If
 
             If dtNewFormat3.Rows.Count > 0 Then
@@ -383,6 +387,8 @@ Partial Public Class frmSaleReprint
                 frmReport3.WindowState = FormWindowState.Maximized
                 frmReport3.ShowDialog()
                 frmReport3.Dispose()
+                rptConnectionAgent.Close()
+                rptConnectionAgent.Dispose()
 
             End If
 
@@ -427,6 +433,8 @@ Partial Public Class frmSaleReprint
                 frmReport4.crvReport.ReportSource = rptConnectionAgent
                 frmReport4.ShowDialog()
                 frmReport4.Dispose()
+                rptConnectionAgent.Close()
+                rptConnectionAgent.Dispose()
             End If
 
         Catch ex As Exception
