@@ -21,11 +21,13 @@ Partial Public Class frmSaleReprint
     ''' </summary>
     Public Sub PreviewConnectionList(ByVal SaleOrderID As Integer)
 
+        Dim frm As frmReportViewer = Nothing
+        Dim rpt As rptDespatchConnectionList = Nothing
         Try
 
             Dim dsConnectionList As DataSet
-            Dim frm As New frmReportViewer
-            Dim rpt As New rptDespatchConnectionList
+            frm = New frmReportViewer
+            rpt = New rptDespatchConnectionList
             Dim CRParam(8) As ParameterDiscreteValue
             Dim CompanyName As String, CompanyAddress As String, CompanyRegistration As String
             Dim CompanyRegNo As String
@@ -99,6 +101,9 @@ Partial Public Class frmSaleReprint
 
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
 
+        Finally
+            If rpt IsNot Nothing Then rpt.Dispose()
+            If frm IsNot Nothing Then frm.Dispose()
         End Try
 
 
@@ -164,13 +169,14 @@ Partial Public Class frmSaleReprint
     ''' </summary>
     Public Sub PrintConnectionList(ByVal SaleOrderID As Integer, Optional ByVal dsCompany As DataSet = Nothing, Optional ByVal dsReportData As DataSet = Nothing)
 
+        Dim rpt As rptDespatchConnectionList = Nothing
         Try
             ' Every exit below must call StopProg (empty result, success and exception), or the
             ' progress display stays open.
             mCommon.workInit.ShowProgress("Printing Connection List")
 
             Dim dsConnectionList As DataSet
-            Dim rpt As New rptDespatchConnectionList
+            rpt = New rptDespatchConnectionList
             Dim CRParam(8) As ParameterDiscreteValue
             Dim CompanyName As String, CompanyAddress As String, CompanyRegistration As String
             Dim CompanyRegNo As String
@@ -242,6 +248,8 @@ Partial Public Class frmSaleReprint
             mCommon.workInit.StopProg()
             MsgBox("Despatch printing failed.", MsgBoxStyle.Critical, "calritro connect")
 
+        Finally
+            If rpt IsNot Nothing Then rpt.Dispose()
         End Try
 
     End Sub
