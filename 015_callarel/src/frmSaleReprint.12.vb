@@ -74,10 +74,9 @@ Partial Public Class frmSaleReprint
                         ' with the file.
                         System.IO.File.Delete(filepath)
 
+                        ' Once the template PDF has been shown, the method returns here.
+                        Exit Sub
                     End If
-                    ' Once a template row matches the channel, the method returns here even when
-                    ' its template ID is 0 and no PDF was shown.
-                    Exit Sub
                 End If
             End If
         End If
@@ -167,7 +166,9 @@ Partial Public Class frmSaleReprint
         Dim bDisplaySiteAddressOnPOSInvoice As Boolean
         Dim sSiteAddress As String = IIf(IsDBNull(dsInvoice.Tables(0).Rows(0).Item("SiteAddress")) = True, "", dsInvoice.Tables(0).Rows(0).Item("SiteAddress"))
 
-        bDisplaySiteAddressOnPOSInvoice = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63")(0).Item("Value")
+        If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63").Length > 0 Then
+            bDisplaySiteAddressOnPOSInvoice = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63")(0).Item("Value")
+        End If
         ' The site address replaces the company address only for layouts 2 and 5 with the setting
         ' on. The value is bound to the CompanyRegistration parameter below.
         If RepotTypeID = 2 And bDisplaySiteAddressOnPOSInvoice = True Then
@@ -202,7 +203,7 @@ Partial Public Class frmSaleReprint
 
         Dim iChannel As Integer = 0
         If dsInvoice IsNot Nothing AndAlso dsInvoice.Tables(0).Rows.Count > 0 Then
-            iChannel = dsInvoice.Tables(0).Rows(0)("ChannelID2")
+            iChannel = IIf(IsDBNull(dsInvoice.Tables(0).Rows(0)("ChannelID2")), 0, dsInvoice.Tables(0).Rows(0)("ChannelID2"))
         End If
 
         Dim bTillEnabled As Boolean
@@ -328,6 +329,8 @@ Partial Public Class frmSaleReprint
         clsReport.crvReport.ReportSource = cr
         clsReport.ShowDialog()
         clsReport.Dispose()
+        cr.Close()
+        cr.Dispose()
     End Sub
 
 End Class
