@@ -24,7 +24,7 @@ Partial Public Class frmSaleReprint
                     frmsys.Dispose()
                     ' If the settings dialog still leaves the report printer blank, the proof box
                     ' is unticked so that proof printing never stays on without a printer.
-                    If cSession.ReportPrinter.Trim = "" Then
+                    If cSession.ReportPrinter Is Nothing OrElse cSession.ReportPrinter.Trim = "" Then
                         chkConnectionproof.Checked = False
                     End If
                 Else
@@ -38,9 +38,10 @@ Partial Public Class frmSaleReprint
     ''' Previews the cashback voucher for a sale order. bFromSale only changes the copy count.
     ''' </summary>
     Private Sub PreviewCashBackVoucher(ByVal SaleOrderID As Integer, Optional ByVal bFromSale As Boolean = False)
+        Dim g_rptCashBackVoucher As CrystalDecisions.CrystalReports.Engine.ReportClass = Nothing
+        Dim g_frmReportViewer As frmReportViewer = Nothing
         Try
-            Dim g_rptCashBackVoucher As CrystalDecisions.CrystalReports.Engine.ReportClass
-            Dim g_frmReportViewer As New frmReportViewer
+            g_frmReportViewer = New frmReportViewer
 
             Dim g_dsCashBackVoucher As DataSet = oWS.CashBackVoucherRpt(SaleOrderID, cSession.DealerCode)
             ' Ends quietly with no message when no data set or no rows come back.
@@ -123,13 +124,21 @@ Partial Public Class frmSaleReprint
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+        Finally
+            If g_frmReportViewer IsNot Nothing Then g_frmReportViewer.Dispose()
+            If g_rptCashBackVoucher IsNot Nothing Then
+                g_rptCashBackVoucher.Close()
+                g_rptCashBackVoucher.Dispose()
+            End If
         End Try
     End Sub
 
     Private Sub PreviewInsuranceApplication(ByVal SaleOrderID As Integer)
+        Dim g_frmReportViewer As frmReportViewer = Nothing
+        Dim g_rptInsuranceApplication As rptInsuranceApplication = Nothing
         Try
-            Dim g_frmReportViewer As New frmReportViewer
-            Dim g_rptInsuranceApplication As New rptInsuranceApplication
+            g_frmReportViewer = New frmReportViewer
+            g_rptInsuranceApplication = New rptInsuranceApplication
             Dim g_dsInsuranceApplication As DataSet = GetInsurancePrintData(SaleOrderID)
             ' OrElse stops at Nothing, so Tables(0) is only read when a data set came back.
             If g_dsInsuranceApplication Is Nothing OrElse g_dsInsuranceApplication.Tables(0).Rows.Count = 0 Then
@@ -174,6 +183,12 @@ Partial Public Class frmSaleReprint
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+        Finally
+            If g_frmReportViewer IsNot Nothing Then g_frmReportViewer.Dispose()
+            If g_rptInsuranceApplication IsNot Nothing Then
+                g_rptInsuranceApplication.Close()
+                g_rptInsuranceApplication.Dispose()
+            End If
         End Try
     End Sub
 
@@ -310,10 +325,11 @@ Partial Public Class frmSaleReprint
     End Function
 
     Private Sub PrintETopupVoucherDirect(receiptContent As String, SaleOrderRef As String)
+        ' Declared As Object, so every report member below is bound late and a wrong name
+        ' fails only at run time.
+        Dim rptETopupVoucher As Object = Nothing
         Try
-            ' Declared As Object, so every report member below is bound late and a wrong name
-            ' fails only at run time.
-            Dim rptETopupVoucher As Object = New Calritro.Reports.crptETopupVoucher
+            rptETopupVoucher = New Calritro.Reports.crptETopupVoucher
 
             Dim ds As DataSet = cSession.LoggedInSite
 
@@ -370,6 +386,11 @@ Partial Public Class frmSaleReprint
             MsgBox("E-topup voucher printing failed.", MsgBoxStyle.Critical, "calritro connect")
             ' Shows the message and then rethrows, so the caller also sees the failure.
             Throw ex
+        Finally
+            If rptETopupVoucher IsNot Nothing Then
+                rptETopupVoucher.Close()
+                rptETopupVoucher.Dispose()
+            End If
 
 
         End Try
