@@ -71,6 +71,8 @@ Partial Public Class frmSaleReprint
             frmRV.crvReport.ReportSource = cReport
             frmRV.ShowDialog()
             frmRV.Dispose()
+            cReport.Close()
+            cReport.Dispose()
 
         Catch ex As Exception
             mCommon.MsgBox("E-topup voucher printing failed.", vbCritical, "salestar connect")
