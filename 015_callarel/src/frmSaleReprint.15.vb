@@ -105,10 +105,9 @@ Partial Public Class frmSaleReprint
                         ' ShowDialog blocks until the viewer is closed, and the viewer is disposed
                         ' before the generated file is deleted.
                         System.IO.File.Delete(pdfgentorepath)
+                        Return
                     End If
-                    ' This returns whenever the channel has a type 1 row, even when its template
-                    ' ID is 0, so no standard layout is exported in that case.
-                    Return
+                    ' When the template ID is 0, the standard layout below is exported.
                 End If
             End If
         End If
@@ -219,11 +218,11 @@ Partial Public Class frmSaleReprint
 
         Dim iChannel2 As Integer = 0
         If Not dsInvoice Is Nothing AndAlso dsInvoice.Tables(0).Rows.Count > 0 Then
-            iChannel2 = CInt(dsInvoice.Tables(0).Rows(0)("ChannelID2"))
+            iChannel2 = CInt(IIf(IsDBNull(dsInvoice.Tables(0).Rows(0)("ChannelID2")), 0, dsInvoice.Tables(0).Rows(0)("ChannelID2")))
         End If
         ' The discount columns are shown only when the invoice's channel has
         ' bDisplayInvoiceDiscount set. A null flag or a missing channel row means no discount.
-        If (Not cSession.dsSiteChannels.Tables(0) Is Nothing AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & iChannel2).Length > 0) Then
+        If (Not cSession.dsSiteChannels Is Nothing AndAlso Not cSession.dsSiteChannels.Tables(0) Is Nothing AndAlso cSession.dsSiteChannels.Tables(0).Select("channelID=" & iChannel2).Length > 0) Then
             bDisplayDiscount = CBool(IIf(IsDBNull(cSession.dsSiteChannels.Tables(0).Select("channelID=" & iChannel2)(0)("bDisplayInvoiceDiscount")), False, cSession.dsSiteChannels.Tables(0).Select("channelID=" & iChannel2)(0)("bDisplayInvoiceDiscount")))
         Else
             bDisplayDiscount = False
@@ -358,6 +357,8 @@ Partial Public Class frmSaleReprint
             Case 6
                 CType(crptRep, rptInvoiceAlternateFormat4).ExportToDisk(ExportFormatType.PortableDocFormat, file)
         End Select
+        CType(crptRep, ReportDocument).Close()
+        CType(crptRep, ReportDocument).Dispose()
     End Sub
 #End Region
 
