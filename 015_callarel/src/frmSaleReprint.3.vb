@@ -63,7 +63,7 @@ Partial Public Class frmSaleReprint
                             frm.Dispose()
                             ' Settings are read again after the system dialog closes, because the
                             ' user may have filled them in there.
-                            If cSession.ReceiptPrinter.Trim = "" Then
+                            If cSession.ReceiptPrinter Is Nothing OrElse cSession.ReceiptPrinter.Trim = "" Then
                                 chkReceipt.Checked = False
                             End If
                         Else
@@ -79,9 +79,9 @@ Partial Public Class frmSaleReprint
                             frm.Dispose()
                             ' The dialog can switch the printing mode, so the check follows
                             ' whichever mode is now active, not the one that led here.
-                            If cSession.bIsDirectPrinting = False And cSession.ReceiptPrinter.Trim = "" Then
-                                chkReceipt.Checked = False
-                            ElseIf cSession.ComPort.Trim = "" Then
+                            If cSession.bIsDirectPrinting = False Then
+                                If cSession.ReceiptPrinter Is Nothing OrElse cSession.ReceiptPrinter.Trim = "" Then chkReceipt.Checked = False
+                            ElseIf cSession.ComPort Is Nothing OrElse cSession.ComPort.Trim = "" Then
                                 chkReceipt.Checked = False
                             End If
                         Else
@@ -89,7 +89,7 @@ Partial Public Class frmSaleReprint
                         End If
                     End If
                 End If
-                PrintReceipt(False, -1, Nothing, Nothing)
+                If chkReceipt.Checked = True Then PrintReceipt(False, -1, Nothing, Nothing)
             End If
             ' A False result only means there were no voucher details. The remaining jobs still
             ' run.
@@ -169,27 +169,29 @@ Partial Public Class frmSaleReprint
                     If arr.Length = 0 Then
                         MsgBox("There's no invoice details to print.", MsgBoxStyle.Information, "calritro connect")
                     Else
-                        ' If email template 7 exists for application 9 in "en", the invoice email
+                        ' If email template 7 exists for application 9 in "en", each invoice email
                         ' is queued through the utility service. Otherwise each invoice is
                         ' exported and emailed directly.
                         If IsEmailTemplateExists(7, 9, "en", 0) Then
-                            ExportInvoiceToDisk(arr(i))
-                            Dim dsSo As DataSet = oWS.SaleOrderList(mintSOID, cSession.DealerCode)
-                            Dim intSiteID As Integer = 0
-                            ' The site ID stays 0 when the order lookup returns no rows.
-                            If dsSo.Tables(0).Rows.Count > 0 Then
-                                intSiteID = dsSo.Tables("tblSaleOrder").Rows(0).Item("SiteID")
-                            End If
-                            ' Criteria is a list of key|value pairs joined by commas. With site 4
-                            ' it reads "siteID|4,EmailAddress|" followed by the typed address and
-                            ' ",isPDF|1".
-                            Dim sEmailInvciteParams As String = "siteID|" & intSiteID & ",EmailAddress|" & txtEmail.Text & ",isPDF|1"
-                            Dim oRes As wsExternalUtilityServiceAPI.BusinessObjectOutOfPendingEmail = oWsExternalUtilityAPI.EmailPendingInsert(New PendingEmail() With {.EmailTypeID = 7, .OwnerID = CInt(arr(i)), .ProccessingStatusID = 1, .ApplicationID = 9, .LangCode = "en", .Criteria = sEmailInvciteParams}, Auth_wsExternalUtilityServiceAPI)
+                            For i = 0 To arr.Length - 1
+                                ExportInvoiceToDisk(arr(i))
+                                Dim dsSo As DataSet = oWS.SaleOrderList(mintSOID, cSession.DealerCode)
+                                Dim intSiteID As Integer = 0
+                                ' The site ID stays 0 when the order lookup returns no rows.
+                                If dsSo.Tables(0).Rows.Count > 0 Then
+                                    intSiteID = dsSo.Tables("tblSaleOrder").Rows(0).Item("SiteID")
+                                End If
+                                ' Criteria is a list of key|value pairs joined by commas. With site 4
+                                ' it reads "siteID|4,EmailAddress|" followed by the typed address and
+                                ' ",isPDF|1".
+                                Dim sEmailInvciteParams As String = "siteID|" & intSiteID & ",EmailAddress|" & txtEmail.Text & ",isPDF|1"
+                                Dim oRes As wsExternalUtilityServiceAPI.BusinessObjectOutOfPendingEmail = oWsExternalUtilityAPI.EmailPendingInsert(New PendingEmail() With {.EmailTypeID = 7, .OwnerID = CInt(arr(i)), .ProccessingStatusID = 1, .ApplicationID = 9, .LangCode = "en", .Criteria = sEmailInvciteParams}, Auth_wsExternalUtilityServiceAPI)
 
-                            ' A service error is shown but does not stop the remaining jobs.
-                            If oRes.IsError Then
-                                MsgBox(oRes.ErrorMessage, MsgBoxStyle.Critical, "calritro connect")
-                            End If
+                                ' A service error is shown but does not stop the remaining jobs.
+                                If oRes.IsError Then
+                                    MsgBox(oRes.ErrorMessage, MsgBoxStyle.Critical, "calritro connect")
+                                End If
+                            Next
                         Else
                             For i = 0 To arr.Length - 1
                                 ExportInvoiceToDisk(arr(i))
@@ -302,6 +304,7 @@ Partial Public Class frmSaleReprint
             ' The date range runs from 1800-01-01 to tomorrow, so the reference is what selects
             ' the order.
             dsSO = oWS.SaleOrderSearchForChannelReturnableOnly(strSalesOrderRef.ToString, "", 0, 0, New DateTime(1800, 1, 1), DateTime.Now.AddDays(1), "", "", "", 0, "", 0, "", "", False, True, True, True, True, cSession.DealerCode)
+            If dsSO.Tables(0).Rows.Count = 0 Then Exit Sub
             ChannelID = dsSO.Tables(0).Rows(0).Item("ChannelID")
             CustomerTypeID = dsSO.Tables(0).Rows(0).Item("CustomerTypeID")
 
