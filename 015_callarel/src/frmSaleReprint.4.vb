@@ -94,7 +94,7 @@ Partial Public Class frmSaleReprint
             ' After a normal run WordApp is already Nothing, so this only shuts down a Word
             ' instance left by a failure.
             If Not IsNothing(WordApp) Then
-                If Not IsNothing(WordApp.ActiveDocument) Then
+                If WordApp.Documents.Count > 0 Then
                     WordApp.Documents.Close()
                 End If
                 WordApp.Quit()
@@ -150,6 +150,10 @@ Partial Public Class frmSaleReprint
 
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString(), "salestar connect", MessageBoxButtons.OK)
+            If Not IsNothing(WordApp) Then
+                WordApp.Quit(Microsoft.Office.Interop.Word.WdSaveOptions.wdDoNotSaveChanges)
+                WordApp = Nothing
+            End If
         Finally
 
         End Try
@@ -296,8 +300,14 @@ Partial Public Class frmSaleReprint
                 cboSource.ValueMember = "MailMergeTemplateID"
 
                 cboSource.DataSource = dsMailTemplate.Tables("tblMailMergeTemplateSearchForChannelCustomerTypeList")
+            Else
+                chkDespatchLetter.Checked = False
+                chkDespatchLetter.Visible = False
+                cboTemplates.Visible = False
+                cboTemplates.DataSource = Nothing
             End If
 
+            Return True
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try

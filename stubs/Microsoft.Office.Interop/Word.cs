@@ -63,6 +63,8 @@ namespace Microsoft.Office.Interop.Word
             this.application = application;
         }
 
+        public int Count => open.Count;
+
         public WordDocument Open(string FileName)
         {
             WordDocument document = new WordDocument(File.ReadAllBytes(FileName));
