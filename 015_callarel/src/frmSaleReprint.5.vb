@@ -10,6 +10,8 @@ Partial Public Class frmSaleReprint
 
 #Region "private routines"
     Private Sub PrintInvoice(ByVal iInvoiceID As Integer)
+        Dim R As frmReportViewer = Nothing
+        Dim objReportDocument As Object = Nothing
         Try
             Dim iCurrencyID As Integer
 
@@ -20,7 +22,7 @@ Partial Public Class frmSaleReprint
             '''------------------------------------------------------------------------
             ''' Call the print preview routine
             '''------------------------------------------------------------------------
-            Dim R As New frmReportViewer
+            R = New frmReportViewer
             Dim sCurrenySymBol As String = ""
             Dim drStockHistory As DataRow
             Dim dsStockHistory As DataSet
@@ -126,6 +128,7 @@ Partial Public Class frmSaleReprint
 
 
             crParameterFields.Add(crParameterField(0))
+            crParameterFields.Add(crParameterField(1))
             crParameterFields.Add(crParameterField(2))
             crParameterFields.Add(crParameterField(3))
             crParameterFields.Add(crParameterField(4))
@@ -134,7 +137,6 @@ Partial Public Class frmSaleReprint
             R.crvReport.ParameterFieldInfo = crParameterFields
 
 
-            Dim objReportDocument
             Dim iChannelID As Integer = 0
             Dim bDisplayDiscount As Boolean
 
@@ -186,6 +188,12 @@ Partial Public Class frmSaleReprint
             ' Any exception while loading data or building the report ends the routine here with a
             ' message box and is not rethrown.
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+        Finally
+            If objReportDocument IsNot Nothing Then
+                objReportDocument.Close()
+                objReportDocument.Dispose()
+            End If
+            If R IsNot Nothing Then R.Dispose()
         End Try
     End Sub
 #End Region
