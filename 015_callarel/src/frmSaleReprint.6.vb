@@ -24,6 +24,7 @@ Partial Public Class frmSaleReprint
     ''' settings.
     ''' </summary>
     Private Sub PrintInvoiceDirect(ByVal iInvoiceID As Integer)
+        Dim Report As Object = Nothing ', CrystalReports Object
         Try
 
             Dim iInvoiceType As Integer = 1
@@ -110,7 +111,7 @@ Partial Public Class frmSaleReprint
                             ' 1- Invoice
                             ' 2- Credit Note
 
-                            Common.PrintCustomizableReport(dsTemp, iInvoiceTemplateID, iInvoiceReportTypeID, CInt(dsInvoice.Tables("tblInvoice").Rows(0).Item("ChannelID2")), 0, False, "", sDisplaySymbol, False, "", False)
+                            Common.PrintCustomizableReport(dsTemp, iInvoiceTemplateID, iInvoiceReportTypeID, iChannelID, 0, False, "", sDisplaySymbol, False, "", False)
                             ' Leaving here stops the built-in layout from also printing. It also
                             ' keeps the currency conversion above from running a second time
                             ' further down. Either way, amounts are multiplied by ExchangeRate at
@@ -124,7 +125,6 @@ Partial Public Class frmSaleReprint
 
             Dim sCurrenySymBol As String = ""
             Dim iCurrencyID As Integer
-            Dim Report As Object ', CrystalReports Object
             Dim iReportID As Integer
             Dim sPrinter As String
             Dim dispayChannel As Boolean
@@ -437,6 +437,11 @@ Partial Public Class frmSaleReprint
             ' A generic message is shown first, then the exception text in a second box.
             mCommon.MsgBox("Invoice printing failed.", MsgBoxStyle.Critical, "salestar connect")
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+        Finally
+            If Report IsNot Nothing Then
+                Report.Close()
+                Report.Dispose()
+            End If
         End Try
     End Sub
 
