@@ -72,7 +72,7 @@ Partial Public Class frmSaleReprint
                 Registration = IIf(IsDBNull(odtrDataSet.Item("RegisteredName")), "", odtrDataSet.Item("RegisteredName"))
                 ' A null breakdown flag defaults to True, the same as when no company row exists.
                 WithBreakdown = IIf(IsDBNull(odtrDataSet.Item("bWithCashBackBreakdown")), True, odtrDataSet.Item("bWithCashBackBreakdown"))
-                sCachBackClaimProcedure = IIf(IsDBNull(odtrDataSet.Item("CashBackClaimProcedure")), True, odtrDataSet.Item("CashBackClaimProcedure"))
+                sCachBackClaimProcedure = IIf(IsDBNull(odtrDataSet.Item("CashBackClaimProcedure")), "", odtrDataSet.Item("CashBackClaimProcedure"))
 
             Else
                 CompanyName = ""
@@ -107,10 +107,10 @@ Partial Public Class frmSaleReprint
 
     Private Sub PrintInsuranceApplication(SaleOrderID As Integer)
 
+        Dim oReportViewer As New frmReportViewer
+        Dim oReport As New rptInsuranceApplication
         Try
 
-            Dim oReportViewer As New frmReportViewer
-            Dim oReport As New rptInsuranceApplication
 
             Dim odtsDataSet As DataSet = GetInsurancePrintData(SaleOrderID)
             Dim oParameterValue(3) As ParameterDiscreteValue
@@ -177,6 +177,10 @@ Partial Public Class frmSaleReprint
         Catch ex As Exception
 
             Throw ex
+        Finally
+            oReport.Close()
+            oReport.Dispose()
+            oReportViewer.Dispose()
         End Try
 
     End Sub
