@@ -127,10 +127,10 @@ Partial Public Class frmSaleReprint
                             ' The file is deleted only after the modal viewer has closed and been
                             ' disposed, so the viewer has finished with it.
                             File.Delete(outputFile)
+                            ' A custom template ends the method here. The standard report below
+                            ' runs when no template is set, no row matched or the despatch data was empty.
+                            Exit Sub
                         End If
-                        ' Any matching channel row ends the method here. The standard report below
-                        ' only runs when no row matched or the despatch data was empty.
-                        Exit Sub
                     End If
                 End If
             End If
@@ -143,7 +143,7 @@ Partial Public Class frmSaleReprint
             ' When the first company row has no logo or has the flag off, the logo flag and image
             ' are cleared on every row. This changes the session's CompanyData, so later reports
             ' in the same session see the cleared values.
-            If IsDBNull(cSession.CompanyData.Tables(0).Rows(0)("SiteLogo")) OrElse CType(cSession.CompanyData.Tables(0).Rows(0)("bUseSiteLogo"), Boolean) = False Then
+            If cSession.CompanyData.Tables(0).Rows.Count = 0 OrElse IsDBNull(cSession.CompanyData.Tables(0).Rows(0)("SiteLogo")) OrElse CType(cSession.CompanyData.Tables(0).Rows(0)("bUseSiteLogo"), Boolean) = False Then
                 For Each SiteRow As DataRow In cSession.CompanyData.Tables(0).Rows
                     SiteRow("bUseSiteLogo") = False
                     SiteRow("SiteLogo") = DBNull.Value
@@ -167,8 +167,8 @@ Partial Public Class frmSaleReprint
                 strVATRegistrationNumber = ""
             End If
 
-            l_dtSiteChannel = cSession.dsSiteChannels.Tables("tblSiteChannel")
-            If l_dtSiteChannel.Rows.Count > 0 Then
+            If cSession.dsSiteChannels IsNot Nothing Then l_dtSiteChannel = cSession.dsSiteChannels.Tables("tblSiteChannel")
+            If l_dtSiteChannel IsNot Nothing AndAlso l_dtSiteChannel.Rows.Count > 0 Then
                 ' This lookup uses the form's channel, not the ChannelID in the despatch data. If
                 ' no row is found, or the value is DBNull, trackable data stays visible.
                 Dim selectedSiteChannelRows() As DataRow = l_dtSiteChannel.Select("ChannelID=" & mintSOChannelID)
@@ -224,6 +224,8 @@ Partial Public Class frmSaleReprint
             f.crvReport.ReportSource = rptDocument
             f.ShowDialog()
             f.Dispose()
+            rptDocument.Close()
+            rptDocument.Dispose()
         Catch ex As Exception
             Throw ex
         End Try
@@ -249,7 +251,7 @@ Partial Public Class frmSaleReprint
                     f.StartPosition = FormStartPosition.CenterParent
                     f.ShowDialog()
                     f.Dispose()
-                    If cSession.ReportPrinter.Trim = "" Then
+                    If cSession.ReportPrinter Is Nothing OrElse cSession.ReportPrinter.Trim = "" Then
                         chkCashbackVoucher.Checked = False
                     End If
                 Else
@@ -273,7 +275,7 @@ Partial Public Class frmSaleReprint
                     f.StartPosition = FormStartPosition.CenterParent
                     f.ShowDialog()
                     f.Dispose()
-                    If cSession.ReportPrinter.Trim = "" Then
+                    If cSession.ReportPrinter Is Nothing OrElse cSession.ReportPrinter.Trim = "" Then
                         DirectCast(sender, System.Windows.Forms.CheckBox).Checked = False
                     End If
                 Else
