@@ -142,7 +142,7 @@ Partial Public Class frmSaleReturn
                     ' Option Compare Text makes this string comparison case-insensitive. When the
                     ' loaded sale already has this invoice reference, the grid and its selection
                     ' are kept instead of searched again.
-                    If mdsSaleInvoiceSearch.Tables("tblInvoiceSearch").Rows(0)("InvoiceReference") = strTrackingNo Then
+                    If mdsSaleInvoiceSearch.Tables("tblInvoiceSearch").Rows.Count > 0 AndAlso mdsSaleInvoiceSearch.Tables("tblInvoiceSearch").Rows(0)("InvoiceReference") = strTrackingNo Then
                     Else
                         SearchByInvoiceRef(strTrackingNo)
                         BindSearchResult()
