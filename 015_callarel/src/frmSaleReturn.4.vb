@@ -129,7 +129,7 @@ Partial Public Class frmSaleReturn
     Private Function UnlockColumns(ByVal iRowNo As Integer)
         Try
             Dim ts As DataGridTableStyle = dgSearchresult.TableStyles("tblInvoiceSearch")
-            ts.GridColumnStyles(10).ReadOnly = False
+            ts.GridColumnStyles(0).ReadOnly = False
         Catch ex As Exception
             Throw ex
         End Try
