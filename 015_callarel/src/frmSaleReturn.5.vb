@@ -110,6 +110,10 @@ Partial Public Class frmSaleReturn
                         Dim iSelectedProductID As Object = drAccessory(i)("ProductID")
                         Dim drReturnSelected() As DataRow = mdsSaleReturn.Tables("tblSaleOrderDetail").Select("ProductID = " & iSelectedProductID & _
                                                                                 " AND SaleOrderDetailID = " & dr("SaleOrderDetailID"))
+                        If (drReturnSelected.Length <> 0) Then
+                            MessageBox.Show("Selected item has already added to the return list.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Exit Function
+                        End If
                         ' Edits go to a copy so the loaded sale order rows keep their sold values.
                         Dim dsExsistingSaleOder As DataSet = mdsExistingSaleOder.Copy
 
