@@ -44,6 +44,10 @@ Partial Public Class frmSaleReturn
                 ' Runs before the component's row goes, since its ProductID and TrackableItemID
                 ' are read from it.
                 UpdateInventory(drExchangecomp("ProductID"), drExchangecomp("TrackableItemID"), 1)
+                drExchangecomp.Delete()
+                For Each drExchangeItemRow As DataRow In mdsExchangeItem.Tables("tblSaleOrderItem").Select("ExchangeLinkID = " & exchangelinkID)
+                    drExchangeItemRow.Delete()
+                Next
                 drExchangeDetail.Delete()
                 mdsExchangeItem.AcceptChanges()
                 drdetail.Delete()
@@ -179,16 +183,20 @@ Partial Public Class frmSaleReturn
 
             ' Check to see if the product being exchanged is in the expected product class. 
             '   If not, send a warning.
+            drOriginal = mdsSaleReturn.Tables("tblSaleOrderDetail").Rows(dgReturn.CurrentRowIndex)
             If bConnectedItem = True Then
                 ' The class check runs only for connected items. When it fails, the function exits
-                ' without adding a detail row, but the split-return item row added above stays in
-                ' tblSaleOrderItem.
-                drOriginal = mdsSaleReturn.Tables("tblSaleOrderDetail").Rows(dgReturn.CurrentRowIndex)
+                ' without adding a detail row, and the split-return item row added above is
+                ' removed from tblSaleOrderItem.
                 iProductClassID = CType(dtProduct.Select("ProductID = " & iProdID)(0)("ProductClassID"), Integer)
                 drSelect = dtConnectionDefinitionComponentProductClass.Select("ConnectionDefinitionID =" & iConnectionDefinitionID & " AND " _
                  & "ProductClassID =" & iProductClassID)
                 If drSelect.Length = 0 Then
                     MessageBox.Show("Selected product is not in the expected product class." & vbNewLine & "Please select another product.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    If Not drNewItem Is Nothing Then
+                        mdsExchangeItem.Tables("tblSaleOrderItem").Rows.Remove(drNewItem)
+                    End If
+                    iSelectedTrackableItemIDs = Nothing
                     Exit Function
                 End If
             End If
