@@ -101,7 +101,7 @@ Partial Public Class frmSaleReturn
         Dim drCRSelected() As DataRow
         Dim drCurrentRowView As DataRowView
         Dim iLoop As Integer
-        Dim frmConfirmedReturn As frmSaleReturnOptions
+        Dim frmConfirmedReturn As frmSaleReturnOptions = Nothing
         Dim drProduct As DataRow
         Dim drProductClass() As DataRow
         Dim drCurrentReturnQTy() As DataRow
@@ -469,6 +469,10 @@ Partial Public Class frmSaleReturn
             End If
         Catch ex As Exception
             Throw ex
+        Finally
+            If Not (frmConfirmedReturn Is Nothing) Then
+                frmConfirmedReturn.Dispose()
+            End If
         End Try
 
     End Function
