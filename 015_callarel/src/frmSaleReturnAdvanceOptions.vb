@@ -148,7 +148,7 @@ Partial Public Class frmSaleReturnAdvanceOptions
                 .Add(mCommon.AddDataGridViewColumn("Comment", "ReturnComment", 400, DataGridViewContentAlignment.MiddleLeft, False, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, -1, True, 0, Nothing))
             End With
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
 
