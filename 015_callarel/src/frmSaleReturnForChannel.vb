@@ -357,6 +357,7 @@ Public Class frmSaleReturnForChannel
             frmFinacialDetailEdit.StartPosition = FormStartPosition.CenterScreen
             frmFinacialDetailEdit.CalritroOwner = Me
             frmFinacialDetailEdit.ShowDialog()
+            frmFinacialDetailEdit.Dispose()
 
             'Call any method to recalculcate values here
             CalculateTotal()
