@@ -606,7 +606,11 @@ Public Class frmSaleReturnOptions
                     If drReturnItem("ReturnStatusID") Is DBNull.Value Then
                         drReturnItem("SupplierAuthorisationRef") = txtAutorisationRef.Text
                         drReturnItem("ReturnComment") = txtComment.Text
-                        drReturnItem("RestockingFee") = txtRestockingFee.Tag
+                        If bForExchange = False AndAlso drReturnItem("bIntangible") Then
+                            drReturnItem("RestockingFee") = 0
+                        Else
+                            drReturnItem("RestockingFee") = txtRestockingFee.Tag
+                        End If
                         drReturnItem("UpdatedEmployeeID") = Calritro.View.Common.cSession.LogedInEmployeeID
                         drReturnItem("SupplierReturnReasonID") = cmbSupReturnType.SelectedValue
                         drReturnItem("ReturnReasonID") = cmbReturnReason.SelectedValue
@@ -772,8 +776,6 @@ Public Class frmSaleReturnOptions
                     If mdsTrackableProduct.Tables("tblProduct").Rows(0)("isAvailableForSale") = True Then
                         ' The replacement must pass the class check against the first return item.
                         If Me.CheckExchangeproductClass(drReturnItems(0)("ProductID"), mdsTrackableProduct.Tables("tblProduct").Rows(0)("ProductID")) Then
-                            ReDim iSelectedProductIDs(0)
-                            ReDim iSelectedTrackableItemIDs(0)
                             ' Narrows the view to this exact trackable item with ItemStatusID 1
                             ' and this ProductID. The filter stays on DefaultView after the
                             ' handler ends.
@@ -782,6 +784,8 @@ Public Class frmSaleReturnOptions
                                 mCommon.MsgBox(mCommon.GetResourceString("frmSaleConnectionWizard_TrackableItem_NotFound"), MsgBoxStyle.Information, "calritro connect")
                                 Exit Sub
                             End If
+                            ReDim iSelectedProductIDs(0)
+                            ReDim iSelectedTrackableItemIDs(0)
                             iSelectedProductIDs.SetValue(mdsTrackableProduct.Tables("tblProduct").Rows(0)("ProductID"), 0)
                             iSelectedTrackableItemIDs.SetValue(mdsTrackableProduct.Tables("tblProduct").Rows(0)("TrackableItemID"), 0)
                             ShowExchangeItemData(mdsTrackableProduct.Tables("tblProduct").Rows(0))
@@ -1060,7 +1064,7 @@ Public Class frmSaleReturnOptions
 
     Private Sub AdjustPannelTwoControls()
         For Each ctl As Control In Panel2.Controls
-            If Not ctl.Name = "Label11" Or ctl.Name = "Label47" Then
+            If Not (ctl.Name = "Label11" Or ctl.Name = "Label47") Then
                 ctl.Top = ctl.Top + 5
             End If
         Next
@@ -1071,6 +1075,7 @@ Public Class frmSaleReturnOptions
     End Sub
 
     Private Sub chkWithVAT_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkWithVAT.CheckedChanged
+        Try
         If chkWithVAT.Checked Then
             txtRestockingFee.Text = Math.Round(Decimal.Parse(txtRestockingFee.Text) + (Decimal.Parse(txtRestockingFee.Text) * (decTaxRate / 100)), 2).ToString
         Else
@@ -1079,5 +1084,8 @@ Public Class frmSaleReturnOptions
             ' Each direction rounds to two places.
             txtRestockingFee.Text = Math.Round((((100 / (100 + decTaxRate)) * Decimal.Parse(txtRestockingFee.Text))), 2).ToString
         End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 End Class
