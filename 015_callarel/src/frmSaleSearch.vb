@@ -97,7 +97,9 @@ Public Class frmSaleSearch
                 Me.SearchSaleOrder()
 
                 'Show result.
-                Me.BindSearchResult()
+                If Me.mdsSearchData IsNot Nothing AndAlso Me.mdsSearchData.Tables.Count > 0 Then
+                    Me.BindSearchResult()
+                End If
 
             End If
 
@@ -345,6 +347,7 @@ Public Class frmSaleSearch
             numberOfRecordPerPage = 0
         Catch ex As Exception
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.dgResult.DataSource = Nothing
         End Try
     End Function
 
