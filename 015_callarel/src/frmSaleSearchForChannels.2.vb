@@ -49,7 +49,7 @@ Partial Public Class frmSaleSearchForChannels
     ''' </summary>
     Public Sub New(ByVal CustomerID As Int32, ByVal ChannelID As SaleOrderChannel)
         InitializeComponent()
-        miSaleChannelID = SaleOrderChannel.Retail
+        miSaleChannelID = ChannelID
         miCustomerID = CustomerID
         mbForCustomer = True
 
