@@ -77,7 +77,11 @@ Partial Public Class frmSaleSearchForChannels
                     Next
                     If dsDetails IsNot Nothing Then
                         bAllowAudioSale = oWS.SaveAudioSale(dsDetails.GetChanges, cSession.DealerCode)
-                        mCommon.MsgBox("Successfully attached sale(s).", MsgBoxStyle.Information, "calritro connect")
+                        If bAllowAudioSale Then
+                            mCommon.MsgBox("Successfully attached sale(s).", MsgBoxStyle.Information, "calritro connect")
+                        Else
+                            mCommon.MsgBox("Could not attach sale(s).", MsgBoxStyle.Exclamation, "calritro connect")
+                        End If
                         ' Leaves without closing, so more orders can be attached to the same call.
                         Exit Sub
                     End If
@@ -283,10 +287,9 @@ Partial Public Class frmSaleSearchForChannels
                                     CType(CalritroOwner, frmSaleFulfillment).SaleOrderID = iSaleOrderID
                                 End If
                                 If TypeOf CalritroOwner Is frmInvoice And dgvDetails.CurrentCell Is Nothing = False Then
-                                    ' RowIndex is applied to the view's underlying table, so this
-                                    ' picks the focused order only while the view keeps table
-                                    ' order.
-                                    CType(CalritroOwner, frmInvoice).SelectedSaleOrder = CType(dgvDetails.DataSource, DataView).Table.Rows(dgvDetails.CurrentCell.RowIndex)
+                                    ' The bound item of the current grid row gives the focused
+                                    ' order, whatever order the grid is sorted in.
+                                    CType(CalritroOwner, frmInvoice).SelectedSaleOrder = CType(dgvDetails.Rows(dgvDetails.CurrentCell.RowIndex).DataBoundItem, DataRowView).Row
                                 End If
                                 If TypeOf CalritroOwner Is frmSaleReprint Then
                                     CType(CalritroOwner, frmSaleReprint).InvoiceReferenceFromSaleSearch = strInvoiceRef
