@@ -5,16 +5,14 @@ Partial Public Class frmSaleSearchForChannels
 
     Private Function ValidateCriteria() As Boolean
         Try
-            ' The order date range is tested first. The customer range is tested only when the
-            ' order range is not fully ticked.
+            ' The order date range is tested first, then the customer range.
             If dtpFromDate.Checked And dtpToDate.Checked = True Then
                 If dtpFromDate.Value > dtpToDate.Value Then
                     MessageBox.Show("Please enter a valid date range.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return False
-                Else
-                    Return True
                 End If
-            ElseIf dtpCusFrom.Checked And dtpCusTo.Checked = True Then
+            End If
+            If dtpCusFrom.Checked And dtpCusTo.Checked = True Then
                 If dtpCusFrom.Value > dtpCusTo.Value Then
                     MessageBox.Show("Please enter a valid date range.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return False
@@ -39,9 +37,11 @@ Partial Public Class frmSaleSearchForChannels
         ' This reads the row the grid shows as current, which assumes the grid is bound to
         ' mdvSearchData.
         Dim cm As CurrencyManager = BindingContext(mdvSearchData)
+        If cm.Count = 0 OrElse cm.Position < 0 Then Exit Sub
+        Dim drv As DataRowView = CType(cm.Current, DataRowView)
         ' Rows with SaleOrderTypeID 2 and ChannelID 4 cannot be picked, so btnSelect follows the
         ' current row.
-        If CType(cm.Current, DataRowView)("SaleOrderTypeID") = 2 And CType(cm.Current, DataRowView)("ChannelID") = 4 Then
+        If Not IsDBNull(drv("SaleOrderTypeID")) AndAlso Not IsDBNull(drv("ChannelID")) AndAlso drv("SaleOrderTypeID") = 2 AndAlso drv("ChannelID") = 4 Then
             btnSelect.Enabled = False
         Else
             btnSelect.Enabled = True
