@@ -66,12 +66,14 @@ Public Class frmSalesAndConnectionSummary
                 mdsLookups.Merge(Common.oWS.SalesAndConnectionSummaryLoadLookup(cSession.DealerCode))
 
             Catch ex As Web.Services.Protocols.SoapException
-                ' Failures are matched on message text. Any other SOAP error ends the load without
-                ' a message.
+                ' Failures are matched on message text. Any other SOAP error shows its own message
+                ' and ends the load.
                 If ex.Message.Contains("Authentication failed") Then
                     MessageBox.Show("Authentication failed", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ElseIf ex.Message.Contains("Please supply credentials") Then
                     MessageBox.Show("Please supply credentials", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Else
+                    MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
                 Exit Sub
             Catch ex As Exception
