@@ -102,8 +102,9 @@ Public Class frmSalesPersonDealerManagerSearch
     ''' </summary>
     Private Sub btnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click
         Try
-            mdsSerchData = Nothing
             Dim dsEmp As DataSet = Search()
+            If dsEmp Is Nothing Then Exit Sub
+            mdsSerchData = Nothing
             mdsSerchData = dsEmp
             BindSearchResult(dsEmp)
         Catch ex As Exception
@@ -210,12 +211,14 @@ Public Class frmSalesPersonDealerManagerSearch
                 dsSearch = oWS.EmployeeSearch(searchText, searchField, selectedIndex, chkActive.Checked, cSession.DealerCode)
 
             Catch SoapEx As SoapException
-                ' Only these two faults show a message. Any other SOAP fault returns Nothing
-                ' without one.
+                ' These two faults show a translated message. Any other SOAP fault shows its own
+                ' message. All of them return Nothing.
                 If SoapEx.Message.Contains("Authentication failed") Then
                     MessageBox.Show(Calritro.View.Common.mCommon.TranslateText("Authentication failed", ""), "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ElseIf SoapEx.Message.Contains("Please supply credentials") Then
                     MessageBox.Show(Calritro.View.Common.mCommon.TranslateText("Please supply credentials", ""), "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Else
+                    MessageBox.Show(SoapEx.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
                 dsSearch = Nothing
                 Exit Function
