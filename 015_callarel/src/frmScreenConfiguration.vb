@@ -104,6 +104,7 @@ Public Class frmScreenConfiguration
             dsTemp.Merge(ToDataSet(fnButtons.ScreenFunctionGroupControl))
 
             If dsTemp IsNot Nothing AndAlso dsTemp.Tables("ScreenFunctionbase") IsNot Nothing Then
+                dsScreens.Clear()
                 dsScreens.Merge(dsTemp.Tables("ScreenFunctionbase"))
 
                 If dsScreens IsNot Nothing AndAlso dsScreens.Tables.Count > 0 Then
