@@ -321,9 +321,9 @@ Public Class frmSelectConnection
                 miConnectionID = -999999999
                 Me.Close()
             ElseIf mdt.Rows.Count = 1 Then
-                ' The main connection ID is returned as ConnectionID, as in the deal path of
+                ' The connection's own ID is returned as ConnectionID, as in the non-deal path of
                 ' btnOK.
-                miConnectionID = CType(mdt.Rows(0)("MainConnectionID"), Integer)
+                miConnectionID = CType(mdt.Rows(0)("ConnectionID"), Integer)
                 miConnectionDefinitionID = CType(mdt.Rows(0)("ConnectionDefinitionID"), Integer)
                 Me.Close()
             End If
