@@ -120,9 +120,10 @@ Public Class frmSelectWelcomeLetterTemplate
                 dtLetterTemplates.ImportRow(drRule)
             Next
             Dim dvLetterTemplates As DataView = dtLetterTemplates.DefaultView
-            ' Descending order puts rules with a value ahead of blank ones, column by column with
+            ' Descending order puts rules with a value ahead of blank ones, and ascending HandsetOption
+            ' puts the exact option ahead of '2', column by column with
             ' Network weighed first, so row 0 is taken as the closest match.
-            dvLetterTemplates.Sort = "Network desc, ConnectionCategory desc, ConnectionType desc, BusinessType desc, HandsetOption desc"
+            dvLetterTemplates.Sort = "Network desc, ConnectionCategory desc, ConnectionType desc, BusinessType desc, HandsetOption asc"
             If dvLetterTemplates.Count > 0 Then
                 ' This is a one-element array, since VB bounds are inclusive.
                 Dim arrResult(0) As DataRow
