@@ -23,6 +23,7 @@ Partial Public Class frmSelfBill
             Dim rptReportCalritro As Object
             Dim objfrmReportViewer As New frmReportViewer
             Dim objfrmReportViewerPrintCalriTroget As New frmReportViewer
+            Try
 
             ''start all header setion
             Dim FooterString As String
@@ -315,15 +316,17 @@ Partial Public Class frmSelfBill
                 End Try
             End If
 
-            ' This is reached only when nothing escapes to the outer Catch. An error in the steps
-            ' above skips this cleanup.
+            Finally
+            ' This cleanup runs whether or not a step above throws. Any error then reaches the
+            ' outer Catch.
             objfrmReportViewer.Dispose()
             objfrmReportViewerPrintCalriTroget.Dispose()
             rptReportDetail.Close()
-            rptReportCalritro.Close()
+            If rptReportCalritro IsNot Nothing Then rptReportCalritro.Close()
             rptReportDetail.Dispose()
-            rptReportCalritro.Dispose()
+            If rptReportCalritro IsNot Nothing Then rptReportCalritro.Dispose()
             GC.Collect()
+            End Try
 
 
         Catch ex As Exception
