@@ -185,14 +185,16 @@ Partial Public Class frmSelfBill
             dtSelfBillType.Columns.Add(New DataColumn("SelfBillTypeID", Type.GetType("System.Int32")))
             dtSelfBillType.Columns.Add(New DataColumn("Name", Type.GetType("System.String")))
 
-            ' If no SelfBillCollection data was cached, valuePL is Nothing and this loop throws.
-            ' The rest of the method is skipped and mdsLookup is left as it was.
-            For Each refdata As Calritro.View.Common.wsReference.ReferenceData In valuePL
-                Dim drCollection As DataRow = dtSelfBillType.NewRow
-                drCollection("SelfBillTypeID") = refdata.ID
-                drCollection("Name") = refdata.Name
-                dtSelfBillType.Rows.Add(drCollection)
-            Next
+            ' If no SelfBillCollection data was cached, valuePL is Nothing and this loop is skipped.
+            ' The rest of the method still runs, with an empty self-bill type table.
+            If valuePL Is Nothing = False Then
+                For Each refdata As Calritro.View.Common.wsReference.ReferenceData In valuePL
+                    Dim drCollection As DataRow = dtSelfBillType.NewRow
+                    drCollection("SelfBillTypeID") = refdata.ID
+                    drCollection("Name") = refdata.Name
+                    dtSelfBillType.Rows.Add(drCollection)
+                Next
+            End If
 
             ' mdsLookup is replaced on every call. ListSelfBillType also replaces it, so whichever
             ' runs last wins.
