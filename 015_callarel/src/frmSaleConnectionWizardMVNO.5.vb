@@ -217,7 +217,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                                         ' columns, not the non-staff ones. For example, with
                                         ' HandsetTariffCommission null and TariffCountryCommission
                                         ' 5, TariffCountryNonStaffCommission is used.
-                                        NonSaleStaffCommission = IIf(IsDBNull(.Item("HandsetTariffCommission")), IIf(IsDBNull(.Item("TariffCountryCommission")), IIf(IsDBNull(.Item("TariffCategoryCommission")), 0, .Item("TariffCategoryNonStaffCommission")), .Item("TariffCountryNonStaffCommission")), .Item("HandsetTariffNonStaffCommission"))
+                                        NonSaleStaffCommission = IIf(IsDBNull(.Item("HandsetTariffCommission")), IIf(IsDBNull(.Item("TariffCountryCommission")), IIf(IsDBNull(.Item("TariffCategoryCommission")) OrElse IsDBNull(.Item("TariffCategoryNonStaffCommission")), 0, .Item("TariffCategoryNonStaffCommission")), .Item("TariffCountryNonStaffCommission")), .Item("HandsetTariffNonStaffCommission"))
                                         dCommissionForGP = IIf(IsDBNull(.Item("HandsetTariffCommissionForGP")), IIf(IsDBNull(.Item("TariffCountryCommissionForGP")), 0, .Item("TariffCountryCommissionForGP")), .Item("HandsetTariffCommissionForGP"))
                                         dNonsaleStaffCommissionForGP = IIf(IsDBNull(.Item("HandsetTariffNonSaleStaffCommissionForGP")), IIf(IsDBNull(.Item("TariffCountryNonSaleStaffCommissionForGP")), 0, .Item("TariffCountryNonSaleStaffCommissionForGP")), .Item("HandsetTariffNonSaleStaffCommissionForGP"))
 
