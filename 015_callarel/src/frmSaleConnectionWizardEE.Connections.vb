@@ -139,7 +139,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
                                 If IsDBNull(drHandsetTariffPriceCommissionCashBack("HandsetTariffCommission")) Then
                                     If IsDBNull(drHandsetTariffPriceCommissionCashBack("TariffCountryCommission")) Then
-                                        NonSaleStaffCommission = CDec(IIf(IsDBNull(drHandsetTariffPriceCommissionCashBack("TariffCategoryCommission")), 0, drHandsetTariffPriceCommissionCashBack("TariffCategoryNonStaffCommission")))
+                                        NonSaleStaffCommission = CDec(IIf(IsDBNull(drHandsetTariffPriceCommissionCashBack("TariffCategoryCommission")) OrElse IsDBNull(drHandsetTariffPriceCommissionCashBack("TariffCategoryNonStaffCommission")), 0, drHandsetTariffPriceCommissionCashBack("TariffCategoryNonStaffCommission")))
                                     Else
                                         NonSaleStaffCommission = CDec(drHandsetTariffPriceCommissionCashBack("TariffCountryNonStaffCommission"))
                                     End If
