@@ -215,8 +215,8 @@ Partial Public Class frmSaleConectionWizardNEW
                 Return True
             End If
 
-            ' A missing connection definition makes (0) throw. The Catch below turns that into
-            ' False.
+            ' A missing connection definition makes (0) throw. The Catch below shows the error
+            ' and returns False.
             drConDtl = dtConnectionDefinition.Select("ConnectionDefinitionID =" & iConnectionDefinitionID)(0)
 
             ' A DBNull flag counts as not mandatory.
@@ -236,7 +236,8 @@ Partial Public Class frmSaleConectionWizardNEW
             Else
                 Return True
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information, "calritro connect")
             Return False
         End Try
 
