@@ -37,6 +37,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
         Dim lstPreviousProofs As List(Of Calritro.View.Common.wsNetworkIntegration.CustomerProof)
         Dim mstrNetworkPricePlan As Calritro.View.Common.wsNetworkIntegration.PricePlan
         Dim dsTariff As DataSet
+        Dim bTariffSelected As Boolean = False
         Try
             lstProofIDCreditCheck = Nothing
             Dim bRetriveCreditCheck As Boolean = False
@@ -882,8 +883,9 @@ GetPricePlans:
                                 Application.DoEvents()
 
                                 If NetworkOutput Is Nothing OrElse NetworkOutput.IsError Then
-                                    If Not NetworkOutput Is Nothing Then cOutCredit.IsError = True
-                                    MsgBox(NetworkOutput.Status.ToString, MsgBoxStyle.Information, "calritro connect")
+                                    gbAbortPregressThread = True
+                                    If Not NetworkOutput Is Nothing AndAlso Not cOutCredit Is Nothing Then cOutCredit.IsError = True
+                                    MsgBox(If(NetworkOutput Is Nothing OrElse NetworkOutput.Status Is Nothing, "No price plans were returned by the network.", NetworkOutput.Status.ToString), MsgBoxStyle.Information, "calritro connect")
                                     Return False
                                 End If
 
@@ -1069,6 +1071,7 @@ GetPricePlans:
                                                 Next
                                                 bTariffFound = True
                                                 bOptions = True
+                                                bTariffSelected = True
                                             End If
                                             ' Reached only on an exact tariff match. The options
                                             ' come from GetAvailableServices for that plan code.
@@ -1081,8 +1084,9 @@ GetPricePlans:
                                                 NetworkServiceOutput = service.GetAvailableServices(5, pp, cInfo, serAuth, netAuth)
 
                                                 If NetworkServiceOutput Is Nothing OrElse NetworkServiceOutput.IsError Then
-                                                    cOutCredit.IsError = True
-                                                    MsgBox(NetworkServiceOutput.Status.ToString, MsgBoxStyle.Information, "calritro connect")
+                                                    gbAbortPregressThread = True
+                                                    If Not cOutCredit Is Nothing Then cOutCredit.IsError = True
+                                                    MsgBox(If(NetworkServiceOutput Is Nothing OrElse NetworkServiceOutput.Status Is Nothing, "No service options were returned by the network.", NetworkServiceOutput.Status.ToString), MsgBoxStyle.Information, "calritro connect")
                                                     Return False
                                                 Else
                                                     Dim lstServiceOptionCode As New List(Of String)
@@ -1133,6 +1137,7 @@ GetPricePlans:
                                                         Next
 
                                                         If Not dsTariffAndOptions Is Nothing Then
+                                                            bTariffSelected = True
                                                             For Each r As DataRow In dsTariffAndOptions.Tables("tblTariffOption").Rows
                                                                 lstString.Add(r("Code"))
                                                             Next
@@ -1166,6 +1171,7 @@ GetDecision:
                                 SaveNetworkIntegTransaction(cOutCredit, strVendorTransactionID)
                                 SetCreditCheckresults(cOutCredit)
                             End If
+                            If bTariffSelected Then Return True
                         End If
                     Else
                         ' A failed response drops the transaction id, so the next call builds a
@@ -1184,8 +1190,8 @@ GetDecision:
             ' transaction.
             gbAbortPregressThread = True
             strVendorTransactionID = ""
-            mstrNetworkSaleID = ""
             WriteToLog("Credit Check fails,SaleID :" & mstrNetworkSaleID & " " & ex.Message.ToString)
+            mstrNetworkSaleID = ""
             MsgBox(ex.Message.ToString, MsgBoxStyle.Information, "calritro connect")
             Return False
         Finally
