@@ -238,6 +238,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             ' A failed check leaves no response pending and closes the progress window.
             mboolWaitResponse = False
             gbAbortPregressThread = True
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
 
     End Sub
@@ -287,9 +288,9 @@ Partial Public Class frmSaleConnectionWizardMVNO
             ' search dialog.
             If Me.ConnectionType = gENUMConnectionType.MVNO Then
                 oProductSearch.cboNetwork.SelectedValue = NetworkID
-                oProductSearch.ConnectionProductSearch(IIf(cmbPhoneSearch.Tag Is Nothing, 0, DirectCast(cmbPhoneSearch.Tag, Product).pProductID), True, ServiceProviderID, NetworkID, iProductTypeID, blnIsSIMonly)
+                oProductSearch.ConnectionProductSearch(If(cmbPhoneSearch.Tag Is Nothing, 0, DirectCast(cmbPhoneSearch.Tag, Product).pProductID), True, ServiceProviderID, NetworkID, iProductTypeID, blnIsSIMonly)
             Else
-                oProductSearch.ConnectionProductSearch(IIf(cmbPhoneSearch.Tag Is Nothing, 0, DirectCast(cmbPhoneSearch.Tag, Product).pProductID), True, ServiceProviderID, NetworkID, iProductTypeID, blnIsSIMonly)
+                oProductSearch.ConnectionProductSearch(If(cmbPhoneSearch.Tag Is Nothing, 0, DirectCast(cmbPhoneSearch.Tag, Product).pProductID), True, ServiceProviderID, NetworkID, iProductTypeID, blnIsSIMonly)
             End If
 
             If oProductSearch.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -306,6 +307,8 @@ Partial Public Class frmSaleConnectionWizardMVNO
             EnableDisableHandsetTariffRestriction()
         Catch ex As Exception
             mCommon.gbAbortPregressThread = True
+            If Not IsNothing(oProductSearch) Then oProductSearch.Dispose()
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
 
     End Sub
@@ -404,7 +407,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             ' A supplier is passed to the handset search only when a tariff has been chosen.
             If cmbTariffSearch.Tag Is Nothing = False Then iCurrentTariffSupplierID = GetDefaultSupplierID()
 
-            oProductSearch.ConnectionProductSearch(IIf(cmbTariffSearch.Tag Is Nothing, 0, DirectCast(cmbTariffSearch.Tag, Product).pProductID), False, IIf(cmbTariffSearch.Tag Is Nothing, 0, iCurrentTariffSupplierID), NetworkID)
+            oProductSearch.ConnectionProductSearch(If(cmbTariffSearch.Tag Is Nothing, 0, DirectCast(cmbTariffSearch.Tag, Product).pProductID), False, IIf(cmbTariffSearch.Tag Is Nothing, 0, iCurrentTariffSupplierID), NetworkID)
             oProductSearch.IsOverrideHandsetTariffRestriction = chkOverrideHTRestrictions.Checked
             oProductSearch.ShowDialog()
             oProductSearch.Dispose()
@@ -489,6 +492,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
             ' ID 0 marks the scan as a new proof not yet saved.
             iProofID = 0
+            pdfData = Nothing
             btnProofSaveAdd.Enabled = True
             btnProofViewFullSize.Enabled = True
 
