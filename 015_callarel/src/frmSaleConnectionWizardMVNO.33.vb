@@ -189,6 +189,10 @@ Partial Public Class frmSaleConnectionWizardMVNO
                     dtpProofValidTill.Value = System.DateTime.Now
                     dtpProofValidTill.Checked = False
                 Else
+                    dtProof.RejectChanges()
+                    dtProofCustomer.RejectChanges()
+                    dtProofFieldValue.RejectChanges()
+                    iProofID = 0
                     mCommon.MsgBox("Unable to save.", MsgBoxStyle.Information, "calritro connect")
                 End If
             Else  'Edit Entry
@@ -202,9 +206,11 @@ Partial Public Class frmSaleConnectionWizardMVNO
                         drProof("ProofTypeID") = CInt(cmbProofType.SelectedValue)
                         drProof("Name") = txtProofName.Text
                         drProof("Description") = String.Empty
-                        ' The edit path has no PDF branch. The document is rebuilt from imgProof,
-                        ' or set to DBNull when imgProof is Nothing.
-                        If imgProof IsNot Nothing Then
+                        ' A stored PDF keeps its document and thumbnail. Otherwise the document is
+                        ' rebuilt from imgProof, or set to DBNull when imgProof is Nothing.
+                        If Not IsDBNull(drProof("bPDFfile")) AndAlso CBool(drProof("bPDFfile")) Then
+                            ' The stored PDF document and thumbnail stay as they are.
+                        ElseIf imgProof IsNot Nothing Then
                             drProof("ProofDocument") = BelraTix.Images.ConvertImage(imgProof)
                             drProof("ProofDocumentThumb") = BelraTix.Images.ResizeImage(CType(imgProof.Clone, Image), sizeThumbnail.Width, sizeThumbnail.Height, True, 75)
                         Else
