@@ -389,6 +389,56 @@ Public Class WizardDialogsTests
     End Sub
 
     ''' <summary>
+    ''' A SIM-only sale browses for its tariff before any handset is chosen: the wizard's Browse
+    ''' (btnTariffBrowse) opens the product search with no handset (frmSaleConnectionWizardMVNO.32).
+    ''' </summary>
+    <Fact>
+    Public Sub MvnoWizard_TariffBrowseOpensTheProductSearchBeforeAHandsetIsChosen()
+        Dim dsServer As New DataSet("Server")
+        ' The MVNO process's credit limit setting, which the wizard reads as it loads.
+        With dsServer.Tables.Add("tblEbusinessProcessAdditionalSetting")
+            .Columns.Add("items", GetType(String))
+            .Rows.Add("500")
+        End With
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        Dim oBefore() As DataSet = SessionAfterSignIn()
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Dim bSearchShown As Boolean = False
+        Dim oClose As New Timer With {.Interval = 100}
+        AddHandler oClose.Tick, Sub()
+                                    For Each oSearch As Form In Application.OpenForms.OfType(Of callarel.frmConnectionProductSearch).Where(Function(f) f.Visible).ToList()
+                                        bSearchShown = True
+                                        oSearch.DialogResult = DialogResult.Cancel
+                                    Next
+                                End Sub
+        oClose.Start()
+        Try
+            Using frm As New callarel.frmSaleConnectionWizardMVNO(30, 1, New DataTable("tblConnection"), New DataTable("tblConnectionComponent"), New DataTable("tblInsurance"), _
+                                                                  New DataTable("tblProof"), New DataTable("tblProofConnection"), New DataTable("tblProofCustomer"), _
+                                                                  0, 0, "", 7, False, Nothing, True, Nothing)
+                frm.Show()
+                Application.DoEvents()
+                Assert.Null(Control(Of ComboBox)(frm, "cmbPhoneSearch").Tag)
+                lstMessages.Clear()
+                ' The Browse button sits on the product tab: its Click is raised as a press raises it.
+                GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Control(Of Button)(frm, "btnTariffBrowse"), {EventArgs.Empty})
+                Application.DoEvents()
+                Assert.True(bSearchShown)
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oClose.Stop()
+            oAnswer.Stop()
+            RestoreSession(oBefore)
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The retail sale's Add Connection (frmRetailNew.43 ShowNetworkSelection): Vodafone chosen in
     ''' the network list opens Vodafone's own wizard on the sale's tables, which lists the tariffs of
     ''' that network only.
