@@ -1273,8 +1273,8 @@ SaveIntegDetails:
             ' and shows the message, and returns False.
             gbAbortPregressThread = True
             strVendorTransactionID = ""
-            mstrNetworkSaleID = ""
             WriteToLog("Credit Check fails,SaleID :" & mstrNetworkSaleID & " " & ex.Message.ToString())
+            mstrNetworkSaleID = ""
             MsgBox(ex.Message.ToString(), MsgBoxStyle.Information, "calritro connect")
             Return False
         End Try
