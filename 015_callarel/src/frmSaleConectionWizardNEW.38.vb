@@ -39,8 +39,8 @@ Inherits callarel.frmBase
             ' unit. For example, Years="2" and Months="6" gives "(Duration: 2Years 6Months )". The
             ' title is followed by a dot, so "Mr" prints as "Mr. ". The outer test on the second
             ' row includes the Bank fields, so the left box appears when either a previous address
-            ' or any bank detail exists. The Previous1 country is printed whenever one of the
-            ' listed Previous1 fields is set, even if Country itself is empty. The mailto anchor
+            ' or any bank detail exists. The Previous1 country is printed when Country itself is
+            ' set, like the other address lines. The mailto anchor
             ' is written with disable-output-escaping so its tags reach the HTML unescaped, while
             ' the address itself goes through value-of and keeps normal escaping.
             Dim strXSLT As String = _
@@ -212,7 +212,7 @@ Inherits callarel.frmBase
         vbNewLine & "<xsl:value-of select=""Root/Address/Previous1/PostCode""/>" & _
         vbNewLine & "<br/>" & _
         vbNewLine & "</xsl:if>" & _
-        vbNewLine & "<xsl:if test=""Root/Address/Previous1/PostCode != '' or Root/Address/Previous1/HouseName != '' or Root/Address/Previous1/HouseNumber != '' or Root/Address/Previous1/Flat != '' or Root/Address/Previous1/SubStreetName != '' or Root/Address/Previous1/StreetName != '' or Root/Address/Previous1/City != '' or Root/Address/Previous1/@Years != '' or Root/Address/Previous1/@Months != ''"">" & _
+        vbNewLine & "<xsl:if test=""Root/Address/Previous1/Country !=''"">" & _
         vbNewLine & "<xsl:value-of select=""Root/Address/Previous1/Country""/>" & _
         vbNewLine & "<br/>" & _
         vbNewLine & "</xsl:if>" & _
