@@ -202,12 +202,12 @@ Partial Public Class frmSaleConectionWizardNEW
 
             'Remaining Days
             If tcConectionWizard.SelectedTab Is tpgProduct And tConnectionType = mCommon.ConnectionTypes.UPGRADE And bRemainingDaysAdded = False And iCustomerID <> 0 And txtPhoneNo.Text.Trim() <> "" Then
-                ' The flag is set before the call, so the renewal date is extended at most once
-                ' per form, even if the call throws. A result of 45 moves the renewal date 45 days
-                ' later, and 0 leaves it unchanged.
-                bRemainingDaysAdded = True
+                ' The flag is set after the date is moved, so the renewal date is extended at most
+                ' once per form, and a failed call is tried again on a later visit. A result of 45
+                ' moves the renewal date 45 days later, and 0 leaves it unchanged.
                 Dim oResult As Object = mCommon.GetConnectionRemainingDays(iCustomerID, txtPhoneNo.Text, iNetworkID, dtpConnectionDate.Value, 0)
                 dtpConnectionRenewalDate.Text = DateAdd(DateInterval.Day, oResult, dtpConnectionRenewalDate.Value)
+                bRemainingDaysAdded = True
             End If
 
             If Me.tcConectionWizard.SelectedTab Is tpgCustomer And (tConnectionType = mCommon.ConnectionTypes.NEW_ Or tConnectionType = mCommon.ConnectionTypes.MIGRATE) Then
@@ -453,9 +453,9 @@ Partial Public Class frmSaleConectionWizardNEW
 
             'Remaining Days
             If tcConectionWizard.SelectedTab Is tpgProduct And tConnectionType = mCommon.ConnectionTypes.UPGRADE And bRemainingDaysAdded = False And iCustomerID <> 0 And txtPhoneNo.Text.Trim() <> "" Then
-                bRemainingDaysAdded = True
                 Dim oResult As Object = mCommon.GetConnectionRemainingDays(iCustomerID, txtPhoneNo.Text, iNetworkID, dtpConnectionDate.Value, 0)
                 dtpConnectionRenewalDate.Text = DateAdd(DateInterval.Day, oResult, dtpConnectionRenewalDate.Value)
+                bRemainingDaysAdded = True
             End If
 
             If Me.tcConectionWizard.SelectedTab Is tpgCustomer And (tConnectionType = mCommon.ConnectionTypes.NEW_ Or tConnectionType = mCommon.ConnectionTypes.MIGRATE) Then
