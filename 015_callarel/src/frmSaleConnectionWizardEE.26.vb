@@ -208,12 +208,13 @@ Partial Public Class frmSaleConnectionWizardEE
             End If
             ' Applies to upgrades only, and needs a saved customer and a non-blank phone number.
             If tcConectionWizard.SelectedTab Is tpgProduct And tConnectionType = ConnectionTypes.UPGRADE And bRemainingDaysAdded = False And iCustomerID <> 0 And txtPhoneNo.Text.Trim <> "" Then
-                bRemainingDaysAdded = True
                 Dim drDays = mCommon.GetConnectionRemainingDays(iCustomerID, txtPhoneNo.Text, iNetworkID, dtpConnectionDate.Value, 0)
                 ' The remaining days are added to the renewal date already shown. For example, a
                 ' renewal 30 days out plus 45 remaining days lands 75 days out. Because the flag
-                ' is set first, returning to this tab does not add them again.
+                ' is then set, returning to this tab does not add them again; a failed lookup is
+                ' tried again.
                 dtpConnectionRenewalDate.Text = DateAdd(DateInterval.Day, drDays, dtpConnectionRenewalDate.Value)
+                bRemainingDaysAdded = True
             End If
             'Pickup Exclusive Customer Information
             If tcConectionWizard.SelectedTab Is tpgCustomer And (tConnectionType = ConnectionTypes.NEW_ Or tConnectionType = ConnectionTypes.MIGRATE) Then
@@ -418,9 +419,9 @@ Partial Public Class frmSaleConnectionWizardEE
 
             End If
             If tcConectionWizard.SelectedTab Is tpgProduct And tConnectionType = ConnectionTypes.UPGRADE And bRemainingDaysAdded = False And iCustomerID <> 0 And txtPhoneNo.Text.Trim <> "" Then
-                bRemainingDaysAdded = True
                 Dim drDays = mCommon.GetConnectionRemainingDays(iCustomerID, txtPhoneNo.Text, iNetworkID, dtpConnectionDate.Value, 0)
                 dtpConnectionRenewalDate.Text = DateAdd(DateInterval.Day, drDays, dtpConnectionRenewalDate.Value)
+                bRemainingDaysAdded = True
             End If
             'Pickup Exclusive Customer Information
             If tcConectionWizard.SelectedTab Is tpgCustomer And (tConnectionType = ConnectionTypes.NEW_ Or tConnectionType = ConnectionTypes.MIGRATE) Then
