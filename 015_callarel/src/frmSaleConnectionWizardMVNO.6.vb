@@ -71,7 +71,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
                 ' A DBNull value keeps shortcuts on. A False value turns off copy and paste
                 ' shortcuts in the re-entry box, so the number has to be typed a second time.
-                txtRePhoneNo.ShortcutsEnabled = IIf(IsDBNull(drSystemSettings.Item("Value")), True, CBool(drSystemSettings.Item("Value")))
+                txtRePhoneNo.ShortcutsEnabled = If(IsDBNull(drSystemSettings.Item("Value")), True, CBool(drSystemSettings.Item("Value")))
             End If
 
             If Not cSession.ChannelList Is Nothing AndAlso cSession.ChannelList.Tables("tblChannel").Rows.Count > 0 Then
