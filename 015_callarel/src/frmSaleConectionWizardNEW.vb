@@ -173,7 +173,7 @@ Partial Public Class frmSaleConectionWizardNEW
                 Dim drSystemSetting As DataRow = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=57")(0)
                 ' ShortcutsEnabled False turns off the shortcut keys and the context menu on the
                 ' re-entry box. A null Value keeps them on.
-                txtRePhoneNo.ShortcutsEnabled = CBool(IIf(IsDBNull(drSystemSetting("Value")), True, CBool(drSystemSetting("Value"))))
+                txtRePhoneNo.ShortcutsEnabled = CBool(If(IsDBNull(drSystemSetting("Value")), True, CBool(drSystemSetting("Value"))))
             End If
 
             'check if user have rights to save connection when mandetory fields are blank
