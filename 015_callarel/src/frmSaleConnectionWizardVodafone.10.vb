@@ -166,7 +166,11 @@ Partial Public Class frmSaleConnectionWizardVodafone
             Dim dr As DataRow
             dsHandsets = New DataSet
             drHandsets = dtHandsets.Select("ProductTypeID in(1)")
-            dsHandsets.Merge(drHandsets)
+            If drHandsets.Length > 0 Then
+                dsHandsets.Merge(drHandsets)
+            Else
+                dsHandsets.Tables.Add(dtHandsets.Clone())
+            End If
             If dsHandsets.Tables(0).Select("ProductID=-1").Length = 0 Then
                 dr = dsHandsets.Tables(0).NewRow
                 dr("Name") = ""
