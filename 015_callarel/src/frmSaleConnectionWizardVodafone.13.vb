@@ -16,7 +16,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
     ''' <summary>
     ''' Every checked addition must have a network product code before any online step runs. Returns
-    ''' False when one is missing, and also on any exception, in which case no message is shown.
+    ''' False when one is missing, and also on any exception, in which case the error is shown and logged.
     ''' </summary>
     Private Function ValidateAddtionsBeforeCreditChecks() As Boolean
 
@@ -40,7 +40,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                 dr2 = dr(i)
                 intSalesID = dr2.Item("ProductID")
                 ' This assumes the failed product exists in dtProduct. If it does not, indexing
-                ' the empty Select result throws, and the Catch returns False with no message.
+                ' the empty Select result throws, and the Catch shows the error and returns False.
                 drP = dtProduct.Select("ProductID=" & intSalesID)(0)
                 strFailedProducts = strFailedProducts + vbCrLf + drP.Item("name")
 
@@ -58,7 +58,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
             End If
 
         Catch ex As Exception
-            ' The caller only gets False here. The user sees no explanation for an exception.
+            ' The caller gets False here. The user sees the error text, which is also logged.
+            WriteToLog("Validate additions fails " & ex.Message.ToString())
+            MsgBox(FormatMsg(ex.Message.ToString()), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "salestar connect")
             Return False
 
         End Try
