@@ -49,7 +49,7 @@ Partial Public Class frmSaleConectionWizardNEW
                 For Each drr As DataRow In .Select("Addtions=" & 0)
                     intProductID = drr("ProductID")
                     ' The name comes from the first dtProduct row with the same ProductID. If
-                    ' there is none, this throws and the function returns False without a message.
+                    ' there is none, this throws and the function shows the error and returns False.
                     dtrProduct = dtProduct.Select("ProductID=" & intProductID)(0)
                     strProductCode = strProductCode + vbNewLine + dtrProduct("name")
                     chkRegisterConAuto.Checked = False
@@ -61,6 +61,7 @@ Partial Public Class frmSaleConectionWizardNEW
             End With
             Return True
         Catch ex As Exception
+            mCommon.MsgBox(FormatMsg(ex.Message), MsgBoxStyle.Information, "salestar connect")
             Return False
         End Try
     End Function
