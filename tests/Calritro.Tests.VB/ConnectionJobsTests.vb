@@ -141,6 +141,34 @@ Public Class ConnectionJobsTests
     End Sub
 
     <Fact>
+    Public Sub TheVodafoneWizardsGrossProfitCountsTheTickedOptionAndNotTheUntickedService()
+        Dim dsServer As DataSet = ShippedData()
+        Dim sDataFile As String = Nothing
+        ChannelSaleTests.SignedIn(ChannelSaleTests.StartServer(Nothing, New StringWriter, sDataFile), 1, 0D)
+        cSession.dsCache = New DataSet
+        For Each sTable As String In {"tblProduct", "tblProductClass", "tblConnectionDefinition", "tblConnectionDefinitionComponent", "tblConnectionDefinitionComponentProductClass"}
+            cSession.dsCache.Merge(dsServer.Tables(sTable))
+        Next
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            Using frm As New callarel.frmSaleConnectionWizardVodafone(New DataTable("tblConnection"), dsServer.Tables("tblConnectionComponent").Clone(), New DataTable, New DataTable, New DataTable, New DataTable, 0, 0)
+                frm.NetworkID = 1
+                CType(Member(GetType(callarel.frmSaleConnectionWizardVodafone), "ListServiceItem"), Reflection.MethodInfo).Invoke(frm, New Object() {1})
+                ' Extra 5GB data (5.00, no cost) ticked; Visual voicemail (2.00) left unticked.
+                CType(frm.Controls.Find("chkTariffOptions", True)(0), CheckedListBox).SetItemChecked(0, True)
+                CType(Member(GetType(callarel.frmSaleConnectionWizardVodafone), "CalculateGP"), Reflection.MethodInfo).Invoke(frm, Nothing)
+                Assert.Equal(callarel.mCommon.sGPText & "5", frm.Controls.Find("lblGP", True)(0).Text)
+                Assert.Empty(lstMessages)
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.dsCache = Nothing
+            ChannelSaleTests.SignedOut(sDataFile)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ADealTakesTheContractHandsetAtItsSellingPrice()
         Dim dsServer As DataSet = ShippedData()
         Dim sDataFile As String = Nothing
