@@ -698,7 +698,7 @@ Partial Public Class frmAddDealTrackableItem
         Dim dtCommissionPaymentBySupplier As DataTable = dsCommissionPaymentBySupplier.Tables("tblProductCommission")
         Try
             Dim drSupplier As DataRow
-            If dtCommissionPaymentBySupplier Is Nothing Then
+            If dtCommissionPaymentBySupplier Is Nothing OrElse dtCommissionPaymentBySupplier.Rows.Count = 0 Then
                 Return 0
             ElseIf dtCommissionPaymentBySupplier.Rows.Count = 1 Then
                 drSupplier = dtCommissionPaymentBySupplier.Rows(0)
