@@ -85,7 +85,7 @@ Partial Public Class frmAddRemoveConnectionComponent
 
         Try
 
-            If dtCommission Is Nothing Then
+            If dtCommission Is Nothing OrElse dtCommission.Rows.Count = 0 Then
                 Return Nothing
 
             ElseIf dtCommission.Rows.Count = 1 Then
