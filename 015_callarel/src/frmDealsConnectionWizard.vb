@@ -663,7 +663,7 @@ Public Class frmDealsConnectionWizard
         Dim dsProductCommission As DataSet = Calritro.View.Common.Common.oWs.ProductCommissionBySupplierList(iSupplierID, iProductID, cSession.DealerCode)
         Dim dtProductCommission As DataTable = dsProductCommission.Tables("tblProductCommission")
         Try
-            If dtProductCommission Is Nothing Then Return 0
+            If dtProductCommission Is Nothing OrElse dtProductCommission.Rows.Count = 0 Then Return 0
             ' With one row, that supplier is taken without asking. With any other count and a
             ' fixed supplier, 0 is returned, meaning not accepted. With no supplier given, the
             ' picker is shown, and cancelling returns 0. dCommission changes only when a supplier
