@@ -215,7 +215,7 @@ Partial Public Class frmRetailNew
         Dim frm As frmSaleHandsetTariffServiceProviders
         Dim rProd As DataRow
         Try
-            If dtCommission Is Nothing Then
+            If dtCommission Is Nothing OrElse dtCommission.Rows.Count = 0 Then
                 Return 0
 
             ElseIf dtCommission.Rows.Count = 1 Then
@@ -232,8 +232,8 @@ Partial Public Class frmRetailNew
                 Return dtCommission.Rows(0)("SupplierID")
 
             Else
-                ' Zero rows or several rows reach this branch. A given supplier without exactly
-                ' one row is rejected.
+                ' Several rows reach this branch. A given supplier without exactly one row is
+                ' rejected.
                 If iSupplierID <> 0 Then
                     'this supplier is not avaliable
                     Return 0
