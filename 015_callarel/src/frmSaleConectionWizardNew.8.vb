@@ -33,7 +33,7 @@ Partial Public Class frmSaleConectionWizardNEW
         Try
 
             '// If the loading product has no suppliers return
-            If dTbl Is Nothing Then Return 0
+            If dTbl Is Nothing OrElse dTbl.Rows.Count = 0 Then Return 0
 
             '// If the loading product has only one suppliers set suppliers and commissions and return
             If dTbl.Rows.Count = 1 Then
