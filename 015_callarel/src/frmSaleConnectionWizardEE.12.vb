@@ -20,7 +20,7 @@ Partial Public Class frmSaleConnectionWizardEE
         Dim tblProductCommissionProviders As DataTable = oProductCommissionProviders.Tables("tblProductCommission")
 
         Try
-            If tblProductCommissionProviders Is Nothing = True Then
+            If tblProductCommissionProviders Is Nothing = True OrElse tblProductCommissionProviders.Rows.Count = 0 Then
                 Return 0
             End If
 
