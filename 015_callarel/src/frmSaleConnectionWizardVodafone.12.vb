@@ -153,17 +153,18 @@ Partial Public Class frmSaleConnectionWizardVodafone
                 Return 0
             ElseIf iSupplierID = 0 Then
                 ''Suppliers
-                Dim oServices As New frmSaleHandsetTariffServiceProviders(oProductCommission)
-                oServices.SalestarOwner = Me
-                oServices.StartPosition = FormStartPosition.CenterParent
-                If oServices.ShowDialog() = DialogResult.OK Then
-                    oProductCommissionRow = oProductCommission.Select("SupplierID=" & oServices.SupplierID)(0)
-                    dCommission = IIf(IsDBNull(oProductCommissionRow("CountryCommission")) = True, IIf(IsDBNull(oProductCommissionRow("CategoryCommission")) = True, 0, oProductCommissionRow("CategoryCommission")), oProductCommissionRow("CountryCommission"))
-                    dNonSaleStaffCommission = IIf(IsDBNull(oProductCommissionRow("CountryCommission")) = True, IIf(IsDBNull(oProductCommissionRow("CategoryCommission")) = True, 0, Val(oProductCommissionRow("CategoryNonSaleStaffCommission") & "")), Val(oProductCommissionRow("CountryNonSaleStaffCommission") & ""))
-                    Return oServices.SupplierID
-                Else
-                    Return 0
-                End If
+                Using oServices As New frmSaleHandsetTariffServiceProviders(oProductCommission)
+                    oServices.SalestarOwner = Me
+                    oServices.StartPosition = FormStartPosition.CenterParent
+                    If oServices.ShowDialog() = DialogResult.OK Then
+                        oProductCommissionRow = oProductCommission.Select("SupplierID=" & oServices.SupplierID)(0)
+                        dCommission = IIf(IsDBNull(oProductCommissionRow("CountryCommission")) = True, IIf(IsDBNull(oProductCommissionRow("CategoryCommission")) = True, 0, oProductCommissionRow("CategoryCommission")), oProductCommissionRow("CountryCommission"))
+                        dNonSaleStaffCommission = IIf(IsDBNull(oProductCommissionRow("CountryCommission")) = True, IIf(IsDBNull(oProductCommissionRow("CategoryCommission")) = True, 0, Val(oProductCommissionRow("CategoryNonSaleStaffCommission") & "")), Val(oProductCommissionRow("CountryNonSaleStaffCommission") & ""))
+                        Return oServices.SupplierID
+                    Else
+                        Return 0
+                    End If
+                End Using
             End If
         Catch ex As Exception
             ' After the message the function returns 0 and the commissions keep their incoming
