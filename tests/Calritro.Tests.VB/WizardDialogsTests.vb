@@ -506,6 +506,47 @@ Public Class WizardDialogsTests
     End Sub
 
     ''' <summary>
+    ''' The Vodafone wizard opened where setting 57 (shortcuts in the re-entered phone number) is
+    ''' held with no value: its setup (frmSaleConnectionWizardVodafone.5 OnLoad) runs through,
+    ''' shortcuts stay on and no error is shown.
+    ''' </summary>
+    <Fact>
+    Public Sub VodafoneWizard_SetsItselfUpWhereSetting57HoldsNoValue()
+        Dim dsServer As New DataSet("Server")
+        With dsServer.Tables.Add("tblProofCategory")
+            .Columns.Add("ProofCategoryID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Rows.Add(1, "Identity")
+        End With
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        Dim oBefore() As DataSet = SessionAfterSignIn()
+        cSession.SystemSettings.Tables("tblSystemSetting").Rows.Add(57, DBNull.Value)
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Try
+            ' The sale's tables as the retail screen holds them (empty: the sale's first connection).
+            Dim dsSale As New DataSet
+            dsSale.Tables.Add("tblConnection").Columns.Add("ConnectionID", GetType(Integer))
+            dsSale.Tables.Add("tblProof").Columns.Add("ProofID", GetType(Integer))
+            dsSale.Tables.Add("tblProofConnection").Columns.Add("ConnectionID", GetType(Integer))
+            Using frm As New callarel.frmSaleConnectionWizardVodafone(dsSale.Tables("tblConnection"), dsSale.Tables.Add("tblConnectionComponent"), dsSale.Tables.Add("tblInsurance"), dsSale.Tables("tblProof"), dsSale.Tables("tblProofConnection"), dsSale.Tables.Add("tblProofCustomer"), 0, 0)
+                frm.NetworkID = 1
+                frm.Show()
+                Application.DoEvents()
+                Assert.True(Control(Of TextBoxBase)(frm, "txtRePhoneNo").ShortcutsEnabled)
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oAnswer.Stop()
+            RestoreSession(oBefore)
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The EE wizard's Validate Port-In Details button (frmSaleConnectionWizardEE.53): the dialog
     ''' sends the number and PAC typed to the network service the EE eBusiness process names; a
     ''' malformed PAC is refused with the network's status and leaves the wizard's porting fields
