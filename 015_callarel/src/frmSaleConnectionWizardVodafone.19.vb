@@ -843,6 +843,7 @@ Credit_Check:
 
                                     conContractInfo.PreviousAddresses(0).PostCode = adMultiple.PostCode
                                     conContractInfo.PreviousAddresses(0).AddressLine1 = adMultiple.AddressLine1
+                                    conContractInfo.PreviousAddresses(0).HouseName = adMultiple.HouseName
                                     conContractInfo.PreviousAddresses(0).AddressLine2 = adMultiple.AddressLine2
                                     conContractInfo.PreviousAddresses(0).AddressLine3 = adMultiple.AddressLine3
                                     conContractInfo.PreviousAddresses(0).AddressLine4 = adMultiple.AddressLine4
@@ -920,10 +921,12 @@ Continue_Get_Address:
                         oPOOPP = service.GetAvailablePlans(5, conContractInfo, serAuth, netAuth)
                         Application.DoEvents()
                         If (oPOOPP Is Nothing OrElse oPOOPP.IsError) Then
-                            If Not oPOOPP Is Nothing Then
+                            If Not bosoci Is Nothing Then
                                 bosoci.IsError = True
                             End If
-                            MsgBox(oPOOPP.Status.ToString(), MsgBoxStyle.Information, "calritro connect")
+                            If Not oPOOPP Is Nothing Then
+                                MsgBox(oPOOPP.Status.ToString(), MsgBoxStyle.Information, "calritro connect")
+                            End If
                             Return False
                         End If
 
@@ -996,6 +999,7 @@ Continue_Get_Address:
                                                 bosoci.IsError = True
                                             End If
                                             MessageBox.Show("Tariff not found", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                            objTariff.Dispose()
                                             Return False
                                         End If
 
@@ -1117,8 +1121,12 @@ Continue_Get_Address:
                                         pp.Code = strPriceplanCode
                                         bosp = service.GetAvailableServices(5, pp, conContractInfo, serAuth, netAuth)
                                         If (bosp Is Nothing OrElse bosp.IsError) Then
-                                            bosoci.IsError = True
-                                            MsgBox(bosp.Status.ToString(), MsgBoxStyle.Information, "calritro connect")
+                                            If Not bosoci Is Nothing Then
+                                                bosoci.IsError = True
+                                            End If
+                                            If Not bosp Is Nothing Then
+                                                MsgBox(bosp.Status.ToString(), MsgBoxStyle.Information, "calritro connect")
+                                            End If
                                             Return False
                                         End If
                                         Dim lstCheckedOption As New List(Of String)
