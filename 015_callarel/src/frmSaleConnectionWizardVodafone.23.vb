@@ -152,6 +152,11 @@ Partial Public Class frmSaleConnectionWizardVodafone
                     cmbProofCategory.SelectedIndex = -1
 
                 Else
+                    dtProof.DataSet.Tables("tblProofFieldValue").RejectChanges()
+                    dtProofFieldValue.RejectChanges()
+                    dtProofCustomer.RejectChanges()
+                    dtProof.RejectChanges()
+                    iProofID = 0
                     mCommon.MsgBox("Unable to save.", MsgBoxStyle.Information, "salestar connect")
                 End If
 
@@ -282,7 +287,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
     Private Sub btnNext_Click(sender As Object, e As EventArgs) Handles btnNext.Click
 
-        If tcConectionWizard.SelectedIndex < tcConectionWizard.TabPages.Count Then
+        If tcConectionWizard.SelectedIndex < tcConectionWizard.TabPages.Count - 1 Then
             tcConectionWizard.SelectedIndex += 1
 
             ' When mandatory field validation is required and the tab change did not come from
@@ -345,7 +350,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
         ' off, and the tariff process ID is 11.
         If Not bIsManualSale And chkManualCreditCheckWithoutConnect.Checked = False Then
             If intTariffEbusinessProcessID = 11 Then
-                If Not ValidateCreditCheck() Then Exit Sub
+                If Not ValidateCreditCheck() Then btnOK.Tag = False : Exit Sub
             End If
         End If
         ' Port-in details are checked only when both the existing number and the PAC are filled
@@ -373,11 +378,13 @@ Partial Public Class frmSaleConnectionWizardVodafone
                                 If Not ValidatePortinDetails(iNetworkID) Then
                                     gbAbortPregressThread = True
                                     mboolWaitResponse = False
+                                    btnOK.Tag = False
                                     Exit Sub
                                 End If
                             End If
                             gbAbortPregressThread = True
                         Else
+                            btnOK.Tag = False
                             Exit Sub
                         End If
                     End If
@@ -450,9 +457,9 @@ Partial Public Class frmSaleConnectionWizardVodafone
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        ' Newly added proofs are cleared even when the cancel check below keeps the form open.
-        ClearNewlyAddedProof()
+        ' Newly added proofs are cleared only when the cancel check lets the form close.
         If Not Validate3SaleBeforeCancel() Then Exit Sub
+        ClearNewlyAddedProof()
         Me.Close()
 
     End Sub
@@ -461,11 +468,11 @@ Partial Public Class frmSaleConnectionWizardVodafone
 #Region "BarScan"
 
     Private Sub btnScanSerial_Click(sender As Object, e As EventArgs) Handles btnScanSerial.Click
-        ' Scan errors are discarded without any message.
+        ' Scan errors are shown in a message.
         Try
             OnSerialNoScan()
         Catch ex As Exception
-
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
     Private Sub btnScanProductCode_Click(sender As Object, e As EventArgs) Handles btnScanProductCode.Click
@@ -473,7 +480,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
         Try
             OnBarProductCodeScan()
         Catch ex As Exception
-
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
 #End Region
@@ -481,10 +488,10 @@ Partial Public Class frmSaleConnectionWizardVodafone
     Private Sub frmSaleConnectionWizardVodafone_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Try
-            ' Errors during load are discarded, so the form still opens when OnLoad fails partway.
+            ' Errors during load are shown in a message, and the form still opens when OnLoad fails partway.
             OnLoad()
         Catch ex As Exception
-
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
 
     End Sub
