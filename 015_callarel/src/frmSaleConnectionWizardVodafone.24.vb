@@ -35,8 +35,10 @@ Partial Public Class frmSaleConnectionWizardVodafone
                 MsgBox("Product not found", MsgBoxStyle.Information, "calritro connect")
 
             End If
+            CalculateGP()
         Catch ex As Exception
-            ' Errors are dropped here without a message; the KeyDown handler shows them.
+            ' Errors are shown as a message, as in the KeyDown handler.
+            MsgBox(ex.Message.ToUpper(), MsgBoxStyle.Information, "calritro connect")
             Exit Sub
         End Try
     End Sub
@@ -229,6 +231,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
         Catch ex As Exception
             gbAbortPregressThread = True
+            MsgBox(ex.Message.ToUpper(), MsgBoxStyle.Information, "calritro connect")
             Exit Sub
         End Try
     End Sub
@@ -274,12 +277,15 @@ Partial Public Class frmSaleConnectionWizardVodafone
                             gsProgressMessage = "Cancelling network registration..."
                             Dim ProgressThread As Thread = New Thread(AddressOf ShowProgressWindow)
                             ProgressThread.Start()
-                            ' Both outcomes only raise the abort flag, so ManuallyReset runs
-                            ' whether or not the cancellation succeeds.
+                            ' ManuallyReset runs only when the cancellation succeeds. On failure
+                            ' the payment type is restored and the registration is kept.
                             If Cancle3Sale(3, "NOTRQ") Then
                                 gbAbortPregressThread = True
                             Else
                                 gbAbortPregressThread = True
+                                MsgBox("Unable to connect to three network." & vbNewLine & "Please try again later.", MsgBoxStyle.Information, "calritro connect")
+                                optInvoice.Checked = True
+                                Exit Sub
                             End If
                             ManuallyReset()
                             ' After the reset, process IDs 13 and 11 get the credit check button
@@ -323,12 +329,15 @@ Partial Public Class frmSaleConnectionWizardVodafone
                             gsProgressMessage = "Cancelling network registration..."
                             Dim ProgressThread As Thread = New Thread(AddressOf ShowProgressWindow)
                             ProgressThread.Start()
-                            ' Both outcomes only raise the abort flag, so ManuallyReset runs
-                            ' whether or not the cancellation succeeds.
+                            ' ManuallyReset runs only when the cancellation succeeds. On failure
+                            ' the payment type is restored and the registration is kept.
                             If Cancle3Sale(3, "NOTRQ") Then
                                 gbAbortPregressThread = True
                             Else
                                 gbAbortPregressThread = True
+                                MsgBox("Unable to connect to three network." & vbNewLine & "Please try again later.", MsgBoxStyle.Information, "calritro connect")
+                                optDirectDebit.Checked = True
+                                Exit Sub
                             End If
                             ManuallyReset()
                             If intEBusinessProcessID = 13 Or intEBusinessProcessID = 11 Then
