@@ -527,10 +527,10 @@ Partial Public Class frmSaleConnectionWizardVodafone
             ' DefaultView.
             Dim dt As DataTable = CType(dgvPreviousProofs.DataSource, DataView).Table
             dt.DefaultView.RowFilter = ""
-            ' When unchecked, only rows with Select = 1 are shown. When checked, all rows are
+            ' When unchecked, only rows with Select = True are shown. When checked, all rows are
             ' shown along with the search panel.
             If Not chkProofShowPrevious.Checked Then
-                dt.DefaultView.RowFilter = "Select = 1"
+                dt.DefaultView.RowFilter = "Select = True"
             End If
             If chkProofShowPrevious.CheckState = CheckState.Checked Then
 
