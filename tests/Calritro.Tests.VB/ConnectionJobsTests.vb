@@ -169,6 +169,35 @@ Public Class ConnectionJobsTests
     End Sub
 
     <Fact>
+    Public Sub TheVodafoneWizardTakesTheInsuranceOfACustomerWithNoBankAddress()
+        ' A customer whose bank name and account were typed, but not the bank's branch or address.
+        Dim dtCustomer As New DataTable("tblCustomer")
+        For Each sColumn As String In {"CustomerID", "Title", "FirstName", "LastName", "Street", "Town", "addressline3", "State", "PostCode", "AccountHolder", "AccountNumber", "BankSortCode", "BankName", "BranchName", "Bankpostcode", "BankAddressline1", "BankAddressline2", "BankAddressline3", "BankAddressline4", "BankCity", "BankState", "IsValidated"}
+            dtCustomer.Columns.Add(sColumn)
+        Next
+        Dim drCustomer As DataRow = dtCustomer.Rows.Add(1, "Mrs", "Ann", "Acme", "1 High St", "Leeds", "", "", "LS1 1AA", "A Acme", "12345678", "20-00-00", "Demo Bank")
+        drCustomer("IsValidated") = False
+        Dim dsServer As DataSet = ShippedData()
+        cSession.dsCache = New DataSet
+        For Each sTable As String In {"tblProduct", "tblProductClass", "tblConnectionDefinition", "tblConnectionDefinitionComponent", "tblConnectionDefinitionComponentProductClass"}
+            cSession.dsCache.Merge(dsServer.Tables(sTable))
+        Next
+        Try
+            Using frm As New callarel.frmSaleConnectionWizardVodafone(New DataTable("tblConnection"), New DataTable, New DataTable, New DataTable, New DataTable, New DataTable, 0, 0)
+                frm.SaleCustomer = drCustomer
+                frm.Controls.Find("txtSelectedDevice", True)(0).Tag = New callarel.frmSaleConnectionWizardVodafone.Product With {.pProductID = 48, .pName = "Contract handset"}
+                ' As the wizard takes the insurance chosen in its list (frmSaleConnectionWizardVodafone.22.vb).
+                Dim oInsurance As callarel.cWCS = CType(CType(Member(GetType(callarel.frmSaleConnectionWizardVodafone), "SetInsuranceData"), Reflection.MethodInfo).Invoke(frm, New Object() {1, 60, 1}), callarel.cWCS)
+                Assert.NotNull(oInsurance)
+                Assert.Equal("Demo Bank", oInsurance.BankName)
+                Assert.Equal("", oInsurance.BankAddress1)
+            End Using
+        Finally
+            cSession.dsCache = Nothing
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ADealTakesTheContractHandsetAtItsSellingPrice()
         Dim dsServer As DataSet = ShippedData()
         Dim sDataFile As String = Nothing
