@@ -798,6 +798,7 @@ SaleCreditCheckStatus:
                                 Me.UcCustomerPanel2.State = objAddres.State
                                 objContractInfo.PreviousAddresses(0).PostCode = objAddres.PostCode
                                 objContractInfo.PreviousAddresses(0).AddressLine1 = objAddres.AddressLine1
+                                objContractInfo.PreviousAddresses(0).HouseName = objAddres.HouseName
                                 objContractInfo.PreviousAddresses(0).AddressLine2 = objAddres.AddressLine2
                                 objContractInfo.PreviousAddresses(0).AddressLine3 = objAddres.AddressLine3
                                 objContractInfo.PreviousAddresses(0).AddressLine4 = objAddres.AddressLine4
