@@ -264,13 +264,11 @@ Partial Public Class frmSaleConnectionWizardEE
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Try
-            ' Newly added proof is cleared before the cancel check, so it is gone even if
-            ' Validate3SaleBeforeCancel keeps the form open.
-            ClearNewlyAddedProof()
-
+            ' Newly added proof is cleared only when Validate3SaleBeforeCancel lets the form close.
             If Validate3SaleBeforeCancel() = False Then
                 Exit Sub
             End If
+            ClearNewlyAddedProof()
 
             ' Cancel closes with Abort, not Cancel.
             DialogResult = DialogResult.Abort
