@@ -339,8 +339,13 @@ Inherits callarel.frmBase
                             thrCreditCheck.Start()
 
                             ' The cancel call always targets network 3 here. ManuallyReset runs
-                            ' whatever the cancel call returns.
-                            Cancle3Sale(3, "NOTRQ")
+                            ' only when the cancel succeeds; on failure the payment type is restored.
+                            If Not Cancle3Sale(3, "NOTRQ") Then
+                                gbAbortPregressThread = True
+                                MsgBox("Unable to connect to three network." + vbCrLf + "Please try again later.", MsgBoxStyle.Information, "calritro connect")
+                                optInvoice.Checked = True
+                                Exit Sub
+                            End If
                             gbAbortPregressThread = True
                             Call ManuallyReset()
                             If intEBusinessProcessID = 11 OrElse intEBusinessProcessID = 13 Then
@@ -378,7 +383,12 @@ Inherits callarel.frmBase
                             thrCreditCheck.Start()
 
 
-                            Cancle3Sale(3, "NOTRQ")
+                            If Not Cancle3Sale(3, "NOTRQ") Then
+                                gbAbortPregressThread = True
+                                MsgBox("Unable to connect to three network." + vbCrLf + "Please try again later.", MsgBoxStyle.Information, "calritro connect")
+                                optDirectDebit.Checked = True
+                                Exit Sub
+                            End If
                             gbAbortPregressThread = True
                             Call ManuallyReset()
                             If intEBusinessProcessID = 11 OrElse intEBusinessProcessID = 13 Then
