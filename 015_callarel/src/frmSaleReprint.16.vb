@@ -27,7 +27,7 @@ Partial Public Class frmSaleReprint
             Dim Rows() As DataRow
             Dim vVDataTable As DataTable
             Dim vVDataSet As DataSet
-            vVDataSet = oWS.VocherMeListBySaleorderID(mintSOID, cSession.DealerCode)
+            vVDataSet = oWS.VocherMeListBySaleorderID(soid, cSession.DealerCode)
             vVDataTable = vVDataSet.Tables("tblSaleOrderVoucherItem")
             ' Rows with a null PDF are skipped, so the conversion below never sees DBNull.
             Rows = vVDataTable.Select("[PDF] is not null")
@@ -73,7 +73,7 @@ Partial Public Class frmSaleReprint
     End Function
 
     ''' <summary>
-    ''' This prints through the shell "Print" verb and passes the receipt printer as the argument.
+    ''' This prints through the shell "PrintTo" verb and passes the receipt printer as the argument.
     ''' It returns True once the process starts. Any failure throws.
     ''' </summary>
     Public Shared Function PrintFile(ByVal fileName As String) As Boolean
@@ -85,8 +85,8 @@ Partial Public Class frmSaleReprint
             If Not cSession.ReceiptPrinter Is Nothing Then
 
                 startInfo = New ProcessStartInfo()
-                startInfo.Verb = "Print"
-                startInfo.Arguments = cSession.ReceiptPrinter
+                startInfo.Verb = "PrintTo"
+                startInfo.Arguments = """" & cSession.ReceiptPrinter & """"
                 startInfo.FileName = fileName
                 startInfo.UseShellExecute = True
 
