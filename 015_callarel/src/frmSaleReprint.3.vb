@@ -414,6 +414,7 @@ Partial Public Class frmSaleReprint
         Dim rows() As DataRow
         Try
             dsSO = oWS.SaleOrderSearchForChannelReturnableOnly(strSalesOrderRef.ToString, "", 0, 0, New DateTime(1800, 1, 1), DateTime.Now.AddDays(1), "", "", "", 0, "", 0, "", "", False, True, True, True, True, cSession.DealerCode)
+            If dsSO.Tables(0).Rows.Count = 0 Then Exit Sub
             ChannelID = dsSO.Tables(0).Rows(0).Item("ChannelID")
             CustomerTypeID = dsSO.Tables(0).Rows(0).Item("CustomerTypeID")
             dsTemplates = oWS.MailMergeTemplateSearchForChannelCustomerTypeList(ChannelID, CustomerTypeID, 3, cSession.DealerCode)
