@@ -213,7 +213,7 @@ Partial Public Class frmSaleReprint
                         End If
                         dtNewFormat3.ImportRow(drpadding)
                     Case 4
-                        Dim drddarray As DataRow() = dtDirectDebitDetails.Select("ConnectionID =" & drpadding("ConnectionID"))
+                        Dim drddarray As DataRow() = If(dtDirectDebitDetails Is Nothing, New DataRow() {}, dtDirectDebitDetails.Select("ConnectionID =" & drpadding("ConnectionID")))
                         If drddarray.Length > 0 Then
                             drpadding("AccountNumber") = drpadding("AccountNumber") + " \ " + drddarray(0)("AlternativeReference")
                         End If
