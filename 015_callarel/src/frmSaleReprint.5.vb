@@ -141,7 +141,7 @@ Partial Public Class frmSaleReprint
             Dim bDisplayDiscount As Boolean
 
             If dsStockHistory IsNot Nothing AndAlso dsStockHistory.Tables(0).Rows.Count > 0 Then
-                iChannelID = CInt(dsStockHistory.Tables(0).Rows(0)("ChannelID2"))
+                iChannelID = CInt(IIf(IsDBNull(dsStockHistory.Tables(0).Rows(0)("ChannelID2")), 0, dsStockHistory.Tables(0).Rows(0)("ChannelID2")))
             End If
 
             ' The layout is chosen by the first row's ChannelID2. A channel not found in the site
