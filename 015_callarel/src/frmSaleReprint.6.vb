@@ -302,7 +302,7 @@ Partial Public Class frmSaleReprint
             Dim siteChannelID As Integer = 0
 
             If Not dsInvoice Is Nothing AndAlso dsInvoice.Tables(0).Rows.Count > 0 Then
-                siteChannelID = CInt(dsInvoice.Tables(0).Rows(0).Item("ChannelID2"))
+                siteChannelID = CInt(IIf(IsDBNull(dsInvoice.Tables(0).Rows(0).Item("ChannelID2")), 0, dsInvoice.Tables(0).Rows(0).Item("ChannelID2")))
             End If
 
             ' The discount variant is chosen from the channel's bDisplayInvoiceDiscount flag. A
