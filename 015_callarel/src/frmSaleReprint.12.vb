@@ -63,7 +63,7 @@ Partial Public Class frmSaleReprint
                         ds.Tables("tblInvoice").TableName = "tblMain"
                         ds.Merge(dtTable1)
                         Dim filepath As String = ""
-                        Common.PrintCustomizableReport(ds, iTemplateID, iReportTypeID, dsInvoice.Tables("tblInvoice").Rows(0)("ChannelID2"), 0, True, filepath, "", False, "", False)
+                        Common.PrintCustomizableReport(ds, iTemplateID, iReportTypeID, iReportID, 0, True, filepath, "", False, "", False)
 
                         Dim ofrm As frmPDFViewer = New frmPDFViewer()
                         ofrm.FilePath = filepath
