@@ -96,7 +96,7 @@ Partial Public Class frmSaleReprint
                         Dim pdfgentorepath = ""
                         ' The viewer and the delete below both use pdfgentorepath as it stands
                         ' after this call.
-                        PrintCustomizableReport(dsfinal, nCustomizableReportTemplateID, nCustomizableReportTypeID, dsInvoice.Tables("tblInvoice").Rows(0)("ChannelID2"), 0, True, pdfgentorepath, "", False, "", False)
+                        PrintCustomizableReport(dsfinal, nCustomizableReportTemplateID, nCustomizableReportTypeID, iChannel, 0, True, pdfgentorepath, "", False, "", False)
                         Dim fpviewer As New Calritro.View.Common.frmPDFViewer
                         fpviewer.FilePath = pdfgentorepath
                         fpviewer.StartPosition = FormStartPosition.CenterParent
