@@ -85,7 +85,7 @@ Partial Public Class frmSaleReprint
 
             Dim sSiteAddress As String = IIf(IsDBNull(dsStockHistory.Tables(0).Rows(0)("SiteAddress")) = True, "", dsStockHistory.Tables(0).Rows(0)("SiteAddress"))
 
-            Dim bDispP21Address As Boolean = CBool(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63")(0)("Value"))
+            Dim bDispP21Address As Boolean = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63").Length > 0 AndAlso CBool(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63")(0)("Value"))
             ' The invoice's site address replaces the company address only when setting 48 equals
             ' 2 and setting 63 is true. A null SiteAddress prints as an empty string.
             If iP21SiteAddres = 2 And bDispP21Address = True Then
