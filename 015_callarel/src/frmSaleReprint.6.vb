@@ -268,9 +268,8 @@ Partial Public Class frmSaleReprint
             arrParams(0).Value = sCompanyName
             arrParams(1).Value = sCompanyAddress
             Dim sSiteAddress As String = IIf(IsDBNull(dsInvoice.Tables(0).Rows(0).Item("SiteAddress")), "", dsInvoice.Tables(0).Rows(0).Item("SiteAddress"))
-            ' Setting 63 must be present. Row 0 is taken without a count check, so a missing row
-            ' ends in the Catch message.
-            Dim bPrintSiteAddress As Boolean = CBool(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63")(0).Item("Value"))
+            ' A missing setting 63 row counts as off.
+            Dim bPrintSiteAddress As Boolean = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63").Length > 0 AndAlso CBool(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63")(0).Item("Value"))
             ' The site address replaces the company address only for layouts 2 and 5, and only
             ' when setting 63 is on. Every other layout gets the company address in slot 2.
             If iReportID = 2 And bPrintSiteAddress Then
