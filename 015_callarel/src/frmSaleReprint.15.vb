@@ -186,7 +186,7 @@ Partial Public Class frmSaleReprint
         Dim sSiteAddress1 As String = IIf(IsDBNull(dsInvoice.Tables(0).Rows(0)("SiteAddress")), "", dsInvoice.Tables(0).Rows(0)("SiteAddress"))
         ' When setting 63 is true, layouts 2 and 5 get the invoice's site address in this slot,
         ' and all others get the site name.
-        Dim BarcodeNImage As Boolean = CBool(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63")(0)("Value"))
+        Dim BarcodeNImage As Boolean = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63").Length > 0 AndAlso CBool(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63")(0)("Value"))
         If iInvoiceReportTypeID = 2 And BarcodeNImage Then
             infos(2).Value = sSiteAddress1
         ElseIf iInvoiceReportTypeID = 5 And BarcodeNImage Then
