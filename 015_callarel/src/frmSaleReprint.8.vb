@@ -132,11 +132,10 @@ Partial Public Class frmSaleReprint
                             ' barcode path and image directory are passed empty.
                             Calritro.View.Common.Common.PrintCustomizableReportForDespatchNote(ds, ntemplateID, reoprtType, dsDespatch.Tables("tblDespatch").Rows(0)("ChannelID"), 0, False, BarOutPath, "", False, ServerImageDirectory)
 
+                            ' A custom template ends the method here; with template ID 0 the
+                            ' standard report below is printed.
+                            Exit Sub
                         End If
-                        ' Once a channel row matches, the method returns here even when the
-                        ' template ID is 0, so the standard report is not printed for that
-                        ' channel.
-                        Exit Sub
                     End If
                 End If
             End If
@@ -157,7 +156,7 @@ Partial Public Class frmSaleReprint
 
             ' When the logo is missing or disabled, the rows below are rewritten. The session's
             ' CompanyData is shared, so later reads in the session also see no logo.
-            If Not IsDBNull(cSession.CompanyData.Tables(0).Rows(0)("SiteLogo")) AndAlso CBool(cSession.CompanyData.Tables(0).Rows(0)("bUseSiteLogo")) = True Then
+            If cSession.CompanyData.Tables(0).Rows.Count > 0 AndAlso Not IsDBNull(cSession.CompanyData.Tables(0).Rows(0)("SiteLogo")) AndAlso CBool(cSession.CompanyData.Tables(0).Rows(0)("bUseSiteLogo")) = True Then
                 UseSiteLogo = True
             Else
                 For Each drSite As DataRow In cSession.CompanyData.Tables(0).Rows
@@ -186,10 +185,11 @@ Partial Public Class frmSaleReprint
             '------------------------------------------------------------------------
             'bHideTrackable add variable
             Dim bHideTrackable As Boolean
-            Dim dtChannel As DataTable = cSession.dsSiteChannels.Tables("tblSiteChannel")
-            ' bHideTrackable stays False when the channel table is empty or no row matches
-            ' mintSOChannelID.
-            If dtChannel.Rows.Count > 0 Then
+            Dim dtChannel As DataTable = Nothing
+            If cSession.dsSiteChannels IsNot Nothing Then dtChannel = cSession.dsSiteChannels.Tables("tblSiteChannel")
+            ' bHideTrackable stays False when there is no channel table, it is empty or no row
+            ' matches mintSOChannelID.
+            If dtChannel IsNot Nothing AndAlso dtChannel.Rows.Count > 0 Then
                 Dim drChannels = dtChannel.Select("ChannelID=" & mintSOChannelID)
                 If drChannels.Length > 0 Then
                     ' A null flag is read as False, so trackable data is shown by default.
@@ -259,6 +259,8 @@ Partial Public Class frmSaleReprint
             objOBJNAME.PrintOptions.PaperSize = CrystalDecisions.Shared.PaperSize.PaperA4
             ' One copy, collated. Start and end page 0 print all pages.
             objOBJNAME.PrintToPrinter(1, True, 0, 0)
+            objOBJNAME.Close()
+            objOBJNAME.Dispose()
         Catch ex As Exception
             Throw ex
         End Try
