@@ -1315,6 +1315,65 @@ Public Class TillTests
     End Sub
 
     ''' <summary>
+    ''' Sale reprint with Receipt ticked and no receipt printer set up: when the user declines to set
+    ''' one up, Receipt is unticked and no receipt is printed.
+    ''' </summary>
+    <Fact>
+    Public Sub SaleReprint_DecliningThePrinterSetupPrintsNoReceipt()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblPayment", "PaymentID,InvoiceID", "Amount", "PaymentMethod").Rows.Add(3, 7, 12D, "Cash")
+        Table(dsServer, "tblInvoice", "InvoiceID,Quantity", "Total", "ProductCode,ProductName").Rows.Add(7, 1, 12D, "CASE1", "Nokia 100 Case")
+        Dim tblFound As DataTable = Table(dsServer, "tblSaleOrder", "SaleOrderID,InvoiceID,ChannelID,CustomerTypeID", , "SaleOrderRef,CustomerName,DespatchIDs,InvoiceIDs")
+        tblFound.Columns.Add("SaleDate", GetType(Date))
+        tblFound.Rows.Add(40, 7, 1, 1, "SO40", "Ann Smith", "", "7", #12/2/2026 10:30:00 AM#)
+        Table(dsServer, "tblMailMergeTemplateSearchForChannelCustomerTypeList", "MailMergeTemplateID", , "Name")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        ' The sale is picked in the search; the printer question is answered No.
+        Dim oTimer As Timer = Drive(Of callarel.frmSaleSearchForChannels)(lstMessages, Sub(frm)
+                                                                                          CType(frm.CalritroOwner, callarel.frmSaleReprint).InvoiceReferenceFromSaleSearch = "SO40"
+                                                                                          frm.Close()
+                                                                                      End Sub, DialogResult.No)
+        Try
+            SignedIn(iPort)
+            cSession.SystemSettings = New DataSet
+            Table(cSession.SystemSettings, "tblSystemSetting", "SystemSettingID", , "Value").Rows.Add(50, "0")
+            cSession.SystemSettings.Tables(0).Rows.Add(51, "0")
+            cSession.EmployeeFunction = New DataSet
+            Table(cSession.EmployeeFunction, "tblEmployeeFunction", "EmployeeID,FunctionID")
+            cSession.dsSiteChannels = New DataSet
+            Table(cSession.dsSiteChannels, "tblSiteChannel", "SiteID,ChannelID", , , "bPrintDespatchLetter").Rows.Add(1, 1, False)
+            cSession.CompanyData = New DataSet
+            Table(cSession.CompanyData, "tblCompany", "CompanyID", , "TradingName,VatRegNumber,ReceiptGreeting").Rows.Add(1, "Calritro Phones", "GB123", "Thank you")
+            cSession.ReceiptPrinter = ""
+            cSession.bIsDirectPrinting = False
+            Using frm As New callarel.frmSaleReprint()
+                frm.Show()
+                Application.DoEvents()
+                Member(Of CheckBox)(frm, "chkReceipt").Checked = True
+                Member(Of Button)(frm, "btnPrint").PerformClick()
+
+                Assert.Equal(1, lstMessages.Count)
+                Assert.False(Member(Of CheckBox)(frm, "chkReceipt").Checked)
+                Assert.DoesNotContain("InvoicePayments", oLog.ToString())
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.SystemSettings = Nothing
+            cSession.dsSiteChannels = Nothing
+            cSession.CompanyData = Nothing
+            cSession.EmployeeFunction = Nothing
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Cancel Orders (as the main window's Cancel Orders button opens it, on the shipped data): the
     ''' order the server lists is ticked in its Select cell and cancelled with the fulfilment supplier of
     ''' setting 31's process and on the server.
