@@ -1374,6 +1374,49 @@ Public Class TillTests
     End Sub
 
     ''' <summary>
+    ''' Sale reprint, Preview of the invoice (shipped data): a custom invoice row for the channel with
+    ''' no template (ID 0) leaves the standard invoice layout, which opens in the report viewer.
+    ''' </summary>
+    <Fact>
+    Public Sub SaleReprint_InvoicePreviewWithoutCustomTemplateShowsTheStandardLayout()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim lstReports As New List(Of Object)
+        Dim oTimer As Timer = Drive(Of Form)(lstMessages, Sub(frm)
+                                                          If TypeOf frm Is callarel.frmSaleSearchForChannels Then
+                                                              CType(CType(frm, callarel.frmSaleSearchForChannels).CalritroOwner, callarel.frmSaleReprint).InvoiceReferenceFromSaleSearch = "SO41"
+                                                              frm.Close()
+                                                          ElseIf TypeOf frm Is callarel.frmReportViewer Then
+                                                              lstReports.Add(Member(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)(frm, "crvReport").ReportSource)
+                                                              frm.Close()
+                                                          End If
+                                                      End Sub)
+        Try
+            SignedIn(iPort)
+            TillSession()
+            ShippedSession(ShippedData())
+            cSession.CurrencyID = 1
+            Table(cSession.dsSiteChannels, "tblCustomizableReportSiteChannel", "ChannelID,CustomizableReportTypeID,CustomizableReportTemplateID").Rows.Add(1, 1, 0)
+            Using frm As New callarel.frmSaleReprint()
+                frm.Show()
+                Application.DoEvents()
+                Member(Of CheckBox)(frm, "chkInvoice").Checked = True
+                Member(Of Button)(frm, "btnPreview").PerformClick()
+
+                Assert.Empty(lstMessages)
+                Assert.IsAssignableFrom(Of CrystalDecisions.CrystalReports.Engine.ReportDocument)(Assert.Single(lstReports))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Cancel Orders (as the main window's Cancel Orders button opens it, on the shipped data): the
     ''' order the server lists is ticked in its Select cell and cancelled with the fulfilment supplier of
     ''' setting 31's process and on the server.
