@@ -150,10 +150,10 @@ Partial Module mInvoicePrinting
                      Dim sFilePath As String = ""
 
                      Common.PrintCustomizableReport(dsCustomInvoice, iTemplateID, iTypeID, 1, 1, True, sExportPath, sCurrencySymbol, False, "", True)
+                     ' A custom template ends the method here; with template ID 0 the built-in
+                     ' layouts below are exported.
+                     Return True
                   End If
-                  ' Any matching channel row ends the method here, even when its template ID is 0.
-                  ' In that case none of the built-in layouts below is exported.
-                  Return True
 
                End If
             End If
