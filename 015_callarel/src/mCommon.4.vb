@@ -186,7 +186,7 @@ Partial Public Module mCommon
                     Case 2
                         ds_rptConnectionAgentFormat2.ImportRow(Row)
                     Case 3
-                        Dim DestinationAccount As DataRow() = dt_tblConnectionAditionalDetails.Select("ConnectionID =" & Row("ConnectionID"))
+                        Dim DestinationAccount As DataRow() = If(dt_tblConnectionAditionalDetails Is Nothing, New DataRow() {}, dt_tblConnectionAditionalDetails.Select("ConnectionID =" & Row("ConnectionID")))
                         ' bShowDD defaults to 1. It is cleared when the matching detail row has
                         ' connection type 2 with stack "N", or when bShowDDSection is false or
                         ' null. It stays 1 when no detail row matches.
@@ -212,7 +212,7 @@ Partial Public Module mCommon
                         End If
                         ds_rptConnectionAgentFormat3.ImportRow(Row)
                     Case 4
-                        Dim DestinationAccount As DataRow() = dt_tblConnectionAditionalDetails.Select("ConnectionID =" & Row("ConnectionID"))
+                        Dim DestinationAccount As DataRow() = If(dt_tblConnectionAditionalDetails Is Nothing, New DataRow() {}, dt_tblConnectionAditionalDetails.Select("ConnectionID =" & Row("ConnectionID")))
 
                         If DestinationAccount.Count > 0 Then
                             Row("AccountNumber") = Row("AccountNumber") + " \ " + DestinationAccount(0)("AlternativeReference")
