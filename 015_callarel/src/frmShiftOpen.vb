@@ -413,7 +413,7 @@ Public Class frmShiftOpen
                         ofrmSystem.CalritroOwner = Me
                         ofrmSystem.StartPosition = FormStartPosition.CenterParent
                         ofrmSystem.ShowDialog()
-                        If cSession.ReceiptPrinter.Trim = "" Then
+                        If cSession.ReceiptPrinter Is Nothing OrElse cSession.ReceiptPrinter.Trim = "" Then
                             chkCashDrawerShiftOpenPrint.Checked = False
                         End If
                     Else
@@ -426,10 +426,10 @@ Public Class frmShiftOpen
                         ofrmSystem = New frmSystem
                         ofrmSystem.CalritroOwner = Me
                         ofrmSystem.ShowDialog()
-                        If cSession.bIsDirectPrinting = False And cSession.ReceiptPrinter.Trim = "" Then
-                            chkCashDrawerShiftOpenPrint.Checked = False
+                        If cSession.bIsDirectPrinting = False Then
+                            If cSession.ReceiptPrinter Is Nothing OrElse cSession.ReceiptPrinter.Trim = "" Then chkCashDrawerShiftOpenPrint.Checked = False
                         Else
-                            If cSession.ComPort.Trim = "" Then
+                            If cSession.ComPort Is Nothing OrElse cSession.ComPort.Trim = "" Then
                                 chkCashDrawerShiftOpenPrint.Checked = False
                             End If
                         End If
