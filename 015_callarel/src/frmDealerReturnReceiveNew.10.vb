@@ -271,11 +271,11 @@ Partial Public Class frmDealerReturnReceiveNew
                         oSys.ShowDialog()
                         oSys.Dispose()
                         ' The settings dialog may have switched direct printing off, so a report
-                        ' printer is then required as well as the port.
+                        ' printer is then required instead of the port.
                         If cSession.bIsDirectPrinting = False AndAlso cSession.ReportPrinter.Trim = "" Then
                             Exit Function
                         End If
-                        If cSession.ComPort.Trim = "" Then
+                        If cSession.bIsDirectPrinting AndAlso cSession.ComPort.Trim = "" Then
                             Exit Function
                         Else
                             CheckPrinter = True
