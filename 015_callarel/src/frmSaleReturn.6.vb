@@ -246,7 +246,7 @@ Partial Public Class frmSaleReturn
                                 End If
 
                                 If Not drTrackableItem Is Nothing Then
-                                    drTrackableItem("ItemStatusID") = drReturnedItes(iReturningRow)("ReturnItemStatus")
+                                    drTrackableItem("ItemStatusID") = IIf(drReturnedItes(iReturningRow)("ReturnItemStatus") Is DBNull.Value, ItemStatus.Returned, drReturnedItes(iReturningRow)("ReturnItemStatus"))
                                     drTrackableItem("LocationID") = drReturnedItes(iReturningRow)("ReturnLocationID")
                                     drTrackableItem("SiteID") = cSession.LogedInSiteID
                                     drTrackableItem("UpdatedEmployeeID") = cSession.LogedInEmployeeID
@@ -341,7 +341,7 @@ Partial Public Class frmSaleReturn
                 End If
             Next
         Catch ex As Exception
-
+            Throw ex
         End Try
 
     End Function
