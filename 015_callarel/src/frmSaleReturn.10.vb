@@ -387,14 +387,13 @@ Partial Public Class frmSaleReturn
                                 Dim iConnectionBusinessType As Int32 = -1
 
                                 ' When the connection has no active product of type 2 or 3,
-                                ' iConnectionProductID is 0, the lookup finds no product row and
-                                ' throws, and the outer Catch then ends the check for all
-                                ' remaining components.
-                                iConnectionBusinessType = GetBusinessType(iConnectionProductID)
+                                ' iConnectionProductID is 0 and there is no tariff to return, so
+                                ' this component is skipped and the check goes on.
+                                If iConnectionProductID <> 0 Then iConnectionBusinessType = GetBusinessType(iConnectionProductID)
 
                                 ' Automatic return applies to business type 1, or to any business
                                 ' type when the corporate combination flag is set.
-                                If iConnectionBusinessType = 1 Or bUseCombinationCommissionsforCorporateConnections Then
+                                If iConnectionProductID <> 0 AndAlso (iConnectionBusinessType = 1 Or bUseCombinationCommissionsforCorporateConnections) Then
 
                                     Dim drOldExchangeItem() As DataRow
                                     drOldExchangeItem = mdsExchangeItem.Tables("tblConnectionComponent").Select("ProductID = " & iConnectionProductID)
@@ -456,7 +455,7 @@ Partial Public Class frmSaleReturn
             Next
 
         Catch ex As Exception
-
+            Throw ex
         End Try
 
     End Function
