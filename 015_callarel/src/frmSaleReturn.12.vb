@@ -337,8 +337,7 @@ Partial Public Class frmSaleReturn
                 End If
                 .Item("ReturnConnectionComponentID") = drExistingConnectionComponent(0)("ConnectionComponentID") '@13.1
                 ' The existing row is changed in place before the new row is added. A later
-                ' failure, for example at the product lookup, is rethrown with these changes still
-                ' on the row.
+                ' failure is rethrown with these changes still on the row.
                 drExistingConnectionComponent(0)("bManuallyRemoved") = 1
                 drExistingConnectionComponent(0)("bManuallyAdded") = DBNull.Value
                 drExistingConnectionComponent(0)("DisconnectedDate") = Now  '@13.0
