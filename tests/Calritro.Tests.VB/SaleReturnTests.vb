@@ -379,6 +379,64 @@ Public Class SaleReturnTests
         End Try
     End Sub
 
+    ''' <summary>The case sent for return, then ticked and sent again: the return list keeps it once, at quantity 1.</summary>
+    <Fact>
+    Public Sub SaleReturn_ACaseSentForReturnTwiceIsListedOnce()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ReturnServer(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oOptions As Timer = Drive(Of callarel.frmSaleReturnOptions)(lstMessages, Sub(frm) Member(Of Button)(frm, "btnReturn").PerformClick())
+        Dim oTimer As Timer = Drive(Of callarel.frmSaleReturn)(lstMessages, Sub(frm)
+                                                                               Try
+                                                                                   Member(Of TextBox)(frm, "txtInvoiceRef").Text = "SO40"
+                                                                                   Member(Of Button)(frm, "btnInvoiceSearch").PerformClick()
+                                                                                   Dim dg As DataGrid = Member(Of DataGrid)(frm, "dgSearchresult")
+                                                                                   Dim dvFound As DataView = CType(dg.DataSource, DataView)
+                                                                                   For i As Integer = 1 To 2
+                                                                                       dvFound(0)("Select") = True
+                                                                                       frm.BindingContext(dvFound).EndCurrentEdit()
+                                                                                       Member(Of Button)(frm, "btnReturn").PerformClick()
+                                                                                   Next
+                                                                                   Dim dvReturn As DataView = CType(Member(Of DataGrid)(frm, "dgReturn").DataSource, DataView)
+                                                                                   lstMessages.Add("to return " & String.Join(",", dvReturn.Cast(Of DataRowView).Select(Function(r) r("ProductID").ToString & " x" & r("Quantity").ToString)))
+                                                                               Catch ex As Exception
+                                                                                   lstMessages.Add(ex.ToString)
+                                                                               End Try
+                                                                               frm.Close()
+                                                                           End Sub)
+        Try
+            SignedIn(iPort)
+            Common.SetBusinessServiceURL(1)
+            TillSession()
+            cSession.SystemSettings.Tables("tblSystemSetting").Rows.Add(1006, "False")
+            cSession.LoggedInSite.Tables("tblSite").Columns.Add("bUseOldRetailScreen", GetType(Boolean)).DefaultValue = False
+            cSession.dsSaleEmptyCache.Tables("tblSaleOrderDetail").Columns.Add("StaffCommission", GetType(Decimal))
+            cSession.dsCache.Tables("tblProduct").PrimaryKey = {cSession.dsCache.Tables("tblProduct").Columns("ProductID")}
+            With cSession.dsCache.Tables("tblProductClass")
+                .Columns.Add("ProductTypeID", GetType(Integer))
+                .Columns.Add("BusinessTypeID", GetType(Integer))
+                .Columns.Add("bIntangible", GetType(Boolean))
+                .PrimaryKey = {.Columns("ProductClassID")}
+                .Rows.Add(4, "Cases", 6, 1, False)
+            End With
+            Using frm As New callarel.frmRetailNew()
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                GetType(callarel.frmRetailNew).GetMethod("frmRetailNew_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {frm, New KeyEventArgs(Keys.R Or Keys.Alt)})
+                Application.DoEvents()
+                Assert.Equal({"Selected item has already added to the return list.", "to return 102 x1"}, lstMessages.ToArray())
+                frm.Close()
+            End Using
+        Finally
+            oOptions.Dispose()
+            oTimer.Dispose()
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
     ''' <summary>The stand-in's own data (data.xml) and the sale SO40 the consumer return finds: one case sold two days ago, refundable within 30 days.</summary>
     Private Shared Function ConsumerReturnServer() As DataSet
         Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(SaleReturnTests).Assembly.CodeBase).LocalPath), "data.xml"))
