@@ -436,6 +436,47 @@ Public Class DealersTests
         End Try
     End Sub
 
+    ''' <summary>From an invoice (its sale order search): the customer's orders sorted by reference, newest first; the one picked goes to the invoice.</summary>
+    <Fact>
+    Public Sub SaleSearchForChannels_TheInvoiceTakesTheOrderPickedInTheSortedGrid()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSalesOrderStatus", "SaleOrderStatusID", , "Name").Rows.Add(3, "Completed")
+        Table(dsServer, "tblSite", "SiteID", , "Name").Rows.Add(1, "Head Office")
+        Table(dsServer, "tblEmployee", "EmployeeID", , "FullName").Rows.Add(1, "Admin User")
+        Dim tblSearch As DataTable = Table(dsServer, "tblSaleOrderSearch", "SaleOrderID,SaleOrderStatusID,SaleOrderTypeID,ChannelID", "SaleAmount", "SaleOrderRef,CustomerName,OrderStatus,Channel,UserName,InvoiceReference")
+        tblSearch.Rows.Add(11, 3, 1, 1, 99.5D, "SO-11", "Jones", "Completed", "Retail", "Admin User", "INV-11")
+        tblSearch.Rows.Add(12, 3, 1, 3, 40D, "SO-12", "Jones", "Completed", "B2B", "Admin User", "INV-12")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.ChannelList = New DataSet
+            Table(cSession.ChannelList, "tblChannel", "ChannelID", , "Name").Rows.Add(1, "Retail")
+            Using oInvoice As New callarel.frmInvoice(), frm As New callarel.frmSaleSearchForChannels(7, callarel.mCommon.SaleOrderChannel.All)
+                frm.CalritroOwner = oInvoice
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnSearchForCustomer").PerformClick()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvDetails")
+                dgv.Sort(dgv.Columns("SaleOrderRef"), System.ComponentModel.ListSortDirection.Descending)
+                dgv.CurrentCell = dgv.Rows(0).Cells("SaleOrderRef")
+                Control(Of Button)(frm, "btnSelect").PerformClick()
+                Application.DoEvents()
+                Assert.Equal("SO-12", Control(Of TextBox)(oInvoice, "lnkSaleOrderRef").Text)
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.ChannelList = Nothing
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' As the dealer search's New button opens it: a new dealer whose details are all given but
     ''' its address is refused with that one message, and nothing goes to the server.
