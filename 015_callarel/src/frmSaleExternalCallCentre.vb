@@ -116,11 +116,13 @@ Public Class frmSaleExternalCallCentre
             ' Rejects employees who may not use the external call-centre channel.
             If Not Me.IsValidUser(mCommon.SaleOrderChannel.ExternalCallCentre, cSession.LogedInEmployeeID) Then
                 Me.Close()
+                Exit Sub
             End If
 
             If Not IsDefaultLocationExist() Then
                 Call mCommon.MsgBox(mCommon.GetResourceString("frmSale_DefaultLocationValidate"), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "salestar connect")
                 Me.Close()
+                Exit Sub
             End If
 
             ' A result of zero or less means no usable stock site, so the form closes here.
@@ -212,6 +214,7 @@ Public Class frmSaleExternalCallCentre
 
             ' Connection ID 0 means a new connection. The edit path passes the chosen ID instead.
             Dim frmConnectionWizard As New frmCallCentreConnectionWizard(mCommon.ConnectionStatus.CreateConnection, Me.miStcockSiteID, mbConnectionProofMandatory, dtSaleOrder, dtSaleOrderDetail, dtSaleOrderItem, dtConnection, dtConnectionComponent, dtConnectionComponentCommission, dtConnectionComponentCashBack, dtInsurance, dtProof, dtProofConnection, dtProofCustomer, dsCustomerDetail, dtCreditCheck, dtSaleOrderDetailsTemp, 0, 0, False, False, Me.iSalePersonID, 0, False)
+            Try
             frmConnectionWizard.SalestarOwner = Me
             frmConnectionWizard.StartPosition = FormStartPosition.CenterScreen
 
@@ -228,8 +231,10 @@ Public Class frmSaleExternalCallCentre
             End If
 
             frmConnectionWizard.ShowDialog()
+            Finally
             ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
             frmConnectionWizard.Dispose()
+            End Try
 
             ' Inventory and product checks rerun only while the order still has detail lines.
             If dvSOD.Count > 0 Then
@@ -323,6 +328,7 @@ Public Class frmSaleExternalCallCentre
                 Else
 
                     Dim frmConnectionWizard As New frmCallCentreConnectionWizard(mCommon.ConnectionStatus.CreateConnection, Me.miStcockSiteID, mbConnectionProofMandatory, dtSaleOrder, dtSaleOrderDetail, dtSaleOrderItem, dtConnection, dtConnectionComponent, dtConnectionComponentCommission, dtConnectionComponentCashBack, dtInsurance, dtProof, dtProofConnection, dtProofCustomer, dsCustomerDetail, dtCreditCheck, dtSaleOrderDetailsTemp, 0, iConnectionID, False, False, Me.iSalePersonID, 0, False)
+                    Try
                     frmConnectionWizard.SalestarOwner = Me
                     frmConnectionWizard.StartPosition = FormStartPosition.CenterScreen
 
@@ -337,7 +343,9 @@ Public Class frmSaleExternalCallCentre
                     End If
 
                     frmConnectionWizard.ShowDialog()
+                    Finally
                     frmConnectionWizard.Dispose()
+                    End Try
                 End If
 
                 If dvSOD.Count > 0 Then
