@@ -328,8 +328,9 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
             dHandsetPrice = CDec(IIf(column.ExtendedProperties("Price:" & drv.Item("ProductID")) Is Nothing, 0, column.ExtendedProperties("Price:" & drv.Item("ProductID"))))
 
             ' "n/a" marks a handset and tariff pair with no offer. Columns 0 to 5 are hidden data
-            ' columns, so only a priced cell to their right enables OK.
-            If e.ColumnIndex > 5 And e.RowIndex <> -1 And dgv.Item(e.ColumnIndex, e.RowIndex).Value <> "n/a" Then
+            ' columns and column 6 is the handset name, so only a priced cell to their right
+            ' enables OK.
+            If e.ColumnIndex > 6 And e.RowIndex <> -1 And dgv.Item(e.ColumnIndex, e.RowIndex).Value <> "n/a" Then
                 btnOK.Enabled = True
             Else
                 btnOK.Enabled = False
@@ -885,6 +886,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
             Dim oNetwork As cListItems = CType(lstNetwork.SelectedItem, cListItems)
             Dim dsDeals As DataSet = oWS.LatestDealListForSupplier(cSession.DealerCode, 0, oNetwork.ID, 0, 0, sChannels, True, False, mTPointSupplierID)
             For i As Integer = fcpDeal.Controls.Count - 1 To 0 Step -1
+                If TypeOf fcpDeal.Controls(i) Is CustomDealPanel AndAlso CType(fcpDeal.Controls(i), CustomDealPanel).HandsetImage IsNot Nothing Then CType(fcpDeal.Controls(i), CustomDealPanel).HandsetImage.Dispose()
                 fcpDeal.Controls(i).Dispose()
             Next
             fcpDeal.Controls.Clear()
@@ -951,7 +953,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
 
     ''' <summary>
     ''' Returns "" when there is no row or the code is null, since &amp; "" turns DBNull into "".
-    ''' After an exception it shows the message and returns Nothing, not "".
+    ''' After an exception it shows the message and returns "".
     ''' </summary>
     Public Function GetSuppilerProductDetails(ByVal ProductID As Integer) As String
         Try
@@ -965,6 +967,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
             End If
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+            Return ""
         End Try
 
     End Function
@@ -1065,11 +1068,12 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
             Dim CostCode As String
             For Each dr As DataRow In dt.Rows
                 For Each dc As DataColumn In dt.Columns
-                    ' Every column not listed here is treated as a price cell and must parse as a
-                    ' decimal once the currency symbol is removed. The first cell that fails ends
-                    ' the pass in the Catch, and rows already rewritten stay rewritten. A new
-                    ' non-price column from the matrix service has to be added to this list.
-                    If dc.ColumnName <> "Handset/Tariff" And dc.ColumnName <> "ProductID" And dc.ColumnName <> "QtyInStock" And dc.ColumnName <> "CategoryCommission" And dc.ColumnName <> "CountryCommission" And dc.ColumnName <> "ProductClassID" And dc.ColumnName <> "HandsetVAT" Then
+                    ' Every column not listed here, but for an "n/a" cell (no offer), is treated as
+                    ' a price cell and must parse as a decimal once the currency symbol is removed.
+                    ' The first cell that fails ends the pass in the Catch, and rows already
+                    ' rewritten stay rewritten. A new non-price column from the matrix service has
+                    ' to be added to this list.
+                    If dc.ColumnName <> "Handset/Tariff" And dc.ColumnName <> "ProductID" And dc.ColumnName <> "QtyInStock" And dc.ColumnName <> "CategoryCommission" And dc.ColumnName <> "CountryCommission" And dc.ColumnName <> "ProductClassID" And dc.ColumnName <> "HandsetVAT" And dr.Item(dc).ToString <> "n/a" Then
                         CostCode = Replace(dr.Item(dc).ToString, cSession.CurrencySymbol, "")
                         strDEcimalSymbols = Split(CostCode, vbCrLf)(0)
                         If bIncVAT Then
@@ -1442,7 +1446,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
                     End If
 
                 Else
-                    mCommon.MsgBox(String.Format(mCommon.GetResourceString("Deal_Channel_Error_Msg"), msChannel.ToLower), MsgBoxStyle.Information, "salestar connect")
+                    mCommon.MsgBox(String.Format(mCommon.GetResourceString("Deal_Channel_Error_Msg"), LCase(msChannel)), MsgBoxStyle.Information, "salestar connect")
                     Return False
                 End If
             Else
