@@ -95,6 +95,7 @@ Public Class frmSaleInternet
         Try
             If Not IsValidUser(mCommon.SaleOrderChannel.Internet, cSession.LogedInEmployeeID) Then
                 Me.Close()
+                Exit Sub
             End If
 
             If Not IsDefaultLocationExist() Then
