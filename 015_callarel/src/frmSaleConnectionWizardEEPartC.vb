@@ -226,7 +226,7 @@ Partial Public Class frmSaleConnectionWizardEE
                                     ' Handset commission falls back from the country value to the
                                     ' category value, else 0.
                                     dCommission = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommission")), IIf(IsDBNull(drPrice("HandsetCategoryCommission")), 0, drPrice("HandsetCategoryCommission")), drPrice("HandsetCountryCommission")))
-                                    NonSaleStaffCommission = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommission")), IIf(IsDBNull(drPrice("HandsetCategoryCommission")), 0, drPrice("HandsetCategoryNonStaffCommission")), drPrice("HandsetCountryNonStaffCommission")))
+                                    NonSaleStaffCommission = CDec(IIf(IsDBNull(drPrice("HandsetCountryNonStaffCommission")), IIf(IsDBNull(drPrice("HandsetCategoryNonStaffCommission")), 0, drPrice("HandsetCategoryNonStaffCommission")), drPrice("HandsetCountryNonStaffCommission")))
                                     dCommissionForGP = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommissionForGP")), 0, drPrice("HandsetCountryCommissionForGP")))
                                     dNonsaleStaffCommissionForGP = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommissionForGP")), IIf(IsDBNull(drPrice("HandsetCategoryCommission")), 0, drPrice("HandsetCategoryNonStaffCommission")), drPrice("HandsetCountryNonStaffCommission")))
                                     ' The priced handset replaces the tag, so later steps and
