@@ -629,6 +629,44 @@ Public Class ShiftTests
     End Sub
 
     ''' <summary>
+    ''' The invoice's exchange rate with a stored rate of more than four decimals: OK pressed
+    ''' without an edit asks nothing and changes nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub SaleExchangeRate_AnUneditedRateOfMoreThanFourDecimalsAsksNothing()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblAccess", "", , , "AccessPermited").Rows.Add(True)
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, New StringWriter, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of callarel.frmSaleExchangeRate)(lstMessages, Sub(frm)
+                                                                                     lstMessages.Add("shown " & Member(Of callarel.CurrencyTextBox)(frm, "txtRate").Text.Trim)
+                                                                                     Member(Of Button)(frm, "btnOK").PerformClick()
+                                                                                 End Sub, DialogResult.No)
+        Try
+            SignedIn(iPort)
+            Using frmOwner As New callarel.frmInvoice
+                Using frm As New callarel.frmSaleExchangeRate
+                    frm.SalestarOwner = frmOwner
+                    frm.ExchaneCurrecySymbol = "€"
+                    frm.ExchangeRate = 1.234567D
+                    frm.CurrencyID = 2
+                    frm.EmployeeID = 1
+                    frm.ShowDialog()
+                End Using
+                Assert.Equal({"shown 1.2346"}, lstMessages.ToArray())
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' An invoice shown (as the cash back screen opens it) is saved as a PDF in
     ''' the export folder of setting 1066 from the Export button's Save to Computer.
     ''' </summary>
