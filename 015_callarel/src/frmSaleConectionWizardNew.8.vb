@@ -130,15 +130,15 @@ Partial Public Class frmSaleConectionWizardNEW
             Else
 
                 mCommon.MsgBox(CreditResult, MsgBoxStyle.Information, "salestar connect")
-                mstrNetworkSaleID = ""
                 ' A failure result must have at least two elements. Otherwise indexing (1) throws
                 ' and the Catch below logs instead.
                 WriteToLog("Credit Status Check fails,SaleID :" & mstrNetworkSaleID & " " & CreditResult(0).ToString & " " & CreditResult(1).ToString)
+                mstrNetworkSaleID = ""
                 Return False
             End If
         Catch ex As Exception
-            mstrNetworkSaleID = ""
             WriteToLog("Credit Check fails,SaleID :" & mstrNetworkSaleID & " " & ex.Message.ToString)
+            mstrNetworkSaleID = ""
             Return False
         End Try
     End Function
