@@ -40,6 +40,10 @@ Partial Public Class frmSaleConectionWizardNEW
                 ' Any exception while selecting the SIM in the combo is reported as "Product not
                 ' found" and returns False before the Tag, component name or totals are touched.
                 Me.cmbSIM.SelectedValue = p.pProductID
+                If Me.cmbSIM.SelectedIndex < 0 Then
+                    MsgBox("Product not found", MsgBoxStyle.Information, "salestar connect")
+                    Return False
+                End If
             Catch ex As Exception
                 MsgBox("Product not found", MsgBoxStyle.Information, "salestar connect")
                 Return False
@@ -163,7 +167,7 @@ Partial Public Class frmSaleConectionWizardNEW
     End Function
 
     '  *************************************************************************
-    Private Function GetSupplier(ByVal iProductID As Integer, Optional ByRef dCommission As Decimal = Nothing, Optional ByVal NonSaleStaffCommission As Decimal = 0) As Integer
+    Private Function GetSupplier(ByVal iProductID As Integer, Optional ByRef dCommission As Decimal = Nothing, Optional ByRef NonSaleStaffCommission As Decimal = 0) As Integer
         ' Function modified to get commission from connection components table.
         'Run over datatable and return SupplierID of passed iProductID supplier (CommissionProviderID)
 
