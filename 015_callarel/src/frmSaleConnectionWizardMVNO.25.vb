@@ -210,15 +210,15 @@ Partial Public Class frmSaleConnectionWizardMVNO
                             .SortCode = dtInsurance.Rows(0).Item("SortCode").ToString.Replace("-", "")
                         End If
                     End If
-                    .BankName = drSaleCustomer("BankName")
-                    .Branch = drSaleCustomer("BranchName")
-                    .BankPostCode = drSaleCustomer("Bankpostcode")
-                    .BankAddress1 = drSaleCustomer("BankAddressline1")
-                    .BankAddress2 = drSaleCustomer("BankAddressline2")
-                    .BankAddress3 = drSaleCustomer("BankAddressline3")
-                    .BankAddress4 = drSaleCustomer("BankAddressline4")
-                    .BankCity = drSaleCustomer("BankCity")
-                    .BankCounty = drSaleCustomer("BankState")
+                    .BankName = IIf(IsDBNull(drSaleCustomer("BankName")), "", drSaleCustomer("BankName"))
+                    .Branch = IIf(IsDBNull(drSaleCustomer("BranchName")), "", drSaleCustomer("BranchName"))
+                    .BankPostCode = IIf(IsDBNull(drSaleCustomer("Bankpostcode")), "", drSaleCustomer("Bankpostcode"))
+                    .BankAddress1 = IIf(IsDBNull(drSaleCustomer("BankAddressline1")), "", drSaleCustomer("BankAddressline1"))
+                    .BankAddress2 = IIf(IsDBNull(drSaleCustomer("BankAddressline2")), "", drSaleCustomer("BankAddressline2"))
+                    .BankAddress3 = IIf(IsDBNull(drSaleCustomer("BankAddressline3")), "", drSaleCustomer("BankAddressline3"))
+                    .BankAddress4 = IIf(IsDBNull(drSaleCustomer("BankAddressline4")), "", drSaleCustomer("BankAddressline4"))
+                    .BankCity = IIf(IsDBNull(drSaleCustomer("BankCity")), "", drSaleCustomer("BankCity"))
+                    .BankCounty = IIf(IsDBNull(drSaleCustomer("BankState")), "", drSaleCustomer("BankState"))
                     ' When editing with rows present, bank details count as validated. When
                     ' editing with dtInsurance Nothing, BankValidity is left unset.
                     If bIsEditConnection Then
