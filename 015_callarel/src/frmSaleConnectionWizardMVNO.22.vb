@@ -810,6 +810,7 @@ CheckDecision:
                                         UcCustomerPanel2.State = MultipleAdd.State
                                         cInfo.PreviousAddresses(0).PostCode = MultipleAdd.PostCode
                                         cInfo.PreviousAddresses(0).AddressLine1 = MultipleAdd.AddressLine1
+                                        cInfo.PreviousAddresses(0).HouseName = MultipleAdd.HouseName
                                         cInfo.PreviousAddresses(0).AddressLine2 = MultipleAdd.AddressLine2
                                         cInfo.PreviousAddresses(0).AddressLine3 = MultipleAdd.AddressLine3
                                         cInfo.PreviousAddresses(0).AddressLine4 = MultipleAdd.AddressLine4
