@@ -294,13 +294,12 @@ Partial Public Class frmSaleReturn
         dtProductSuppliers = dsProductSuppliers.Tables("tblProductCommission")
         Try
 
-            If dtProductSuppliers Is Nothing Then
+            If dtProductSuppliers Is Nothing OrElse dtProductSuppliers.Rows.Count = 0 Then
                 Return 0
             End If
             Dim drProductSupplier As DataRow
 
-            ' Exactly one supplier is taken without asking; zero rows also reach the Else branch,
-            ' so the picker opens with an empty list.
+            ' Exactly one supplier is taken without asking.
             If dtProductSuppliers.Rows.Count = 1 Then
 
                 drProductSupplier = dtProductSuppliers.Rows(0)
