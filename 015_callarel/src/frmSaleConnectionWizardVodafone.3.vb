@@ -259,9 +259,8 @@ Partial Public Class frmSaleConnectionWizardVodafone
                                 ' Tariff commission falls back from handset-tariff to country to
                                 ' category to 0.
                                 dCommission = CDec(IIf(IsDBNull(drPrice("HandsetTariffCommission")), IIf(IsDBNull(drPrice("TariffCountryCommission")), IIf(IsDBNull(drPrice("TariffCategoryCommission")), 0, drPrice("TariffCategoryCommission")), drPrice("TariffCountryCommission")), drPrice("HandsetTariffCommission")))
-                                ' The tier is chosen by testing the staff commission columns, so
-                                ' the staff and non-staff figures always come from the same tier.
-                                NonSaleStaffCommission = CDec(IIf(IsDBNull(drPrice("HandsetTariffCommission")), IIf(IsDBNull(drPrice("TariffCountryCommission")), IIf(IsDBNull(drPrice("TariffCategoryCommission")), 0, drPrice("TariffCategoryNonStaffCommission")), drPrice("TariffCountryNonStaffCommission")), drPrice("HandsetTariffNonStaffCommission")))
+                                ' The non-staff commission falls back the same way by its own columns.
+                                NonSaleStaffCommission = CDec(IIf(IsDBNull(drPrice("HandsetTariffNonStaffCommission")), IIf(IsDBNull(drPrice("TariffCountryNonStaffCommission")), IIf(IsDBNull(drPrice("TariffCategoryNonStaffCommission")), 0, drPrice("TariffCategoryNonStaffCommission")), drPrice("TariffCountryNonStaffCommission")), drPrice("HandsetTariffNonStaffCommission")))
                                 ' The GP commissions have only two tiers, handset-tariff then
                                 ' country, with 0 as the last fallback. There is no category tier.
                                 dCommissionForGP = CDec(IIf(IsDBNull(drPrice("HandsetTariffCommissionForGP")), IIf(IsDBNull(drPrice("TariffCountryCommissionForGP")), 0, drPrice("TariffCountryCommissionForGP")), drPrice("HandsetTariffCommissionForGP")))
