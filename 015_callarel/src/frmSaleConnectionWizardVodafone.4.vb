@@ -202,11 +202,8 @@ Partial Public Class frmSaleConnectionWizardVodafone
                                     ' the country value, then the category value, and falls back
                                     ' to 0.
                                     dCommission = CDec(IIf(IsDBNull(drPrice("HandsetTariffCommission")), IIf(IsDBNull(drPrice("TariffCountryCommission")), IIf(IsDBNull(drPrice("TariffCategoryCommission")), 0, drPrice("TariffCategoryCommission")), drPrice("TariffCountryCommission")), drPrice("HandsetTariffCommission")))
-                                    ' The non-staff commission follows whichever commission column
-                                    ' was found non-null, not its own nulls. If the handset-tariff
-                                    ' commission is null and the country commission is set, the
-                                    ' country non-staff value is used even when it is null.
-                                    NonSaleStaffCommission = CDec(IIf(IsDBNull(drPrice("HandsetTariffCommission")), IIf(IsDBNull(drPrice("TariffCountryCommission")), IIf(IsDBNull(drPrice("TariffCategoryCommission")), 0, drPrice("TariffCategoryNonStaffCommission")), drPrice("TariffCountryNonStaffCommission")), drPrice("HandsetTariffNonStaffCommission")))
+                                    ' The non-staff commission falls back the same way by its own columns.
+                                    NonSaleStaffCommission = CDec(IIf(IsDBNull(drPrice("HandsetTariffNonStaffCommission")), IIf(IsDBNull(drPrice("TariffCountryNonStaffCommission")), IIf(IsDBNull(drPrice("TariffCategoryNonStaffCommission")), 0, drPrice("TariffCategoryNonStaffCommission")), drPrice("TariffCountryNonStaffCommission")), drPrice("HandsetTariffNonStaffCommission")))
                                     ' The GP commissions fall back from the handset-tariff value
                                     ' to the country value and then to 0, with no category level.
                                     dCommissionForGP = CDec(IIf(IsDBNull(drPrice("HandsetTariffCommissionForGP")), IIf(IsDBNull(drPrice("TariffCountryCommissionForGP")), 0, drPrice("TariffCountryCommissionForGP")), drPrice("HandsetTariffCommissionForGP")))
@@ -230,7 +227,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                                         dPrice = CDec(IIf(IsDBNull(dtPrice.Rows(0)("HandsetTariffPrice")), -1, dtPrice.Rows(0)("HandsetTariffPrice")))
                                     End If
                                     dCommission = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommission")), IIf(IsDBNull(drPrice("HandsetCategoryCommission")), 0, drPrice("HandsetCategoryCommission")), drPrice("HandsetCountryCommission")))
-                                    NonSaleStaffCommission = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommission")), IIf(IsDBNull(drPrice("HandsetCategoryCommission")), 0, drPrice("HandsetCategoryNonStaffCommission")), drPrice("HandsetCountryNonStaffCommission")))
+                                    NonSaleStaffCommission = CDec(IIf(IsDBNull(drPrice("HandsetCountryNonStaffCommission")), IIf(IsDBNull(drPrice("HandsetCategoryNonStaffCommission")), 0, drPrice("HandsetCategoryNonStaffCommission")), drPrice("HandsetCountryNonStaffCommission")))
                                     dCommissionForGP = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommissionForGP")), 0, drPrice("HandsetCountryCommissionForGP")))
                                     dNonsaleStaffCommissionForGP = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommissionForGP")), IIf(IsDBNull(drPrice("HandsetCategoryCommission")), 0, drPrice("HandsetCategoryNonStaffCommission")), drPrice("HandsetCountryNonStaffCommission")))
                                     ' The returned entry is the handset, not a tariff, and it
