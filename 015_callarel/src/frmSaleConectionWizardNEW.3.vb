@@ -311,7 +311,7 @@ Partial Public Class frmSaleConectionWizardNEW
     ''' matches, the function returns the default 0.
     ''' </summary>
     Private Function GetRestrictedSupplier(ByVal iProductID As Integer, Optional ByRef dCommission As Decimal = 0, Optional ByVal iTrackableItemID As Integer = 0, _
-                    Optional ByVal dNonSaleStaffCommission As Decimal = 0) As Integer
+                    Optional ByRef dNonSaleStaffCommission As Decimal = 0) As Integer
         Try
             Dim dr() As DataRow
             Dim drTrackableItem() As DataRow
