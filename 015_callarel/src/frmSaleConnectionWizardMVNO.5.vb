@@ -163,9 +163,9 @@ Partial Public Class frmSaleConnectionWizardMVNO
                                         ' 0 used in the process-13 check above.
                                         intNumberOfConnection = IIf(IsDBNull(drCreditRow(0)("NumberOfConnection")), 1, drCreditRow(0)("NumberOfConnection"))
                                         'only allow the succeeded number of connections for this particular credit check
-                                        inConnectionCount = dtCreditCheck.Compute("COUNT(EbusinessProcessID)", "EbusinessProcessID=" & intTariffEbusinessProcessID)
-                                        ' The count comes from the rows in dtCreditCheck for this
-                                        ' process, not from dtConnection. The check is skipped
+                                        inConnectionCount = If(dtConnection.Columns.Contains("TariffEbusinessProcessID"), dtConnection.Select("TariffEbusinessProcessID=" & intTariffEbusinessProcessID).Length, 0)
+                                        ' The count is of the connections already added for this
+                                        ' process. The check is skipped
                                         ' when manual credit check without connect is ticked or
                                         ' the status ID is 0 or below.
                                         If chkManualCreditCheckWithoutConnect.Checked = False And ((intCreditCheckStatusID > 0) And (inConnectionCount >= intNumberOfConnection)) Then
