@@ -79,7 +79,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
         Dim ProductSupplierDS As DataSet = oWS.ProductCommissionBySupplierList(iSupplierID, iProductID, cSession.DealerCode)
         Dim oSuppliersList As DataTable = ProductSupplierDS.Tables("tblProductCommission")
         Try
-            If oSuppliersList Is Nothing Then
+            If oSuppliersList Is Nothing OrElse oSuppliersList.Rows.Count = 0 Then
                 Return 0
             ElseIf oSuppliersList.Rows.Count = 1 Then
                 Dim orow As DataRow = oSuppliersList.Rows(0)
