@@ -266,7 +266,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
     ''' dCommission is passed ByRef and set by the supplier screen. The result is 0 when there is no
     ''' component row, when a lookup throws, or when the screen returns 0 for a fixed supplier.
     ''' </summary>
-    Private Function GetRestrictedSupplier(iProductID As Integer, Optional ByRef dCommission As Decimal = 0, Optional iTrackableItemID As Integer = 0, Optional dNonSaleStaffCommission As Decimal = 0) As Integer
+    Private Function GetRestrictedSupplier(iProductID As Integer, Optional ByRef dCommission As Decimal = 0, Optional iTrackableItemID As Integer = 0, Optional ByRef dNonSaleStaffCommission As Decimal = 0) As Integer
         Try
 
 
