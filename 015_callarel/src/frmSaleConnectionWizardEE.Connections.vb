@@ -1258,7 +1258,7 @@ Partial Public Class frmSaleConnectionWizardEE
                         "<xsl:value-of select=""Root/Address/Previous1/PostCode""/>" & vbCrLf & _
                      "<br/>" & vbCrLf & _
                        "</xsl:if>" & vbCrLf & _
-                                    "<xsl:if test=""Root/Address/Previous1/PostCode != '' or Root/Address/Previous1/HouseName != '' or Root/Address/Previous1/HouseNumber != '' or Root/Address/Previous1/Flat != '' or Root/Address/Previous1/SubStreetName != '' or Root/Address/Previous1/StreetName != '' or Root/Address/Previous1/City != '' or Root/Address/Previous1/@Years != '' or Root/Address/Previous1/@Months != ''"">" & vbCrLf & _
+                                    "<xsl:if test=""Root/Address/Previous1/Country !=''"">" & vbCrLf & _
                                     "<xsl:value-of select=""Root/Address/Previous1/Country""/>" & vbCrLf & _
                       "<br/>" & vbCrLf & _
                                     "</xsl:if>" & vbCrLf & _
@@ -1338,7 +1338,7 @@ Partial Public Class frmSaleConnectionWizardEE
                     "</font>" & vbCrLf & _
                             "</div>" & vbCrLf & _
                           "</xsl:if>" & vbCrLf & _
-                          "<xsl:if test=""Root/Other/DOB != '' or Root/Other/MaritalStatus != '' or Root/Other/ResidentialStatus != '' or Root/Other/EmploymentType != '' or Root/Other/EmploymentStatus != '' "">" & vbCrLf & _
+                          "<xsl:if test=""Root/Other/DOB != '' or Root/Other/MaritalStatus != '' or Root/Other/ResidentialStatus != '' or Root/Other/Employment/EmploymentType != '' or Root/Other/Employment/EmploymentStatus != '' "">" & vbCrLf & _
                 "<div class=""box"">" & vbCrLf & _
                 "<font size=""2"">" & vbCrLf & _
                 "<p>" & vbCrLf & _
