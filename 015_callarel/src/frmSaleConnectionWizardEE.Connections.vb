@@ -1426,6 +1426,10 @@ Partial Public Class frmSaleConnectionWizardEE
                 ' Any exception while selecting the SIM stops the scan here, before the tag, GP or
                 ' phone number change.
                 cmbSIM.SelectedValue = p.pProductID
+                If cmbSIM.SelectedIndex < 0 Then
+                    mCommon.MsgBox("Product not found", MsgBoxStyle.Information, "calritro connect")
+                    Return False
+                End If
             Catch ex As Exception
                 mCommon.MsgBox("Product not found", MsgBoxStyle.Information, "calritro connect")
                 Return False
