@@ -232,7 +232,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                                     dNonsaleStaffCommissionForGP = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommissionForGP")), IIf(IsDBNull(drPrice("HandsetCategoryCommission")), 0, drPrice("HandsetCategoryNonStaffCommission")), drPrice("HandsetCountryNonStaffCommission")))
                                     ' The returned entry is the handset, not a tariff, and it
                                     ' replaces the device tag.
-                                    oTariff = AddTrackableItem(CType(txtSelectedDevice.Tag, Product).pTrackableItemID, iServiceProviderID, dCommission, dPrice, NonSaleStaffCommission, -1, -1, -1, -1, -1)
+                                    oTariff = AddTrackableItem(CType(txtSelectedDevice.Tag, Product).pTrackableItemID, iServiceProviderID, dCommission, dPrice, -1, NonSaleStaffCommission, -1, -1, -1, -1)
                                     txtSelectedDevice.Tag = oTariff
                                 End If
                             End If
@@ -240,7 +240,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                             ' already tied to a provider keeps it. It receives whichever non-staff
                             ' commission was computed last.
                             If txtSelectedSIM.Tag IsNot Nothing AndAlso CType(txtSelectedSIM.Tag, Product).pCommissionProviderID = 0 Then
-                                oTariff = AddTrackableItem(CType(txtSelectedSIM.Tag, Product).pTrackableItemID, iServiceProviderID, -1, -1, NonSaleStaffCommission, -1, -1, -1, -1, -1)
+                                oTariff = AddTrackableItem(CType(txtSelectedSIM.Tag, Product).pTrackableItemID, iServiceProviderID, -1, -1, -1, NonSaleStaffCommission, -1, -1, -1, -1)
                                 txtSelectedSIM.Tag = oTariff
                             End If
                         End If
