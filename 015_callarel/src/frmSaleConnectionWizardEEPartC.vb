@@ -231,7 +231,7 @@ Partial Public Class frmSaleConnectionWizardEE
                                     dNonsaleStaffCommissionForGP = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommissionForGP")), IIf(IsDBNull(drPrice("HandsetCategoryCommission")), 0, drPrice("HandsetCategoryNonStaffCommission")), drPrice("HandsetCountryNonStaffCommission")))
                                     ' The priced handset replaces the tag, so later steps and
                                     ' CalculateGP see it.
-                                    oProduct = AddTrackableItem(CType(cmbPhoneSearch.Tag, Product).pTrackableItemID, iServiceProviderID, dCommission, dPrice, NonSaleStaffCommission, -1, -1, -1, -1, -1)
+                                    oProduct = AddTrackableItem(CType(cmbPhoneSearch.Tag, Product).pTrackableItemID, iServiceProviderID, dCommission, dPrice, -1, NonSaleStaffCommission, -1, -1, -1, -1)
                                     cmbPhoneSearch.Tag = oProduct
                                 End If
                             End If
@@ -239,7 +239,7 @@ Partial Public Class frmSaleConnectionWizardEE
                             ' service provider. It receives NonSaleStaffCommission as it stands at
                             ' this point.
                             If txtSelectedSIM.Tag IsNot Nothing AndAlso CType(txtSelectedSIM.Tag, Product).pCommissionProviderID = 0 Then
-                                oProduct = AddTrackableItem(CType(txtSelectedSIM.Tag, Product).pTrackableItemID, iServiceProviderID, -1, -1, NonSaleStaffCommission, -1, -1, -1, -1, -1)
+                                oProduct = AddTrackableItem(CType(txtSelectedSIM.Tag, Product).pTrackableItemID, iServiceProviderID, -1, -1, -1, NonSaleStaffCommission, -1, -1, -1, -1)
                                 txtSelectedSIM.Tag = oProduct
                             End If
                         End If
