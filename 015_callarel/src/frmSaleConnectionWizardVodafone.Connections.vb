@@ -177,8 +177,8 @@ Partial Public Class frmSaleConnectionWizardVodafone
                 Return True
             End If
 
-            ' Select(...)(0) throws when no definition row matches. The Catch turns that into
-            ' False without a message.
+            ' Select(...)(0) throws when no definition row matches. The Catch shows the error
+            ' message and returns False.
             drConDef = dtConnectionDefinition.Select("ConnectionDefinitionID =" & iConnectionDefinitionID)(0)
 
             ' A DBNull mandatory flag counts as not mandatory, and the step passes.
@@ -194,6 +194,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                 Return True
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information, "salestar connect")
             Return False
         End Try
     End Function
