@@ -40,6 +40,10 @@ Partial Public Class frmSaleConectionWizardNEW
                 ' Any exception while selecting the SIM in the combo is reported as "Product not
                 ' found" and returns False before the Tag, component name or totals are touched.
                 Me.cmbSIM.SelectedValue = p.pProductID
+                If Me.cmbSIM.SelectedIndex < 0 Then
+                    MsgBox("Product not found", MsgBoxStyle.Information, "salestar connect")
+                    Return False
+                End If
             Catch ex As Exception
                 MsgBox("Product not found", MsgBoxStyle.Information, "salestar connect")
                 Return False
@@ -163,7 +167,7 @@ Partial Public Class frmSaleConectionWizardNEW
     End Function
 
     '  *************************************************************************
-    Private Function GetSupplier(ByVal iProductID As Integer, Optional ByRef dCommission As Decimal = Nothing, Optional ByVal NonSaleStaffCommission As Decimal = 0) As Integer
+    Private Function GetSupplier(ByVal iProductID As Integer, Optional ByRef dCommission As Decimal = Nothing, Optional ByRef NonSaleStaffCommission As Decimal = 0) As Integer
         ' Function modified to get commission from connection components table.
         'Run over datatable and return SupplierID of passed iProductID supplier (CommissionProviderID)
 
@@ -245,15 +249,15 @@ Partial Public Class frmSaleConectionWizardNEW
                         End If
                     End If
 
-                    .BankName = drSaleCustomer("BankName")
-                    .Branch = drSaleCustomer("BranchName")
-                    .BankPostCode = drSaleCustomer("Bankpostcode")
-                    .BankAddress1 = drSaleCustomer("BankAddressline1")
-                    .BankAddress2 = drSaleCustomer("BankAddressline2")
-                    .BankAddress3 = drSaleCustomer("BankAddressline3")
-                    .BankAddress4 = drSaleCustomer("BankAddressline4")
-                    .BankCity = drSaleCustomer("BankCity")
-                    .BankCounty = drSaleCustomer("BankState")
+                    .BankName = IIf(IsDBNull(drSaleCustomer("BankName")), "", drSaleCustomer("BankName"))
+                    .Branch = IIf(IsDBNull(drSaleCustomer("BranchName")), "", drSaleCustomer("BranchName"))
+                    .BankPostCode = IIf(IsDBNull(drSaleCustomer("Bankpostcode")), "", drSaleCustomer("Bankpostcode"))
+                    .BankAddress1 = IIf(IsDBNull(drSaleCustomer("BankAddressline1")), "", drSaleCustomer("BankAddressline1"))
+                    .BankAddress2 = IIf(IsDBNull(drSaleCustomer("BankAddressline2")), "", drSaleCustomer("BankAddressline2"))
+                    .BankAddress3 = IIf(IsDBNull(drSaleCustomer("BankAddressline3")), "", drSaleCustomer("BankAddressline3"))
+                    .BankAddress4 = IIf(IsDBNull(drSaleCustomer("BankAddressline4")), "", drSaleCustomer("BankAddressline4"))
+                    .BankCity = IIf(IsDBNull(drSaleCustomer("BankCity")), "", drSaleCustomer("BankCity"))
+                    .BankCounty = IIf(IsDBNull(drSaleCustomer("BankState")), "", drSaleCustomer("BankState"))
                     ' In edit mode a saved insurance row forces "True". With no rows, the
                     ' customer's own flag is used. When dtInsurance is Nothing, BankValidity is
                     ' not assigned here.

@@ -139,7 +139,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
                                 If IsDBNull(drHandsetTariffPriceCommissionCashBack("HandsetTariffCommission")) Then
                                     If IsDBNull(drHandsetTariffPriceCommissionCashBack("TariffCountryCommission")) Then
-                                        NonSaleStaffCommission = CDec(IIf(IsDBNull(drHandsetTariffPriceCommissionCashBack("TariffCategoryCommission")), 0, drHandsetTariffPriceCommissionCashBack("TariffCategoryNonStaffCommission")))
+                                        NonSaleStaffCommission = CDec(IIf(IsDBNull(drHandsetTariffPriceCommissionCashBack("TariffCategoryCommission")) OrElse IsDBNull(drHandsetTariffPriceCommissionCashBack("TariffCategoryNonStaffCommission")), 0, drHandsetTariffPriceCommissionCashBack("TariffCategoryNonStaffCommission")))
                                     Else
                                         NonSaleStaffCommission = CDec(drHandsetTariffPriceCommissionCashBack("TariffCountryNonStaffCommission"))
                                     End If
@@ -1258,7 +1258,7 @@ Partial Public Class frmSaleConnectionWizardEE
                         "<xsl:value-of select=""Root/Address/Previous1/PostCode""/>" & vbCrLf & _
                      "<br/>" & vbCrLf & _
                        "</xsl:if>" & vbCrLf & _
-                                    "<xsl:if test=""Root/Address/Previous1/PostCode != '' or Root/Address/Previous1/HouseName != '' or Root/Address/Previous1/HouseNumber != '' or Root/Address/Previous1/Flat != '' or Root/Address/Previous1/SubStreetName != '' or Root/Address/Previous1/StreetName != '' or Root/Address/Previous1/City != '' or Root/Address/Previous1/@Years != '' or Root/Address/Previous1/@Months != ''"">" & vbCrLf & _
+                                    "<xsl:if test=""Root/Address/Previous1/Country !=''"">" & vbCrLf & _
                                     "<xsl:value-of select=""Root/Address/Previous1/Country""/>" & vbCrLf & _
                       "<br/>" & vbCrLf & _
                                     "</xsl:if>" & vbCrLf & _
@@ -1338,7 +1338,7 @@ Partial Public Class frmSaleConnectionWizardEE
                     "</font>" & vbCrLf & _
                             "</div>" & vbCrLf & _
                           "</xsl:if>" & vbCrLf & _
-                          "<xsl:if test=""Root/Other/DOB != '' or Root/Other/MaritalStatus != '' or Root/Other/ResidentialStatus != '' or Root/Other/EmploymentType != '' or Root/Other/EmploymentStatus != '' "">" & vbCrLf & _
+                          "<xsl:if test=""Root/Other/DOB != '' or Root/Other/MaritalStatus != '' or Root/Other/ResidentialStatus != '' or Root/Other/Employment/EmploymentType != '' or Root/Other/Employment/EmploymentStatus != '' "">" & vbCrLf & _
                 "<div class=""box"">" & vbCrLf & _
                 "<font size=""2"">" & vbCrLf & _
                 "<p>" & vbCrLf & _
@@ -1426,6 +1426,10 @@ Partial Public Class frmSaleConnectionWizardEE
                 ' Any exception while selecting the SIM stops the scan here, before the tag, GP or
                 ' phone number change.
                 cmbSIM.SelectedValue = p.pProductID
+                If cmbSIM.SelectedIndex < 0 Then
+                    mCommon.MsgBox("Product not found", MsgBoxStyle.Information, "calritro connect")
+                    Return False
+                End If
             Catch ex As Exception
                 mCommon.MsgBox("Product not found", MsgBoxStyle.Information, "calritro connect")
                 Return False

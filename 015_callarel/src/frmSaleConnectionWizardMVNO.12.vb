@@ -79,7 +79,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
         Dim ProductSupplierDS As DataSet = oWS.ProductCommissionBySupplierList(iSupplierID, iProductID, cSession.DealerCode)
         Dim oSuppliersList As DataTable = ProductSupplierDS.Tables("tblProductCommission")
         Try
-            If oSuppliersList Is Nothing Then
+            If oSuppliersList Is Nothing OrElse oSuppliersList.Rows.Count = 0 Then
                 Return 0
             ElseIf oSuppliersList.Rows.Count = 1 Then
                 Dim orow As DataRow = oSuppliersList.Rows(0)
@@ -157,16 +157,16 @@ Partial Public Class frmSaleConnectionWizardMVNO
 
                 Return True
             Else
-                MsgBox(result, MsgBoxStyle.Information, "salestar connect")
-                mstrNetworkSaleID = ""
+                MsgBox(String.Join(" ", result), MsgBoxStyle.Information, "salestar connect")
                 WriteToLog("Credit Status Check fails,SaleID :" & mstrNetworkSaleID & " " & result(0).ToString & " " & result(1).ToString)
+                mstrNetworkSaleID = ""
                 Return False
             End If
 
         Catch ex As Exception
 
-            mstrNetworkSaleID = ""
             WriteToLog("Credit Check fails,SaleID :" & mstrNetworkSaleID & " " & ex.Message.ToString)
+            mstrNetworkSaleID = ""
             Return False
         End Try
 

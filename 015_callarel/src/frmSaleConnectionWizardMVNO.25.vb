@@ -36,6 +36,10 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 ' Any exception while selecting the SIM stops the scan here, before the tag, GP or
                 ' phone number change.
                 cmbSIM.SelectedValue = p.pProductID
+                If cmbSIM.SelectedIndex < 0 Then
+                    mCommon.MsgBox("Product not found", MsgBoxStyle.Information, "calritro connect")
+                    Return False
+                End If
             Catch ex As Exception
                 mCommon.MsgBox("Product not found", MsgBoxStyle.Information, "calritro connect")
                 Return False
@@ -126,7 +130,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
     ''' <param name="dCommission">Commission value of the product</param>
     ''' <returns>SupplierID of the product </returns>
     ''' <remarks></remarks>
-    Private Function GetSupplier(ByVal iProductID As Integer, Optional ByRef dCommission As Decimal = 0.0, Optional ByVal NonSaleStaffCommission As Decimal = 0.0) As Integer
+    Private Function GetSupplier(ByVal iProductID As Integer, Optional ByRef dCommission As Decimal = 0.0, Optional ByRef NonSaleStaffCommission As Decimal = 0.0) As Integer
         Try
             ' A row must match both the product and the current connection, and only the first
             ' match is used. The result is -1 when nothing matches and 0 when the lookup fails,
@@ -206,15 +210,15 @@ Partial Public Class frmSaleConnectionWizardMVNO
                             .SortCode = dtInsurance.Rows(0).Item("SortCode").ToString.Replace("-", "")
                         End If
                     End If
-                    .BankName = drSaleCustomer("BankName")
-                    .Branch = drSaleCustomer("BranchName")
-                    .BankPostCode = drSaleCustomer("Bankpostcode")
-                    .BankAddress1 = drSaleCustomer("BankAddressline1")
-                    .BankAddress2 = drSaleCustomer("BankAddressline2")
-                    .BankAddress3 = drSaleCustomer("BankAddressline3")
-                    .BankAddress4 = drSaleCustomer("BankAddressline4")
-                    .BankCity = drSaleCustomer("BankCity")
-                    .BankCounty = drSaleCustomer("BankState")
+                    .BankName = IIf(IsDBNull(drSaleCustomer("BankName")), "", drSaleCustomer("BankName"))
+                    .Branch = IIf(IsDBNull(drSaleCustomer("BranchName")), "", drSaleCustomer("BranchName"))
+                    .BankPostCode = IIf(IsDBNull(drSaleCustomer("Bankpostcode")), "", drSaleCustomer("Bankpostcode"))
+                    .BankAddress1 = IIf(IsDBNull(drSaleCustomer("BankAddressline1")), "", drSaleCustomer("BankAddressline1"))
+                    .BankAddress2 = IIf(IsDBNull(drSaleCustomer("BankAddressline2")), "", drSaleCustomer("BankAddressline2"))
+                    .BankAddress3 = IIf(IsDBNull(drSaleCustomer("BankAddressline3")), "", drSaleCustomer("BankAddressline3"))
+                    .BankAddress4 = IIf(IsDBNull(drSaleCustomer("BankAddressline4")), "", drSaleCustomer("BankAddressline4"))
+                    .BankCity = IIf(IsDBNull(drSaleCustomer("BankCity")), "", drSaleCustomer("BankCity"))
+                    .BankCounty = IIf(IsDBNull(drSaleCustomer("BankState")), "", drSaleCustomer("BankState"))
                     ' When editing with rows present, bank details count as validated. When
                     ' editing with dtInsurance Nothing, BankValidity is left unset.
                     If bIsEditConnection Then

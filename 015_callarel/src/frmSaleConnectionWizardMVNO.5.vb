@@ -163,9 +163,9 @@ Partial Public Class frmSaleConnectionWizardMVNO
                                         ' 0 used in the process-13 check above.
                                         intNumberOfConnection = IIf(IsDBNull(drCreditRow(0)("NumberOfConnection")), 1, drCreditRow(0)("NumberOfConnection"))
                                         'only allow the succeeded number of connections for this particular credit check
-                                        inConnectionCount = dtCreditCheck.Compute("COUNT(EbusinessProcessID)", "EbusinessProcessID=" & intTariffEbusinessProcessID)
-                                        ' The count comes from the rows in dtCreditCheck for this
-                                        ' process, not from dtConnection. The check is skipped
+                                        inConnectionCount = If(dtConnection.Columns.Contains("TariffEbusinessProcessID"), dtConnection.Select("TariffEbusinessProcessID=" & intTariffEbusinessProcessID).Length, 0)
+                                        ' The count is of the connections already added for this
+                                        ' process. The check is skipped
                                         ' when manual credit check without connect is ticked or
                                         ' the status ID is 0 or below.
                                         If chkManualCreditCheckWithoutConnect.Checked = False And ((intCreditCheckStatusID > 0) And (inConnectionCount >= intNumberOfConnection)) Then
@@ -217,7 +217,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                                         ' columns, not the non-staff ones. For example, with
                                         ' HandsetTariffCommission null and TariffCountryCommission
                                         ' 5, TariffCountryNonStaffCommission is used.
-                                        NonSaleStaffCommission = IIf(IsDBNull(.Item("HandsetTariffCommission")), IIf(IsDBNull(.Item("TariffCountryCommission")), IIf(IsDBNull(.Item("TariffCategoryCommission")), 0, .Item("TariffCategoryNonStaffCommission")), .Item("TariffCountryNonStaffCommission")), .Item("HandsetTariffNonStaffCommission"))
+                                        NonSaleStaffCommission = IIf(IsDBNull(.Item("HandsetTariffCommission")), IIf(IsDBNull(.Item("TariffCountryCommission")), IIf(IsDBNull(.Item("TariffCategoryCommission")) OrElse IsDBNull(.Item("TariffCategoryNonStaffCommission")), 0, .Item("TariffCategoryNonStaffCommission")), .Item("TariffCountryNonStaffCommission")), .Item("HandsetTariffNonStaffCommission"))
                                         dCommissionForGP = IIf(IsDBNull(.Item("HandsetTariffCommissionForGP")), IIf(IsDBNull(.Item("TariffCountryCommissionForGP")), 0, .Item("TariffCountryCommissionForGP")), .Item("HandsetTariffCommissionForGP"))
                                         dNonsaleStaffCommissionForGP = IIf(IsDBNull(.Item("HandsetTariffNonSaleStaffCommissionForGP")), IIf(IsDBNull(.Item("TariffCountryNonSaleStaffCommissionForGP")), 0, .Item("TariffCountryNonSaleStaffCommissionForGP")), .Item("HandsetTariffNonSaleStaffCommissionForGP"))
 
@@ -246,7 +246,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                                         ' commissions, falling back from country to category to 0.
                                         dCommission = IIf(IsDBNull(.Item("HandsetCountryCommission")), IIf(IsDBNull(.Item("HandsetCategoryCommission")), 0, .Item("HandsetCategoryCommission")), .Item("HandsetCountryCommission"))
                                         NonSaleStaffCommission = IIf(IsDBNull(.Item("HandsetCountryCommission")), IIf(IsDBNull(.Item("HandsetCategoryCommission")), 0, .Item("HandsetCategoryNonStaffCommission")), .Item("HandsetCountryNonStaffCommission"))
-                                        dCommissionForGP = IIf(IsDBNull(.Item("HandsetCountryCommissionForGP")), 0, .Item("HandsetCountryCommission"))
+                                        dCommissionForGP = IIf(IsDBNull(.Item("HandsetCountryCommissionForGP")), 0, .Item("HandsetCountryCommissionForGP"))
                                         dNonsaleStaffCommissionForGP = IIf(IsDBNull(.Item("HandsetCountryCommissionForGP")), IIf(IsDBNull(.Item("HandsetCategoryCommission")), 0, .Item("HandsetCategoryNonStaffCommission")), .Item("HandsetCountryNonStaffCommission"))
                                     End With
 
@@ -267,7 +267,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                                 If pProduct.pTrackableItemID > 0 Then
                                     oProduct = pProduct
                                 Else
-                                    oProduct = AddTrackableItem(DirectCast(txtSelectedSIM.Tag, Product).pTrackableItemID, iServiceProviderID, -1D, -1D, NonSaleStaffCommission, -1D, -1D, -1D, -1, -1D)
+                                    oProduct = AddTrackableItem(DirectCast(txtSelectedSIM.Tag, Product).pTrackableItemID, iServiceProviderID, -1D, -1D, -1D, NonSaleStaffCommission, -1D, -1D, -1, -1D)
                                 End If
                                 txtSelectedSIM.Tag = oProduct
 

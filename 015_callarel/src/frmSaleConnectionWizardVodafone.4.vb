@@ -157,10 +157,11 @@ Partial Public Class frmSaleConnectionWizardVodafone
                                         ' A null NumberOfConnection allows one connection here,
                                         ' unlike the process-13 check above, where null means 0.
                                         iAllowedConnections = CInt(IIf(IsDBNull(drCreditCheck(0)("NumberOfConnection")), 1, drCreditCheck(0)("NumberOfConnection")))
-                                        iCreditCheckCount = CInt(dtCreditCheck.Compute("COUNT(EbusinessProcessID)", "EbusinessProcessID=" & intTariffEbusinessProcessID))
-                                        ' The check compares the count of process-11 credit-check
-                                        ' rows with the allowed number. For example, with three
-                                        ' rows, three allowed and status 2, the tariff is refused.
+                                        iCreditCheckCount = If(dtConnection.Columns.Contains("TariffEbusinessProcessID"), dtConnection.Select("TariffEbusinessProcessID=" & intTariffEbusinessProcessID).Length, 0)
+                                        ' The check compares the count of existing process-11
+                                        ' connections with the allowed number. For example, with
+                                        ' three such connections, three allowed and status 2, the
+                                        ' tariff is refused.
                                         ' A zero status or the manual-credit-check box lets it
                                         ' through.
                                         If Not chkManualCreditCheckWithoutConnect.Checked And iCreditCheckStatusID > 0 And iCreditCheckCount >= iAllowedConnections Then
@@ -201,11 +202,8 @@ Partial Public Class frmSaleConnectionWizardVodafone
                                     ' the country value, then the category value, and falls back
                                     ' to 0.
                                     dCommission = CDec(IIf(IsDBNull(drPrice("HandsetTariffCommission")), IIf(IsDBNull(drPrice("TariffCountryCommission")), IIf(IsDBNull(drPrice("TariffCategoryCommission")), 0, drPrice("TariffCategoryCommission")), drPrice("TariffCountryCommission")), drPrice("HandsetTariffCommission")))
-                                    ' The non-staff commission follows whichever commission column
-                                    ' was found non-null, not its own nulls. If the handset-tariff
-                                    ' commission is null and the country commission is set, the
-                                    ' country non-staff value is used even when it is null.
-                                    NonSaleStaffCommission = CDec(IIf(IsDBNull(drPrice("HandsetTariffCommission")), IIf(IsDBNull(drPrice("TariffCountryCommission")), IIf(IsDBNull(drPrice("TariffCategoryCommission")), 0, drPrice("TariffCategoryNonStaffCommission")), drPrice("TariffCountryNonStaffCommission")), drPrice("HandsetTariffNonStaffCommission")))
+                                    ' The non-staff commission falls back the same way by its own columns.
+                                    NonSaleStaffCommission = CDec(IIf(IsDBNull(drPrice("HandsetTariffNonStaffCommission")), IIf(IsDBNull(drPrice("TariffCountryNonStaffCommission")), IIf(IsDBNull(drPrice("TariffCategoryNonStaffCommission")), 0, drPrice("TariffCategoryNonStaffCommission")), drPrice("TariffCountryNonStaffCommission")), drPrice("HandsetTariffNonStaffCommission")))
                                     ' The GP commissions fall back from the handset-tariff value
                                     ' to the country value and then to 0, with no category level.
                                     dCommissionForGP = CDec(IIf(IsDBNull(drPrice("HandsetTariffCommissionForGP")), IIf(IsDBNull(drPrice("TariffCountryCommissionForGP")), 0, drPrice("TariffCountryCommissionForGP")), drPrice("HandsetTariffCommissionForGP")))
@@ -229,12 +227,12 @@ Partial Public Class frmSaleConnectionWizardVodafone
                                         dPrice = CDec(IIf(IsDBNull(dtPrice.Rows(0)("HandsetTariffPrice")), -1, dtPrice.Rows(0)("HandsetTariffPrice")))
                                     End If
                                     dCommission = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommission")), IIf(IsDBNull(drPrice("HandsetCategoryCommission")), 0, drPrice("HandsetCategoryCommission")), drPrice("HandsetCountryCommission")))
-                                    NonSaleStaffCommission = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommission")), IIf(IsDBNull(drPrice("HandsetCategoryCommission")), 0, drPrice("HandsetCategoryNonStaffCommission")), drPrice("HandsetCountryNonStaffCommission")))
-                                    dCommissionForGP = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommissionForGP")), 0, drPrice("HandsetCountryCommission")))
+                                    NonSaleStaffCommission = CDec(IIf(IsDBNull(drPrice("HandsetCountryNonStaffCommission")), IIf(IsDBNull(drPrice("HandsetCategoryNonStaffCommission")), 0, drPrice("HandsetCategoryNonStaffCommission")), drPrice("HandsetCountryNonStaffCommission")))
+                                    dCommissionForGP = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommissionForGP")), 0, drPrice("HandsetCountryCommissionForGP")))
                                     dNonsaleStaffCommissionForGP = CDec(IIf(IsDBNull(drPrice("HandsetCountryCommissionForGP")), IIf(IsDBNull(drPrice("HandsetCategoryCommission")), 0, drPrice("HandsetCategoryNonStaffCommission")), drPrice("HandsetCountryNonStaffCommission")))
                                     ' The returned entry is the handset, not a tariff, and it
                                     ' replaces the device tag.
-                                    oTariff = AddTrackableItem(CType(txtSelectedDevice.Tag, Product).pTrackableItemID, iServiceProviderID, dCommission, dPrice, NonSaleStaffCommission, -1, -1, -1, -1, -1)
+                                    oTariff = AddTrackableItem(CType(txtSelectedDevice.Tag, Product).pTrackableItemID, iServiceProviderID, dCommission, dPrice, -1, NonSaleStaffCommission, -1, -1, -1, -1)
                                     txtSelectedDevice.Tag = oTariff
                                 End If
                             End If
@@ -242,7 +240,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                             ' already tied to a provider keeps it. It receives whichever non-staff
                             ' commission was computed last.
                             If txtSelectedSIM.Tag IsNot Nothing AndAlso CType(txtSelectedSIM.Tag, Product).pCommissionProviderID = 0 Then
-                                oTariff = AddTrackableItem(CType(txtSelectedSIM.Tag, Product).pTrackableItemID, iServiceProviderID, -1, -1, NonSaleStaffCommission, -1, -1, -1, -1, -1)
+                                oTariff = AddTrackableItem(CType(txtSelectedSIM.Tag, Product).pTrackableItemID, iServiceProviderID, -1, -1, -1, NonSaleStaffCommission, -1, -1, -1, -1)
                                 txtSelectedSIM.Tag = oTariff
                             End If
                         End If

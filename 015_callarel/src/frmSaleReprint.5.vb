@@ -10,6 +10,8 @@ Partial Public Class frmSaleReprint
 
 #Region "private routines"
     Private Sub PrintInvoice(ByVal iInvoiceID As Integer)
+        Dim R As frmReportViewer = Nothing
+        Dim objReportDocument As Object = Nothing
         Try
             Dim iCurrencyID As Integer
 
@@ -20,7 +22,7 @@ Partial Public Class frmSaleReprint
             '''------------------------------------------------------------------------
             ''' Call the print preview routine
             '''------------------------------------------------------------------------
-            Dim R As New frmReportViewer
+            R = New frmReportViewer
             Dim sCurrenySymBol As String = ""
             Dim drStockHistory As DataRow
             Dim dsStockHistory As DataSet
@@ -83,7 +85,7 @@ Partial Public Class frmSaleReprint
 
             Dim sSiteAddress As String = IIf(IsDBNull(dsStockHistory.Tables(0).Rows(0)("SiteAddress")) = True, "", dsStockHistory.Tables(0).Rows(0)("SiteAddress"))
 
-            Dim bDispP21Address As Boolean = CBool(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63")(0)("Value"))
+            Dim bDispP21Address As Boolean = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63").Length > 0 AndAlso CBool(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63")(0)("Value"))
             ' The invoice's site address replaces the company address only when setting 48 equals
             ' 2 and setting 63 is true. A null SiteAddress prints as an empty string.
             If iP21SiteAddres = 2 And bDispP21Address = True Then
@@ -126,6 +128,7 @@ Partial Public Class frmSaleReprint
 
 
             crParameterFields.Add(crParameterField(0))
+            crParameterFields.Add(crParameterField(1))
             crParameterFields.Add(crParameterField(2))
             crParameterFields.Add(crParameterField(3))
             crParameterFields.Add(crParameterField(4))
@@ -134,12 +137,11 @@ Partial Public Class frmSaleReprint
             R.crvReport.ParameterFieldInfo = crParameterFields
 
 
-            Dim objReportDocument
             Dim iChannelID As Integer = 0
             Dim bDisplayDiscount As Boolean
 
             If dsStockHistory IsNot Nothing AndAlso dsStockHistory.Tables(0).Rows.Count > 0 Then
-                iChannelID = CInt(dsStockHistory.Tables(0).Rows(0)("ChannelID2"))
+                iChannelID = CInt(IIf(IsDBNull(dsStockHistory.Tables(0).Rows(0)("ChannelID2")), 0, dsStockHistory.Tables(0).Rows(0)("ChannelID2")))
             End If
 
             ' The layout is chosen by the first row's ChannelID2. A channel not found in the site
@@ -186,6 +188,12 @@ Partial Public Class frmSaleReprint
             ' Any exception while loading data or building the report ends the routine here with a
             ' message box and is not rethrown.
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+        Finally
+            If objReportDocument IsNot Nothing Then
+                objReportDocument.Close()
+                objReportDocument.Dispose()
+            End If
+            If R IsNot Nothing Then R.Dispose()
         End Try
     End Sub
 #End Region

@@ -24,6 +24,7 @@ Partial Public Class frmSaleReprint
     ''' settings.
     ''' </summary>
     Private Sub PrintInvoiceDirect(ByVal iInvoiceID As Integer)
+        Dim Report As Object = Nothing ', CrystalReports Object
         Try
 
             Dim iInvoiceType As Integer = 1
@@ -110,7 +111,7 @@ Partial Public Class frmSaleReprint
                             ' 1- Invoice
                             ' 2- Credit Note
 
-                            Common.PrintCustomizableReport(dsTemp, iInvoiceTemplateID, iInvoiceReportTypeID, CInt(dsInvoice.Tables("tblInvoice").Rows(0).Item("ChannelID2")), 0, False, "", sDisplaySymbol, False, "", False)
+                            Common.PrintCustomizableReport(dsTemp, iInvoiceTemplateID, iInvoiceReportTypeID, iChannelID, 0, False, "", sDisplaySymbol, False, "", False)
                             ' Leaving here stops the built-in layout from also printing. It also
                             ' keeps the currency conversion above from running a second time
                             ' further down. Either way, amounts are multiplied by ExchangeRate at
@@ -124,7 +125,6 @@ Partial Public Class frmSaleReprint
 
             Dim sCurrenySymBol As String = ""
             Dim iCurrencyID As Integer
-            Dim Report As Object ', CrystalReports Object
             Dim iReportID As Integer
             Dim sPrinter As String
             Dim dispayChannel As Boolean
@@ -268,9 +268,8 @@ Partial Public Class frmSaleReprint
             arrParams(0).Value = sCompanyName
             arrParams(1).Value = sCompanyAddress
             Dim sSiteAddress As String = IIf(IsDBNull(dsInvoice.Tables(0).Rows(0).Item("SiteAddress")), "", dsInvoice.Tables(0).Rows(0).Item("SiteAddress"))
-            ' Setting 63 must be present. Row 0 is taken without a count check, so a missing row
-            ' ends in the Catch message.
-            Dim bPrintSiteAddress As Boolean = CBool(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63")(0).Item("Value"))
+            ' A missing setting 63 row counts as off.
+            Dim bPrintSiteAddress As Boolean = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63").Length > 0 AndAlso CBool(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63")(0).Item("Value"))
             ' The site address replaces the company address only for layouts 2 and 5, and only
             ' when setting 63 is on. Every other layout gets the company address in slot 2.
             If iReportID = 2 And bPrintSiteAddress Then
@@ -302,7 +301,7 @@ Partial Public Class frmSaleReprint
             Dim siteChannelID As Integer = 0
 
             If Not dsInvoice Is Nothing AndAlso dsInvoice.Tables(0).Rows.Count > 0 Then
-                siteChannelID = CInt(dsInvoice.Tables(0).Rows(0).Item("ChannelID2"))
+                siteChannelID = CInt(IIf(IsDBNull(dsInvoice.Tables(0).Rows(0).Item("ChannelID2")), 0, dsInvoice.Tables(0).Rows(0).Item("ChannelID2")))
             End If
 
             ' The discount variant is chosen from the channel's bDisplayInvoiceDiscount flag. A
@@ -437,6 +436,11 @@ Partial Public Class frmSaleReprint
             ' A generic message is shown first, then the exception text in a second box.
             mCommon.MsgBox("Invoice printing failed.", MsgBoxStyle.Critical, "salestar connect")
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+        Finally
+            If Report IsNot Nothing Then
+                Report.Close()
+                Report.Dispose()
+            End If
         End Try
     End Sub
 

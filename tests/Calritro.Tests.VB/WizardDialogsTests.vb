@@ -389,6 +389,56 @@ Public Class WizardDialogsTests
     End Sub
 
     ''' <summary>
+    ''' A SIM-only sale browses for its tariff before any handset is chosen: the wizard's Browse
+    ''' (btnTariffBrowse) opens the product search with no handset (frmSaleConnectionWizardMVNO.32).
+    ''' </summary>
+    <Fact>
+    Public Sub MvnoWizard_TariffBrowseOpensTheProductSearchBeforeAHandsetIsChosen()
+        Dim dsServer As New DataSet("Server")
+        ' The MVNO process's credit limit setting, which the wizard reads as it loads.
+        With dsServer.Tables.Add("tblEbusinessProcessAdditionalSetting")
+            .Columns.Add("items", GetType(String))
+            .Rows.Add("500")
+        End With
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        Dim oBefore() As DataSet = SessionAfterSignIn()
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Dim bSearchShown As Boolean = False
+        Dim oClose As New Timer With {.Interval = 100}
+        AddHandler oClose.Tick, Sub()
+                                    For Each oSearch As Form In Application.OpenForms.OfType(Of callarel.frmConnectionProductSearch).Where(Function(f) f.Visible).ToList()
+                                        bSearchShown = True
+                                        oSearch.DialogResult = DialogResult.Cancel
+                                    Next
+                                End Sub
+        oClose.Start()
+        Try
+            Using frm As New callarel.frmSaleConnectionWizardMVNO(30, 1, New DataTable("tblConnection"), New DataTable("tblConnectionComponent"), New DataTable("tblInsurance"), _
+                                                                  New DataTable("tblProof"), New DataTable("tblProofConnection"), New DataTable("tblProofCustomer"), _
+                                                                  0, 0, "", 7, False, Nothing, True, Nothing)
+                frm.Show()
+                Application.DoEvents()
+                Assert.Null(Control(Of ComboBox)(frm, "cmbPhoneSearch").Tag)
+                lstMessages.Clear()
+                ' The Browse button sits on the product tab: its Click is raised as a press raises it.
+                GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Control(Of Button)(frm, "btnTariffBrowse"), {EventArgs.Empty})
+                Application.DoEvents()
+                Assert.True(bSearchShown)
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oClose.Stop()
+            oAnswer.Stop()
+            RestoreSession(oBefore)
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The retail sale's Add Connection (frmRetailNew.43 ShowNetworkSelection): Vodafone chosen in
     ''' the network list opens Vodafone's own wizard on the sale's tables, which lists the tariffs of
     ''' that network only.
@@ -449,6 +499,47 @@ Public Class WizardDialogsTests
             Assert.Empty(lstMessages)
         Finally
             oDrive.Stop()
+            oAnswer.Stop()
+            RestoreSession(oBefore)
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The Vodafone wizard opened where setting 57 (shortcuts in the re-entered phone number) is
+    ''' held with no value: its setup (frmSaleConnectionWizardVodafone.5 OnLoad) runs through,
+    ''' shortcuts stay on and no error is shown.
+    ''' </summary>
+    <Fact>
+    Public Sub VodafoneWizard_SetsItselfUpWhereSetting57HoldsNoValue()
+        Dim dsServer As New DataSet("Server")
+        With dsServer.Tables.Add("tblProofCategory")
+            .Columns.Add("ProofCategoryID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Rows.Add(1, "Identity")
+        End With
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        Dim oBefore() As DataSet = SessionAfterSignIn()
+        cSession.SystemSettings.Tables("tblSystemSetting").Rows.Add(57, DBNull.Value)
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Try
+            ' The sale's tables as the retail screen holds them (empty: the sale's first connection).
+            Dim dsSale As New DataSet
+            dsSale.Tables.Add("tblConnection").Columns.Add("ConnectionID", GetType(Integer))
+            dsSale.Tables.Add("tblProof").Columns.Add("ProofID", GetType(Integer))
+            dsSale.Tables.Add("tblProofConnection").Columns.Add("ConnectionID", GetType(Integer))
+            Using frm As New callarel.frmSaleConnectionWizardVodafone(dsSale.Tables("tblConnection"), dsSale.Tables.Add("tblConnectionComponent"), dsSale.Tables.Add("tblInsurance"), dsSale.Tables("tblProof"), dsSale.Tables("tblProofConnection"), dsSale.Tables.Add("tblProofCustomer"), 0, 0)
+                frm.NetworkID = 1
+                frm.Show()
+                Application.DoEvents()
+                Assert.True(Control(Of TextBoxBase)(frm, "txtRePhoneNo").ShortcutsEnabled)
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
             oAnswer.Stop()
             RestoreSession(oBefore)
             StopServer(oServer, sDataFile)
