@@ -83,7 +83,7 @@ Public Class frmSelfBillFreeTextEdit
                 If Not objTempRows.Length = 0 Then
                     objTempRows(0)("FreeTextDesc") = txtDesc.Text
                     objTempRows(0)("FreeTextValue") = Val(txtCommission.Amount)
-                    If mdsSelfBillForPriod.Tables("tblSelfBillList").Columns.Contains("SelfBillTypeID") Then
+                    If mdsSelfBillForPriod.Tables("tblSelfBillList").Columns.Contains("SelfBillTypeID") AndAlso CType(SalestarOwner, frmSelfBill).bFreeTextOnly = True Then
                         objTempRows(0)("SelfBillTypeID") = cmbSelfBillType.SelectedValue
                     End If
                 End If
