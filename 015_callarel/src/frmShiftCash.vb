@@ -84,6 +84,7 @@ Public Class frmShiftCash
         End Get
     End Property
     Private mdsTempCurrency As DataSet 'To save the original data for the Undo function
+    Private dtCountTable As DataTable
     Private fCashCountedAmount As Decimal
     Private Property CashCountedAmount() As Decimal
         Get
@@ -289,14 +290,23 @@ Public Class frmShiftCash
         If bForBanking Then
             ' The handler is attached after binding. From then on, every quantity edit recomputes
             ' the total.
-            AddHandler dsMain.Tables("tblCurrencyDenomination").ColumnChanged, AddressOf ShiftCash_ColumnChanged
+            dtCountTable = dsMain.Tables("tblCurrencyDenomination")
+            AddHandler dtCountTable.ColumnChanged, AddressOf ShiftCash_ColumnChanged
             ' Snapshot of the whole banking dataset, taken once at load before any edit, so Cancel
             ' can put the original quantities back.
             mdsTempCurrency = dsMain.Copy()
         Else
-            AddHandler dsMain.Tables("tblShiftCashDetail").ColumnChanged, AddressOf ShiftCash_ColumnChanged
+            dtCountTable = dsMain.Tables("tblShiftCashDetail")
+            AddHandler dtCountTable.ColumnChanged, AddressOf ShiftCash_ColumnChanged
         End If
 
+    End Sub
+
+    Private Sub frmShiftCash_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+        If Not dtCountTable Is Nothing Then
+            RemoveHandler dtCountTable.ColumnChanged, AddressOf ShiftCash_ColumnChanged
+            dtCountTable = Nothing
+        End If
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
