@@ -478,8 +478,8 @@ Public Class frmShiftEnd
             Case TPaymentMethod.CreditCard
                 AssignCreditCardTotals(ds)
             Case TPaymentMethod.DebitCard
-                ' A debit card save recalculates both card rows. A CreditCard save, which the
-                ' Cards button uses, recalculates only the credit row.
+                ' A debit card save, which the Cards button uses, recalculates both card rows. A
+                ' CreditCard save recalculates only the credit row.
                 AssignDebitCardTotals(ds)
                 AssignCreditCardTotals(ds)
             Case TPaymentMethod.GiftVoucher
@@ -775,6 +775,8 @@ Public Class frmShiftEnd
         drShiftCashDetail.Item("DiscrepancyAmount") += (OldPettyCash - PettyCashIssued)
 
         drShift.Item("PettyCash") = PettyCashIssued
+        AssignCalculatedTotals(dsMain)
+        AssignDebitCardTotals(dsMain)
         If Save(dsMain, TPaymentMethod.None) Then
             Me.Mode = TMode.View
         End If
@@ -791,7 +793,8 @@ Public Class frmShiftEnd
                         frmSettings.CalritroOwner = Me
                         frmSettings.StartPosition = FormStartPosition.CenterParent
                         frmSettings.ShowDialog()
-                        If cSession.ReceiptPrinter.Trim() = "" Then
+                        frmSettings.Dispose()
+                        If cSession.ReceiptPrinter Is Nothing OrElse cSession.ReceiptPrinter.Trim() = "" Then
                             chkCashDrawerShiftEndPrint.Checked = False
                         End If
                     Else
@@ -804,9 +807,10 @@ Public Class frmShiftEnd
                         Dim frmSettings As New frmSystem
                         frmSettings.CalritroOwner = Me
                         frmSettings.ShowDialog()
-                        If Not cSession.bIsDirectPrinting And cSession.ReceiptPrinter.Trim() = "" Then
-                            chkCashDrawerShiftEndPrint.Checked = False
-                        ElseIf cSession.ComPort.Trim() = "" Then
+                        frmSettings.Dispose()
+                        If Not cSession.bIsDirectPrinting Then
+                            If cSession.ReceiptPrinter Is Nothing OrElse cSession.ReceiptPrinter.Trim() = "" Then chkCashDrawerShiftEndPrint.Checked = False
+                        ElseIf cSession.ComPort Is Nothing OrElse cSession.ComPort.Trim() = "" Then
                             chkCashDrawerShiftEndPrint.Checked = False
                         End If
                     Else
@@ -1027,7 +1031,7 @@ Public Class frmShiftEnd
             frmShiftCard.CalritroOwner = Me
             Select Case frmShiftCard.ShowDialog
                 Case Windows.Forms.DialogResult.OK
-                    If Save(dsMain, TPaymentMethod.CreditCard) Then
+                    If Save(dsMain, TPaymentMethod.DebitCard) Then
                         Me.Mode = TMode.View
                     End If
                 Case Windows.Forms.DialogResult.Cancel
