@@ -322,10 +322,12 @@ Public Class frmShiftReprint
                         ' tblShiftDetail.
                         dsResults.Merge(mdsResult.Tables(0).Select("ShiftID =" & drRow("ShiftID")))
 
-                        ' CopyToDataTable throws when the Select finds no rows. A closed shift
-                        ' with no detail rows stops the loop at that shift, after earlier shifts
-                        ' have already printed.
-                        dt.Merge(mdsResult.Tables(1).Select("ShiftID =" & drRow("ShiftID")).CopyToDataTable)
+                        ' CopyToDataTable throws when the Select finds no rows, so a closed shift
+                        ' with no detail rows is printed without them.
+                        Dim drsDetail As DataRow() = mdsResult.Tables(1).Select("ShiftID =" & drRow("ShiftID"))
+                        If drsDetail.Length > 0 Then
+                            dt.Merge(drsDetail.CopyToDataTable)
+                        End If
                         dsResults.Merge(dt)
 
                         PrintCashDrawerShiftEnd(True, -1, dsResults, Nothing, False)
@@ -354,7 +356,7 @@ Public Class frmShiftReprint
 
                     ' Checked again because the user may close the dialog without entering a
                     ' printer.
-                    If cSession.ReceiptPrinter.Trim = "" Then
+                    If cSession.ReceiptPrinter Is Nothing OrElse cSession.ReceiptPrinter.Trim = "" Then
                         Return False
                     End If
                 Else
@@ -371,11 +373,11 @@ Public Class frmShiftReprint
 
                     ' The settings dialog may have changed the printing mode, so the receipt
                     ' printer is checked again when direct printing was turned off.
-                    If (Not cSession.bIsDirectPrinting) And (cSession.ReceiptPrinter.Trim = "") Then
-                        Return False
-                    End If
-
-                    If cSession.ComPort.Trim() = "" Then
+                    If Not cSession.bIsDirectPrinting Then
+                        If cSession.ReceiptPrinter Is Nothing OrElse cSession.ReceiptPrinter.Trim = "" Then
+                            Return False
+                        End If
+                    ElseIf cSession.ComPort Is Nothing OrElse cSession.ComPort.Trim() = "" Then
                         Return False
                     End If
                 Else
