@@ -63,8 +63,8 @@ Public Class frmSiteSearch
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Try
             If dgvResults.DataSource Is Nothing Then Exit Sub
-            ' This counts the table's rows, before any RowFilter on the view.
-            If CType(dgvResults.DataSource, DataView).Table.Rows.Count = 0 Then Exit Sub
+            ' This counts the view's rows, after any RowFilter on the view.
+            If CType(dgvResults.DataSource, DataView).Count = 0 Then Exit Sub
             Dim SiteMgr As CurrencyManager = CType(Me.BindingContext(CType(dgvResults.DataSource, DataView)), CurrencyManager)
             ' The current grid row comes from the form's CurrencyManager for the bound view.
             ' SiteID is only used when editing.
@@ -299,7 +299,7 @@ Public Class frmSiteSearch
             End If
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
     End Sub
 
