@@ -89,10 +89,13 @@ Partial Public Class frmSiteSetup
                 ' The limit is 100000 bytes, which is the "0.1 MB" in the message. A rejected file
                 ' also clears any image already shown.
                 If fileInfo.Length > 100000 Then
+                    If imgLogoImageBasic.Image IsNot Nothing Then imgLogoImageBasic.Image.Dispose()
                     imgLogoImageBasic.Image = Nothing
                     MessageBox.Show("Sorry your image exceed 0.1 MB.Try again with a smaller image.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
+                    Dim oldImage As Image = imgLogoImageBasic.Image
                     imgLogoImageBasic.Image = Image.FromFile(ofdPicture.FileName)
+                    If oldImage IsNot Nothing Then oldImage.Dispose()
                 End If
 
             End If
@@ -103,6 +106,7 @@ Partial Public Class frmSiteSetup
 
     Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
         Try
+            If imgLogoImageBasic.Image IsNot Nothing Then imgLogoImageBasic.Image.Dispose()
             imgLogoImageBasic.Image = Nothing
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -135,15 +139,15 @@ Partial Public Class frmSiteSetup
             ' Sequence checks apply only to rows with a non-blank Name, so empty rows pass. The
             ' order matters: empty first, then numeric, then integer. A value that passes
             ' IsNumeric still has to pass IsInteger.
-            If dgvLocationResults.Rows(e.RowIndex).Cells("Name").Value.ToString.Trim <> "" And e.FormattedValue.ToString = "" Then
+            If Convert.ToString(dgvLocationResults.Rows(e.RowIndex).Cells("Name").Value).Trim <> "" And e.FormattedValue.ToString = "" Then
                 MessageBox.Show("Please enter the sequence number.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 e.Cancel = True
                 Return
-            ElseIf dgvLocationResults.Rows(e.RowIndex).Cells("Name").Value.ToString.Trim <> "" And Not IsNumeric(e.FormattedValue) Then
+            ElseIf Convert.ToString(dgvLocationResults.Rows(e.RowIndex).Cells("Name").Value).Trim <> "" And Not IsNumeric(e.FormattedValue) Then
                 MessageBox.Show("Sequence number should be a numeric value.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 e.Cancel = True
                 Return
-            ElseIf dgvLocationResults.Rows(e.RowIndex).Cells("Name").Value.ToString.Trim <> "" And Not IsInteger(e.FormattedValue) Then
+            ElseIf Convert.ToString(dgvLocationResults.Rows(e.RowIndex).Cells("Name").Value).Trim <> "" And Not IsInteger(e.FormattedValue) Then
                 MessageBox.Show("Sequence number should be an integer value.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 e.Cancel = True
             Else
@@ -330,7 +334,7 @@ Partial Public Class frmSiteSetup
             ' Cleared so the next address dialog starts with no result.
             mdrAddress = Nothing
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
