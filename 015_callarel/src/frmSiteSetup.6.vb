@@ -143,9 +143,6 @@ Partial Public Class frmSiteSetup
             ds.Merge(mdsSite.Tables("tblSite"))
             ds.Merge(mdsAddress.Tables("tblAddress"))
             ds.Merge(mdsSite.Tables("tblSiteAddress"))
-            ' Cleared so LoadAddress rebuilds its copy from the site data the service returns,
-            ' instead of showing stale rows.
-            mdsAddress = Nothing
 
             If Not IsNothing(dsExternalSupplier) Then
                 ds.Merge(dsExternalSupplier.Tables("tblSiteExternalSupplierDetails"))
@@ -164,6 +161,9 @@ Partial Public Class frmSiteSetup
             ' The returned DataSet replaces mdsSite. For a new site, this is where the ID assigned
             ' by the service arrives.
             mdsSite = oWS.SiteDetailSave(ds, iSiteID, DealerCode)
+            ' Cleared so LoadAddress rebuilds its copy from the site data the service returns,
+            ' instead of showing stale rows.
+            mdsAddress = Nothing
 
             If Not IsDBNull(mdsSite.Tables("tblSite").Rows(0)("SiteID")) Then
                 iSiteID = mdsSite.Tables("tblSite").Rows(0)("SiteID")
@@ -235,8 +235,8 @@ Partial Public Class frmSiteSetup
                 Dim _dtChanges As DataTable
                 Dim _dtHeaderChanges As DataTable
 
-                _dtChanges = dtReportBind.GetChanges
-                _dtHeaderChanges = dtReportHeader.GetChanges
+                If Not dtReportBind Is Nothing Then _dtChanges = dtReportBind.GetChanges
+                If Not dtReportHeader Is Nothing Then _dtHeaderChanges = dtReportHeader.GetChanges
                 If Not _dtChanges Is Nothing Or Not _dtHeaderChanges Is Nothing Then
                     ' The service is only called when at least one save row was built.
                     If _dtSave.Rows.Count > 0 Then
