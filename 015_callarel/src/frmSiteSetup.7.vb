@@ -7,8 +7,8 @@ Partial Public Class frmSiteSetup
 #Region "Properties"
 #End Region
     ''' <summary>
-    ''' Builds both template grids once: the column-count check makes later calls do nothing, even
-    ''' if an earlier call left early after adding columns.
+    ''' Builds both template grids once: the column-count check makes later calls do nothing once
+    ''' the grids are built.
     ''' </summary>
     Private Sub LoadReportsGrid()
         If dgvReports.Columns.Count = 0 Then
@@ -36,6 +36,8 @@ Partial Public Class frmSiteSetup
                     dsReports = oWS.CustomizableReportSetupList(SiteID, 0, cSession.DealerCode)
 
                     If dsReports Is Nothing Then
+                        dgvReports.Columns.Clear()
+                        dgvReportsHeader.Columns.Clear()
                         Exit Sub
                     Else
                         Dim dtTemplates As DataTable = dsReports.Tables(2)
