@@ -8,6 +8,7 @@ Partial Public Class frmSiteSetup
 #Region " Properties "
     Private mdsSite As New DataSet
     Private dsSystemSetUp As New DataSet
+    Private mbLocationSaveFailed As Boolean
 
 #End Region
 
@@ -34,7 +35,7 @@ Partial Public Class frmSiteSetup
             ElseIf txtSiteCode.Text.Trim = "'" Then
                 MessageBox.Show("Please enter Valid site code.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return False
-            ElseIf Not IsNumeric(txtMargin.Text.Trim) Then
+            ElseIf txtMargin.Text.Trim <> "" AndAlso Not IsNumeric(txtMargin.Text.Trim) Then
                 MessageBox.Show("Margin should be a numaric value", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return False
             ElseIf txtSquareFoot.Text.Trim <> "" AndAlso Not IsNumeric(txtSquareFoot.Text.Trim) Then
@@ -89,9 +90,10 @@ Partial Public Class frmSiteSetup
                 Dim dtEdit As New DataTable
                 Dim drEdit As DataRow
                 ' This call writes the combo selections into the rows and returns only the changed
-                ' rows. It returns Nothing when nothing changed or when it failed, and both cases
-                ' skip the checks below.
+                ' rows. It returns Nothing when nothing changed, which skips the checks below, or
+                ' when it failed, which stops validation.
                 dtEdit = LocationSave()
+                If mbLocationSaveFailed Then Return False
                 If Not IsNothing(dtEdit) Then
 
                     For Each drEdit In dtEdit.Rows
@@ -165,6 +167,7 @@ Partial Public Class frmSiteSetup
     ''' </summary>
     Private Function LocationSave() As DataTable
         Try
+            mbLocationSaveFailed = False
             Dim drLocation As DataRow
             For Each drLocation In mdsSiteLocation.Tables("tblLocation").Rows
 
@@ -218,6 +221,7 @@ Partial Public Class frmSiteSetup
             Return mdsSiteLocation.Tables("tblLocation").GetChanges
 
         Catch ex As Exception
+            mbLocationSaveFailed = True
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Function
         End Try
