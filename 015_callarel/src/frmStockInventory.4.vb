@@ -584,15 +584,6 @@ Partial Public Class frmStockInventory
                     iTotQtyInStock += dtView.Rows(e.RowIndex)("QtyInStock")
                     TotInstock += dtView.Rows(e.RowIndex)("QtyInStock")
 
-                    If cmbLocation.SelectedValue <> 0 AndAlso cmbLocation.Enabled = True Then
-                        iTotQtyOnOrder += IIf(dtView.Rows(e.RowIndex)("QtyOnOrder") = "N/A", 0, dtView.Rows(e.RowIndex)("QtyOnOrder"))
-                        TotInstock += IIf(dtView.Rows(e.RowIndex)("QtyOnOrder") = "N/A", 0, dtView.Rows(e.RowIndex)("QtyOnOrder"))
-
-                    Else
-                        iTotQtyOnOrder += dtView.Rows(e.RowIndex)("QtyOnOrder")
-                        TotInstock += dtView.Rows(e.RowIndex)("QtyOnOrder")
-                    End If
-
                     ExpanableRow.Cells("QtyOnOrder").Value = dtView.Rows(e.RowIndex)("QtyOnOrder")
                     ExpanableRow.Cells("QtyOnOrder").Style.Font = FontBold
 
