@@ -515,7 +515,7 @@ Partial Public Class frmStockInventory
                             If loCol.Index = 5 Or loCol.Index = 7 Or _
                                 loCol.Index = 11 Or loCol.Index = 12 Or _
                                 loCol.Index = 13 Or loCol.Index = 14 Or _
-                                loCol.Index = 15 Or loCol.Index = 17 Or _
+                                loCol.Index = 16 Or loCol.Index = 17 Or _
                                 loCol.Index = 18 Then
 
                                 ' Color.Empty clears any colour set earlier, so these columns fall
