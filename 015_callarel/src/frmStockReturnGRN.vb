@@ -1421,6 +1421,9 @@ Public Class frmStockReturnGRN
 
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, cSession.AppName)
+        Finally
+            If Not (frm Is Nothing) Then frm.Dispose()
+            If Not (rpt Is Nothing) Then rpt.Dispose()
         End Try
     End Sub
 
@@ -1484,6 +1487,7 @@ Public Class frmStockReturnGRN
         fReceivingSiteID = CType(IIf(SiteID = 0, 1, SiteID), Integer)
 
         dsMain = LoadData(GRNID)
+        If (dsMain Is Nothing) Then Exit Sub
 
         If (Not (MergeLookUpData(dsMain))) Then
 
