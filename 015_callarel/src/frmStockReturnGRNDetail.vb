@@ -309,9 +309,9 @@ Public Class frmStockReturnGRNDetail
         ' removed here, or later edits to those tables would still call into the closed form.
         RemoveHandler dsMain.Tables("tblGRNDetail").ColumnChanged, AddressOf SRDetail_ColumnChanged
         RemoveHandler dsMain.Tables("tblGRNItem").ColumnChanged, AddressOf SRItem_ColumnChanged
-        ' Both item handlers are attached to ColumnChanged, not ColumnChanging, so they run after
-        ' the new value is stored. SRItem_ColumnChanged runs first because it was added first.
-        RemoveHandler dsMain.Tables("tblGRNItem").ColumnChanged, AddressOf SRItem_ColumnChanging
+        ' SRItem_ColumnChanging is attached to ColumnChanging so it can correct the value before
+        ' it is stored. SRItem_ColumnChanged runs after the new value is stored.
+        RemoveHandler dsMain.Tables("tblGRNItem").ColumnChanging, AddressOf SRItem_ColumnChanging
 
     End Sub
     Private Sub frmSupplierReturnDetail_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -335,7 +335,7 @@ Public Class frmStockReturnGRNDetail
         ' loading steps above would trigger the roll-ups.
         AddHandler dsMain.Tables("tblGRNDetail").ColumnChanged, AddressOf SRDetail_ColumnChanged
         AddHandler dsMain.Tables("tblGRNItem").ColumnChanged, AddressOf SRItem_ColumnChanged
-        AddHandler dsMain.Tables("tblGRNItem").ColumnChanged, AddressOf SRItem_ColumnChanging
+        AddHandler dsMain.Tables("tblGRNItem").ColumnChanging, AddressOf SRItem_ColumnChanging
     End Sub
 
     Private Sub btnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click
@@ -441,7 +441,7 @@ Public Class frmStockReturnGRNDetail
                         If IsDBNull(e.Row.Item("ItemStatusID")) Then
                             If iUnSelectedQty > 0 Then
                                 e.ProposedValue = True
-                                dsMain.Tables("tblGRNItem").Select("ProductID = " & e.Row.Item("ProductID"))(0).Item("bSelected") = True
+                                e.Row.Item("bSelected") = True
                             Else
                                 Exit Sub
                             End If
@@ -456,12 +456,12 @@ Public Class frmStockReturnGRNDetail
                     End If
                 ' The quantity is kept between iUnSelectedQty (when above 0) and iQtyReturned
                 ' (when not 0). For example, with 3 and 10, entering 1 gives 3 and entering 12
-                ' gives 10. The corrected value is written to the product's first item row.
+                ' gives 10. The corrected value is written to the edited item row.
                 Case "Quantity"
                     If iUnSelectedQty > 0 Then
                         If e.ProposedValue < iUnSelectedQty Then
                             e.ProposedValue = iUnSelectedQty
-                            dsMain.Tables("tblGRNItem").Select("ProductID = " & e.Row.Item("ProductID"))(0).Item("Quantity") = e.ProposedValue
+                            e.Row.Item("Quantity") = e.ProposedValue
                             Exit Sub
                         End If
                     End If
@@ -470,7 +470,7 @@ Public Class frmStockReturnGRNDetail
                     End If
                     If e.ProposedValue > iQtyReturned Then
                         e.ProposedValue = iQtyReturned
-                        dsMain.Tables("tblGRNItem").Select("ProductID = " & e.Row.Item("ProductID"))(0).Item("Quantity") = e.ProposedValue
+                        e.Row.Item("Quantity") = e.ProposedValue
 
                     End If
             End Select
@@ -547,7 +547,7 @@ Public Class frmStockReturnGRNDetail
             Dim dtGRNDetail As DataTable = dsMain.Tables("tblGRNDetail")
             Dim dtGRNItem As DataTable = dsMain.Tables("tblGRNItem")
             ' The grid is bound to the default view, so the grid row index is also the view index.
-            Dim nRowIndex As Integer = Me.dgSRDetail.CurrentRow.Index
+            Dim nRowIndex As Integer = If(Me.dgSRDetail.CurrentRow Is Nothing, -1, Me.dgSRDetail.CurrentRow.Index)
             Try
                 If nRowIndex > -1 AndAlso dtGRNDetail.DefaultView.Count > nRowIndex Then
                     Dim drvItem As DataRowView = dtGRNDetail.DefaultView.Item(nRowIndex)
@@ -581,7 +581,12 @@ Public Class frmStockReturnGRNDetail
         ' Column 1 is Qty in the column order set in SetDataGridStyles. Editing it clears "Receive
         ' All" on the current product row.
         If dgSRItem.CurrentCell.ColumnIndex = 1 Then
-            Me.dgSRDetail.CurrentRow.Cells("bSelected").Value = 0
+            RemoveHandler dsMain.Tables("tblGRNDetail").ColumnChanged, AddressOf SRDetail_ColumnChanged
+            Try
+                Me.dgSRDetail.CurrentRow.Cells("bSelected").Value = 0
+            Finally
+                AddHandler dsMain.Tables("tblGRNDetail").ColumnChanged, AddressOf SRDetail_ColumnChanged
+            End Try
         End If
     End Sub
     Private Sub dgSRItem_ColumnStateChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewColumnStateChangedEventArgs) Handles dgSRItem.ColumnStateChanged
@@ -611,7 +616,7 @@ Public Class frmStockReturnGRNDetail
             Dim dtGRNDetail As DataTable = dsMain.Tables("tblGRNDetail")
             Dim dtGRNItem As DataTable = dsMain.Tables("tblGRNItem")
 
-            Dim nRowIndex As Integer = Me.dgSRDetail.CurrentRow.Index
+            Dim nRowIndex As Integer = If(Me.dgSRItem.CurrentRow Is Nothing, -1, Me.dgSRItem.CurrentRow.Index)
             Dim Prodid As Integer
             If nRowIndex > -1 AndAlso dtGRNItem.DefaultView.Count > nRowIndex Then
 
