@@ -300,6 +300,8 @@ Public Class frmStockReturnOutstandingSearch
         ' This search never filters by a single return, so the ID passed is always 0.
         Dim HeadOfficeReturnID As Integer = 0
         Try
+            btnSelectNew.Enabled = False
+            btnSelectContinue.Enabled = False
             MergeSTSearch(dsMain, _
                             HeadOfficeReturnID, _
                             Trim(txtReference.Text), _
