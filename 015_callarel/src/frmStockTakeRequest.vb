@@ -115,7 +115,7 @@ Public Class frmStockTakeRequest
                 dsStockTakeRequest.Tables("tblStockTakeRequestDepartment").Rows.Add(drStockTakeRequestDepartment)
             Next
         Catch ex As Exception
-            Call mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+            Throw
         End Try
     End Sub
     Private Sub JobList()
@@ -135,7 +135,7 @@ Public Class frmStockTakeRequest
             ' GetData added.
             Common.oWS.StockTakeRequestSave(dsStockTakeRequest.GetChanges, dsJob, Calritro.View.Common.cSession.DealerCode)
         Catch ex As Exception
-            Call mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+            Throw
         End Try
     End Sub
     Private Sub SaveAndRun()
@@ -154,7 +154,7 @@ Public Class frmStockTakeRequest
                 Exit Sub
             End If
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
     End Sub
     Private Function Validate() As Boolean
