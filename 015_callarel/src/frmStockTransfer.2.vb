@@ -255,7 +255,7 @@ Partial Public Class frmStockTransfer
         ' Get changes in the current DS
         Dim dsChanges As DataSet = ds.GetChanges
         ' Tpoint integration
-        If Me.bSendingSite = True Then
+        If Me.bSendingSite = True AndAlso dsChanges IsNot Nothing Then
             ' At the sending site the integration fields go on the first changed StockTransfer
             ' row, so they travel with this update.
             dsChanges.Tables("StockTransfer").Rows(0).Item("bIntegrated") = 1
@@ -364,16 +364,19 @@ Partial Public Class frmStockTransfer
 
             End If
         Catch ex As Exception
+            ShowError("Error loading company details", ex.Message)
         End Try
 
     End Sub
     Private Sub LoadReport()
+        Dim frmReportViewer As frmReportViewer = Nothing
+        Dim rpt As Calritro.Reports.rptStockTransferPrint = Nothing
         Try
 
 
-            Dim frmReportViewer As New frmReportViewer
+            frmReportViewer = New frmReportViewer
 
-            Dim rpt As New Calritro.Reports.rptStockTransferPrint
+            rpt = New Calritro.Reports.rptStockTransferPrint
             Dim dsReport As DataSet
             Dim CompanyName, CompanyAddress, Registration As String
             GetComapnyDetails(CompanyName, CompanyAddress, Registration)
@@ -437,6 +440,12 @@ Partial Public Class frmStockTransfer
             frmReportViewer.Dispose()
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
+        Finally
+            If rpt IsNot Nothing Then
+                rpt.Close()
+                rpt.Dispose()
+            End If
+            If frmReportViewer IsNot Nothing Then frmReportViewer.Dispose()
         End Try
     End Sub
 
