@@ -209,6 +209,7 @@ Partial Public Class frmStockTransfer
             ds.Merge(Common.oWS.SiteAddressListwithDefualt(0, cSession.DealerCode))
 
         Catch ex As Exception
+            MergeLookUpData = False
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Function
