@@ -297,7 +297,9 @@ Partial Public Class frmStockTransfer
         SetDataGridStyles()
         If LogedInEmployeeID = 0 Then
             Console.Write("Authentication Failed")
-            EmployeeID = 1
+            MsgBox("Authentication Failed", MsgBoxStyle.Critical, "calritro connect")
+            Me.Close()
+            Exit Sub
         Else
             EmployeeID = Calritro.View.Common.cSession.LogedInEmployeeID
         End If
