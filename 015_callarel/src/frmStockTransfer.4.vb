@@ -56,6 +56,7 @@ Partial Public Class frmStockTransfer
             End With
             bFromBind = False
             cmbSendingSite.SelectedValue = Calritro.View.Common.cSession.LogedInSiteID
+            bFromBind = True
             With cmbReceivingSite
                 .Items.Clear()
                 .DataSource = ds.Tables("tblSite").Copy()
@@ -63,6 +64,7 @@ Partial Public Class frmStockTransfer
                 .ValueMember = "SiteID"
                 .DisplayMember = "Name"
             End With
+            bFromBind = False
 
         Catch err As Exception
             MsgBox(err.Message, MsgBoxStyle.Critical, "calritro connect")

@@ -181,7 +181,7 @@ Partial Public Class frmStockTransfer
             LoadAddresses(1)
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
@@ -297,6 +297,8 @@ Partial Public Class frmStockTransfer
 
     Private Sub cmbReceivingSite_SelectedIndexChanged1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbReceivingSite.SelectedIndexChanged
         Try
+            ' Skipped while the combo is being bound, when SelectedValue is not yet a SiteID.
+            If bFromBind Then Exit Sub
             Dim dsSite As DataSet = oWS.SiteList(cmbReceivingSite.SelectedValue, cSession.DealerCode)
             If dsSite.Tables(0).Rows.Count > 0 Then
                 If CBool(IIf(IsDBNull(dsSite.Tables(0).Rows(0)("bVirtualWareHouse")) = True, False, dsSite.Tables(0).Rows(0)("bVirtualWareHouse"))) = True Then
@@ -337,7 +339,8 @@ Partial Public Class frmStockTransfer
 
             LoadAddresses(2)
 
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
