@@ -226,7 +226,7 @@ Public Class frmStockTransferDetail
     ''' </summary>
     Private Sub StockTransferDetail_ColumnChanging(ByVal sender As Object, ByVal e As System.Data.DataColumnChangeEventArgs)
         If e.Column.ColumnName = "QuantityOrdered" Then
-            PrevQtyOrdered = e.Row("QuantityOrdered")
+            PrevQtyOrdered = If(IsDBNull(e.Row("QuantityOrdered")), 0, e.Row("QuantityOrdered"))
         End If
 
     End Sub
