@@ -219,14 +219,14 @@ Public Class frmStockTransferSearch
                 ByVal FromDate As Date, ByVal ToDate As Date)
         Try
 
-            ' Old results are cleared first so the merge does not leave rows from an earlier
-            ' search beside the new ones.
-            ds.Tables("StockTransferSearch").Clear()
             Dim dsNew As DataSet = Common.oWS.StockTransferSearch(StockTransferID, Reference, SendingSiteID, ReceivingSiteID, _
                                     TransferStatusID, ReceivingStatusID, FromDate, ToDate, cSession.DealerCode)
+            ' Old results are cleared before the merge so it does not leave rows from an earlier
+            ' search beside the new ones.
+            ds.Tables("StockTransferSearch").Clear()
             ds.Merge(dsNew, True)
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            Throw
         End Try
     End Sub
 
@@ -234,6 +234,10 @@ Public Class frmStockTransferSearch
         ' The order matters: load, then grid styles (which need the table), then the combo
         ' bindings.
         LoadData(dsMain)
+        If dsMain Is Nothing Then
+            Me.Close()
+            Return
+        End If
         SetDataGridStyles()
         BindData(dsMain)
     End Sub
