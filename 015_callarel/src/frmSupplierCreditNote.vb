@@ -203,9 +203,10 @@ Public Class frmSupplierCreditNote
                     Me.bIsSaved = True
                 End If
             End If
-            bComplete = False
         Catch ex As Exception
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            bComplete = False
         End Try
 
     End Sub
@@ -475,7 +476,7 @@ Public Class frmSupplierCreditNote
                 miCreditNoteID = -1
                 miSupplierID = oFind.SupplierID
 
-                If Not LoadCreditNote() Then Return
+                If Not LoadCreditNote() Then oFind.Dispose() : Return
 
                 eMode = enumMode.Add
 
@@ -932,6 +933,7 @@ Public Class frmSupplierCreditNote
                 mdsMain.Tables("tblSupplierCreditNote").Rows.Add(drParent)
             Else
                 drParent = mdsMain.Tables("tblSupplierCreditNote").Rows(0)
+                drParent("Reference") = txtReference.Text.Trim
                 drParent("TotalValue") = CreditNoteTotal
 
                 If bComplete Then
@@ -1022,15 +1024,15 @@ Public Class frmSupplierCreditNote
                     End If
                 Next
 
-                ' Marks the note as changed before saving, so any other session still holding the
-                ' earlier timestamp fails its own comparison.
-                oWS.ConcurrencyCheckUpdateLastUpdate(26, miCreditNoteID, "Reference", cSession.DealerCode)
             End If
             ' Make all data relationships.
             dsUpdate.Merge(mdsMain.Tables("tblSupplierCreditNote").Copy)
             dsUpdate.Merge(mdsMain.Tables("tblSupplierCreditNoteDetail").Copy)
 
             dsData = oWS.SupplierCreditNoteSave(dsUpdate, cSession.DealerCode)
+            ' Marks the note as changed once saved, so any other session still holding the
+            ' earlier timestamp fails its own comparison.
+            If tsOriginalTimeStamp.Length > 0 Then oWS.ConcurrencyCheckUpdateLastUpdate(26, miCreditNoteID, "Reference", cSession.DealerCode)
             ' The grid is unbound before mdsMain is replaced by the saved copy, so it does not
             ' keep showing rows of the old dataset. Callers rebind through PopulateCreditNote.
             dgvDetails.DataSource = Nothing
@@ -1129,6 +1131,7 @@ Public Class frmSupplierCreditNote
             frmViewer.crvReport.ReportSource = rpt
             frmViewer.ShowDialog()
             frmViewer.Dispose()
+            rpt.Dispose()
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -1163,16 +1166,26 @@ Public Class frmSupplierCreditNote
         Try
             Return oWS.SupplierCreditNotePrintSelect(miCreditNoteID, cSession.DealerCode)
         Catch ex As Exception
-            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
     End Function
 
     Private Sub chkCheckAll_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkCheckAll.CheckedChanged
         ' Table.Select with no filter sets bSelect on every row of the table, including rows the
-        ' view currently hides.
+        ' view currently hides. As a tick in the grid does, a row whose tick changes is credited
+        ' in full or cleared; a row already in that state keeps its credited values.
         For Each dr As DataRow In CType(dgvDetails.DataSource, DataView).Table.Select
+            If CBool(IIf(IsDBNull(dr("bSelect")), False, dr("bSelect"))) = chkCheckAll.Checked Then Continue For
             dr("bSelect") = chkCheckAll.Checked
+            If chkCheckAll.Checked Then
+                dr("CreditedQuantity") = dr("ExpectedQuantity")
+                dr("CreditedAmount") = dr("ExpectedAmount")
+            Else
+                dr("CreditedQuantity") = 0
+                dr("CreditedAmount") = 0
+            End If
         Next
+        Me.CalculateTotal()
 
     End Sub
 
