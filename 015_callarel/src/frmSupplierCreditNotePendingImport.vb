@@ -21,7 +21,7 @@ Public Class frmSupplierCreditNotePendingImport
         Try
             dsTemp = oWS.SupplierCreditNoteSaveImport(mdsImport, cSession.LogedInEmployeeID, 0, cSession.DealerCode)
             If dsTemp.Tables(0).Select("Error <> ''").Length > 0 Then
-                MessageBox.Show("The import process has failed due to one or more error(s) in the file." + vbNewLine + vbNewLine + "The file will be saved in the in below location with error codes." + vbNewLine + sXlsFilepath.Replace(".xls", "_Error.xls") & "", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("The import process has failed due to one or more error(s) in the file." + vbNewLine + vbNewLine + "The file will be saved in the in below location with error codes." + vbNewLine + Strings.Replace(sXlsFilepath, ".xls", "_Error.xls", 1, -1, CompareMethod.Text) & "", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ExportToExcel()
             Else
                 MessageBox.Show("File successfully imported.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -109,9 +109,9 @@ Public Class frmSupplierCreditNotePendingImport
         Try
             Me.Cursor = Cursors.WaitCursor
             Dim excelWorkSheet As String = "Sheet1"
-            ' String.Replace is case-sensitive and replaces every ".xls" in the path. For example,
+            ' The replace ignores case and replaces every ".xls" in the path. For example,
             ' C:\notes\credit.xls becomes C:\notes\credit_Error.xls.
-            Dim ErrorFilePaths As String = sXlsFilepath.Replace(".xls", "_Error.xls")
+            Dim ErrorFilePaths As String = Strings.Replace(sXlsFilepath, ".xls", "_Error.xls", 1, -1, CompareMethod.Text)
             ' Removing an earlier error file means Sheet1 does not already exist when CREATE TABLE
             ' runs.
             If My.Computer.FileSystem.FileExists(ErrorFilePaths) Then Kill(ErrorFilePaths)
