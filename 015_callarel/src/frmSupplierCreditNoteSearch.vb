@@ -94,7 +94,11 @@ Partial Class frmSupplierCreditNoteSearch
 
 
     Private Sub btnSearch_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click
-        Search()
+        Try
+            Search()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 
     Private Sub txtGrnRef_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cboSuppliers.KeyUp, txtReference.KeyUp
