@@ -171,7 +171,7 @@ Partial Public Class frmSupplierDespatch
 
             ' The status checks below read dsDespatch and lstDespatchStatusType, so the despatch
             ' and the lookups are loaded before any mode is chosen.
-            If Not LoadDespatchAndSupplierReturn() Then Me.Close()
+            If Not LoadDespatchAndSupplierReturn() Then Me.Close() : Exit Sub
             If Not PopulateLookups(True) Then Exit Sub
 
             Select Case meInitiationType
