@@ -400,7 +400,7 @@ Partial Public Class frmSupplierDespatch
             For Each dr As DataRow In dsDespatch.Tables("tblDespatchDetail").Rows
                 ' Only lines with a quantity above zero count. A null quantity throws, and
                 ' validation returns False.
-                If dr("QtyDespatched") > 0 Then iOrderItems += 1
+                If dr.RowState <> DataRowState.Deleted AndAlso dr("QtyDespatched") > 0 Then iOrderItems += 1
             Next
 
             If iOrderItems = 0 Then
