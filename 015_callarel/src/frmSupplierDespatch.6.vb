@@ -352,7 +352,9 @@ Partial Public Class frmSupplierDespatch
                             iLineTotal = CDec(drwSupplierReturnItem("Quantity")) * CDec(IIf(IsDBNull(drwSupplierReturnItem("ProductPrice")), 0, drwSupplierReturnItem("ProductPrice")))
                             iItemTotal += iLineTotal
                             If Not cSession.dsCache.Tables("tblProduct") Is Nothing Then
-                                drwProduct = cSession.dsCache.Tables("tblProduct").Select("ProductID=" & drwDespatchDetail("ProductID"))(0)
+                                Dim arrDrwProduct() As DataRow = cSession.dsCache.Tables("tblProduct").Select("ProductID=" & drwDespatchDetail("ProductID"))
+                                drwProduct = Nothing
+                                If arrDrwProduct.Length > 0 Then drwProduct = arrDrwProduct(0)
                                 If Not drwProduct Is Nothing Then
                                     iLineTax = iLineTotal * CDec(IIf(IsDBNull(drwProduct("TaxRate")), 0, drwProduct("TaxRate"))) * 0.01
                                     iDespatchTax += iLineTax
@@ -369,7 +371,9 @@ Partial Public Class frmSupplierDespatch
                         iItemTotal += iLineTotal
 
                         If Not cSession.dsCache.Tables("tblProduct") Is Nothing Then
-                            drwProduct = cSession.dsCache.Tables("tblProduct").Select("ProductID=" & drwDespatchDetail("ProductID"))(0)
+                            Dim arrDrwProduct() As DataRow = cSession.dsCache.Tables("tblProduct").Select("ProductID=" & drwDespatchDetail("ProductID"))
+                            drwProduct = Nothing
+                            If arrDrwProduct.Length > 0 Then drwProduct = arrDrwProduct(0)
                             If Not drwProduct Is Nothing Then
                                 iLineTax = iLineTotal * CDec(IIf(IsDBNull(drwProduct("TaxRate")), 0, drwProduct("TaxRate"))) * 0.01
                                 iDespatchTax += iLineTax
