@@ -276,10 +276,11 @@ Partial Public Class frmSupplierDespatch
 
 
     Private Sub LoadReport()
+        Dim oReport As Calritro.Reports.rptSupplierDespatchNote = Nothing
         Try
 
             Dim oForm As New frmReportViewer
-            Dim oReport As New Calritro.Reports.rptSupplierDespatchNote
+            oReport = New Calritro.Reports.rptSupplierDespatchNote
             Dim ds As DataSet
 
             Dim blnShowTrackableItemDetails As Boolean = False
@@ -385,6 +386,11 @@ Partial Public Class frmSupplierDespatch
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If oReport IsNot Nothing Then
+                oReport.Close()
+                oReport.Dispose()
+            End If
         End Try
     End Sub
 
