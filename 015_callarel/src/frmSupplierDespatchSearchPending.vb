@@ -212,6 +212,8 @@ Public Class frmSupplierDespatchSearchPending
                         MessageBox.Show("Please supply credentials", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End If
 
+                    Throw
+
                 Catch ex As Exception
 
                     Throw ex
