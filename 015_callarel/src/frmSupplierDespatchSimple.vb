@@ -52,9 +52,9 @@ Public Class frmSupplierDespatchSimple
 
 #Region "Populate Lookup tables"
     ''' <summary>
-    ''' Builds the location combo. A LocationQty column is added before the rows are filled, so
-    ''' NonTrackableOKFunction can later read each location's return-pool stock. With bin/bulk on,
-    ''' each location name also gets "- (Qty n)" appended.
+    ''' Builds the location combo. A LocationQty column is added before the rows are filled, to
+    ''' hold each location's return-pool stock at load. With bin/bulk on, each location name
+    ''' also gets "- (Qty n)" appended.
     ''' </summary>
     Private Sub PopulateLookups()
         Try
@@ -93,7 +93,6 @@ Public Class frmSupplierDespatchSimple
 
             With cmbLocation2
                 ' The combo is bound to a copy, so later edits to dtLocation do not reach it.
-                ' NonTrackableOKFunction reads that copy through the combo's DataSource.
                 .DataSource = dtLocation.Copy.DefaultView
                 .DisplayMember = "Name"
                 .ValueMember = "LocationID"
@@ -369,7 +368,7 @@ Public Class frmSupplierDespatchSimple
     End Sub
 
     Private Sub txtQuantity_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtQuantity.KeyPress
-        e.Handled = Not Char.IsDigit(e.KeyChar)
+        e.Handled = Not Char.IsDigit(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar)
     End Sub
 
     Private Sub txtQuantity_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtQuantity.KeyUp
@@ -602,21 +601,20 @@ Public Class frmSupplierDespatchSimple
             ' invalid-input message.
             If Int32.TryParse(txtQuantity.Text, iNonTrackableQty) AndAlso iNonTrackableQty > 0 Then
                 If mbExpandBinBulk Then
-                    ' With bin/bulk on, the quantity the location must cover is taken from the
-                    ' first container row for the product and location. If there is none, it comes
-                    ' from the LocationQty column the location combo was built with.
+                    ' With bin/bulk on, the quantity the location must cover is the sum of the
+                    ' container rows for the product and location. If there are none, it is the
+                    ' location's current return-pool stock for the product.
                     If dtInventoryContainer IsNot Nothing AndAlso dtInventoryContainer.Select("ProductID=" & miProductID & " and LocationID=" & cmbLocation2.SelectedValue).Length > 0 Then
 
-                        iLocationQty = CInt(dtInventoryContainer.Select("ProductID=" & miProductID & " and LocationID=" & cmbLocation2.SelectedValue)(0)("QtyReturnPool"))
+                        iLocationQty = CInt(dtInventoryContainer.Compute("Sum(QtyReturnPool)", "ProductID=" & miProductID & " and LocationID=" & cmbLocation2.SelectedValue))
                     Else
-                        Dim dtLocations As DataTable = CType(cmbLocation2.DataSource, DataView).Table
                         ' The All row sits at index 0 with LocationID 0, so its limit is 0. While
                         ' bin/bulk is on, DespatchNonTrackableItem therefore refuses any quantity
                         ' for All.
                         If cmbLocation2.SelectedIndex = 0 Then ' the 'All' option is selected from the Location Combo
                             iLocationQty = 0
                         Else
-                            iLocationQty = CInt(dtLocations.Select("LocationID=" & cmbLocation2.SelectedValue)(0)("LocationQty"))
+                            iLocationQty = GetAvailableQty(miProductID, CInt(cmbLocation2.SelectedValue), dtInventory)
                         End If
                     End If
 
@@ -662,6 +660,12 @@ Public Class frmSupplierDespatchSimple
                                                                                                  mdsDespatch.Tables("tblInventoryAuditDetail"), _
                                                                                                   mdsDespatch.Tables("tblDespatchDetail"))
 
+                    End If
+                    If Not bUpdateInventory Then
+                        Dim drDespatchDetail As DataRow = FindDespatchDetail(miProductID, 0, mdsDespatch.Tables("tblDespatchDetail"))(0)
+                        drDespatchDetail("QtyDespatched") = drDespatchDetail("QtyDespatched") - iNonTrackableQty
+                        drDespatchDetail("TotQtyDespatchedForReturn") = drDespatchDetail("TotQtyDespatchedForReturn") - iNonTrackableQty
+                        drDespatchDetail("QtyOutstandingForReturn") = drDespatchDetail("QtyOutstandingForReturn") + iNonTrackableQty
                     End If
                     FillProductDetails()
                     ' Keeps the owner's product grid on the product just despatched.
@@ -974,6 +978,11 @@ Public Class frmSupplierDespatchSimple
 
 
             End If
+            If Not bUpdateInventory Then
+                drDespatchDisplay("DespatchDetailID") = DBNull.Value
+                drDespatchBO("DespatchDetailID") = DBNull.Value
+                Return False
+            End If
             'adjust the qty amounts
             drDespatchDetail("QtyDespatched") = drDespatchDetail("QtyDespatched") + 1
             drDespatchDetail("TotQtyDespatchedForReturn") = drDespatchDetail("TotQtyDespatchedForReturn") + 1
@@ -1250,9 +1259,13 @@ Public Class frmSupplierDespatchSimple
                                 Dim drcont() As DataRow
                                 If bValid Then
                                     drcontainer("QtyReturnPool") += icontainerqty
-                                    ' A null ContainerID is looked up as -1, so the pending
-                                    ' container table is keyed the same way as the source row.
-                                    drcont = FindInventoryWithContainer(Product, dtInventoryContainernew, CInt(dr("LocationID")), IIf(drcontainer("ContainerID") Is DBNull.Value, -1, drcontainer("ContainerID")))
+                                    ' A null ContainerID is looked up as a null pending row, so the
+                                    ' pending container table is keyed the same way as the source row.
+                                    If drcontainer("ContainerID") Is DBNull.Value Then
+                                        drcont = dtInventoryContainernew.Select("ProductID=" & Product & " AND LocationID = " & CInt(dr("LocationID")) & " and ContainerID is NULL ")
+                                    Else
+                                        drcont = FindInventoryWithContainer(Product, dtInventoryContainernew, CInt(dr("LocationID")), drcontainer("ContainerID"))
+                                    End If
 
                                     If drcont.Length = 0 Then
                                         Dim dr1 As DataRow = dtInventoryContainernew.NewRow
@@ -1395,6 +1408,8 @@ Public Class frmSupplierDespatchSimple
                             FillProductDetails()
                         End If
                         ' re-fill grids based on new session option
+                    Else
+                        Exit For
                     End If
 
                 Next i
