@@ -13,6 +13,7 @@ Public Class frmSupplierProductDetails
     Private mProductID As Integer
     Private mAllowAddProductSupplier As Boolean = False
     Private strEditColumnName As String
+    Private mSaveFailed As Boolean = False
 
     ''' <summary>
     ''' Leaves the dataset as Nothing and loads nothing, so Save cannot work on a form built this
@@ -98,9 +99,11 @@ Public Class frmSupplierProductDetails
                 Common.oWS.SaveProductSupplier(dsChanges, cSession.DealerCode)
             End If
         Catch ex As Exception
-            ' The error is reported and not rethrown, so save() goes on to its success message and
-            ' to updating the owner.
+            ' The error is reported and rethrown, so save() skips its success message and the
+            ' owner update.
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            mSaveFailed = True
+            Throw
         End Try
     End Sub
 
@@ -114,7 +117,7 @@ Public Class frmSupplierProductDetails
                 ' Select() with no filter leaves out deleted rows, so this is empty only when
                 ' every row in the table is deleted.
                 If drProductSupplier.Length > 0 Then
-                    drProductSupplier(0)("SupplierProductCode") = txtSupplierProductcode.Text
+                    drProductSupplier(0)("SupplierProductCode") = txtSupplierProductcode.Text.Trim
                     drProductSupplier(0)("SupplierProductID") = txtSupplierProductID.Text.Trim
                     drProductSupplier(0)("UpdatedEmployeeID") = cSession.LogedInEmployeeID
                     SaveProductSupplerChangers()
@@ -221,7 +224,7 @@ Public Class frmSupplierProductDetails
 
 
         Catch ex As Exception
-            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+            If mSaveFailed = False Then mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
 
@@ -241,9 +244,10 @@ Public Class frmSupplierProductDetails
                 mCommon.MsgBox("Please enter supplier product code", MsgBoxStyle.Information, "salestar connect")
                 Exit Sub
             End If
+            mSaveFailed = False
             save()
-            ' save() handles its own errors, so the dialog closes after every save attempt.
-            Me.Close()
+            ' save() handles its own errors. The dialog stays open when the service save fails.
+            If mSaveFailed = False Then Me.Close()
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
