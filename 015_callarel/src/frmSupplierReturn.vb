@@ -1127,10 +1127,10 @@ Public Class frmSupplierReturn
     End Sub
 
     Private Sub LoadReport()
+        Dim Form As New frmReportViewer
+        Dim rpt As New Calritro.Reports.rptSupplierReturnNote
         Try
             Dim DS As DataSet
-            Dim Form As New frmReportViewer
-            Dim rpt As New Calritro.Reports.rptSupplierReturnNote
             Dim CompanyName, CompanyAddress, Registration As String
             Dim ParameterFields(5) As CrystalDecisions.Shared.ParameterField
             Dim ParameterFieldValues(5) As CrystalDecisions.Shared.ParameterDiscreteValue
@@ -1180,9 +1180,12 @@ Public Class frmSupplierReturn
             rpt.SetDataSource(DS.Tables(0))
             Form.crvReport.ReportSource = rpt
             Form.ShowDialog()
-            Form.Dispose()
         Catch ex As Exception
             MsgBox(ex.Message, 16, "calritro connect")
+        Finally
+            rpt.Close()
+            rpt.Dispose()
+            Form.Dispose()
         End Try
     End Sub
 
@@ -1205,8 +1208,8 @@ Public Class frmSupplierReturn
 
         ' LoadData also supplies the return tables that later merges, NewRow and Clear rely on.
         dsMain = LoadData(SupplierReturnID)
-        ' On an authentication failure the form stays unbound and Mode is never set.
-        If Not MergeLookUpData(dsMain) Then
+        ' On a load or authentication failure the form stays unbound and Mode is never set.
+        If dsMain Is Nothing OrElse Not MergeLookUpData(dsMain) Then
             Exit Sub
         End If
 
@@ -1257,9 +1260,12 @@ Public Class frmSupplierReturn
         Dim frm As New frmSupplierReturnSearch
         Try
             If frm.ShowDialog() = DialogResult.OK Then
-                SupplierReturnID = frm.SupplierReturnID
-                MergeData(dsMain, LoadData(SupplierReturnID))
-                Mode = TMode.View
+                Dim dsLoaded As DataSet = LoadData(frm.SupplierReturnID)
+                If Not dsLoaded Is Nothing Then
+                    SupplierReturnID = frm.SupplierReturnID
+                    MergeData(dsMain, dsLoaded)
+                    Mode = TMode.View
+                End If
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -1334,8 +1340,9 @@ Public Class frmSupplierReturn
                         Mode = TMode.Edit
                     End If
                 Case Windows.Forms.DialogResult.Cancel
-                    ' Only the detail table is rolled back; the item table is not.
+                    ' Both the detail and the item tables are rolled back.
                     dsMain.Tables("tblSupplierReturnDetail").RejectChanges()
+                    dsMain.Tables("tblSupplierReturnItem").RejectChanges()
             End Select
         Catch ex As Exception
             MsgBox(ex.Message, 16, "calritro connect")
