@@ -231,10 +231,10 @@ Partial Public Class frmSupplierReturnNote
                     ' fixed text. The two line up only while the table's columns come in the
                     ' header's order.
                     For Each col As DataColumn In dsSR.Tables("tblSupplierReturn").Columns
-                        ' A non-null cost adds a cell only when costs are shown. This matches the
+                        ' A cost adds a cell only when costs are shown. This matches the
                         ' header, which leaves out the two cost columns when costs are hidden.
                         If col.ColumnName = "ActualCost" OrElse col.ColumnName = "ExchangeActualCost" Then
-                            If IsDBNull(row.Item(col.ColumnName)) Then
+                            If IsDBNull(row.Item(col.ColumnName)) AndAlso bIsCostShow Then
                                 sTextLine.Append(strValue).Append("")
                                 strValue = colSeparator
                             Else
@@ -385,11 +385,11 @@ Partial Public Class frmSupplierReturnNote
                     Dim strMessage As String = ""
                     Dim iEmptyField As Integer = 0
                     If txtAuthorizedBy.Text.Trim = "" Or txtSupAuthorisationCode.Text.Trim = "" Then
-                        If txtSupAuthorisationCode.Text = "" Then
+                        If txtSupAuthorisationCode.Text.Trim = "" Then
                             strMessage = "'Supplier authorisation code'"
                             iEmptyField += 1
                         End If
-                        If txtAuthorizedBy.Text = "" Then
+                        If txtAuthorizedBy.Text.Trim = "" Then
                             ' If both fields are empty, the message reads "'Supplier authorisation
                             ' code' and 'Authorised by' fields are empty."
                             strMessage = IIf(strMessage.Trim = "", "'Authorised by'", strMessage & " and 'Authorised by'")
@@ -407,7 +407,7 @@ Partial Public Class frmSupplierReturnNote
                         Else
                             ' Focus goes to the first empty field so the user can fill it before
                             ' trying again.
-                            If txtSupAuthorisationCode.Text = "" Then
+                            If txtSupAuthorisationCode.Text.Trim = "" Then
                                 txtSupAuthorisationCode.Select()
                             Else
                                 txtAuthorizedBy.Select()
@@ -452,13 +452,20 @@ Partial Public Class frmSupplierReturnNote
                     OrderStatusTypeID = 6
                     ' Every item row is stamped with the cancel status so the items are saved with
                     ' it.
+                    Dim oldItemStatus As New System.Collections.Generic.Dictionary(Of DataRow, Object)
                     If mdsMain.Tables("tblSupplierReturnItem").Rows.Count > 0 Then
                         Dim dr As DataRow
                         For Each dr In mdsMain.Tables("tblSupplierReturnItem").Rows
+                            oldItemStatus.Add(dr, dr.Item("SupplierReturnStatusID"))
                             dr.Item("SupplierReturnStatusID") = OrderStatusTypeID
                         Next dr
                     End If
                     If Not Save(False) Then
+                        OrderStatusTypeID = iOldStatus
+                        ' Rows dropped by a reload in the failed save are left as reloaded.
+                        For Each kvOld As System.Collections.Generic.KeyValuePair(Of DataRow, Object) In oldItemStatus
+                            If kvOld.Key.RowState <> DataRowState.Detached Then kvOld.Key.Item("SupplierReturnStatusID") = kvOld.Value
+                        Next
                         miStatus = OrderStatusTypeID
                         Exit Sub
                     End If
