@@ -111,8 +111,9 @@ Partial Public Class frmSupplierReturnNote
                     ClearEditControlValues()
                     BindMasterData(mdsMain)
                     BindDetailData(mdsMain)
-                    ' EnableEditControls reads OrderStatusTypeID, so here it still sees the value
-                    ' held before the reset below.
+                    ' EnableEditControls reads OrderStatusTypeID, so it is reset to 0 before the
+                    ' controls are enabled.
+                    OrderStatusTypeID = 0
                     EnableEditControls(True)
 
                     btnNew.Enabled = False
