@@ -436,7 +436,7 @@ Partial Public Class frmSupplierReturnNote
         End If
       Next
     Catch ex As Exception
-      MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+      Throw
     End Try
   End Sub
 
