@@ -108,17 +108,18 @@ Partial Public Class frmSupplierReturnNote
                         drMain.Item("UpdatedEmployeeID") = cSession.LogedInEmployeeID
                     End If
 
+                    If IsDBNull(drMain.Item("TaxRate")) Then
+                        mdTaxRate = 0
+                    Else
+                        mdTaxRate = CDec(drMain.Item("TaxRate"))
+                    End If
+
                     If Not CBool(drMain.Item("bTrackable")) Then 'item not trackable
-                        '-- Get price & taxrate for not trackable products
+                        '-- Get price for not trackable products
                         If IsDBNull(drMain.Item("ProductPrice")) Then
                             mdProductPrice = 0
                         Else
                             mdProductPrice = CDec(drMain.Item("ProductPrice"))
-                        End If
-                        If IsDBNull(drMain.Item("TaxRate")) Then
-                            mdTaxRate = 0
-                        Else
-                            mdTaxRate = CDec(drMain.Item("TaxRate"))
                         End If
 
                         '-- Calculate total value for detail record
@@ -132,7 +133,11 @@ Partial Public Class frmSupplierReturnNote
                     mdTotal += mdValue
                     ' The rate is turned into a fraction kept to four places before use: 17.5
                     ' becomes 0.175, so 2 × 10.00 × 0.175 = 3.50.
-                    mdTotalTax += Decimal.Round((miQty * (mdProductPrice * Decimal.Round(mdTaxRate / 100, 4))), 2)
+                    If CBool(drMain.Item("bTrackable")) Then
+                        mdTotalTax += Decimal.Round(mdValue * Decimal.Round(mdTaxRate / 100, 4), 2)
+                    Else
+                        mdTotalTax += Decimal.Round((miQty * (mdProductPrice * Decimal.Round(mdTaxRate / 100, 4))), 2)
+                    End If
                 End If
 
             Next drMain
@@ -183,14 +188,15 @@ Partial Public Class frmSupplierReturnNote
                     End If
                 Next
 
-                ' The last-update mark is moved before the save call below. If that call then
-                ' fails, the server's stamp has still changed.
-                oWS.ConcurrencyCheckUpdateLastUpdate(enumSalestarTables.tblSupplierReturn, miSupplierReturnID, "Reference", cSession.DealerCode)
             End If
 
 
             dsReload = New DataSet
             compressBytes = oWS.SupplierReturnUpdateWithTransactionByte(CompressDataset(dsChanges), cSession.DealerCode, bCheckStatus)
+            ' The last-update mark is moved only after the save call above has succeeded.
+            If Not tsOriginalTimeStamp Is Nothing AndAlso tsOriginalTimeStamp.Length > 0 Then
+                oWS.ConcurrencyCheckUpdateLastUpdate(enumSalestarTables.tblSupplierReturn, miSupplierReturnID, "Reference", cSession.DealerCode)
+            End If
             dsReload = DecompressDataSet(compressBytes, iLength)
 
             ' With status checking, the reloaded data is validated, totalled and saved once more
@@ -206,7 +212,7 @@ Partial Public Class frmSupplierReturnNote
                             If miSupplierReturnID > 0 Then
                                 tsOriginalTimeStamp = oWS.ConcurrencyCheckGetLastUpdate(enumSalestarTables.tblSupplierReturn, miSupplierReturnID, cSession.DealerCode)
                             End If
-                            If UpdateData(mdsMain, bCheckStatus) Then
+                            If UpdateData(mdsMain, False) Then
                                 bIsSaved = True
                                 ' some reason for the failure was in the checks that taking place in the inner
                                 ' transaction. So we still need to go through there again to get all the errors
@@ -468,6 +474,8 @@ Partial Public Class frmSupplierReturnNote
             oReportViwer.ShowDialog()
 
             oReportViwer.Dispose()
+            oRpt.Close()
+            oRpt.Dispose()
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
