@@ -56,6 +56,7 @@ Partial Public Class frmSupplierReturnNote
             sTrackableMessage = ""
             sUTrackableMessage = ""
             sMessage = ""
+            Dim lstFlaggedRows As New System.Collections.Generic.List(Of DataRow)
             With mdsMain
                 For Each drSupplierReturn In .Tables("tblSupplierReturnItem").Rows
                     If CBool(drSupplierReturn("bTrackable")) Then
@@ -64,9 +65,10 @@ Partial Public Class frmSupplierReturnNote
                         ' status is anything other than Cancelled.
                         If drSupplierReturn("CurrentStatusID") <> ReturningStaus.Cancelled AndAlso IIf(IsDBNull(drSupplierReturn("SupplierReturnItemID")), 0, drSupplierReturn("SupplierReturnItemID")) <= 0 Then
                             sTrackableMessage = sTrackableMessage & (vbNewLine & drSupplierReturn("TrackableDetails"))
-                            ' bRemove is set before the user answers, so it stays set even when
+                            ' bRemove is set before the user answers and is cleared again when
                             ' the user chooses No.
                             drSupplierReturn("bRemove") = 1
+                            lstFlaggedRows.Add(drSupplierReturn)
                         End If
                     Else
                         ' Untracked rows are flagged when the requested quantity exceeds the
@@ -75,6 +77,7 @@ Partial Public Class frmSupplierReturnNote
                         If drSupplierReturn("Quantity") > drSupplierReturn("CurrentlyAvailableQty") AndAlso IIf(IsDBNull(drSupplierReturn("SupplierReturnItemID")), 0, drSupplierReturn("SupplierReturnItemID")) <= 0 Then
                             sUTrackableMessage = sUTrackableMessage & (vbNewLine & drSupplierReturn("ProductName"))
                             drSupplierReturn("bRemove") = 1
+                            lstFlaggedRows.Add(drSupplierReturn)
                         End If
                     End If
                 Next
@@ -91,6 +94,9 @@ Partial Public Class frmSupplierReturnNote
                 End If
                 If sMessage.Length > 0 Then
                     If MessageBox.Show(sMessage, "salestar connect", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = System.Windows.Forms.DialogResult.No Then
+                        For Each drFlagged As DataRow In lstFlaggedRows
+                            drFlagged("bRemove") = 0
+                        Next
                         Return False
                     Else
                         Dim nProductID, nTrackableItemID As Integer
@@ -112,7 +118,8 @@ Partial Public Class frmSupplierReturnNote
                                         drDetailFromDsSalesOrder = .Tables("tblSupplierReturnDetail").Select("ProductID=" & nProductID)(0)
                                         ' Each trackable item counts as one unit. Removing one
                                         ' lowers the product's detail quantity by 1, so 3 becomes
-                                        ' 2, while its value is reset to 0.
+                                        ' 2, and its value is reset to 0 until UpdateData's
+                                        ' AssignCalculatedTotals rebuilds it from the items left.
                                         drDetailFromDsSalesOrder("Quantity") = drDetailFromDsSalesOrder("Quantity") - 1
                                         drDetailFromDsSalesOrder("Value") = 0
                                         drDetailFromDsSalesOrderItem("Quantity") = 0
