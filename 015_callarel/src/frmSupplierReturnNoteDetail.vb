@@ -954,7 +954,7 @@ Public Class frmSupplierReturnNoteDetail
                 mstrBarcode = mstrSearchText
                 Return 1
             ElseIf SearchProductByProductCode(mstrSearchText) Then
-                mstrBarcode = mstrSearchText
+                mstrProductCode = mstrSearchText
                 Return 1
             ElseIf ScanItemByTrackableNumber(mstrSearchText) Then
                 mstrBarcode = ""
