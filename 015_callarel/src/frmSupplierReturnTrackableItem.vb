@@ -108,21 +108,21 @@ Public Class frmSupplierReturnTrackableItem
                 If sEvent = "bReturned" Then
                     If bTrackable Then
                         If bReturned Then
-                            ' Ticking a serial item sets the product's detail line to quantity 1
-                            ' at this item's price, replacing what was there rather than adding to
-                            ' it.
-                            drSupplierReturnDetail.Item("Quantity") = 1
-                            drSupplierReturnDetail.Item("Value") = odrCurrent.Item("ProductPrice")
+                            ' Ticking a serial item adds one to the product's detail line and
+                            ' this item's price to its value.
+                            drSupplierReturnDetail.Item("Quantity") = iReturnedQty + 1
+                            drSupplierReturnDetail.Item("Value") = IIf(IsDBNull(drSupplierReturnDetail("Value")), 0, drSupplierReturnDetail("Value")) + odrCurrent.Item("ProductPrice")
                             odrCurrent.Item("Quantity") = 1
                             odrCurrent.Item("QtyInReturnPool") = 0
                             odrCurrent.Item("Total") = (odrCurrent.Item("ProductPrice"))
                             odrCurrent.Item("SupplierReturnDetailID") = (drSupplierReturnDetail.Item("SupplierReturnDetailID"))
                         Else
-                            ' Unticking resets the detail line and this row only while the detail
-                            ' still holds a quantity; at zero the untick changes nothing.
+                            ' Unticking takes one item and its price off the detail line and resets
+                            ' this row only while the detail still holds a quantity; at zero the
+                            ' untick changes nothing.
                             If iReturnedQty > 0 Then
-                                drSupplierReturnDetail.Item("Quantity") = 0
-                                drSupplierReturnDetail.Item("Value") = 0
+                                drSupplierReturnDetail.Item("Quantity") = iReturnedQty - 1
+                                drSupplierReturnDetail.Item("Value") = IIf(IsDBNull(drSupplierReturnDetail("Value")), 0, drSupplierReturnDetail("Value")) - odrCurrent.Item("ProductPrice")
                                 odrCurrent.Item("Quantity") = 0
                                 odrCurrent.Item("QtyInReturnPool") = 1
                                 odrCurrent.Item("Total") = 0
