@@ -114,6 +114,7 @@ Public Class frmSupplierSearch
             ' Show data to user
             Call BindData()
         Catch ex As Exception
+            Call mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         Finally
             ' The cursor is restored even when the search or the binding fails.
             Me.Cursor = Cursors.Default
