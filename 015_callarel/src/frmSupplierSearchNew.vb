@@ -102,7 +102,7 @@ Public Class frmSupplierSearchNew
             If dgvResults.DataSource Is Nothing Then
                 Return
             End If
-            If DirectCast(dgvResults.DataSource, System.Data.DataView).Table.Rows.Count = 0 Then
+            If DirectCast(dgvResults.DataSource, System.Data.DataView).Count = 0 Then
                 Return
             End If
 
@@ -196,6 +196,7 @@ Public Class frmSupplierSearchNew
                 frmSupplierSetup.Dispose()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 #End Region
