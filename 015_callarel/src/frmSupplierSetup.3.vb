@@ -227,14 +227,18 @@ Partial Public Class frmSupplierSetup : Inherits frmBase
             ' The limit is 100000 bytes, checked before the file is loaded. A larger file also
             ' clears any logo already shown.
             If file.Length > 100000 Then
+               Dim oTooLargeOld As Image = pbxLogo.Image
                pbxLogo.Image = Nothing
+               If oTooLargeOld IsNot Nothing Then oTooLargeOld.Dispose()
                MessageBox.Show("Sorry your image exceed 0.1 MB.Try again with a smaller image.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                Return
 
             End If
             ' Image.FromFile keeps the file open until the image is disposed, so the chosen file
             ' stays locked while the logo is shown.
+            Dim oOldImage As Image = pbxLogo.Image
             pbxLogo.Image = Image.FromFile(obs.FileName)
+            If oOldImage IsNot Nothing Then oOldImage.Dispose()
          End If
       Catch ex As Exception
          MessageBox.Show(ex.Message.ToString, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -246,7 +250,9 @@ Partial Public Class frmSupplierSetup : Inherits frmBase
    Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
 
       Try
+         Dim oRemovedImage As Image = pbxLogo.Image
          pbxLogo.Image = Nothing
+         If oRemovedImage IsNot Nothing Then oRemovedImage.Dispose()
 
       Catch ex As Exception
          MessageBox.Show(ex.Message.ToString, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
