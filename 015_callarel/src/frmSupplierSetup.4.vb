@@ -79,8 +79,8 @@ Partial Public Class frmSupplierSetup
                 ' Save merges dsContact with dsAddress, so the contact's own tblAddress copy is
                 ' dropped to leave dsAddress as the only source of address rows. Remove throws if
                 ' the reply has no such table.
-                dsContact.Tables.Remove("tblAddress")
                 If dsContact Is Nothing = False Then
+                    dsContact.Tables.Remove("tblAddress")
                     If dsContact.Tables("Contact").Rows.Count > 0 Then
                         Dim rs As DataRow
                         rs = dsContact.Tables("Contact").Rows(0)
