@@ -125,6 +125,8 @@ Partial Public Class frmSupplierSetup
             ' of that view.
             If Me.chkDisplayOnlyActiveProductSupplier.Checked = True Then
                 dt.RowFilter = "bActive=1"
+            Else
+                dt.RowFilter = ""
             End If
             dgvProduct.DataSource = dt
             CreateGridColumnStyleProductSupplier()
