@@ -45,7 +45,7 @@ Partial Public Class frmSuspectedDuplicateReview
             pnlCorporate2.Visible = False
 
             ' Nothing is filled in unless the lead list and both result tables hold rows. When
-            ' they don't, only the corporate panels get hidden.
+            ' they don't, the corporate panels get hidden and the pair IDs are cleared.
             If ((dtLeads IsNot Nothing AndAlso dtLeads.Rows.Count > 0) _
                 AndAlso (dsResult IsNot Nothing AndAlso dsResult.Tables(TABLE_SUSPECTED_DUPLICATE_CUSTOMERS) IsNot Nothing AndAlso dsResult.Tables(TABLE_SUSPECTED_DUPLICATE_CUSTOMERS).Rows.Count > 0) _
                 AndAlso (dsResult IsNot Nothing AndAlso dsResult.Tables(TABLE_SUSPECTED_DUPLICATE_LEADS) IsNot Nothing AndAlso dsResult.Tables(TABLE_SUSPECTED_DUPLICATE_LEADS).Rows.Count > 0)) Then
@@ -60,8 +60,8 @@ Partial Public Class frmSuspectedDuplicateReview
                     btnPrevious.Enabled = False
                     btnNext.Enabled = True
 
-                ElseIf intIndex > intRowCount Then
-                    intCurrentRowIndex = intIndex
+                ElseIf intIndex >= intRowCount Then
+                    intCurrentRowIndex = intRowCount - 1
                     btnPrevious.Enabled = True
                     btnNext.Enabled = False
 
@@ -295,6 +295,9 @@ Partial Public Class frmSuspectedDuplicateReview
                         lblLastUpdateOn.Text = Date.Parse(drCustomer.Item("UpdatedDate").ToString().Trim()).ToString("dd/MM/yyyy")
                     End If
                 End If
+            Else
+                intLeadID = -1
+                intCustomerID = -1
             End If
 
         Catch ex As Exception
@@ -423,7 +426,7 @@ Partial Public Class frmSuspectedDuplicateReview
         End Try
     End Sub
     Private Sub BindData()
-        ' Errors in this method are ignored without a message, and dsResult keeps its earlier
+        ' Errors in this method show a message, and dsResult keeps its earlier
         ' contents.
         Try
             If (dtLeads IsNot Nothing AndAlso dtLeads.Rows.Count > 0) Then
@@ -440,7 +443,7 @@ Partial Public Class frmSuspectedDuplicateReview
                 MoveRowData(intCurrentRowIndex)
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
