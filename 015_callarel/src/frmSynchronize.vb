@@ -585,6 +585,8 @@ Public Class frmSynchronize
             End If
 
         Catch ex As Exception
+            mdsMainProduct = Nothing
+            dgvResults.DataSource = Nothing
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
     End Sub
@@ -602,6 +604,20 @@ Public Class frmSynchronize
             bVersionCompatibility = False
         End If
     End Sub
+    Private Function EscapeLikeValue(ByVal sValue As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In sValue
+            Select Case c
+                Case "*"c, "%"c, "["c, "]"c
+                    sb.Append("[").Append(c).Append("]")
+                Case "'"c
+                    sb.Append("''")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString()
+    End Function
     Private Sub BindProductDetails()
         Try
             If mdsMainProduct Is Nothing Then
@@ -615,7 +631,7 @@ Public Class frmSynchronize
 
             ' Quotes are doubled so that a quote in the search text does not break the filter
             ' expression. CurrentRows hides rows deleted by LoadProductDetails.
-            dvSearchData = New DataView(mdsMainProduct.Tables(0), "([Name] Like '%" + txtProductSerch.Text.Replace("'", "''") + "%' or ProductCode  Like '%" + txtProductSerch.Text.Replace("'", "''") + "%')", "", DataViewRowState.CurrentRows)
+            dvSearchData = New DataView(mdsMainProduct.Tables(0), "([Name] Like '%" + EscapeLikeValue(txtProductSerch.Text) + "%' or ProductCode  Like '%" + EscapeLikeValue(txtProductSerch.Text) + "%')", "", DataViewRowState.CurrentRows)
             With dvSearchData
                 .AllowDelete = False
                 .AllowEdit = True
@@ -930,9 +946,10 @@ Public Class frmSynchronize
             ' the buttons enabled here.
             DisableControl(Mode.SeachComplete)
             BindProductDetails()
-            Me.Cursor = Calritro.View.Common.cSession.NormalMousePointer
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
+        Finally
+            Me.Cursor = Calritro.View.Common.cSession.NormalMousePointer
         End Try
     End Sub
     Private Sub chkSelectAllProducts_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSelectAllProducts.CheckedChanged
@@ -1009,7 +1026,7 @@ Public Class frmSynchronize
             BindProductDetails()
             ' This clears the selection across the whole table, not only the filtered view, so the
             ' "0 Selected" text set by BindProductDetails holds.
-            Dim dataRows() As DataRow = mdsMainProduct.Tables(0).Select("bIsSelected = true", Nothing, DataViewRowState.CurrentRows)
+            Dim dataRows() As DataRow = mdsMainProduct.Tables(0).Select("bIsSelected = 1", Nothing, DataViewRowState.CurrentRows)
             Dim iCount As Integer = 0
             Dim dr As DataRow
             For iCount = 0 To dataRows.Length - 1
