@@ -368,6 +368,7 @@ Partial Public Class frmTarget
             ' UpdateTarget throws on failure. The Catch rethrows, so the caller sees any service
             ' error.
             UpdateTarget(iYear, iChannelID)
+            Return True
 
         Catch ex As Exception
             Throw ex
