@@ -39,11 +39,9 @@ Partial Public Class frmTarget
             Me.rbtnCompanyEqual.Checked = True
             Me.rbtnCompanyLevelPropotion.Checked = False
         End If
-        ' Site and employee choices read the second row (index 1), not the first, so a table
-        ' holding only one row always falls back to equal split, even if that row has a positive
-        ' total.
-        If mdsSiteChannelTarget.Tables("tblSiteChannelTarget").Rows.Count > 1 Then
-            If (IIf(IsDBNull(mdsSiteChannelTarget.Tables("tblSiteChannelTarget").Rows(1).Item("TotalTarget")), 0, mdsSiteChannelTarget.Tables("tblSiteChannelTarget").Rows(1).Item("TotalTarget")) > 0) Then
+        ' Site and employee choices read the first row (index 0), as the company choice does.
+        If mdsSiteChannelTarget.Tables("tblSiteChannelTarget").Rows.Count > 0 Then
+            If (IIf(IsDBNull(mdsSiteChannelTarget.Tables("tblSiteChannelTarget").Rows(0).Item("TotalTarget")), 0, mdsSiteChannelTarget.Tables("tblSiteChannelTarget").Rows(0).Item("TotalTarget")) > 0) Then
                 Me.rbtnSitePropotioanlly.Checked = True
                 Me.rbtnSiteEqually.Checked = False
             Else
@@ -54,8 +52,8 @@ Partial Public Class frmTarget
             Me.rbtnSitePropotioanlly.Checked = False
             Me.rbtnSiteEqually.Checked = True
         End If
-        If mdsEmployeeTarget.Tables("tblEmployeeTarget").Rows.Count > 1 Then
-            If (IIf(IsDBNull(mdsEmployeeTarget.Tables("tblEmployeeTarget").Rows(1).Item("TotalTarget")), 0, mdsEmployeeTarget.Tables("tblEmployeeTarget").Rows(1).Item("TotalTarget")) > 0) Then
+        If mdsEmployeeTarget.Tables("tblEmployeeTarget").Rows.Count > 0 Then
+            If (IIf(IsDBNull(mdsEmployeeTarget.Tables("tblEmployeeTarget").Rows(0).Item("TotalTarget")), 0, mdsEmployeeTarget.Tables("tblEmployeeTarget").Rows(0).Item("TotalTarget")) > 0) Then
                 Me.rbtnEmployeePropotionally.Checked = True
                 Me.rbtnEqually.Checked = False
             Else
