@@ -256,10 +256,10 @@ Partial Public Class frmTarget
         mdecCompanyLevelTotalTargetForEmployeeConnection = 0
 
 
-        If mdsCompanyChannelTarget.Tables("tblCompanyChannelTarget").Rows.Count > 0 Then
-            ' Only the first row of the whole table decides whether a stored total exists. The
-            ' year filter applies only when the months are summed.
-            drTarget = mdsCompanyChannelTarget.Tables("tblCompanyChannelTarget").Rows(0)
+        drTargetEmployee = mdsCompanyChannelTarget.Tables("tblCompanyChannelTarget").Select("[Year]=" & iYear)
+        If drTargetEmployee.Length > 0 Then
+            ' The first row for iYear decides whether a stored total exists.
+            drTarget = drTargetEmployee(0)
             ' With no stored total, the monthly targets for iYear are added: months of 1000 and
             ' 2500 give 3500.
             If IsDBNull(drTarget("TotalTarget")) Then
@@ -278,8 +278,9 @@ Partial Public Class frmTarget
         End If
 
         'sum company connection
-        If mdsCompanyChannelTarget.Tables("tblCompanyChannelTarget").Rows.Count > 0 Then
-            drTargetConnection = mdsCompanyChannelTarget.Tables("tblCompanyChannelTarget").Rows(0)
+        drTargetConnectionEmployee = mdsCompanyChannelTarget.Tables("tblCompanyChannelTarget").Select("[Year]=" & iYear)
+        If drTargetConnectionEmployee.Length > 0 Then
+            drTargetConnection = drTargetConnectionEmployee(0)
             If IsDBNull(drTargetConnection("TotalTargetConnection")) Then
 
                 drTargetConnectionEmployee = mdsCompanyChannelTarget.Tables("tblCompanyChannelTarget").Select("[Year]=" & iYear)
