@@ -205,8 +205,8 @@ Partial Public Class frmTarget
     End Sub
 
     ''' <summary>
-    ''' Fills the grid pairs in the order employees first appear among the year's rows, then writes
-    ''' each employee's ID into the OwnerID of the matching pair.
+    ''' Writes each employee's ID into the OwnerID of a pair, then fills each employee's pair from
+    ''' the year's rows.
     ''' </summary>
     Private Sub MapEmployeeLevelTarget(ByVal iYear As Integer)
         Try
@@ -214,13 +214,36 @@ Partial Public Class frmTarget
             Dim dtr, dtr1 As DataRow
             Dim dtrGP, dtrConnection, dtr2 As DataRow
 
-            ' The pair index only advances when EmployeeID changes, so the year's rows must arrive
-            ' grouped by employee. An employee whose rows reappear later would fill a second pair.
-            ' Because iOldEmployeeID starts at 0, an EmployeeID of 0 is never mapped.
+            ' OwnerIDs are assigned pair by pair from the top, in the order of the EmpTargetID 0
+            ' rows, the order FormatEmployeeHeaderRows names the rows in.
+            For Each dtr2 In mdsEmployeeTarget.Tables("tblEmployeeTarget").Select("EmpTargetID=0")
+                iEmployeeID = CInt(dtr2("EmployeeID"))
+                If iEmployeeID <> iOldEmployeeID Then
+                    dtrGP = mdsEmployeeDataGridView.Tables("tblEmployeeTargetGrid").Rows(i)
+                    dtrGP("OwnerID") = iEmployeeID
+
+                    dtrConnection = mdsEmployeeDataGridView.Tables("tblEmployeeTargetGrid").Rows(i + 1)
+                    dtrConnection("OwnerID") = iEmployeeID
+
+                    iOldEmployeeID = iEmployeeID
+                    i += 2
+                End If
+            Next
+
+            ' Reset so that the first employee below is not skipped when it matches the last ID
+            ' from the loop above.
+            iEmployeeID = 0
+            iOldEmployeeID = 0
+            ' Each employee's year rows fill the pair that holds its OwnerID; an employee with no
+            ' pair is left out. Because iOldEmployeeID starts at 0, an EmployeeID of 0 is never
+            ' mapped.
             For Each dtr In mdsEmployeeTarget.Tables("tblEmployeeTarget").Select("[Year]=" & iYear)
                 iEmployeeID = CInt(dtr("EmployeeID"))
 
                 If iEmployeeID <> iOldEmployeeID Then
+                    Dim drPair() As DataRow = mdsEmployeeDataGridView.Tables("tblEmployeeTargetGrid").Select("TargetType=1 and OwnerID=" & iEmployeeID)
+                    If drPair.Length = 0 Then Continue For
+                    iDrEmployeeCounter = mdsEmployeeDataGridView.Tables("tblEmployeeTargetGrid").Rows.IndexOf(drPair(0))
                     ' This lookup filters on EmployeeID and Month only, not on the year.
                     For Each dtr1 In mdsEmployeeTarget.Tables("tblEmployeeTarget").Select("[Month]>0 and EmployeeID=" & iEmployeeID)
                         dtrGP = mdsEmployeeDataGridView.Tables("tblEmployeeTargetGrid").Rows(iDrEmployeeCounter)
@@ -312,28 +335,6 @@ Partial Public Class frmTarget
                         End Select
                         iOldEmployeeID = iEmployeeID
                     Next
-                    iDrEmployeeCounter = iDrEmployeeCounter + 2
-                End If
-            Next
-
-            ' Both are reset so that the first employee here is not skipped when it matches the
-            ' last ID from the loop above.
-            iEmployeeID = 0
-            iOldEmployeeID = 0
-            ' i still holds 0 here, so OwnerIDs are assigned pair by pair from the top. They only
-            ' match the values written above when the EmpTargetID 0 rows list employees in the
-            ' same order as the year's rows.
-            For Each dtr2 In mdsEmployeeTarget.Tables("tblEmployeeTarget").Select("EmpTargetID=0")
-                iEmployeeID = CInt(dtr2("EmployeeID"))
-                If iEmployeeID <> iOldEmployeeID Then
-                    dtrGP = mdsEmployeeDataGridView.Tables("tblEmployeeTargetGrid").Rows(i)
-                    dtrGP("OwnerID") = iEmployeeID
-
-                    dtrConnection = mdsEmployeeDataGridView.Tables("tblEmployeeTargetGrid").Rows(i + 1)
-                    dtrConnection("OwnerID") = iEmployeeID
-
-                    iOldEmployeeID = iEmployeeID
-                    i += 2
                 End If
             Next
 
