@@ -42,9 +42,9 @@ Partial Public Class frmTarget
     Private Sub CalculateEmployeeLevelTotalTarget_RowLevel(ByVal iRowIndex As Integer)
         'only one level of categories.
         If Not iRowIndex = -1 Then
-            ' The grid row index is used directly as a table row index, so the two line up only
-            ' while the view keeps the table's order.
-            Dim drEmployeeLevelGridRow As DataRow = mdsEmployeeDataGridView.Tables("tblEmployeeTargetGrid").Rows.Item(iRowIndex)
+            ' The grid row index is resolved through the bound view, so sorting or filtering the
+            ' grid still reaches the matching table row.
+            Dim drEmployeeLevelGridRow As DataRow = CType(dgvEmployee.DataSource, DataView).Item(iRowIndex).Row
             If IsDBNull(drEmployeeLevelGridRow("Jan")) Then : drEmployeeLevelGridRow("Jan") = 0 : End If
             If IsDBNull(drEmployeeLevelGridRow("Feb")) Then : drEmployeeLevelGridRow("Feb") = 0 : End If
             If IsDBNull(drEmployeeLevelGridRow("Mar")) Then : drEmployeeLevelGridRow("Mar") = 0 : End If
@@ -107,6 +107,11 @@ Partial Public Class frmTarget
         CategoryRow("May") + CategoryRow("Jun") + CategoryRow("Jul") + CategoryRow("Aug") + _
         CategoryRow("Sep") + CategoryRow("Oct") + CategoryRow("Nov") + CategoryRow("Dec")
         origTotal = CategoryRow("Total")
+
+		If subTotal = 0 Then
+			DistributeEmployeeLevelTotalsEqually()
+			Exit Sub
+		End If
 
 		Dim row As Integer
 		If origTotal <> subTotal Then
