@@ -56,7 +56,6 @@ Partial Public Class frmTarget
             If ofrmTargetAdvanceSettings.ObjectTypeID <> 0 AndAlso ofrmTargetAdvanceSettings.TargetType = 1 Then
                 ofrmTargetAdvanceSettings.StartPosition = FormStartPosition.CenterParent
                 ofrmTargetAdvanceSettings.ShowDialog()
-                ofrmTargetAdvanceSettings.Dispose()
             End If
 
         Catch ex As Exception
@@ -190,7 +189,6 @@ Partial Public Class frmTarget
                 End If
             End If
         Catch ex As Exception
-            mbChanges = False
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
