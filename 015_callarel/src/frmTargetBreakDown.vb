@@ -425,9 +425,9 @@ Public Class frmTargetBreakDown
     Private Sub dg_Breakdown_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dg_Breakdown.CellClick
         ' The clicked row is read through the CurrencyManager of the bound DataView, not from
         ' e.RowIndex. This expects DataSource to be the DataView that the Populate methods assign.
-        Dim currencyManager1 As CurrencyManager = CType(BindingContext(CType(dg_Breakdown.DataSource, DataView)), CurrencyManager)
         Dim drv As DataRow
         Try
+            Dim currencyManager1 As CurrencyManager = CType(BindingContext(CType(dg_Breakdown.DataSource, DataView)), CurrencyManager)
             drv = CType(currencyManager1.Current, DataRowView).Row
             ' Column 4 is the icon column only in the day layout (Name, Target, Achieved,
             ' Difference, icon). In the month layout index 4 is Achieved, so bDay is tested to
@@ -495,6 +495,10 @@ Public Class frmTargetBreakDown
                 End If
             End If
         Catch ex As Exception
+            Me.Cursor = cSession.NormalMousePointer
+            If e.RowIndex > -1 Then
+                MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "salestar connect")
+            End If
         End Try
     End Sub
 
@@ -619,6 +623,8 @@ Public Class frmTargetBreakDown
             ' Report type 4 reuses the document already held in crdReportDocument. Every other
             ' type gets a fresh crptGPAnalysis, and the callers in this form pass 3.
             If Not intReportType = 4 Then
+                Me.crdReportDocument.Close()
+                Me.crdReportDocument.Dispose()
                 Me.crdReportDocument = New Salestar.Reports.crptGPAnalysis
             End If
 
@@ -711,10 +717,11 @@ Public Class frmTargetBreakDown
 
             frmNewViewer.crvReport.ReportSource = crdReportDocument
             frmNewViewer.ShowDialog()
-            ' ShowDialog does not dispose the form when it closes, so the viewer is disposed here.
-            frmNewViewer.Dispose()
         Catch oEx As Exception
             MsgBox(oEx.Message.ToString, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "salestar connect")
+        Finally
+            ' ShowDialog does not dispose the form when it closes, so the viewer is disposed here.
+            frmNewViewer.Dispose()
         End Try
         Return bRes
     End Function
@@ -834,6 +841,8 @@ Public Class frmTargetBreakDown
 
 
             ' A new crptGPTotal document is created on every call and kept in crdReportDocument.
+            crdReportDocument.Close()
+            crdReportDocument.Dispose()
             crdReportDocument = New Salestar.Reports.crptGPTotal
             If intReportType = 1 Then
                 crdReportDocumentTotals_DataExport = New Salestar.Reports.crptGPTotalEmployeeDataExport
@@ -922,9 +931,10 @@ Public Class frmTargetBreakDown
             crdReportDocument.SetParameterValue("CustomCurrencySymbol", cSession.CurrencySymbol, "crptGPTotalEmployees.rpt")
             frmNewViewer.crvReport.ReportSource = crdReportDocument
             frmNewViewer.ShowDialog()
-            frmNewViewer.Dispose()
         Catch ex As Exception
             Throw ex
+        Finally
+            frmNewViewer.Dispose()
         End Try
         Return bRes
     End Function
