@@ -93,9 +93,10 @@ Public Class frmTariffChange
 
             iSelectedProductIDs = value
 
-            ' An empty array leaves iSelectedProductID at 0, and the checks below then run against
-            ' that ID.
+            ' An empty array clears the selection, and the checks below do not run.
             If iSelectedProductIDs.Length = 0 Then
+                iSelectedProductIDs = Nothing
+                Exit Property
             Else
                 iSelectedProductID = iSelectedProductIDs(0)
                 bNonTrackable = True
@@ -330,7 +331,7 @@ Nextline:
                         dr("SupplierReturnReasonID") = DBNull.Value
                         dr("ReturnReasonID") = DBNull.Value
 
-                        If dr("ReturnLocationID") Is DBNull.Value Then
+                        If dr("ReturnLocationID") IsNot DBNull.Value Then
                             dr("ReturnLocationID") = DBNull.Value
                         End If
 
