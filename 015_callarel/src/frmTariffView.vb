@@ -78,11 +78,9 @@ Partial Public Class frmTariffView
         Try
             If e.RowIndex >= 0 And e.ColumnIndex >= 0 Then
                 Dim rowData As DataRowView
-                Dim cm As CurrencyManager
-                ' The row is read from the binding position of the data source, not from
-                ' e.RowIndex.
-                cm = BindingContext(dgvDetails.DataSource)
-                rowData = DirectCast(cm.Current, DataRowView)
+                ' The row is read from the grid row at e.RowIndex, not from the binding
+                ' position of the data source.
+                rowData = DirectCast(dgvDetails.Rows(e.RowIndex).DataBoundItem, DataRowView)
                 Dim lblProduct_Select As Boolean
                 Dim strProductClass As String
                 Dim intProductCategory As Integer
