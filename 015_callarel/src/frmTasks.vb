@@ -284,6 +284,8 @@ Public Class frmTasks
         Dim iSelectedTaskID As Integer = 0, iCampaignID As Integer = 0, strStatus As String = "", iTaskTypeID As Integer = 0, strCampaignName As String = "", strCampaignCode As String = ""
         Try
             CheckedRows = 0
+            CampaignProspectListID = 0
+            CampaignProspectListIDIsNull = False
             For Each row In Me.dgvResult.Rows
                 ' The first ticked row is acted on inside the loop. A password reset (type 4) or
                 ' stock take form opens here, before the count check below, while customer, lead
@@ -566,6 +568,7 @@ Public Class frmTasks
             frmInputBox.StartPosition = FormStartPosition.CenterParent
             frmInputBox.ShowDialog()
             If frmInputBox.DialogResult <> Windows.Forms.DialogResult.OK Then
+                frmInputBox.Dispose()
                 Exit Sub
             Else
                 dateandtime = frmInputBox.EnteredDateTime
