@@ -28,7 +28,7 @@ Public Class frmTpointSelection
                 Me.Close()
             ElseIf rbAccountsReview.Checked Then
                 ' If the screen is already open, it is brought forward and this dialog stays open.
-                If FormLoaded("frmAccountIntegrationInvalidTransactions") Then Exit Sub
+                If OpenFormLoaded("frmAccountIntegrationInvalidTransactions") Then Exit Sub
                 Dim frmAccounts = New frmAccountIntegrationInvalidTransactions
                 frmAccounts.SalestarOwner = frmAccountIntegrationInvalidTransactions
                 frmAccounts.StartPosition = FormStartPosition.CenterScreen
@@ -36,7 +36,7 @@ Public Class frmTpointSelection
                 frmAccounts.Show()
                 Me.Close()
             ElseIf rbMarketingReview.Checked Then
-                If FormLoaded("frmMarketingDataReview") Then Exit Sub
+                If OpenFormLoaded("frmMarketingDataReview") Then Exit Sub
                 Dim frmMargeting = New frmMarketingDataReview
                 frmMargeting.SalestarOwner = frmMarketingDataReview
                 frmMargeting.StartPosition = FormStartPosition.CenterScreen
@@ -55,6 +55,18 @@ Public Class frmTpointSelection
         For Each f As Form In Me.OwnedForms
             ' Option Compare Text makes this name match case-insensitive, so "frmTPointSelection"
             ' matches "frmTpointSelection".
+            If FormName = f.Name Then
+                f.WindowState = FormWindowState.Normal
+                f.BringToFront()
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
+    Private Function OpenFormLoaded(FormName As String) As Boolean
+        ' Searches all open forms. A match is restored and brought to the front.
+        For Each f As Form In Application.OpenForms
             If FormName = f.Name Then
                 f.WindowState = FormWindowState.Normal
                 f.BringToFront()
