@@ -76,7 +76,7 @@ Public Class frmTrackItems
         Try
             If dsTrackItems Is Nothing Then Exit Sub
             If dsTrackItems.Tables(0).Rows.Count < 1 Then Exit Sub
-            If dgvResults.CurrentRow.Index < 0 Then Exit Sub
+            If dgvResults.CurrentRow Is Nothing OrElse dgvResults.CurrentRow.Index < 0 Then Exit Sub
             showform = New frmTrackableItemDetails
             ' The grid is bound to the DataView, so BindingContext returns the same
             ' CurrencyManager the grid uses. Current then stays on the row the user selected, even
