@@ -61,7 +61,8 @@ Public Class frmURUProfileRuleSetup
             End If
 
         Catch ex As Exception
-
+            bFormClose = True
+            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -191,12 +192,14 @@ Public Class frmURUProfileRuleSetup
             dsURURule = Common.oWS.URUProfileRuleList(cSession.DealerCode)
             Return dsURURule
         Catch sx As SoapException
-            ' SOAP errors are matched by message text. Any other SOAP error shows nothing and
-            ' returns Nothing.
+            ' SOAP errors are matched by message text. Any other SOAP error shows its own message
+            ' and returns Nothing.
             If sx.Message.Contains("Authentication failed") Then
                 MessageBox.Show("Authentication failed", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
             ElseIf sx.Message.Contains("Please supply credentials") Then
                 MessageBox.Show("Please supply credentials", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Else
+                MessageBox.Show(sx.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
             Return Nothing
         Catch ex As Exception
@@ -242,9 +245,10 @@ Public Class frmURUProfileRuleSetup
     End Sub
 
     Private Sub dgvResults_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles dgvResults.CellValidating
-        Dim newInteger As Integer
+        Dim newValue As Decimal
         ' This runs for every column, not only Sale Value.
-        If Not Int32.TryParse(dgvResults.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString(), newInteger) Then
+        Dim cellValue As Object = dgvResults.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
+        If cellValue IsNot Nothing AndAlso Not Decimal.TryParse(cellValue.ToString(), newValue) Then
             dgvResults.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "0"
         End If
     End Sub
@@ -286,8 +290,9 @@ Public Class frmURUProfileRuleSetup
             If Not dsChanged Is Nothing Then
                 If mCommon.MsgBox("Do you want to save the changes?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "calritro connect") = Windows.Forms.DialogResult.Yes Then
                     SaveChanges()
-                    ' Closing stops only when the save was attempted and failed validation. If the
-                    ' user answers No, the changes are discarded and the form closes.
+                    ' Closing stops only when the save was attempted and failed validation or the
+                    ' service call. If the user answers No, the changes are discarded and the form
+                    ' closes.
                     If bFormClose Then e.Cancel = True
                 End If
             End If
