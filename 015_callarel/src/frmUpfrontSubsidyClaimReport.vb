@@ -84,6 +84,12 @@ Public Class frmUpfrontSubsidyClaimReport
 
         Return True
     End Function
+    Private Function CsvField(ByVal value As String) As String
+        If value.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+            Return """" & value.Replace("""", """""") & """"
+        End If
+        Return value
+    End Function
     ''' <summary>
     ''' Writes the header, one line per row and a totals line; the writer is closed even when
     ''' writing fails.
@@ -128,9 +134,9 @@ Public Class frmUpfrontSubsidyClaimReport
                     ' Columns 2 and 4 get the currency symbol, so this depends on the column order
                     ' returned by the report list.
                     If i = 2 OrElse i = 4 Then
-                        strRow = strRow + IIf(IsDBNull(dr(i)), "", cSession.CurrencySymbol.ToString() & dr(i).ToString()) + ","
+                        strRow = strRow + CsvField(CStr(IIf(IsDBNull(dr(i)), "", cSession.CurrencySymbol.ToString() & dr(i).ToString()))) + ","
                     Else
-                        strRow = strRow + IIf(IsDBNull(dr(i)), "", dr(i).ToString()) + ","
+                        strRow = strRow + CsvField(CStr(IIf(IsDBNull(dr(i)), "", dr(i).ToString()))) + ","
                     End If
                 Next
                 ObjWriter.WriteLine(strRow.Substring(0, strRow.Length - 1))
@@ -160,8 +166,10 @@ Public Class frmUpfrontSubsidyClaimReport
         Catch ex As Exception
             Throw ex
         Finally
-            ObjWriter.Close()
-            ObjWriter.Dispose()
+            If ObjWriter IsNot Nothing Then
+                ObjWriter.Close()
+                ObjWriter.Dispose()
+            End If
         End Try
 
     End Sub
