@@ -146,8 +146,8 @@ Partial Public Class frmUserDetails
     Private Sub LoadTargetData()
         Try
             Dim monthArray As Object()
-            ' Adds the years 2005 to 2010.
-            For index As Integer = 5 To 10
+            ' Adds the years 2005 to the current year.
+            For index As Integer = 5 To Year(Now) - 2000
                 cmbYear.Items.Add(2000 + index)
             Next
             ' Index 0 is selected before the current year is applied through Text.
