@@ -31,7 +31,7 @@ Partial Public Class frmUserDetails
             If txtNewPassWord.Text.Trim() = "" Then
                 strErrorText = "Password required"
                 ValidatePassWord = False
-            ElseIf txtNewPassWord.Text.Trim() <> txtComfirmPassword.Text Then
+            ElseIf txtNewPassWord.Text.Trim() <> txtComfirmPassword.Text.Trim() Then
                 strErrorText = "Re-type the correct password to confirm."
                 ValidatePassWord = False
             End If
