@@ -4,6 +4,7 @@ Public Class frmUserGroupDetail
     Public mds As DataSet
     Public IsNew As Boolean
     Private FormCancelled As Boolean = True
+    Private SaveFailed As Boolean = False
 
     ''' <summary>
     ''' -1 means no type has been set.
@@ -50,9 +51,11 @@ Public Class frmUserGroupDetail
             MessageBox.Show("User group name cannot be blank.", "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
-        ' SaveData shows its own errors and returns normally, so the form closes and IsDuplicate
-        ' is cleared even when the save fails.
+        ' SaveData shows its own errors and returns normally. When the save fails the form stays
+        ' open and IsDuplicate is kept.
+        SaveFailed = False
         SaveData()
+        If SaveFailed Then Exit Sub
         CType(SalestarOwner, callarel.frmUserGroup).IsDuplicate = False
         FormCancelled = False
         Me.Close()
@@ -132,6 +135,9 @@ Public Class frmUserGroupDetail
                 CType(SalestarOwner, callarel.frmUserGroup).List()
             End If
         Catch ex As Exception
+            SaveFailed = True
+            ' The row edits are undone, so Save again does not send the new group twice.
+            If mds IsNot Nothing Then mds.Tables(0).RejectChanges()
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
