@@ -41,13 +41,15 @@ Public Class frmUserGroupSearch
             Return ldSearchResults
 
         Catch ex1 As System.Web.Services.Protocols.SoapException
-            ' Faults are told apart by message text. Any other SOAP fault shows no message but
-            ' still returns Nothing.
+            ' Faults are told apart by message text. Any other SOAP fault shows its own message
+            ' and still returns Nothing.
             If ex1.Message.Contains("Authentication failed") Then
                 MessageBox.Show("Authentication failed", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Stop)
             ElseIf ex1.Message.Contains("Please supply credentials") Then
 
                 MessageBox.Show("Please supply credentials", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            Else
+                MessageBox.Show(ex1.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Stop)
             End If
             Return Nothing
         Catch ex As Exception
