@@ -219,8 +219,11 @@ Public Class frmUserSearch
 
     Private Sub RefreshData()
         Try
-            mdsSerchData = Nothing
             Dim tmpDS As DataSet = Me.Search
+            ' As in btnSearch_Click, a failed search keeps the current rows and data.
+            If tmpDS Is Nothing Then
+                Exit Sub
+            End If
             mdsSerchData = tmpDS
             BindSearchResult(tmpDS)
         Catch ex As Exception
@@ -230,8 +233,12 @@ Public Class frmUserSearch
 
     Private Sub btnSearch_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSearch.Click
         Try
-            mdsSerchData = Nothing
             Dim tmpDS As DataSet = Search()
+            ' Search returns Nothing on any failure; the current rows and data are kept.
+            If tmpDS Is Nothing Then
+                Exit Sub
+            End If
+            mdsSerchData = Nothing
             mdsSerchData = tmpDS
             BindSearchResult(tmpDS)
         Catch ex As Exception
@@ -408,7 +415,7 @@ Public Class frmUserSearch
                 dtSelectedUsers = res.Tables("tblCallListAllocationDetail")
                 If Not mdsSerchData Is Nothing AndAlso Not mdsSerchData.Tables(tblEmpName) Is Nothing Then
                     ' Reads ticked rows from the table, not from the filtered view.
-                    For Each tmpRow As DataRow In mdsSerchData.Tables(tblEmpName).Select("bSelect = 1")
+                    For Each tmpRow As DataRow In mdsSerchData.Tables(tblEmpName).Select("bSelect = True")
                         Dim myRow As DataRow = dtSelectedUsers.NewRow
                         myRow("OwnerID") = tmpRow("EmployeeID")
                         ' A DBNull name part becomes empty, e.g. FirstName "Ann" with a null
