@@ -133,14 +133,15 @@ Public Class frmValidatePortRequest
 
 
             ' Credentials are loaded only once per dialog instance and reused on later
-            ' validations. If the table has no row, Rows(0) throws and the Catch shows that as a
-            ' message.
+            ' validations. If the table has no row, Rows(0) throws before netAuth is set, so the
+            ' Catch shows that as a message and the next validation loads them again.
             If netAuth Is Nothing Then
                 Dim odata As DataSet = oWS.GetNetworkIntegratePassword(EE_NETWORK_ID, Calritro.View.Common.cSession.DealerCode)
+                Dim aCredentialRow As DataRow = odata.Tables("tblNetworkIntegDetail").Rows(0)
                 netAuth = New wsNetworkIntegration.Authentication()
-                netAuth.UserName = odata.Tables("tblNetworkIntegDetail").Rows(0)("UserName")
-                netAuth.Password = odata.Tables("tblNetworkIntegDetail").Rows(0)("Password")
-                netAuth.DealerCode = odata.Tables("tblNetworkIntegDetail").Rows(0)("DealerID")
+                netAuth.UserName = aCredentialRow("UserName")
+                netAuth.Password = aCredentialRow("Password")
+                netAuth.DealerCode = aCredentialRow("DealerID")
             End If
 
             If serAuth Is Nothing Then
