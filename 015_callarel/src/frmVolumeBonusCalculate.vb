@@ -72,6 +72,7 @@ Public Class frmVolumeBonusCalculate
                 .AllowNew = False
             End With
             dgvResults.DataSource = dvSearchData
+            intCount = 0
             lblMsg.Text = mDealers.Tables(0).Rows.Count & " " & Calritro.View.Common.mCommon.TranslateText("Dealers Listed / 0 Selected", "")
             If mDealers.Tables(0).Rows.Count <> 0 Then
                 chkSelect.Enabled = True
@@ -335,7 +336,10 @@ Public Class frmVolumeBonusCalculate
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
         Try
             If dgvResults.Rows.Count = 0 Then Exit Sub
-            ' The grid's current row keeps its tick in an open edit until that edit ends.
+            ' The grid's current row keeps its tick in an open edit until that edit ends. A tick
+            ' the user changed in the current cell is first ended into the row.
+            Dim oEditingCell As IDataGridViewEditingCell = TryCast(dgvResults.CurrentCell, IDataGridViewEditingCell)
+            If Not oEditingCell Is Nothing AndAlso oEditingCell.EditingCellValueChanged Then dgvResults.EndEdit()
             Me.BindingContext(dvSearchData).EndCurrentEdit()
             ' If no row has changed since loading, the click does nothing and shows no message.
             If Not mDealers.GetChanges() Is Nothing Then
