@@ -42,8 +42,9 @@ Partial Class frmVolumeBonusCalculateDetails
             ' form is shown. If Details was never set, or the table is missing, the exception is
             ' caught and shown. If DealerID was never set, the filter uses 0.
             Dim drValue() As DataRow = Me.mdsDetails.Tables("tblValumeBonusDealerDetailsList").Select("DealerID = " & mDalerID)
-            ' If no row matches, Merge adds no table, so Tables(0) throws and the Catch below
-            ' reports it.
+            ' An empty copy of the table is added first, so Tables(0) exists even when no row
+            ' matches.
+            dsValue.Tables.Add(Me.mdsDetails.Tables("tblValumeBonusDealerDetailsList").Clone())
             dsValue.Merge(drValue)
             ' The merged rows live in a separate DataSet, so the view and sorting do not touch the
             ' caller's table.
