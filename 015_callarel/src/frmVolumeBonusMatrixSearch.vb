@@ -72,7 +72,7 @@ Public Class frmVolumeBonusMatrixSearch
                 .SelectedValue = 0
             End With
             ' This falls back to the first network when no item has value 0.
-            If cmbNetwork.Items.Count > 0 Then cmbNetwork.SelectedIndex = 0
+            If cmbNetwork.Items.Count > 0 AndAlso cmbNetwork.SelectedIndex < 0 Then cmbNetwork.SelectedIndex = 0
 
         Catch ex As Exception
             Throw ex
@@ -123,6 +123,7 @@ Public Class frmVolumeBonusMatrixSearch
 
 
     Private Sub SaveVolumeBonusMatrix()
+        Dim sentKeys As New ArrayList
         Try
 
             If mdsVolumeBonusMatrixList Is Nothing Then Exit Sub
@@ -168,13 +169,18 @@ Public Class frmVolumeBonusMatrixSearch
                 If Not ds.GetChanges Is Nothing Then
                     Common.oWS.VolumeBonusMatrixSave(ds.GetChanges, cSession.DealerCode)
                 End If
+                sentKeys.Add(key)
             Next
+            mEditedVolumeBonusMatrixList.Clear()
         Catch ex As Exception
             Throw ex
         Finally
-            ' Runs on failure too. Edits not yet sent are dropped, and a retry needs them typed
-            ' again.
-            mEditedVolumeBonusMatrixList.Clear()
+            ' Runs on failure too. Edits already sent are dropped; edits not yet sent are kept
+            ' so a retry sends them.
+            Dim sentKey As Object
+            For Each sentKey In sentKeys
+                mEditedVolumeBonusMatrixList.Remove(sentKey)
+            Next
         End Try
 
     End Sub
