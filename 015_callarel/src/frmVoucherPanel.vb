@@ -55,13 +55,14 @@ Public Class frmVoucherPanel
             Return True
 
         Catch ex As Exception
+            Me.Cursor = System.Windows.Forms.Cursors.Arrow
             Throw ex
         End Try
     End Function
 
     ''' <summary>
-    ''' Returns True unless the balance differs from SoldPrice. A failed lookup only shows the error
-    ''' and still returns True.
+    ''' Returns True unless the balance differs from SoldPrice. A failed lookup shows the error
+    ''' and returns False.
     ''' </summary>
     Private Function CheckVoucherMeBalance(ByVal VoucherReference As String, ByVal SoldPrice As Decimal)
         Try
@@ -87,6 +88,7 @@ Public Class frmVoucherPanel
                 End If
             Else
                 mCommon.MsgBox(tResult.Error, MsgBoxStyle.Information, "salestar connect")
+                Ret = False
             End If
 
             Return Ret
