@@ -171,11 +171,13 @@ Public Class frmWebSaleMessage
                 dgvResults.ClearSelection()
                 dgvResults.MultiSelect = False
                 Try
-                    Dim sw As New System.IO.StreamWriter(dlgSave.FileName)
-                    sw.Write(result)
-                    sw.Close()
+                    Using sw As New System.IO.StreamWriter(dlgSave.FileName)
+                        sw.Write(result)
+                        sw.Close()
+                    End Using
                 Catch exp As Exception
                     mCommon.MsgBox(exp.Message, MsgBoxStyle.Critical, "calritro connect")
+                    Exit Sub
                 End Try
             Else
                 ' Writes UTF-16 plain text, without formatting.
