@@ -162,7 +162,7 @@ Partial Public Class frmInvoice
                             ' customer rate and clears the rule flag.
                             If bHomeCustomerWithoutTax = False Then
                                 dgvDetail.Rows(iCount).Cells("TotalTax").Value = lCustomerVATRate
-                                dgvDetail.Rows(iCount).Cells("TaxGroupID").Value = drSeletedCustOrDealer("TaxGroupID")
+                                dgvDetail.Rows(iCount).Cells("TaxGroupID").Value = If(miReversVATStatus = 0, drSeletedCustOrDealer("TaxGroupID"), dsInvoice.Tables(0).Rows(0)("DealerTaxGroupID"))
                                 dgvDetail.Rows(iCount).Cells("ProductTAXRate").Value = lHomeVAT
                                 dgvDetail.Rows(iCount).Cells("bAppliedReverseVATRule").Value = False
                                 bAdded = True
@@ -285,14 +285,14 @@ Partial Public Class frmInvoice
                     ' In this branch lexchangeRate is always 1, so the foreign totals equal the
                     ' home amounts. ExchangeTotal is written back for the line.
                     If TaxRuleID = 1 Then
-                        lTotalExchange = lTotalExchange + Math.Round(lUnitActualPrice * lQty * lexchangeRate, 2, MidpointRounding.AwayFromZero) - (Math.Round(lProductDiscount * lQty * lexchangeRate, 2, MidpointRounding.AwayFromZero)) + Math.Round((mCommon.GetUnitVAT(lUnitActualPrice * lexchangeRate, lVATRate, lProductDiscount * lexchangeRate, 0)) * lQty, 2, MidpointRounding.AwayFromZero) - Math.Round(lResart * lQty * lexchangeRate, 2, MidpointRounding.AwayFromZero)
+                        lTotalExchange = lTotalExchange + Math.Round(lUnitActualPrice * lQty * lexchangeRate, 2, MidpointRounding.AwayFromZero) - (Math.Round(lProductDiscount * lQty * lexchangeRate, 2, MidpointRounding.AwayFromZero)) + Math.Round(lUnitVAT * lQty * lexchangeRate, 2, MidpointRounding.AwayFromZero) - Math.Round(lResart * lQty * lexchangeRate, 2, MidpointRounding.AwayFromZero)
 
                         lForeignVAT = lForeignVAT + Math.Round(lUnitVAT * lQty * lexchangeRate, 2, MidpointRounding.AwayFromZero)
 
                         lDiscount = lDiscount + Math.Round(lProductDiscount * lQty * lexchangeRate, 2, MidpointRounding.AwayFromZero)
 
 
-                        dgvDetail.Rows(iCount).Cells("ExchangeTotal").Value = Math.Round(lUnitActualPrice * lQty * lexchangeRate, 2, MidpointRounding.AwayFromZero) - (Math.Round(lProductDiscount * lQty * lexchangeRate, 2, MidpointRounding.AwayFromZero)) + Math.Round((mCommon.GetUnitVAT(lUnitActualPrice * lexchangeRate, lVATRate, lProductDiscount * lexchangeRate, 0)) * lQty, 2, MidpointRounding.AwayFromZero) - Math.Round(lResart * lQty * lexchangeRate, 2, MidpointRounding.AwayFromZero)
+                        dgvDetail.Rows(iCount).Cells("ExchangeTotal").Value = Math.Round(lUnitActualPrice * lQty * lexchangeRate, 2, MidpointRounding.AwayFromZero) - (Math.Round(lProductDiscount * lQty * lexchangeRate, 2, MidpointRounding.AwayFromZero)) + Math.Round(lUnitVAT * lQty * lexchangeRate, 2, MidpointRounding.AwayFromZero) - Math.Round(lResart * lQty * lexchangeRate, 2, MidpointRounding.AwayFromZero)
                     ElseIf TaxRuleID = 2 Then
 
                         lTotalExchange = lTotalExchange + ((Math.Round((lUnitActualPrice) * lexchangeRate, 2, MidpointRounding.AwayFromZero) - Math.Round(lProductDiscount * lexchangeRate, 2, MidpointRounding.AwayFromZero)) + (Math.Round((mCommon.GetUnitVAT(lUnitActualPrice * lexchangeRate, lVATRate, lProductDiscount * lexchangeRate, 0)), 2, MidpointRounding.AwayFromZero)) - Math.Round((lResart * lexchangeRate), 2, MidpointRounding.AwayFromZero)) * lQty
@@ -311,7 +311,7 @@ Partial Public Class frmInvoice
                     lReverse = lReverse + (lUnitVAT * lQty)
                 Else
                     If TaxRuleID = 1 Then
-                        lReverse = lReverse + Math.Round(lUnitVAT * lQty, 2)
+                        lReverse = lReverse + Math.Round(lUnitVAT * lQty, 2, MidpointRounding.AwayFromZero)
                     ElseIf TaxRuleID = 2 Then
                         lReverse = lReverse + (Math.Round(lUnitVAT, 2, MidpointRounding.AwayFromZero) * lQty)
                     End If
