@@ -67,7 +67,7 @@ Public Class frmproductdownloadingschedule
 
                     Dim noOFScheduleForday As Integer = 0
                     Dim ds1 As DataSet = oWS.ProductDownLoadScheduleList(dtTimeSchedule, cSession.DealerCode)
-                    If Not ds1 Is Nothing Then noOFScheduleForday = ds1.Tables("tblProductDownLoadSchedule").Rows.Count + 1
+                    If Not ds1 Is Nothing Then noOFScheduleForday = ds1.Tables("tblProductDownLoadSchedule").Rows.Count + If(miScheduleID > 0 AndAlso CDate(mds.Tables("tblProductDownLoadSchedule").Rows(0)("ScheduleDateTime")).Date = dtTimeSchedule.Date, 0, 1)
                     If Not dr(0)("MaxNoOfDailyScheduling").Equals(DBNull.Value) AndAlso Val(dr(0)("MaxNoOfDailyScheduling") & "") >= noOFScheduleForday Then
                         blnCanDownLoadProduct = True
                     ElseIf dr(0)("MaxNoOfDailyScheduling").Equals(DBNull.Value) Then
