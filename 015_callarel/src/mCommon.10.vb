@@ -376,7 +376,7 @@ Partial Public Module mCommon
         ElseIf Buttons = (MsgBoxStyle.OkOnly) Then
             Return MessageBox.Show(Prompt, Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.None)
         ElseIf Buttons = (MsgBoxStyle.Critical) Then
-            Return MessageBox.Show(Prompt, Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
+            Return MessageBox.Show(Prompt, Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         ElseIf Buttons = (MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2) Then
             Return MessageBox.Show(Prompt, Title, System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Question, System.Windows.Forms.MessageBoxDefaultButton.Button2)
         ElseIf Buttons = (MsgBoxStyle.YesNo + MsgBoxStyle.Information + MsgBoxStyle.DefaultButton2) Then
