@@ -104,9 +104,8 @@ Partial Public Module mCommon
         Try
             Dim _DataList As List(Of wsUtilityAPI.ReferenceData) = Nothing
             If pDataList IsNot Nothing Then
-                ' AsParallel without AsOrdered does not guarantee that the result keeps
-                ' pDataList's order.
-                _DataList = (From d In pDataList.AsParallel
+                ' AsOrdered keeps pDataList's order in the parallel query.
+                _DataList = (From d In pDataList.AsParallel.AsOrdered
                              Where d.DataType = pDataType).ToList
             End If
             If bAddZeroElem Then
@@ -498,7 +497,7 @@ Partial Public Module mCommon
 
             ' A cache without inventory rows is treated as not yet loaded and falls back to the
             ' full SaleInitialDataList load.
-            dsCacheData = cSession.dsCache.Copy
+            dsCacheData = If(cSession.dsCache IsNot Nothing, cSession.dsCache.Copy, Nothing)
             If dsCacheData IsNot Nothing AndAlso _
                 dsCacheData.Tables("tblInventory") IsNot Nothing AndAlso _
                 dsCacheData.Tables("tblInventory").Rows.Count > 0 Then
@@ -600,7 +599,7 @@ Partial Public Module mCommon
         Dim oViewCache As DataView
         Dim sppro As String = ""
         Try
-            dsCacheData = cSession.dsCache.Copy
+            dsCacheData = If(cSession.dsCache IsNot Nothing, cSession.dsCache.Copy, Nothing)
             If dsCacheData IsNot Nothing AndAlso _
                 dsCacheData.Tables("tblInventory") IsNot Nothing AndAlso _
                 dsCacheData.Tables("tblInventory").Rows.Count > 0 Then
