@@ -80,6 +80,8 @@ Partial Public Module mCommon
 
                         End If
 
+                    ElseIf CInt(arrDeviceVersion(intVersion)) > CInt(arrServerVersion(intVersion)) Then
+                        Exit For
                     End If
                 Next
             End If
@@ -95,7 +97,9 @@ Partial Public Module mCommon
                     ' Any result other than OK ends the application, even when the update is
                     ' optional.
                     If frmDBUpdate.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                        frmDBUpdate.Dispose()
                     Else
+                        frmDBUpdate.Dispose()
                         Application.Exit()
                         Exit Sub
                     End If
@@ -138,8 +142,8 @@ Partial Public Module mCommon
                         ' counts as 0.
                         If dtProfileDetailList.Tables(0).Rows.Count > 0 Then
                             cSession.UserDefaultScreen = GetScreenName(dtProfileDetailList.Tables(0).Rows(0).Item("Value").ToString())
-                            cSession.isMaximised = Integer.Parse(IIf(dtProfileDetailList.Tables(0).Rows(1).Item("Value").ToString() = "", "0", dtProfileDetailList.Tables(0).Rows(1).Item("Value").ToString()))
-                            cSession.isTabbedMain = Integer.Parse(IIf(dtProfileDetailList.Tables(0).Rows(2).Item("Value").ToString() = "", "0", dtProfileDetailList.Tables(0).Rows(2).Item("Value").ToString()))
+                            If dtProfileDetailList.Tables(0).Rows.Count > 1 Then cSession.isMaximised = Integer.Parse(IIf(dtProfileDetailList.Tables(0).Rows(1).Item("Value").ToString() = "", "0", dtProfileDetailList.Tables(0).Rows(1).Item("Value").ToString()))
+                            If dtProfileDetailList.Tables(0).Rows.Count > 2 Then cSession.isTabbedMain = Integer.Parse(IIf(dtProfileDetailList.Tables(0).Rows(2).Item("Value").ToString() = "", "0", dtProfileDetailList.Tables(0).Rows(2).Item("Value").ToString()))
                         End If
                     End If
                 End If
@@ -160,7 +164,7 @@ Partial Public Module mCommon
             cSession.VATRuleProductType = Nothing
             ' Setting 84's Value is used directly as a Boolean. Only the first VAT rule row is
             ' applied.
-            If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=84").Length > 0 AndAlso cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=84")(0).Item("Value") Then
+            If cSession.SystemSettings.Tables("tblSystemSetting") IsNot Nothing AndAlso cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=84").Length > 0 AndAlso Not IsDBNull(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=84")(0).Item("Value")) AndAlso cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=84")(0).Item("Value") Then
                 Dim dtvatrule As New DataSet
                 dtvatrule = oWS.VATRuleWithRateList(cSession.DealerCode)
                 If Not dtvatrule Is Nothing AndAlso dtvatrule.Tables(0).Rows.Count > 0 Then
@@ -230,7 +234,7 @@ Partial Public Module mCommon
         If txt.Text = "" Then Exit Sub
         Dim intCursorPos As Int16 = txt.SelectionStart
         'Check Result for each character
-        For i As Integer = 1 To Len(txt.Text)
+        For i As Integer = Len(txt.Text) To 1 Step -1
             'Check range of accepted varlues
             If "1234567890.".Contains(Mid(txt.Text, i, 1)) Then
             Else
@@ -436,7 +440,7 @@ Partial Public Module mCommon
                         Case 0
                             GetVersion = "Windows 95"
                         Case 10
-                            If .Version.Revision.ToString = "2222A" Then
+                            If .Version.Build = 2222 Then
                                 GetVersion = "Windows 98 Second Edition"
                             Else
                                 GetVersion = "Windows 98"
