@@ -283,10 +283,10 @@ Partial Public Module mCommon
             dsTemp.Tables("tblCompany").Columns.Add("bUseSiteLogo")
             dsTemp.Tables("tblCompany").Columns.Add("SiteLogo", System.Type.GetType("System.Byte[]"))
             For Each rCompany As DataRow In dsTemp.Tables("tblCompany").Rows
-                ' When the site table has no bUseSiteLogoInDespatchDocuments column, every company
-                ' row gets False and no logo. Otherwise every company row takes the first site
+                ' When the site table has no bUseSiteLogoInDespatchDocuments column or no row, every
+                ' company row gets False and no logo. Otherwise every company row takes the first site
                 ' row's flag and Picture.
-                If dsSite.Tables("tblSite").Columns("bUseSiteLogoInDespatchDocuments") Is Nothing Then
+                If dsSite.Tables("tblSite").Columns("bUseSiteLogoInDespatchDocuments") Is Nothing OrElse dsSite.Tables("tblSite").Rows.Count = 0 Then
                     rCompany("bUseSiteLogo") = False
                     rCompany("SiteLogo") = DBNull.Value
                 Else
@@ -318,7 +318,7 @@ Partial Public Module mCommon
 
             Dim SDBVersion As String = ""
             ' DBVersion is left unchanged when the company table has no VersionDB column.
-            If Not dsLoadGlobalInformation.Tables("tblCompany").Columns("VersionDB") Is Nothing Then
+            If Not dsLoadGlobalInformation.Tables("tblCompany").Columns("VersionDB") Is Nothing AndAlso dsLoadGlobalInformation.Tables("tblCompany").Rows.Count > 0 Then
                 SDBVersion = Trim(dsLoadGlobalInformation.Tables("tblCompany").Rows(0).Item("VersionDB"))
                 cSession.DBVersion = SDBVersion
             End If
@@ -459,6 +459,7 @@ Partial Public Module mCommon
             ' literal.
             drSiteChannels = dtSiteChannels.Select("bActive = " & Active)
             dsSiteChannels.Merge(drSiteChannels)
+            If dsSiteChannels.Tables.Count = 0 Then Return dtSiteChannels.Clone()
             Return dsSiteChannels.Tables(0)
         Catch ex As Exception
             Throw ex
