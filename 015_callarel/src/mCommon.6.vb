@@ -98,6 +98,7 @@ Partial Public Module mCommon
                 WithBreakdown = True
             End If
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
@@ -205,7 +206,7 @@ Partial Public Module mCommon
             DS = CType(f.Deserialize(oMemoryStream), DataSet)
             Return DS
         Catch ex As Exception
-            Return Nothing
+            Throw
         End Try
     End Function
 
@@ -224,7 +225,7 @@ Partial Public Module mCommon
             End While
             Return oMemoryStream.ToArray()
         Catch ex As Exception
-            Return Nothing
+            Throw
         End Try
     End Function
 
