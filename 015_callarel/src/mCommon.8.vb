@@ -265,10 +265,14 @@ Partial Public Module mCommon
                             Dim decSubReportOneWidth As Decimal = 6000
                             If Not oReportSection Is Nothing Then
                                 Dim oRptObj As CrystalDecisions.CrystalReports.Engine.ReportObject
-                                oRptObj = oReportSection.ReportObjects("Subreport1")
-                                If Not oRptObj Is Nothing Then
-                                    decSubReportOneWidth = oRptObj.Width
-                                End If
+                                Try
+                                    oRptObj = oReportSection.ReportObjects("Subreport1")
+                                    If Not oRptObj Is Nothing Then
+                                        decSubReportOneWidth = oRptObj.Width
+                                    End If
+                                Catch ex As Exception
+
+                                End Try
                                 'check if invoice is preprinted
                                 Try
                                     oRptObj = oReportSection.ReportObjects("InvoicePreprintedSubReport")
@@ -304,7 +308,7 @@ Partial Public Module mCommon
                             ' the site logo then copies.
                             If decImageWidth = 0 Then
                                 decImageWidth = CType(oReportObject, ReportDocument).Subreports(oReport.Name).ReportDefinition.Sections("Section3").ReportObjects("Logo1").Width
-                                decImageHeight = CType(oReportObject, ReportDocument).Subreports(oReport.Name).ReportDefinition.Sections("Section3").ReportObjects("Logo1").Height
+                                If Not (blogoInActualSize AndAlso decImageHeight = 0) Then decImageHeight = CType(oReportObject, ReportDocument).Subreports(oReport.Name).ReportDefinition.Sections("Section3").ReportObjects("Logo1").Height
                             Else
                                 If CType(oReportObject, ReportDocument).Subreports(oReport.Name).ReportDefinition.Sections("Section3").ReportObjects.Count = 0 Then
                                     ' A logo section with no objects leaves the whole report as
