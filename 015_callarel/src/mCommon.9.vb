@@ -59,7 +59,7 @@ Partial Public Module mCommon
 
                         If IIf(IsDBNull(drSaleOrder(0).Item("FulfillmentSupplierOrderStatusID")) = True, 0, drSaleOrder(0).Item("FulfillmentSupplierOrderStatusID")) = CType(EnumFulfillmentSupplerOrderStatus.NotApplicable, EnumFulfillmentSupplerOrderStatus) Then
                             ' Skip 
-                            drSaleOrder(0).Item("FulfillmentSupplierID") = DBNull.Value
+                            If bChangeValues Then drSaleOrder(0).Item("FulfillmentSupplierID") = DBNull.Value
                             Return True
 
                         ElseIf IIf(IsDBNull(drSaleOrder(0).Item("FulfillmentSupplierOrderStatusID")) = True, 0, drSaleOrder(0).Item("FulfillmentSupplierOrderStatusID")) > CType(EnumFulfillmentSupplerOrderStatus.Pending, EnumFulfillmentSupplerOrderStatus) AndAlso IIf(IsDBNull(drSaleOrder(0).Item("FulfillmentSupplierOrderStatusID")) = True, 0, drSaleOrder(0).Item("FulfillmentSupplierOrderStatusID")) <> CType(EnumFulfillmentSupplerOrderStatus.NotApplicable, EnumFulfillmentSupplerOrderStatus) Then
@@ -187,7 +187,7 @@ Partial Public Module mCommon
             End If
 
         Catch ex As Exception
-            Return True
+            Throw
         End Try
     End Function
 
