@@ -275,7 +275,7 @@ Partial Module mInvoicePrinting
                     If strShortNote.Length <= 54 Then
                         oPort.WriteLine(LineText(strShortNote, False, False, 0, 1, 56))
                     Else
-                        strNote1 = StrReverse(Mid(StrReverse(Mid(strShortNote, 1, 55)), InStr(StrReverse(Mid(strShortNote, 1, 55)), " ")))
+                        strNote1 = StrReverse(Mid(StrReverse(Mid(strShortNote, 1, 55)), Math.Max(1, InStr(StrReverse(Mid(strShortNote, 1, 55)), " "))))
                         strNote2 = Mid(strShortNote, strNote1.Length + 1)
                         oPort.WriteLine(LineText(strNote1, False, False, 0, 1, 56))
                         oPort.WriteLine(LineText(strNote2, False, False, 0, 1, 56))
