@@ -78,6 +78,7 @@ Partial Module mInvoicePrinting
                             oPort.WriteLine(LineText(GetCharacterLine("-", 1, 56, 1), False, False, 0, 1, 56))
                             oPort.WriteLine(LineText(HeaderLinePettyCash("Petty Cash Outlay", "Amount"), True, False, 0, 1, 56))
                         End If
+                        Desc = ""
                         If Not dr("Description") & "" = "" Then
                             Desc = dr("Description") & ""
                             ' With the UK set active, # prints as £, so the pound sign is sent as
