@@ -111,7 +111,7 @@ Partial Module mInvoicePrinting
                             Dim sSiteAddress() As String = (IIf(IsDBNull(oRow("SiteAddress")), "", oRow("SiteAddress")) & "").Split(vbCr)
                             ' A DBNull start time makes CDate throw. The whole report then fails
                             ' into the Catch, and any lines already written stay on the paper.
-                            sShiftStartTime = Microsoft.VisualBasic.Strings.Format(CDate(oRow("ShiftStartedTime")), "dd-MMM-yy hh:mm")
+                            sShiftStartTime = Microsoft.VisualBasic.Strings.Format(CDate(oRow("ShiftStartedTime")), "dd-MMM-yy HH:mm")
                             sOpeningBalance = CDec(Math.Round(IIf(IsDBNull(oRow("OpeningBalanceActual")), 0, oRow("OpeningBalanceActual")), 2)).ToString
                             sClosingComment = IIf(IsDBNull(oRow("ShiftCloseComment")), "", oRow("ShiftCloseComment"))
                             sWorkstation = IIf(IsDBNull(oRow("Workstation")), "", oRow("Workstation")) & ""
@@ -121,7 +121,7 @@ Partial Module mInvoicePrinting
                             sCashPutAway = CDec(Math.Round(IIf(IsDBNull(oRow("CashPutAway")), 0, oRow("CashPutAway")), 2)).ToString
                             sPettyCash = CDec(Math.Round(IIf(IsDBNull(oRow("PettyCash")), 0, oRow("PettyCash")), 2)).ToString
                             'Display the ShiftEndTime
-                            sShiftCloseTime = Microsoft.VisualBasic.Strings.Format(CDate(oRow("ShiftClosedTime")), "dd-MMM-yy hh:mm")
+                            sShiftCloseTime = Microsoft.VisualBasic.Strings.Format(CDate(oRow("ShiftClosedTime")), "dd-MMM-yy HH:mm")
 
                             sShiftEndEmpFullName = IIf(IsDBNull(oRow("ShiftCloseEmployeeFullName")), "", oRow("ShiftCloseEmployeeFullName"))
                             If sSiteAddress.GetUpperBound(0) >= 0 Then
