@@ -313,7 +313,7 @@ Partial Module mInvoicePrinting
 
                 ' A missing close time falls back to the current time rather than leaving the
                 ' field blank.
-                sLastEndOfShiftTime = Format(CDate(IIf(IsDBNull(myRow("LastShiftClosedTime")) = True, Date.Now, myRow("LastShiftClosedTime"))), "dd-MMM-yy hh:mm")
+                sLastEndOfShiftTime = Format(CDate(IIf(IsDBNull(myRow("LastShiftClosedTime")) = True, Date.Now, myRow("LastShiftClosedTime"))), "dd-MMM-yy HH:mm")
                 sLastShiftEndedBy = IIf(IsDBNull(myRow("ShiftCloseEmployeeFullName")) = True, "", myRow("ShiftCloseEmployeeFullName"))
                 ' Decimal.Round uses banker's rounding by default, so 2.345 becomes 2.34 and 2.355
                 ' becomes 2.36. DBNull becomes 0.
