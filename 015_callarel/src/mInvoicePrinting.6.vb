@@ -40,7 +40,7 @@ Partial Friend Module mInvoicePrinting
                         _iNoofCopy = iNoofCopy
                     End If
                 Else
-                    _iNoofCopy = 1
+                    _iNoofCopy = IIf(iNoofCopy = -1, 1, iNoofCopy)
                 End If
             Else
                 _iNoofCopy = 1
@@ -177,6 +177,10 @@ Partial Friend Module mInvoicePrinting
                     ds(13).Value = FloatCounted
                     ds(14).Value = FloatDiscrepancy
 
+                    If Not g_rptCashDrawerShiftEnd Is Nothing Then
+                        g_rptCashDrawerShiftEnd.Close()
+                        g_rptCashDrawerShiftEnd.Dispose()
+                    End If
                     g_rptCashDrawerShiftEnd = New Calritro.Reports.rptCashDrawerShiftEndPrinting
 
                     g_rptCashDrawerShiftEnd.SetDataSource(_ds.Tables(0))
