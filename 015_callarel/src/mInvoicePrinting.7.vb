@@ -144,19 +144,19 @@ Partial Module mInvoicePrinting
                         End If
 
                         ' A channel row with template ID 0 falls through to the standard layout
-                        ' with bSent already True. So the result stays True even if building or
-                        ' printing that layout throws below.
+                        ' with bSent still False. The result becomes True only once that layout
+                        ' is printed or sent below.
                         workInit.StopProg()
-                        bSent = True
+                        bSent = False
 
                     End If
                 End If
             Else
 
-                ' With no invoice rows, bSent is set True before the standard layout is attempted.
-                ' A failure reading those rows below is caught and still returns True.
+                ' With no invoice rows, bSent stays False before the standard layout is attempted.
+                ' A failure reading those rows below is caught and returns False.
                 workInit.StopProg()
-                bSent = True
+                bSent = False
 
             End If
 
@@ -382,7 +382,6 @@ Partial Module mInvoicePrinting
                         ' Every e-mail writes to the same INV.pdf in the application folder,
                         ' overwriting the previous copy. This file is not deleted after sending.
                         Dim strFile As String = Application.StartupPath.ToString & "\" & "INV.pdf"
-                        mCommon.MsgBox("strF", MsgBoxStyle.OkOnly, Nothing)
                         rpt.ExportToDisk(ExportFormatType.PortableDocFormat, strFile)
 
                         If Not IsDBNull(drInv("CustomerID")) Then
@@ -418,6 +417,11 @@ Partial Module mInvoicePrinting
         Catch ex As Exception
             ' The progress indicator is stopped so a failure does not leave it running.
             workInit.StopProg()
+        Finally
+            If Not (rpt Is Nothing) Then
+                rpt.Close()
+                rpt.Dispose()
+            End If
         End Try
         Return bSent
     End Function
