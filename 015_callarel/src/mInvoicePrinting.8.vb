@@ -48,7 +48,7 @@ Partial Module mInvoicePrinting
     ''' </summary>
     Public Sub PrintRepairToken(ByVal dsTokenPrint As DataSet)
         Dim dsPrintDetails As DataSet
-        Dim g_rptRepairToken As rptRepairToken
+        Dim g_rptRepairToken As rptRepairToken = Nothing
         Dim NoSaleCopy As Integer = 1
         Dim iColIndex As Integer = 0
         Dim bSCheck As Boolean
@@ -147,6 +147,11 @@ Partial Module mInvoicePrinting
 
         Catch ex As Exception
             MsgBox("Receipt printing failed.", MsgBoxStyle.Critical, "calritro connect")
+        Finally
+            If Not g_rptRepairToken Is Nothing Then
+                g_rptRepairToken.Close()
+                g_rptRepairToken.Dispose()
+            End If
         End Try
     End Sub
 
