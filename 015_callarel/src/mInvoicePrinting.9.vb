@@ -16,13 +16,13 @@ Partial Module mInvoicePrinting
    ''' Any exception is rethrown to the caller.
    ''' </summary>
    Public Function ExportInvoice(ByVal drInvoice As DataRow, ByVal sExportPath As String) As Boolean
+      Dim objReportViewer As New frmReportViewer
+      Dim CrReport As Object = Nothing
       Try
          Dim iInvoiceType As Integer = 1
-         Dim objReportViewer As New frmReportViewer
          Dim iCurrencyID As Integer
          Dim bDisplayDiscount As Boolean
          Dim iDefaultChannelID As Integer
-         Dim CrReport As Object
          Dim crParam() As ParameterDiscreteValue
          Dim sCurrencySymbol As String = ""
          Dim iTemplateID, iTypeID As Integer
@@ -202,7 +202,7 @@ Partial Module mInvoicePrinting
 
          ' If the site channel has no row, or its flag is null, the layout without the discount
          ' column is used.
-         If cSession.dsSiteChannels.Tables(0) Is Nothing OrElse cSession.dsSiteChannels.Tables(0).Select("channelID=" & iSiteChannelID).Length <= 0 Then
+         If cSession.dsSiteChannels Is Nothing OrElse cSession.dsSiteChannels.Tables(0) Is Nothing OrElse cSession.dsSiteChannels.Tables(0).Select("channelID=" & iSiteChannelID).Length <= 0 Then
             bDisplayDiscount = False
          Else
             bDisplayDiscount = IIf(IsDBNull(cSession.dsSiteChannels.Tables(0).Select("channelID=" & iSiteChannelID)(0)("bDisplayInvoiceDiscount")), False, cSession.dsSiteChannels.Tables(0).Select("channelID=" & iSiteChannelID)(0)("bDisplayInvoiceDiscount"))
@@ -333,6 +333,12 @@ Partial Module mInvoicePrinting
       Catch ex As Exception
          Throw ex
 
+      Finally
+         If Not CrReport Is Nothing Then
+            CrReport.Close()
+            CrReport.Dispose()
+         End If
+         objReportViewer.Dispose()
       End Try
 
    End Function
