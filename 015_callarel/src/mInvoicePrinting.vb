@@ -442,8 +442,8 @@ Partial Module mInvoicePrinting
             ' 54.
             LineDetails = "     " & Space(TabSpace1 + Remaining2) & RightAlign(Expected.Trim(), 1, 10) & Space(TabSpace1 + Remaining2) & RightAlign(Counted.Trim(), 1, 10) & Space(TabSpace1 + Remaining2) & RightAlign(Discrepancy.Trim(), 1, 11) & DisplayLable2
         Else
-            Remaining2 = LableLength - DisplayLable1.Trim().Length
-            LineDetails = LeftAlign(DisplayLable1, 1, 10) & Space(TabSpace1 + Remaining2) & RightAlign(Expected.Trim(), 1, 10) & Space(TabSpace1 + Remaining2) & RightAlign(Counted.Trim(), 1, 10) & Space(TabSpace1 + Remaining2) & RightAlign(Discrepancy.Trim(), 1, 11) & DisplayLable2
+            Remaining2 = LableLength - 5
+            LineDetails = LeftAlign(DisplayLable1, 1, 10) & Space(TabSpace1 + LableLength - DisplayLable1.Trim().Length) & RightAlign(Expected.Trim(), 1, 10) & Space(TabSpace1 + Remaining2) & RightAlign(Counted.Trim(), 1, 10) & Space(TabSpace1 + Remaining2) & RightAlign(Discrepancy.Trim(), 1, 11) & DisplayLable2
         End If
 
         Return LineDetails
