@@ -312,7 +312,7 @@ Public Class frmShiftOpen
 
                     txtOpeningTime.Text = _
                         Format(CDate(dr1.Item("ShiftStartedTime")), _
-                                "dd-MMM-yy hh:mm")
+                                "dd-MMM-yy HH:mm")
 
                     If IsDBNull(dr1.Item("OpeningBalanceActual")) Then
                         txtOpeningCash.Amount = 0D
@@ -331,7 +331,7 @@ Public Class frmShiftOpen
                     ' leaves them as they are.
                     txtSite.Text = SiteName
                     txtWorkstation.Text = WorkstationName
-                    txtOpeningTime.Text = Format(Now, "dd-MMM-yy hh:mm")
+                    txtOpeningTime.Text = Format(Now, "dd-MMM-yy HH:mm")
                     ' Default opening cash for a new shift. When put-away is in use it is the last
                     ' closing cash, or 0 if there was no last shift. Otherwise, with one shift per
                     ' site, it is closing minus banked, e.g. 500.00 - 300.00 = 200.00. Otherwise
