@@ -366,6 +366,49 @@ Public Class ShiftTests
     End Sub
 
     ''' <summary>
+    ''' Shift end opened again on a shift whose cheques and gift vouchers were counted before: the
+    ''' petty cash saved at load keeps the cheques and vouchers put away that the server holds.
+    ''' </summary>
+    <Fact>
+    Public Sub ShiftEnd_OpenedAgainKeepsTheChequesAndVouchersCountedBefore()
+        Dim dsServer As DataSet = OpenShiftServer()
+        dsServer.Tables("tblShiftChequeDetail").Rows.Find(7)("IsExist") = True
+        dsServer.Tables("tblShitPaymentVoucherDetail").Rows.Find(1)("IsExist") = True
+        dsServer.Tables("tblShift").Rows.Find(12)("ChequePutAway") = 50D
+        dsServer.Tables("tblShift").Rows.Find(12)("GiftVoucherPutAway") = 25D
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of callarel.frmShiftEnd)(lstMessages, Sub(frm) Member(Of Button)(frm, "btnCancel").PerformClick())
+        Try
+            SignedIn(iPort)
+            TillSession()
+            Using frmOwner As New callarel.frmMain
+                frmOwner.EnableShiftMenuItems()
+                Using frm As New callarel.frmShiftEnd
+                    frm.SalestarOwner = frmOwner
+                    frm.ShowDialog()
+                End Using
+            End Using
+
+            Assert.Contains("ShiftEndUpdate", oLog.ToString())
+            Dim drShift As DataRow = Common.oWS.ShiftEndSelect_Au(12, 1, 3, "D1").Tables("tblShift").Select("ShiftID = 12")(0)
+            Assert.Equal(50D, CDec(drShift("ChequePutAway")))
+            Assert.Equal(25D, CDec(drShift("GiftVoucherPutAway")))
+            Assert.Empty(lstMessages)
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            TillSessionEnded()
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Shift end's cheques (frmShiftCheque, from the Cheques button): a cheque the till does not hold
     ''' needs a discrepancy reason; one held but not listed is added (frmShiftAddPaymentItem, which
     ''' refuses it without an amount); the held cheques are what the server gets counted.
