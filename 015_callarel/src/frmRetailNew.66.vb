@@ -219,6 +219,7 @@ Partial Public Class frmRetailNew
             End If
             Return IsVoucherBalanceChecked
         Catch ex As Exception
+            Me.Cursor = Cursors.Arrow
             Throw ex
         End Try
     End Function
