@@ -174,6 +174,44 @@ Public Class ShiftTests
     End Sub
 
     ''' <summary>
+    ''' Shift open on the till's shift the server already holds, opened in the afternoon: it is shown
+    ''' and saved with the start time it has.
+    ''' </summary>
+    <Fact>
+    Public Sub ShiftOpen_AnAfternoonShiftKeepsItsStartTime()
+        Dim dsServer As DataSet = ShiftServer()
+        Dim tblShift As DataTable = dsServer.Tables("tblShift")
+        tblShift.PrimaryKey = {tblShift.Columns("ShiftID")}
+        tblShift.Rows.Add(12, 1, 1, DBNull.Value, DBNull.Value, 1, 3, 150.5D, 150.5D, DBNull.Value, DBNull.Value, DBNull.Value, DBNull.Value, DBNull.Value, 0D, DBNull.Value, DBNull.Value, False, #12/2/2026 3:30:00 PM#, DBNull.Value)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of callarel.frmShiftOpen)(lstMessages, Sub(frm) Member(Of Button)(frm, "btnClose").PerformClick())
+        Try
+            SignedIn(iPort)
+            TillSession()
+            Using frmOwner As New callarel.frmMain, frm As New callarel.frmShiftOpen
+                frm.SalestarOwner = frmOwner
+                frm.ShowDialog()
+
+                Assert.Contains("ShiftOpenUpdate", oLog.ToString())
+                Dim drShift As DataRow = Common.oWS.ShiftOpenSelect(-1, 1, 3, "D1").Tables("tblShift").Select("ShiftID = 12")(0)
+                Assert.Equal(#12/2/2026 3:30:00 PM#, CDate(drShift("ShiftStartedTime")))
+                Assert.Empty(lstMessages)
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            TillSessionEnded()
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The open shift 12 of this till as the server holds it: 200.00 taken in cash (the expected cash;
     ''' no float, no petty cash), two cheques of 50.00 and 20.00, two gift vouchers of 25.00 and
     ''' 10.00, nothing in cards; the drawer's denominations;
