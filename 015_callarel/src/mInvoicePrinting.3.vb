@@ -195,9 +195,8 @@ Partial Module mInvoicePrinting
                     ' fields print blank.
                     If oDS.Tables("tblLastShift").Rows.Count > 0 Then
                         Dim drLastShift As DataRow = oDS.Tables("tblLastShift").Rows(0)
-                        ' A null close time prints the current time instead. The hh pattern gives
-                        ' a 12-hour hour with no AM/PM marker.
-                        sLastShiftEnded = Format(CDate(IIf(IsDBNull(drLastShift("LastShiftClosedTime")), Date.Now, drLastShift("LastShiftClosedTime"))), "dd-MMM-yy hh:mm")
+                        ' A null close time prints the current time instead.
+                        sLastShiftEnded = Format(CDate(IIf(IsDBNull(drLastShift("LastShiftClosedTime")), Date.Now, drLastShift("LastShiftClosedTime"))), "dd-MMM-yy HH:mm")
                         sLastShiftEndedBy = IIf(IsDBNull(drLastShift("ShiftCloseEmployeeFullName")), "", drLastShift("ShiftCloseEmployeeFullName"))
 
                         sLastClosingBalance = Decimal.Round(CDec(IIf(IsDBNull(drLastShift("LastClosingBalance")), 0, drLastShift("LastClosingBalance"))), 2).ToString
@@ -209,7 +208,7 @@ Partial Module mInvoicePrinting
                             Dim lstSiteComment() As String = CStr(IIf(IsDBNull(dr("SiteAddress")), "", dr("SiteAddress")) & "").Split(vbNewLine)
                             ' ShiftStartedTime is not null-checked; a null value makes CDate
                             ' throw, which ends printing in the Catch.
-                            sOpeningDateTime = Format(CDate(dr("ShiftStartedTime")), "dd-MMM-yy hh:mm")
+                            sOpeningDateTime = Format(CDate(dr("ShiftStartedTime")), "dd-MMM-yy HH:mm")
                             sOpeningCash = CDec(Round(IIf(IsDBNull(dr("OpeningBalanceActual")), 0, dr("OpeningBalanceActual")), 2)).ToString
                             sOpenComment = IIf(IsDBNull(dr("ShiftOpenComment")), "", dr("ShiftOpenComment"))
 
