@@ -201,7 +201,7 @@ Partial Module mInvoicePrinting
                     sPrinterName = cSession.ReportPrinter
                 End If
             End If
-            If Not (cSession.dsSiteChannels.Tables(0) Is Nothing) AndAlso (cSession.dsSiteChannels.Tables(0).Select("channelID=" & nChNo).Length > 0) Then
+            If Not (cSession.dsSiteChannels Is Nothing) AndAlso Not (cSession.dsSiteChannels.Tables(0) Is Nothing) AndAlso (cSession.dsSiteChannels.Tables(0).Select("channelID=" & nChNo).Length > 0) Then
                 bDisplayLineDiscount = IIf(IsDBNull(cSession.dsSiteChannels.Tables(0).Select("channelID=" & nChNo)(0)("bDisplayInvoiceDiscount")), False, cSession.dsSiteChannels.Tables(0).Select("channelID=" & nChNo)(0)("bDisplayInvoiceDiscount"))
             Else
                 bDisplayLineDiscount = False
