@@ -1025,6 +1025,50 @@ Public Class TillTests
     End Sub
 
     ''' <summary>
+    ''' Invoice search, Export, Save to Computer at a site whose channels are not loaded (the session
+    ''' holds no site channel list): the invoice is still written as a PDF in the export folder.
+    ''' </summary>
+    <Fact>
+    Public Sub InvoiceSearch_SavedWithoutSiteChannelsLoaded()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim sFolder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(sFolder)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of Form)(lstMessages, Sub(frm)
+                                                          End Sub)
+        Try
+            SignedIn(iPort)
+            TillSession()
+            ShippedSession(ShippedData())
+            cSession.CurrencyID = 1
+            cSession.dsSiteChannels = Nothing
+            cSession.SystemSettings.Tables(0).Select("SystemSettingID=1066")(0)("Value") = sFolder
+            Using frmSearch As New callarel.frmInvoiceSearch()
+                frmSearch.Show()
+                Member(Of Button)(frmSearch, "btnSearch").PerformClick()
+                Dim dgvInvoice As DataGridView = Member(Of DataGridView)(frmSearch, "dgvInvoice")
+                dgvInvoice.CurrentCell = dgvInvoice.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("InvoiceReference").Value) = "INV71").Cells("InvoiceReference")
+                Member(Of Button)(frmSearch, "btnSelect").PerformClick()
+                Application.DoEvents()
+            End Using
+            Using frmInvoice As callarel.frmInvoice = Application.OpenForms.OfType(Of callarel.frmInvoice).Single()
+                GetType(callarel.frmInvoice).GetMethod("tsmiSaveToLocalPC_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frmInvoice, {Nothing, EventArgs.Empty})
+
+                Assert.Equal({"The invoice is saved as " & Path.Combine(sFolder, "INV71.pdf")}, lstMessages)
+                Assert.True(File.Exists(Path.Combine(sFolder, "INV71.pdf")))
+                frmInvoice.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            TillSignedOut(oServer, sDataFile)
+            Directory.Delete(sFolder, True)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The free-text invoice (as the main window's Txt Inv button opens it): each product chosen
     ''' in the product search is a line of its own with its code, name, price and VAT, and the
     ''' totals add them up.
