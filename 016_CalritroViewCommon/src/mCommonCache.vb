@@ -26,7 +26,7 @@ Partial Public Module mCommon
         Dim ProductIDTracked As String = ""
         Try
             ' Work on a copy so the timestamp scan does not touch the live cache.
-            tempTrackable = cSession.dsCache.Copy()
+            tempTrackable = If(cSession.dsCache IsNot Nothing, cSession.dsCache.Copy(), Nothing)
             If ((tempTrackable Is Nothing) OrElse (tempTrackable.Tables("tblInventory") Is Nothing) OrElse (tempTrackable.Tables("tblInventory").Rows.Count <= 0)) Then
                 SaleInitialDataList()
             Else
