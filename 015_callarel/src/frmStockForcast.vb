@@ -256,6 +256,10 @@ Public Class frmStockForcast
 
             ' A fresh report instance for each run, so header texts from an earlier run do not
             ' carry over.
+            If crdReportDocument IsNot Nothing Then
+                crdReportDocument.Close()
+                crdReportDocument.Dispose()
+            End If
             crdReportDocument = New crptStockReorder
             'Update company details in report
             Dim iSectionIndex As Integer
@@ -329,6 +333,9 @@ Public Class frmStockForcast
             frmReportViewer.Dispose()
         Catch ex As Exception
             Throw ex
+        Finally
+            frmReportViewer.Dispose()
+            crdLocalReportDocument.Dispose()
         End Try
     End Function
 
@@ -370,7 +377,7 @@ Public Class frmStockForcast
                     ' The column count is by position, so it must stay equal to the 9 header
                     ' columns above.
                     If iStartColumn < 9 Then
-                        oRecords.Append(oRow(dc.ColumnName) & ",")
+                        oRecords.Append(CsvField(oRow(dc.ColumnName)) & ",")
                     End If
                     iStartColumn += 1
                 Next
@@ -401,6 +408,14 @@ Public Class frmStockForcast
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
         Return bAns
+    End Function
+
+    Private Shared Function CsvField(ByVal oValue As Object) As String
+        Dim sValue As String = CStr(oValue & "")
+        If sValue.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+            sValue = """" & sValue.Replace("""", """""") & """"
+        End If
+        Return sValue
     End Function
 
     Public Function App_Path() As String
@@ -481,6 +496,7 @@ Public Class frmStockForcast
             PopulateCrystalReport_Reorder()
             Cursor = cSession.NormalMousePointer
         Catch ex As Exception
+            Cursor = cSession.NormalMousePointer
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
@@ -501,6 +517,7 @@ Public Class frmStockForcast
             ' Also runs when the dialog is cancelled, so the cursor is reset on both paths.
             Me.Cursor = cSession.NormalMousePointer
         Catch ex As Exception
+            Me.Cursor = cSession.NormalMousePointer
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
 
         End Try
