@@ -1477,9 +1477,11 @@ Public Class frmStockReturnGRN
 
         SetDataGridStyles()
 
-        ' A logged-in employee ID of 0 falls back to 1.
+        ' With no logged-in employee the form closes rather than act as another one.
         If LogedInEmployeeID = 0 Then
-            fEmployeeID = CInt(1)
+            mCommon.MsgBox("Authentication Failed", MsgBoxStyle.Critical, cSession.AppName)
+            Me.Close()
+            Exit Sub
         Else
             fEmployeeID = cSession.LogedInEmployeeID
         End If
