@@ -268,6 +268,49 @@ Public Class StockJobsTests
     End Sub
 
     <Fact>
+    Public Sub StockTransfer_AQuantityClearedAndTypedAgainIsSentAndTakenFromTheStockOnce()
+        OnShippedData(Sub(oLog, lstMessages)
+                          ' The items dialog: the first product's quantity typed, cleared, then typed again.
+                          Dim iTaken As Integer = -1
+                          Dim sError As String = Nothing
+                          Dim oItems As Timer = WhenOpen("frmStockTransferDetail", Sub(f)
+                                                                                       Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                       Dim drLine As DataRow = CType(Member(Of DataGridView)(f, "dgSTDetail").Rows(0).DataBoundItem, DataRowView).Row
+                                                                                       Dim iBefore As Integer = CInt(drLine("SendingSiteQtyAvailable"))
+                                                                                       Try
+                                                                                           For Each oQty As Object In {2, DBNull.Value, 3}
+                                                                                               drLine("QuantityOrdered") = oQty
+                                                                                           Next
+                                                                                       Catch ex As Exception
+                                                                                           sError = ex.Message
+                                                                                       End Try
+                                                                                       iTaken = iBefore - CInt(drLine("SendingSiteQtyAvailable"))
+                                                                                       Member(Of Button)(f, "btnClose").PerformClick()
+                                                                                   End Sub)
+                          Try
+                              ' As the main window's Stock Transfer button opens it (frmMain.16).
+                              Using frm As New callarel.frmStockTransfer()
+                                  frm.Show()
+                                  Application.DoEvents()
+                                  Member(Of Button)(frm, "btnNew").PerformClick()
+                                  Member(Of ComboBox)(frm, "cmbReceivingSite").SelectedValue = 2
+                                  Member(Of Button)(frm, "btnSelectItems").PerformClick()
+                                  Application.DoEvents()
+                                  Member(Of Button)(frm, "btnSave").PerformClick()
+                                  Application.DoEvents()
+                              End Using
+                          Finally
+                              oItems.Dispose()
+                          End Try
+                          ' The second quantity is taken, once, from the stock available, and the line is sent.
+                          Assert.Null(sError)
+                          Assert.Equal(3, iTaken)
+                          Assert.Contains("StockTransferUpdate dsChanges=DataSet[StockTransferDetail(1)", oLog.ToString())
+                          Assert.Equal("Stock Transfer Order successfully updated", lstMessages.Last())
+                      End Sub)
+    End Sub
+
+    <Fact>
     Public Sub BlindStockTake_AScannedCountIsSavedWithItsSiteAndDepartmentAndFoundByOpen()
         OnShippedData(Sub(oLog, lstMessages)
                           ' Open's search lists the stock takes.
