@@ -299,6 +299,39 @@ Public Class StockAreaTests
     End Sub
 
     <Fact>
+    Public Sub StockInventory_AllSitesCountTheSitesOnOrderQuantityOnce()
+        ' The shipped stock, with 3 on order at the first site row.
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        dsServer.Tables("tblStockInventorySearch").Rows(0)("QtyOnOrder") = 3
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Common.oWsUtilityAPI = Nothing
+            ' As the main window's Stock Inventory button opens it (frmMain.16): all sites searched.
+            Using frm As New callarel.frmStockInventory()
+                frm.Show()
+                Application.DoEvents()
+                Member(Of ComboBox)(frm, "cmbSite").SelectedValue = 0
+                Member(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+                Assert.Equal(3, CInt(Member(Of DataGridView)(frm, "dgvSummary").Rows(0).Cells("SumQtyOnOrder").Value))
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            Common.oWsUtilityAPI = Nothing
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CustomerSearchAll_HandsTheChosenCustomerToThePaymentBatch()
         Dim dsServer As New DataSet("Server")
         Table(dsServer, "tblCustomerSearch", "CustomerID", , "CustomerReference,OrganisationName,FirstName,LastName").Rows.Add(7, "C100", "Smith Ltd", "John", "Smith")
