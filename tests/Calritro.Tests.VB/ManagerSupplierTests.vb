@@ -65,4 +65,26 @@ Partial Public Class MainTests
         Assert.Contains("|Created|PO61|Main supplier|", sShown)
     End Sub
 
+    ''' <summary>
+    ''' Supplier credit notes pending: on the new note the user ticks Select All; the returned item is
+    ''' credited in full, so the note's total shows its expected amount (9.00) rather than nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub SupplierCreditNotePending_SelectAllCreditsTheReturnedItemsInFull()
+        Dim oNote As Timer = WhenOpen("frmSupplierCreditNote", Sub(frmNote)
+                                                                  Dim dv As DataView = CType(CType(frmNote.Controls.Find("dgvDetails", True)(0), DataGridView).DataSource, DataView)
+                                                                  If dv.Count = 0 Then Throw New InvalidOperationException("not filled yet")
+                                                                  CType(frmNote.Controls.Find("chkCheckAll", True)(0), CheckBox).Checked = True
+                                                              End Sub)
+        Try
+            Dim sShown As String = Nothing
+            Dim lstMessages As List(Of String) = OpenScreenFromManagerState(14, "btnAccounts_SupplierCreditNotePending_CreditNote", sShown)
+            Assert.Empty(lstMessages)
+            Assert.Contains("frmSupplierCreditNote:", sShown)
+            Assert.Contains("9.00|", sShown)
+        Finally
+            oNote.Dispose()
+        End Try
+    End Sub
+
 End Class
