@@ -245,16 +245,16 @@ Public Class frmSupplierReturnNoteDetail
                         If bTrackable Then
                             If bReturned Then
                                 ' Ticking a trackable row moves its single unit out of the pool,
-                                ' and unticking puts it back. The detail and item rows are updated
-                                ' together.
-                                dr("Quantity") = 1
-                                dr("Value") = drv("ProductPrice")
+                                ' and unticking puts it back. The detail row gains or loses that
+                                ' one unit and its price, so two ticked items count as 2.
+                                dr("Quantity") = iQty + 1
+                                dr("Value") = IIf(IsDBNull(dr("Value")), 0, dr("Value")) + drv("ProductPrice")
                                 drv("Quantity") = 1
                                 drv("QtyInReturnPool") = 0
                                 drv("Total") = drv("ProductPrice")
                             Else
-                                dr("Quantity") = 0
-                                dr("Value") = 0
+                                dr("Quantity") = iQty - 1
+                                dr("Value") = IIf(IsDBNull(dr("Value")), 0, dr("Value")) - drv("ProductPrice")
                                 drv("Quantity") = 0
                                 drv("QtyInReturnPool") = 1
                                 drv("Total") = 0
@@ -868,7 +868,7 @@ Public Class frmSupplierReturnNoteDetail
 
                     drD = mdsMain.Tables("tblSupplierReturnDetail").Select("ProductID=" & drI("ProductID"))(0)
                     drD("Quantity") = IIf(IsDBNull(drD("Quantity")), 0, drD("Quantity")) + 1
-                    drD("Value") = drI("ProductPrice")
+                    drD("Value") = IIf(IsDBNull(drD("Value")), 0, drD("Value")) + drI("ProductPrice")
 
                     drI("bReturned") = 1
                     drI("Quantity") = 1
