@@ -465,6 +465,7 @@ Partial Public Class frmSupplierDespatch
                         Else
                             bFlag = frmSupplierDespatchSimple.UpdateInventory(0, -1, drSelectedDespatchDetail("ProductID"), 0, cSession.LogedInSiteID, IDSiteBin, dsInventory.Tables("tblInventoryNew"), dsInventory.Tables("tblInventory"), dsDespatch.Tables("tblInventoryAudit"), dsDespatch.Tables("tblInventoryAuditDetail"), dsDespatch.Tables("tblDespatchDetail"), -99, Nothing, Nothing)
                         End If
+                        If Not bFlag Then frmSupplierDespatchAdvance.UndoDespatchNonTrackableItem(1, drSelectedDespatchDetail("ProductID"), drSelectedDespatchDetail("DespatchDetailID"), dtDespatchDetail)
 
 
                         PopulateDespatchDetails()
