@@ -390,6 +390,32 @@ Public Class PurchasingJobsTests
                                      End Sub)
     End Sub
 
+    ''' <summary>Despatch Products' quantity: a digit typed by mistake is taken back with Backspace and the right one typed; a letter stays refused.</summary>
+    <Fact>
+    Public Sub SupplierDespatchProducts_BackspaceTakesBackAMistypedQuantity()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         Dim dsInventory As New DataSet
+                                         For Each sTable As String In {"tblInventory", "tblInventoryNew", "tblInventoryContainer", "tblInventoryContainerNew"}
+                                             dsInventory.Tables.Add(sTable)
+                                         Next
+                                         CacheTheTrackableLookups()
+                                         Try
+                                             ' As the supplier despatch's Despatch Products button opens it on the charger.
+                                             Using frm As New callarel.frmSupplierDespatchSimple("", 7, New DataSet, New DataSet, 1, dsInventory)
+                                                 Dim miKeyPress As MethodInfo = frm.GetType().GetMethod("txtQuantity_KeyPress", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                                 For Each cKey As Char In {"3"c, ChrW(Keys.Back), "2"c, "x"c}
+                                                     Dim e As New KeyPressEventArgs(cKey)
+                                                     miKeyPress.Invoke(frm, {frm, e})
+                                                     Assert.Equal(cKey = "x"c, e.Handled)
+                                                 Next
+                                             End Using
+                                         Finally
+                                             cSession.TrackableFormatList = Nothing
+                                         End Try
+                                         Assert.Empty(lstMessages)
+                                     End Sub)
+    End Sub
+
     ''' <summary>Box Label Print before a GRN is picked: the label count and box quantity typed and left give no error.</summary>
     <Fact>
     Public Sub BoxLabelPrint_CountsLeftBeforeAGRNIsPickedGiveNoError()
