@@ -259,6 +259,58 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
+    ''' As the main window opens it: the server names the employees Anna then Ben, and only Ben has a
+    ''' stored target this year (500 in January); his row shows it, and Anna's row shows none.
+    ''' </summary>
+    <Fact>
+    Public Sub Target_ShowsEachEmployeesStoredTargetOnTheirOwnRow()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblChannel", "ChannelID", , "Name").Rows.Add(2, "Call Centre")
+        Table(dsServer, "tblWorkingDay", "WorkingDayID,ObjectTypeID,OwnerID,DayID,CreatedEmployeeID,UpdatedEmployeeID")
+        Dim tblCompany As DataTable = Table(dsServer, "tblCompanyChannelTarget", "CompanyChannelTargetID,ChannelID,Year,Month,NoOfDays,TargetConnection,TotalTargetConnection,CreatedEmployeeID,UpdatedEmployeeID")
+        tblCompany.Columns.Add("Target", GetType(Decimal))
+        tblCompany.Columns.Add("TotalTarget", GetType(Decimal))
+        Dim tblSite As DataTable = Table(dsServer, "tblSiteChannelTarget", "SiteChannelTargetID,SiteChannelID,SiteID,Year,Month,NoOfDays,TargetConnection,TotalTargetConnection,TotalSites", , "SiteName")
+        tblSite.Columns.Add("Target", GetType(Decimal))
+        tblSite.Columns.Add("TotalTarget", GetType(Decimal))
+        tblSite.Rows.Add(0, 0, 1, Date.Today.Year, -1, 0, 0, DBNull.Value, 1, "Head Office", 0D, DBNull.Value)
+        ' The employees as the server names them (EmpTargetID 0), then Ben's stored January.
+        Dim tblEmployee As DataTable = Table(dsServer, "tblEmployeeTarget", "EmpTargetID,EmployeeID,Year,Month,NoOfDays,TargetConnection,TotalTargetConnection,TotalEmployees", , "FirstName")
+        tblEmployee.Columns.Add("Amount", GetType(Decimal))
+        tblEmployee.Columns.Add("TotalTarget", GetType(Decimal))
+        tblEmployee.PrimaryKey = Nothing
+        tblEmployee.Rows.Add(0, 1, DBNull.Value, 0, 0, 0, 0, 2, "Anna", DBNull.Value, DBNull.Value)
+        tblEmployee.Rows.Add(0, 2, DBNull.Value, 0, 0, 0, 0, 2, "Ben", DBNull.Value, DBNull.Value)
+        tblEmployee.Rows.Add(71, 2, Date.Today.Year, 1, 20, 5, 5, 2, "Ben", 500D, 500D)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmTarget()
+                frm.StartPosition = FormStartPosition.CenterScreen
+                frm.Show()
+                Application.DoEvents()
+                Control(Of TabControl)(frm, "tcMain").SelectedIndex = 1
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvEmployee")
+                Assert.Equal({"Anna (GP) 0", "Anna (Connection) 0", "Ben (GP) 500", "Ben (Connection) 5"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.HeaderCell.Value) & " " & CDec(r.Cells("Jan").Value).ToString("0")).ToArray())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window opens the volume bonus matrix: a network's bonus per connection type
     ''' and accelerator is shown in pounds; an amount edited in the grid is saved to its volume
     ''' bonus with the network, accelerator and connection type of its cell.
