@@ -79,12 +79,12 @@ Public Class frmChangeUserPassword
             ' Under Option Compare Text, this "=" compares the encoded strings without regard to
             ' case. The old password is not trimmed, but the new one is.
             If (Trim(mdsEmployee.Tables("tblEmployee").Rows(0).Item("Password") & "")) = Common.EncodePassword(txtOldPassword.Text) Then
-                ' The confirm check uses ordinal String.Equals, so it stays case-sensitive. Its
-                ' text is not trimmed, so extra spaces at the ends of the confirm box fail it.
+                ' The confirm check uses ordinal String.Equals, so it stays case-sensitive. Both
+                ' boxes are trimmed, as the new password is when it is saved.
                 If txtNewPassWord.Text.Trim() = "" Then
                     strCommonError = "Password required"
                     ValidatePassWord = False
-                ElseIf Not String.Equals(txtNewPassWord.Text.Trim(), txtComfirmPassword.Text, StringComparison.Ordinal) Then
+                ElseIf Not String.Equals(txtNewPassWord.Text.Trim(), txtComfirmPassword.Text.Trim(), StringComparison.Ordinal) Then
                     strCommonError = "Re-type the correct password to confirm."
                     ValidatePassWord = False
                 End If
