@@ -307,13 +307,16 @@ Public Class frmUserSearch
                 oWS.cCalritroAuthenticationValue = auth
                 ret = oWS.EmployeeSearch(txt, SearchOn, sortOrder, Me.chkActive.Checked, cSession.DealerCode)
             Catch soapEx As System.Web.Services.Protocols.SoapException
-                ' Authentication faults get a fixed message, and other SOAP faults return Nothing
-                ' silently. Other errors are shown by the outer handler, so Search never throws.
+                ' Authentication faults get a fixed message, and other SOAP faults show their own
+                ' message; both return Nothing. Other errors are shown by the outer handler, so
+                ' Search never throws.
                 If soapEx.Message.Contains("Authentication failed") Then
                     MessageBox.Show("Authentication failed", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                 ElseIf soapEx.Message.Contains("Please supply credentials") Then
                     MessageBox.Show("Please supply credentials", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Else
+                    MessageBox.Show(soapEx.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
                 ret = Nothing
             Catch ex As Exception
