@@ -555,6 +555,48 @@ Public Class AdminTests
     End Sub
 
     ''' <summary>
+    ''' Head Office on the shipped data with its margin box left empty: the site is saved with a
+    ''' margin of 0, not refused as a margin that is not a number.
+    ''' </summary>
+    <Fact>
+    Public Sub SiteSetup_ASiteWithAnEmptyMarginIsSavedWithMarginZero()
+        Dim dsServer As DataSet = ShippedData()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            cSession.CompanyData = New DataSet
+            cSession.CompanyData.Tables.Add(dsServer.Tables("tblCompany").Copy())
+            cSession.CountryList = New DataSet
+            cSession.CountryList.Merge(dsServer.Tables("tblCountry"))
+            Using frmSearch As New Form, frm As New callarel.frmSiteSetup()
+                frm.SalestarOwner = frmSearch
+                frm.SiteID = 1
+                frm.SetMode = callarel.frmSiteSetup.Mode.Edit
+                frm.Show()
+                Application.DoEvents()
+                Control(Of TextBox)(frm, "txtMargin").Text = ""
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+            End Using
+            Assert.Equal({"Successfully saved."}, lstMessages.ToArray())
+            Assert.Equal("0", CStr(Common.oWS.SiteData(1, "D1").Tables("tblSite").Rows(0)("MarginWarning")))
+        Finally
+            oTimer.Dispose()
+            cSession.CompanyData = Nothing
+            cSession.CountryList = Nothing
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window's Company Workflow button opens it: the retail channel shows its
     ''' placed step; a step dropped after it (its allowed predecessor) goes to the end of the
     ''' channel, and saving sends it with its channel and position, and shows the saved steps.
