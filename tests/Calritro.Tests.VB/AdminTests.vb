@@ -1076,6 +1076,37 @@ Public Class AdminTests
     End Sub
 
     ''' <summary>
+    ''' A user opened on the shipped data: the targets tab offers the current year and opens on it.
+    ''' </summary>
+    <Fact>
+    Public Sub UserDetails_TheTargetsOpenOnTheCurrentYear()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(ShippedData(), oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Common.oWsUtilityAPI = Nothing
+            Using frm As New callarel.frmUserDetails()
+                frm.EmployeeID = 1
+                frm.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal(CStr(Year(Now)), Control(Of ComboBox)(frm, "cmbYear").Text)
+            End Using
+        Finally
+            Common.oWsUtilityAPI = Nothing
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The main window's Screen Configuration, on the shipped data: the channel picked shows its
     ''' screen's functions, the clicked one moves up, and Save sends them in that order, which the
     ''' screen shows again.
