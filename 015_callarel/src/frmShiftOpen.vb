@@ -276,7 +276,7 @@ Public Class frmShiftOpen
                     Else
                         txtLastEndOfShift.Text = _
                             Format(CDate(dr.Item("LastShiftClosedTime")), _
-                                   "dd-MMM-yy hh:mm")
+                                   "dd-MMM-yy HH:mm")
                     End If
 
                     If IsDBNull(dr.Item("LastShiftClosedEmployeeID")) Then
