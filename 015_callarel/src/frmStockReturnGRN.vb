@@ -1421,6 +1421,9 @@ Public Class frmStockReturnGRN
 
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, cSession.AppName)
+        Finally
+            If Not (frm Is Nothing) Then frm.Dispose()
+            If Not (rpt Is Nothing) Then rpt.Dispose()
         End Try
     End Sub
 
@@ -1474,9 +1477,11 @@ Public Class frmStockReturnGRN
 
         SetDataGridStyles()
 
-        ' A logged-in employee ID of 0 falls back to 1.
+        ' With no logged-in employee the form closes rather than act as another one.
         If LogedInEmployeeID = 0 Then
-            fEmployeeID = CInt(1)
+            mCommon.MsgBox("Authentication Failed", MsgBoxStyle.Critical, cSession.AppName)
+            Me.Close()
+            Exit Sub
         Else
             fEmployeeID = cSession.LogedInEmployeeID
         End If
@@ -1484,6 +1489,7 @@ Public Class frmStockReturnGRN
         fReceivingSiteID = CType(IIf(SiteID = 0, 1, SiteID), Integer)
 
         dsMain = LoadData(GRNID)
+        If (dsMain Is Nothing) Then Exit Sub
 
         If (Not (MergeLookUpData(dsMain))) Then
 

@@ -56,6 +56,7 @@ Partial Public Class frmStockTransfer
             End With
             bFromBind = False
             cmbSendingSite.SelectedValue = Calritro.View.Common.cSession.LogedInSiteID
+            bFromBind = True
             With cmbReceivingSite
                 .Items.Clear()
                 .DataSource = ds.Tables("tblSite").Copy()
@@ -63,6 +64,7 @@ Partial Public Class frmStockTransfer
                 .ValueMember = "SiteID"
                 .DisplayMember = "Name"
             End With
+            bFromBind = False
 
         Catch err As Exception
             MsgBox(err.Message, MsgBoxStyle.Critical, "calritro connect")
@@ -297,7 +299,9 @@ Partial Public Class frmStockTransfer
         SetDataGridStyles()
         If LogedInEmployeeID = 0 Then
             Console.Write("Authentication Failed")
-            EmployeeID = 1
+            MsgBox("Authentication Failed", MsgBoxStyle.Critical, "calritro connect")
+            Me.Close()
+            Exit Sub
         Else
             EmployeeID = Calritro.View.Common.cSession.LogedInEmployeeID
         End If

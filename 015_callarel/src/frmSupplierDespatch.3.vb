@@ -171,7 +171,7 @@ Partial Public Class frmSupplierDespatch
 
             ' The status checks below read dsDespatch and lstDespatchStatusType, so the despatch
             ' and the lookups are loaded before any mode is chosen.
-            If Not LoadDespatchAndSupplierReturn() Then Me.Close()
+            If Not LoadDespatchAndSupplierReturn() Then Me.Close() : Exit Sub
             If Not PopulateLookups(True) Then Exit Sub
 
             Select Case meInitiationType
@@ -465,6 +465,7 @@ Partial Public Class frmSupplierDespatch
                         Else
                             bFlag = frmSupplierDespatchSimple.UpdateInventory(0, -1, drSelectedDespatchDetail("ProductID"), 0, cSession.LogedInSiteID, IDSiteBin, dsInventory.Tables("tblInventoryNew"), dsInventory.Tables("tblInventory"), dsDespatch.Tables("tblInventoryAudit"), dsDespatch.Tables("tblInventoryAuditDetail"), dsDespatch.Tables("tblDespatchDetail"), -99, Nothing, Nothing)
                         End If
+                        If Not bFlag Then frmSupplierDespatchAdvance.UndoDespatchNonTrackableItem(1, drSelectedDespatchDetail("ProductID"), drSelectedDespatchDetail("DespatchDetailID"), dtDespatchDetail)
 
 
                         PopulateDespatchDetails()

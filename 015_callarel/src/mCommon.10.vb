@@ -36,7 +36,7 @@ Partial Public Module mCommon
         Dim ProductIDTracked As String = ""
         Try
             ' Work on a copy so the timestamp scan does not touch the live cache.
-            tempTrackable = cSession.dsCache.Copy()
+            tempTrackable = If(cSession.dsCache IsNot Nothing, cSession.dsCache.Copy(), Nothing)
             If ((tempTrackable Is Nothing) OrElse (tempTrackable.Tables("tblInventory") Is Nothing) OrElse (tempTrackable.Tables("tblInventory").Rows.Count <= 0)) Then
                 SaleInitialDataList()
             Else
@@ -376,7 +376,7 @@ Partial Public Module mCommon
         ElseIf Buttons = (MsgBoxStyle.OkOnly) Then
             Return MessageBox.Show(Prompt, Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.None)
         ElseIf Buttons = (MsgBoxStyle.Critical) Then
-            Return MessageBox.Show(Prompt, Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
+            Return MessageBox.Show(Prompt, Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         ElseIf Buttons = (MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2) Then
             Return MessageBox.Show(Prompt, Title, System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Question, System.Windows.Forms.MessageBoxDefaultButton.Button2)
         ElseIf Buttons = (MsgBoxStyle.YesNo + MsgBoxStyle.Information + MsgBoxStyle.DefaultButton2) Then
