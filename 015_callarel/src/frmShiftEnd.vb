@@ -316,7 +316,7 @@ Public Class frmShiftEnd
                 txtSite.Text = IIf(IsDBNull(dr.Item("Site")) = True, "", dr.Item("Site"))
                 txtWorkstation.Text = IIf(IsDBNull(dr.Item("Workstation")) = True, "", dr.Item("Workstation"))
                 ' Reads ShiftStartedTime without a null check. It is shown as day-month-year with
-                ' 12-hour time.
+                ' 24-hour time.
                 txtOpeningTime.Text = Format(CDate(dr.Item("ShiftStartedTime")), "dd-MMM-yy HH:mm")
                 txtOpenedBy.Text = IIf(IsDBNull(dr.Item("EmployeeFullName")) = True, "", dr.Item("EmployeeFullName"))
                 If Not IsDBNull(dr.Item("PettyCash")) Then
