@@ -56,8 +56,10 @@ run_tests() {
   tally=$(grep -oE "Total: +[0-9]+, Errors: +[0-9]+, Failed: +[0-9]+" "$log" |
     awk -v r="$resumed" -F'[:,] +' '{ t += $2; f += $4 + $6 } END { print t - f + r " passed, " f " failed, " NR " pieces" }')
   echo "$tally"
-  # The failed tests' names again, after the long output, where the end of a log shows them.
-  grep -F -e "[FAIL]" -e "ABORTED:" "$log" || true
+  # The failed tests' names and the first lines of their errors again, after the long output, where
+  # the end of a log shows them.
+  grep -F -A3 "[FAIL]" "$log" || true
+  grep -F "ABORTED:" "$log" || true
   rm -f "$log" "$piece"
   [[ "$tally" == *" 0 failed, 3 pieces" ]]
 }
