@@ -34,7 +34,7 @@
         
         private System.Threading.SendOrPostCallback SalesAndConnectionSummaryOperationCompleted;
 
-        #if false // repeated: built from wsMain.39.cs, wsMain.40.cs
+        #if false // repeated: built from wsMain.SaleOrderApprovalEvents.cs, wsMain.CashBackEvents.cs
         public event SaleOrderMoveCreditControlCompletedEventHandler SaleOrderMoveCreditControlCompleted;
         
         public event SaleOrderAuthoriseCompletedEventHandler SaleOrderAuthoriseCompleted;

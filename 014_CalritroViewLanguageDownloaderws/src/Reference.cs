@@ -8,7 +8,7 @@ namespace Calritro.View.Common.ws {
         /// <remarks/>
         public event TrackableItemListForPOReservedSaleOrders1CompletedEventHandler TrackableItemListForPOReservedSaleOrders1Completed;
         
-        #if false // repeated: built from wsMain.125.cs
+        #if false // repeated: built from wsMain.InventoryAndStockStatus.cs
         /// <remarks/>
         public event TrackableItemListForRejectReturnCompletedEventHandler TrackableItemListForRejectReturnCompleted;
         

@@ -1,7 +1,7 @@
 namespace Calritro.View.Common.ws {
     
     // Web methods of wsMain that the accelerator editor (callarel frmAccelerator) calls; the
-    // generated pieces hold only their Completed events (wsMain.68.cs). Parameter and return
+    // generated pieces hold only their Completed events (wsMain.NetworkEventsAndWorkflow.cs). Parameter and return
     // types are those the editor's calls imply.
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         

@@ -9,7 +9,7 @@ namespace Calritro.View.Common.ws {
     /// <remarks/>
     public partial class wsMain : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
-        #if false // repeated: built from wsMain.178.cs
+        #if false // repeated: built from wsMain.EmployeeRolesAndMenus.cs
         private EmployeeRoleSaveCompletedEventHandler EmployeeRoleSaveCompletedEvent;
         
         private EmployeePwdSaveCompletedEventHandler EmployeePwdSaveCompletedEvent;
