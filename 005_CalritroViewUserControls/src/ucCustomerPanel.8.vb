@@ -5,23 +5,17 @@ Imports Calritro.View.Common.wsi
 Partial Public Class ucCustomerPanel
     Inherits System.Windows.Forms.UserControl
 
-    ' Project ID:        184
-    ' Change Request ID: 2024
     ' Description:       Bank Details for non finance deals.
     ' Date:              25/03/2008
     ' Changes Made:      Added Bank validation
     '*****************************************************************************************************************
 
-    ' Project ID:        442
-    ' Change Request ID: Resi CR0014
-    ' Description:       Resi CR0014
     ' Date:              20/08/08
     ' Changes Made:      Verfiy customer's address according to the total time in the customer address.
     '******************************************************************************************************************
 
     '*********************************************************************************************
     'Project        : Bank Details for non finance deals
-    'Change Request :2024 
     'Description    :Bank validation
     'Date Changed   :07/04/2008
     'Change Details :To store address information of bank
@@ -166,7 +160,6 @@ Partial Public Class ucCustomerPanel
             End If
             'Added the following code for new change request for changes in Bank validation 11th March 2008
             If mbBankValided = True Then
-                '' Change Request ID: 2265 Task ID: 10252 
                 '' Update tasks related to change Request       
                 ''Popup to allow users to edit validated sort codes and account numbers
 
@@ -199,9 +192,6 @@ Partial Public Class ucCustomerPanel
                     drBankAccount("AccountNumber") = txtBankAccountNumber.Text.Trim
                     drBankAccount("AccountHolder") = txtAccountHolderName.Text.Trim
 
-                    'Added for Change request on 641
-                    ' Project ID:        641
-                    ' Change Request ID:4023
                     'Description:       Fixing issue with Bank details for non finance deals.
                     ' Date:              13/10/09
                     ' Changes Made:      Bankers account age calculated
@@ -265,7 +255,7 @@ Partial Public Class ucCustomerPanel
                     mbBankValid = mbBankValided
                     Return False
                 End If
-                'End Change Request ID: 2265
+                'End Change Request
 
             End If
         Catch ex As Exception
@@ -400,8 +390,6 @@ Partial Public Class ucCustomerPanel
         If mCurrentFrom < 1 Then
             sAddressInfoMissing = "Duration at current address."
         End If
-        'Bug ID: 5404
-        'Change Request No: FRMA-0299 FINANCECR020
         'Desc: Validate the customers occupancy at the addresses '
         'Change Date:  2011-06-23 '
         If mintTotalMonthsatCurrentAddress < 36 Then
@@ -423,7 +411,7 @@ Partial Public Class ucCustomerPanel
                 End If
             End If
         End If
-        'End changes for Change Request FRMA-0299 - Bug 5404
+        'End changes for Change Request
         If sAddressInfoMissing <> "" Then
             MsgBox("Please enter following details for the customer: " & vbCrLf & sAddressInfoMissing, MsgBoxStyle.Information, sApplicationName)
             ' Moves the wizard to its fifth tab, index 4, before returning False.
@@ -431,7 +419,7 @@ Partial Public Class ucCustomerPanel
             Return False
         End If
 
-        'End of Change Request.... ' Project Id 184 
+        'End of Change Request....
         '****************************************************************************************
         Return True
     End Function
