@@ -346,7 +346,7 @@ Partial Public Class ucCustomerPanel
 
 #End Region
 
-    ''Bug ID 253 - to notify Mandotory fields is not set on Customer Details
+    ''To notify Mandotory fields is not set on Customer Details
     Public bCustomerMandetoryFieldValidation As Boolean
     ''' <summary>
     ''' Starts at the enum's zero value until assigned.
