@@ -365,7 +365,6 @@ Partial Public Class frmDespatchRangeSelect
 
     Public Property TrackableFormatID() As Integer Implements SaleView.IDespatchRangeSelectView.TrackableFormatID
         Get
-            'FB1158
             Return IIf(cboTrackableFormat.SelectedValue IsNot Nothing, cboTrackableFormat.SelectedValue, 0)
         End Get
         Set(value As Integer)
