@@ -115,14 +115,14 @@ Partial Public Class ucCustomerPanel
         Dim sCurrentSortCode As String
         Dim sCurrentAccNum As String
         Dim iCustomerBankAccountCTypeFlag As Integer
-        Dim dr1() As DataRow
+        Dim drCustomerBankDetail() As DataRow
         Dim mbIsNewAccount As Boolean
         Dim iAge As Integer
         Try
             ' This is reset on each call and becomes False only when the rights check refuses the
             ' details.
             mboolUserRights = True
-            dsBankdetail = oWS.ExistingBankDetailsFor(txtbankSortCode.Text.ToString.Trim, txtBankAccountNumber.Text.ToString.Trim, DealerCode) ' Checks for the Credentials of the dealer to update the account belongs to another customer
+            dsBankdetail = oWS.ExistingBankDetailsFor(txtbankSortCode.Text.Trim, txtBankAccountNumber.Text.Trim, DealerCode) ' Checks for the Credentials of the dealer to update the account belongs to another customer
 
             dsCustomer = oWS.ListCustomerBankAccount(iCustomerID, DealerCode) ' Retrieves the customer's datasets.
             ' Both tables must hold at least one row, and an empty table throws here so the
@@ -146,8 +146,8 @@ Partial Public Class ucCustomerPanel
                 ' mbIsNewAccount ends True only when other rows already hold this sort code and
                 ' account number and none of them belong to this customer. That is the case gated
                 ' by the VerifyUserRight check below.
-                dr1 = dsBankdetail.Tables(0).Select("CustomerID =" & iCustomerID)
-                If dr1.GetUpperBound(0) < 0 Then
+                drCustomerBankDetail = dsBankdetail.Tables(0).Select("CustomerID =" & iCustomerID)
+                If drCustomerBankDetail.GetUpperBound(0) < 0 Then
 
                     mbIsNewAccount = True
                 Else
