@@ -12,8 +12,8 @@ Partial Public Class ucCustomerPanel
         Try
             ' IIf evaluates both branches; when no title is selected, the title is stored as 0.
             mintTitleID = IIf(IsNothing(cboTitle.SelectedValue), 0, cboTitle.SelectedValue)
-            mstrFirstName = txtFirstName.Text.ToString()
-            mstrSurName = txtLastName.Text.ToString()
+            mstrFirstName = txtFirstName.Text
+            mstrSurName = txtLastName.Text
             mstrInitials = ""
             mstrMiddlename = ""
             Dim mdteDOB As DateTime
@@ -24,9 +24,9 @@ Partial Public Class ucCustomerPanel
                 mdteDOB = Now()
             End If
             mstrDateofBirth = mdteDOB
-            mstrGender = cboSex.Text.ToString()
+            mstrGender = cboSex.Text
             mstrEmail = ""
-            mstrPhoneNumber = txtPhone.Text.ToString()
+            mstrPhoneNumber = txtPhone.Text
             mintResidentialStatusID = CInt(cmbResidentialStatus.SelectedValue)
             mintEmploymentTypeID = CInt(cmbEmploymentType.SelectedValue)
             mintEmploymentStatusID = CInt(cmbEmploymentStatus.SelectedValue)
@@ -247,7 +247,7 @@ Partial Public Class ucCustomerPanel
             Using objPostCodeValidateForm As New frmUserControlPostCodeValidate
             ' And evaluates both sides here; neither side has side effects.
             If iCustomerID = 0 And bPostcodeNotMandatory = False Then
-                Dim dsResult As DataSet = Calritro.View.Common.Common.oWS.CustomerNameAndPostCodeValidate(txtFirstName.Text.ToString().Trim(), UcAddressPanel1.txtPostCode.Text.ToString().Trim.ToUpper(), Calritro.View.Common.cSession.DealerCode, txtLastName.Text.ToString().Trim())
+                Dim dsResult As DataSet = Calritro.View.Common.Common.oWS.CustomerNameAndPostCodeValidate(txtFirstName.Text.Trim(), UcAddressPanel1.txtPostCode.Text.Trim.ToUpper(), Calritro.View.Common.cSession.DealerCode, txtLastName.Text.Trim())
                 ' If the result has no such table, control leaves the If blocks and the function
                 ' returns the Boolean default, False.
                 If dsResult.Tables("tblCustomerValidate") Is Nothing = False Then
@@ -299,7 +299,7 @@ Partial Public Class ucCustomerPanel
     Sub validateInputChanges()
         ' Flags a change when the trimmed sort code or account number differs from its initial
         ' value.
-        If mstrInitialSortcode <> txtbankSortCode.Text.ToString().Trim() Or mstrInitialAccountNumber <> txtBankAccountNumber.Text.ToString().Trim() Then
+        If mstrInitialSortcode <> txtbankSortCode.Text.Trim() Or mstrInitialAccountNumber <> txtBankAccountNumber.Text.Trim() Then
             mboolChangeInputs = True
         Else
             mboolChangeInputs = False
