@@ -64,8 +64,8 @@ Public Class ucAddressPanel
         ' rows are left as the designer set them, so lblValidationStatus stays hidden until a
         ' validation method shows it.
         For Each ctrl As Control In Me.Controls
-            For Each crtl2 As Control In ctrl.Controls
-                crtl2.Visible = True
+            For Each ctrlChild As Control In ctrl.Controls
+                ctrlChild.Visible = True
             Next
             ctrl.Visible = True
         Next
