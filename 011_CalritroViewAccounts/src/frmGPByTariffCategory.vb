@@ -279,10 +279,10 @@ Public Class frmGPByTariffCategory
         ' corner cell.
         If e.RowIndex = -1 And e.ColumnIndex >= -1 Then
             e.PaintBackground(e.ClipBounds, False)
-            Dim r2 As Rectangle = e.CellBounds
-            r2.Y = CInt(e.CellBounds.Height / 2)
-            r2.Height = CInt(e.CellBounds.Height / 2)
-            e.PaintContent(r2)
+            Dim rLowerHalf As Rectangle = e.CellBounds
+            rLowerHalf.Y = CInt(e.CellBounds.Height / 2)
+            rLowerHalf.Height = CInt(e.CellBounds.Height / 2)
+            e.PaintContent(rLowerHalf)
             e.Handled = True
         End If
     End Sub
