@@ -219,7 +219,7 @@ Partial Public Class frmRepairOrder
                         Exit Sub
                     End If
                 Else
-                    Dim roi As RepairOrderItem = CType(obRepairOrder.RepairOrderItems(iItem), RepairOrderItem)
+                    Dim roi As RepairOrderItem = obRepairOrder.RepairOrderItems(iItem)
                     If roi.IsLoanPhoneIssued AndAlso Not roi.LoanPhoneProduct Is Nothing AndAlso roi.LoanPhoneProduct.ObjectID > 0 AndAlso roi.LoanPhoneDeposit <= 0 AndAlso Not bValidUserAllowedToIssueLoanPhoneWithoutDeposit Then
                         Me.Cursor = Cursors.Default
                         ValidationMessage = "You are not allowed to issue loan item without a deposit :" & Environment.NewLine & roi.Product.ProductCode & " - " & roi.TrackableItem.TrackableItemNumbers(0).TrackableNumber
@@ -471,10 +471,10 @@ Partial Public Class frmRepairOrder
 
                 ' If several charges of a type exist, only the last one found is removed.
                 For Each roic As RepairOrderCharge In lstROCF
-                    If roic.RepairOrderItemID = CInt(roi.ObjectID) AndAlso roic.TypeID = cEnums.RepairChargeTypes.CustomerItemReplaced Then
+                    If roic.RepairOrderItemID = roi.ObjectID AndAlso roic.TypeID = cEnums.RepairChargeTypes.CustomerItemReplaced Then
                         iCustomerItemReplacedItemChargeID = roic.ObjectID
                     End If
-                    If roic.RepairOrderItemID = CInt(roi.ObjectID) AndAlso roic.TypeID = cEnums.RepairChargeTypes.CustomerItemReplacedLabour Then
+                    If roic.RepairOrderItemID = roi.ObjectID AndAlso roic.TypeID = cEnums.RepairChargeTypes.CustomerItemReplacedLabour Then
                         iCustomerItemReplacedLabourChargeID = roic.ObjectID
                     End If
                 Next

@@ -121,7 +121,7 @@ Partial Public Class frmRepairOrder
                     ' At most one credit per repair item is kept. The first credit matching
                     ' this item id is overwritten in place, and a new one is added only when
                     ' none exists.
-                    If rOCharge.RepairOrderItemID = CInt(rOItem.ObjectID) AndAlso rOCharge.TypeID = CType(Calritro.View.Common.wsRepairOrderAPI.TypeType.Credit, Long) Then
+                    If rOCharge.RepairOrderItemID = rOItem.ObjectID AndAlso rOCharge.TypeID = CType(Calritro.View.Common.wsRepairOrderAPI.TypeType.Credit, Long) Then
 
                         isConnectionCharge = True
 
@@ -154,8 +154,8 @@ Partial Public Class frmRepairOrder
                     ' ids. Example: with 3 charges the credit gets -4, and the sale added
                     ' after it gets -5 because the count has grown.
                     rOCharge.ObjectID = Math.Min(-(rOCharges.Count + 1), rOCharges.Select(Function(c) c.ObjectID).DefaultIfEmpty(0).Min() - 1)
-                    rOCharge.RepairOrderID = CInt(rOItem.OwnerID)
-                    rOCharge.RepairOrderItemID = CInt(rOItem.ObjectID)
+                    rOCharge.RepairOrderID = rOItem.OwnerID
+                    rOCharge.RepairOrderItemID = rOItem.ObjectID
 
 
                     rOCharge.Product = New Product()
@@ -181,7 +181,7 @@ Partial Public Class frmRepairOrder
             ' The sale charge is written for every replacement, with or without a sale order.
             ' An existing one for this item is updated rather than duplicated.
             For Each rOCharge As RepairOrderCharge In rOCharges
-                If rOCharge.RepairOrderItemID = CInt(rOItem.ObjectID) AndAlso rOCharge.TypeID = CType(Calritro.View.Common.wsRepairOrderAPI.TypeType.Sale, Long) Then
+                If rOCharge.RepairOrderItemID = rOItem.ObjectID AndAlso rOCharge.TypeID = CType(Calritro.View.Common.wsRepairOrderAPI.TypeType.Sale, Long) Then
 
                     isConnectionCharge = True
 
@@ -210,8 +210,8 @@ Partial Public Class frmRepairOrder
                 Dim rOCharge As New RepairOrderCharge()
 
                 rOCharge.ObjectID = Math.Min(-(rOCharges.Count + 1), rOCharges.Select(Function(c) c.ObjectID).DefaultIfEmpty(0).Min() - 1)
-                rOCharge.RepairOrderID = CInt(rOItem.OwnerID)
-                rOCharge.RepairOrderItemID = CInt(rOItem.ObjectID)
+                rOCharge.RepairOrderID = rOItem.OwnerID
+                rOCharge.RepairOrderItemID = rOItem.ObjectID
 
                 rOCharge.Product = New Product()
                 rOCharge.Product.ObjectID = newProdid
@@ -362,7 +362,7 @@ Partial Public Class frmRepairOrder
                 ' order, and is updated in place if one already exists for this item.
                 If obROItems(CurrentItemNo).SaleOrderID > 0 Then
                     For Each rOCharge As RepairOrderCharge In rOCharges
-                        If rOCharge.RepairOrderItemID = CInt(rOItem.ObjectID) AndAlso rOCharge.TypeID = CType(Calritro.View.Common.wsRepairOrderAPI.TypeType.Credit, Long) Then
+                        If rOCharge.RepairOrderItemID = rOItem.ObjectID AndAlso rOCharge.TypeID = CType(Calritro.View.Common.wsRepairOrderAPI.TypeType.Credit, Long) Then
 
                             isConnectionCharge = True
 
@@ -389,8 +389,8 @@ Partial Public Class frmRepairOrder
                         ' Negative temporary id as in the supplier handler. The credit is
                         ' added first, so the sale charge below gets the next lower number.
                         rOCharge.ObjectID = Math.Min(-(rOCharges.Count + 1), rOCharges.Select(Function(c) c.ObjectID).DefaultIfEmpty(0).Min() - 1)
-                        rOCharge.RepairOrderID = CInt(rOItem.OwnerID)
-                        rOCharge.RepairOrderItemID = CInt(rOItem.ObjectID)
+                        rOCharge.RepairOrderID = rOItem.OwnerID
+                        rOCharge.RepairOrderItemID = rOItem.ObjectID
 
 
                         rOCharge.Product = New Product()
@@ -415,7 +415,7 @@ Partial Public Class frmRepairOrder
                 ' The sale charge is updated if one exists for this item, otherwise added
                 ' below.
                 For Each rOCharge As RepairOrderCharge In rOCharges
-                    If rOCharge.RepairOrderItemID = CInt(rOItem.ObjectID) AndAlso rOCharge.TypeID = CType(Calritro.View.Common.wsRepairOrderAPI.TypeType.Sale, Long) Then
+                    If rOCharge.RepairOrderItemID = rOItem.ObjectID AndAlso rOCharge.TypeID = CType(Calritro.View.Common.wsRepairOrderAPI.TypeType.Sale, Long) Then
 
                         isConnectionCharge = True
 
@@ -440,8 +440,8 @@ Partial Public Class frmRepairOrder
                     Dim rOCharge As New RepairOrderCharge()
 
                     rOCharge.ObjectID = Math.Min(-(rOCharges.Count + 1), rOCharges.Select(Function(c) c.ObjectID).DefaultIfEmpty(0).Min() - 1)
-                    rOCharge.RepairOrderID = CInt(rOItem.OwnerID)
-                    rOCharge.RepairOrderItemID = CInt(rOItem.ObjectID)
+                    rOCharge.RepairOrderID = rOItem.OwnerID
+                    rOCharge.RepairOrderItemID = rOItem.ObjectID
 
                     rOCharge.Product = New Product()
                     rOCharge.Product.ObjectID = newProdid

@@ -208,7 +208,7 @@ Partial Public Class frmRepairOrder
                 SupplierItemReplacedProductID = AddedTrackableItem.ProductID
 
                 SupplierItemReplacedDescription = AddedTrackableItem.ProductCode & " : " & AddedTrackableItem.TrackableNo
-                SupplierItemReplacedSellingPriceText = cSession.CurrencySymbol & CDec(AddedTrackableItem.SellingPrice).ToString("N2")
+                SupplierItemReplacedSellingPriceText = cSession.CurrencySymbol & AddedTrackableItem.SellingPrice.ToString("N2")
                 SupplierItemReplacedTrackableItemID = AddedTrackableItem.TrackableItemID
                 SupplierItemReplacedProductPrice = AddedTrackableItem.CostPrice
 
@@ -265,7 +265,7 @@ Partial Public Class frmRepairOrder
                     iNextChargeID -= 1
                 End While
                 roCharge.ObjectID = iNextChargeID
-                roCharge.RepairOrderID = CInt(RepairOrder.ObjectID)
+                roCharge.RepairOrderID = RepairOrder.ObjectID
                 ' Charges added here belong to the order, not to a repair item.
                 roCharge.RepairOrderItemID = 0
                 roCharge.Product = New Product()

@@ -55,7 +55,7 @@ Partial Public Class frmRepairOrder
             presenter.OnClear()
 
             Dim oRepairOrder As Common.wsRepairOrderAPI.RepairOrder = DirectCast(repairOrderBindingSource.Current, Common.wsRepairOrderAPI.RepairOrder)
-            iRepairOrderID = CInt(oRepairOrder.ObjectID)
+            iRepairOrderID = oRepairOrder.ObjectID
             ' Stays False while the presenter loads the order, so the supplier credit/replacement
             ' handlers do not uncheck anything during the load.
             bItemLoaded = False

@@ -313,7 +313,7 @@ Partial Public Class frmRepairOrder
 
                     ' An item whose trackable ID is already on the order is skipped. lst is
                     ' updated inside the loop, so a duplicate within searchItems is skipped too.
-                    If lst.Any(Function(item) Not item.TrackableItem Is Nothing AndAlso CInt(item.TrackableItem.ObjectID) = obTempTrackableItemID) = False Then
+                    If lst.Any(Function(item) Not item.TrackableItem Is Nothing AndAlso item.TrackableItem.ObjectID = obTempTrackableItemID) = False Then
                         Dim obROItem As New RepairOrderItem
                         ' With 2 items already on the order, the new item gets -3. Since lst grows
                         ' after each add, items added in one call get different negative IDs.

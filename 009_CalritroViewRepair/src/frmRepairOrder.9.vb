@@ -140,8 +140,8 @@ Partial Public Class frmRepairOrder
                             ' existing charges the return line gets -3 and the replacement line
                             ' gets -4.
                             oChargForItem.ObjectID = Math.Min(-(lCharges.Count + 1), lCharges.Select(Function(c) c.ObjectID).DefaultIfEmpty(0).Min() - 1)
-                            oChargForItem.RepairOrderID = CInt(oCurrentItem.OwnerID)
-                            oChargForItem.RepairOrderItemID = CInt(oCurrentItem.ObjectID)
+                            oChargForItem.RepairOrderID = oCurrentItem.OwnerID
+                            oChargForItem.RepairOrderItemID = oCurrentItem.ObjectID
                             oChargForItem.Product = New Common.wsRepairOrderAPI.Product
                             oChargForItem.Product.ObjectID = obROItems(Me.CurrentItemNo).ProductID
                             oChargForItem.Product.ProductCode = obROItems(Me.CurrentItemNo).ProductCode
@@ -166,8 +166,8 @@ Partial Public Class frmRepairOrder
                         Dim oCharg As New Common.wsRepairOrderAPI.RepairOrderCharge
 
                         oCharg.ObjectID = Math.Min(-(lCharges.Count + 1), lCharges.Select(Function(c) c.ObjectID).DefaultIfEmpty(0).Min() - 1)
-                        oCharg.RepairOrderID = CInt(oCurrentItem.OwnerID)
-                        oCharg.RepairOrderItemID = CInt(oCurrentItem.ObjectID)
+                        oCharg.RepairOrderID = oCurrentItem.OwnerID
+                        oCharg.RepairOrderItemID = oCurrentItem.ObjectID
                         oCharg.Product = New Common.wsRepairOrderAPI.Product
                         oCharg.Product.ObjectID = iProductID
                         oCharg.Product.ProductCode = drScanItem.Item("ProductCode").ToString
@@ -411,8 +411,8 @@ Partial Public Class frmRepairOrder
                 If Not bFound Then
                     Dim oCharg As New Common.wsRepairOrderAPI.RepairOrderCharge
                     oCharg.ObjectID = Math.Min(-(lCharges.Count + 1), lCharges.Select(Function(c) c.ObjectID).DefaultIfEmpty(0).Min() - 1)
-                    oCharg.RepairOrderID = CInt(oCurrentItem.OwnerID)
-                    oCharg.RepairOrderItemID = CInt(oCurrentItem.ObjectID)
+                    oCharg.RepairOrderID = oCurrentItem.OwnerID
+                    oCharg.RepairOrderItemID = oCurrentItem.ObjectID
                     oCharg.Product = New Common.wsRepairOrderAPI.Product
                     oCharg.Product.ObjectID = obROItems(Me.CurrentItemNo).ProductID
                     oCharg.Product.ProductCode = obROItems(Me.CurrentItemNo).ProductCode
