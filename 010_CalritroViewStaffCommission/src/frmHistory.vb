@@ -59,9 +59,9 @@ Public Class frmHistory
             If objTempDiscount.UpdatedEmployee <> "" Then
                 ' Values are added by position, so their order must match the three columns built
                 ' in CreateColumnStyleForTariffCommissionSetup.
-                dgvHistory.Rows.Add(CDate(objTempDiscount.EffectiveDate).ToString("dd/MMM/yyyy"), mCommon.formatStringToCurrency(CDec(objTempDiscount.ConnectionCommission.ToString)), objTempDiscount.UpdatedEmployee)
+                dgvHistory.Rows.Add(objTempDiscount.EffectiveDate.ToString("dd/MMM/yyyy"), mCommon.formatStringToCurrency(CDec(objTempDiscount.ConnectionCommission.ToString)), objTempDiscount.UpdatedEmployee)
             Else
-                dgvHistory.Rows.Add(CDate(objTempDiscount.EffectiveDate).ToString("dd/MMM/yyyy"), mCommon.formatStringToCurrency(CDec(objTempDiscount.ConnectionCommission.ToString)), objTempDiscount.CreatedEmployee)
+                dgvHistory.Rows.Add(objTempDiscount.EffectiveDate.ToString("dd/MMM/yyyy"), mCommon.formatStringToCurrency(CDec(objTempDiscount.ConnectionCommission.ToString)), objTempDiscount.CreatedEmployee)
             End If
         Next
     End Sub
