@@ -130,7 +130,7 @@ Partial Public Class frmDespatchRangeSelect
 
                             'If Connection should not be created after despatch then find 
                             'only alloacte and despatch connection
-                            If SaleOrderTypeID = 1 Then
+                            If SaleOrderTypeID = cConfig.SaleOrderType.SimCardOnly Then
                                 If IsConnectAfterDispatch Then
                                     drsConnection = FindConnection(dtConnection)
                                 Else
@@ -198,7 +198,7 @@ Partial Public Class frmDespatchRangeSelect
                                     ' component is retried even when an item is already set.
                                     If drsConnectionComponent.Length > 0 Then
                                         'If Not Trackable Item was scanned then need to search for the next free trackable item in connection component
-                                        If drsConnectionComponent(0)("TrackableItemID").ToString.Length > 0 And SaleOrderType <> 3 Then
+                                        If drsConnectionComponent(0)("TrackableItemID").ToString.Length > 0 And SaleOrderType <> cCommon.SaleOrderTypeEnum.Customer Then
                                         Else
 
 
@@ -298,7 +298,7 @@ Partial Public Class frmDespatchRangeSelect
 
                             End If
 
-                            If SaleOrderType = 3 Then
+                            If SaleOrderType = cCommon.SaleOrderTypeEnum.Customer Then
                                 ' Needs a row in dtSaleOrderItemCopy for this sale detail and
                                 ' item; with none, reading (0) throws. That copy row is itself
                                 ' altered before it is imported.
