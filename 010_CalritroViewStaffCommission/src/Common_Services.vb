@@ -216,8 +216,7 @@ Friend Module mCommon
             ' The pattern drops everything from the first tab to the end of each line, since ".*"
             ' stops at a line break. A block copied from a spreadsheet therefore pastes only its
             ' first column.
-            Dim sTemp As String = System.Text.RegularExpressions.Regex.Replace(MyString, "\t.*", "")
-            MyString = sTemp
+            MyString = System.Text.RegularExpressions.Regex.Replace(MyString, "\t.*", "")
 
             ' Lines are split on line feed alone, so a carriage return stays at the end of each
             ' line. Decimal.Parse accepts it as trailing white space.
