@@ -342,8 +342,7 @@ Public Class frmProductCommissionSetup
                 ' Only "Today" and "Specified Date" ask for confirmation. Answering Yes makes the
                 ' picker date the effective date of every changed row.
                 If cmbDateOption.SelectedIndex = 0 Or cmbDateOption.SelectedIndex = 2 Then
-                    Dim d As String = Format(dtpStaffCommissionAsOf.Value, "dd/MMM/yyyy")
-                    If MessageBox.Show("Do you want to update staff commission for " & d & "?", "calritro connect", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+                    If MessageBox.Show("Do you want to update staff commission for " & Format(dtpStaffCommissionAsOf.Value, "dd/MMM/yyyy") & "?", "calritro connect", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                         isHistorySave = False
                     End If
                 End If
