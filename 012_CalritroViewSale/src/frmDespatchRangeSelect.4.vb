@@ -435,9 +435,7 @@ Partial Public Class frmDespatchRangeSelect
                 ' rather than an empty table.
                 If foundRows IsNot Nothing AndAlso foundRows.Length > 0 Then
 
-                    Dim mDT As DataTable = foundRows.CopyToDataTable
-
-                    Return mDT
+                    Return foundRows.CopyToDataTable
                 End If
             End If
             Return Nothing
