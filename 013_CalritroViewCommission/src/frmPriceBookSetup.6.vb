@@ -548,8 +548,7 @@ Partial Public Class frmPriceBookSetUp
     ''' </summary>
     Public WriteOnly Property ValidationMessage() As String Implements PriceBook.IPriceBookSetUpView.ValidationMessage
         Set(ByVal value As String)
-            Dim strMsg As String = value
-            MessageBox.Show(strMsg, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show(value, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Set
     End Property
 
