@@ -610,8 +610,8 @@ Public Class frmSaleQtyAdjustment
         Try
             ' The value held is the column name, compared with "bSelect". A RowIndex of -1 is the
             ' header row.
-            Dim sProductCode As String = dgvSaleOrderDetail.Columns(e.ColumnIndex).Name
-            If (e.RowIndex > -1) AndAlso sProductCode = "bSelect" Then
+            Dim sColumnName As String = dgvSaleOrderDetail.Columns(e.ColumnIndex).Name
+            If (e.RowIndex > -1) AndAlso sColumnName = "bSelect" Then
                 Dim chkCell As DataGridViewCheckBoxCell = DirectCast(dgvSaleOrderDetail.Rows(e.RowIndex).Cells(e.ColumnIndex), DataGridViewCheckBoxCell)
                 If chkCell Is Nothing = False Then
                     ' During CellContentClick the check box value is not yet committed to the
