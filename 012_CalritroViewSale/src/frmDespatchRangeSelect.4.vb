@@ -426,7 +426,6 @@ Partial Public Class frmDespatchRangeSelect
     Public Property dtTrackableItems() As DataTable Implements SaleView.IDespatchRangeSelectView.dtTrackableItems
         Get
 
-            Dim mTrackableID As String = ""
             Dim foundRows1() As DataRow = FindDespatchDetail(ProductID, DespatchDetailID, mdtDespatchDetail, 0)
             ' When no despatch detail matches, the property returns Nothing.
             If foundRows1.Length > 0 Then
