@@ -345,7 +345,7 @@ Partial Public Class frmDespatchRangeSelect
     Private Sub btnAddToDespatch_Click(sender As Object, _
                                        e As EventArgs) Handles btnAddToDespatch.Click
         Try
-            Dim x As EnumerableRowCollection(Of DataRow)
+            Dim ticked As EnumerableRowCollection(Of DataRow)
             Dim unTicked As EnumerableRowCollection(Of Integer)
             Dim SaleDetailResults() As DataRow
             Dim DespatchDetailResults() As DataRow
@@ -374,14 +374,14 @@ Partial Public Class frmDespatchRangeSelect
                     untickedList.AddRange(unTicked.ToList)
 
                 End If
-                x = From row In mdsSearchResults.Tables(0) Where CBool(row("bActionSelect")) = True Select row
+                ticked = From row In mdsSearchResults.Tables(0) Where CBool(row("bActionSelect")) = True Select row
 
-                If Not x Is Nothing AndAlso x.ToList.Count > 0 Then
+                If Not ticked Is Nothing AndAlso ticked.ToList.Count > 0 Then
 
                     ' ToList takes a snapshot of the ticked rows before the loop. DespatchItems is
                     ' given the search results table and the row, so the loop does not enumerate
                     ' that table while it may be changing.
-                    x.ToList.ForEach(Sub(dr As DataRow)
+                    ticked.ToList.ForEach(Sub(dr As DataRow)
                                          DespatchItems(dr)
 
                                      End Sub)
