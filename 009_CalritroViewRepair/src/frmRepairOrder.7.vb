@@ -321,16 +321,16 @@ Partial Public Class frmRepairOrder
                 End If
             End If
 
-            Dim b As Boolean = False
+            Dim bAllowEditTrackableItem As Boolean = False
             ' Right 333 exempts the user from the loan-deposit rule for every item.
-            b = frmUserRightsValidate.VerifyUserRight(Enums.SecurityRights.RepairsBookIn_AllowEditTrackableItem_333, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID)
+            bAllowEditTrackableItem = frmUserRightsValidate.VerifyUserRight(Enums.SecurityRights.RepairsBookIn_AllowEditTrackableItem_333, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID)
 
             Dim i As Integer = 0
             For i = 0 To obRepairOrder.RepairOrderItems.Length - 1
                 ' The current item is checked through the form's properties, which hold unsaved
                 ' edits. Other items are checked against their stored objects.
                 If CurrentItemNo = i Then
-                    If IsLoanPhoneIssued AndAlso LoanPhoneProductID > 0 AndAlso LoanPhoneDeposit <= 0 AndAlso Not b Then
+                    If IsLoanPhoneIssued AndAlso LoanPhoneProductID > 0 AndAlso LoanPhoneDeposit <= 0 AndAlso Not bAllowEditTrackableItem Then
                         Me.Cursor = Cursors.Default
                         ValidationMessage = "You are not allowed to issue loan item without a deposit :" _
                                             & System.Environment.NewLine _
@@ -341,7 +341,7 @@ Partial Public Class frmRepairOrder
                     End If
                 Else
                     With obRepairOrder.RepairOrderItems(i)
-                        If .IsLoanPhoneIssued AndAlso Not .LoanPhoneProduct Is Nothing AndAlso .LoanPhoneProduct.ObjectID > 0 AndAlso .LoanPhoneDeposit <= 0 AndAlso Not b Then
+                        If .IsLoanPhoneIssued AndAlso Not .LoanPhoneProduct Is Nothing AndAlso .LoanPhoneProduct.ObjectID > 0 AndAlso .LoanPhoneDeposit <= 0 AndAlso Not bAllowEditTrackableItem Then
                             Me.Cursor = Cursors.Default
                             ValidationMessage = "You are not allowed to issue loan item without a deposit :" _
                                         & System.Environment.NewLine _
