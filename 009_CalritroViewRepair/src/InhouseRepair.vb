@@ -48,7 +48,7 @@ Public Class InhouseRepair
     End Sub
 
     Private Sub btnApply_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnApply.Click
-        If Not bCkeckingUserRight AndAlso Common.frmUserRightsValidate.VerifyUserRight(UserRight.eRight.ActionRepairCostApply, 2, Common.cSession.LogedInEmployeeID, True) Then
+        If Not bCkeckingUserRight AndAlso Common.frmUserRightsValidate.VerifyUserRight(UserRight.eRight.ActionRepairCostApply, Common.clsCommon.enumAccessType.CanModify, Common.cSession.LogedInEmployeeID, True) Then
             RaiseEvent ctxtCostLeave(ctxtCost, e)
         Else
             bCkeckingUserRight = False
@@ -86,7 +86,7 @@ Public Class InhouseRepair
         bCkeckingUserRight = True
         ' When the right is refused, the edit is discarded and focus leaves the cost box, so
         ' leaving it later does not prompt.
-        If Not Common.frmUserRightsValidate.VerifyUserRight(UserRight.eRight.ActionRepairCostApply, 2, Common.cSession.LogedInEmployeeID, True) Then
+        If Not Common.frmUserRightsValidate.VerifyUserRight(UserRight.eRight.ActionRepairCostApply, Common.clsCommon.enumAccessType.CanModify, Common.cSession.LogedInEmployeeID, True) Then
             ctxtCost.Modified = False
             itemRepairedGP.Focus()
         End If

@@ -204,7 +204,7 @@ Partial Public Class frmRepairOrder
 
             ' The right is checked once, and the result applies to every item in the loop
             ' below.
-            Dim bValidUserAllowedToIssueLoanPhoneWithoutDeposit As Boolean = frmUserRightsValidate.VerifyUserRight(cEnums.UserRight.IssueLoanPhoneWithoutDeposit, 2, cSession.LogedInEmployeeID, False)
+            Dim bValidUserAllowedToIssueLoanPhoneWithoutDeposit As Boolean = frmUserRightsValidate.VerifyUserRight(cEnums.UserRight.IssueLoanPhoneWithoutDeposit, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID, False)
 
             For iItem As Integer = 0 To obRepairOrder.RepairOrderItems.Length - 1
                 ' The current item is checked against the form's live loan fields, not its
@@ -258,7 +258,7 @@ Partial Public Class frmRepairOrder
                         Else
                             ' A payment that differs from the total is accepted only when the
                             ' user holds the CheckOutWithoutPayment right.
-                            If frmUserRightsValidate.VerifyUserRight(cEnums.UserRight.CheckOutWithoutPayment, 2, cSession.LogedInEmployeeID, False) Then
+                            If frmUserRightsValidate.VerifyUserRight(cEnums.UserRight.CheckOutWithoutPayment, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID, False) Then
                                 OrderPayment = GetPaymentFromTable(Me.Payment, Me.PaymentCard, Me.PaymentVoucher)
                             Else
                                 Me.Cursor = Cursors.Default
@@ -310,13 +310,13 @@ Partial Public Class frmRepairOrder
                             btnAddItem.Enabled = True
                             btnSearchItem.Enabled = True
                             txtScanItem.Enabled = True
-                            chkExcludeVAT.Enabled = frmUserRightsValidate.VerifyUserRight(cEnums.UserRight.VATExemption, 2, cSession.LogedInEmployeeID, False)
+                            chkExcludeVAT.Enabled = frmUserRightsValidate.VerifyUserRight(cEnums.UserRight.VATExemption, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID, False)
                             ' For a known customer marked VAT exempt, the exclusion box is
                             ' locked regardless of the user's right.
                             If iCustomerID <> 0 AndAlso bMarkAsVatExempt Then
                                 chkExcludeVAT.Enabled = False
                             Else
-                                chkExcludeVAT.Enabled = frmUserRightsValidate.VerifyUserRight(cEnums.UserRight.VATExemption, 2, cSession.LogedInEmployeeID, False)
+                                chkExcludeVAT.Enabled = frmUserRightsValidate.VerifyUserRight(cEnums.UserRight.VATExemption, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID, False)
                             End If
                         End If
                     End If

@@ -223,17 +223,17 @@ Partial Public Class frmRepairOrder
             Me.iLocationForIssueLoanItem = presenter.GetLocationForIssueLoanItem()
             Me.itemReceiveFromCustomer.ucItemLocation.lblLocation.Text = TranslateText("Receive location:", "")
             ' Exclude-VAT is enabled by right 1039. The New action reapplies this right.
-            Me.chkExcludeVAT.Enabled = frmUserRightsValidate.VerifyUserRight(1039, 2, cSession.LogedInEmployeeID)
-            Me.bAllowReplacemetWhenNotExpected = frmUserRightsValidate.VerifyUserRight(326, 2, cSession.LogedInEmployeeID, True)
-            Me.itemNotExpectedGP.Visible = frmUserRightsValidate.VerifyUserRight(325, 2, cSession.LogedInEmployeeID)
-            Me.issueLoanItem.chkLoanItemNotExpected.Visible = frmUserRightsValidate.VerifyUserRight(332, 2, cSession.LogedInEmployeeID)
-            Me.btnAddItem.Visible = frmUserRightsValidate.VerifyUserRight(334, 2, cSession.LogedInEmployeeID)
-            Me.itemReceiveFromCustomer.externalRepair.cmbSupplier.Enabled = frmUserRightsValidate.VerifyUserRight(329, 2, cSession.LogedInEmployeeID)
-            Me.bAlloweditPrice = frmUserRightsValidate.VerifyUserRight(331, 2, cSession.LogedInEmployeeID)
+            Me.chkExcludeVAT.Enabled = frmUserRightsValidate.VerifyUserRight(1039, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID)
+            Me.bAllowReplacemetWhenNotExpected = frmUserRightsValidate.VerifyUserRight(326, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID, True)
+            Me.itemNotExpectedGP.Visible = frmUserRightsValidate.VerifyUserRight(325, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID)
+            Me.issueLoanItem.chkLoanItemNotExpected.Visible = frmUserRightsValidate.VerifyUserRight(332, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID)
+            Me.btnAddItem.Visible = frmUserRightsValidate.VerifyUserRight(334, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID)
+            Me.itemReceiveFromCustomer.externalRepair.cmbSupplier.Enabled = frmUserRightsValidate.VerifyUserRight(329, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID)
+            Me.bAlloweditPrice = frmUserRightsValidate.VerifyUserRight(331, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID)
             ' The receive-replacement panel is hidden when the user holds right 339.
-            Me.itemReceiveFromCustomer.supplierReplacement.pnlReceiveReplacement.Visible = Not frmUserRightsValidate.VerifyUserRight(339, 2, cSession.LogedInEmployeeID)
+            Me.itemReceiveFromCustomer.supplierReplacement.pnlReceiveReplacement.Visible = Not frmUserRightsValidate.VerifyUserRight(339, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID)
             Dim bAllowchargeCostPrice As Boolean = False
-            Dim bviewchargecostprice As Boolean = frmUserRightsValidate.VerifyUserRight(1027, 2, cSession.LogedInEmployeeID)
+            Dim bviewchargecostprice As Boolean = frmUserRightsValidate.VerifyUserRight(1027, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID)
 
             If bviewchargecostprice Then
                 bAllowchargeCostPrice = True
@@ -375,7 +375,7 @@ Partial Public Class frmRepairOrder
             If Me.iCustomerID <> 0 AndAlso Me.bMarkAsVatExempt Then
                 Me.chkExcludeVAT.Enabled = False
             Else
-                Me.chkExcludeVAT.Enabled = frmUserRightsValidate.VerifyUserRight(1039, 2, cSession.LogedInEmployeeID)
+                Me.chkExcludeVAT.Enabled = frmUserRightsValidate.VerifyUserRight(1039, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID)
 
             End If
             ' Print defaults are restored from the copy counts read at load, discarding any change
@@ -503,7 +503,7 @@ Partial Public Class frmRepairOrder
             ' When the item is not expected, replacement needs right 326 (read at load) and the
             ' refund section is shown only with right 327.
             Me.customerReplacementGP.Enabled = Me.bAllowReplacemetWhenNotExpected
-            Me.issueCustomerRefundGP.Visible = frmUserRightsValidate.VerifyUserRight(327, 2, cSession.LogedInEmployeeID, True)
+            Me.issueCustomerRefundGP.Visible = frmUserRightsValidate.VerifyUserRight(327, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID, True)
         Else
             Me.customerReplacementGP.Enabled = True
             Me.issueCustomerRefundGP.Visible = True

@@ -232,12 +232,12 @@ Partial Public Class frmRepairOrder
             ' Price and cost each need their own user right. A failed check cancels the edit, so
             ' the cell keeps its value.
             If strColumnName = "Price" Then
-                If Not frmUserRightsValidate.VerifyUserRight(331, 2, cSession.LogedInEmployeeID, True) Then
+                If Not frmUserRightsValidate.VerifyUserRight(331, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID, True) Then
                     e.Cancel = True
                     Exit Sub
                 End If
             ElseIf strColumnName = "Cost" Then
-                If Not frmUserRightsValidate.VerifyUserRight(1010, 2, cSession.LogedInEmployeeID, True) Then
+                If Not frmUserRightsValidate.VerifyUserRight(1010, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID, True) Then
                     e.Cancel = True
                     Exit Sub
                 End If
