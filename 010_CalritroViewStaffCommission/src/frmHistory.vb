@@ -49,19 +49,19 @@ Public Class frmHistory
         ' it day-first or month-first.
         obj = Common.oWsCommission.HandsetTariffStaffCommissionListSearch(0, HandsetProductCategoryIDForTariffCommissionSetup, TariffProductCategoryIDForTariffCommissionSetup, "01/01/1800", True, auth_wsStaff).BusinessObjectList
 
-        Dim objTempDiscount As wsCommission.HandsetTariffStaffCommission
+        Dim objCommission As wsCommission.HandsetTariffStaffCommission
         ' Looping over an Object is late-bound; if the service returns no list, the exception
         ' reaches the Load handler's message box.
-        For Each objTempDiscount In obj
+        For Each objCommission In obj
 
             ' In VB a Nothing string compares equal to "", so a row with no UpdatedEmployee falls
             ' back to CreatedEmployee.
-            If objTempDiscount.UpdatedEmployee <> "" Then
+            If objCommission.UpdatedEmployee <> "" Then
                 ' Values are added by position, so their order must match the three columns built
                 ' in CreateColumnStyleForTariffCommissionSetup.
-                dgvHistory.Rows.Add(objTempDiscount.EffectiveDate.ToString("dd/MMM/yyyy"), mCommon.formatStringToCurrency(CDec(objTempDiscount.ConnectionCommission.ToString)), objTempDiscount.UpdatedEmployee)
+                dgvHistory.Rows.Add(objCommission.EffectiveDate.ToString("dd/MMM/yyyy"), mCommon.formatStringToCurrency(CDec(objCommission.ConnectionCommission.ToString)), objCommission.UpdatedEmployee)
             Else
-                dgvHistory.Rows.Add(objTempDiscount.EffectiveDate.ToString("dd/MMM/yyyy"), mCommon.formatStringToCurrency(CDec(objTempDiscount.ConnectionCommission.ToString)), objTempDiscount.CreatedEmployee)
+                dgvHistory.Rows.Add(objCommission.EffectiveDate.ToString("dd/MMM/yyyy"), mCommon.formatStringToCurrency(CDec(objCommission.ConnectionCommission.ToString)), objCommission.CreatedEmployee)
             End If
         Next
     End Sub
@@ -81,18 +81,18 @@ Public Class frmHistory
         obj = Common.oWsCommission.ProductStaffCommissionList(0, ProductIDForProductCommissionSetup, 0, 0, "", False, "01/01/1800", True, frmProductCommissionSetup.auth_wsStaff)
         Dim oTempProductStaffCommission As Object
         oTempProductStaffCommission = obj.BusinessObjectList
-        For Each objTempDiscount As wsCommission.ProductStaffCommission In oTempProductStaffCommission
+        For Each objCommission As wsCommission.ProductStaffCommission In oTempProductStaffCommission
             ' A row that fails, such as an unparsable EffectiveDate, is left out and the remaining
             ' rows still load.
             Try
-                Dim EffectiveDate As DateTime = DateTime.Parse(objTempDiscount.EffectiveDate)
+                Dim EffectiveDate As DateTime = DateTime.Parse(objCommission.EffectiveDate)
                 ' The month is abbreviated in the current culture, and "/" becomes that culture's
                 ' date separator.
                 Dim cutStartDate As String = Format(EffectiveDate, "dd/MMM/yyyy")
-                If objTempDiscount.UpdatedEmployee <> "" Then
-                    dgvHistory.Rows.Add(cutStartDate, mCommon.formatStringToCurrency(objTempDiscount.NonConnectionCommission), mCommon.formatStringToCurrency(objTempDiscount.ConnectionCommission), objTempDiscount.UpdatedEmployee)
+                If objCommission.UpdatedEmployee <> "" Then
+                    dgvHistory.Rows.Add(cutStartDate, mCommon.formatStringToCurrency(objCommission.NonConnectionCommission), mCommon.formatStringToCurrency(objCommission.ConnectionCommission), objCommission.UpdatedEmployee)
                 Else
-                    dgvHistory.Rows.Add(cutStartDate, mCommon.formatStringToCurrency(objTempDiscount.NonConnectionCommission), mCommon.formatStringToCurrency(objTempDiscount.ConnectionCommission), objTempDiscount.CreatedEmployee)
+                    dgvHistory.Rows.Add(cutStartDate, mCommon.formatStringToCurrency(objCommission.NonConnectionCommission), mCommon.formatStringToCurrency(objCommission.ConnectionCommission), objCommission.CreatedEmployee)
                 End If
             Catch ex As Exception
 
