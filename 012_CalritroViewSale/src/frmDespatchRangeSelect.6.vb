@@ -109,7 +109,7 @@ Partial Public Class frmDespatchRangeSelect
         Dim drCurSaleDetail() As DataRow
         Dim strSerialNo As String = ""
         Dim dsFromWeb As DataSet
-        Dim strTrackableItemFormatDefault As Boolean
+        Dim bTrackableItemFormatDefault As Boolean
         Dim drTrackableItemDespatch() As DataRow
         Dim dcCurColumn As DataColumn
 
@@ -117,9 +117,9 @@ Partial Public Class frmDespatchRangeSelect
             ' Setting 30 chooses where QtyPicked on new lines comes from. A missing table, a
             ' missing row or a NULL value all default to True (PickListQty).
             If Not SystemSettings.Tables("tblSystemSetting") Is Nothing AndAlso SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=30").Length > 0 Then
-                strTrackableItemFormatDefault = IIf(IsDBNull(SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=30")(0).Item("Value")), True, SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=30")(0).Item("Value"))
+                bTrackableItemFormatDefault = IIf(IsDBNull(SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=30")(0).Item("Value")), True, SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=30")(0).Item("Value"))
             Else
-                strTrackableItemFormatDefault = True
+                bTrackableItemFormatDefault = True
             End If
             drConnection = FindConnection(dtConnection, ConnectionID, 0)
 
@@ -177,7 +177,7 @@ Partial Public Class frmDespatchRangeSelect
                                         drNewDespatchDetail.Item("ManufacturerName") = drSaleDetail(0).Item("ManufacturerName")
                                         drNewDespatchDetail.Item("QtyOrdered") = drSaleDetail(0).Item("Quantity")
                                         drNewDespatchDetail.Item("QtyOnBackOrder") = drSaleDetail(0).Item("BackOrderQty")
-                                        If strTrackableItemFormatDefault Then
+                                        If bTrackableItemFormatDefault Then
                                             drNewDespatchDetail.Item("QtyPicked") = drSaleDetail(0).Item("PickListQty")
                                         Else
                                             drNewDespatchDetail.Item("QtyPicked") = drSaleDetail(0).Item("AllocatedQty")
