@@ -192,9 +192,9 @@ Public Class frmDealerReturnRangeSelect
                         If drFormatFound.Length = 0 Then
                             dgv.Columns(col.ColumnName).Visible = False
                         Else
-                            Dim iFormatNo As String = col.ColumnName.Replace("Format", "")
-                            If iFormatNo <> String.Empty AndAlso IsNumeric(iFormatNo) Then
-                                mVisibleFormatList.Add(Integer.Parse(iFormatNo))
+                            Dim sFormatNo As String = col.ColumnName.Replace("Format", "")
+                            If sFormatNo <> String.Empty AndAlso IsNumeric(sFormatNo) Then
+                                mVisibleFormatList.Add(Integer.Parse(sFormatNo))
                             End If
                         End If
                     End If
