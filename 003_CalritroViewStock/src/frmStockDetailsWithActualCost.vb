@@ -223,7 +223,7 @@ Public Class frmStockDetailsWithActualCost
                 ' On a GRN row the location Tag is never set, so CInt gives 0 here.
                 Dim LocationID As DataGridViewTextBoxCell = dgvDetails.Rows(e.RowIndex).Cells(8)
 
-                Dim dResult As DataSet = Common.Common.oWS.StockActualCostTrackableLevelDetail(iSiteID, iProductID, CInt(GRNID.Tag), CInt(LocationID.Tag), iItemStatus, cSession.DealerCode)
+                Dim dsResult As DataSet = Common.Common.oWS.StockActualCostTrackableLevelDetail(iSiteID, iProductID, CInt(GRNID.Tag), CInt(LocationID.Tag), iItemStatus, cSession.DealerCode)
 
                 With sfdResult
                     .DefaultExt = "txt"
@@ -239,9 +239,9 @@ Public Class frmStockDetailsWithActualCost
                     Dim sw As New System.IO.StreamWriter(TrimmedFileName)
                     sw.WriteLine(mCommon.TranslateText("Trackable Number", "") & ", " & mCommon.TranslateText("Actual Cost", "") & ", " & mCommon.TranslateText("Date of GRN", "") & ", " & mCommon.TranslateText("Product Department", "") & ", " & mCommon.TranslateText("Location", "") & ", " & mCommon.TranslateText("Bin/Bulk", ""))
                     'With grid headings as first line in excel file write records to text file. 
-                    For Each row As DataRow In dResult.Tables(0).Rows
+                    For Each row As DataRow In dsResult.Tables(0).Rows
                         Dim intColumn As Integer = 0
-                        For Each col As DataColumn In dResult.Tables(0).Columns
+                        For Each col As DataColumn In dsResult.Tables(0).Columns
                             sw.Write(CsvField(row(intColumn)))
                             ' This expects six columns in the same order as the header line. No
                             ' comma is written after index 5.
