@@ -265,13 +265,13 @@ Partial Public Class frmPriceBookSetUp
                 ' category name of a detail row does nothing here.
                 If dgvDetails.Columns(e.ColumnIndex).Name = "Collaps" OrElse dgvDetails.Columns(e.ColumnIndex).Name = "ProductCategoryName" Then
                     If dgvDetails.Rows(e.RowIndex).Cells("bHeader").Value = True Then
-                        Dim iCollaps As DataGridViewImageCell
+                        Dim dgvCollapsCell As DataGridViewImageCell
 
-                        iCollaps = CType(dgvDetails.Rows(e.RowIndex).Cells("Collaps"), DataGridViewImageCell)
+                        dgvCollapsCell = CType(dgvDetails.Rows(e.RowIndex).Cells("Collaps"), DataGridViewImageCell)
                         Dim bExpand As Boolean = True
                         ' A "MINUS" tag marks an expanded category, so this click collapses it.
                         ' Any other tag expands it.
-                        If iCollaps.Tag.ToString = "MINUS" Then bExpand = False
+                        If dgvCollapsCell.Tag.ToString = "MINUS" Then bExpand = False
 
                         ToggleCategory(e.RowIndex, bExpand)
                     End If
