@@ -296,7 +296,7 @@ Partial Public Class ucCustomerPanel
             iCustomerID = CInt(drSaleCustomer("CustomerID"))
             ' The address validation prompt is reset only when the customer changes, so the same
             ' customer is not prompted twice.
-            If Not bAddressValidationMessagePrompetedCustomerID = iCustomerID Then bAddressValidationMessagePrompeted = False
+            If Not iAddressValidationMessagePrompetedCustomerID = iCustomerID Then bAddressValidationMessagePrompeted = False
             SetCustomerScreen(True)
             ' drSaleCustomer must be set before this call, because LoadLookup reads its
             ' CustomerTypeID to choose the source list.

@@ -291,7 +291,7 @@ Partial Class ucCustomerPanel
                     End If
                     ' The flag is stored together with the customer it was asked for, so the
                     ' answer belongs to iCustomerID.
-                    bAddressValidationMessagePrompeted = True : bAddressValidationMessagePrompetedCustomerID = iCustomerID
+                    bAddressValidationMessagePrompeted = True : iAddressValidationMessagePrompetedCustomerID = iCustomerID
                 End If
             End If
         End If

@@ -383,7 +383,7 @@ Partial Public Class ucCustomerPanel
     ''' start as False and 0 until assigned.
     ''' </summary>
     Private bAddressValidationMessagePrompeted As Boolean
-    Private bAddressValidationMessagePrompetedCustomerID As Integer
+    Private iAddressValidationMessagePrompetedCustomerID As Integer
 
 
     'ID:0188 EE marketing preference variables moved to here from designer
