@@ -346,7 +346,7 @@ Partial Public Class ucCustomerPanel
 
 #End Region
 
-    ''Bug ID 253 - to notify Mandotory fields is not set on Customer Details
+    ''To notify Mandotory fields is not set on Customer Details
     Public bCustomerMandetoryFieldValidation As Boolean
     ''' <summary>
     ''' Starts at the enum's zero value until assigned.
@@ -383,7 +383,7 @@ Partial Public Class ucCustomerPanel
     ''' start as False and 0 until assigned.
     ''' </summary>
     Private bAddressValidationMessagePrompeted As Boolean
-    Private bAddressValidationMessagePrompetedCustomerID As Integer
+    Private iAddressValidationMessagePrompetedCustomerID As Integer
 
 
     'ID:0188 EE marketing preference variables moved to here from designer

@@ -204,7 +204,7 @@ Partial Public Class frmRepairOrder
 
             ' The right is checked once, and the result applies to every item in the loop
             ' below.
-            Dim bValidUserAllowedToIssueLoanPhoneWithoutDeposit As Boolean = frmUserRightsValidate.VerifyUserRight(cEnums.UserRight.IssueLoanPhoneWithoutDeposit, 2, cSession.LogedInEmployeeID, False)
+            Dim bValidUserAllowedToIssueLoanPhoneWithoutDeposit As Boolean = frmUserRightsValidate.VerifyUserRight(cEnums.UserRight.IssueLoanPhoneWithoutDeposit, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID, False)
 
             For iItem As Integer = 0 To obRepairOrder.RepairOrderItems.Length - 1
                 ' The current item is checked against the form's live loan fields, not its
@@ -219,7 +219,7 @@ Partial Public Class frmRepairOrder
                         Exit Sub
                     End If
                 Else
-                    Dim roi As RepairOrderItem = CType(obRepairOrder.RepairOrderItems(iItem), RepairOrderItem)
+                    Dim roi As RepairOrderItem = obRepairOrder.RepairOrderItems(iItem)
                     If roi.IsLoanPhoneIssued AndAlso Not roi.LoanPhoneProduct Is Nothing AndAlso roi.LoanPhoneProduct.ObjectID > 0 AndAlso roi.LoanPhoneDeposit <= 0 AndAlso Not bValidUserAllowedToIssueLoanPhoneWithoutDeposit Then
                         Me.Cursor = Cursors.Default
                         ValidationMessage = "You are not allowed to issue loan item without a deposit :" & Environment.NewLine & roi.Product.ProductCode & " - " & roi.TrackableItem.TrackableItemNumbers(0).TrackableNumber
@@ -258,7 +258,7 @@ Partial Public Class frmRepairOrder
                         Else
                             ' A payment that differs from the total is accepted only when the
                             ' user holds the CheckOutWithoutPayment right.
-                            If frmUserRightsValidate.VerifyUserRight(cEnums.UserRight.CheckOutWithoutPayment, 2, cSession.LogedInEmployeeID, False) Then
+                            If frmUserRightsValidate.VerifyUserRight(cEnums.UserRight.CheckOutWithoutPayment, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID, False) Then
                                 OrderPayment = GetPaymentFromTable(Me.Payment, Me.PaymentCard, Me.PaymentVoucher)
                             Else
                                 Me.Cursor = Cursors.Default
@@ -310,13 +310,13 @@ Partial Public Class frmRepairOrder
                             btnAddItem.Enabled = True
                             btnSearchItem.Enabled = True
                             txtScanItem.Enabled = True
-                            chkExcludeVAT.Enabled = frmUserRightsValidate.VerifyUserRight(cEnums.UserRight.VATExemption, 2, cSession.LogedInEmployeeID, False)
+                            chkExcludeVAT.Enabled = frmUserRightsValidate.VerifyUserRight(cEnums.UserRight.VATExemption, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID, False)
                             ' For a known customer marked VAT exempt, the exclusion box is
                             ' locked regardless of the user's right.
                             If iCustomerID <> 0 AndAlso bMarkAsVatExempt Then
                                 chkExcludeVAT.Enabled = False
                             Else
-                                chkExcludeVAT.Enabled = frmUserRightsValidate.VerifyUserRight(cEnums.UserRight.VATExemption, 2, cSession.LogedInEmployeeID, False)
+                                chkExcludeVAT.Enabled = frmUserRightsValidate.VerifyUserRight(cEnums.UserRight.VATExemption, clsCommon.enumAccessType.CanModify, cSession.LogedInEmployeeID, False)
                             End If
                         End If
                     End If
@@ -471,10 +471,10 @@ Partial Public Class frmRepairOrder
 
                 ' If several charges of a type exist, only the last one found is removed.
                 For Each roic As RepairOrderCharge In lstROCF
-                    If roic.RepairOrderItemID = CInt(roi.ObjectID) AndAlso roic.TypeID = cEnums.RepairChargeTypes.CustomerItemReplaced Then
+                    If roic.RepairOrderItemID = roi.ObjectID AndAlso roic.TypeID = cEnums.RepairChargeTypes.CustomerItemReplaced Then
                         iCustomerItemReplacedItemChargeID = roic.ObjectID
                     End If
-                    If roic.RepairOrderItemID = CInt(roi.ObjectID) AndAlso roic.TypeID = cEnums.RepairChargeTypes.CustomerItemReplacedLabour Then
+                    If roic.RepairOrderItemID = roi.ObjectID AndAlso roic.TypeID = cEnums.RepairChargeTypes.CustomerItemReplacedLabour Then
                         iCustomerItemReplacedLabourChargeID = roic.ObjectID
                     End If
                 Next

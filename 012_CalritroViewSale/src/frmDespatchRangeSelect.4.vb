@@ -365,7 +365,6 @@ Partial Public Class frmDespatchRangeSelect
 
     Public Property TrackableFormatID() As Integer Implements SaleView.IDespatchRangeSelectView.TrackableFormatID
         Get
-            'FB1158
             Return IIf(cboTrackableFormat.SelectedValue IsNot Nothing, cboTrackableFormat.SelectedValue, 0)
         End Get
         Set(value As Integer)
@@ -427,7 +426,6 @@ Partial Public Class frmDespatchRangeSelect
     Public Property dtTrackableItems() As DataTable Implements SaleView.IDespatchRangeSelectView.dtTrackableItems
         Get
 
-            Dim mTrackableID As String = ""
             Dim foundRows1() As DataRow = FindDespatchDetail(ProductID, DespatchDetailID, mdtDespatchDetail, 0)
             ' When no despatch detail matches, the property returns Nothing.
             If foundRows1.Length > 0 Then
@@ -436,9 +434,7 @@ Partial Public Class frmDespatchRangeSelect
                 ' rather than an empty table.
                 If foundRows IsNot Nothing AndAlso foundRows.Length > 0 Then
 
-                    Dim mDT As DataTable = foundRows.CopyToDataTable
-
-                    Return mDT
+                    Return foundRows.CopyToDataTable
                 End If
             End If
             Return Nothing
