@@ -198,7 +198,7 @@ Partial Public Class frmDespatchRangeSelect
                                     ' component is retried even when an item is already set.
                                     If drsConnectionComponent.Length > 0 Then
                                         'If Not Trackable Item was scanned then need to search for the next free trackable item in connection component
-                                        If drsConnectionComponent(0)("TrackableItemID").ToString.Length > 0 And SaleOrderType <> cCommon.SaleOrderTypeEnum.Customer Then
+                                        If drsConnectionComponent(0)("TrackableItemID").ToString.Length > 0 And SaleOrderType <> 3 Then
                                         Else
 
 
@@ -298,7 +298,7 @@ Partial Public Class frmDespatchRangeSelect
 
                             End If
 
-                            If SaleOrderType = cCommon.SaleOrderTypeEnum.Customer Then
+                            If SaleOrderType = 3 Then
                                 ' Needs a row in dtSaleOrderItemCopy for this sale detail and
                                 ' item; with none, reading (0) throws. That copy row is itself
                                 ' altered before it is imported.
