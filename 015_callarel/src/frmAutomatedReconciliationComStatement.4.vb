@@ -406,7 +406,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
                     ' carries its name.
                     dsExactMatch = New DataSet
                     dsExactMatch.Tables.Add(mdsConnectionElementPaymentDetail.Tables(table_index).TableName)
-                    'AC-85 Remove all sqlhelper calling and run everything inside the class
+                    'Remove all sqlhelper calling and run everything inside the class
                     dsExactMatch.Merge(mdsConnectionElementPaymentDetail.Tables(table_index).Select("CommissionDueDate<=#" & Date.Now.Date.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#AND (CommissionDue - ISNULL(CommissionPaid,0))= " & dFileValue.ToString(System.Globalization.CultureInfo.InvariantCulture) & "AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC"))
 
                     ' Rows were sorted by due date ascending, so row 0 is this table's earliest
@@ -471,7 +471,7 @@ Partial Public Class frmAutomatedReconciliationComStatement
                         dsExactMatch = New DataSet
                         dsExactMatch.Tables.Add(mdsConnectionElementPaymentDetail.Tables(table_index).TableName)
 
-                        'AC-85 Remove all sqlhelper calling and run everything inside the class
+                        'Remove all sqlhelper calling and run everything inside the class
                         dsExactMatch.Merge(mdsConnectionElementPaymentDetail.Tables(table_index).Select("CommissionDueDate>#" & Date.Now.Date.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#AND (CommissionDue - ISNULL(CommissionPaid,0))= " & dFileValue.ToString(System.Globalization.CultureInfo.InvariantCulture) & "AND ConnectionComponentID IN(" & sCurrentConnectionComponentIDs & ")", "CommissionDueDate ASC"))
                         ' As in the due date search, row 0 is this table's earliest exact match,
                         ' and only a strictly earlier date from a later table replaces it.
