@@ -266,7 +266,6 @@ Partial Public Class frmB2BConnecting
                 Dim HeaderNode As HeaderNodeInfo
                 HeaderNode = CType(pNode.Tag, HeaderNodeInfo)
                 Dim nConnectionID As Integer = HeaderNode.ConnectionID
-                '1752
                 Dim drA As DataRow() = dtConnection.Select("ConnectionID =" & nConnectionID, Nothing, DataViewRowState.CurrentRows)
                 ' A header takes bIsSelect when its connection row is missing or has bActive True.
                 ' A connection whose bActive is not True is always left unchecked.
