@@ -90,7 +90,6 @@ Partial Public Class frmB2BFinancialDetailEdit
     Private bShowTotalForProductLineLabel As Boolean
     Private mbKitFundProductwithVat As Boolean
 
-    'SPP-550
     Private TaxRuleID As Integer
 #End Region
 
