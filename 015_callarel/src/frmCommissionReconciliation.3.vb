@@ -143,7 +143,6 @@ Partial Public Class frmCommissionReconciliation
             Throw ex
         End Try
     End Function
-    'SA-455
     Private Function CalculateTotals()
         ' Totals cover only the rows in mdvSearchData, so they follow the current date and
         ' outstanding filters. A failure here shows a message box instead of being rethrown, so
@@ -155,14 +154,12 @@ Partial Public Class frmCommissionReconciliation
         Dim dOutstanding As Decimal
         Dim dDiscrepancy As Decimal
         Try
-            'SA-455
             For Each drView In mdvSearchData
                 dTotalCommission = dTotalCommission + drView("TotalCommissionDue")
                 dPaidCommission = dPaidCommission + drView("PaidCommission")
                 dExpectedCommission = dExpectedCommission + drView("ExpectedCommission")
                 dOutstanding = dOutstanding + drView("Outstanding")
             Next
-            'SA-455
             ctxtExpected.Amount = Decimal.Round(dExpectedCommission, 2)
             ctxtPaid1.Amount = Decimal.Round(dPaidCommission, 2)
             ctxtPaid2.Amount = Decimal.Round(dPaidCommission, 2)
