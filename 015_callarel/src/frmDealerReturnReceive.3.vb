@@ -445,7 +445,7 @@ Partial Public Class frmDealerReturnReceive
             Dim dr As DataRow
             dr = ds.Tables(0).NewRow()
             dr("DealerReturnDetailStatusID") = 0
-            dr("Name") = mCommon.TranslateText("<<Not Set>>") 'Bug 5553 - translation done
+            dr("Name") = mCommon.TranslateText("<<Not Set>>")
             ds.Tables(0).Rows.InsertAt(dr, 0)
 
             ' Index 0 is the "<<Not Set>>" row with ID 0. If the service call fails, the message
@@ -524,7 +524,7 @@ Partial Public Class frmDealerReturnReceive
             Dim dr As DataRow
             dr = ds.Tables(0).NewRow()
             dr("ReturnReasonID") = 0
-            dr("ReturnReason") = mCommon.TranslateText("<<Not Set>>") 'Bug 5553 - translation done
+            dr("ReturnReason") = mCommon.TranslateText("<<Not Set>>")
             ds.Tables(0).Rows.InsertAt(dr, 0)
 
             ' As in DealerReturnDetailStatusList, ID 0 is the "<<Not Set>>" entry and a failure
