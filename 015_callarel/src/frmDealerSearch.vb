@@ -557,7 +557,6 @@ Public Class frmDealerSearch
                 .AllowNew = False
             End With
 
-            'Fix for Issue No.709
             catStr = cmbApproved.Text()
             ' Option Compare Text makes this match case-insensitive. Any other text leaves the
             ' RowFilter on this view as it was, and the status filter reaches the server as
