@@ -214,7 +214,7 @@ Partial Public Class frmDespatchN
                             Dim drConnection As DataRow = mdsConnetedConnections.Tables("tblConnection").Select("ConnectionID =" & iConnectionID)(0)
                             ' For connection type 2, the connection is marked bEquipmentPending
                             ' when any of its components is a product of ProductTypeID 1.
-                            If drConnection("ConnectionTypeID") = 2 Then    'dev Issue #4877
+                            If drConnection("ConnectionTypeID") = 2 Then
                                 If dsSave.Tables("tblConnectionComponent") IsNot Nothing AndAlso dsSave.Tables("tblConnectionComponent").Rows.Count > 0 Then
                                     For Each drConnComponent As DataRow In dsSave.Tables("tblConnectionComponent").Select("ConnectionID=" & iConnectionID)
                                         Dim sNonSerializedProducts As DataRow() = dtProduct.Select("ProductID=" & drConnComponent("ProductID") & " And ProductTypeID = 1")
