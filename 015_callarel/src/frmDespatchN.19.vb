@@ -276,7 +276,6 @@ Partial Public Class frmDespatchN
 
     Private Sub lblSaleReference_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblSaleReference.LinkClicked
         'Opens the sales screen on sale reference click while despatch
-        'ticket 4159
         Try
 
             If iSaleID > 0 Then
