@@ -38,7 +38,7 @@ Partial Public Class frmDespatchN
             If (cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=64").Length > 0) Then
                 bEditDespatchDate = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=64")(0)("Value")
             End If
-            'get pending document printing setting (ref no - BugTracker #1802)
+            'get pending document printing setting
 
             If (cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=100").Length > 0) Then
                 mbPendingDocumentPrintingSystemSetting = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=100")(0)("Value")
