@@ -25,7 +25,6 @@ Partial Public Class frmGlobalPurchaseOrder
         Dim dc5 As New DataColumn("SupplierID", Type.GetType("System.Int64"))
         dtUniqSupProduct.Columns.Add(dc5)
 
-        ''000273
         Dim dtUniqSupIDAndSOIDWithID As New DataTable
         Dim dc6 As New DataColumn("SaleOrderID", Type.GetType("System.Int64"))
         dtUniqSupIDAndSOIDWithID.Columns.Add(dc6)
@@ -290,8 +289,6 @@ Partial Public Class frmGlobalPurchaseOrder
                 drSupp("SupplierID") = drCurr("SupplierID")
                 dtUniqSOIDs.Rows.Add(drSupp)
             End If
-
-            '000273
 
             If drCurr("bHeader") = True Then
                 Dim dr4 As DataRow = dtSupplierProducts.NewRow
