@@ -304,7 +304,7 @@ Public Class frmHeadOfficeReturn
                 ' end in a False return rather than an exception.
                 If InStr(ex.Message, "Concurrency") Then
                     mCommon.MsgBox(GetResourceString("ConcurrencyErr_Msg"), MsgBoxStyle.Information, "salestar connect")
-                ElseIf InStr(ex.Message, "FOREIGN KEY") Then ' 2008.09.02 B5023
+                ElseIf InStr(ex.Message, "FOREIGN KEY") Then
                     mCommon.MsgBox(GetResourceString("ConcurrencyErr_Msg"), MsgBoxStyle.Information, "salestar connect")
                 Else
                     ShowError("Error Saving: ", ex.Message)
@@ -1144,7 +1144,7 @@ Public Class frmHeadOfficeReturn
             Save(dsMain, True)
         Catch ex As Exception
             ' Other exceptions are shown as a saving error.
-            If InStr(ex.Message, "COLUMN FORIGN") Then ' 2008.09.02 B5023
+            If InStr(ex.Message, "COLUMN FORIGN") Then
                 mCommon.MsgBox(GetResourceString("ConcurrencyErr_Msg"), MsgBoxStyle.Information, "salestar connect")
             Else
                 ShowError("Error Saving: ", ex.Message)
