@@ -139,8 +139,8 @@ Partial Public Class frmLeads
 
     Private msPreviousNote As String
     Private msPreviousCompany As String
-    Private msPreviousCompanyRegNo As String '2016-02-09 IssueID=3892
-    Private msPreviousVatNo As String '12989
+    Private msPreviousCompanyRegNo As String
+    Private msPreviousVatNo As String
     ''' <summary>
     ''' A Date field starts at Date.MinValue, which is earlier than any DateTimePicker's MinDate.
     ''' Assigning it to a picker's Value before it has been set throws ArgumentOutOfRangeException.
@@ -176,11 +176,6 @@ Partial Public Class frmLeads
     Private miCustomerType As Integer
     Private miCustomerUD As Integer
 
-    'mantis: 0014387
-    'start
-    'End
-
-    'Variables for bug 14737
     Private preTitle, preMarialStatus, preResidentialStatus, preEmployeeStatis, preEmployeeType As Integer
     ''' <summary>
     ''' Every name in this list is a String and starts as Nothing. The VB = operator treats Nothing
@@ -215,6 +210,5 @@ Partial Public Class frmLeads
     ''' </summary>
     Public sNote As String
     Private sNewActivity() As String
-    ' 0010395
 
 End Class
