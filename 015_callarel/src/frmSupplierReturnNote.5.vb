@@ -64,7 +64,7 @@ Partial Public Class frmSupplierReturnNote
 
     Protected Sub BindLookups()
         Try
-            'FL-137 Filter out inactive suppliers
+            'Filter out inactive suppliers
             Dim dvSuppliers As DataView = New DataView(mdsLookups.Tables("tblSupplier").Copy())
             ' The Boolean concatenates as its text, giving the filter "bIsActive=True".
             dvSuppliers.RowFilter = "bIsActive=" & True
