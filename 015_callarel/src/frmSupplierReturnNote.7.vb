@@ -12,7 +12,7 @@ Partial Public Class frmSupplierReturnNote
     ''' <summary>   Assigns cost and value to tblSupplierReturnDetail and tblSupplierReturnItem </summary>
     ''' <returns>   Nothing </returns>
     ''' <remarks>   when 
-    ''' <para>      created: 14/07/2011  ref. no. 154  </para> </remarks>
+    ''' <para>      created: 14/07/2011 </para> </remarks>
     Private Sub AssignCalculatedTotals(ByRef ds As Data.DataSet)
 
         Dim dtReturnDetail, dtReturnItem As Data.DataTable
@@ -154,8 +154,8 @@ Partial Public Class frmSupplierReturnNote
     ''' <summary> Saves the Supplier Return Note</summary>
     ''' <returns>   true or false </returns>
     ''' <remarks>   when 
-    ''' <para>      created: 20/08/2010 Ref.No. IT157</para> 
-    '''             modified ref.56  </remarks>
+    ''' <para>      created: 20/08/2010</para> 
+    '''             modified  </remarks>
     Private Function UpdateData(ByRef DS As DataSet, ByVal bCheckStatus As Boolean) As Boolean
         Dim dsChanges As DataSet
         Dim dsReload As DataSet
@@ -370,7 +370,7 @@ Partial Public Class frmSupplierReturnNote
     ''' <summary>   Calls report form. </summary>
     ''' <returns>   Nothing </returns>
     ''' <remarks>   when 
-    ''' <para>      created: 13/07/2011  ref. no. 5.3 </para> </remarks>
+    ''' <para>      created: 13/07/2011 </para> </remarks>
     Private Sub LoadReport(ByVal bGetUserConfirmation As Boolean)
         Dim oRpt As Calritro.Reports.rptSupplierReturnNote
         Dim enParams() As ParameterDiscreteValue
@@ -484,8 +484,8 @@ Partial Public Class frmSupplierReturnNote
     ''' <summary>   Get Company Details </summary>
     ''' <returns>   nothing</returns>
     ''' <remarks>   when 
-    ''' <para>      created: 08/07/2011  ref. no. 5.3 </para> 
-    '''             modified 30/11/2011 a Ref.No. 169</remarks>
+    ''' <para>      created: 08/07/2011 </para> 
+    '''             modified 30/11/2011</remarks>
     Private Sub GetComapnyDetails(ByRef CompanyName As String, ByRef CompanyAddress As String, ByRef Registration As String)
         ' Only the first company row is used, and null fields become empty strings. If the service
         ' call throws, the ByRef arguments are left as the caller passed them.
@@ -512,7 +512,7 @@ Partial Public Class frmSupplierReturnNote
     ''' <summary>   Gets Report DataSet. </summary>
     ''' <returns>   Report dataset </returns>
     ''' <remarks>   when 
-    ''' <para>      created: 13/07/2011  ref. no. 5.3 </para> </remarks>
+    ''' <para>      created: 13/07/2011 </para> </remarks>
     Private Function GetRptDS() As DataSet
 
         Try
