@@ -275,7 +275,7 @@ Public Class frmSupplierReturn
             Return ds
         Catch ex As Exception
             ' On failure the function returns Nothing.
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Function
 
@@ -524,7 +524,7 @@ Public Class frmSupplierReturn
                 End If
             Next
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
@@ -677,7 +677,7 @@ Public Class frmSupplierReturn
             ds.Merge(Common.oWS.TrackableFormatList(0, cSession.DealerCode))
             ds.Merge(Common.oWS.SupplierReturnReasonList(0, cSession.DealerCode))
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Function
 
@@ -711,7 +711,7 @@ Public Class frmSupplierReturn
                 .DisplayMember = "Name"
             End With
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
@@ -806,7 +806,7 @@ Public Class frmSupplierReturn
             End If
 
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
@@ -854,7 +854,7 @@ Public Class frmSupplierReturn
             End With
             dgHistory.DataSource = DVea
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
@@ -907,7 +907,7 @@ Public Class frmSupplierReturn
             r("SupplierCreditNoteReference") = txtCreditNoteReference.Text
 
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
 
     End Sub
@@ -1005,7 +1005,7 @@ Public Class frmSupplierReturn
             End With
 
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
@@ -1021,7 +1021,7 @@ Public Class frmSupplierReturn
             End Select
 
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
@@ -1051,7 +1051,7 @@ Public Class frmSupplierReturn
                 .Add(TS)
             End With
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
 
         TS = New DataGridTableStyle
@@ -1072,7 +1072,7 @@ Public Class frmSupplierReturn
                 .Add(TS)
             End With
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
@@ -1181,7 +1181,7 @@ Public Class frmSupplierReturn
             Form.crvReport.ReportSource = rpt
             Form.ShowDialog()
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         Finally
             rpt.Close()
             rpt.Dispose()
@@ -1345,7 +1345,7 @@ Public Class frmSupplierReturn
                     dsMain.Tables("tblSupplierReturnItem").RejectChanges()
             End Select
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         Finally
             frm.Dispose()
         End Try
@@ -1379,7 +1379,7 @@ Public Class frmSupplierReturn
                 Me.LoadReport()
             End If
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
