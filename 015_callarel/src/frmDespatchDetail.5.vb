@@ -440,7 +440,7 @@ Partial Public Class frmDespatchDetail
     Private Sub txtScanTrackable_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtScanTrackable.KeyUp
         Try
             ' Key code 13 is Enter, which a barcode scanner normally sends after each scan.
-            If e.KeyCode = 13 Then
+            If e.KeyCode = Keys.Enter Then
                 ' A scan is refused until a product line is selected, because despatch is tied to
                 ' mintProductID.
                 If mintProductID <= 0 Then
@@ -591,7 +591,7 @@ Partial Public Class frmDespatchDetail
 
     Private Sub txtSearchCode_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearchCode.KeyUp
         ' Enter on a blank box clears the filter instead of searching.
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             If Trim(txtSearchCode.Text) = "" Then
                 txtSearchCode.Text = ""
                 btnClearFilter_Click(Nothing, Nothing)
