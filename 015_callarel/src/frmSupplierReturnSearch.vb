@@ -571,7 +571,7 @@ Public Class frmSupplierReturnSearch
         Try
             ' Key code 13 is Enter, so pressing Enter in any criteria field runs the search.
             ' Unlike the Search button, it does not save the criteria.
-            If e.KeyCode = 13 Then Search()
+            If e.KeyCode = Keys.Enter Then Search()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
