@@ -442,7 +442,7 @@ Partial Public Class frmDealer
             dr = cm.Current
             ' 6 is DialogResult.Yes. This handler only marks the current row as deleted in the
             ' bound table.
-            If (MessageBox.Show("Do you want to delete this record ?", "calritro connect", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = 6) Then dr.Delete()
+            If (MessageBox.Show("Do you want to delete this record ?", "calritro connect", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes) Then dr.Delete()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
