@@ -56,24 +56,24 @@ Public Class frmAdjustment
                 THNCurrencyDetails.ID = NewobjCurrencyDetails.ID
                 THNCurrencyDetails.ExchangeRate = Value
 
-                Dim obj As CurrencyDetails = Me.rdoCurrecyCustomer.Tag
-                THNCurrencyDetails.EffectiveDate = obj.EffectiveDate
+                Dim objCustomerCurrencyForDate As CurrencyDetails = Me.rdoCurrecyCustomer.Tag
+                THNCurrencyDetails.EffectiveDate = objCustomerCurrencyForDate.EffectiveDate
 
-                Dim obj1 As CurrencyDetails = Me.rdoCurrecyCustomer.Tag
-                THNCurrencyDetails.Symbol = obj1.Symbol
+                Dim objCustomerCurrencyForSymbol As CurrencyDetails = Me.rdoCurrecyCustomer.Tag
+                THNCurrencyDetails.Symbol = objCustomerCurrencyForSymbol.Symbol
 
-                Dim obj2 As CurrencyDetails = Me.rdoCurrecyCustomer.Tag
-                THNCurrencyDetails.Name = obj2.Name
+                Dim objCustomerCurrencyForName As CurrencyDetails = Me.rdoCurrecyCustomer.Tag
+                THNCurrencyDetails.Name = objCustomerCurrencyForName.Name
             Else
                 Dim NewobjCurrencyDetails As CurrencyDetails = Me.rdoCurrecyCustomer.Tag
                 THNCurrencyDetails.ID = NewobjCurrencyDetails.ID
                 THNCurrencyDetails.ExchangeRate = Value
                 THNCurrencyDetails.EffectiveDate = EffectiveDate
 
-                Dim obj3 As CurrencyDetails = Me.rdoCurrecyCustomer.Tag
-                THNCurrencyDetails.Symbol = obj3.Symbol
-                Dim obj4 As CurrencyDetails = Me.rdoCurrecyCustomer.Tag
-                THNCurrencyDetails.Name = obj4.Name
+                Dim objCustomerCurrencyForSymbol As CurrencyDetails = Me.rdoCurrecyCustomer.Tag
+                THNCurrencyDetails.Symbol = objCustomerCurrencyForSymbol.Symbol
+                Dim objCustomerCurrencyForName As CurrencyDetails = Me.rdoCurrecyCustomer.Tag
+                THNCurrencyDetails.Name = objCustomerCurrencyForName.Name
             End If
 
             ' CurrencyDetails is a Structure, so reading Tag gives a copy; edited values take
