@@ -281,12 +281,12 @@ Partial Public Class frmDealer
             tblRemittanceList.Columns.Add("Selected", GetType(System.Boolean))
             tblRemittanceList.Columns.Add("CompanyName", GetType(System.String))
             tblRemittanceList.Columns.Add("DealerRef", GetType(System.String))
-            Dim tmpVal As String = ""
-            Dim tmpVal1 As String = ""
+            Dim strCompanyName As String = ""
+            Dim strCompanyAddress As String = ""
             Dim strCompanyPaymentRef As String = ""
             Dim strCompanyPhone As String = ""
             Dim strFaxNumber As String = ""
-            GetComapnyDetails(tmpVal, tmpVal1, strCompanyPaymentRef)
+            GetComapnyDetails(strCompanyName, strCompanyAddress, strCompanyPaymentRef)
             ' The current row of dvSearchData is the selected payment, so the remittance table
             ' holds exactly that one row. Any failure is passed up to the caller.
             cm = DirectCast(Me.BindingContext(dvSearchData), CurrencyManager)
@@ -298,7 +298,7 @@ Partial Public Class frmDealer
             drPayList = tblRemittanceList.NewRow
             drPayList.Item("DealerID") = miDealerID
             drPayList.Item("DealerName") = txtOrganisationName.Text
-            drPayList.Item("CompanyName") = tmpVal
+            drPayList.Item("CompanyName") = strCompanyName
             drPayList.Item("AddressLine1") = drSearchCust("AddressLine1")
             drPayList.Item("AddressLine2") = drSearchCust("AddressLine2")
             drPayList.Item("AddressLine3") = drSearchCust("AddressLine3")
@@ -314,7 +314,7 @@ Partial Public Class frmDealer
             ' The table's column is "Accountcode"; DataTable column lookup ignores case when only
             ' one column matches, so this name reaches it.
             drPayList.Item("AccountCode") = drSearchCust("CustomerReference")
-            drPayList.Item("CompanyAddress") = tmpVal1
+            drPayList.Item("CompanyAddress") = strCompanyAddress
             drPayList.Item("VatRegNumber") = strCompanyVatNo
             ' Appending "" stores an empty string where CustomerReference is null, unlike
             ' AccountCode above.
