@@ -130,13 +130,13 @@ Public Class frmContra
                         d.Name = mdataSet.Tables("tblCurrency").Rows(0).Item("Name")
                         rdoCurrecyCustomer.Tag = d
 
-                        Dim d2 As New CurrencyDetails
-                        d2.ID = cSession.CurrencyID
-                        d2.ExchangeRate = 1
-                        d2.Symbol = cSession.CurrencySymbol
-                        d2.Name = cSession.CurrencyName
+                        Dim objBaseCurrency As New CurrencyDetails
+                        objBaseCurrency.ID = cSession.CurrencyID
+                        objBaseCurrency.ExchangeRate = 1
+                        objBaseCurrency.Symbol = cSession.CurrencySymbol
+                        objBaseCurrency.Name = cSession.CurrencyName
 
-                        rdoCurrecyBase.Tag = d2
+                        rdoCurrecyBase.Tag = objBaseCurrency
 
                         rdoCurrecyBase.Text = "(" & cSession.CurrencySymbol & ") " & cSession.CurrencyName
                         rdoCurrecyCustomer.Text = "(" & CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Symbol & ") " & CType(rdoCurrecyCustomer.Tag, CurrencyDetails).Name
