@@ -117,13 +117,13 @@ Partial Public Class frmDealerReturnReceive
                                 ' fee, original sale order detail and location become one sale
                                 ' order detail row. For example, lines of 2 and 3 units of the
                                 ' same product give one row with quantity -5.
-                                Dim v1() As DataRow = dsTmp.Tables("tblSaleOrderDetail").Select("ProductID = " & drX("ProductID") & " And " & FilterEquals("SellingPrice", drX("SellingPrice")) & " And " & FilterEquals("RestockingFee", drX("RestockingFee")) & " And ExistingSaleOrderDetailID = " & drX("SaleOrderDetailID") & " And LocationID = " & drX("LocationID") & "")
-                                If (Not v1 Is Nothing) AndAlso (v1.Length > 0) Then
+                                Dim drsMatchingDetail() As DataRow = dsTmp.Tables("tblSaleOrderDetail").Select("ProductID = " & drX("ProductID") & " And " & FilterEquals("SellingPrice", drX("SellingPrice")) & " And " & FilterEquals("RestockingFee", drX("RestockingFee")) & " And ExistingSaleOrderDetailID = " & drX("SaleOrderDetailID") & " And LocationID = " & drX("LocationID") & "")
+                                If (Not drsMatchingDetail Is Nothing) AndAlso (drsMatchingDetail.Length > 0) Then
                                     ' Return quantities are always stored as negative, whatever
                                     ' sign was entered, so adding -|qty| grows the merged row in
                                     ' the return direction.
-                                    v1(0)("Quantity") = v1(0)("Quantity") + -Math.Abs(drX("Quantity"))
-                                    v1(0)("Total") = v1(0)("Total") + Decimal.Round(IIf(IsDBNull(drX("Quantity")), 0, -Math.Abs(drX("Quantity"))) * ((drX("SellingPrice")) + TOTALTAXPERSALEORDER - Val(drX("DiscountAmount") & "")), 8)
+                                    drsMatchingDetail(0)("Quantity") = drsMatchingDetail(0)("Quantity") + -Math.Abs(drX("Quantity"))
+                                    drsMatchingDetail(0)("Total") = drsMatchingDetail(0)("Total") + Decimal.Round(IIf(IsDBNull(drX("Quantity")), 0, -Math.Abs(drX("Quantity"))) * ((drX("SellingPrice")) + TOTALTAXPERSALEORDER - Val(drX("DiscountAmount") & "")), 8)
                                     ' When a line is folded into an existing detail row, cc still
                                     ' holds the DealerReturnDetailID of the most recently added
                                     ' detail row. The first line always reaches the Else branch,
