@@ -476,10 +476,10 @@ Partial Public Class frmPurchaseOrder
 
                         ' vbCrLf becomes its first character here, so the split happens at each CR
                         ' and each later part starts with an LF. The Trim below removes that LF.
-                        Dim stat2() As String = sSuppAddress2.Split(vbCrLf)
-                        iSuppAddress = stat2.Length
-                        For i As Integer = 0 To stat2.Length - 1
-                            sSuppAddress = sSuppAddress & stat2(i).ToString.Trim & "," & vbCrLf
+                        Dim sSuppAddressLines() As String = sSuppAddress2.Split(vbCrLf)
+                        iSuppAddress = sSuppAddressLines.Length
+                        For i As Integer = 0 To sSuppAddressLines.Length - 1
+                            sSuppAddress = sSuppAddress & sSuppAddressLines(i).ToString.Trim & "," & vbCrLf
                         Next
 
                         ' Example: "1 High St, Town" becomes "1 High St," newline "Town." The
@@ -498,12 +498,12 @@ Partial Public Class frmPurchaseOrder
                     ' empty string before the comma replacement.
                     Dim sInvoiceaddress As String = Replace(IIf(IsDBNull(ds.Tables("PurchaseOrder").Rows(0)("InvoiceAddress")), "", ds.Tables("PurchaseOrder").Rows(0)("InvoiceAddress")).ToString.Trim, ",", vbCrLf)
                     Dim sInvoiceaddress1 As String = Replace(sInvoiceaddress, vbCrLf & vbCrLf, vbCrLf)
-                    Dim stat1() As String = sInvoiceaddress1.Split(vbCrLf)
-                    Dim iAddress As Integer = stat1.Length
+                    Dim sInvoiceAddressLines() As String = sInvoiceaddress1.Split(vbCrLf)
+                    Dim iAddress As Integer = sInvoiceAddressLines.Length
                     Dim sInvoiceAdd As String
 
-                    For i As Integer = 0 To stat1.Length - 1
-                        sInvoiceAdd = sInvoiceAdd & stat1(i).ToString.Trim & "," & vbCrLf
+                    For i As Integer = 0 To sInvoiceAddressLines.Length - 1
+                        sInvoiceAdd = sInvoiceAdd & sInvoiceAddressLines(i).ToString.Trim & "," & vbCrLf
                     Next
                     ' If no comma is found at a position above zero, the text is passed on without
                     ' the full stop.
