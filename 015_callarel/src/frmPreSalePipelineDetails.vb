@@ -144,10 +144,10 @@ Public Class frmPreSalePipelineDetails
             ' Every row gets the same two icons.
             If dgvResults.RowCount > 0 Then
                 For Each gRow As DataGridViewRow In dgvResults.Rows
-                    Dim C1 As DataGridViewImageCell = CType(gRow.Cells("ImgConn"), DataGridViewImageCell)
-                    Dim C2 As DataGridViewImageCell = CType(gRow.Cells("ImgSale"), DataGridViewImageCell)
-                    C1.Value = newBMPC
-                    C2.Value = newBMPS
+                    Dim imgConnCell As DataGridViewImageCell = CType(gRow.Cells("ImgConn"), DataGridViewImageCell)
+                    Dim imgSaleCell As DataGridViewImageCell = CType(gRow.Cells("ImgSale"), DataGridViewImageCell)
+                    imgConnCell.Value = newBMPC
+                    imgSaleCell.Value = newBMPS
                 Next
             End If
         Catch ex As Exception
