@@ -643,7 +643,7 @@ Public Class frmCategoryCommission
     ''' </summary>
     Private Function validateGrid() As Boolean
         Try
-            Dim iTemp2 As Integer
+            Dim iReconciliationType As Integer
             Dim i, j As Integer
             For i = 0 To Me.dgvResults.RowCount - 1
                 If Me.dgvResults("bUsed", i).Value = True And Me.dgvResults("Name", i).Value & "" = "" Then
@@ -683,9 +683,9 @@ Public Class frmCategoryCommission
 
             End If
 
-            iTemp2 = CInt(Me.cboReconciliationType.SelectedValue)
+            iReconciliationType = CInt(Me.cboReconciliationType.SelectedValue)
             ' For example, an advanced duration of 6 with a dealer duration of 4 is rejected.
-            If Me.cmbRule.Visible And iTemp2 = ReconciliationType.Reconciliation And Me.bDistributor And txtDealerAdvanceDuration.Text <> "" Then
+            If Me.cmbRule.Visible And iReconciliationType = ReconciliationType.Reconciliation And Me.bDistributor And txtDealerAdvanceDuration.Text <> "" Then
                 If Val(Me.txtAdvancedDuration.Text & "") > Val(Me.txtDealerAdvanceDuration.Text & "") Then
                     MessageBox.Show("'Advanced Duration' exceed the 'Dealer Advanced Duration'.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return False
@@ -696,7 +696,7 @@ Public Class frmCategoryCommission
 
             ' Any adjustment type requires commission rule 3, the rule that shows Margin as a
             ' percentage.
-            If iTemp2 <> ReconciliationType.NotSet And bDistributor Then
+            If iReconciliationType <> ReconciliationType.NotSet And bDistributor Then
 
                 If Me.cmbRule.Visible And Me.cmbRule.SelectedValue <> "3" Then
                     MessageBox.Show("Only percentage margin can be used with the selected reconciliation type.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -719,7 +719,7 @@ Public Class frmCategoryCommission
                     Select Case iTemp
 
                         Case ElemenetType.MonthlyPayment
-                            If iTemp2 = ReconciliationType.Reconciliation Or iTemp2 = ReconciliationType.Setoff Then
+                            If iReconciliationType = ReconciliationType.Reconciliation Or iReconciliationType = ReconciliationType.Setoff Then
 
                                 ' The payment day must equal the advanced duration × 30, so a
                                 ' duration of 6 needs 180. Yes rewrites the cell and carries on;
@@ -748,34 +748,34 @@ Public Class frmCategoryCommission
                                 End If
                             End If
                         Case ElemenetType.AdvancedPayment
-                            If iTemp2 = ReconciliationType.NotSet Then
+                            If iReconciliationType = ReconciliationType.NotSet Then
                                 MessageBox.Show("Please select advance adjustment type.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Return False
                             End If
                             ' A zero advanced duration is accepted only with Reconciliation.
-                            If Val(Me.txtAdvancedDuration.Text & "") = 0 And iTemp2 <> ReconciliationType.Reconciliation Then
+                            If Val(Me.txtAdvancedDuration.Text & "") = 0 And iReconciliationType <> ReconciliationType.Reconciliation Then
                                 MessageBox.Show("'Advanced Duration' cannot be zero with 'Advanced payment", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Return False
                             End If
                         Case ElemenetType.ReconciliationPayment
-                            If iTemp2 = ReconciliationType.NotSet Then
+                            If iReconciliationType = ReconciliationType.NotSet Then
                                 MessageBox.Show("Please select advance adjustment type.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Return False
                             End If
                             ' Reconciliation payments need Reconciliation, or Clawback with a
                             ' different dealer advance.
-                            If Not (iTemp2 = ReconciliationType.Reconciliation Or (iTemp2 = ReconciliationType.Clawback And Me.chkDifferentDealerAdvance.Checked)) Then
+                            If Not (iReconciliationType = ReconciliationType.Reconciliation Or (iReconciliationType = ReconciliationType.Clawback And Me.chkDifferentDealerAdvance.Checked)) Then
                                 MessageBox.Show(Calritro.View.Common.mCommon.TranslateText("Invalid options selected for reconciliation payment type", ""), "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Return False
                             End If
                             ' The dealer payment day must be 0 or the dealer duration × 30. For
                             ' example, a duration of 4 allows 0 or 120.
-                            If iTemp2 = ReconciliationType.Clawback And Me.chkDifferentDealerAdvance.Checked AndAlso (IIf(Not IsNumeric(Me.txtDealerAdvanceDuration.Text), 0, Integer.Parse(Me.txtDealerAdvanceDuration.Text)) * 30) <> IIf(Not IsNumeric(Me.dgvResults("DealerPaymentDay", i).Value), 0, Integer.Parse(Me.dgvResults("DealerPaymentDay", i).Value)) AndAlso IIf(Not IsNumeric(Me.dgvResults("DealerPaymentDay", i).Value), 0, Integer.Parse(Me.dgvResults("DealerPaymentDay", i).Value)) <> 0 Then
+                            If iReconciliationType = ReconciliationType.Clawback And Me.chkDifferentDealerAdvance.Checked AndAlso (IIf(Not IsNumeric(Me.txtDealerAdvanceDuration.Text), 0, Integer.Parse(Me.txtDealerAdvanceDuration.Text)) * 30) <> IIf(Not IsNumeric(Me.dgvResults("DealerPaymentDay", i).Value), 0, Integer.Parse(Me.dgvResults("DealerPaymentDay", i).Value)) AndAlso IIf(Not IsNumeric(Me.dgvResults("DealerPaymentDay", i).Value), 0, Integer.Parse(Me.dgvResults("DealerPaymentDay", i).Value)) <> 0 Then
                                 MessageBox.Show(Calritro.View.Common.mCommon.TranslateText("Invalid dealer payment day specified for reconciliation payment type", ""), "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Return False
                             End If
 
-                            If (iTemp2 = ReconciliationType.Clawback And Me.chkDifferentDealerAdvance.Checked AndAlso IIf(Not IsNumeric(Me.dgvResults("PaymentDay", i).Value), 0, Integer.Parse(Me.dgvResults("PaymentDay", i).Value)) <> 0) Then
+                            If (iReconciliationType = ReconciliationType.Clawback And Me.chkDifferentDealerAdvance.Checked AndAlso IIf(Not IsNumeric(Me.dgvResults("PaymentDay", i).Value), 0, Integer.Parse(Me.dgvResults("PaymentDay", i).Value)) <> 0) Then
                                 MessageBox.Show(Calritro.View.Common.mCommon.TranslateText("Network payment day for reconciliation payments must be zero for given selection", ""), "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Return False
                             End If
@@ -783,17 +783,17 @@ Public Class frmCategoryCommission
                             bIsReconciliationExist = True
 
                         Case ElemenetType.AdvanceClawback
-                            If iTemp2 = ReconciliationType.NotSet Then
+                            If iReconciliationType = ReconciliationType.NotSet Then
                                 MessageBox.Show("Please select advance adjustment type.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Return False
                             End If
-                            If iTemp2 <> ReconciliationType.Clawback Then
+                            If iReconciliationType <> ReconciliationType.Clawback Then
                                 MessageBox.Show("Advanced Clawback element can be used only with clawback.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Return False
                             End If
                             ' With a different dealer advance, an advance clawback row may not be
                             ' marked Used Dealer.
-                            If iTemp2 = ReconciliationType.Clawback AndAlso chkDifferentDealerAdvance.Checked = True AndAlso Me.dgvResults("bUsedDealer", i).Value = True Then
+                            If iReconciliationType = ReconciliationType.Clawback AndAlso chkDifferentDealerAdvance.Checked = True AndAlso Me.dgvResults("bUsedDealer", i).Value = True Then
                                 MessageBox.Show(Calritro.View.Common.mCommon.TranslateText("Invalid checking of used dealer for advance clawback", ""), "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Return False
                             End If
@@ -804,7 +804,7 @@ Public Class frmCategoryCommission
             Next
             ' Clawback with a different dealer advance needs at least one used reconciliation
             ' payment row.
-            If iTemp2 = ReconciliationType.Clawback AndAlso chkDifferentDealerAdvance.Checked = True AndAlso bIsReconciliationExist = False Then
+            If iReconciliationType = ReconciliationType.Clawback AndAlso chkDifferentDealerAdvance.Checked = True AndAlso bIsReconciliationExist = False Then
                 MessageBox.Show(Calritro.View.Common.mCommon.TranslateText("Reconciliation payment type is mandatory for current configuration", ""), "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return False
             End If
