@@ -113,7 +113,7 @@ Partial Public Class frmCommissionReconciliationResolve
         Try
             'if line is selected then add it to the list
             Dim drSelectedRows As DataRow()
-            Dim Return1 As Integer()
+            Dim iConnectionIDs As Integer()
             ' This reads the whole table, not mdvSearchData, so ticked rows hidden by the current
             ' date filter are still included.
             drSelectedRows = mdsReconciliationSearch.Tables("tblReconciliationSearch").Select("Select = 1 ")
@@ -122,20 +122,20 @@ Partial Public Class frmCommissionReconciliationResolve
                 ' so connection actions never receive a mix of connection rows and payment-only
                 ' rows.
                 If drSelectedRow.Item("ConnectionID") = 0 Then
-                    ReDim Return1(0)
-                    Return Return1
+                    ReDim iConnectionIDs(0)
+                    Return iConnectionIDs
                 End If
             Next
             Dim iCount As Integer = 0
             ' The array is one slot longer than the selection, and the last slot stays 0; for
             ' example, 3 selected rows give 4 elements ending in 0. An empty selection gives
             ' UBound -1, so the result is a single 0, the same shape as the early return above.
-            ReDim Return1(UBound(drSelectedRows) + 1)
+            ReDim iConnectionIDs(UBound(drSelectedRows) + 1)
             For Each drSelectedRow As DataRow In drSelectedRows
-                Return1(iCount) = drSelectedRow.Item("ConnectionID")
+                iConnectionIDs(iCount) = drSelectedRow.Item("ConnectionID")
                 iCount = iCount + 1
             Next
-            Return Return1
+            Return iConnectionIDs
         Catch ex As Exception
             Throw ex
         End Try
@@ -144,50 +144,50 @@ Partial Public Class frmCommissionReconciliationResolve
         Try
             'if line is selected then add it to the list
             Dim drSelectedRows As DataRow()
-            Dim Return1 As Integer()
+            Dim iCommissionPaymentIDs As Integer()
             drSelectedRows = mdsReconciliationSearch.Tables("tblReconciliationSearch").Select("Select = 1")
             For Each drSelectedRow As DataRow In drSelectedRows
                 ' This is the reverse of GetSelected: any selected row that has a connection voids
                 ' the result, and CommissionPaymentID is returned instead of ConnectionID.
                 If drSelectedRow.Item("ConnectionID") <> 0 Then
-                    ReDim Return1(0)
-                    Return Return1
+                    ReDim iCommissionPaymentIDs(0)
+                    Return iCommissionPaymentIDs
                 End If
             Next
             Dim iCount As Integer = 0
-            ReDim Return1(UBound(drSelectedRows) + 1)
+            ReDim iCommissionPaymentIDs(UBound(drSelectedRows) + 1)
             For Each drSelectedRow As DataRow In drSelectedRows
-                Return1(iCount) = drSelectedRow.Item("CommissionPaymentID")
+                iCommissionPaymentIDs(iCount) = drSelectedRow.Item("CommissionPaymentID")
                 iCount = iCount + 1
             Next
-            Return Return1
+            Return iCommissionPaymentIDs
         Catch ex As Exception
             Throw ex
         End Try
     End Function
     Private Function GetSelectedAllResolveUnrecognisedPayment(ByVal drSelected() As DataRow) As Integer()
         Try
-            Dim Return1 As Integer()
+            Dim iCommissionPaymentIDs As Integer()
             For Each drSelectedRow As DataRow In drSelected
                 If drSelectedRow.Item("ConnectionID") <> 0 Then
-                    ReDim Return1(0)
-                    Return Return1
+                    ReDim iCommissionPaymentIDs(0)
+                    Return iCommissionPaymentIDs
                 End If
             Next
             Dim iCount As Integer = 0
             ' drSelected.Length used as the upper bound leaves one extra trailing 0, the same as
             ' in the other selection helpers.
-            ReDim Return1(drSelected.Length)
+            ReDim iCommissionPaymentIDs(drSelected.Length)
             ' The total is reset only after the check above passes, so an early return leaves
             ' dTotalPayAmount holding its previous value.
             dTotalPayAmount = 0.0
             For Each drSelectedRow As DataRow In drSelected
-                Return1(iCount) = drSelectedRow.Item("CommissionPaymentID")
+                iCommissionPaymentIDs(iCount) = drSelectedRow.Item("CommissionPaymentID")
                 ' A null DisputeAmt counts as 0, so it adds nothing to the total.
                 dTotalPayAmount += Decimal.Parse(IIf(IsDBNull(drSelectedRow.Item("DisputeAmt")), 0, drSelectedRow.Item("DisputeAmt")))
                 iCount = iCount + 1
             Next
-            Return Return1
+            Return iCommissionPaymentIDs
         Catch ex As Exception
             Throw ex
         End Try
