@@ -697,7 +697,6 @@ Public Class frmSelfbillSearch
             Dim bError As Boolean = False
 
             Dim sBuff As String = ""
-            Dim sBuff1 As String = ""
             Dim bFileName As String = ""
             ' Both attachment paths are cleared before exporting. PrintSelfBill sets them only
             ' when it actually exports, so files from the previous bill cannot be attached to this
@@ -708,8 +707,7 @@ Public Class frmSelfbillSearch
             iRow = iSelfbillID
 
 
-            sBuff1 = sSelfBillReferance
-            sBuff = "Emailing self bill " & sBuff1
+            sBuff = "Emailing self bill " & sSelfBillReferance
 
             ' The self bill ID doubles as the row key here. An ID of 0 exits, returning False.
             If iRow = 0 Then Exit Function
