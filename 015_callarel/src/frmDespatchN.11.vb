@@ -106,7 +106,7 @@ Partial Public Class frmDespatchN
             Next
             ' If an exception is shown, the function falls through and returns the default
             ' Decimal, 0.
-            Return CDec(totalDespatched)
+            Return totalDespatched
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
         End Try
