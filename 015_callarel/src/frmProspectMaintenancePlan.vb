@@ -827,7 +827,7 @@ Public Class frmProspectMaintenancePlan
     Private Sub btnViewModify_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnViewModify.Click
         Try
             If Not SelectedBuiltQueryId = -1 Then
-                Dim frmProspectFitler As New frmProspectFilter(CInt(SelectedBuiltQueryId))
+                Dim frmProspectFitler As New frmProspectFilter(SelectedBuiltQueryId)
                 frmProspectFitler.CalritroOwner = Me
                 frmProspectFitler.StartPosition = FormStartPosition.CenterParent
                 frmProspectFitler.WindowState = FormWindowState.Normal
