@@ -553,7 +553,7 @@ Partial Public Class frmPurchaseOrder
                             ' copy goes to the Welsano supplier unless that supplier is already
                             ' the order's supplier.
                             If bVirtualSite = True Then
-                                Dim iWelsanoSupplierID As Integer = CInt(GetWelsanoSupplierID)
+                                Dim iWelsanoSupplierID As Integer = GetWelsanoSupplierID
                                 Dim sMailTo As String, sMailCC As String, sMailBCC As String
                                 omail.Send(Calritro.View.Common.cMail.enumMailType.PurchaseOrder, ds, False, s, sMailTo, , sMailCC, , sMailBCC)
                                 If cmbSupplier.SelectedValue <> iWelsanoSupplierID Then
