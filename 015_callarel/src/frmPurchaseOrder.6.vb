@@ -201,7 +201,7 @@ Partial Public Class frmPurchaseOrder
                             If CheckItemsSelected() Then
                                 ' Authorising is allowed either by the limit flag or by a user
                                 ' right check through frmUserRightsValidate.
-                                If CBool(blPOAuthorisationAllowed) = True OrElse frmUserRightsValidate.VerifyUserRight(1029, 2, Calritro.View.Common.cSession.LogedInEmployeeID, True) = True Then
+                                If blPOAuthorisationAllowed = True OrElse frmUserRightsValidate.VerifyUserRight(1029, 2, Calritro.View.Common.cSession.LogedInEmployeeID, True) = True Then
                                     meActionStatus = enumActionStatus.ActionComplete
                                     iStatusToChange = lstPOStatusType("Authorised")
                                 Else
@@ -273,7 +273,7 @@ Partial Public Class frmPurchaseOrder
                                 ' place the order in one step. Everyone else leaves it Pending
                                 ' Authorisation and nothing is placed.
                                 If POTotal + POTax > decPOAuthorisationAmount AndAlso POTotal + POTax <> decPOTotalValueCurrent Then
-                                    If CBool(blPOAuthorisationAllowed) = True Then
+                                    If blPOAuthorisationAllowed = True Then
                                         If MsgBox("PO is over the limit, Do you want to approve ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "calritro connect") = DialogResult.Yes Then
                                             iStatusToChange = lstPOStatusType("Authorised")
                                             ' Authorised is saved first and iCompletePOStatus
@@ -317,7 +317,7 @@ Partial Public Class frmPurchaseOrder
                                     iStatusToChange = lstPOStatusType("Sent")
 
                                     If POTotal + POTax > decPOAuthorisationAmount AndAlso POTotal + POTax <> decPOTotalValueCurrent Then
-                                        If CBool(blPOAuthorisationAllowed) = True Then
+                                        If blPOAuthorisationAllowed = True Then
                                             If MsgBox("PO is over the limit, Do you want to approve ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "calritro connect") = DialogResult.Yes Then
                                                 iStatusToChange = lstPOStatusType("Authorised")
                                                 blChangeStatus = True
@@ -349,7 +349,7 @@ Partial Public Class frmPurchaseOrder
                                 meActionStatus = enumActionStatus.ActionIgnore
                                 iStatusToChange = lstPOStatusType("Response Received")
                                 If POTotal + POTax > decPOAuthorisationAmount AndAlso POTotal + POTax <> decPOTotalValueCurrent Then
-                                    If CBool(blPOAuthorisationAllowed) = True Then
+                                    If blPOAuthorisationAllowed = True Then
                                         If MsgBox("PO is over the limit, Do you want to approve ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "calritro connect") = DialogResult.Yes Then
                                             iStatusToChange = lstPOStatusType("Authorised")
                                             blChangeStatus = True
@@ -382,7 +382,7 @@ Partial Public Class frmPurchaseOrder
                                 meActionStatus = enumActionStatus.ActionIgnore
                                 iStatusToChange = lstPOStatusType("Finalised")
                                 If POTotal + POTax > decPOAuthorisationAmount AndAlso POTotal + POTax <> decPOTotalValueCurrent Then
-                                    If CBool(blPOAuthorisationAllowed) = True Then
+                                    If blPOAuthorisationAllowed = True Then
                                         If MsgBox("PO is over the limit, Do you want to approve ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "calritro connect") = DialogResult.Yes Then
                                             iStatusToChange = lstPOStatusType("Authorised")
                                             blChangeStatus = True
@@ -607,7 +607,7 @@ Partial Public Class frmPurchaseOrder
             ' bPOwithoutVATAllowed.
             txtAddressDelivery.Enabled = False
             txtAddressInvoice.Enabled = False
-            If CBool(bPOwithoutVATAllowed) = False Then
+            If bPOwithoutVATAllowed = False Then
                 chkNoVAT.Enabled = False
             Else
                 chkNoVAT.Enabled = True
