@@ -395,7 +395,7 @@ Partial Public Class frmPurchaseOrder
                 Or TypeOf (C) Is Windows.Forms.CheckBox _
                 Or TypeOf (C) Is Windows.Forms.Button _
                 Or TypeOf (C) Is Windows.Forms.GroupBox Then
-                CType(C, Windows.Forms.Control).Enabled = bValue
+                C.Enabled = bValue
             ElseIf TypeOf (C) Is Windows.Forms.Panel _
                 Or TypeOf (C) Is Windows.Forms.TabPage Then
                 EnableControls(C, bValue)
