@@ -294,7 +294,7 @@ Public Class frmSupplierReturn
     End Function
 
     Private Function SetOrderStatusType(ByVal StatusType As Integer) As Boolean
-        Select Case CInt(StatusType)
+        Select Case StatusType
             ' This is a range over the numbers stored by MergeLookUpData, 1 to 2. The list is
             ' keyed by name, so the indexer turns each name into its number.
             Case StatusTypeList("Created") To StatusTypeList("Modified")
