@@ -393,7 +393,7 @@ Partial Public Class frmSupplierReturnNote
                 End Select
 
             ElseIf TypeOf ctrl Is Panel Or TypeOf ctrl Is GroupBox Or TypeOf ctrl Is TabPage Or TypeOf ctrl Is TabControl Then
-                Select Case DirectCast(ctrl, Control).Name
+                Select Case ctrl.Name
                     Case "pnlStatusType"
                         ' pnlStatusType is switched as a whole, and its children are not visited.
                         DirectCast(ctrl, Panel).Enabled = bValue
