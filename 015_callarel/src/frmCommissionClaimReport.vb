@@ -154,7 +154,7 @@ Public Class frmCommissionClaimReport
             Dim txtSupplier As String = mCommon.TranslateText("<< All >>")
             ' A SupplierID of 0 prints as All in the header.
             If cmbReordSupplier.SelectedValue <> 0 Then
-                txtSupplier = cmbReordSupplier.Text.ToString
+                txtSupplier = cmbReordSupplier.Text
             End If
             Dim txtFrom As String = dtpFrom.Value.ToString("dd/MMM/yyyy")
             Dim txtTo As String = dtpTo.Value.ToString("dd/MMM/yyyy")
