@@ -237,8 +237,8 @@ Public Class frmCommissionDisputeReport
                 If LoadReportData() Then
                     ' Tables are picked by position, so the service must return the dispute rows
                     ' first and the subreport rows second.
-                    oReport.SetDataSource(CType(mdsReportData.Tables(0), DataTable))
-                    oReport.OpenSubreport("rptCommissionDisputeSub").SetDataSource(CType(mdsReportData.Tables(1), DataTable))
+                    oReport.SetDataSource(mdsReportData.Tables(0))
+                    oReport.OpenSubreport("rptCommissionDisputeSub").SetDataSource(mdsReportData.Tables(1))
                     SetParameterValues()
 
                     oReportViewer.crvReport.ReportSource = oReport
@@ -264,7 +264,7 @@ Public Class frmCommissionDisputeReport
                 Dim oReportViewer As New frmReportViewer
 
                 If LoadReportDataUnrecognized() Then
-                    oReportUn.SetDataSource(CType(mdsReportData.Tables("tblDisputeUnrecognized"), DataTable))
+                    oReportUn.SetDataSource(mdsReportData.Tables("tblDisputeUnrecognized"))
                     SetParameterValuesUnrecognized()
                     oReportViewer.crvReport.ReportSource = oReportUn
                     oReportViewer.ShowDialog()
@@ -708,7 +708,7 @@ Public Class frmCommissionDisputeReport
             Values(3).Value = cmbServiceProvider.Text
             Values(4).Value = cSession.CurrencySymbol
 
-            oReportCommissionSummary.SetDataSource(CType(dsCommissionSummary.Tables(0), DataTable))
+            oReportCommissionSummary.SetDataSource(dsCommissionSummary.Tables(0))
             oReportViewer.crvReport.ReportSource = oReportCommissionSummary
             ' Parameters are matched by name and must exist in rptCommissionDisputeSummary.
             oReportCommissionSummary.ParameterFields("CurrencySymbol").CurrentValues.Add(CType(Values(4), ParameterValue))
