@@ -319,7 +319,7 @@ Partial Public Class frmCommissionPayment
                         ' Splitting on CR gives one more piece than there are line breaks. "a" &
                         ' CR & "b" & CR & "c" gives 3 pieces, so the tooltip is set only from two
                         ' line breaks up.
-                        Dim arrText() As String = lblUnrecDetails.Text.ToString().Split(Microsoft.VisualBasic.Chr(13))
+                        Dim arrText() As String = lblUnrecDetails.Text.Split(Microsoft.VisualBasic.Chr(13))
                         If arrText.Length > 2 Then
                             ttCommissionPayment.SetToolTip(lblUnrecDetails, lblUnrecDetails.Text)
                         Else
