@@ -24,7 +24,7 @@ Partial Public Class frmDealerReturnReceive
             ' The list of trackable items is cleared at the start of every save.
             sTrackableItemList = ""
             Dim StkItem As System.Data.DataTable
-            StkItem = CType(cSession.dsCache.Tables("tblProduct"), DataTable)
+            StkItem = cSession.dsCache.Tables("tblProduct")
             ' A return that is already completed is not saved again, and the form just closes.
             If bCompleted Then
                 Me.Close()
