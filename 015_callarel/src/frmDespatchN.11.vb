@@ -120,7 +120,7 @@ Partial Public Class frmDespatchN
             If Not dsDespatch.Tables("tblDespatchDetail") Is Nothing Then
                 ' CurrentRows leaves out deleted rows, so a deleted line with quantities does not
                 ' count as a selection.
-                If CType(dsDespatch.Tables("tblDespatchDetail"), DataTable).Select("QtyDespatched > 0 OR QtyDesregarded > 0", "", DataViewRowState.CurrentRows).Length > 0 Then
+                If dsDespatch.Tables("tblDespatchDetail").Select("QtyDespatched > 0 OR QtyDesregarded > 0", "", DataViewRowState.CurrentRows).Length > 0 Then
                     lOkay = True
                 Else
                     mCommon.MsgBox("Products should be selected before achieving this status", MsgBoxStyle.Information, "salestar connect")
@@ -189,7 +189,7 @@ Partial Public Class frmDespatchN
                 blnOkay = False
                 ' The audit trail is matched on OrderStatusID against PurchaseOrderStatusID. One
                 ' audit row is enough.
-                tblReceipt = CType(dsDespatch.Tables("tblEventAudit"), DataTable).Select("OrderStatusID=" & row("PurchaseOrderStatusID"))
+                tblReceipt = dsDespatch.Tables("tblEventAudit").Select("OrderStatusID=" & row("PurchaseOrderStatusID"))
                 For Each IDRow In tblReceipt
                     blnOkay = True
                 Next
