@@ -32,26 +32,26 @@ Partial Public Class frmMarketingCampaign
             ' The value is rounded and then formatted with thousands separators. For example,
             ' 1234.567 is shown as "1,234.57" and null as "0.00".
             txtEstimateCost.Text = decimal.Round((CDec(drCampaign("EstimatedCost"))), 2)
-            txtEstimateCost.Text = Format(Decimal.Round(CDec(txtEstimateCost.Text.ToString), 2), "#,##0.00")
+            txtEstimateCost.Text = Format(Decimal.Round(CDec(txtEstimateCost.Text), 2), "#,##0.00")
         Else
             txtEstimateCost.Text = Decimal.Zero
-            txtEstimateCost.Text = Format(Decimal.Round(CDec(txtEstimateCost.Text.ToString), 2), "#,##0.00")
+            txtEstimateCost.Text = Format(Decimal.Round(CDec(txtEstimateCost.Text), 2), "#,##0.00")
         End If
 
         If Not IsDBNull(drCampaign("EstimatedRevenue")) Then
             txtEstimateRevenue.Text = decimal.Round((CDec(drCampaign("EstimatedRevenue"))), 2)
-            txtEstimateRevenue.Text = Format(Decimal.Round(CDec(txtEstimateRevenue.Text.ToString), 2), "#,##0.00")
+            txtEstimateRevenue.Text = Format(Decimal.Round(CDec(txtEstimateRevenue.Text), 2), "#,##0.00")
         Else
             txtEstimateRevenue.Text = Decimal.Zero
-            txtEstimateRevenue.Text = Format(Decimal.Round(CDec(txtEstimateRevenue.Text.ToString), 2), "#,##0.00")
+            txtEstimateRevenue.Text = Format(Decimal.Round(CDec(txtEstimateRevenue.Text), 2), "#,##0.00")
         End If
 
         If Not IsDBNull(drCampaign("EstimatedGP")) Then
             txtEstimateGP.Text = decimal.Round((CDec(drCampaign("EstimatedGP"))), 2)
-            txtEstimateGP.Text = Format(Decimal.Round(CDec(txtEstimateGP.Text.ToString), 2), "#,##0.00")
+            txtEstimateGP.Text = Format(Decimal.Round(CDec(txtEstimateGP.Text), 2), "#,##0.00")
         Else
             txtEstimateGP.Text = Decimal.Zero
-            txtEstimateGP.Text = Format(Decimal.Round(CDec(txtEstimateGP.Text.ToString), 2), "#,##0.00")
+            txtEstimateGP.Text = Format(Decimal.Round(CDec(txtEstimateGP.Text), 2), "#,##0.00")
         End If
 
         txtNotes.Text = IIf(IsDBNull(drCampaign("Notes")), "", drCampaign("Notes"))
