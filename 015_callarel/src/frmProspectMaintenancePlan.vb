@@ -642,7 +642,7 @@ Public Class frmProspectMaintenancePlan
             End Select
             ' Hours, minutes and seconds are not zero-padded, so 09:05:00 gives 9:5:0. The start
             ' date below is day-month-year and also unpadded.
-            objStringBuilder.Append(String.Format("{0}:{1}:{2}", CType(Me.dtpStartTime.Value, Date).Hour, CType(Me.dtpStartTime.Value, Date).Minute.ToString().ToString, CType(Me.dtpStartTime.Value, Date).Second.ToString()))
+            objStringBuilder.Append(String.Format("{0}:{1}:{2}", Me.dtpStartTime.Value.Hour, Me.dtpStartTime.Value.Minute.ToString(), Me.dtpStartTime.Value.Second.ToString()))
             objStringBuilder.Append(".")
             objStringBuilder.Append("Schedule will be used starting on ")
             objStringBuilder.Append(String.Format("{0}-{1}-{2}", CType(Me.dtpStartDate.Value, Date).Day.ToString(), CType(Me.dtpStartDate.Value, Date).Month.ToString(), CType(Me.dtpStartDate.Value, Date).Year.ToString()))
