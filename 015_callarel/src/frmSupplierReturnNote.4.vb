@@ -173,7 +173,7 @@ Partial Public Class frmSupplierReturnNote
 
             ' Slashes are removed because Windows file names cannot contain them. For example,
             ' reference "SR/001" gives "[SR001].xls".
-            Dim filename As String = "[" & lblSRNReference.Text.ToString.Replace("/", String.Empty) & "].xls"
+            Dim filename As String = "[" & lblSRNReference.Text.Replace("/", String.Empty) & "].xls"
             'Create a saveFIleDialog so the user can choose where to save the file.
             Dim fd As New SaveFileDialog
             fd.Title = "Save File As..."
