@@ -312,8 +312,7 @@ Partial Public Class frmDealerReturn
 	''' </summary>
 	Private Function ListDealerReturnStatus() As DataSet
 		Try
-            Dim dsReturnStatus As DataSet = oWS.ListDealerReturnStatus(cSession.DealerCode)
-			Return dsReturnStatus
+			Return oWS.ListDealerReturnStatus(cSession.DealerCode)
 
 		Catch ex As Exception
 			MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
