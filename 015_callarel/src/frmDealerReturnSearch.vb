@@ -158,8 +158,7 @@ Public Class frmDealerReturnSearch
     ''' </summary>
     Private Function ListDealerReturnStatus() As DataSet
         Try
-            Dim ds As DataSet = oWS.ListDealerReturnStatus(cSession.DealerCode)
-            Return ds
+            Return oWS.ListDealerReturnStatus(cSession.DealerCode)
         Catch ex As Exception
             mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
