@@ -1516,8 +1516,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
             Handset = "Handset: " & drv.Item("Name")
             Handset = Handset & IIf(IsDBNull(drv.Item("Description")), "", vbCrLf & drv.Item("Description"))
 
-            Dim Title As String = Tariff & vbCrLf & vbCrLf & Handset
-            Return Title
+            Return Tariff & vbCrLf & vbCrLf & Handset
 
         Catch ex As Exception
             Return ""
