@@ -270,7 +270,7 @@ Public Class frmAutomatedReconciliation
             ' detail row. The rules shown in the column are then rebuilt from mdsConfiguration.
             If iRowIndex = (miComboRowIndex + 1) Then
                 sMapFieldID = dgvMapData.Item(iColIndex, miComboRowIndex).Value
-                If sMapFieldID = 2 Then
+                If sMapFieldID = miMapFieldCommissionID Then
                     ' The detail row is the one whose FileField is the grid column's name.
                     iDetailID = mdsConfiguration.Tables("tblCommissionStatementConfigurationDetail").Select("FileField='" & dgvMapData.Columns(iColIndex).Name.Replace("'", "''") & "'")(0)("CommissionStatementConfigurationDetailID")
                     frmCommissionElement = New frmAutomatedReconciliationViewComElement(iDetailID)
@@ -867,26 +867,26 @@ Public Class frmAutomatedReconciliation
             If mdsConfiguration.Tables("tblCommissionStatementConfigurationDetail").Rows.Count > 0 Then
                 For Each dtrRow As DataRow In mdsConfiguration.Tables("tblCommissionStatementConfigurationDetail").Rows
                     If Not IsDBNull(dtrRow("MapFieldID")) Then
-                        If dtrRow("MapFieldID") <> 1 Then
+                        If dtrRow("MapFieldID") <> miMapFieldDoNotImport Then
                             ' iIMEIMap counts every column mapped to anything but 1. iCMap counts
                             ' map field 3, iDMap counts map field 2, and iCTMap counts map field
                             ' 9.
                             iIMEIMap += 1
                         End If
 
-                        If dtrRow("MapFieldID") = 4 Then
+                        If dtrRow("MapFieldID") = miMapFieldPhoneNumberID Then
                             iPhoneNoMap += 1
                         End If
 
-                        If dtrRow("MapFieldID") = 3 Then
+                        If dtrRow("MapFieldID") = miMapFieldIMEIID Then
                             iCMap += 1
                         End If
 
-                        If dtrRow("MapFieldID") = 2 Then
+                        If dtrRow("MapFieldID") = miMapFieldCommissionID Then
                             iDMap += 1
                         End If
 
-                        If dtrRow("MapFieldID") = 9 Then
+                        If dtrRow("MapFieldID") = miMapFieldCommissionTypeID Then
                             iCTMap += 1
                         End If
                     End If
@@ -1086,7 +1086,7 @@ Public Class frmAutomatedReconciliation
             ' bLoadingRulesToGrid so that handler does not replace the button cell set below.
             dgvMapData.Rows(miComboRowIndex).Cells(sColName).Value = iMapFieldID
 
-            If iMapFieldID = 2 Then
+            If iMapFieldID = miMapFieldCommissionID Then
                 Dim btn As New DataGridViewButtonCell
 
                 With btn
@@ -1249,7 +1249,7 @@ Public Class frmAutomatedReconciliation
                 drMapField("CommissionStatementConfigurationDetailID") = i
                 drMapField("CommissionStatementConfigurationID") = miConfigurationID
                 drMapField("FileField") = "Column" & i.ToString
-                drMapField("MapFieldID") = 1    'MapFieldDoNotImport
+                drMapField("MapFieldID") = miMapFieldDoNotImport
 
                 mdsConfiguration.Tables("tblCommissionStatementConfigurationDetail").Rows.Add(drMapField)
             Next
@@ -1478,12 +1478,12 @@ Public Class frmAutomatedReconciliation
             If mdsConfiguration.Tables("tblCommissionStatementConfigurationDetail").Rows.Count > 0 Then
                 For Each drConfig As DataRow In mdsConfiguration.Tables("tblCommissionStatementConfigurationDetail").Rows
                     If Not IsDBNull(drConfig("MapFieldID")) Then
-                        If drConfig("MapFieldID") <> 1 Then
+                        If drConfig("MapFieldID") <> miMapFieldDoNotImport Then
                             sFileField = drConfig("FileField")
                             iDataTypeID = mdsLookUp.Tables("tblCommissionStatementMapField").Select("MapFieldID=" & drConfig("MapFieldID"))(0)("DataTypeID")
                             bPhoneColHasBlank = False
 
-                            If drConfig("MapFieldID") = 4 Then
+                            If drConfig("MapFieldID") = miMapFieldPhoneNumberID Then
                                 ' Once the column mapped to 4 is reached, every row of it, and of
                                 ' each column checked after it, must meet the minimum phone
                                 ' length.
@@ -1790,7 +1790,7 @@ Public Class frmAutomatedReconciliation
                             drMapField("CommissionStatementConfigurationDetailID") = i
                             drMapField("CommissionStatementConfigurationID") = miConfigurationID
                             drMapField("FileField") = sColumnName
-                            drMapField("MapFieldID") = 1    'MapFieldDoNotImport
+                            drMapField("MapFieldID") = miMapFieldDoNotImport
 
                             mdsConfiguration.Tables("tblCommissionStatementConfigurationDetail").Rows.Add(drMapField)
                         Next
