@@ -70,23 +70,23 @@ Partial Public Class frmSaleConectionWizardNEW
         Dim strParams() As String
         Dim intLenght, intLenght1, intTotalLenght As Integer
         Dim i, j, k As Integer
-        Dim str1 As String()
-        Dim str2 As String()
+        Dim strTariffOptions As String()
+        Dim strServices As String()
         Try
-            str1 = AddtionsTariffOptions()
-            str2 = AddtionsServices()
-            intLenght = (str1.Length)
-            intLenght1 = (str2.Length)
+            strTariffOptions = AddtionsTariffOptions()
+            strServices = AddtionsServices()
+            intLenght = (strTariffOptions.Length)
+            intLenght1 = (strServices.Length)
             intTotalLenght = intLenght + intLenght1
             ' The tariff options come first, then the services. Two options and one service give
             ' {opt1, opt2, svc1}. With nothing checked the total is 0 and the array is empty.
             ReDim Preserve strParams(intTotalLenght - 1)
             For i = 0 To (intTotalLenght - 1)
                 If i < intLenght Then
-                    strParams(i) = str1(j)
+                    strParams(i) = strTariffOptions(j)
                     j = j + 1
                 Else
-                    strParams(i) = str2(k)
+                    strParams(i) = strServices(k)
                     k = k + 1
                 End If
             Next
