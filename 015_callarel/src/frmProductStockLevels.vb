@@ -497,15 +497,15 @@ Public Class frmProductStockLevels
     Private Function RepalceEx(ByVal str As String) As String
         Try
             Dim strReturn As String = ""
-            Dim char1 As Char
-            Dim str1 As String = "123456789.0-" & cSession.CurrencySymbol
+            Dim chrCurrent As Char
+            Dim strAllowedChars As String = "123456789.0-" & cSession.CurrencySymbol
             For i As Integer = 1 To Len(str)
-                char1 = Mid$(str, i, 1)
+                chrCurrent = Mid$(str, i, 1)
                 ' Keeps digits, '.', '-' and the currency symbol and turns every other character
                 ' into a space, so tabs and letters cannot join the number. The currency symbol is
                 ' stripped afterwards, before IsNumeric.
-                If InStr(str1, char1.ToString, CompareMethod.Text) > 0 Then
-                    strReturn = strReturn & char1.ToString
+                If InStr(strAllowedChars, chrCurrent.ToString, CompareMethod.Text) > 0 Then
+                    strReturn = strReturn & chrCurrent.ToString
                 Else
                     strReturn = strReturn & " "
                 End If
