@@ -74,7 +74,7 @@ Public Class frmStockTransferSearch
             ' BindData reads tblSite and StockTransferStatusType from this same dataset.
             MergeLookUps(ds)
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
@@ -84,7 +84,7 @@ Public Class frmStockTransferSearch
             ds.Merge(Common.oWS.SiteList(0, cSession.DealerCode))
             ds.Merge(Common.oWS.StockTransferStatusTypeList(cSession.DealerCode))
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
@@ -124,7 +124,7 @@ Public Class frmStockTransferSearch
             End If
 
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
@@ -210,7 +210,7 @@ Public Class frmStockTransferSearch
             dtpToDate.Checked = False
 
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "calritro connect")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 
