@@ -443,7 +443,7 @@ Public Class frmProductMatrix
                     End If
                     If mdsSave.Tables("tblCommisison").Rows.Count > 0 Then
                         iMsgResult = MsgBox("Do you want to update Commission for " & sPriceAsOfDate, MsgBoxStyle.YesNo + MsgBoxStyle.Question, "calritro connect")
-                        If iMsgResult = 6 Then
+                        If iMsgResult = DialogResult.Yes Then
                             Me.Cursor = cSession.BusyMousePointer
                             ' The commission save also sends the supplier (part 1 of the provider
                             ' value). The price and cash back saves do not.
@@ -472,7 +472,7 @@ Public Class frmProductMatrix
                     If mdsSave.Tables("tblPrice").Rows.Count > 0 Then
                         iMsgResult = MsgBox("Do you want to update Price for " & sPriceAsOfDate, MsgBoxStyle.YesNo + MsgBoxStyle.Question, "calritro connect")
 
-                        If iMsgResult = 6 Then
+                        If iMsgResult = DialogResult.Yes Then
 
                             Me.Cursor = cSession.BusyMousePointer
                             Common.oWS.HandSetTariffPriceSaveAddon(mdsSave, cSession.CountryID, dtPriceAsOfDate, cSession.LogedInEmployeeID, iViewPriceID, cSession.DealerCode)
@@ -499,7 +499,7 @@ Public Class frmProductMatrix
                     If mdsSave.Tables("tblCashBack").Rows.Count > 0 Then
                         iMsgResult = MsgBox("Do you want to update Cash back for " & sPriceAsOfDate, MsgBoxStyle.YesNo + MsgBoxStyle.Question, "calritro connect")
 
-                        If iMsgResult = 6 Then
+                        If iMsgResult = DialogResult.Yes Then
 
                             Me.Cursor = cSession.BusyMousePointer
                             Common.oWS.HandSetTariffCashBackSaveAddon(mdsSave, cSession.CountryID, dtPriceAsOfDate, cSession.LogedInEmployeeID, iViewPriceID, cSession.DealerCode)
