@@ -49,7 +49,7 @@ Partial Public Class frmReceiveSimple
                 miProductClassID = drProduct("ProductClassID")
                 bNotInPO = drProduct("bNotInPO")
 
-                'Issue No 3381 -  If Returnable Item per product was previously set, set that to the location cmbbox.
+                'If Returnable Item per product was previously set, set that to the location cmbbox.
                 If iPreviousReceivedLocationID <> 0 Then
                     cmbLocation.SelectedValue = iPreviousReceivedLocationID
                 Else
@@ -85,7 +85,7 @@ Partial Public Class frmReceiveSimple
 
                     Else
 
-                        'Fix for Issue 3067- use the default container for the location
+                        'use the default container for the location
                         'we should use the mdsLookup
                         If Not mdsLookUp.Tables("tblProductSiteContainer") Is Nothing Then
 
@@ -187,7 +187,7 @@ Partial Public Class frmReceiveSimple
             ' Fixed heights and positions. They must be changed together with the designer layout.
             Me.Height = 505
             If bTrackable = True Then
-                'Issue No 3016, Expand the form to find spaces for Containerlist box.
+                'Expand the form to find spaces for Containerlist box.
                 pnlBinBulk.Height = 55
                 lblBatchNumber.Visible = True
                 txtBatchNumber.Visible = True
@@ -265,7 +265,6 @@ Partial Public Class frmReceiveSimple
             miProductID = -1
             pnlTrackable.Visible = False
             ''/****************************************************************''
-            ''Change: Fix for Issue#2602
             ''Date:   08/08/2012
             bCleared = True
             ''******************************************************************''
@@ -309,14 +308,14 @@ Partial Public Class frmReceiveSimple
 
             ' Items not on the purchase order skip every over-receive check.
             If bNotInPO = False Then
-                'Issue No 839 -  For over receiving products
+                'For over receiving products
                 If miOutstandingQty = 0 Then
                     If frmUserRightsValidate.VerifyUserRight(1007, 2, cSession.LogedInEmployeeID, True) = False Then
 
                         MessageBox.Show("User doesn’t have rights to over receive this item.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Sub
                     End If
-                    'Issue No 1858-Lot Quantity Tracking is not throwing an error when the user attempts to over receive an item.
+                    'Lot Quantity Tracking is not throwing an error when the user attempts to over receive an item.
                     If TypeOf CalritroOwner Is frmGRN Then
                         If CType(CalritroOwner, frmGRN).CheckDefaultReturnLocation = False Then Exit Sub
                     ElseIf TypeOf CalritroOwner Is frmReceiveAdvance Then
@@ -332,7 +331,7 @@ Partial Public Class frmReceiveSimple
                         MessageBox.Show("User doesn’t have rights to over receive this item", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Sub
                     End If
-                    'Issue No 1858-Lot Quantity Tracking is not throwing an error when the user attempts to over receive an item.
+                    'Lot Quantity Tracking is not throwing an error when the user attempts to over receive an item.
                     If TypeOf CalritroOwner Is frmGRN Then
                         If CType(CalritroOwner, frmGRN).CheckDefaultReturnLocation = False Then Exit Sub
                     ElseIf TypeOf CalritroOwner Is frmReceiveAdvance Then
@@ -408,7 +407,6 @@ Partial Public Class frmReceiveSimple
                 ''/****************************************************************''
                 'Change: Scan button press when fully received product is selected
                 'Date: 02/09/2012
-                'Reason: Issue no 2925
                 System.Media.SystemSounds.Asterisk.Play()
 
                 ''/****************************************************************''
@@ -486,7 +484,6 @@ Partial Public Class frmReceiveSimple
 
                 Select Case column.Name
                     Case "TrackableFormat"
-                        'Issue No:273
                         column.Width = 170
                         column.DataPropertyName = "TrackableFormatName"
                         column.HeaderText = "Trackable Format"
@@ -495,7 +492,6 @@ Partial Public Class frmReceiveSimple
                         column.ReadOnly = True
                         column.SortMode = DataGridViewColumnSortMode.NotSortable
                     Case "Value"
-                        'Issue No:273
                         column.Width = 170
                         column.DataPropertyName = "TrackableFormatNumber"
                         column.SortMode = DataGridViewColumnSortMode.NotSortable
