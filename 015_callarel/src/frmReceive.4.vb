@@ -185,7 +185,6 @@ Partial Public Class frmReceive
     ''               
     ''               
     ''Returns:      
-    ''Reported Bugs:    9580
     ''=====================================================================
     Private Function SelectProduct()
         Dim cmProduct As CurrencyManager, drvProducts As DataRowView
@@ -231,7 +230,6 @@ Partial Public Class frmReceive
     ''               
     ''               
     ''Returns:      
-    ''Reported Bugs: 9096 9142 9055
     ''=====================================================================
     Private Function UpdateInventoryAudit(ByVal iProductID As Integer, ByVal iLocationID As Integer, ByVal iQTY As Integer, ByVal sAction As String)
         Dim drInventoryAudit As DataRow
@@ -275,7 +273,6 @@ Partial Public Class frmReceive
     ''               
     ''               
     ''Returns:      
-    ''Reported Bugs:    9580
     ''=====================================================================
     Private Function CalculateOutstanding(ByVal drReceivableProduct As DataRow)
         Try
@@ -303,7 +300,6 @@ Partial Public Class frmReceive
     ''                Non-trackable item price and location
     ''
     ''Returns:    
-    ''Reported Bugs: 10638
     ''=====================================================================
 
     Private Function Editprice()
@@ -367,7 +363,6 @@ Partial Public Class frmReceive
     ''               
     ''               
     ''Returns:      
-    ''Reported Bugs: 8910 9222
     ''=====================================================================
     Private Function SetItemQuantities()
         Try
@@ -406,9 +401,7 @@ Partial Public Class frmReceive
     ''               
     ''               
     ''Returns:      
-    ''Reported Bugs: 9580
     ''Last Modified Date: 02 Oct 2009
-    ''Bug Fix:10638
     ''=====================================================================
     Private Function ReceiveNonTrackableItem(ByVal iReceivedQTY As Integer)
         Dim cmProduct As CurrencyManager, drvProducts As DataRowView, drProduct As DataRow
@@ -440,7 +433,6 @@ Partial Public Class frmReceive
                 bIsOverReceived = True
                 RejectNonTrackableItem(iBadReceivedQTY, True) 'Reject the extra qty
             End If
-            'End Bug fix:10638 Updated 02 Oct 2009
 
             drOldProduct = mdsReceivableProduct.Tables("tblGRNDetail").Select("PurchaseorderDetailID = " & iPODetailID)
             If drOldProduct.Length = 0 Then
@@ -518,7 +510,6 @@ InsertValues:
     ''               
     ''               
     ''Returns:      
-    ''Reported Bugs: 9850
     ''=====================================================================
     Private Function RejectNonTrackableItem(ByVal iRejectedQTY As Integer, Optional ByVal bIsOverReceived As Boolean = False)
         Dim cmProduct As CurrencyManager, drvProducts As DataRowView, drProduct As DataRow
@@ -534,7 +525,7 @@ InsertValues:
 
             iPODetailID = drProduct("PurchaseOrderDetailID")
 
-            'Add logic for quantity over received error when a good product is damaged. Bug low 9850. 
+            'Add logic for quantity over received error when a good product is damaged.
             'Check if the qty rejected is less than or equal to the qty received.(if the condition is satisfied the value entered is valied) 
             drOldProduct = mdsReceivableProduct.Tables("tblGRNDetail").Select("PurchaseorderDetailID = " & iPODetailID)
             ' Surplus rejects from ReceiveNonTrackableItem skip these quantity checks, since the
@@ -598,7 +589,6 @@ InsertValues:
 
                 If bIsOverReceived = False Then
                     If currQtyReceived < iRejectedQTY Then
-                        'Note that Low 9504 is a very contorversial bug. Check the chages in Sprint 23 CD.
                         MessageBox.Show("Cannot reject more than received quantity.", "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Function
                     End If
