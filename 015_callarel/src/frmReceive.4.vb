@@ -406,7 +406,7 @@ Partial Public Class frmReceive
     Private Function ReceiveNonTrackableItem(ByVal iReceivedQTY As Integer)
         Dim cmProduct As CurrencyManager, drvProducts As DataRowView, drProduct As DataRow
         Dim drOldProduct() As DataRow, drNewProduct, drReceivedProduct As DataRow
-        Dim iProductListID As Integer, iPODetailID As Integer, bIsOverReceived As Boolean
+        Dim iOutstandingQTY As Integer, iPODetailID As Integer, bIsOverReceived As Boolean
         Dim iGoodReceivedQTY, iBadReceivedQTY As Integer
         'Check wheather there are any qty remaining to receive ******
         Try
@@ -419,14 +419,14 @@ Partial Public Class frmReceive
             iPODetailID = drProduct("PurchaseOrderDetailID")
             drOldProduct = mdsReceivableProduct.Tables("tblGRNDetail").Select("PurchaseorderDetailID = " & iPODetailID)
 
-            ' iProductListID holds the outstanding quantity. With nothing outstanding, the whole
+            ' iOutstandingQTY holds the outstanding quantity. With nothing outstanding, the whole
             ' entry is posted as an over-receive reject and nothing is received.
-            iProductListID = drProduct.Item("QTYOutstanding")
-            If iProductListID = 0 Then
+            iOutstandingQTY = drProduct.Item("QTYOutstanding")
+            If iOutstandingQTY = 0 Then
                 RejectNonTrackableItem(iReceivedQTY, True)
                 Exit Function
-            ElseIf iProductListID - iReceivedQTY < 0 Then
-                iBadReceivedQTY = iReceivedQTY - iProductListID
+            ElseIf iOutstandingQTY - iReceivedQTY < 0 Then
+                iBadReceivedQTY = iReceivedQTY - iOutstandingQTY
                 ' iGoodReceivedQTY stays 0 unless there is a surplus, and then holds the surplus
                 ' (3 in the example above). That is the value UpdateInventory is given.
                 iGoodReceivedQTY = iBadReceivedQTY
