@@ -206,7 +206,7 @@ Partial Public Class frmConnectionImportMap
 
             Next
 
-        Catch ex As Exception 'UAT-443
+        Catch ex As Exception
             Throw
         End Try
     End Sub
@@ -303,14 +303,14 @@ Partial Public Class frmConnectionImportMap
                         Case 4 'Sim Serial
                             RowImportdata("SimSerial") = rowTemp(intCol)
                         Case 5 'Phone Number
-                            Dim PhoneNumber As String = Replace(rowTemp(intCol).ToString(), " ", "") 'UAT-757
+                            Dim PhoneNumber As String = Replace(rowTemp(intCol).ToString(), " ", "")
                             If PhoneNumber <> Nothing Then
                                 PhoneNumber = PhoneNumber.Replace("-", "")
                                 PhoneNumber = PhoneNumber.Replace(")", "")
                                 PhoneNumber = PhoneNumber.Replace("(", "")
 
 
-                                If PhoneNumber.Length = 10 Then 'UAT-757
+                                If PhoneNumber.Length = 10 Then
                                     RowImportdata("PhoneNumber") = "0" + PhoneNumber
                                 ElseIf PhoneNumber.Length = 12 Then
                                     RowImportdata("PhoneNumber") = "0" + Mid(PhoneNumber, 3, 12)
@@ -395,7 +395,7 @@ Partial Public Class frmConnectionImportMap
                     DtImportdata.Rows.Add(RowImportdata)
                 End If
             Next
-        Catch ex As Exception 'UAT-443
+        Catch ex As Exception
             Throw
         End Try
 
