@@ -14,10 +14,10 @@ Partial Public Class frmDealsandMatrix
     Private ds As New DataSet
     Private miSalePersonID As Integer = 0
 
-    'Changes made on 23_12_2015 - Sync-2815
+    'Changes made on 23_12_2015
     Private bIsSearched As Boolean = False
     Private mbOverrideHansetTariffRestriction As Boolean = False
-    'Changes made on 15_02_2016 - Sync-2680
+    'Changes made on 15_02_2016
     Private bAllowRunningTotalMatrix As Boolean = False
     ''' <summary>
     ''' Created once with the form and kept for its whole lifetime, not per search.
