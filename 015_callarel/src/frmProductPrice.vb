@@ -91,7 +91,7 @@ Partial Public Class frmProductPrice
     ''' The search form is created once, when this form is constructed, and the same instance is
     ''' held for this form's lifetime.
     ''' </summary>
-    Dim productSearchObjId As Object = New frmProductSearchNew ' added to solve ref 4602
+    Dim productSearchObjId As Object = New frmProductSearchNew
 
     ''' <summary>
     ''' InitializeComponent creates every control, and the WithEvents fields stay Nothing until it
