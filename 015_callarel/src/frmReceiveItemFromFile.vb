@@ -1101,7 +1101,7 @@ Public Class frmReceiveItemFromFile
             dtNetworkSelect = Common.oWS.NetworkSelect(0, cSession.DealerCode).Tables(0)
             mdsLookUp = New DataSet
             mdsLookUp = Common.oWS.ItemReceivingMapFieldsList(cSession.DealerCode)
-            mdsDropDown = Common.oWS.SupplierConfigurationList(iSupplierID, 0, cSession.DealerCode) 'BUG #8356
+            mdsDropDown = Common.oWS.SupplierConfigurationList(iSupplierID, 0, cSession.DealerCode)
             mdsLookUp.Merge(Common.oWS.SiteLocationList(mCommon.LogedInSiteID, True, False, False, False, cSession.DealerCode))
 
             If mbExpandBinBulk = True Then
@@ -1676,7 +1676,6 @@ Public Class frmReceiveItemFromFile
                             If IIf(IsDBNull(dr("bErrorFound")), False, dr("bErrorFound")) = True Then
                                 imported = imported & String.Concat(vbCrLf, iLoopRows, errorCol, strTrackableCN, " : ", dr("ErrorString"), "")
 
-                                '''BUG #8928 s
                             ElseIf dr("Result") & "" = "-3" Then 'already sold items
                                 ' Results -3 and -14 are collected separately and marked IsSold.
                                 ' They are not errors yet; the dialog below decides whether they
@@ -1688,7 +1687,6 @@ Public Class frmReceiveItemFromFile
                                 iCounted += 1
                                 strVoidedOnSale &= vbNewLine & iCounted & errorCol & strTrackableCN
                                 dr("IsSold") = True
-                                '''BUG #8928 e
                             ElseIf dr("Result") & "" <> "-1" Then
                                 ' Any Result other than -1, -3 and -14 is reported as already
                                 ' existing. Only -1 goes on to the local duplicate check below.
