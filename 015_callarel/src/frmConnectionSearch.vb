@@ -130,7 +130,7 @@ Public Class frmConnectionSearch
             ' Only a non-blank reference gets wrapped in "%", so a blank reference is passed
             ' through unchanged. Callers have already trimmed it.
             If sConnectionReference.Trim <> "" Then
-                'Change-1139 to add % 
+                'to add % 
                 sConnectionReference = "%" & sConnectionReference & "%"
             End If
 
@@ -142,9 +142,9 @@ Public Class frmConnectionSearch
                 oSalestarAuthentication1.Password = cSession.Password
                 Common.oWS.cSalestarAuthenticationValue = oSalestarAuthentication1
 
-                'Change-126, Added SiteID and DealerName parameter. Generally Search was executed at Logged In CompanyID level. Now for local ESAs, Search Result will be at Dealer Level, 
+                'Added SiteID and DealerName parameter. Generally Search was executed at Logged In CompanyID level. Now for local ESAs, Search Result will be at Dealer Level, 
                 'in other words, it will be restricted to their own dealer's search results only.
-                'Change-7155, Added the DealerCode parameter so is used to obtain the tariffs in a central site
+                'Added the DealerCode parameter so is used to obtain the tariffs in a central site
                 mdsConnectionSearch.Merge(Common.oWS.DealerConnectionSearchWithEmployee(iserviceProviderID, dtActivatedDateFrom, dtActivatedDateTo, sConnectionReference, sPhoneNo, sIMEI, 0, cmbSite.SelectedValue, sDealerName, txtTarrifName.Text.ToString.Trim, sNote, IIf(dtpDisconectDateFrom.Checked = True, dtpDisconectDateFrom.Value.Date, "01/01/1800"), IIf(dtpDisconectDateTo.Checked = True, dtpDisconectDateTo.Value.Date, "01/01/1800"), cSession.LogedInEmployeeID, IIf(strSelectedSalePersonDealerManagerIDs = "All", "", strSelectedSalePersonDealerManagerIDs), cSession.DealerCode, bShowAll))
             ElseIf TypeOf SalestarOwner Is frmAddRemoveConnectionComponent Then
                 Dim oSalestarAuthentication As New ws.cSalestarAuthentication
@@ -152,10 +152,10 @@ Public Class frmConnectionSearch
                 oSalestarAuthentication.Password = cSession.Password
                 Common.oWS.cSalestarAuthenticationValue = oSalestarAuthentication
 
-                'Change-7155, Added the DealerCode parameter so is used to obtain the tariffs in a central site
+                'Added the DealerCode parameter so is used to obtain the tariffs in a central site
                 mdsConnectionSearch.Merge(Common.oWS.SearchConnections(iserviceProviderID, dtActivatedDateFrom, dtActivatedDateTo, sConnectionReference, sPhoneNo, sIMEI, 3, cmbSite.SelectedValue, True, txtTarrifName.Text.ToString.Trim, sNote, IIf(dtpDisconectDateFrom.Checked = True, dtpDisconectDateFrom.Value.Date, "01/01/1800"), IIf(dtpDisconectDateTo.Checked = True, dtpDisconectDateTo.Value.Date, "01/01/1800"), cSession.LogedInEmployeeID, True, IIf(strSelectedSalePersonDealerManagerIDs = "All", "", strSelectedSalePersonDealerManagerIDs), cSession.DealerCode, bShowAll))
             Else
-                'Change-5309, added code for the search made by sales person or account manager
+                'added code for the search made by sales person or account manager
                 mdsConnectionSearch.Merge(Common.oWS.ConnectionSearchWithEmployee(iserviceProviderID, dtActivatedDateFrom, dtActivatedDateTo, sConnectionReference, sPhoneNo, sIMEI, sNote, cmbSite.SelectedValue, cSession.LogedInEmployeeID, IIf(strSelectedSalePersonDealerManagerIDs = "All", "", strSelectedSalePersonDealerManagerIDs), cSession.DealerCode, bShowAll))
             End If
             DisplaySearchResults(bShowAll)
@@ -303,7 +303,6 @@ Public Class frmConnectionSearch
 
 
                 If TypeOf SalestarOwner Is frmDealerConnectionRegistrationManually Then
-                    'Change-7155
                     CType(SalestarOwner, frmDealerConnectionRegistrationManually).SetConnection(iDetails(0), Nothing, True, False)
                     Me.Close()
                 ElseIf TypeOf Me.SalestarOwner Is frmDealerConnectionReturn Then
@@ -357,7 +356,6 @@ Public Class frmConnectionSearch
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        'Change-7155
         If TypeOf SalestarOwner Is frmDealerConnectionRegistrationManually Then
             ' Closing hands connection 0 to this owner, and the commission owners get Nothing, as
             ' opposed to a chosen ID.
