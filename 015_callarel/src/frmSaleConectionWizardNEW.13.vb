@@ -293,7 +293,7 @@ Partial Public Class frmSaleConectionWizardNEW
                 'tPoint vaildation
                 '-------------------------
 
-                'Build Issue 89 Stopped the connection is there is any issue with ebus processes
+                'Stopped the connection is there is any issue with ebus processes
                 'Build comment 09/12/2009 Handle the porting error if validation is failed
                 Dim objPortingInfo As New wsNetworkIntegration.PortingInfo
                 ' The vendor transaction ID goes only with port-in, judged by

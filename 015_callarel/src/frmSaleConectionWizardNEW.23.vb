@@ -141,7 +141,6 @@ Partial Public Class frmSaleConectionWizardNEW
                 ' again.
                 Me.txtSelectedSIM.Tag = Nothing
                 Me.cmbSIM.SelectedValue = -1
-                'fix for bug 40B
                 Me.strSerialNo = ""
                 Return False
 

@@ -313,7 +313,6 @@ Partial Public Class frmSaleConectionWizardNEW
         End Try
     End Sub
 
-    'BUG ID:2148
     ''' <summary>
     ''' Method clear proof edit area on proof setting, new proof and update proof.
     ''' </summary>
@@ -365,7 +364,6 @@ Partial Public Class frmSaleConectionWizardNEW
         Dim frmText As String
         Try
             Dim saleText As String = String.Empty
-            'BUG ID: 2502: dev-code
             If (cSession.NetworksList Is Nothing OrElse cSession.NetworksList.Tables.Count <= 0 OrElse cSession.NetworksList.Tables(0) Is Nothing) = False Then
                 Dim drResult As DataRow() = cSession.NetworksList.Tables(0).Select(String.Format("NetworkID={0}", NetworkID))
                 If drResult IsNot Nothing AndAlso drResult.Length > 0 Then
@@ -431,7 +429,6 @@ Partial Public Class frmSaleConectionWizardNEW
             If UcCustomerPanel2.ValidateCustomerBeforeSave(Nothing) Then
                 Return True
             Else
-                'BUG ID:2866
                 tcConectionWizard.SelectedTab = tcConectionWizard.TabPages.Item("tpgCustomer")
                 Return False
             End If
@@ -562,7 +559,6 @@ Partial Public Class frmSaleConectionWizardNEW
     Private Sub SetFocusOnLoad()
         Try
             txtScanSerial.Focus()
-            'BUG ID : 2624: Dev-code
         Catch ex As Exception
             Throw ex
         End Try

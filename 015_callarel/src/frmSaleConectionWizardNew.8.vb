@@ -324,7 +324,6 @@ Partial Public Class frmSaleConectionWizardNEW
         Dim eThisTab As TabPages = GetSelectedTab(TabPages.tpProduct)
         ' No porting checks run when GetSelectedTab reports the customer tab.
         If eThisTab = TabPages.tpCustomer Then Return True
-        '' ticket id - #6097
         If iNetworkID = 3 Then
             ' On this network the existing-network and tariff-type checks apply only with
             ' auto-register enabled, a porting number entered and no manual credit check.
