@@ -110,7 +110,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             ''Validate Phoneno
             If Not bAssignPhoneNumber Then
                 ' Non-mobile connections skip both phone-number checks.
-                If Not (bNonMobileConnection = True) Then ''--- ticket t#6729, an exception appears when moving on non mobile connection in  sales activity. 
+                If Not (bNonMobileConnection = True) Then ''--- an exception appears when moving on non mobile connection in  sales activity. 
                     If txtPhoneNo.Text.Trim() = "" Then
                         MsgBox(GetResourceString("frmSaleConnectionWizard_PhoneNoValidate"), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "calritro connect")
                         tcConectionWizard.SelectedTab = tpgProduct
@@ -120,7 +120,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 End If
             End If
             ' Validate Re phone no 
-            ''--- ticket t#6729, an exception appears when moving on non mobile connection in  sales activity. 
+            ''--- an exception appears when moving on non mobile connection in  sales activity. 
             If Not (bNonMobileConnection = True) Then
                 Dim dr As Product = cmbTariffSearch.Tag
                 Select Case dr.pProductTypeID
