@@ -279,16 +279,16 @@ Partial Public Class frmSaleConnectionWizardEE
         If tConnectionType = ConnectionTypes.ALL Then
             drProducts = cSession.dsCache.Tables("tblProduct").Select("ProductTypeID in(2,3)")
         ElseIf tConnectionType = ConnectionTypes.NEW_ Then
-            '' Ticket No: 1502 Issue : Tarrifs are not displaying according to the checkbox 
+            '' Tarrifs are not displaying according to the checkbox 
             drProducts = cSession.dsCache.Tables("tblProduct").Select("ProductTypeID in(2,3) And ConnectionTypeID = 1 And bprepay = 0")
         ElseIf tConnectionType = ConnectionTypes.UPGRADE Then
-            '' Ticket No: 1502 Issue : Tarrifs are not displaying according to the checkbox 
+            '' Tarrifs are not displaying according to the checkbox 
             drProducts = cSession.dsCache.Tables("tblProduct").Select("ProductTypeID in(2,3) And ConnectionTypeID = 2 And bprepay = 0")
         ElseIf tConnectionType = ConnectionTypes.MIGRATE Then
-            '' Ticket No: 1502 Issue : Tarrifs are not displaying according to the checkbox 
+            '' Tarrifs are not displaying according to the checkbox 
             drProducts = cSession.dsCache.Tables("tblProduct").Select("ProductTypeID in(2,3) And ConnectionTypeID = 3 And bprepay = 0")
         ElseIf tConnectionType = ConnectionTypes.PREPAY Then
-            '' Ticket No: 1502 Issue : Tarrifs are not displaying according to the checkbox 
+            '' Tarrifs are not displaying according to the checkbox 
             drProducts = cSession.dsCache.Tables("tblProduct").Select("ProductTypeID in(2,3) And ConnectionTypeID = 1 And bprepay = 1")
         Else
             drProducts = cSession.dsCache.Tables("tblProduct").Select("ProductTypeID in(2,3)")
