@@ -39,7 +39,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             Dim dFOCAmountForSale As Decimal = 0
             Dim dUpgradePremium As Decimal = 0
 
-            'TFS 3032 UPFRONT PAYMENT RULE SECTION AND CALCULATION FRAMEWORK
+            'UPFRONT PAYMENT RULE SECTION AND CALCULATION FRAMEWORK
 
             If Not dsTariffAndOptions Is Nothing Then
                 ' tblGetPrice is read only when the tblFetchOffer table is absent. If

@@ -214,7 +214,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                                     Else
                                         If tConnectionType <> mCommon.ConnectionTypes.UPGRADE Then
                                             txtPhoneNo.Enabled = True
-                                            txtPhoneNo.ReadOnly = False 'Added for UAT-4526
+                                            txtPhoneNo.ReadOnly = False
                                             txtRePhoneNo.Enabled = True
                                         End If
                                     End If
@@ -429,7 +429,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                                     Else
                                         If tConnectionType <> mCommon.ConnectionTypes.UPGRADE Then
                                             txtPhoneNo.Enabled = True
-                                            txtPhoneNo.ReadOnly = False 'Added for UAT-4526
+                                            txtPhoneNo.ReadOnly = False
                                             txtRePhoneNo.Enabled = True
                                         End If
                                     End If

@@ -93,7 +93,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
         ' The designer controls are created first, because the steps that follow may touch the
         ' form.
         Call InitializeComponent()
-        LoadAdressData()  ''Added as a part of issue resolution:431
+        LoadAdressData()
         'Start - Avoiding sql data transaction errors due to connection pool overflow
         Me.NetworkID = iNetworkID
         ' This must be assigned before the connection type mapping below, which reads it back.
@@ -177,7 +177,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 Optional ByRef dtCreditCheckTable As DataTable = Nothing, Optional ByVal NewConnection As Boolean = True)
 
         Call InitializeComponent()
-        LoadAdressData()  ''Added as a part of issue resolution:431
+        LoadAdressData()
         'Start - Avoiding sql data transaction errors due to connection pool overflow
         dtProduct = cSession.dsCache.Tables("tblProduct")
 
@@ -289,7 +289,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 Optional ByRef dtCreditCheckTable As DataTable = Nothing, Optional ByVal NewConnection As Boolean = True)
 
         Call InitializeComponent()
-        LoadAdressData()  ''Added as a part of issue resolution:431
+        LoadAdressData()
         ' Only this constructor sets bFromGrid. It also sets bshwTrackableNos before the session
         ' tables are read, where the deal constructor sets it last.
         bshwTrackableNos = True

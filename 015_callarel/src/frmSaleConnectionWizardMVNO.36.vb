@@ -59,19 +59,15 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 'clearing proof information
                 txtProofName.Text = ""
 
-                'Bug Id 5279
                 If (picProofPreview.Image IsNot Nothing) Then
                     ' The image is disposed before the reference is dropped so its resources are
                     ' released at once.
                     picProofPreview.Image.Dispose()
                     picProofPreview.Image = Nothing
                 End If
-                'Bug Id 5279
 
                 dtpProofValidTill.Value = Date.Now
-                'Bug Id 5279
                 dtpProofValidTill.Checked = False
-                'Bug Id 5279
 
                 iProofID = 0
             End If
@@ -181,17 +177,13 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 'clearing proof information
                 txtProofName.Text = ""
 
-                'Bug Id 5279
                 If (picProofPreview.Image IsNot Nothing) Then
                     picProofPreview.Image.Dispose()
                     picProofPreview.Image = Nothing
                 End If
-                'Bug Id 5279
 
                 dtpProofValidTill.Value = Date.Now
-                'Bug Id 5279
                 dtpProofValidTill.Checked = False
-                'Bug Id 5279
 
                 iProofID = 0
             End If
@@ -211,7 +203,6 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 ' dsProofField is loaded only here, when category 0 is selected with no proof
                 ' loaded. The branches below copy it and rely on this having run first.
                 If dsProofField Is Nothing Then
-                    'TO FIX BUG 14563 NEW CODE HAS BEEN ADDED HERE
                     dsProofField = Common.oWS.ListProofField(0, cSession.DealerCode)
                     Exit Sub
                 End If
