@@ -251,11 +251,11 @@ Partial Public Class frmGRN
   Public Function SelectLastRowOfProductGrid()
     Try
       ' The grid scrolls to the last row before that row becomes current and selected.
-      dgvDetails.FirstDisplayedScrollingRowIndex = CInt(dgvDetails.RowCount) - CInt(1)
+      dgvDetails.FirstDisplayedScrollingRowIndex = dgvDetails.RowCount - 1
       dgvDetails.Refresh()
-      Dim dgvc As DataGridViewCell = dgvDetails(1, CInt(dgvDetails.RowCount) - 1)
+      Dim dgvc As DataGridViewCell = dgvDetails(1, dgvDetails.RowCount - 1)
       dgvDetails.CurrentCell = dgvc
-      dgvDetails.Rows(CInt(dgvDetails.RowCount) - 1).Selected = True
+      dgvDetails.Rows(dgvDetails.RowCount - 1).Selected = True
     Catch ex As Exception
 
     End Try
