@@ -320,7 +320,7 @@ Public Class frmTariffAdd
             If (sArr.Length > 1) Then
                 For rn As Integer = 0 To sArr.Length - 1
                     If sArr(rn).Length > 0 Then
-                        sChar = CChar(sArr(rn).ToString().ToString().Substring(0, 1))
+                        sChar = CChar(sArr(rn).Substring(0, 1))
                         If Char.IsLetterOrDigit(sChar) Then
                             sTariffCode = sTariffCode & sChar
                         End If
