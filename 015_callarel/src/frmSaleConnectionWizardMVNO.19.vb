@@ -229,7 +229,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 End If
 
                 drProducts = cSession.dsCache.Tables("tblProduct").Select("ProductID = " & udtProduct.pProductID)
-                If drProducts.Length > 0 Then strX3ProductCode = drProducts(0)("IntegSupplierProductCode").ToString().ToString()
+                If drProducts.Length > 0 Then strX3ProductCode = drProducts(0)("IntegSupplierProductCode").ToString()
                 If strX3ProductCode <> "" Then
                     Dim drX3Status As DataRow()
                     ' True is concatenated as the text True, which the filter reads as a boolean.
