@@ -115,7 +115,7 @@ Partial Public Class frmSaleConnectionWizardEE
                 ' A new ID is the network dealer code, then the workstation ID, then the clock
                 ' ticks. It is built only when no earlier transaction ID was found for this
                 ' connection and this is not a service-only call.
-                strVendorTransactionID = CStr(netAuth.DealerCode & cSession.LogedInWorkstationID & DateTime.Now.Ticks.ToString)
+                strVendorTransactionID = netAuth.DealerCode & cSession.LogedInWorkstationID & DateTime.Now.Ticks.ToString
             End If
             ' The ID is capped at 25 characters by cutting the tail. Ticks run to 18 digits for
             ' current dates. A 4-character dealer code and a 2-character workstation ID give 24
