@@ -1382,7 +1382,7 @@ Public Class frmStockReturnGRN
             _arrPDiscreteValue(2).Value = CStr(strRegistration)
             _arrParams(2).CurrentValues.Add(_arrPDiscreteValue(2))
             _arrParams(3).ParameterFieldName = "Version"
-            _arrPDiscreteValue(3).Value = CStr(cSession.AppName & " " & Application.ProductVersion.ToString)
+            _arrPDiscreteValue(3).Value = cSession.AppName & " " & Application.ProductVersion
             _arrParams(3).CurrentValues.Add(_arrPDiscreteValue(3))
             _arrParams(4).ParameterFieldName = "CurrencySymbol"
             _arrPDiscreteValue(4).Value = CStr(cSession.CurrencySymbol)
