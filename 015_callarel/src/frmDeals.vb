@@ -96,7 +96,7 @@ Public Class frmDeals
 
             Dim i As Integer
             Dim chk As CheckBox
-            For i = 0 To CInt(c.Length) - 1
+            For i = 0 To c.Length - 1
                 chk = New CheckBox
                 chk.CheckAlign = ContentAlignment.MiddleLeft
                 chk.Width = 150
