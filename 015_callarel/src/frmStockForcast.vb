@@ -290,7 +290,7 @@ Public Class frmStockForcast
                                         Case "txtoDays"
                                             ' For example, 14 prints "14 [" plus the date 14 days
                                             ' back in d/MMM/yyyy form, then "]".
-                                            objText.Text = iMinus_AsofDays.ToString & " [" & CDate(Now.AddDays(-1 * iMinus_AsofDays)).ToString("d/MMM/yyyy") & "]"
+                                            objText.Text = iMinus_AsofDays.ToString & " [" & Now.AddDays(-1 * iMinus_AsofDays).ToString("d/MMM/yyyy") & "]"
                                         Case "txtoWithBreakdown"
                                             objText.Text = CStr(IIf(bWithCatBreakdown, "Yes", "No"))
                                         Case "txtoWithProductCategoryBreakDown"
