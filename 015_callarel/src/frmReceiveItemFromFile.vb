@@ -1468,7 +1468,7 @@ Public Class frmReceiveItemFromFile
                     ' Second-generation receiving comes from the right, or else from asking the
                     ' user, where a Yes must still pass VerifyUserRight. Third generation depends
                     ' only on the ReceiveItem right.
-                    If Not CBool(bIsSecondGeneration) Then
+                    If Not bIsSecondGeneration Then
                         If mCommon.MsgBox("Do you want to receive second generation items?", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "salestar connect") = Windows.Forms.DialogResult.Yes Then
                             If Not frmUserRightsValidate.VerifyUserRight(RightType.ItemsOfWebSales.GRNReceiveSecondGeneration, 2, cSession.LogedInEmployeeID, True) Then
                                 bIsSecondGeneration = False
