@@ -362,11 +362,11 @@ Public Class frmReceivedPaymentBatch
                         dsPayments.Tables("tblPaymentCard").Rows.Add(drPaymentCard)
                     End If
 
-                    mdrPayment("PaymentMethodID") = CInt(iPayamentMethod)
-                    drPayment("PaymentMethodID") = CInt(iPayamentMethod)
+                    mdrPayment("PaymentMethodID") = iPayamentMethod
+                    drPayment("PaymentMethodID") = iPayamentMethod
 
                     Dim drCashType() As DataRow
-                    drCashType = cSession.PaymentMethod.Tables(0).Select("PaymentMethodID=" & CInt(iPayamentMethod))
+                    drCashType = cSession.PaymentMethod.Tables(0).Select("PaymentMethodID=" & iPayamentMethod)
                     If drCashType.Length > 0 Then
                         mdrPayment("PaymentMethod") = drCashType(0)("Name")
                         drPayment("PaymentMethod") = drCashType(0)("Name")
