@@ -178,7 +178,7 @@ Partial Class frmSaleConectionWizardNEW
                         ' own mandatory flag per field.
                         bIsMandetory = IIf(IsDBNull(drMandetory(strValidation)), False, drMandetory(strValidation))
                         iMandetoryFieldID = IIf(IsDBNull(drMandetory("CustomerMandatoryFieldID")), False, drMandetory("CustomerMandatoryFieldID"))
-                        UcCustomerPanel2.DispayMandetoryLabels(bIsMandetory, CType(iMandetoryFieldID, Integer), bContactFieldsMandetory)
+                        UcCustomerPanel2.DispayMandetoryLabels(bIsMandetory, iMandetoryFieldID, bContactFieldsMandetory)
                     Next
                 End If
             End If
@@ -188,7 +188,7 @@ Partial Class frmSaleConectionWizardNEW
             For Each drFields In dsCustMand.Tables("tblCustomerMandatoryField").Rows
                 bCustFieldMandatory = CType(IIf(IsDBNull(drFields("bIsMandatory")), False, drFields("bIsMandatory")), Integer)
                 iFieldID = CType(IIf(IsDBNull(drFields("CustomerMandatoryFieldID")), False, drFields("CustomerMandatoryFieldID")), Integer)
-                UcCustomerPanel2.DispayMandetoryLabels(bCustFieldMandatory, CType(iFieldID, Integer), False)
+                UcCustomerPanel2.DispayMandetoryLabels(bCustFieldMandatory, iFieldID, False)
             Next
         End If
 
