@@ -1010,7 +1010,7 @@ Public Class frmStockReturnGRN
 
                                 ' Trackable lines add each item's value rounded to 2 places. For
                                 ' example, 1 at 10.00 plus 2 at 4.50 gives 19.00 over 3 units.
-                                decCostPerItem += CType(Decimal.Round(ItemQty * ItemPrice, 2), Decimal)
+                                decCostPerItem += Decimal.Round(ItemQty * ItemPrice, 2)
                             End If
 
                             If (Not (bFlag) OrElse bSelectedChecked) Then
@@ -1069,13 +1069,13 @@ Public Class frmStockReturnGRN
 
                             ' Non-trackable lines are priced as quantity × ProductPrice, rounded
                             ' to 2 places. For example, 3 × 2.499 = 7.497, which becomes 7.50.
-                            decCostPerItem = CType(Decimal.Round(ItemQty * ItemPrice, 2), Decimal)
+                            decCostPerItem = Decimal.Round(ItemQty * ItemPrice, 2)
 
                         End If
 
                         DR("Value") = decCostPerItem
 
-                        decTotalValue = decTotalValue + CType(decCostPerItem, Decimal)
+                        decTotalValue = decTotalValue + decCostPerItem
                         decNLC = decNLC + CType(Decimal.Round(ItemQty * (ItemPrice * Decimal.Round(ItemTaxPercentage / 100, 4)), 2), Decimal)
 
                     End If
@@ -1107,7 +1107,7 @@ Public Class frmStockReturnGRN
 
                 End If
 
-                DRH.Item("TotalValue") = CType(decTotalValue, Decimal)
+                DRH.Item("TotalValue") = decTotalValue
 
                 If (IsDBNull(DRH.Item("TotalValue"))) Then
                     txtTotalValue.Amount = 0D
@@ -1373,13 +1373,13 @@ Public Class frmStockReturnGRN
             _arrPDiscreteValue(5) = New CrystalDecisions.Shared.ParameterDiscreteValue
 
             _arrParams(0).ParameterFieldName = "CompanyName"
-            _arrPDiscreteValue(0).Value = CStr(strCompanyName)
+            _arrPDiscreteValue(0).Value = strCompanyName
             _arrParams(0).CurrentValues.Add(_arrPDiscreteValue(0))
             _arrParams(1).ParameterFieldName = "CompanyAddress"
-            _arrPDiscreteValue(1).Value = CStr(strCompanyAddress)
+            _arrPDiscreteValue(1).Value = strCompanyAddress
             _arrParams(1).CurrentValues.Add(_arrPDiscreteValue(1))
             _arrParams(2).ParameterFieldName = "CompanyRegistration"
-            _arrPDiscreteValue(2).Value = CStr(strRegistration)
+            _arrPDiscreteValue(2).Value = strRegistration
             _arrParams(2).CurrentValues.Add(_arrPDiscreteValue(2))
             _arrParams(3).ParameterFieldName = "Version"
             _arrPDiscreteValue(3).Value = cSession.AppName & " " & Application.ProductVersion
@@ -1565,7 +1565,7 @@ Public Class frmStockReturnGRN
         ' A successful Save with True switches the form to View.
         If Not (Save(dsMain, True)) Then
 
-            OrderStatusTypeID = CInt(fState)
+            OrderStatusTypeID = fState
 
         End If
 
