@@ -161,7 +161,7 @@ Public Class frmCreditResults
                 drSite.Item("Name") = mCommon.TranslateText("<< All >>", "")
                 ' SiteID 0 stands for all sites; the list then preselects the logged-in site
                 ' instead.
-                drSite.Item("SiteID") = CInt(0)
+                drSite.Item("SiteID") = 0
                 dsSite.Tables("tblSite").Rows.InsertAt(drSite, 0)
                 .DisplayMember = "Name"
                 .ValueMember = "SiteID"
@@ -186,16 +186,16 @@ Public Class frmCreditResults
                 Dim drNewAny As DataRow = dtConnected.NewRow
                 drNewAny.Item("Name") = mCommon.TranslateText("<< Any >>", "")
                 ' Connected values sent to the search are 0 for any, 1 for yes and 2 for no.
-                drNewAny.Item("ConnectedID") = CInt(0)
+                drNewAny.Item("ConnectedID") = 0
                 dtConnected.Rows.InsertAt(drNewAny, 0)
                 drNewRow1 = dtConnected.NewRow()
                 drNewRow1.Item("Name") = mCommon.TranslateText("Yes", "")
-                drNewRow1.Item("ConnectedID") = CInt(1)
+                drNewRow1.Item("ConnectedID") = 1
                 dtConnected.Rows.InsertAt(drNewRow1, 1)
 
                 drNewRow2 = dtConnected.NewRow()
                 drNewRow2.Item("Name") = mCommon.TranslateText("No", "")
-                drNewRow2.Item("ConnectedID") = CInt(2)
+                drNewRow2.Item("ConnectedID") = 2
                 dtConnected.Rows.InsertAt(drNewRow2, 2)
 
                 .DisplayMember = "Name"
@@ -205,7 +205,7 @@ Public Class frmCreditResults
             End With
             If Not Me.cboConnected.DataSource Is Nothing Then
                 ' The search defaults to checks not yet connected.
-                Me.cboConnected.SelectedValue = CInt(2)
+                Me.cboConnected.SelectedValue = 2
             End If
             drNewRow0 = Nothing
             drNewRow1 = Nothing
@@ -226,23 +226,23 @@ Public Class frmCreditResults
             With Me.cboConnectionType
                 drNewRow0 = dtConnected.NewRow
                 drNewRow0.Item("Name") = mCommon.TranslateText("<< All >>", "")
-                drNewRow0.Item("ConnectionTypeID") = CInt(0)
+                drNewRow0.Item("ConnectionTypeID") = 0
                 dtConnected.Rows.InsertAt(drNewRow0, 0)
 
                 drNewRow2 = dtConnected.NewRow()
                 drNewRow2.Item("Name") = mCommon.TranslateText("New", "")
-                drNewRow2.Item("ConnectionTypeID") = CInt(1)
+                drNewRow2.Item("ConnectionTypeID") = 1
                 dtConnected.Rows.InsertAt(drNewRow2, 1)
 
                 drNewRow1 = dtConnected.NewRow()
                 drNewRow1.Item("Name") = mCommon.TranslateText("Upgrade", "")
-                drNewRow1.Item("ConnectionTypeID") = CInt(2)
+                drNewRow1.Item("ConnectionTypeID") = 2
                 dtConnected.Rows.InsertAt(drNewRow1, 2)
 
                 Dim drNewRow3 As DataRow
                 drNewRow3 = dtConnected.NewRow()
                 drNewRow3.Item("Name") = mCommon.TranslateText("Migrate", "")
-                drNewRow3.Item("ConnectionTypeID") = CInt(3)
+                drNewRow3.Item("ConnectionTypeID") = 3
                 dtConnected.Rows.InsertAt(drNewRow3, 3)
 
                 .DisplayMember = "Name"
@@ -252,7 +252,7 @@ Public Class frmCreditResults
             End With
             If Not Me.cboConnectionType.DataSource Is Nothing Then
                 ' The connection type filter defaults to New (1).
-                Me.cboConnectionType.SelectedValue = CInt(1)
+                Me.cboConnectionType.SelectedValue = 1
             End If
             drNewRow0 = Nothing
             drNewRow1 = Nothing
@@ -274,29 +274,29 @@ Public Class frmCreditResults
             With Me.cboCreditCheckStatus
                 drNewRow0 = dtConnected.NewRow
                 drNewRow0.Item("Name") = mCommon.TranslateText("<< All >>", "")
-                drNewRow0.Item("CreditCheckStatusID") = CInt(0)
+                drNewRow0.Item("CreditCheckStatusID") = 0
                 dtConnected.Rows.InsertAt(drNewRow0, 0)
 
                 drNewRow2 = dtConnected.NewRow()
                 drNewRow2.Item("Name") = mCommon.TranslateText("Accepted", "")
-                drNewRow2.Item("CreditCheckStatusID") = CInt(1)
+                drNewRow2.Item("CreditCheckStatusID") = 1
                 dtConnected.Rows.InsertAt(drNewRow2, 1)
 
                 drNewRow1 = dtConnected.NewRow()
                 drNewRow1.Item("Name") = mCommon.TranslateText("Declined", "")
-                drNewRow1.Item("CreditCheckStatusID") = CInt(3)
+                drNewRow1.Item("CreditCheckStatusID") = 3
                 dtConnected.Rows.InsertAt(drNewRow1, 2)
 
                 ' Pending (6) and Referred (7) are the statuses LoadDataAndRefresh re-queries;
                 ' keep these values in step with it.
                 drNewRow1 = dtConnected.NewRow()
                 drNewRow1.Item("Name") = mCommon.TranslateText("Pending", "")
-                drNewRow1.Item("CreditCheckStatusID") = CInt(6)
+                drNewRow1.Item("CreditCheckStatusID") = 6
                 dtConnected.Rows.InsertAt(drNewRow1, 3)
 
                 drNewRow1 = dtConnected.NewRow()
                 drNewRow1.Item("Name") = mCommon.TranslateText("Referred", "")
-                drNewRow1.Item("CreditCheckStatusID") = CInt(7)
+                drNewRow1.Item("CreditCheckStatusID") = 7
                 dtConnected.Rows.InsertAt(drNewRow1, 4)
 
                 .DisplayMember = "Name"
@@ -306,7 +306,7 @@ Public Class frmCreditResults
             End With
             If Not Me.cboCreditCheckStatus.DataSource Is Nothing Then
                 ' The status filter defaults to Accepted (1).
-                Me.cboCreditCheckStatus.SelectedValue = CInt(1)
+                Me.cboCreditCheckStatus.SelectedValue = 1
             End If
             drNewRow0 = Nothing
             drNewRow1 = Nothing
@@ -353,24 +353,24 @@ Public Class frmCreditResults
             dgvDetails.MultiSelect = False
             dgvDetails.SelectionMode = DataGridViewSelectionMode.CellSelect
 
-            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Site", "Site", 85, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, CInt(0), Nothing, False, 0, True, 0, Nothing))
-            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Credit Checked Date", "Date", 120, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "dd/MMM/yyyy h:mm tt", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, CInt(0), Nothing, False, 1, True, 0, Nothing))
-            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Customer Name", "CustomerName", 145, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, CInt(0), Nothing, False, 2, True, 0, Nothing))
-            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Customer Phone Number", "CustomerMobile", 88, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, CInt(0), Nothing, False, 3, True, 0, Nothing))
-            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Connection Type", "ConnectionType", 75, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, CInt(0), Nothing, False, 4, True, 0, Nothing))
-            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Application Number", "ApplicationNumber", 85, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, CInt(0), Nothing, False, 5, True, 0, Nothing))
-            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Credit Result Status", "CreditCheckStatus", 75, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, CInt(0), Nothing, False, 6, True, 0, Nothing))
-            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("No of days from Credit Check", "NoOfDaysFromCredit", 97, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, CInt(0), Nothing, False, 7, True, 0, Nothing))
-            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Connected?", "ConnectionStatus", 75, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, CInt(0), Nothing, False, 8, True, 0, Nothing))
-            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Sale Order", "SaleOrderRef", 75, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, CInt(0), Nothing, False, 9, True, 0, Nothing))
-            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("SaleOrderID", "SaleOrderID", 75, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, CInt(0), Nothing, False, 8, False, 0, Nothing))
-            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("CreditCheckStatusID", "CreditCheckStatusID", 75, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, CInt(0), Nothing, False, 8, False, 0, Nothing))
-            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("bConnectedAndRefered", "bConnectedAndRefered", 0, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, CInt(0), Nothing, False, 8, False, 0, Nothing))
-            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("CustomerID", "CustomerID", 0, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, CInt(0), Nothing, False, 8, False, 0, Nothing))
-            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("NetworkIntegCreditCheckID", "NetworkIntegCreditCheckID", 0, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, CInt(0), Nothing, False, 8, False, 0, Nothing))
+            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Site", "Site", 85, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, 0, True, 0, Nothing))
+            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Credit Checked Date", "Date", 120, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "dd/MMM/yyyy h:mm tt", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, 1, True, 0, Nothing))
+            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Customer Name", "CustomerName", 145, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, 2, True, 0, Nothing))
+            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Customer Phone Number", "CustomerMobile", 88, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, 3, True, 0, Nothing))
+            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Connection Type", "ConnectionType", 75, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, 4, True, 0, Nothing))
+            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Application Number", "ApplicationNumber", 85, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, 5, True, 0, Nothing))
+            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Credit Result Status", "CreditCheckStatus", 75, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, 6, True, 0, Nothing))
+            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("No of days from Credit Check", "NoOfDaysFromCredit", 97, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, 7, True, 0, Nothing))
+            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Connected?", "ConnectionStatus", 75, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, 8, True, 0, Nothing))
+            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("Sale Order", "SaleOrderRef", 75, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, 9, True, 0, Nothing))
+            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("SaleOrderID", "SaleOrderID", 75, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, 8, False, 0, Nothing))
+            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("CreditCheckStatusID", "CreditCheckStatusID", 75, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, 8, False, 0, Nothing))
+            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("bConnectedAndRefered", "bConnectedAndRefered", 0, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, 8, False, 0, Nothing))
+            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("CustomerID", "CustomerID", 0, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, 8, False, 0, Nothing))
+            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("NetworkIntegCreditCheckID", "NetworkIntegCreditCheckID", 0, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, Nothing, False, 8, False, 0, Nothing))
             ' btnEE is an unbound image column; its value is set per row after every bind and
             ' every sort.
-            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("", "btnEE", 20, DataGridViewContentAlignment.MiddleCenter, True, mCommon.GridColumnType.ImageColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.NotSortable, CInt(0), Nothing, False, -1, True, 0, Nothing))
+            dgvDetails.Columns.Add(mCommon.AddDataGridViewColumn("", "btnEE", 20, DataGridViewContentAlignment.MiddleCenter, True, mCommon.GridColumnType.ImageColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.NotSortable, 0, Nothing, False, -1, True, 0, Nothing))
 
         Catch ex As Exception
             mCommon.MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "salestar connect")
@@ -639,17 +639,17 @@ Public Class frmCreditResults
             Dim ndr As DataRow = ndsTransaction.Tables(0).NewRow()
             ' The column name NetworkTrasactionID is used as spelled; renaming it changes the
             ' table sent to the service. Every new transaction is sent with -1.
-            ndr.Item("NetworkTrasactionID") = CInt(-1)
+            ndr.Item("NetworkTrasactionID") = -1
             ndr.Item("VendorTransactionID") = strTransactionID
-            ndr.Item("TransactionType") = CInt(1)
+            ndr.Item("TransactionType") = 1
             ' 21 equals mEEetworkID; the two must be changed together.
-            ndr.Item("NetworkID") = CInt(21)
+            ndr.Item("NetworkID") = 21
             ndr.Item("CustomerID") = iCustomerID
             ' ErrorCode must convert to a whole number; otherwise Int32.Parse throws, the message
             ' is shown and False is returned.
             ndr.Item("NetworkStatus") = Int32.Parse(result.ErrorCode.ToString)
             ndr.Item("LastUpdatedBy") = cSession.LogedInEmployeeID
-            ndr.Item("SaleOrderID") = CInt(0)
+            ndr.Item("SaleOrderID") = 0
             ndsTransaction.Tables(0).Rows.Add(ndr)
 
             If Not ndsTransaction.Tables(0) Is Nothing Then
