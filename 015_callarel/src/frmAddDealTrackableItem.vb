@@ -1044,7 +1044,7 @@ Partial Public Class frmAddDealTrackableItem
             Select Case e.Column.ColumnName
                 Case "TrackableNo"
                     If e.ProposedValue Is Nothing Then
-                        e.ProposedValue = CInt(0)
+                        e.ProposedValue = 0
                     Else
                         iDealItemID = CInt(e.Row("DealItemID"))
                         drDealItem = dsNonConnectable.Tables("tblDealItem").Select("DealItemID = " & iDealItemID)(0)
