@@ -135,7 +135,7 @@ Partial Public Class frmStockTransfer
             End If
             txtNote.Text = IIf(IsDBNull(dr("Note")), "", dr("Note"))
             If IsDBNull(dr("ReceivingStatusID")) OrElse StatusTypeList.IndexOfValue(CInt(dr("ReceivingStatusID"))) < 0 Then
-                txtReceivingStatus.Text = StatusTypeList.GetKey(StatusTypeList.IndexOfValue(CInt(0)))
+                txtReceivingStatus.Text = StatusTypeList.GetKey(StatusTypeList.IndexOfValue(0))
             Else
                 txtReceivingStatus.Text = StatusTypeList.GetKey(StatusTypeList.IndexOfValue(CInt(dr("ReceivingStatusID"))))
             End If
