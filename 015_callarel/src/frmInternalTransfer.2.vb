@@ -448,7 +448,7 @@ Partial Public Class frmInternalTransfer
                 .DataSource = mdvFilterStatus
             End With
             ' The filter opens on status 1 rather than "All".
-            cmbFilterStatus.SelectedValue = CType(1, Integer)
+            cmbFilterStatus.SelectedValue = 1
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
