@@ -46,8 +46,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
     Private Sub cmbTariffSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbTariffSearch.KeyDown
         Try
             Select Case e.KeyCode
-                ' 13 is the Enter key code.
-                Case 13
+                Case Keys.Enter
                     If SearchDetails(cmbTariffSearch.SelectedValue) = True Then
                         addTariff()
                         cmbTariffSearch.SelectedValue = -1
@@ -77,7 +76,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
     Private Sub cmbPhoneSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbPhoneSearch.KeyDown
         Try
             Select Case e.KeyCode
-                Case 13
+                Case Keys.Enter
                     If SearchDetails(cmbPhoneSearch.SelectedValue) = True Then
                         AddPhone()
                         cmbPhoneSearch.SelectedValue = -1
