@@ -303,8 +303,7 @@ Partial Public Class frmAddRemoveConnectionComponent
                         ElseIf Not drConnecitonDefinitionComponentforProductType(0)("SupplierID") Is DBNull.Value Then
                             Return drConnecitonDefinitionComponentforProductType(0)("SupplierID")
                         ElseIf mbTariff AndAlso Not dtTrackableItem.Rows.Find(iTrackableItemID) Is Nothing Then
-                            Dim iSuppplierID As Integer = dtTrackableItem.Rows.Find(iTrackableItemID)("SupplierID")
-                            Return iSuppplierID
+                            Return dtTrackableItem.Rows.Find(iTrackableItemID)("SupplierID")
                         Else
                             ' This opens a screen and waits for the user, so this branch cannot
                             ' run unattended.
@@ -417,8 +416,7 @@ Partial Public Class frmAddRemoveConnectionComponent
     Private Function GetProductType(ByVal iProductID As Integer) As Integer
         Try
             Dim iProductClassID As Integer = dtProduct.Rows.Find(iProductID)("ProductClassID")
-            Dim iProductType As Integer = dtProductClass.Rows.Find(iProductClassID)("ProductTypeID")
-            Return iProductType
+            Return dtProductClass.Rows.Find(iProductClassID)("ProductTypeID")
         Catch ex As Exception
             Throw (ex)
         End Try
@@ -438,16 +436,13 @@ Partial Public Class frmAddRemoveConnectionComponent
                 Dim iProductType As Integer = dtProductClass.Rows.Find(iProductClassID)("ProductTypeID")
                 If bTariff Then
                     If iProductType = 2 Then
-                        Dim iTariffID As Integer = iProductID
-                        Return iTariffID
+                        Return iProductID
                     ElseIf iProductType = 3 Then
-                        Dim iTariffID As Integer = iProductID
-                        Return iTariffID
+                        Return iProductID
                     End If
                 Else
                     If iProductType = 1 Then
-                        Dim iHandsetID As Integer = iProductID
-                        Return iHandsetID
+                        Return iProductID
                     End If
                 End If
 
