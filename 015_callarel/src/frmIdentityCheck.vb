@@ -239,8 +239,7 @@ Public Class frmIdentityCheck
 
     Private Function GetIPAddress() As String
         Dim strHostName As String = System.Net.Dns.GetHostName()
-        Dim strIPAddress As String = System.Net.Dns.GetHostByName(strHostName).AddressList(0).ToString()
-        Return strIPAddress
+        Return System.Net.Dns.GetHostByName(strHostName).AddressList(0).ToString()
     End Function
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
