@@ -100,8 +100,7 @@ Partial Public Class frmInternalTransfer
     Private Function ListStatus() As DataView
         Try
             ' Only these status IDs are offered as new statuses.
-            Dim dvLookup As DataView = New DataView(mdsLookdUp.Tables("tblItemStatus"), "ItemStatusID IN ( 1, 2, 6, 9, 16)", "", DataViewRowState.CurrentRows)
-            Return dvLookup
+            Return New DataView(mdsLookdUp.Tables("tblItemStatus"), "ItemStatusID IN ( 1, 2, 6, 9, 16)", "", DataViewRowState.CurrentRows)
         Catch ex As Exception
             Throw ex
         End Try
@@ -138,8 +137,7 @@ Partial Public Class frmInternalTransfer
             ' Location 0 applies no filter and lists every bin. Otherwise, for example for
             ' location 5, the filter is "LocationID = 5 Or ContainerID =0", which keeps the blank
             ' entry selectable.
-            Dim dvBinBulk As DataView = New DataView(dtBinBulk, IIf(iLocationID = 0, "", "LocationID = " & iLocationID & " Or ContainerID =0"), "", DataViewRowState.CurrentRows)
-            Return dvBinBulk
+            Return New DataView(dtBinBulk, IIf(iLocationID = 0, "", "LocationID = " & iLocationID & " Or ContainerID =0"), "", DataViewRowState.CurrentRows)
         Catch ex As Exception
             Throw ex
         End Try
