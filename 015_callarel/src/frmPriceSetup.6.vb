@@ -131,8 +131,7 @@ Partial Public Class frmPriceSetup
     ''' </summary>
     Private Function CheckNewEffectiveDate(ByVal dtSelectedDate As Date, ByVal iiProductID As Integer) As DataSet
         Try
-            Dim dsfound As DataSet = Common.oWS.ProductPriceCheckEffectiveDate(dtSelectedDate, iiProductID, 1, cSession.DealerCode)
-            Return dsfound
+            Return Common.oWS.ProductPriceCheckEffectiveDate(dtSelectedDate, iiProductID, 1, cSession.DealerCode)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
