@@ -989,8 +989,7 @@ Public Class frmProductSearchNew
     Private Function GetProductName(ByVal iProductID As Integer) As String
         Try
             If cSession.dsCache.Tables("tblProduct").Select("ProductID=" & iProductID).Length > 0 Then
-                Dim sName As String = CType(cSession.dsCache.Tables("tblProduct").Select("ProductID=" & iProductID)(0).Item("Name"), String)
-                Return sName
+                Return CType(cSession.dsCache.Tables("tblProduct").Select("ProductID=" & iProductID)(0).Item("Name"), String)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "calritro connect", _
