@@ -163,8 +163,7 @@ Partial Public Class frmSaleConectionWizardNEW
 
                             ' The -1 arguments are passed unchanged to AddTrackableItem. The
                             ' commission provider is looked up per product and trackable item.
-                            Dim ojj As Product = AddTrackableItem(dr(0)("TrackableItemID"), GetCommissionProvider(dr(0)("ProductID"), dr(0)("TrackableItemID")), -1, -1, -1, -1, -1, -1, -1, -1)
-                            Return ojj
+                            Return AddTrackableItem(dr(0)("TrackableItemID"), GetCommissionProvider(dr(0)("ProductID"), dr(0)("TrackableItemID")), -1, -1, -1, -1, -1, -1, -1, -1)
 
                         End If
 
@@ -177,8 +176,7 @@ Partial Public Class frmSaleConectionWizardNEW
                 Else
                     'Connection Definition is NOTHING
 
-                    Dim ojj As Product = AddTrackableItem(dr(0)("TrackableItemID"), GetCommissionProvider(dr(0)("ProductID"), dr(0)("TrackableItemID")), -1, -1, -1, -1, -1, -1, -1, -1)
-                    Return ojj
+                    Return AddTrackableItem(dr(0)("TrackableItemID"), GetCommissionProvider(dr(0)("ProductID"), dr(0)("TrackableItemID")), -1, -1, -1, -1, -1, -1, -1, -1)
                 End If
             End If
             Return rtnValObjProduct
