@@ -49,8 +49,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
                         Exit Function
                     End If
 
-                    Dim oProduct As Product = AddTrackableItem(iTrackableItemID, 0)
-                    Return oProduct
+                    Return AddTrackableItem(iTrackableItemID, 0)
                 Else
                     Exit Function
                 End If
