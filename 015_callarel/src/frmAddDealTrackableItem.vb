@@ -302,15 +302,13 @@ Partial Public Class frmAddDealTrackableItem
     Private Function GetRestrictedSupplier(ByVal iProductID As Integer, ByVal iConnectionDefinitionID As Integer) As Integer
         Try
             Dim drProduct() As DataRow
-            Dim iSupplierID As Integer
             Dim iProductTypeID As Integer
             Dim iProductClassID As Integer
             drProduct = mdtProduct.Select("ProductID=" & iProductID)
             iProductClassID = CInt(drProduct(0)("ProductClassID"))
             iProductTypeID = CInt(mdtProductClass.Select("ProductClassID=" & iProductClassID)(0)("ProductTypeID"))
             If IsDBNull(mdtConnectionDefinitionComponent.Select("ConnectionDefinitionID=" & iConnectionDefinitionID & " and ProductTypeID=" & iProductTypeID)(0)("SupplierID")) Then Return 0
-            iSupplierID = CInt(mdtConnectionDefinitionComponent.Select("ConnectionDefinitionID=" & iConnectionDefinitionID & " and ProductTypeID=" & iProductTypeID)(0)("SupplierID"))
-            Return iSupplierID
+            Return CInt(mdtConnectionDefinitionComponent.Select("ConnectionDefinitionID=" & iConnectionDefinitionID & " and ProductTypeID=" & iProductTypeID)(0)("SupplierID"))
         Catch ex As Exception
             Return 0
         End Try
