@@ -50,10 +50,7 @@ Public Class frmManufacturer
 
     Private Function LoadManufacturer() As DataSet
         Try
-            Dim mdsManufacturers As DataSet
-
-            mdsManufacturers = Common.oWS.ManufacturerList(0, cSession.DealerCode)
-            Return mdsManufacturers
+            Return Common.oWS.ManufacturerList(0, cSession.DealerCode)
         Catch ex As Exception
             Throw ex
         End Try
