@@ -246,12 +246,10 @@ Partial Public Class frmSaleConnectionWizardEE
     End Property
     Public Property DepositAmount() As Decimal
         Get
-            Dim decDepositAmount As Decimal
             ' The label text is parsed with the current culture, the same one the setter's
             ' ToString uses, so a value round-trips: 25.5 is shown as "25.5" and read back as
             ' 25.5. Empty label text throws FormatException.
-            decDepositAmount = Convert.ToDecimal(lblDeposit.Text.ToString)
-            Return decDepositAmount
+            Return Convert.ToDecimal(lblDeposit.Text.ToString)
         End Get
         Set(ByVal value As Decimal)
             ' The amount is written with the current culture's formatting, which DepositAmount
