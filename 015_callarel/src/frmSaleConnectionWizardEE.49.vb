@@ -27,7 +27,6 @@ Partial Public Class frmSaleConnectionWizardEE
         Dim mdsLoadCustomer As DataSet
         Dim mdsProof As DataSet
         Dim dtCreditCheck As DataTable
-        Dim dtTemp As DataTable
         Dim listCustomerProof As List(Of wsNetworkIntegration.CustomerProof)
         Dim boRowPerson As DataRow
         Dim boRowAddress As DataRow
@@ -658,15 +657,13 @@ Partial Public Class frmSaleConnectionWizardEE
                 ' VendorTransactionID is the service's external ID, and ProofID uses the comma
                 ' format built above. EligibleDate is always null.
                 dtCreditCheck.Rows.Add(True, DBNull.Value, sTransaction, dtCreditCheckResponse.BusinessObjectList(0).CreditCheck.CreditClass, proofID)
-                dtTemp = dtCreditCheck
-                Return dtTemp
+                Return dtCreditCheck
             Else
                 ' The not-eligible row carries the locally generated ID and an empty CreditClass
                 ' and ProofID.
                 dtCreditCheck.Rows.Add(False, DBNull.Value, sTransactionLog, "", "")
 
-                dtTemp = dtCreditCheck
-                Return dtTemp
+                Return dtCreditCheck
 
             End If
         Catch ex As Exception
