@@ -419,9 +419,7 @@ Public Class frmStockForcast
     End Function
 
     Public Function App_Path() As String
-        Dim sPath As String
-        sPath = AppDomain.CurrentDomain.BaseDirectory
-        Return sPath
+        Return AppDomain.CurrentDomain.BaseDirectory
     End Function
 
     ''' <summary>
