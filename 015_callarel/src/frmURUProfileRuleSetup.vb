@@ -180,7 +180,6 @@ Public Class frmURUProfileRuleSetup
     End Sub
 
     Private Function GetURURuleList() As DataSet
-        Dim dsURURule As DataSet
         Dim strMsg = ""
         Dim cAuth As New cCalritroAuthentication
 
@@ -189,8 +188,7 @@ Public Class frmURUProfileRuleSetup
             cAuth.Password = cSession.Password
             ' Credentials are attached to the shared service proxy before the call.
             Common.oWS.cCalritroAuthenticationValue = cAuth
-            dsURURule = Common.oWS.URUProfileRuleList(cSession.DealerCode)
-            Return dsURURule
+            Return Common.oWS.URUProfileRuleList(cSession.DealerCode)
         Catch sx As SoapException
             ' SOAP errors are matched by message text. Any other SOAP error shows its own message
             ' and returns Nothing.
