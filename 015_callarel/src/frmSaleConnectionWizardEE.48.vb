@@ -195,12 +195,12 @@ Partial Public Class frmSaleConnectionWizardEE
                         If Drs.Length > 0 Then
                             objConnectionInfo.BranchCode = IIf(IsDBNull(Drs(0).Item("SupplierSiteCode")), "", Drs(0).Item("SupplierSiteCode"))
                         Else
-                            Dim dscommon33 As DataSet
-                            dscommon33 = oWS.GetSupplierSiteCode(0, drEbusiness(0).Item("SupplierID"), cSession.LogedInSiteID, cSession.DealerCode)
-                            If Not dscommon33 Is Nothing AndAlso dscommon33.Tables.Contains("tblSupplierSite") AndAlso dscommon33.Tables("tblSupplierSite").Rows.Count > 0 Then
+                            Dim dsSupplierSiteCode As DataSet
+                            dsSupplierSiteCode = oWS.GetSupplierSiteCode(0, drEbusiness(0).Item("SupplierID"), cSession.LogedInSiteID, cSession.DealerCode)
+                            If Not dsSupplierSiteCode Is Nothing AndAlso dsSupplierSiteCode.Tables.Contains("tblSupplierSite") AndAlso dsSupplierSiteCode.Tables("tblSupplierSite").Rows.Count > 0 Then
                                 ' The cached row takes the logged-in site and a null ProductID.
-                                cSession.dsSupplierSite.Tables("tblSupplierSite").Rows.Add(cSession.LogedInSiteID, DBNull.Value, IIf(IsDBNull(dscommon33.Tables("tblSupplierSite").Rows(0).Item("SupplierSiteCode")), "", dscommon33.Tables("tblSupplierSite").Rows(0).Item("SupplierSiteCode")), 13)
-                                objConnectionInfo.BranchCode = IIf(IsDBNull(dscommon33.Tables("tblSupplierSite").Rows(0).Item("SupplierSiteCode")), "", dscommon33.Tables("tblSupplierSite").Rows(0).Item("SupplierSiteCode"))
+                                cSession.dsSupplierSite.Tables("tblSupplierSite").Rows.Add(cSession.LogedInSiteID, DBNull.Value, IIf(IsDBNull(dsSupplierSiteCode.Tables("tblSupplierSite").Rows(0).Item("SupplierSiteCode")), "", dsSupplierSiteCode.Tables("tblSupplierSite").Rows(0).Item("SupplierSiteCode")), 13)
+                                objConnectionInfo.BranchCode = IIf(IsDBNull(dsSupplierSiteCode.Tables("tblSupplierSite").Rows(0).Item("SupplierSiteCode")), "", dsSupplierSiteCode.Tables("tblSupplierSite").Rows(0).Item("SupplierSiteCode"))
                             End If
                         End If
                     End If
