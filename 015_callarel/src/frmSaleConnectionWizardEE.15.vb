@@ -30,11 +30,11 @@ Partial Public Class frmSaleConnectionWizardEE : Inherits frmBase
     ''' </summary>
     Private Function Cancle3Sale(ByVal intNetworkID As Integer, ByVal reason As String) As Boolean
         Try
-            Dim objcs3 As New wsi.wsIntegration()
+            Dim objWS As New wsi.wsIntegration()
             ' The path is uppercased before the swap, so only the inserted segment keeps its case.
             ' A server path holding "wsMain" comes out fully in capitals, with WSMAIN replaced by
             ' wsIntegration.
-            objcs3.Url = cSession.ServerPath.ToUpper().Replace("WSMAIN", "wsIntegration")
+            objWS.Url = cSession.ServerPath.ToUpper().Replace("WSMAIN", "wsIntegration")
             Dim row As DataRow
             Dim rows() As DataRow
 
@@ -42,7 +42,7 @@ Partial Public Class frmSaleConnectionWizardEE : Inherits frmBase
             ' succeeds. Delete marks a loaded row for removal and drops a newly added row at once.
             rows = dtCreditCheck.Select("ConnectionID=" & iConnectionID)
 
-            Dim strResp As String = objcs3.CancelSale(intNetworkID, mstrNetworkSaleID, reason, "", mstrEbuisnessUID, mstrEbuisnessPass, mstrEBuisnessUrl)
+            Dim strResp As String = objWS.CancelSale(intNetworkID, mstrNetworkSaleID, reason, "", mstrEbuisnessUID, mstrEbuisnessPass, mstrEBuisnessUrl)
             ' Only an empty reply counts as a successful cancel. Any returned text is treated as
             ' failure and leaves every flag, ID and field untouched.
             If strResp = "" Then
