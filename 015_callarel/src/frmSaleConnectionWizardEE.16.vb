@@ -140,7 +140,7 @@ Partial Public Class frmSaleConnectionWizardEE
         Dim bRetValue As Boolean
         Dim drConnection As DataRow
         Dim Product As Product
-        Dim bRegisterwith3 As Boolean
+        Dim bNetworkAssignsPhoneNumber As Boolean
 
 
         Try
@@ -196,23 +196,23 @@ Partial Public Class frmSaleConnectionWizardEE
                 End Select
             Next
 
-            bRegisterwith3 = False
+            bNetworkAssignsPhoneNumber = False
             If dtConnectionDefinition Is Nothing = False Then
                 If iConnectionDefinitionID > 0 And dtConnectionDefinition.Rows.Count > 0 Then
                     Dim drConnection1 As DataRow = dtConnectionDefinition.Select("ConnectionDefinitionID=" & iConnectionDefinitionID)(0)
                     If drConnection1 IsNot Nothing AndAlso drConnection1.Table.Rows.Count > 0 Then
                         ' When the network assigns the number, the phone number may be left blank.
                         If drConnection1("IsNetworkAssignsPhoneNumber") = True Then
-                            bRegisterwith3 = True
+                            bNetworkAssignsPhoneNumber = True
                         Else
-                            bRegisterwith3 = False
+                            bNetworkAssignsPhoneNumber = False
                         End If
                     End If
                 End If
             End If
             ' The number is required only for mobile connections whose number is not
             ' network-assigned.
-            If Not bRegisterwith3 Then
+            If Not bNetworkAssignsPhoneNumber Then
                 If Not bNonMobileConnection Then
                     If txtPhoneNo.Text.Trim = "" Then
                         MsgBox(GetResourceString("frmSaleConnectionWizard_PhoneNoValidate"), MsgBoxStyle.Exclamation, "calritro connect")
