@@ -8,7 +8,7 @@ Partial Public Class frmSaleConnectionWizardEE
         Dim sel() As DataRow
         Dim dt As DataTable
         Dim prolist As String
-        Dim parami1 As Boolean
+        Dim bSimOnly As Boolean
         Dim pm As Decimal
 
         ' Does nothing unless the product combo is visible, has a selection and is bound to a
@@ -25,7 +25,7 @@ Partial Public Class frmSaleConnectionWizardEE
 
             If sel IsNot Nothing AndAlso sel.Length > 0 Then
 
-                parami1 = IIf(IsDBNull(sel(0)("bSimOnly")) = True, False, sel(0)("bSimOnly"))
+                bSimOnly = IIf(IsDBNull(sel(0)("bSimOnly")) = True, False, sel(0)("bSimOnly"))
 
                 pm = IIf(IsDBNull(sel(0)("MaxMrc")) = True, 0D, sel(0)("MaxMrc"))
 
