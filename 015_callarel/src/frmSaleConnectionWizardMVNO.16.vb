@@ -84,12 +84,12 @@ Partial Public Class frmSaleConnectionWizardMVNO
             If dt.Rows.Count > 0 Then
                 Dim dr As DataRow
                 Dim i As Integer
-                Dim param3(dt.Rows.Count - 1) As String
+                Dim strAdditions(dt.Rows.Count - 1) As String
                 For i = 0 To dt.Rows.Count - 1 'for each for additions list(SalePlanList) 
                     dr = dt.Rows(i)
-                    param3(i) = dr("addtions")
+                    strAdditions(i) = dr("addtions")
                 Next
-                Return param3
+                Return strAdditions
             End If
         Catch ex As Exception
             Return Nothing
