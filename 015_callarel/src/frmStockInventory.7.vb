@@ -178,8 +178,8 @@ Partial Public Class frmStockInventory
                                 ' Decimal.Round rounds half to even and never adds trailing zeros.
                                 ' So 12.345 shows as 12.34, 12.355 as 12.36 and 12.5 stays "12.5",
                                 ' while a null shows "0.00".
-                                Dim ldblWriteOffQty2 = Decimal.Round(loDTLocation.Rows(lnRecPrinted).Item("AverageCost") & "", 2)
-                                r.Cells("AverageCost").Value = cSession.CurrencySymbol + ldblWriteOffQty2.ToString
+                                Dim ldblAverageCost = Decimal.Round(loDTLocation.Rows(lnRecPrinted).Item("AverageCost") & "", 2)
+                                r.Cells("AverageCost").Value = cSession.CurrencySymbol + ldblAverageCost.ToString
                             End If
 
                             Dim oInvC14 As InventoryCategory
@@ -191,8 +191,8 @@ Partial Public Class frmStockInventory
                             If IsDBNull(loDTLocation.Rows(lnRecPrinted).Item("PurchasePrice")) = True Then
                                 r.Cells("PurchasePrice").Value = cSession.CurrencySymbol + "0.00"
                             Else
-                                Dim ldblWriteOffQty2 = Decimal.Round(loDTLocation.Rows(lnRecPrinted).Item("PurchasePrice") & "", 2)
-                                r.Cells("PurchasePrice").Value = cSession.CurrencySymbol + ldblWriteOffQty2.ToString
+                                Dim ldblPurchasePrice = Decimal.Round(loDTLocation.Rows(lnRecPrinted).Item("PurchasePrice") & "", 2)
+                                r.Cells("PurchasePrice").Value = cSession.CurrencySymbol + ldblPurchasePrice.ToString
                             End If
 
                             Dim oInvC15 As InventoryCategory
