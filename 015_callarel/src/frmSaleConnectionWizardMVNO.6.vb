@@ -447,7 +447,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 End If
                 ' Set after the list has had the chance to gain the product; otherwise
                 ' SelectedValue could find no match.
-                cmbTariffSearch.SelectedValue = CType(drres, Product).pProductID
+                cmbTariffSearch.SelectedValue = drres.pProductID
                 drres = CType(cmbPhoneSearch.Tag, Product)
                 dvPhoneList = CType(cmbPhoneSearch.DataSource, DataView)
                 If Not dvPhoneList Is Nothing Then
@@ -477,14 +477,14 @@ Partial Public Class frmSaleConnectionWizardMVNO
                     End If
 
                 End If
-                cmbPhoneSearch.SelectedValue = CType(drres, Product).pProductID
+                cmbPhoneSearch.SelectedValue = drres.pProductID
 
                 DisplaySelectedDeviceTrackables()
 
             End If
             If Not txtSelectedSIM.Tag Is Nothing Then
                 Dim drres As Product = CType(txtSelectedSIM.Tag, Product)
-                cmbSIM.SelectedValue = CType(drres, Product).pProductID
+                cmbSIM.SelectedValue = drres.pProductID
                 DisplaySelectedSIMTrackables()
             End If
 
