@@ -254,7 +254,7 @@ Public Class frmStockReturnGRNSearch
             'because cmbStatus.SelectedValue.Tostring is return straight character
 
             MergeSTSearch(dsMain, StockReturnID, Trim(txtReference.Text), _
-            CInt(IIf(CInt(cmbReturnSite.SelectedIndex) > -1, cmbReturnSite.SelectedValue, 0)), _
+            CInt(IIf(cmbReturnSite.SelectedIndex > -1, cmbReturnSite.SelectedValue, 0)), _
                 CInt(IIf(cmbReceivingSite.SelectedValue > -1, cmbReceivingSite.SelectedValue, 0)), _
                 CInt(IIf(cmbStatus.SelectedValue > -1, cmbStatus.SelectedValue, 0)), ScanedTracakbleItem(txtTrackableNo.Text.Trim))
             ' The grid is bound to the view again after the merge so it shows the refreshed rows.
