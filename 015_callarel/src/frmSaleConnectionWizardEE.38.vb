@@ -14,8 +14,7 @@ Partial Public Class frmSaleConnectionWizardEE
     ''' what refuses the tick when no supplier is found.
     ''' </summary>
     Private Sub chkServices_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles chkServices.ItemCheck
-        ' Keep in step with EE_EBUSINESS_PROCESS_ID, which holds the same value.
-        intEBusinessProcessID = 14
+        intEBusinessProcessID = EE_EBUSINESS_PROCESS_ID
         Dim mdMrc, mdRc As Decimal
         Dim miServiceID As Integer
         Dim iPath As Integer
