@@ -1307,21 +1307,21 @@ Public Class frmReceiveItemFromFile
                 If Not IsNothing(dgvMapData.Rows(dgvMapData.Rows.Count - 2).Cells(i).Value) Then
                     If dgvMapData.Rows(dgvMapData.Rows.Count - 2).Cells(i).Value.ToString <> "" Then
                         Select Case Val(dgvMapData.Rows(dgvMapData.Rows.Count - 2).Cells(i).Value)
-                            Case 2
+                            Case miMapFieldIMEIID
                                 intIMEICount += 1
                                 miIMEIColIndex = i
-                            Case 3
+                            Case miMapFieldSIMID
                                 intSIMCount += 1
                                 miSIMColIndex = i
-                            Case 4
+                            Case miMapFieldPhoneNumberID
                                 intPhoneNoCount += 1
                                 miPhoneNoColIndex = i
-                            Case 5
+                            Case miMapFieldSupplierProductCodeID
                                 intSupProCodeCount += 1
                                 miSupProCodeColIndex = i
-                            Case 6
+                            Case miMapFieldBatchNumberID
                                 miBatchNoColIndex = i
-                            Case 7
+                            Case miMapFieldSerialNumberID
                                 intSerialNumberCount += 1
                                 miSerialNumberColIndex = i
                         End Select
@@ -2553,7 +2553,7 @@ Public Class frmReceiveItemFromFile
 
 
                     If dgvMapData.Rows(dgvMapData.Rows.Count - 2).Cells(i).Value.ToString <> "" Then
-                        If Val(dgvMapData.Rows(dgvMapData.Rows.Count - 2).Cells(i).Value) = 5 Then
+                        If Val(dgvMapData.Rows(dgvMapData.Rows.Count - 2).Cells(i).Value) = miMapFieldSupplierProductCodeID Then
                             icolindex = i
                             strColumnName = mdsMain.Tables("tblData").Columns(i).ToString
                             Exit For
