@@ -291,21 +291,21 @@ Partial Public Class frmSaleConectionWizardNEW : Inherits frmBase
 
             End If
 
-            Dim p1 As New Calritro.View.Common.wsNetworkIntegration.Payment
+            Dim objPayment As New Calritro.View.Common.wsNetworkIntegration.Payment
 
             ' The bank account below is sent for both invoice and direct debit.
             If optInvoice.Checked = True Then
-                p1.PaymentMethod = Calritro.View.Common.wsNetworkIntegration.PaymentMethod.Invoice
+                objPayment.PaymentMethod = Calritro.View.Common.wsNetworkIntegration.PaymentMethod.Invoice
             Else
-                p1.PaymentMethod = Calritro.View.Common.wsNetworkIntegration.PaymentMethod.DirectDebit
+                objPayment.PaymentMethod = Calritro.View.Common.wsNetworkIntegration.PaymentMethod.DirectDebit
             End If
 
-            Dim ba1 As New Calritro.View.Common.wsNetworkIntegration.BankAccount
-            ba1.AccountHolder = UcCustomerPanel2.AccountHolderName.Trim
-            ba1.AccountNumber = UcCustomerPanel2.BankAccountNumber
-            ba1.BranchIdentifier = UcCustomerPanel2.BankSortCode.Trim
-            p1.BankAccount = ba1
-            ci.paymentInformation = p1
+            Dim objBankAccount As New Calritro.View.Common.wsNetworkIntegration.BankAccount
+            objBankAccount.AccountHolder = UcCustomerPanel2.AccountHolderName.Trim
+            objBankAccount.AccountNumber = UcCustomerPanel2.BankAccountNumber
+            objBankAccount.BranchIdentifier = UcCustomerPanel2.BankSortCode.Trim
+            objPayment.BankAccount = objBankAccount
+            ci.paymentInformation = objPayment
 
             ' The contract carries the dealer code from the network credentials, not the session
             ' dealer code used in serAuth.
