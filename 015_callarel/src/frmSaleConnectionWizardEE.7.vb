@@ -207,8 +207,8 @@ Partial Public Class frmSaleConnectionWizardEE
                                             cboProductInformation.SelectedValue = strPI
                                         End If
                                         ' The payment type ID is used directly as the combo index.
-                                        Dim p1 As Integer = IIf(IsDBNull(drProofList(0)("PaymentTypeID")), cmbPaymentBy.SelectedIndex, drProofList(0)("PaymentTypeID"))
-                                        cmbPaymentBy.SelectedIndex = p1
+                                        Dim iPaymentTypeID As Integer = IIf(IsDBNull(drProofList(0)("PaymentTypeID")), cmbPaymentBy.SelectedIndex, drProofList(0)("PaymentTypeID"))
+                                        cmbPaymentBy.SelectedIndex = iPaymentTypeID
                                     End If
                                 End If
                             Else
@@ -217,8 +217,8 @@ Partial Public Class frmSaleConnectionWizardEE
                                     If Not dsProofList Is Nothing AndAlso dsProofList.Tables(0).Rows.Count > 0 Then
                                         Dim drProofList() As DataRow = dsProofList.Tables(0).Select("NetworkVendorTransactionID = " & IIf(IsDBNull(iRows("NetworkVendorTransactionID")), "", iRows("NetworkVendorTransactionID")))
                                         If drProofList.Length > 0 Then
-                                            Dim p1 As Integer = IIf(IsDBNull(drProofList(0)("PaymentTypeID")), cmbPaymentBy.SelectedIndex, drProofList(0)("PaymentTypeID"))
-                                            cmbPaymentBy.SelectedIndex = p1
+                                            Dim iPaymentTypeID As Integer = IIf(IsDBNull(drProofList(0)("PaymentTypeID")), cmbPaymentBy.SelectedIndex, drProofList(0)("PaymentTypeID"))
+                                            cmbPaymentBy.SelectedIndex = iPaymentTypeID
                                         End If
                                     End If
                                 End If
