@@ -87,8 +87,8 @@ Partial Public Class frmSaleConnectionWizardEE
                     If bDealItem Then
                         ' Deal items ignore dPrice and take the price of the Product held in the
                         ' tariff combo's Tag, so that Tag must hold a Product.
-                        Dim p1 As Product = cmbTariffSearch.Tag
-                        pProduct.pPrice = p1.pPrice
+                        Dim objTariff As Product = cmbTariffSearch.Tag
+                        pProduct.pPrice = objTariff.pPrice
                     Else
                         pProduct.pPrice = dPrice
                     End If
