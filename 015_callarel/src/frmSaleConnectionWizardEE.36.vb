@@ -270,10 +270,10 @@ Partial Public Class frmSaleConnectionWizardEE
             ' Rebinding raises cmbProofCategory_SelectedIndexChanged. Its type guards make it
             ' return early while SelectedValue is still a DataRowView.
             cmbProofCategory.DataSource = Nothing
-            Dim dv3 As New DataView(dsProofCategoryCopy.Tables(0))
-            dv3.Sort = "Name ASC"
+            Dim dvProofCategory As New DataView(dsProofCategoryCopy.Tables(0))
+            dvProofCategory.Sort = "Name ASC"
             With cmbProofCategory
-                .DataSource = dv3
+                .DataSource = dvProofCategory
                 .ValueMember = "ProofCategoryID"
                 .DisplayMember = "Name"
                 ' Index 0 is the first row of the Name-sorted view. That row is the placeholder
