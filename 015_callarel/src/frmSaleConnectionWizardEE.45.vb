@@ -480,14 +480,14 @@ Partial Public Class frmSaleConnectionWizardEE
                                                     If ApplyMRCThreshold = "Y" Then
                                                         If pricePlanToImport.RecurringCost <> 0 Then
 
-                                                            Dim a As String = CStr(pricePlanToImport.RecurringCost)
+                                                            Dim strRecurringCost As String = CStr(pricePlanToImport.RecurringCost)
                                                             Dim testNumber As Decimal = -99
-                                                            If Decimal.TryParse(a, testNumber) = True Then
+                                                            If Decimal.TryParse(strRecurringCost, testNumber) = True Then
 
 
-                                                                Dim b As String = txtMaxMRC.Text.Replace(cSession.CurrencySymbol, "")
+                                                                Dim strMaxMRC As String = txtMaxMRC.Text.Replace(cSession.CurrencySymbol, "")
                                                                 Dim testNumber2 As Decimal = -99
-                                                                If Decimal.TryParse(b, testNumber2) = True Then
+                                                                If Decimal.TryParse(strMaxMRC, testNumber2) = True Then
 
                                                                     If Decimal.Parse(txtMaxMRC.Text.Replace(cSession.CurrencySymbol, "")) > 0 Then
                                                                         If Decimal.Parse(txtMaxMRC.Text.Replace(cSession.CurrencySymbol, "")) >= pricePlanToImport.RecurringCost Then
