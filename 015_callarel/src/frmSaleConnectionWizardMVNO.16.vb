@@ -26,8 +26,8 @@ Partial Public Class frmSaleConnectionWizardMVNO
             Dim dtr As DataRow
             ' An empty string back from CancelSale is the only success signal; any other text
             ' returns False and leaves all credit-check state as it was.
-            Dim x As String = oCnacel3Sale.CancelSale(intNetworkID, mstrNetworkSaleID, reason, "", mstrEbuisnessUID, mstrEbuisnessPass, mstrEBuisnessUrl)
-            If x = "" Then ' Successsfully Cancelled the Sale
+            Dim strResp As String = oCnacel3Sale.CancelSale(intNetworkID, mstrNetworkSaleID, reason, "", mstrEbuisnessUID, mstrEbuisnessPass, mstrEBuisnessUrl)
+            If strResp = "" Then ' Successsfully Cancelled the Sale
                 If dtrw.Length > 0 Then
                     dtr = dtrw(0)
                     ' Only the first credit-check row for this connection is deleted. Delete marks
