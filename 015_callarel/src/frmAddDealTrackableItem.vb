@@ -942,7 +942,7 @@ Partial Public Class frmAddDealTrackableItem
                         ' The box is cleared and DisplayTrackableNumbers refills it only when the
                         ' owner is frmSaleTariffHandsetMatrix.
                         txtHandsetTrackableItemID.Text = ""
-                        Me.TrackableItemIDs = New Integer() {CType(udtProduct.pTrackableItemID, Integer)}
+                        Me.TrackableItemIDs = New Integer() {udtProduct.pTrackableItemID}
                         If TypeOf CalritroOwner Is frmSaleTariffHandsetMatrix Then
                             DirectCast(CalritroOwner, frmSaleTariffHandsetMatrix).TariffID = miTarrifID
                             DirectCast(CalritroOwner, frmSaleTariffHandsetMatrix).HandsetID = miHandsetID
