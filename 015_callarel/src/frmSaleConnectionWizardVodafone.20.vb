@@ -77,7 +77,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
             dr("TransactionType") = 1
             dr("NetworkID") = iNetworkID
             dr("CustomerID") = iCustomerID
-            dr("NetworkStatus") = CType(result.ErrorCode, Integer)
+            dr("NetworkStatus") = result.ErrorCode
             dr("LastUpdatedBy") = cSession.LogedInEmployeeID
             dr("SaleOrderID") = iSaleOrderID
             ds.Tables(0).Rows.Add(dr)
