@@ -532,7 +532,7 @@ Partial Public Class frmSaleConectionWizardNEW
 
     Private Sub btnProofAcquire_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
-            If New Version(CType(My.Computer.Info.OSVersion, String)) > New Version(6, 0) Then
+            If New Version(My.Computer.Info.OSVersion) > New Version(6, 0) Then
                 imgProof = Calritro.View.Common.mCommon.GetScannedImage
                 If IsNothing(imgProof) Then Exit Sub
                 ' The preview gets a resized copy, while imgProof keeps the full image for saving

@@ -463,7 +463,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
         Try
             ' Newer systems scan through mCommon.GetScannedImage and always store JPG; the other
             ' path uses oScanner and takes the extension from the image format.
-            If New Version(CType(My.Computer.Info.OSVersion, String)) > New Version(6, 0) Then
+            If New Version(My.Computer.Info.OSVersion) > New Version(6, 0) Then
 
                 imgProof = Calritro.View.Common.mCommon.GetScannedImage
                 If IsNothing(imgProof) Then Exit Sub

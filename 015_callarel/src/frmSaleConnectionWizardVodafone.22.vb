@@ -394,7 +394,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
     Private Sub btnProofAcquire_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProofAcquire.Click
         Try
-            If New Version(CType(My.Computer.Info.OSVersion, String)) > New Version(6, 0) Then
+            If New Version(My.Computer.Info.OSVersion) > New Version(6, 0) Then
 
                 imgProof = Calritro.View.Common.mCommon.GetScannedImage()
                 ' If nothing was scanned, the previous image, extension and button states stay as
