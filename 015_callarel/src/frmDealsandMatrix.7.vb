@@ -215,13 +215,13 @@ Partial Public Class frmDealsandMatrix
 
             If bIsSearched Then
                 If Not txtSearchDeals.Text.Trim = "" Then
-                    dsDeals = Common.oWS.LatestDealList(cSession.DealerCode, 0, CInt(Lidata.ID), 0, 0, sSelectedchannel, True, False, False, 0, bIsPickupAllowed, txtSearchDeals.Text.Trim)
+                    dsDeals = Common.oWS.LatestDealList(cSession.DealerCode, 0, Lidata.ID, 0, 0, sSelectedchannel, True, False, False, 0, bIsPickupAllowed, txtSearchDeals.Text.Trim)
                 Else
                     If Lidata Is Nothing Then Exit Sub
-                    dsDeals = Common.oWS.LatestDealList(cSession.DealerCode, 0, CInt(Lidata.ID), 0, 0, sSelectedchannel, True, False, False, 0, bIsPickupAllowed, txtSearchDeals.Text.Trim)
+                    dsDeals = Common.oWS.LatestDealList(cSession.DealerCode, 0, Lidata.ID, 0, 0, sSelectedchannel, True, False, False, 0, bIsPickupAllowed, txtSearchDeals.Text.Trim)
                 End If
             Else
-                dsDeals = Common.oWS.LatestDealList(cSession.DealerCode, 0, CInt(Lidata.ID), 0, 0, sSelectedchannel, True, False, False, 0, bIsPickupAllowed, txtSearchDeals.Text.Trim)
+                dsDeals = Common.oWS.LatestDealList(cSession.DealerCode, 0, Lidata.ID, 0, 0, sSelectedchannel, True, False, False, 0, bIsPickupAllowed, txtSearchDeals.Text.Trim)
             End If
 
             ' Same as above: a Nothing result keeps the current panels.
