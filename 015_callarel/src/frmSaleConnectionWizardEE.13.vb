@@ -65,23 +65,22 @@ Partial Public Class frmSaleConnectionWizardEE
             Dim astService() As String
             Dim asTariffOptions() As String
             Dim asaddtion() As String
-            Dim iservscnt As Integer
-            Dim itarscnt As Integer
+            Dim iTariffOptionCount As Integer
+            Dim iServiceCount As Integer
             Dim ialllcn As Integer
             asTariffOptions = AddtionsTariffOptions()
             astService = AddtionsServices()
-            ' Despite the names, iservscnt counts tariff options and itarscnt counts services. The
-            ' combined array puts tariff options first, then services. For example, 2 options and
+            ' The combined array puts tariff options first, then services. For example, 2 options and
             ' 1 service give indices 0-1 for the options and 2 for the service.
-            iservscnt = asTariffOptions.Length
-            itarscnt = astService.Length
+            iTariffOptionCount = asTariffOptions.Length
+            iServiceCount = astService.Length
 
-            ialllcn = iservscnt + itarscnt
+            ialllcn = iTariffOptionCount + iServiceCount
             ' With no ticked add-ons the length is 0, and ReDim to -1 gives an empty array, not
             ' Nothing.
             ReDim Preserve asaddtion(ialllcn - 1)
             For asAll = 0 To ialllcn - 1
-                If asAll < iservscnt Then
+                If asAll < iTariffOptionCount Then
                     asaddtion(asAll) = asTariffOptions(ioi)
                     ioi = ioi + 1
                 Else
