@@ -103,15 +103,15 @@ Partial Public Class frmSaleConectionWizardNEW
                 Dim drOrderDetails() As DataRow
                 Dim iIsDeleted As Boolean
                 Dim iProductID As Integer
-                Dim iUnchangedProductID As Integer
+                Dim iComponentProductType As Integer
 
                 For Each drConnectionComp In drConnectionComponent
-                    ' Despite its name, this holds the component's ProductType, with DBNull read
+                    ' This holds the component's ProductType, with DBNull read
                     ' as 0.
-                    iUnchangedProductID = IIf(IsDBNull(drConnectionComp.Item("ProductType")), 0, drConnectionComp.Item("ProductType"))
+                    iComponentProductType = IIf(IsDBNull(drConnectionComp.Item("ProductType")), 0, drConnectionComp.Item("ProductType"))
                     iProductID = IIf(IsDBNull(drConnectionComp.Item("ProductID")), 0, drConnectionComp.Item("ProductID"))
                     iIsDeleted = False
-                    Select Case iUnchangedProductID
+                    Select Case iComponentProductType
                         Case Constants.ProductTypes.Handset
                             ' With no handset in the tag, the existing handset component is kept
                             ' rather than removed.
