@@ -918,7 +918,7 @@ Public Class frmInternalReceiveSimple
         End Try
     End Sub
 
-    Private Sub SelectErrorRow(ByVal TrackableItemID As Integer)
+    Private Sub SelectErrorRow(ByVal TrackableFormatID As Integer)
 
         Try
 
@@ -930,10 +930,9 @@ Public Class frmInternalReceiveSimple
             dgvTrackableInfo.CurrentCell = Nothing
 
             ' Find maps the format ID to a row index through the binding source. This matches grid
-            ' order because both columns are NotSortable. The parameter holds a TrackableFormatID
-            ' despite its name. If no row matches, Find returns -1 and Rows(-1) throws into the
-            ' Catch.
-            dgvTrackableInfo.Rows(mbsTrackableInfo.Find("TrackableFormatID", TrackableItemID)).Cells(iTempColIndex).Selected = True
+            ' order because both columns are NotSortable. If no row matches, Find returns -1 and
+            ' Rows(-1) throws into the Catch.
+            dgvTrackableInfo.Rows(mbsTrackableInfo.Find("TrackableFormatID", TrackableFormatID)).Cells(iTempColIndex).Selected = True
 
 
         Catch ex As Exception
