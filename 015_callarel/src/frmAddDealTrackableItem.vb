@@ -302,15 +302,13 @@ Partial Public Class frmAddDealTrackableItem
     Private Function GetRestrictedSupplier(ByVal iProductID As Integer, ByVal iConnectionDefinitionID As Integer) As Integer
         Try
             Dim drProduct() As DataRow
-            Dim iSupplierID As Integer
             Dim iProductTypeID As Integer
             Dim iProductClassID As Integer
             drProduct = mdtProduct.Select("ProductID=" & iProductID)
             iProductClassID = CInt(drProduct(0)("ProductClassID"))
             iProductTypeID = CInt(mdtProductClass.Select("ProductClassID=" & iProductClassID)(0)("ProductTypeID"))
             If IsDBNull(mdtConnectionDefinitionComponent.Select("ConnectionDefinitionID=" & iConnectionDefinitionID & " and ProductTypeID=" & iProductTypeID)(0)("SupplierID")) Then Return 0
-            iSupplierID = CInt(mdtConnectionDefinitionComponent.Select("ConnectionDefinitionID=" & iConnectionDefinitionID & " and ProductTypeID=" & iProductTypeID)(0)("SupplierID"))
-            Return iSupplierID
+            Return CInt(mdtConnectionDefinitionComponent.Select("ConnectionDefinitionID=" & iConnectionDefinitionID & " and ProductTypeID=" & iProductTypeID)(0)("SupplierID"))
         Catch ex As Exception
             Return 0
         End Try
@@ -944,7 +942,7 @@ Partial Public Class frmAddDealTrackableItem
                         ' The box is cleared and DisplayTrackableNumbers refills it only when the
                         ' owner is frmSaleTariffHandsetMatrix.
                         txtHandsetTrackableItemID.Text = ""
-                        Me.TrackableItemIDs = New Integer() {CType(udtProduct.pTrackableItemID, Integer)}
+                        Me.TrackableItemIDs = New Integer() {udtProduct.pTrackableItemID}
                         If TypeOf CalritroOwner Is frmSaleTariffHandsetMatrix Then
                             DirectCast(CalritroOwner, frmSaleTariffHandsetMatrix).TariffID = miTarrifID
                             DirectCast(CalritroOwner, frmSaleTariffHandsetMatrix).HandsetID = miHandsetID
@@ -1044,7 +1042,7 @@ Partial Public Class frmAddDealTrackableItem
             Select Case e.Column.ColumnName
                 Case "TrackableNo"
                     If e.ProposedValue Is Nothing Then
-                        e.ProposedValue = CInt(0)
+                        e.ProposedValue = 0
                     Else
                         iDealItemID = CInt(e.Row("DealItemID"))
                         drDealItem = dsNonConnectable.Tables("tblDealItem").Select("DealItemID = " & iDealItemID)(0)

@@ -1101,7 +1101,7 @@ Public Class frmReceiveItemFromFile
             dtNetworkSelect = Common.oWS.NetworkSelect(0, cSession.DealerCode).Tables(0)
             mdsLookUp = New DataSet
             mdsLookUp = Common.oWS.ItemReceivingMapFieldsList(cSession.DealerCode)
-            mdsDropDown = Common.oWS.SupplierConfigurationList(iSupplierID, 0, cSession.DealerCode) 'BUG #8356
+            mdsDropDown = Common.oWS.SupplierConfigurationList(iSupplierID, 0, cSession.DealerCode)
             mdsLookUp.Merge(Common.oWS.SiteLocationList(mCommon.LogedInSiteID, True, False, False, False, cSession.DealerCode))
 
             If mbExpandBinBulk = True Then
@@ -1307,21 +1307,21 @@ Public Class frmReceiveItemFromFile
                 If Not IsNothing(dgvMapData.Rows(dgvMapData.Rows.Count - 2).Cells(i).Value) Then
                     If dgvMapData.Rows(dgvMapData.Rows.Count - 2).Cells(i).Value.ToString <> "" Then
                         Select Case Val(dgvMapData.Rows(dgvMapData.Rows.Count - 2).Cells(i).Value)
-                            Case 2
+                            Case miMapFieldIMEIID
                                 intIMEICount += 1
                                 miIMEIColIndex = i
-                            Case 3
+                            Case miMapFieldSIMID
                                 intSIMCount += 1
                                 miSIMColIndex = i
-                            Case 4
+                            Case miMapFieldPhoneNumberID
                                 intPhoneNoCount += 1
                                 miPhoneNoColIndex = i
-                            Case 5
+                            Case miMapFieldSupplierProductCodeID
                                 intSupProCodeCount += 1
                                 miSupProCodeColIndex = i
-                            Case 6
+                            Case miMapFieldBatchNumberID
                                 miBatchNoColIndex = i
-                            Case 7
+                            Case miMapFieldSerialNumberID
                                 intSerialNumberCount += 1
                                 miSerialNumberColIndex = i
                         End Select
@@ -1468,7 +1468,7 @@ Public Class frmReceiveItemFromFile
                     ' Second-generation receiving comes from the right, or else from asking the
                     ' user, where a Yes must still pass VerifyUserRight. Third generation depends
                     ' only on the ReceiveItem right.
-                    If Not CBool(bIsSecondGeneration) Then
+                    If Not bIsSecondGeneration Then
                         If mCommon.MsgBox("Do you want to receive second generation items?", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "salestar connect") = Windows.Forms.DialogResult.Yes Then
                             If Not frmUserRightsValidate.VerifyUserRight(RightType.ItemsOfWebSales.GRNReceiveSecondGeneration, 2, cSession.LogedInEmployeeID, True) Then
                                 bIsSecondGeneration = False
@@ -1676,7 +1676,6 @@ Public Class frmReceiveItemFromFile
                             If IIf(IsDBNull(dr("bErrorFound")), False, dr("bErrorFound")) = True Then
                                 imported = imported & String.Concat(vbCrLf, iLoopRows, errorCol, strTrackableCN, " : ", dr("ErrorString"), "")
 
-                                '''BUG #8928 s
                             ElseIf dr("Result") & "" = "-3" Then 'already sold items
                                 ' Results -3 and -14 are collected separately and marked IsSold.
                                 ' They are not errors yet; the dialog below decides whether they
@@ -1688,7 +1687,6 @@ Public Class frmReceiveItemFromFile
                                 iCounted += 1
                                 strVoidedOnSale &= vbNewLine & iCounted & errorCol & strTrackableCN
                                 dr("IsSold") = True
-                                '''BUG #8928 e
                             ElseIf dr("Result") & "" <> "-1" Then
                                 ' Any Result other than -1, -3 and -14 is reported as already
                                 ' existing. Only -1 goes on to the local duplicate check below.
@@ -2555,7 +2553,7 @@ Public Class frmReceiveItemFromFile
 
 
                     If dgvMapData.Rows(dgvMapData.Rows.Count - 2).Cells(i).Value.ToString <> "" Then
-                        If Val(dgvMapData.Rows(dgvMapData.Rows.Count - 2).Cells(i).Value) = 5 Then
+                        If Val(dgvMapData.Rows(dgvMapData.Rows.Count - 2).Cells(i).Value) = miMapFieldSupplierProductCodeID Then
                             icolindex = i
                             strColumnName = mdsMain.Tables("tblData").Columns(i).ToString
                             Exit For
