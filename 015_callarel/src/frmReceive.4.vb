@@ -419,7 +419,7 @@ Partial Public Class frmReceive
             iPODetailID = drProduct("PurchaseOrderDetailID")
             drOldProduct = mdsReceivableProduct.Tables("tblGRNDetail").Select("PurchaseorderDetailID = " & iPODetailID)
 
-            ' iOutstandingQTY holds the outstanding quantity. With nothing outstanding, the whole
+            ' With nothing outstanding, the whole
             ' entry is posted as an over-receive reject and nothing is received.
             iOutstandingQTY = drProduct.Item("QTYOutstanding")
             If iOutstandingQTY = 0 Then
