@@ -174,21 +174,20 @@ Partial Public Class frmTarget
     ''' </summary>
     Private Sub MapNoofDaysforBottomLevel(ByVal iObjectTypeID As Integer)
 
-        ' Despite the names, these twelve variables hold the running total of all selected
-        ' weekdays for each month, not just Mondays. They start at zero, so a type with no
-        ' working-day rows writes zero for every month.
-        Dim iCountNumMondays_Jan As Integer
-        Dim iCountNumMondays_Feb As Integer
-        Dim iCountNumMondays_Mar As Integer
-        Dim iCountNumMondays_Apr As Integer
-        Dim iCountNumMondays_May As Integer
-        Dim iCountNumMondays_Jun As Integer
-        Dim iCountNumMondays_Jul As Integer
-        Dim iCountNumMondays_Aug As Integer
-        Dim iCountNumMondays_Sep As Integer
-        Dim iCountNumMondays_Oct As Integer
-        Dim iCountNumMondays_Nov As Integer
-        Dim iCountNumMondays_Dec As Integer
+        ' These twelve variables hold the running total of all selected weekdays for each month.
+        ' They start at zero, so a type with no working-day rows writes zero for every month.
+        Dim iCountNumWorkingDays_Jan As Integer
+        Dim iCountNumWorkingDays_Feb As Integer
+        Dim iCountNumWorkingDays_Mar As Integer
+        Dim iCountNumWorkingDays_Apr As Integer
+        Dim iCountNumWorkingDays_May As Integer
+        Dim iCountNumWorkingDays_Jun As Integer
+        Dim iCountNumWorkingDays_Jul As Integer
+        Dim iCountNumWorkingDays_Aug As Integer
+        Dim iCountNumWorkingDays_Sep As Integer
+        Dim iCountNumWorkingDays_Oct As Integer
+        Dim iCountNumWorkingDays_Nov As Integer
+        Dim iCountNumWorkingDays_Dec As Integer
 
         Dim drEmployee As DataRow
         Dim drSite As DataRow
@@ -202,18 +201,18 @@ Partial Public Class frmTarget
 
                 ' Months are passed as three-letter English abbreviations, the same text for every
                 ' weekday helper below.
-                iCountNumMondays_Jan = NumMondays("Jan", miSelectedYear)
-                iCountNumMondays_Feb = NumMondays("Feb", miSelectedYear)
-                iCountNumMondays_Mar = NumMondays("Mar", miSelectedYear)
-                iCountNumMondays_Apr = NumMondays("Apr", miSelectedYear)
-                iCountNumMondays_May = NumMondays("May", miSelectedYear)
-                iCountNumMondays_Jun = NumMondays("Jun", miSelectedYear)
-                iCountNumMondays_Jul = NumMondays("Jul", miSelectedYear)
-                iCountNumMondays_Aug = NumMondays("Aug", miSelectedYear)
-                iCountNumMondays_Sep = NumMondays("Sep", miSelectedYear)
-                iCountNumMondays_Oct = NumMondays("Oct", miSelectedYear)
-                iCountNumMondays_Nov = NumMondays("Nov", miSelectedYear)
-                iCountNumMondays_Dec = NumMondays("Dec", miSelectedYear)
+                iCountNumWorkingDays_Jan = NumMondays("Jan", miSelectedYear)
+                iCountNumWorkingDays_Feb = NumMondays("Feb", miSelectedYear)
+                iCountNumWorkingDays_Mar = NumMondays("Mar", miSelectedYear)
+                iCountNumWorkingDays_Apr = NumMondays("Apr", miSelectedYear)
+                iCountNumWorkingDays_May = NumMondays("May", miSelectedYear)
+                iCountNumWorkingDays_Jun = NumMondays("Jun", miSelectedYear)
+                iCountNumWorkingDays_Jul = NumMondays("Jul", miSelectedYear)
+                iCountNumWorkingDays_Aug = NumMondays("Aug", miSelectedYear)
+                iCountNumWorkingDays_Sep = NumMondays("Sep", miSelectedYear)
+                iCountNumWorkingDays_Oct = NumMondays("Oct", miSelectedYear)
+                iCountNumWorkingDays_Nov = NumMondays("Nov", miSelectedYear)
+                iCountNumWorkingDays_Dec = NumMondays("Dec", miSelectedYear)
 
             End If
             If mdsWorkingDays.Tables("tblWorkingDay").Select("ObjectTypeID=" & iObjectTypeID & " and DayID=2").Length > 0 Then
@@ -221,101 +220,101 @@ Partial Public Class frmTarget
                 ' Each block adds to the totals from the blocks before it. For example, if a month
                 ' yields 5 Mondays and 4 each of Tuesday through Friday, and only those five days
                 ' are selected, that month's total is 5 + 4 + 4 + 4 + 4 = 21.
-                iCountNumMondays_Jan = iCountNumMondays_Jan + NumTueDays("Jan", miSelectedYear)
-                iCountNumMondays_Feb = iCountNumMondays_Feb + NumTueDays("Feb", miSelectedYear)
-                iCountNumMondays_Mar = iCountNumMondays_Mar + NumTueDays("Mar", miSelectedYear)
-                iCountNumMondays_Apr = iCountNumMondays_Apr + NumTueDays("Apr", miSelectedYear)
-                iCountNumMondays_May = iCountNumMondays_May + NumTueDays("May", miSelectedYear)
-                iCountNumMondays_Jun = iCountNumMondays_Jun + NumTueDays("Jun", miSelectedYear)
-                iCountNumMondays_Jul = iCountNumMondays_Jul + NumTueDays("Jul", miSelectedYear)
-                iCountNumMondays_Aug = iCountNumMondays_Aug + NumTueDays("Aug", miSelectedYear)
-                iCountNumMondays_Sep = iCountNumMondays_Sep + NumTueDays("Sep", miSelectedYear)
-                iCountNumMondays_Oct = iCountNumMondays_Oct + NumTueDays("Oct", miSelectedYear)
-                iCountNumMondays_Nov = iCountNumMondays_Nov + NumTueDays("Nov", miSelectedYear)
-                iCountNumMondays_Dec = iCountNumMondays_Dec + NumTueDays("Dec", miSelectedYear)
+                iCountNumWorkingDays_Jan = iCountNumWorkingDays_Jan + NumTueDays("Jan", miSelectedYear)
+                iCountNumWorkingDays_Feb = iCountNumWorkingDays_Feb + NumTueDays("Feb", miSelectedYear)
+                iCountNumWorkingDays_Mar = iCountNumWorkingDays_Mar + NumTueDays("Mar", miSelectedYear)
+                iCountNumWorkingDays_Apr = iCountNumWorkingDays_Apr + NumTueDays("Apr", miSelectedYear)
+                iCountNumWorkingDays_May = iCountNumWorkingDays_May + NumTueDays("May", miSelectedYear)
+                iCountNumWorkingDays_Jun = iCountNumWorkingDays_Jun + NumTueDays("Jun", miSelectedYear)
+                iCountNumWorkingDays_Jul = iCountNumWorkingDays_Jul + NumTueDays("Jul", miSelectedYear)
+                iCountNumWorkingDays_Aug = iCountNumWorkingDays_Aug + NumTueDays("Aug", miSelectedYear)
+                iCountNumWorkingDays_Sep = iCountNumWorkingDays_Sep + NumTueDays("Sep", miSelectedYear)
+                iCountNumWorkingDays_Oct = iCountNumWorkingDays_Oct + NumTueDays("Oct", miSelectedYear)
+                iCountNumWorkingDays_Nov = iCountNumWorkingDays_Nov + NumTueDays("Nov", miSelectedYear)
+                iCountNumWorkingDays_Dec = iCountNumWorkingDays_Dec + NumTueDays("Dec", miSelectedYear)
 
             End If
             If mdsWorkingDays.Tables("tblWorkingDay").Select("ObjectTypeID=" & iObjectTypeID & " and DayID=3").Length > 0 Then
 
-                iCountNumMondays_Jan = iCountNumMondays_Jan + NumWedDays("Jan", miSelectedYear)
-                iCountNumMondays_Feb = iCountNumMondays_Feb + NumWedDays("Feb", miSelectedYear)
-                iCountNumMondays_Mar = iCountNumMondays_Mar + NumWedDays("Mar", miSelectedYear)
-                iCountNumMondays_Apr = iCountNumMondays_Apr + NumWedDays("Apr", miSelectedYear)
-                iCountNumMondays_May = iCountNumMondays_May + NumWedDays("May", miSelectedYear)
-                iCountNumMondays_Jun = iCountNumMondays_Jun + NumWedDays("Jun", miSelectedYear)
-                iCountNumMondays_Jul = iCountNumMondays_Jul + NumWedDays("Jul", miSelectedYear)
-                iCountNumMondays_Aug = iCountNumMondays_Aug + NumWedDays("Aug", miSelectedYear)
-                iCountNumMondays_Sep = iCountNumMondays_Sep + NumWedDays("Sep", miSelectedYear)
-                iCountNumMondays_Oct = iCountNumMondays_Oct + NumWedDays("Oct", miSelectedYear)
-                iCountNumMondays_Nov = iCountNumMondays_Nov + NumWedDays("Nov", miSelectedYear)
-                iCountNumMondays_Dec = iCountNumMondays_Dec + NumWedDays("Dec", miSelectedYear)
+                iCountNumWorkingDays_Jan = iCountNumWorkingDays_Jan + NumWedDays("Jan", miSelectedYear)
+                iCountNumWorkingDays_Feb = iCountNumWorkingDays_Feb + NumWedDays("Feb", miSelectedYear)
+                iCountNumWorkingDays_Mar = iCountNumWorkingDays_Mar + NumWedDays("Mar", miSelectedYear)
+                iCountNumWorkingDays_Apr = iCountNumWorkingDays_Apr + NumWedDays("Apr", miSelectedYear)
+                iCountNumWorkingDays_May = iCountNumWorkingDays_May + NumWedDays("May", miSelectedYear)
+                iCountNumWorkingDays_Jun = iCountNumWorkingDays_Jun + NumWedDays("Jun", miSelectedYear)
+                iCountNumWorkingDays_Jul = iCountNumWorkingDays_Jul + NumWedDays("Jul", miSelectedYear)
+                iCountNumWorkingDays_Aug = iCountNumWorkingDays_Aug + NumWedDays("Aug", miSelectedYear)
+                iCountNumWorkingDays_Sep = iCountNumWorkingDays_Sep + NumWedDays("Sep", miSelectedYear)
+                iCountNumWorkingDays_Oct = iCountNumWorkingDays_Oct + NumWedDays("Oct", miSelectedYear)
+                iCountNumWorkingDays_Nov = iCountNumWorkingDays_Nov + NumWedDays("Nov", miSelectedYear)
+                iCountNumWorkingDays_Dec = iCountNumWorkingDays_Dec + NumWedDays("Dec", miSelectedYear)
 
 
             End If
             If mdsWorkingDays.Tables("tblWorkingDay").Select("ObjectTypeID=" & iObjectTypeID & " and DayID=4").Length > 0 Then
 
-                iCountNumMondays_Jan = iCountNumMondays_Jan + NumThuDays("Jan", miSelectedYear)
-                iCountNumMondays_Feb = iCountNumMondays_Feb + NumThuDays("Feb", miSelectedYear)
-                iCountNumMondays_Mar = iCountNumMondays_Mar + NumThuDays("Mar", miSelectedYear)
-                iCountNumMondays_Apr = iCountNumMondays_Apr + NumThuDays("Apr", miSelectedYear)
-                iCountNumMondays_May = iCountNumMondays_May + NumThuDays("May", miSelectedYear)
-                iCountNumMondays_Jun = iCountNumMondays_Jun + NumThuDays("Jun", miSelectedYear)
-                iCountNumMondays_Jul = iCountNumMondays_Jul + NumThuDays("Jul", miSelectedYear)
-                iCountNumMondays_Aug = iCountNumMondays_Aug + NumThuDays("Aug", miSelectedYear)
-                iCountNumMondays_Sep = iCountNumMondays_Sep + NumThuDays("Sep", miSelectedYear)
-                iCountNumMondays_Oct = iCountNumMondays_Oct + NumThuDays("Oct", miSelectedYear)
-                iCountNumMondays_Nov = iCountNumMondays_Nov + NumThuDays("Nov", miSelectedYear)
-                iCountNumMondays_Dec = iCountNumMondays_Dec + NumThuDays("Dec", miSelectedYear)
+                iCountNumWorkingDays_Jan = iCountNumWorkingDays_Jan + NumThuDays("Jan", miSelectedYear)
+                iCountNumWorkingDays_Feb = iCountNumWorkingDays_Feb + NumThuDays("Feb", miSelectedYear)
+                iCountNumWorkingDays_Mar = iCountNumWorkingDays_Mar + NumThuDays("Mar", miSelectedYear)
+                iCountNumWorkingDays_Apr = iCountNumWorkingDays_Apr + NumThuDays("Apr", miSelectedYear)
+                iCountNumWorkingDays_May = iCountNumWorkingDays_May + NumThuDays("May", miSelectedYear)
+                iCountNumWorkingDays_Jun = iCountNumWorkingDays_Jun + NumThuDays("Jun", miSelectedYear)
+                iCountNumWorkingDays_Jul = iCountNumWorkingDays_Jul + NumThuDays("Jul", miSelectedYear)
+                iCountNumWorkingDays_Aug = iCountNumWorkingDays_Aug + NumThuDays("Aug", miSelectedYear)
+                iCountNumWorkingDays_Sep = iCountNumWorkingDays_Sep + NumThuDays("Sep", miSelectedYear)
+                iCountNumWorkingDays_Oct = iCountNumWorkingDays_Oct + NumThuDays("Oct", miSelectedYear)
+                iCountNumWorkingDays_Nov = iCountNumWorkingDays_Nov + NumThuDays("Nov", miSelectedYear)
+                iCountNumWorkingDays_Dec = iCountNumWorkingDays_Dec + NumThuDays("Dec", miSelectedYear)
 
 
             End If
             If mdsWorkingDays.Tables("tblWorkingDay").Select("ObjectTypeID=" & iObjectTypeID & " and DayID=5").Length > 0 Then
 
-                iCountNumMondays_Jan = iCountNumMondays_Jan + NumFriDays("Jan", miSelectedYear)
-                iCountNumMondays_Feb = iCountNumMondays_Feb + NumFriDays("Feb", miSelectedYear)
-                iCountNumMondays_Mar = iCountNumMondays_Mar + NumFriDays("Mar", miSelectedYear)
-                iCountNumMondays_Apr = iCountNumMondays_Apr + NumFriDays("Apr", miSelectedYear)
-                iCountNumMondays_May = iCountNumMondays_May + NumFriDays("May", miSelectedYear)
-                iCountNumMondays_Jun = iCountNumMondays_Jun + NumFriDays("Jun", miSelectedYear)
-                iCountNumMondays_Jul = iCountNumMondays_Jul + NumFriDays("Jul", miSelectedYear)
-                iCountNumMondays_Aug = iCountNumMondays_Aug + NumFriDays("Aug", miSelectedYear)
-                iCountNumMondays_Sep = iCountNumMondays_Sep + NumFriDays("Sep", miSelectedYear)
-                iCountNumMondays_Oct = iCountNumMondays_Oct + NumFriDays("Oct", miSelectedYear)
-                iCountNumMondays_Nov = iCountNumMondays_Nov + NumFriDays("Nov", miSelectedYear)
-                iCountNumMondays_Dec = iCountNumMondays_Dec + NumFriDays("Dec", miSelectedYear)
+                iCountNumWorkingDays_Jan = iCountNumWorkingDays_Jan + NumFriDays("Jan", miSelectedYear)
+                iCountNumWorkingDays_Feb = iCountNumWorkingDays_Feb + NumFriDays("Feb", miSelectedYear)
+                iCountNumWorkingDays_Mar = iCountNumWorkingDays_Mar + NumFriDays("Mar", miSelectedYear)
+                iCountNumWorkingDays_Apr = iCountNumWorkingDays_Apr + NumFriDays("Apr", miSelectedYear)
+                iCountNumWorkingDays_May = iCountNumWorkingDays_May + NumFriDays("May", miSelectedYear)
+                iCountNumWorkingDays_Jun = iCountNumWorkingDays_Jun + NumFriDays("Jun", miSelectedYear)
+                iCountNumWorkingDays_Jul = iCountNumWorkingDays_Jul + NumFriDays("Jul", miSelectedYear)
+                iCountNumWorkingDays_Aug = iCountNumWorkingDays_Aug + NumFriDays("Aug", miSelectedYear)
+                iCountNumWorkingDays_Sep = iCountNumWorkingDays_Sep + NumFriDays("Sep", miSelectedYear)
+                iCountNumWorkingDays_Oct = iCountNumWorkingDays_Oct + NumFriDays("Oct", miSelectedYear)
+                iCountNumWorkingDays_Nov = iCountNumWorkingDays_Nov + NumFriDays("Nov", miSelectedYear)
+                iCountNumWorkingDays_Dec = iCountNumWorkingDays_Dec + NumFriDays("Dec", miSelectedYear)
 
 
             End If
             If mdsWorkingDays.Tables("tblWorkingDay").Select("ObjectTypeID=" & iObjectTypeID & " and DayID=6").Length > 0 Then
 
-                iCountNumMondays_Jan = iCountNumMondays_Jan + NumSatDays("Jan", miSelectedYear)
-                iCountNumMondays_Feb = iCountNumMondays_Feb + NumSatDays("Feb", miSelectedYear)
-                iCountNumMondays_Mar = iCountNumMondays_Mar + NumSatDays("Mar", miSelectedYear)
-                iCountNumMondays_Apr = iCountNumMondays_Apr + NumSatDays("Apr", miSelectedYear)
-                iCountNumMondays_May = iCountNumMondays_May + NumSatDays("May", miSelectedYear)
-                iCountNumMondays_Jun = iCountNumMondays_Jun + NumSatDays("Jun", miSelectedYear)
-                iCountNumMondays_Jul = iCountNumMondays_Jul + NumSatDays("Jul", miSelectedYear)
-                iCountNumMondays_Aug = iCountNumMondays_Aug + NumSatDays("Aug", miSelectedYear)
-                iCountNumMondays_Sep = iCountNumMondays_Sep + NumSatDays("Sep", miSelectedYear)
-                iCountNumMondays_Oct = iCountNumMondays_Oct + NumSatDays("Oct", miSelectedYear)
-                iCountNumMondays_Nov = iCountNumMondays_Nov + NumSatDays("Nov", miSelectedYear)
-                iCountNumMondays_Dec = iCountNumMondays_Dec + NumSatDays("Dec", miSelectedYear)
+                iCountNumWorkingDays_Jan = iCountNumWorkingDays_Jan + NumSatDays("Jan", miSelectedYear)
+                iCountNumWorkingDays_Feb = iCountNumWorkingDays_Feb + NumSatDays("Feb", miSelectedYear)
+                iCountNumWorkingDays_Mar = iCountNumWorkingDays_Mar + NumSatDays("Mar", miSelectedYear)
+                iCountNumWorkingDays_Apr = iCountNumWorkingDays_Apr + NumSatDays("Apr", miSelectedYear)
+                iCountNumWorkingDays_May = iCountNumWorkingDays_May + NumSatDays("May", miSelectedYear)
+                iCountNumWorkingDays_Jun = iCountNumWorkingDays_Jun + NumSatDays("Jun", miSelectedYear)
+                iCountNumWorkingDays_Jul = iCountNumWorkingDays_Jul + NumSatDays("Jul", miSelectedYear)
+                iCountNumWorkingDays_Aug = iCountNumWorkingDays_Aug + NumSatDays("Aug", miSelectedYear)
+                iCountNumWorkingDays_Sep = iCountNumWorkingDays_Sep + NumSatDays("Sep", miSelectedYear)
+                iCountNumWorkingDays_Oct = iCountNumWorkingDays_Oct + NumSatDays("Oct", miSelectedYear)
+                iCountNumWorkingDays_Nov = iCountNumWorkingDays_Nov + NumSatDays("Nov", miSelectedYear)
+                iCountNumWorkingDays_Dec = iCountNumWorkingDays_Dec + NumSatDays("Dec", miSelectedYear)
 
             End If
             If mdsWorkingDays.Tables("tblWorkingDay").Select("ObjectTypeID=" & iObjectTypeID & " and DayID=7").Length > 0 Then
 
-                iCountNumMondays_Jan = iCountNumMondays_Jan + NumSunDays("Jan", miSelectedYear)
-                iCountNumMondays_Feb = iCountNumMondays_Feb + NumSunDays("Feb", miSelectedYear)
-                iCountNumMondays_Mar = iCountNumMondays_Mar + NumSunDays("Mar", miSelectedYear)
-                iCountNumMondays_Apr = iCountNumMondays_Apr + NumSunDays("Apr", miSelectedYear)
-                iCountNumMondays_May = iCountNumMondays_May + NumSunDays("May", miSelectedYear)
-                iCountNumMondays_Jun = iCountNumMondays_Jun + NumSunDays("Jun", miSelectedYear)
-                iCountNumMondays_Jul = iCountNumMondays_Jul + NumSunDays("Jul", miSelectedYear)
-                iCountNumMondays_Aug = iCountNumMondays_Aug + NumSunDays("Aug", miSelectedYear)
-                iCountNumMondays_Sep = iCountNumMondays_Sep + NumSunDays("Sep", miSelectedYear)
-                iCountNumMondays_Oct = iCountNumMondays_Oct + NumSunDays("Oct", miSelectedYear)
-                iCountNumMondays_Nov = iCountNumMondays_Nov + NumSunDays("Nov", miSelectedYear)
-                iCountNumMondays_Dec = iCountNumMondays_Dec + NumSunDays("Dec", miSelectedYear)
+                iCountNumWorkingDays_Jan = iCountNumWorkingDays_Jan + NumSunDays("Jan", miSelectedYear)
+                iCountNumWorkingDays_Feb = iCountNumWorkingDays_Feb + NumSunDays("Feb", miSelectedYear)
+                iCountNumWorkingDays_Mar = iCountNumWorkingDays_Mar + NumSunDays("Mar", miSelectedYear)
+                iCountNumWorkingDays_Apr = iCountNumWorkingDays_Apr + NumSunDays("Apr", miSelectedYear)
+                iCountNumWorkingDays_May = iCountNumWorkingDays_May + NumSunDays("May", miSelectedYear)
+                iCountNumWorkingDays_Jun = iCountNumWorkingDays_Jun + NumSunDays("Jun", miSelectedYear)
+                iCountNumWorkingDays_Jul = iCountNumWorkingDays_Jul + NumSunDays("Jul", miSelectedYear)
+                iCountNumWorkingDays_Aug = iCountNumWorkingDays_Aug + NumSunDays("Aug", miSelectedYear)
+                iCountNumWorkingDays_Sep = iCountNumWorkingDays_Sep + NumSunDays("Sep", miSelectedYear)
+                iCountNumWorkingDays_Oct = iCountNumWorkingDays_Oct + NumSunDays("Oct", miSelectedYear)
+                iCountNumWorkingDays_Nov = iCountNumWorkingDays_Nov + NumSunDays("Nov", miSelectedYear)
+                iCountNumWorkingDays_Dec = iCountNumWorkingDays_Dec + NumSunDays("Dec", miSelectedYear)
 
             End If
 
@@ -326,35 +325,35 @@ Partial Public Class frmTarget
                 ' Every row gets the same counts, overwriting whatever DaysJan to DaysDec held
                 ' before.
                 For Each drEmployee In mdsEmployeeDataGridView.Tables("tblEmployeeTargetGrid").Rows
-                    drEmployee("DaysJan") = iCountNumMondays_Jan
-                    drEmployee("DaysFeb") = iCountNumMondays_Feb
-                    drEmployee("DaysMar") = iCountNumMondays_Mar
-                    drEmployee("DaysApr") = iCountNumMondays_Apr
-                    drEmployee("DaysMay") = iCountNumMondays_May
-                    drEmployee("DaysJun") = iCountNumMondays_Jun
-                    drEmployee("DaysJul") = iCountNumMondays_Jul
-                    drEmployee("DaysAug") = iCountNumMondays_Aug
-                    drEmployee("DaysSep") = iCountNumMondays_Sep
-                    drEmployee("DaysOct") = iCountNumMondays_Oct
-                    drEmployee("DaysNov") = iCountNumMondays_Nov
-                    drEmployee("DaysDec") = iCountNumMondays_Dec
+                    drEmployee("DaysJan") = iCountNumWorkingDays_Jan
+                    drEmployee("DaysFeb") = iCountNumWorkingDays_Feb
+                    drEmployee("DaysMar") = iCountNumWorkingDays_Mar
+                    drEmployee("DaysApr") = iCountNumWorkingDays_Apr
+                    drEmployee("DaysMay") = iCountNumWorkingDays_May
+                    drEmployee("DaysJun") = iCountNumWorkingDays_Jun
+                    drEmployee("DaysJul") = iCountNumWorkingDays_Jul
+                    drEmployee("DaysAug") = iCountNumWorkingDays_Aug
+                    drEmployee("DaysSep") = iCountNumWorkingDays_Sep
+                    drEmployee("DaysOct") = iCountNumWorkingDays_Oct
+                    drEmployee("DaysNov") = iCountNumWorkingDays_Nov
+                    drEmployee("DaysDec") = iCountNumWorkingDays_Dec
                 Next drEmployee
 
             ElseIf iObjectTypeID = 4 Then
 
                 For Each drSite In mdsSiteDataGridView.Tables("tblSiteTarget").Rows
-                    drSite("DaysJan") = iCountNumMondays_Jan
-                    drSite("DaysFeb") = iCountNumMondays_Feb
-                    drSite("DaysMar") = iCountNumMondays_Mar
-                    drSite("DaysApr") = iCountNumMondays_Apr
-                    drSite("DaysMay") = iCountNumMondays_May
-                    drSite("DaysJun") = iCountNumMondays_Jun
-                    drSite("DaysJul") = iCountNumMondays_Jul
-                    drSite("DaysAug") = iCountNumMondays_Aug
-                    drSite("DaysSep") = iCountNumMondays_Sep
-                    drSite("DaysOct") = iCountNumMondays_Oct
-                    drSite("DaysNov") = iCountNumMondays_Nov
-                    drSite("DaysDec") = iCountNumMondays_Dec
+                    drSite("DaysJan") = iCountNumWorkingDays_Jan
+                    drSite("DaysFeb") = iCountNumWorkingDays_Feb
+                    drSite("DaysMar") = iCountNumWorkingDays_Mar
+                    drSite("DaysApr") = iCountNumWorkingDays_Apr
+                    drSite("DaysMay") = iCountNumWorkingDays_May
+                    drSite("DaysJun") = iCountNumWorkingDays_Jun
+                    drSite("DaysJul") = iCountNumWorkingDays_Jul
+                    drSite("DaysAug") = iCountNumWorkingDays_Aug
+                    drSite("DaysSep") = iCountNumWorkingDays_Sep
+                    drSite("DaysOct") = iCountNumWorkingDays_Oct
+                    drSite("DaysNov") = iCountNumWorkingDays_Nov
+                    drSite("DaysDec") = iCountNumWorkingDays_Dec
                 Next drSite
 
             End If
