@@ -810,19 +810,18 @@ Public Class frmDealerConnectionReturnOptions
                 If txtExchangeTrackableItem.Text.Trim <> "" And cboExchangeProductName.SelectedValue > 0 Then
                     ds = oWS.DispatchedItemDetails(CInt(cboExchangeProductName.SelectedValue), miDealerID, 4, txtExchangeTrackableItem.Text.Trim, 0, 0, False, cSession.DealerCode)
                     If Not ds.Tables(0) Is Nothing AndAlso ds.Tables(0).Rows.Count > 0 Then
-                        Dim iBatchID As Integer
-                        ' This holds the ProductID from the found row, despite its name.
-                        iBatchID = CInt(ds.Tables(0).Rows(0).Item("ProductID"))
-                        ProductIDs(ds.Tables(0).Rows(0)) = New Integer() {iBatchID}
+                        Dim iFoundProductID As Integer
+                        iFoundProductID = CInt(ds.Tables(0).Rows(0).Item("ProductID"))
+                        ProductIDs(ds.Tables(0).Rows(0)) = New Integer() {iFoundProductID}
                     Else
                         ds = oWS.DispatchedItemDetails(CInt(cboExchangeProductName.SelectedValue), miDealerID, 4, txtExchangeTrackableItem.Text.Trim, 0, 0, True, cSession.DealerCode)
                         If Not ds.Tables(0) Is Nothing AndAlso ds.Tables(0).Rows.Count > 0 Then
                             Dim ConnectionStatusID As Integer
                             ConnectionStatusID = CInt(ds.Tables(0).Rows(0).Item("ConnectionStatusID"))
                             If ConnectionStatusID = 4 Or ConnectionStatusID = 5 Or ConnectionStatusID = 6 Then
-                                Dim iBatchID As Integer
-                                iBatchID = CInt(ds.Tables(0).Rows(0).Item("ProductID"))
-                                ProductIDs(ds.Tables(0).Rows(0)) = New Integer() {iBatchID}
+                                Dim iFoundProductID As Integer
+                                iFoundProductID = CInt(ds.Tables(0).Rows(0).Item("ProductID"))
+                                ProductIDs(ds.Tables(0).Rows(0)) = New Integer() {iFoundProductID}
                             Else
                                 MsgBox("Entered item is already connected.", MsgBoxStyle.Information, "calritro connect")
                                 txtExchangeTrackableItem.Tag = Nothing
