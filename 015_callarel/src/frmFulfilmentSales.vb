@@ -207,7 +207,7 @@ Partial Public Class frmFulfilmentSales
                 TaxRuleID = IIf(IsDBNull(dtrProduct(0)("TaxRuleID")), 2, dtrProduct(0)("TaxRuleID"))
             End If
 
-            Dim UnitTotalCost, TotalVAT, totalprice As Decimal
+            Dim UnitTotalCost, TotalDiscount, totalprice As Decimal
             For Each drMDitem As DataRow In mds.Tables("tblSaleOrderDetail").Rows
                 ' Leaving here returns False with only some lines added and no header rows filled.
                 ' The same happens when a product is still missing after the cache refresh.
@@ -274,9 +274,9 @@ Partial Public Class frmFulfilmentSales
                     .Item("SalesOrderReferance") = mds.Tables("tblSaleOrder").Select("SaleOrderID =" & drMDitem("SaleOrderID"))(0)("SaleOrderRef")
                     UnitTotalCost += drMDitem("CostPrice") * drInvoiceDtl("OrderQty")
                     totalprice += drMDitem("SellingPrice") * drInvoiceDtl("OrderQty")
-                    ' Despite its name, TotalVAT adds up discount times quantity, so it is
-                    ' subtracted as a discount in the gross profit.
-                    TotalVAT += drMDitem("DiscountAmount") * drInvoiceDtl("OrderQty")
+                    ' TotalDiscount adds up discount times quantity, and is subtracted in the gross
+                    ' profit.
+                    TotalDiscount += drMDitem("DiscountAmount") * drInvoiceDtl("OrderQty")
                 End With
                 Me.mdtInvoiceDtl.Rows.Add(drInvoiceDtl)
             Next
@@ -350,7 +350,7 @@ Partial Public Class frmFulfilmentSales
             ' The "#.00" format drops the leading zero, so 0.5 shows as ".50" and zero as ".00".
             Me.txtHdTotal.Text = Format(Me.CalculateOrderTotel(), "#.00")
             'calculate total Grossprot
-            Me.lblGP.Text = mCommon.sGPText & cSession.CurrencySymbol & Format(totalprice + 0 - (UnitTotalCost + 0 + TotalVAT), "#.00")
+            Me.lblGP.Text = mCommon.sGPText & cSession.CurrencySymbol & Format(totalprice + 0 - (UnitTotalCost + 0 + TotalDiscount), "#.00")
             Me.btnNew.Enabled = False
             Me.lblFile.Visible = True
             Me.txtFilePath.Visible = True
