@@ -375,15 +375,14 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
                 Dim DealID As Int32 = CType(oPanel.Tag, Int32)
                 Dim DSDeals As DataSet
                 If IsValidDeal(DealID, DSDeals) Then
-                    Dim iConnectionDefinitionID As Integer
+                    Dim iDealServiceProviderID As Integer
                     If TypeOf Me.SalestarOwner Is frmCallCentreFullfillmentConnectionWizard Then
                         ' A ConnectionDefinitionID above 0 marks a connection deal. A null counts
                         ' as 0.
                         If IIf(IsDBNull(DSDeals.Tables("tblDeal").Rows(0)("ConnectionDefinitionID")), 0, DSDeals.Tables("tblDeal").Rows(0)("ConnectionDefinitionID")) > 0 Then
                             CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).ConnectionDefinitionID = CType(DSDeals.Tables("tblDeal").Rows(0)("ConnectionDefinitionID"), Integer)
-                            ' Despite its name, this variable holds the definition's
-                            ' ServiceProviderID, which is what the ProductIDs calls below receive.
-                            iConnectionDefinitionID = CType(dtConnectionDefinition.Select("ConnectionDefinitionID =" & DSDeals.Tables("tblDeal").Rows(0)("ConnectionDefinitionID"))(0)("ServiceProviderID"), Integer)
+                            ' The definition's ServiceProviderID is what the ProductIDs calls below receive.
+                            iDealServiceProviderID = CType(dtConnectionDefinition.Select("ConnectionDefinitionID =" & DSDeals.Tables("tblDeal").Rows(0)("ConnectionDefinitionID"))(0)("ServiceProviderID"), Integer)
 
                             CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).DealID = CType(DSDeals.Tables("tblDeal").Rows(0)("DealID"), Integer)
                             ' A 565
@@ -399,7 +398,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
 
                                 If mbIsEditing Then CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).IsLoadingConnection = True
                                 ' A 565
-                                CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).ProductIDs(-1, CDec(dr1("Price")), dCashBack1, iConnectionDefinitionID, 2, -1, CInt(dr1("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
+                                CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).ProductIDs(-1, CDec(dr1("Price")), dCashBack1, iDealServiceProviderID, 2, -1, CInt(dr1("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
                                 CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).IsLoadingConnection = False
                             Next
                             Dim dr As DataRow
@@ -420,7 +419,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
                                 End If
 
                                 If Not IsDBNull(dr("CashBack")) Then dCashBack = CType(dr("CashBack"), Decimal)
-                                CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).ProductIDs(-1, CDec(dr("Price")), dCashBack, iConnectionDefinitionID, 1, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
+                                CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).ProductIDs(-1, CDec(dr("Price")), dCashBack, iDealServiceProviderID, 1, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
 
                             Next
                             For Each dr In DSDeals.Tables("tblDealItem").Select("bConnectionItem =" & 1 & " and ProductTypeID <> 1 and ProductTypeID <> 2 and ProductTypeID<>3")
@@ -428,7 +427,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
                                 Dim nProductTypeID As Integer = CType(dr("ProductTypeID"), Integer)
                                 Dim dCashBack As Decimal = -1
                                 If Not IsDBNull(dr("CashBack")) Then dCashBack = CType(dr("CashBack"), Decimal)
-                                CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).ProductIDs(-1, CDec(dr("Price")), dCashBack, iConnectionDefinitionID, nProductTypeID, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
+                                CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).ProductIDs(-1, CDec(dr("Price")), dCashBack, iDealServiceProviderID, nProductTypeID, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
                                 CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).DisplayConnectionComponentData(ProductID, CDec(dr("Price")), CInt(dr("DealItemID")), dCashBack)
 
                             Next
@@ -501,7 +500,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
                                     End If
 
                                     frmCon.TPointSupplierID = mTPointSupplierID
-                                    Dim iConnectionDefinitionID1 As Integer = CType(dtConnectionDefinition.Select("ConnectionDefinitionID =" & DSDeals.Tables("tblDeal").Rows(0)("ConnectionDefinitionID"))(0)("ServiceProviderID"), Integer)
+                                    Dim iDealServiceProviderID1 As Integer = CType(dtConnectionDefinition.Select("ConnectionDefinitionID =" & DSDeals.Tables("tblDeal").Rows(0)("ConnectionDefinitionID"))(0)("ServiceProviderID"), Integer)
 
                                     frmCon.DealID = CType(DSDeals.Tables("tblDeal").Rows(0)("DealID"), Integer)
                                     ' A 565
@@ -515,7 +514,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
 
                                         If Not IsDBNull(dr1("CashBack")) Then dCashBack1 = CType(dr1("CashBack"), Decimal)
                                         ' A 565
-                                        frmCon.ProductIDs(-1, CDec(dr1("Price")), dCashBack1, iConnectionDefinitionID1, 2, -1, CInt(dr1("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
+                                        frmCon.ProductIDs(-1, CDec(dr1("Price")), dCashBack1, iDealServiceProviderID1, 2, -1, CInt(dr1("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
                                     Next
                                     Dim dr As DataRow
                                     For Each dr In DSDeals.Tables("tblDealItem").Select("bConnectionItem =" & 1 & " and ProductTypeID=1")
@@ -530,7 +529,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
                                         End If
 
                                         If Not IsDBNull(dr("CashBack")) Then dCashBack = CType(dr("CashBack"), Decimal)
-                                        frmCon.ProductIDs(-1, CDec(dr("Price")), dCashBack, iConnectionDefinitionID1, 1, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
+                                        frmCon.ProductIDs(-1, CDec(dr("Price")), dCashBack, iDealServiceProviderID1, 1, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
 
                                     Next
                                     For Each dr In DSDeals.Tables("tblDealItem").Select("bConnectionItem =" & 1 & " and ProductTypeID <> 1 and ProductTypeID <> 2 and ProductTypeID<>3")
@@ -538,7 +537,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
                                         Dim nProductTypeID As Integer = CType(dr("ProductTypeID"), Integer)
                                         Dim dCashBack As Decimal = -1
                                         If Not IsDBNull(dr("CashBack")) Then dCashBack = CType(dr("CashBack"), Decimal)
-                                        frmCon.ProductIDs(-1, CDec(dr("Price")), dCashBack, iConnectionDefinitionID1, nProductTypeID, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
+                                        frmCon.ProductIDs(-1, CDec(dr("Price")), dCashBack, iDealServiceProviderID1, nProductTypeID, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
                                         frmCon.DisplayConnectionComponentData(ProductID, CDec(dr("Price")), CInt(dr("DealItemID")), dCashBack)
                                     Next
                                     frmCon.NonConnectanleItems = DSDeals.Tables("tblDealItem").Select(" isnull(bConnectionItem,0) =" & 0)
@@ -681,11 +680,11 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
             Dim DealID As Int32 = CType(oPanel.Tag, Int32)
             Dim DSDeals As DataSet
             If IsValidDeal(DealID, DSDeals) Then
-                Dim iConnectionDefinitionID As Integer
+                Dim iDealServiceProviderID As Integer
                 If TypeOf Me.SalestarOwner Is frmCallCentreFullfillmentConnectionWizard Then
                     If IIf(IsDBNull(DSDeals.Tables("tblDeal").Rows(0)("ConnectionDefinitionID")), 0, DSDeals.Tables("tblDeal").Rows(0)("ConnectionDefinitionID")) > 0 Then
                         CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).ConnectionDefinitionID = CType(DSDeals.Tables("tblDeal").Rows(0)("ConnectionDefinitionID"), Integer)
-                        iConnectionDefinitionID = CType(dtConnectionDefinition.Select("ConnectionDefinitionID =" & DSDeals.Tables("tblDeal").Rows(0)("ConnectionDefinitionID"))(0)("ServiceProviderID"), Integer)
+                        iDealServiceProviderID = CType(dtConnectionDefinition.Select("ConnectionDefinitionID =" & DSDeals.Tables("tblDeal").Rows(0)("ConnectionDefinitionID"))(0)("ServiceProviderID"), Integer)
 
                         CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).DealID = CType(DSDeals.Tables("tblDeal").Rows(0)("DealID"), Integer)
                         ' A 565
@@ -698,7 +697,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
 
                             If mbIsEditing Then CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).IsLoadingConnection = True
                             ' A 565
-                            CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).ProductIDs(-1, CDec(dr1("Price")), dCashBack1, iConnectionDefinitionID, 2, -1, CInt(dr1("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
+                            CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).ProductIDs(-1, CDec(dr1("Price")), dCashBack1, iDealServiceProviderID, 2, -1, CInt(dr1("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
                             CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).IsLoadingConnection = False
                         Next
                         Dim dr As DataRow
@@ -707,7 +706,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
                             Dim ProductID As Integer = CType(dr("ProductID"), Integer)
                             Dim dCashBack As Decimal = -1
                             If Not IsDBNull(dr("CashBack")) Then dCashBack = CType(dr("CashBack"), Decimal)
-                            CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).ProductIDs(-1, CDec(dr("Price")), dCashBack, iConnectionDefinitionID, 1, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
+                            CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).ProductIDs(-1, CDec(dr("Price")), dCashBack, iDealServiceProviderID, 1, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
 
                         Next
                         For Each dr In DSDeals.Tables("tblDealItem").Select("bConnectionItem =" & 1 & " and ProductTypeID <> 1 and ProductTypeID <> 2 and ProductTypeID<>3")
@@ -715,7 +714,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
                             Dim nProductTypeID As Integer = CType(dr("ProductTypeID"), Integer)
                             Dim dCashBack As Decimal = -1
                             If Not IsDBNull(dr("CashBack")) Then dCashBack = CType(dr("CashBack"), Decimal)
-                            CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).ProductIDs(-1, CDec(dr("Price")), dCashBack, iConnectionDefinitionID, nProductTypeID, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
+                            CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).ProductIDs(-1, CDec(dr("Price")), dCashBack, iDealServiceProviderID, nProductTypeID, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
                             CType(SalestarOwner, frmCallCentreFullfillmentConnectionWizard).DisplayConnectionComponentData(ProductID, CDec(dr("Price")), CInt(dr("DealItemID")), dCashBack)
 
                         Next
@@ -770,7 +769,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
                                 End If
 
                                 frmCon.TPointSupplierID = mTPointSupplierID
-                                Dim iConnectionDefinitionID1 As Integer = CType(dtConnectionDefinition.Select("ConnectionDefinitionID =" & DSDeals.Tables("tblDeal").Rows(0)("ConnectionDefinitionID"))(0)("ServiceProviderID"), Integer)
+                                Dim iDealServiceProviderID1 As Integer = CType(dtConnectionDefinition.Select("ConnectionDefinitionID =" & DSDeals.Tables("tblDeal").Rows(0)("ConnectionDefinitionID"))(0)("ServiceProviderID"), Integer)
 
                                 frmCon.DealID = CType(DSDeals.Tables("tblDeal").Rows(0)("DealID"), Integer)
                                 ' A 565
@@ -784,7 +783,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
 
                                     If Not IsDBNull(dr1("CashBack")) Then dCashBack1 = CType(dr1("CashBack"), Decimal)
                                     ' A 565
-                                    frmCon.ProductIDs(-1, CDec(dr1("Price")), dCashBack1, iConnectionDefinitionID1, 2, -1, CInt(dr1("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
+                                    frmCon.ProductIDs(-1, CDec(dr1("Price")), dCashBack1, iDealServiceProviderID1, 2, -1, CInt(dr1("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
                                 Next
                                 Dim dr As DataRow
                                 For Each dr In DSDeals.Tables("tblDealItem").Select("bConnectionItem =" & 1 & " and ProductTypeID=1")
@@ -792,7 +791,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
 
                                     Dim dCashBack As Decimal = -1
                                     If Not IsDBNull(dr("CashBack")) Then dCashBack = CType(dr("CashBack"), Decimal)
-                                    frmCon.ProductIDs(-1, CDec(dr("Price")), dCashBack, iConnectionDefinitionID1, 1, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
+                                    frmCon.ProductIDs(-1, CDec(dr("Price")), dCashBack, iDealServiceProviderID1, 1, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
 
                                 Next
                                 For Each dr In DSDeals.Tables("tblDealItem").Select("bConnectionItem =" & 1 & " and ProductTypeID <> 1 and ProductTypeID <> 2 and ProductTypeID<>3")
@@ -800,7 +799,7 @@ Partial Public Class frmSaleFulFillmentDealsandMatrix
                                     Dim nProductTypeID As Integer = CType(dr("ProductTypeID"), Integer)
                                     Dim dCashBack As Decimal = -1
                                     If Not IsDBNull(dr("CashBack")) Then dCashBack = CType(dr("CashBack"), Decimal)
-                                    frmCon.ProductIDs(-1, CDec(dr("Price")), dCashBack, iConnectionDefinitionID1, nProductTypeID, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
+                                    frmCon.ProductIDs(-1, CDec(dr("Price")), dCashBack, iDealServiceProviderID1, nProductTypeID, -1, CInt(dr("DealItemID")), -1, -1, -1, -1, -1) = New Integer() {ProductID}
                                     frmCon.DisplayConnectionComponentData(ProductID, CDec(dr("Price")), CInt(dr("DealItemID")), dCashBack)
                                 Next
                                 frmCon.NonConnectanleItems = DSDeals.Tables("tblDealItem").Select(" isnull(bConnectionItem,0) =" & 0)
