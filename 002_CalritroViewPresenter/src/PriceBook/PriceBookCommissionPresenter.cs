@@ -316,7 +316,7 @@ namespace Calritro.View.Presenter.PriceBook
                     }
                     else
                     {
-                        ((IMessages)priceBookCommissionView).ErrorMessage = mCommon.TranslateText("Template not found", "");
+                        priceBookCommissionView.ErrorMessage = mCommon.TranslateText("Template not found", "");
                         return false;
                     }
                 }
@@ -367,11 +367,11 @@ namespace Calritro.View.Presenter.PriceBook
             {
                 if (Export())
                 {
-                    ((IMessages)priceBookCommissionView).ShowMessage = mCommon.TranslateText("Successfully Exported", "");
+                    priceBookCommissionView.ShowMessage = mCommon.TranslateText("Successfully Exported", "");
                 }
                 else
                 {
-                    ((IMessages)priceBookCommissionView).ErrorMessage = mCommon.TranslateText("Failed to Export", "");
+                    priceBookCommissionView.ErrorMessage = mCommon.TranslateText("Failed to Export", "");
                 }
             }
             catch (Exception ex)
