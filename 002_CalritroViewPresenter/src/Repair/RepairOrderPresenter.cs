@@ -55,7 +55,7 @@ namespace Calritro.View.Presenter.Repair
                     {
                         SaleSearchWithItemResult searchResult = new SaleSearchWithItemResult();
                         searchResult.SaleOrderRef = itemResult.OrderReference;
-                        searchResult.SaleOrderID = (int)itemResult.ObjectID;
+                        searchResult.SaleOrderID = itemResult.ObjectID;
                         searchResult.ChannelID = itemResult.ChannelID;
                         searchResult.SaleDate = itemResult.SaleDate;
                         searchResult.TrackableNo = itemResult.TrackableNo;
@@ -67,12 +67,12 @@ namespace Calritro.View.Presenter.Repair
 
                         if (itemResult.Supplier != null)
                         {
-                            searchResult.SupplierID = (int)itemResult.Supplier.ObjectID;
+                            searchResult.SupplierID = itemResult.Supplier.ObjectID;
                         }
 
                         if (itemResult.Customer != null)
                         {
-                            searchResult.CustomerID = (int)itemResult.Customer.ObjectID;
+                            searchResult.CustomerID = itemResult.Customer.ObjectID;
                             searchResult.CustomerCode = itemResult.Customer.Reference;
 
                             // Customers of type 2 are shown by company name. Others use the
@@ -105,7 +105,7 @@ namespace Calritro.View.Presenter.Repair
 
                         if (itemResult.SaleOrderDetails != null && itemResult.SaleOrderDetails.Count() > 0)
                         {
-                            searchResult.SaleOrderDetailID = (int)itemResult.SaleOrderDetails.First().ObjectID;
+                            searchResult.SaleOrderDetailID = itemResult.SaleOrderDetails.First().ObjectID;
                             searchResult.ConnectionComponentID = itemResult.SaleOrderDetails.First().ConnectionComponentID;
                             searchResult.ConnectionID = itemResult.SaleOrderDetails.First().ConnectionID;
                             searchResult.IsMandatoryConnection = itemResult.SaleOrderDetails.First().IsMandatoryConnection;
@@ -116,7 +116,7 @@ namespace Calritro.View.Presenter.Repair
 
                             if (itemResult.SaleOrderDetails.First().Product != null)
                             {
-                                searchResult.ProductID = (int)itemResult.SaleOrderDetails.First().Product.ObjectID;
+                                searchResult.ProductID = itemResult.SaleOrderDetails.First().Product.ObjectID;
                                 searchResult.ProductCode = itemResult.SaleOrderDetails.First().Product.ProductCode;
                                 searchResult.ProductName = itemResult.SaleOrderDetails.First().Product.ProductName;
                                 searchResult.SellingPrice = itemResult.SaleOrderDetails.First().Product.SellingPrice;
@@ -294,14 +294,14 @@ namespace Calritro.View.Presenter.Repair
 
                             lstDefaultSupplierList.Add(new StockReferenceData()
                             {
-                                ID = (int)repairOrderView.RepairOrder.RepairOrderItems[repairOrderView.CurrentItemNo].Supplier.ObjectID,
+                                ID = repairOrderView.RepairOrder.RepairOrderItems[repairOrderView.CurrentItemNo].Supplier.ObjectID,
                                 Name = name
                             });
                         }
 
                         if (repairOrderView.DefaultSupplierID == 0)
                         {
-                            repairOrderView.DefaultSupplierID = (int)repairOrderView.RepairOrder.RepairOrderItems[repairOrderView.CurrentItemNo].Supplier.ObjectID; ;
+                            repairOrderView.DefaultSupplierID = repairOrderView.RepairOrder.RepairOrderItems[repairOrderView.CurrentItemNo].Supplier.ObjectID; ;
                         }
                     }
                 }
@@ -353,14 +353,14 @@ namespace Calritro.View.Presenter.Repair
 
                             lstDefaultSupplierList.Add(new StockReferenceData()
                             {
-                                ID = (int)repairOrderView.RepairOrder.RepairOrderItems[repairOrderView.CurrentItemNo].Supplier.ObjectID,
+                                ID = repairOrderView.RepairOrder.RepairOrderItems[repairOrderView.CurrentItemNo].Supplier.ObjectID,
                                 Name = name
                             });
                         }
 
                         if (repairOrderView.DefaultSupplierID == 0)
                         {
-                            repairOrderView.DefaultSupplierID = (int)repairOrderView.RepairOrder.RepairOrderItems[repairOrderView.CurrentItemNo].Supplier.ObjectID; ;
+                            repairOrderView.DefaultSupplierID = repairOrderView.RepairOrder.RepairOrderItems[repairOrderView.CurrentItemNo].Supplier.ObjectID; ;
                         }
                     }
                 }
@@ -476,7 +476,7 @@ namespace Calritro.View.Presenter.Repair
                 repairOrderView.IsExternalRepair = pItem.IsExternalRepair;
                 // A missing external supplier shows as 0, the "<<Not Set>>" entry of the supplier
                 // list.
-                repairOrderView.ExternalRepairSupplierID = (int)(pItem.ExternalRepairSupplier == null ? 0 : pItem.ExternalRepairSupplier.ObjectID);
+                repairOrderView.ExternalRepairSupplierID = (pItem.ExternalRepairSupplier == null ? 0 : pItem.ExternalRepairSupplier.ObjectID);
 
                 // Cost, outcome flags, moved location and notes are stored once per item. They are
                 // shown only under whichever repair mode is set, and the other mode is zeroed.
@@ -575,18 +575,18 @@ namespace Calritro.View.Presenter.Repair
                 repairOrderView.IsSupplierItemReplaced = pItem.IsSupplierItemReplaced;
                 if (pItem.SupplierItemReplacedProduct != null)
                 {
-                    repairOrderView.SupplierItemReplacedProductID = (int)pItem.SupplierItemReplacedProduct.ObjectID;
+                    repairOrderView.SupplierItemReplacedProductID = pItem.SupplierItemReplacedProduct.ObjectID;
                     repairOrderView.SupplierItemReplacedDescription = pItem.SupplierItemReplacedProduct.ProductDescription;
                     // The shown price is the session currency symbol plus the price in N2 format.
                     // A stored selling price of 0 falls back to the product cache, and an uncached
                     // product shows 0.00.
-                    repairOrderView.SupplierItemReplacedSellingPriceText = cSession.CurrencySymbol + (pItem.SupplierItemReplacedProduct.SellingPrice == 0 ? GetSellingPriceForProduct(((int)pItem.SupplierItemReplacedProduct.ObjectID)).ToString("N2") : pItem.SupplierItemReplacedProduct.SellingPrice.ToString("N2"));
+                    repairOrderView.SupplierItemReplacedSellingPriceText = cSession.CurrencySymbol + (pItem.SupplierItemReplacedProduct.SellingPrice == 0 ? GetSellingPriceForProduct(pItem.SupplierItemReplacedProduct.ObjectID).ToString("N2") : pItem.SupplierItemReplacedProduct.SellingPrice.ToString("N2"));
                     repairOrderView.SupplierItemReplacedProductPrice = pItem.SupplierItemReplacedProduct.CostPrice;
                     repairOrderView.SupplierItemReplacedMovedLocationID = pItem.SupplierItemReplacedMovedLocation == null ? 0 : pItem.SupplierItemReplacedMovedLocation.ID;
                     repairOrderView.SupplierItemReplacedContainerID = pItem.SupplierItemReplacedMovedContainer == null ? 0 : pItem.SupplierItemReplacedMovedContainer.ID;
                     // This assigns the same cost price again, as set two lines above.
                     repairOrderView.SupplierItemReplacedProductPrice = pItem.SupplierItemReplacedProduct == null ? 0 : pItem.SupplierItemReplacedProduct.CostPrice;
-                    repairOrderView.SupplierItemReplacedTrackableItemID = (int)(pItem.SupplierItemReplacedTrackableItem == null ? 0 : pItem.SupplierItemReplacedTrackableItem.ObjectID);
+                    repairOrderView.SupplierItemReplacedTrackableItemID = (pItem.SupplierItemReplacedTrackableItem == null ? 0 : pItem.SupplierItemReplacedTrackableItem.ObjectID);
 
                     // A replacement location is only filled when a trackable item exists. A
                     // missing or non-positive stored location is looked up by trackable ID.
@@ -626,7 +626,7 @@ namespace Calritro.View.Presenter.Repair
 
                 repairOrderView.IsSupplierCredited = pItem.IsSupplierCredited;
                 // A missing credit note shows as ID 0.
-                repairOrderView.SupplierCreditNoteID = (int)(pItem.SupplierCreditNote == null ? 0 : pItem.SupplierCreditNote.ObjectID);
+                repairOrderView.SupplierCreditNoteID = (pItem.SupplierCreditNote == null ? 0 : pItem.SupplierCreditNote.ObjectID);
                 repairOrderView.SupplierCreditNoteReference = pItem.SupplierReturnCreditNoteRef;
                 // The despatch ref, credited amount and return reference are shown only while the
                 // supplier is credited, and are blanked otherwise.
@@ -659,9 +659,9 @@ namespace Calritro.View.Presenter.Repair
                     && pItem.CustomerItemReplacedProduct != null)
                 {
                     repairOrderView.CustomerItemReplacedDescription = pItem.CustomerItemReplacedProduct.ProductDescription;
-                    repairOrderView.CustomerItemReplacedSellingPriceText = cSession.CurrencySymbol + (pItem.CustomerItemReplacedProduct.SellingPrice == 0 ? GetSellingPriceForProduct(((int)pItem.CustomerItemReplacedProduct.ObjectID)).ToString("N2") : pItem.CustomerItemReplacedProduct.SellingPrice.ToString("N2"));
-                    repairOrderView.CustomerItemReplacedProductID = (int)pItem.CustomerItemReplacedProduct.ObjectID;
-                    repairOrderView.CustomerItemReplacedTrackableItemID = (int)(pItem.CustomerItemReplacedTrackableItem == null ? 0 : pItem.CustomerItemReplacedTrackableItem.ObjectID);
+                    repairOrderView.CustomerItemReplacedSellingPriceText = cSession.CurrencySymbol + (pItem.CustomerItemReplacedProduct.SellingPrice == 0 ? GetSellingPriceForProduct(pItem.CustomerItemReplacedProduct.ObjectID).ToString("N2") : pItem.CustomerItemReplacedProduct.SellingPrice.ToString("N2"));
+                    repairOrderView.CustomerItemReplacedProductID = pItem.CustomerItemReplacedProduct.ObjectID;
+                    repairOrderView.CustomerItemReplacedTrackableItemID = (pItem.CustomerItemReplacedTrackableItem == null ? 0 : pItem.CustomerItemReplacedTrackableItem.ObjectID);
                 
                     if(pItem.CustomerItemReplacedTrackableItem != null)
                     {
@@ -696,9 +696,9 @@ namespace Calritro.View.Presenter.Repair
                 if (pItem.LoanPhoneProduct != null)
                 {
                     repairOrderView.LoanPhoneDescription = pItem.LoanPhoneProduct.ProductDescription;
-                    repairOrderView.LoanPhoneSellingPriceText = cSession.CurrencySymbol + (pItem.LoanPhoneProduct.SellingPrice == 0 ? GetSellingPriceForProduct(((int)pItem.LoanPhoneProduct.ObjectID)).ToString("N2") : pItem.LoanPhoneProduct.SellingPrice.ToString("N2"));
-                    repairOrderView.LoanPhoneProductID = (int)pItem.LoanPhoneProduct.ObjectID;
-                    repairOrderView.LoanPhoneTrackableItemID = (int)(pItem.LoanPhoneTrackableItem == null ? 0 : pItem.LoanPhoneTrackableItem.ObjectID);
+                    repairOrderView.LoanPhoneSellingPriceText = cSession.CurrencySymbol + (pItem.LoanPhoneProduct.SellingPrice == 0 ? GetSellingPriceForProduct(pItem.LoanPhoneProduct.ObjectID).ToString("N2") : pItem.LoanPhoneProduct.SellingPrice.ToString("N2"));
+                    repairOrderView.LoanPhoneProductID = pItem.LoanPhoneProduct.ObjectID;
+                    repairOrderView.LoanPhoneTrackableItemID = (pItem.LoanPhoneTrackableItem == null ? 0 : pItem.LoanPhoneTrackableItem.ObjectID);
 
                     if(pItem.LoanPhoneTrackableItem != null)
                     {
@@ -732,7 +732,7 @@ namespace Calritro.View.Presenter.Repair
                 repairOrderView.IsAllowToIssueNewLoanItem = pItem.IsAllowToIssueNewLoanItem;
 
                 // get repair info of the item
-                RepairOrderSummaryInfo repairOrderSummaryInfo = repairOrderModel.RepairOrderSummaryInfoSelect((int)pItem.TrackableItem.ObjectID);
+                RepairOrderSummaryInfo repairOrderSummaryInfo = repairOrderModel.RepairOrderSummaryInfoSelect(pItem.TrackableItem.ObjectID);
                 if (repairOrderSummaryInfo != null)
                 {
                     int noOfRepairsDone = repairOrderSummaryInfo.NoofTimesRepaired;
@@ -1091,14 +1091,14 @@ namespace Calritro.View.Presenter.Repair
                     repairOrderView.RepairOrderDate = repairOrder.OrderDate;
                     repairOrderView.RepairOrderRef = repairOrder.OrderReference;
                     repairOrderView.IsExcludeVAT = repairOrder.IsExcludeVAT;
-                    repairOrderView.UserID = (int)repairOrder.EmployeeID;
+                    repairOrderView.UserID = repairOrder.EmployeeID;
                     repairOrderView.UserName = repairOrder.EmployeeName;
                     repairOrderView.RepairOrder = repairOrder;
 
                     // A loaded order without a customer leaves the view's customer ID unchanged.
                     if (repairOrder.Customer != null)
                     {
-                        repairOrderView.CustomerID = (int)repairOrder.Customer.ObjectID;                        
+                        repairOrderView.CustomerID = repairOrder.Customer.ObjectID;                        
                     }
 
                     if (repairOrder.RepairOrderItems != null
@@ -1126,7 +1126,7 @@ namespace Calritro.View.Presenter.Repair
                             {
                                 var itemResult = repairOrderItem.SaleOrder;
                                 result.SaleOrderRef = itemResult.OrderReference;
-                                result.SaleOrderID = (int)itemResult.ObjectID;
+                                result.SaleOrderID = itemResult.ObjectID;
                                 result.ChannelID = itemResult.ChannelID;
                                 result.SaleDate = itemResult.SaleDate;
                                 result.TrackableNo = itemResult.TrackableNo;
@@ -1138,12 +1138,12 @@ namespace Calritro.View.Presenter.Repair
 
                                 if (itemResult.Supplier != null)
                                 {
-                                    result.SupplierID = (int)itemResult.Supplier.ObjectID;
+                                    result.SupplierID = itemResult.Supplier.ObjectID;
                                 }
 
                                 if (itemResult.Customer != null)
                                 {
-                                    result.CustomerID = (int)itemResult.Customer.ObjectID;
+                                    result.CustomerID = itemResult.Customer.ObjectID;
                                     result.CustomerCode = itemResult.Customer.Reference;
 
                                     if (itemResult.Customer.TypeID == 2)
@@ -1173,7 +1173,7 @@ namespace Calritro.View.Presenter.Repair
                                 if (itemResult.SaleOrderDetails != null && itemResult.SaleOrderDetails.Count() > 0)
                                 {
                                     result.Quantity = itemResult.SaleOrderDetails.First().Quantity;
-                                    result.SaleOrderDetailID = (int)itemResult.SaleOrderDetails.First().ObjectID;
+                                    result.SaleOrderDetailID = itemResult.SaleOrderDetails.First().ObjectID;
                                     result.ConnectionComponentID = itemResult.SaleOrderDetails.First().ConnectionComponentID;
                                     result.ConnectionID = itemResult.SaleOrderDetails.First().ConnectionID;
                                     result.IsMandatoryConnection = itemResult.SaleOrderDetails.First().IsMandatoryConnection;
@@ -1182,7 +1182,7 @@ namespace Calritro.View.Presenter.Repair
 
                                     if (itemResult.SaleOrderDetails.First().Product != null)
                                     {
-                                        result.ProductID = (int)itemResult.SaleOrderDetails.First().Product.ObjectID;
+                                        result.ProductID = itemResult.SaleOrderDetails.First().Product.ObjectID;
                                         result.ProductCode = itemResult.SaleOrderDetails.First().Product.ProductCode;
                                         result.ProductName = itemResult.SaleOrderDetails.First().Product.ProductName;
                                         result.SellingPrice = itemResult.SaleOrderDetails.First().Product.SellingPrice;
@@ -1199,11 +1199,11 @@ namespace Calritro.View.Presenter.Repair
                                 else
                                 {
                                     // to show item description for items without any sale order
-                                    result.ProductID = (int)repairOrderItem.Product.ObjectID;
+                                    result.ProductID = repairOrderItem.Product.ObjectID;
                                     result.ProductCode = repairOrderItem.Product.ProductCode;
                                     result.ProductName = repairOrderItem.Product.ProductName;
                                     result.TrackableNo = repairOrderItem.TrackableItem.TrackableItemNumbers[0].TrackableNumber;
-                                    result.TrackableItemID = (int) repairOrderItem.TrackableItem.ObjectID;
+                                    result.TrackableItemID = repairOrderItem.TrackableItem.ObjectID;
                                     
                                 }
                                 result.ProductDescription = result.ProductCode + " - " + result.TrackableNo;
@@ -1219,8 +1219,8 @@ namespace Calritro.View.Presenter.Repair
                                 result.ProductDescription = repairOrderItem.Product.ProductCode + " - " + repairOrderItem.TrackableItem.TrackableItemNumbers[0].TrackableNumber;
 
                                 result.TrackableNo = repairOrderItem.TrackableItem.TrackableItemNumbers[0].TrackableNumber;
-                                result.TrackableItemID = (int)repairOrderItem.TrackableItem.ObjectID;
-                                result.ProductID = (int)repairOrderItem.Product.ObjectID;
+                                result.TrackableItemID = repairOrderItem.TrackableItem.ObjectID;
+                                result.ProductID = repairOrderItem.Product.ObjectID;
                                 result.ProductCode = repairOrderItem.Product.ProductCode;
                                 result.ProductName = repairOrderItem.Product.ProductName;
                             }
@@ -1296,8 +1296,8 @@ namespace Calritro.View.Presenter.Repair
                         && roItem.SaleOrder.SaleOrderDetails.Length > 0)
                     {
                         SaleSearchWithItemResult result = repairOrderView.ROItems.Where(x => 
-                            x.ProductID == (int)roItem.Product.ObjectID
-                            && x.TrackableItemID == (int)roItem.TrackableItem.ObjectID
+                            x.ProductID == roItem.Product.ObjectID
+                            && x.TrackableItemID == roItem.TrackableItem.ObjectID
                         ).FirstOrDefault();
 
                         if (result != null)
@@ -1311,7 +1311,7 @@ namespace Calritro.View.Presenter.Repair
                     if (roItem.SupplierItemReplacedProduct != null
                         && roItem.SupplierItemReplacedProduct.ObjectID > 0)
                     {
-                        lstProductIds.Add((int)roItem.SupplierItemReplacedProduct.ObjectID);
+                        lstProductIds.Add(roItem.SupplierItemReplacedProduct.ObjectID);
                     }
                 }
 
@@ -1345,7 +1345,7 @@ namespace Calritro.View.Presenter.Repair
                     // ID.
                     if (repairOrderView.IsNeededToPrintToken)
                     {
-                        PrintToken((int)repairOrder.ObjectID);
+                        PrintToken(repairOrder.ObjectID);
                     }
 
                     // The caches are refreshed only on success, and replacement products only when
@@ -1424,8 +1424,8 @@ namespace Calritro.View.Presenter.Repair
                         && roItem.SaleOrder.SaleOrderDetails.Length > 0)
                     {
                         SaleSearchWithItemResult result = repairOrderView.ROItems.Where(x =>
-x.ProductID == (int)roItem.Product.ObjectID
-&& x.TrackableItemID == (int)roItem.TrackableItem.ObjectID
+x.ProductID == roItem.Product.ObjectID
+&& x.TrackableItemID == roItem.TrackableItem.ObjectID
 ).FirstOrDefault();
 
                         if (result != null)
@@ -1491,7 +1491,7 @@ x.ProductID == (int)roItem.Product.ObjectID
                         saleOrderDetail.Product.TaxRate = roCharge.TaxRate;
                         saleOrderDetail.ObjectState = ObjectState.Add;
                         saleOrderDetail.CreatedUserID = cSession.LogedInEmployeeID;
-                        saleOrderDetail.RepairOrderChargeID = (int)roCharge.ObjectID;
+                        saleOrderDetail.RepairOrderChargeID = roCharge.ObjectID;
 
                         if (roCharge.TypeID == 2)
                         {
@@ -1510,7 +1510,7 @@ x.ProductID == (int)roItem.Product.ObjectID
                                 && repairOrderView.RepairOrder.RepairOrderItems.ToList().Where(x => x.ObjectID == roCharge.RepairOrderItemID).FirstOrDefault().SaleOrder.SaleOrderDetails != null
                                 && repairOrderView.RepairOrder.RepairOrderItems.ToList().Where(x => x.ObjectID == roCharge.RepairOrderItemID).FirstOrDefault().SaleOrder.SaleOrderDetails.Length > 0)
                             {
-                                saleOrderDetail.ExistingSaleOrderDetailID = (int)repairOrderView.RepairOrder.RepairOrderItems.ToList().Where(x => x.ObjectID == roCharge.RepairOrderItemID).FirstOrDefault().SaleOrder.SaleOrderDetails[0].ObjectID;
+                                saleOrderDetail.ExistingSaleOrderDetailID = repairOrderView.RepairOrder.RepairOrderItems.ToList().Where(x => x.ObjectID == roCharge.RepairOrderItemID).FirstOrDefault().SaleOrder.SaleOrderDetails[0].ObjectID;
                             }
                             else
                             {
@@ -1529,7 +1529,7 @@ x.ProductID == (int)roItem.Product.ObjectID
                             // Unlike types 2 and 5, this path reads SaleOrder.SaleOrderDetails[0]
                             // with no checks. The item must have been found through a sale with at
                             // least one detail.
-                            saleOrderDetail.ExistingSaleOrderDetailID = (int)repairOrderView.RepairOrder.RepairOrderItems.ToList().Where(x => x.ObjectID == roCharge.RepairOrderItemID).FirstOrDefault().SaleOrder.SaleOrderDetails[0].ObjectID;
+                            saleOrderDetail.ExistingSaleOrderDetailID = repairOrderView.RepairOrder.RepairOrderItems.ToList().Where(x => x.ObjectID == roCharge.RepairOrderItemID).FirstOrDefault().SaleOrder.SaleOrderDetails[0].ObjectID;
                         }
 
                         if (roCharge.TypeID == 5)
@@ -1544,7 +1544,7 @@ x.ProductID == (int)roItem.Product.ObjectID
                                 && repairOrderView.RepairOrder.RepairOrderItems.ToList().Where(x => x.ObjectID == roCharge.RepairOrderItemID).FirstOrDefault().SaleOrder.SaleOrderDetails != null
                                 && repairOrderView.RepairOrder.RepairOrderItems.ToList().Where(x => x.ObjectID == roCharge.RepairOrderItemID).FirstOrDefault().SaleOrder.SaleOrderDetails.Length > 0)
                             {
-                                saleOrderDetail.ExistingSaleOrderDetailID = (int)repairOrderView.RepairOrder.RepairOrderItems.ToList().Where(x => x.ObjectID == roCharge.RepairOrderItemID).FirstOrDefault().SaleOrder.SaleOrderDetails[0].ObjectID;
+                                saleOrderDetail.ExistingSaleOrderDetailID = repairOrderView.RepairOrder.RepairOrderItems.ToList().Where(x => x.ObjectID == roCharge.RepairOrderItemID).FirstOrDefault().SaleOrder.SaleOrderDetails[0].ObjectID;
                             }
                             else
                             {
@@ -1565,8 +1565,8 @@ x.ProductID == (int)roItem.Product.ObjectID
                             // must still hold the entry for this repair item. If it is gone, no
                             // write-off is made.
                             SaleSearchWithItemResult result = repairOrderView.ROItems.Where(x =>
-                            x.ProductID == (int)roItem.Product.ObjectID
-                            && x.TrackableItemID == (int)roItem.TrackableItem.ObjectID
+                            x.ProductID == roItem.Product.ObjectID
+                            && x.TrackableItemID == roItem.TrackableItem.ObjectID
                            ).FirstOrDefault();
 
                             if (result != null
@@ -1614,7 +1614,7 @@ x.ProductID == (int)roItem.Product.ObjectID
                                         saleOrderDetail1.TaxAmount = 0;
                                         saleOrderDetail1.ObjectState = ObjectState.Add;
                                         saleOrderDetail1.CreatedUserID = cSession.LogedInEmployeeID;
-                                        saleOrderDetail1.RepairOrderChargeID = (int)roCharge.ObjectID;
+                                        saleOrderDetail1.RepairOrderChargeID = roCharge.ObjectID;
                                         saleOrderDetail1.ExistingSaleOrderDetailID = Convert.ToInt32(row["SaleOrderDetailID"]);
                                         // Each line of the pair gets a fresh GUID as its
                                         // description. The same two GUIDs go into the connection
@@ -1635,7 +1635,7 @@ x.ProductID == (int)roItem.Product.ObjectID
                                         saleOrderDetail3.TaxAmount = 0;
                                         saleOrderDetail3.ObjectState = ObjectState.Add;
                                         saleOrderDetail3.CreatedUserID = cSession.LogedInEmployeeID;
-                                        saleOrderDetail3.RepairOrderChargeID = (int)roCharge.ObjectID;
+                                        saleOrderDetail3.RepairOrderChargeID = roCharge.ObjectID;
                                         saleOrderDetail3.ExistingSaleOrderDetailID = Convert.ToInt32(row["SaleOrderDetailID"]);
                                         saleOrderDetail3.Product.ProductDescription = Guid.NewGuid().ToString();
                                         saleOrderDetails.Add(saleOrderDetail3);
@@ -1661,8 +1661,8 @@ x.ProductID == (int)roItem.Product.ObjectID
                         {
                             var roItem = repairOrderView.RepairOrder.RepairOrderItems.ToList().Where(x => x.ObjectID == roCharge.RepairOrderItemID).FirstOrDefault();
                             SaleSearchWithItemResult result = repairOrderView.ROItems.Where(x =>
-                            x.ProductID == (int)roItem.Product.ObjectID
-                            && x.TrackableItemID == (int)roItem.TrackableItem.ObjectID
+                            x.ProductID == roItem.Product.ObjectID
+                            && x.TrackableItemID == roItem.TrackableItem.ObjectID
                            ).FirstOrDefault();
 
                             if (result != null
@@ -1697,7 +1697,7 @@ x.ProductID == (int)roItem.Product.ObjectID
                                             saleOrderDetail1.TaxAmount = 0;
                                             saleOrderDetail1.ObjectState = ObjectState.Add;
                                             saleOrderDetail1.CreatedUserID = cSession.LogedInEmployeeID;
-                                            saleOrderDetail1.RepairOrderChargeID = (int)roCharge.ObjectID;
+                                            saleOrderDetail1.RepairOrderChargeID = roCharge.ObjectID;
                                             saleOrderDetail1.ExistingSaleOrderDetailID = Convert.ToInt32(row["SaleOrderDetailID"]);
                                             // Lines on the type 3 path are marked with owner type
                                             // 2. The type 5 path leaves the owner type unset.
@@ -1716,7 +1716,7 @@ x.ProductID == (int)roItem.Product.ObjectID
                                             saleOrderDetail3.TaxAmount = 0;
                                             saleOrderDetail3.ObjectState = ObjectState.Add;
                                             saleOrderDetail3.CreatedUserID = cSession.LogedInEmployeeID;
-                                            saleOrderDetail3.RepairOrderChargeID = (int)roCharge.ObjectID;
+                                            saleOrderDetail3.RepairOrderChargeID = roCharge.ObjectID;
                                             saleOrderDetail3.ExistingSaleOrderDetailID = Convert.ToInt32(row["SaleOrderDetailID"]);
                                             saleOrderDetail3.OwnerTypeID = 2;
                                             saleOrderDetail3.Product.ProductDescription = Guid.NewGuid().ToString();
@@ -1793,7 +1793,7 @@ x.ProductID == (int)roItem.Product.ObjectID
                     {
                         if (repairOrderView.IsNeededToPrintInvoice)
                         {
-                            repairOrderView.IsNeededToPrintInvoiceWithoutCustomizable = PrintInvoice((int)repairOrder.SaleOrder.SaleInvoiceID);
+                            repairOrderView.IsNeededToPrintInvoiceWithoutCustomizable = PrintInvoice(repairOrder.SaleOrder.SaleInvoiceID);
                         }
                     }
 
@@ -1801,7 +1801,7 @@ x.ProductID == (int)roItem.Product.ObjectID
                     // newly added order has its real ID by then.
                     if (repairOrderView.IsNeededToPrintToken)
                     {
-                        PrintToken((int)repairOrder.ObjectID);
+                        PrintToken(repairOrder.ObjectID);
                     }
 
                     // The inventory and trackable caches are refreshed only after a successful
@@ -2124,10 +2124,10 @@ x.ProductID == (int)roItem.Product.ObjectID
                             // Each new type 2 charge must match a repair item by
                             // RepairOrderItemID, or reading the replacement throws.
                             TrackableItem pTrackableItem = repairOrderView.RepairOrder.RepairOrderItems.ToList().Where(x => x.ObjectID == roCharge.RepairOrderItemID).FirstOrDefault().CustomerItemReplacedTrackableItem;
-                            lstProductIDs.Add((int)roCharge.Product.ObjectID);
+                            lstProductIDs.Add(roCharge.Product.ObjectID);
                             if (pTrackableItem != null)
                             {
-                                lstTrackableItemIDs.Add((int)pTrackableItem.ObjectID);
+                                lstTrackableItemIDs.Add(pTrackableItem.ObjectID);
                             }
                         }
                     }
@@ -2148,7 +2148,7 @@ x.ProductID == (int)roItem.Product.ObjectID
                             if (roCharge.TypeID == 2)
                             {
                                 TrackableItem pTrackableItem = repairOrderView.RepairOrder.RepairOrderItems.ToList().Where(x => x.ObjectID == roCharge.RepairOrderItemID).FirstOrDefault().CustomerItemReplacedTrackableItem;
-                                lstProductIDs.Add((int)roCharge.Product.ObjectID);
+                                lstProductIDs.Add(roCharge.Product.ObjectID);
                                 if (pTrackableItem != null)
                                 {
                                     // Rows are looked up in the table named
@@ -2228,8 +2228,7 @@ x.ProductID == (int)roItem.Product.ObjectID
 
         public DataSet GetDataForTokenPrint(int repairOrderID)
         {
-            DataSet ds = repairOrderModel.GetTokenPrint(repairOrderID);
-            return ds;
+            return repairOrderModel.GetTokenPrint(repairOrderID);
         }
 
         public DataSet GetInvoiceData(int invoiceID)
@@ -2373,7 +2372,7 @@ x.ProductID == (int)roItem.Product.ObjectID
                 }
                 else
                 {
-                    ((IMessages)repairOrderView).ErrorMessage = "Failed to save";
+                    repairOrderView.ErrorMessage = "Failed to save";
                 }
                 return result;
             }
@@ -2394,14 +2393,14 @@ x.ProductID == (int)roItem.Product.ObjectID
                 RepairOrder repairOrder = RepairOrderCheckOut();
                 if (repairOrder != null)
                 {
-                    ((IMessages)repairOrderView).ShowMessage = "Checkout Successfully Completed";
+                    repairOrderView.ShowMessage = "Checkout Successfully Completed";
                     repairOrderView.RepairOrder = repairOrder;
                     
                     result = true;
                 }
                 else
                 {
-                    ((IMessages)repairOrderView).ErrorMessage = "Checkout Failed";
+                    repairOrderView.ErrorMessage = "Checkout Failed";
                 }
                 return result;
             }
