@@ -94,7 +94,7 @@ namespace Calritro.View.Presenter.Repair
                             saleSearchWithItemResult = new SaleSearchWithItemResult();
 
                             saleSearchWithItemResult.SaleOrderRef = item.OrderReference;
-                            saleSearchWithItemResult.SaleOrderID = (int)item.ObjectID;
+                            saleSearchWithItemResult.SaleOrderID = item.ObjectID;
 
                             saleSearchWithItemResult.ChannelID = item.ChannelID;
                             saleSearchWithItemResult.SaleDate = item.SaleDate;
@@ -107,12 +107,12 @@ namespace Calritro.View.Presenter.Repair
 
                             if (item.Supplier != null)
                             {
-                                saleSearchWithItemResult.SupplierID = (int)item.Supplier.ObjectID;
+                                saleSearchWithItemResult.SupplierID = item.Supplier.ObjectID;
                             }
 
                             if (item.Customer != null)
                             {
-                                saleSearchWithItemResult.CustomerID = (int)item.Customer.ObjectID;
+                                saleSearchWithItemResult.CustomerID = item.Customer.ObjectID;
                                 saleSearchWithItemResult.CustomerCode = item.Customer.Reference;
 
                                 // Organisation customers show the company name, all other types
@@ -153,7 +153,7 @@ namespace Calritro.View.Presenter.Repair
                             if (item.SaleOrderDetails != null && item.SaleOrderDetails.Count() > 0)
                             {
                                 saleSearchWithItemResult.Quantity = item.SaleOrderDetails.First().Quantity;
-                                saleSearchWithItemResult.SaleOrderDetailID = (int)item.SaleOrderDetails.First().ObjectID;
+                                saleSearchWithItemResult.SaleOrderDetailID = item.SaleOrderDetails.First().ObjectID;
                                 saleSearchWithItemResult.ConnectionComponentID = item.SaleOrderDetails.First().ConnectionComponentID;
                                 saleSearchWithItemResult.ConnectionID = item.SaleOrderDetails.First().ConnectionID;
 
@@ -163,7 +163,7 @@ namespace Calritro.View.Presenter.Repair
 
                                 if (item.SaleOrderDetails.First().Product != null)
                                 {
-                                    saleSearchWithItemResult.ProductID = (int)item.SaleOrderDetails.First().Product.ObjectID;
+                                    saleSearchWithItemResult.ProductID = item.SaleOrderDetails.First().Product.ObjectID;
                                     saleSearchWithItemResult.ProductCode = item.SaleOrderDetails.First().Product.ProductCode;
                                     saleSearchWithItemResult.ProductName = item.SaleOrderDetails.First().Product.ProductName;
                                     saleSearchWithItemResult.SellingPrice = item.SaleOrderDetails.First().Product.SellingPrice;
