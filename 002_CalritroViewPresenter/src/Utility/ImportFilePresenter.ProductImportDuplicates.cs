@@ -95,11 +95,9 @@ namespace Calritro.View.Presenter.Utility
                     {
                         List<ProductTemplate> loProducts = pProductTemplate.ProductList.ToList();
                         #region Duplicate Product code :
-                        // The cast to Product throws InvalidCastException for any ProductList
-                        // element that is not a Product, and that exception leaves through the
-                        // catch below. Grouping uses exact, case-sensitive string equality, so
-                        // "ABC" and "abc" are not counted as duplicates.
-                        var lsResult4 = loProducts.GroupBy(x => ((Product)x).ProductCode).Select(g => new { g = g, count = g.Count() }).Where(c => c.count > 1).Select(c => new { c.g.Key, c.count });
+                        // Grouping uses exact, case-sensitive string equality, so "ABC" and
+                        // "abc" are not counted as duplicates.
+                        var lsResult4 = loProducts.GroupBy(x => x.ProductCode).Select(g => new { g = g, count = g.Count() }).Where(c => c.count > 1).Select(c => new { c.g.Key, c.count });
                         foreach (var loResult in lsResult4)
                         {
                             if (string.IsNullOrEmpty(lsDuplicateProductCodes))
@@ -113,7 +111,7 @@ namespace Calritro.View.Presenter.Utility
                         }
                         #endregion
                         #region Duplicate Product name :
-                        var lsResult5 = loProducts.GroupBy(x => ((Product)x).ProductName).Select(g => new { g = g, count = g.Count() }).Where(c => c.count > 1).Select(c => new { c.g.Key, c.count });
+                        var lsResult5 = loProducts.GroupBy(x => x.ProductName).Select(g => new { g = g, count = g.Count() }).Where(c => c.count > 1).Select(c => new { c.g.Key, c.count });
                         foreach (var loResult in lsResult5)
                         {
                             if (string.IsNullOrEmpty(lsDuplicateProductNames))
