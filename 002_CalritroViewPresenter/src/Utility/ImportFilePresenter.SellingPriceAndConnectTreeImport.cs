@@ -233,7 +233,7 @@ namespace Calritro.View.Presenter.Utility
                         // false.
                         if (cSession.SystemSettings.Tables["tblSystemSetting"] != null && cSession.SystemSettings.Tables["tblSystemSetting"].Select("SystemSettingID=66").Length > 0)
                         {
-                            IsEnableSingleInvoiceSetting = Convert.ToBoolean(cSession.SystemSettings.Tables["tblSystemSetting"].Select("SystemSettingID=66")[0]["Value"] == DBNull.Value ? (object)false : cSession.SystemSettings.Tables["tblSystemSetting"].Select("SystemSettingID=66")[0]["Value"]);
+                            IsEnableSingleInvoiceSetting = Convert.ToBoolean(cSession.SystemSettings.Tables["tblSystemSetting"].Select("SystemSettingID=66")[0]["Value"] == DBNull.Value ? false : cSession.SystemSettings.Tables["tblSystemSetting"].Select("SystemSettingID=66")[0]["Value"]);
                         }
                         else
                         {
@@ -279,7 +279,7 @@ namespace Calritro.View.Presenter.Utility
                                                 {
                                                     bPacNumberNotAvailableButConnect = false;
                                                     importErrors = mCommon.TranslateText("PAC Number is not available. Please add it first through connections'ordering window");
-                                                    failedList.Add((DataRow)impConn);
+                                                    failedList.Add(impConn);
                                                     // This return leaves only the current row's lambda.
                                                     // The remaining rows are still checked, and this row
                                                     // skips its despatch and invoice checks.
@@ -293,7 +293,7 @@ namespace Calritro.View.Presenter.Utility
                                         if (bPacNumberNotAvailableButConnect == false)
                                         {
                                             importErrors = mCommon.TranslateText("PAC Number is not available. Please add it first through connections'ordering window");
-                                            failedList.Add((DataRow)impConn);
+                                            failedList.Add(impConn);
                                         }
                                     }
                                     else if (dtConnection.AsEnumerable().ToList().Exists(c => c.Field<string>("PACNumber") == impConn["PACNumber"].ToString() && c.Field<DateTime>("PACExpirationDate") == Convert.ToDateTime(impConn["PACExpirationDate"]) && c.Field<DateTime>("PACExpirationDate") <= DateTime.Now))
@@ -311,7 +311,7 @@ namespace Calritro.View.Presenter.Utility
                                                 {
                                                     bPacNumberExpairedButConnect = false;
                                                     importErrors = mCommon.TranslateText("PAC Number is not available. Please add it first through connections'ordering window");
-                                                    failedList.Add((DataRow)impConn);
+                                                    failedList.Add(impConn);
                                                     return;
                                                 }
                                             }
@@ -319,24 +319,24 @@ namespace Calritro.View.Presenter.Utility
                                         if (bPacNumberExpairedButConnect == false)
                                         {
                                             importErrors = mCommon.TranslateText("PAC Number is not available. Please add it first through connections'ordering window");
-                                            failedList.Add((DataRow)impConn);
+                                            failedList.Add(impConn);
                                         }
                                     }
                                     else if (QuantityAvailable< Convert.ToInt32(impConn["Quantity"]))
                                     {
                                         importErrors = mCommon.TranslateText("Quantity Not Available for connection.");
-                                        failedList.Add((DataRow)impConn);
+                                        failedList.Add(impConn);
                                     }
                                 }
                                 else if (impConn["PACNumber"] != DBNull.Value && !string.IsNullOrEmpty(impConn["PACNumber"].ToString()))
                                 {
                                     importErrors = mCommon.TranslateText("PAC Number contain Invalid value");
-                                    failedList.Add((DataRow)impConn);
+                                    failedList.Add(impConn);
                                 }
                                 else if (QuantityAvailable < Convert.ToInt32(Convert.ToInt32(impConn["Quantity"])))
                                 {
                                     importErrors = mCommon.TranslateText("Quantity Not Available for connection.");
-                                    failedList.Add((DataRow)impConn);
+                                    failedList.Add(impConn);
                                 }
                                 // The IsDespatch flag decides whether the row is checked against
                                 // despatches or against invoice details. SaleOrderItemID takes
@@ -354,7 +354,7 @@ namespace Calritro.View.Presenter.Utility
                                             if (despt.Field<int?>("SaleOrderItemID") != null && despt.Field<int?>("SaleOrderItemID") == Convert.ToInt32(impConn["SaleOrderItemID"]))
                                             {
                                                 importErrors = mCommon.TranslateText("Sale Order Item " + impConn["SaleOrderItemID"] + " already despatched..");
-                                                failedList.Add((DataRow)impConn);
+                                                failedList.Add(impConn);
                                                 return;
                                             }
                                         });
@@ -364,7 +364,7 @@ namespace Calritro.View.Presenter.Utility
                                             if (despt.Field<int?>("TransferItemID") != null && despt.Field<int?>("TransferItemID") == Convert.ToInt32(impConn["TransferItemID"]))
                                             {
                                                 importErrors = mCommon.TranslateText("Transfer Item " + impConn["TransferItemID"] + " already despatched..");
-                                                failedList.Add((DataRow)impConn);
+                                                failedList.Add(impConn);
                                                 return;
                                             }
                                         });
@@ -381,7 +381,7 @@ namespace Calritro.View.Presenter.Utility
                                             if (invid.Field<int?>("SaleOrderItemID") != null && invid.Field<int?>("SaleOrderItemID") == Convert.ToInt32(impConn["SaleOrderItemID"]))
                                             {
                                                 importErrors = mCommon.TranslateText("Sale Order Item " + impConn["SaleOrderItemID"] + " already Invoiced..");
-                                                failedList.Add((DataRow)impConn);
+                                                failedList.Add(impConn);
                                                 return;
                                             }
                                         });
@@ -391,7 +391,7 @@ namespace Calritro.View.Presenter.Utility
                                             if (invt.Field<int?>("TransferItemID") != null && invt.Field<int?>("TransferItemID") == Convert.ToInt32(impConn["TransferItemID"]))
                                             {
                                                 importErrors = mCommon.TranslateText("Transfer Item " + impConn["TransferItemID"] + " already Invoiced..");
-                                                failedList.Add((DataRow)impConn);
+                                                failedList.Add(impConn);
                                                 return;
                                             }
                                         });
@@ -400,7 +400,7 @@ namespace Calritro.View.Presenter.Utility
                             catch (Exception ex)
                             {
                                 importErrors = ex.Message;
-                                failedList.Add((DataRow)impConn);
+                                failedList.Add(impConn);
                             }
                         });
 
