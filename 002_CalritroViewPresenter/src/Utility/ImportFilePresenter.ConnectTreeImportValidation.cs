@@ -204,7 +204,7 @@ namespace Calritro.View.Presenter.Utility
         /// </summary>
         private bool ValidateB2BConnectTreeImportDespatchedComponents(DataTable dtImport, DataTable dtConnection)
         {
-            bool flag = false;
+            bool bTariffChanged = false;
             try
             {
                 if (dtImport != null && dtImport.Rows.Count > 0)
@@ -232,13 +232,13 @@ namespace Calritro.View.Presenter.Utility
                             DataRow[] connectionRow = dtConnection.Select("bActive=0 and IsSucceed=1 and ConnectionID=" + dr["ConnectionID"] + " and TariffNameWithProductCode<>'" + EscapeFilterValue(dr["Tariff"].ToString().Trim()) + "'");
                             if (connectionRow.Length > 0)
                             {
-                                flag = true;
+                                bTariffChanged = true;
                                 break;
                             }
                         }
                     }
                 }
-                return flag;
+                return bTariffChanged;
             }
             catch (Exception ex)
             {
