@@ -144,9 +144,9 @@ namespace Calritro.View.Presenter.Utility
                 {
                     if (item.QuicklinkShortcutKey != null)
                     {
-                        string str = item.QuicklinkShortcutKey.ToString().ToUpper();
+                        string shortcutKey = item.QuicklinkShortcutKey.ToString().ToUpper();
 
-                        if (str == "R" || str == "F4")
+                        if (shortcutKey == "R" || shortcutKey == "F4")
                         {
                             return false;
                         }
