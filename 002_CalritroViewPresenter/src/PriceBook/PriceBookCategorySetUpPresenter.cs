@@ -35,8 +35,7 @@ namespace Calritro.View.Presenter.PriceBook
                 List<PriceBookCategory> changedPriceBookCategoryList = priceBookCategorySetupView.ChangedPriceBookCategoryList;
                 if (changedPriceBookCategoryList != null && changedPriceBookCategoryList.Count > 0)
                 {
-                    List<PriceBookCategory> priceBookCategoryList = priceBookCategoryModel.PriceBookCategorySave(changedPriceBookCategoryList);
-                    return priceBookCategoryList;
+                    return priceBookCategoryModel.PriceBookCategorySave(changedPriceBookCategoryList);
                 }
                 return new List<PriceBookCategory>();
             }
