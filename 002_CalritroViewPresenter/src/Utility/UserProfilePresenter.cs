@@ -680,8 +680,7 @@ namespace Calritro.View.Presenter.Utility
         {
             try
             {
-                List<ReferenceData> referenceTypes = userProfileModel.GetReferenceTypeList(referenceTypeID);
-                return referenceTypes;
+                return userProfileModel.GetReferenceTypeList(referenceTypeID);
             }
             catch (Exception ex)
             {
