@@ -95,8 +95,8 @@ namespace Calritro.View.Model
                     // category ID, dealer ID (0 when Dealer is null), network ID, effective date
                     // as "dd MMM yyyy", creating user ID, price book type ID. The line ends with
                     // Environment.NewLine.
-                    string str = pc.PriceBookCategoryID + "|" + (pc.Dealer != null ? pc.Dealer.ID : 0) + "|" + pc.NetworkID + "|" + pc.EffectiveDate.ToString("dd MMM yyyy") + "|" + pc.CreatedUserID + "|" + pc.PriceBookTypeID + Environment.NewLine;
-                    stringBag.Add(str);
+                    string categoryLine = pc.PriceBookCategoryID + "|" + (pc.Dealer != null ? pc.Dealer.ID : 0) + "|" + pc.NetworkID + "|" + pc.EffectiveDate.ToString("dd MMM yyyy") + "|" + pc.CreatedUserID + "|" + pc.PriceBookTypeID + Environment.NewLine;
+                    stringBag.Add(categoryLine);
                 });
 
                 // Lines come out of the bag in no set order, because neither the parallel loop nor
@@ -128,8 +128,7 @@ namespace Calritro.View.Model
             try
             {
                 // Reference types needed for editing categories.
-                List<ReferenceData> lstRef = Common.Common.ReferenceDataSelectFromAPI((int)Calritro.Enumerators.ReferenceType.PriceBookCategoryType, (int)Calritro.Enumerators.ReferenceType.PriceBookType, (int)Calritro.Enumerators.ReferenceType.ValueListType);
-                return lstRef;
+                return Common.Common.ReferenceDataSelectFromAPI((int)Calritro.Enumerators.ReferenceType.PriceBookCategoryType, (int)Calritro.Enumerators.ReferenceType.PriceBookType, (int)Calritro.Enumerators.ReferenceType.ValueListType);
             }
             catch (Exception ex)
             {
@@ -142,8 +141,7 @@ namespace Calritro.View.Model
             try
             {
                 // Reference types needed for viewing history.
-                List<ReferenceData> lstRef = Common.Common.ReferenceDataSelectFromAPI((int)Calritro.Enumerators.ReferenceType.HistoryType,(int)Calritro.Enumerators.ReferenceType.ValueListType);
-                return lstRef;
+                return Common.Common.ReferenceDataSelectFromAPI((int)Calritro.Enumerators.ReferenceType.HistoryType,(int)Calritro.Enumerators.ReferenceType.ValueListType);
             }
             catch (Exception ex)
             {
