@@ -158,8 +158,8 @@ StandardOldPrint:
                 ReDim arrDiscreteValues(9)
             End If
 
-            Dim str1 As String, str2 As String, str5 As String
-            GetComapnyDetails(str1, str2, str5)
+            Dim strCompanyName As String, strCompanyAddress As String, strRegistration As String
+            GetComapnyDetails(strCompanyName, strCompanyAddress, strRegistration)
 
             If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=6").Length > 0 Then
                 PrintCopies = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=6")(0).Item("Value")
@@ -212,14 +212,14 @@ StandardOldPrint:
 
             End If
 
-            arrDiscreteValues(0).Value = str1
-            arrDiscreteValues(1).Value = str2
+            arrDiscreteValues(0).Value = strCompanyName
+            arrDiscreteValues(1).Value = strCompanyAddress
 
             Dim strSiteAddress As String = IIf(IsDBNull(ds.Tables(0).Rows(0).Item("SiteAddress")) = True, "", ds.Tables(0).Rows(0).Item("SiteAddress"))
             Dim isSalesInvoicePrintProfessional As Boolean = CType(cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=63")(0).Item("Value"), Boolean)
 
             ' Professional print with layout 2 or 5 puts the site address in the
-            ' CompanyRegistration parameter. All other cases use str2.
+            ' CompanyRegistration parameter. All other cases use strCompanyAddress.
             If (InvoicePrintVerions = 2 And isSalesInvoicePrintProfessional) Then
 
                 arrDiscreteValues(2).Value = strSiteAddress
@@ -230,7 +230,7 @@ StandardOldPrint:
 
             Else
 
-                arrDiscreteValues(2).Value = str2
+                arrDiscreteValues(2).Value = strCompanyAddress
 
             End If
 
@@ -294,18 +294,18 @@ StandardOldPrint:
                         obj = New Calritro.Reports.rptInvoiceWithDiscount
                     End If
 
-                    Dim box1 As CrystalDecisions.CrystalReports.Engine.BoxObject = obj.Section2.ReportObjects.Item("boxRestocking")
-                    Dim text1 As CrystalDecisions.CrystalReports.Engine.TextObject = obj.Section2.ReportObjects.Item("txtRestocking")
+                    Dim boxRestocking As CrystalDecisions.CrystalReports.Engine.BoxObject = obj.Section2.ReportObjects.Item("boxRestocking")
+                    Dim txtRestocking As CrystalDecisions.CrystalReports.Engine.TextObject = obj.Section2.ReportObjects.Item("txtRestocking")
                     ' The restocking box and text are hidden unless at least one line has a
                     ' negative quantity.
-                    box1.ObjectFormat.EnableSuppress = True
-                    text1.ObjectFormat.EnableSuppress = True
+                    boxRestocking.ObjectFormat.EnableSuppress = True
+                    txtRestocking.ObjectFormat.EnableSuppress = True
 
-                    Dim mqr As DataRow() = ds.Tables(0).Select("Quantity < 0")
+                    Dim drNegatives As DataRow() = ds.Tables(0).Select("Quantity < 0")
 
-                    If mqr.Length > 0 Then
-                        box1.ObjectFormat.EnableSuppress = False
-                        text1.ObjectFormat.EnableSuppress = False
+                    If drNegatives.Length > 0 Then
+                        boxRestocking.ObjectFormat.EnableSuppress = False
+                        txtRestocking.ObjectFormat.EnableSuppress = False
                     End If
 
                 Case 2
