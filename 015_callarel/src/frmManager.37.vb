@@ -283,18 +283,18 @@ Partial Public Class frmManager
                         oReport = New Calritro.Reports.rptInvoiceWithDiscount
                     End If
 
-                    Dim box1 As BoxObject = oReport.Section2.ReportObjects.Item("boxRestocking")
-                    Dim text1 As TextObject = oReport.Section2.ReportObjects.Item("txtRestocking")
+                    Dim boxRestocking As BoxObject = oReport.Section2.ReportObjects.Item("boxRestocking")
+                    Dim txtRestocking As TextObject = oReport.Section2.ReportObjects.Item("txtRestocking")
 
-                    box1.ObjectFormat.EnableSuppress = True
-                    text1.ObjectFormat.EnableSuppress = True
+                    boxRestocking.ObjectFormat.EnableSuppress = True
+                    txtRestocking.ObjectFormat.EnableSuppress = True
 
                     ' The restocking box is shown only when at least one line has a negative
                     ' quantity.
                     Dim drNotCancelled As DataRow() = dsData.Tables(0).Select("Quantity < 0")
                     If drNotCancelled.Length > 0 Then
-                        box1.ObjectFormat.EnableSuppress = False
-                        text1.ObjectFormat.EnableSuppress = False
+                        boxRestocking.ObjectFormat.EnableSuppress = False
+                        txtRestocking.ObjectFormat.EnableSuppress = False
                     End If
 
                 Case 2
