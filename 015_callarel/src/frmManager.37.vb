@@ -291,8 +291,8 @@ Partial Public Class frmManager
 
                     ' The restocking box is shown only when at least one line has a negative
                     ' quantity.
-                    Dim drNotCancelled As DataRow() = dsData.Tables(0).Select("Quantity < 0")
-                    If drNotCancelled.Length > 0 Then
+                    Dim drNegatives As DataRow() = dsData.Tables(0).Select("Quantity < 0")
+                    If drNegatives.Length > 0 Then
                         boxRestocking.ObjectFormat.EnableSuppress = False
                         txtRestocking.ObjectFormat.EnableSuppress = False
                     End If
@@ -310,8 +310,8 @@ Partial Public Class frmManager
                     line1.ObjectFormat.EnableSuppress = True
                     line2.ObjectFormat.EnableSuppress = True
 
-                    Dim drNotCancelled As DataRow() = dsData.Tables(0).Select("Quantity < 0")
-                    If drNotCancelled.Length > 0 Then
+                    Dim drNegatives As DataRow() = dsData.Tables(0).Select("Quantity < 0")
+                    If drNegatives.Length > 0 Then
                         line1.ObjectFormat.EnableSuppress = False
                         line2.ObjectFormat.EnableSuppress = False
                     End If
@@ -337,8 +337,8 @@ Partial Public Class frmManager
                     line1.ObjectFormat.EnableSuppress = True
                     line2.ObjectFormat.EnableSuppress = True
 
-                    Dim drNotCancelled As DataRow() = dsData.Tables(0).Select("Quantity < 0")
-                    If drNotCancelled.Length > 0 Then
+                    Dim drNegatives As DataRow() = dsData.Tables(0).Select("Quantity < 0")
+                    If drNegatives.Length > 0 Then
                         line1.ObjectFormat.EnableSuppress = False
                         line2.ObjectFormat.EnableSuppress = False
                     End If
