@@ -40,7 +40,7 @@ Partial Public Class frmManager
             Dim arrSaleDetail() As DataRow
             Dim arrOrderDetail() As DataRow
             Dim listofBundleProduct As New List(Of Integer)
-            Dim arrProductClass1() As DataRow
+            Dim arrChannel() As DataRow
             Dim arr() As DataRow
             Dim taxApplied As Boolean
             Dim thresholdTAXinSale As Single
@@ -64,11 +64,11 @@ Partial Public Class frmManager
             End If
 
 
-            arrProductClass1 = cSession.ChannelList.Tables("tblChannel").Select("ChannelID = " & dsOrderAll.Tables("tblSaleOrder").Rows(0).Item("ChannelID").ToString())
+            arrChannel = cSession.ChannelList.Tables("tblChannel").Select("ChannelID = " & dsOrderAll.Tables("tblSaleOrder").Rows(0).Item("ChannelID").ToString())
 
             ' Requires the order's channel to exist in the channel list. Otherwise indexing row 0
             ' throws into the Catch.
-            bWithDespatch = String.Equals(arrProductClass1(0).Item("InvoiceStageID").ToString(), "2")
+            bWithDespatch = String.Equals(arrChannel(0).Item("InvoiceStageID").ToString(), "2")
             ' Channel 5 builds no invoice and returns Nothing. The despatch list and the tax
             ' setting have already been read by this point.
             If iSaleChannelID = 5 Then GoTo without_detail
