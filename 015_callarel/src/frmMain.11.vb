@@ -310,26 +310,26 @@ Partial Public Class frmMain
                     End If
                     ' Column 0 is summed as the pending count and column 1 as the review count, by
                     ' position, so the service must keep that column order.
-                    Dim inttotal1 As Integer = 0
+                    Dim intPendingTotal As Integer = 0
                     For Each dr As DataRow In mdsKeyIndicatorDataAlters.Tables("tblStockTakeNotification").Rows
-                        inttotal1 = inttotal1 + IIf(IsDBNull(dr(0)), 0, dr(0))
+                        intPendingTotal = intPendingTotal + IIf(IsDBNull(dr(0)), 0, dr(0))
                     Next
-                    Dim inttotal2 As Integer
+                    Dim intReviewTotal As Integer
                     For Each dr As DataRow In mdsKeyIndicatorDataAlters.Tables("tblStockTakeNotification").Rows
-                        inttotal2 = inttotal2 + IIf(IsDBNull(dr(1)), 0, dr(1))
+                        intReviewTotal = intReviewTotal + IIf(IsDBNull(dr(1)), 0, dr(1))
                     Next
-                    If inttotal1 <> 0 Then
-                        SetText(lblStockTake, inttotal1.ToString() + " " + mCommon.TranslateText("Pending stock take(s)", "") + vbNewLine)
+                    If intPendingTotal <> 0 Then
+                        SetText(lblStockTake, intPendingTotal.ToString() + " " + mCommon.TranslateText("Pending stock take(s)", "") + vbNewLine)
                     End If
-                    If inttotal2 <> 0 Then
+                    If intReviewTotal <> 0 Then
                         ' This appends to the pending line and relies on lblStockTake having been
                         ' cleared above. With no pending counts the label holds only the review
                         ' line.
-                        SetText(lblStockTake, lblStockTake.Text + inttotal2.ToString() + " " + mCommon.TranslateText("Review pending stock take(s)", ""))
+                        SetText(lblStockTake, lblStockTake.Text + intReviewTotal.ToString() + " " + mCommon.TranslateText("Review pending stock take(s)", ""))
                     End If
                     ' The panel stays only if either sum is non-zero; blValueAlerts is then set
                     ' from the first row's named columns.
-                    If inttotal1 = 0 AndAlso inttotal2 = 0 Then
+                    If intPendingTotal = 0 AndAlso intReviewTotal = 0 Then
                         SetVisible(pnlStockTake, False)
                     Else
                         If Not IsDBNull(mdsKeyIndicatorDataAlters.Tables("tblStockTakeNotification").Rows(0).Item("PendingCounts")) Then
