@@ -282,16 +282,16 @@ Partial Module mInvoicePrinting
                     Else
                         rpt = New rptInvoiceWithDiscount
                     End If
-                    Dim Box1 As BoxObject = rpt.Section2.ReportObjects.Item("boxRestocking")
-                    Dim txt1 As TextObject = rpt.Section2.ReportObjects.Item("txtRestocking")
-                    Box1.ObjectFormat.EnableSuppress = True
-                    txt1.ObjectFormat.EnableSuppress = True
+                    Dim boxRestocking As BoxObject = rpt.Section2.ReportObjects.Item("boxRestocking")
+                    Dim txtRestocking As TextObject = rpt.Section2.ReportObjects.Item("txtRestocking")
+                    boxRestocking.ObjectFormat.EnableSuppress = True
+                    txtRestocking.ObjectFormat.EnableSuppress = True
                     ' The restocking box and text are shown only when at least one line has a
                     ' negative quantity.
                     Dim drNegatives() As DataRow = dsInvprint.Tables(0).Select("Quantity < 0")
                     If drNegatives.Length > 0 Then
-                        Box1.ObjectFormat.EnableSuppress = False
-                        txt1.ObjectFormat.EnableSuppress = False
+                        boxRestocking.ObjectFormat.EnableSuppress = False
+                        txtRestocking.ObjectFormat.EnableSuppress = False
                     End If
                 Case 2
                     If Not (bDisplayLineDiscount) Then
