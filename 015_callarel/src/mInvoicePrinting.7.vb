@@ -299,14 +299,14 @@ Partial Module mInvoicePrinting
                     Else
                         rpt = New rptInvoiceWithDiscountAlternateFormat1
                     End If
-                    Dim Box1 As LineObject = rpt.Section2.ReportObjects.Item("lnRestok1")
-                    Dim Box2 As LineObject = rpt.Section2.ReportObjects.Item("lnRestok2")
-                    Box1.ObjectFormat.EnableSuppress = True
-                    Box2.ObjectFormat.EnableSuppress = True
+                    Dim oLineRestock1 As LineObject = rpt.Section2.ReportObjects.Item("lnRestok1")
+                    Dim oLineRestock2 As LineObject = rpt.Section2.ReportObjects.Item("lnRestok2")
+                    oLineRestock1.ObjectFormat.EnableSuppress = True
+                    oLineRestock2.ObjectFormat.EnableSuppress = True
                     Dim drNegatives() As DataRow = dsInvprint.Tables(0).Select("Quantity < 0")
                     If drNegatives.Length > 0 Then
-                        Box1.ObjectFormat.EnableSuppress = False
-                        Box2.ObjectFormat.EnableSuppress = False
+                        oLineRestock1.ObjectFormat.EnableSuppress = False
+                        oLineRestock2.ObjectFormat.EnableSuppress = False
                     End If
                 Case 3
                     rpt = New rptInvoicePrePrinted_01
@@ -322,14 +322,14 @@ Partial Module mInvoicePrinting
                     Else
                         rpt = New rptInvoiceWithDiscountAlternateFormat2
                     End If
-                    Dim Box1 As LineObject = rpt.Section2.ReportObjects.Item("lnRestok1")
-                    Dim Box2 As LineObject = rpt.Section2.ReportObjects.Item("lnRestok2")
-                    Box1.ObjectFormat.EnableSuppress = True
-                    Box2.ObjectFormat.EnableSuppress = True
+                    Dim oLineRestock1 As LineObject = rpt.Section2.ReportObjects.Item("lnRestok1")
+                    Dim oLineRestock2 As LineObject = rpt.Section2.ReportObjects.Item("lnRestok2")
+                    oLineRestock1.ObjectFormat.EnableSuppress = True
+                    oLineRestock2.ObjectFormat.EnableSuppress = True
                     Dim drNegatives() As DataRow = dsInvprint.Tables(0).Select("Quantity < 0")
                     If drNegatives.Length > 0 Then
-                        Box1.ObjectFormat.EnableSuppress = False
-                        Box2.ObjectFormat.EnableSuppress = False
+                        oLineRestock1.ObjectFormat.EnableSuppress = False
+                        oLineRestock2.ObjectFormat.EnableSuppress = False
                     End If
                 Case 6
                     rpt = New rptInvoiceAlternateFormat4
