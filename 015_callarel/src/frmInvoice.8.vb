@@ -326,18 +326,18 @@ Partial Public Class frmInvoice : Inherits frmBase
 
                     ' report is declared As Object, so Section2 and the item names are resolved at
                     ' run time. A renamed report object fails only when this template is printed.
-                    Dim objPictureBox As CrystalDecisions.CrystalReports.Engine.BoxObject = report.Section2.ReportObjects.Item("boxRestocking")
-                    Dim objPictureBox1 As CrystalDecisions.CrystalReports.Engine.TextObject = report.Section2.ReportObjects.Item("txtRestocking")
-                    objPictureBox.ObjectFormat.EnableSuppress = True
-                    objPictureBox1.ObjectFormat.EnableSuppress = True
+                    Dim boxRestocking As CrystalDecisions.CrystalReports.Engine.BoxObject = report.Section2.ReportObjects.Item("boxRestocking")
+                    Dim txtRestocking As CrystalDecisions.CrystalReports.Engine.TextObject = report.Section2.ReportObjects.Item("txtRestocking")
+                    boxRestocking.ObjectFormat.EnableSuppress = True
+                    txtRestocking.ObjectFormat.EnableSuppress = True
 
                     ' The restocking box and text stay hidden unless some line has a negative
                     ' quantity.
                     Dim aRows4 As DataRow() = ds.Tables(0).Select("Quantity < 0")
 
                     If aRows4.Length > 0 Then
-                        objPictureBox.ObjectFormat.EnableSuppress = False
-                        objPictureBox1.ObjectFormat.EnableSuppress = False
+                        boxRestocking.ObjectFormat.EnableSuppress = False
+                        txtRestocking.ObjectFormat.EnableSuppress = False
                     End If
 
                 Case Templates.Template2
