@@ -333,9 +333,9 @@ Partial Public Class frmInvoice : Inherits frmBase
 
                     ' The restocking box and text stay hidden unless some line has a negative
                     ' quantity.
-                    Dim aRows4 As DataRow() = ds.Tables(0).Select("Quantity < 0")
+                    Dim drNegatives As DataRow() = ds.Tables(0).Select("Quantity < 0")
 
-                    If aRows4.Length > 0 Then
+                    If drNegatives.Length > 0 Then
                         boxRestocking.ObjectFormat.EnableSuppress = False
                         txtRestocking.ObjectFormat.EnableSuppress = False
                     End If
@@ -355,9 +355,9 @@ Partial Public Class frmInvoice : Inherits frmBase
                     objLine.ObjectFormat.EnableSuppress = True
                     objLine1.ObjectFormat.EnableSuppress = True
 
-                    Dim aRows7 As DataRow() = ds.Tables(0).Select("Quantity < 0")
+                    Dim drNegatives As DataRow() = ds.Tables(0).Select("Quantity < 0")
 
-                    If aRows7.Length > 0 Then
+                    If drNegatives.Length > 0 Then
                         objLine.ObjectFormat.EnableSuppress = False
                         objLine1.ObjectFormat.EnableSuppress = False
                     End If
@@ -385,9 +385,9 @@ Partial Public Class frmInvoice : Inherits frmBase
                     objLine.ObjectFormat.EnableSuppress = True
                     objLine1.ObjectFormat.EnableSuppress = True
 
-                    Dim aRows7 As DataRow() = ds.Tables(0).Select("Quantity < 0")
+                    Dim drNegatives As DataRow() = ds.Tables(0).Select("Quantity < 0")
 
-                    If aRows7.Length > 0 Then
+                    If drNegatives.Length > 0 Then
                         objLine.ObjectFormat.EnableSuppress = False
                         objLine1.ObjectFormat.EnableSuppress = False
                     End If
