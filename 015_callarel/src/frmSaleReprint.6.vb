@@ -330,8 +330,8 @@ Partial Public Class frmSaleReprint
 
                     ' The restocking area is shown only when at least one line has a negative
                     ' quantity.
-                    Dim dr1 As DataRow() = dsInvoice.Tables(0).Select("Quantity < 0")
-                    If dr1.Length > 0 Then
+                    Dim drNegatives As DataRow() = dsInvoice.Tables(0).Select("Quantity < 0")
+                    If drNegatives.Length > 0 Then
                         boxRestocking.ObjectFormat.EnableSuppress = False
                         txtRestocking.ObjectFormat.EnableSuppress = False
                     End If
@@ -350,8 +350,8 @@ Partial Public Class frmSaleReprint
                     lnRestok1.ObjectFormat.EnableSuppress = True
                     lnRestok2.ObjectFormat.EnableSuppress = True
 
-                    Dim dr1 As DataRow() = dsInvoice.Tables(0).Select("Quantity < 0")
-                    If dr1.Length > 0 Then
+                    Dim drNegatives As DataRow() = dsInvoice.Tables(0).Select("Quantity < 0")
+                    If drNegatives.Length > 0 Then
                         lnRestok1.ObjectFormat.EnableSuppress = False
                         lnRestok2.ObjectFormat.EnableSuppress = False
                     End If
@@ -376,8 +376,8 @@ Partial Public Class frmSaleReprint
                     lnRestok1.ObjectFormat.EnableSuppress = True
                     lnRestok2.ObjectFormat.EnableSuppress = True
 
-                    Dim dr1 As DataRow() = dsInvoice.Tables(0).Select("Quantity < 0")
-                    If dr1.Length > 0 Then
+                    Dim drNegatives As DataRow() = dsInvoice.Tables(0).Select("Quantity < 0")
+                    If drNegatives.Length > 0 Then
                         lnRestok1.ObjectFormat.EnableSuppress = False
                         lnRestok2.ObjectFormat.EnableSuppress = False
                     End If
