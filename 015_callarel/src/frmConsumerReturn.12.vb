@@ -249,10 +249,10 @@ Partial Public Class frmConsumerReturn
                 ' yields 1.
                 Dim iQuantity As Integer = 0
                 Dim iSaleQty As Integer = 0
-                Dim ds1 As DataSet = Common.oWS.SaleReturnQuantityReturnedCheck(dr(0)("SaleOrderDetailID"), Me.iReturnOrderID, cSession.DealerCode)
-                If ds1.Tables("tblReturnedItems").Rows.Count > 0 Then
-                    iQuantity = ds1.Tables("tblReturnedItems").Rows(0)("ReturnedQTY")
-                    iSaleQty = ds1.Tables("tblReturnedItems").Rows(0)("SaleQty")
+                Dim dsReturnedItems As DataSet = Common.oWS.SaleReturnQuantityReturnedCheck(dr(0)("SaleOrderDetailID"), Me.iReturnOrderID, cSession.DealerCode)
+                If dsReturnedItems.Tables("tblReturnedItems").Rows.Count > 0 Then
+                    iQuantity = dsReturnedItems.Tables("tblReturnedItems").Rows(0)("ReturnedQTY")
+                    iSaleQty = dsReturnedItems.Tables("tblReturnedItems").Rows(0)("SaleQty")
                 End If
                 Dim dr2() As DataRow = frmConsumerReturnOptions.FindSaleOrderDetailED(iSaleOrderDetailID, dtReturnOrderDetail, -1)
                 If dr2.Length > 0 Then
