@@ -260,7 +260,7 @@ Public Class frmShiftOpen
     Protected Sub BindMasterData(ByVal ds As DataSet)
 
         Dim dr As DataRow
-        Dim dr1 As DataRow
+        Dim drShift As DataRow
 
         Dim LastClosingBalance As Decimal = 0.0
         Dim CashBanked As Decimal = 0.0
@@ -306,24 +306,24 @@ Public Class frmShiftOpen
             With ds.Tables("tblShift")
                 If .Rows.Count > 0 Then
 
-                    dr1 = .Rows(0)
+                    drShift = .Rows(0)
 
-                    ShiftID = CInt(dr1.Item("ShiftID"))
+                    ShiftID = CInt(drShift.Item("ShiftID"))
 
                     txtOpeningTime.Text = _
-                        Format(CDate(dr1.Item("ShiftStartedTime")), _
+                        Format(CDate(drShift.Item("ShiftStartedTime")), _
                                 "dd-MMM-yy HH:mm")
 
-                    If IsDBNull(dr1.Item("OpeningBalanceActual")) Then
+                    If IsDBNull(drShift.Item("OpeningBalanceActual")) Then
                         txtOpeningCash.Amount = 0D
                     Else
-                        txtOpeningCash.Amount = CDec(dr1.Item("OpeningBalanceActual"))
+                        txtOpeningCash.Amount = CDec(drShift.Item("OpeningBalanceActual"))
                     End If
 
-                    If IsDBNull(dr1.Item("ShiftOpenComment")) Then
+                    If IsDBNull(drShift.Item("ShiftOpenComment")) Then
                         txtComment.Text = ""
                     Else
-                        txtComment.Text = CStr(dr1.Item("ShiftOpenComment"))
+                        txtComment.Text = CStr(drShift.Item("ShiftOpenComment"))
                     End If
 
                 Else
