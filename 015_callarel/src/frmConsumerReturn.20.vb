@@ -368,7 +368,6 @@ Partial Public Class frmConsumerReturn
     ''' <summary>
     ''' This private methode refers to auto return a CC When Tariff is being returned which was added manually
     ''' In edit mode on existing a connection. This commissio would not be returned.
-    ''' Ticket ID #60
     ''' </summary>
     ''' <param name="drTariffCCToBeReturned"></param>
     ''' <returns></returns>
@@ -431,7 +430,6 @@ Partial Public Class frmConsumerReturn
                 drCC.Item("bRemainExistingCashBack") = 1
                 drCC.Item("CashBackVoucherRefference") = drTariffCCToBeReturned.Item("CashBackVoucherRefference")
                 drCC.Item("TotalCashBackDue") = drTariffCCToBeReturned.Item("CashBack")
-                'Ticket #16734
                 drCC.Item("CashBack") = drTariffCCToBeReturned.Item("CashBack")
                 drCC.Item("TotalCashBackPaid") = drTariffCCToBeReturned.Item("TotalCashBackPaid")
                 drTariffCCToBeReturned.Item("CashBackVoucherRefference") = DBNull.Value
@@ -446,7 +444,6 @@ Partial Public Class frmConsumerReturn
             drTariffCCToBeReturned.Item("bReturned") = 1
 
 
-            'Ticket #11891
             drCC.Item("TotalCommissionDueForGP") = drTariffCCToBeReturned.Item("TotalCommissionDueForGP")
             drCC.Item("TotalNonSaleStaffCommissionForGP") = drTariffCCToBeReturned.Item("TotalNonSaleStaffCommissionForGP")
 
