@@ -374,8 +374,8 @@ Partial Public Class frmConsumerReturn
                     Dim iMultipleReturnDestinationID As Integer
                     Dim iMultipleBinLocationID As Integer = 0
                     Dim iMultipleBulkAreaID As Integer = 0
-                    Dim HUServiceReturnReasonID As Integer = 0 '14971
-                    Dim HUServiceUserComment As String = ""  '14971
+                    Dim HUServiceReturnReasonID As Integer = 0
+                    Dim HUServiceUserComment As String = ""
                     Dim iSerialBatchNumber As String = ""
                     Dim decRestockingFee As Decimal
                     Dim bFirstSelectedItem As Boolean = True
