@@ -309,7 +309,6 @@ Partial Public Class frmManager
                                     currentConnectionDR("PhoneNumber") = oConnectionID.Split("|")(1)
                                 End If
 
-                                'fix for bug #000896
                                 currentConnectionDR("RegisteredDate") = dtpActivationDate.Value
                                 currentConnectionDR("ActivatedDate") = dtpActivationDate.Value
 
