@@ -220,7 +220,7 @@ Partial Public Class frmManager
                                 drInvoiceDetail("TotalTax") = mCommon.GetUnitVAT(decPriceF, IIf(IsDBNull(cSession.TaxRate), 0, cSession.TaxRate), 0, 0)
                                 sngProductTAX = mCommon.GetUnitVAT(decPriceF, IIf(IsDBNull(cSession.TaxRate), 0, cSession.TaxRate), 0, 0)
                             End If
-                            drInvoiceDetail("TaxGroupID") = cSession.TaxGroupID '2ndticket#6686
+                            drInvoiceDetail("TaxGroupID") = cSession.TaxGroupID
 
                             drInvoiceDetail("ProductTAXRate") = arrOrderDetail(0)("TaxRate")
                             drInvoiceDetail("bAppliedReverseVATRule") = True
