@@ -68,7 +68,6 @@ Partial Class frmMain
             'Make all navbar band visible to apply security
             ShowNavigationBars()
 
-            ''TFS - 2221
             TraverseNApplySecurity(Me.NaviBarButtonLeft)
 
             'Hide all navibar groups if all of its controls are hidden
@@ -82,7 +81,6 @@ Partial Class frmMain
 
             CheackChannelSitePermission()
 
-            'TFS - 8842
             HideEmptyNaviGroups()
             ShowHideChannelNaviGroups()
 
@@ -109,7 +107,6 @@ Partial Class frmMain
 
     End Sub
 
-    'TFS - 8842 
     Private Sub ShowHideChannelNaviGroups()
 
         ' Each sales group follows its channel buttons. Call centre and retail stay visible if
@@ -184,7 +181,7 @@ Partial Class frmMain
         ' The management band depends only on the ManagementGroup permission, not on its buttons.
         If EmployeeAccessPermited(SecurityFunctions.ManagementGroup, False) = False Then Me.NaviBandManagement.Visible = False
 
-        '' TFS 8513 : to make Not Visible All the  NaviBands if all Buttons for NaviBand Visibility are false
+        '' to make Not Visible All the  NaviBands if all Buttons for NaviBand Visibility are false
         Me.NaviBandWeb.Visible = GetNaviBandVisibleStatus(Me.NaviBandWeb)
         Me.NaviBandAccounts.Visible = GetNaviBandVisibleStatus(Me.NaviBandAccounts)
         Me.NaviBandSetup.Visible = GetNaviBandVisibleStatus(Me.NaviBandSetup)
@@ -194,7 +191,7 @@ Partial Class frmMain
         Me.NaviBandWarehouse.Visible = GetNaviBandVisibleStatus(Me.NaviBandWarehouse)
         Me.NaviBandRepair.Visible = GetNaviBandVisibleStatus(Me.NaviBandRepair)
 
-        '' TFS 6401 : Repair Tab should be visible only if bDefectItemManagement= True 
+        '' Repair Tab should be visible only if bDefectItemManagement= True 
         If cSession.CompanyData.Tables("tblCompany").Columns("bDefectItemManagement") Is Nothing OrElse CBool(cSession.CompanyData.Tables("tblCompany").Rows(0)("bDefectItemManagement")) = False Then
             Me.NaviBandRepair.Visible = False
         End If
@@ -260,10 +257,9 @@ Partial Class frmMain
     Private Sub CheackChannelSitePermission()
 
         Try
-            ' TFS 6516
             ' Show access of pages as per the channel access given for the employee.
             Dim ds As New DataSet
-            ' TFS13479 Remove channels which are deactivated for the site validate data with 0 record
+            ' Remove channels which are deactivated for the site validate data with 0 record
             Dim dtLoggedInSiteChannel As DataTable = Nothing
             ' The channel table holds inactive channels only. Each Case hides the buttons of a
             ' channel that is switched off at this site.
@@ -411,7 +407,7 @@ Partial Class frmMain
 
     Private Sub HideBinAndBulk()
         Try
-            'TFS 9317 : hide Bin and Bulk location containers
+            'hide Bin and Bulk location containers
             If cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=44").Length > 0 Then
                 Dim drs() As DataRow = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=44")
                 If drs.Length > 0 Then
@@ -518,12 +514,10 @@ Partial Class frmMain
             cSession.EmployeeFunction = dsEmployeeFunction
 
 
-            ' TFS NO 7416
             Dim dsTrackableFormat As New DataSet
             dsTrackableFormat.Tables.Add(dsRes.Tables("tblTrackableFormat").Copy())
             cSession.TrackableFormatList = dsTrackableFormat
 
-            'TFS1473
             Dim dsPaymentMethod As New DataSet
             dsPaymentMethod.Tables.Add(dsRes.Tables("tblPaymentMethod").Copy())
             cSession.PaymentMethod = dsPaymentMethod
@@ -548,7 +542,7 @@ Partial Class frmMain
             dsBlank.Tables.Add(cSession.LoggedInSite.Tables("tblSite").Copy())
 
 
-            ' TFS10121 -- handle Inventory Audit 
+            ' handle Inventory Audit 
             Dim dsAudit As New DataSet
             dsBlank.Tables.Add(dsRes.Tables("tblInventoryAudit").Copy)
             dsBlank.Tables.Add(dsRes.Tables("tblInventoryAuditDetail").Copy)
@@ -563,7 +557,6 @@ Partial Class frmMain
             dsProductCategory.Tables.Add(dsRes.Tables("tblProductCategory").Copy())
             cSession.ProductCategoryList = dsProductCategory
 
-            '' TFS 10297
             Dim dsSupplier As New DataSet
             dsSupplier.Tables.Add(dsRes.Tables("tblSupplier").Copy())
             cSession.SupplierList = dsSupplier
@@ -587,9 +580,8 @@ Partial Class frmMain
     Private Sub BackgroundWorker3_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker3.DoWork
         Try
             SaleInitialDataList()
-            '' TFS 9282 
             cSession.bRefreshDataAfterSaleInProgress = False
-            'TFS 2502: Call GarbageCollector
+            'Call GarbageCollector
             CallGarbageCollector()
         Catch ex As Exception
 
@@ -662,7 +654,7 @@ Partial Class frmMain
         'Setting Business Service URls
         Try
             Common.SetBusinessServiceURL(Channels.RT)
-            'TFS - 1618, fix : Recently web service have been created with Page Security, if service web URl is been changed
+            'Recently web service have been created with Page Security, if service web URl is been changed
             ' then Initialize the common web reference service
             If Not Common.oWsReference Is Nothing Then
                 ' Runs after the URLs are set, so the service picks up the new address.
