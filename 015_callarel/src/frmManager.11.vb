@@ -122,7 +122,7 @@ Partial Public Class frmManager
                             ' queue it sits after the value and GP columns when those are shown.
                             .Add(mCommon.AddDataGridViewColumn("Order Validation Note", "OrderValidationNote", 150, DataGridViewContentAlignment.NotSet, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, ContextMenuStrip1))
                         End If
-                        'Hide Reason column for all the scrmanagers expect Auth pending  Page 7411 3.5 bullet point 6
+                        'Hide Reason column for all the scrmanagers expect Auth pending
                         If enCompanyDepartmentFunctionID = CompanyDepartmentFunction.Sale_AuthorizationPending Then
                             .Add(mCommon.AddDataGridViewColumn("Reason", "Reason", 225, DataGridViewContentAlignment.NotSet, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, ContextMenuStrip1))
                         End If
@@ -215,8 +215,7 @@ Partial Public Class frmManager
                         .Add(mCommon.AddDataGridViewColumn("RequestedConnectionIDs", "RequestedConnectionIDs", 200, DataGridViewContentAlignment.NotSet, False, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, ContextMenuStrip1, False, -1, False))
                         .Add(mCommon.AddDataGridViewColumn("SaleOrderID", "SaleOrderID", 50, DataGridViewContentAlignment.NotSet, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, ContextMenuStrip1, False, -1, False))
                         '---------------------------------------------------------------------------
-                        ' Page 7411 - 3.2.1 - Details to be displayed in Manager console
-                        ' - Points ( 2, 3 & 4)
+                        ' Details to be displayed in Manager console
                         '---------------------------------------------------------------------------
 
                     End With
@@ -533,7 +532,7 @@ Partial Public Class frmManager
 
                 ' This queue has no hidden key column. The two quantities are right-aligned but
                 ' carry no number format.
-                Case CompanyDepartmentFunction.Purchase_BackorderReturn              ' Page 4284 - To add the columns in a grid for the Manager page
+                Case CompanyDepartmentFunction.Purchase_BackorderReturn              ' To add the columns in a grid for the Manager page
                     With dgvDetails.Columns
                         dgvDetails.RowHeadersVisible = False
                         dgvDetails.MultiSelect = False
@@ -683,7 +682,7 @@ Partial Public Class frmManager
                     pnlInnerBottom.Visible = False
                 ' This queue lists call records rather than sale orders, keyed on the hidden
                 ' CallID. None of its columns is given ContextMenuStrip1.
-                Case CompanyDepartmentFunction.Sale_AccountsHold    ' Page 3784 - 3.6
+                Case CompanyDepartmentFunction.Sale_AccountsHold
                     With dgvDetails.Columns
                         dgvDetails.RowHeadersVisible = True
                         dgvDetails.MultiSelect = False
@@ -964,7 +963,6 @@ Partial Public Class frmManager
                             mbsystemsettingFulfilmentSite = cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=1071")(0).Item("Value")
                         End If
                         If mbsystemsettingFulfilmentSite Then
-                            ' This part is added for the 7988 - QFFN
                             .Add(mCommon.AddDataGridViewColumn("Fulfillment Site", "FulfillmentSite", 100, DataGridViewContentAlignment.NotSet, True, mCommon.GridColumnType.TextColumn, "", Nothing, Nothing, "", "", DataGridViewColumnSortMode.Automatic, 0, ContextMenuStrip1))
                         End If
                     End With
