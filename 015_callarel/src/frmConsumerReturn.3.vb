@@ -446,7 +446,7 @@ Partial Public Class frmConsumerReturn
                                 UI.RANumber = iSerialBatchNumber
                                 ' For a trackable item the restocking fee is read again from this
                                 ' line's dialog; otherwise the earlier value is kept.
-                                If iMultipleTrackableItemID <> 0 Then ' Added for 14971
+                                If iMultipleTrackableItemID <> 0 Then
                                     decRestockingFee = UI.RestockingFee
                                 End If
                                 ' The reused settings are applied to this line through
