@@ -304,7 +304,7 @@ Partial Public Class frmUserDetails
                 DsAllEmp.Tables("tblEmployee").Rows(0)("bChangePasswordNextLogin") = 0
             End If
 
-            '23087 Profile
+            'Profile
             DsAllEmp.Tables("tblEmployee").Rows(0)("ProfileID") = IIf(cmbProfile.SelectedValue Is Nothing, DBNull.Value, cmbProfile.SelectedValue)
             ' The returned DataSet replaces the local one. Table 0 may carry an ErrorCode column.
             DsAllEmp = Common.oWS.EmployeeSave(DsAllEmp, cSession.DealerCode)
