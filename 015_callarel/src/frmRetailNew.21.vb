@@ -48,7 +48,6 @@ Partial Public Class frmRetailNew
                 ' it is True, a blank phone returns True here. Mobile and email below follow the
                 ' same rule.
                 If bEnable AndAlso drSaleCustomer IsNot Nothing AndAlso drSaleCustomer.Table.Columns("Phone") Is Nothing = False Then
-                    'SMS-286
                     If (IIf(IsDBNull(drSaleCustomer("Phone")), "", drSaleCustomer("Phone")) = "" AndAlso bMobilePhoneEmailMandetory = False) Then
                         MissingInfoList = MissingInfoList & vbNewLine & "Please enter customer phone."
                         Return False
@@ -58,7 +57,6 @@ Partial Public Class frmRetailNew
                 End If
             Case eSaleOrderRequiredInfo.Mobile
                 If bEnable AndAlso drSaleCustomer IsNot Nothing AndAlso drSaleCustomer.Table.Columns("Mobile") Is Nothing = False Then
-                    'SMS-286
                     If (IIf(IsDBNull(drSaleCustomer("Mobile")), "", drSaleCustomer("Mobile")) = "" AndAlso bMobilePhoneEmailMandetory = False) Then
                         MissingInfoList = MissingInfoList & vbNewLine & "Please enter customer mobile."
                         Return False
@@ -68,7 +66,6 @@ Partial Public Class frmRetailNew
                 End If
             Case eSaleOrderRequiredInfo.Email
                 If bEnable AndAlso drSaleCustomer IsNot Nothing AndAlso drSaleCustomer.Table.Columns("Email") Is Nothing = False Then
-                    'SMS-286
                     If (IIf(IsDBNull(drSaleCustomer("Email")), "", drSaleCustomer("Email")) = "" AndAlso bMobilePhoneEmailMandetory = False) Then
                         MissingInfoList = MissingInfoList & vbNewLine & "Please enter customer email."
                         Return False

@@ -180,7 +180,6 @@ Partial Public Class frmRetailNew
 
             'set the value for the logo
             'From the system setting page, view can selected to use site logo or company logo in the report
-            'New code added against TFS item 1218
             Dim bUseSiteLogo As Boolean = False
             ' Rows(0) is read without a row count check, so CompanyData must hold at least one row
             ' here.

@@ -15,7 +15,7 @@ Partial Public Class frmRetailNew
         Dim dtSaleOrderDetailExchangeSale As DataTable = If(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblSaleOrderDetail"))
         Dim dtSaleOrderItemExchangeSale As DataTable = If(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblSaleOrderItem"))
         Dim dtComponentExchangeSale As DataTable = If(dsExchange Is Nothing, Nothing, dsExchange.Tables("tblConnectionComponent"))
-        '[0002254]: To get config value to add product tax price instead of sold tax price.
+        'To get config value to add product tax price instead of sold tax price.
         If Calritro.View.Common.cSession.SystemSettings.Tables("tblSystemSetting").Select("SystemSettingID=113").Length > 0 Then
             ' Applied only when the setting row exists. Otherwise the flag keeps whatever value it
             ' already had.

@@ -65,7 +65,7 @@ Partial Public Class frmRetailNew
                             txtEditAvgCost.Text = Math.Round(IIf(IsDBNull(drSOD("CostPrice")), 0.0, drSOD("CostPrice")) * mdExchangeRate, 2)
                             Label16.Text = mCommon.TranslateText("Average Cost:", "")
                         End If
-                    Else 'System setting has not been configured, case #23472
+                    Else 'System setting has not been configured
                         txtEditAvgCost.Text = Math.Round(IIf(IsDBNull(drSOD("CostPrice")), 0.0, drSOD("CostPrice")) * mdExchangeRate, 2)
                         Label16.Text = mCommon.TranslateText("Average Cost:", "")
                     End If
@@ -371,7 +371,6 @@ Partial Public Class frmRetailNew
                                                         sTrackableNo)
             'to pass the  calritro owner
             frmNetselect.CalritroOwner = IIf(frmOwner Is Nothing, Me, frmOwner)
-            '18-Jan-07 - Fix bug 7353
             frmNetselect.StartPosition = FormStartPosition.CenterParent
             frmNetselect.iFullFillmentSiteID = iFullfilmentSiteID
             frmNetselect.MVNONetworkID = MVNO_NETWORK_ID
@@ -390,7 +389,7 @@ Partial Public Class frmRetailNew
             End If
 
             dsCreditCheckDetails = frmNetselect.TariffAndOption
-            strCreditClass = frmNetselect.CreditClass     ' for 17907
+            strCreditClass = frmNetselect.CreditClass
             'Start Reseting Staff Commission props 
 
             If Not dtConnection Is Nothing And Not dsCreditCheckDetails Is Nothing Then

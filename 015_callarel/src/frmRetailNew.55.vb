@@ -60,11 +60,10 @@ Partial Public Class frmRetailNew
                     MVNO_NETWORK_ID = EBusinessRows(0)("NetworkID")
                 End If
             Else
-                'Else condition #1587
                 MVNO_NETWORK_ID = 0
             End If
 
-            'Change for populating promotions in combobox Issue ID #1820
+            'Change for populating promotions in combobox
             FormatAndPopulatePromotions() 'Populate promotions in combo box
 
             If WelcomeLetterEnabled Then

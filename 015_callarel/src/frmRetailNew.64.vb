@@ -215,7 +215,7 @@ Partial Public Class frmRetailNew
         End Try
     End Function
 
-#End Region ''' End Create Cashback Credit Note - Cheetah 26556
+#End Region ''' End Create Cashback Credit Note
 
 #Region "New Sale Form Scenarios"
 

@@ -109,7 +109,7 @@ Partial Public Class frmRetailNew
 
             ' Cleared on every path that reaches here. It is not cleared on the early exit after a
             ' detected concurrent change.
-            xIsLayawayConcurrency = False 'SMS-1060
+            xIsLayawayConcurrency = False
 
         Catch ex As Exception
             Throw ex

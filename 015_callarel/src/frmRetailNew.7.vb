@@ -152,7 +152,6 @@ Partial Public Class frmRetailNew
             ElseIf bIntegratedConnection AndAlso mNetworkID = MVNO_NETWORK_ID Then
 
 
-                '-----Code change fopr OR-1337------------
                 ' To resolve supplier site not configured when do mvno connection 
                 Dim iSiteID As Integer = cSession.LogedInSiteID
                 Dim dTempSupplierSite As DataSet

@@ -290,7 +290,7 @@ Partial Public Class frmRetailNew
     Private Const iChannelID As Integer = 1
     Private dsTariffAndOptions As DataSet
 
-    'Bug 2662 - Application Hangs during sale 
+    'Application Hangs during sale 
 
     'Disable the screen until loading is completed
     Private mbLoading As Boolean
