@@ -56,33 +56,26 @@ Partial Public Class frmRetailNew
     Private bNewSale As Boolean = False
 
 
-    '   2803.S1.P1.12DEC
     '   To check setting for connection wizard with new sale.
     Private bShwConnectionWizard As Integer = 0 '0Cancel,1Wizard,2Blank
 
-    ' Deal Corrections : 9048
+    ' Deal Corrections
     Private dsDeals As DataSet = New DataSet()
 
-    '   2827.N4.P1.08JAN
     Private isFromGrids As Boolean = False
     Private isFromUpgradeEligibility As Boolean = False
     Private isFrmNetworkSelection As Boolean = False
     Private iPrevSelectedRow As Integer = -1
-    '   2848.S2.P5.PO-V4-08JUL09-IntegratedConnection
     '   -- Property to specify Integrated Connection Option is open from Complete Sale
     '   Complete Sales        = True
     '   Normal Sales          = False
     Private bIsCompletedSale As Boolean = False
     Private bIntegratedConnection As Boolean = False
-    '   5669.N7.P1.05Oct
-    '   5708.N5.P4.OnlineAppromval
     Private bCancelled As Boolean = False
-    '   5695.N8.P1 - All existing numbers from all connections in sale
+    '   All existing numbers from all connections in sale
     Private listDictionaryExistingNumbers As Dictionary(Of Integer, String) = New Dictionary(Of Integer, String)()
     Private bLoadCompleted As Boolean = False
-    '6211
     Dim MVNO_NETWORK_ID As Integer = 23 'VANILLA MVNO NETWORKS
-    '   3282
     Private bEEAutoLoadEEConnectionVizard As Boolean = False
 
     Private iEENetworkIntegCreditCheckID As Integer = 0
@@ -92,7 +85,6 @@ Partial Public Class frmRetailNew
 
     Private bClosingCompletedLayawaySale As Boolean = False
     Private bOnSaleorderComplete As Boolean = False
-    '5539
     Private mbDisplayInFC As Boolean = False
     Dim dtConnectionTemp As New DataTable
 
@@ -102,7 +94,6 @@ Partial Public Class frmRetailNew
     Private dAccountBalance As New Decimal
     Private bPriceChanged As Boolean = False
 
-    '   6459.N1.P1.FFAllowed.UED
     Private iFullfilmentSiteID As Integer = 0
     Private bFulfillmentSiteAllowed As Boolean = False
     Private bInitialLoadOfFulfillmentSite As Boolean = False
@@ -146,7 +137,7 @@ Partial Public Class frmRetailNew
     Private AdvancePaymentItems As New List(Of EuFeeItem)()
     Dim mCreditCheckDetails As New List(Of CreditCheckDetails)
 
-    ' 9414: Implement Easy Redeem flow with print option in vanilla
+    ' Implement Easy Redeem flow with print option in vanilla
     Dim IsVoucherMeAllowed As Boolean = False
     Dim IsVoucherInSale As Boolean = False
     Dim VoucherMeTpointURL As String = ""
@@ -159,24 +150,22 @@ Partial Public Class frmRetailNew
     Dim tsoidforvoucherprint As Integer = -1
     Dim IsVoucherPostFail As Boolean = False
     Dim VoucherPostFailMessage As String = ""
-    ' 8509: One step Redeem Voucher on web 
+    ' One step Redeem Voucher on web 
     Dim tempScanProductTypeId As Integer = 0
 
 
     Dim xPartialyVoucherRedeemBalance As Decimal = 0.0
     Dim xIsPartialyVoucherRedeemed As Boolean = False
 
-    ' Ref ticket - 8573: Verbal sphere permission: Online
+    ' Verbal sphere permission: Online
     Private xLayawayFulfillmentSiteId As Integer = 0
     Private xIsLayawayConcurrency As Boolean = False 'A flag to know concurrency because of layaway functionality
 
-    '9729
     'End for Implement Touch
 
-    'Ref Ticket #9745
     Dim asdad As Decimal = 0.0
 
-    '[#2012] This Boolean property added for checking auto-sign off(set in Utility SQL) is allowed or not.
+    'This Boolean property added for checking auto-sign off(set in Utility SQL) is allowed or not.
     Dim bUsePaymentIntegration As Boolean = False
 
 #End Region
@@ -271,7 +260,7 @@ Partial Public Class frmRetailNew
         End Set
     End Property
 
-    ' 8285: Summary tab changes
+    ' Summary tab changes
     Public Property ShortNote() As String
         Get
             If Not IsNothing(dtSaleOrder) Then
@@ -291,7 +280,7 @@ Partial Public Class frmRetailNew
         End Set
     End Property
 
-    ' 8285: Summary tab changes
+    ' Summary tab changes
     Public Property WarrantyNotes() As String
         Get
             If Not IsNothing(dtSaleOrder) Then
@@ -327,7 +316,6 @@ Partial Public Class frmRetailNew
         End Set
     End Property
 
-    ' 4129
     Public WriteOnly Property NewSupplierProductCode() As String
         Set(ByVal value As String)
             Try
@@ -432,12 +420,10 @@ Partial Public Class frmRetailNew
         End Get
     End Property
 
-    '   F0012544_S1P1_R2_
     '   Added 18.Sep.2010
-    '   RefCode - 3003 - 2833 - Sales must always be linked to receipt site
+    '   Sales must always be linked to receipt site
     Public Property FulfillmentSiteID() As Integer
         Get
-            ' ref ticket 3726
             Return iFullfilmentSiteID
         End Get
         Set(ByVal value As Integer)
@@ -485,7 +471,6 @@ Partial Public Class frmRetailNew
         End Set
     End Property
 
-    'Ref Ticket #3730
     'New Insur app changes
     'Purpose of the property is to tick checkbox chkPrintInsuranceApplication
     WriteOnly Property PrintInsuranceApplicationCheck() As Boolean
@@ -495,7 +480,7 @@ Partial Public Class frmRetailNew
         End Set
     End Property
 
-    ' RT 5529 Edit Sale date
+    ' Edit Sale date
     Public Property SaleOrderDate() As DateTime
         Get
             dtSODate = dtpSaleOrderDate.Value
