@@ -224,8 +224,7 @@ Partial Public Class frmCustomerPayment
             If ds Is Nothing Then Return False
 
 
-            Dim bSaved As Boolean = Common.oWS.PaymentSaveWithCv2AvsCheck(mdsPayments, mdsInvoice, SiteID, EmployeeID, CustomerID, ShiftID, WorkStationID, FromDate, ToDate, boolUnallocated, boolPLedger, boolSLedger, Now, ds, cSession.DealerCode)
-            Return bSaved
+            Return Common.oWS.PaymentSaveWithCv2AvsCheck(mdsPayments, mdsInvoice, SiteID, EmployeeID, CustomerID, ShiftID, WorkStationID, FromDate, ToDate, boolUnallocated, boolPLedger, boolSLedger, Now, ds, cSession.DealerCode)
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
