@@ -184,8 +184,7 @@ Partial Public Class frmRetailNew
         Try
             ' Any failure, including a product missing from the cache, returns 0 instead of
             ' raising.
-            Dim iProductTypeID As Integer = cSession.dsCache.Tables("tblProduct").Select("ProductID =" & iProductID)(0)("ProductTypeID")
-            Return iProductTypeID
+            Return cSession.dsCache.Tables("tblProduct").Select("ProductID =" & iProductID)(0)("ProductTypeID")
         Catch ex As Exception
             Return 0
         End Try
