@@ -107,12 +107,10 @@ Partial Public Class frmRetailNew
                     If iPrePayServiceProviderID = 0 Then
                         Return Nothing
                     End If
-                    Dim oTrackableItem As Product = AddPrePayTrackableItem(rPrepayTrackableItem(0)("TrackableItemID"), iPrePayServiceProviderID, -1, -1, -1, -1, -1, -1, -1, -1)
-                    Return oTrackableItem
+                    Return AddPrePayTrackableItem(rPrepayTrackableItem(0)("TrackableItemID"), iPrePayServiceProviderID, -1, -1, -1, -1, -1, -1, -1, -1)
                 Else
                     ' With no connection definition selected, the item's own supplier is used.
-                    Dim oTrackableItem As Product = AddPrePayTrackableItem(rPrepayTrackableItem(0)("TrackableItemID"), rPrepayTrackableItem(0)("SupplierID"), -1, -1, -1, -1, -1, -1, -1, -1)
-                    Return oTrackableItem
+                    Return AddPrePayTrackableItem(rPrepayTrackableItem(0)("TrackableItemID"), rPrepayTrackableItem(0)("SupplierID"), -1, -1, -1, -1, -1, -1, -1, -1)
                 End If
             End If
         Catch ex As Exception
