@@ -356,7 +356,7 @@ Partial Public Class frmCustomerPayment
             decTotalAmount += CDec(dr("OutstandingAmount"))
 
             '#ACCOUNTING
-            decTotalAmountBase += CDec(CDec(dr("OutstandingAmount")) / CDec(dr("ExchangeRate")))
+            decTotalAmountBase += CDec(dr("OutstandingAmount")) / CDec(dr("ExchangeRate"))
 
         Next
 
