@@ -354,7 +354,7 @@ Partial Public Class frmRetailNew
             If SaleOrderID > 0 Then
                 ds = oWS.SaleOrderDataList(SaleOrderID, cSession.DealerCode)
             Else
-                ds = CType(cSession.dsSaleEmptyCache.Clone, DataSet)
+                ds = cSession.dsSaleEmptyCache.Clone
             End If
 
             If Not mbDisplaySaleOrder Then
