@@ -77,7 +77,7 @@ Partial Public Class frmSaleReprint
             crParameterDSValue(6) = New ParameterDiscreteValue
 
             crParameterField(0).ParameterFieldName = "CompanyName"
-            crParameterDSValue(0).Value = CStr(sCompanyName)
+            crParameterDSValue(0).Value = sCompanyName
             crParameterField(0).CurrentValues.Add(crParameterDSValue(0))
 
             Dim iP21SiteAddres As Integer
@@ -90,17 +90,17 @@ Partial Public Class frmSaleReprint
             ' 2 and setting 63 is true. A null SiteAddress prints as an empty string.
             If iP21SiteAddres = 2 And bDispP21Address = True Then
                 crParameterField(1).ParameterFieldName = "CompanyAddress"
-                crParameterDSValue(1).Value = CStr(sSiteAddress)
+                crParameterDSValue(1).Value = sSiteAddress
                 crParameterField(1).CurrentValues.Add(crParameterDSValue(1))
             Else
                 crParameterField(1).ParameterFieldName = "CompanyAddress"
-                crParameterDSValue(1).Value = CStr(sCompanyAddress)
+                crParameterDSValue(1).Value = sCompanyAddress
                 crParameterField(1).CurrentValues.Add(crParameterDSValue(1))
             End If
 
 
             crParameterField(2).ParameterFieldName = "CompanyRegistration"
-            crParameterDSValue(2).Value = CStr(sCompanyRegistration)
+            crParameterDSValue(2).Value = sCompanyRegistration
 
             crParameterField(2).CurrentValues.Add(crParameterDSValue(2))
             crParameterField(3).ParameterFieldName = "SiteName"
