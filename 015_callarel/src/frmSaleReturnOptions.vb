@@ -1042,7 +1042,7 @@ Public Class frmSaleReturnOptions
             ' An empty box stores 0. Setvalues rebuilds Tag from Text before anything is saved.
             txtRestockingFee.Tag = 0.0
         Else
-            txtRestockingFee.Tag = CStr(Me.txtRestockingFee.Text)
+            txtRestockingFee.Tag = Me.txtRestockingFee.Text
 
         End If
     End Sub
