@@ -96,7 +96,7 @@ Partial Public Class frmInvoice
             Dim crrate As Decimal = Decimal.Zero
             crrate = Rate
             If Not ds Is Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables("tblCurrencyExchangeRates").Rows.Count > 0 Then
-                lCustomerCurrencyDetails.ID = CInt(CurrencyID)
+                lCustomerCurrencyDetails.ID = CurrencyID
                 ' IIf evaluates both arguments, so row 0's Rate is read even when the passed rate
                 ' is the one kept.
                 lCustomerCurrencyDetails.ExchangeRate = CDec(IIf(isFreeTest, ds.Tables("tblCurrencyExchangeRates").Rows(0).Item("Rate"), crrate))
@@ -105,7 +105,7 @@ Partial Public Class frmInvoice
                 lCustomerCurrencyDetails.Name = CStr(ds.Tables("tblCurrency").Rows(0).Item("Name"))
                 rdoCurrecyCustomer.Tag = lCustomerCurrencyDetails
             Else
-                lCustomerCurrencyDetails.ID = CInt(CurrencyID)
+                lCustomerCurrencyDetails.ID = CurrencyID
                 ' A passed rate of zero or below is stored as 0.
                 lCustomerCurrencyDetails.ExchangeRate = CDec(IIf(crrate > 0, crrate, 0))
                 ' With no rate row, this date is what the message shows as the effective date. 1/1
