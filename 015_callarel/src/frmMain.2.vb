@@ -382,7 +382,7 @@ Partial Public Class frmMain
         ' When deserialization yields Nothing, the bar keeps its current settings, but width and
         ' active band below are still applied.
         If settings IsNot Nothing Then
-            NavBar.Settings = DirectCast(settings, Guifreaks.NavigationBar.NaviBarSettings)
+            NavBar.Settings = settings
             NavBar.ApplySettings()
         End If
         NavBar.Width = width
