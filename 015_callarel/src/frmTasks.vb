@@ -358,7 +358,7 @@ Public Class frmTasks
                         ' New Integer(1) {} has upper bound 1, so it holds two elements. Only
                         ' index 0 gets OwnerID, and index 1 stays 0.
                         Dim aryInt As Integer() = New Integer(1) {}
-                        aryInt(0) = CType(OwnerID, Integer)
+                        aryInt(0) = OwnerID
                         Dim pFormL As New frmLeads
                         pFormL.CalritroOwner = Me
                         pFormL.StartPosition = FormStartPosition.CenterScreen
