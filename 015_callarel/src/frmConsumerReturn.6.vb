@@ -150,9 +150,9 @@ Partial Public Class frmConsumerReturn
 
                 ' Rows.Find needs a primary key on dtProduct. When no product is found, Cost is
                 ' left unset.
-                Dim dr1 As DataRow = dtProduct.Rows.Find(drConnectionComponent(0)("ProductID"))
-                If dr1 IsNot Nothing AndAlso dr1.ItemArray.Length > 0 Then
-                    .Item("Cost") = dr1("CostPrice")
+                Dim drProduct As DataRow = dtProduct.Rows.Find(drConnectionComponent(0)("ProductID"))
+                If drProduct IsNot Nothing AndAlso drProduct.ItemArray.Length > 0 Then
+                    .Item("Cost") = drProduct("CostPrice")
                 End If
 
 
