@@ -222,7 +222,7 @@ Partial Public Class frmConsumerReturn
             Dim iFlag As Boolean
             Dim sMessage As String
             Dim sConnectionMessage As String
-            Dim drtest1 As DataRow
+            Dim drDetail As DataRow
             Dim drtest As DataRow
             Dim iSiteID As Integer
             Dim bEstimateValueConversionError As Integer
@@ -297,8 +297,8 @@ Partial Public Class frmConsumerReturn
             ' confirmed quantity.
             drDtl = dt.Select("Select = 1 and RejectedQty < RejectConfirmedQty")
             sMessage = "Rejected quantity exceed the Reject confirmed quantity for following product(s)" & vbNewLine & vbNewLine
-            For Each drtest1 In drDtl
-                sMessage = sMessage & "" & drtest1("ProductName") & "-" & drtest1("RejectConfirmedQty") & "" & vbNewLine
+            For Each drDetail In drDtl
+                sMessage = sMessage & "" & drDetail("ProductName") & "-" & drDetail("RejectConfirmedQty") & "" & vbNewLine
 
                 iFlag = True
             Next
