@@ -116,9 +116,9 @@ Partial Public Class frmCustomerPayment
                     Dim iSaleOrderID As Integer = dtSaleOrder.Rows(0).Item("SaleOrderID")
                     Common.oWS.SaleOrderSave(dsTemp, cSession.LogedInSiteID, False, cSession.DealerCode)
 
-                    Dim dsTemp1 As DataSet = Common.oWS.SaleOrderDataList(iSaleOrderID, cSession.DealerCode)
-                    dtSaleOrder = dsTemp1.Tables("tblSaleOrder")
-                    dtCv2AvsCheck = dsTemp1.Tables("tblCv2AvsCheckResult")
+                    Dim dsSaleOrder As DataSet = Common.oWS.SaleOrderDataList(iSaleOrderID, cSession.DealerCode)
+                    dtSaleOrder = dsSaleOrder.Tables("tblSaleOrder")
+                    dtCv2AvsCheck = dsSaleOrder.Tables("tblCv2AvsCheckResult")
 
 
                     If bNewCv2AvsCheck AndAlso drCustomerAddress.Length > 0 Then
