@@ -45,13 +45,13 @@ Partial Module mInvoicePrinting
         Dim strTrackableFormatsDescription As String
         Dim decLineAmount As Decimal
         Dim decPaidAmount As Decimal
-        Dim ds2 As DataSet
+        Dim dsPayment As DataSet
         Dim decAmountAllocated As Decimal
         Dim decInvoiceTotal As Decimal
         Dim decOutstandingAmt As Decimal
         Dim dblRestockFee As Double
         Dim bShowDecimalPlace As Boolean
-        Dim ds3 As DataSet
+        Dim dsDecimalSetting As DataSet
 
         Try
 
@@ -82,12 +82,12 @@ Partial Module mInvoicePrinting
                     End If
                 Next
                 bShowDecimalPlace = False
-                ds3 = oWS.SystemSettingList(36, cSession.DealerCode)
-                If Not ds3.Tables(0) Is Nothing Then
-                    If ds3.Tables(0).Rows.Count > 0 Then
+                dsDecimalSetting = oWS.SystemSettingList(36, cSession.DealerCode)
+                If Not dsDecimalSetting.Tables(0) Is Nothing Then
+                    If dsDecimalSetting.Tables(0).Rows.Count > 0 Then
                         ' The stored text is converted to Boolean. When it is true, amounts print
                         ' with no currency symbol at all.
-                        bShowDecimalPlace = ds3.Tables(0).Rows(0)("Value") & ""
+                        bShowDecimalPlace = dsDecimalSetting.Tables(0).Rows(0)("Value") & ""
                     End If
                 End If
 
@@ -206,19 +206,19 @@ Partial Module mInvoicePrinting
                 decPaidAmount = 0
                 decOutstandingAmt = 0
                 decInvoiceTotal = 0
-                ds2 = PaymentDataset()
+                dsPayment = PaymentDataset()
 
-                If Not ds2.Tables(0) Is Nothing Then
+                If Not dsPayment.Tables(0) Is Nothing Then
 
-                    If ds2.Tables(0).Rows.Count > 0 Then
+                    If dsPayment.Tables(0).Rows.Count > 0 Then
 
                         ' A first row with PaymentID above 0 means payments exist. Otherwise
                         ' nothing has been paid, and the whole total is shown as outstanding.
-                        If ds2.Tables(0).Rows(0)("PaymentID") > 0 Then
+                        If dsPayment.Tables(0).Rows(0)("PaymentID") > 0 Then
 
                             oPort.WriteLine(LineText("Paid Amount:", False, False, 1, 3, 56))
 
-                            For Each Rows As DataRow In ds2.Tables(0).Rows
+                            For Each Rows As DataRow In dsPayment.Tables(0).Rows
                                 decPaidAmount = decPaidAmount + IIf(IsDBNull(Rows("TotalAmountAllocated")), 0, Rows("TotalAmountAllocated"))
                                 decAmountAllocated = Math.Round(IIf(IsDBNull(Rows("TotalAmountAllocated")), 0, Rows("TotalAmountAllocated")), 2)
                                 ' Each payment row repeats the invoice total, so the last row's
@@ -241,7 +241,7 @@ Partial Module mInvoicePrinting
 
                         Else
 
-                            decInvoiceTotal = IIf(IsDBNull(ds2.Tables(0).Rows(0).Item("InvoiceTotal")), 0, ds2.Tables(0).Rows(0).Item("InvoiceTotal"))
+                            decInvoiceTotal = IIf(IsDBNull(dsPayment.Tables(0).Rows(0).Item("InvoiceTotal")), 0, dsPayment.Tables(0).Rows(0).Item("InvoiceTotal"))
 
                             oPort.WriteLine(LineText(PaymentLine("Total Amount:", Math.Round(decInvoiceTotal, 2), strCurrencySymbol), False, False, 0, 1, 56))
                             oPort.WriteLine(LineText(PaymentLine("Outstanding Amount:", Math.Round(decInvoiceTotal, 2), strCurrencySymbol), False, False, 0, 1, 56))
