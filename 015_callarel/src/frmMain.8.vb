@@ -93,8 +93,8 @@ Partial Public Class frmMain
 
         Try
 
-            Dim colLine As Color = Color.FromArgb(80, LocationY_Month, 146)
-            Dim colWarnLine As Color = Color.FromArgb(LocationY_Month, 75, 75)
+            Dim colLine As Color = Color.FromArgb(80, 255, 146)
+            Dim colWarnLine As Color = Color.FromArgb(255, 75, 75)
             Dim colFrame As Color = Color.Navy
 
             ' All levels share the Level 2 panel's width minus 115 pixels. For example, a 600
