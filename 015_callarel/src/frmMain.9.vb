@@ -144,7 +144,7 @@ Partial Public Class frmMain
                         iMessageCount += 1
                         ' At most 20 items are drawn. The link still reports every row, e.g.
                         ' "Showing 20 of 57".
-                        If iMessageCount >= 20 Then
+                        If iMessageCount >= iNumberOfMessagesShown Then
                             Exit For
                         End If
                     Next
@@ -431,7 +431,7 @@ Partial Public Class frmMain
 
                         iTaskCount += 1
 
-                        If iTaskCount >= 20 Then
+                        If iTaskCount >= iNumberOfTasksShown Then
                             Exit For
                         End If
                     Next
