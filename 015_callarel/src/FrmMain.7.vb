@@ -10,8 +10,8 @@ Partial Public Class frmMain
     Private Sub DrawConnectionIndicators()
         Try
             Dim strFileName As String = ""
-            Dim BarChartColor As Color = Color.FromArgb(80, LocationY_Month, 146)
-            Dim BarChartDifferenceColor As Color = Color.FromArgb(LocationY_Month, 75, 75)
+            Dim BarChartColor As Color = Color.FromArgb(80, 255, 146)
+            Dim BarChartDifferenceColor As Color = Color.FromArgb(255, 75, 75)
             Dim BarBorderColor As Color = Color.Navy
             ' All eight charts share one width and left offset, taken from the level 2 panel. For
             ' example, a panel 600 pixels wide gives 485-pixel charts placed 5 pixels from the
