@@ -474,7 +474,7 @@ Partial Public Class frmRetailNew
         Me.pnlEmailContractAgreement.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
         Me.pnlEmailContractAgreement.Name = "pnlEmailContractAgreement"
         Me.pnlEmailContractAgreement.Size = New System.Drawing.Size(309, 29)
-        Me.pnlEmailContractAgreement.TabIndex = EE_EBUSINESS_PROCESS_ID
+        Me.pnlEmailContractAgreement.TabIndex = 14
         Me.pnlEmailContractAgreement.Visible = False
         '
         'chkEmailContractAgreement
@@ -495,7 +495,7 @@ Partial Public Class frmRetailNew
         Me.PnlVoucherPrint.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
         Me.PnlVoucherPrint.Name = "PnlVoucherPrint"
         Me.PnlVoucherPrint.Size = New System.Drawing.Size(309, 29)
-        Me.PnlVoucherPrint.TabIndex = MVNO_EBUSINESS_PROCESS_ID
+        Me.PnlVoucherPrint.TabIndex = 15
         Me.PnlVoucherPrint.Visible = False
         '
         'chkboxVoucherPrint
@@ -846,7 +846,7 @@ Partial Public Class frmRetailNew
         Me.btnCancelLayaway1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.btnCancelLayaway1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnCancelLayaway1.Image = WinResourceFile.shoppingbasket_delete
-        Me.btnCancelLayaway1.Location = New System.Drawing.Point(45, EE_NETWORK_ID)
+        Me.btnCancelLayaway1.Location = New System.Drawing.Point(45, 21)
     End Sub
 
 End Class
