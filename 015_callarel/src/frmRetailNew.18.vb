@@ -244,7 +244,7 @@ Partial Class frmRetailNew
         Dim iProductCalssEBusinessProcessID As Integer
         ' Only current rows are read, because reading a deleted row this way throws.
         For Each odr As DataRow In dtSaleOrderDetail.Select(Nothing, Nothing, DataViewRowState.CurrentRows)
-            If odr("ProductTypeID") = EE_NETWORK_ID Then
+            If odr("ProductTypeID") = 21 Then
                 ' A null ProductClassID or EBusinessProcessID counts as 0. A product or class that
                 ' is missing from the cache throws.
                 iProductClassID = IIf(IsDBNull(cSession.dsCache.Tables("tblProduct").Select("ProductID=" & odr("ProductID"))(0).Item("ProductClassID")) = True, 0, cSession.dsCache.Tables("tblProduct").Select("ProductID=" & odr("ProductID"))(0).Item("ProductClassID"))
