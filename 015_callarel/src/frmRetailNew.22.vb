@@ -352,7 +352,7 @@ Partial Public Class frmRetailNew
                     End If
                     ' Two audit entries are written: one against the discrepancy and one against
                     ' the sale order.
-                    InventoryAuditAdd(iProductID, iDefaultLocationID, iQty, EE_EBUSINESS_PROCESS_ID, lStockDiscrepancyID, 0, 1, iTrackableItemID)
+                    InventoryAuditAdd(iProductID, iDefaultLocationID, iQty, 14, lStockDiscrepancyID, 0, 1, iTrackableItemID)
                     InventoryAuditAdd(iProductID, iDefaultLocationID, iQty, InventoryConfig.TransactionType.NLGoodsSaleOrder, iSaleOrderID, InventoryConfig.StockMovementType.OutGoing, IIf(bIsLayawaySale, InventoryConfig.StockMovementType.Accepted, InventoryConfig.StockMovementType.InCommingStock), iTrackableItemID)
                 End If
             End If
