@@ -26,7 +26,7 @@ Partial Class frmRetailNew
         'Label20
         '
         Me.Label20.AutoSize = True
-        Me.Label20.Location = New System.Drawing.Point(5, EE_NETWORK_ID)
+        Me.Label20.Location = New System.Drawing.Point(5, 21)
         Me.Label20.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(37, 17)

@@ -517,7 +517,7 @@ Partial Class frmRetailNew
         Me.btnLayaway.BackgroundImage = CType(resources.GetObject("btnLayaway.BackgroundImage"), System.Drawing.Image)
         Me.btnLayaway.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnLayaway.Image = Global.callarel.My.Resources.WinResourceFile.layaway1
-        Me.btnLayaway.Location = New System.Drawing.Point(75, EE_EBUSINESS_PROCESS_ID)
+        Me.btnLayaway.Location = New System.Drawing.Point(75, 14)
         Me.btnLayaway.Name = "btnLayaway"
         Me.btnLayaway.Size = New System.Drawing.Size(99, 43)
         Me.btnLayaway.TabIndex = 61
@@ -804,7 +804,7 @@ Partial Class frmRetailNew
         Me.btnAllowEditPrice.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
         Me.btnAllowEditPrice.Name = "btnAllowEditPrice"
         Me.btnAllowEditPrice.Size = New System.Drawing.Size(35, 29)
-        Me.btnAllowEditPrice.TabIndex = EE_NETWORK_ID
+        Me.btnAllowEditPrice.TabIndex = 21
         Me.btnAllowEditPrice.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
         Me.btnAllowEditPrice.UseVisualStyleBackColor = True
         Me.btnAllowEditPrice.Visible = False
