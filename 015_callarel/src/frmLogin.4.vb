@@ -375,11 +375,11 @@ Finish:
         If Not dsTemp Is Nothing Then
             Try
                 'Updates the checked feedback and comments
-                Dim ds1 As DataSet = oWS.MessageComposeUpdate(dsTemp, cSession.DealerCode)
+                Dim dsUpdated As DataSet = oWS.MessageComposeUpdate(dsTemp, cSession.DealerCode)
 
                 'Merge the data back to the original ds
                 ds.Tables("tblMessage").Clear()
-                ds.Merge(ds1, False, MissingSchemaAction.Ignore)
+                ds.Merge(dsUpdated, False, MissingSchemaAction.Ignore)
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
             End Try
