@@ -471,15 +471,15 @@ Partial Public Class frmManager
             Next
             ' Only changed rows are merged. GetChanges returns Nothing for a table without
             ' changes, and that table is skipped.
-            Dim ds1 As New DataSet
+            Dim dsInventoryChanges As New DataSet
             If dtInventoryClone.GetChanges() IsNot Nothing Then
-                ds1.Merge(dtInventoryClone.GetChanges())
+                dsInventoryChanges.Merge(dtInventoryClone.GetChanges())
             End If
             If dtInventoryAuditUpdate.GetChanges() IsNot Nothing Then
-                ds1.Merge(dtInventoryAuditUpdate.GetChanges())
+                dsInventoryChanges.Merge(dtInventoryAuditUpdate.GetChanges())
             End If
             If dtInventoryAuditDetailUpdate.GetChanges() IsNot Nothing Then
-                ds1.Merge(dtInventoryAuditDetailUpdate.GetChanges())
+                dsInventoryChanges.Merge(dtInventoryAuditDetailUpdate.GetChanges())
             End If
             Me.Cursor = cSession.BusyMousePointer
             Dim ds As New DataSet
@@ -487,8 +487,8 @@ Partial Public Class frmManager
             ' The reject details are sent before the inventory save. The save runs only when at
             ' least one of the three tables had changes.
             Dim rejectvaues As DataSet = oWS.ReturnRejectUpdate(ds, DealerCode)
-            If ds1.GetChanges() IsNot Nothing Then
-                rejectvaues = oWS.SaleOrderSave(ds1, LogedInSiteID, False, DealerCode)
+            If dsInventoryChanges.GetChanges() IsNot Nothing Then
+                rejectvaues = oWS.SaleOrderSave(dsInventoryChanges, LogedInSiteID, False, DealerCode)
             End If
             Me.Cursor = cSession.NormalMousePointer
 
