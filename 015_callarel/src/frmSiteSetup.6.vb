@@ -240,9 +240,9 @@ Partial Public Class frmSiteSetup
                 If Not _dtChanges Is Nothing Or Not _dtHeaderChanges Is Nothing Then
                     ' The service is only called when at least one save row was built.
                     If _dtSave.Rows.Count > 0 Then
-                        Dim ds1 As New DataSet
-                        ds1.Merge(_dtSave)
-                        oWS.SaveCustomizableReportSetup(ds1, DealerCode)
+                        Dim dsSave As New DataSet
+                        dsSave.Merge(_dtSave)
+                        oWS.SaveCustomizableReportSetup(dsSave, DealerCode)
                     End If
                 End If
             End If
