@@ -60,8 +60,8 @@ Partial Public Class frmManager
 
 
                 Dim dr As DataRow
-                Dim drs1 As DataRow()
-                Dim ds1 As DataSet
+                Dim drsDetails As DataRow()
+                Dim dsSaleOrder As DataSet
                 Dim dtAvailStock As DataTable
                 For Each dr In drs
                     ' Orders that need no pick list are skipped with a message; the remaining
@@ -69,34 +69,34 @@ Partial Public Class frmManager
                     If CBool(dr("bPickListNotRequired")) = True Then
                         MsgBox("Pick list printing is not required for sale order " & dr("SaleOrderRef"), MsgBoxStyle.Information, "salestar connect")
                     Else
-                        drs1 = dr.GetChildRows("SaleToDetail")
+                        drsDetails = dr.GetChildRows("SaleToDetail")
                         ' A null SaleOrderID is sent to the service as -1.
-                        ds1 = oWS.SaleOrderList(IIf(IsDBNull(dr("SaleOrderID")), -1, dr("SaleOrderID")), cSession.DealerCode)
+                        dsSaleOrder = oWS.SaleOrderList(IIf(IsDBNull(dr("SaleOrderID")), -1, dr("SaleOrderID")), cSession.DealerCode)
                         dtAvailStock = oWS.PickListLocationList(IIf(IsDBNull(dr("SaleOrderID")), -1, dr("SaleOrderID")), cSession.DealerCode).Tables(0)
-                        For iR As Integer = 0 To drs1.Length - 1
+                        For iR As Integer = 0 To drsDetails.Length - 1
                             ' Only lines still pending are printed; when every line is picked, the
                             ' table stays empty and nothing is sent to the printer.
-                            If drs1(iR)("PendingQty") > 0 Then
+                            If drsDetails(iR)("PendingQty") > 0 Then
                                 Dim drOrderSelected As DataRow = tblOrderSelected.NewRow
 
                                 For Each c1 As DataColumn In dr.Table.Columns
                                     drOrderSelected(c1.ColumnName) = dr(c1.ColumnName)
                                 Next c1
-                                For Each c2 As DataColumn In drs1(iR).Table.Columns
+                                For Each c2 As DataColumn In drsDetails(iR).Table.Columns
 
                                     ' Detail values are copied after header values, so on a shared
                                     ' column name the detail line's value is the one printed.
-                                    drOrderSelected(c2.ColumnName) = drs1(iR)(c2.ColumnName)
+                                    drOrderSelected(c2.ColumnName) = drsDetails(iR)(c2.ColumnName)
                                 Next c2
 
-                                If ds1.Tables.Count > 0 AndAlso ds1.Tables(0).Rows.Count > 0 Then
-                                    drOrderSelected("DeliveryAddress") = IIf(IsDBNull(ds1.Tables(0).Rows(0)("DeliveryAddress")), "", ds1.Tables(0).Rows(0)("DeliveryAddress"))
+                                If dsSaleOrder.Tables.Count > 0 AndAlso dsSaleOrder.Tables(0).Rows.Count > 0 Then
+                                    drOrderSelected("DeliveryAddress") = IIf(IsDBNull(dsSaleOrder.Tables(0).Rows(0)("DeliveryAddress")), "", dsSaleOrder.Tables(0).Rows(0)("DeliveryAddress"))
                                 Else
                                     drOrderSelected("DeliveryAddress") = ""
                                 End If
 
-                                If ds1.Tables.Count > 0 AndAlso ds1.Tables(0).Rows.Count > 0 Then
-                                    drOrderSelected("InternalNote") = IIf(IsDBNull(ds1.Tables(0).Rows(0)("InternalNoteWithPreviousSORef")), "", ds1.Tables(0).Rows(0)("InternalNoteWithPreviousSORef"))
+                                If dsSaleOrder.Tables.Count > 0 AndAlso dsSaleOrder.Tables(0).Rows.Count > 0 Then
+                                    drOrderSelected("InternalNote") = IIf(IsDBNull(dsSaleOrder.Tables(0).Rows(0)("InternalNoteWithPreviousSORef")), "", dsSaleOrder.Tables(0).Rows(0)("InternalNoteWithPreviousSORef"))
                                 Else
                                     drOrderSelected("InternalNote") = ""
                                 End If
@@ -104,7 +104,7 @@ Partial Public Class frmManager
                                 ' Every pending line needs a matching row in the stock table from
                                 ' PickListLocationList; when none matches, indexing element 0
                                 ' throws, and the whole reprint ends in the error message below.
-                                drSufficentCheck = dtAvailStock.Select("SaleOrderDetailID = " & drs1(iR)("SaleOrderDetailID"))
+                                drSufficentCheck = dtAvailStock.Select("SaleOrderDetailID = " & drsDetails(iR)("SaleOrderDetailID"))
                                 drOrderSelected("SufficientQty") = IIf(IsDBNull(drSufficentCheck(0)("SufficientQty")), "", drSufficentCheck(0)("SufficientQty"))
                                 drOrderSelected("InSufficientQty") = IIf(IsDBNull(drSufficentCheck(0)("InSufficientQty")), "", drSufficentCheck(0)("InSufficientQty"))
                                 drOrderSelected("TrackableItemDetails") = IIf(IsDBNull(drSufficentCheck(0)("TrackableItemDetails")), "", drSufficentCheck(0)("TrackableItemDetails"))
