@@ -374,8 +374,8 @@ Partial Public Class frmConsumerReturn
                     Dim iMultipleReturnDestinationID As Integer
                     Dim iMultipleBinLocationID As Integer = 0
                     Dim iMultipleBulkAreaID As Integer = 0
-                    Dim HUServiceReturnReasonID As Integer = 0 '14971
-                    Dim HUServiceUserComment As String = ""  '14971
+                    Dim HUServiceReturnReasonID As Integer = 0
+                    Dim HUServiceUserComment As String = ""
                     Dim iSerialBatchNumber As String = ""
                     Dim decRestockingFee As Decimal
                     Dim bFirstSelectedItem As Boolean = True
@@ -446,7 +446,7 @@ Partial Public Class frmConsumerReturn
                                 UI.RANumber = iSerialBatchNumber
                                 ' For a trackable item the restocking fee is read again from this
                                 ' line's dialog; otherwise the earlier value is kept.
-                                If iMultipleTrackableItemID <> 0 Then ' Added for 14971
+                                If iMultipleTrackableItemID <> 0 Then
                                     decRestockingFee = UI.RestockingFee
                                 End If
                                 ' The reused settings are applied to this line through

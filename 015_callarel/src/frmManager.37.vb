@@ -283,18 +283,18 @@ Partial Public Class frmManager
                         oReport = New Calritro.Reports.rptInvoiceWithDiscount
                     End If
 
-                    Dim box1 As BoxObject = oReport.Section2.ReportObjects.Item("boxRestocking")
-                    Dim text1 As TextObject = oReport.Section2.ReportObjects.Item("txtRestocking")
+                    Dim boxRestocking As BoxObject = oReport.Section2.ReportObjects.Item("boxRestocking")
+                    Dim txtRestocking As TextObject = oReport.Section2.ReportObjects.Item("txtRestocking")
 
-                    box1.ObjectFormat.EnableSuppress = True
-                    text1.ObjectFormat.EnableSuppress = True
+                    boxRestocking.ObjectFormat.EnableSuppress = True
+                    txtRestocking.ObjectFormat.EnableSuppress = True
 
                     ' The restocking box is shown only when at least one line has a negative
                     ' quantity.
-                    Dim drNotCancelled As DataRow() = dsData.Tables(0).Select("Quantity < 0")
-                    If drNotCancelled.Length > 0 Then
-                        box1.ObjectFormat.EnableSuppress = False
-                        text1.ObjectFormat.EnableSuppress = False
+                    Dim drNegatives As DataRow() = dsData.Tables(0).Select("Quantity < 0")
+                    If drNegatives.Length > 0 Then
+                        boxRestocking.ObjectFormat.EnableSuppress = False
+                        txtRestocking.ObjectFormat.EnableSuppress = False
                     End If
 
                 Case 2
@@ -310,8 +310,8 @@ Partial Public Class frmManager
                     line1.ObjectFormat.EnableSuppress = True
                     line2.ObjectFormat.EnableSuppress = True
 
-                    Dim drNotCancelled As DataRow() = dsData.Tables(0).Select("Quantity < 0")
-                    If drNotCancelled.Length > 0 Then
+                    Dim drNegatives As DataRow() = dsData.Tables(0).Select("Quantity < 0")
+                    If drNegatives.Length > 0 Then
                         line1.ObjectFormat.EnableSuppress = False
                         line2.ObjectFormat.EnableSuppress = False
                     End If
@@ -337,8 +337,8 @@ Partial Public Class frmManager
                     line1.ObjectFormat.EnableSuppress = True
                     line2.ObjectFormat.EnableSuppress = True
 
-                    Dim drNotCancelled As DataRow() = dsData.Tables(0).Select("Quantity < 0")
-                    If drNotCancelled.Length > 0 Then
+                    Dim drNegatives As DataRow() = dsData.Tables(0).Select("Quantity < 0")
+                    If drNegatives.Length > 0 Then
                         line1.ObjectFormat.EnableSuppress = False
                         line2.ObjectFormat.EnableSuppress = False
                     End If

@@ -282,16 +282,16 @@ Partial Module mInvoicePrinting
                     Else
                         rpt = New rptInvoiceWithDiscount
                     End If
-                    Dim Box1 As BoxObject = rpt.Section2.ReportObjects.Item("boxRestocking")
-                    Dim txt1 As TextObject = rpt.Section2.ReportObjects.Item("txtRestocking")
-                    Box1.ObjectFormat.EnableSuppress = True
-                    txt1.ObjectFormat.EnableSuppress = True
+                    Dim boxRestocking As BoxObject = rpt.Section2.ReportObjects.Item("boxRestocking")
+                    Dim txtRestocking As TextObject = rpt.Section2.ReportObjects.Item("txtRestocking")
+                    boxRestocking.ObjectFormat.EnableSuppress = True
+                    txtRestocking.ObjectFormat.EnableSuppress = True
                     ' The restocking box and text are shown only when at least one line has a
                     ' negative quantity.
                     Dim drNegatives() As DataRow = dsInvprint.Tables(0).Select("Quantity < 0")
                     If drNegatives.Length > 0 Then
-                        Box1.ObjectFormat.EnableSuppress = False
-                        txt1.ObjectFormat.EnableSuppress = False
+                        boxRestocking.ObjectFormat.EnableSuppress = False
+                        txtRestocking.ObjectFormat.EnableSuppress = False
                     End If
                 Case 2
                     If Not (bDisplayLineDiscount) Then
@@ -299,14 +299,14 @@ Partial Module mInvoicePrinting
                     Else
                         rpt = New rptInvoiceWithDiscountAlternateFormat1
                     End If
-                    Dim Box1 As LineObject = rpt.Section2.ReportObjects.Item("lnRestok1")
-                    Dim Box2 As LineObject = rpt.Section2.ReportObjects.Item("lnRestok2")
-                    Box1.ObjectFormat.EnableSuppress = True
-                    Box2.ObjectFormat.EnableSuppress = True
+                    Dim oLineRestock1 As LineObject = rpt.Section2.ReportObjects.Item("lnRestok1")
+                    Dim oLineRestock2 As LineObject = rpt.Section2.ReportObjects.Item("lnRestok2")
+                    oLineRestock1.ObjectFormat.EnableSuppress = True
+                    oLineRestock2.ObjectFormat.EnableSuppress = True
                     Dim drNegatives() As DataRow = dsInvprint.Tables(0).Select("Quantity < 0")
                     If drNegatives.Length > 0 Then
-                        Box1.ObjectFormat.EnableSuppress = False
-                        Box2.ObjectFormat.EnableSuppress = False
+                        oLineRestock1.ObjectFormat.EnableSuppress = False
+                        oLineRestock2.ObjectFormat.EnableSuppress = False
                     End If
                 Case 3
                     rpt = New rptInvoicePrePrinted_01
@@ -322,14 +322,14 @@ Partial Module mInvoicePrinting
                     Else
                         rpt = New rptInvoiceWithDiscountAlternateFormat2
                     End If
-                    Dim Box1 As LineObject = rpt.Section2.ReportObjects.Item("lnRestok1")
-                    Dim Box2 As LineObject = rpt.Section2.ReportObjects.Item("lnRestok2")
-                    Box1.ObjectFormat.EnableSuppress = True
-                    Box2.ObjectFormat.EnableSuppress = True
+                    Dim oLineRestock1 As LineObject = rpt.Section2.ReportObjects.Item("lnRestok1")
+                    Dim oLineRestock2 As LineObject = rpt.Section2.ReportObjects.Item("lnRestok2")
+                    oLineRestock1.ObjectFormat.EnableSuppress = True
+                    oLineRestock2.ObjectFormat.EnableSuppress = True
                     Dim drNegatives() As DataRow = dsInvprint.Tables(0).Select("Quantity < 0")
                     If drNegatives.Length > 0 Then
-                        Box1.ObjectFormat.EnableSuppress = False
-                        Box2.ObjectFormat.EnableSuppress = False
+                        oLineRestock1.ObjectFormat.EnableSuppress = False
+                        oLineRestock2.ObjectFormat.EnableSuppress = False
                     End If
                 Case 6
                     rpt = New rptInvoiceAlternateFormat4
