@@ -28,7 +28,7 @@ Partial Public Class frmDealerReturn
 
             dgvAuthorize.AllowUserToResizeColumns = True
 
-            dgvAuthorize.RowHeadersWidth = iObjectTypeID
+            dgvAuthorize.RowHeadersWidth = 22
             dgvAuthorize.DefaultCellStyle.WrapMode = DataGridViewTriState.True
 
             'clear existing column
