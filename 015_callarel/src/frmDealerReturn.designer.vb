@@ -252,14 +252,14 @@ Partial Class frmDealerReturn
         Me.tsmiAuthorized.BackColor = System.Drawing.Color.Transparent
         Me.tsmiAuthorized.Image = WinResourceFile.document_check
         Me.tsmiAuthorized.Name = "tsmiAuthorized"
-        Me.tsmiAuthorized.Size = New System.Drawing.Size(125, iObjectTypeID)
+        Me.tsmiAuthorized.Size = New System.Drawing.Size(125, 22)
         Me.tsmiAuthorized.Text = "Authorise"
         '
         'tsmiReject
         '
         Me.tsmiReject.Image = WinResourceFile.ss_m_icon_Return_Stock
         Me.tsmiReject.Name = "tsmiReject"
-        Me.tsmiReject.Size = New System.Drawing.Size(125, iObjectTypeID)
+        Me.tsmiReject.Size = New System.Drawing.Size(125, 22)
         Me.tsmiReject.Text = "Reject"
         '
         'btnNote
@@ -368,7 +368,7 @@ Partial Class frmDealerReturn
         Me.dgvAuthorize.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgvAuthorize.Location = New System.Drawing.Point(0, 0)
         Me.dgvAuthorize.Name = "dgvAuthorize"
-        Me.dgvAuthorize.RowHeadersWidth = iObjectTypeID
+        Me.dgvAuthorize.RowHeadersWidth = 22
         Me.dgvAuthorize.Size = New System.Drawing.Size(810, 301)
         Me.dgvAuthorize.TabIndex = 244
         '
