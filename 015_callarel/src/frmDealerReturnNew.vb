@@ -116,7 +116,7 @@ Public Class frmDealerReturnNew
             dgvAuthorize.MultiSelect = False
             dgvAuthorize.SelectionMode = DataGridViewSelectionMode.FullRowSelect
             dgvAuthorize.AllowUserToResizeColumns = True
-            dgvAuthorize.RowHeadersWidth = mObjectTypeID
+            dgvAuthorize.RowHeadersWidth = 22
             dgvAuthorize.DefaultCellStyle.WrapMode = DataGridViewTriState.True
 
             With dgvAuthorize.Columns
