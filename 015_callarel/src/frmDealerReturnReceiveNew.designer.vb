@@ -358,7 +358,7 @@ Partial Class frmDealerReturnReceiveNew
         Me.btnNavNext.FlatStyle = My.MySettings.Default.ButtonFlatStyle
         Me.btnNavNext.Location = New System.Drawing.Point(816, 52)
         Me.btnNavNext.Name = "btnNavNext"
-        Me.btnNavNext.Size = New System.Drawing.Size(iCreditNoteObjectTypeID, 23)
+        Me.btnNavNext.Size = New System.Drawing.Size(33, 23)
         Me.btnNavNext.TabIndex = 245
         Me.btnNavNext.Text = ">>"
         Me.btnNavNext.UseVisualStyleBackColor = False
@@ -373,7 +373,7 @@ Partial Class frmDealerReturnReceiveNew
         Me.btnNavPrevious.FlatStyle = My.MySettings.Default.ButtonFlatStyle
         Me.btnNavPrevious.Location = New System.Drawing.Point(0, 52)
         Me.btnNavPrevious.Name = "btnNavPrevious"
-        Me.btnNavPrevious.Size = New System.Drawing.Size(iCreditNoteObjectTypeID, 23)
+        Me.btnNavPrevious.Size = New System.Drawing.Size(33, 23)
         Me.btnNavPrevious.TabIndex = 244
         Me.btnNavPrevious.Text = "<<"
         Me.btnNavPrevious.UseVisualStyleBackColor = False
@@ -475,7 +475,7 @@ Partial Class frmDealerReturnReceiveNew
         Me.Label13.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label13.Location = New System.Drawing.Point(2, 28)
         Me.Label13.Name = "Label13"
-        Me.Label13.Size = New System.Drawing.Size(iCreditNoteObjectTypeID, 13)
+        Me.Label13.Size = New System.Drawing.Size(33, 13)
         Me.Label13.TabIndex = 202
         Me.Label13.Text = "Note:"
         '
