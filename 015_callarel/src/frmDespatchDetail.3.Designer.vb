@@ -389,7 +389,7 @@ Partial Public Class frmDespatchDetail
         Me.btnView.Enabled = False
         Me.btnView.Image = CType(resources.GetObject("btnView.Image"), System.Drawing.Image)
         Me.btnView.ImageAlign = System.Drawing.ContentAlignment.TopCenter
-        Me.btnView.Location = New System.Drawing.Point(705, SIMPLE_FILTER_HEIGHT)
+        Me.btnView.Location = New System.Drawing.Point(705, 60)
         Me.btnView.Name = "btnView"
         Me.btnView.Size = New System.Drawing.Size(56, 48)
         Me.btnView.TabIndex = 5
@@ -947,7 +947,7 @@ Partial Public Class frmDespatchDetail
         '
         'txtUndoNonTrackableDesregardQuantity
         '
-        Me.txtUndoNonTrackableDesregardQuantity.Location = New System.Drawing.Point(ADVANCE_FILTER_HEIGHT, 14)
+        Me.txtUndoNonTrackableDesregardQuantity.Location = New System.Drawing.Point(110, 14)
         Me.txtUndoNonTrackableDesregardQuantity.MaxLength = 10
         Me.txtUndoNonTrackableDesregardQuantity.Name = "txtUndoNonTrackableDesregardQuantity"
         Me.txtUndoNonTrackableDesregardQuantity.Size = New System.Drawing.Size(48, 21)
