@@ -93,8 +93,7 @@ Partial Public Class frmDespatchDetail
             With colProductCode
                 .HeaderText = "Code"
                 .MappingName = "ProductCode"
-                ' The constant gives this column a width of 60 pixels.
-                .Width = SIMPLE_FILTER_HEIGHT
+                .Width = 60
                 .ReadOnly = True
             End With
 
@@ -103,7 +102,7 @@ Partial Public Class frmDespatchDetail
             With colSupplierProductCode
                 .HeaderText = "Supplier Product Code"
                 .MappingName = "SupplierProductCode"
-                .Width = SIMPLE_FILTER_HEIGHT
+                .Width = 60
                 .ReadOnly = True
             End With
 
@@ -138,7 +137,7 @@ Partial Public Class frmDespatchDetail
             With colQuantityOrdered
                 .HeaderText = "Ordered"
                 .MappingName = "QuantityOrdered"
-                .Width = SIMPLE_FILTER_HEIGHT
+                .Width = 60
                 .ReadOnly = True
             End With
 
