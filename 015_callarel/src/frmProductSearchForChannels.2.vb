@@ -223,7 +223,7 @@ Partial Public Class frmProductSearchForChannels
         Me.cboBusinessType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboBusinessType.FormattingEnabled = True
         Me.cboBusinessType.Items.AddRange(New Object() {"All", "Only Main", "Only Sharer"})
-        Me.cboBusinessType.Location = New System.Drawing.Point(519, HANDSETHEIGHT)
+        Me.cboBusinessType.Location = New System.Drawing.Point(519, 85)
         Me.cboBusinessType.Name = "cboBusinessType"
         Me.cboBusinessType.Size = New System.Drawing.Size(275, 21)
         Me.cboBusinessType.TabIndex = 18
@@ -251,7 +251,7 @@ Partial Public Class frmProductSearchForChannels
         Me.cboTariffType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboTariffType.FormattingEnabled = True
         Me.cboTariffType.Items.AddRange(New Object() {"All", "Only Main", "Only Sharer"})
-        Me.cboTariffType.Location = New System.Drawing.Point(119, HANDSETHEIGHT)
+        Me.cboTariffType.Location = New System.Drawing.Point(119, 85)
         Me.cboTariffType.Name = "cboTariffType"
         Me.cboTariffType.Size = New System.Drawing.Size(275, 21)
         Me.cboTariffType.TabIndex = 14
@@ -569,7 +569,7 @@ Partial Public Class frmProductSearchForChannels
         '
         'optHandset
         '
-        Me.optHandset.Location = New System.Drawing.Point(409, HANDSETHEIGHT)
+        Me.optHandset.Location = New System.Drawing.Point(409, 85)
         Me.optHandset.Name = "optHandset"
         Me.optHandset.Size = New System.Drawing.Size(104, 32)
         Me.optHandset.TabIndex = 12
