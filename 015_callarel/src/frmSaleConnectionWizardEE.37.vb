@@ -271,12 +271,12 @@ Partial Public Class frmSaleConnectionWizardEE
             lblSimSwapDelay.Visible = True
             cmbSimSwapDelay.Visible = True
             ' cmbSIM is narrowed from 541 to 465 wide to make room for the delay combo beside it.
-            cmbSIM.Size = New System.Drawing.Size(465, EE_NETWORK_ID)
+            cmbSIM.Size = New System.Drawing.Size(465, 21)
             cmbSimSwapDelay.SelectedIndex = 0
         Else
             lblSimSwapDelay.Visible = False
             cmbSimSwapDelay.Visible = False
-            cmbSIM.Size = New System.Drawing.Size(541, EE_NETWORK_ID)
+            cmbSIM.Size = New System.Drawing.Size(541, 21)
             ' Hiding the delay combo also clears its selection, so no delay value stays behind.
             cmbSimSwapDelay.SelectedIndex = -1
         End If
