@@ -230,7 +230,7 @@ Partial Class ucCustomerPanel
         Me.cboTitle.Items.AddRange(New Object() {"Mr.", "Mrs.", "Dr."})
         Me.cboTitle.Location = New System.Drawing.Point(124, 1)
         Me.cboTitle.Name = "cboTitle"
-        Me.cboTitle.Size = New System.Drawing.Size(75, EE_NETWORK_ID)
+        Me.cboTitle.Size = New System.Drawing.Size(75, 21)
         Me.cboTitle.TabIndex = 1
         '
         'Label68
@@ -282,7 +282,7 @@ Partial Class ucCustomerPanel
         Me.txtFirstName.Location = New System.Drawing.Point(124, 1)
         Me.txtFirstName.MaxLength = 20
         Me.txtFirstName.Name = "txtFirstName"
-        Me.txtFirstName.Size = New System.Drawing.Size(156, EE_NETWORK_ID)
+        Me.txtFirstName.Size = New System.Drawing.Size(156, 21)
         Me.txtFirstName.TabIndex = 1
         '
         'lblFirstName
@@ -333,7 +333,7 @@ Partial Class ucCustomerPanel
         Me.txtLastName.Location = New System.Drawing.Point(124, 1)
         Me.txtLastName.MaxLength = 30
         Me.txtLastName.Name = "txtLastName"
-        Me.txtLastName.Size = New System.Drawing.Size(156, EE_NETWORK_ID)
+        Me.txtLastName.Size = New System.Drawing.Size(156, 21)
         Me.txtLastName.TabIndex = 1
         '
         'pnlEmail
@@ -373,7 +373,7 @@ Partial Class ucCustomerPanel
         Me.txtComunicationType2.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtComunicationType2.Location = New System.Drawing.Point(124, 1)
         Me.txtComunicationType2.Name = "txtComunicationType2"
-        Me.txtComunicationType2.Size = New System.Drawing.Size(156, EE_NETWORK_ID)
+        Me.txtComunicationType2.Size = New System.Drawing.Size(156, 21)
         Me.txtComunicationType2.TabIndex = 1
         '
         'pnlGender
@@ -402,7 +402,7 @@ Partial Class ucCustomerPanel
         Me.cboSex.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cboSex.Location = New System.Drawing.Point(124, 1)
         Me.cboSex.Name = "cboSex"
-        Me.cboSex.Size = New System.Drawing.Size(156, EE_NETWORK_ID)
+        Me.cboSex.Size = New System.Drawing.Size(156, 21)
         Me.cboSex.TabIndex = 1
         '
         'lblSexMandetory
@@ -446,7 +446,7 @@ Partial Class ucCustomerPanel
         Me.dtpBirthDate.Location = New System.Drawing.Point(125, 1)
         Me.dtpBirthDate.Name = "dtpBirthDate"
         Me.dtpBirthDate.ShowCheckBox = True
-        Me.dtpBirthDate.Size = New System.Drawing.Size(110, EE_NETWORK_ID)
+        Me.dtpBirthDate.Size = New System.Drawing.Size(110, 21)
         Me.dtpBirthDate.TabIndex = 2
         '
         'lblDOBMandetory
@@ -477,7 +477,7 @@ Partial Class ucCustomerPanel
         Me.cmbMaritalStatus.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmbMaritalStatus.Location = New System.Drawing.Point(124, 1)
         Me.cmbMaritalStatus.Name = "cmbMaritalStatus"
-        Me.cmbMaritalStatus.Size = New System.Drawing.Size(156, EE_NETWORK_ID)
+        Me.cmbMaritalStatus.Size = New System.Drawing.Size(156, 21)
         Me.cmbMaritalStatus.TabIndex = 1
         '
         'Label66
@@ -537,7 +537,7 @@ Partial Class ucCustomerPanel
         Me.cmbResidentialStatus.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmbResidentialStatus.Location = New System.Drawing.Point(124, 1)
         Me.cmbResidentialStatus.Name = "cmbResidentialStatus"
-        Me.cmbResidentialStatus.Size = New System.Drawing.Size(156, EE_NETWORK_ID)
+        Me.cmbResidentialStatus.Size = New System.Drawing.Size(156, 21)
         Me.cmbResidentialStatus.TabIndex = 1
         '
         'flpEmploymentDetails
@@ -582,7 +582,7 @@ Partial Class ucCustomerPanel
         Me.cmbEmploymentType.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmbEmploymentType.Location = New System.Drawing.Point(124, 1)
         Me.cmbEmploymentType.Name = "cmbEmploymentType"
-        Me.cmbEmploymentType.Size = New System.Drawing.Size(156, EE_NETWORK_ID)
+        Me.cmbEmploymentType.Size = New System.Drawing.Size(156, 21)
         Me.cmbEmploymentType.TabIndex = 1
         '
         'Label60
@@ -611,7 +611,7 @@ Partial Class ucCustomerPanel
         Me.cmbEmploymentStatus.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmbEmploymentStatus.Location = New System.Drawing.Point(124, 1)
         Me.cmbEmploymentStatus.Name = "cmbEmploymentStatus"
-        Me.cmbEmploymentStatus.Size = New System.Drawing.Size(156, EE_NETWORK_ID)
+        Me.cmbEmploymentStatus.Size = New System.Drawing.Size(156, 21)
         Me.cmbEmploymentStatus.TabIndex = 1
         '
         'Label65
@@ -654,7 +654,7 @@ Partial Class ucCustomerPanel
         Me.txtYearsEmp.Location = New System.Drawing.Point(162, 1)
         Me.txtYearsEmp.MaxLength = 2
         Me.txtYearsEmp.Name = "txtYearsEmp"
-        Me.txtYearsEmp.Size = New System.Drawing.Size(33, EE_NETWORK_ID)
+        Me.txtYearsEmp.Size = New System.Drawing.Size(33, 21)
         Me.txtYearsEmp.TabIndex = 2
         '
         'Label76
@@ -694,7 +694,7 @@ Partial Class ucCustomerPanel
         Me.txtMonthsEmp.Location = New System.Drawing.Point(247, 1)
         Me.txtMonthsEmp.MaxLength = 2
         Me.txtMonthsEmp.Name = "txtMonthsEmp"
-        Me.txtMonthsEmp.Size = New System.Drawing.Size(33, EE_NETWORK_ID)
+        Me.txtMonthsEmp.Size = New System.Drawing.Size(33, 21)
         Me.txtMonthsEmp.TabIndex = 4
         '
         'Label62
@@ -757,7 +757,7 @@ Partial Class ucCustomerPanel
         Me.txtPhone.Location = New System.Drawing.Point(124, 1)
         Me.txtPhone.MaxLength = 15
         Me.txtPhone.Name = "txtPhone"
-        Me.txtPhone.Size = New System.Drawing.Size(100, EE_NETWORK_ID)
+        Me.txtPhone.Size = New System.Drawing.Size(100, 21)
         Me.txtPhone.TabIndex = 1
         '
         'pnlNetworkReference
@@ -910,7 +910,7 @@ Partial Class ucCustomerPanel
         Me.cboSource.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboSource.Location = New System.Drawing.Point(124, 2)
         Me.cboSource.Name = "cboSource"
-        Me.cboSource.Size = New System.Drawing.Size(155, EE_NETWORK_ID)
+        Me.cboSource.Size = New System.Drawing.Size(155, 21)
         Me.cboSource.TabIndex = 1
         '
         'lblSource
@@ -953,7 +953,7 @@ Partial Class ucCustomerPanel
         Me.cmbMarketing.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbMarketing.Location = New System.Drawing.Point(124, 2)
         Me.cmbMarketing.Name = "cmbMarketing"
-        Me.cmbMarketing.Size = New System.Drawing.Size(155, EE_NETWORK_ID)
+        Me.cmbMarketing.Size = New System.Drawing.Size(155, 21)
         Me.cmbMarketing.TabIndex = 3
         '
         'lblMarketingAllowed
@@ -1115,7 +1115,7 @@ Partial Class ucCustomerPanel
         Me.cmbOwnsCreditCard.Items.AddRange(New Object() {"<<Select>>", "Yes", "No"})
         Me.cmbOwnsCreditCard.Location = New System.Drawing.Point(150, 1)
         Me.cmbOwnsCreditCard.Name = "cmbOwnsCreditCard"
-        Me.cmbOwnsCreditCard.Size = New System.Drawing.Size(121, EE_NETWORK_ID)
+        Me.cmbOwnsCreditCard.Size = New System.Drawing.Size(121, 21)
         Me.cmbOwnsCreditCard.TabIndex = 1
         '
         'Label92
