@@ -52,7 +52,7 @@ Partial Public Class frmRetailNew
                 Dim drCreditCheck As DataRow = drCreditCheckRows(0)
 
                 If Not drCreditCheck("isPrePay") Then
-                    Dim drProductTypeRows As DataRow() = dtProduct.Select("ProductTypeID=" & EE_EBUSINESS_PROCESS_ID)
+                    Dim drProductTypeRows As DataRow() = dtProduct.Select("ProductTypeID=14")
                     If drProductTypeRows.Length > 0 Then
                         'delete every row
                         Dim drNWSaleIDRows As DataRow() = dtCreditCheck.Select("CreditCheckID=" & iCreditCheckID)

@@ -343,9 +343,9 @@ Partial Public Class frmRetailNew
                             Dim drGetItem() As DataRow = dtProduct.Select("ProductID =" & Drv.Item("ProductID").ToString())
                             Dim dr As DataRow
                             For Each dr In drGetItem
-                                ' Lines of product type EE_EBUSINESS_PROCESS_ID have all editing
+                                ' Lines of product type 14 have all editing
                                 ' locked, overriding the settings above.
-                                If dr("ProductTypeID") = EE_EBUSINESS_PROCESS_ID Then
+                                If dr("ProductTypeID") = 14 Then
                                     txtEditQty.Enabled = False
                                     btnApplyPrice.Enabled = False
                                     btnApplyCB.Enabled = False

@@ -21,12 +21,12 @@ Partial Public Class frmSaleConnectionWizardEE
             ' With no network sale ID yet and automatic registration ticked, the deposit rows are
             ' collected but no item is chosen.
             If mstrNetworkSaleID = "" And chkRegisterConAuto.Checked Then
-                mdrDeositItem = dtProduct.Select("ProductTypeID=" & EE_EBUSINESS_PROCESS_ID)
+                mdrDeositItem = dtProduct.Select("ProductTypeID=14")
 
                 Return True
 
             ElseIf cmbCreditStatus.SelectedValue = 3 Then
-                mdrDeositItem = dtProduct.Select("ProductTypeID=" & EE_EBUSINESS_PROCESS_ID)
+                mdrDeositItem = dtProduct.Select("ProductTypeID=14")
                 If mdrDeositItem.Length = 0 Then
                     ' If no deposit item is downloaded, this blocks only when a non-zero deposit
                     ' is shown; a blank label counts as 0.
@@ -130,7 +130,7 @@ Partial Public Class frmSaleConnectionWizardEE
             Else
                 ' For other credit statuses the rows are collected but no item is picked, and the
                 ' step passes.
-                mdrDeositItem = dtProduct.Select("ProductTypeID=" & EE_EBUSINESS_PROCESS_ID)
+                mdrDeositItem = dtProduct.Select("ProductTypeID=14")
                 Return True
             End If
 
