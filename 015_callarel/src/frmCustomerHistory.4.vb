@@ -51,6 +51,7 @@ Partial Public Class frmCustomerHistory
             Dim m As New IO.MemoryStream(b)
             m.Seek(0, IO.SeekOrigin.Begin)
             Dim f As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+            f.Binder = New DataSetBinder()
             oret = f.Deserialize(m)
             Decompress = oret
         Catch ex As Exception

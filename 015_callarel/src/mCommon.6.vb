@@ -202,6 +202,7 @@ Partial Public Module mCommon
             oMemoryStream.Seek(0, SeekOrigin.Begin)
             DS.RemotingFormat = SerializationFormat.Binary
             Dim f As New BinaryFormatter()
+            f.Binder = New DataSetBinder()
             len = oMemoryStream.Length
             DS = CType(f.Deserialize(oMemoryStream), DataSet)
             Return DS

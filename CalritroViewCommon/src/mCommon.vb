@@ -253,6 +253,7 @@ Public Module mCommon
                 len = CInt(oPlain.Length)
                 oPlain.Position = 0
                 Dim f As New BinaryFormatter()
+                f.Binder = New DataSetBinder()
                 Return CType(f.Deserialize(oPlain), DataSet)
             End Using
         Catch ex As Exception
@@ -261,3 +262,21 @@ Public Module mCommon
     End Function
 
 End Module
+
+''' <summary>
+''' Lets the BinaryFormatter make only the types that a DataSet's binary form holds, so the bytes
+''' that come from the server cannot name any other type to be made.
+''' </summary>
+Public Class DataSetBinder
+    Inherits System.Runtime.Serialization.SerializationBinder
+
+    Private Shared ReadOnly mCollectionTypes As Type() = {GetType(ArrayList), GetType(BitArray), GetType(Hashtable), GetType(Guid), GetType(Version)}
+
+    Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+        Dim oType As Type = Type.GetType(typeName & ", " & assemblyName)
+        If oType Is Nothing OrElse Not ((oType.Assembly Is GetType(DataSet).Assembly AndAlso oType.Namespace = "System.Data") OrElse Array.IndexOf(mCollectionTypes, oType) >= 0) Then
+            Throw New System.Runtime.Serialization.SerializationException("The data holds a type that is not a data set's: " & typeName)
+        End If
+        Return oType
+    End Function
+End Class
