@@ -1,5 +1,7 @@
 Option Compare Text
 Imports System.Net
+Imports System.Security.Cryptography
+Imports System.Text
 Imports Calritro.View.Common
 Public Class frmProxySetting
 
@@ -39,7 +41,7 @@ Public Class frmProxySetting
                 SaveSetting("calritro", "Connection", "netProxyPort", ntxtPort.Text.Trim)
                 SaveSetting("calritro", "Connection", "netDomainNnme", txtDomain.Text.Trim)
                 SaveSetting("calritro", "Connection", "netUserName", txtUserName.Text.Trim)
-                SaveSetting("calritro", "Connection", "netPassword", txtPassword.Text.Trim)
+                SaveSetting("calritro", "Connection", "netPassword", Convert.ToBase64String(ProtectedData.Protect(Encoding.UTF8.GetBytes(txtPassword.Text.Trim), Nothing, DataProtectionScope.CurrentUser)))
                 networkAuthentication = New NetworkCredential(txtUserName.Text.Trim, txtPassword.Text.Trim, txtDomain.Text.Trim)
                 proxy = New WebProxy(txtHTTP.Text.Trim, CInt(ntxtPort.Text.Trim))
             End If
@@ -47,6 +49,14 @@ Public Class frmProxySetting
             oWS.Proxy = proxy
         Catch ex As Exception
             Throw ex
+        End Try
+    End Function
+    ' The password is kept protected for this user (DPAPI); one saved before in plain text is read as it is.
+    Private Function UnprotectPassword(ByVal sSaved As String) As String
+        Try
+            Return Encoding.UTF8.GetString(ProtectedData.Unprotect(Convert.FromBase64String(sSaved), Nothing, DataProtectionScope.CurrentUser))
+        Catch ex As Exception
+            Return sSaved
         End Try
     End Function
     Private Function SetControlStatus(ByVal bEnabled As Boolean) As Boolean
@@ -61,7 +71,7 @@ Public Class frmProxySetting
         Try
             chkUseDefault.Checked = GetSetting("calritro", "Connection", "IsDefaultCredentials", "True") = "True"
             txtUserName.Text = GetSetting("calritro", "Connection", "netUserName", "")
-            txtPassword.Text = GetSetting("calritro", "Connection", "netPassword", "")
+            txtPassword.Text = UnprotectPassword(GetSetting("calritro", "Connection", "netPassword", ""))
             txtDomain.Text = GetSetting("calritro", "Connection", "netDomainNnme", "")
             txtHTTP.Text = GetSetting("calritro", "Connection", "netProxyServer", "")
             ntxtPort.Text = GetSetting("calritro", "Connection", "netProxyPort", "")

@@ -58,4 +58,36 @@ Public Class LoginServerTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ProxySettings_KeepThePasswordOutOfPlainTextAndShowItAgain()
+        Dim sNames As String() = {"IsDefaultCredentials", "netProxyServer", "netProxyPort", "netDomainNnme", "netUserName", "netPassword"}
+        Dim sSaved As String() = sNames.Select(Function(sName) GetSetting("calritro", "Connection", sName, "")).ToArray()
+        Calritro.View.Common.Common.oWS = New Calritro.View.Common.ws.wsMain()
+        Try
+            Using frm As New callarel.frmProxySetting()
+                frm.Show()
+                Member(Of CheckBox)(frm, "chkUseDefault").Checked = False
+                Member(Of TextBox)(frm, "txtHTTP").Text = "proxy.local"
+                Member(Of TextBox)(frm, "ntxtPort").Text = "8080"
+                Member(Of TextBox)(frm, "txtUserName").Text = "ann"
+                Member(Of TextBox)(frm, "txtPassword").Text = "Secret1"
+                Member(Of Button)(frm, "btnSave").PerformClick()
+            End Using
+            Assert.NotEqual("Secret1", GetSetting("calritro", "Connection", "netPassword", ""))
+            Using frm As New callarel.frmProxySetting()
+                frm.Show()
+                Assert.Equal("Secret1", Member(Of TextBox)(frm, "txtPassword").Text)
+            End Using
+        Finally
+            Calritro.View.Common.Common.oWS = Nothing
+            For i As Integer = 0 To sNames.Length - 1
+                If sSaved(i) <> "" Then
+                    SaveSetting("calritro", "Connection", sNames(i), sSaved(i))
+                ElseIf GetSetting("calritro", "Connection", sNames(i), "") <> "" Then
+                    DeleteSetting("calritro", "Connection", sNames(i))
+                End If
+            Next
+        End Try
+    End Sub
+
 End Class
