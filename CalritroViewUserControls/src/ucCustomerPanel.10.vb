@@ -191,12 +191,12 @@ Partial Public Class ucCustomerPanel
             End If
 
 
-            If txtPhone.Text.Trim = "" Then
+            If txtExistingPhone.Text.Trim = "" Then
                 Exit Sub
             End If
 
-            If ValidatePhoneNumber(txtPhone.Text.Trim, True) = False Then
-                txtPhone.Focus()
+            If ValidatePhoneNumber(txtExistingPhone.Text.Trim, True) = False Then
+                txtExistingPhone.Focus()
                 tcConnectionWizard.SelectedIndex = 4
                 e.Cancel = True
                 Exit Sub

@@ -108,4 +108,36 @@ Public Class UserControlsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CustomerPanel_LeavingAShortExistingMobileNumberAsksForItsDigitsAndKeepsTheFocus()
+        Calritro.View.Common.cSession.CompanyData = Nothing
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            Using oForm As New Form, oTabs As New TabControl, oOther As New TextBox, oPanel As New ucCustomerPanel With {.Top = 30}
+                For i As Integer = 0 To 4
+                    oTabs.TabPages.Add(New TabPage)
+                Next
+                oTabs.SelectedIndex = 4
+                oPanel.setTabControl(oTabs)
+                oForm.Controls.Add(oOther)
+                oForm.Controls.Add(oPanel)
+                oForm.Show()
+                Application.DoEvents()
+                ' The wizards open the panel's boxes once a customer is attached.
+                oPanel.SetCustomerScreen(True)
+                ' The main phone box is empty; only the existing mobile is typed, too short.
+                oPanel.txtExistingPhone.Focus()
+                oPanel.txtExistingPhone.Text = "0770090"
+                oOther.Focus()
+                Application.DoEvents()
+                Assert.Contains("digits for the phone number", lstMessages.Single())
+                Assert.True(oPanel.txtExistingPhone.Focused)
+                oForm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+        End Try
+    End Sub
+
 End Class
