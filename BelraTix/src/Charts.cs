@@ -264,10 +264,10 @@ namespace BelraTix
                 else if (decSeries1_Value < 0 && decSeries2_Value >= 0)
                 {
                     decDrawSeries1_Value = 0;
-                    // When the two values cancel, the sum would be zero, so the non-negative side
-                    // is set to 1 instead of dividing. The case where both values are negative
-                    // matches no branch and leaves both shares 0.
-                    if (decSeries2_Value == System.Math.Abs(decSeries1_Value))
+                    // The negative side counts as zero, so any positive other side takes the whole
+                    // bar; a zero one stays 0. The case where both values are negative matches no
+                    // branch and leaves both shares 0.
+                    if (decSeries2_Value > 0)
                     {
                         decDrawSeries2_Value = 1;
                     }
@@ -278,7 +278,7 @@ namespace BelraTix
                 }
                 else if (decSeries1_Value >= 0 && decSeries2_Value < 0)
                 {
-                    if (decSeries1_Value == System.Math.Abs(decSeries2_Value))
+                    if (decSeries1_Value > 0)
                     {
                         decDrawSeries1_Value = 1;
                     }
@@ -429,7 +429,7 @@ namespace BelraTix
                 else if (decSeries1_Value < 0 && decSeries2_Value >= 0)
                 {
                     decDrawSeries1_Value = 0;
-                    if (decSeries2_Value == System.Math.Abs(decSeries1_Value))
+                    if (decSeries2_Value > 0)
                     {
                         decDrawSeries2_Value = 1;
                     }
@@ -440,7 +440,7 @@ namespace BelraTix
                 }
                 else if (decSeries1_Value >= 0 && decSeries2_Value < 0)
                 {
-                    if (decSeries1_Value == System.Math.Abs(decSeries2_Value))
+                    if (decSeries1_Value > 0)
                     {
                         decDrawSeries1_Value = 1;
                     }

@@ -70,6 +70,23 @@ namespace Calritro.Tests
         }
 
         [Fact]
+        public void ANegativeValueIsDrawnAsZero()
+        {
+            // Below zero and a different size from the other value: drawn as 0 against 2, "100%".
+            ChartFolder();
+            Func<decimal, string> colours = current => new Charts( mPhysicalPath ).DrawBar_SingleLinePercentage( "Current", current, Color.Red, "Difference", 2, Color.Blue, Color.Navy, 200, 20, ChartFileFormats.Png );
+            foreach ( Func<decimal, string> draw in new Func<decimal, string>[] { colours, current => DrawBar( current, 2 ) } )
+            {
+                using ( Bitmap negative = new Bitmap( draw( -12 ) ) )
+                using ( Bitmap zero = new Bitmap( draw( 0 ) ) )
+                {
+                    for ( int x = 0; x < 200; x++ )
+                        for ( int y = 0; y < 20; y++ ) Assert.Equal( zero.GetPixel( x, y ), negative.GetPixel( x, y ) );
+                }
+            }
+        }
+
+        [Fact]
         public void DrawingRemovesChartFilesOlderThanFiveMinutes()
         {
             string old = Path.Combine( ChartFolder(), "old.Png" ), recent = Path.Combine( ChartFolder(), "recent.Png" );
