@@ -50,10 +50,10 @@ Partial Public Class frmCustomerPayment
                         ' against mdecTotalAmount, not mdecTotalAmountBase.
                         decpayment += CDec(drow("Amount")) * CType(rdoCurrecyCustomer.Tag, CurrencyDetails).ExchangeRate
                     Next
-                    ' Pending subtracts the absolute value of the payments while Paid shows the
-                    ' signed sum, so a negative total still reduces the pending amount (total 80,
-                    ' payments -20 gives pending 60, paid -20).
-                    txtAmountPending.Amount = mdecTotalAmount - Math.Abs(decpayment)
+                    ' Pending subtracts the signed sum of the payments, as in base currency, so a
+                    ' refund raises the pending amount (total 80, payments -20 gives pending 100,
+                    ' paid -20).
+                    txtAmountPending.Amount = mdecTotalAmount - decpayment
                     txtAmountPaid.Amount = decpayment
                     txtTotalAmount.Amount = mdecTotalAmount
                 End If

@@ -1545,4 +1545,29 @@ Public Class TillTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A refund (a payment of -20) against a total of 80, shown in the customer's currency at a rate
+    ''' of 1, leaves 100 pending, as the base currency shows it.
+    ''' </summary>
+    <Fact>
+    Public Sub CustomerPayment_ARefundShownInTheCustomerCurrencyRaisesThePending()
+        Using frm As New callarel.frmCustomerPayment()
+            Dim eFlags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+            Dim ds As New DataSet
+            Table(ds, "tblPayment", "", "Amount,ExchangeAmount,ExchangeRate").Rows.Add(-20D, 0D, 1D)
+            GetType(callarel.frmCustomerPayment).GetField("mdspayments", eFlags).SetValue(frm, ds)
+            GetType(callarel.frmCustomerPayment).GetField("mdecTotalAmount", eFlags).SetValue(frm, 80D)
+            GetType(callarel.frmCustomerPayment).GetField("mdecTotalAmountBase", eFlags).SetValue(frm, 80D)
+            Dim dgv As DataGridView = CType(frm.Controls.Find("dgvPayment", True)(0), DataGridView)
+            dgv.Columns.Add("Amount", "Amount")
+            dgv.Columns.Add("ExchangeAmount", "ExchangeAmount")
+            Dim rdoCustomer As RadioButton = CType(frm.Controls.Find("rdoCurrecyCustomer", True)(0), RadioButton)
+            rdoCustomer.Tag = New callarel.frmCustomerPayment.CurrencyDetails With {.ExchangeRate = 1D, .Symbol = "$"}
+            CType(frm.Controls.Find("rdoCurrecyBase", True)(0), RadioButton).Checked = False
+            rdoCustomer.Checked = True
+            GetType(callarel.frmCustomerPayment).GetMethod("ConvertTOForienCurrency", eFlags).Invoke(frm, Nothing)
+            Assert.Equal(100D, CType(frm.Controls.Find("txtAmountPending", True)(0), callarel.CurrencyTextBox).Amount)
+        End Using
+    End Sub
+
 End Class
