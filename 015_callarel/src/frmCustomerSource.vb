@@ -165,9 +165,11 @@ Public Class frmCustomerSource
     ''' function to save the changes in the dataset to the server database
 
     Private Sub btnSave_Click(sender As System.Object, e As System.EventArgs) Handles btnSave.Click
+        Dim dsShown As DataSet = mdsCustomerSource
         SaveChanges()
-        ' Runs even when SaveChanges exits early on a blank name, so the pending edits are
-        ' replaced by the server list. If SaveChanges throws, the reload is skipped.
+        ' Only a save replaces the set; a refused one (blank name or flagged cell) keeps the grid
+        ' and its pending edits. If SaveChanges throws, the reload is skipped.
+        If mdsCustomerSource Is dsShown Then Exit Sub
         LoadCustomerSourse()
         AddToGrid()
     End Sub

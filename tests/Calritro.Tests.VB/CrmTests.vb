@@ -1060,6 +1060,14 @@ Public Class CrmTests
     End Sub
 
     <Fact>
+    Public Sub CustomerSource_ASaveRefusedForABlankNameKeepsTheRowInTheGrid()
+        Dim sResult As String = AddedAndSaved(New callarel.frmCustomerSource, "dgvResults", "CustomerTypeID,Description", 1, "Found us online")
+        Assert.Contains("Name cannot be blank.", sResult)
+        Assert.DoesNotContain("SourceUpdate", sResult)
+        Assert.Contains("1//Found us online", sResult)
+    End Sub
+
+    <Fact>
     Public Sub CustomerDeliveryStatus_ANewStatusIsSavedWithItsTypeAndOneWithoutRefused()
         Dim sResult As String = AddedAndSaved(New callarel.frmCustomerDeliveryStatus, "dgvDetails", "Name,Description,CustomerDeliveryStatusTypeID", "Returned", "Sent back by the courier", 2)
         Assert.Contains("CustomerDeliveryStatusUpdate dsChanges=DataSet[tblCustomerDeliveryStatus(1)]", sResult)
