@@ -399,9 +399,9 @@ Partial Public Class frmDealer
                 Dim default_length_ending = txtComment.Find("By", lastLBLocation, iSearchString, RichTextBoxFinds.None)
                 lastLBLocation = iSearchString
                 ' Scanning resumes 128 characters past the separator; once that reaches the end of
-                ' the text the function returns at once.
+                ' the text the loop ends.
                 start = iSearchString + 128
-                If start >= iMaxText Then Exit Function
+                If start >= iMaxText Then Exit Do
                 ' Dropping line feeds from the first start characters gives the offset without
                 ' them. With start at 200 and five line feeds, the stripped text is 195 long,
                 ' newLine is 5 and noLB is 195.

@@ -302,6 +302,27 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A dealer whose note ends with an entry left empty (its separator the last line): opening the
+    ''' Notes tab puts the note back to read-only (no right 210) and the cursor back to normal.
+    ''' </summary>
+    <Fact>
+    Public Sub Dealer_ANoteEndingInAnEmptyEntryIsLeftReadOnly()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frmSearch As New callarel.frmDealerSearch(), frm As New callarel.frmDealer(1, True)
+                              frm.SalestarOwner = frmSearch
+                              frm.Show()
+                              Application.DoEvents()
+                              Dim txtComment As TextBoxBase = DealersTests.Control(Of TextBoxBase)(frm, "txtComment")
+                              txtComment.Text = "by Ann Smith on 01/Dec/2026 10:00" & vbLf & New String("-"c, 127) & vbLf
+                              DealersTests.Control(Of TabControl)(frm, "tcCustomer").SelectedIndex = 8
+                              Application.DoEvents()
+                              Assert.True(txtComment.ReadOnly)
+                              Assert.Equal(cSession.NormalMousePointer, frm.Cursor)
+                          End Using
+                      End Sub)
+    End Sub
+
     ''' <summary>Acme opened from the dealer search, each text box named typed (name, text, ...) and saved, then opened again: those boxes' texts, joined by ", ".</summary>
     Private Shared Function AcmeSavedAndReopened(ByVal lstMessages As List(Of String), ByVal ParamArray arrTyped() As String) As String
         Using frmSearch As New callarel.frmDealerSearch(), frm As New callarel.frmDealer(1, True)
