@@ -224,8 +224,8 @@ Partial Public Class frmDealerPayments
                 SetImageSize(printreport)
                 printreport.PrintOptions.PrinterName = cSession.ReportPrinter
                 printreport.PrintOptions.PaperSize = PaperSize.PaperA4
-                ' One collated copy; start and end pages of 0 print every page.
-                printreport.PrintToPrinter(1, True, 0, 0)
+                ' The set number of collated copies; start and end pages of 0 print every page.
+                printreport.PrintToPrinter(Copies, True, 0, 0)
             End If
 
         Catch ex As Exception
