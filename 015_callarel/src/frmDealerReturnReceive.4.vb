@@ -48,7 +48,7 @@ Partial Public Class frmDealerReturnReceive
                 .Add(mCommon.AddDataGridViewColumn("Network Disconnection Code", "NetworkDisconnectionCode", 275, DataGridViewContentAlignment.TopLeft, True, mCommon.GridColumnType.TextColumn, , , , , , , , , False))
                 .Add(mCommon.AddDataGridViewColumn("Disconnected Date", "DisconnectedDate", 100, DataGridViewContentAlignment.TopLeft, True, mCommon.GridColumnType.Calender, "dd/MMM/yyyy", , , , , , , , False))
                 .Add(mCommon.AddDataGridViewColumn("Supplier Return Window", "ReturnWindow", 150, DataGridViewContentAlignment.TopLeft, True, mCommon.GridColumnType.TextColumn, , , , , , , , , False))
-                .Add(mCommon.AddDataGridViewColumn("Supplier Product Code", "OurProductCode", 90, DataGridViewContentAlignment.TopLeft, True, mCommon.GridColumnType.TextColumn, , , , , , , , , False))
+                .Add(mCommon.AddDataGridViewColumn("Supplier Product Code", "DealerProductCode", 90, DataGridViewContentAlignment.TopLeft, True, mCommon.GridColumnType.TextColumn, , , , , , , , , False))
                 .Add(mCommon.AddDataGridViewColumn("Return Reason", "ReturnReasonID", 150, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.ComboColumn, , , ReturnReasonList, "ReturnReason", "ReturnReasonID", , , , False))
                 .Add(mCommon.AddDataGridViewColumn("Return Comment", "ReturnComment", 175, DataGridViewContentAlignment.TopLeft, True, mCommon.GridColumnType.TextColumn, , , , , , , , , False))
                 .Add(mCommon.AddDataGridViewColumn("Connection Reference", "ConnectionReference", 100, DataGridViewContentAlignment.TopLeft, True, mCommon.GridColumnType.TextColumn, , , , , , , , , False))

@@ -291,7 +291,7 @@ Partial Public Class frmDealerReturnReceiveNew
                 .Add(mCommon.AddDataGridViewColumn("Network Disconnection Code", "NetworkDisconnectionCode", 275, DataGridViewContentAlignment.TopLeft, True, , , , , , , , , , False))
                 .Add(mCommon.AddDataGridViewColumn("Disconnected Date", "DisconnectedDate", 100, DataGridViewContentAlignment.TopLeft, True, mCommon.GridColumnType.Calender, "dd/MMM/yyyy", , , , , , , , False))
                 .Add(mCommon.AddDataGridViewColumn("Supplier Return Window", "ReturnWindow", 150, DataGridViewContentAlignment.TopLeft, True, , , , , , , , , , False))
-                .Add(mCommon.AddDataGridViewColumn("Supplier Product Code", "OurProductCode", 90, DataGridViewContentAlignment.TopLeft, True, , , , , , , , , , False))
+                .Add(mCommon.AddDataGridViewColumn("Supplier Product Code", "DealerProductCode", 90, DataGridViewContentAlignment.TopLeft, True, , , , , , , , , , False))
                 ' Needs dsReturnReason loaded with tblReturnReason before this runs.
                 .Add(mCommon.AddDataGridViewColumn("Return Reason", "ReturnReasonID", 150, DataGridViewContentAlignment.MiddleLeft, True, mCommon.GridColumnType.ComboColumn, , , dsReturnReason.Tables("tblReturnReason").DefaultView, "ReturnReason", "ReturnReasonID", DataGridViewColumnSortMode.Automatic, 0, Nothing, False))
                 .Add(mCommon.AddDataGridViewColumn("Return Comment", "ReturnComment", 175, DataGridViewContentAlignment.TopLeft, True, , , , , , , , , , False))

@@ -26,6 +26,24 @@ Partial Public Class MainTests
     End Sub
 
     ''' <summary>
+    ''' Dealer returns to receive: the receive screen's Supplier Product Code column shows the code the
+    ''' dealer gave the returned item, not our own product code again.
+    ''' </summary>
+    <Fact>
+    Public Sub Manager_DealerReturnReceivePending_TheSupplierProductCodeIsTheDealers()
+        Dim sLog As String = Nothing, sCode As String = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(44, "btnDealerReturnReceive", sLog,
+                                                                 oOnScreen:=Sub(oForm)
+                                                                                Dim dgv As DataGridView = CType(oForm.Controls.Find("dgvDealerReturnReceive", True)(0), DataGridView)
+                                                                                sCode = Convert.ToString(dgv.Rows(0).Cells(dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.HeaderText = "Supplier Product Code").Index).Value)
+                                                                                oForm.Close()
+                                                                            End Sub,
+                                                                 oOnData:=Sub(ds) ds.Tables("tblDealerReturnDetail44").Columns.Add("DealerProductCode").Table.Rows(0)("DealerProductCode") = "DP1")
+        Assert.Empty(lstMessages)
+        Assert.Equal("DP1", sCode)
+    End Sub
+
+    ''' <summary>
     ''' Dealer returns to receive: on the receive screen Receive All takes the returned item into the
     ''' default return location and Complete saves the receipt with its credit note
     ''' (DealerReturnSaleOrderSaveWithTransactionByte, completed, with the invoice), after which the
