@@ -140,7 +140,7 @@ Partial Public Class frmDealsDetails
                                 .Item("ProductCode") = drProductToAdd(0)("ProductCode")
                                 .Item("ProductName") = drProductToAdd(0)("Name")
 
-                                If iDealId = 0 Then
+                                If iDealId = 0 OrElse mDeals.Tables(sDealItemTable).Select("DealID = " & iDealId & " and ProductID = " & .Item("ProductID")).Length = 0 Then
                                     drComponent = dtConnectionComponent.Select("ProductID = " & mSelectedProductIDs(_iProduct))
                                     If drProductToAdd(0)("ProductTypeID") = ComponentType.Connection Or drProductToAdd(0)("ProductTypeID") = ComponentType.Tariff Then
                                         miConnectionDuration = IIf(IsDBNull(mdtProductClass.Select("ProductClassID=" & drProductToAdd(0)("ProductClassID"))(0)("ConnectionDuration")), 0, mdtProductClass.Select("ProductClassID=" & drProductToAdd(0)("ProductClassID"))(0)("ConnectionDuration"))
@@ -280,10 +280,11 @@ Partial Public Class frmDealsDetails
                             mdtSelectProduct.Rows.Add(_dr)
                         Else
                             Dim _selectedRow As DataRow = drSelProduct(0)
-                            ' An existing grid row for a new deal has only Qty, Price, Total and
-                            ' the VAT columns reset. Commission, Cost, CashBack, IsConnection and
-                            ' IsTariff keep the values they already had.
-                            If iDealId = 0 Then
+                            ' An existing grid row for a new deal, or one the stored deal has no
+                            ' item for, has only Qty, Price, Total and the VAT columns reset.
+                            ' Commission, Cost, CashBack, IsConnection and IsTariff keep the
+                            ' values they already had.
+                            If iDealId = 0 OrElse mDeals.Tables(sDealItemTable).Select("DealID = " & iDealId & " and ProductID = " & _selectedRow.Item("ProductID")).Length = 0 Then
                                 _selectedRow.Item("Qty") = 1
                                 _selectedRow.Item("Price") = Math.Round(CDec(drProductToAdd(0)("SellingPrice")), 8)
                                 _selectedRow.Item("Total") = Math.Round(CDec(_selectedRow.Item("Price") * _selectedRow.Item("Qty")), 8)
