@@ -172,14 +172,14 @@ Partial Public Class frmDespatchN
                                 ' Example: BackOrderQty 5 and ManuallyUnallocatedQty 2 leave 3
                                 ' unallocated. Discarding 4 uses those 3, cuts AllocatedQty by 1,
                                 ' resets BackOrderQty to 2 and takes 1 off the pick list.
-                                ' Discarding 2 leaves BackOrderQty at 1 and allocation unchanged.
+                                ' Discarding 2 leaves BackOrderQty at 3 and allocation unchanged.
                                 If backOrderQty - manuallyUnallocatedQty > 0 Then
                                     If drDespDetail("QtyDesregarded") >= backOrderQty - manuallyUnallocatedQty Then
                                         drSaleDetails(0)("AllocatedQty") -= drDespDetail("QtyDesregarded") - (backOrderQty - manuallyUnallocatedQty)
                                         drSaleDetails(0)("BackOrderQty") = manuallyUnallocatedQty
                                         deductQtyFromPickListQty = drDespDetail("QtyDesregarded") - (backOrderQty - manuallyUnallocatedQty)
                                     Else
-                                        drSaleDetails(0)("BackOrderQty") = backOrderQty - manuallyUnallocatedQty - drDespDetail("QtyDesregarded")
+                                        drSaleDetails(0)("BackOrderQty") = backOrderQty - drDespDetail("QtyDesregarded")
                                     End If
                                 Else
                                     drSaleDetails(0)("AllocatedQty") -= drDespDetail("QtyDesregarded")
