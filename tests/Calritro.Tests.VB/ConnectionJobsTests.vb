@@ -234,6 +234,62 @@ Public Class ConnectionJobsTests
     End Sub
 
     <Fact>
+    Public Sub AStoredDealTakesAProductItHasNoItemFor()
+        ' Deal 1 (its tariff and SIM) as saved without a connection, so the connection wizard hands its products to the stored deal.
+        Dim dsServer As DataSet = ShippedData()
+        With dsServer.Tables("tblDeal1").Rows(0)
+            .Item("ConnectionDefinitionID") = DBNull.Value
+            .Item("TotalCommission") = 0D
+            .Item("FromDate") = Date.Today
+            .Item("bHotDeal") = False
+        End With
+        dsServer.Tables("tblDealItem").Select("ProductID = 48")(0).Delete()
+        Dim sDataFile As String = Nothing
+        ChannelSaleTests.SignedIn(ChannelSaleTests.StartServer(dsServer, New StringWriter, sDataFile), 1, 0D)
+        cSession.dsCache = New DataSet
+        For Each sTable As String In {"tblProduct", "tblProductClass", "tblConnectionDefinition"}
+            cSession.dsCache.Merge(dsServer.Tables(sTable))
+        Next
+        cSession.dsSaleEmptyCache = New DataSet
+        cSession.dsSaleEmptyCache.Merge(dsServer.Tables("tblConnection").Clone())
+        cSession.dsSaleEmptyCache.Merge(dsServer.Tables("tblConnectionComponent").Clone())
+        cSession.ChannelList = New DataSet
+        cSession.ChannelList.Merge(dsServer.Tables("tblChannel"))
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            ' As the deal list opens a stored deal, then the wizard hands back its items and the data option (52).
+            Using frm As New callarel.frmDealsDetails(1)
+                frm.EditDeal()
+                frm.Show()
+                Application.DoEvents()
+                frm.SelectedProductIDs = New Integer() {45, 49, 52}
+                Assert.Empty(lstMessages)
+                Dim dtItems As DataTable = CType(CType(Member(GetType(callarel.frmDealsDetails), "mdtSelectProduct"), Reflection.FieldInfo).GetValue(frm), DataTable)
+                Assert.Equal(5D, CDec(dtItems.Select("ProductID = 52")(0)("Price")))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            cSession.dsCache = Nothing
+            cSession.dsSaleEmptyCache = Nothing
+            cSession.ChannelList = Nothing
+            ChannelSaleTests.SignedOut(sDataFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheDuplicateNumbersCloseButtonClosesTheForm()
+        Using frm As New callarel.frmDuplicateNumbers
+            frm.Show()
+            Application.DoEvents()
+            CType(frm.Controls.Find("btnClose", True)(0), Button).PerformClick()
+            Application.DoEvents()
+            Assert.False(frm.Visible)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ANewTariffTakesTheProductClassTheServerFindsForIt()
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing

@@ -564,8 +564,8 @@ Public Class PurchasingTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub DespatchN_AQuantityIncreasedAndDecreasedIsWhatTheFinalisedDespatchSends()
+    ''' <summary>Sale order 22's despatch as the server holds it: three chargers picked at site 1, none despatched yet.</summary>
+    Private Shared Function Sale22Server() As DataSet
         Dim dsServer As New DataSet("Server")
         Dim sLoad As String = "DespatchLoadDataNew"
         Dim sLookups As String = "SaleDespatchLookupList"
@@ -643,6 +643,54 @@ Public Class PurchasingTests
         dsServer.Tables("DespatchSaved").ExtendedProperties("Methods") = "SaleDespatchSaveByte"
         ' The sale's stock comes with its containers.
         dsServer.Tables("tblInventoryContainer").ExtendedProperties("Methods") = sLookups & ",InventoryListBySaleOrderID"
+        Return dsServer
+    End Function
+
+    ''' <summary>What sign-in leaves for the despatch of sale order 22.</summary>
+    Private Shared Sub Sale22SignedIn(ByVal iPort As Integer)
+        SignedIn(iPort)
+        callarel.mCommon.LogedInSiteID = 1
+        ' What sign-in leaves: the settings (copies of each document: 1), sites, channels, company and cache.
+        cSession.SystemSettings = New DataSet
+        Dim tblSetting As DataTable = Table(cSession.SystemSettings, "tblSystemSetting", "SystemSettingID", , "Value")
+        For Each iSetting As Integer In {49, 6, 7, 50, 51, 9}
+            tblSetting.Rows.Add(iSetting, "1")
+        Next
+        cSession.SiteList = New DataSet
+        Table(cSession.SiteList, "tblSite", "SiteID", "bVirtualWareHouse", "Name").Rows.Add(1, False, "Leeds")
+        cSession.ChannelList = New DataSet
+        Table(cSession.ChannelList, "tblChannel", "ChannelID,TaxRuleID,InvoiceStageID,DespatchNoteStageID,CashbackVoucherStageID,ConnectionListStageID,ContractAgreementStageid,LabelStageID,TermsAndConditionsStageID", "bConnectAfterDispatching,bRaiseInvoiceOnConnectedDate", "Name").Rows.Add(1, 1, 1, 1, 1, 1, 1, 1, 1, True, False, "Retail")
+        cSession.dsSiteChannels = New DataSet
+        Table(cSession.dsSiteChannels, "tblSiteChannel", "SiteChannelID,SiteID,ChannelID", "bInvoiceAfterDespatch")
+        cSession.CompanyData = New DataSet
+        Table(cSession.CompanyData, "tblCompany", "CompanyID", "bWithLargeStock", "Name").Rows.Add(1, False, "Calritro Ltd")
+        cSession.EBusinessProcessList = New DataSet
+        Table(cSession.EBusinessProcessList, "tblEBusinessProcess", "EbusinessProcessID,DefaultWeight", , "Name").Rows.Add(0, 1, "None")
+        cSession.dsCache = New DataSet
+        Table(cSession.dsCache, "tblProduct", "ProductID,ProductClassID", , "Name,ProductCode").Rows.Add(7, 2, "Charger", "CHG1")
+        Table(cSession.dsCache, "tblProductClass", "ProductClassID", "bTrackable", "Name").Rows.Add(2, False, "Accessory")
+        Table(cSession.dsCache, "tblProductBarcode", "ProductBarcodeID,ProductID", , "Barcode")
+        Table(cSession.dsCache, "tblTrackableItem", "TrackableItemID,ProductID")
+        Table(cSession.dsCache, "tblProductClassTracking", "ProductClassTrackingID,ProductClassID")
+    End Sub
+
+    Private Shared Sub Sale22SignedOut(ByVal dsOldSettings As DataSet)
+        cSession.SystemSettings = dsOldSettings
+        cSession.SiteList = Nothing
+        cSession.ChannelList = Nothing
+        cSession.dsSiteChannels = Nothing
+        cSession.CompanyData = Nothing
+        cSession.dsCache = Nothing
+        cSession.SaleDespatchLookups = Nothing
+        cSession.EBusinessProcessList = Nothing
+        callarel.mCommon.LogedInSiteID = 0
+        callarel.frmDespatchN.blCurrentCompletionStatus = False
+        SignedOut()
+    End Sub
+
+    <Fact>
+    Public Sub DespatchN_AQuantityIncreasedAndDecreasedIsWhatTheFinalisedDespatchSends()
+        Dim dsServer As DataSet = Sale22Server()
         Dim oLog As New StringWriter
         Dim sDataFile As String = Nothing
         Dim iPort As Integer
@@ -651,30 +699,7 @@ Public Class PurchasingTests
         Dim oTimer As Timer = AnswerMessages(lstMessages)
         Dim dsOldSettings As DataSet = cSession.SystemSettings
         Try
-            SignedIn(iPort)
-            callarel.mCommon.LogedInSiteID = 1
-            ' What sign-in leaves: the settings (copies of each document: 1), sites, channels, company and cache.
-            cSession.SystemSettings = New DataSet
-            Dim tblSetting As DataTable = Table(cSession.SystemSettings, "tblSystemSetting", "SystemSettingID", , "Value")
-            For Each iSetting As Integer In {49, 6, 7, 50, 51, 9}
-                tblSetting.Rows.Add(iSetting, "1")
-            Next
-            cSession.SiteList = New DataSet
-            Table(cSession.SiteList, "tblSite", "SiteID", "bVirtualWareHouse", "Name").Rows.Add(1, False, "Leeds")
-            cSession.ChannelList = New DataSet
-            Table(cSession.ChannelList, "tblChannel", "ChannelID,TaxRuleID,InvoiceStageID,DespatchNoteStageID,CashbackVoucherStageID,ConnectionListStageID,ContractAgreementStageid,LabelStageID,TermsAndConditionsStageID", "bConnectAfterDispatching,bRaiseInvoiceOnConnectedDate", "Name").Rows.Add(1, 1, 1, 1, 1, 1, 1, 1, 1, True, False, "Retail")
-            cSession.dsSiteChannels = New DataSet
-            Table(cSession.dsSiteChannels, "tblSiteChannel", "SiteChannelID,SiteID,ChannelID", "bInvoiceAfterDespatch")
-            cSession.CompanyData = New DataSet
-            Table(cSession.CompanyData, "tblCompany", "CompanyID", "bWithLargeStock", "Name").Rows.Add(1, False, "Calritro Ltd")
-            cSession.EBusinessProcessList = New DataSet
-            Table(cSession.EBusinessProcessList, "tblEBusinessProcess", "EbusinessProcessID,DefaultWeight", , "Name").Rows.Add(0, 1, "None")
-            cSession.dsCache = New DataSet
-            Table(cSession.dsCache, "tblProduct", "ProductID,ProductClassID", , "Name,ProductCode").Rows.Add(7, 2, "Charger", "CHG1")
-            Table(cSession.dsCache, "tblProductClass", "ProductClassID", "bTrackable", "Name").Rows.Add(2, False, "Accessory")
-            Table(cSession.dsCache, "tblProductBarcode", "ProductBarcodeID,ProductID", , "Barcode")
-            Table(cSession.dsCache, "tblTrackableItem", "TrackableItemID,ProductID")
-            Table(cSession.dsCache, "tblProductClassTracking", "ProductClassTrackingID,ProductClassID")
+            Sale22SignedIn(iPort)
             ' As the manager's despatch button opens it for a picked sale order (frmManager.17).
             Using frm As New callarel.frmDespatchN(0, 22)
                 frm.Show()
@@ -717,17 +742,44 @@ Public Class PurchasingTests
             oServer.Stop()
             Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
             File.Delete(sDataFile)
-            cSession.SystemSettings = dsOldSettings
-            cSession.SiteList = Nothing
-            cSession.ChannelList = Nothing
-            cSession.dsSiteChannels = Nothing
-            cSession.CompanyData = Nothing
-            cSession.dsCache = Nothing
-            cSession.SaleDespatchLookups = Nothing
-            cSession.EBusinessProcessList = Nothing
-            callarel.mCommon.LogedInSiteID = 0
-            callarel.frmDespatchN.blCurrentCompletionStatus = False
-            SignedOut()
+            Sale22SignedOut(dsOldSettings)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DespatchN_ADiscardBelowTheUnallocatedBackOrderTakesOnlyItselfOffTheBackOrder()
+        ' Six chargers ordered: three picked, three on back order, one of them unallocated by hand.
+        Dim dsServer As DataSet = Sale22Server()
+        Dim drLine As DataRow = dsServer.Tables("tblSaleOrderDetail").Rows.Find(31)
+        drLine("Quantity") = 6
+        drLine("BackOrderQty") = 3
+        drLine("ManuallyUnallocatedQty") = 1
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, New StringWriter, sDataFile, iPort)
+        Dim oTimer As Timer = AnswerMessages(New List(Of String))
+        Dim dsOldSettings As DataSet = cSession.SystemSettings
+        Try
+            Sale22SignedIn(iPort)
+            Using frm As New callarel.frmDespatchN(0, 22)
+                frm.Show()
+                Application.DoEvents()
+                ' One charger despatched, one discarded (as the Disregard dialog records it on the line), then Save.
+                Member(Of Button)(frm, "btnIncreaseQty").PerformClick()
+                Dim dtDetail As DataTable = CType(GetType(callarel.frmDespatchN).GetField("dtDespatchDetail", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), DataTable)
+                dtDetail.Rows(0)("QtyDesregarded") = 1
+                Member(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+            End Using
+            ' The discard comes off the back order not allocated: two stay on back order (the one unallocated by hand among them).
+            Dim dsHeld As DataSet = Common.oWS.DespatchLoadDataNew(1, 22, "D1")
+            Assert.Equal(2, CInt(dsHeld.Tables("tblSaleOrderDetail").Rows.Find(31)("BackOrderQty")))
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            Sale22SignedOut(dsOldSettings)
         End Try
     End Sub
 
