@@ -197,11 +197,10 @@ Public Class ConnectionJobsTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub ADealTakesTheContractHandsetAtItsSellingPrice()
-        Dim dsServer As DataSet = ShippedData()
+    ''' <summary>Signed in on the stand-in serving dsServed (data.xml when Nothing), with the cache, empty sale tables and channels of dsServer that the deal screen reads; gives the served file.</summary>
+    Private Shared Function DealSignedIn(ByVal dsServer As DataSet, ByVal dsServed As DataSet) As String
         Dim sDataFile As String = Nothing
-        ChannelSaleTests.SignedIn(ChannelSaleTests.StartServer(Nothing, New StringWriter, sDataFile), 1, 0D)
+        ChannelSaleTests.SignedIn(ChannelSaleTests.StartServer(dsServed, New StringWriter, sDataFile), 1, 0D)
         cSession.dsCache = New DataSet
         For Each sTable As String In {"tblProduct", "tblProductClass", "tblConnectionDefinition"}
             cSession.dsCache.Merge(dsServer.Tables(sTable))
@@ -211,6 +210,20 @@ Public Class ConnectionJobsTests
         cSession.dsSaleEmptyCache.Merge(dsServer.Tables("tblConnectionComponent").Clone())
         cSession.ChannelList = New DataSet
         cSession.ChannelList.Merge(dsServer.Tables("tblChannel"))
+        Return sDataFile
+    End Function
+
+    Private Shared Sub DealSignedOut(ByVal sDataFile As String)
+        cSession.dsCache = Nothing
+        cSession.dsSaleEmptyCache = Nothing
+        cSession.ChannelList = Nothing
+        ChannelSaleTests.SignedOut(sDataFile)
+    End Sub
+
+    <Fact>
+    Public Sub ADealTakesTheContractHandsetAtItsSellingPrice()
+        Dim dsServer As DataSet = ShippedData()
+        Dim sDataFile As String = DealSignedIn(dsServer, Nothing)
         Dim lstMessages As New List(Of String)
         Dim oTimer As Timer = AnswerMessages(lstMessages)
         Try
@@ -226,10 +239,7 @@ Public Class ConnectionJobsTests
             End Using
         Finally
             oTimer.Dispose()
-            cSession.dsCache = Nothing
-            cSession.dsSaleEmptyCache = Nothing
-            cSession.ChannelList = Nothing
-            ChannelSaleTests.SignedOut(sDataFile)
+            DealSignedOut(sDataFile)
         End Try
     End Sub
 
@@ -244,17 +254,7 @@ Public Class ConnectionJobsTests
             .Item("bHotDeal") = False
         End With
         dsServer.Tables("tblDealItem").Select("ProductID = 48")(0).Delete()
-        Dim sDataFile As String = Nothing
-        ChannelSaleTests.SignedIn(ChannelSaleTests.StartServer(dsServer, New StringWriter, sDataFile), 1, 0D)
-        cSession.dsCache = New DataSet
-        For Each sTable As String In {"tblProduct", "tblProductClass", "tblConnectionDefinition"}
-            cSession.dsCache.Merge(dsServer.Tables(sTable))
-        Next
-        cSession.dsSaleEmptyCache = New DataSet
-        cSession.dsSaleEmptyCache.Merge(dsServer.Tables("tblConnection").Clone())
-        cSession.dsSaleEmptyCache.Merge(dsServer.Tables("tblConnectionComponent").Clone())
-        cSession.ChannelList = New DataSet
-        cSession.ChannelList.Merge(dsServer.Tables("tblChannel"))
+        Dim sDataFile As String = DealSignedIn(dsServer, dsServer)
         Dim lstMessages As New List(Of String)
         Dim oTimer As Timer = AnswerMessages(lstMessages)
         Try
@@ -271,10 +271,7 @@ Public Class ConnectionJobsTests
             End Using
         Finally
             oTimer.Dispose()
-            cSession.dsCache = Nothing
-            cSession.dsSaleEmptyCache = Nothing
-            cSession.ChannelList = Nothing
-            ChannelSaleTests.SignedOut(sDataFile)
+            DealSignedOut(sDataFile)
         End Try
     End Sub
 
