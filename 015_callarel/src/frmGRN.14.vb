@@ -325,9 +325,9 @@ Partial Public Class frmGRN
                         ElseIf row("QTYReceived") < rowProduct("QTYReceived") Then
                             intReceivedNow = rowProduct("QTYReceived") - row("QTYReceived")
                         ElseIf row("QTYReceived") = rowProduct("QTYReceived") Then
-                            ' When received is unchanged, the whole current quantity counts as
-                            ' received now, not zero. Earlier 5 and now 5 gives 5.
-                            intReceivedNow = rowProduct("QTYReceived")
+                            ' When received is unchanged, nothing counts as received now. Earlier
+                            ' 5 and now 5 gives 0.
+                            intReceivedNow = 0
                         End If
 
                         ' Rejected works the other way round. Earlier 2 and now 5 adds 3 to

@@ -96,6 +96,43 @@ Public Class PurchasingJobsTests
     End Sub
 
     <Fact>
+    Public Sub GRN_AQuantityReceivedAndSavedIsNotCountedAgainByTheNextSave()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         ' The outstanding deliveries: the purchase order PO62 picked.
+                                         Dim oPick As Timer = WhenOpen("frmOutstandingDeliveries", Sub(f)
+                                                                                                       Member(Of Button)(f, "btnSearch").PerformClick()
+                                                                                                       With Member(Of DataGridView)(f, "dgvDetails")
+                                                                                                           .CurrentCell = .Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(0).Value) = "PO62").Cells(0)
+                                                                                                       End With
+                                                                                                       Member(Of Button)(f, "btnReceive").PerformClick()
+                                                                                                   End Sub)
+                                         ' As the main window's Receive button opens it (frmMain.18).
+                                         Using frm As New callarel.frmGRN(False)
+                                             Try
+                                                 frm.Show()
+                                                 Member(Of ToolStripSplitButton)(frm, "tssbNew").PerformButtonClick()
+                                                 Application.DoEvents()
+                                             Finally
+                                                 oPick.Dispose()
+                                             End Try
+                                             ' Two chargers received by Qty+ and saved.
+                                             Dim dgv As DataGridView = Member(Of DataGridView)(frm, "dgvDetails")
+                                             dgv.CurrentCell = dgv.Rows(0).Cells("ProductCode")
+                                             Member(Of Button)(frm, "btnIncreaseQty").PerformClick()
+                                             Member(Of Button)(frm, "btnIncreaseQty").PerformClick()
+                                             Member(Of Button)(frm, "btnSave").PerformClick()
+                                             Application.DoEvents()
+                                             ' What the next save (the completion) sends as received by this GRN: none of the two again.
+                                             frm.SetQtysEffectedNow()
+                                             Dim dr As DataRow = CType(dgv.Rows(0).DataBoundItem, DataRowView).Row
+                                             Assert.Equal(2, CInt(dr("QTYReceived")))
+                                             Assert.Equal(0, CInt(dr("ReceivedQTYFromThisGRN")))
+                                         End Using
+                                         Assert.Contains("GRN successfully updated.", lstMessages)
+                                     End Sub)
+    End Sub
+
+    <Fact>
     Public Sub HeadOfficeReturn_TwoChargersOfTheReturnPoolAreSentToTheOtherSite()
         StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
                                          ' The items dialog: two of the three chargers in the return pool, then closed.
