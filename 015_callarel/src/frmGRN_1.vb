@@ -630,6 +630,15 @@ Public Class frmGRN_1
                 changesGoods = mdsReceivedGoods.GetChanges()
             End If
             changes = mdsGRN.GetChanges()
+            ' As frmGRN sends it: the order itself is not sent with an order's GRN. Trackable numbers
+            ' already in the system come back in sTrackableError, and then nothing is saved.
+            Dim sTrackableError As String = ""
+            Dim dsSaved As DataSet = Common.oWS.GRNSave(changes, changesGoods, Nothing, sTrackableError, cSession.DealerCode)
+            If sTrackableError <> "" Then
+                MessageBox.Show("Cannot save GRN. Following trackable numbers are already exist in the system." & sTrackableError.Replace(";", vbNewLine), "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Return False
+            End If
+            mdsGRN = dsSaved
 
             ' The mode changes to View before ShowData, so the refreshed fields appear read-only.
             iCurrentMode = Mode.View

@@ -133,6 +133,25 @@ Public Class PurchasingJobsTests
     End Sub
 
     <Fact>
+    Public Sub GRN1_ANewGRNOfAnOrderIsSentToTheServer()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         ' A new GRN of the outstanding order PO62, opened as the receiving screens open one (OutstandinExternal, OpenOutstanding).
+                                         Using frm As New callarel.frmGRN_1()
+                                             frm.Show()
+                                             Application.DoEvents()
+                                             frm.OutstandinExternal = 62
+                                             frm.OpenOutstanding()
+                                             ' The server's GRN holds a despatch note number; the stand-in's list has no column for it.
+                                             CType(GetType(callarel.frmGRN_1).GetField("mdsGRN", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), DataSet).Tables("tblGRN").Columns.Add("DespatchNoteNo")
+                                             Member(Of Button)(frm, "btnSave").PerformClick()
+                                             Application.DoEvents()
+                                         End Using
+                                         ' The GRN's header sent to be saved.
+                                         Assert.Contains("GRNSave dsChanges=DataSet[tblGRN(1)] dsReceivedGoods=null dsPurchaseOrder=null", oLog.ToString())
+                                     End Sub)
+    End Sub
+
+    <Fact>
     Public Sub HeadOfficeReturn_TwoChargersOfTheReturnPoolAreSentToTheOtherSite()
         StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
                                          ' The items dialog: two of the three chargers in the return pool, then closed.
