@@ -118,12 +118,13 @@ Partial Public Class frmLeads
                                     Else
                                         lRow("CommunicationData") = Trim(txtFax.Text)
                                         lRow("bPreferenceService") = IIf(chkFaxFPS.Checked = True, 1, 0)
+                                        ' bTxtFaxCor is shared with the type 8 pass below. A live
+                                        ' row of type 4 clears it only for a plain customer, and
+                                        ' one of type 8 only for a corporate one, so each blocks
+                                        ' just the insert of its own type.
+                                        bTxtFaxCor = False
                                     End If
                                     lRow("UpdatedEmployeeID") = cSession.LogedInEmployeeID
-                                    ' bTxtFaxCor is shared with the type 8 pass below. An existing
-                                    ' live row of either type 4 or type 8 clears it, and that
-                                    ' blocks both the type 4 insert and the type 8 insert.
-                                    bTxtFaxCor = False
                                     Exit For
                                 End If
                             End If
@@ -138,9 +139,9 @@ Partial Public Class frmLeads
                                     If cboCustomerType.SelectedValue = 2 Then
                                         lRow("CommunicationData") = Trim(txtFaxCor.Text)
                                         lRow("bPreferenceService") = IIf(chkFaxFPSCor.Checked = True, 1, 0)
+                                        bTxtFaxCor = False
                                     End If
                                     lRow("UpdatedEmployeeID") = cSession.LogedInEmployeeID
-                                    bTxtFaxCor = False
                                     Exit For
                                 End If
                             End If

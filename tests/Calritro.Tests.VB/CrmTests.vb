@@ -854,6 +854,53 @@ Public Class CrmTests
     End Sub
 
     ''' <summary>
+    ''' The shipped lead L0001 with a plain fax (type 4), made a corporate lead: the corporate fax
+    ''' typed is saved as its own row (type 8) beside the plain one.
+    ''' </summary>
+    <Fact>
+    Public Sub Leads_TheCorporateFaxOfALeadWithAPlainFaxIsSaved()
+        Dim dsServer As DataSet = ShippedData()
+        Dim tblCommunication As DataTable = dsServer.Tables("tblLeadContactCommunication")
+        Dim drFax As DataRow = tblCommunication.NewRow()
+        drFax.ItemArray = tblCommunication.Select("LeadID=1")(0).ItemArray
+        drFax("LeadContactCommunicationID") = 2
+        drFax("CommunicationTypeID") = 4
+        drFax("CommunicationData") = "01234555777"
+        tblCommunication.Rows.Add(drFax)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Try
+            SignedIn(iPort)
+            cSession.CompanyData = New DataSet
+            Using frm As New callarel.frmLeads
+                frm.LeadID = {1}
+                frm.LeadReferences = {"L0001"}
+                frm.Show()
+                Application.DoEvents()
+                Control(Of ComboBox)(frm, "cboCustomerType").SelectedValue = 2
+                Application.DoEvents()
+                Control(Of TextBox)(frm, "txtFaxCor").Text = "01234555888"
+                Control(Of Button)(frm, "btnSave").PerformClick()
+                Application.DoEvents()
+                Assert.Contains("Lead successfully saved", lstMessages)
+                Dim tblSaved As DataTable = Common.oWS.LeadDataList(1, "D1").Tables("tblLeadContactCommunication")
+                Assert.Equal(1, tblSaved.Select("CommunicationTypeID=8 AND CommunicationData='01234555888'").Length)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The lead the server holds (the shipped L0001), found by the lead search: Select opens it with its name,
     ''' phone and address, and an edited name and mobile number are saved under its own ID.
     ''' </summary>
