@@ -270,11 +270,11 @@ End Module
 Public Class DataSetBinder
     Inherits System.Runtime.Serialization.SerializationBinder
 
-    Private Shared ReadOnly mCollectionTypes As Type() = {GetType(ArrayList), GetType(BitArray), GetType(Hashtable), GetType(Guid), GetType(Version)}
+    Private Shared ReadOnly mOtherTypes As Type() = {GetType(ArrayList), GetType(BitArray), GetType(Hashtable), GetType(Guid), GetType(Version)}
 
     Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
         Dim oType As Type = Type.GetType(typeName & ", " & assemblyName)
-        If oType Is Nothing OrElse Not ((oType.Assembly Is GetType(DataSet).Assembly AndAlso oType.Namespace = "System.Data") OrElse Array.IndexOf(mCollectionTypes, oType) >= 0) Then
+        If oType Is Nothing OrElse Not ((oType.Assembly Is GetType(DataSet).Assembly AndAlso oType.Namespace = "System.Data") OrElse Array.IndexOf(mOtherTypes, oType) >= 0) Then
             Throw New System.Runtime.Serialization.SerializationException("The data holds a type that is not a data set's: " & typeName)
         End If
         Return oType
