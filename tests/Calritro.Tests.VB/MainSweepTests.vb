@@ -1,5 +1,7 @@
 Option Compare Text
 
+Imports System.Reflection
+
 ''' <summary>
 ''' The main window's buttons, each clicked behind the licence check, that needed the server's
 ''' answers to open their screens.
@@ -19,7 +21,13 @@ Partial Public Class MainTests
         Dim dsServer As DataSet = MainWindowData({143, 2005}, False)
         dsServer.Tables("tblEmployee").Rows(0)("bCompanyManagement") = True
         Dim lstMessages As List(Of String) = RunMain(dsServer, lstErrors,
-            Sub(oMain) oMain.BeginInvoke(New MethodInvoker(AddressOf CType(oMain.Controls.Find("btnLevel1Day", True)(0), Button).PerformClick)),
+            Sub(oMain)
+                ' The key indicators' load hides the breakdown buttons and the company policy check
+                ' of the secondary load shows them; the two workers end in either order, so the
+                ' check is run last, as the user who sees the button has it.
+                GetType(callarel.frmMain).GetMethod("CheckPolicyForShowGPValues", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oMain, Nothing)
+                oMain.BeginInvoke(New MethodInvoker(AddressOf CType(oMain.Controls.Find("btnLevel1Day", True)(0), Button).PerformClick))
+            End Sub,
             Sub(oMain)
                 Dim frm As callarel.frmTargetBreakDown = Application.OpenForms.OfType(Of callarel.frmTargetBreakDown)().FirstOrDefault()
                 If frm Is Nothing Then Exit Sub
