@@ -537,7 +537,7 @@ Public Class CrmTests
                 Assert.True(Control(Of Control)(frm, "pnlCallBack").Enabled, "call-back window")
                 Assert.True(Control(Of CheckBox)(frm, "chkCreateTask").Checked)
                 Dim dtpAfter As DateTimePicker = Control(Of DateTimePicker)(frm, "dtpCallBackAfterDate")
-                dtpAfter.Value = #12/21/2026#
+                dtpAfter.Value = Date.Today.AddDays(1)
                 dtpAfter.Checked = True
                 Control(Of Button)(frm, "btnSaveNClose").PerformClick()
                 Application.DoEvents()
@@ -545,7 +545,7 @@ Public Class CrmTests
                 Assert.Contains("CallSave dsChanges=DataSet[tblCall(1),", oLog.ToString())
                 Dim drCall As DataRow = Common.oWS.CallList(-1, "D1").Tables("tblCall").Rows.Cast(Of DataRow).Last()
                 Assert.Equal(9, CInt(drCall("CustomerID")))
-                Assert.Equal(#12/21/2026#, CDate(drCall("CallBackAfter")).Date)
+                Assert.Equal(Date.Today.AddDays(1), CDate(drCall("CallBackAfter")).Date)
             End Using
         Finally
             oTimer.Dispose()
