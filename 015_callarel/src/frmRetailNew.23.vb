@@ -229,6 +229,9 @@ Partial Public Class frmRetailNew
                 ' For FASTOBOX, only OK, AUTHENTICATED and REGISTERED count as released. Any other
                 ' supplier reaches the end and returns False.
                 If externalSupplierID = mCommon.ePaymentSupplier.FASTOBOX Then
+                    Dim wsPay As New callarel.wsPay.wsPayment
+                    wsPay.Url = dsExternalSupplier.Tables(0).Rows(0)("ServiceAddress").ToString.Trim
+                    saPaymentStatus = wsPay.ReleasePayment(externalSupplierID, authString, transRefString, transID, keyString, hexkeyString, sAmount, systemIdentifier)
                     Select Case saPaymentStatus(0)
                         Case "OK", "AUTHENTICATED", "REGISTERED"
                             Return True

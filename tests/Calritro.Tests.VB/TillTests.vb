@@ -1286,6 +1286,63 @@ Public Class TillTests
         End Try
     End Sub
 
+    ''' <summary>The till open for a new sale, as the main window's Retail button opens it (signed in), handed to oSteps; its message boxes are answered.</summary>
+    Private Shared Sub AtTheTill(ByVal iPort As Integer, ByVal oSteps As Action(Of callarel.frmRetailNew))
+        Dim oTimer As Timer = Drive(Of callarel.frmRetailNew)(New List(Of String), Sub(frm)
+                                                                                  End Sub)
+        Try
+            SignedIn(iPort)
+            Common.SetBusinessServiceURL(1)
+            TillSession()
+            Using frm As New callarel.frmRetailNew()
+                frm.Show()
+                Application.DoEvents()
+                oSteps(frm)
+            End Using
+        Finally
+            oTimer.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Function TillField(Of T)(ByVal frm As callarel.frmRetailNew, ByVal sName As String) As T
+        Return CType(GetType(callarel.frmRetailNew).GetField(sName, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), T)
+    End Function
+
+    ''' <summary>
+    ''' A card payment taken through the FASTOBOX supplier is released with that supplier as the
+    ''' sale is saved: the release goes to the supplier's payment service with the payment's
+    ''' transaction (the stand-in answers it with no status).
+    ''' </summary>
+    <Fact>
+    Public Sub RetailSale_FastoboxCardPaymentIsReleasedWithTheSupplier()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim dsServer As DataSet = TillServer()
+        Dim tblSupplier As DataTable = Table(dsServer, "tblExternalSupplier", "ExternalSupplierID", , "AccountCode,SystemIdentifier,ServiceAddress")
+        tblSupplier.ExtendedProperties("Methods") = "ExternalSupplierList"
+        tblSupplier.Rows.Add(callarel.mCommon.ePaymentSupplier.FASTOBOX, "ACC1", "SYS1", "http://127.0.0.1:8731/calritroservices/wsPayment.asmx")
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Try
+            AtTheTill(iPort, Sub(frm)
+                                 GetType(callarel.frmRetailNew).GetField("externalSupplierID", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, CInt(callarel.mCommon.ePaymentSupplier.FASTOBOX))
+                                 Dim dsSale As DataSet = SaleSchema()
+                                 Dim drPayment As DataRow = dsSale.Tables("tblPayment").Rows.Add()
+                                 drPayment("Amount") = 12D
+                                 Dim drCard As DataRow = dsSale.Tables("tblPaymentCard").Rows.Add()
+                                 For Each sColumn As String In {"SalestarUniqueKey", "PaymentTransactionID", "SecurityKey", "AuthCode"}
+                                     drCard(sColumn) = "T1"
+                                 Next
+                                 Record.Exception(Sub() GetType(callarel.frmRetailNew).GetMethod("ReleasePayment", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {drPayment, drCard}))
+                             End Sub)
+
+            Assert.Contains("wsPayment ReleasePayment ExternalSupplierID=102 ", oLog.ToString())
+        Finally
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+
     ''' <summary>
     ''' Sale reprint (frmSaleReprint, as the main window's Sale Reprint button opens it): the sale the
     ''' sale search hands back is looked up; with Receipt ticked, Print prints its invoice and
