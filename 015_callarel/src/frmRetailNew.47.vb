@@ -79,7 +79,7 @@ Partial Public Class frmRetailNew
                     Dim drNWSaleID As DataRow
                     For k As Integer = 0 To drNWSaleIDRows.Length - 1
                         drNWSaleID = drNWSaleIDRows(k)
-                        If drNWSaleID("NetworkSaleID") <> "" Then
+                        If IIf(IsDBNull(drNWSaleID("NetworkSaleID")), "", drNWSaleID("NetworkSaleID")) <> "" Then
                             'cancel E-top up sale
                             Dim sNetworkSaleID As String = drNWSaleID("NetworkSaleID")
                             Dim sUID As String = drNWSaleID("UID")

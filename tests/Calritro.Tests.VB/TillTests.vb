@@ -1342,6 +1342,38 @@ Public Class TillTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A connection whose prepay credit check holds no network sale is deleted from the sale with
+    ''' its credit check.
+    ''' </summary>
+    <Fact>
+    Public Sub RetailSale_DeletesAConnectionWhosePrepayCreditCheckHasNoNetworkSale()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(TillServer(), oLog, sDataFile, iPort)
+        Try
+            AtTheTill(iPort, Sub(frm)
+                                 For Each sTable As String In {"dtInsurance", "dtProofConnection"}
+                                     TillField(Of DataTable)(frm, sTable).Columns.Add("ConnectionID", GetType(Integer))
+                                 Next
+                                 Dim dtCreditCheck As DataTable = TillField(Of DataTable)(frm, "dtCreditCheck")
+                                 dtCreditCheck.Columns.Add("isPrePay", GetType(Boolean))
+                                 Dim drCheck As DataRow = dtCreditCheck.Rows.Add()
+                                 drCheck("isPrePay") = True
+                                 Dim dtConnection As DataTable = TillField(Of DataTable)(frm, "dtConnection")
+                                 dtConnection.Columns.Add("CreditCheckID", GetType(Integer))
+                                 Dim drConnection As DataRow = dtConnection.Rows.Add()
+                                 drConnection("CreditCheckID") = drCheck("CreditCheckID")
+
+                                 Assert.True(frm.DeleteConnection(CInt(drConnection("ConnectionID"))))
+                                 Assert.Empty(dtCreditCheck.Select())
+                             End Sub)
+        Finally
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
 
     ''' <summary>
     ''' Sale reprint (frmSaleReprint, as the main window's Sale Reprint button opens it): the sale the
