@@ -153,10 +153,9 @@ Partial Public Class frmRetailNew
                 ' This keeps the original passed price before dPrice is rewritten, for use in the
                 ' tax at 317.
                 nTax = dPrice
-                ' The passed price is kept in nTax and the net price is rebuilt from it as price /
-                ' TaxRate * 100, so 20 at rate 20 gives 100. TaxRate must not be zero here, or the
-                ' decimal division throws.
-                dPrice = dPrice / TaxRate * 100
+                ' The passed price is kept in nTax and the tax is stripped from it as price /
+                ' (TaxRate + 100) * 100, so 120 at rate 20 gives 100.
+                dPrice = dPrice / (TaxRate + 100) * 100
             End If
 
             Dim ConnectabilityTypeID As Integer = dRowOfToBeSoldProduct(0)("ConnectabilityTypeID")

@@ -1374,6 +1374,29 @@ Public Class TillTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A deposit item's price is taken with its VAT: 12.00 at 20% is a line of 10.00 net and 12.00
+    ''' in all.
+    ''' </summary>
+    <Fact>
+    Public Sub RetailSale_DepositItemPriceIsTakenWithItsVat()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(TillServer(), oLog, sDataFile, iPort)
+        Try
+            AtTheTill(iPort, Sub(frm)
+                                 frm.AddItemRepairItemCost(102, dPrice:=12D, bDepositItem:=True, TaxRate:=20D)
+
+                                 Dim drLine As DataRow = TillField(Of DataTable)(frm, "dtSaleOrderDetail").Rows.Cast(Of DataRow).Single()
+                                 Assert.Equal(10D, CDec(drLine("SellingPrice")))
+                                 Assert.Equal(12D, CDec(drLine("Total")))
+                             End Sub)
+        Finally
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
 
     ''' <summary>
     ''' Sale reprint (frmSaleReprint, as the main window's Sale Reprint button opens it): the sale the
