@@ -157,48 +157,48 @@ Partial Public Class frmRetailNew
                 If dtApplicablePromotionItems.Select("PromotionID in (" & stPromotionIDs & ")").Count > 0 Then
                     dtApplicablePromotions = dtApplicablePromotionItems.Select("PromotionID in (" & stPromotionIDs & ")").CopyToDataTable
                 End If
-                If dtApplicablePromotions.Rows.Count > 0 Then
-                    dtApplicablePromotions.Columns.Add("PromotionPrice", Type.GetType("System.Decimal"))
-                    For Each drResult2 As DataRow In dtApplicablePromotions.Rows
-                        Select Case drResult2("DiscountTypeID")
-                            Case 1 '% Discount
-                                drResult2("PromotionPrice") = drResult("SellingPrice") * ((100 - drResult2("DiscountValue")) / 100)
-                            Case 2 ' Direct value
-                                drResult2("PromotionPrice") = IIf(drResult("SellingPrice") - drResult2("DiscountValue") > 0, drResult("SellingPrice") - drResult2("DiscountValue"), 0)
-                            Case 3 ' Fixed Price
-                                drResult2("PromotionPrice") = IIf(drResult("SellingPrice") < drResult2("DiscountValue"), 0, drResult2("DiscountValue"))
-                            Case Else 'No discount
-                        End Select
-                    Next
+            End If
+            If dtApplicablePromotions.Rows.Count > 0 Then
+                dtApplicablePromotions.Columns.Add("PromotionPrice", Type.GetType("System.Decimal"))
+                For Each drResult2 As DataRow In dtApplicablePromotions.Rows
+                    Select Case drResult2("DiscountTypeID")
+                        Case 1 '% Discount
+                            drResult2("PromotionPrice") = drResult("SellingPrice") * ((100 - drResult2("DiscountValue")) / 100)
+                        Case 2 ' Direct value
+                            drResult2("PromotionPrice") = IIf(drResult("SellingPrice") - drResult2("DiscountValue") > 0, drResult("SellingPrice") - drResult2("DiscountValue"), 0)
+                        Case 3 ' Fixed Price
+                            drResult2("PromotionPrice") = IIf(drResult("SellingPrice") < drResult2("DiscountValue"), 0, drResult2("DiscountValue"))
+                        Case Else 'No discount
+                    End Select
+                Next
 
-                    Dim Mindiscount = dtApplicablePromotions.Compute("min(PromotionPrice)", String.Empty)
-                    Dim drSelected As DataRow()
-                    drSelected = dtApplicablePromotions.Select("PromotionPrice=" & Mindiscount)
-                    If drSelected.Length > 0 Then
-                        ApplyPromotionForTheSaleOrder(drResult, drSelected(0), OverRidePriviousPromotions) : Exit Sub
-                    End If
-                Else
-                    ' The line's discount is cleared only when overriding is requested and the
-                    ' quantity is positive. A null quantity counts as 0.
-                    If OverRidePriviousPromotions And IIf(IsDBNull(drResult("Quantity")), 0, drResult("Quantity")) > 0 Then
-                        drResult("DiscountAmount") = 0
-                        drResult("PromotionID") = 0
-                        drResult("PromotionDiscount") = 0
-                        ' The VAT-exempt mark applies only when a customer is set.
-                        If iCustomerID <> 0 AndAlso bMarkAsVatExempt Then
-                            drResult("TotalTax") = 0
-                        Else
-                            ' Tax is worked out on the unit price less the discount, now 0, and
-                            ' any cash-back redemption. A null redemption counts as 0.
-                            drResult("TotalTax") = GetUnitVAT(drResult("SellingPrice") - (drResult("DiscountAmount") + IIf(IsDBNull(drResult("UnitCashBackRedemptionDiscount")), 0, drResult("UnitCashBackRedemptionDiscount"))), drResult("TaxRate"), 0, 0)
-                        End If
-                        ' Each per-unit part is rounded to 2 places away from zero before it is
-                        ' subtracted, so 10.005 becomes 10.01. The tax is added unrounded, and the
-                        ' sum is then multiplied by quantity.
-                        drResult("Total") = (Math.Round(drResult("SellingPrice"), 2, MidpointRounding.AwayFromZero) - Math.Round(drResult("DiscountAmount"), 2, MidpointRounding.AwayFromZero) - Math.Round(IIf(IsDBNull(drResult("UnitCashBackRedemptionDiscount")), 0, drResult("UnitCashBackRedemptionDiscount")), 2, MidpointRounding.AwayFromZero) - Math.Round(drResult("RestockingFee"), 2, MidpointRounding.AwayFromZero) + drResult("TotalTax")) * drResult("Quantity")
-                    End If
-
+                Dim Mindiscount = dtApplicablePromotions.Compute("min(PromotionPrice)", String.Empty)
+                Dim drSelected As DataRow()
+                drSelected = dtApplicablePromotions.Select("PromotionPrice=" & Mindiscount)
+                If drSelected.Length > 0 Then
+                    ApplyPromotionForTheSaleOrder(drResult, drSelected(0), OverRidePriviousPromotions) : Exit Sub
                 End If
+            Else
+                ' The line's discount is cleared only when overriding is requested and the
+                ' quantity is positive. A null quantity counts as 0.
+                If OverRidePriviousPromotions And IIf(IsDBNull(drResult("Quantity")), 0, drResult("Quantity")) > 0 Then
+                    drResult("DiscountAmount") = 0
+                    drResult("PromotionID") = 0
+                    drResult("PromotionDiscount") = 0
+                    ' The VAT-exempt mark applies only when a customer is set.
+                    If iCustomerID <> 0 AndAlso bMarkAsVatExempt Then
+                        drResult("TotalTax") = 0
+                    Else
+                        ' Tax is worked out on the unit price less the discount, now 0, and
+                        ' any cash-back redemption. A null redemption counts as 0.
+                        drResult("TotalTax") = GetUnitVAT(drResult("SellingPrice") - (drResult("DiscountAmount") + IIf(IsDBNull(drResult("UnitCashBackRedemptionDiscount")), 0, drResult("UnitCashBackRedemptionDiscount"))), drResult("TaxRate"), 0, 0)
+                    End If
+                    ' Each per-unit part is rounded to 2 places away from zero before it is
+                    ' subtracted, so 10.005 becomes 10.01. The tax is added unrounded, and the
+                    ' sum is then multiplied by quantity.
+                    drResult("Total") = (Math.Round(drResult("SellingPrice"), 2, MidpointRounding.AwayFromZero) - Math.Round(drResult("DiscountAmount"), 2, MidpointRounding.AwayFromZero) - Math.Round(IIf(IsDBNull(drResult("UnitCashBackRedemptionDiscount")), 0, drResult("UnitCashBackRedemptionDiscount")), 2, MidpointRounding.AwayFromZero) - Math.Round(drResult("RestockingFee"), 2, MidpointRounding.AwayFromZero) + drResult("TotalTax")) * drResult("Quantity")
+                End If
+
             End If
         End If
     End Sub

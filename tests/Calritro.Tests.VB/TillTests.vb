@@ -1397,6 +1397,38 @@ Public Class TillTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A line that kept the discount of a promotion no longer running loses it as the sale's
+    ''' promotions are worked out again: the case is back at 12.00.
+    ''' </summary>
+    <Fact>
+    Public Sub RetailSale_DiscountOfAPromotionNoLongerRunningIsTakenOffTheLine()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(TillServer(), oLog, sDataFile, iPort)
+        Try
+            AtTheTill(iPort, Sub(frm)
+                                 Dim txtScan As TextBox = Member(Of TextBox)(frm, "txtProductScan")
+                                 txtScan.Text = "CASE1"
+                                 GetType(callarel.frmRetailNew).GetMethod("txtProductScan_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {txtScan, New KeyEventArgs(Keys.Enter)})
+                                 ' The case is an item of promotion 9, whose 2.00 off the line still carries.
+                                 cSession.dtPromotionItems.Rows.Add(9, 102, 8D)
+                                 Dim drLine As DataRow = TillField(Of DataTable)(frm, "dtSaleOrderDetail").Rows.Cast(Of DataRow).Single()
+                                 drLine("PromotionID") = 9
+                                 drLine("DiscountAmount") = 2D
+                                 drLine("PromotionDiscount") = 2D
+                                 drLine("Total") = 9.6D
+
+                                 GetType(callarel.frmRetailNew).GetMethod("ReCalculateAndApplyPromotions", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, Nothing)
+
+                                 Assert.Equal(0D, CDec(drLine("DiscountAmount")))
+                                 Assert.Equal(12D, CDec(drLine("Total")))
+                             End Sub)
+        Finally
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
 
     ''' <summary>
     ''' Sale reprint (frmSaleReprint, as the main window's Sale Reprint button opens it): the sale the
