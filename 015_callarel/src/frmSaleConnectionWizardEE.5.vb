@@ -480,7 +480,7 @@ Partial Public Class frmSaleConnectionWizardEE
                 End If
             End If
 
-            If (bIsEditConnection AndAlso (tConnectionType = ConnectionTypes.NEW_ Or 4)) Then
+            If (bIsEditConnection AndAlso (tConnectionType = ConnectionTypes.NEW_ Or tConnectionType = ConnectionTypes.MIGRATE)) Then
 
                 ' The product-information list is fetched from the web service for e-business
                 ' process 14 only when the combo is still unbound. If no setting rows come back,

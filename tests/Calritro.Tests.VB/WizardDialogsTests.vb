@@ -782,4 +782,78 @@ Public Class WizardDialogsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The EE wizard editing an upgrade: the payment method and product information that the
+    ''' network's credit check list gives new and migrated connections are not laid over it.
+    ''' </summary>
+    <Fact>
+    Public Sub EEWizard_EditingAnUpgradeKeepsItsPaymentMethod()
+        Dim dsServer As New DataSet("Server")
+        With dsServer.Tables.Add("tblNetwork")
+            .ExtendedProperties("Methods") = "-NetworkIntegrationCreditCheckList"
+            .Columns.Add("NetworkID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Columns.Add("UpgradeMigrateType", GetType(String))
+            .Rows.Add(21, "EE", "EE")
+        End With
+        With dsServer.Tables.Add("tblProofCategory")
+            .Columns.Add("ProofCategoryID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Rows.Add(1, "Identity")
+        End With
+        ' The customer's check at the network, paid by invoice (PaymentTypeID 1).
+        With dsServer.Tables.Add("tblNetworkIntegCreditCheck")
+            .ExtendedProperties("Methods") = "NetworkIntegrationCreditCheckList"
+            .Columns.Add("SelectedPI", GetType(String))
+            .Columns.Add("PaymentTypeID", GetType(Integer))
+            .Rows.Add("", 1)
+        End With
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        Dim oBefore() As DataSet = SessionAfterSignIn()
+        cSession.CompanyData.Tables("tblCompany").Columns.Add("RegisteredName", GetType(String))
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Try
+            ' The sale's upgrade connection (connection type 2) as frmSaleConnections hands it to the wizard.
+            Dim dtConnection As New DataTable("tblConnection")
+            dtConnection.Columns.Add("ConnectionID", GetType(Integer))
+            dtConnection.Columns.Add("ConnectionTypeID", GetType(Integer))
+            dtConnection.Columns.Add("bPrePay", GetType(Boolean))
+            dtConnection.Columns.Add("CreditCheckID", GetType(Integer))
+            dtConnection.Rows.Add(1, 2, False)
+            Dim dtComponent As New DataTable("tblConnectionComponent")
+            dtComponent.Columns.Add("ConnectionID", GetType(Integer))
+            Dim dtCreditCheck As New DataTable("tblCreditCheck")
+            dtCreditCheck.Columns.Add("CreditCheckID", GetType(Integer))
+            ' Its definition (5) offers the tariff class (45) that its tariff (45) belongs to.
+            cSession.dsCache.Tables("tblConnectionDefinitionComponent").Columns.Add("ConnectionDefinitionComponentID", GetType(Integer))
+            cSession.dsCache.Tables("tblConnectionDefinitionComponent").Rows.Add(Nothing, Nothing, 2, 5, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, 50)
+            cSession.dsCache.Tables("tblConnectionDefinitionComponentProductClass").Columns.Add("ConnectionDefinitionComponentID", GetType(Integer))
+            cSession.dsCache.Tables("tblConnectionDefinitionComponentProductClass").Rows.Add(Nothing, 45, Nothing, 5, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, 50)
+            cSession.dsCache.Tables("tblProduct").Rows.Add(45, 45, 2, 5, 2, 21, 7, Nothing, Nothing, "Standard 24m tariff", False)
+            Using frm As New callarel.frmSaleConnectionWizardEE(21, 3, dtConnection, dtComponent, New DataTable("tblInsurance"), _
+                                                                New DataTable("tblProof"), New DataTable("tblProofConnection"), New DataTable("tblProofCustomer"), _
+                                                                0, 0, "", 7, False, dtCreditCheck, False, Nothing)
+                frm.ConnectionDefinitionID = 5
+                frm.EditConnection(dtConnection, dtComponent, New DataTable("tblSaleOrderDetail"), New DataTable("tblSaleOrderItem"), New DataTable("tblInsurance"), _
+                                   New DataTable("tblProof"), New DataTable("tblProofConnection"), New DataTable("tblProofCustomer"), Nothing, 1, dtCreditCheck)
+                ' Its tariff, as the replayed components leave it on the tariff list.
+                Member(Of ComboBox)(frm, "cmbTariffSearch").Tag = New callarel.frmSaleConnectionWizardEE.Product With {.pProductID = 45, .pName = "Standard 24m tariff"}
+                frm.Show()
+                For i As Integer = 1 To 10
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(50)
+                Next
+                Assert.False(frm.PaybyInvoice)
+                frm.Close()
+            End Using
+        Finally
+            oAnswer.Stop()
+            RestoreSession(oBefore)
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class
