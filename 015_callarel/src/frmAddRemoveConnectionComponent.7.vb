@@ -13,8 +13,8 @@ Partial Public Class frmAddRemoveConnectionComponent
         Dim dCashBack As Decimal
         Dim dCost As Decimal
 
-        ' Any exception ends the repricing silently, and rows already changed keep their new
-        ' values.
+        ' Any exception ends the repricing and is passed to the caller, and rows already changed
+        ' keep their new values.
         Try
             'exchange handset price,tariff price,commission first
             Dim ProductID As Integer
@@ -200,6 +200,7 @@ Partial Public Class frmAddRemoveConnectionComponent
             End If
 
         Catch ex As System.Exception
+            Throw ex
         End Try
     End Sub
 

@@ -1126,6 +1126,58 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' An exchange into a connection with a handset and a tariff whose combined price the server
+    ''' does not list: the repricing tells the screen, which shows why, rather than ending unseen.
+    ''' </summary>
+    <Fact>
+    Public Sub ConnectionComponents_AnExchangeWithoutAHandsetTariffPriceIsReported()
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        dsServer.Tables("tblHandsetTariffPriceCommissionCashBack").Rows.Clear()
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages), oComponents As Timer = Nothing
+        cSession.dsCache = New DataSet
+        For Each sTable As String In {"tblProduct", "tblProductClass", "tblConnectionDefinition", "tblConnectionDefinitionComponent", "tblConnectionDefinitionComponentProductClass"}
+            cSession.dsCache.Merge(dsServer.Tables(sTable))
+        Next
+        Try
+            SignedIn(iPort)
+            cSession.EmployeeFunction.Tables("tblEmployeeFunction").Rows.Add(1192, False)
+            ' The exchanged handset (48) and tariff (45), as the return hands them on.
+            Dim dsExchange As New DataSet
+            Dim dtExchange As DataTable = Table(dsExchange, "tblConnectionComponent", "ConnectionComponentID,ConnectionID,ProductID,CommissionProviderID,ExistingComponentID,Quantity,CreatedEmployeeID", "bActive,bManuallyAdded", , "ActivatedDate")
+            dtExchange.Rows.Add(-1, 45, 48, 1, 0)
+            dtExchange.Rows.Add(-2, 45, 45, 1, 0)
+            Dim bDone As Boolean = False
+            oComponents = WhenOpen("frmAddRemoveConnectionComponent", Sub(frm)
+                                                                           If Control(Of TextBox)(frm, "txtTariff").Text = "" Then Throw New InvalidOperationException("not filled yet")
+                                                                           CType(frm, callarel.frmAddRemoveConnectionComponent).SaleReturnNew(dsExchange)
+                                                                           bDone = True
+                                                                           frm.Close()
+                                                                       End Sub)
+            Using oView As New callarel.frmConnectionView With {.ConnectionIDs = {45}}
+                oView.Show()
+                Application.DoEvents()
+                Descendants(oView).OfType(Of Button).Single(Function(b) b.Text = "Modify").PerformClick()
+                Dim dtUntil As Date = Now.AddSeconds(10)
+                Do While Not bDone AndAlso Now < dtUntil
+                    Application.DoEvents()
+                Loop
+                oView.Close()
+            End Using
+            Assert.True(bDone)
+            Assert.Contains(" HandsetTariffPriceCommissionCashBackList ", oLog.ToString())
+            Assert.Single(lstMessages)
+        Finally
+            cSession.dsCache = Nothing
+            oComponents?.Dispose()
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
     ''' <summary>Import config's Add on the shipped data: the network's tariffs are offered as its unknown tariffs, and Add sends the network's setting.</summary>
     <Fact>
     Public Sub ConnectionImportConfig_AddOffersTheNetworksTariffsAndSendsTheSetting()
