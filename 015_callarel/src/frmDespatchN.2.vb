@@ -194,7 +194,7 @@ Partial Public Class frmDespatchN
     End Property
     ''' <summary>
     ''' Default property, so frm(dt) = True also calls it. A progress window runs on its own thread
-    ''' until gbAbortPregressThread is set True after the mode is applied.
+    ''' until gbAbortPregressThread is set True when the setter ends, also when a step throws.
     ''' </summary>
     Default Public WriteOnly Property IsBatch(ByVal dt As DataTable) As Boolean
 
@@ -205,54 +205,59 @@ Partial Public Class frmDespatchN
             gsProgressMessage = "Please wait..."
             Dim thread As New Threading.Thread(AddressOf ShowProgressWindow)
             thread.Start()
-            ' Stored before AssignDespatchData and UpdateDespatchData run.
-            mIsbatchSelect = Value
-            mdtBatch = dt
-            Me.AssignDespatchData()
-            Me.UpdateDespatchData()
+            Try
+                ' Stored before AssignDespatchData and UpdateDespatchData run.
+                mIsbatchSelect = Value
+                mdtBatch = dt
+                Me.AssignDespatchData()
+                Me.UpdateDespatchData()
 
-            If bConcurrenceyWithDespatchNotCreated = True Then
-            Else
-                Me.LoadDespatchAndSale()
-                Me.PopulateLookups(False)
+                If bConcurrenceyWithDespatchNotCreated = True Then
+                Else
+                    Me.LoadDespatchAndSale()
+                    Me.PopulateLookups(False)
 
-                Dim iDespatchStatusID As Integer
+                    Dim iDespatchStatusID As Integer
 
-                ' Uses the first tblDespatch row only. If LoadDespatchAndSale leaves the table
-                ' empty, Rows(0) throws IndexOutOfRangeException.
-                iDespatchStatusID = CInt(Me.dsDespatch.Tables("tblDespatch").Rows(0).Item("DespatchStatusID"))
+                    ' Uses the first tblDespatch row only. If LoadDespatchAndSale leaves the table
+                    ' empty, Rows(0) throws IndexOutOfRangeException.
+                    iDespatchStatusID = CInt(Me.dsDespatch.Tables("tblDespatch").Rows(0).Item("DespatchStatusID"))
 
-                ' Setting enumMode.View runs the branch marked Create - New, so Error, Cancelled
-                ' and Delivered despatches open with the create-mode buttons enabled.
-                Select Case iDespatchStatusID
-                    Case lstDespatchStatusType("Error"), _
-                    lstDespatchStatusType("Cancelled"), _
-                    lstDespatchStatusType("Delivered")
+                    ' Setting enumMode.View runs the branch marked Create - New, so Error, Cancelled
+                    ' and Delivered despatches open with the create-mode buttons enabled.
+                    Select Case iDespatchStatusID
+                        Case lstDespatchStatusType("Error"), _
+                        lstDespatchStatusType("Cancelled"), _
+                        lstDespatchStatusType("Delivered")
 
-                        Me.eMode = enumMode.View
+                            Me.eMode = enumMode.View
 
 
-                    ' The merges run before eMode is set, because the eMode setter calls
-                    ' PopulateDespatch and only rows merged by then are displayed.
-                    Case lstDespatchStatusType("Created"), _
-                    lstDespatchStatusType("Modified")
+                        ' The merges run before eMode is set, because the eMode setter calls
+                        ' PopulateDespatch and only rows merged by then are displayed.
+                        Case lstDespatchStatusType("Created"), _
+                        lstDespatchStatusType("Modified")
 
-                        Me.MergeNewlyPicked()
-                        Me.MergeIntangibleNotConnected()
-                        Me.eMode = enumMode.Edit
-                    Case Else
+                            Me.MergeNewlyPicked()
+                            Me.MergeIntangibleNotConnected()
+                            Me.eMode = enumMode.Edit
+                        Case Else
 
-                        Me.eMode = enumMode.Edit
+                            Me.eMode = enumMode.Edit
 
-                End Select
+                    End Select
 
-                ' Runs after the mode is applied. A user signed in at a site other than the
-                ' despatch stock site gets the controls hidden.
-                If Not Equals(cSession.LogedInSiteID, iStockSiteID) Then
-                    ShowControls(False)
+                    ' Runs after the mode is applied. A user signed in at a site other than the
+                    ' despatch stock site gets the controls hidden.
+                    If Not Equals(cSession.LogedInSiteID, iStockSiteID) Then
+                        ShowControls(False)
+                    End If
+                    gbAbortPregressThread = True
                 End If
+            Finally
+                ' Also when a step throws, so the progress window does not stay open.
                 gbAbortPregressThread = True
-            End If
+            End Try
 
         End Set
     End Property
@@ -268,45 +273,50 @@ Partial Public Class frmDespatchN
             gsProgressMessage = "Please wait..."
             Dim thread As New Threading.Thread(AddressOf ShowProgressWindow)
             thread.Start()
-            mIsScanBatchOption = value
-            mdtScanBatchOption = dt
-            Me.AssignDespatchData()
-            Me.UpdateDespatchData()
+            Try
+                mIsScanBatchOption = value
+                mdtScanBatchOption = dt
+                Me.AssignDespatchData()
+                Me.UpdateDespatchData()
 
-            If bConcurrenceyWithDespatchNotCreated = True Then
-            Else
-                Me.LoadDespatchAndSale()
-                Me.PopulateLookups(False)
+                If bConcurrenceyWithDespatchNotCreated = True Then
+                Else
+                    Me.LoadDespatchAndSale()
+                    Me.PopulateLookups(False)
 
-                Dim iDespatchStatusID As Integer
+                    Dim iDespatchStatusID As Integer
 
-                iDespatchStatusID = CInt(Me.dsDespatch.Tables("tblDespatch").Rows(0).Item("DespatchStatusID"))
+                    iDespatchStatusID = CInt(Me.dsDespatch.Tables("tblDespatch").Rows(0).Item("DespatchStatusID"))
 
-                Select Case iDespatchStatusID
-                    Case lstDespatchStatusType("Error"), _
-                    lstDespatchStatusType("Cancelled"), _
-                    lstDespatchStatusType("Delivered")
+                    Select Case iDespatchStatusID
+                        Case lstDespatchStatusType("Error"), _
+                        lstDespatchStatusType("Cancelled"), _
+                        lstDespatchStatusType("Delivered")
 
-                        Me.eMode = enumMode.View
+                            Me.eMode = enumMode.View
 
 
-                    Case lstDespatchStatusType("Created"), _
-                    lstDespatchStatusType("Modified")
+                        Case lstDespatchStatusType("Created"), _
+                        lstDespatchStatusType("Modified")
 
-                        Me.MergeNewlyPicked()
-                        Me.MergeIntangibleNotConnected()
-                        Me.eMode = enumMode.Edit
-                    Case Else
+                            Me.MergeNewlyPicked()
+                            Me.MergeIntangibleNotConnected()
+                            Me.eMode = enumMode.Edit
+                        Case Else
 
-                        Me.eMode = enumMode.Edit
+                            Me.eMode = enumMode.Edit
 
-                End Select
+                    End Select
 
-                If Not Equals(cSession.LogedInSiteID, iStockSiteID) Then
-                    ShowControls(False)
+                    If Not Equals(cSession.LogedInSiteID, iStockSiteID) Then
+                        ShowControls(False)
+                    End If
+                    gbAbortPregressThread = True
                 End If
+            Finally
+                ' Also when a step throws, so the progress window does not stay open.
                 gbAbortPregressThread = True
-            End If
+            End Try
 
         End Set
 

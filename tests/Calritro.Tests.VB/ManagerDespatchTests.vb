@@ -102,4 +102,29 @@ Partial Public Class MainTests
         Assert.DoesNotContain("DeapatchCollectionPendingEmailDataList", sLog)
     End Sub
 
+    ''' <summary>
+    ''' Despatch pending: batches picked for the despatch while the server cannot be reached; the
+    ''' save fails, and its progress window is told to close.
+    ''' </summary>
+    <Fact>
+    Public Sub DespatchPending_AFailedBatchDespatchClosesItsProgressWindow()
+        Dim sLog As String = Nothing
+        Dim bClosed As Boolean = False
+        ClickOnManagerState(11, "btnWarehouse_DespatchPending_Despatch", sLog, oOnScreen:=Sub(frm As Form)
+                                                                                               Dim tblBatch As New DataTable("tblBatch")
+                                                                                               For Each sColumn As String In {"ProductID", "Qty", "SiteID", "DespatchDetailID", "EmployeeID"}
+                                                                                                   tblBatch.Columns.Add(sColumn, GetType(Integer))
+                                                                                               Next
+                                                                                               tblBatch.Rows.Add(1, 1, 1, 1, 1)
+                                                                                               Dim sUrl As String = Common.oWS.Url
+                                                                                               Common.oWS.Url = "http://127.0.0.1:1/calritroservices/wsMain.asmx"
+                                                                                               Assert.ThrowsAny(Of Exception)(Sub() CType(frm, callarel.frmDespatchN).SetBatchCollection = tblBatch)
+                                                                                               Common.oWS.Url = sUrl
+                                                                                               bClosed = callarel.mCommon.gbAbortPregressThread
+                                                                                               callarel.mCommon.gbAbortPregressThread = True
+                                                                                               frm.Close()
+                                                                                           End Sub)
+        Assert.True(bClosed)
+    End Sub
+
 End Class
