@@ -295,7 +295,7 @@ Partial Public Class frmRepairOrder
             Common.AlignForm("3", Me)
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
 

@@ -632,4 +632,30 @@ Public Class RepairTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The screen opened while the server cannot be reached: its load fails, and the user is told
+    ''' so rather than left with a half-set screen.
+    ''' </summary>
+    <Fact>
+    Public Sub RepairOrder_TellsTheUserWhenTheScreenCannotLoad()
+        Dim sDataFile As String = ServerData(New DataSet)
+        SignedIn()
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        oServer.Stop()
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmRepairOrder
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Contains(lstShown, Function(m) m.Contains("ConnectFailure"))
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
 End Class
