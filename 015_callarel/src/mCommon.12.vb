@@ -47,8 +47,14 @@ Partial Module mCommon
 
             Dim thr As Threading.Thread
             thr = New Threading.Thread(t)
-            ' The worker suspends itself once stopped: as a background thread it lets the program end.
+            ' As a background thread, a worker still running does not keep the program from ending.
             thr.IsBackground = True
+            ' The earlier worker is stopped and has ended before the flag is cleared, so its window
+            ' does not stay open when progress is shown again within its 300 ms wait.
+            If Work.thr IsNot Nothing Then
+                bStopThread = True
+                Work.thr.Join()
+            End If
             Work.thr = thr
             ' Cleared before Start so that an earlier StopProg does not make the new window close
             ' on its first pass.
@@ -107,9 +113,8 @@ Partial Module mCommon
                         If Not frm Is Nothing Then
                             frm.Dispose()
                         End If
-                        ' The worker suspends itself instead of returning, so the While loop is
-                        ' never left once the window is closed.
-                        Threading.Thread.CurrentThread.Suspend()
+                        ' The worker ends once its window is closed.
+                        Exit While
                     Else
                         Threading.Thread.Sleep(300)
                     End If
