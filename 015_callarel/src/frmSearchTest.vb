@@ -95,7 +95,7 @@ Partial Public Class frmSearchTest
 
                 If mLastSearch = 0 Then
                     If Me.chkSearchUp.Checked = True And Me.chkMatchCase.Checked = True And Me.chkMatchWholeWord.Checked = False Then
-                        FirstChar = mRichTextBox.Find(text, RichTextBoxFinds.Reverse)
+                        FirstChar = mRichTextBox.Find(text, RichTextBoxFinds.Reverse Or RichTextBoxFinds.MatchCase)
                         mRichTextBox.Select(FirstChar, text.Length)
                         ' Under Option Compare Text this comparison ignores case.
                         If text <> mRichTextBox.SelectedText Then
@@ -105,7 +105,7 @@ Partial Public Class frmSearchTest
                     End If
                 Else
                     If Me.chkSearchUp.Checked = True And Me.chkMatchCase.Checked = True And Me.chkMatchWholeWord.Checked = False Then
-                        FirstChar = mRichTextBox.Find(text, 0, Me.mLastSearch, RichTextBoxFinds.Reverse)
+                        FirstChar = mRichTextBox.Find(text, 0, Me.mLastSearch, RichTextBoxFinds.Reverse Or RichTextBoxFinds.MatchCase)
                         mRichTextBox.Select(FirstChar, text.Length)
                         If text <> mRichTextBox.SelectedText Then
                             mLastSearch = FirstChar - text.Length
@@ -161,7 +161,7 @@ Partial Public Class frmSearchTest
 
                 If mLastSearch = 0 Then
                     If Me.chkSearchUp.Checked = True And Me.chkMatchCase.Checked = True And Me.chkMatchWholeWord.Checked = True Then
-                        FirstChar = mRichTextBox.Find(text, RichTextBoxFinds.Reverse)
+                        FirstChar = mRichTextBox.Find(text, RichTextBoxFinds.Reverse Or RichTextBoxFinds.MatchCase)
                         mRichTextBox.Select(FirstChar + text.Length + 1, 1)
                         If mRichTextBox.SelectedText <> " " Then
                             mLastSearch = FirstChar - text.Length
@@ -176,7 +176,7 @@ Partial Public Class frmSearchTest
                     End If
                 Else
                     If Me.chkSearchUp.Checked = True And Me.chkMatchCase.Checked = True And Me.chkMatchWholeWord.Checked = True Then
-                        FirstChar = mRichTextBox.Find(text, 0, Me.mLastSearch, RichTextBoxFinds.Reverse)
+                        FirstChar = mRichTextBox.Find(text, 0, Me.mLastSearch, RichTextBoxFinds.Reverse Or RichTextBoxFinds.MatchCase)
                         mRichTextBox.Select(FirstChar + text.Length + 1, 1)
                         If mRichTextBox.SelectedText <> " " Then
                             mLastSearch = FirstChar - text.Length
