@@ -169,8 +169,8 @@ Partial Public Class frmSaleConectionWizardNEW
     ''' <summary>
     ''' Runs every checkout check in a fixed order and stops at the first failure, returning False.
     ''' Only when all pass are the connection details handed to the owning form, the payment choice
-    ''' saved and DialogResult set to OK. Any exception also returns False, with no message shown
-    ''' here.
+    ''' saved and DialogResult set to OK. Any exception is passed to the caller, with no message
+    ''' shown here.
     ''' </summary>
     Private Function OnGoToSaleOrder() As Boolean
 
@@ -371,7 +371,9 @@ Partial Public Class frmSaleConectionWizardNEW
             Return True
 
         Catch ex As Exception
-            Return False
+            ' Passed to the caller: the checkout handler shows the missing-proof prompt for an
+            ' index error and passes any other on.
+            Throw
 
         End Try
 
