@@ -567,6 +567,12 @@ Public Class RepairTests
             .Columns.Add("FunctionID", GetType(Integer))
             .Columns.Add("bIsOverride", GetType(Boolean))
         End With
+        ' The site's locations, as the sign-in loads them (none is the loan phones' location).
+        cSession.LocationList = New DataSet
+        With cSession.LocationList.Tables.Add("tblLocation")
+            .Columns.Add("LocationID", GetType(Integer))
+            .Columns.Add("isDefaultLoanPhoneLocation", GetType(Integer))
+        End With
         Dim lstShown As New List(Of String)
         Dim oServer As CalritroServices.Server = StartServer()
         Dim oCloser As Timer = CloseMessageBoxes(lstShown)
@@ -599,6 +605,7 @@ Public Class RepairTests
             cSession.ServerPath = Nothing
             cSession.SystemSettings = Nothing
             cSession.EmployeeFunction = Nothing
+            cSession.LocationList = Nothing
         End Try
     End Sub
 
