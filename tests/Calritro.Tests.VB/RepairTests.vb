@@ -567,6 +567,12 @@ Public Class RepairTests
             .Columns.Add("FunctionID", GetType(Integer))
             .Columns.Add("bIsOverride", GetType(Boolean))
         End With
+        ' The site's locations, as the sign-in loads them (none is the loan phones' location).
+        cSession.LocationList = New DataSet
+        With cSession.LocationList.Tables.Add("tblLocation")
+            .Columns.Add("LocationID", GetType(Integer))
+            .Columns.Add("isDefaultLoanPhoneLocation", GetType(Integer))
+        End With
         Dim lstShown As New List(Of String)
         Dim oServer As CalritroServices.Server = StartServer()
         Dim oCloser As Timer = CloseMessageBoxes(lstShown)
@@ -599,6 +605,7 @@ Public Class RepairTests
             cSession.ServerPath = Nothing
             cSession.SystemSettings = Nothing
             cSession.EmployeeFunction = Nothing
+            cSession.LocationList = Nothing
         End Try
     End Sub
 
@@ -627,6 +634,32 @@ Public Class RepairTests
         Finally
             oCloser.Stop()
             oServer.Stop()
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The screen opened while the server cannot be reached: its load fails, and the user is told
+    ''' so rather than left with a half-set screen.
+    ''' </summary>
+    <Fact>
+    Public Sub RepairOrder_TellsTheUserWhenTheScreenCannotLoad()
+        Dim sDataFile As String = ServerData(New DataSet)
+        SignedIn()
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        oServer.Stop()
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmRepairOrder
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Contains(lstShown, Function(m) m.Contains("ConnectFailure"))
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
             File.Delete(sDataFile)
             SignedOut()
         End Try
