@@ -64,4 +64,28 @@ Partial Public Class MainTests
         Assert.Contains("UpdateInvoicePrintedStatus iInvoiceIds={=71} bPrinted=True ", sLog)
     End Sub
 
+    ''' <summary>
+    ''' Printing invoices one after another: each "Printing invoice..." progress window's thread ends
+    ''' when its printing stops, also when the next one is shown within the window's 300 ms wait.
+    ''' </summary>
+    <Fact>
+    Public Sub InvoicesPrinted_EachProgressWindowEndsWhenItsPrintingStops()
+        Dim sPrinter As String = cSession.ReportPrinter
+        Dim oThread As Reflection.PropertyInfo = GetType(callarel.mCommon.workInit).GetNestedType("Work", Reflection.BindingFlags.NonPublic).GetProperty("thr", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static)
+        Try
+            cSession.ReportPrinter = ""
+            Dim lstThreads As New List(Of Threading.Thread)
+            For i As Integer = 1 To 2
+                callarel.mCommon.workInit.ShowProgress("Printing invoice...")
+                lstThreads.Add(CType(oThread.GetValue(Nothing), Threading.Thread))
+                Threading.Thread.Sleep(100)
+                callarel.mCommon.workInit.StopProg()
+            Next
+            Threading.Thread.Sleep(1000)
+            Assert.All(lstThreads, Sub(thr) Assert.False(thr.IsAlive))
+        Finally
+            cSession.ReportPrinter = sPrinter
+        End Try
+    End Sub
+
 End Class

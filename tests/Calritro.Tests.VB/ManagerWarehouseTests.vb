@@ -144,8 +144,7 @@ Partial Public Class MainTests
             Console.SetOut(TextWriter.Synchronized(oLog))
             SignInAsFrmLoginDoes(dsServer, iPort)
             cSession.PickListPrinter = "Printer 1"
-            ' A PDF printer: mCommon.workInit shows no progress window for it (its window's thread
-            ' suspends itself for good, which would keep the test run from exiting).
+            ' A PDF printer: mCommon.workInit shows no progress window for it.
             cSession.ReportPrinter = "PDF Printer 1"
             frm = OpenManagerAsMainDoes(dsServer)
             oTimer.Start()
