@@ -244,6 +244,10 @@ Partial Public Class frmManager
                                         CType(oBaseForm, frmCallCentreConnectionWizard).SaleCustomer(True) = dsCustomer.Tables(0).Rows(0)
                                     End If
                                 Case SaleOrderChannel.Retail
+                                    ' A retail order's connections were made at the till, so the connection is
+                                    ' opened in the connection view, as the Connection Wizard button opens it.
+                                    oBaseForm = New frmConnectionView
+                                    CType(oBaseForm, frmConnectionView).ConnectionIDs = New Integer() {iConnectionID}
                                 Case SaleOrderChannel.B2B
                                     If CType(sender, System.Windows.Forms.ToolStripMenuItem).Name <> "tsmiConectionPendingConnection" Then
                                         Dim oConnectionRow As DataRow

@@ -52,6 +52,25 @@ Partial Public Class MainTests
     End Sub
 
     ''' <summary>
+    ''' Suspended connections: the grid's menu item Connection wizard on a retail order's connection
+    ''' opens the connection view, with no error box.
+    ''' </summary>
+    <Fact>
+    Public Sub SuspendedConnections_TheMenusWizardOpensARetailOrdersConnection()
+        Dim sLog As String = Nothing
+        Dim lstScreens As New List(Of String)
+        Dim lstMessages As List(Of String) = ClickOnManagerState(45, "btnSuspendConnectionSearch", sLog, lstScreens,
+                                                                 oOnData:=Sub(ds)
+                                                                                ds.Tables("tblConnectionSearch45").Rows(0)("ChannelID") = 1
+                                                                                ' The site's retail channel sells from its stock site.
+                                                                                ds.Tables("tblAllChannelList").Columns.Add("StockSiteID", GetType(Integer)).Table.Select("ChannelID = 1")(0)("StockSiteID") = 1
+                                                                            End Sub,
+                                                                 oBeforeClick:=Sub(frm) CType(GetType(callarel.frmManager).GetField("_tsmi_SC_ConnectionWizard", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), ToolStripMenuItem).PerformClick())
+        Assert.Empty(lstMessages)
+        Assert.Equal({"frmConnectionView"}, lstScreens)
+    End Sub
+
+    ''' <summary>
     ''' SO46's wizard (the suspended connections' second row) moves through every page with Next, as a
     ''' user does: the customer page shows the customer's stored marketing answer (No) and is left, the
     ''' customer saved on leaving Proofs keeps the bank checked (no page change is refused), the credit
