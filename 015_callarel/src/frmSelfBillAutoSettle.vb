@@ -544,8 +544,8 @@ Public Class frmSelfBillAutoSettle
                 If dgvResults.Rows.Count = 0 Then Exit Sub
                 Dim mcm As CurrencyManager = CType(BindingContext(dvSearchData), CurrencyManager)
                 ' These are read from the current row before the loop. A current row with no
-                ' statement date throws here, and nothing prints even if ticked rows have a date.
-                fromDate = Date.Parse(CType(mcm.Current, DataRowView)("LastAccountStatementPrintDate").ToString)
+                ' statement date gives no date here; each ticked row sets its own below.
+                Date.TryParse(CType(mcm.Current, DataRowView)("LastAccountStatementPrintDate").ToString, fromDate)
                 mCustID = Integer.Parse(CType(mcm.Current, DataRowView)("CustomerID").ToString)
 
                 For Each mSelectedRow In dvSearchData

@@ -756,6 +756,48 @@ Public Class DealersTests
     End Sub
 
     ''' <summary>
+    ''' Self Bill Auto Settle: Print Statement with the first dealer (never sent a statement) the
+    ''' current row asks for the statement of the ticked dealer, with no error.
+    ''' </summary>
+    <Fact>
+    Public Sub SelfBillAutoSettle_PrintStatementAsksForTheTickedDealersStatement()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblCompany", "CompanyID")
+        Dim tblList As DataTable = Table(dsServer, "tblSelfBillList", "CustomerID,SelectDealer", "SelfBillOutstandingAmount,InvoiceOutstandingAmount", "DealerCode,DealerName")
+        tblList.Columns.Add("bOnStop", GetType(Boolean))
+        tblList.Columns.Add("LastAccountStatementPrintDate", GetType(Date))
+        tblList.ExtendedProperties("Methods") = "SelfBillAutoContraList"
+        tblList.Rows.Add(4, 0, 150D, 0D, "D4", "Phones Direct", False)
+        tblList.Rows.Add(9, 0, 80.5D, 20D, "D9", "Mobile World", False, Today.AddDays(-30))
+        Table(dsServer, "tblCustomerAccountDetail", "CustomerID,PaymentTypeID").ExtendedProperties("Methods") = "CustomerAccountDetailSelect"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmSelfBillAutoSettle()
+                frm.Show()
+                Application.DoEvents()
+                Control(Of Button)(frm, "btnSearch").PerformClick()
+                Application.DoEvents()
+                CType(Control(Of DataGridView)(frm, "dgvResults").Rows(1).DataBoundItem, DataRowView)("SelectDealer") = 1
+                ' The button the screen keeps hidden, clicked.
+                GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Control(Of Button)(frm, "btnPrintStatment"), {EventArgs.Empty})
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Contains("CustomerAccountDetailSelect CustomerID=9 ", oLog.ToString())
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the customer history opens it for a card payment: the payment's history from the
     ''' server is listed, the card number shows masked to its last five digits, and with setting
     ''' 106 and right 1117 the full number can be shown, which the server logs for the customer.
