@@ -82,11 +82,11 @@ Public Class frmSelfbillSearch
         Try
 
             Dim iTotalRows As Integer
-            ' Format drops the picker's time, and both bounds are then sent as the last second of
-            ' their day: a picked day D becomes "D 23:59:59". The dealer filter is
+            ' Format drops the picker's time: the from day is sent from its first second and the
+            ' to day up to its last ("D 23:59:59"). The dealer filter is
             ' iSelectedDearlerIDs, not the text shown in txtSelectedDealers. bShowAll asks the
             ' service for every match instead of the limited first set.
-            Dim compDSSearchData As Byte() = Common.oWS.SelfbillSearch(cSession.DealerCode, CDate(Format(dtpFromDate.Value, "dd/MMM/yyyy") & " 23:59:59"), CDate(Format(dtpTodate.Value, "dd/MMM/yyyy") & " 23:59:59"), cmbDealerCategory.SelectedValue, iSelectedDearlerIDs, txtSelfbillRef.Text, bShowAll)
+            Dim compDSSearchData As Byte() = Common.oWS.SelfbillSearch(cSession.DealerCode, CDate(Format(dtpFromDate.Value, "dd/MMM/yyyy") & " 00:00:00"), CDate(Format(dtpTodate.Value, "dd/MMM/yyyy") & " 23:59:59"), cmbDealerCategory.SelectedValue, iSelectedDearlerIDs, txtSelfbillRef.Text, bShowAll)
             mdsSelfbill = mCommon.DecompressDataSet(compDSSearchData, iTotalRows)
 
             If mdsSelfbill IsNot Nothing Then

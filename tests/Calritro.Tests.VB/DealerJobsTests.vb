@@ -541,6 +541,24 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
+    ''' <summary>The self-bill search of one day asks for that whole day: from its first second to its last.</summary>
+    <Fact>
+    Public Sub SelfbillSearch_AsksForTheWholeOfTheFromDay()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frm As New callarel.frmSelfbillSearch()
+                              frm.Show()
+                              Application.DoEvents()
+                              DealersTests.Control(Of DateTimePicker)(frm, "dtpFromDate").Value = New Date(2026, 12, 5, 14, 0, 0)
+                              DealersTests.Control(Of DateTimePicker)(frm, "dtpTodate").Value = New Date(2026, 12, 5, 14, 0, 0)
+                              DealersTests.Control(Of Button)(frm, "btnSearch").PerformClick()
+                              Application.DoEvents()
+                          End Using
+                          Dim oCall As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(oLog.ToString(), "SelfbillSearch strDealerCode=D1 dtSelfbill=(.*) dtSelfbill2=(.*) DealerCategory=")
+                          Assert.True(oCall.Success, oLog.ToString())
+                          Assert.Equal({New Date(2026, 12, 5), New Date(2026, 12, 5, 23, 59, 59)}, {Date.Parse(oCall.Groups(1).Value), Date.Parse(oCall.Groups(2).Value)})
+                      End Sub)
+    End Sub
+
     ''' <summary>The sales and connection summary lists the server's lines for the period.</summary>
     <Fact>
     Public Sub SalesAndConnectionSummary_ListsTheLinesOfThePeriod()
