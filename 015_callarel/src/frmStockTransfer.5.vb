@@ -137,7 +137,10 @@ Partial Public Class frmStockTransfer
                 If ShowConfirm("Once the order is 'Cancelled' you cannot change it anymore. Proceed anyway?") = Windows.Forms.DialogResult.Yes Then
                     Me.fOrderStatusTypeID = StatusTypeList("Cancelled")
                     If bSendingSite Then
-                        If Not CancelOrder() Then Return
+                        If Not CancelOrder() Then
+                            Me.fOrderStatusTypeID = iPrevStatusTypeID
+                            Return
+                        End If
                     End If
                 Else
                     Return
