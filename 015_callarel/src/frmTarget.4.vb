@@ -128,16 +128,15 @@ Partial Public Class frmTarget
                                 drNext_NextContact("DaysDec") = drNextContact("NoOfDays")
                         End Select
 
-                        ' iPrevOwnerID is only set inside the loop. A site with no Month>0 rows
-                        ' leaves it unchanged, so the site-change check fires again on that site's
-                        ' next source row.
                         iPrevOwnerID = iCurrentOwnerID
                         j += 1
                     End While
 
                     ' The pair is skipped even when the site had no Month>0 rows, so the grid rows
-                    ' keep their one-to-one order with the sites.
+                    ' keep their one-to-one order with the sites; the site's further rows take no
+                    ' pair of their own.
                     iRowCount += 2
+                    iPrevOwnerID = iCurrentOwnerID
                 End If
             Next
 

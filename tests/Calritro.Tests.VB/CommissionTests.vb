@@ -2203,6 +2203,50 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
+    ''' The site targets held: Head Office with two rows and no month's target yet, and Town Branch with
+    ''' January's; Town Branch's target shows on its own rows, the second pair.
+    ''' </summary>
+    <Fact>
+    Public Sub Target_ASitesHeldMonthShowsOnItsOwnRowsAfterASiteWithNone()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblChannel", "ChannelID", , "Name").Rows.Add(2, "Call Centre")
+        Table(dsServer, "tblWorkingDay", "WorkingDayID,ObjectTypeID,OwnerID,DayID,CreatedEmployeeID,UpdatedEmployeeID")
+        Table(dsServer, "tblCompanyChannelTarget", "CompanyChannelTargetID,ChannelID,Year,Month,NoOfDays,TargetConnection,TotalTargetConnection,CreatedEmployeeID,UpdatedEmployeeID")
+        Table(dsServer, "tblEmployeeTarget", "EmpTargetID,EmployeeID,Year,Month,NoOfDays,TotalEmployees", , "FirstName")
+        Dim tblSite As DataTable = Table(dsServer, "tblSiteChannelTarget", "SiteChannelTargetID,SiteChannelID,SiteID,Year,Month,NoOfDays,TargetConnection,TotalTargetConnection,TotalSites", , "SiteName")
+        tblSite.Columns.Add("Target", GetType(Decimal))
+        tblSite.Columns.Add("TotalTarget", GetType(Decimal))
+        tblSite.PrimaryKey = Nothing
+        tblSite.Rows.Add(0, 0, 1, Date.Today.Year, -1, 0, 0, DBNull.Value, 2, "Head Office", 0D, DBNull.Value)
+        tblSite.Rows.Add(7, 1, 1, Date.Today.Year, 0, 0, 0, 0, 2, "Head Office", 0D, 0D)
+        tblSite.Rows.Add(0, 0, 2, Date.Today.Year, -1, 0, 0, DBNull.Value, 2, "Town Branch", 0D, DBNull.Value)
+        tblSite.Rows.Add(8, 2, 2, Date.Today.Year, 1, 20, 10, 10, 2, "Town Branch", 500D, 500D)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmTarget()
+                frm.Show()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvSite")
+                Assert.Equal({0D, 0D, 500D, 10D}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CDec(r.Cells("Jan").Value)).ToArray())
+                Assert.Empty(lstMessages)
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' On the shipped data: the company target applied evenly, and spread to the sites too (answered Yes), is
     ''' saved, and the screen is rebuilt from the company, site, employee and working day targets TargetSave
     ''' answers: the site's every month, January too.
