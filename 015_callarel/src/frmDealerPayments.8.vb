@@ -169,10 +169,11 @@ Partial Public Class frmDealerPayments
                                     SendOrPrintAccountStatement(dsNewReports, iCustomerID, False, bSendMessage, bPrintReportMessage)
                                 End If
 
-                                ' This runs for both the e-mail and print paths, so the next run
-                                ' starts the day after this cut-off. It runs per dealer, so an
-                                ' error later in the loop leaves earlier dealers already updated.
-                                oWS.UpdateCustomerLastAccountStatmentDetails(dtpCutOffDate.Value, iCustomerID, cSession.DealerCode, mClosingBalance)
+                                ' This runs for both the e-mail and print paths once the statement
+                                ' is queued, sent or printed, so the next run starts the day after
+                                ' this cut-off. It runs per dealer, so an error later in the loop
+                                ' leaves earlier dealers already updated.
+                                If bEmailTemplateExists OrElse bSendMessage OrElse bPrintReportMessage Then oWS.UpdateCustomerLastAccountStatmentDetails(dtpCutOffDate.Value, iCustomerID, cSession.DealerCode, mClosingBalance)
 
                             End If
                         End If

@@ -16,7 +16,7 @@ Partial Public Class frmDealerPayments
     ''' sent. E-mail is tried only when DonotEmail is False, iCustomerID is above zero and the
     ''' customer's SendMethod is 3. If sending fails, it falls back to printing. SendSuccess and
     ''' PrintSuccess report which path finished. Any exception is shown in a message box and not
-    ''' rethrown.
+    ''' rethrown, and PrintSuccess is then False.
     ''' </summary>
     Private Sub SendOrPrintAccountStatement(ByVal ReportData As DataSet, ByVal iCustomerID As Integer, Optional ByVal DonotEmail As Boolean = False, Optional ByRef SendSuccess As Boolean = False, Optional ByRef PrintSuccess As Boolean = False)
         Dim rptdoc As Object = Nothing
@@ -245,6 +245,7 @@ Partial Public Class frmDealerPayments
             PrintSuccess = True
 
         Catch ex As Exception
+            PrintSuccess = False
             ' An RPC error is reported as a printer network problem, and every other error shows
             ' its own message.
             If ex.Message.ToString.ToUpper.Contains("RPC ") Then
