@@ -2160,4 +2160,26 @@ Public Class DealersTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The dealer's comment search (frmDealer's Find), searching up with Match case ticked, skips an
+    ''' occurrence in another letter case.
+    ''' </summary>
+    <Fact>
+    Public Sub DealerCommentSearch_SearchingUpWithMatchCaseSkipsAnotherCase()
+        Dim rtb As New RichTextBox With {.Text = "Apple apple"}
+        Using oOwner As New Form
+            oOwner.Controls.Add(rtb)
+            oOwner.Show()
+            Dim frm As New callarel.frmSearchTest(rtb)
+            frm.CalritroOwner = oOwner
+            frm.Show()
+            CType(frm.Controls.Find("chkSearchUp", True)(0), CheckBox).Checked = True
+            CType(frm.Controls.Find("chkMatchCase", True)(0), CheckBox).Checked = True
+            frm.Controls.Find("txtSearchstr", True)(0).Text = "Apple"
+            CType(frm.Controls.Find("btnOK", True)(0), Button).PerformClick()
+            Assert.Equal(0, rtb.SelectionStart)
+            frm.Close()
+        End Using
+    End Sub
+
 End Class
