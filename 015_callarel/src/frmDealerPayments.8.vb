@@ -173,7 +173,7 @@ Partial Public Class frmDealerPayments
                                 ' is queued, sent or printed, so the next run starts the day after
                                 ' this cut-off. It runs per dealer, so an error later in the loop
                                 ' leaves earlier dealers already updated.
-                                If bEmailTemplateExists OrElse bSendMessage OrElse bPrintReportMessage Then oWS.UpdateCustomerLastAccountStatmentDetails(dtpCutOffDate.Value, iCustomerID, cSession.DealerCode, mClosingBalance)
+                                If bSendMessage OrElse bPrintReportMessage Then oWS.UpdateCustomerLastAccountStatmentDetails(dtpCutOffDate.Value, iCustomerID, cSession.DealerCode, mClosingBalance)
 
                             End If
                         End If
