@@ -586,11 +586,16 @@ namespace Calritro.Tests
 
 namespace Calritro.Tests
 {
+    using System;
     using System.Collections.Generic;
+    using System.Data;
+    using System.Linq;
+    using Calritro.View.Common;
     using Calritro.View.Common.wsPriceBookAPI;
     using Calritro.View.PriceBook;
     using Calritro.View.Presenter.PriceBook;
     using Xunit;
+    using ReferenceData = Calritro.View.Common.wsUtilityAPI.ReferenceData;
 
     /// <summary>
     /// The price book category list the set up screen saves.
@@ -647,6 +652,87 @@ namespace Calritro.Tests
             Assert.True(new PriceBookCategorySetUpPresenter(view).OnSave());
             Assert.Equal("No Data Saved", view.ValidationMessage);
             Assert.Null(view.ErrorMessage);
+        }
+
+        private class DealerPriceBookCategoryView : IDealerPriceBookCategoryView
+        {
+            public List<ReferenceData> NetworkList { get; set; }
+            public List<ReferenceData> EmployeeList { get; set; }
+            public List<ReferenceData> CustomerCategoryList { get; set; }
+            public List<ReferenceData> PriceBookCategoryList { get; set; }
+            public List<ReferenceData> FromPriceBookCategoryList { get; set; }
+            public List<ReferenceData> ToPriceBookCategoryList { get; set; }
+            public Dictionary<string, string> ViewConfigurationList { get; set; }
+            public List<DealerNetwotk> SelectedDealerNetworks { get; set; }
+            public DateTime EffectiveDate { get; set; }
+            public DateTime ConfigurationDate { get; set; }
+            public DataTable DealerPriceBookDT { get; set; }
+            public int AccountManagerID { get; set; }
+            public int DealerCategoryID { get; set; }
+            public string DealerIDs { get; set; }
+            public int ConfigurationTypeID { get; set; }
+            public bool IsOnlyActive { get; set; }
+            public int NetworkID { get; set; }
+            public int PriceBookCategoryID { get; set; }
+            public int ApplyCategoryID { get; set; }
+            public int BelongToCategoryID { get; set; }
+            public int ChangePriceBookCategoryOption { get; set; }
+            public int ChangeFromPriceBookCategoryID { get; set; }
+            public string ErrorMessage { get; set; }
+            public string ShowMessage { get; set; }
+            public string ValidationMessage { get; set; }
+            public string Asked;
+            public bool Confirm(string confirmationMsg) { Asked = confirmationMsg; return true; }
+            public void LoadForm(bool showDialog = false, int iFormStartPosition = 1) { }
+        }
+
+        [Fact]
+        public void DealersOfAnyCategoryTakeTheAppliedOneWhenNoFromCategoryIsChosen()
+        {
+            // Two searched dealers on network 1, in categories 1 and 2.
+            DataSet held = new DataSet("Calritro");
+            DataTable dealers = held.Tables.Add("tblDealerPriceBookCategory");
+            dealers.Columns.Add("NetworkID", typeof(int));
+            dealers.Columns.Add("PriceBookCategoryID", typeof(int));
+            dealers.Columns.Add("Dealer.ID", typeof(int));
+            dealers.Columns.Add("Dealer.Name", typeof(string));
+            dealers.PrimaryKey = new[] { dealers.Columns["Dealer.ID"], dealers.Columns["NetworkID"] };
+            dealers.ExtendedProperties["Lines"] = "DealerPriceBookCategorySaveWithCompression:PriceBookCategoryID|Dealer.ID|NetworkID";
+            dealers.Rows.Add(1, 1, 21, "Northgate Mobiles");
+            dealers.Rows.Add(1, 2, 22, "Quayside Phones");
+            DataSet settings = cSession.SystemSettings;
+            cSession.SystemSettings = new DataSet();
+            cSession.SystemSettings.Tables.Add("tblSystemSetting").Columns.Add("SystemSettingID", typeof(int));
+            cSession.SystemSettings.Tables[0].Columns.Add("Value", typeof(string));
+            cSession.SystemSettings.Tables[0].Rows.Add(1011, "2020-01-01");
+            try
+            {
+                using (new StandInServer(held))
+                {
+                    // The "belong to" option with its category combo left at Not Set (0), as the form reads it.
+                    DealerPriceBookCategoryView view = new DealerPriceBookCategoryView
+                    {
+                        NetworkID = 1,
+                        NetworkList = new List<ReferenceData> { new ReferenceData { ID = 1, Name = "Network One" } },
+                        PriceBookCategoryList = new List<ReferenceData> { new ReferenceData { ID = 0, Name = "<<Not Set>>" }, new ReferenceData { ID = 1, Name = "Gold" }, new ReferenceData { ID = 2, Name = "Silver" }, new ReferenceData { ID = 3, Name = "Bronze" } },
+                        EffectiveDate = new DateTime(2030, 1, 1),
+                        ChangePriceBookCategoryOption = (int)DealerPriceBookCategoryOption.BelongsTo,
+                        ApplyCategoryID = 3
+                    };
+                    DealerPriceBookCategoryPresenter presenter = new DealerPriceBookCategoryPresenter(view);
+                    presenter.OnSearch();
+
+                    Assert.True(presenter.OnSave());
+                    Assert.StartsWith("Do you want to update all dealers (searched) to BRONZE", view.Asked);
+
+                    presenter.OnSearch();
+                    Assert.Equal(new[] { 3, 3 }, view.DealerPriceBookDT.Select("", "DealerID").Select(row => (int)row["1ID"]));
+                }
+            }
+            finally
+            {
+                cSession.SystemSettings = settings;
+            }
         }
     }
 }

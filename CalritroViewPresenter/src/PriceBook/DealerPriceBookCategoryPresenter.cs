@@ -465,9 +465,9 @@ namespace Calritro.View.Presenter.PriceBook
                         BelongToCategoryID = dealerPriceBookCategoryView.BelongToCategoryID;
                         // For the from-category/belong-to option, only rows currently in the
                         // belong-to category are kept. This filters on top of the from-category
-                        // filter already applied in GenerateSaveList. A belong-to of 0 keeps only
-                        // rows with category 0, which are the N/A cells.
-                        saveList = saveList.FindAll(fa => fa.PriceBookCategoryID == BelongToCategoryID);
+                        // filter already applied in GenerateSaveList. A belong-to of 0 (Not Set)
+                        // keeps every row, as the confirmation's "all dealers (searched)" says.
+                        saveList = saveList.FindAll(fa => BelongToCategoryID == 0 || fa.PriceBookCategoryID == BelongToCategoryID);
                     }
 
                     // Every remaining row is overwritten with the chosen apply category. The rows'
