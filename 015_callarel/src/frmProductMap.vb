@@ -146,6 +146,7 @@ Public Class frmProductMap
             CObj(Owner).dtProduct = dtProduct
             Me.Close()
         Catch ex As Exception
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "calritro connect")
         End Try
     End Sub
     Private Sub dgvMapData_ColumnSortModeChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewColumnEventArgs) Handles dgvMapData.ColumnSortModeChanged

@@ -985,6 +985,48 @@ Public Class ProductTests
     End Sub
 
     <Fact>
+    Public Sub ProductMap_CodesTheServerDoesNotTakeAreReportedAndTheMapStaysOpen()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblNetwork", "NetworkID,defaultServiceProviderID", , "Name").Rows.Add(21, 9, "EE")
+        Dim tblCodes As DataTable = Unkeyed(Table(dsServer, "tblProductSupplier", "ProductId,ProducttypeId,networkId,Duration,Minutes", "Upgrade,Shearer", "ProductCode,NewProductCode,ProductName"))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages, DialogResult.Yes)
+        Dim bLeftOpen As Boolean
+        Dim oMap As Timer = WhenOpen("frmProductMap", Sub(f)
+                                                          CType(Member(Of DataGridView)(f, "dgvMapData").DataSource, DataTable).Rows(0)("NewProductCode") = "EE-T24"
+                                                          ' The server no longer answers when the codes are saved.
+                                                          Common.oWS.Url = "http://127.0.0.1:" & FreePort() & "/calritroservices/wsMain.asmx"
+                                                          Member(Of Button)(f, "btnImpot").PerformClick()
+                                                          bLeftOpen = f.Visible
+                                                          f.Close()
+                                                      End Sub)
+        Try
+            SignedIn(iPort)
+            Using oImport As New callarel.frmConnectionImportNew()
+                Dim dtMap As DataTable = tblCodes.Clone()
+                dtMap.Rows.Add(0, 0, 21, 24, 0, False, False, "EEX24")
+                Using frm As New callarel.frmProductMap With {.dtProduct = tblCodes.Clone(), .dtMapProduct = dtMap, .iNetworkID = 21}
+                    frm.ShowDialog(oImport)
+                End Using
+                Assert.True(bLeftOpen)
+                Assert.Equal(2, lstMessages.Count)
+                Assert.NotEqual("", lstMessages(1))
+            End Using
+        Finally
+            oTimer.Dispose()
+            oMap.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ProductCatalogueImport_OpensAsTheProductImportAndRefusesAnImportWithoutAFile()
         Dim dsServer As New DataSet("Server")
         Table(dsServer, "tblSite", "SiteID", , "Name").Rows.Add(1, "Leeds")
