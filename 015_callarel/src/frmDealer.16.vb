@@ -408,10 +408,8 @@ Partial Public Class frmDealer
                 startNewLB = Replace(txtComment.Text.Substring(0, start), vbLf, vbNullString)
                 newLine = start - startNewLB.Length
                 noLB = start - newLine
-                txtComment.SelectedText = ""
                 If noLB = -1 Then Exit Do
                 With txtComment
-                    txtComment.SelectedText = "by" & txtComment.SelectedText
                     If default_length_ending = -1 Then default_length_ending = 0
                     ' Bolds from the "By" found above up to noLB.
                     .Select(default_length_ending, noLB - default_length_ending)

@@ -323,6 +323,24 @@ Public Class DealerJobsTests
                       End Sub)
     End Sub
 
+    ''' <summary>A dealer's note of an entry whose text holds a dashed line: opening the Notes tab only bolds the headers, the text stays as saved.</summary>
+    <Fact>
+    Public Sub Dealer_TheNotesTabLeavesTheNoteTextAsSaved()
+        OnShippedData(Sub(oLog, lstMessages)
+                          Using frmSearch As New callarel.frmDealerSearch(), frm As New callarel.frmDealer(1, True)
+                              frm.SalestarOwner = frmSearch
+                              frm.Show()
+                              Application.DoEvents()
+                              Dim txtComment As TextBoxBase = DealersTests.Control(Of TextBoxBase)(frm, "txtComment")
+                              Dim sNote As String = "By Ann Smith on 01/Dec/2026 10:00" & vbLf & New String("-"c, 127) & vbLf & "Call back" & vbLf & "-------" & vbLf & New String("x"c, 200)
+                              txtComment.Text = sNote
+                              DealersTests.Control(Of TabControl)(frm, "tcCustomer").SelectedIndex = 8
+                              Application.DoEvents()
+                              Assert.Equal(sNote, txtComment.Text)
+                          End Using
+                      End Sub)
+    End Sub
+
     ''' <summary>Acme opened from the dealer search, each text box named typed (name, text, ...) and saved, then opened again: those boxes' texts, joined by ", ".</summary>
     Private Shared Function AcmeSavedAndReopened(ByVal lstMessages As List(Of String), ByVal ParamArray arrTyped() As String) As String
         Using frmSearch As New callarel.frmDealerSearch(), frm As New callarel.frmDealer(1, True)
