@@ -199,6 +199,7 @@ Public Class frmProductCommissionSetup
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
         Finally
             Me.Cursor = Cursors.Default
         End Try

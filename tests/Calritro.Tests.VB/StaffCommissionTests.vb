@@ -222,4 +222,38 @@ Public Class StaffCommissionTests
         End Try
     End Sub
 
+    ''' <summary>The product commission search with the commission service not reachable: the failure is shown.</summary>
+    <Fact>
+    Public Sub ProductCommissionSetup_ShowsASearchThatFails()
+        Dim oFreePort As New TcpListener(IPAddress.Loopback, 0)
+        oFreePort.Start()
+        Dim iPort As Integer = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
+        oFreePort.Stop()
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As New Timer With {.Interval = 100}
+        AddHandler oAnswer.Tick, Sub()
+                                     For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                         lstMessages.Add(oBox.Text)
+                                         oBox.Close()
+                                     Next
+                                 End Sub
+        oAnswer.Start()
+        Try
+            cSession.ServerPath = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
+            Common.SetBusinessServiceURL(1)
+            Using frm As New Calritro.View.StaffCommission.frmProductCommissionSetup
+                frm.Show()
+                Application.DoEvents()
+                Dim iShown As Integer = lstMessages.Count
+                CType(frm.Controls.Find("bttSearch", True)(0), Button).PerformClick()
+                Assert.Equal(iShown + 1, lstMessages.Count)
+                frm.Close()
+            End Using
+        Finally
+            oAnswer.Dispose()
+            Common.oWsCommission = Nothing
+            cSession.ServerPath = Nothing
+        End Try
+    End Sub
+
 End Class
