@@ -98,6 +98,7 @@ Partial Public Class frmConnectionImportMap
                 Dim UserName As String = Nothing
                 Dim DealerName1 As String = Nothing
                 Dim DealerrefrenceN As String = ""
+                Dim DealerCode As String = ""
                 Dim ConnectionDate As Date
                 Dim Disconnectiondate As Date
                 Dim sim As String = Nothing
@@ -172,6 +173,8 @@ Partial Public Class frmConnectionImportMap
                             EventType = dgvMapData.Rows(i).Cells(j).Value.ToString.Trim
                         Case 24
                             ProductCode = dgvMapData.Rows(i).Cells(j).Value.ToString.Trim
+                        Case 6
+                            DealerCode = dgvMapData.Rows(i).Cells(j).Value.ToString.Trim
                         Case 25
                             DealerName1 = dgvMapData.Rows(i).Cells(j).Value.ToString.Trim
                         Case 10
@@ -245,14 +248,14 @@ Partial Public Class frmConnectionImportMap
                             drImportData("bUpgrade") = IIf(EventType = "Upgrade", 1, 0)
                             ' With a positive file-level dealer, the name and reference come from
                             ' the file settings, though a column mapped to 25 still overrides the
-                            ' name. Otherwise they are read from grid cells 4 and 5, whatever
-                            ' those columns were mapped to.
+                            ' name. Otherwise they are read from the columns mapped to 25 and to
+                            ' 6 (Dealer Code).
                             If IIf(IsDBNull(fileDealerId), 0, fileDealerId) > 0 Then
                                 drImportData("Dealername") = DealerName1.ToString
                                 drImportData("DealerReference") = DealerrefrenceN
                             Else
-                                drImportData("Dealername") = dgvMapData.Rows(i).Cells(4).Value.ToString
-                                drImportData("DealerReference") = dgvMapData.Rows(i).Cells(5).Value.ToString
+                                drImportData("Dealername") = DealerName1 & ""
+                                drImportData("DealerReference") = DealerCode
 
                             End If
                             ' The stored values carry a trailing space, so code matching EventType
@@ -307,8 +310,8 @@ Partial Public Class frmConnectionImportMap
                                 drImportData("Dealername") = DealerName1.ToString
                                 drImportData("DealerReference") = DealerrefrenceN
                             Else
-                                drImportData("Dealername") = dgvMapData.Rows(i).Cells(4).Value.ToString
-                                drImportData("DealerReference") = dgvMapData.Rows(i).Cells(5).Value.ToString
+                                drImportData("Dealername") = DealerName1 & ""
+                                drImportData("DealerReference") = DealerCode
 
                             End If
                             drImportData("EventType") = IIf(Disconnectiondate = Nothing, "Connect ", "Disconnect ")
@@ -356,8 +359,8 @@ Partial Public Class frmConnectionImportMap
                                 drImportData("Dealername") = DealerName1.ToString
                                 drImportData("DealerReference") = DealerrefrenceN
                             Else
-                                drImportData("Dealername") = dgvMapData.Rows(i).Cells(4).Value.ToString
-                                drImportData("DealerReference") = dgvMapData.Rows(i).Cells(5).Value.ToString
+                                drImportData("Dealername") = DealerName1 & ""
+                                drImportData("DealerReference") = DealerCode
 
                             End If
                             drImportData("EventType") = IIf(Disconnectiondate = Nothing, "Connect ", "Disconnect ")
@@ -404,8 +407,8 @@ Partial Public Class frmConnectionImportMap
                                 drImportData("Dealername") = DealerName1.ToString
                                 drImportData("DealerReference") = DealerrefrenceN
                             Else
-                                drImportData("Dealername") = dgvMapData.Rows(i).Cells(4).Value.ToString
-                                drImportData("DealerReference") = dgvMapData.Rows(i).Cells(5).Value.ToString
+                                drImportData("Dealername") = DealerName1 & ""
+                                drImportData("DealerReference") = DealerCode
 
                             End If
                             drImportData("EventType") = IIf(Disconnectiondate = Nothing, "Connect ", "Disconnect ")

@@ -1257,6 +1257,61 @@ Public Class ConnectionsTests
         End Try
     End Sub
 
+    ''' <summary>Dealer connection import of a CSV file of five columns, with no dealer picked: the row goes to the dealer insert under the code of its column mapped to Dealer Code.</summary>
+    <Fact>
+    Public Sub ConnectionImport_ADealerFileRowTakesItsMappedDealerCode()
+        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        dsServer.Tables("tblConnectionImportMapField").Rows.Add(6, "Dealer Code", False)
+        dsServer.Tables("tblConnectionImportMapField").Rows.Add(23, "Network", False)
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oList As Timer = WhenOpen("frmConnectionImportNew", Sub(frmList) frmList.Close())
+        Dim sFile As String = Path.GetTempFileName() & ".csv"
+        Dim oDialog As Timer = WhenOpen("DialogForm", Sub(frmDialog)
+                                                          Descendants(frmDialog).OfType(Of ComboBox).Last(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = sFile
+                                                          Dim btnOpen As Button = Descendants(frmDialog).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open")
+                                                          frmDialog.BeginInvoke(New MethodInvoker(AddressOf btnOpen.PerformClick))
+                                                      End Sub)
+        File.WriteAllText(sFile, "Phone Number,Tariff,Connection Date,Network,Dealer" & vbLf & "07700900200,TAR24,01/12/2026,Network Three,DLR-7" & vbLf)
+        Try
+            SignedIn(iPort)
+            cSession.dsCache = New DataSet
+            For Each sTable As String In {"tblProduct", "tblConnectionDefinition", "tblConnectionDefinitionComponent", "tblConnectionDefinitionComponentProductClass"}
+                cSession.dsCache.Merge(dsServer.Tables(sTable))
+            Next
+            Dim dtImport As DataTable
+            Using frm As New callarel.frmConnectionImportMap
+                frm.Show()
+                Application.DoEvents()
+                Control(Of RadioButton)(frm, "radDealer").Checked = True
+                Control(Of Button)(frm, "btnFileSearch").PerformClick()
+                Application.DoEvents()
+                Dim dgvMap As DataGridView = Control(Of DataGridView)(frm, "dgvMapData")
+                dgvMap.AllowUserToAddRows = False
+                Dim iFields() As Integer = {5, 2, 8, 23, 6}
+                For j As Integer = 0 To 4
+                    dgvMap.Rows(dgvMap.RowCount - 2).Cells(j).Value = iFields(j)
+                Next
+                Control(Of ComboBox)(frm, "cmbConfiguration").Text = "Dealer file"
+                Control(Of Button)(frm, "btnImpot").PerformClick()
+                dtImport = CType(GetType(callarel.frmConnectionImportMap).GetField("DtImportdata", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), DataTable)
+                frm.Close()
+            End Using
+            Assert.Empty(lstMessages)
+            Assert.Contains("DealerConnectionFileInsert ds=DataSet[tblImportData(1)]", oLog.ToString())
+            Assert.Equal("DLR-7", CStr(dtImport.Rows(0)("DealerReference")))
+        Finally
+            oDialog.Dispose()
+            oList.Dispose()
+            oTimer.Dispose()
+            cSession.dsCache = Nothing
+            File.Delete(sFile)
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
     ''' <summary>The import list of a file row without errors and without a distributor flag, with an unknown handset code and a tariff code that cannot be downloaded: the row is listed ready to import, each code under its own reason.</summary>
     <Fact>
     Public Sub ConnectionImport_ListsARowWithoutDistributorFlagAsReadyAndEachCodeUnderItsReason()
