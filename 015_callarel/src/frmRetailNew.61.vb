@@ -85,10 +85,10 @@ Partial Public Class frmRetailNew
                                 drResult("PromotionPrice") = IIf(Price - drResult("DiscountValue") > 0, Price - drResult("DiscountValue"), 0)
                             Case 3 ' Fixed Price
                                 ' Fixed price: the promotion price is the fixed value, but a
-                                ' selling price below that value gives 0. For example, with a
-                                ' fixed value of 15, a price of 20 gives 15 and a price of 10
-                                ' gives 0.
-                                drResult("PromotionPrice") = IIf(Price < drResult("DiscountValue"), 0, drResult("DiscountValue"))
+                                ' selling price below that value is kept, so it gives no
+                                ' discount. For example, with a fixed value of 15, a price of 20
+                                ' gives 15 and a price of 10 gives 10.
+                                drResult("PromotionPrice") = IIf(Price < drResult("DiscountValue"), Price, drResult("DiscountValue"))
                             Case Else 'No discount
                         End Select
 
@@ -167,7 +167,7 @@ Partial Public Class frmRetailNew
                         Case 2 ' Direct value
                             drResult2("PromotionPrice") = IIf(drResult("SellingPrice") - drResult2("DiscountValue") > 0, drResult("SellingPrice") - drResult2("DiscountValue"), 0)
                         Case 3 ' Fixed Price
-                            drResult2("PromotionPrice") = IIf(drResult("SellingPrice") < drResult2("DiscountValue"), 0, drResult2("DiscountValue"))
+                            drResult2("PromotionPrice") = IIf(drResult("SellingPrice") < drResult2("DiscountValue"), drResult("SellingPrice"), drResult2("DiscountValue"))
                         Case Else 'No discount
                     End Select
                 Next

@@ -1431,6 +1431,43 @@ Public Class TillTests
     End Sub
 
     ''' <summary>
+    ''' A running fixed-price promotion whose price (15.00) is above the case's (10.00) takes nothing
+    ''' off: the line stays at 12.00, and the case's price typed in again finds no discount either.
+    ''' </summary>
+    <Fact>
+    Public Sub RetailSale_FixedPricePromotionAboveTheCasePriceTakesNothingOff()
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim dsServer As DataSet = TillServer()
+        dsServer.Tables("tblLoyaltyPromotions").Columns.Add("ObjectID", GetType(String))
+        dsServer.Tables("tblLoyaltyPromotions").Rows.Add(9, "Cases at 15.00", "9")
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Try
+            AtTheTill(iPort, Sub(frm)
+                                 Dim txtScan As TextBox = Member(Of TextBox)(frm, "txtProductScan")
+                                 txtScan.Text = "CASE1"
+                                 GetType(callarel.frmRetailNew).GetMethod("txtProductScan_KeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {txtScan, New KeyEventArgs(Keys.Enter)})
+                                 ' Promotion 9 (fixed price, type 3) of the case.
+                                 cSession.dtPromotionItems.Columns.Remove("PromotionPrice")
+                                 cSession.dtPromotionItems.Columns.Add("DiscountTypeID", GetType(Integer))
+                                 cSession.dtPromotionItems.Columns.Add("DiscountValue", GetType(Decimal))
+                                 cSession.dtPromotionItems.Rows.Add(9, 102, 3, 15D)
+                                 GetType(callarel.frmRetailNew).GetMethod("ReCalculateAndApplyPromotions", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, Nothing)
+
+                                 Dim drLine As DataRow = TillField(Of DataTable)(frm, "dtSaleOrderDetail").Rows.Cast(Of DataRow).Single()
+                                 Assert.Equal(0D, CDec(drLine("DiscountAmount")))
+                                 Assert.Equal(12D, CDec(drLine("Total")))
+                                 Dim oArgs() As Object = {102, 10D, 0D, 0}
+                                 GetType(callarel.frmRetailNew).GetMethod("GetPromotionDiscount", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, oArgs)
+                                 Assert.Equal(0D, CDec(oArgs(2)))
+                             End Sub)
+        Finally
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Sale reprint (frmSaleReprint, as the main window's Sale Reprint button opens it): the sale the
     ''' sale search hands back is looked up; with Receipt ticked, Print prints its invoice and
     ''' payments again on the receipt printer.
