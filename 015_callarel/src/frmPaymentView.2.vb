@@ -37,6 +37,9 @@ Partial Public Class frmPaymentView
     ''' </summary>
     Public Sub New(ByVal iPaymentID As Integer)
         InitializeComponent()
+        ' The designer makes the unique key's box and label under their Salestar names.
+        txtCalritroUniqueKey = txtSalestarUniqueKey
+        lblCalritroKey = lblSalestarKey
         miPaymentID = iPaymentID
         miDocumentType = mCommon.DocumentType.CustomerPayments
     End Sub

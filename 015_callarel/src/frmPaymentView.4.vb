@@ -56,9 +56,9 @@ Partial Public Class frmPaymentView
             Select Case PaymentMethod
 
                 Case PaymentMethods.Cash
-                    ' Cash shows no entry field at all, not even the amount. Every other listed
-                    ' method shows txtCashAmount.
-                    Me.txtCashAmount.Visible = False
+                    ' Cash shows the amount alone, as every other listed method shows
+                    ' txtCashAmount.
+                    Me.txtCashAmount.Visible = True
                     Me.txtChequeNumber.Visible = False
                     Me.dtpStartDate.Visible = False
                     Me.txtIssueNumber.Visible = False
@@ -67,7 +67,7 @@ Partial Public Class frmPaymentView
                     Me.txtAuthCode.Visible = False
                     Me.dtpExpiryDate.Visible = False
 
-                    Me.lblAmount.Visible = False
+                    Me.lblAmount.Visible = True
                     Me.lblChequeNo.Visible = False
                     Me.lblIssuedDate.Visible = False
                     Me.lblIssueNo.Visible = False

@@ -1468,6 +1468,41 @@ Public Class TillTests
     End Sub
 
     ''' <summary>
+    ''' A cash payment opened in the payment view (frmPaymentView) shows its amount, as a payment of
+    ''' any other method does, without an error box.
+    ''' </summary>
+    <Fact>
+    Public Sub PaymentView_ACashPaymentShowsItsAmount()
+        Dim dsServer As New DataSet("Server")
+        Dim tblPayment As DataTable = Table(dsServer, "tblPayment", "PaymentID,PaymentMethodID,PaymentLedgerTypeID,CustomerID", "Amount", "Comment,Reference,BatchReference", "IsRefund")
+        tblPayment.Columns.Add("PaymentDate", GetType(Date))
+        tblPayment.Rows.Add(5, 1, 1, 7, 25D, "", "PAY5", "", False, Date.Today)
+        tblPayment.ExtendedProperties("Methods") = "PaymentList"
+        Table(dsServer, "tblPaymentCard", "PaymentCardID,PaymentID").ExtendedProperties("Methods") = "PaymentList"
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of Form)(lstMessages, Sub(f)
+                                                          End Sub)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmPaymentView(5)
+                frm.Show()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.True(Member(Of Control)(frm, "txtCashAmount").Visible)
+                Assert.True(Member(Of Control)(frm, "lblAmount").Visible)
+                Assert.Contains("25.00", Member(Of Control)(frm, "txtCashAmount").Text)
+            End Using
+        Finally
+            oTimer.Dispose()
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Sale reprint (frmSaleReprint, as the main window's Sale Reprint button opens it): the sale the
     ''' sale search hands back is looked up; with Receipt ticked, Print prints its invoice and
     ''' payments again on the receipt printer.
