@@ -157,6 +157,9 @@ Partial Public Class frmConsumerReturnOptions
                     lCost = CDec(IIf(IsDBNull(drHandsetTariffPriceCommissionCashBack("HandsetCostPrice")), 0, drHandsetTariffPriceCommissionCashBack("HandsetCostPrice")))
                     drConnectionComponentHandset("Price") = lPrice
                     drConnectionComponentHandset("Commission") = lCommission
+                    If IIf(IsDBNull(drConnectionComponentHandset("CashBackVoucherRefference")), "", drConnectionComponentHandset("CashBackVoucherRefference")) <> "" Then
+                        drConnectionComponentHandset("CashBack") = lCashBack
+                    End If
                     drConnectionComponentHandset("Cost") = lCost
                     If Not IsDBNull(drConnectionComponentHandset("SaleOrderDetailID")) Then
                         'next catch the orderdetail row and replace the selling price and tax and total 

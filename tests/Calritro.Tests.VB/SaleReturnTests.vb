@@ -666,4 +666,37 @@ Public Class SaleReturnTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A consumer return that exchanges a connection's handset alone (frmConsumerReturnOptions.10):
+    ''' the new handset is priced with the connection's tariff, and its cash back (25.00 with the
+    ''' tariff) replaces the returned handset's 5.00 on the component that holds a cash back voucher.
+    ''' </summary>
+    <Fact>
+    Public Sub ConsumerReturn_AHandsetExchangeTakesTheNewHandsetsCashBack()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblHandsetTariffPriceCommissionCashBack", "", "HandsetTariffPrice,HandsetCountryCommission,HandsetCategoryCommission,HandsetCashBack,HandsetCostPrice").Rows.Add(150D, 20D, 0D, 25D, 90D)
+        Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of Form)(lstMessages, Sub(f)
+                                                          End Sub)
+        Try
+            SignedIn(iPort)
+            Dim dsSale As New DataSet
+            Dim dtProduct As DataTable = Table(dsSale, "tblProduct", "ProductID,ProductTypeID", "RetailPrice")
+            dtProduct.Rows.Add(100, 1, 100D) : dtProduct.Rows.Add(101, 1, 120D) : dtProduct.Rows.Add(301, 2, 0D)
+            Dim dtOriginal As DataTable = Table(dsSale, "tblConnectionComponent", "ConnectionComponentID,ConnectionID,ProductID,CommissionProviderID")
+            dtOriginal.Rows.Add(1, 12, 100, 3) : dtOriginal.Rows.Add(2, 12, 301, 3)
+            Dim dtReturn As DataTable = Table(dsSale, "tblReturnConnectionComponent", "ConnectionComponentID,ConnectionID,ProductID,CommissionProviderID,SaleOrderDetailID", "Price,Commission,CashBack,Cost", "CashBackVoucherRefference")
+            dtReturn.Rows.Add(3, 12, 101, 3, DBNull.Value, 100D, 10D, 5D, 60D, "CBV-12")
+            callarel.frmConsumerReturnOptions.CalculateExchangePriceCommissionCashBack(101, 12, dtReturn, dtOriginal, New DataTable, dtProduct, Nothing)
+
+            Assert.Empty(lstMessages)
+            Assert.Equal({150D, 20D, 25D, 90D}, {"Price", "Commission", "CashBack", "Cost"}.Select(Function(c) CDec(dtReturn.Rows(0)(c))).ToArray())
+        Finally
+            oTimer.Dispose()
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
 End Class
