@@ -62,15 +62,16 @@ Partial Public Class frmSaleConnectionWizardEE
                     sProductClassSelectStr += "ProductClassID in ("
                     Dim drConnectionDefinitionComponentProductClass As DataRow
                     ' Builds a filter such as "ProductClassID in (5 ,7  )". The Remove below drops
-                    ' the trailing comma left after the last ID.
+                    ' the trailing comma left after the last ID; with no class, no product matches.
                     For Each drConnectionDefinitionComponentProductClass In dtConnectionDefinitionComponentProductClass.Select("ConnectionDefinitionID=" & iConnectionDefinitionID)
                         sProductClassSelectStr = sProductClassSelectStr & drConnectionDefinitionComponentProductClass("ProductClassID") & " ,"
                     Next
 
-                    If sProductClassSelectStr.Length > 0 Then
-                        sProductClassSelectStr = sProductClassSelectStr.Remove(sProductClassSelectStr.Length - 1, 1)
+                    If sProductClassSelectStr.EndsWith(",") Then
+                        sProductClassSelectStr = sProductClassSelectStr.Remove(sProductClassSelectStr.Length - 1, 1) & " )"
+                    Else
+                        sProductClassSelectStr = "False"
                     End If
-                    sProductClassSelectStr += " )"
 
                     If Not cSession.dsCache.Tables("tblProduct") Is Nothing Then
                         Dim drProduct() As DataRow = cSession.dsCache.Tables("tblProduct").Select("IntegSupplierProductCode = '" & so.Code & "' AND  " & sProductClassSelectStr)

@@ -716,6 +716,54 @@ Public Class WizardDialogsTests
     End Sub
 
     ''' <summary>
+    ''' The EE wizard's services grid (frmSaleConnectionWizardEE.43) for a connection definition that
+    ''' lists no product class: the network's service matches no product, and the grid fills without
+    ''' an error.
+    ''' </summary>
+    <Fact>
+    Public Sub EEWizard_ServicesOfADefinitionWithNoProductClassFillWithoutAnError()
+        Dim dsServer As New DataSet("Server")
+        With dsServer.Tables.Add("tblNetwork")
+            .Columns.Add("NetworkID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+            .Columns.Add("UpgradeMigrateType", GetType(String))
+            .Rows.Add(21, "EE", "EE")
+        End With
+        With dsServer.Tables.Add("tblProofCategory")
+            .Columns.Add("ProofCategoryID", GetType(Integer))
+            .Columns.Add("Name", GetType(String))
+        End With
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        Dim oBefore() As DataSet = SessionAfterSignIn()
+        cSession.CompanyData.Tables("tblCompany").Columns.Add("RegisteredName", GetType(String))
+        cSession.dsCache.Tables("tblProduct").Columns.Add("IntegSupplierProductCode", GetType(String))
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Try
+            Dim dtConnection As New DataTable("tblConnection")
+            dtConnection.Columns.Add("ConnectionID", GetType(Integer))
+            Using frm As New callarel.frmSaleConnectionWizardEE(21, 1, dtConnection, New DataTable("tblConnectionComponent"), New DataTable("tblInsurance"), _
+                                                                New DataTable("tblProof"), New DataTable("tblProofConnection"), New DataTable("tblProofCustomer"), _
+                                                                0, 0, "", 7, False, Nothing, True, Nothing)
+                frm.Show()
+                Application.DoEvents()
+                Dim lstOption As New List(Of wsNetworkIntegration.ServiceOption) From {New wsNetworkIntegration.ServiceOption With {.Code = "DATA1", .Name = "1GB data", .Type = "S"}}
+                GetType(callarel.frmSaleConnectionWizardEE).GetMethod("SetServiceGridViewData").Invoke(frm, {lstOption})
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.True(Control(Of Button)(frm, "btnOK").Enabled)
+                frm.Close()
+            End Using
+        Finally
+            oAnswer.Stop()
+            RestoreSession(oBefore)
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The EE wizard opened on a connection whose earlier credit check (process 13) set no maximum
     ''' monthly charge and no threshold flag (frmSaleConnectionWizardEE.7): the check is restored
     ''' and the wizard opens without an error.
