@@ -486,9 +486,10 @@ Partial Public Class frmDespatchN
 #Region "Methods - Other"
     Public Function GetEmployeeFullName(ByVal EmployeeID As Integer) As String
         Dim dtr As DataRow
-        ' Find searches the table's primary key and returns Nothing for an unknown ID, and the
-        ' next line needs a row.
+        ' Find searches the table's primary key and returns Nothing for an ID the cached lookups
+        ' lack, such as an employee added after they were loaded; that name shows empty.
         dtr = dsLookups.Tables("tblEmployee").Rows.Find(EmployeeID)
+        If dtr Is Nothing Then Return ""
         ' A null part is dropped: "Ann" with no last name gives "Ann ", and no first name gives
         ' just the last name.
         Return IIf(IsDBNull(dtr("FirstName")), "", dtr("FirstName") & " ") & IIf(IsDBNull(dtr("LastName")), "", dtr("LastName"))

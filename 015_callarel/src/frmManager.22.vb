@@ -37,8 +37,10 @@ Partial Public Class frmManager
                 Throw ex
             End Try
         End If
-        ' Rows.Find relies on tblEmployee having EmployeeID as its primary key.
+        ' Rows.Find relies on tblEmployee having EmployeeID as its primary key. An employee the
+        ' cached lookups lack, such as one added after they were loaded, gives an empty name.
         dr = cSession.SaleDespatchLookups.Tables("tblEmployee").Rows.Find(EmployeeID)
+        If dr Is Nothing Then Return ""
         ' A null part is left out. When only the first name is present, the result keeps a
         ' trailing space, for example a first name alone gives that name followed by a space.
         EmployeeFullName = IIf(IsDBNull(dr.Item("FirstName")), "", dr.Item("FirstName") & " ") & _

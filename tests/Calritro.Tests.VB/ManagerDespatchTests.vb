@@ -127,4 +127,13 @@ Partial Public Class MainTests
         Assert.True(bClosed)
     End Sub
 
+    ''' <summary>Despatch pending: a despatch whose employee (77) the despatch lookups, loaded once a session, lack opens without an error.</summary>
+    <Fact>
+    Public Sub DespatchPending_ADespatchByAnEmployeeNotInTheLookupsOpens()
+        Dim sShown As String = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(11, "btnWarehouse_DespatchPending_Despatch", Nothing, sShown:=sShown, oOnData:=Sub(ds) ds.Tables("tblDespatch").Select("DespatchID = 51")(0)("EmployeeID") = 77)
+        Assert.Empty(lstMessages)
+        Assert.Contains("|DN51|", sShown)
+    End Sub
+
 End Class
