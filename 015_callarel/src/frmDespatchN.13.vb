@@ -105,11 +105,11 @@ Partial Public Class frmDespatchN
                 AddedDetailDrs = dtDespatchDetail.Select("", "", DataViewRowState.Added)
                 ModifiedCurrentDetailDrs = dtDespatchDetail.Select("", "", DataViewRowState.ModifiedCurrent)
 
-                ' Add mode always counts as changed and Start or View never do. Only the remaining
+                ' Add mode always counts as changed and Start or nView never do. Only the remaining
                 ' modes compare the header with the controls.
                 If meMode = enumMode.Add Then
                     Return True
-                ElseIf (meMode = enumMode.Start Or meMode = enumMode.View) Then
+                ElseIf (meMode = enumMode.Start Or meMode = enumMode.nView) Then
                     Return False
                 End If
 

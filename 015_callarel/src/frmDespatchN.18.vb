@@ -240,7 +240,7 @@ Partial Public Class frmDespatchN
             Select Case nNewDespatchStatus
                 Case lstDespatchStatusType.Item("Error"), lstDespatchStatusType.Item("Cancelled"), lstDespatchStatusType.Item("Delivered")
                     'Despatch has been modified by another user so allow this user to view despatch note
-                    eMode = enumMode.View
+                    eMode = enumMode.nView
                 Case lstDespatchStatusType.Item("Created"), lstDespatchStatusType.Item("Modified")
                     ' For Created or Modified despatches, newly picked lines and unconnected
                     ' intangibles are merged back in before editing resumes.

@@ -140,7 +140,7 @@ Partial Public Class frmDespatchN
                                     eMode = enumMode.Edit
 
                                 Case Else
-                                    eMode = enumMode.View
+                                    eMode = enumMode.nView
                             End Select
 
                         End If

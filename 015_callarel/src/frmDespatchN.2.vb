@@ -223,14 +223,14 @@ Partial Public Class frmDespatchN
                     ' empty, Rows(0) throws IndexOutOfRangeException.
                     iDespatchStatusID = CInt(Me.dsDespatch.Tables("tblDespatch").Rows(0).Item("DespatchStatusID"))
 
-                    ' Setting enumMode.View runs the branch marked Create - New, so Error, Cancelled
-                    ' and Delivered despatches open with the create-mode buttons enabled.
+                    ' Error, Cancelled and Delivered despatches open view only (nView); enumMode.View
+                    ' is the create mode.
                     Select Case iDespatchStatusID
                         Case lstDespatchStatusType("Error"), _
                         lstDespatchStatusType("Cancelled"), _
                         lstDespatchStatusType("Delivered")
 
-                            Me.eMode = enumMode.View
+                            Me.eMode = enumMode.nView
 
 
                         ' The merges run before eMode is set, because the eMode setter calls
@@ -293,7 +293,7 @@ Partial Public Class frmDespatchN
                         lstDespatchStatusType("Cancelled"), _
                         lstDespatchStatusType("Delivered")
 
-                            Me.eMode = enumMode.View
+                            Me.eMode = enumMode.nView
 
 
                         Case lstDespatchStatusType("Created"), _

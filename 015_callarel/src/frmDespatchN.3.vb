@@ -94,7 +94,7 @@ Partial Public Class frmDespatchN
                             iDespatchStatusID = lstDespatchStatusType.Item("Cancelled") OrElse _
                             iDespatchStatusID = lstDespatchStatusType.Item("Delivered")) Then
 
-                        eMode = enumMode.View
+                        eMode = enumMode.nView
                     Else
                         MergeNewlyPicked()
                         MergeIntangibleNotConnected()

@@ -348,7 +348,7 @@ Partial Public Class frmDespatchN
                     ' before editing. Any other status is editable without merging.
                     Select Case _despatchStatus
                         Case lstDespatchStatusType("Error"), lstDespatchStatusType("Cancelled"), lstDespatchStatusType("Delivered")
-                            eMode = enumMode.View
+                            eMode = enumMode.nView
                         Case lstDespatchStatusType("Created"), lstDespatchStatusType("Modified")
                             MergeNewlyPicked()
                             MergeIntangibleNotConnected()

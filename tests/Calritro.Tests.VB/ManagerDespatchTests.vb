@@ -136,4 +136,18 @@ Partial Public Class MainTests
         Assert.Contains("|DN51|", sShown)
     End Sub
 
+    ''' <summary>Despatch collection pending: a delivered despatch opens view only: no save, scan or product buttons.</summary>
+    <Fact>
+    Public Sub DespatchCollectionPending_ADeliveredDespatchOpensViewOnly()
+        Dim lstEnabled As New List(Of Boolean)
+        ClickOnManagerState(16, "btnWarehouse_DespatchCollect", Nothing, oOnData:=Sub(ds) ds.Tables("tblDespatch").Select("DespatchID = 51")(0)("DespatchStatusID") = 7,
+                            oOnScreen:=Sub(frm As Form)
+                                           For Each sName As String In {"btnSave", "txtScan", "btnProductsSimple", "btnBatch"}
+                                               lstEnabled.Add(frm.Controls.Find(sName, True)(0).Enabled)
+                                           Next
+                                           frm.Close()
+                                       End Sub)
+        Assert.Equal({False, False, False, False}, lstEnabled)
+    End Sub
+
 End Class
