@@ -430,7 +430,8 @@ Partial Public Class frmFulfilmentInvoice
             End If
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message, "calritro connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' Save shows the error and stores nothing, so a partly built invoice is not saved.
+            Throw
         End Try
     End Sub
     Private Function ShowValues() As Boolean
