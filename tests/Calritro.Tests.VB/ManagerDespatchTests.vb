@@ -127,4 +127,27 @@ Partial Public Class MainTests
         Assert.True(bClosed)
     End Sub
 
+    ''' <summary>Despatch pending: a despatch whose employee (77) the despatch lookups, loaded once a session, lack opens without an error.</summary>
+    <Fact>
+    Public Sub DespatchPending_ADespatchByAnEmployeeNotInTheLookupsOpens()
+        Dim sShown As String = Nothing
+        Dim lstMessages As List(Of String) = ClickOnManagerState(11, "btnWarehouse_DespatchPending_Despatch", Nothing, sShown:=sShown, oOnData:=Sub(ds) ds.Tables("tblDespatch").Select("DespatchID = 51")(0)("EmployeeID") = 77)
+        Assert.Empty(lstMessages)
+        Assert.Contains("|DN51|", sShown)
+    End Sub
+
+    ''' <summary>Despatch collection pending: a delivered despatch opens view only: no save, scan or product buttons.</summary>
+    <Fact>
+    Public Sub DespatchCollectionPending_ADeliveredDespatchOpensViewOnly()
+        Dim lstEnabled As New List(Of Boolean)
+        ClickOnManagerState(16, "btnWarehouse_DespatchCollect", Nothing, oOnData:=Sub(ds) ds.Tables("tblDespatch").Select("DespatchID = 51")(0)("DespatchStatusID") = 7,
+                            oOnScreen:=Sub(frm As Form)
+                                           For Each sName As String In {"btnSave", "txtScan", "btnProductsSimple", "btnBatch"}
+                                               lstEnabled.Add(frm.Controls.Find(sName, True)(0).Enabled)
+                                           Next
+                                           frm.Close()
+                                       End Sub)
+        Assert.Equal({False, False, False, False}, lstEnabled)
+    End Sub
+
 End Class
