@@ -1260,7 +1260,7 @@ Public Class ConnectionsTests
     ''' <summary>Dealer connection import of a CSV file of five columns, with no dealer picked: the row goes to the dealer insert under the code of its column mapped to Dealer Code.</summary>
     <Fact>
     Public Sub ConnectionImport_ADealerFileRowTakesItsMappedDealerCode()
-        Dim dsServer As DataSet = CalritroServices.Server.ReadData(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CalritroServices.Server).Assembly.CodeBase).LocalPath), "data.xml"))
+        Dim dsServer As DataSet = ShippedData()
         dsServer.Tables("tblConnectionImportMapField").Rows.Add(6, "Dealer Code", False)
         dsServer.Tables("tblConnectionImportMapField").Rows.Add(23, "Network", False)
         Dim oLog As New StringWriter, sDataFile As String = Nothing, iPort As Integer

@@ -230,14 +230,7 @@ Public Class StaffCommissionTests
         Dim iPort As Integer = CType(oFreePort.LocalEndpoint, IPEndPoint).Port
         oFreePort.Stop()
         Dim lstMessages As New List(Of String)
-        Dim oAnswer As New Timer With {.Interval = 100}
-        AddHandler oAnswer.Tick, Sub()
-                                     For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
-                                         lstMessages.Add(oBox.Text)
-                                         oBox.Close()
-                                     Next
-                                 End Sub
-        oAnswer.Start()
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
         Try
             cSession.ServerPath = "http://127.0.0.1:" & iPort & "/calritroservices/wsMain.asmx"
             Common.SetBusinessServiceURL(1)
