@@ -37,8 +37,8 @@ Partial Public Class frmSaleConnectionWizardEE
             TradingTypeID = IIf(IsDBNull(UcCustomerPanel2.mdsCustomer.Tables("tblCustomer").Rows(0).Item("TradingTypeID")), 0, UcCustomerPanel2.mdsCustomer.Tables("tblCustomer").Rows(0).Item("TradingTypeID"))
             CustomerType = UcCustomerPanel2.IsExistingCustomer
             ' For an existing customer with trading type 2 or 3, identity rows (1) are rewritten
-            ' in the bound table as type 8. ValidateConnection's identity count selects
-            ' ProofTypeID = 1, so it no longer sees these rows.
+            ' in the bound table as type 8. ValidateConnection's identity count takes type 8 too,
+            ' so it still sees these rows.
             If (CustomerType = True AndAlso (TradingTypeID = 2 Or TradingTypeID = 3)) Then
                 arrProofType = dt.Select("ProofTypeID = 1")
                 For Each dr As DataRow In arrProofType
@@ -270,8 +270,9 @@ Partial Public Class frmSaleConnectionWizardEE
                     Next obj
 
                     If CInt(drConnection("IdentityProof")) > 0 Then
-                        ' Counts only ticked rows of the given proof type.
-                        Dim drProof() As DataRow = dtProof.Select("Select = 1 AND ProofTypeID = 1")
+                        ' Counts only ticked rows of the identity type, or of type 8 that FilterProof
+                        ' gives an existing business customer's identity rows.
+                        Dim drProof() As DataRow = dtProof.Select("Select = 1 AND (ProofTypeID = 1 OR ProofTypeID = 8)")
                         If drProof.Length < CInt(drConnection("IdentityProof")) Then
                             ' Answering Yes continues only if the employee holds the override
                             ' right. Otherwise the proofs tab is shown.

@@ -258,4 +258,47 @@ Public Class ContractWizardTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' An existing customer of trading type 2 with an identity proof ticked, on a connection that
+    ''' needs one: the proofs page files the proof as type 8 (FilterProof), and Finish's check
+    ''' (ValidateConnection) still counts it, so no override is asked for.
+    ''' </summary>
+    <Fact>
+    Public Sub EEWizard_CountsTheTickedIdentityProofOfAnExistingBusinessCustomer()
+        Dim oCompany As DataSet = cSession.CompanyData, oCache As DataSet = cSession.dsCache
+        cSession.CompanyData = New DataSet : NewTable(cSession.CompanyData, "tblCompany", "RegisteredName", "SearchCustomerFirst:b", "bTestSystem:b", "bConnectionProofMandatory:b").Rows.Add("Calritro Ltd", False, False, True)
+        cSession.dsCache = New DataSet
+        NewTable(cSession.dsCache, "tblConnectionDefinition", "ConnectionDefinitionID:i", "IdentityProof:i", "BillingProof:i", "IsNetworkAssignsPhoneNumber:b", "bCustomerMandatory:b").Rows.Add(12, 1, 0, True, False)
+        NewTable(cSession.dsCache, "tblConnectionDefinitionComponent", "ConnectionDefinitionID:i", "ProductTypeID:i", "MultiplicityID:i")
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Try
+            Using frm As New callarel.frmSaleConnectionWizardEE()
+                Dim tWizard As Type = GetType(callarel.frmSaleConnectionWizardEE)
+                Dim eFlags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                tWizard.GetField("iConnectionDefinitionID", eFlags).SetValue(frm, 12)
+                tWizard.GetField("ptArrGlobal", eFlags).SetValue(frm, {0, 1, 2, 4, 8, 10}.Select(Function(i) New wsReference.ReferenceData With {.ID = i, .Name = "Proof " & i}).ToArray())
+                Dim oPanel As Calritro.View.UserControls.ucCustomerPanel = Find(Of Calritro.View.UserControls.ucCustomerPanel)(frm, "UcCustomerPanel2")
+                oPanel.mdsCustomer = New DataSet
+                NewTable(oPanel.mdsCustomer, "tblCustomer", "CustomerID:i", "TradingTypeID:i").Rows.Add(7, 2)
+                oPanel.IsExistingCustomer = True
+                ' The customer's proofs as the proofs page lists them (PopulateProofView): a ticked passport.
+                Dim tblProof As DataTable = NewTable(New DataSet, "tblProof", "ProofID:i", "ProofTypeID:i", "Select:b")
+                tblProof.Rows.Add(1, 1, True)
+                tWizard.GetField("strProofFilterString", eFlags).SetValue(frm, "")
+                Find(Of DataGridView)(frm, "dgvProof").DataSource = tblProof.DefaultView
+                tWizard.GetMethod("FilterProof", eFlags).Invoke(frm, Nothing)
+                Assert.Equal(8, CInt(tblProof.Rows(0)("ProofTypeID")))
+                ' Only Finish's check is looked at (the proofs page is not loaded whole here).
+                lstMessages.Clear()
+                Assert.True(CBool(tWizard.GetMethod("ValidateConnection", eFlags).Invoke(frm, Nothing)))
+                Assert.Empty(lstMessages)
+            End Using
+        Finally
+            oAnswer.Stop()
+            cSession.CompanyData = oCompany
+            cSession.dsCache = oCache
+        End Try
+    End Sub
+
 End Class
