@@ -61,7 +61,7 @@ Partial Public Class frmSaleConectionWizardNEW
             If ProductTypeID = 1 Then
                 iID = CInt(drTrackableItem("ProductID"))
                 cmbPhoneSearch.SelectedValue = iID
-                cmbPhoneSearch.Tag = drTrackableItem
+                Me.TrackableItemIDs() = New Integer() {CInt(drTrackableItem("TrackableItemID"))}
 
                 strIMEI = dsTrackable.Tables("tblTrackableNumber").Select("TrackableFormatTypeID =1 ")(0).Item("TrackableNo")
 

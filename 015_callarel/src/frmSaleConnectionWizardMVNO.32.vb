@@ -47,7 +47,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             If ProductTypeID = 1 Then
                 iProductID = drTrackableItem("ProductID")
                 cmbPhoneSearch.SelectedValue = iProductID
-                cmbPhoneSearch.Tag = drTrackableItem
+                Me.TrackableItemIDs() = New Integer() {CInt(drTrackableItem("TrackableItemID"))}
 
                 ' Type 1 fills the phone selection and needs a format 1 number; an empty match
                 ' makes the index throw, and the catch shows the message.

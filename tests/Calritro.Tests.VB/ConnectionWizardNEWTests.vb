@@ -52,6 +52,32 @@ Public Class ConnectionWizardNEWTests
     End Sub
 
     ''' <summary>
+    ''' A saved connection's handset loaded from its stock row as EditConnection loads it
+    ''' (AddTrackableDetail, frmSaleConectionWizardNEW.31): the wizard holds it as the handset, so
+    ''' what the customer pays counts it (200.00 plus 20% VAT).
+    ''' </summary>
+    <Fact>
+    Public Sub Wizard_CountsAHandsetLoadedFromItsStockRowInWhatTheCustomerPays()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblTrackableNumber", "TrackableItemID,TrackableFormatTypeID", , "TrackableNo").Rows.Add(5001, 1, "356000000000001")
+        ' The handset has no price list of its own: it sells at its retail price.
+        Table(dsServer, "tblProductPriceCommissionCashBack", "ProductID", "RetailPrice")
+        OnWizard(dsServer, 42, Sub(frm, drCustomer, oLog, lstMessages)
+                                   frm.SaleCustomer = drCustomer
+                                   lstMessages.Clear()
+                                   Dim eFlags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                                   GetType(callarel.frmSaleConectionWizardNEW).GetField("bIsEditConnection", eFlags).SetValue(frm, True)
+                                   GetType(callarel.frmSaleConectionWizardNEW).GetField("bIsLoadingConnection", eFlags).SetValue(frm, True)
+                                   frm.AddTrackableDetail(cSession.dsCache.Tables("tblTrackableItem").Rows(0), 1)
+                                   GetType(callarel.frmSaleConectionWizardNEW).GetField("bIsLoadingConnection", eFlags).SetValue(frm, False)
+                                   GetType(callarel.frmSaleConectionWizardNEW).GetMethod("CalculateDealValue", eFlags).Invoke(frm, Nothing)
+                                   Application.DoEvents()
+                                   Assert.Empty(lstMessages)
+                                   Assert.EndsWith("£240.00", frm.Controls.Find("lblDealValue", True)(0).Text)
+                               End Sub)
+    End Sub
+
+    ''' <summary>
     ''' On the shipped data, the customer's proofs as ProofList answers them (Acme's passport) are
     ''' listed on the Proofs page with their category, notes and valid-till date (no box of a column
     ''' the answer lacks).

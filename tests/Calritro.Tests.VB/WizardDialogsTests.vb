@@ -439,6 +439,94 @@ Public Class WizardDialogsTests
     End Sub
 
     ''' <summary>
+    ''' A saved connection's handset loaded from its stock row as EditConnection loads it
+    ''' (AddTrackableDetail, frmSaleConnectionWizardMVNO.32), then the tariff's Browse: the product
+    ''' search opens for that handset.
+    ''' </summary>
+    <Fact>
+    Public Sub MvnoWizard_TariffBrowseOpensTheProductSearchForAHandsetLoadedFromStock()
+        Dim dsServer As New DataSet("Server")
+        With dsServer.Tables.Add("tblEbusinessProcessAdditionalSetting")
+            .Columns.Add("items", GetType(String))
+            .Rows.Add("500")
+        End With
+        ' The handset's IMEI (format type 1) as TrackableNumberRows gives it.
+        With dsServer.Tables.Add("tblTrackableNumber")
+            .Columns.Add("TrackableItemID", GetType(Integer))
+            .Columns.Add("TrackableFormatTypeID", GetType(Integer))
+            .Columns.Add("TrackableNo", GetType(String))
+            .Rows.Add(5001, 1, "356000000000001")
+        End With
+        ' The handset has no price list of its own.
+        dsServer.Tables.Add("tblProductPriceCommissionCashBack").Columns.Add("ProductID", GetType(Integer))
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile)
+        Dim oBefore() As DataSet = SessionAfterSignIn()
+        ' Handset 55 in stock as item 5001, its IMEI in column Format1.
+        With cSession.dsCache.Tables("tblProduct")
+            For Each sColumn As String In {"ProductCode", "Make", "Model"}
+                .Columns.Add(sColumn, GetType(String))
+            Next
+            For Each sColumn As String In {"PaymentTermID", "RetailPrice", "TaxRate", "CostPrice", "DealerPrice", "CashBack"}
+                .Columns.Add(sColumn, GetType(Decimal))
+            Next
+            .Rows.Add(55, 10, 1, 0, 0, 30, 7, 0, 0, "Phone X", False, "H55", "Acme", "X", 0D, 200D, 20D, 150D, 150D, 0D)
+        End With
+        With cSession.dsCache.Tables("tblTrackableItem")
+            .Columns.Add("ActualCost", GetType(Decimal))
+            .Columns.Add("SupplierID", GetType(Integer))
+            .Columns.Add("Format1", GetType(String)).ExtendedProperties("TrackableFormatTypeID") = 1
+            .Rows.Add(55, 10, 1, 0, 0, 30, 7, 5001, 1, "", False, 150D, 9, "356000000000001")
+        End With
+        With cSession.dsCache.Tables("tblProductClassTracking")
+            .Columns.Add("TrackableFormatTypeID", GetType(Integer))
+            .Columns.Add("TrackableFormatID", GetType(Integer))
+            .Rows.Add(0, 10, 1, 0, 0, 0, 0, 0, 0, "", False, 1, 1)
+        End With
+        Dim lstMessages As New List(Of String)
+        Dim oAnswer As Timer = AnswerMessages(lstMessages)
+        Dim bSearchShown As Boolean = False
+        Dim oClose As New Timer With {.Interval = 100}
+        AddHandler oClose.Tick, Sub()
+                                    For Each oSearch As Form In Application.OpenForms.OfType(Of callarel.frmConnectionProductSearch).Where(Function(f) f.Visible).ToList()
+                                        bSearchShown = True
+                                        oSearch.DialogResult = DialogResult.Cancel
+                                    Next
+                                End Sub
+        oClose.Start()
+        Try
+            Dim dtComponent As New DataTable("tblConnectionComponent")
+            dtComponent.Columns.Add("ProductID", GetType(Integer))
+            dtComponent.Columns.Add("ProductTypeID", GetType(Integer))
+            Using frm As New callarel.frmSaleConnectionWizardMVNO(30, 1, New DataTable("tblConnection"), dtComponent, New DataTable("tblInsurance"), _
+                                                                  New DataTable("tblProof"), New DataTable("tblProofConnection"), New DataTable("tblProofCustomer"), _
+                                                                  0, 0, "", 7, False, Nothing, True, Nothing)
+                frm.Show()
+                Application.DoEvents()
+                ' As EditConnection (frmSaleConnectionWizardMVNO.30) loads a saved connection's stock handset.
+                Dim eFlags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                GetType(callarel.frmSaleConnectionWizardMVNO).GetField("bIsEditConnection", eFlags).SetValue(frm, True)
+                GetType(callarel.frmSaleConnectionWizardMVNO).GetField("bIsLoadingConnection", eFlags).SetValue(frm, True)
+                frm.AddTrackableDetail(cSession.dsCache.Tables("tblTrackableItem").Rows(0), 1)
+                GetType(callarel.frmSaleConnectionWizardMVNO).GetField("bIsLoadingConnection", eFlags).SetValue(frm, False)
+                Application.DoEvents()
+                lstMessages.Clear()
+                GetType(Button).GetMethod("OnClick", eFlags).Invoke(Control(Of Button)(frm, "btnTariffBrowse"), {EventArgs.Empty})
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.True(bSearchShown)
+                frm.Close()
+            End Using
+        Finally
+            oClose.Stop()
+            oAnswer.Stop()
+            RestoreSession(oBefore)
+            StopServer(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The retail sale's Add Connection (frmRetailNew.43 ShowNetworkSelection): Vodafone chosen in
     ''' the network list opens Vodafone's own wizard on the sale's tables, which lists the tariffs of
     ''' that network only.
