@@ -873,6 +873,7 @@ Public Class frmDealsConnectionWizard
                 Return True
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "calritro connect")
             Return False
         End Try
     End Function

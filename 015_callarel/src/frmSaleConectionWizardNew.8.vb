@@ -106,7 +106,8 @@ Partial Public Class frmSaleConectionWizardNEW
         Catch ex As Exception
             ' The function has no declared type, so it returns Object. Only this path returns
             ' False; the success path returns Nothing. ByRef outputs set before the exception keep
-            ' their new values.
+            ' their new values. The error is shown.
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
             Return False
         End Try
 

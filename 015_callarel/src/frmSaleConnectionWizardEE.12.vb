@@ -85,6 +85,7 @@ Optional ByRef dCommissionForGP As Decimal = Nothing, Optional ByRef dNonSaleSta
                 dSubsidyMargin = IIf(IsDBNull(row("SubsidyMargin")), 0, row("SubsidyMargin"))
             End If
         Catch ex As Exception
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, cSession.ApplicationName)
             Return False
         End Try
     End Function

@@ -131,6 +131,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
                 dSubsidyMargin = IIf(IsDBNull(orow("SubsidyMargin")), 0, orow("SubsidyMargin"))
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
             Return False
         End Try
     End Function

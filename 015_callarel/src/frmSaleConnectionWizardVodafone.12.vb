@@ -203,6 +203,7 @@ Partial Public Class frmSaleConnectionWizardVodafone
 
             End If
         Catch ex As Exception
+            mCommon.MsgBox(ex.Message, MsgBoxStyle.Critical, "salestar connect")
             Return False
         End Try
     End Function

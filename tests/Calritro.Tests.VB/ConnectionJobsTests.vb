@@ -168,6 +168,37 @@ Public Class ConnectionJobsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The Vodafone wizard adds its Standard 24m tariff while the server cannot be reached: the
+    ''' failed price and commission look-up is shown (GetProductPriceCommissionCashBack).
+    ''' </summary>
+    <Fact>
+    Public Sub TheVodafoneWizardShowsThatItsPriceLookUpFailed()
+        Dim dsServer As DataSet = ShippedData()
+        cSession.dsCache = New DataSet
+        For Each sTable As String In {"tblProduct", "tblProductClass", "tblConnectionDefinition", "tblConnectionDefinitionComponent", "tblConnectionDefinitionComponentProductClass"}
+            cSession.dsCache.Merge(dsServer.Tables(sTable))
+        Next
+        cSession.SystemSettings = New DataSet
+        Table(cSession.SystemSettings, "tblSystemSetting", "SystemSettingID", , "Value")
+        ' No server listens on port 1.
+        Common.oWS = New ws.wsMain With {.Url = "http://127.0.0.1:1/calritroservices/wsMain.asmx"}
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            Using frm As New callarel.frmSaleConnectionWizardVodafone(New DataTable("tblConnection"), dsServer.Tables("tblConnectionComponent").Clone(), New DataTable, New DataTable, New DataTable, New DataTable, 0, 0)
+                Dim oTariff As Object = CType(Member(GetType(callarel.frmSaleConnectionWizardVodafone), "AddProduct"), Reflection.MethodInfo).Invoke(frm, New Object() {45, 0, -1D, -1D, -1D, False, -1D, -1D, -1D, -1, -1D, -1D, -1D, -1D})
+                Assert.Equal(45, CType(oTariff, callarel.frmSaleConnectionWizardVodafone.Product).pProductID)
+                Assert.NotEmpty(lstMessages)
+            End Using
+        Finally
+            oTimer.Dispose()
+            Common.oWS = Nothing
+            cSession.SystemSettings = Nothing
+            cSession.dsCache = Nothing
+        End Try
+    End Sub
+
     <Fact>
     Public Sub TheVodafoneWizardTakesTheInsuranceOfACustomerWithNoBankAddress()
         ' A customer whose bank name and account were typed, but not the bank's branch or address.
