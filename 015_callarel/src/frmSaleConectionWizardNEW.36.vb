@@ -466,7 +466,7 @@ Partial Public Class frmSaleConectionWizardNEW
             If Not tcConectionWizard.SelectedTab Is tpgProduct Then
 
                 txtPhoneNo.Focus()
-                tcConectionWizard.TabPages("tpgProduct").Select()
+                tcConectionWizard.SelectedTab = tpgProduct
                 e.Cancel = True
                 Exit Sub
             End If

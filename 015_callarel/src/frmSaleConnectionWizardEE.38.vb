@@ -90,7 +90,7 @@ Partial Public Class frmSaleConnectionWizardEE
             ' While another page is shown, validation is cancelled so focus stays on this box.
             If Not Me.tcConectionWizard.SelectedTab Is Me.tpgProduct Then
                 txtPhoneNo.Focus()
-                Me.tcConectionWizard.TabPages("tpgProduct").Select()
+                Me.tcConectionWizard.SelectedTab = Me.tpgProduct
                 e.Cancel = True
                 Exit Sub
             End If

@@ -452,7 +452,7 @@ Partial Public Class frmSaleConnectionWizardMVNO
             ' and the change is cancelled.
             If Not Me.tcConectionWizard.SelectedTab Is Me.tpgProduct Then
                 txtPhoneNo.Focus()
-                Me.tcConectionWizard.TabPages("tpgProduct").Select()
+                Me.tcConectionWizard.SelectedTab = Me.tpgProduct
                 e.Cancel = True
                 Exit Sub
             End If

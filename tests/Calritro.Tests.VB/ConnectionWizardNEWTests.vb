@@ -78,6 +78,23 @@ Public Class ConnectionWizardNEWTests
     End Sub
 
     ''' <summary>
+    ''' The phone number box checked while another page is showing (txtPhoneNo_Validating): the
+    ''' wizard goes back to the product page that holds the box.
+    ''' </summary>
+    <Fact>
+    Public Sub Wizard_GoesBackToTheProductPageWhenThePhoneNumberIsCheckedFromAnother()
+        OnWizard(New DataSet("Server"), 42, Sub(frm, drCustomer, oLog, lstMessages)
+                                                Dim tcWizard As TabControl = CType(frm.Controls.Find("tcConectionWizard", True)(0), TabControl)
+                                                ' The wizard opens on the customer page.
+                                                Assert.Equal("tpgCustomer", tcWizard.SelectedTab.Name)
+                                                Dim oArgs As New System.ComponentModel.CancelEventArgs
+                                                GetType(callarel.frmSaleConectionWizardNEW).GetMethod("txtPhoneNo_Validating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm.Controls.Find("txtPhoneNo", True)(0), oArgs})
+                                                Assert.True(oArgs.Cancel)
+                                                Assert.Equal("tpgProduct", tcWizard.SelectedTab.Name)
+                                            End Sub)
+    End Sub
+
+    ''' <summary>
     ''' On the shipped data, the customer's proofs as ProofList answers them (Acme's passport) are
     ''' listed on the Proofs page with their category, notes and valid-till date (no box of a column
     ''' the answer lacks).
