@@ -117,22 +117,23 @@ Partial Public Class frmSearchTest
                 If mLastSearch = 0 Then
                     If Me.chkSearchUp.Checked = True And Me.chkMatchCase.Checked = False And Me.chkMatchWholeWord.Checked = True Then
                         FirstChar = mRichTextBox.Find(text, RichTextBoxFinds.Reverse)
-                        ' The character checked is one past the character after the match: for a
-                        ' 3-character match at 5 it is index 9. If it is not a space, the search
-                        ' steps back by the match length (5 - 3 = 2) and recurses.
-                        mRichTextBox.Select(FirstChar + text.Length + 1, 1)
-                        If mRichTextBox.SelectedText <> " " Then
-                            mLastSearch = FirstChar - text.Length
-                            FindText(text)
+                        ' The character checked is the one after the match: for a 3-character
+                        ' match at 5 it is index 8, and the end of the text counts as a space. If
+                        ' it is not a space, the search goes on before the match (up to 5) and
+                        ' gives its result; a match at 0 has nothing before it and is not found.
+                        mRichTextBox.Select(FirstChar + text.Length, 1)
+                        If FirstChar >= 0 And mRichTextBox.SelectedText <> " " And mRichTextBox.SelectedText <> "" Then
+                            mLastSearch = FirstChar
+                            Return FirstChar > 0 AndAlso FindText(text)
                         End If
                     End If
                 Else
                     If Me.chkSearchUp.Checked = True And Me.chkMatchCase.Checked = False And Me.chkMatchWholeWord.Checked = True Then
                         FirstChar = mRichTextBox.Find(text, 0, Me.mLastSearch, RichTextBoxFinds.Reverse)
-                        mRichTextBox.Select(FirstChar + text.Length + 1, 1)
-                        If mRichTextBox.SelectedText <> " " Then
-                            mLastSearch = FirstChar - text.Length
-                            FindText(text)
+                        mRichTextBox.Select(FirstChar + text.Length, 1)
+                        If FirstChar >= 0 And mRichTextBox.SelectedText <> " " And mRichTextBox.SelectedText <> "" Then
+                            mLastSearch = FirstChar
+                            Return FirstChar > 0 AndAlso FindText(text)
                         End If
                     End If
                 End If
@@ -140,21 +141,21 @@ Partial Public Class frmSearchTest
                 If mLastSearch = 0 Then
                     If Me.chkSearchUp.Checked = False And Me.chkMatchCase.Checked = True And Me.chkMatchWholeWord.Checked = True Then
                         FirstChar = mRichTextBox.Find(text, RichTextBoxFinds.MatchCase)
-                        mRichTextBox.Select(FirstChar + text.Length + 1, 1)
-                        If mRichTextBox.SelectedText <> " " Then
+                        mRichTextBox.Select(FirstChar + text.Length, 1)
+                        If FirstChar >= 0 And mRichTextBox.SelectedText <> " " And mRichTextBox.SelectedText <> "" Then
                             ' Forward branches step past the match instead: a 3-character match at
                             ' 5 gives 8.
                             mLastSearch = FirstChar + text.Length
-                            FindText(text)
+                            Return FindText(text)
                         End If
                     End If
                 Else
                     If Me.chkSearchUp.Checked = False And Me.chkMatchCase.Checked = True And Me.chkMatchWholeWord.Checked = True Then
                         FirstChar = mRichTextBox.Find(text, Me.mLastSearch, RichTextBoxFinds.MatchCase)
-                        mRichTextBox.Select(FirstChar + text.Length + 1, 1)
-                        If mRichTextBox.SelectedText <> " " Then
+                        mRichTextBox.Select(FirstChar + text.Length, 1)
+                        If FirstChar >= 0 And mRichTextBox.SelectedText <> " " And mRichTextBox.SelectedText <> "" Then
                             mLastSearch = FirstChar + text.Length
-                            FindText(text)
+                            Return FindText(text)
                         End If
                     End If
                 End If
@@ -162,10 +163,10 @@ Partial Public Class frmSearchTest
                 If mLastSearch = 0 Then
                     If Me.chkSearchUp.Checked = True And Me.chkMatchCase.Checked = True And Me.chkMatchWholeWord.Checked = True Then
                         FirstChar = mRichTextBox.Find(text, RichTextBoxFinds.Reverse Or RichTextBoxFinds.MatchCase)
-                        mRichTextBox.Select(FirstChar + text.Length + 1, 1)
-                        If mRichTextBox.SelectedText <> " " Then
-                            mLastSearch = FirstChar - text.Length
-                            FindText(text)
+                        mRichTextBox.Select(FirstChar + text.Length, 1)
+                        If FirstChar >= 0 And mRichTextBox.SelectedText <> " " And mRichTextBox.SelectedText <> "" Then
+                            mLastSearch = FirstChar
+                            Return FirstChar > 0 AndAlso FindText(text)
                         End If
                         mRichTextBox.Select(0, 0)
                         mRichTextBox.Select(FirstChar, text.Length)
@@ -177,10 +178,10 @@ Partial Public Class frmSearchTest
                 Else
                     If Me.chkSearchUp.Checked = True And Me.chkMatchCase.Checked = True And Me.chkMatchWholeWord.Checked = True Then
                         FirstChar = mRichTextBox.Find(text, 0, Me.mLastSearch, RichTextBoxFinds.Reverse Or RichTextBoxFinds.MatchCase)
-                        mRichTextBox.Select(FirstChar + text.Length + 1, 1)
-                        If mRichTextBox.SelectedText <> " " Then
-                            mLastSearch = FirstChar - text.Length
-                            FindText(text)
+                        mRichTextBox.Select(FirstChar + text.Length, 1)
+                        If FirstChar >= 0 And mRichTextBox.SelectedText <> " " And mRichTextBox.SelectedText <> "" Then
+                            mLastSearch = FirstChar
+                            Return FirstChar > 0 AndAlso FindText(text)
                         End If
                         mRichTextBox.Select(0, 0)
                         mRichTextBox.Select(FirstChar, text.Length)

@@ -2182,4 +2182,48 @@ Public Class DealersTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The dealer's comment search, searching up for a whole word: "cat" inside "concatenate" is
+    ''' passed over for the word "cat" before it.
+    ''' </summary>
+    <Fact>
+    Public Sub DealerCommentSearch_SearchingUpForAWholeWordPassesOverAPartOfAWord()
+        Dim rtb As New RichTextBox With {.Text = "cat concatenate"}
+        Using oOwner As New Form
+            oOwner.Controls.Add(rtb)
+            oOwner.Show()
+            Dim frm As New callarel.frmSearchTest(rtb)
+            frm.CalritroOwner = oOwner
+            frm.Show()
+            CType(frm.Controls.Find("chkSearchUp", True)(0), CheckBox).Checked = True
+            CType(frm.Controls.Find("chkMatchWholeWord", True)(0), CheckBox).Checked = True
+            frm.Controls.Find("txtSearchstr", True)(0).Text = "cat"
+            CType(frm.Controls.Find("btnOK", True)(0), Button).PerformClick()
+            Assert.Equal(0, rtb.SelectionStart)
+            frm.Close()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The dealer's comment search, searching up for a whole word that the text holds only as a part of
+    ''' "cats", three letters from its start: nothing is found, and the search ends.
+    ''' </summary>
+    <Fact>
+    Public Sub DealerCommentSearch_SearchingUpForAWholeWordThatIsOnlyAPartEnds()
+        Dim rtb As New RichTextBox With {.Text = "go cats"}
+        Using oOwner As New Form
+            oOwner.Controls.Add(rtb)
+            oOwner.Show()
+            Dim frm As New callarel.frmSearchTest(rtb)
+            frm.CalritroOwner = oOwner
+            frm.Show()
+            CType(frm.Controls.Find("chkSearchUp", True)(0), CheckBox).Checked = True
+            CType(frm.Controls.Find("chkMatchWholeWord", True)(0), CheckBox).Checked = True
+            frm.Controls.Find("txtSearchstr", True)(0).Text = "cat"
+            CType(frm.Controls.Find("btnOK", True)(0), Button).PerformClick()
+            Assert.NotEqual("cat", rtb.SelectedText)
+            frm.Close()
+        End Using
+    End Sub
+
 End Class
