@@ -141,7 +141,7 @@ Partial Public Class frmTarget
     ''' Sales targets (TargetType 1). In proportion mode, each row's Total and months are raised by
     ''' iPercentage. Otherwise the company target is split evenly and spread over twelve months.
     ''' </summary>
-    Private Sub ApplyEmployeeLevelTotals(ByVal iPercentage As Integer)
+    Private Sub ApplyEmployeeLevelTotals(ByVal iPercentage As Decimal)
 
         If rbtnCompanyLevelPropotion.Checked Then
 
@@ -200,7 +200,7 @@ Partial Public Class frmTarget
     ''' Connection targets (TargetType 2). This follows the same rules as ApplyEmployeeLevelTotals,
     ''' driven by the connection percentage and the connection target box.
     ''' </summary>
-    Private Sub ApplyEmployeeLevelConnectionTotals(ByVal iConnectionPercentage As Integer)
+    Private Sub ApplyEmployeeLevelConnectionTotals(ByVal iConnectionPercentage As Decimal)
 
         If rbtnCompanyLevelPropotion.Checked Then
 

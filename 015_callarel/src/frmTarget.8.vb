@@ -153,8 +153,8 @@ Partial Public Class frmTarget
     Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApply.Click
         Try
             Dim intResult As Integer
-            Dim intCompanyConnection As Integer
-            Dim decCompanyTarget As Integer
+            Dim intCompanyConnection As Decimal
+            Dim decCompanyTarget As Decimal
 
 
             intResult = Windows.Forms.MessageBox.Show("You can also apply this distribution of the targets to sites and employees at the same time." & vbNewLine & _
@@ -195,8 +195,8 @@ Partial Public Class frmTarget
 
     Private Sub btnSiteReset_Click(sender As Object, e As EventArgs) Handles btnSiteReset.Click
         Try
-            Dim intPercentage As Integer
-            Dim intConnectionPercentage As Integer
+            Dim intPercentage As Decimal
+            Dim intConnectionPercentage As Decimal
             Dim intConnectionAmount As Integer
             Dim decCompanyTarget As Decimal
 
@@ -208,9 +208,8 @@ Partial Public Class frmTarget
             ' site values as they are.
             If decCompanyTarget <> mdecCompanyLevelTotalTargetForSite Then
                 If mdecCompanyLevelTotalTargetForSite > 0 Then
-                    ' The change is stored as a whole percent, so the site values only
-                    ' approximately match the new company total. For example, 1000 to 1154 is
-                    ' 15.4%, which becomes 15, so a site total of 400 becomes 460.
+                    ' The change is stored as an exact percentage. For example, 1000 to 1154 is
+                    ' 15.4%, so a site total of 400 becomes 461.6.
                     intPercentage = (((decCompanyTarget - mdecCompanyLevelTotalTargetForSite) / mdecCompanyLevelTotalTargetForSite) * 100)
                 Else
                     ' With no earlier total there is nothing to scale from, so proportional mode
@@ -274,7 +273,7 @@ Partial Public Class frmTarget
 
             If intConnectionAmount <> mdecCompanyLevelTotalTargetForSiteConnection Then
                 If mdecCompanyLevelTotalTargetForSiteConnection > 0 Then
-                    ' Same whole-percent rounding as the amount percentage, applied here to
+                    ' Same exact percentage as the amount percentage, applied here to
                     ' connection (TargetType 2) rows.
                     intConnectionPercentage = (((intConnectionAmount - mdecCompanyLevelTotalTargetForSiteConnection) / mdecCompanyLevelTotalTargetForSiteConnection) * 100)
                 Else

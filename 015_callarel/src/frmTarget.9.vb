@@ -18,18 +18,17 @@ Partial Public Class frmTarget
 
                 'obtain the current value of company target (text box display)
                 Dim lcurCurrentValue As Decimal = CInt(IIf(txtCompanyTarget.Text = "", 0, txtCompanyTarget.Text))
-                ' The change is kept as a whole percent. When the target is unchanged it stays 0,
-                ' so the proportional branch leaves every row as it is.
-                Dim diff_proportion As Integer
+                ' The change is kept as an exact percentage. When the target is unchanged it
+                ' stays 0, so the proportional branch leaves every row as it is.
+                Dim diff_proportion As Decimal
 
                 'check the target is changed
                 If lcurCurrentValue <> mdecCompanyLevelTotalTargetForEmployee Then
                     'get difference proportion
                     If mdecCompanyLevelTotalTargetForEmployee > 0 Then
                         ' For example, going from 20000 to 25000 gives (5000 / 20000) * 100 = 25,
-                        ' so every row grows by 25%. A change below half a percent (20000 to 20090
-                        ' is 0.45) rounds to 0 and scales nothing.
-                        diff_proportion = CInt(((lcurCurrentValue - mdecCompanyLevelTotalTargetForEmployee) / mdecCompanyLevelTotalTargetForEmployee) * 100)
+                        ' so every row grows by 25%, and 20000 to 20090 gives 0.45%.
+                        diff_proportion = ((lcurCurrentValue - mdecCompanyLevelTotalTargetForEmployee) / mdecCompanyLevelTotalTargetForEmployee) * 100
                     Else
                         ' With no previous target there is no base to scale from, so proportional
                         ' rows keep their current values.
@@ -91,14 +90,14 @@ Partial Public Class frmTarget
 
                 'obtain the current value of company target (text box display)
                 Dim lintCurrentValueConnection As Integer = IIf(txtCompanyTargetConnection.Text = "", 0, txtCompanyTargetConnection.Text)
-                Dim diff_proportion_connection As Integer
+                Dim diff_proportion_connection As Decimal
 
                 'check the target is changed
                 If lintCurrentValueConnection <> mdecCompanyLevelTotalTargetForEmployeeConnection Then
                     'get difference proportion
                     If mdecCompanyLevelTotalTargetForEmployeeConnection > 0 Then
                         ' For example, 40 to 50 connections gives (10 / 40) * 100 = 25%.
-                        diff_proportion_connection = CInt(((lintCurrentValueConnection - mdecCompanyLevelTotalTargetForEmployeeConnection) / mdecCompanyLevelTotalTargetForEmployeeConnection) * 100)
+                        diff_proportion_connection = ((lintCurrentValueConnection - mdecCompanyLevelTotalTargetForEmployeeConnection) / mdecCompanyLevelTotalTargetForEmployeeConnection) * 100
                     Else
                         diff_proportion_connection = 0
                     End If

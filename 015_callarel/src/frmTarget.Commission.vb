@@ -112,25 +112,25 @@ Partial Public Class frmTarget
 
     ''' <summary>
     ''' The company's GP row takes the target typed in: in proportion its months rise or fall by
-    ''' the same whole percentage as the total (returned in iPercentage for the sites and
+    ''' the same percentage as the total (returned in iPercentage for the sites and
     ''' employees), otherwise each month is a twelfth of it (iPercentage 0).
     ''' </summary>
-    Private Sub ApplyAmountCompanyLevel(ByRef iPercentage As Integer)
+    Private Sub ApplyAmountCompanyLevel(ByRef iPercentage As Decimal)
         ApplyCompanyLevelRow(0, CDec(Val(txtCompanyTarget.Text)), mdecCompanyLevelTotalTarget, iPercentage)
         mdecCompanyLevelTotalTarget = CDec(Val(txtCompanyTarget.Text))
     End Sub
 
     ''' <summary>As ApplyAmountCompanyLevel, for the connection row and the connection target.</summary>
-    Private Sub ApplyConnectionsToCompanyLevel(ByRef iConnectionPercentage As Integer)
+    Private Sub ApplyConnectionsToCompanyLevel(ByRef iConnectionPercentage As Decimal)
         ApplyCompanyLevelRow(1, CDec(Val(txtCompanyTargetConnection.Text)), mdecCompanyLevelTotalTargetConnection, iConnectionPercentage)
         mdecCompanyLevelTotalTargetConnection = CInt(Val(txtCompanyTargetConnection.Text))
     End Sub
 
-    Private Sub ApplyCompanyLevelRow(ByVal iRow As Integer, ByVal decNewTotal As Decimal, ByVal decOldTotal As Decimal, ByRef iPercentage As Integer)
+    Private Sub ApplyCompanyLevelRow(ByVal iRow As Integer, ByVal decNewTotal As Decimal, ByVal decOldTotal As Decimal, ByRef iPercentage As Decimal)
         Dim drTarget As DataRow = mdsCompanyDataGridView.Tables("tblCompanyTarget").Rows(iRow)
         iPercentage = 0
         If rbtnCompanyLevelPropotion.Checked AndAlso decOldTotal > 0 Then
-            iPercentage = CInt(((decNewTotal - decOldTotal) / decOldTotal) * 100)
+            iPercentage = ((decNewTotal - decOldTotal) / decOldTotal) * 100
 
             drTarget("Jan") = drTarget("Jan") + ((drTarget("Jan") * iPercentage) / 100)
             drTarget("Feb") = drTarget("Feb") + ((drTarget("Feb") * iPercentage) / 100)
@@ -167,16 +167,16 @@ Partial Public Class frmTarget
     ''' Sales targets of the sites (TargetType 1): in proportion each row rises by iPercentage,
     ''' otherwise the company target is shared evenly by the sites and spread over the months.
     ''' </summary>
-    Private Sub ApplySiteLevelTotals(ByVal iPercentage As Integer)
+    Private Sub ApplySiteLevelTotals(ByVal iPercentage As Decimal)
         ApplySiteLevelRows(DataGridType.Performance, iPercentage, txtCompanyTarget.Text)
     End Sub
 
     ''' <summary>As ApplySiteLevelTotals, for the connection targets (TargetType 2).</summary>
-    Private Sub ApplySiteLevelConnectionTotals(ByVal iConnectionPercentage As Integer)
+    Private Sub ApplySiteLevelConnectionTotals(ByVal iConnectionPercentage As Decimal)
         ApplySiteLevelRows(DataGridType.Connection, iConnectionPercentage, txtCompanyTargetConnection.Text)
     End Sub
 
-    Private Sub ApplySiteLevelRows(ByVal eType As DataGridType, ByVal iPercentage As Integer, ByVal sCompanyTarget As String)
+    Private Sub ApplySiteLevelRows(ByVal eType As DataGridType, ByVal iPercentage As Decimal, ByVal sCompanyTarget As String)
         Dim dtSite As DataTable = mdsSiteDataGridView.Tables("tblSiteTarget")
         If rbtnCompanyLevelPropotion.Checked Then
             For Each i As DataRow In dtSite.Select("TargetType =" & eType)

@@ -311,6 +311,59 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
+    ''' The company's target of 1000 raised to 1004 (0.4%) and the employees reset in proportion: Ben's
+    ''' January of 500 becomes 502.
+    ''' </summary>
+    <Fact>
+    Public Sub Target_ResetsTheEmployeesByTheExactShareOfTheCompanyTargetsChange()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblChannel", "ChannelID", , "Name").Rows.Add(2, "Call Centre")
+        Table(dsServer, "tblWorkingDay", "WorkingDayID,ObjectTypeID,OwnerID,DayID,CreatedEmployeeID,UpdatedEmployeeID")
+        Dim tblCompany As DataTable = Table(dsServer, "tblCompanyChannelTarget", "CompanyChannelTargetID,ChannelID,Year,Month,NoOfDays,TargetConnection,TotalTargetConnection,CreatedEmployeeID,UpdatedEmployeeID")
+        tblCompany.Columns.Add("Target", GetType(Decimal))
+        tblCompany.Columns.Add("TotalTarget", GetType(Decimal))
+        tblCompany.Rows.Add(1, 2, Date.Today.Year, 1, 20, 10, 10, 1, 1, 1000D, 1000D)
+        Dim tblSite As DataTable = Table(dsServer, "tblSiteChannelTarget", "SiteChannelTargetID,SiteChannelID,SiteID,Year,Month,NoOfDays,TargetConnection,TotalTargetConnection,TotalSites", , "SiteName")
+        tblSite.Columns.Add("Target", GetType(Decimal))
+        tblSite.Columns.Add("TotalTarget", GetType(Decimal))
+        tblSite.Rows.Add(0, 0, 1, Date.Today.Year, -1, 0, 0, DBNull.Value, 1, "Head Office", 0D, DBNull.Value)
+        Dim tblEmployee As DataTable = Table(dsServer, "tblEmployeeTarget", "EmpTargetID,EmployeeID,Year,Month,NoOfDays,TargetConnection,TotalTargetConnection,TotalEmployees", , "FirstName")
+        tblEmployee.Columns.Add("Amount", GetType(Decimal))
+        tblEmployee.Columns.Add("TotalTarget", GetType(Decimal))
+        tblEmployee.PrimaryKey = Nothing
+        tblEmployee.Rows.Add(0, 2, DBNull.Value, 0, 0, 0, 0, 1, "Ben", DBNull.Value, DBNull.Value)
+        tblEmployee.Rows.Add(71, 2, Date.Today.Year, 1, 20, 5, 5, 1, "Ben", 500D, 500D)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmTarget()
+                frm.Show()
+                Application.DoEvents()
+                Control(Of TabControl)(frm, "tcMain").SelectedIndex = 1
+                Application.DoEvents()
+                Control(Of Control)(frm, "txtCompanyTarget").Text = "1004"
+                Control(Of RadioButton)(frm, "rbtnEmployeePropotionally").Checked = True
+                Control(Of Button)(frm, "btnResetEmployee").PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal(502D, CDec(Control(Of DataGridView)(frm, "dgvEmployee").Rows(0).Cells("Jan").Value))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window opens the volume bonus matrix: a network's bonus per connection type
     ''' and accelerator is shown in pounds; an amount edited in the grid is saved to its volume
     ''' bonus with the network, accelerator and connection type of its cell.
