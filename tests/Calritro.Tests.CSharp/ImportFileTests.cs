@@ -219,6 +219,47 @@ namespace Calritro.Tests
         }
 
         [Fact]
+        public void AConnectionWithAGoodPacScheduledForLaterIsImported()
+        {
+            // The PAC is five characters with its expiry; the connection is scheduled from tomorrow.
+            WriteSheet("B2BConnectImportData", new[] { "ConnectionID", "Tariff", "PhoneNumber", "Handset", "SimCard", "OrderProductID", "ConnectionReference", "Quantity", "PACNumber", "PACExpirationDate", "CycleScheduledFromDate", "IsDespatch" },
+                       new object[] { 1, "Tariff one", "07700900001", null, null, 7, 1, 1, "ABC12", DateTime.Today.AddDays(20).ToString("yyyy-MM-dd"), DateTime.Today.AddDays(1).ToString("yyyy-MM-dd"), "False" });
+            DataSet data = new DataSet();
+            DataTable connections = data.Tables.Add("tblConnection");
+            connections.Columns.Add("ConnectionID", typeof(int));
+            connections.Columns.Add("bActive", typeof(bool));
+            connections.Rows.Add(1, false);
+            DataTable components = data.Tables.Add("tblConnectionComponent");
+            components.Columns.Add("ConnectionID", typeof(int));
+            components.Columns.Add("ProductTypeID", typeof(int));
+            DataSet settings = cSession.SystemSettings;
+            cSession.SystemSettings = new DataSet();
+            try
+            {
+                // Five of the ordered product (7) are in stock.
+                DataSet held = new DataSet("Server");
+                DataTable inventory = held.Tables.Add("tblInventory");
+                inventory.Columns.Add("ProductID", typeof(int));
+                inventory.Columns.Add("QtyInStock", typeof(int));
+                inventory.Rows.Add(7, 5);
+                using (new StandInServer(held))
+                {
+                    ImportFileView view = new ImportFileView { ImportType = ImportExportTypes.B2BConnectTree, FileName = file, Data = data };
+                    ImportFilePresenter presenter = new ImportFilePresenter(view);
+                    presenter.OnFind();
+
+                    presenter.OnImport();
+
+                    Assert.StartsWith("1 of 1 ", view.TasksList[0].TaskName);
+                }
+            }
+            finally
+            {
+                cSession.SystemSettings = settings;
+            }
+        }
+
+        [Fact]
         public void ExportedCommissionsComeBackForTheBookTheyAreImportedInto()
         {
             List<PriceBookCommission> shown = new List<PriceBookCommission>

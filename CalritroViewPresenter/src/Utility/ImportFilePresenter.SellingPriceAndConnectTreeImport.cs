@@ -259,6 +259,7 @@ namespace Calritro.View.Presenter.Utility
                                 // number, a non-null expiry date, and a CycleScheduledFromDate
                                 // earlier than now. If CycleScheduledFromDate is null, the
                                 // conversion throws, and the catch below marks the row as failed.
+                                // A good PAC scheduled for later goes on to the quantity check.
                                 if (impConn["PACNumber"] != DBNull.Value && impConn["PACNumber"].ToString().Length == 5 && !string.IsNullOrEmpty(impConn["PACNumber"].ToString())
                                     && impConn["PACExpirationDate"] != DBNull.Value && Convert.ToDateTime(impConn["CycleScheduledFromDate"]) < DateTime.Now)
                                 {
@@ -328,7 +329,8 @@ namespace Calritro.View.Presenter.Utility
                                         failedList.Add(impConn);
                                     }
                                 }
-                                else if (impConn["PACNumber"] != DBNull.Value && !string.IsNullOrEmpty(impConn["PACNumber"].ToString()))
+                                else if (impConn["PACNumber"] != DBNull.Value && !string.IsNullOrEmpty(impConn["PACNumber"].ToString())
+                                    && (impConn["PACNumber"].ToString().Length != 5 || impConn["PACExpirationDate"] == DBNull.Value))
                                 {
                                     importErrors = mCommon.TranslateText("PAC Number contain Invalid value");
                                     failedList.Add(impConn);
