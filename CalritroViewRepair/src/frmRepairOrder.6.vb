@@ -193,6 +193,8 @@ Partial Public Class frmRepairOrder
             Me.itemReceiveFromCustomer.externalRepair.itemRepaired.ucItemLocation.cmbBinBulk.Enabled = True
             Me.itemReceiveFromCustomer.externalRepair.itemNotRepaired.ucItemLocation.cmbLocation.Enabled = True
             Me.itemReceiveFromCustomer.externalRepair.itemNotRepaired.ucItemLocation.cmbBinBulk.Enabled = True
+            Me.issueLoanItem.returnLoanItem.ucItemLocation.cmbLocation.Enabled = True
+            Me.issueLoanItem.returnLoanItem.ucItemLocation.cmbBinBulk.Enabled = True
             ' For an unsaved item, the supplier panels follow their own check boxes rather than
             ' the saved state.
             Me.itemReceiveFromCustomer.supplierReplacement.Enabled = Me.itemReceiveFromCustomer.supplierReplacementGP.Checked

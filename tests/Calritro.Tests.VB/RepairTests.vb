@@ -357,6 +357,59 @@ Public Class RepairTests
     End Sub
 
     ''' <summary>
+    ''' On an order saved with its loan phone returned to the shop floor, whose return location is then
+    ''' locked, a further phone sold to the customer (sale 502) is a new item: its loan return location
+    ''' can be chosen.
+    ''' </summary>
+    <Fact>
+    Public Sub RepairOrder_ANewItemAfterASavedLoanReturnCanChooseItsReturnLocation()
+        Dim dsServer As New DataSet
+        Dim sDataFile As String = ServerData(dsServer)
+        dsServer.Tables("tblSaleOrder").Rows.Add(502, 78, 9, 2, 602, 1, 11, "SO502", "350000000000003", "C9", "Acme Ltd", "", "PH-1")
+        dsServer.WriteXml(sDataFile, XmlWriteMode.WriteSchema)
+        SignedIn()
+        StockInCache()
+        Dim oLog As New StringWriter
+        Dim oOut As TextWriter = Console.Out
+        Console.SetOut(TextWriter.Synchronized(oLog))
+        Dim lstShown As New List(Of String)
+        Dim oServer As CalritroServices.Server = StartServer(sDataFile)
+        Dim oCloser As Timer = CloseMessageBoxes(lstShown)
+        Try
+            Using oForm As New frmRepairOrder
+                oForm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Scan(oForm.txtScanItem, SoldSerial)
+                Member(Of ComboBox)(Member(Of ItemReceiveFromCustomer)(oForm, "itemReceiveFromCustomer").ucItemLocation, "cmbLocation").SelectedValue = 3
+                Member(Of BarTender.GroupPane)(oForm, "issueLoanItemGP").Checked = True
+                Dim oLoan As IssueLoanItem = Member(Of IssueLoanItem)(oForm, "issueLoanItem")
+                Scan(oLoan.txtScanItem, "350000000000099")
+                oLoan.returnLoanItemGP.Checked = True
+                Dim cmbReturn As ComboBox = Member(Of ComboBox)(oLoan.returnLoanItem.ucItemLocation, "cmbLocation")
+                cmbReturn.SelectedValue = 4
+                Member(Of Button)(oForm, "btnSave").PerformClick()
+                System.Windows.Forms.Application.DoEvents()
+                Assert.Equal({"Successfully Saved"}, lstShown.ToArray())
+                Assert.False(cmbReturn.Enabled)
+
+                Scan(oForm.txtScanItem, "350000000000003")
+                Member(Of ComboBox)(oForm, "cmbItem").SelectedIndex = 1
+                Assert.Equal(1, oForm.CurrentItemNo)
+                Member(Of BarTender.GroupPane)(oForm, "issueLoanItemGP").Checked = True
+                oLoan.returnLoanItemGP.Checked = True
+                Assert.True(cmbReturn.Enabled)
+                oForm.Close()
+            End Using
+        Finally
+            oCloser.Stop()
+            oServer.Stop()
+            Console.SetOut(oOut)
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The booked-in phone is sent to a supplier for repair at a cost of 45 to the customer and
     ''' saved; when it comes back repaired it is returned to the customer, who collects it at
     ''' checkout, where the repair cost is sold to them.
