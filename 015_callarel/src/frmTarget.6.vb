@@ -113,13 +113,12 @@ Partial Public Class frmTarget
 			Exit Sub
 		End If
 
-		Dim row As Integer
+		Dim row As Decimal
 		If origTotal <> subTotal Then
-			' Whole-percent scale factor. Convert.ToInt32 rounds half to even, so a total of 1125
-			' over months summing 1000 gives 12.5, which becomes 12, and the months end at 1120,
-			' not 1125. When total and month sum already match, row stays 0 and the months are
-			' left unchanged.
-			row = Convert.ToInt32(((origTotal - subTotal) / subTotal) * 100)
+			' The exact percentage: a total of 1125 over months summing 1000 gives 12.5, and the
+			' months end at 1125. When total and month sum already match, row stays 0 and the
+			' months are left unchanged.
+			row = ((origTotal - subTotal) / subTotal) * 100
 		End If
 		CategoryRow("Jan") = CategoryRow("Jan") + (CategoryRow("Jan") * row) / 100
 		CategoryRow("Feb") = CategoryRow("Feb") + (CategoryRow("Feb") * row) / 100

@@ -247,7 +247,7 @@ Partial Public Class frmTarget
     End Sub
 
     ''' <summary>
-    ''' The current site row's months are scaled by the whole percentage that brings their sum to
+    ''' The current site row's months are scaled by the percentage that brings their sum to
     ''' the total typed in.
     ''' </summary>
     Private Sub DistributeSiteLevelTotalsPropotionally()
@@ -256,8 +256,8 @@ Partial Public Class frmTarget
         For Each sMonth As String In New String() {"Jan", "Feb", "Mar", "Apr", "May", "Jun", "Jul", "Aug", "Sep", "Oct", "Nov", "Dec"}
             subTotal += CDec(CategoryRow(sMonth))
         Next
-        Dim row As Integer = 0
-        If subTotal <> 0 AndAlso CDec(CategoryRow("Total")) <> subTotal Then row = Convert.ToInt32(((CDec(CategoryRow("Total")) - subTotal) / subTotal) * 100)
+        Dim row As Decimal = 0
+        If subTotal <> 0 AndAlso CDec(CategoryRow("Total")) <> subTotal Then row = ((CDec(CategoryRow("Total")) - subTotal) / subTotal) * 100
 
         CategoryRow("Jan") = CategoryRow("Jan") + ((CategoryRow("Jan") * row) / 100)
         CategoryRow("Feb") = CategoryRow("Feb") + ((CategoryRow("Feb") * row) / 100)

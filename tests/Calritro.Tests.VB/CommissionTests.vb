@@ -364,6 +364,52 @@ Public Class CommissionTests
     End Sub
 
     ''' <summary>
+    ''' A site's total of 500 (all in January) typed as 502 (0.4% more) and distributed in proportion from
+    ''' the grid's menu: January becomes 502.
+    ''' </summary>
+    <Fact>
+    Public Sub Target_DistributesASitesTypedTotalByTheExactShareOfItsChange()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblChannel", "ChannelID", , "Name").Rows.Add(2, "Call Centre")
+        Table(dsServer, "tblWorkingDay", "WorkingDayID,ObjectTypeID,OwnerID,DayID,CreatedEmployeeID,UpdatedEmployeeID")
+        Table(dsServer, "tblCompanyChannelTarget", "CompanyChannelTargetID,ChannelID,Year,Month,NoOfDays,TargetConnection,TotalTargetConnection,CreatedEmployeeID,UpdatedEmployeeID")
+        Table(dsServer, "tblEmployeeTarget", "EmpTargetID,EmployeeID,Year,Month,NoOfDays,TotalEmployees", , "FirstName")
+        Dim tblSite As DataTable = Table(dsServer, "tblSiteChannelTarget", "SiteChannelTargetID,SiteChannelID,SiteID,Year,Month,NoOfDays,TargetConnection,TotalTargetConnection,TotalSites", , "SiteName")
+        tblSite.Columns.Add("Target", GetType(Decimal))
+        tblSite.Columns.Add("TotalTarget", GetType(Decimal))
+        tblSite.PrimaryKey = Nothing
+        tblSite.Rows.Add(0, 0, 1, Date.Today.Year, -1, 0, 0, DBNull.Value, 1, "Head Office", 0D, DBNull.Value)
+        tblSite.Rows.Add(7, 1, 1, Date.Today.Year, 1, 20, 10, 10, 1, "Head Office", 500D, 500D)
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Try
+            SignedIn(iPort)
+            Using frm As New callarel.frmTarget()
+                frm.Show()
+                Application.DoEvents()
+                Dim dgv As DataGridView = Control(Of DataGridView)(frm, "dgvSite")
+                CType(dgv.Rows(0).DataBoundItem, DataRowView).Row("Total") = 502D
+                dgv.CurrentCell = dgv.Rows(0).Cells("Total")
+                CType(GetType(callarel.frmTarget).GetField("_tsmiPropotionally", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), ToolStripMenuItem).PerformClick()
+                Application.DoEvents()
+                Assert.Empty(lstMessages)
+                Assert.Equal(502D, CDec(dgv.Rows(0).Cells("Jan").Value))
+                frm.Close()
+            End Using
+        Finally
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            SignedOut()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' As the main window opens the volume bonus matrix: a network's bonus per connection type
     ''' and accelerator is shown in pounds; an amount edited in the grid is saved to its volume
     ''' bonus with the network, accelerator and connection type of its cell.
