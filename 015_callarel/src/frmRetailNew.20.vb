@@ -32,7 +32,7 @@ Partial Public Class frmRetailNew
     Private Sub EmailContractAgreement(ByVal SaleOrderID As Integer)
         Dim ds As DataSet
         Dim iid As Integer
-        Dim AttachmentFile As String = Application.StartupPath.ToString + "\ContratAgreement.pdf"
+        Dim AttachmentFiles() As String = mCommon.ConnectionAgreementFiles()
 
 
         ds = Common.oWS.SaleOrderDataList(SaleOrderID, cSession.DealerCode)
@@ -54,7 +54,7 @@ Partial Public Class frmRetailNew
 
             Dim dts As DataSet = Common.oWS.CustomerListAll(iid, cSession.DealerCode)
             Dim ocMail As New Calritro.View.Common.cMail()
-            ocMail.Send(cMail.enumMailType.ContractAgreement, dts, False, AttachmentFile, txtEmail.Text, Nothing, "", Nothing, "", True, False, "", False)
+            ocMail.Send(cMail.enumMailType.ContractAgreement, dts, False, "", txtEmail.Text, AttachmentFiles, "", Nothing, "", True, False, "", False)
         End If
     End Sub
 

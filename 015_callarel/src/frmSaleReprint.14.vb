@@ -251,7 +251,7 @@ Partial Public Class frmSaleReprint
     ''' No invoice table is added here. The mail data holds only the customer lookup.
     ''' </summary>
     Private Sub EmailContractAgreement(ByVal SaleOrderID As Integer)
-        Dim strAttachmentPath As String = Application.StartupPath.ToString() & "\" & "ContratAgreement.pdf"
+        Dim strAttachmentPaths() As String = mCommon.ConnectionAgreementFiles()
         Dim CustID As Integer
         Dim dsSaleOrder = Common.oWS.SaleOrderDataList(SaleOrderID, cSession.DealerCode)
 
@@ -267,7 +267,7 @@ Partial Public Class frmSaleReprint
             Common.oWS.cSalestarAuthenticationValue = oCred
             dsCustomer = Common.oWS.CustomerListAll(CustID, cSession.DealerCode)
             Dim oMail As New cMail
-            oMail.Send(cMail.enumMailType.ContractAgreement, dsCustomer, False, strAttachmentPath, txtEmail.Text, Nothing, "", Nothing, "", True, False, "", False)
+            oMail.Send(cMail.enumMailType.ContractAgreement, dsCustomer, False, "", txtEmail.Text, strAttachmentPaths, "", Nothing, "", True, False, "", False)
         End If
     End Sub
 End Class

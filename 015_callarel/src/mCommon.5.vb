@@ -24,15 +24,30 @@ Partial Public Module mCommon
 
 
     ''' <summary>
+    ''' The files EmailConnectionApplication exports, one for each agreement format:
+    ''' ContratAgreement.pdf for format 1, ContratAgreement2.pdf to ContratAgreement4.pdf for the
+    ''' others.
+    ''' </summary>
+    Public Function ConnectionAgreementFiles() As String()
+        Dim strFile As String = Application.StartupPath.ToString() + "\ContratAgreement"
+        Return New String() {strFile + ".pdf", strFile + "2.pdf", strFile + "3.pdf", strFile + "4.pdf"}
+    End Function
+
+    ''' <summary>
     ''' Splits the sale's credit check rows by agreement format ID, then exports each non-empty
-    ''' group to PDF with that format's Crystal report.
+    ''' group to PDF with that format's Crystal report, each to its own file of
+    ''' ConnectionAgreementFiles.
     ''' </summary>
     Public Sub EmailConnectionApplication(ByVal SaleOrderID As Integer, ByVal ConnectionID As Integer, Optional ByVal bFromSale As Boolean = False, Optional ByVal bFromDespatch As Boolean = False, Optional ByVal iNoOfCopies As Integer = 1, Optional ByVal DespatchID As Integer = 0, Optional ByVal NoOfCopy As Integer = -1)
         Try
             Dim tblAdditionalDetails As DataTable
             Dim strCompanyName, strSiteTelephoneNumber, strparentEmail As String
-            ' Every format exports to this one fixed path under the startup folder.
-            Dim strPDFFile As String = Application.StartupPath.ToString() + "\ContratAgreement.pdf"
+            ' Each format exports to its own file under the startup folder. Those of an earlier
+            ' sale are deleted first, so that only this sale's documents are sent.
+            Dim strPDFFiles() As String = ConnectionAgreementFiles()
+            For Each strOldFile As String In strPDFFiles
+                File.Delete(strOldFile)
+            Next
             Dim fc As New frmReportViewer
             Dim ds As DataSet
             If DespatchID > 0 Then
@@ -179,7 +194,7 @@ Partial Public Module mCommon
                 fd.ParameterFields("DealerCode").CurrentValues.Add(cParamFieldDiscreteValue(1))
                 fd.PrintOptions.PrinterName = cSession.ReportPrinter
                 fd.PrintOptions.PaperSize = PaperSize.PaperA4
-                fd.ExportToDisk(ExportFormatType.PortableDocFormat, strPDFFile)
+                fd.ExportToDisk(ExportFormatType.PortableDocFormat, strPDFFiles(0))
             End If
 
             If dt_Format2.Rows.Count > 0 Then
@@ -216,7 +231,7 @@ Partial Public Module mCommon
                 fd.ParameterFields("DealerCode").CurrentValues.Add(cParamFieldDiscreteValue(1))
                 fd.PrintOptions.PrinterName = cSession.ReportPrinter
                 fd.PrintOptions.PaperSize = PaperSize.PaperA4
-                fd.ExportToDisk(ExportFormatType.PortableDocFormat, strPDFFile)
+                fd.ExportToDisk(ExportFormatType.PortableDocFormat, strPDFFiles(1))
             End If
 
             If dt_Format3.Rows.Count > 0 Then
@@ -295,7 +310,7 @@ Partial Public Module mCommon
                 fd.PrintOptions.PrinterName = cSession.ReportPrinter
                 fd.PrintOptions.PaperSize = PaperSize.PaperA4
 
-                fd.ExportToDisk(ExportFormatType.PortableDocFormat, strPDFFile)
+                fd.ExportToDisk(ExportFormatType.PortableDocFormat, strPDFFiles(2))
 
                 '-----Adding Additional copy for Credit Check-----
 
@@ -305,7 +320,7 @@ Partial Public Module mCommon
                 Dim cfd As New rptConnectionAgentFormat2T_CP1
                 cfd.PrintOptions.PrinterName = cSession.ReportPrinter
                 cfd.PrintOptions.PaperSize = PaperSize.PaperA4
-                fd.ExportToDisk(ExportFormatType.PortableDocFormat, strPDFFile)
+                fd.ExportToDisk(ExportFormatType.PortableDocFormat, strPDFFiles(2))
                 '------------------------------------
 
             End If
@@ -350,7 +365,7 @@ Partial Public Module mCommon
                 fd.ParameterFields("SaleBranch").CurrentValues.Add(cParamFieldDiscreteValue(3))
                 fd.PrintOptions.PrinterName = cSession.ReportPrinter
                 fd.PrintOptions.PaperSize = PaperSize.PaperA4
-                fd.ExportToDisk(ExportFormatType.PortableDocFormat, strPDFFile)
+                fd.ExportToDisk(ExportFormatType.PortableDocFormat, strPDFFiles(3))
             End If
 
         Catch ex As Exception

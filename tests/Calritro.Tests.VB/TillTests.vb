@@ -1677,6 +1677,58 @@ Public Class TillTests
     End Sub
 
     ''' <summary>
+    ''' Sale reprint with Email Contract Agreement ticked, for a sale whose two connections use
+    ''' agreement formats 1 and 2: the agreement of each format is written for the mail, neither
+    ''' over the other.
+    ''' </summary>
+    <Fact>
+    Public Sub SaleReprint_EmailContractAgreementKeepsTheAgreementOfEachFormat()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblInvoice", "InvoiceID,Quantity", "Total", "ProductCode,ProductName").Rows.Add(7, 1, 12D, "CASE1", "Nokia 100 Case")
+        Dim tblFound As DataTable = Table(dsServer, "tblSaleOrder", "SaleOrderID,InvoiceID,ChannelID,CustomerTypeID,CustomerID", , "SaleOrderRef,CustomerName,DespatchIDs,InvoiceIDs")
+        tblFound.Columns.Add("SaleDate", GetType(Date))
+        tblFound.Rows.Add(40, 7, 1, 1, DBNull.Value, "SO40", "Ann Smith", "", "7", #12/2/2026 10:30:00 AM#)
+        Table(dsServer, "tblMailMergeTemplateSearchForChannelCustomerTypeList", "MailMergeTemplateID", , "Name")
+        Dim tblCheck As DataTable = Table(dsServer, "tblCreditCheck", "CreditCheckID,SaleOrderID,ConnectionAgreementFormatID", , "AccountNumber,CurrentAddress,PreviousAddress,Tariff")
+        tblCheck.ExtendedProperties("Methods") = "ConnectionProofApplicationPrintSelect"
+        tblCheck.Rows.Add(1, 40, 1, "ACC-ONE", "1 High St", DBNull.Value, "Plan A")
+        tblCheck.Rows.Add(2, 40, 2, "ACC-TWO", "2 Low Rd", DBNull.Value, "Plan B")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of callarel.frmSaleSearchForChannels)(lstMessages, Sub(frm)
+                                                                                          CType(frm.CalritroOwner, callarel.frmSaleReprint).InvoiceReferenceFromSaleSearch = "SO40"
+                                                                                          frm.Close()
+                                                                                      End Sub)
+        ' The files the agreements are written to for the mail, beside the program.
+        Dim sFiles() As String = {"", "2", "3", "4"}.Select(Function(s) Application.StartupPath & "\ContratAgreement" & s & ".pdf").ToArray()
+        Try
+            SignedIn(iPort)
+            TillSession()
+            ShippedSession(ShippedData())
+            Using frm As New callarel.frmSaleReprint()
+                frm.Show()
+                Application.DoEvents()
+                Member(Of CheckBox)(frm, "chkEmailContractAgreement").Checked = True
+                Member(Of Button)(frm, "btnPrint").PerformClick()
+
+                Assert.Empty(lstMessages)
+                Dim sWritten As String = String.Concat(sFiles.Where(AddressOf File.Exists).Select(AddressOf File.ReadAllText))
+                Assert.Contains("ACC-ONE", sWritten)
+                Assert.Contains("ACC-TWO", sWritten)
+            End Using
+        Finally
+            oTimer.Dispose()
+            For Each sFile As String In sFiles
+                File.Delete(sFile)
+            Next
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Cancel Orders (as the main window's Cancel Orders button opens it, on the shipped data): the
     ''' order the server lists is ticked in its Select cell and cancelled with the fulfilment supplier of
     ''' setting 31's process and on the server.
