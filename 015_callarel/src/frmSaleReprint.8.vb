@@ -38,8 +38,14 @@ Partial Public Class frmSaleReprint
 
             'call the DespatchPrintSelect procedure
             dsDespatch = Calritro.View.Common.Common.oWS.DespatchPrintSelect(DespatchID, 2, cSession.DealerCode)
-            ' With no dataset, no tblDespatch table or no rows, the template lookup is skipped and
-            ' the standard report path is used.
+            ' Without the despatch data neither the template nor the standard report has anything
+            ' to print.
+            If dsDespatch Is Nothing OrElse dsDespatch.Tables.Count = 0 Then
+                MsgBox("There's no despatch details to print.", MsgBoxStyle.Information, "calritro connect")
+                Exit Sub
+            End If
+            ' With no tblDespatch table or no rows, the template lookup is skipped and the standard
+            ' report path is used.
             If Not dsDespatch Is Nothing AndAlso dsDespatch.Tables.Contains("tblDespatch") _
                 AndAlso dsDespatch.Tables("tblDespatch").Rows.Count > 0 Then
 

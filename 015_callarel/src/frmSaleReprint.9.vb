@@ -26,8 +26,14 @@ Partial Public Class frmSaleReprint
             Dim l_dtSiteChannel As DataTable
             Dim txtReportHeader As TextObject
             dsSale = Common.oWS.DespatchPrintSelect(DespatchID, Translation.Report, cSession.DealerCode)
-            ' A missing dataset, a missing tblDespatch table or no rows skips the custom template
-            ' path and falls through to the standard report.
+            ' Without the despatch data neither the custom template nor the standard report has
+            ' anything to show.
+            If dsSale Is Nothing OrElse dsSale.Tables.Count = 0 Then
+                MsgBox("There's no despatch details to print.", MsgBoxStyle.Information, "calritro connect")
+                Exit Sub
+            End If
+            ' A missing tblDespatch table or no rows skips the custom template path and falls
+            ' through to the standard report.
             If Not (dsSale Is Nothing OrElse dsSale.Tables.Contains("tblDespatch") = False OrElse dsSale.Tables("tblDespatch").Rows.Count <= 0) Then
 
                 If Not cSession.dsSiteChannels Is Nothing Then

@@ -1729,6 +1729,50 @@ Public Class TillTests
     End Sub
 
     ''' <summary>
+    ''' Sale reprint, Preview of the despatch note when the server answers no despatch data: the user
+    ''' is told there are no despatch details, rather than shown an error.
+    ''' </summary>
+    <Fact>
+    Public Sub SaleReprint_DespatchNotePreviewWithoutDespatchDataSaysSo()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblInvoice", "InvoiceID,Quantity", "Total", "ProductCode,ProductName").Rows.Add(7, 1, 12D, "CASE1", "Nokia 100 Case")
+        Dim tblFound As DataTable = Table(dsServer, "tblSaleOrder", "SaleOrderID,InvoiceID,ChannelID,CustomerTypeID", , "SaleOrderRef,CustomerName,DespatchIDs,InvoiceIDs")
+        tblFound.Columns.Add("SaleDate", GetType(Date))
+        tblFound.Rows.Add(40, 7, 1, 1, "SO40", "Ann Smith", "5", "7", #12/2/2026 10:30:00 AM#)
+        Table(dsServer, "tblMailMergeTemplateSearchForChannelCustomerTypeList", "MailMergeTemplateID", , "Name")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = Drive(Of callarel.frmSaleSearchForChannels)(lstMessages, Sub(frm)
+                                                                                          CType(frm.CalritroOwner, callarel.frmSaleReprint).InvoiceReferenceFromSaleSearch = "SO40"
+                                                                                          frm.Close()
+                                                                                      End Sub)
+        Try
+            SignedIn(iPort)
+            TillSession()
+            ShippedSession(ShippedData())
+            ' The company logo and channel columns the standard despatch note reads.
+            cSession.CompanyData.Tables(0).Columns.Add("SiteLogo", GetType(Byte()))
+            cSession.CompanyData.Tables(0).Columns.Add("bUseSiteLogo", GetType(Boolean)).DefaultValue = False
+            cSession.dsSiteChannels.Tables("tblSiteChannel").Columns.Add("bHideTrackableDataonDespatch", GetType(Boolean))
+            Using frm As New callarel.frmSaleReprint()
+                frm.Show()
+                Application.DoEvents()
+                Member(Of CheckBox)(frm, "chkDespatchNote").Checked = True
+                Member(Of Button)(frm, "btnPreview").PerformClick()
+
+                Assert.Contains("DespatchPrintSelect", oLog.ToString())
+                Assert.Equal({"There's no despatch details to print."}, lstMessages)
+            End Using
+        Finally
+            oTimer.Dispose()
+            TillSignedOut(oServer, sDataFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Cancel Orders (as the main window's Cancel Orders button opens it, on the shipped data): the
     ''' order the server lists is ticked in its Select cell and cancelled with the fulfilment supplier of
     ''' setting 31's process and on the server.
