@@ -145,9 +145,8 @@ Partial Public Class frmRetailNew
 
 
     ''' <summary>
-    ''' When no row comes back, the ByRef outputs keep their incoming values. On an exception, any
-    ''' outputs set before the failure stay and the rest are unchanged. Returns False on an
-    ''' exception and Nothing otherwise.
+    ''' When no row comes back, the ByRef outputs keep their incoming values. A failed lookup
+    ''' throws to the caller, which shows it, so no product goes on without its values.
     ''' </summary>
     Private Function GetPrePayProductPriceCommissionCashBack(ByVal ProductID As Integer, ByVal CommissionProviderID As Integer, Optional ByRef dPrice As Decimal = 0, Optional ByRef dCommission As Decimal = 0, Optional ByRef dCashBack As Decimal = 0, Optional ByRef dNonSaleStaffCommission As Decimal = 0, Optional ByRef dCommissionForGP As Decimal = 0, Optional ByRef dNonSaleStaffCommissionForGP As Decimal = 0, Optional ByRef iCustomerHandsetSubsidyRuleID As Integer = 0, Optional ByRef dSubsidyMargin As Decimal = 0)
         Try
@@ -158,9 +157,8 @@ Partial Public Class frmRetailNew
             If dt.Rows.Count > 0 Then
                 Dim dr As DataRow
                 dr = dt.Rows(0)
-                ' RetailPrice has no DBNull check, so a null value throws here and the outputs
-                ' below are not set.
-                dPrice = dr("RetailPrice")
+                ' A null RetailPrice gives 0, as the other values do.
+                dPrice = IIf(IsDBNull(dr("RetailPrice")), 0, dr("RetailPrice"))
                 ' The country commission wins over the category commission. For example, a null
                 ' country commission with a category commission of 5 gives 5, and both null gives
                 ' 0.
@@ -173,7 +171,7 @@ Partial Public Class frmRetailNew
                 dSubsidyMargin = IIf(IsDBNull(dr("SubsidyMargin")), 0, dr("SubsidyMargin"))
             End If
         Catch ex As Exception
-            Return False
+            Throw
         End Try
     End Function
 
