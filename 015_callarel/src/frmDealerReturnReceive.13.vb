@@ -202,7 +202,9 @@ Partial Public Class frmDealerReturnReceive
                     If Not dsDReturn.Tables(0) Is Nothing Then
                         If dsDReturn.Tables(0).Rows.Count > 0 Then
                             dsDReturn.Tables("tbldealerReturn").Rows(0)("courierID") = cmbCourier.SelectedValue
-                            For Each row As DataRow In dsDReturn.Tables("tblDealerReturnDetail").Rows
+                            ' Rejected lines (status 3) are left out of the receipt, so they have no
+                            ' sale order line to link.
+                            For Each row As DataRow In dsDReturn.Tables("tblDealerReturnDetail").Select("DealerReturnDetailStatusID<>3")
                                 If IIf(IsDBNull(row("CurrentSaleOrderDetailID")), 0, row("CurrentSaleOrderDetailID")) = 0 Then
                                     ' Select(...)(0) throws when no saved detail has a matching
                                     ' ExistingSaleOrderDetailID; the handler below then shows the
@@ -234,7 +236,9 @@ Partial Public Class frmDealerReturnReceive
                     If Not dsDReturn.Tables(0) Is Nothing Then
                         If dsDReturn.Tables(0).Rows.Count > 0 Then
                             dsDReturn.Tables("tbldealerReturn").Rows(0)("courierID") = cmbCourier.SelectedValue
-                            For Each row As DataRow In dsDReturn.Tables("tblDealerReturnDetail").Rows
+                            ' Rejected lines (status 3) are left out of the receipt, so they have no
+                            ' sale order line to link.
+                            For Each row As DataRow In dsDReturn.Tables("tblDealerReturnDetail").Select("DealerReturnDetailStatusID<>3")
                                 If IIf(IsDBNull(row("CurrentSaleOrderDetailID")), 0, row("CurrentSaleOrderDetailID")) = 0 Then
                                     ' The detail IDs come from the dataset returned by the detail
                                     ' save just above, so that save must run first.
