@@ -5,7 +5,8 @@ Partial Public Class frmDealerReturnReceiveNew
 
     Private Sub PrintInvoiceDirect()
         Try
-            Dim bDisplayPaymentTermsOnInvoice As Boolean
+            ' Setting 120, as the form read it when it loaded.
+            Dim bDisplayPaymentTermsOnInvoice As Boolean = Me.bDisplayPaymentTermsOnInvoice
             Dim iCurrency As Integer
             Dim sCurrenySymBol = ""
             Dim iChannelID As Integer = 0
