@@ -357,8 +357,8 @@ Partial Public Class frmReceiveInternal
                     .Item("ProductID") = drCurrent("ProductID")
                     .Item("StoreLocationID") = cmbLocation.SelectedValue
                     ' There is one GRN detail row per DespatchDetailID, and each serial item adds
-                    ' 1 to its QtyReceived.
-                    .Item("QtyReceived") = .Item("QtyReceived") + 1
+                    ' 1 to its QtyReceived. A row a disregard made has none yet; that counts as 0.
+                    .Item("QtyReceived") = IIf(.Item("QtyReceived") Is DBNull.Value, 0, .Item("QtyReceived")) + 1
                     ' Receiving a serial item keeps the disregarded count on an existing GRN
                     ' detail row; a null count is stored as 0.
                     .Item("QtyDisregarded") = IIf(.Item("QtyDisregarded") Is DBNull.Value, 0, .Item("QtyDisregarded"))

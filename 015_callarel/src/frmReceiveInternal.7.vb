@@ -58,8 +58,8 @@ Partial Public Class frmReceiveInternal
                     .Item("StoreLocationID") = cmbLocation.SelectedValue
                     ' Receiving a tracked unit sets the GRN detail's QtyDisregarded back to 0.
                     ' This only changes this row; the product list row's QTYDisregarded stays as
-                    ' it was.
-                    .Item("QtyReceived") = .Item("QtyReceived") + 1
+                    ' it was. A row a disregard made has no QtyReceived yet; that counts as 0.
+                    .Item("QtyReceived") = IIf(.Item("QtyReceived") Is DBNull.Value, 0, .Item("QtyReceived")) + 1
                     .Item("QtyDisregarded") = 0
                     .Item("ProductPrice") = CDec(txtTrackableReceivedProductPrice.Text)
                     .Item("Note") = ""

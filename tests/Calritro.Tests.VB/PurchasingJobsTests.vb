@@ -535,4 +535,47 @@ Public Class PurchasingJobsTests
                                      End Sub)
     End Sub
 
+    ''' <summary>Internal receipt: a phone disregarded and the disregard undone; Accept then receives both phones on the GRN line.</summary>
+    <Fact>
+    Public Sub ReceiveInternal_PhonesAcceptedAfterAnUndoneDisregardAreCountedOnTheGRNLine()
+        StockJobsTests.OnShippedData(Sub(oLog, lstMessages)
+                                         ' A despatch of two phones to this site (PHX1, product 8; IMEI 3501 and 3502, items 91 and 92), none received.
+                                         Dim ds As New DataSet
+                                         For Each sTable As String In {"tblProductList:DespatchDetailID,ProductID,ProductClassID,QTYDespatched,QTYReceived,QTYRejected,QTYDisregarded,QTYOutstanding,SupplierID,StockTransferDetailID,PurchaseOrderDetailID,OrderQuantity,bTrackable,ProductCode,ProductName,ProductPrice,Total",
+                                                                       "tblGRNDetail:GRNID,DespatchDetailID,ProductID,SupplierID,StoreLocationID,QtyReceived,QtyDisregarded,RejectionReasonID,UpdatedEmployeeID,bTrackable,Note,ProductPrice",
+                                                                       "Table1:DespatchDetailID,TempID,TrackableItemID,ItemStatusID,ItemStatusName,1",
+                                                                       "tblTrackableItem:TrackableItemID,SiteID,ProductID,ItemStatusID,LocationID,UpdatedEmployeeID,TempID",
+                                                                       "tblDespatchedItems:TrackableItemID,ProductID,TrackableFormatID,ItemStatusID,TrackableNo",
+                                                                       "tblReceivedItem:TrackableItemID,TrackableFormatID,TrackableNo",
+                                                                       "tblInventory:SiteID,LocationID,ProductID,QtyInStock,QtyReserved,QtyOnOrder,QtyInTransit,QtyReturnPool,QtyAtRepairCenter,QtyOnLoan,InStockValue,OnOrderValue,InTransitValue,ReturnPoolValue,AtRepairCenterValue,OnLoanValue,CreatedEmployeeID,UpdatedEmployeeID,Date"}
+                                             Dim tbl As DataTable = ds.Tables.Add(sTable.Split(":"c)(0))
+                                             For Each sColumn As String In sTable.Split(":"c)(1).Split(","c)
+                                                 tbl.Columns.Add(sColumn, If(sColumn.StartsWith("b"), GetType(Boolean), If(sColumn.EndsWith("Price") OrElse sColumn.EndsWith("Value") OrElse sColumn = "Total", GetType(Decimal),
+                                                                          If(sColumn = "Date", GetType(Date), If({"ProductCode", "ProductName", "ItemStatusName", "Note", "TrackableNo", "1"}.Contains(sColumn), GetType(String), GetType(Integer))))))
+                                             Next
+                                         Next
+                                         ds.Tables("tblProductList").Rows.Add(821, 8, 99, 2, 0, 0, 0, 2, 1, 421, 0, 2, True, "PHX1", "Phone X1", 100D, 0D)
+                                         ds.Tables("tblDespatchedItems").Rows.Add(91, 8, 1, 2, "3501")
+                                         ds.Tables("tblDespatchedItems").Rows.Add(92, 8, 1, 2, "3502")
+                                         ds.AcceptChanges()
+                                         ' As frmGRN_1's Receive Goods button opens it on the receipt it holds.
+                                         Using frm As New callarel.frmReceiveInternal()
+                                             frm.DespatchID = 82
+                                             frm.mdsReceivableGoods = ds
+                                             frm.Show()
+                                             Application.DoEvents()
+                                             ' The advanced options' Disregard 1 and Undo Disregard 1 (their OK buttons' clicks), then Accept.
+                                             Member(Of TextBox)(frm, "txtTrackableDisregard").Text = "1"
+                                             frm.GetType().GetMethod("btnTrackableDisregard_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {frm, EventArgs.Empty})
+                                             Member(Of TextBox)(frm, "txtTrackableUndodisregard").Text = "1"
+                                             frm.GetType().GetMethod("btnTrackableUndoDisregard_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {frm, EventArgs.Empty})
+                                             Member(Of Button)(frm, "btnAccept").PerformClick()
+                                             Application.DoEvents()
+                                         End Using
+                                         Assert.Equal(2, CInt(ds.Tables("tblGRNDetail").Rows(0)("QtyReceived")))
+                                         Assert.Equal(2, ds.Tables("tblTrackableItem").Rows.Count)
+                                         Assert.Empty(lstMessages)
+                                     End Sub)
+    End Sub
+
 End Class
