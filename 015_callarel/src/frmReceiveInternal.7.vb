@@ -21,8 +21,7 @@ Partial Public Class frmReceiveInternal
     ''' <summary>
     ''' Records one tracked unit arriving against a despatch line. Each call adds exactly 1 to the
     ''' received counts and appends one row to tblTrackableItem. If a step throws, the steps before
-    ''' it stay applied in the dataset. The error is shown here and not rethrown, so the caller
-    ''' cannot tell whether the call failed.
+    ''' it stay applied in the dataset, and the error is rethrown, so the caller stops at this unit.
     ''' </summary>
     Private Function BulkReceiveUpdateTrackableItem(ByVal iProductID As Integer, ByVal iDespatchDetailID As Integer, ByVal drReceivableProduct As DataRow)
         Try
@@ -109,7 +108,7 @@ Partial Public Class frmReceiveInternal
             UpdateInventory(iProductID, cmbLocation.SelectedValue, True, 0, 0)
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message, "salestar connect", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
 
     End Function
