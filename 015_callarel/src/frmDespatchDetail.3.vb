@@ -336,10 +336,10 @@ Partial Public Class frmDespatchDetail
             mCommon.MsgBox("Cannot undo despatch this product.", MsgBoxStyle.Information, "salestar connect")
             Exit Sub
         End If
-        ' Audit rows are matched on location alone, so audit rows for every product in this
-        ' despatch count toward these totals.
-        drDespatchAudit = mdsDespatch.Tables("tblInventoryAudit").Select("OriginalLocationID=" + intLocationID.ToString)
-        drReceiptAudit = mdsDespatch.Tables("tblInventoryAudit").Select("DestinationLocationID=" + intLocationID.ToString)
+        ' Audit rows are matched on this product and location, so only what this product sent from
+        ' and got back to the location counts toward these totals.
+        drDespatchAudit = mdsDespatch.Tables("tblInventoryAudit").Select("ProductID=" & mintProductID.ToString & " and OriginalLocationID=" + intLocationID.ToString)
+        drReceiptAudit = mdsDespatch.Tables("tblInventoryAudit").Select("ProductID=" & mintProductID.ToString & " and DestinationLocationID=" + intLocationID.ToString)
         If drDespatchAudit.Length = 0 Then
             mCommon.MsgBox("Cannot undo despatch to this location.", MsgBoxStyle.Information, "salestar connect")
             Exit Sub

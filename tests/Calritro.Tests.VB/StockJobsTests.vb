@@ -908,4 +908,68 @@ Public Class StockJobsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Runs oSteps on a stock transfer's despatch items (frmDespatchDetail), opened as frmDespatch's Items button opens them on a
+    ''' new despatch of transfer 41 to Town Branch: chargers (7) and cases (9), 10 of each in stock at location 1; then oCheck on
+    ''' the despatch's tables and the messages shown.
+    ''' </summary>
+    Private Shared Sub OnDespatchItems(ByVal oSteps As Action(Of Form), ByVal oCheck As Action(Of DataSet, List(Of String)))
+        OnShippedData(Sub(oLog, lstMessages)
+                          Dim dsDespatch As New DataSet, dsProducts As New DataSet, dsInventory As New DataSet
+                          For Each oSpec In {New With {.Data = dsDespatch, .Table = "tblDespatch:DespatchID,StockTransferID,ReceivingSiteID,IsCollection"},
+                                             New With {.Data = dsDespatch, .Table = "tblDespatchDetail:DespatchDetailID,DespatchID,StockTransferDetailID,SaleOrderDetailID,ProductID,qtyDesregarded,qtyDespatched,CreatedEmployeeID,UpdatedEmployeeID,TempDespatchDetailID,ProductCode,ProductName,ProductDescription"},
+                                             New With {.Data = dsDespatch, .Table = "tblInventoryAudit:InventoryAuditID,TempInventoryAuditID,ObjectTypeID,ObjectID,EmployeeID,ProductID,OriginalSiteID,CreatedEmployeeID,Quantity,OriginalLocationID,DestinationLocationID,OldStatusID,NewStatusID,Value,Note,EventDate"},
+                                             New With {.Data = dsDespatch, .Table = "tblInventoryAuditDetail:InventoryAuditID"},
+                                             New With {.Data = dsDespatch, .Table = "tblStockTransferItem:TrackableItemID"},
+                                             New With {.Data = dsProducts, .Table = "Products:ProductID,StockTransferDetailID,ProductClassID,QuantityOrdered,QuantityDespatched,QuantityDesregarded,QuantityOutstanding,bTrackable,ProductCode,ProductName,Description"},
+                                             New With {.Data = dsInventory, .Table = "tblInventory:SiteID,LocationID,ProductID,QtyInStock,QtyOnOrder,QtyInTransit,QtyReturnPool,QtyAtRepairCenter,QtyOnLoan,QtyReserved,InStockValue,OnOrderValue,InTransitValue,ReturnPoolValue,AtRepairCenterValue,OnLoanValue,CreatedEmployeeID,Name"}}
+                              Dim tbl As DataTable = oSpec.Data.Tables.Add(oSpec.Table.Split(":"c)(0))
+                              For Each sColumn As String In oSpec.Table.Split(":"c)(1).Split(","c)
+                                  tbl.Columns.Add(sColumn, If(sColumn = "IsCollection" OrElse sColumn = "bTrackable", GetType(Boolean), If(sColumn.EndsWith("Value"), GetType(Decimal), If(sColumn = "EventDate", GetType(Date),
+                                                           If(sColumn.EndsWith("Code") OrElse sColumn.EndsWith("Name") OrElse sColumn.EndsWith("Description") OrElse sColumn = "Note", GetType(String), GetType(Integer))))))
+                              Next
+                          Next
+                          dsDespatch.Tables("tblDespatch").Rows.Add(0, 41, 2, False)
+                          dsProducts.Tables(0).Rows.Add(7, 411, 1, 10, 0, 0, 10, False, "CHG1", "Charger", "Charger")
+                          dsProducts.Tables(0).Rows.Add(9, 412, 1, 10, 0, 0, 10, False, "CASE1", "Case", "Case")
+                          For Each iProduct As Integer In {7, 9}
+                              dsInventory.Tables(0).Rows.Add(1, 1, iProduct, 10, 0, 0, 0, 0, 0, 0, 0D, 0D, 0D, 0D, 0D, 0D, 1, "Main store")
+                          Next
+                          ' As frmDespatch's Items button opens it.
+                          Using frm As New callarel.frmDespatchDetail()
+                              frm.Despatch = dsDespatch
+                              frm.Inventory = dsInventory
+                              frm.NewInventory = dsInventory.Clone()
+                              frm.DespatchebleProducts = dsProducts
+                              frm.DespatchType = callarel.mCommon.cEnumProduct.enumTransaction.StockTransfer
+                              frm.IsCollection = False
+                              frm.Show()
+                              Application.DoEvents()
+                              oSteps(frm)
+                          End Using
+                          oCheck(dsDespatch, lstMessages)
+                      End Sub)
+    End Sub
+
+    ''' <summary>Despatch items: 3 chargers and 1 case despatched from one location; an undo of 3 cases, more than were sent, is refused, however many chargers left from there.</summary>
+    <Fact>
+    Public Sub DespatchItems_AnUndoOfMoreThanTheProductSentIsRefused()
+        OnDespatchItems(Sub(frm)
+                            Member(Of TextBox)(frm, "txtQuantity").Text = "3"
+                            Member(Of Button)(frm, "btnNonTrackableDespatch").PerformClick()
+                            Member(Of DataGrid)(frm, "dgProduct").CurrentRowIndex = 1
+                            Application.DoEvents()
+                            Member(Of TextBox)(frm, "txtQuantity").Text = "1"
+                            Member(Of Button)(frm, "btnNonTrackableDespatch").PerformClick()
+                            Member(Of RadioButton)(frm, "btnUndoDespatch").Checked = True
+                            Member(Of TextBox)(frm, "txtUndoDespatchQuantity").Text = "3"
+                            Member(Of Button)(frm, "btnNonTrackableUndoDespatch").PerformClick()
+                        End Sub,
+                        Sub(dsDespatch, lstMessages)
+                            ' The case line keeps the one sent.
+                            Assert.Equal(1, CInt(dsDespatch.Tables("tblDespatchDetail").Select("ProductID = 9")(0)("qtyDespatched")))
+                            Assert.Equal({"Undo despatch quantity is greater than despatched quantity from this location."}, lstMessages.ToArray())
+                        End Sub)
+    End Sub
+
 End Class
