@@ -730,7 +730,9 @@ Partial Public Class frmDespatchDetail
             '*** Update local location inventory and audit tables ***
             '********************************************************
 
-            intOriginalDespatchDetailID = drDespatchLines(0)("DespatchDetailID")
+            ' A line added in this session has no stored DespatchDetailID yet, only its temporary one,
+            ' as UpdateDespatchLine hands it out.
+            intOriginalDespatchDetailID = IIf(drDespatchLines(0).RowState = DataRowState.Added, drDespatchLines(0)("TempDespatchDetailID"), drDespatchLines(0)("DespatchDetailID"))
             intQuantityUndo = txtUndoDespatchQuantity.Text
 
             ' The location is taken from the combo, so the undo goes back to the currently

@@ -972,4 +972,21 @@ Public Class StockJobsTests
                         End Sub)
     End Sub
 
+    ''' <summary>Despatch items: of 3 chargers despatched, 1 is undone before the despatch is saved; the line and the location's audit keep 2.</summary>
+    <Fact>
+    Public Sub DespatchItems_PartOfALineDespatchedIsUndoneBeforeItIsSaved()
+        OnDespatchItems(Sub(frm)
+                            Member(Of TextBox)(frm, "txtQuantity").Text = "3"
+                            Member(Of Button)(frm, "btnNonTrackableDespatch").PerformClick()
+                            Member(Of RadioButton)(frm, "btnUndoDespatch").Checked = True
+                            Member(Of TextBox)(frm, "txtUndoDespatchQuantity").Text = "1"
+                            Member(Of Button)(frm, "btnNonTrackableUndoDespatch").PerformClick()
+                        End Sub,
+                        Sub(dsDespatch, lstMessages)
+                            Assert.Equal(2, CInt(dsDespatch.Tables("tblDespatchDetail").Rows(0)("qtyDespatched")))
+                            Assert.Equal(2, CInt(dsDespatch.Tables("tblInventoryAudit").Rows(0)("Quantity")))
+                            Assert.Empty(lstMessages)
+                        End Sub)
+    End Sub
+
 End Class
