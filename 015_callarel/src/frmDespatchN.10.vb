@@ -280,9 +280,6 @@ Partial Public Class frmDespatchN
 
             If mIsbatchSelect Then
                 dsSave.Merge(mdtBatch)
-                ' The batch selection is sent once. A later save does not resend it unless a new
-                ' selection is made.
-                mIsbatchSelect = False
             End If
             If mIsScanBatchOption Then
                 dsSave.Merge(mdtScanBatchOption)
@@ -327,6 +324,9 @@ Partial Public Class frmDespatchN
                     End If
                     mIsScanBatchOption = False
                 End If
+                ' The batch selection is sent until a save succeeds. A later save does not resend it
+                ' unless a new selection is made.
+                mIsbatchSelect = False
                 ' The grid is unbound before dsDespatch is replaced, so it does not keep pointing
                 ' at the old tables.
                 dgvDetails.DataSource = Nothing

@@ -127,6 +127,24 @@ Partial Public Class MainTests
         Assert.True(bClosed)
     End Sub
 
+    ''' <summary>Despatch pending: batches picked for a despatch whose save the server does not carry out are sent again by Save.</summary>
+    <Fact>
+    Public Sub DespatchPending_BatchesOfAFailedSaveAreSentAgainBySave()
+        Dim sLog As String = Nothing
+        ClickOnManagerState(11, "btnWarehouse_DespatchPending_Despatch", sLog, oOnData:=Sub(ds) ds.Tables("DespatchSaved").Rows(0)("Save") = False,
+                            oOnScreen:=Sub(frm As Form)
+                                           Dim tblBatch As New DataTable("tblBatch")
+                                           For Each sColumn As String In {"ProductID", "Qty", "SiteID", "DespatchDetailID", "EmployeeID"}
+                                               tblBatch.Columns.Add(sColumn, GetType(Integer))
+                                           Next
+                                           tblBatch.Rows.Add(1, 1, 1, 1, 1)
+                                           CType(frm, callarel.frmDespatchN).SetBatchCollection = tblBatch
+                                           Press(frm, "btnSave")
+                                           frm.Close()
+                                       End Sub)
+        Assert.Equal(2, Text.RegularExpressions.Regex.Matches(sLog, "SaleDespatchSaveByte bufIntegSaveByte=\S*tblBatch\(1\)").Count)
+    End Sub
+
     ''' <summary>Despatch pending: a despatch whose employee (77) the despatch lookups, loaded once a session, lack opens without an error.</summary>
     <Fact>
     Public Sub DespatchPending_ADespatchByAnEmployeeNotInTheLookupsOpens()
