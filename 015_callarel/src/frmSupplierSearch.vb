@@ -208,9 +208,8 @@ Public Class frmSupplierSearch
             .ValueMember = "SupplierTypeID"
             .DataSource = mdsLookUps.Tables("tblSupplierType")
             If mintSupplierType > 0 Then
-                ' SupplierType is applied as a list position, not matched against SupplierTypeID.
-                ' Position 0 is the inserted All row.
-                .SelectedIndex = mintSupplierType
+                ' SupplierType is a SupplierTypeID, so the row holding that id is selected.
+                .SelectedValue = mintSupplierType
                 .Enabled = False
             Else
                 .SelectedIndex = 0

@@ -90,6 +90,46 @@ Public Class PurchasingTests
         End Try
     End Sub
 
+    ''' <summary>A supplier type its caller presets (frmStockReturnGRN's courier search) is picked by its ID and searched for.</summary>
+    <Fact>
+    Public Sub SupplierSearch_APresetTypeIsPickedByItsID()
+        Dim dsServer As New DataSet("Server")
+        Table(dsServer, "tblSupplierCategory", "SupplierCategoryID", , "Name").Rows.Add(3, "Handsets")
+        Table(dsServer, "tblSupplierType", "SupplierTypeID", , "Name").Rows.Add(1, "Supplier")
+        dsServer.Tables("tblSupplierType").Rows.Add(5, "Courier")
+        Table(dsServer, "tblSupplierSearch", "SupplierID", "bIsActive", "Name,SupplierRef,AccountCode,SupplierType,SupplierCategory").Rows.Add(21, True, "Fast Couriers", "FC", "FC01", "Courier", "Handsets")
+        Dim oLog As New StringWriter
+        Dim sDataFile As String = Nothing
+        Dim iPort As Integer
+        Dim oServer As CalritroServices.Server = StartServer(dsServer, oLog, sDataFile, iPort)
+        Dim lstMessages As New List(Of String)
+        Dim oTimer As Timer = AnswerMessages(lstMessages)
+        Dim oFailed As Threading.ThreadExceptionEventHandler = Sub(sender, e) lstMessages.Add(e.Exception.Message)
+        AddHandler Application.ThreadException, oFailed
+        Try
+            SignedIn(iPort)
+            cSession.CountryList = New DataSet
+            Table(cSession.CountryList, "tblCountry", "CountryID", , "Name").Rows.Add(1, "United Kingdom")
+            Using frm As New callarel.frmSupplierSearch()
+                frm.SupplierType = 5
+                frm.Show()
+                Application.DoEvents()
+                Member(Of Button)(frm, "btnSearch").PerformClick()
+                Assert.Equal("Courier", Member(Of ComboBox)(frm, "cboSupplierType").Text)
+                Assert.Contains(" iSupplierTypeID=5 ", oLog.ToString())
+            End Using
+            Assert.Empty(lstMessages)
+        Finally
+            RemoveHandler Application.ThreadException, oFailed
+            oTimer.Dispose()
+            oServer.Stop()
+            Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+            File.Delete(sDataFile)
+            cSession.CountryList = Nothing
+            SignedOut()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub POSearch_SendsTheReferenceAndHandsBackThePickedOrder()
         Dim dsServer As New DataSet("Server")
